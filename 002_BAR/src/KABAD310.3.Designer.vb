@@ -1,0 +1,55 @@
+Partial Class KABAD310
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents ToolStripSeparator5 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents F12 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_MARK As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator7 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EXART As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART_EXCEL As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART_PDF As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUER As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_GRAD As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_08 As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_09 As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_10 As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_11 As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_12 As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SW As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EXCEL As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UltraGridDocumentExporter As Infragistics.Win.UltraWinGrid.DocumentExport.UltraGridDocumentExporter
+    Friend WithEvents CB_KTR As Windows.Forms.ToolStripComboBox
+    Friend WithEvents B_KTR As Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator17 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MKZ As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_NORM As Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator26 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_BLATT As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tstb_BNR As Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator19 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator21 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_GP As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_ENDE As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator25 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MKZ_1 As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_MKZ_2 As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_MKZ_3 As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_SUMME As Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator28 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SUMME As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator29 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator30 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_BNR As Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator31 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents B_BNR As Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_KZ As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tstb_KZ As Windows.Forms.ToolStripTextBox
+    Private WithEvents rechner1 As rechnen
+End Class

@@ -1,0 +1,55 @@
+Partial Class KABAT111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents cmnAnzeige As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiLoeschen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents cnm218 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cnm218_Rechner As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm218_Editor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cnm_CUT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm_COPY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm_PASTE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmFernwartung As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmFunktion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_CALC As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UltraGridExcelExporter1 As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
+    Friend WithEvents SPLITTER_VER As System.Windows.Forms.SplitContainer
+    Friend WithEvents TXANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents TEXT_ALT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents B_FONT As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents tsm_OPTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_HILFE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LL_RTFTexte As combit.Reporting.ListLabel
+    Friend WithEvents RTF_TEXT As combit.Reporting.ListLabelRTFControl
+    Friend WithEvents E250_RTF As combit.Reporting.ListLabelRTFControl
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents CB_E250 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_A250 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents IBSuGroupBox2 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents F12 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents RichTextBox As System.Windows.Forms.RichTextBox
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PROGRAMME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KASTX009 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tscb_DADI As System.Windows.Forms.ToolStripComboBox
+End Class

@@ -1,0 +1,49 @@
+Partial Class KABBU300
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents B_DRUVOR As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents GB_DV As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_CALC As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents IBSuGroupBox1 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DD_BKR As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents RKANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents B_DEM As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents B_ALL As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents IBSuGroupBox2 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents DD_BKR_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents CB_KZ_B As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_KZ_S As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_KZ_D As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_KZ_A As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents IBSLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel13 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents FIRMA As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents BUMO As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+    Friend WithEvents BA_RECHNUNG As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSuGroupBox3 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSLabel11 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel10 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel9 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel8 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel7 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel6 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents BA_GUTSCHRIFT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents BA_ARP As CYLARIA.ENTW.iBS.iBSuTextEditor
+End Class

@@ -1,0 +1,54 @@
+Partial Class KABDT111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents META_KT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents META_ST As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents B_META As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents CB_META_5 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_META_4 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_META_3 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_META_1 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents GB_84 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents CB_84_TL As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents CB_84_EPF As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_84_EPZ As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents DD_KA As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents IBSLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents UE_TEXT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GB_RTF As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents CB_RTF_12 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_RTF_11 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_RTF_10 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents RichTextBox As System.Windows.Forms.RichTextBox
+    Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_GAEB90 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_CP437 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_CP858 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_CP1252 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_UTF7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_UTF8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_UTF32 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents F5 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_84_GOZ As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents DD_GEW As System.Windows.Forms.ComboBox
+    Friend WithEvents B_BIETER As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents H_BIETER As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_QUICKY As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_RTF_COURIER As CYLARIA.ENTW.iBS.iBSCheckBox
+End Class

@@ -1,0 +1,57 @@
+Partial Class KABDT111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents CB_RTF_09 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents RTB_VB As System.Windows.Forms.RichTextBox
+    Friend WithEvents B_MARK As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents F3 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_HT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_XML As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_STUFRE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tstb_STUFE As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_21 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_32 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_43 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_54 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_TEST As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TV_XML As System.Windows.Forms.TreeView
+    Friend WithEvents DataSet1 As System.Data.DataSet
+    Friend WithEvents tsb_1P As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_RTF As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents B_KA As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsb_NORM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_HT90 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_HT90_01 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_HT90_02 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_XML_LT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents B_KN As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents DD_KN As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents CB_TL As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_HT90_03 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator77 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_INFO_I As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator78 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_I_Valnolio As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator79 As System.Windows.Forms.ToolStripSeparator
+End Class

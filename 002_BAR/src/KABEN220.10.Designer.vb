@@ -1,0 +1,51 @@
+Partial Class KABEN220
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents GESAMT_B As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GESAMT_H As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ANZ_PO As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ANZ_PZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ANZ_PM As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ANZ_OZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents A_PROJEKT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents F6 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F5 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F12 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F10 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F11 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_PROGRAMME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASMA020 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASGE022 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASLO024 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KASTL030 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABPO113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_HILFE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FUNKTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABML220 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABUB220 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABUR255 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXCEL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABPU220 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABUM218 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABPA218 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_Umschalten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABNO220 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABPF220 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABPV215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PRSUCH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASSM025 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+End Class

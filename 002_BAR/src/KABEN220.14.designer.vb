@@ -1,0 +1,53 @@
+Partial Class KABEN220
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_1O As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KAL268 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator43 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABZW215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_PRNEU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator44 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MALO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator41 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DD_ME As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents ToolStripSeparator42 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GH_KALK As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents EH_KALK As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents H_KURZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator45 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_AUFMIT_TL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUFMIT_TNR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUFMIT_SNR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUFMIT_BEZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator46 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_AUFMIT_RAF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUFMIT_RAL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_POLI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator47 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator48 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABKO113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABUP113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator90 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABGL113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABSA113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator87 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KAL113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator50 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BGW As System.ComponentModel.BackgroundWorker
+    Friend WithEvents tsm_BATCH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator51 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABKA215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FXX As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator74 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_FXX_01 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_02 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_03 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_04 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_05 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_06 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_07 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_08 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_09 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_10 As System.Windows.Forms.ToolStripComboBox
+End Class

@@ -1,0 +1,51 @@
+Partial Class KABEN220
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents EP_ZIEL2 As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents LB_EP_ZIEL2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GP_ZIEL2 As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents ToolStripSeparator61 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_GRID As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator63 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_GRID_VAR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_GRID_FIX As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator64 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator60 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MT_TL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator67 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tst_MT_TL_NR_ As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_TL_SNR As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator68 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator65 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator66 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator62 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tst_MT_TL_BEZ As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_TL_ME_ As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_TL_RAF As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_TL_RAL As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_TL_STD As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_TL_KOS As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_TL_ZUL As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_TL_EP_ As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_NR_ As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_ART As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_SNR As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_BEZ As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_ME_ As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_KA_ As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_EIS As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_EIB As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_KOF As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_RAF As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_RAL As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_STD As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_KOS As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_ZUL As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_MT_EK_EP_ As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tsm_MAZU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABGO115 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator142 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KAL280 As System.Windows.Forms.ToolStripMenuItem
+End Class

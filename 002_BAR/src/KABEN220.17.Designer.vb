@@ -1,0 +1,49 @@
+Partial Class KABEN220
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_KAL285 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator129 As ToolStripSeparator
+    Friend WithEvents tsm_KABPS115 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator130 As ToolStripSeparator
+    Friend WithEvents tsm_POSUCH1 As ToolStripMenuItem
+    Friend WithEvents tsm_POSUCH_PA As ToolStripMenuItem
+    Friend WithEvents tsm_KABZG220 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator69 As ToolStripSeparator
+    Friend WithEvents tsm_AUFMIT_SNR_FAK As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator70 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator76 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator75 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator73 As ToolStripSeparator
+    Friend WithEvents tsm_AUFMIT_MA As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator71 As ToolStripSeparator
+    Friend WithEvents tsm_AUFMIT_MA_BEZ As ToolStripMenuItem
+    Friend WithEvents tsm_AUFMIT_MA_KOS As ToolStripMenuItem
+    Friend WithEvents tsm_AUFMIT_MA_FAK As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator72 As ToolStripSeparator
+    Friend WithEvents tsb_TSNR As ToolStripTextBox
+    Friend WithEvents tsm_STAMM_TL As ToolStripMenuItem
+    Friend WithEvents tsm_STAMM As ToolStripMenuItem
+    Friend WithEvents TLEIN As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents H_PA As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents tsm_AUFMIT_EKT As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator78 As ToolStripSeparator
+    Friend WithEvents tsm_AUFMIT_EKT_ART As ToolStripMenuItem
+    Friend WithEvents tsm_AUFMIT_EKT_BEZ As ToolStripMenuItem
+    Friend WithEvents tsm_AUFMIT_EKT_KA As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator79 As ToolStripSeparator
+    Friend WithEvents SPLITTER_TLEIN As SplitContainer
+    Friend WithEvents tsm_SCHRIST As ToolStripMenuItem
+    Friend WithEvents tsm_BEZ As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator49 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator92 As ToolStripSeparator
+    Friend WithEvents tsb_UM As ToolStripButton
+    Friend WithEvents ToolStripSeparator91 As ToolStripSeparator
+    Friend WithEvents tsb_LL As ToolStripButton
+    Friend WithEvents tss_LL As ToolStripSeparator
+    Friend WithEvents tsb_LG As ToolStripButton
+    Friend WithEvents tss_LG As ToolStripSeparator
+    Friend WithEvents tsb_LM As ToolStripButton
+    Friend WithEvents tss_LM As ToolStripSeparator
+    Friend WithEvents tsb_LT As ToolStripButton
+    Friend WithEvents tss_LT As ToolStripSeparator
+End Class

@@ -1,0 +1,51 @@
+Partial Class KABEN220
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents EK215 As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents tsm_EK215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator80 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator81 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_F8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator82 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DD_KAT_GE As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DD_KAT_ST As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator83 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_STATL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_STAMM_NAE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_STAMM_VOR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator84 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents F2 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_BEZ_KOS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EPVONA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KEIHT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABKK213 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABTK215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_LANG As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABVA220 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ANZ_LT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator86 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator85 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EP_FAK As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator88 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_NORM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_KABLE220 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABPOV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tstb_ZEILE As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator89 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator93 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator94 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_POLI As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tsm_KABOP220 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_PROTO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tscb_STAMM As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator95 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MAT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents B_EFB As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_UEBHT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KAL255_1OZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_F12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ENDE As System.Windows.Forms.ToolStripMenuItem
+End Class

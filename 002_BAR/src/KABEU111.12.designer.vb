@@ -1,0 +1,51 @@
+Partial Class KABEU111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_QUICKY As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_META_5 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_META_4 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_META_3 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_META_1 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_META_2 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents META_KT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents META_ST As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents META_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents tsm_LOE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_LOE_OZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_LOE_LV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_LOE_ME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_LOE_KT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_LOE_LT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_LOE_EP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_LOE_DO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_18N As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_18I As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_18P As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_181 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_182 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_183 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_184 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_185 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_17N As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_17I As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_17P As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_171 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_172 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_173 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_174 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_175 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_16N As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_16I As CYLARIA.ENTW.iBS.iBSCheckBox
+End Class

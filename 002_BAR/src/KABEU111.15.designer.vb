@@ -1,0 +1,50 @@
+Partial Class KABEU111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents NEU_SP8 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel43 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel44 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents PABAR1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents PAEX1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel45 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents PABAR2 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents PAEX2 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tstb_Q As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tstb_Z As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tsb_QZ As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DD_PA As System.Windows.Forms.ComboBox
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_Cajot As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GB_Cajot As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents B_Cajot_PR_EIN As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents Cajot_PR_EIN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel61 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents B_Cajot_AB As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents B_Cajot_OK As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents B_Cajot_AD_EIN As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents Cajot_AD_EIN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel47 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents B_Cajot_OZ_EIN As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents Cajot_OZ_EIN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel46 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents Cajot_OZ_WS As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents Cajot_AD_WS As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents Cajot_PR_WS As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents B_Cajot_OZ_EIN1 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_Cajot_AD_EIN1 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_Cajot_PR_EIN1 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents RTB As System.Windows.Forms.RichTextBox
+    Friend WithEvents tsb_ITM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GB_ITM As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents ITM_NR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel51 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ITM_SP4 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel53 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ITM_SP1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel60 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ITM_ZBIS As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ITM_ZVON As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel62 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel63 As CYLARIA.ENTW.iBS.iBSLabel
+End Class

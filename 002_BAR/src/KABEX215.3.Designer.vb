@@ -1,0 +1,57 @@
+Partial Class KABEX215
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_UETL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_UEEKT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PRSUCH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents tsm_HILFE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents F2 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_NFE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_PRSUCH As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EXPAND As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TL_FAK As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents LB_TL_FAK As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_REF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_POS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TL_ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_AUF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUF_PRANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUF_ROANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SUEIN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_POLI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_XMAL As System.Windows.Forms.ToolStripButton
+    Friend WithEvents OZANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_UEBALL As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_TLE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SYNC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KOA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_HT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_NORM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_PROREF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_NOTIZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator93 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,56 @@
+Partial Class KABFO310
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents cmnAnzeige As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiLoeschen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents cnm218 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cnm218_Rechner As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm218_Editor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cnm_CUT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm_COPY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm_PASTE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_Fernwartung As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmFunktion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_OPTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_CALC As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UltraGridExcelExporter1 As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
+    Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents tsm_TT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_HILFE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents F4 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents PANEL_FOR As Panel
+    Friend WithEvents GB_FOR As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents SPLITTER_FOR As SplitContainer
+    Friend WithEvents FOANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents PB_FOR As PictureBox
+    Friend WithEvents V06 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents E06 As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents V05 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents E05 As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents V04 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents E04 As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents V03 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents E03 As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents FOR_AUF As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents V02 As CYLARIA.ENTW.iBS.iBSuTextEditor
+End Class

@@ -1,0 +1,51 @@
+Partial Public Class KABGO115
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents SGANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents SPLITTER_URE As System.Windows.Forms.SplitContainer
+    Friend WithEvents DRANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents SPLITTER_TEX As System.Windows.Forms.SplitContainer
+    Friend WithEvents KURZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents LANG As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents PART As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents ANZ_OZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents F12 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsb_Neu As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_EXPAND As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_MIMA As System.Windows.Forms.ToolStripButton
+    Friend WithEvents F4 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents tsb_LOE_GEW As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_LOE_BIE As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_HOTI As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_GRAD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_09 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CO_BILI As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PRO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_BI_MAX As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_OZ_MAX As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_POSUCH As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PROGRAMME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABPS115 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_BILI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABUR255 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KAL280 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_QUICKY As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_KAL280 As System.Windows.Forms.ToolStripButton
+End Class

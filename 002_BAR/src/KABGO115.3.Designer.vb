@@ -1,0 +1,55 @@
+Partial Class KABGO115
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents ToolStripSeparator17 As ToolStripSeparator
+    Friend WithEvents tsb_EDITOR As ToolStripButton
+    Friend WithEvents tsm_KASGW006 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents tsm_LOE_GW As ToolStripMenuItem
+    Friend WithEvents tsm_LOE_BI As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator20 As ToolStripSeparator
+    Friend WithEvents tsm_KAL285 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As ToolStripSeparator
+    Friend WithEvents tsm_EIZ As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As ToolStripSeparator
+    Friend WithEvents tsm_KABDT111 As ToolStripMenuItem
+    Friend WithEvents tsm_QUICKY As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As ToolStripSeparator
+    Friend WithEvents tsm_KABA8730 As ToolStripMenuItem
+    Friend WithEvents KA_UEB As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents CB_HKA As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents PREIN_Panel As Panel
+    Friend WithEvents PREIN_GB As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents PREIN As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents PREIN_AB As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents PREIN_OK As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents tsm_PREIN As ToolStripMenuItem
+    Friend WithEvents B_BILI As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents PREIN_EF As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents tsb_KAL285 As ToolStripButton
+    Friend WithEvents tsm_TON As ToolStripMenuItem
+    Friend WithEvents tsm_BIEUEB As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As ToolStripSeparator
+    Friend WithEvents tsm_STUFEN As ToolStripMenuItem
+    Friend WithEvents tsm_SCHRIST As ToolStripMenuItem
+    Friend WithEvents cms_M As ContextMenuStrip
+    Friend WithEvents cms_MARK As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As ToolStripSeparator
+    Friend WithEvents F1 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents tsm_BIEUEB_KOMPLETT As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator26 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator27 As ToolStripSeparator
+    Friend WithEvents NOTIZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsb_OZ As ToolStripButton
+    Friend WithEvents ToolStripSeparator29 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator32 As ToolStripSeparator
+    Friend WithEvents tsm_GEWERK As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator31 As ToolStripSeparator
+    Friend WithEvents tst_GEWERK_ALT As ToolStripTextBox
+    Friend WithEvents tst_GEWERK_NEU As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator30 As ToolStripSeparator
+    Friend WithEvents tsm_SUB As ToolStripMenuItem
+End Class

@@ -1,0 +1,51 @@
+Partial Class KABKK213
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_KABPU220 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As ToolStripSeparator
+    Friend WithEvents tsm_KABPF220 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+    Friend WithEvents tsm_KABNO220 As ToolStripMenuItem
+    Friend WithEvents tsm_HILFE As ToolStripMenuItem
+    Friend WithEvents tsm_INFO As ToolStripMenuItem
+    Friend WithEvents tsm_KABUM218 As ToolStripMenuItem
+    Friend WithEvents B_FONT As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_KABUR255 As ToolStripMenuItem
+    Friend WithEvents tsm_SW As ToolStripMenuItem
+    Friend WithEvents tsm_EXART As ToolStripMenuItem
+    Friend WithEvents tsm_EXART_EXCEL As ToolStripMenuItem
+    Friend WithEvents tsm_EXART_PDF As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As ToolStripSeparator
+    Friend WithEvents tsm_QUER As ToolStripMenuItem
+    Friend WithEvents tsm_GRAD As ToolStripMenuItem
+    Friend WithEvents tsm_08 As ToolStripMenuItem
+    Friend WithEvents tsm_09 As ToolStripMenuItem
+    Friend WithEvents tsm_10 As ToolStripMenuItem
+    Friend WithEvents tsm_11 As ToolStripMenuItem
+    Friend WithEvents tsm_12 As ToolStripMenuItem
+    Friend WithEvents UltraGridDocumentExporter As Infragistics.Win.UltraWinGrid.DocumentExport.UltraGridDocumentExporter
+    Friend WithEvents UltraPrintDocument As Infragistics.Win.Printing.UltraPrintDocument
+    Friend WithEvents ToolStripMenuItem3 As ToolStripMenuItem
+    Friend WithEvents tsm_KAL250 As ToolStripMenuItem
+    Friend WithEvents tsm_255 As ToolStripMenuItem
+    Friend WithEvents tsm_KABKA111 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As ToolStripSeparator
+    Friend WithEvents tsm_FAVI As ToolStripMenuItem
+    Friend WithEvents tsb_KAL250 As ToolStripButton
+    Friend WithEvents B_OK As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents RTF_TEXT As combit.Reporting.ListLabelRTFControl
+    Friend WithEvents LL_RTFTexte As combit.Reporting.ListLabel
+    Friend WithEvents RichTextBox As RichTextBox
+    Friend WithEvents SUEIN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents B_SUCH As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents DD_KA As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents tsm_SP9 As ToolStripMenuItem
+    Friend WithEvents IBSLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsm_QUICKY As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As ToolStripSeparator
+    Friend WithEvents CB_SUM As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsb_QUICKY As ToolStripButton
+    Friend WithEvents ToolStripSeparator15 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator16 As ToolStripSeparator
+    Friend WithEvents OZ_EIN_Label As CYLARIA.ENTW.iBS.iBSLabel
+End Class

@@ -1,0 +1,55 @@
+Partial Class KABKK213
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents LV_MENGE As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents EP_ZIEL As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsm_KAL113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SYNC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_DEAKT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SPADEF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_SPADEF1 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_SPADEF2 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_SPADEF3 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_SPADEF4 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_SPADEF5 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_SPADEF6 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_SPADEF7 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_SPADEF8 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_SPADEF9 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tsm_PROGRAMME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator36 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABPO113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABKO113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABKA215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABUP113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator90 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABGL113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABSA113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator87 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_POSUCH1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KAL1131 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator50 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator45 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TON As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SUM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KAL265 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KAL266 As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,4 @@
+Partial Class KABKO111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+End Class

@@ -1,0 +1,56 @@
+Partial Class KABKO500
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents toolstripPGM As ToolStrip
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents cmnAnzeige As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiLoeschen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents tsm_FUNKTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_OPTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_CALC As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UltraGridExcelExporter As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents UltraGridDocumentExporter As Infragistics.Win.UltraWinGrid.DocumentExport.UltraGridDocumentExporter
+    Friend WithEvents tsm_HILFE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_QUICKY As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_TT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SPLITTER_VER As System.Windows.Forms.SplitContainer
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents SPLITTER_HRE As System.Windows.Forms.SplitContainer
+    Friend WithEvents SPLITTER_VRE As System.Windows.Forms.SplitContainer
+    Friend WithEvents SPLITTER_HMI As System.Windows.Forms.SplitContainer
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents KST As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents B_KST As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator30 As ToolStripSeparator
+    Friend WithEvents ColorDialog As ColorDialog
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents PRANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents MAANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents KAANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents B_EP_ As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents B_ME_ As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents B_MEN As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents B_LNR As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents B_ANR As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents B_BEZ As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents UltraButton1 As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents BEZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents B_KA_ As Infragistics.Win.Misc.UltraButton
+End Class

@@ -1,0 +1,51 @@
+Partial Class KABKO500
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents KOANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents ANR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents LNR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents KA As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents H_EP As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents H_ME As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents MEN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents DAT_BIS As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+    Friend WithEvents DAT_VON As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+    Friend WithEvents F3 As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents IDENT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsm_KST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EXART As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART_EXCEL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART_PDF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_GRAD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_09 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SW As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GB_EINZEL As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents EPANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents CB_SOK As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents LB_DA As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents CB_SOA As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_KOS As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents KS_BIS As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents KS_VON As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents LB_KS As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents CB_ARS As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents B_OK1 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents AR_BIS As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents AR_VON As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents B_OK As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents LB_AR As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsb_KST As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DA_BIS As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+    Friend WithEvents DA_VON As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+End Class

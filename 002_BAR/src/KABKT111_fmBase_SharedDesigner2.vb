@@ -1,0 +1,4 @@
+Partial Class KABKT111
+  Inherits CYLARIA.ENTW.iBS.iBSForm
+
+End Class

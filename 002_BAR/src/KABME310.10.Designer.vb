@@ -1,0 +1,50 @@
+Partial Class KABME310
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents R05 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents E05 As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents FNR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents FOR_AUF As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents tsm_ADRDIR As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABA8730 As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_ADR As Windows.Forms.ToolStripButton
+    Friend WithEvents BLATT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents B_BLATT As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents tsm_BTEXTE As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tst_T1 As Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T2 As Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T3 As Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T4 As Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T5 As Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T6 As Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T7 As Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T8 As Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T9 As Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator25 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_FH As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tst_LBNR As Windows.Forms.ToolStripTextBox
+    Friend WithEvents F1 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents CB_FOWI As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents PIBOX As Windows.Forms.PictureBox
+    Friend WithEvents PIBOX_NEU As Windows.Forms.ToolStripButton
+    Friend WithEvents OFD As Windows.Forms.OpenFileDialog
+    Friend WithEvents PIBOX_ANZ As Windows.Forms.ToolStripButton
+    Friend WithEvents PIBOX_LOE As Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator15 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator27 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_GRAFIK As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator29 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator30 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FARBE_ME310 As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents ColorDialog As Windows.Forms.ColorDialog
+    Friend WithEvents ToolStripSeparator31 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUICKY As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MEANZ As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents B_ME As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents B_GS_MENGE As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents B_BL_MENGE As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents B_LV_MENGE As Infragistics.Win.Misc.UltraButton
+End Class

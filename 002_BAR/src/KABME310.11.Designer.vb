@@ -1,0 +1,55 @@
+Partial Class KABME310
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents B_V01 As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents B_V02 As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents B_V03 As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents B_V04 As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents B_V05 As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents tsm_TERM_ST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_1BLATT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DRANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SOLLIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator33 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tst_IX As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tsm_IMPORT_DA11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GB_DA11 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents REBU_LB_VON As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DA11_AB As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents DA11_OK As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents DA11_B_EIN As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents DA11_EIN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents DA11_BNR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsb_EXPAND As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TSDD_KOM As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tsm_ERG As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator34 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_OZANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_POS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator41 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_POLI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSDD_KTR As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tsm_KABKT111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tst_T0 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tsb_BSU As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BSANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents ToolStripSeparator36 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_KTR As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_BSU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator37 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator35 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_NOR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_HIL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KOM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_NOR_LightGreen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_NOR_Honeydew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_NOR_Standard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator42 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator40 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_NOR_LightGray As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,51 @@
+Partial Class KABME310
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_KOM_Honeydew As ToolStripMenuItem
+    Friend WithEvents tsm_KOM_WhiteSmoke As ToolStripMenuItem
+    Friend WithEvents tsm_HIL_Wheat As ToolStripMenuItem
+    Friend WithEvents tsm_KOM_Wheat As ToolStripMenuItem
+    Friend WithEvents tsm_NOR_MintCream As ToolStripMenuItem
+    Friend WithEvents tsm_HIL_MintCream As ToolStripMenuItem
+    Friend WithEvents tsm_KOM_MintCream As ToolStripMenuItem
+    Friend WithEvents tsm_NOR_FETT As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator70 As ToolStripSeparator
+    Friend WithEvents tsm_HIL_FETT As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator51 As ToolStripSeparator
+    Friend WithEvents tsm_KOM_FETT As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator52 As ToolStripSeparator
+    Friend WithEvents tsm_ERG_FETT As ToolStripMenuItem
+    Friend WithEvents tsm_TON As ToolStripMenuItem
+    Friend WithEvents B_BSU_PDF As ToolStripButton
+    Friend WithEvents tsm_BLATT_SORT As ToolStripMenuItem
+    Friend WithEvents tsm_F8 As ToolStripMenuItem
+    Friend WithEvents DD_KTR As ComboBox
+    Friend WithEvents tsm_KTR As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator39 As ToolStripSeparator
+    Friend WithEvents tsm_SCHME As ToolStripMenuItem
+    Friend WithEvents tsm_KAL3701 As ToolStripMenuItem
+    Friend WithEvents B_ADRESSE As Button
+    Friend WithEvents BLATT_T01 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsm_BLADIR As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator53 As ToolStripSeparator
+    Friend WithEvents RBANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents ToolStripSeparator55 As ToolStripSeparator
+    Friend WithEvents tsm_KABNK510 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator54 As ToolStripSeparator
+    Friend WithEvents LB_Formel As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsm_RB As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator57 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator58 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator59 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator60 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator61 As ToolStripSeparator
+    Friend WithEvents tsm_RF_REB As ToolStripMenuItem
+    Friend WithEvents B_FNR As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents tsm_FORMELNUMMER As ToolStripMenuItem
+    Friend WithEvents GB_FAK As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSLabel3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GB_FAK_FAK As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GB_FAK_AB As CYLARIA.ENTW.iBS.iBSuButton
+End Class

@@ -1,0 +1,53 @@
+Partial Class KABME310
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_GRID_VAR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_GRID_FIX As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator63 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator64 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ADRUM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_BPANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator87 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_POSUCH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_POSUCH_PA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KAL113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator65 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_GSHIFT As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator66 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_GSHIFT As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_KTR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IBSLabel7 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DA11_KTR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DA11_ADR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tst_MEVOR As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator67 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MEPLUS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator68 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MEKOR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_MEMINUS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABAD310 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KEIN_BLA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SUMME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tst_KOM_9 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator69 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KAL374 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXPORT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_IMPORT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_IMPORT_DEL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BGW As System.ComponentModel.BackgroundWorker
+    Friend WithEvents tsm_EXPORT_AUTO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator71 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EXPORT_AUTO_15 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXPORT_AUTO_30 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator72 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator74 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator73 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ANZ_LT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_NORM As ToolStripButton
+    Friend WithEvents tscb_POLI As ToolStripComboBox
+    Friend WithEvents ToolStripSeparator94 As ToolStripSeparator
+End Class

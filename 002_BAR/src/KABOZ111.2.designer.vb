@@ -1,0 +1,57 @@
+Partial Class KABOZ111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents cmnAnzeige As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiLoeschen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents cnm218 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cnm218_Rechner As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm218_Editor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cnm_CUT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm_COPY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm_PASTE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmFernwartung As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmFunktion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_CALC As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UltraGridExcelExporter1 As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents IBSLabel53 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSuGroupBox1 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSLabel24 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel51 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSuGroupBox2 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSLabel52 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel21 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel20 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel18 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel22 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel37 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel19 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel23 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel38 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel26 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel25 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents SPLITTER_VER As System.Windows.Forms.SplitContainer
+    Friend WithEvents GB_OZ As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents OZ_S1_STELLEN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents OZ_S5_STELLEN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents OZ_S2_STELLEN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents OZ_S4_STELLEN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents OZ_S3_STELLEN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents OZ_IX_STELLEN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents OZ_PO_STELLEN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+End Class

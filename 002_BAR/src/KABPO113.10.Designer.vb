@@ -1,0 +1,52 @@
+Partial Class KABPO113
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents KZ_ZUSCHLAG As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents VA_MENGE_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents VA_MENGE As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents NEUE_SEITE As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents IBSLabel7 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DRUCK_OZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GRUPPE_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DD_GR As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents MW_AUS As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents H_LANG As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents PANEL_RTF As System.Windows.Forms.Panel
+    Friend WithEvents RichTextBox As System.Windows.Forms.RichTextBox
+    Friend WithEvents RTF_TEXT As combit.Reporting.ListLabelRTFControl
+    Friend WithEvents DRANZ_PANEL As System.Windows.Forms.Panel
+    Friend WithEvents DRANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents tsb_QUICKY As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_ERMO As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsdd_RF As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tsdd_RF_0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsdd_RF_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsdd_RF_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents tsm_KABOZ111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_EXPAND As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator58 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FARBE_PO113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ColorDialog As System.Windows.Forms.ColorDialog
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EPZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_STANDARD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EX_POS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EX_POS_LV_MEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents POAUS_Panel As System.Windows.Forms.Panel
+End Class

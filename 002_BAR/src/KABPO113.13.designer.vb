@@ -1,0 +1,53 @@
+Partial Class KABPO113
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents ToolStripSeparator51 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_RTF_UM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator53 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator54 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SF_MENGE As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents ToolStripSeparator57 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SF_MENGE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LB_SF_MENGE As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ToolStripSeparator55 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EX_POS_FA_MEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator56 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EX_POS_FA_MEN_0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_STUFENPRUEFUNG As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator46 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ME_GR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ME_KL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator45 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_RF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator59 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents LFNR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator60 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABZG220 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABKA111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_KAL250 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator61 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator62 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_FETT As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_SCHRITT As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_LEPO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator63 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_TX As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator64 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABLT113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_POLI_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator65 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_POLI_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator66 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_KZLT As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents ToolStripSeparator69 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator70 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KEIHT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ANZ_HT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsb_NORM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CB_ZWISU As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_MAS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tst_BNR As System.Windows.Forms.ToolStripTextBox
+End Class

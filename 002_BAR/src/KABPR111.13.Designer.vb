@@ -1,0 +1,49 @@
+Partial Class KABPR111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents SAANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents GB_TEXT As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SAANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_DATEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABOZ111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABKD111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABZG111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABKA111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABPA111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABAT111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABEA111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABAD111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABSB111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABAZ111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents tsm_TT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents UltraGridDocumentExporter As Infragistics.Win.UltraWinGrid.DocumentExport.UltraGridDocumentExporter
+    Friend WithEvents tsm_KABKO111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_LOESCHEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_PRSUCH As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_I As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_AD_AKT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AD_GEW As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DRANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents DRANZ_PANEL As System.Windows.Forms.Panel
+    Friend WithEvents tsm_AD_ADR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART_EXCEL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART_PDF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SW As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABSP111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AD_GRU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_GRAD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_09 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_12 As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class KABPR111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_PROGRAMME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_GLADRESSEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABPO113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KAL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_DAT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABAR700 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABRA710 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EIN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KADFA900 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_GLTRANSLATE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABRK300 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABGO115 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FW As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tscb_FIRMA As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents B_AKT As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_STAMM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASBK008 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASMA020 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SPLITTER_RV1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SPLITTER_RV2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents A250 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents E250 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents SPLITTER_RV3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents PVANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents tsm_KABSK210 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABKK213 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABTK215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABEN220 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASTX009 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASFT001 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASKA010 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_DRUCKEN As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_KASKT015 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASGW006 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SPLITTER_VRE As System.Windows.Forms.SplitContainer
+    Friend WithEvents SPLITTER_HRE As System.Windows.Forms.SplitContainer
+    Friend WithEvents tsm_GLME As System.Windows.Forms.ToolStripMenuItem
+End Class

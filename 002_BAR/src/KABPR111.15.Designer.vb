@@ -1,0 +1,52 @@
+Partial Class KABPR111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_KASPA004 As ToolStripMenuItem
+    Friend WithEvents F11 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_KASST007 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator33 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator34 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KAL250 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASLO024 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASSA012 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASGE022 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator35 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KASFO080 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator36 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KASTL030 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASSM025 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator37 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABDT111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABEU111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator39 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator41 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator42 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABA8730 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator44 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator43 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator46 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KAL265 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KAL266 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator47 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator48 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABUR255 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_OPT_MAS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ME_RUND As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_NK2_RUND As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator49 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABKT111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_KZ_IN As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_KZ_RE As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_KZ_LI As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsb_QUICKY As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_MAS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABGM300 As ToolStripMenuItem
+    Friend WithEvents tsm_KAL350 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator53 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator55 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator52 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MTEXTE As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,52 @@
+Partial Class KABPR111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tst_Kennung As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents KALKULATOR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents LB_KALKULATOR As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents BAULEITER As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents LB_BAULEITER As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents LB_SUBMISSION As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents SUBMISSION As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+    Friend WithEvents ToolStripSeparator54 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator56 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PicPick As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator57 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FileZilla As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_UltraEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SQL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_DOS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_Explorer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FastClient As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FastMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents F9 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_KABTM305 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KAL370 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABME310 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents A250U As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents E250U As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents tsm_F As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_N As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_X As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator58 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_GLBENUTZER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator59 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_GLFIRMA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator61 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator60 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator62 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_BGLA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator63 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator64 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tst_ADRESSEN As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents B_REF As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator65 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FARBE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FARBE_SAANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FARBE_PFANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator66 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FARBE_STANDARD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator68 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ColorDialog As System.Windows.Forms.ColorDialog
+    Friend WithEvents tsm_FARBE_PR111 As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,54 @@
+Partial Class KABPR111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents ToolStripSeparator67 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator69 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KOSTENSTELLE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_DA11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator70 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator71 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_AM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AM_ALL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AM_KAL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AM_MAS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AM_AUS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AM_ALF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tst_Kuerzel As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tsm_KAL268 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EX_PRO_KUBEZ1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EX_PRO_KUBEZ2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EX_PRO_KUBEZ3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator72 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsc_STATUS As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents PRAUS_Panel As System.Windows.Forms.Panel
+    Friend WithEvents PRAUS As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents tsm_EX_PRO_STATUS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator73 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PRANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EX_PRO_BAUHER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator74 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EX_PRO_SUBMIS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EX_PRO_UHRZEI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator75 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EX_PRO_KALKUL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator76 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EX_PRO_ANLAGE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator77 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator78 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator79 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator80 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator81 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator45 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FISteuerschluessel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator82 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FIZahlungsbed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FIBanken As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator83 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_UHRZEIT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ENTER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_Hotline As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_I_Miberen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_I_Fenrivia As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator84 As System.Windows.Forms.ToolStripSeparator
+End Class

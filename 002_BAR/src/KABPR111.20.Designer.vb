@@ -1,0 +1,56 @@
+Partial Class KABPR111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsb_P07 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_P08 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_P09 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_P10 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tss_P01 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_P02 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_P03 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_P04 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_P05 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_P06 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_P07 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_P08 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_P09 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SSL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator97 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_WIF As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tsm_WIF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator113 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_WIF_STA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_BAK As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator116 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_WIF_KUE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_UPR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator115 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_WIF_BAU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator114 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_WIF_PLA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_BIE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator118 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_WIF_KAL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_BLE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_SUB As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_REF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator119 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_WIF_TE1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_TE2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_TE3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_TE4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_TE5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator120 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_WIF_BBO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BGW As System.ComponentModel.BackgroundWorker
+    Friend WithEvents tsm_BATCH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator117 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator51 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator112 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ADR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ADR_SUANF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator121 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ADR_IDENT As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,49 @@
+Partial Class KABPR111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents ToolStripSeparator122 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BAUHERR1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator123 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator125 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator127 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator126 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_LVM_NOTIZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator128 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator129 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABPS115 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator130 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TON As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator96 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TON_ENDE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_ENDE_T01 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_ENDE_T02 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_ENDE_T03 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_ENDE_T04 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_ENDE_T05 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_LOGIN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_LOGIN_T01 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_LOGIN_T02 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_LOGIN_T03 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_LOGIN_T04 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_LOGIN_T05 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_LOGIN_T06 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_ENDE_T06 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SCHME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_KABKA215 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_KABKA215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_PROFAV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_PROFAV_T01 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_PROFAV_T02 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_PROFAV_T03 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_PROFAV_T04 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_PROFAV_T05 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_PROFAV_T06 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_PROFAV_T07 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_LOGIN_T07 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_ENDE_T07 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_PROFAV_T08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_LOGIN_T08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_ENDE_T08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_PROFAV_T09 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_LOGIN_T09 As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class KABPR111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_TON_LOGIN_T10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_ENDE_T09 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_ENDE_T10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON_PROFAV_T10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tss_SUEIN As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator132 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BAUHERR2 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents BIETER As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsm_REB2009 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator133 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_AUTOBLATT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABKO500 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABNK510 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tss_134 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BAR_AEN As CYLARIA.ENTW.iBS.iBSLinkLabel
+    Friend WithEvents tsm_IBSBAR_EXE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IBSBAR_LL27_EXE As CYLARIA.ENTW.iBS.iBSLinkLabel
+    Friend WithEvents ToolStripSeparator50 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SSL_01 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SSL_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SSL_02 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SSL_03 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SSL_04 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SSL_05 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SSL_06 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SSL_07 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SSL_08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SSL_09 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator136 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator135 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DD_AKTIV As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator139 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator138 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator141 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator142 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator143 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator144 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator145 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator140 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator146 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PROENDE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tst_Bauherr As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Planung As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tsm_AUF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_VAM_NOTIZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABUB795 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tstb_TMPDIR As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator147 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ENDE As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,57 @@
+Partial Class KABPR111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents ToolStripSeparator172 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PROFAV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator173 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PROFAV_KUBEZ2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_PROFAV_KUBEZ3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_PROFAV_KUERZEL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator171 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator176 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator177 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator178 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator179 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator170 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator180 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KADPP995 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IBSuGroupBox3 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSuGroupBox1 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSuGroupBox4 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSuGroupBox2 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSuGroupBox5 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSuGroupBox6 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents B_12 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator182 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator181 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ANZ_LI_FARBE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator183 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ANZ_LI_FARBE_BLACK As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ANZ_LI_FARBE_BLUE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator184 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator185 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ANZ_LI_FARBE_GRUEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator186 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EX_PRO_BAUEND As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_1920_Splitter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator187 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tstb_BL As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator188 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator189 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EX_PRO_KALKULATOR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EX_PRO_BAULEITER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tstb_KL As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tsm_ANL1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SUMME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DD_ART As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents LB_ART As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsm_WIF_ART As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KALKULIERT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABIE790 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator190 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_I_Valnolio As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator191 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_AD_ALL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FTP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_DOTNET As System.Windows.Forms.ToolStripMenuItem
+End Class

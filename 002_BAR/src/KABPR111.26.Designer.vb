@@ -1,0 +1,55 @@
+Partial Class KABPR111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_Sparkasse As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator198 As ToolStripSeparator
+    Friend WithEvents tsm_Starobserver As ToolStripMenuItem
+    Friend WithEvents tsm_Alle3 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator199 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator200 As ToolStripSeparator
+    Friend WithEvents tsm_Google_Maps As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator201 As ToolStripSeparator
+    Friend WithEvents tsm_FTP999 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator203 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator202 As ToolStripSeparator
+    Friend WithEvents tstb_XML As ToolStripTextBox
+    Friend WithEvents UHRZEIT As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+    Friend WithEvents tsm_F_ST As ToolStripMenuItem
+    Friend WithEvents tsm_DOCK As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator204 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator205 As ToolStripSeparator
+    Friend WithEvents tsm_EX_PRO_ADTEXT1 As ToolStripMenuItem
+    Friend WithEvents tsm_EX_PRO_ADTEXT2 As ToolStripMenuItem
+    Friend WithEvents tsm_EX_PRO_ADTEXT3 As ToolStripMenuItem
+    Friend WithEvents tsm_EX_PRO_ADTEXT4 As ToolStripMenuItem
+    Friend WithEvents tsm_EX_PRO_ADTEXT5 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator206 As ToolStripSeparator
+    Friend WithEvents tsm_EX_PRO_TEXT As ToolStripMenuItem
+    Friend WithEvents tsm_Anrufweiterleitung As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator207 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator208 As ToolStripSeparator
+    Friend WithEvents tsm_BIS As ToolStripMenuItem
+    Friend WithEvents tsm_F_PERM As ToolStripMenuItem
+    Friend WithEvents tsm_PLANER As ToolStripMenuItem
+    Friend WithEvents tsm_PAK As ToolStripMenuItem
+    Friend WithEvents tsm_KAL373 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator209 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator211 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator212 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator213 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator214 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator215 As ToolStripSeparator
+    Friend WithEvents tsb_BIS As ToolStripButton
+    Friend WithEvents ToolStripSeparator18 As ToolStripSeparator
+    Friend WithEvents FBD As FolderBrowserDialog
+    Friend WithEvents DD_UST As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents tsm_WIF_UST As ToolStripMenuItem
+    Friend WithEvents LB_UST As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsm_AUS As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator124 As ToolStripSeparator
+    Friend WithEvents tsm_AUS_KUE As ToolStripMenuItem
+    Friend WithEvents tsm_AUS_BBO As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator219 As ToolStripSeparator
+    Friend WithEvents tsm_AUS_UPR As ToolStripMenuItem
+    Friend WithEvents tsm_AUS_UST As ToolStripMenuItem
+End Class

@@ -1,0 +1,51 @@
+Partial Class KABPR111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents ToolStripSeparator40 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EX_PRO_AUFTRAG_ASC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EX_PRO_AUFTRAG_DESC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator226 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator227 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EX_PRO_SUBMIS_ASC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EX_PRO_SUBMIS_DESC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator228 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SSL_TX As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator229 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SSL_NR As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator230 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_P10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tst_VAR As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator231 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SSL_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SSL_F9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator232 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tst_Kalkulator As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Bauleiter As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tsm_Programmauswahl As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BAR_ALL As CYLARIA.ENTW.iBS.iBSLinkLabel
+    Friend WithEvents tsm_ANZ_LI_ALL_SO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABNL113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents B_ICS As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents cnm111 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripSeparator233 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PV_01 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator234 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI_Master As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_BAR_ALL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_BAR_KAL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator137 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_BAR_MAS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_BAR_AUS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_BAR_ALF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABAN111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_XRechnung As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator235 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents LB_BGW As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents tsm_GLKUNDENKUERZEL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_GLEINSTELLUNGEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_GLLIZENZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABXR111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABME310_Blatt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WinSCP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tst_Bieter As System.Windows.Forms.ToolStripTextBox
+End Class

@@ -1,0 +1,54 @@
+Partial Class KABPS115
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents MenuStrip2 As System.Windows.Forms.MenuStrip
+    Friend WithEvents tsm_FUNKTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_OPTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_CALC As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents F11 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents UltraGridExcelExporter As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents tsm_HILFE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FAUTO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXCEL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents F3 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents GB_EIN As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents PR_EIN_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents OZANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents DD_GW As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents H_BIE As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents A_PROJEKT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsm_BIANZ As ToolStripTextBox
+    Friend WithEvents tsm_BIEANZ As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents KA_UEB As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents tsm_EXART As ToolStripMenuItem
+    Friend WithEvents tsm_EXART_EXCEL As ToolStripMenuItem
+    Friend WithEvents tsm_EXART_PDF As ToolStripMenuItem
+    Friend WithEvents UltraGridDocumentExporter As Infragistics.Win.UltraWinGrid.DocumentExport.UltraGridDocumentExporter
+    Friend WithEvents F4 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents F5 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents DRANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents tsm_SW As ToolStripMenuItem
+    Friend WithEvents tsm_FP As ToolStripMenuItem
+    Friend WithEvents tsm_FP_NEIN As ToolStripMenuItem
+    Friend WithEvents tsm_FP_HOCH As ToolStripMenuItem
+End Class

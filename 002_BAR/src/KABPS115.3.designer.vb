@@ -1,0 +1,55 @@
+Partial Class KABPS115
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_FP_MITT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents B_FONT As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_FP_TIEF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KZ_HOCH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KZ_HOCH_K As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KZ_HOCH_B As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KZ_HOCH_I As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KZ_HOCH_P As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KZ_TIEF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KZ_TIEF_K As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KZ_TIEF_B As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KZ_TIEF_I As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KZ_TIEF_M As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_BILI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_GRAD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_09 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ANZ_IB As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents IBSLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents H_FAK As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsm_TLB As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLB_U As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TLB_40 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLB_30 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLB_20 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLB_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLB_0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EX_EIN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_BINA As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_EP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EP_EP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EP_LO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EP_MA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+End Class

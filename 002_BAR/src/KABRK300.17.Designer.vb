@@ -1,0 +1,55 @@
+Partial Class KABRK300
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents B_RTF As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents RichTextBox As System.Windows.Forms.RichTextBox
+    Friend WithEvents tsm_RTF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_NORM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents LB_TEXT_03 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsm_WIF_TX3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tst_TEXT_03 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tsm_KADPP995 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PIBOX As System.Windows.Forms.PictureBox
+    Friend WithEvents tsm_BIS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IBSLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents UD_RD_TEXT As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents tsm_ENDE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator51 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_Zahlung As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ANZ_ALLES As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator41 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ANZ_OP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ANZ_UM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ANZ_STORNO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ANZ_MOKZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ANZ_ZEIN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents B_KABAZ111 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator67 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator71 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator73 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator72 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents KSTR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel6 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GEWERK_NR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel7 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents B_LOESCH As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_KABPO113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator74 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents B_BEM As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
+    Friend WithEvents B_NACHLASS As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents KT_VON As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator75 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator76 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator77 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_INFO_I As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator78 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_I_Höhne As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator79 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_I_Breukel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_I_Bumb As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator80 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_I_Beck As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator81 As System.Windows.Forms.ToolStripSeparator
+End Class

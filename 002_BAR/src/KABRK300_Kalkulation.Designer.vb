@@ -1,0 +1,51 @@
+Partial Class KABRK300
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_KASFT001 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASKA010 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASKT015 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASGW006 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MBANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_QUICKY As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_VPREIS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_EXCEL As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MTEXTE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tst_Typ As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Belegkreis As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tst_Rechnungsnummer As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Angebotnummer As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Wartesaalnummer As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tst_Datum As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Kundennummer As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Betrefftext As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Kundenanschrift As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Bearbeitung As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tst_Rechnungsart As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Drucktext As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tst_Umsatzsteuer_ZB As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Erlöskonto As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tst_Paragraph_13 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Paragraph_14 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Kz_Monat As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Kostenstelle As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tst_Projekt As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_Materialkatalog As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GB_EINZEL As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents LB_AR As CYLARIA.ENTW.iBS.iBSLabel
+End Class

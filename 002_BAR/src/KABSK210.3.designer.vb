@@ -1,0 +1,55 @@
+Partial Class KABSK210
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents RTF_TEXT As combit.Reporting.ListLabelRTFControl
+    Friend WithEvents LL_RTFTexte As combit.Reporting.ListLabel
+    Friend WithEvents OZ_EIN_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_QUICKY As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents B_FONT As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_PROGRAMME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABA8730 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_KAL250 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_EXPORT As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_KAL113 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EPF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABPO113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_AUF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GESAMT_B As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents LV_MENGE As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents PROZENT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents EP_NEU As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsm_KAL113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_TON As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator141 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABKO113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABKA215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABUP113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator90 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABGL113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABSA113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator87 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_POSUCH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KAL113N As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator91 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents H_ME As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,55 @@
+Partial Class KABTK215
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KAL265 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KAL266 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABPV215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PVANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents F2 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents tsm_PROGRAMME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASMA020 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASGE022 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASLO024 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator35 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KASTL030 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator36 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_AUF_MIT_ART As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABPO113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator37 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABKA111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_POS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EP_ZIEL As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents ToolStripSeparator39 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FARBE_TK215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ColorDialog As System.Windows.Forms.ColorDialog
+    Friend WithEvents F1 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents tsm_SUCHEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsnOhne As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmNegativ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmFestpreis As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmWiedervorlage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_GP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_LV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAlle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_POSUCH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_Textsuche As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator40 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_STUSU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator41 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents KAANZ As System.Windows.Forms.Panel
+    Friend WithEvents KAANZ_SUM As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_SU2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_SU3 As CYLARIA.ENTW.iBS.iBSLabel
+End Class

@@ -1,0 +1,62 @@
+Partial Class KABTK215
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents KAANZ_SU4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_SU5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_SU9 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_SU8 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_SU7 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_SU6 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_ST1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_SU1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_KA9 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_KA3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_KA4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_KA5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_KA6 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_KA7 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_KA8 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_KA2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KAANZ_KA1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsm_1O As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator42 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KAL268 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator43 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABZW215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_PRNEU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator44 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator45 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator46 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_LOE_TL As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_EXPAND As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_POLI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator48 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator49 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABKO113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABUP113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator90 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABGL113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABSA113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator87 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_POSUCH1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KAL113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator50 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator51 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PFTA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator53 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EKT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EKT_Q As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EKTTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLEKT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_BATCH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BGW As System.ComponentModel.BackgroundWorker
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TLSUM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TL060 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TL100 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TL020 As System.Windows.Forms.ToolStripMenuItem
+
+End Class

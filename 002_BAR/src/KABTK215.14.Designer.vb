@@ -1,0 +1,51 @@
+Partial Class KABTK215
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_TL040 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TL080 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator54 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator56 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator55 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EKT_AUTO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_EKT As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator57 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator58 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator61 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EIN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EIN_Standard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator59 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EIN_LightGreen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EIN_Honeydew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EIN_LightGray As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EIN_WhiteSmoke As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EIN_LightYellow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EIN_LightBlue As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EIN_Pink As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EIN_LavenderBlush As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EIN_Violet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EIN_Wheat As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator60 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_RWE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_RWE_Standard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator62 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_RWE_LightGreen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_RWE_Honeydew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_RWE_LightGray As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_RWE_WhiteSmoke As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_RWE_LightYellow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_RWE_LightBlue As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_RWE_Pink As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_RWE_LavenderBlush As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_RWE_Violet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_RWE_Wheat As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator63 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ERG As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ERG_Standard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator64 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ERG_LightGreen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ERG_Honeydew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ERG_LightGray As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ERG_WhiteSmoke As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ERG_LightYellow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ERG_LightBlue As System.Windows.Forms.ToolStripMenuItem
+End Class

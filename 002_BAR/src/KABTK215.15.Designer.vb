@@ -1,0 +1,57 @@
+Partial Class KABTK215
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_ERG_Pink As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ERG_LavenderBlush As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ERG_Violet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ERG_Wheat As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator65 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator66 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_POLI_25 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_POLI_50 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator67 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_POLI_VAR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator68 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_POLI_SPA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EIN_MintCream As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_RWE_MintCream As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ERG_MintCream As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_KAL255 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_EIN_FETT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator70 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_RWE_FETT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator71 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ERG_FETT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator72 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TON As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KABKA215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FXX As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator74 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_FXX_01 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tsb_F01 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_F02 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_F03 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_F04 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_F05 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_F06 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_F07 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_F08 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_F09 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_F10 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tss_F01 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_F02 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_F03 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_F04 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_F05 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_F06 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_F07 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_F08 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tss_F09 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator86 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_FXX_02 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_03 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator77 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscb_FXX_04 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_05 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_06 As System.Windows.Forms.ToolStripComboBox
+End Class

@@ -1,0 +1,57 @@
+Partial Class KABTK215
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tscb_FXX_07 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_08 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_09 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tscb_FXX_10 As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tsb_POSR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_POSV As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_F8 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TLSUM_N As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLSUM_B As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUF_MIT_KA9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_BTEXTE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tst_T1 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T2 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T3 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T4 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T5 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T6 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T7 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T8 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T9 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tst_T0 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator34 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator52 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator73 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_LOE_TL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tss_F10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsf_KABKA111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator75 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator76 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator78 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator79 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EKT_TEXT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WieVorPosition As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents tsm_WIEVOR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator81 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator80 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABGO115 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator142 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KAL280 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KAL285 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator129 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABPS115 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator130 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_POSUCH_PA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents B_ROT As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRUEN As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_KABZG220 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator82 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator83 As System.Windows.Forms.ToolStripSeparator
+End Class

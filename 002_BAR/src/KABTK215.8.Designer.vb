@@ -1,0 +1,53 @@
+Partial Class KABTK215
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents MenuStrip2 As System.Windows.Forms.MenuStrip
+    Friend WithEvents tsm_FUNKTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_Umschalten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PRSUCH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASSM025 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_OZANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_GE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_LO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EX215 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_AUFMIT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUF_MIT_SNR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUF_MIT_BEZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_AUF_MIT_KA1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUF_MIT_KA2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUF_MIT_KA3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUF_MIT_KA4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUF_MIT_KA5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUF_MIT_KA6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUF_MIT_KA7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUF_MIT_KA8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_OPTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_F8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_NR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_Umschalten As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_POSUCH As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_CALC As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents SPLITTER_VER As System.Windows.Forms.SplitContainer
+    Friend WithEvents SPLITTER_HLI As System.Windows.Forms.SplitContainer
+End Class

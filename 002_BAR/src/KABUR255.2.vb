@@ -1,0 +1,4 @@
+Partial Public Class KABUR255
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+End Class

@@ -1,0 +1,49 @@
+Partial Class KABUR255
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents ST2_VON As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ST3_VON As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ST4_VON As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ST5_VON As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents OZ_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents OZANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_DRUCKEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents B_BIS As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_VON As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents UltraPrintDocument As Infragistics.Win.Printing.UltraPrintDocument
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART_EXCEL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART_PDF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_GRAD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_09 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLB As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLB_U As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLB_40 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLB_30 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TLB_20 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLB_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TLB_0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_UKA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_VAWE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MTEXTE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tst_Variable As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator56 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_DRUCK As System.Windows.Forms.ToolStripButton
+End Class

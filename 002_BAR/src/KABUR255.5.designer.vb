@@ -1,0 +1,49 @@
+Partial Class KABUR255
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_EKT_ML As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EKT_ZFA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_PROZUS As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_EKTBEZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_EFB1A As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents H_DATUM As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+    Friend WithEvents CB_NOTIZ As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_KOF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents F5 As System.Windows.Forms.Button
+    Friend WithEvents IND_VON As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IND_BIS As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsm_KFAKTOR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KECK As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KA0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ZG_ENDE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents B_AB As System.Windows.Forms.Button
+    Friend WithEvents B_OK As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ZEP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_NORM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DD_DV As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents tssb_MH As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MH_LV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_MH_VA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MH_FA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator33 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator35 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator36 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ZFAKTOR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ENDE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator34 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EKT_NULL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator37 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,57 @@
+Partial Class KABVA220
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents cmnAnzeige As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiLoeschen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents cnm218 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cnm218_Rechner As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm218_Editor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cnm_CUT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm_COPY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm_PASTE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmFernwartung As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FUNKTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsb_CALC As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UltraGridExcelExporter As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents GB_PROJEKT As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents ANZ_OZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents A_PROJEKT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents OZANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SPLITTER As System.Windows.Forms.SplitContainer
+    Friend WithEvents tsm_SAANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents tsm_OPTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents tsm_HILFE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UltraGridDocumentExporter As Infragistics.Win.UltraWinGrid.DocumentExport.UltraGridDocumentExporter
+    Friend WithEvents tsm_EXART As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART_EXCEL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART_PDF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXCEL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SW As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_GRAD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_09 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,61 @@
+Partial Class KABXR111
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents cmnAnzeige As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiLoeschen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents cnm218 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cnm218_Rechner As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm218_Editor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cnm_CUT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm_COPY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cnm_PASTE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmFernwartung As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmFunktion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_NORM As ToolStripMenuItem
+    Friend WithEvents tsb_CALC As ToolStripButton
+    Friend WithEvents UltraGridExcelExporter1 As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents SPLITTER_VER As SplitContainer
+    Friend WithEvents GB_ZHL As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents BAANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents BANR As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents IBSLabel4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents tsm_OPTIONEN As ToolStripMenuItem
+    Friend WithEvents tsm_TT As ToolStripMenuItem
+    Friend WithEvents tsm_HILFE As ToolStripMenuItem
+    Friend WithEvents tsm_INFO As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents tsm_FAVI As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents ToolStripSeparator7 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As ToolStripSeparator
+    Friend WithEvents tsb_NORM As ToolStripButton
+    Friend WithEvents tsm_PROGRAMME As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator38 As ToolStripSeparator
+    Friend WithEvents OFD As OpenFileDialog
+    Friend WithEvents tsm_ENDE As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As ToolStripSeparator
+    Friend WithEvents GB_XR As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents Vertragsnummer As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel20 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents Bestellnummer As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel15 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents Leitweg_ID As CYLARIA.ENTW.iBS.iBSuTextEditor
+End Class

@@ -1,0 +1,47 @@
+Partial Class KADFA900
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents B_STATUS_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_STATUS_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_F8_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_F8_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_F7_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_F7_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_F12_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_F12_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID_ZA_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID_ZA_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F12_TASTE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F7_TASTE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID3_Z1_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID3_Z1_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID2_Z2_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID2_Z2_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID2_Z1_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID2_Z1_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID1_Z3_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID1_Z3_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID1_Z2_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID1_Z2_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID1_Z1_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_GRID1_Z1_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_OZANZ_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_OZANZ_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents OZANZ As System.Windows.Forms.TreeView
+    Friend WithEvents B_HIS_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_HIS_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_HIG_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_HIR_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_HIL_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_NOTIZ_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_PRO_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_WIF_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_ANZ_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_HIG_V As CYLARIA.ENTW.iBS.iBSButton
+End Class

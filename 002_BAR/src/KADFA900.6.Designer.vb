@@ -1,0 +1,49 @@
+Partial Class KADFA900
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents B_HIR_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_HIL_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_NOTIZ_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_PRO_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_WIF_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_ANZ_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_AKT_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_AKT_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F2 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents CB_ZEBRA_EIN As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents B_SAANZ_H As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_SAANZ_V As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents CB_TT As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents EPZI_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents UD_SS As System.Windows.Forms.NumericUpDown
+    Friend WithEvents F8_TASTE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents SAANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents CB_FRANZ As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents GB_FARBE As System.Windows.Forms.GroupBox
+    Friend WithEvents GB_ALLGEMEIN As System.Windows.Forms.GroupBox
+    Friend WithEvents CB_PDF As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_AUTO As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents FELD_AKT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents FELD_ANZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GRID_ZA As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GRID3_Z1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GRID2_Z2 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GRID2_Z1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GRID1_Z3 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GRID1_Z2 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GRID1_Z1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents FELD_HIS As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents FELD_HIG As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents FELD_HIR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents FELD_HIL As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents FELD_NOTIZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents FELD_PRO As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents FELD_WIF As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents FELD_STATUS As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GB_PROJEKT As System.Windows.Forms.GroupBox
+    Friend WithEvents PR_VON1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents CB_KA As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents PR_BIS1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+End Class

@@ -1,0 +1,53 @@
+Partial Class KADGL920
+  Inherits CYLARIA.ENTW.iBS.iBSForm
+
+  Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+  Friend WithEvents ts_PGM As System.Windows.Forms.ToolStrip
+  Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents ToolStripSeparator131 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents tssb_SCHEMA As System.Windows.Forms.ToolStripSplitButton
+  Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents tssi_I_NEU As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents tssi_MB As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+  Friend WithEvents tssi_I_ALT As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents B_EXL As CYLARIA.ENTW.iBS.iBSButton
+  Friend WithEvents EXL As CYLARIA.ENTW.iBS.iBSuTextEditor
+  Friend WithEvents IBSLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+  Friend WithEvents tssb_LW As System.Windows.Forms.ToolStripSplitButton
+  Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents tssb_LW_C As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_D As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_E As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_F As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_G As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_H As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_I As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_J As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_K As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_L As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_M As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_N As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_O As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_P As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_Q As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_R As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_S As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_T As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_U As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_V As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_W As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_X As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_Y As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tssb_LW_Z As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents TMP As CYLARIA.ENTW.iBS.iBSuTextEditor
+  Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+  Friend WithEvents B_TMP As CYLARIA.ENTW.iBS.iBSButton
+  Friend WithEvents CB_DB As CYLARIA.ENTW.iBS.iBSCheckBox
+  Friend WithEvents tsb_CALC As System.Windows.Forms.ToolStripButton
+  Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+End Class

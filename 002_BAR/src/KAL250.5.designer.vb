@@ -1,0 +1,49 @@
+Partial Class KAL250
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents B_EM As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents OFD As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents CB_DRW As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents PAUSU As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents LB_Drucker As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DD_DRU As System.Windows.Forms.ComboBox
+    Friend WithEvents tsm_WARNEN_01 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_SS As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsb_UM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_UM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MTEXTE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tst_Textposition As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator56 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_GRAFIK As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F5 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_WIF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_WIF_ART As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_WIF_PAU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_MIL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_DAT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_FAK As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_UNZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_SEI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_WIF_MBA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_WARNEN_02 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_EPEFB As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_DA84 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_BAUHERR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_NORM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_STUSU As CYLARIA.ENTW.iBS.iBSCheckBox
+End Class

@@ -1,0 +1,54 @@
+Partial Class KAL250
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents B_ALOE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_ELOE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_CENTER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_BIETER As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tssb_MH As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MH_LV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_MH_VA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_OZANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ENDE1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DD_GW As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KASGW006 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_LV0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_MH_FA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator33 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator35 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ENDE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsm_BIE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_UZEILE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents B_GW As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_MARK As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents B_ZZZ As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator34 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator36 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_DIV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_DIV_BF As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator37 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DRANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents UltraGridExcelExporter As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
+    Friend WithEvents tscb_KA As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tsm_GEWERK As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_LTS As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_PFAD As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_KASTX009 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_NTE As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tssb_EP As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ToolStripSeparator28 As ToolStripSeparator
+    Friend WithEvents tsm_EP_KALK As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator39 As ToolStripSeparator
+    Friend WithEvents CB_ELO As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_HT As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents B_TEXT As CYLARIA.ENTW.iBS.iBSButton
+End Class

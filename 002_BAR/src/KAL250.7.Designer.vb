@@ -1,0 +1,4 @@
+Partial Class KAL250
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+End Class

@@ -1,0 +1,51 @@
+Partial Class KAL266
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents LB_Druckvorlagen As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DD_DV As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents DRUVOR_KOM As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents tsm_OPTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_CALC As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CB_BA As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents CB_2008 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_VOR As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_DRD As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_PDF As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_FUNKTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_NUA As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents IBSLabel9 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel8 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel7 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel6 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GB_SON As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSLabel18 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents H_VNR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel16 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GB_ZUS As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents GB_AUS As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents GB_PRO As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSLabel15 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel14 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel13 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel12 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel11 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents H_SUM As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents H_NU As CYLARIA.ENTW.iBS.iBSuNumericEditor
+End Class

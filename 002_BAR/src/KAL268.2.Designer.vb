@@ -1,0 +1,51 @@
+Partial Class KAL268
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents LB_Druckvorlagen As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DD_DV As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents DRUVOR_KOM As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents tsm_OPTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_CALC As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CB_BA As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_VOR As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_DRD As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_PDF As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_FUNKTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GB_SON As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSLabel18 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents H_DATUM As Infragistics.Win.UltraWinEditors.UltraDateTimeEditor
+    Friend WithEvents DD_DIFF As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents CB_EXL As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents tsb_QUICKY As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BA_ANZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents CB_DRW As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents LB_Drucker As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DD_DRU As ComboBox
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F5 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_NORM As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+End Class

@@ -1,0 +1,50 @@
+Partial Class KAL280
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents LB_Druckvorlagen As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DD_DV As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents DRUVOR_KOM As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents tsm_OPTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_CALC As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents RTB As System.Windows.Forms.RichTextBox
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_NEUE_SEITE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_HSTU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_JSTU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KSTU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IBSLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel7 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents B_ENDE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents IBSLabel6 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents B_ANFANG As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents IBSuGroupBox3 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSLabel11 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents H_DATUM As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+    Friend WithEvents IBSLabel13 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents H_UZEI As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_EM As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_FUNKTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents CB_VOR As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_EXL As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_PDF As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_DRD As CYLARIA.ENTW.iBS.iBSCheckBox
+End Class

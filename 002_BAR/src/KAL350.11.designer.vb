@@ -1,0 +1,52 @@
+Partial Class KAL350
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_BD_BK_AR_EIN As ToolStripTextBox
+    Friend WithEvents tsm_BD_BK_SR As ToolStripMenuItem
+    Friend WithEvents tsm_BD_BK_SR_EIN As ToolStripTextBox
+    Friend WithEvents tsm_BD_BK_TR As ToolStripMenuItem
+    Friend WithEvents tsm_BD_BK_TR_EIN As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator19 As ToolStripSeparator
+    Friend WithEvents tsm_BD_BK_GT As ToolStripMenuItem
+    Friend WithEvents tsm_BD_BK_GT_EIN As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator20 As ToolStripSeparator
+    Friend WithEvents tsm_BD_FA As ToolStripMenuItem
+    Friend WithEvents tsm_BD_FA_EIN As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator21 As ToolStripSeparator
+    Friend WithEvents tsm_MRA_KOM As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As ToolStripSeparator
+    Friend WithEvents tsm_MAKRO As ToolStripMenuItem
+    Friend WithEvents CB_GRAFIK As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_KABAZ111 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As ToolStripSeparator
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F5 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents BUMO As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+    Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsm_WIF As ToolStripMenuItem
+    Friend WithEvents tsm_WIF_BNR As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As ToolStripSeparator
+    Friend WithEvents tsm_WIF_ART As ToolStripMenuItem
+    Friend WithEvents tsm_WIF_MKZ As ToolStripMenuItem
+    Friend WithEvents tsm_WIF_RDA As ToolStripMenuItem
+    Friend WithEvents tsm_WIF_LDA As ToolStripMenuItem
+    Friend WithEvents tsm_WIF_BLV As ToolStripMenuItem
+    Friend WithEvents tsm_WIF_BLB As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator25 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator26 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator29 As ToolStripSeparator
+    Friend WithEvents tsm_WIF_KO1 As ToolStripMenuItem
+    Friend WithEvents tsm_WIF_UNZ As ToolStripMenuItem
+    Friend WithEvents tsm_WIF_UEB As ToolStripMenuItem
+    Friend WithEvents tsm_WIF_KO2 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator31 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator27 As ToolStripSeparator
+    Friend WithEvents tsm_WIF_KTR As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As ToolStripSeparator
+    Friend WithEvents tsm_WIF_BKR As ToolStripMenuItem
+    Friend WithEvents tsm_WIF_BUM As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator30 As ToolStripSeparator
+    Friend WithEvents tsm_WIF_MBA As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator32 As ToolStripSeparator
+End Class

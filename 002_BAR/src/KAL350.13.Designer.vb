@@ -1,0 +1,50 @@
+Partial Class KAL350
+  Inherits CYLARIA.ENTW.iBS.iBSForm
+
+  Friend WithEvents tst_Kommentar As ToolStripTextBox
+  Friend WithEvents ToolStripSeparator45 As ToolStripSeparator
+  Friend WithEvents ToolStripSeparator46 As ToolStripSeparator
+  Friend WithEvents BAUHERR1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+  Friend WithEvents tsm_BAUHERR As ToolStripMenuItem
+  Friend WithEvents tsm_P13 As ToolStripMenuItem
+  Friend WithEvents tsm_P14 As ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator47 As ToolStripSeparator
+  Friend WithEvents TBNR As CYLARIA.ENTW.iBS.iBSuTextEditor
+  Friend WithEvents tsm_TBNR As ToolStripMenuItem
+  Friend WithEvents tsm_ARNR As ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator48 As ToolStripSeparator
+  Friend WithEvents ToolStripSeparator49 As ToolStripSeparator
+  Friend WithEvents tsm_NORM As ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator50 As ToolStripSeparator
+  Friend WithEvents B_KTR As CYLARIA.ENTW.iBS.iBSButton
+  Friend WithEvents B_ALLE As CYLARIA.ENTW.iBS.iBSButton
+  Friend WithEvents tsm_SCHRIST As ToolStripMenuItem
+  Friend WithEvents B_TB_VER As CYLARIA.ENTW.iBS.iBSButton
+  Friend WithEvents tsb_BVON As ToolStripTextBox
+  Friend WithEvents tsb_BBIS As ToolStripTextBox
+  Friend WithEvents ToolStripSeparator51 As ToolStripSeparator
+  Friend WithEvents tsm_BLATT_SORT As ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator52 As ToolStripSeparator
+  Friend WithEvents tsm_PDF As ToolStripMenuItem
+  Friend WithEvents UltraGridDocumentExporter As Infragistics.Win.UltraWinGrid.DocumentExport.UltraGridDocumentExporter
+  Friend WithEvents tsm_OHNE_D As ToolStripMenuItem
+  Friend WithEvents tsb_NORM As ToolStripButton
+  Friend WithEvents ToolStripSeparator54 As ToolStripSeparator
+  Friend WithEvents tsm_PDF_1 As ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator53 As ToolStripSeparator
+  Friend WithEvents tsm_VT As ToolStripMenuItem
+  Friend WithEvents tsm_CENTER As ToolStripMenuItem
+  Friend WithEvents CB_ZUG As CYLARIA.ENTW.iBS.iBSCheckBox
+  Friend WithEvents CB_BLASU As CYLARIA.ENTW.iBS.iBSCheckBox
+  Friend WithEvents tsm_OZANZ As ToolStripMenuItem
+  Friend WithEvents tsm_ENDE1 As ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator55 As ToolStripSeparator
+  Friend WithEvents tsm_EP0 As ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator8 As ToolStripSeparator
+  Friend WithEvents EXAUS As CYLARIA.ENTW.iBS.iBSuGrid
+  Friend WithEvents DRANZ As CYLARIA.ENTW.iBS.iBSuGrid
+  Friend WithEvents tsm_REANZ As ToolStripMenuItem
+  Friend WithEvents tsm_BR_ZUS As ToolStripMenuItem
+  Friend WithEvents CB_PFAD As CYLARIA.ENTW.iBS.iBSCheckBox
+  Friend WithEvents tsm_KABSB111 As ToolStripMenuItem
+End Class

@@ -1,0 +1,624 @@
+Partial Class KAL350
+  Inherits CYLARIA.ENTW.iBS.iBSForm
+
+  'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
+  'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
+  'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
+  <System.Diagnostics.DebuggerStepThrough()>
+  Private Sub InitializeComponentPart4()
+    Dim UltraToolTipInfo85 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, "Aufmaßblatt/Abrechnungseinheit", Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo86 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, "Datum", Infragistics.Win.DefaultableBoolean.[Default])
+    Dim Appearance84 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance85 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance86 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance87 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance88 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance89 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance90 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance91 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance92 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance93 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance94 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance95 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance96 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance97 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance98 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance99 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance100 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance101 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance102 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance103 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance104 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance105 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance106 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance107 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim UltraToolTipInfo87 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("Daten dieser Rechnung wieder bereitstellen oder einen Buchungssatz erstellen.", Infragistics.Win.ToolTipImage.Default, Nothing, Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo88 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, Nothing, Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo89 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Warning, "", Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo90 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, "Drucker", Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo91 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, Nothing, Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo92 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, Nothing, Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo93 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, Nothing, Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo94 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, Nothing, Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo95 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, Nothing, Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo96 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, Nothing, Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo97 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, "Datum", Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo98 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, Nothing, Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo99 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, Nothing, Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo100 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, Nothing, Infragistics.Win.DefaultableBoolean.[Default])
+    Dim Appearance108 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance109 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance110 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance111 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance112 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance113 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance114 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance115 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance116 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance117 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance118 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance119 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim UltraToolTipInfo101 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, "Art der Rechnung", Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo102 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("Art der Rechnung: Abschlagsrechnung, Schlußrechnung... .", Infragistics.Win.ToolTipImage.Default, "Art der Rechnung", Infragistics.Win.DefaultableBoolean.[Default])
+    Dim UltraToolTipInfo103 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.Default, Nothing, Infragistics.Win.DefaultableBoolean.[Default])
+    Dim Appearance120 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance121 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance122 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance123 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance124 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance125 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance126 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance127 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+    Dim Appearance128 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+
+    UltraToolTipInfo85.ToolTipTextFormatted = "Ab diesem Aufmaßblatt | Abrechnungseinheit werden die Mengen berücksichtigt."
+    UltraToolTipInfo85.ToolTipTitle = "Aufmaßblatt/Abrechnungseinheit"
+    Me.UTOOLTIP.SetUltraToolTip(Me.H_BLVON, UltraToolTipInfo85)
+    Me.IBSLabel7.iBSMerkmal01 = Nothing
+    Me.IBSLabel7.iBSMerkmal02 = Nothing
+    Me.IBSLabel7.Location = New System.Drawing.Point(3, 133)
+    Me.IBSLabel7.Name = "IBSLabel7"
+    Me.IBSLabel7.Size = New System.Drawing.Size(114, 25)
+    Me.IBSLabel7.TabIndex = 449
+    Me.IBSLabel7.Text = "Blatt Von/Bis"
+    Me.IBSLabel7.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    Me.H_LDATUM.AutoFillDate = Infragistics.Win.UltraWinMaskedEdit.AutoFillDate.MonthAndYear
+    Me.H_LDATUM.AutoSize = False
+    Me.H_LDATUM.iBSAutoSelect = True
+    Me.H_LDATUM.iBSFNr = 0
+    Me.H_LDATUM.iBSMerkmal01 = Nothing
+    Me.H_LDATUM.iBSMerkmal02 = Nothing
+    Me.H_LDATUM.iBSPruefStatus = Nothing
+    Me.H_LDATUM.iBSSMOD_ok = False
+    Me.H_LDATUM.Location = New System.Drawing.Point(236, 108)
+    Me.H_LDATUM.Margin = New System.Windows.Forms.Padding(4)
+    Me.H_LDATUM.Name = "H_LDATUM"
+    Me.H_LDATUM.Size = New System.Drawing.Size(120, 25)
+    Me.H_LDATUM.TabIndex = 6
+    UltraToolTipInfo86.ToolTipTextFormatted = "Leistungsdatum"
+    UltraToolTipInfo86.ToolTipTitle = "Datum"
+    Me.UTOOLTIP.SetUltraToolTip(Me.H_LDATUM, UltraToolTipInfo86)
+    Me.LB_Überschrift.iBSMerkmal01 = Nothing
+    Me.LB_Überschrift.iBSMerkmal02 = Nothing
+    Me.LB_Überschrift.Location = New System.Drawing.Point(3, 208)
+    Me.LB_Überschrift.Name = "LB_Überschrift"
+    Me.LB_Überschrift.Size = New System.Drawing.Size(110, 25)
+    Me.LB_Überschrift.TabIndex = 428
+    Me.LB_Überschrift.Text = "Überschrift"
+    Me.LB_Überschrift.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    Me.BLANZ.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+    Appearance84.BackColor = System.Drawing.SystemColors.Window
+    Appearance84.BorderColor = System.Drawing.SystemColors.InactiveCaption
+    Me.BLANZ.DisplayLayout.Appearance = Appearance84
+    Me.BLANZ.DisplayLayout.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+    Me.BLANZ.DisplayLayout.CaptionVisible = Infragistics.Win.DefaultableBoolean.[False]
+    Appearance85.BackColor = System.Drawing.SystemColors.ActiveBorder
+    Appearance85.BackColor2 = System.Drawing.SystemColors.ControlDark
+    Appearance85.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
+    Appearance85.BorderColor = System.Drawing.SystemColors.Window
+    Me.BLANZ.DisplayLayout.GroupByBox.Appearance = Appearance85
+    Appearance86.ForeColor = System.Drawing.SystemColors.GrayText
+    Me.BLANZ.DisplayLayout.GroupByBox.BandLabelAppearance = Appearance86
+    Me.BLANZ.DisplayLayout.GroupByBox.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+    Appearance87.BackColor = System.Drawing.SystemColors.ControlLightLight
+    Appearance87.BackColor2 = System.Drawing.SystemColors.Control
+    Appearance87.BackGradientStyle = Infragistics.Win.GradientStyle.Horizontal
+    Appearance87.ForeColor = System.Drawing.SystemColors.GrayText
+    Me.BLANZ.DisplayLayout.GroupByBox.PromptAppearance = Appearance87
+    Me.BLANZ.DisplayLayout.MaxColScrollRegions = 1
+    Me.BLANZ.DisplayLayout.MaxRowScrollRegions = 1
+    Appearance88.BackColor = System.Drawing.SystemColors.Window
+    Appearance88.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.BLANZ.DisplayLayout.Override.ActiveCellAppearance = Appearance88
+    Appearance89.BackColor = System.Drawing.SystemColors.Highlight
+    Appearance89.ForeColor = System.Drawing.SystemColors.HighlightText
+    Me.BLANZ.DisplayLayout.Override.ActiveRowAppearance = Appearance89
+    Me.BLANZ.DisplayLayout.Override.BorderStyleCell = Infragistics.Win.UIElementBorderStyle.Dotted
+    Me.BLANZ.DisplayLayout.Override.BorderStyleRow = Infragistics.Win.UIElementBorderStyle.Dotted
+    Appearance90.BackColor = System.Drawing.SystemColors.Window
+    Me.BLANZ.DisplayLayout.Override.CardAreaAppearance = Appearance90
+    Appearance91.BorderColor = System.Drawing.Color.Silver
+    Appearance91.TextTrimming = Infragistics.Win.TextTrimming.EllipsisCharacter
+    Me.BLANZ.DisplayLayout.Override.CellAppearance = Appearance91
+    Me.BLANZ.DisplayLayout.Override.CellClickAction = Infragistics.Win.UltraWinGrid.CellClickAction.EditAndSelectText
+    Me.BLANZ.DisplayLayout.Override.CellPadding = 0
+    Appearance92.BackColor = System.Drawing.SystemColors.Control
+    Appearance92.BackColor2 = System.Drawing.SystemColors.ControlDark
+    Appearance92.BackGradientAlignment = Infragistics.Win.GradientAlignment.Element
+    Appearance92.BackGradientStyle = Infragistics.Win.GradientStyle.Horizontal
+    Appearance92.BorderColor = System.Drawing.SystemColors.Window
+    Me.BLANZ.DisplayLayout.Override.GroupByRowAppearance = Appearance92
+    Appearance93.TextHAlignAsString = "Left"
+    Me.BLANZ.DisplayLayout.Override.HeaderAppearance = Appearance93
+    Me.BLANZ.DisplayLayout.Override.HeaderClickAction = Infragistics.Win.UltraWinGrid.HeaderClickAction.SortMulti
+    Me.BLANZ.DisplayLayout.Override.HeaderStyle = Infragistics.Win.HeaderStyle.WindowsXPCommand
+    Appearance94.BackColor = System.Drawing.SystemColors.Window
+    Appearance94.BorderColor = System.Drawing.Color.Silver
+    Me.BLANZ.DisplayLayout.Override.RowAppearance = Appearance94
+    Me.BLANZ.DisplayLayout.Override.RowSelectors = Infragistics.Win.DefaultableBoolean.[False]
+    Appearance95.BackColor = System.Drawing.SystemColors.ControlLight
+    Me.BLANZ.DisplayLayout.Override.TemplateAddRowAppearance = Appearance95
+    Me.BLANZ.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
+    Me.BLANZ.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
+    Me.BLANZ.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
+    Me.BLANZ.iBSHilfe_Einsprung = Nothing
+    Me.BLANZ.iBSMerkmal01 = Nothing
+    Me.BLANZ.iBSMerkmal02 = Nothing
+    Me.BLANZ.Location = New System.Drawing.Point(572, 331)
+    Me.BLANZ.Name = "BLANZ"
+    Me.BLANZ.Size = New System.Drawing.Size(408, 148)
+    Me.BLANZ.TabIndex = 427
+    Me.BLANZ.TabStop = False
+    Me.BLANZ.Visible = False
+    Me.REANZ.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+    Appearance96.BackColor = System.Drawing.SystemColors.Window
+    Appearance96.BorderColor = System.Drawing.SystemColors.InactiveCaption
+    Me.REANZ.DisplayLayout.Appearance = Appearance96
+    Me.REANZ.DisplayLayout.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+    Me.REANZ.DisplayLayout.CaptionVisible = Infragistics.Win.DefaultableBoolean.[False]
+    Appearance97.BackColor = System.Drawing.SystemColors.ActiveBorder
+    Appearance97.BackColor2 = System.Drawing.SystemColors.ControlDark
+    Appearance97.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
+    Appearance97.BorderColor = System.Drawing.SystemColors.Window
+    Me.REANZ.DisplayLayout.GroupByBox.Appearance = Appearance97
+    Appearance98.ForeColor = System.Drawing.SystemColors.GrayText
+    Me.REANZ.DisplayLayout.GroupByBox.BandLabelAppearance = Appearance98
+    Me.REANZ.DisplayLayout.GroupByBox.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+    Appearance99.BackColor = System.Drawing.SystemColors.ControlLightLight
+    Appearance99.BackColor2 = System.Drawing.SystemColors.Control
+    Appearance99.BackGradientStyle = Infragistics.Win.GradientStyle.Horizontal
+    Appearance99.ForeColor = System.Drawing.SystemColors.GrayText
+    Me.REANZ.DisplayLayout.GroupByBox.PromptAppearance = Appearance99
+    Me.REANZ.DisplayLayout.MaxColScrollRegions = 1
+    Me.REANZ.DisplayLayout.MaxRowScrollRegions = 1
+    Appearance100.BackColor = System.Drawing.SystemColors.Window
+    Appearance100.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.REANZ.DisplayLayout.Override.ActiveCellAppearance = Appearance100
+    Appearance101.BackColor = System.Drawing.SystemColors.Highlight
+    Appearance101.ForeColor = System.Drawing.SystemColors.HighlightText
+    Me.REANZ.DisplayLayout.Override.ActiveRowAppearance = Appearance101
+    Me.REANZ.DisplayLayout.Override.BorderStyleCell = Infragistics.Win.UIElementBorderStyle.Dotted
+    Me.REANZ.DisplayLayout.Override.BorderStyleRow = Infragistics.Win.UIElementBorderStyle.Dotted
+    Appearance102.BackColor = System.Drawing.SystemColors.Window
+    Me.REANZ.DisplayLayout.Override.CardAreaAppearance = Appearance102
+    Appearance103.BorderColor = System.Drawing.Color.Silver
+    Appearance103.TextTrimming = Infragistics.Win.TextTrimming.EllipsisCharacter
+    Me.REANZ.DisplayLayout.Override.CellAppearance = Appearance103
+    Me.REANZ.DisplayLayout.Override.CellClickAction = Infragistics.Win.UltraWinGrid.CellClickAction.EditAndSelectText
+    Me.REANZ.DisplayLayout.Override.CellPadding = 0
+    Appearance104.BackColor = System.Drawing.SystemColors.Control
+    Appearance104.BackColor2 = System.Drawing.SystemColors.ControlDark
+    Appearance104.BackGradientAlignment = Infragistics.Win.GradientAlignment.Element
+    Appearance104.BackGradientStyle = Infragistics.Win.GradientStyle.Horizontal
+    Appearance104.BorderColor = System.Drawing.SystemColors.Window
+    Me.REANZ.DisplayLayout.Override.GroupByRowAppearance = Appearance104
+    Appearance105.TextHAlignAsString = "Left"
+    Me.REANZ.DisplayLayout.Override.HeaderAppearance = Appearance105
+    Me.REANZ.DisplayLayout.Override.HeaderClickAction = Infragistics.Win.UltraWinGrid.HeaderClickAction.SortMulti
+    Me.REANZ.DisplayLayout.Override.HeaderStyle = Infragistics.Win.HeaderStyle.WindowsXPCommand
+    Appearance106.BackColor = System.Drawing.SystemColors.Window
+    Appearance106.BorderColor = System.Drawing.Color.Silver
+    Me.REANZ.DisplayLayout.Override.RowAppearance = Appearance106
+    Me.REANZ.DisplayLayout.Override.RowSelectors = Infragistics.Win.DefaultableBoolean.[False]
+    Appearance107.BackColor = System.Drawing.SystemColors.ControlLight
+    Me.REANZ.DisplayLayout.Override.TemplateAddRowAppearance = Appearance107
+    Me.REANZ.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
+    Me.REANZ.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
+    Me.REANZ.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
+    Me.REANZ.iBSHilfe_Einsprung = Nothing
+    Me.REANZ.iBSMerkmal01 = Nothing
+    Me.REANZ.iBSMerkmal02 = Nothing
+    Me.REANZ.Location = New System.Drawing.Point(572, 58)
+    Me.REANZ.Name = "REANZ"
+    Me.REANZ.Size = New System.Drawing.Size(408, 201)
+    Me.REANZ.TabIndex = 426
+    Me.REANZ.TabStop = False
+    UltraToolTipInfo87.ToolTipText = "Daten dieser Rechnung wieder bereitstellen oder einen Buchungssatz erstellen."
+    Me.UTOOLTIP.SetUltraToolTip(Me.REANZ, UltraToolTipInfo87)
+    Me.REANZ.Visible = False
+    Me.IBSLabel6.iBSMerkmal01 = Nothing
+    Me.IBSLabel6.iBSMerkmal02 = Nothing
+    Me.IBSLabel6.Location = New System.Drawing.Point(3, 83)
+    Me.IBSLabel6.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+    Me.IBSLabel6.Name = "IBSLabel6"
+    Me.IBSLabel6.Size = New System.Drawing.Size(113, 25)
+    Me.IBSLabel6.TabIndex = 425
+    Me.IBSLabel6.Text = "Mengenherkunft"
+    Me.IBSLabel6.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    Me.SB_ARNR.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.SB_ARNR.Location = New System.Drawing.Point(506, 58)
+    Me.SB_ARNR.Maximum = New Decimal(New Integer() {999, 0, 0, 0})
+    Me.SB_ARNR.Name = "SB_ARNR"
+    Me.SB_ARNR.Size = New System.Drawing.Size(50, 19)
+    Me.SB_ARNR.TabIndex = 3
+    UltraToolTipInfo88.ToolTipTextFormatted = "Abschlagsnummer 1,2,..., [999=Schlußrechnung]"
+    Me.UTOOLTIP.SetUltraToolTip(Me.SB_ARNR, UltraToolTipInfo88)
+    Me.GB_AUS.Controls.Add(Me.CB_PFAD)
+    Me.GB_AUS.Controls.Add(Me.CB_DRW)
+    Me.GB_AUS.Controls.Add(Me.BA_ANZ)
+    Me.GB_AUS.Controls.Add(Me.CB_VOR)
+    Me.GB_AUS.Controls.Add(Me.CB_EXL)
+    Me.GB_AUS.Controls.Add(Me.CB_PDF)
+    Me.GB_AUS.Controls.Add(Me.CB_DRD)
+    Me.GB_AUS.Controls.Add(Me.CB_BA)
+    Me.GB_AUS.Location = New System.Drawing.Point(6, 603)
+    Me.GB_AUS.Name = "GB_AUS"
+    Me.GB_AUS.Size = New System.Drawing.Size(973, 48)
+    Me.GB_AUS.TabIndex = 422
+    Me.GB_AUS.TabStop = False
+    Me.GB_AUS.Text = "Ausgabe"
+    Me.CB_PFAD.iBSMerkmal01 = Nothing
+    Me.CB_PFAD.iBSMerkmal02 = Nothing
+    Me.CB_PFAD.Location = New System.Drawing.Point(950, 16)
+    Me.CB_PFAD.Name = "CB_PFAD"
+    Me.CB_PFAD.Size = New System.Drawing.Size(20, 25)
+    Me.CB_PFAD.TabIndex = 459
+    UltraToolTipInfo89.ToolTipImage = Infragistics.Win.ToolTipImage.Warning
+    UltraToolTipInfo89.ToolTipTextFormatted = "<span style=""text-decoration:underline;"">Aktiviert:</span> <br/>Der Druck wird&edsp;" &
+    "&edsp;unter diesem hier eingegebenem Pfadnamen gespeichert."
+    Me.UTOOLTIP.SetUltraToolTip(Me.CB_PFAD, UltraToolTipInfo89)
+    Me.CB_PFAD.UseVisualStyleBackColor = True
+    Me.CB_DRW.iBSMerkmal01 = Nothing
+    Me.CB_DRW.iBSMerkmal02 = Nothing
+    Me.CB_DRW.Location = New System.Drawing.Point(179, 16)
+    Me.CB_DRW.Name = "CB_DRW"
+    Me.CB_DRW.Size = New System.Drawing.Size(20, 25)
+    Me.CB_DRW.TabIndex = 457
+    Me.CB_DRW.TabStop = False
+    UltraToolTipInfo90.ToolTipTextFormatted = "<span style=""text-decoration:underline;"">Aktiviert:</span> <br/>Der Druck wird&ed" &
+    "sp;&edsp;auf einen noch zu wählenden Drucker ausgegeben."
+    UltraToolTipInfo90.ToolTipTitle = "Drucker"
+    Me.UTOOLTIP.SetUltraToolTip(Me.CB_DRW, UltraToolTipInfo90)
+    Me.CB_DRW.UseVisualStyleBackColor = True
+    Me.CB_DRW.Visible = False
+    Me.BA_ANZ.AutoSize = False
+    Me.BA_ANZ.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.2!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.BA_ANZ.iBSAutoSelect = False
+    Me.BA_ANZ.iBSFNr = 0
+    Me.BA_ANZ.iBSMerkmal01 = Nothing
+    Me.BA_ANZ.iBSMerkmal02 = Nothing
+    Me.BA_ANZ.iBSPruefStatus = Nothing
+    Me.BA_ANZ.iBSSMOD_ok = False
+    Me.BA_ANZ.Location = New System.Drawing.Point(667, 16)
+    Me.BA_ANZ.Margin = New System.Windows.Forms.Padding(4)
+    Me.BA_ANZ.MaxLength = 255
+    Me.BA_ANZ.Name = "BA_ANZ"
+    Me.BA_ANZ.ReadOnly = True
+    Me.BA_ANZ.Size = New System.Drawing.Size(280, 25)
+    Me.BA_ANZ.TabIndex = 456
+    UltraToolTipInfo91.ToolTipTextFormatted = "Pfadname der PDF Datei."
+    Me.UTOOLTIP.SetUltraToolTip(Me.BA_ANZ, UltraToolTipInfo91)
+    Me.BA_ANZ.WordWrap = False
+    Me.CB_VOR.iBSMerkmal01 = Nothing
+    Me.CB_VOR.iBSMerkmal02 = Nothing
+    Me.CB_VOR.Location = New System.Drawing.Point(238, 16)
+    Me.CB_VOR.Name = "CB_VOR"
+    Me.CB_VOR.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+    Me.CB_VOR.Size = New System.Drawing.Size(100, 25)
+    Me.CB_VOR.TabIndex = 52
+    Me.CB_VOR.Text = "Vorschau"
+    UltraToolTipInfo92.ToolTipTextFormatted = "<span style=""text-decoration:underline;"">Aktiviert:</span> <br/>Der Druck wird mi" &
+    "t der Standardvorschau ausgegeben."
+    Me.UTOOLTIP.SetUltraToolTip(Me.CB_VOR, UltraToolTipInfo92)
+    Me.CB_VOR.UseVisualStyleBackColor = True
+    Me.CB_EXL.iBSMerkmal01 = Nothing
+    Me.CB_EXL.iBSMerkmal02 = Nothing
+    Me.CB_EXL.Location = New System.Drawing.Point(338, 16)
+    Me.CB_EXL.Name = "CB_EXL"
+    Me.CB_EXL.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+    Me.CB_EXL.Size = New System.Drawing.Size(100, 25)
+    Me.CB_EXL.TabIndex = 53
+    Me.CB_EXL.TabStop = False
+    Me.CB_EXL.Text = "Excel"
+    UltraToolTipInfo93.ToolTipTextFormatted = "<span style=""text-decoration: underline;"">Aktiviert:</span> <br/>Die Ausgabe erfol" &
+    "gt in Excel."
+    Me.UTOOLTIP.SetUltraToolTip(Me.CB_EXL, UltraToolTipInfo93)
+    Me.CB_EXL.UseVisualStyleBackColor = True
+    Me.CB_PDF.iBSMerkmal01 = Nothing
+    Me.CB_PDF.iBSMerkmal02 = Nothing
+    Me.CB_PDF.Location = New System.Drawing.Point(19, 16)
+    Me.CB_PDF.Name = "CB_PDF"
+    Me.CB_PDF.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+    Me.CB_PDF.Size = New System.Drawing.Size(60, 25)
+    Me.CB_PDF.TabIndex = 50
+    Me.CB_PDF.Text = "PDF"
+    UltraToolTipInfo94.ToolTipTextFormatted = "<span style=""text-decoration:underline;"">Aktiviert:</span> <br/>Es wird eine PDF A" &
+    "nsicht erzeugt und angezeigt, die dann gedruckt oder vermailt werden kann."
+    Me.UTOOLTIP.SetUltraToolTip(Me.CB_PDF, UltraToolTipInfo94)
+    Me.CB_PDF.UseVisualStyleBackColor = True
+    Me.CB_DRD.iBSMerkmal01 = Nothing
+    Me.CB_DRD.iBSMerkmal02 = Nothing
+    Me.CB_DRD.Location = New System.Drawing.Point(79, 16)
+    Me.CB_DRD.Name = "CB_DRD"
+    Me.CB_DRD.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+    Me.CB_DRD.Size = New System.Drawing.Size(100, 25)
+    Me.CB_DRD.TabIndex = 51
+    Me.CB_DRD.Text = "Drucker"
+    UltraToolTipInfo95.ToolTipTextFormatted = "<span style=""text-decoration:underline;"">Aktiviert:</span> <br/>Der Druck wird sof" &
+    "ort auf dem angegebenen Drucker ausgegeben."
+    Me.UTOOLTIP.SetUltraToolTip(Me.CB_DRD, UltraToolTipInfo95)
+    Me.CB_DRD.UseVisualStyleBackColor = True
+    Me.CB_BA.iBSMerkmal01 = Nothing
+    Me.CB_BA.iBSMerkmal02 = Nothing
+    Me.CB_BA.Location = New System.Drawing.Point(557, 16)
+    Me.CB_BA.Name = "CB_BA"
+    Me.CB_BA.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+    Me.CB_BA.Size = New System.Drawing.Size(110, 25)
+    Me.CB_BA.TabIndex = 55
+    Me.CB_BA.Text = "Bauakte"
+    Me.CB_BA.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+    UltraToolTipInfo96.ToolTipTextFormatted = "<span style=""text-decoration:underline;"">Aktiviert:</span> <br/>Die <span style=""" &
+    "text-decoration:underline;"">PDF</span> Ausgabe wird automatisch in der Bauakte ge" &
+    "speichert"
+    Me.UTOOLTIP.SetUltraToolTip(Me.CB_BA, UltraToolTipInfo96)
+    Me.CB_BA.UseVisualStyleBackColor = True
+    Me.LB_UnserZeichen.iBSMerkmal01 = Nothing
+    Me.LB_UnserZeichen.iBSMerkmal02 = Nothing
+    Me.LB_UnserZeichen.Location = New System.Drawing.Point(3, 183)
+    Me.LB_UnserZeichen.Name = "LB_UnserZeichen"
+    Me.LB_UnserZeichen.Size = New System.Drawing.Size(110, 25)
+    Me.LB_UnserZeichen.TabIndex = 373
+    Me.LB_UnserZeichen.Text = "Unser Zeichen"
+    Me.LB_UnserZeichen.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    Me.H_DATUM.AutoFillDate = Infragistics.Win.UltraWinMaskedEdit.AutoFillDate.MonthAndYear
+    Me.H_DATUM.AutoSize = False
+    Me.H_DATUM.iBSAutoSelect = True
+    Me.H_DATUM.iBSFNr = 0
+    Me.H_DATUM.iBSMerkmal01 = Nothing
+    Me.H_DATUM.iBSMerkmal02 = Nothing
+    Me.H_DATUM.iBSPruefStatus = Nothing
+    Me.H_DATUM.iBSSMOD_ok = False
+    Me.H_DATUM.Location = New System.Drawing.Point(116, 108)
+    Me.H_DATUM.Margin = New System.Windows.Forms.Padding(4)
+    Me.H_DATUM.Name = "H_DATUM"
+    Me.H_DATUM.Size = New System.Drawing.Size(120, 25)
+    Me.H_DATUM.TabIndex = 5
+    UltraToolTipInfo97.ToolTipTextFormatted = "Rechnungsdatum"
+    UltraToolTipInfo97.ToolTipTitle = "Datum"
+    Me.UTOOLTIP.SetUltraToolTip(Me.H_DATUM, UltraToolTipInfo97)
+    Me.IBSuGroupBox3.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+    Me.IBSuGroupBox3.Controls.Add(Me.IBSuGroupBox1)
+    Me.IBSuGroupBox3.iBSHilfe_Einsprung = Nothing
+    Me.IBSuGroupBox3.iBSMerkmal01 = Nothing
+    Me.IBSuGroupBox3.iBSMerkmal02 = Nothing
+    Me.IBSuGroupBox3.Location = New System.Drawing.Point(3, 321)
+    Me.IBSuGroupBox3.Name = "IBSuGroupBox3"
+    Me.IBSuGroupBox3.Size = New System.Drawing.Size(973, 2)
+    Me.IBSuGroupBox3.TabIndex = 371
+    Me.IBSuGroupBox1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+    Me.IBSuGroupBox1.iBSHilfe_Einsprung = Nothing
+    Me.IBSuGroupBox1.iBSMerkmal01 = Nothing
+    Me.IBSuGroupBox1.iBSMerkmal02 = Nothing
+    Me.IBSuGroupBox1.Location = New System.Drawing.Point(0, 164)
+    Me.IBSuGroupBox1.Name = "IBSuGroupBox1"
+    Me.IBSuGroupBox1.Size = New System.Drawing.Size(973, 2)
+    Me.IBSuGroupBox1.TabIndex = 372
+    Me.IBSLabel11.iBSMerkmal01 = Nothing
+    Me.IBSLabel11.iBSMerkmal02 = Nothing
+    Me.IBSLabel11.Location = New System.Drawing.Point(3, 108)
+    Me.IBSLabel11.Name = "IBSLabel11"
+    Me.IBSLabel11.Size = New System.Drawing.Size(114, 25)
+    Me.IBSLabel11.TabIndex = 368
+    Me.IBSLabel11.Text = "Datum [R./L.]"
+    Me.IBSLabel11.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    Me.SB_NRBIS.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.SB_NRBIS.Location = New System.Drawing.Point(186, 409)
+    Me.SB_NRBIS.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
+    Me.SB_NRBIS.Name = "SB_NRBIS"
+    Me.SB_NRBIS.Size = New System.Drawing.Size(47, 19)
+    Me.SB_NRBIS.TabIndex = 24
+    UltraToolTipInfo98.ToolTipTextFormatted = "Bis zu dieser Nachtragsnummer werden die Positionen gedruckt."
+    Me.UTOOLTIP.SetUltraToolTip(Me.SB_NRBIS, UltraToolTipInfo98)
+    Me.SB_NRVON.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.SB_NRVON.Location = New System.Drawing.Point(127, 409)
+    Me.SB_NRVON.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
+    Me.SB_NRVON.Name = "SB_NRVON"
+    Me.SB_NRVON.Size = New System.Drawing.Size(53, 19)
+    Me.SB_NRVON.TabIndex = 23
+    UltraToolTipInfo99.ToolTipTextFormatted = "Ab dieser Nachtragsnummer werden die Positionen gedruckt."
+    Me.UTOOLTIP.SetUltraToolTip(Me.SB_NRVON, UltraToolTipInfo99)
+    Me.IBSLabel4.iBSMerkmal01 = Nothing
+    Me.IBSLabel4.iBSMerkmal02 = Nothing
+    Me.IBSLabel4.Location = New System.Drawing.Point(6, 406)
+    Me.IBSLabel4.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+    Me.IBSLabel4.Name = "IBSLabel4"
+    Me.IBSLabel4.Size = New System.Drawing.Size(121, 25)
+    Me.IBSLabel4.TabIndex = 349
+    Me.IBSLabel4.Text = "Nachtrag Von/Bis"
+    Me.IBSLabel4.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    Me.H_TEXT.AutoSize = False
+    Me.H_TEXT.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.H_TEXT.iBSAutoSelect = False
+    Me.H_TEXT.iBSFNr = 0
+    Me.H_TEXT.iBSMerkmal01 = Nothing
+    Me.H_TEXT.iBSMerkmal02 = Nothing
+    Me.H_TEXT.iBSPruefStatus = Nothing
+    Me.H_TEXT.iBSSMOD_ok = False
+    Me.H_TEXT.Location = New System.Drawing.Point(116, 208)
+    Me.H_TEXT.Margin = New System.Windows.Forms.Padding(4)
+    Me.H_TEXT.MaxLength = 255
+    Me.H_TEXT.Name = "H_TEXT"
+    Me.H_TEXT.Size = New System.Drawing.Size(442, 25)
+    Me.H_TEXT.TabIndex = 11
+    UltraToolTipInfo100.ToolTipTextFormatted = "Dieser Text wird auf der Rechnung als Überschrift gedruckt z.B. R e c h n u n g..."
+    Me.UTOOLTIP.SetUltraToolTip(Me.H_TEXT, UltraToolTipInfo100)
+    Me.DD_ART.AutoSize = False
+    Appearance108.BackColor = System.Drawing.SystemColors.Window
+    Appearance108.BorderColor = System.Drawing.SystemColors.InactiveCaption
+    Me.DD_ART.DisplayLayout.Appearance = Appearance108
+    Me.DD_ART.DisplayLayout.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+    Me.DD_ART.DisplayLayout.CaptionVisible = Infragistics.Win.DefaultableBoolean.[False]
+    Appearance109.BackColor = System.Drawing.SystemColors.ActiveBorder
+    Appearance109.BackColor2 = System.Drawing.SystemColors.ControlDark
+    Appearance109.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
+    Appearance109.BorderColor = System.Drawing.SystemColors.Window
+    Me.DD_ART.DisplayLayout.GroupByBox.Appearance = Appearance109
+    Appearance110.ForeColor = System.Drawing.SystemColors.GrayText
+    Me.DD_ART.DisplayLayout.GroupByBox.BandLabelAppearance = Appearance110
+    Me.DD_ART.DisplayLayout.GroupByBox.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+    Appearance111.BackColor = System.Drawing.SystemColors.ControlLightLight
+    Appearance111.BackColor2 = System.Drawing.SystemColors.Control
+    Appearance111.BackGradientStyle = Infragistics.Win.GradientStyle.Horizontal
+    Appearance111.ForeColor = System.Drawing.SystemColors.GrayText
+    Me.DD_ART.DisplayLayout.GroupByBox.PromptAppearance = Appearance111
+    Me.DD_ART.DisplayLayout.MaxColScrollRegions = 1
+    Me.DD_ART.DisplayLayout.MaxRowScrollRegions = 1
+    Appearance112.BackColor = System.Drawing.SystemColors.Window
+    Appearance112.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.DD_ART.DisplayLayout.Override.ActiveCellAppearance = Appearance112
+    Appearance113.BackColor = System.Drawing.SystemColors.Highlight
+    Appearance113.ForeColor = System.Drawing.SystemColors.HighlightText
+    Me.DD_ART.DisplayLayout.Override.ActiveRowAppearance = Appearance113
+    Me.DD_ART.DisplayLayout.Override.BorderStyleCell = Infragistics.Win.UIElementBorderStyle.Dotted
+    Me.DD_ART.DisplayLayout.Override.BorderStyleRow = Infragistics.Win.UIElementBorderStyle.Dotted
+    Appearance114.BackColor = System.Drawing.SystemColors.Window
+    Me.DD_ART.DisplayLayout.Override.CardAreaAppearance = Appearance114
+    Appearance115.BorderColor = System.Drawing.Color.Silver
+    Appearance115.TextTrimming = Infragistics.Win.TextTrimming.EllipsisCharacter
+    Me.DD_ART.DisplayLayout.Override.CellAppearance = Appearance115
+    Me.DD_ART.DisplayLayout.Override.CellClickAction = Infragistics.Win.UltraWinGrid.CellClickAction.EditAndSelectText
+    Me.DD_ART.DisplayLayout.Override.CellPadding = 0
+    Appearance116.BackColor = System.Drawing.SystemColors.Control
+    Appearance116.BackColor2 = System.Drawing.SystemColors.ControlDark
+    Appearance116.BackGradientAlignment = Infragistics.Win.GradientAlignment.Element
+    Appearance116.BackGradientStyle = Infragistics.Win.GradientStyle.Horizontal
+    Appearance116.BorderColor = System.Drawing.SystemColors.Window
+    Me.DD_ART.DisplayLayout.Override.GroupByRowAppearance = Appearance116
+    Appearance117.TextHAlignAsString = "Left"
+    Me.DD_ART.DisplayLayout.Override.HeaderAppearance = Appearance117
+    Me.DD_ART.DisplayLayout.Override.HeaderClickAction = Infragistics.Win.UltraWinGrid.HeaderClickAction.SortMulti
+    Me.DD_ART.DisplayLayout.Override.HeaderStyle = Infragistics.Win.HeaderStyle.WindowsXPCommand
+    Appearance118.BackColor = System.Drawing.SystemColors.Window
+    Appearance118.BorderColor = System.Drawing.Color.Silver
+    Me.DD_ART.DisplayLayout.Override.RowAppearance = Appearance118
+    Me.DD_ART.DisplayLayout.Override.RowSelectors = Infragistics.Win.DefaultableBoolean.[False]
+    Appearance119.BackColor = System.Drawing.SystemColors.ControlLight
+    Me.DD_ART.DisplayLayout.Override.TemplateAddRowAppearance = Appearance119
+    Me.DD_ART.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
+    Me.DD_ART.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
+    Me.DD_ART.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
+    Me.DD_ART.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.DD_ART.iBSMerkmal01 = Nothing
+    Me.DD_ART.iBSMerkmal02 = Nothing
+    Me.DD_ART.Location = New System.Drawing.Point(330, 58)
+    Me.DD_ART.Name = "DD_ART"
+    Me.DD_ART.Size = New System.Drawing.Size(154, 25)
+    Me.DD_ART.TabIndex = 1
+    UltraToolTipInfo101.ToolTipTextFormatted = "Art der Rechnung: Abschlagsrechnung, Schlußrechnung... ."
+    UltraToolTipInfo101.ToolTipTitle = "Art der Rechnung"
+    Me.UTOOLTIP.SetUltraToolTip(Me.DD_ART, UltraToolTipInfo101)
+    Me.IBSLabel3.iBSMerkmal01 = Nothing
+    Me.IBSLabel3.iBSMerkmal02 = Nothing
+    Me.IBSLabel3.Location = New System.Drawing.Point(300, 58)
+    Me.IBSLabel3.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+    Me.IBSLabel3.Name = "IBSLabel3"
+    Me.IBSLabel3.Size = New System.Drawing.Size(30, 25)
+    Me.IBSLabel3.TabIndex = 346
+    Me.IBSLabel3.Text = "Art"
+    Me.IBSLabel3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    UltraToolTipInfo102.ToolTipText = "Art der Rechnung: Abschlagsrechnung, Schlußrechnung... ."
+    UltraToolTipInfo102.ToolTipTitle = "Art der Rechnung"
+    Me.UTOOLTIP.SetUltraToolTip(Me.IBSLabel3, UltraToolTipInfo102)
+    Me.LB_Belegnummer.iBSMerkmal01 = Nothing
+    Me.LB_Belegnummer.iBSMerkmal02 = Nothing
+    Me.LB_Belegnummer.Location = New System.Drawing.Point(3, 58)
+    Me.LB_Belegnummer.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+    Me.LB_Belegnummer.Name = "LB_Belegnummer"
+    Me.LB_Belegnummer.Size = New System.Drawing.Size(113, 25)
+    Me.LB_Belegnummer.TabIndex = 325
+    Me.LB_Belegnummer.Text = "Belegnummer"
+    Me.LB_Belegnummer.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    Me.LB_Druckvorlagen.iBSMerkmal01 = Nothing
+    Me.LB_Druckvorlagen.iBSMerkmal02 = Nothing
+    Me.LB_Druckvorlagen.Location = New System.Drawing.Point(3, 652)
+    Me.LB_Druckvorlagen.Name = "LB_Druckvorlagen"
+    Me.LB_Druckvorlagen.Size = New System.Drawing.Size(350, 25)
+    Me.LB_Druckvorlagen.TabIndex = 25
+    Me.LB_Druckvorlagen.Text = "Druckvorlagen"
+    Me.LB_Druckvorlagen.TextAlign = System.Drawing.ContentAlignment.BottomLeft
+    Me.DRUVOR_KOM.AutoSize = False
+    Me.DRUVOR_KOM.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.DRUVOR_KOM.iBSAutoSelect = False
+    Me.DRUVOR_KOM.iBSFNr = 0
+    Me.DRUVOR_KOM.iBSMerkmal01 = Nothing
+    Me.DRUVOR_KOM.iBSMerkmal02 = Nothing
+    Me.DRUVOR_KOM.iBSPruefStatus = Nothing
+    Me.DRUVOR_KOM.iBSSMOD_ok = False
+    Me.DRUVOR_KOM.Location = New System.Drawing.Point(358, 683)
+    Me.DRUVOR_KOM.MaxLength = 255
+    Me.DRUVOR_KOM.Name = "DRUVOR_KOM"
+    Me.DRUVOR_KOM.Size = New System.Drawing.Size(200, 25)
+    Me.DRUVOR_KOM.TabIndex = 21
+    Me.DRUVOR_KOM.TabStop = False
+    UltraToolTipInfo103.ToolTipTextFormatted = "Der hier eingegebene Text kann in die Druckvorlage übernommen werden."
+    Me.UTOOLTIP.SetUltraToolTip(Me.DRUVOR_KOM, UltraToolTipInfo103)
+    Me.DD_DV.AutoSize = False
+    Appearance120.BackColor = System.Drawing.SystemColors.Window
+    Appearance120.BorderColor = System.Drawing.SystemColors.InactiveCaption
+    Me.DD_DV.DisplayLayout.Appearance = Appearance120
+    Me.DD_DV.DisplayLayout.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+    Me.DD_DV.DisplayLayout.CaptionVisible = Infragistics.Win.DefaultableBoolean.[False]
+    Appearance121.BackColor = System.Drawing.SystemColors.ActiveBorder
+    Appearance121.BackColor2 = System.Drawing.SystemColors.ControlDark
+    Appearance121.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
+    Appearance121.BorderColor = System.Drawing.SystemColors.Window
+    Me.DD_DV.DisplayLayout.GroupByBox.Appearance = Appearance121
+    Appearance122.ForeColor = System.Drawing.SystemColors.GrayText
+    Me.DD_DV.DisplayLayout.GroupByBox.BandLabelAppearance = Appearance122
+    Me.DD_DV.DisplayLayout.GroupByBox.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+    Appearance123.BackColor = System.Drawing.SystemColors.ControlLightLight
+    Appearance123.BackColor2 = System.Drawing.SystemColors.Control
+    Appearance123.BackGradientStyle = Infragistics.Win.GradientStyle.Horizontal
+    Appearance123.ForeColor = System.Drawing.SystemColors.GrayText
+    Me.DD_DV.DisplayLayout.GroupByBox.PromptAppearance = Appearance123
+    Me.DD_DV.DisplayLayout.MaxColScrollRegions = 1
+    Me.DD_DV.DisplayLayout.MaxRowScrollRegions = 1
+    Appearance124.BackColor = System.Drawing.SystemColors.Window
+    Appearance124.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.DD_DV.DisplayLayout.Override.ActiveCellAppearance = Appearance124
+    Appearance125.BackColor = System.Drawing.SystemColors.Highlight
+    Appearance125.ForeColor = System.Drawing.SystemColors.HighlightText
+    Me.DD_DV.DisplayLayout.Override.ActiveRowAppearance = Appearance125
+    Me.DD_DV.DisplayLayout.Override.BorderStyleCell = Infragistics.Win.UIElementBorderStyle.Dotted
+    Me.DD_DV.DisplayLayout.Override.BorderStyleRow = Infragistics.Win.UIElementBorderStyle.Dotted
+    Appearance126.BackColor = System.Drawing.SystemColors.Window
+    Me.DD_DV.DisplayLayout.Override.CardAreaAppearance = Appearance126
+    Appearance127.BorderColor = System.Drawing.Color.Silver
+    Appearance127.TextTrimming = Infragistics.Win.TextTrimming.EllipsisCharacter
+    Me.DD_DV.DisplayLayout.Override.CellAppearance = Appearance127
+    Me.DD_DV.DisplayLayout.Override.CellClickAction = Infragistics.Win.UltraWinGrid.CellClickAction.EditAndSelectText
+    Me.DD_DV.DisplayLayout.Override.CellPadding = 0
+    Appearance128.BackColor = System.Drawing.SystemColors.Control
+    Appearance128.BackColor2 = System.Drawing.SystemColors.ControlDark
+    Appearance128.BackGradientAlignment = Infragistics.Win.GradientAlignment.Element
+    Appearance128.BackGradientStyle = Infragistics.Win.GradientStyle.Horizontal
+    Appearance128.BorderColor = System.Drawing.SystemColors.Window
+    Me.DD_DV.DisplayLayout.Override.GroupByRowAppearance = Appearance128
+
+  End Sub
+
+End Class

@@ -1,0 +1,51 @@
+Partial Class KAL370
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F5 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents CB_UNZ As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents LB_LEADR As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents CB_ERG As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_1BL As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator11 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator12 As ToolStripSeparator
+    Friend WithEvents tsm_UEBER As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As ToolStripSeparator
+    Friend WithEvents tst_LU01 As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator15 As ToolStripSeparator
+    Friend WithEvents LIUEB As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tst_LU02 As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator16 As ToolStripSeparator
+    Friend WithEvents tst_LU03 As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator17 As ToolStripSeparator
+    Friend WithEvents tst_LU04 As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator18 As ToolStripSeparator
+    Friend WithEvents tst_LU05 As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator19 As ToolStripSeparator
+    Friend WithEvents tsm_QUICKY As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator20 As ToolStripSeparator
+    Friend WithEvents IND_VON As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IND_BIS As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator23 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator22 As ToolStripSeparator
+    Friend WithEvents tsm_NORM As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator50 As ToolStripSeparator
+    Friend WithEvents CB_EP As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents GB_OPTIONEN As GroupBox
+    Friend WithEvents IBSuTextEditor1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSCheckBox6 As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents RichTextBox1 As RichTextBox
+    Friend WithEvents B_OPTIONEN As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents IBSLabel10 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel9 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel8 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel6 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsm_OZ As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As ToolStripSeparator
+    Friend WithEvents tsb_KAL113 As ToolStripButton
+    Friend WithEvents ToolStripSeparator25 As ToolStripSeparator
+    Friend WithEvents tsm_KAL113 As ToolStripMenuItem
+End Class

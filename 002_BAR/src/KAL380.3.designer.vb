@@ -1,0 +1,57 @@
+Partial Class KAL380
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_ZBA_DATU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ZBA_NAME As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_AUF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tstb_AUF_LO As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tstb_AUF_MA As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TON As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tstb_AUF_TX As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ZB As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_DRUNA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_RESUM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_BAUS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FUNKTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RichTextBox As System.Windows.Forms.RichTextBox
+    Friend WithEvents tsm_AZNETTO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_NORM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BIETER As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel9 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsm_CENTER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_DMS As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_ENDE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
+    Friend WithEvents tsm_AUFSETZEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_AUFSETZEN_DATUM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CB_EMAIL As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents B_OUTLOOK As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents OFD As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents BT_OUTLOOK As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator77 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_INFO_I As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator78 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_I_Höhne As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator79 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_I_Breukel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_I_Bumb As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,50 @@
+Partial Class KAL601
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents DD_DV As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents mnuPGM As MenuStrip
+    Friend WithEvents tsm_OPTIONEN As ToolStripMenuItem
+    Friend WithEvents toolstripPGM As ToolStrip
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents tsb_CALC As ToolStripButton
+    Friend WithEvents tsbHardCopy As ToolStripButton
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As ToolStripMenuItem
+    Friend WithEvents tsm_INFO As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents CB_EXL As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_VOR As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_DRD As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_PDF As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_BA As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents IBSuGroupBox2 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents DD_DRU As ComboBox
+    Friend WithEvents CB_DRW As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents tsm_FAVI As ToolStripMenuItem
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_FUNKTIONEN As ToolStripMenuItem
+    Friend WithEvents F5 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents GB_BGK As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSLabel10 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents BGK_EIN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents IBSuGroupBox1 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSLabel4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents BGK_UM As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents BGK_ZEIT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents BGK_MEN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents CB_WUG As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_EZS As CYLARIA.ENTW.iBS.iBSCheckBox
+End Class

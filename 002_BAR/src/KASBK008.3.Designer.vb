@@ -1,0 +1,50 @@
+Partial Class KASBK008
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_EXART_PDF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXCEL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SW As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_GRAD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_09 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents H_JAHR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsb_LOESCHEN As System.Windows.Forms.ToolStripButton
+    Friend WithEvents H_BKR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents CB_MAS As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents FirmenwechselToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tscb_FIRMA As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tsb_380 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents F11 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsm_F As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_N As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_X As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator58 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SUEIN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents DD_ART As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents LB_Rechnungsart As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_QUICKY As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents LB_USER_01 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents F1 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_TON As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RNR15 As CYLARIA.ENTW.iBS.iBSuTextEditor
+End Class

@@ -1,0 +1,4 @@
+Partial Class KASEU020
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+End Class

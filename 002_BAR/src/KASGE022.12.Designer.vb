@@ -1,0 +1,51 @@
+Partial Class KASGE022
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_KASMA020 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASLO024 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_KASGW006 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents F2 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_F As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_N As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_X As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SUEIN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_QUICKY As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SCHRITT As System.Windows.Forms.NumericUpDown
+    Friend WithEvents B_NEU As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F1 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_TON As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_K As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_U As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_LOE As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents H_COPY As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents H_COPY_KAT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator26 As ToolStripSeparator
+    Friend WithEvents tsb_PANRELI As ToolStripButton
+    Friend WithEvents ToolStripSeparator27 As ToolStripSeparator
+    Friend WithEvents tsb_NORM As ToolStripButton
+    Friend WithEvents ToolStripSeparator28 As ToolStripSeparator
+    Friend WithEvents Panel_LI As Panel
+    Friend WithEvents XXANZ As CYLARIA.ENTW.iBS.iBSuGrid
+End Class

@@ -1,0 +1,49 @@
+Partial Class KASGE022
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents H_NUMMER As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsb_LOESCHEN As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents F11 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsb_380 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents B_FONT As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents DD_KAT As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents IBSLabel4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents H_ME As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents IBSLabel9 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel8 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel7 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel6 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents MA_EP As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents IBSLabel11 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents IBSLabel10 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents LO_STD As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents DD_KA_LO As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents IBSLabel13 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel12 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents A_KOS_LO As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents DD_KT_LO As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents LO_GRU As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents B_LO As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents IBSLabel26 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DD_GRUPPE As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents IBSLabel25 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel24 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel23 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel22 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents IBSLabel21 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel20 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel19 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel18 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel17 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel16 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel15 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel14 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents LOANZ As CYLARIA.ENTW.iBS.iBSuGrid
+End Class

@@ -1,0 +1,51 @@
+Partial Class KASGW006
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents H_NUMMER As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsb_LOESCHEN As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DD_TYP As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents SUEIN As CYLARIA.ENTW.iBS.iBSuComboEditor
+    Friend WithEvents B_SUCH As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F11 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsb_380 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BIETER_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents B_BIETER As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents BIANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents IBSLabel4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents BEZ2 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KOM As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_QUICKY As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_TON As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SCHRITT As System.Windows.Forms.NumericUpDown
+    Friend WithEvents B_NEU As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F1 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_PANRELI As System.Windows.Forms.ToolStripButton
+End Class

@@ -1,0 +1,50 @@
+Partial Class KASLO024
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents SUEIN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsm_QUICKY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_QUICKY As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SCHRITT As System.Windows.Forms.NumericUpDown
+    Friend WithEvents B_NEU As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F1 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_TON As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_EDITOR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_NORM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ENDE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PANEL_VOR As System.Windows.Forms.Panel
+    Friend WithEvents GB_VOR As System.Windows.Forms.GroupBox
+    Friend WithEvents IBSLabel3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DD_DRU As System.Windows.Forms.ComboBox
+    Friend WithEvents DD_DV As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents LB_Druckvorlagen As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel7 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents CB_VOR As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_DRD As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_PDF As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents LB_BIS As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents LO_BIS As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel15 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents LB_VON As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents LO_VON As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents OZ_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents B_AB As System.Windows.Forms.Button
+    Friend WithEvents B_OK As System.Windows.Forms.Button
+End Class

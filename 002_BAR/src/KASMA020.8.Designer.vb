@@ -1,0 +1,54 @@
+Partial Class KASMA020
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_BATCH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BGW As System.ComponentModel.BackgroundWorker
+    Friend WithEvents B_NEU As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents SCHRITT As System.Windows.Forms.NumericUpDown
+    Friend WithEvents tsm_TON As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents F1 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_K As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_U As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CB_LOE As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents H_COPY As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_NORM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents IBSLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KPREIS_ALT As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents RB_10 As System.Windows.Forms.RadioButton
+    Friend WithEvents RB_100 As System.Windows.Forms.RadioButton
+    Friend WithEvents RB_1000 As System.Windows.Forms.RadioButton
+    Friend WithEvents RB_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents tsm_ENDE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents B_MARK As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents PANEL_VOR As System.Windows.Forms.Panel
+    Friend WithEvents GB_VOR As System.Windows.Forms.GroupBox
+    Friend WithEvents IBSLabel3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DD_DRU As System.Windows.Forms.ComboBox
+    Friend WithEvents DD_DV As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents LB_Druckvorlagen As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel7 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents CB_VOR As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_DRD As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_PDF As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents LB_BIS As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents MA_BIS As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel15 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents LB_VON As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents MA_VON As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents OZ_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents B_AB As System.Windows.Forms.Button
+    Friend WithEvents B_OK As System.Windows.Forms.Button
+End Class

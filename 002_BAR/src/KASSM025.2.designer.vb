@@ -1,0 +1,50 @@
+Partial Class KASSM025
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents GB_LO As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents lo_ist_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents lo_st1_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents lo_st2_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents lo_st3_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents lo_st4_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents lo_st5_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents lo_ist As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents lo_st1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents lo_st2 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents lo_st3 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents lo_st4 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents lo_st5 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents lo_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GB_GE As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents IBSLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ge_st1_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ge_st2_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ge_st3_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ge_st4_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ge_st5_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ge_ist As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ge_st1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ge_st2 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ge_st3 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ge_st4 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ge_st5 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ge_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GB_TL As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents TL_IST_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TL_ST1_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TL_ST2_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TL_ST3_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TL_ST4_Label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tl_st5_label As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tl_ist As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tl_st1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tl_st2 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tl_st3 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tl_st4 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tl_st5 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents TL_Label As CYLARIA.ENTW.iBS.iBSLabel
+End Class

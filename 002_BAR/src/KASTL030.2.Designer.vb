@@ -1,0 +1,54 @@
+Partial Class KASTL030
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents cmnAnzeige As ContextMenuStrip
+    Friend WithEvents tsmiLoeschen As ToolStripMenuItem
+    Friend WithEvents EP As ErrorProvider
+    Friend WithEvents tipFTaste As ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents cnm218 As ContextMenuStrip
+    Friend WithEvents cnm218_Rechner As ToolStripMenuItem
+    Friend WithEvents cnm218_Editor As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents cnm_CUT As ToolStripMenuItem
+    Friend WithEvents cnm_COPY As ToolStripMenuItem
+    Friend WithEvents cnm_PASTE As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As ToolStripSeparator
+    Friend WithEvents tsmFernwartung As ToolStripMenuItem
+    Friend WithEvents tsm_FUNKTIONEN As ToolStripMenuItem
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_NORM As ToolStripMenuItem
+    Friend WithEvents UltraGridExcelExporter As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents SPLITTER_VER As SplitContainer
+    Friend WithEvents TLANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents GB_KA_NR As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents LB_Nummer As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GB_ALG As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents BEZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents F5 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F6 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F12 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents tsm_OPTIONEN As ToolStripMenuItem
+    Friend WithEvents tsm_TT As ToolStripMenuItem
+    Friend WithEvents tsm_HILFE As ToolStripMenuItem
+    Friend WithEvents tsm_INFO As ToolStripMenuItem
+    Friend WithEvents UltraGridDocumentExporter As Infragistics.Win.UltraWinGrid.DocumentExport.UltraGridDocumentExporter
+    Friend WithEvents tsm_EXART As ToolStripMenuItem
+    Friend WithEvents tsm_EXART_EXCEL As ToolStripMenuItem
+    Friend WithEvents tsm_EXART_PDF As ToolStripMenuItem
+    Friend WithEvents tsm_EXCEL As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents tsm_SW As ToolStripMenuItem
+    Friend WithEvents tsm_GRAD As ToolStripMenuItem
+    Friend WithEvents tsm_08 As ToolStripMenuItem
+    Friend WithEvents tsm_09 As ToolStripMenuItem
+    Friend WithEvents tsm_10 As ToolStripMenuItem
+    Friend WithEvents tsm_11 As ToolStripMenuItem
+    Friend WithEvents tsm_12 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+End Class

@@ -1,0 +1,54 @@
+Partial Class KABAR700
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents toolstripPGM As ToolStrip
+    Friend WithEvents tsbHardCopy As ToolStripButton
+    Friend WithEvents mnuPGM As MenuStrip
+    Friend WithEvents cmnAnzeige As ContextMenuStrip
+    Friend WithEvents tsmiLoeschen As ToolStripMenuItem
+    Friend WithEvents EP As ErrorProvider
+    Friend WithEvents tipFTaste As ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents cnm218 As ContextMenuStrip
+    Friend WithEvents cnm218_Rechner As ToolStripMenuItem
+    Friend WithEvents cnm218_Editor As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents cnm_CUT As ToolStripMenuItem
+    Friend WithEvents cnm_COPY As ToolStripMenuItem
+    Friend WithEvents cnm_PASTE As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As ToolStripSeparator
+    Friend WithEvents tsmFernwartung As ToolStripMenuItem
+    Friend WithEvents tsmFunktion As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents tsm_NORM As ToolStripMenuItem
+    Friend WithEvents tsb_CALC As ToolStripButton
+    Friend WithEvents UltraGridExcelExporter1 As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+    Friend WithEvents OFD As OpenFileDialog
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents tsm_OPTIONEN As ToolStripMenuItem
+    Friend WithEvents tsm_TT As ToolStripMenuItem
+    Friend WithEvents tsm_HILFE As ToolStripMenuItem
+    Friend WithEvents tsm_INFO As ToolStripMenuItem
+    Friend WithEvents F2 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents FBD As FolderBrowserDialog
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents PRANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents GB_EIN As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents ARCHIV As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GB_ART As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents CB_MAS As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_KAL As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_AUS As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents CB_ADR As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents tsm_FAVI As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents CB_LOE As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents ToolStripSeparator7 As ToolStripSeparator
+End Class

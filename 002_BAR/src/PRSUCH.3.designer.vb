@@ -1,0 +1,50 @@
+Partial Class PRSUCH
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents PRANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents B_EXCEL As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsm_FUNKTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents tsm_HILFE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RB_ALL As CYLARIA.ENTW.iBS.iBSRadioButton
+    Friend WithEvents UltraGridDocumentExporter As Infragistics.Win.UltraWinGrid.DocumentExport.UltraGridDocumentExporter
+    Friend WithEvents tsm_EXCEL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PRO_ID As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PRO_ST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SUEIN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents DD_STATUS As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents F2 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_F As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_OPTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_GRUPPE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_EXART As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART_EXCEL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_EXART_PDF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_QUER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_GRAD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_09 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_SW As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents F3 As CYLARIA.ENTW.iBS.iBSButton
+End Class

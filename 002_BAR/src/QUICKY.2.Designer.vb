@@ -1,0 +1,52 @@
+Partial Class QUICKY
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents PFANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents FOLGE As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents SPLITTER_VER As System.Windows.Forms.SplitContainer
+    Friend WithEvents F4 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents F9 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents F7 As System.Windows.Forms.Button
+    Friend WithEvents F8 As System.Windows.Forms.Button
+    Friend WithEvents F3 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents tsm_HILFE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_INFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FUNKTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tss_PRSUCH As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PRSUCH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AUFMIT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator60 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PFANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_PMANZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_FOLGE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_FAVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_HOTLINE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_Miberen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_Fenrivia As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator84 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_Galdavel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator85 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_BAR_EXE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_IBSBAR_EXE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator50 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DD_AKTIV As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator125 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents IBSBAR_EXE As CYLARIA.ENTW.iBS.iBSLinkLabel
+    Friend WithEvents BAR_EXE As CYLARIA.ENTW.iBS.iBSLinkLabel
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AM_ALL As System.Windows.Forms.ToolStripMenuItem
+End Class

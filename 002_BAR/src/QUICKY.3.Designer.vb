@@ -1,0 +1,50 @@
+Partial Class QUICKY
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsm_AM_KAL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AM_MAS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AM_AUS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_AM_ALF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator124 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_Dateistruktur As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator137 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tst_PFHOE As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABPR111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_KABPO113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SPLITTER_HOR As System.Windows.Forms.SplitContainer
+    Friend WithEvents PMANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents tsm_LOE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PVANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents tst_PVHOE As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents F5 As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents tsm_FastMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_Explorer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_OPTIONEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator39 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_ASYNC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator88 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_IExplorer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_TT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PROENDE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tss_PROENDE As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_PFANZx As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_PMANZx As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsm_SCHRIST As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_BIS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_ENDE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_KAL113 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_POSUCH As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_CALC As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,49 @@
+Partial Class iBSMENU
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents menustrip As MenuStrip
+    Friend WithEvents panMenu As Panel
+    Friend WithEvents toolsPGMEnde As ToolStrip
+    Friend WithEvents splPGM As Splitter
+    Friend WithEvents splLinks As SplitContainer
+    Friend WithEvents toolsPGM As ToolStrip
+    Friend WithEvents tvwMenu As TreeView
+    Friend WithEvents tvwAktivePGM As TreeView
+    Friend WithEvents toolsAktivePGM As ToolStrip
+    Friend WithEvents tlpRechts As TableLayoutPanel
+    Friend WithEvents picIBS1 As PictureBox
+    Friend WithEvents picIBS4 As PictureBox
+    Friend WithEvents cmnuPic As ContextMenuStrip
+    Friend WithEvents tsmiPicAendern As ToolStripMenuItem
+    Friend WithEvents tsmiPicEntfernen As ToolStripMenuItem
+    Friend WithEvents picIBS5 As PictureBox
+    Friend WithEvents splLinksOben As SplitContainer
+    Friend WithEvents tvwFAV As TreeView
+    Friend WithEvents toolsFAV As ToolStrip
+    Friend WithEvents cmnuMenu As ContextMenuStrip
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents tsmiZuFavoriten As ToolStripMenuItem
+    Friend WithEvents tsmiMenuPGMName As ToolStripMenuItem
+    Friend WithEvents cmnuFAV As ContextMenuStrip
+    Friend WithEvents tsmiPGMausFAV As ToolStripMenuItem
+    Friend WithEvents tsmiFAVPGMName As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents imgMENU As ImageList
+    Friend WithEvents tsmiAdministration As ToolStripMenuItem
+    Friend WithEvents tsmiFenster As ToolStripMenuItem
+    Friend WithEvents tsmiFZ As ToolStripMenuItem
+    Friend WithEvents cmnuBGAKTI As ContextMenuStrip
+    Friend WithEvents tsmiBGWAKTI As ToolStripMenuItem
+    Friend WithEvents tscbFirma As ToolStripComboBox
+    Friend WithEvents timerDruckVerwaltung As Timer
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents tsmiFAVPGMnachOben As ToolStripMenuItem
+    Friend WithEvents tsmiFAVPGMnachUnten As ToolStripMenuItem
+    Friend WithEvents PRANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents PVANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents SUEIN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents tsm_HILFE As ToolStripMenuItem
+    Friend WithEvents tsm_AM As ToolStripMenuItem
+End Class

@@ -1,0 +1,39 @@
+Partial Class GLADRESSEN
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+    Friend WithEvents ucboANREDE As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents IBSLabel23 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents btnPOSTInit As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents ucboSPR As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents IBSLabel25 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsmiAnzeige As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAnzeigeNur1ADAP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ucboSTATUS As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents IBSLabel26 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tsmiAnzeigeInaktiv As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbKarte As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsmiProgramme As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiGLAdressenPruefen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UltraTabPageControl8 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents uteBEMERKUNG As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnSonderFunktionen As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiSFKT_FibuKonten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbErweiterteSuche As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tssSDS1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiSDSAdressenInitialisieren As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbDrucken As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents UltraTabPageControl9 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents ugBANKVERB As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents btnAdresseZuruek As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents uteNAME_KURZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel28 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteMC As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel27 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents btnSUBVERW As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsmiGLLKZEinlesen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents uchkSDS_ADRESSE As CYLARIA.ENTW.iBS.iBSuCheckEditor
+    Friend WithEvents tsmiGLBLZEinlesen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+End Class

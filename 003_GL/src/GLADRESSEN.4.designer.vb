@@ -1,0 +1,52 @@
+Partial Class GLADRESSEN
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents tsmiMaskeMaskeNeueSuche As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents UltraTabPageControl10 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents ugTaetig As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents ugBranche As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiAnzeigeADAPnichtAutomatisch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiEinstellungen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents uteFREMDKennung As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents lblFREMDKennung As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents udteDAT_AEND As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+    Friend WithEvents IBSLabel31 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteUSER_AEND As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel32 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents udteDAT_ANL As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+    Friend WithEvents IBSLabel30 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteUSER_ANL As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel29 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tssStrich1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiAusgabeExcel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents xlsAusgabe As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
+    Friend WithEvents tsmiAusgabeExcelOhneAP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents splitPGM As System.Windows.Forms.SplitContainer
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiAdressenLoeschenMulti As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents uteIBAN As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiInternational As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tssFibuKontenDrucken As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiFibuKontenDrucken As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFUSaendern As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UltraTabPageControl11 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents uteXIBemerkung As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ugXIWerte As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents tssEmail2Clipboard As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiEmail22Clipboard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiEmail12Clipboard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IBSLabel33 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteNAME4 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel34 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteNAME3 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents uteE_MAIL2 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel35 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents tssFuS As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiFuSSL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFuSHoehneSL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiGLAdressenEinstell As System.Windows.Forms.ToolStripMenuItem
+End Class

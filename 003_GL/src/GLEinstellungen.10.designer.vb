@@ -1,0 +1,49 @@
+Partial Class GLEinstellungen
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents fbd As FolderBrowserDialog
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents utcPGM As Infragistics.Win.UltraWinTabControl.UltraTabControl
+    Friend WithEvents UltraTabSharedControlsPage1 As Infragistics.Win.UltraWinTabControl.UltraTabSharedControlsPage
+    Friend WithEvents UltraTabPageControl1 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl2 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl3 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl4 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents uchkPWDSicherheit As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents btnEnde As System.Windows.Forms.Button
+    Friend WithEvents UltraTabPageControl5 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl6 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl7 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents btnSpeichern As System.Windows.Forms.Button
+    Friend WithEvents UltraTabPageControl8 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents uchkPGMStartPosition As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents UltraTabPageControl9 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents IBSLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteSDS_PFAD_INI As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents uchkSDS_ARCHIV As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents uosIBS_SDS As CYLARIA.ENTW.iBS.iBSuOptionSet
+    Friend WithEvents UltraTabPageControl10 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents IBSLabel20 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteELSTER_PROXY_PORT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel19 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteELSTER_PROXY_PWD As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel18 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteELSTER_PROXY_USER As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel17 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteELSTER_PROXY_IP As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents uteELSTER_PfadDLL As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents uteELSTER_PfadDaten As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents UltraTabPageControl11 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents IBSLabel3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents utePROXY_PWD As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents utePROXY_USER As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents uosPROXY_ANMELDUNG As CYLARIA.ENTW.iBS.iBSuOptionSet
+    Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents utePROXY_IP As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel6 As CYLARIA.ENTW.iBS.iBSLabel
+End Class

@@ -1,0 +1,53 @@
+Partial Class GLEinstellungen
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents uteEloKundeEINRNG_Ordner_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel42 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel43 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloKundeLAGER_AB_Mask_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel44 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloKundeLAGER_AB_Ordner_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel45 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel46 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents uosELO_JavaClient As CYLARIA.ENTW.iBS.iBSuOptionSet
+    Friend WithEvents panEloSoldevel As System.Windows.Forms.Panel
+    Friend WithEvents grpSMTP_TestEmail As System.Windows.Forms.GroupBox
+    Friend WithEvents uteSMTP_TestText As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents uteSMTP_TestBetreff As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents uteSMTP_TestCC As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents uteSMTP_TestAn As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents btnSMTP_TestSenden As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents uchkELO_IndexserverRunAs As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents grpEloKundeStempel As System.Windows.Forms.GroupBox
+    Friend WithEvents uneEloKundeStempelBezahltY As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents uneEloKundeStempelBezahltX As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents IBSLabel50 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel49 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel48 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloKundeStempelBezahlt As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel47 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uchkSMTP_AuthentifizierungAusADUSER As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents ucboSMTP_TestAls As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents IBSuLabel1 As CYLARIA.ENTW.iBS.iBSuLabel
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents uosSDS_KleinGross As CYLARIA.ENTW.iBS.iBSuOptionSet
+    Friend WithEvents IBSLabel54 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel53 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteSDS_Praefix As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel52 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteSDS_Passwort As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel51 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents UltraTabPageControl18 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents IBSLabel55 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteWINDREAM_AufrufEXE As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents uchkWINDREAM As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents IBSLabel56 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteSDS_SB_KENNWORT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel57 As CYLARIA.ENTW.iBS.iBSLabel
+End Class

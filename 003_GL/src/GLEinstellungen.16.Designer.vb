@@ -1,0 +1,51 @@
+Partial Class GLEinstellungen
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents btntabyaInterfaceGetToken As Button
+    Friend WithEvents uteELO_HTTPrequest As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel95 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GroupBox19 As GroupBox
+    Friend WithEvents uteEloMellavioMAHNUNG_Ordner_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel99 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloMellavioMAHNUNG_Mask_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel103 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel104 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloMellavioANGEBOT_Mask_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel105 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloMellavioANGEBOT_Ordner_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel106 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel107 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloMellavioAUSRNG_Ordner_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel96 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloMellavioAUSRNG_Mask_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel97 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel98 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloMellavioEINRNG_Mask_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel100 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloMellavioEINRNG_Ordner_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel101 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel102 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents btntabyakontroolGetToken As Button
+    Friend WithEvents utetabyakontrool As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel108 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloMellavioBAUSTELLE_Mask_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel109 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel111 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GroupBox20 As GroupBox
+    Friend WithEvents IBSLabel115 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel118 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloOATAUSRNG_Ordner_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel119 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloOATAUSRNG_Mask_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel120 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloOATEINRNG_Mask_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel122 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloOATEINRNG_Ordner_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel123 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents UltraTabPageControl27 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents uchkDOKUBIT As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents uteDOKUBIT_Verzeichnis As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel110 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GroupBox21 As GroupBox
+    Friend WithEvents uchktabyaGNR_totabya As CYLARIA.ENTW.iBS.iBSuCheckEditor
+End Class

@@ -1,0 +1,52 @@
+Partial Public Class GLEinstellungen
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents uteEloDuSEINRNG_Ordner_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel137 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloPrivitoFeld_DKSuche As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel138 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents utetabyaBewegungenGNR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel140 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents udtetabyaBewegungenAb As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+    Friend WithEvents IBSLabel139 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents UltraTabPageControl29 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents GroupBox25 As System.Windows.Forms.GroupBox
+    Friend WithEvents uneEloTortatixStempelBezahltY As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents uneEloTortatixStempelBezahltX As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents IBSLabel142 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel143 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel144 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloTortatixStempelBezahlt As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel145 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GroupBox26 As System.Windows.Forms.GroupBox
+    Friend WithEvents uteEloTortatixEINRNG_Mask_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel149 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloTortatixEINRNG_Ordner_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel150 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel151 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloTortatixAUSRNG_Mask_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel152 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloTortatixAUSRNG_Ordner_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel153 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel154 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GroupBox27 As System.Windows.Forms.GroupBox
+    Friend WithEvents uteEloTortatixAusgabeVerzeichnis As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel155 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloTortatixFirmen As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel156 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel157 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uchkELO_NWBC As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents uchktabyaBEWMG_fromtabya As CYLARIA.ENTW.iBS.iBSuCheckEditor
+    Friend WithEvents uchktabyaBEWEG_fromtabya As CYLARIA.ENTW.iBS.iBSuCheckEditor
+    Friend WithEvents IBSLabel141 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents utetabyaMailAn As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents grpSTARKE_Bellefen As GroupBox
+    Friend WithEvents uteSTARKE_AuszugMaske As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel146 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel148 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteELO_RESTlang As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel147 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel158 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents GroupBox28 As GroupBox
+    Friend WithEvents uteEloOATSonderBenutzerLoesen As CYLARIA.ENTW.iBS.iBSuTextEditor
+End Class

@@ -1,0 +1,50 @@
+Partial Class GLEinstellungen
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents IBSLabel159 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloPrivitoSW_Mask_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel160 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents UltraTabPageControl30 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents GroupBox29 As System.Windows.Forms.GroupBox
+    Friend WithEvents uteEloHLTAusgabeVerzeichnis As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel161 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloHLTFirmen As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel162 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel163 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uchkSMTP_EnableSsl As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents uteSTARKE_NEMGFrGutMaske As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel164 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents UltraTabPageControl31 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents IBSLabel165 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteBRIRILIO_Aufruf As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents uchkBRIRILIO As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents cmnuELO As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiELOOrdnerAnzeigen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiOrdnernameIndexserver As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiOrdnernameRestAPI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UltraTabPageControl32 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents GroupBox30 As System.Windows.Forms.GroupBox
+    Friend WithEvents uteElo_Regu_Mask_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel166 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteElo_Regu_Ordner_Id As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel167 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel168 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents panEloRentezo As System.Windows.Forms.Panel
+    Friend WithEvents uteEloKundeAUSRNG_FeldNameBelegNr As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents uteEloKundeAUSRNG_FeldNameFirma As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel171 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel172 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteEloKundeEINRNG_FeldNameBelegNr As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents uteEloKundeEINRNG_FeldNameFirma As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel170 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel169 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel174 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uneELO_RESTtimeout As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents IBSLabel173 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents btnELOCheckRestAPI As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents uchkELO_ProtokollErweitert As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents UltraTabPageControl33 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents IBSLabel175 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents utePHOENIX_Parameter1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel176 As CYLARIA.ENTW.iBS.iBSLabel
+End Class

@@ -1,0 +1,130 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class GLFensterVerwalten
+    Inherits System.Windows.Forms.Form
+
+    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Wird vom Windows Form-Designer benötigt.
+    Private components As System.ComponentModel.IContainer
+
+    'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
+    'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
+    'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(GLFensterVerwalten))
+        Me.btnEnde = New System.Windows.Forms.Button()
+        Me.btnOK = New System.Windows.Forms.Button()
+        Me.UltraTabPageControl2 = New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
+        Me.mnuPGM = New System.Windows.Forms.MenuStrip()
+        Me.tsmiFZ = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiFZHilfe = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tipFTaste = New System.Windows.Forms.ToolTip(Me.components)
+        Me.ugFenster = New CYLARIA.ENTW.iBS.iBSuGrid()
+        Me.mnuPGM.SuspendLayout()
+        CType(Me.ugFenster, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'btnEnde
+        '
+        Me.btnEnde.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnEnde.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnEnde.Location = New System.Drawing.Point(550, 434)
+        Me.btnEnde.Name = "btnEnde"
+        Me.btnEnde.Size = New System.Drawing.Size(100, 23)
+        Me.btnEnde.TabIndex = 2
+        Me.btnEnde.TabStop = False
+        Me.btnEnde.Text = "Ende"
+        Me.btnEnde.UseVisualStyleBackColor = True
+        '
+        'btnOK
+        '
+        Me.btnOK.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnOK.Location = New System.Drawing.Point(657, 434)
+        Me.btnOK.Name = "btnOK"
+        Me.btnOK.Size = New System.Drawing.Size(100, 23)
+        Me.btnOK.TabIndex = 1
+        Me.btnOK.TabStop = False
+        Me.btnOK.Text = "OK"
+        Me.btnOK.UseVisualStyleBackColor = True
+        '
+        'UltraTabPageControl2
+        '
+        Me.UltraTabPageControl2.Location = New System.Drawing.Point(-10000, -10000)
+        Me.UltraTabPageControl2.Name = "UltraTabPageControl2"
+        Me.UltraTabPageControl2.Size = New System.Drawing.Size(968, 627)
+        '
+        'mnuPGM
+        '
+        Me.mnuPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiFZ})
+        Me.mnuPGM.Location = New System.Drawing.Point(0, 0)
+        Me.mnuPGM.Name = "mnuPGM"
+        Me.mnuPGM.Size = New System.Drawing.Size(769, 24)
+        Me.mnuPGM.TabIndex = 140
+        Me.mnuPGM.Text = "mnuPGM"
+        '
+        'tsmiFZ
+        '
+        Me.tsmiFZ.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiFZHilfe})
+        Me.tsmiFZ.Name = "tsmiFZ"
+        Me.tsmiFZ.Size = New System.Drawing.Size(24, 20)
+        Me.tsmiFZ.Text = "?"
+        '
+        'tsmiFZHilfe
+        '
+        Me.tsmiFZHilfe.Name = "tsmiFZHilfe"
+        Me.tsmiFZHilfe.ShortcutKeyDisplayString = "F1"
+        Me.tsmiFZHilfe.Size = New System.Drawing.Size(125, 22)
+        Me.tsmiFZHilfe.Text = "Hilfe"
+        '
+        'ugFenster
+        '
+        Me.ugFenster.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ugFenster.iBSHilfe_Einsprung = Nothing
+        Me.ugFenster.iBSMerkmal01 = Nothing
+        Me.ugFenster.iBSMerkmal02 = Nothing
+        Me.ugFenster.Location = New System.Drawing.Point(10, 27)
+        Me.ugFenster.Name = "ugFenster"
+        Me.ugFenster.Size = New System.Drawing.Size(747, 401)
+        Me.ugFenster.TabIndex = 141
+        '
+        'GLFensterVerwalten
+        '
+        Me.ClientSize = New System.Drawing.Size(769, 469)
+        Me.Controls.Add(Me.ugFenster)
+        Me.Controls.Add(Me.mnuPGM)
+        Me.Controls.Add(Me.btnOK)
+        Me.Controls.Add(Me.btnEnde)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MinimizeBox = False
+        Me.Name = "GLFensterVerwalten"
+        Me.ShowInTaskbar = False
+        Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Hide
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Lage und Größe der Fenster verwalten"
+        Me.mnuPGM.ResumeLayout(False)
+        Me.mnuPGM.PerformLayout()
+        CType(Me.ugFenster, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents btnOK As System.Windows.Forms.Button
+    Friend WithEvents btnEnde As System.Windows.Forms.Button
+    Friend WithEvents tsmiFZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFZHilfe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents UltraTabPageControl2 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents ugFenster As CYLARIA.ENTW.iBS.iBSuGrid
+End Class

@@ -1,0 +1,51 @@
+Partial Class GLME
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbNeu As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbSpeichern As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbSuchen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbEnde As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnNeu As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
+    Friend WithEvents btnSpeichern As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents btnEnde As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents tsmiMaske As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiMaskeBeenden As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFZ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFZHilfe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbLoeschen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsmiMaskeNeuerSatz As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiMaskeSuchen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiMaskeSpeichern As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiMaskeLoeschen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents udgAnzeige As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents ugrpArtZuord As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
+    Friend WithEvents ucboKATEGORIE As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbDrucken As ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents uosArt As CYLARIA.ENTW.iBS.iBSuOptionSet
+    Friend WithEvents lblKATEGORIE As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteGRUND_ME As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ugrpTrenner1 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents ucboGRUND_ME_Text As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents ugrpTrenner2 As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents ugrpKalkulation As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents lblKALK_AE As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents lblKALK_NK As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uneKALK_NK As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents uneKALK_AE As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents uchkKALK_ME As CYLARIA.ENTW.iBS.iBSuCheckEditor
+    Friend WithEvents ugrpZUORD As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents ubtnZuordnen As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents udgMEZO As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents ugrpKey As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents lblKZ_ME As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uneKZ_ME As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents lblME As CYLARIA.ENTW.iBS.iBSLabel
+End Class

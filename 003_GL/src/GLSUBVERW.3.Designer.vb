@@ -1,0 +1,57 @@
+Partial Class GLSUBVERW
+    Inherits CYLARIA.ENTW.iBS.iBSForm
+
+    Friend WithEvents uteFS_STEUER_NR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSLabel6 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteORT As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents utePLZ_STR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents uteSTR As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents uteNAME2 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents uneIDENT As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents IBSLabel8 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteNAME1 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSuTextEditor3 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSuTextEditor4 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSuNumericEditor1 As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents IBSLabel9 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSuTextEditor5 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSButton1 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents IBSButton2 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents IBSuTextEditor7 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSuTextEditor8 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSuTextEditor9 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSuNumericEditor2 As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents IBSLabel10 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSuTextEditor10 As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents IBSButton3 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents IBSButton4 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents cmnFunktionen As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiFKT_FibuKonten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFKTFreistellung As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents grpFS_FINANZAMT As GroupBox
+    Friend WithEvents grpFS_Freibetrag As GroupBox
+    Friend WithEvents ucboFS_FREIBETRAG As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents grpFS_Steuerdaten As GroupBox
+    Friend WithEvents grpFS_Firma As GroupBox
+    Friend WithEvents ucboFS_FIRMA As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents btnEIBE As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents uteLKZ As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tsmiProgrammParameter As ToolStripMenuItem
+    Friend WithEvents btnArchivieren As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents btnArchivZuordnen As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents IBSLabel12 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uneAB_STEUER As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents uneZ_BETRAG As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents IBSLabel11 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents IBSLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uneR_BETRAG As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents tsmiEIBEbisher As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UltraTabPageControl2 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents ugSB As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents IBSLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uneSB_LFDNR As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents ucboSB_ART As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents IBSLabel13 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents udteSB_GUELTIG_BIS As CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+End Class
