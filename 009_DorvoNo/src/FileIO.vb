@@ -1,3 +1,4 @@
+Namespace File_Input_Output
 Module FileIO
 
     ''' <summary>
@@ -109,3 +110,4 @@ Module FileIO
     End Function
 
 End Module
+End Namespace

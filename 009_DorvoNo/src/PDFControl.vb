@@ -77,7 +77,7 @@ Partial Public Class PDFControl
     Private ActiveAdornment As Integer
     Private MousePos As Point
     Private BackBrush As SolidBrush
-    Private LinePen() As Pen
+    Private LinePen(1) As Pen
     Private LastBox As RichTextBoxEx
     Private PDFPath As String
     Private WithEvents pdf As pdf
@@ -769,6 +769,17 @@ Partial Public Class PDFControl
         Me.Panel1.Height = Me.Panel1.Width * (Me.pdf.Y(LastPage) / Me.pdf.X(LastPage))
         Me.Panel1.Top = 0 - Me.VScrollBar1.Value
         Err.Clear()
+    End Sub
+    ''' <summary>
+    ''' Places the eight grips of the selection box, clockwise from its top-left corner, in the
+    ''' order SetAdornmentCursor gives them.
+    ''' </summary>
+    Private Sub CalcAdornments()
+        Dim g As Single = 6, l As Single = DragRect.Left - g / 2, t As Single = DragRect.Top - g / 2
+        Dim r As Single = DragRect.Right - g / 2, b As Single = DragRect.Bottom - g / 2
+        Dim cx As Single = l + DragRect.Width / 2, cy As Single = t + DragRect.Height / 2
+        Adornments = New RectangleF() {New RectangleF(l, t, g, g), New RectangleF(cx, t, g, g), New RectangleF(r, t, g, g), New RectangleF(r, cy, g, g), _
+            New RectangleF(r, b, g, g), New RectangleF(cx, b, g, g), New RectangleF(l, b, g, g), New RectangleF(l, cy, g, g)}
     End Sub
     Private Sub PDFControl_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.BackBrush = New SolidBrush(Me.BackColor)
@@ -2005,7 +2016,7 @@ Partial Public Class PDFControl
         Dim pReturn As System.Windows.Forms.RichTextBox
         PDFVariant = Nothing
         pReturn = Nothing
-        Me.pdf.RenderRTF2PDF(Me.LastBox.RetrieveRTB, PDFVariant, 96, False, 1.0!)
+        Me.pdf.RenderRTF2PDF(Me.LastBox.rtb, PDFVariant, 96, False, 1.0!)
     End Sub
     Public Sub InsertPage(Optional ByVal PageNumber As Integer = 0) Implements iPDFControl.InsertPage
         On Error Resume Next

@@ -148,7 +148,7 @@ Partial Public Class pdf
         BNewPDF = Nothing
 
         Dim oDoc As System.Object
-        oDoc = Me("")
+        oDoc = PDFLib("")
 
         Err.Clear()
         VerifyPilot = oDoc.LoadFromVariant(PDF_Data, "")

@@ -164,7 +164,7 @@ Partial Public Class pdf
 
 
                         If File.Exists(PilotFile) Then
-                            PDFVariant = FileIO.get_File(PilotFile, False)
+                            PDFVariant = File_Input_Output.FileIO.File(PilotFile, False)
                             ChangeCreator(PDFVariant)
                             ' Output of 100 bytes or fewer leaves the result False.
                             If PDFVariant.Length > 100 Then
@@ -224,7 +224,7 @@ Partial Public Class pdf
         hDC = 0
         lastchar = -1
         endchar = 0
-        oDoc = Me("")
+        oDoc = PDFLib("")
         pw = rtfBox.Width
         ph = rtfBox.Height
         dcId = 0

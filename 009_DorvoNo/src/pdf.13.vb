@@ -96,8 +96,6 @@ Partial Public Class pdf
         End Get
     End Property
 
-    Public Property PDFFile As String
-    Public Property PDFPass As String
     Public Function SignDocument(ByVal Document2Sign As String, ByVal TargetDocument As String, Optional ByVal SignPage As Long = 1, Optional ByVal SignInvisible As Boolean = False, Optional ByVal SLeft As Integer = 0, Optional ByVal SigTop As Integer = 0, Optional ByVal SWidth As Integer = 0, Optional ByVal SHeight As Integer = 0) As Boolean
         On Error Resume Next
         Dim Ok_bool As Boolean = False, EmptyMemVariant() As Byte = {}, testPdfEdit As Object
@@ -114,7 +112,7 @@ Partial Public Class pdf
         ' Both names must end in "pdf" in any case. Otherwise the result stays False.
         If Right(LCase(Document2Sign), 3) = "pdf" And Right(LCase(TargetDocument), 3) = "pdf" Then
             Err.Clear()
-            testPdfEdit = SelravioCreateCOMObject.ComLoader.COMObject("aloahapdf.edit", regi.commondir & "aloahapdf.dll", "edit", False)
+            testPdfEdit = SelravioCreateCOMObject.ComLoader.COMObject("aloahapdf.edit", regi.get_commondir() & "aloahapdf.dll", "edit", False)
             If Err.Number = 0 Then
                 ' Signing needs an info value above 0 with no error.
                 If testPdfEdit.info > 0 Then

@@ -105,7 +105,7 @@ Partial Public Class pdf
                     ' If loading fails or yields no text, the raw bytes are shown as plain text
                     ' instead.
                     If RTFBox.TextLength = 0 Or Err.Number <> 0 Then
-                        RTFBox.Text = StringHelper.ByteArrayToTextString(FileIO.File(InputFile, False))
+                        RTFBox.Text = StringHelper.ByteArrayToTextString(File_Input_Output.FileIO.File(InputFile, False))
                     End If
                     If RTFBox.TextLength > 0 Then
                         'render

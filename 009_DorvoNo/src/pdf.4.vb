@@ -111,7 +111,7 @@ Partial Public Class pdf
             If Filename <> "" Then
                 If Not IO.File.Exists(Filename) Then Filename = ""
             End If
-            Return [Get](Filename)
+            Return PDFLib(Filename)
         End Get
     End Property
 
@@ -252,6 +252,41 @@ Partial Public Class pdf
 #End Region
 
 #Region "Splitting"
+
+    ''' <summary>
+    ''' Writes pages StartPage to EndPage (-1: the last page) of the open document into files of
+    ''' EveryXPages pages each, named BaseFileName.first-last.pdf (BaseFileName.page.pdf for one page)
+    ''' in BasePath. Returns True when the last file was written.
+    ''' </summary>
+    Function SplitPages(Optional ByVal BasePath As String = "", Optional ByVal BaseFileName As String = "", Optional ByVal EveryXPages As Integer = 1, Optional ByVal StartPage As Integer = 1, Optional ByVal EndPage As Integer = -1) As Boolean
+        On Error Resume Next
+        Dim StoredDoc As Integer = QP.SelectedDocument, StoredPage As Integer = QP.SelectedPage
+        Dim p, e, SC As Integer, tmpPdfName As String, retval As Boolean = False
+        If BasePath = "" Then BasePath = Left(PDFPath, InStrRev(PDFPath, "\"))
+        If BasePath <> "" And Right(BasePath, 1) <> "\" Then BasePath = BasePath & "\"
+        If Trim(BaseFileName) = "" Then BaseFileName = Split(Split(PDFPath, "\")(UBound(Split(PDFPath, "\"))), ".")(0)
+        If EveryXPages < 1 Then EveryXPages = 1
+        If StartPage < 1 Then StartPage = 1
+        If EndPage < 1 Or EndPage > QP.PageCount Then EndPage = QP.PageCount
+        WriteEvalString()
+        For p = StartPage To EndPage Step EveryXPages
+            e = Math.Min(p + EveryXPages - 1, EndPage)
+            tmpPdfName = BasePath & BaseFileName & "." & p & If(e > p, "-" & e, "") & ".pdf"
+            If File.Exists(tmpPdfName) Then File.Delete(tmpPdfName)
+            retval = False
+            QP.SelectDocument(StoredDoc)
+            If QP.ExtractPages(p, e - p + 1) <> 0 Then
+                SC = QP.SelectedDocument
+                If QP.SaveToFile(tmpPdfName) <> 0 Then retval = File.Exists(tmpPdfName)
+                QP.RemoveDocument(SC)
+            End If
+            RaiseEvent TriggerEvents()
+        Next
+        QP.SelectDocument(StoredDoc)
+        If StoredPage > 0 Then QP.SelectPage(StoredPage)
+        Err.Clear()
+        Return retval
+    End Function
 
     ''' <summary>
     ''' Splits PDF doc or deletes pages by page list.

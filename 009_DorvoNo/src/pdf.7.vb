@@ -195,7 +195,7 @@ Partial Public Class pdf
                     If renderType = 9 Then
                         ' HTML output has the library name text replaced. The file is rewritten
                         ' only when the new bytes exceed 50.
-                        bytetyp = FileIO.File(FileName, False)
+                        bytetyp = File_Input_Output.FileIO.File(FileName, False)
                         content = StringHelper.ByteArrayToTextString(bytetyp)
                         If InStr(LCase(content), "quickpdf") > 0 Then
                             content = Replace(content, "QuickPDFLibraryDraw", "Selravio")
@@ -205,7 +205,7 @@ Partial Public Class pdf
                             bytetyp = cleanbytes
                             bytetyp = StringHelper.TextStringToByteArray(content)
                             If bytetyp.Length > 50 Then
-                                FileIO.File(FileName, True) = bytetyp
+                                File_Input_Output.FileIO.File(FileName, True) = bytetyp
                             End If
                         End If
                     End If

@@ -744,7 +744,7 @@ Module regi
                         ClassName = Split(ObjectFullName, ".")(UBound(Split(ObjectFullName, ".")))
                     End If
                 End If
-                retval = SelravioCreateCOMObject.ComLoader.get_COMObject(ObjectFullName, Fullpath, ClassName, True)
+                retval = SelravioCreateCOMObject.ComLoader.COMObject(ObjectFullName, Fullpath, ClassName, True)
                 Err.Clear()
                 If Err.Number = 0 Then
                     If retval Is Nothing Then
@@ -1348,7 +1348,7 @@ Module regi
                 End If
             Else
                 Dim tmpobj As Object
-                tmpobj = SelravioCreateCOMObject.ComLoader.get_COMObject("aloahapdf.edit", get_commondir() & "aloahapdf.dll", "edit", False)
+                tmpobj = SelravioCreateCOMObject.ComLoader.COMObject("aloahapdf.edit", get_commondir() & "aloahapdf.dll", "edit", False)
 
                 If Err.Number = 0 Then
                     If tmpobj.info > 0 Then
