@@ -23,6 +23,7 @@ Partial Public Class pdf
                 If PageNumber > QP.pagecount Then PageNumber = QP.pagecount
 
                 TempBMP = New Bitmap(10, 10, PixelFormat.Format32bppArgb)
+                TempBMP.SetResolution(96, 96) ' the screen resolution Windows gives new bitmaps; Mono gives 0
                 Dim dpi As Long = TempBMP.HorizontalResolution * (width / Me.X(PageNumber))
                 dpi = Int(dpi)
                 TempBMP = Nothing

@@ -317,6 +317,10 @@ namespace QuickPDFAX0816
             return bmp;
         }
 
+        // The one renderer takes every renderer choice and option.
+        public int SelectRenderer(int RendererID) => 1;
+        public int SetGDIPlusOptions(int OptionID, int NewValue) => 1;
+
         public int RenderPageToFile(double DPI, int Page, int Options, string FileName)
         {
             try
@@ -332,7 +336,8 @@ namespace QuickPDFAX0816
         {
             try
             {
-                using (var bmp = Blank(DPI, Page)) using (var g = Graphics.FromHdc(DC)) g.DrawImageUnscaled(bmp, 0, 0);
+                // The Graphics over the caller's DC is not disposed: the caller releases the DC.
+                using (var bmp = Blank(DPI, Page)) Graphics.FromHdc(DC).DrawImageUnscaled(bmp, 0, 0);
                 return 1;
             }
             catch { return 0; }

@@ -45,6 +45,17 @@ Public Class DorvoNoTests
     End Sub
 
     <Fact>
+    Public Sub OpenTextFile_ConvertsItToPdf()
+        Dim text = Path.Combine(Dir, "note.txt")
+        File.WriteAllText(text, "Hallo Welt")
+        Dim control As New DorvoNo.PDFControl
+        control.PDFFile = text
+
+        Assert.Equal(1, control.Pages)
+        Assert.Contains("Hallo Welt", PageStrings(PdfReader.Open(text & ".pdf", PdfDocumentOpenMode.Import).Pages(0)))
+    End Sub
+
+    <Fact>
     Public Sub SplitDeletePageList_SwapsReversedRange_AndDeletes()
         Dim control = OpenControl(4)
 
