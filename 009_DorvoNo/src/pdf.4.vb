@@ -107,7 +107,7 @@ Partial Public Class pdf
     Public ReadOnly Property GetCurrentPDFObject(Optional ByVal Filename As Object = "") As Object
         Get
             On Error Resume Next
-            ' A file name that does not exist falls back to "" before it is passed to [Get].
+            ' A file name that does not exist falls back to "" before it is passed to PDFLib.
             If Filename <> "" Then
                 If Not IO.File.Exists(Filename) Then Filename = ""
             End If

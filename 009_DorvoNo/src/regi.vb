@@ -702,7 +702,7 @@ Module regi
     ''' <summary>
     ''' Makes three attempts in order: create by ProgID; if DoRegister is set and the file
     ''' exists, register the DLL and retry; then, if the file exists, ask
-    ''' ComLoader.get_COMObject for the class. Returns Nothing when all of them fail.
+    ''' ComLoader.COMObject for the class. Returns Nothing when all of them fail.
     ''' </summary>
     Function Create_COMObject(ByVal ObjectFullName As String, Optional ByVal DoRegister As Boolean = False, Optional ByVal Fullpath As String = "", Optional ByVal ClassName As String = "") As Object
         On Error Resume Next
