@@ -11,11 +11,53 @@ Public Class iBSForm
         Aendern = 3
         Loeschen = 4
         Suchen = 99
+        ' Weitere Namen der Bildschirme für dieselben Varianten
+        Keine = Ohne
+        unbekannt = Ohne
+        UNDEFINED = Ohne
+        telleRioUnbestimmt = Ohne
+        So = Ohne
+        Anzeige = Anzeigen
+        Neu = Erfassen
+        Neuanlage = Erfassen
+        Hinzufuegen = Erfassen
+        Einfuegen = Erfassen
+        telleRioEinfuegen = Erfassen
+        Neu_eintragen = Erfassen
+        NeueingabeVariante = Erfassen
+        iBSNeu = Erfassen
+        Ne = Erfassen
+        AUSNAHME = Erfassen
+        Korrekturmodus = Erfassen
+        Ändern = Aendern
+        Aenderung = Aendern
+        Änderung = Aendern
+        Aendern_speichern = Aendern
+        Edit = Aendern
+        Bearbeiten = Aendern
+        AktualisierenVariante = Aendern
+        iBSAendern = Aendern
+        telleRioAendern = Aendern
+        Ae = Aendern
+        telleRioSuchen = Suchen
+        READ = Suchen
+        Be = Suchen
+        ' Eigene Varianten der ELO-Masken
+        Anzeigen_Kein_Neuer_Satz = 5
+        Neu_Suchen = 6
     End Enum
     Public Enum iBSEnumArtF2Taste
         Ohne = 0
         F2 = 1
         AltF2 = 2
+        ' Namen der Bildschirme nach ihrer F2-Funktion
+        AutoMatch = F2
+        BezeichnerSuche = F2
+        kleinerWorkflow = F2
+        e1_Standard = F2
+        ZOOM = F2
+        AddierenUeberAlleMarkierten = F2
+        Suche = AltF2
     End Enum
 
     Dim m_Ebene As Integer                                      ' Ebene für Programmsteuerung

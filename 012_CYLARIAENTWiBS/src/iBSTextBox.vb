@@ -13,6 +13,12 @@ Public Class iBSTextBox
         iBSZahl
         iBSDatumTMJ
         ibsDatumMJ
+        ' Weitere Namen für Textfelder
+        [CHAR] = iBSString
+        Zeichen = iBSString
+        iBS_Feld_Text = iBSString
+        Allgemein = iBSString
+        Text = iBSString
     End Enum
 
     '---------------------------------------------------------------------
