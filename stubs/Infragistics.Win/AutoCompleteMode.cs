@@ -1,0 +1,12 @@
+// Stand-in for the enum Infragistics.Win.AutoCompleteMode (Infragistics.Win assembly, not served): the values the callers use.
+namespace Infragistics.Win
+{
+    public enum AutoCompleteMode
+    {
+        Default,
+        None,
+        Append,
+        Suggest,
+        SuggestAppend,
+    }
+}

@@ -1,0 +1,9 @@
+// Stand-in for the enum Infragistics.Win.TextFlowDirection (Infragistics.Win assembly, not served): the values the callers use.
+namespace Infragistics.Win
+{
+    public enum TextFlowDirection
+    {
+        Horizontal,
+        Vertical,
+    }
+}

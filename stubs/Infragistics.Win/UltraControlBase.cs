@@ -1,0 +1,150 @@
+// Stand-in for Infragistics.Win.UltraControlBase (Infragistics.Win assembly, not served): the base of the
+// controls. A control that shows a Windows Forms control inside (Host) passes its text, focus, keys and
+// mouse to and from it and shows its Appearance on it.
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace Infragistics.Win
+{
+    public class UltraControlBase : Control, ISupportInitialize
+    {
+        private Appearance appearance;
+        private Control inner;
+        private Color innerBackColor, innerForeColor;
+
+        public UltraControlBase()
+        {
+            UseAppStyling = true;
+        }
+
+        /// <summary>The Windows Forms control shown inside, or null.</summary>
+        protected Control Inner
+        {
+            get { return inner; }
+        }
+
+        protected void Host(Control control)
+        {
+            inner = control;
+            innerBackColor = control.BackColor;
+            innerForeColor = control.ForeColor;
+            control.Dock = DockStyle.Fill;
+            Controls.Add(control);
+            SetStyle(ControlStyles.Selectable, false);
+            control.TextChanged += (s, e) => OnTextChanged(e);
+            control.GotFocus += (s, e) => base.OnGotFocus(e);
+            control.LostFocus += (s, e) => base.OnLostFocus(e);
+            control.KeyDown += (s, e) => OnKeyDown(e);
+            control.KeyUp += (s, e) => OnKeyUp(e);
+            control.KeyPress += (s, e) => OnKeyPress(e);
+            control.Click += (s, e) => OnClick(e);
+            control.DoubleClick += (s, e) => OnDoubleClick(e);
+            control.MouseDown += (s, e) => OnMouseDown(e);
+            control.MouseUp += (s, e) => OnMouseUp(e);
+            control.MouseMove += (s, e) => OnMouseMove(e);
+            control.MouseEnter += (s, e) => OnMouseEnter(e);
+            control.MouseLeave += (s, e) => OnMouseLeave(e);
+            ApplyAppearance();
+        }
+
+        public Appearance Appearance
+        {
+            get
+            {
+                if (appearance == null)
+                    Appearance = new Appearance();
+                return appearance;
+            }
+            set
+            {
+                if (appearance != null)
+                    appearance.PropertyChanged -= AppearanceChanged;
+                appearance = value;
+                if (appearance != null)
+                    appearance.PropertyChanged += AppearanceChanged;
+                ApplyAppearance();
+            }
+        }
+
+        public bool UseAppStyling { get; set; }
+        public DefaultableBoolean UseOsThemes { get; set; }
+        public bool UseFlatMode { get; set; }
+
+        private void AppearanceChanged(object sender, PropertyChangedEventArgs e)
+        {
+            ApplyAppearance();
+        }
+
+        /// <summary>Shows the Appearance on the inner control (or on this one).</summary>
+        protected virtual void ApplyAppearance()
+        {
+            var target = inner ?? this;
+            if (appearance == null)
+            {
+                if (inner != null)
+                    inner.Font = Font;
+                return;
+            }
+            if (inner != null)
+                appearance.ApplyTo(inner, innerBackColor, innerForeColor, Font);
+            else
+            {
+                if (!appearance.BackColor.IsEmpty) BackColor = appearance.BackColor;
+                if (!appearance.ForeColor.IsEmpty) ForeColor = appearance.ForeColor;
+            }
+            target.Invalidate();
+        }
+
+        protected override void OnFontChanged(EventArgs e)
+        {
+            base.OnFontChanged(e);
+            ApplyAppearance();
+        }
+
+        public override string Text
+        {
+            get { return inner != null ? inner.Text : base.Text; }
+            set
+            {
+                if (inner != null) inner.Text = value;
+                else base.Text = value;
+            }
+        }
+
+        public new bool Focused
+        {
+            get { return base.Focused || (inner != null && inner.Focused); }
+        }
+
+        protected override void OnGotFocus(EventArgs e)
+        {
+            if (inner != null && inner.CanFocus)
+                inner.Focus();
+            else
+                base.OnGotFocus(e);
+        }
+
+        protected override void OnLostFocus(EventArgs e)
+        {
+            if (inner == null)
+                base.OnLostFocus(e);
+        }
+
+        protected override void Select(bool directed, bool forward)
+        {
+            if (inner != null) inner.Select();
+            else base.Select(directed, forward);
+        }
+
+        public virtual void BeginInit()
+        {
+        }
+
+        public virtual void EndInit()
+        {
+            ApplyAppearance();
+        }
+    }
+}

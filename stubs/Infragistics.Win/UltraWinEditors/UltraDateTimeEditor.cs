@@ -1,0 +1,118 @@
+// Stand-in for Infragistics.Win.UltraWinEditors.UltraDateTimeEditor (Infragistics.Win assembly, not
+// served): a date field (a DateTimePicker) shown in FormatString/MaskInput. Value is the DateTime, or null
+// when Nullable and empty (shown blank; Delete empties it, picking a date fills it).
+using System;
+using System.Windows.Forms;
+using Infragistics.Win.UltraWinMaskedEdit;
+
+namespace Infragistics.Win.UltraWinEditors
+{
+    public class UltraDateTimeEditor : EditorButtonControlBase
+    {
+        private readonly DateTimePicker picker = new DateTimePicker { Format = DateTimePickerFormat.Custom };
+        private bool isNull;
+        private string formatString, maskInput;
+        private bool settingValue;
+
+        public UltraDateTimeEditor()
+        {
+            Nullable = true;
+            picker.Value = DateTime.Today;
+            Host(picker);
+            Size = new System.Drawing.Size(144, picker.PreferredHeight);
+            ShowFormat();
+            picker.ValueChanged += (s, e) =>
+            {
+                if (settingValue) return;
+                isNull = false;
+                ShowFormat();
+                OnValueChanged(EventArgs.Empty);
+            };
+            picker.KeyDown += (s, e) =>
+            {
+                if ((e.KeyCode == Keys.Delete || e.KeyCode == Keys.Back) && Nullable && !ReadOnly)
+                    Value = null;
+            };
+            picker.DropDown += (s, e) => BeforeDropDown?.Invoke(this, new System.ComponentModel.CancelEventArgs());
+            picker.CloseUp += (s, e) => AfterCloseUp?.Invoke(this, EventArgs.Empty);
+        }
+
+        public event System.ComponentModel.CancelEventHandler BeforeDropDown;
+        public event EventHandler AfterCloseUp;
+
+        public bool Nullable { get; set; }
+        public bool ReadOnly { get; set; }
+        public AutoFillDate AutoFillDate { get; set; }
+        public ButtonDisplayStyle DropDownButtonDisplayStyle { get; set; }
+
+        public string FormatString
+        {
+            get { return formatString; }
+            set { formatString = value; ShowFormat(); }
+        }
+
+        public string MaskInput
+        {
+            get { return maskInput; }
+            set { maskInput = value; ShowFormat(); }
+        }
+
+        public DateTime DateTime
+        {
+            get { return picker.Value; }
+            set { Value = value; }
+        }
+
+        public override object Value
+        {
+            get { return isNull ? null : (object)picker.Value; }
+            set
+            {
+                bool wasNull = isNull;
+                DateTime old = picker.Value;
+                settingValue = true;
+                try
+                {
+                    if (value == null || value is DBNull || (value is string && ((string)value).Length == 0))
+                        isNull = Nullable;
+                    else
+                    {
+                        DateTime date = Convert.ToDateTime(value);
+                        picker.Value = date < picker.MinDate ? picker.MinDate : date > picker.MaxDate ? picker.MaxDate : date;
+                        isNull = false;
+                    }
+                }
+                finally
+                {
+                    settingValue = false;
+                }
+                ShowFormat();
+                if (wasNull != isNull || old != picker.Value)
+                    OnValueChanged(EventArgs.Empty);
+            }
+        }
+
+        /// <summary>Puts the caret into the date (a DateTimePicker marks its first part).</summary>
+        public void SelectAll()
+        {
+            picker.Select();
+        }
+
+        protected override void OnKeyPress(KeyPressEventArgs e)
+        {
+            base.OnKeyPress(e);
+            if (ReadOnly) e.Handled = true;
+        }
+
+        /// <summary>Shows the date in the format given (an input mask such as "{LOC}dd.mm.yyyy" gives dd.MM.yyyy), or blank when empty.</summary>
+        private void ShowFormat()
+        {
+            string format = formatString;
+            if (string.IsNullOrEmpty(format) && !string.IsNullOrEmpty(maskInput))
+                format = maskInput.Replace("{LOC}", "").Replace("mm", "MM").Replace("hh", "HH").Replace(":MM", ":mm");
+            if (string.IsNullOrEmpty(format) || format.StartsWith("{"))
+                format = "dd.MM.yyyy";
+            picker.CustomFormat = isNull ? " " : format;
+        }
+    }
+}
