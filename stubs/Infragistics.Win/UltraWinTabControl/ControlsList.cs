@@ -1,0 +1,17 @@
+// Part of the Infragistics.Win stand-in: a list of controls (a tab control's shared controls, a tab's
+// excluded shared controls).
+using System.Collections.ObjectModel;
+using System.Windows.Forms;
+
+namespace Infragistics.Win.UltraWinTabControl
+{
+    public class ControlsList : Collection<Control>
+    {
+        public void AddRange(Control[] controls)
+        {
+            foreach (var control in controls)
+                if (!Contains(control))
+                    Add(control);
+        }
+    }
+}
