@@ -19,7 +19,7 @@ namespace Infragistics.Win
         private object image;
         private Image imageBackground;
         private ImageBackgroundStyle imageBackgroundStyle;
-        private Alpha backColorAlpha, imageAlpha, themedElementAlpha;
+        private Alpha backColorAlpha, borderAlpha, imageAlpha, themedElementAlpha;
         private int alphaLevel;
         private FontData fontData;
 
@@ -58,6 +58,7 @@ namespace Infragistics.Win
         public Image ImageBackground { get { return imageBackground; } set { Set(ref imageBackground, value); } }
         public ImageBackgroundStyle ImageBackgroundStyle { get { return imageBackgroundStyle; } set { Set(ref imageBackgroundStyle, value); } }
         public Alpha BackColorAlpha { get { return backColorAlpha; } set { Set(ref backColorAlpha, value); } }
+        public Alpha BorderAlpha { get { return borderAlpha; } set { Set(ref borderAlpha, value); } }
         public Alpha ImageAlpha { get { return imageAlpha; } set { Set(ref imageAlpha, value); } }
         public Alpha ThemedElementAlpha { get { return themedElementAlpha; } set { Set(ref themedElementAlpha, value); } }
         public int AlphaLevel { get { return alphaLevel; } set { Set(ref alphaLevel, value); } }

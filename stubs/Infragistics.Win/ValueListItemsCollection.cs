@@ -31,6 +31,11 @@ namespace Infragistics.Win
                 base.Add(item);
         }
 
+        public void Remove(int index)
+        {
+            RemoveAt(index);
+        }
+
         public int IndexOf(object dataValue)
         {
             for (int i = 0; i < Count; i++)

@@ -25,6 +25,7 @@ namespace Infragistics.Win.UltraWinEditors
         public event EventHandler CheckedValueChanged;
         public event EventHandler ValueChanged;
 
+        public System.Drawing.Color BackColorInternal { get { return checkBox.BackColor; } set { checkBox.BackColor = value; } }
         public bool Checked { get { return checkBox.Checked; } set { checkBox.Checked = value; } }
         public CheckState CheckState { get { return checkBox.CheckState; } set { checkBox.CheckState = value; } }
         public bool ThreeState { get { return checkBox.ThreeState; } set { checkBox.ThreeState = value; } }

@@ -57,6 +57,9 @@ namespace Infragistics.Win.UltraWinEditors
             set { maskInput = value; ShowFormat(); }
         }
 
+        public DateTime MinDate { get { return picker.MinDate; } set { picker.MinDate = value; } }
+        public DateTime MaxDate { get { return picker.MaxDate; } set { picker.MaxDate = value; } }
+
         public DateTime DateTime
         {
             get { return picker.Value; }

@@ -9,7 +9,7 @@ using Infragistics.Win.UltraWinMaskedEdit;
 
 namespace Infragistics.Win.UltraWinEditors
 {
-    public class UltraNumericEditor : EditorButtonControlBase
+    public class UltraNumericEditor : UltraWinEditorMaskedControlBase
     {
         private readonly TextBox textBox = new TextBox { TextAlign = HorizontalAlignment.Right };
         private object value = 0;
@@ -41,6 +41,7 @@ namespace Infragistics.Win.UltraWinEditors
         public bool Nullable { get; set; }
         public string FormatString { get; set; }
         public char PromptChar { get; set; }
+        public MaskMode MaskDisplayMode { get; set; }
         public ButtonDisplayStyle SpinButtonDisplayStyle { get; set; }
         public MaskedEditTabNavigation TabNavigation { get; set; }
         public bool ReadOnly { get { return textBox.ReadOnly; } set { textBox.ReadOnly = value; } }

@@ -22,6 +22,14 @@ namespace Infragistics.Win.UltraWinTabControl
 
         internal UltraTabControl Control { get; set; }
 
+        private Appearance appearance;
+
+        public Appearance Appearance
+        {
+            get { return appearance ?? (appearance = new Appearance()); }
+            set { appearance = value; }
+        }
+
         public string Key { get; set; }
         public object Tag { get; set; }
         public int FixedWidth { get; set; }
