@@ -7,7 +7,6 @@ namespace Infragistics.Win
         None,
         Info,
         Warning,
-        Error,
         Exclamation,
     }
 }
