@@ -39,6 +39,12 @@ namespace Infragistics.Win.UltraWinToolTip
             set { toolTip.InitialDelay = value; }
         }
 
+        public int AutoPopDelay
+        {
+            get { return toolTip.AutoPopDelay; }
+            set { toolTip.AutoPopDelay = value; }
+        }
+
         public bool Enabled
         {
             get { return enabled; }

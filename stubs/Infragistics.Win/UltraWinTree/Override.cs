@@ -35,5 +35,6 @@ namespace Infragistics.Win.UltraWinTree
         public NodeStyle NodeStyle { get { return nodeStyle; } set { nodeStyle = value; OnChanged(); } }
         public SortType Sort { get { return sort; } set { sort = value; OnChanged(); } }
         public AllowAutoDragExpand AllowAutoDragExpand { get; set; }
+        public int NodeSpacingBefore { get; set; }
     }
 }

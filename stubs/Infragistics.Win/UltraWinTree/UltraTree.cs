@@ -26,7 +26,7 @@ namespace Infragistics.Win.UltraWinTree
 
         public new TreeNodesCollection Nodes
         {
-            get { return nodes ?? (nodes = new TreeNodesCollection(base.Nodes)); }
+            get { return nodes ?? (nodes = new TreeNodesCollection(base.Nodes, null)); }
         }
 
         public UltraTreeNode ActiveNode

@@ -9,6 +9,7 @@ namespace Infragistics.Win.UltraWinTree
     {
         private TreeNodesCollection nodes;
         private Override nodeOverride;
+        private bool visible = true;
 
         public UltraTreeNode()
         {
@@ -27,12 +28,45 @@ namespace Infragistics.Win.UltraWinTree
 
         public new TreeNodesCollection Nodes
         {
-            get { return nodes ?? (nodes = new TreeNodesCollection(base.Nodes)); }
+            get { return nodes ?? (nodes = new TreeNodesCollection(base.Nodes, this)); }
         }
+
+        /// <summary>The list holding this node (also while it is hidden).</summary>
+        internal TreeNodesCollection Owner { get; set; }
+
+        internal TreeNode NodeParent { get { return base.Parent; } }
 
         public new UltraTreeNode Parent
         {
-            get { return base.Parent as UltraTreeNode; }
+            get { return Owner != null ? Owner.OwnerNode : base.Parent as UltraTreeNode; }
+        }
+
+        public new int Index
+        {
+            get { return Owner != null ? Owner.IndexOf(this) : base.Index; }
+        }
+
+        public bool Visible
+        {
+            get { return visible; }
+            set { visible = value; Owner?.Refresh(); }
+        }
+
+        public bool Selected
+        {
+            get { return IsSelected; }
+            set { if (value && TreeView != null) TreeView.SelectedNode = this; }
+        }
+
+        public new void Remove()
+        {
+            if (Owner != null) Owner.Remove(this);
+            else base.Remove();
+        }
+
+        public void CollapseAll()
+        {
+            Collapse(false);
         }
 
         public UltraTree Control
