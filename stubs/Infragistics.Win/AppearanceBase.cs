@@ -10,7 +10,7 @@ namespace Infragistics.Win
     public abstract class AppearanceBase : INotifyPropertyChanged
     {
         private Color backColor = Color.Empty, backColor2 = Color.Empty, backColorDisabled = Color.Empty, backColorDisabled2 = Color.Empty;
-        private Color foreColor = Color.Empty, foreColorDisabled = Color.Empty, borderColor = Color.Empty, borderColor3DBase = Color.Empty;
+        private Color borderColor2 = Color.Empty, foreColor = Color.Empty, foreColorDisabled = Color.Empty, borderColor = Color.Empty, borderColor3DBase = Color.Empty;
         private GradientStyle backGradientStyle;
         private GradientAlignment backGradientAlignment;
         private HAlign textHAlign, imageHAlign;
@@ -22,6 +22,7 @@ namespace Infragistics.Win
         private Alpha backColorAlpha, borderAlpha, imageAlpha, themedElementAlpha;
         private int alphaLevel;
         private FontData fontData;
+        private System.Windows.Forms.Cursor cursor;
 
         public event PropertyChangedEventHandler PropertyChanged;
 
@@ -43,6 +44,7 @@ namespace Infragistics.Win
         public Color ForeColor { get { return foreColor; } set { Set(ref foreColor, value); } }
         public Color ForeColorDisabled { get { return foreColorDisabled; } set { Set(ref foreColorDisabled, value); } }
         public Color BorderColor { get { return borderColor; } set { Set(ref borderColor, value); } }
+        public Color BorderColor2 { get { return borderColor2; } set { Set(ref borderColor2, value); } }
         public Color BorderColor3DBase { get { return borderColor3DBase; } set { Set(ref borderColor3DBase, value); } }
         public GradientStyle BackGradientStyle { get { return backGradientStyle; } set { Set(ref backGradientStyle, value); } }
         public GradientAlignment BackGradientAlignment { get { return backGradientAlignment; } set { Set(ref backGradientAlignment, value); } }
@@ -61,6 +63,7 @@ namespace Infragistics.Win
         public Alpha BorderAlpha { get { return borderAlpha; } set { Set(ref borderAlpha, value); } }
         public Alpha ImageAlpha { get { return imageAlpha; } set { Set(ref imageAlpha, value); } }
         public Alpha ThemedElementAlpha { get { return themedElementAlpha; } set { Set(ref themedElementAlpha, value); } }
+        public System.Windows.Forms.Cursor Cursor { get { return cursor; } set { Set(ref cursor, value); } }
         public int AlphaLevel { get { return alphaLevel; } set { Set(ref alphaLevel, value); } }
 
         public FontData FontData
@@ -87,6 +90,8 @@ namespace Infragistics.Win
         {
             control.BackColor = backColor.IsEmpty ? defaultBackColor : backColor;
             control.ForeColor = foreColor.IsEmpty ? defaultForeColor : foreColor;
+            if (cursor != null)
+                control.Cursor = cursor;
             if (defaultFont != null)
                 control.Font = MakeFont(defaultFont);
             var textBox = control as System.Windows.Forms.TextBox;

@@ -10,6 +10,8 @@ namespace Infragistics.Win
         WhenNeeded,
         Auto,
         On,
+        MouseEnter,
+        OnTouchDisplay,
         None,
         ActiveRowOnly,
         HiddenEnabled,

@@ -7,6 +7,7 @@ namespace Infragistics.Win
         None,
         Info,
         Warning,
+        Error,
         Exclamation,
     }
 }

@@ -31,6 +31,17 @@ namespace Infragistics.Win
                 base.Add(item);
         }
 
+        /// <summary>The entries as an array.</summary>
+        public object[] All
+        {
+            get
+            {
+                var all = new object[Count];
+                for (int i = 0; i < Count; i++) all[i] = this[i];
+                return all;
+            }
+        }
+
         public void Remove(int index)
         {
             RemoveAt(index);

@@ -22,6 +22,8 @@ namespace Infragistics.Win.UltraWinEditors
 
         public EditorButtonsCollection ButtonsLeft { get { return buttonsLeft; } }
         public EditorButtonsCollection ButtonsRight { get { return buttonsRight; } }
+        public EmbeddableElementDisplayStyle DisplayStyle { get; set; }
+        public UIElementBorderStyle BorderStyle { get; set; }
 
         public event EditorButtonEventHandler EditorButtonClick;
         public event EventHandler ValueChanged;

@@ -73,7 +73,6 @@ namespace Infragistics.Win.UltraWinEditors
             }
         }
 
-        public EmbeddableElementDisplayStyle DisplayStyle { get; set; }
         public bool LimitToList { get; set; }
         public AutoCompleteMode AutoCompleteMode { get; set; }
         public CharacterCasing CharacterCasing { get; set; }
@@ -98,6 +97,9 @@ namespace Infragistics.Win.UltraWinEditors
             get { return valueMember; }
             set { valueMember = value; FillFromDataSource(); }
         }
+
+        public int SelectionStart { get { return comboBox.SelectionStart; } set { comboBox.SelectionStart = value; } }
+        public int SelectionLength { get { return comboBox.SelectionLength; } set { comboBox.SelectionLength = value; } }
 
         public int SelectedIndex
         {

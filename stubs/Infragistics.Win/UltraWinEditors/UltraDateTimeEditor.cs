@@ -44,6 +44,8 @@ namespace Infragistics.Win.UltraWinEditors
         public bool ReadOnly { get; set; }
         public AutoFillDate AutoFillDate { get; set; }
         public ButtonDisplayStyle DropDownButtonDisplayStyle { get; set; }
+        public ButtonDisplayStyle SpinButtonDisplayStyle { get; set; }
+        public AutoFillTime AutoFillTime { get; set; }
 
         public string FormatString
         {

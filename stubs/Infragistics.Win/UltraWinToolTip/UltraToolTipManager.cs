@@ -20,8 +20,10 @@ namespace Infragistics.Win.UltraWinToolTip
                 UltraToolTipInfo info;
                 if (e.AssociatedControl == null || !infos.TryGetValue(e.AssociatedControl, out info)) return;
                 toolTip.ToolTipTitle = info.ToolTipTitle ?? "";
-                toolTip.ToolTipIcon = info.ToolTipImage == ToolTipImage.Info ? ToolTipIcon.Info
-                    : info.ToolTipImage == ToolTipImage.Warning || info.ToolTipImage == ToolTipImage.Exclamation ? ToolTipIcon.Warning : ToolTipIcon.None;
+                var image = info.ToolTipImage == ToolTipImage.Default ? ToolTipImage : info.ToolTipImage;
+                toolTip.ToolTipIcon = image == ToolTipImage.Info ? ToolTipIcon.Info
+                    : image == ToolTipImage.Warning || image == ToolTipImage.Exclamation ? ToolTipIcon.Warning
+                    : image == ToolTipImage.Error ? ToolTipIcon.Error : ToolTipIcon.None;
             };
         }
 
@@ -32,6 +34,9 @@ namespace Infragistics.Win.UltraWinToolTip
 
         public Control ContainingControl { get; set; }
         public ToolTipDisplayStyle DisplayStyle { get; set; }
+
+        /// <summary>The image of tips that give none of their own.</summary>
+        public ToolTipImage ToolTipImage { get; set; }
 
         public int InitialDelay
         {
