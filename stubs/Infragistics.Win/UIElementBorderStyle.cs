@@ -15,6 +15,7 @@ namespace Infragistics.Win
         InsetSoft,
         TwoColor,
         Rounded1,
+        Rounded1Outset,
         Rounded3,
         Rounded4,
         Rounded4Thick,

@@ -56,6 +56,7 @@ namespace Infragistics.Win.UltraWinEditors
         public CharacterCasing CharacterCasing { get { return textBox.CharacterCasing; } set { textBox.CharacterCasing = value; } }
         public ScrollBars Scrollbars { get { return textBox.ScrollBars; } set { textBox.ScrollBars = value; } }
         public bool ShowOverflowIndicator { get; set; }
+        public ShowInkButton ShowInkButton { get; set; }
         public int TextLength { get { return textBox.TextLength; } }
         public int SelectionStart { get { return textBox.SelectionStart; } set { textBox.SelectionStart = value; } }
         public int SelectionLength { get { return textBox.SelectionLength; } set { textBox.SelectionLength = value; } }

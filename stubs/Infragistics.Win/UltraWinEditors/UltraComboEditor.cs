@@ -98,6 +98,7 @@ namespace Infragistics.Win.UltraWinEditors
             set { valueMember = value; FillFromDataSource(); }
         }
 
+        public int TextLength { get { return comboBox.Text.Length; } }
         public int SelectionStart { get { return comboBox.SelectionStart; } set { comboBox.SelectionStart = value; } }
         public int SelectionLength { get { return comboBox.SelectionLength; } set { comboBox.SelectionLength = value; } }
 

@@ -1,0 +1,64 @@
+' Tests of the Infragistics.Win stand-in: its editors take what the user types and report it the way
+' CYLARIA's iBSu* controls (which inherit them) expect.
+Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinEditors
+Imports Xunit
+
+Public Class InfragisticsWinTests
+
+    ' Built like iBSuTextEditor: inherits the editor and handles its events through MyBase.
+    Private Class AktivTextEditor
+        Inherits UltraTextEditor
+        Public Geaendert As Integer
+
+        Private Sub Editor_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.ValueChanged
+            Geaendert += 1
+        End Sub
+    End Class
+
+    Private Shared Function Eingabefeld(ByVal editor As Control) As TextBox
+        Return editor.Controls.OfType(Of TextBox)().Single()
+    End Function
+
+    <Fact>
+    Public Sub TextEditor_TakesTypedText_RaisesValueChanged_ShowsActiveColour()
+        Using form As New Form(), editor As New AktivTextEditor()
+            form.Controls.Add(editor)
+            form.Show()
+            editor.Value = DBNull.Value
+            Dim vorher = editor.Geaendert
+            Eingabefeld(editor).Text = "Baustelle Nord"
+            Assert.Equal("Baustelle Nord", editor.Value)
+            Assert.Equal("Baustelle Nord", editor.Text)
+            Assert.True(editor.Geaendert > vorher)
+            ' iBSuTextEditor_Enter colours the field through its Appearance.
+            editor.Appearance.BackColor = Drawing.Color.Yellow
+            Assert.Equal(Drawing.Color.Yellow, Eingabefeld(editor).BackColor)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NumericEditor_ReadsGermanNumber_EmptyIsDBNullWhenNullable()
+        Dim kultur = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Using form As New Form(), editor As New UltraNumericEditor()
+                editor.NumericType = NumericType.Double
+                editor.MaskInput = "-nnn,nnn.nn"
+                editor.Nullable = True
+                form.Controls.Add(editor)
+                form.Show()
+                Dim geaendert = 0
+                AddHandler editor.ValueChanged, Sub() geaendert += 1
+                Eingabefeld(editor).Text = "1.234,5"
+                Assert.Equal(1234.5R, editor.Value)
+                Assert.Equal(1, geaendert)
+                Eingabefeld(editor).Text = ""
+                Assert.Equal(DBNull.Value, editor.Value)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = kultur
+        End Try
+    End Sub
+
+End Class
