@@ -1,0 +1,21 @@
+// Stand-in for the Infragistics.Win.UltraWinGrid.RowLayoutCellNavigation enumeration (Infragistics not served): the values the iBS code names.
+namespace Infragistics.Win.UltraWinGrid
+{
+	public enum RowLayoutCellNavigation
+	{
+		Default,
+		None,
+		AcrossRows,
+		Adjacent,
+		AllCells,
+		ByRow,
+		Cell,
+		CellOnly,
+		Field,
+		NextCell,
+		NextVisible,
+		SpatiallyWithinGroup,
+		ToVisuallyAdjacentCell,
+		Visible,
+	}
+}

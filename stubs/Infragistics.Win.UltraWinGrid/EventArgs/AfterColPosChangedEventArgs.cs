@@ -1,0 +1,13 @@
+// Stand-in for Infragistics.Win.UltraWinGrid.AfterColPosChangedEventArgs (Infragistics is not served): event data of the grid.
+using System;
+using System.ComponentModel;
+
+namespace Infragistics.Win.UltraWinGrid
+{
+	public class AfterColPosChangedEventArgs : EventArgs
+	{
+		public AfterColPosChangedEventArgs(ColumnHeader[] columnHeaders) { ColumnHeaders = columnHeaders; }
+
+		public ColumnHeader[] ColumnHeaders { get; private set; }
+	}
+}

@@ -1,0 +1,190 @@
+// Part of the Infragistics.Win.UltraWinGrid stand-in (Infragistics is not served): carries out
+// UltraGrid.PerformAction on the rows and cells shown in the grid, the way the keys would.
+using System.Windows.Forms;
+
+namespace Infragistics.Win.UltraWinGrid
+{
+	internal class GridActions
+	{
+		private readonly UltraGrid grid;
+
+		internal GridActions(UltraGrid grid) { this.grid = grid; }
+
+		private int RowPos { get { return grid.ActiveRow == null ? -1 : grid.ViewIndexOf(grid.ActiveRow); } }
+
+		private int ColPos
+		{
+			get
+			{
+				if (grid.ActiveCell == null) return -1;
+				for (int i = 0; grid.ViewColumn(i) != null; i++) if (grid.ViewColumn(i) == grid.ActiveCell.Column) return i;
+				return -1;
+			}
+		}
+
+		private int ColCount { get { int n = 0; while (grid.ViewColumn(n) != null) n++; return n; } }
+
+		private int PageRows { get { return System.Math.Max(1, grid.View.DisplayedRowCount(false)); } }
+
+		private bool GoRow(int row, bool keepCell)
+		{
+			UltraGridRow r = grid.ViewRow(row);
+			if (r == null) return false;
+			UltraGridColumn col = keepCell && grid.ActiveCell != null ? grid.ActiveCell.Column : null;
+			grid.SetActive(r, col == null ? null : r.Cells[col]);
+			return true;
+		}
+
+		private bool GoCell(int row, int col)
+		{
+			UltraGridRow r = grid.ViewRow(row);
+			UltraGridColumn c = grid.ViewColumn(col);
+			if (r == null || c == null) return false;
+			grid.SetActive(r, r.Cells[c]);
+			return true;
+		}
+
+		/// <summary>Moves to the next (or previous) cell, wrapping to the next (previous) row.</summary>
+		private bool Step(int delta)
+		{
+			int r = RowPos, c = ColPos, n = ColCount;
+			if (r < 0 || n == 0) return GoCell(0, 0);
+			c += delta;
+			if (c >= n) { c = 0; r++; }
+			else if (c < 0) { c = n - 1; r--; }
+			return GoCell(r, c);
+		}
+
+		internal bool Perform(UltraGridAction action)
+		{
+			int r = RowPos, c = System.Math.Max(ColPos, 0);
+			switch (action)
+			{
+				case UltraGridAction.NextRow:
+				case UltraGridAction.BelowRow:
+				case UltraGridAction.NextRowByTab:
+				case UltraGridAction.NextRowByVisiblePosition:
+					return GoRow(r + 1, false);
+				case UltraGridAction.PrevRow:
+				case UltraGridAction.AboveRow:
+					return GoRow(r - 1, false);
+				case UltraGridAction.BelowCell:
+					return grid.ActiveCell == null ? GoRow(r + 1, false) : GoCell(r + 1, c);
+				case UltraGridAction.AboveCell:
+					return grid.ActiveCell == null ? GoRow(r - 1, false) : GoCell(r - 1, c);
+				case UltraGridAction.NextCell:
+				case UltraGridAction.NextCellByTab:
+				case UltraGridAction.CellRight:
+				case UltraGridAction.NextColumn:
+				case UltraGridAction.NextColByPos:
+					return Step(1);
+				case UltraGridAction.PrevCell:
+				case UltraGridAction.PrevCellByTab:
+				case UltraGridAction.CellLeft:
+				case UltraGridAction.PrevColumn:
+				case UltraGridAction.PrevColByPos:
+					return Step(-1);
+				case UltraGridAction.FirstRowInGrid:
+				case UltraGridAction.FirstRowInBand:
+				case UltraGridAction.FirstRowInPage:
+					return GoRow(0, true);
+				case UltraGridAction.LastRowInGrid:
+				case UltraGridAction.LastRowInBand:
+				case UltraGridAction.LastRowInPage:
+					return GoRow(grid.ViewRowCount - 1, true);
+				case UltraGridAction.FirstCellInRow:
+				case UltraGridAction.FirstColInBand:
+				case UltraGridAction.FirstColInGrid:
+				case UltraGridAction.FirstColumnInGrid:
+					return GoCell(System.Math.Max(r, 0), 0);
+				case UltraGridAction.LastCellInRow:
+				case UltraGridAction.LastColInBand:
+				case UltraGridAction.LastColInGrid:
+					return GoCell(System.Math.Max(r, 0), ColCount - 1);
+				case UltraGridAction.FirstCellInBand:
+				case UltraGridAction.FirstCellInGrid:
+				case UltraGridAction.FirstRowFirstColumn:
+					return GoCell(0, 0);
+				case UltraGridAction.LastCellInBand:
+				case UltraGridAction.LastCellInGrid:
+				case UltraGridAction.LastRowLastColumn:
+					return GoCell(grid.ViewRowCount - 1, ColCount - 1);
+				case UltraGridAction.PageDownCell:
+				case UltraGridAction.PageDownRow:
+				case UltraGridAction.PageDown:
+				case UltraGridAction.NextRowPage:
+					return GoRow(System.Math.Min(r + PageRows, grid.ViewRowCount - 1), action == UltraGridAction.PageDownCell);
+				case UltraGridAction.PageUpCell:
+				case UltraGridAction.PageUpRow:
+				case UltraGridAction.PageUp:
+				case UltraGridAction.PrevRowPage:
+					return GoRow(System.Math.Max(r - PageRows, 0), action == UltraGridAction.PageUpCell);
+				case UltraGridAction.ActivateCell:
+					return grid.ActiveRow != null && GoCell(r, c);
+				case UltraGridAction.DeactivateCell:
+					if (grid.ActiveCell == null) return false;
+					grid.ActiveCell = null;
+					return true;
+				case UltraGridAction.EnterEditMode:
+					if (grid.ActiveCell == null || !grid.ActiveCell.CanEdit) return false;
+					grid.EnterEditMode();
+					return true;
+				case UltraGridAction.ExitEditMode:
+					return grid.ExitEditMode(false);
+				case UltraGridAction.UndoCell:
+					return grid.ExitEditMode(true);
+				case UltraGridAction.CommitRow:
+				case UltraGridAction.SaveRow:
+					grid.ExitEditMode(false);
+					return grid.ActiveRow != null && grid.ActiveRow.Update();
+				case UltraGridAction.ExpandRow:
+				case UltraGridAction.ExpandActiveRow:
+					if (grid.ActiveRow == null) return false;
+					grid.ActiveRow.Expanded = true;
+					return true;
+				case UltraGridAction.CollapseRow:
+				case UltraGridAction.CollapseActiveRow:
+				case UltraGridAction.Collapse:
+					if (grid.ActiveRow == null) return false;
+					grid.ActiveRow.Expanded = false;
+					return true;
+				case UltraGridAction.ToggleRowExpansion:
+				case UltraGridAction.ToggleExpandRow:
+					if (grid.ActiveRow == null) return false;
+					grid.ActiveRow.Expanded = !grid.ActiveRow.Expanded;
+					return true;
+				case UltraGridAction.CollapseAll:
+				case UltraGridAction.AllRowsCollapsed:
+					grid.Rows.CollapseAll(true);
+					return true;
+				case UltraGridAction.ToggleRowSel:
+					if (grid.ActiveRow == null) return false;
+					grid.ActiveRow.Selected = !grid.ActiveRow.Selected;
+					return true;
+				case UltraGridAction.ToggleCellSel:
+					if (grid.ActiveCell == null) return false;
+					grid.ActiveCell.Selected = !grid.ActiveCell.Selected;
+					return true;
+				case UltraGridAction.DeleteRows:
+					bool any = false;
+					foreach (UltraGridRow row in new System.Collections.Generic.List<UltraGridRow>(ToList(grid.Selected.Rows))) any |= row.Delete(false);
+					return any;
+				case UltraGridAction.AutoFitAllColumns:
+				case UltraGridAction.FitColumnsToGrid:
+					grid.View.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.DisplayedCells);
+					return true;
+				case UltraGridAction.ToggleDropdown:
+				case UltraGridAction.NextActivation:
+				case UltraGridAction.ExitGroupByRow:
+				case UltraGridAction.AppendRow:
+				default:
+					return false;
+			}
+		}
+
+		private static System.Collections.Generic.IEnumerable<UltraGridRow> ToList(SelectedRowsCollection rows)
+		{
+			foreach (UltraGridRow r in rows) yield return r;
+		}
+	}
+}

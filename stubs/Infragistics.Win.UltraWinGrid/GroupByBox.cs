@@ -1,0 +1,15 @@
+// Stand-in for Infragistics.Win.UltraWinGrid.GroupByBox (Infragistics is not served): the settings of the
+// group-by area above the rows (the stand-in shows none).
+namespace Infragistics.Win.UltraWinGrid
+{
+	public class GroupByBox
+	{
+		private AppearanceBase appearance, bandLabelAppearance, promptAppearance;
+
+		public bool Hidden { get; set; }
+		public UIElementBorderStyle BorderStyle { get; set; }
+		public AppearanceBase Appearance { get { return appearance ?? (appearance = new Appearance()); } set { appearance = value; } }
+		public AppearanceBase BandLabelAppearance { get { return bandLabelAppearance ?? (bandLabelAppearance = new Appearance()); } set { bandLabelAppearance = value; } }
+		public AppearanceBase PromptAppearance { get { return promptAppearance ?? (promptAppearance = new Appearance()); } set { promptAppearance = value; } }
+	}
+}

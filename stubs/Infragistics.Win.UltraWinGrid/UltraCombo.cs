@@ -1,0 +1,196 @@
+// Stand-in for Infragistics.Win.UltraWinGrid.UltraCombo (Infragistics is not served): a drop-down list over the
+// rows of its bound data, built on a Windows Forms ComboBox. Value is the ValueMember cell of the selected row,
+// Text its DisplayMember cell.
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace Infragistics.Win.UltraWinGrid
+{
+	public class UltraCombo : UltraGridBase
+	{
+		private readonly ComboBox box;
+		private string valueMember = "";
+		private string displayMember = "";
+		private UltraGridRow selectedRow;
+		private object value;
+		private UltraComboStyle dropDownStyle;
+		private AppearanceBase appearance;
+		private bool filling;
+
+		public event EventHandler ValueChanged;
+
+		public UltraCombo()
+		{
+			Controls.Remove(View);
+			box = new ComboBox { Dock = DockStyle.Fill, DropDownStyle = ComboBoxStyle.DropDown, IntegralHeight = false };
+			Controls.Add(box);
+			Height = box.PreferredHeight;
+			box.SelectedIndexChanged += (s, e) => { if (!filling) SelectRow(box.SelectedIndex >= 0 ? ViewRow(box.SelectedIndex) : null, true); };
+			box.TextChanged += (s, e) => { if (!filling) OnTextChanged(e); };
+			box.Validated += (s, e) =>
+			{
+				if (filling || dropDownStyle == UltraComboStyle.DropDownList || box.SelectedIndex >= 0) return;
+				SetValue(box.Text.Length == 0 ? null : box.Text, null);
+			};
+			box.KeyDown += (s, e) => OnKeyDown(e);
+			box.KeyPress += (s, e) => OnKeyPress(e);
+			box.Enter += (s, e) => OnEnter(e);
+		}
+
+		public string ValueMember
+		{
+			get { return valueMember; }
+			set { valueMember = value ?? ""; FillItems(); }
+		}
+
+		public string DisplayMember
+		{
+			get { return displayMember; }
+			set { displayMember = value ?? ""; FillItems(); }
+		}
+
+		public UltraComboStyle DropDownStyle
+		{
+			get { return dropDownStyle; }
+			set
+			{
+				dropDownStyle = value;
+				box.DropDownStyle = value == UltraComboStyle.DropDownList ? ComboBoxStyle.DropDownList : ComboBoxStyle.DropDown;
+			}
+		}
+
+		public AppearanceBase Appearance
+		{
+			get
+			{
+				if (appearance == null)
+				{
+					appearance = new Appearance();
+					appearance.PropertyChanged += (s, e) => ApplyAppearance();
+				}
+				return appearance;
+			}
+			set { appearance = value; if (value != null) value.PropertyChanged += (s, e) => ApplyAppearance(); ApplyAppearance(); }
+		}
+
+		private void ApplyAppearance()
+		{
+			box.BackColor = appearance == null || appearance.BackColor.IsEmpty ? SystemColors.Window : appearance.BackColor;
+			box.ForeColor = appearance == null || appearance.ForeColor.IsEmpty ? SystemColors.WindowText : appearance.ForeColor;
+		}
+
+		public int MaxLength { get { return box.MaxLength; } set { box.MaxLength = value; } }
+		public CharacterCasing CharacterCasing { get; set; }
+		public int MaxDropDownItems { get { return box.MaxDropDownItems; } set { box.MaxDropDownItems = Math.Max(1, value); } }
+		public bool ReadOnly { get { return !box.Enabled; } set { box.Enabled = !value; } }
+
+		public override string Text
+		{
+			get { return box.Text; }
+			set
+			{
+				UltraGridRow row = FindRow(displayMember, value);
+				if (row != null) SelectRow(row, true);
+				else if (dropDownStyle != UltraComboStyle.DropDownList) { box.SelectedIndex = -1; box.Text = value; }
+			}
+		}
+
+		/// <summary>The ValueMember value of the selected row (or the typed text when no row matches).</summary>
+		[Bindable(true)]
+		public object Value
+		{
+			get { return value; }
+			set
+			{
+				UltraGridRow row = value == null || value is DBNull ? null : FindRow(valueMember, value);
+				if (row != null) SelectRow(row, true);
+				else SetValue(value, null);
+			}
+		}
+
+		public UltraGridRow SelectedRow
+		{
+			get { return selectedRow; }
+			set { SelectRow(value, true); }
+		}
+
+		public bool IsDroppedDown { get { return box.DroppedDown; } }
+
+		public void ToggleDropdown() { box.DroppedDown = !box.DroppedDown; }
+
+		/// <summary>True when the text is the display text of one of the rows.</summary>
+		public bool IsItemInList() { return FindRow(displayMember, box.Text) != null; }
+
+		private void SetValue(object newValue, UltraGridRow row)
+		{
+			bool changed = !Equals(newValue, value) || row != selectedRow;
+			value = newValue;
+			selectedRow = row;
+			filling = true;
+			try
+			{
+				int i = row == null ? -1 : ViewIndexOf(row);
+				if (box.SelectedIndex != i) box.SelectedIndex = i;
+				if (i < 0 && dropDownStyle != UltraComboStyle.DropDownList) box.Text = newValue == null || newValue is DBNull ? "" : Convert.ToString(newValue);
+			}
+			finally { filling = false; }
+			if (!changed) return;
+			if (row != null) ActiveRow = row;
+			if (ValueChanged != null) ValueChanged(this, EventArgs.Empty);
+		}
+
+		private void SelectRow(UltraGridRow row, bool raise)
+		{
+			SetValue(row == null ? null : CellValue(row, valueMember), row);
+		}
+
+		private static object CellValue(UltraGridRow row, string member)
+		{
+			if (row.Band == null || row.Band.Columns.Count == 0) return row.ListObject;
+			return member.Length > 0 && row.Band.Columns.Exists(member) ? row.Cells[member].Value : row.Cells[0].Value;
+		}
+
+		private UltraGridRow FindRow(string member, object v)
+		{
+			for (int i = 0; i < ViewRowCount; i++)
+			{
+				UltraGridRow r = ViewRow(i);
+				object cv = CellValue(r, member);
+				if (Equals(cv, v) || (cv != null && v != null && string.Equals(Convert.ToString(cv), Convert.ToString(v), StringComparison.CurrentCulture)))
+					return r;
+			}
+			return null;
+		}
+
+		/// <summary>Lists the display text of each shown row in the ComboBox.</summary>
+		private void FillItems()
+		{
+			filling = true;
+			try
+			{
+				box.BeginUpdate();
+				box.Items.Clear();
+				for (int i = 0; i < ViewRowCount; i++)
+				{
+					UltraGridRow r = ViewRow(i);
+					object d = CellValue(r, displayMember.Length > 0 ? displayMember : valueMember);
+					box.Items.Add(d == null || d is DBNull ? "" : (object)Convert.ToString(d));
+				}
+				box.EndUpdate();
+				int sel = selectedRow == null ? -1 : ViewIndexOf(selectedRow);
+				box.SelectedIndex = sel;
+			}
+			finally { filling = false; }
+			if (selectedRow != null && ViewIndexOf(selectedRow) < 0) SelectRow(null, true);
+			else if (selectedRow == null && value != null && !(value is DBNull))
+			{
+				UltraGridRow row = FindRow(valueMember, value);
+				if (row != null) SelectRow(row, true);
+			}
+		}
+
+		protected override void OnRowsRefreshed() { FillItems(); }
+	}
+}

@@ -1,0 +1,255 @@
+// Stand-in for Infragistics.Win.UltraWinGrid.UltraGrid (Infragistics is not served): the grid control.
+// It raises its events from the user's actions in the DataGridView that UltraGridBase shows, and carries
+// out PerformAction on its rows and cells.
+using System;
+using System.ComponentModel;
+using System.Windows.Forms;
+
+namespace Infragistics.Win.UltraWinGrid
+{
+	public class UltraGrid : UltraGridBase
+	{
+		public event EventHandler<ClickCellEventArgs> ClickCell;
+		public event EventHandler<DoubleClickCellEventArgs> DoubleClickCell;
+		public event EventHandler<DoubleClickRowEventArgs> DoubleClickRow;
+		public event EventHandler<CellEventArgs> AfterCellUpdate;
+		public event EventHandler<CancelableCellEventArgs> BeforeCellUpdate;
+		public event EventHandler<CellEventArgs> CellChange;
+		public event EventHandler<CellEventArgs> ClickCellButton;
+		public event EventHandler AfterCellActivate;
+		public event EventHandler<CancelEventArgs> BeforeCellDeactivate;
+		public event EventHandler AfterRowActivate;
+		public event EventHandler<RowEventArgs> BeforeRowActivate;
+		public event EventHandler<CancelEventArgs> BeforeEnterEditMode;
+		public event EventHandler AfterEnterEditMode;
+		public event EventHandler<BeforeExitEditModeEventArgs> BeforeExitEditMode;
+		public event EventHandler AfterExitEditMode;
+		public event EventHandler<CancelableRowEventArgs> BeforeRowUpdate;
+		public event EventHandler<RowEventArgs> AfterRowUpdate;
+		public event EventHandler<BeforeRowInsertEventArgs> BeforeRowInsert;
+		public event EventHandler<RowEventArgs> AfterRowInsert;
+		public event EventHandler<BeforeRowsDeletedEventArgs> BeforeRowsDeleted;
+		public event EventHandler AfterRowsDeleted;
+		public event EventHandler<CancelableRowEventArgs> BeforeRowExpanded;
+		public event EventHandler<RowEventArgs> AfterRowExpanded;
+		public event EventHandler<CancelableRowEventArgs> BeforeRowCollapsed;
+		public event EventHandler<RowEventArgs> AfterRowCollapsed;
+		public event EventHandler<RowEventArgs> AfterRowResize;
+		public event EventHandler<BeforeSortChangeEventArgs> BeforeSortChange;
+		public event EventHandler<BandEventArgs> AfterSortChange;
+		public event EventHandler<AfterRowFilterChangedEventArgs> AfterRowFilterChanged;
+		public event EventHandler<BeforeSelectChangeEventArgs> BeforeSelectChange;
+		public event EventHandler<AfterSelectChangeEventArgs> AfterSelectChange;
+		public event EventHandler<AfterColPosChangedEventArgs> AfterColPosChanged;
+		public event EventHandler<RowScrollRegionEventArgs> AfterRowRegionScroll;
+		public event EventHandler<ColScrollRegionEventArgs> AfterColRegionScroll;
+		public event EventHandler<BeforeColumnChooserDisplayedEventArgs> BeforeColumnChooserDisplayed;
+		public event EventHandler<CancelEventArgs> SelectionDrag;
+		public event EventHandler<InitializeTemplateAddRowEventArgs> InitializeTemplateAddRow;
+		public event EventHandler<ErrorEventArgs> Error;
+
+		private bool inEditMode;
+
+		public UltraGrid()
+		{
+			View.CellClick += (s, e) =>
+			{
+				UltraGridCell cell = ViewCell(e.RowIndex, e.ColumnIndex);
+				if (cell == null) return;
+				if (ClickCell != null) ClickCell(this, new ClickCellEventArgs(cell));
+				if (cell.StyleResolved == ColumnStyle.Button && ClickCellButton != null) ClickCellButton(this, new CellEventArgs(cell));
+			};
+			View.CellDoubleClick += (s, e) =>
+			{
+				UltraGridCell cell = ViewCell(e.RowIndex, e.ColumnIndex);
+				if (cell != null && DoubleClickCell != null) DoubleClickCell(this, new DoubleClickCellEventArgs(cell));
+				UltraGridRow row = ViewRow(e.RowIndex);
+				if (row != null && DoubleClickRow != null) DoubleClickRow(this, new DoubleClickRowEventArgs(row));
+			};
+			View.CellBeginEdit += (s, e) =>
+			{
+				UltraGridCell cell = ViewCell(e.RowIndex, e.ColumnIndex);
+				if (cell == null || !cell.CanEdit) { e.Cancel = true; return; }
+				var c = new CancelEventArgs();
+				if (BeforeEnterEditMode != null) BeforeEnterEditMode(this, c);
+				e.Cancel = c.Cancel;
+				if (!e.Cancel) { inEditMode = true; if (AfterEnterEditMode != null) AfterEnterEditMode(this, EventArgs.Empty); }
+			};
+			View.CellEndEdit += (s, e) =>
+			{
+				if (!inEditMode) return;
+				inEditMode = false;
+				if (AfterExitEditMode != null) AfterExitEditMode(this, EventArgs.Empty);
+			};
+			View.CurrentCellDirtyStateChanged += (s, e) =>
+			{
+				UltraGridCell cell = ActiveCell;
+				if (cell != null && View.IsCurrentCellDirty && CellChange != null) CellChange(this, new CellEventArgs(cell));
+			};
+			View.ColumnHeaderMouseClick += (s, e) =>
+			{
+				UltraGridColumn col = ViewColumn(e.ColumnIndex);
+				if (col == null || e.Button != MouseButtons.Left) return;
+				HeaderClickAction action = col.Band.OverrideResolved(o => o.HeaderClickAction, HeaderClickAction.Default);
+				if (action == HeaderClickAction.Select || col.SortIndicator == SortIndicator.Disabled) return;
+				col.ToggleSortFromHeader(action == HeaderClickAction.SortMulti && (ModifierKeys & Keys.Control) != 0);
+			};
+			View.ColumnDisplayIndexChanged += (s, e) =>
+			{
+				UltraGridColumn col = ViewColumn(e.Column.Index);
+				if (col == null || Syncing) return;
+				col.Header.SetVisiblePositionFromView(e.Column.DisplayIndex);
+				if (AfterColPosChanged != null) AfterColPosChanged(this, new AfterColPosChangedEventArgs(new[] { col.Header }));
+			};
+			View.Scroll += (s, e) =>
+			{
+				if (e.ScrollOrientation == ScrollOrientation.VerticalScroll) { if (AfterRowRegionScroll != null) AfterRowRegionScroll(this, new RowScrollRegionEventArgs()); }
+				else if (AfterColRegionScroll != null) AfterColRegionScroll(this, new ColScrollRegionEventArgs());
+			};
+			View.RowHeightChanged += (s, e) =>
+			{
+				UltraGridRow row = ViewRow(e.Row.Index);
+				if (row != null && !Syncing && AfterRowResize != null) AfterRowResize(this, new RowEventArgs(row));
+			};
+			View.SelectionChanged += (s, e) => { if (!Syncing) SelectionFromView(); };
+		}
+
+		private void SelectionFromView()
+		{
+			if (BeforeSelectChange != null)
+			{
+				var b = new BeforeSelectChangeEventArgs(typeof(UltraGridRow), Selected);
+				BeforeSelectChange(this, b);
+				if (b.Cancel) return;
+			}
+			Selected.ReadFromView();
+			if (AfterSelectChange != null) AfterSelectChange(this, new AfterSelectChangeEventArgs(typeof(UltraGridRow)));
+		}
+
+		protected override bool OnBeforeRowActivate(UltraGridRow row)
+		{
+			if (BeforeRowActivate != null) BeforeRowActivate(this, new RowEventArgs(row));
+			return true;
+		}
+
+		protected override void OnAfterRowActivate() { if (AfterRowActivate != null) AfterRowActivate(this, EventArgs.Empty); }
+
+		protected override bool OnBeforeCellDeactivate()
+		{
+			if (BeforeCellDeactivate == null) return true;
+			var e = new CancelEventArgs();
+			BeforeCellDeactivate(this, e);
+			return !e.Cancel;
+		}
+
+		protected override void OnAfterCellActivate() { if (AfterCellActivate != null) AfterCellActivate(this, EventArgs.Empty); }
+
+		internal bool FireBeforeCellUpdate(UltraGridCell cell, object newValue)
+		{
+			if (BeforeCellUpdate == null) return true;
+			var e = new CancelableCellEventArgs(cell, newValue);
+			BeforeCellUpdate(this, e);
+			return !e.Cancel;
+		}
+
+		internal void FireAfterCellUpdate(UltraGridCell cell)
+		{
+			if (AfterCellUpdate != null) AfterCellUpdate(this, new CellEventArgs(cell));
+		}
+
+		internal bool FireBeforeRowUpdate(UltraGridRow row)
+		{
+			if (BeforeRowUpdate == null) return true;
+			var e = new CancelableRowEventArgs(row);
+			BeforeRowUpdate(this, e);
+			return !e.Cancel;
+		}
+
+		internal void FireAfterRowUpdate(UltraGridRow row) { if (AfterRowUpdate != null) AfterRowUpdate(this, new RowEventArgs(row)); }
+
+		internal bool FireBeforeRowInsert(UltraGridBand band, UltraGridRow parentRow)
+		{
+			if (BeforeRowInsert == null) return true;
+			var e = new BeforeRowInsertEventArgs(band, parentRow);
+			BeforeRowInsert(this, e);
+			return !e.Cancel;
+		}
+
+		internal void FireAfterRowInsert(UltraGridRow row) { if (AfterRowInsert != null) AfterRowInsert(this, new RowEventArgs(row)); }
+
+		internal bool FireBeforeRowsDeleted(UltraGridRow[] rows)
+		{
+			if (BeforeRowsDeleted == null) return true;
+			var e = new BeforeRowsDeletedEventArgs(rows);
+			BeforeRowsDeleted(this, e);
+			return !e.Cancel;
+		}
+
+		internal void FireAfterRowsDeleted() { if (AfterRowsDeleted != null) AfterRowsDeleted(this, EventArgs.Empty); }
+
+		internal bool FireBeforeRowExpandedOrCollapsed(UltraGridRow row, bool expand)
+		{
+			var e = new CancelableRowEventArgs(row);
+			var h = expand ? BeforeRowExpanded : BeforeRowCollapsed;
+			if (h != null) h(this, e);
+			return !e.Cancel;
+		}
+
+		internal void FireAfterRowExpandedOrCollapsed(UltraGridRow row, bool expand)
+		{
+			var h = expand ? AfterRowExpanded : AfterRowCollapsed;
+			if (h != null) h(this, new RowEventArgs(row));
+		}
+
+		internal bool FireBeforeSortChange(UltraGridBand band, SortedColumnsCollection newSort)
+		{
+			if (BeforeSortChange == null) return true;
+			var e = new BeforeSortChangeEventArgs(band, newSort);
+			BeforeSortChange(this, e);
+			return !e.Cancel;
+		}
+
+		internal void FireAfterSortChange(UltraGridBand band) { if (AfterSortChange != null) AfterSortChange(this, new BandEventArgs(band)); }
+
+		internal void FireAfterRowFilterChanged(UltraGridColumn column, ColumnFilter filter)
+		{
+			if (AfterRowFilterChanged != null) AfterRowFilterChanged(this, new AfterRowFilterChangedEventArgs(column, filter));
+		}
+
+		/// <summary>True while a cell of the grid is being edited in the DataGridView.</summary>
+		public bool IsInEditMode { get { return View.IsCurrentCellInEditMode; } }
+
+		/// <summary>
+		/// Carries out a keyboard-like action on the active row or cell. Returns false when the action could
+		/// not be done (no row to move to, nothing active).
+		/// </summary>
+		public bool PerformAction(UltraGridAction action)
+		{
+			return PerformAction(action, false, false);
+		}
+
+		public bool PerformAction(UltraGridAction action, bool shift, bool control)
+		{
+			return new GridActions(this).Perform(action);
+		}
+
+		internal void EnterEditMode()
+		{
+			if (View.CurrentCell != null && !View.IsCurrentCellInEditMode) View.BeginEdit(true);
+		}
+
+		internal bool ExitEditMode(bool cancel)
+		{
+			if (!View.IsCurrentCellInEditMode) return false;
+			if (BeforeExitEditMode != null)
+			{
+				var e = new BeforeExitEditModeEventArgs(cancel);
+				BeforeExitEditMode(this, e);
+				if (e.Cancel) return false;
+			}
+			if (cancel) View.CancelEdit();
+			View.EndEdit();
+			return true;
+		}
+	}
+}

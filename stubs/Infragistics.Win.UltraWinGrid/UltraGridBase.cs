@@ -1,0 +1,332 @@
+// Stand-in for Infragistics.Win.UltraWinGrid.UltraGridBase (Infragistics is not served): the common part of
+// UltraGrid and UltraCombo. It binds a DataTable, DataView, DataSet member, BindingSource or any IList,
+// exposes bands, columns, rows and cells over it, and shows the rows of the first band in a Windows Forms
+// DataGridView (virtual mode: every value read and written goes through the cells to the bound data).
+using System;
+using System.Collections;
+using System.ComponentModel;
+using System.Data;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace Infragistics.Win.UltraWinGrid
+{
+	public abstract class UltraGridBase : Control, ISupportInitialize
+	{
+		internal readonly DataGridView View;
+		private readonly UltraGridLayout layout;
+		private object dataSource;
+		private string dataMember = "";
+		private IList boundList;
+		private IBindingList hookedList;
+		private RowsCollection rows;
+		private UltraGridRow activeRow;
+		private UltraGridCell activeCell;
+		private Selected selected;
+		private int initializing;
+		private bool syncing;
+		private readonly System.Collections.Generic.List<UltraGridColumn> viewColumns = new System.Collections.Generic.List<UltraGridColumn>();
+		private readonly System.Collections.Generic.List<UltraGridRow> viewRows = new System.Collections.Generic.List<UltraGridRow>();
+
+		public event EventHandler<InitializeLayoutEventArgs> InitializeLayout;
+		public event EventHandler<InitializeRowEventArgs> InitializeRow;
+
+		protected UltraGridBase()
+		{
+			layout = new UltraGridLayout(this);
+			View = new DataGridView
+			{
+				Dock = DockStyle.Fill, VirtualMode = true, AutoGenerateColumns = false,
+				AllowUserToAddRows = false, AllowUserToDeleteRows = false, AllowUserToResizeRows = false,
+				RowHeadersWidth = 24, BackgroundColor = SystemColors.Window,
+				SelectionMode = DataGridViewSelectionMode.RowHeaderSelect,
+			};
+			Controls.Add(View);
+			View.CellValueNeeded += (s, e) => { var c = ViewCell(e.RowIndex, e.ColumnIndex); e.Value = c == null ? null : c.Value; };
+			View.CellValuePushed += (s, e) => { var c = ViewCell(e.RowIndex, e.ColumnIndex); if (c != null) c.SetValueFromUser(e.Value); };
+			View.CellFormatting += ViewCellFormatting;
+			View.CurrentCellChanged += (s, e) => { if (!syncing) ActivateFromView(); };
+			View.DataError += (s, e) => { e.ThrowException = false; };
+			View.MouseDown += (s, e) => OnMouseDown(e);
+			View.MouseUp += (s, e) => OnMouseUp(e);
+			View.MouseClick += (s, e) => OnMouseClick(e);
+			View.MouseDoubleClick += (s, e) => OnMouseDoubleClick(e);
+			View.Click += (s, e) => OnClick(e);
+			View.DoubleClick += (s, e) => OnDoubleClick(e);
+			View.KeyDown += (s, e) => OnKeyDown(e);
+			View.KeyPress += (s, e) => OnKeyPress(e);
+			View.KeyUp += (s, e) => OnKeyUp(e);
+			View.Enter += (s, e) => OnEnter(e);
+			View.Leave += (s, e) => { UpdateData(); };
+		}
+
+		#region Binding
+
+		[DefaultValue(null)]
+		public object DataSource
+		{
+			get { return dataSource; }
+			set { SetDataBinding(value, dataMember); }
+		}
+
+		[DefaultValue("")]
+		public string DataMember
+		{
+			get { return dataMember; }
+			set { SetDataBinding(dataSource, value); }
+		}
+
+		public void SetDataBinding(object dataSource, string dataMember)
+		{
+			SetDataBinding(dataSource, dataMember, false);
+		}
+
+		public void SetDataBinding(object dataSource, string dataMember, bool hideNewColumns)
+		{
+			this.dataSource = dataSource;
+			this.dataMember = dataMember ?? "";
+			if (initializing == 0) Bind(hideNewColumns);
+		}
+
+		public UltraGridLayout DisplayLayout { get { return layout; } }
+
+		/// <summary>The rows of the first band.</summary>
+		public RowsCollection Rows
+		{
+			get { return rows ?? (rows = new RowsCollection(layout.Bands.Count > 0 ? layout.Bands[0] : null, null, null)); }
+		}
+
+		internal IList BoundList { get { return boundList; } }
+
+		internal bool Syncing { get { return syncing; } }
+
+		/// <summary>Runs a change of the DataGridView without taking its events back as user actions.</summary>
+		internal void RunSynced(Action action)
+		{
+			bool was = syncing;
+			syncing = true;
+			try { action(); }
+			finally { syncing = was; }
+		}
+
+		private void Bind(bool hideNewColumns)
+		{
+			if (hookedList != null) hookedList.ListChanged -= ListChanged;
+			hookedList = null;
+			activeRow = null;
+			activeCell = null;
+			if (selected != null) selected.Clear();
+			object source = dataSource;
+			string member = dataMember;
+			if (source is DataSet && member.Length == 0 && ((DataSet)source).Tables.Count > 0)
+				source = ((DataSet)source).Tables[0];
+			boundList = source == null ? null : ListBindingHelper.GetList(source, member) as IList;
+			layout.Bands.Build(boundList, hideNewColumns);
+			hookedList = boundList as IBindingList;
+			if (hookedList != null) hookedList.ListChanged += ListChanged;
+			rows = new RowsCollection(layout.Bands.Count > 0 ? layout.Bands[0] : null, null, boundList);
+			OnInitializeLayout(new InitializeLayoutEventArgs(layout));
+			rows.EnsureRows();
+			RefreshView();
+		}
+
+		private void ListChanged(object sender, ListChangedEventArgs e)
+		{
+			if (e.ListChangedType == ListChangedType.PropertyDescriptorAdded || e.ListChangedType == ListChangedType.PropertyDescriptorDeleted
+				|| e.ListChangedType == ListChangedType.PropertyDescriptorChanged)
+			{
+				Bind(false);
+				return;
+			}
+			rows.Reload(e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < boundList.Count ? boundList[e.NewIndex] : null);
+			RefreshView();
+		}
+
+		internal void FireInitializeRow(UltraGridRow row, bool reInitialize)
+		{
+			OnInitializeRow(new InitializeRowEventArgs(row, reInitialize));
+		}
+
+		protected virtual void OnInitializeLayout(InitializeLayoutEventArgs e)
+		{
+			if (InitializeLayout != null) InitializeLayout(this, e);
+		}
+
+		protected virtual void OnInitializeRow(InitializeRowEventArgs e)
+		{
+			if (InitializeRow != null) InitializeRow(this, e);
+		}
+
+		/// <summary>Writes pending edits of every row back to the data source.</summary>
+		public bool UpdateData()
+		{
+			if (View.IsCurrentCellInEditMode) View.EndEdit();
+			if (rows != null) rows.CommitAll();
+			return true;
+		}
+
+		public void BeginInit() { initializing++; }
+
+		public void EndInit()
+		{
+			if (initializing > 0 && --initializing == 0 && dataSource != null) Bind(false);
+		}
+
+		#endregion
+
+		#region Active row and cell, selection
+
+		public Selected Selected { get { return selected ?? (selected = new Selected(this)); } }
+
+		public UltraGridRow ActiveRow
+		{
+			get { return activeRow; }
+			set { SetActive(value, value == null ? null : (activeCell != null && activeCell.Row == value ? activeCell : null)); }
+		}
+
+		public UltraGridCell ActiveCell
+		{
+			get { return activeCell; }
+			set { SetActive(value == null ? activeRow : value.Row, value); }
+		}
+
+		internal void SetActive(UltraGridRow row, UltraGridCell cell)
+		{
+			if (cell != activeCell && activeCell != null && !OnBeforeCellDeactivate()) return;
+			if (row != activeRow)
+			{
+				if (row != null && !OnBeforeRowActivate(row)) return;
+				UltraGridRow old = activeRow;
+				activeRow = row;
+				if (old != null) old.Update();
+				activeCell = cell;
+				SyncViewToActive();
+				if (row != null) OnAfterRowActivate();
+			}
+			else
+			{
+				activeCell = cell;
+				SyncViewToActive();
+			}
+			if (cell != null) OnAfterCellActivate();
+		}
+
+		private void ActivateFromView()
+		{
+			DataGridViewCell vc = View.CurrentCell;
+			if (vc == null) return;
+			UltraGridRow row = vc.RowIndex >= 0 && vc.RowIndex < viewRows.Count ? viewRows[vc.RowIndex] : null;
+			UltraGridCell cell = row != null && vc.ColumnIndex < viewColumns.Count ? row.Cells[viewColumns[vc.ColumnIndex]] : null;
+			if (row != activeRow || cell != activeCell) SetActive(row, cell);
+		}
+
+		private void SyncViewToActive()
+		{
+			if (syncing) return;
+			syncing = true;
+			try
+			{
+				int r = activeRow == null ? -1 : viewRows.IndexOf(activeRow);
+				int c = activeCell == null ? -1 : viewColumns.IndexOf(activeCell.Column);
+				if (r < 0) { View.CurrentCell = null; return; }
+				if (c < 0) c = View.CurrentCell != null ? View.CurrentCell.ColumnIndex : FirstVisibleViewColumn();
+				if (c >= 0 && c < View.ColumnCount) View.CurrentCell = View.Rows[r].Cells[c];
+			}
+			catch (InvalidOperationException) { }
+			finally { syncing = false; }
+		}
+
+		private int FirstVisibleViewColumn()
+		{
+			for (int i = 0; i < View.ColumnCount; i++) if (View.Columns[i].Visible) return i;
+			return -1;
+		}
+
+		protected virtual bool OnBeforeRowActivate(UltraGridRow row) { return true; }
+		protected virtual void OnAfterRowActivate() { }
+		protected virtual bool OnBeforeCellDeactivate() { return true; }
+		protected virtual void OnAfterCellActivate() { }
+
+		#endregion
+
+		#region View
+
+		/// <summary>Shows the current columns and rows of the first band in the DataGridView.</summary>
+		internal void RefreshView()
+		{
+			if (syncing) return;
+			syncing = true;
+			try
+			{
+				viewColumns.Clear();
+				viewRows.Clear();
+				View.Rows.Clear();
+				View.Columns.Clear();
+				UltraGridBand band = layout.Bands.Count > 0 ? layout.Bands[0] : null;
+				if (band == null) return;
+				View.ColumnHeadersVisible = band.ColHeadersVisible;
+				foreach (UltraGridColumn col in band.Columns.InVisibleOrder())
+				{
+					DataGridViewColumn vc = col.CreateViewColumn();
+					viewColumns.Add(col);
+					View.Columns.Add(vc);
+				}
+				foreach (UltraGridRow row in Rows.SortedRows)
+					if (!row.HiddenResolved) viewRows.Add(row);
+				View.RowCount = viewRows.Count;
+				View.ReadOnly = !band.AllowsUpdate;
+			}
+			finally { syncing = false; }
+			SyncViewToActive();
+			if (selected != null) selected.WriteToView();
+			OnRowsRefreshed();
+		}
+
+		/// <summary>The rows shown were made again (UltraCombo lists them).</summary>
+		protected virtual void OnRowsRefreshed() { }
+
+		internal void InvalidateRow(UltraGridRow row)
+		{
+			int i = viewRows.IndexOf(row);
+			if (i >= 0 && i < View.RowCount) View.InvalidateRow(i);
+		}
+
+		internal int ViewIndexOf(UltraGridRow row) { return viewRows.IndexOf(row); }
+
+		internal UltraGridRow ViewRow(int index) { return index >= 0 && index < viewRows.Count ? viewRows[index] : null; }
+
+		internal int ViewRowCount { get { return viewRows.Count; } }
+
+		internal UltraGridColumn ViewColumn(int index) { return index >= 0 && index < viewColumns.Count ? viewColumns[index] : null; }
+
+		internal UltraGridCell ViewCell(int rowIndex, int columnIndex)
+		{
+			UltraGridRow row = ViewRow(rowIndex);
+			UltraGridColumn col = ViewColumn(columnIndex);
+			return row == null || col == null ? null : row.Cells[col];
+		}
+
+		private void ViewCellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
+		{
+			UltraGridCell cell = ViewCell(e.RowIndex, e.ColumnIndex);
+			if (cell == null) return;
+			if (cell.Column.ValueList != null && !(e.Value is bool))
+			{
+				e.Value = cell.Text;
+				e.FormattingApplied = true;
+			}
+			Color back = cell.ResolveBackColor();
+			if (!back.IsEmpty) e.CellStyle.BackColor = back;
+			Color fore = cell.ResolveForeColor();
+			if (!fore.IsEmpty) e.CellStyle.ForeColor = fore;
+		}
+
+		#endregion
+
+		protected override void Dispose(bool disposing)
+		{
+			if (disposing && hookedList != null) hookedList.ListChanged -= ListChanged;
+			base.Dispose(disposing);
+		}
+	}
+}

@@ -1,0 +1,165 @@
+// Stand-in for Infragistics.Win.UltraWinGrid.UltraGridCell (Infragistics is not served): the cell of a row and
+// column. Its Value is read from and written to the row's list item (through the column's property); an
+// unbound column keeps the value in the cell.
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Globalization;
+
+namespace Infragistics.Win.UltraWinGrid
+{
+	public class UltraGridCell
+	{
+		private readonly UltraGridRow row;
+		private readonly UltraGridColumn column;
+		private object unboundValue;
+		private AppearanceBase appearance;
+		private Activation? activation;
+		private ColumnStyle style;
+
+		internal UltraGridCell(UltraGridRow row, UltraGridColumn column)
+		{
+			this.row = row;
+			this.column = column;
+		}
+
+		public UltraGridRow Row { get { return row; } }
+		public UltraGridColumn Column { get { return column; } }
+		public UltraGridBand Band { get { return row.Band; } }
+		public object Tag { get; set; }
+		public string ToolTipText { get; set; }
+		public bool TabStop { get; set; }
+		public ValueList ValueList { get; set; }
+
+		public object Value
+		{
+			get
+			{
+				if (column.Property == null || row.ListObject == null) return unboundValue;
+				try { return column.Property.GetValue(row.ListObject); }
+				catch (Exception) { return DBNull.Value; }
+			}
+			set { SetValue(value, false); }
+		}
+
+		/// <summary>The value as the grid shows it: the value list's text, else formatted with the column's Format.</summary>
+		public string Text
+		{
+			get
+			{
+				object v = Value;
+				if (v == null || v is DBNull) return "";
+				ValueList vl = ValueList ?? column.ValueList;
+				if (vl != null)
+				{
+					string t = vl.GetText(v);
+					if (t != null) return t;
+				}
+				if (!string.IsNullOrEmpty(column.Format) && v is IFormattable)
+					return ((IFormattable)v).ToString(column.Format, CultureInfo.CurrentCulture);
+				return Convert.ToString(v, CultureInfo.CurrentCulture);
+			}
+		}
+
+		/// <summary>A value typed into the DataGridView: BeforeCellUpdate, the write, then AfterCellUpdate.</summary>
+		internal void SetValueFromUser(object value)
+		{
+			SetValue(value, true);
+		}
+
+		private void SetValue(object value, bool fromUser)
+		{
+			object v = ToColumnType(value);
+			UltraGrid grid = row.Grid as UltraGrid;
+			if (fromUser && grid != null && !grid.FireBeforeCellUpdate(this, v)) return;
+			if (column.Property == null || row.ListObject == null) unboundValue = v;
+			else
+			{
+				column.Property.SetValue(row.ListObject, v);
+				row.MarkEdited();
+			}
+			row.Invalidate();
+			if (grid != null) grid.FireAfterCellUpdate(this);
+		}
+
+		private object ToColumnType(object value)
+		{
+			Type t = column.DataType;
+			if (value == null || value is DBNull) return column.Property == null ? value : (object)DBNull.Value;
+			if (t == null || t == typeof(object) || t.IsInstanceOfType(value)) return value;
+			string s = value as string;
+			if (s != null && s.Trim().Length == 0 && t != typeof(string)) return DBNull.Value;
+			try { return Convert.ChangeType(value, t, CultureInfo.CurrentCulture); }
+			catch (Exception) { return value; }
+		}
+
+		public AppearanceBase Appearance
+		{
+			get { return appearance ?? (appearance = new Appearance()); }
+			set { appearance = value; row.Invalidate(); }
+		}
+
+		/// <summary>Colour to paint: the cell's, else the row's, else the column's, else the Override's cell appearance.</summary>
+		internal Color ResolveBackColor()
+		{
+			if (appearance != null && !appearance.BackColor.IsEmpty) return appearance.BackColor;
+			if (row.HasAppearance && !row.Appearance.BackColor.IsEmpty) return row.Appearance.BackColor;
+			if (column.HasCellAppearance && !column.CellAppearance.BackColor.IsEmpty) return column.CellAppearance.BackColor;
+			return Color.Empty;
+		}
+
+		internal Color ResolveForeColor()
+		{
+			if (appearance != null && !appearance.ForeColor.IsEmpty) return appearance.ForeColor;
+			if (row.HasAppearance && !row.Appearance.ForeColor.IsEmpty) return row.Appearance.ForeColor;
+			if (column.HasCellAppearance && !column.CellAppearance.ForeColor.IsEmpty) return column.CellAppearance.ForeColor;
+			return Color.Empty;
+		}
+
+		public Activation Activation
+		{
+			get { return activation ?? (row.Activation > column.CellActivation ? row.Activation : column.CellActivation); }
+			set { activation = value; }
+		}
+
+		internal bool CanEdit { get { return Activation == Activation.AllowEdit && (row.Band == null || row.Band.AllowsUpdate); } }
+
+		public ColumnStyle Style
+		{
+			get { return style; }
+			set { style = value; }
+		}
+
+		internal ColumnStyle StyleResolved { get { return style != ColumnStyle.Default ? style : column.StyleResolved; } }
+
+		public bool Activated
+		{
+			get { UltraGridBase g = row.Grid; return g != null && g.ActiveCell == this; }
+			set { UltraGridBase g = row.Grid; if (g != null && value) g.ActiveCell = this; }
+		}
+
+		public bool Activate()
+		{
+			Activated = true;
+			return Activated;
+		}
+
+		public bool Selected
+		{
+			get { UltraGridBase g = row.Grid; return g != null && g.Selected.Cells.Contains(this); }
+			set
+			{
+				UltraGridBase g = row.Grid;
+				if (g == null) return;
+				if (value) g.Selected.Cells.Add(this); else g.Selected.Cells.Remove(this);
+			}
+		}
+
+		public bool IsInEditMode
+		{
+			get { UltraGrid g = row.Grid as UltraGrid; return g != null && g.ActiveCell == this && g.IsInEditMode; }
+		}
+
+		public override string ToString() { return Text; }
+	}
+}

@@ -1,0 +1,90 @@
+// Stand-in for Infragistics.Win.UltraWinGrid.UltraGridLayout (Infragistics is not served): the DisplayLayout
+// of a grid, holding its bands, the default Override, appearance and the look-and-feel settings the code sets.
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace Infragistics.Win.UltraWinGrid
+{
+	public class UltraGridLayout
+	{
+		private readonly UltraGridBase grid;
+		private readonly BandsCollection bands;
+		private UltraGridOverride overrideObj;
+		private Appearance appearance;
+		private Appearance captionAppearance;
+		private ValueListsCollection valueLists;
+		private GroupByBox groupByBox;
+		private EmptyRowSettings emptyRowSettings;
+		private AutoFitStyle autoFitStyle;
+
+		internal UltraGridLayout(UltraGridBase grid)
+		{
+			this.grid = grid;
+			bands = new BandsCollection(this);
+		}
+
+		public UltraGridBase Grid { get { return grid; } }
+		public BandsCollection Bands { get { return bands; } }
+
+		/// <summary>The elements of the grid as shown now.</summary>
+		public UIElement UIElement { get { return new UltraGridUIElement(grid); } }
+
+		public BandsSerializer BandsSerializer { get { return new BandsSerializer(bands); } }
+		public RowsCollection Rows { get { return grid.Rows; } }
+		public UltraGridRow ActiveRow { get { return grid.ActiveRow; } set { grid.ActiveRow = value; } }
+
+		public UltraGridOverride Override
+		{
+			get { return overrideObj ?? (overrideObj = new UltraGridOverride(this)); }
+			set { overrideObj = value; if (value != null) value.Layout = this; }
+		}
+
+		public Appearance Appearance
+		{
+			get { return appearance ?? (appearance = new Appearance()); }
+			set { appearance = value; ApplyAppearance(); }
+		}
+
+		public Appearance CaptionAppearance
+		{
+			get { return captionAppearance ?? (captionAppearance = new Appearance()); }
+			set { captionAppearance = value; }
+		}
+
+		public ValueListsCollection ValueLists { get { return valueLists ?? (valueLists = new ValueListsCollection()); } }
+		public GroupByBox GroupByBox { get { return groupByBox ?? (groupByBox = new GroupByBox()); } }
+		public EmptyRowSettings EmptyRowSettings { get { return emptyRowSettings ?? (emptyRowSettings = new EmptyRowSettings()); } }
+
+		public AutoFitStyle AutoFitStyle
+		{
+			get { return autoFitStyle; }
+			set { autoFitStyle = value; ApplyAutoFit(); }
+		}
+
+		public UIElementBorderStyle BorderStyle { get; set; }
+		public bool CaptionVisible { get; set; }
+		public int MaxColScrollRegions { get; set; }
+		public int MaxRowScrollRegions { get; set; }
+		public ScrollBounds ScrollBounds { get; set; }
+		public ScrollStyle ScrollStyle { get; set; }
+		public ViewStyleBand ViewStyleBand { get; set; }
+		public Scrollbars Scrollbars { get; set; }
+		public Color SelectionOverlayColor { get; set; }
+		public Color SelectionOverlayBorderColor { get; set; }
+		public int SelectionOverlayBorderThickness { get; set; }
+		public bool UseFixedHeaders { get; set; }
+		public bool ColumnChooserEnabled { get; set; }
+
+		internal void ApplyAppearance()
+		{
+			if (appearance != null && !appearance.BackColor.IsEmpty) grid.View.BackgroundColor = appearance.BackColor;
+		}
+
+		internal void ApplyAutoFit()
+		{
+			grid.View.AutoSizeColumnsMode = autoFitStyle == AutoFitStyle.ResizeAllColumns ? DataGridViewAutoSizeColumnsMode.Fill : DataGridViewAutoSizeColumnsMode.None;
+		}
+	}
+}
