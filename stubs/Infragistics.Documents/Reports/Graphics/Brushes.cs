@@ -1,0 +1,15 @@
+// Stand-in for Infragistics.Documents.Reports.Graphics.Brushes (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+
+namespace Infragistics.Documents.Reports.Graphics
+{
+    /// <summary>Ready-made brushes.</summary>
+    public static class Brushes
+    {
+        public static Brush Black { get { return new SolidColorBrush(Color.Black); } }
+        public static Brush Gray { get { return new SolidColorBrush(Color.Gray); } }
+        public static Brush LightGray { get { return new SolidColorBrush(Color.LightGray); } }
+        public static Brush White { get { return new SolidColorBrush(Color.White); } }
+    }
+}

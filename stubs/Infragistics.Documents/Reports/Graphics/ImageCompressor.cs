@@ -1,0 +1,13 @@
+// Stand-in for Infragistics.Documents.Reports.Graphics.ImageCompressor (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+
+namespace Infragistics.Documents.Reports.Graphics
+{
+    /// <summary>How an image is compressed in the document.</summary>
+    public class ImageCompressor
+    {
+        internal ImageCompressor(string name) { Name = name; }
+        internal string Name { get; }
+    }
+}

@@ -1,0 +1,12 @@
+// Stand-in for Infragistics.Documents.Reports.Graphics.ImagePreferences (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+
+namespace Infragistics.Documents.Reports.Graphics
+{
+    /// <summary>Settings of an image in the document.</summary>
+    public class ImagePreferences
+    {
+        public ImageCompressor Compressor { get; set; }
+    }
+}

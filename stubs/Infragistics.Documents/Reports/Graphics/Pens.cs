@@ -1,0 +1,15 @@
+// Stand-in for Infragistics.Documents.Reports.Graphics.Pens (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+
+namespace Infragistics.Documents.Reports.Graphics
+{
+    /// <summary>Ready-made pens.</summary>
+    public static class Pens
+    {
+        public static Pen Black { get { return new Pen(Color.Black); } }
+        public static Pen Gray { get { return new Pen(Color.Gray); } }
+        public static Pen LightGray { get { return new Pen(Color.LightGray); } }
+        public static Pen White { get { return new Pen(Color.White); } }
+    }
+}

@@ -1,0 +1,15 @@
+// Stand-in for Infragistics.Documents.Reports.Graphics.Point (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+
+namespace Infragistics.Documents.Reports.Graphics
+{
+    /// <summary>A point in points from the top left corner.</summary>
+    public class Point
+    {
+        public Point() { }
+        public Point(float x, float y) { X = x; Y = y; }
+        public float X { get; set; }
+        public float Y { get; set; }
+    }
+}

@@ -1,0 +1,23 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Alignment (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using System.IO;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Section;
+
+namespace Infragistics.Documents.Reports.Report
+{
+    /// <summary>Alignment on one axis.</summary>
+    public enum Alignment
+    {
+        Left,
+        Center,
+        Right,
+        Top,
+        Bottom,
+        Middle,
+        Near,
+        Far,
+        Justify
+    }
+}

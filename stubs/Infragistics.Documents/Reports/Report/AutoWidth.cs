@@ -1,0 +1,16 @@
+// Stand-in for Infragistics.Documents.Reports.Report.AutoWidth (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using System.IO;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Section;
+
+namespace Infragistics.Documents.Reports.Report
+{
+    /// <summary>The width of the content.</summary>
+    public class AutoWidth : Width
+    {
+        public static readonly AutoWidth Instance = new AutoWidth();
+        public override WidthType Type { get { return WidthType.Auto; } }
+    }
+}

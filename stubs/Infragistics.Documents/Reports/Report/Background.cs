@@ -1,0 +1,18 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Background (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using System.IO;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Section;
+
+namespace Infragistics.Documents.Reports.Report
+{
+    /// <summary>The fill behind an element: a brush and an optional drawing.</summary>
+    public class Background
+    {
+        public Background(Brush brush) { Brush = brush; }
+        public Background(Brush brush, IDrawing drawing) { Brush = brush; Drawing = drawing; }
+        public Brush Brush { get; set; }
+        public IDrawing Drawing { get; set; }
+    }
+}

@@ -1,0 +1,12 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Band.BandPart (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+
+namespace Infragistics.Documents.Reports.Report.Band
+{
+    internal class BandPart : ContainerBlock, IBandHeader, IBandFooter
+    {
+        public bool Repeat { get; set; }
+    }
+}

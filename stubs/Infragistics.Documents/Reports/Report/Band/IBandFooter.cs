@@ -1,0 +1,16 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Band.IBandFooter (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+
+namespace Infragistics.Documents.Reports.Report.Band
+{
+    /// <summary>The footer of a band.</summary>
+    public interface IBandFooter : IContainer
+    {
+        bool Repeat { get; set; }
+        Height Height { get; set; }
+        Background Background { get; set; }
+        Borders Borders { get; set; }
+    }
+}

@@ -1,0 +1,13 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Grid.GridColumn (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+using RA = Infragistics.Documents.Reports.Report.Alignment;
+
+namespace Infragistics.Documents.Reports.Report.Grid
+{
+    internal class GridColumn : IGridColumn
+    {
+        public Width Width { get; set; }
+    }
+}

@@ -1,0 +1,20 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Grid.GridRow (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+using RA = Infragistics.Documents.Reports.Report.Alignment;
+
+namespace Infragistics.Documents.Reports.Report.Grid
+{
+    internal class GridRow : IGridRow
+    {
+        internal readonly List<GridCell> Cells = new List<GridCell>();
+        public Height Height { get; set; }
+        public IGridCell AddCell()
+        {
+            GridCell cell = new GridCell(this);
+            Cells.Add(cell);
+            return cell;
+        }
+    }
+}

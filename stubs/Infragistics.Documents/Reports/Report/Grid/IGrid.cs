@@ -1,0 +1,21 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Grid.IGrid (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+using RA = Infragistics.Documents.Reports.Report.Alignment;
+
+namespace Infragistics.Documents.Reports.Report.Grid
+{
+    /// <summary>A grid: columns, and rows of cells that may span several columns and rows.</summary>
+    public interface IGrid
+    {
+        Width Width { get; set; }
+        Height Height { get; set; }
+        Margins Margins { get; set; }
+        Paddings Paddings { get; set; }
+        Background Background { get; set; }
+        Borders Borders { get; set; }
+        IGridColumn AddColumn();
+        IGridRow AddRow();
+    }
+}

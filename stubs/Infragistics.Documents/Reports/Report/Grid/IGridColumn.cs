@@ -1,0 +1,14 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Grid.IGridColumn (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+using RA = Infragistics.Documents.Reports.Report.Alignment;
+
+namespace Infragistics.Documents.Reports.Report.Grid
+{
+    /// <summary>A grid column.</summary>
+    public interface IGridColumn
+    {
+        Width Width { get; set; }
+    }
+}

@@ -1,0 +1,12 @@
+// Stand-in for Infragistics.Documents.Reports.Report.HeightType (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using System.IO;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Section;
+
+namespace Infragistics.Documents.Reports.Report
+{
+    /// <summary>The kinds of height.</summary>
+    public enum HeightType { Auto, Fixed, Relative, Max }
+}

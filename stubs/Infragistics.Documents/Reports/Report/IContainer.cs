@@ -1,0 +1,27 @@
+// Stand-in for Infragistics.Documents.Reports.Report.IContainer (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Grid;
+using Infragistics.Documents.Reports.Report.Table;
+using Infragistics.Documents.Reports.Report.Text;
+using Infragistics.Documents.Reports.Report.Tree;
+using RA = Infragistics.Documents.Reports.Report.Alignment;
+
+namespace Infragistics.Documents.Reports.Report
+{
+    /// <summary>Something that content elements can be added to.</summary>
+    public interface IContainer
+    {
+        IText AddText();
+        ITable AddTable();
+        IGrid AddGrid();
+        IImage AddImage(Image image);
+        ICanvas AddCanvas();
+        ISite AddSite();
+        IRule AddRule();
+        ITree AddTree();
+        IGroup AddGroup();
+        void AddDummy();
+    }
+}

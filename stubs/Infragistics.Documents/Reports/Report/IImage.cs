@@ -1,0 +1,23 @@
+// Stand-in for Infragistics.Documents.Reports.Report.IImage (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Grid;
+using Infragistics.Documents.Reports.Report.Table;
+using Infragistics.Documents.Reports.Report.Text;
+using Infragistics.Documents.Reports.Report.Tree;
+using RA = Infragistics.Documents.Reports.Report.Alignment;
+
+namespace Infragistics.Documents.Reports.Report
+{
+    /// <summary>An image placed in the flow.</summary>
+    public interface IImage
+    {
+        Width Width { get; set; }
+        Height Height { get; set; }
+        Margins Margins { get; set; }
+        Paddings Paddings { get; set; }
+        ContentAlignment Alignment { get; set; }
+        void SetTransparentColor(string color);
+    }
+}

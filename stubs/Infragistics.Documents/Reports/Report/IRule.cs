@@ -1,0 +1,19 @@
+// Stand-in for Infragistics.Documents.Reports.Report.IRule (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Grid;
+using Infragistics.Documents.Reports.Report.Table;
+using Infragistics.Documents.Reports.Report.Text;
+using Infragistics.Documents.Reports.Report.Tree;
+using RA = Infragistics.Documents.Reports.Report.Alignment;
+
+namespace Infragistics.Documents.Reports.Report
+{
+    /// <summary>A horizontal line.</summary>
+    public interface IRule
+    {
+        Pen Pen { get; set; }
+        Margins Margins { get; set; }
+    }
+}

@@ -1,0 +1,16 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Lines (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using System.IO;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Section;
+
+namespace Infragistics.Documents.Reports.Report
+{
+    /// <summary>The connector lines of a tree node.</summary>
+    public class Lines
+    {
+        public Lines(Pen pen) { Pen = pen; }
+        public Pen Pen { get; set; }
+    }
+}

@@ -1,0 +1,16 @@
+// Stand-in for Infragistics.Documents.Reports.Report.MaxHeight (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using System.IO;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Section;
+
+namespace Infragistics.Documents.Reports.Report
+{
+    /// <summary>All the height left.</summary>
+    public class MaxHeight : Height
+    {
+        public static readonly MaxHeight Instance = new MaxHeight();
+        public override HeightType Type { get { return HeightType.Max; } }
+    }
+}

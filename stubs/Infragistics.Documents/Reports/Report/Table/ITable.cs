@@ -1,0 +1,22 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Table.ITable (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+using RA = Infragistics.Documents.Reports.Report.Alignment;
+
+namespace Infragistics.Documents.Reports.Report.Table
+{
+    /// <summary>A table: rows of cells, with an optional header repeated on each page.</summary>
+    public interface ITable
+    {
+        Width Width { get; set; }
+        Height Height { get; set; }
+        Margins Margins { get; set; }
+        Paddings Paddings { get; set; }
+        Background Background { get; set; }
+        Borders Borders { get; set; }
+        bool KeepSolid { get; set; }
+        ITableHeader Header { get; }
+        ITableRow AddRow();
+    }
+}

@@ -1,0 +1,22 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Table.ITableCell (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+using RA = Infragistics.Documents.Reports.Report.Alignment;
+
+namespace Infragistics.Documents.Reports.Report.Table
+{
+    /// <summary>A table cell; it holds elements.</summary>
+    public interface ITableCell : IContainer
+    {
+        Width Width { get; set; }
+        Height Height { get; set; }
+        Margins Margins { get; set; }
+        Paddings Paddings { get; set; }
+        Background Background { get; set; }
+        Borders Borders { get; set; }
+        ContentAlignment Alignment { get; set; }
+        ITableRow Parent { get; }
+        Height GetHeight();
+    }
+}

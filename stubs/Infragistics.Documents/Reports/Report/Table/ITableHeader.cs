@@ -1,0 +1,16 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Table.ITableHeader (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+using RA = Infragistics.Documents.Reports.Report.Alignment;
+
+namespace Infragistics.Documents.Reports.Report.Table
+{
+    /// <summary>The header row of a table.</summary>
+    public interface ITableHeader
+    {
+        bool Repeat { get; set; }
+        Height Height { get; set; }
+        ITableCell AddCell();
+    }
+}

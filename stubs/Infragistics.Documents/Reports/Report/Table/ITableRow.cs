@@ -1,0 +1,17 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Table.ITableRow (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+using RA = Infragistics.Documents.Reports.Report.Alignment;
+
+namespace Infragistics.Documents.Reports.Report.Table
+{
+    /// <summary>A table row.</summary>
+    public interface ITableRow
+    {
+        Height Height { get; set; }
+        bool KeepSolid { get; set; }
+        bool KeepWithNext { get; set; }
+        ITableCell AddCell();
+    }
+}

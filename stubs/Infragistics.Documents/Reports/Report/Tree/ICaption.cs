@@ -1,0 +1,16 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Tree.ICaption (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+
+namespace Infragistics.Documents.Reports.Report.Tree
+{
+    /// <summary>The caption of a tree node; it holds elements.</summary>
+    public interface ICaption : IContainer
+    {
+        Paddings Paddings { get; set; }
+        Margins Margins { get; set; }
+        Background Background { get; set; }
+        Borders Borders { get; set; }
+    }
+}

@@ -1,0 +1,18 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Tree.INode (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+
+namespace Infragistics.Documents.Reports.Report.Tree
+{
+    /// <summary>A tree node.</summary>
+    public interface INode
+    {
+        ICaption Caption { get; }
+        float Indent { get; set; }
+        float Interval { get; set; }
+        Lines Lines { get; set; }
+        object Parent { get; }
+        INode AddNode();
+    }
+}

@@ -1,0 +1,36 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Tree.Node (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+
+namespace Infragistics.Documents.Reports.Report.Tree
+{
+    /// <summary>A node: its caption, then its children indented.</summary>
+    internal class Node : INode
+    {
+        private readonly Caption _caption = new Caption();
+        internal readonly List<Node> Children = new List<Node>();
+
+        internal Node(object parent) { Parent = parent; }
+
+        public ICaption Caption { get { return _caption; } }
+        public float Indent { get; set; } = 10f;
+        public float Interval { get; set; }
+        public Lines Lines { get; set; }
+        public object Parent { get; }
+
+        public INode AddNode()
+        {
+            Node node = new Node(this);
+            Children.Add(node);
+            return node;
+        }
+
+        internal IEnumerable<Block> Pieces(PdfRenderer r, float indent)
+        {
+            foreach (Block p in _caption.Pieces(r)) yield return new Indented(p, indent);
+            foreach (Node child in Children)
+                foreach (Block p in child.Pieces(r, indent + Indent)) yield return p;
+        }
+    }
+}

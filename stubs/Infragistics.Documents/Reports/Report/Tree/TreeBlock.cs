@@ -1,0 +1,33 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Tree.TreeBlock (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Report;
+
+namespace Infragistics.Documents.Reports.Report.Tree
+{
+    internal class TreeBlock : Block, ITree
+    {
+        private readonly Node _root;
+        internal TreeBlock() { _root = new Node(this); _root.Indent = 0; }
+        public INode Root { get { return _root; } }
+
+        internal override IEnumerable<Block> Pieces(PdfRenderer r) { return _root.Pieces(r, 0); }
+
+        internal override float MeasureContent(PdfRenderer r, float width)
+        {
+            float h = 0;
+            foreach (Block p in Pieces(r)) h += p.Measure(r, width);
+            return h;
+        }
+
+        internal override void DrawContent(PdfRenderer r, float x, float y, float width, float height)
+        {
+            foreach (Block p in Pieces(r))
+            {
+                float h = p.Measure(r, width);
+                p.Draw(r, x, y, width, h);
+                y += h;
+            }
+        }
+    }
+}

@@ -1,0 +1,15 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Width (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using System.IO;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Section;
+
+namespace Infragistics.Documents.Reports.Report
+{
+    /// <summary>The width of an element.</summary>
+    public abstract class Width
+    {
+        public abstract WidthType Type { get; }
+    }
+}

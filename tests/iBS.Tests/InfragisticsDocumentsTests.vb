@@ -1,0 +1,79 @@
+' Tests of the Infragistics.Documents stand-in: a report published as PDF and an Excel workbook
+' saved and loaded, along the paths the VB code takes.
+Imports System.IO
+Imports System.Text
+Imports Infragistics.Documents.Reports.Report
+Imports Infragistics.Documents.Reports.Report.Section
+Imports Infragistics.Documents.Reports.Report.Table
+Imports Infragistics.Documents.Reports.Report.Text
+Imports PdfSharp.Pdf
+Imports PdfSharp.Pdf.IO
+Imports Xunit
+
+Public Class InfragisticsDocumentsTests
+
+    Private Shared Function PageText(page As PdfPage) As String
+        Dim sb As New StringBuilder()
+        For i As Integer = 0 To page.Contents.Elements.Count - 1
+            Dim content As PdfDictionary = page.Contents.Elements.GetDictionary(i)
+            sb.Append(Encoding.GetEncoding(1252).GetString(content.Stream.UnfilteredValue))
+        Next
+        Return sb.ToString()
+    End Function
+
+    <Fact>
+    Public Sub ReportWithTextAndTablePublishesPdfWithPagesAndNumbers()
+        Dim pdf As String = Path.Combine(Path.GetTempPath(), "ibs_report_" & Guid.NewGuid().ToString("N") & ".pdf")
+        Dim report As New Report()
+        Dim section As ISection = report.AddSection()
+        Dim pn As PageNumbering = section.PageNumbering
+        pn.Template = "Seite [Page #] von [TotalPages]"
+        pn.SkipFirst = False
+        pn.First = 1
+        pn.Alignment.Vertical = Alignment.Bottom
+        pn.Alignment.Horizontal = Alignment.Left
+        Dim text As IText = section.AddText()
+        text.AddContent("Kalkulation Projekt 4711")
+        Dim table As ITable = section.AddTable()
+        table.Header.Repeat = True
+        table.Header.AddCell().AddText().AddContent("Position")
+        For i As Integer = 1 To 120
+            table.AddRow().AddCell().AddText().AddContent("Zeile " & i)
+        Next
+        report.Publish(pdf, FileFormat.PDF)
+
+        Using doc As PdfDocument = PdfReader.Open(pdf, PdfDocumentOpenMode.Import)
+            Assert.True(doc.PageCount >= 2)
+            Dim first As String = PageText(doc.Pages(0))
+            Assert.Contains("Kalkulation Projekt 4711", first)
+            Assert.Contains("Seite 1 von " & doc.PageCount, first)
+            Dim last As String = PageText(doc.Pages(doc.PageCount - 1))
+            Assert.Contains("Zeile 120", last)
+            Assert.Contains("Position", last)
+        End Using
+        File.Delete(pdf)
+    End Sub
+
+    <Fact>
+    Public Sub WorkbookSavedAndLoadedKeepsSheetsAndValues()
+        Dim xlsx As String = Path.Combine(Path.GetTempPath(), "ibs_book_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Dim book As New Infragistics.Documents.Excel.Workbook(Infragistics.Documents.Excel.WorkbookFormat.Excel2007)
+        Dim sheet As Infragistics.Documents.Excel.Worksheet = book.Worksheets.Add("Daten")
+        sheet.Rows(0).Cells(0).Value = "BLZ"
+        sheet.Rows(1).Cells(0).Value = "10020030"
+        sheet.Rows(1).Cells(2).Value = 12.5
+        sheet.Rows(2).Cells(27).Value = True
+        book.Save(xlsx)
+
+        Dim loaded As Infragistics.Documents.Excel.Workbook = Infragistics.Documents.Excel.Workbook.Load(xlsx)
+        Dim ws As Infragistics.Documents.Excel.Worksheet = loaded.Worksheets(0)
+        Assert.Equal("Daten", ws.Name)
+        Assert.Equal("BLZ", ws.Rows(0).Cells(0).Value)
+        Assert.Equal("10020030", ws.Rows(1).Cells(0).Value)
+        Assert.Equal(12.5, ws.Rows(1).Cells(2).Value)
+        Assert.Equal(True, ws.Rows(2).Cells(27).Value)
+        Assert.Null(ws.Rows(3).Cells(0).Value)
+        File.Delete(xlsx)
+    End Sub
+
+End Class
