@@ -44,6 +44,8 @@ namespace Infragistics.Win.UltraWinEditors
         public bool ReadOnly { get; set; }
         public AutoFillDate AutoFillDate { get; set; }
         public ButtonDisplayStyle DropDownButtonDisplayStyle { get; set; }
+        public ButtonDisplayStyle SpinButtonDisplayStyle { get; set; }
+        public AutoFillTime AutoFillTime { get; set; }
 
         public string FormatString
         {
@@ -56,6 +58,9 @@ namespace Infragistics.Win.UltraWinEditors
             get { return maskInput; }
             set { maskInput = value; ShowFormat(); }
         }
+
+        public DateTime MinDate { get { return picker.MinDate; } set { picker.MinDate = value; } }
+        public DateTime MaxDate { get { return picker.MaxDate; } set { picker.MaxDate = value; } }
 
         public DateTime DateTime
         {
