@@ -79,6 +79,26 @@ namespace Infragistics.Win
             }
         }
 
+        /// <summary>Puts every setting back to its default.</summary>
+        public void Reset()
+        {
+            backColor = backColor2 = backColorDisabled = backColorDisabled2 = Color.Empty;
+            foreColor = foreColorDisabled = borderColor = borderColor2 = borderColor3DBase = Color.Empty;
+            backGradientStyle = default(GradientStyle);
+            backGradientAlignment = default(GradientAlignment);
+            textHAlign = imageHAlign = HAlign.Default;
+            textVAlign = imageVAlign = VAlign.Default;
+            textTrimming = TextTrimming.Default;
+            image = null;
+            imageBackground = null;
+            imageBackgroundStyle = ImageBackgroundStyle.Default;
+            backColorAlpha = borderAlpha = imageAlpha = themedElementAlpha = Alpha.Default;
+            alphaLevel = 0;
+            cursor = null;
+            fontData = null;
+            OnPropertyChanged(null);
+        }
+
         /// <summary>The font to show: the given font changed by FontData.</summary>
         internal Font MakeFont(Font baseFont)
         {

@@ -26,6 +26,13 @@ namespace Infragistics.Win.UltraWinEditors
         public ValueListItemsCollection Items { get { return valueList.ValueListItems; } }
         public UIElementBorderStyle BorderStyle { get; set; }
         public int MinColumnWidth { get; set; }
+
+        /// <summary>Where the first option sits inside the control.</summary>
+        public System.Drawing.Point ItemOrigin
+        {
+            get { return new System.Drawing.Point(panel.Padding.Left, panel.Padding.Top); }
+            set { panel.Padding = new Padding(value.X, value.Y, 0, 0); }
+        }
         public int ItemSpacingVertical { get { return itemSpacingVertical; } set { itemSpacingVertical = value; ShowItems(); } }
         public int ItemSpacingHorizontal { get { return itemSpacingHorizontal; } set { itemSpacingHorizontal = value; ShowItems(); } }
 
