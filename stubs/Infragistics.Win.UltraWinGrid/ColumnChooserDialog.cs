@@ -10,7 +10,7 @@ namespace Infragistics.Win.UltraWinGrid
 
 		public ColumnChooserDialog(int unused)
 		{
-			Text = "Spaltenauswahl";
+			Text = Infragistics.Shared.SR.GetString("ColumnChooserDialogCaption");
 			Width = 260;
 			Height = 400;
 			StartPosition = FormStartPosition.CenterParent;

@@ -4,7 +4,7 @@ using System.Collections.Generic;
 
 namespace Infragistics.Win.UltraWinGrid
 {
-	public class ColumnEnumerator : IEnumerator
+	public class ColumnEnumerator : IEnumerator, IEnumerable
 	{
 		private readonly List<UltraGridColumn> items;
 		private int index = -1;
@@ -15,5 +15,6 @@ namespace Infragistics.Win.UltraWinGrid
 		object IEnumerator.Current { get { return Current; } }
 		public bool MoveNext() { return ++index < items.Count; }
 		public void Reset() { index = -1; }
+		public IEnumerator GetEnumerator() { return this; }
 	}
 }

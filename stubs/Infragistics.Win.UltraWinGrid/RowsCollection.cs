@@ -17,6 +17,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private readonly Dictionary<object, UltraGridRow> byItem = new Dictionary<object, UltraGridRow>();
 		private List<UltraGridRow> sorted;
 		private bool loaded;
+		private UltraGridRow templateAddRow;
 
 		internal RowsCollection(UltraGridBand band, UltraGridRow parentRow, IList list)
 		{
@@ -55,6 +56,12 @@ namespace Infragistics.Win.UltraWinGrid
 		IEnumerator IEnumerable.GetEnumerator() { return GetEnumerator(); }
 
 		public UltraGridRow[] All { get { return SortedRows.ToArray(); } }
+
+		/// <summary>The row for a new entry; activating it adds a new row to the bound list.</summary>
+		public UltraGridRow TemplateAddRow
+		{
+			get { return templateAddRow ?? (templateAddRow = new UltraGridRow(band, parentRow, this, null) { IsTemplateAddRow = true }); }
+		}
 
 		public int IndexOf(UltraGridRow row) { return SortedRows.IndexOf(row); }
 

@@ -82,6 +82,9 @@ namespace Infragistics.Win.UltraWinGrid
 		}
 
 		public int MaxLength { get { return box.MaxLength; } set { box.MaxLength = value; } }
+		public EmbeddableElementDisplayStyle DisplayStyle { get; set; }
+		public Infragistics.Win.UltraWinEditors.EditorButtonsCollection ButtonsLeft { get; } = new Infragistics.Win.UltraWinEditors.EditorButtonsCollection();
+		public Infragistics.Win.UltraWinEditors.EditorButtonsCollection ButtonsRight { get; } = new Infragistics.Win.UltraWinEditors.EditorButtonsCollection();
 		public CharacterCasing CharacterCasing { get; set; }
 		public int MaxDropDownItems { get { return box.MaxDropDownItems; } set { box.MaxDropDownItems = Math.Max(1, value); } }
 		public bool ReadOnly { get { return !box.Enabled; } set { box.Enabled = !value; } }

@@ -3,6 +3,7 @@
 // out PerformAction on its rows and cells.
 using System;
 using System.ComponentModel;
+using System.Drawing;
 using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinGrid
@@ -50,6 +51,14 @@ namespace Infragistics.Win.UltraWinGrid
 
 		private bool inEditMode;
 
+		public RowUpdateCancelAction RowUpdateCancelAction { get; set; }
+
+		/// <summary>OnCellChangeOrLostFocus writes each cell change to the data source at once.</summary>
+		public UpdateMode UpdateMode { get; set; }
+
+		/// <summary>Changes the elements of the grid as they are made (such as a check box in a header).</summary>
+		public IUIElementCreationFilter CreationFilter { get; set; }
+
 		public UltraGrid()
 		{
 			View.CellClick += (s, e) =>
@@ -86,10 +95,25 @@ namespace Infragistics.Win.UltraWinGrid
 				UltraGridCell cell = ActiveCell;
 				if (cell != null && View.IsCurrentCellDirty && CellChange != null) CellChange(this, new CellEventArgs(cell));
 			};
+			View.CellPainting += (s, e) =>
+			{
+				UltraGridColumn col = e.RowIndex == -1 ? ViewColumn(e.ColumnIndex) : null;
+				if (col == null || CreationFilter == null) return;
+				HeaderUIElement he = UltraGridUIElement.CreateHeader(new UltraGridUIElement(this), col, e.CellBounds, this);
+				e.Paint(e.CellBounds, DataGridViewPaintParts.All);
+				foreach (UIElement child in he.ChildElements)
+				{
+					var cb = child as CheckBoxUIElement;
+					if (cb != null) CheckBoxRenderer.DrawCheckBox(e.Graphics, cb.Rect.Location, cb.CheckState == CheckState.Checked
+						? System.Windows.Forms.VisualStyles.CheckBoxState.CheckedNormal : System.Windows.Forms.VisualStyles.CheckBoxState.UncheckedNormal);
+				}
+				e.Handled = true;
+			};
 			View.ColumnHeaderMouseClick += (s, e) =>
 			{
 				UltraGridColumn col = ViewColumn(e.ColumnIndex);
 				if (col == null || e.Button != MouseButtons.Left) return;
+				if (ClickHeaderCheckBox(col, e.ColumnIndex, e.Location)) return;
 				HeaderClickAction action = col.Band.OverrideResolved(o => o.HeaderClickAction, HeaderClickAction.Default);
 				if (action == HeaderClickAction.Select || col.SortIndicator == SortIndicator.Disabled) return;
 				col.ToggleSortFromHeader(action == HeaderClickAction.SortMulti && (ModifierKeys & Keys.Control) != 0);
@@ -112,6 +136,24 @@ namespace Infragistics.Win.UltraWinGrid
 				if (row != null && !Syncing && AfterRowResize != null) AfterRowResize(this, new RowEventArgs(row));
 			};
 			View.SelectionChanged += (s, e) => { if (!Syncing) SelectionFromView(); };
+		}
+
+		/// <summary>A click on a check box that the CreationFilter put into a header turns it.</summary>
+		private bool ClickHeaderCheckBox(UltraGridColumn col, int viewColumn, Point location)
+		{
+			if (CreationFilter == null) return false;
+			Rectangle r = View.GetCellDisplayRectangle(viewColumn, -1, false);
+			HeaderUIElement he = UltraGridUIElement.CreateHeader(new UltraGridUIElement(this), col, r, this);
+			var p = new Point(r.X + location.X, r.Y + location.Y);
+			foreach (UIElement child in he.ChildElements)
+			{
+				var cb = child as CheckBoxUIElement;
+				if (cb == null || !cb.Rect.Contains(p)) continue;
+				cb.Click();
+				View.InvalidateCell(viewColumn, -1);
+				return true;
+			}
+			return false;
 		}
 
 		private void SelectionFromView()

@@ -13,7 +13,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private readonly UltraGridRow row;
 		private readonly UltraGridColumn column;
 		private object unboundValue;
-		private AppearanceBase appearance;
+		private AppearanceBase appearance, buttonAppearance, selectedAppearance;
 		private Activation? activation;
 		private ColumnStyle style;
 
@@ -30,6 +30,18 @@ namespace Infragistics.Win.UltraWinGrid
 		public string ToolTipText { get; set; }
 		public bool TabStop { get; set; }
 		public ValueList ValueList { get; set; }
+
+		public AppearanceBase ButtonAppearance
+		{
+			get { return buttonAppearance ?? (buttonAppearance = new Appearance()); }
+			set { buttonAppearance = value; }
+		}
+
+		public AppearanceBase SelectedAppearance
+		{
+			get { return selectedAppearance ?? (selectedAppearance = new Appearance()); }
+			set { selectedAppearance = value; }
+		}
 
 		public object Value
 		{
@@ -80,6 +92,7 @@ namespace Infragistics.Win.UltraWinGrid
 			}
 			row.Invalidate();
 			if (grid != null) grid.FireAfterCellUpdate(this);
+			if (grid != null && grid.UpdateMode == UpdateMode.OnCellChangeOrLostFocus) row.Update();
 		}
 
 		private object ToColumnType(object value)

@@ -14,6 +14,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private PropertyDescriptor property;
 		private ColumnHeader header;
 		private AppearanceBase cellAppearance;
+		private AppearanceBase cellButtonAppearance;
 		private int width = 100;
 		private bool hidden;
 		private string format;
@@ -127,6 +128,24 @@ namespace Infragistics.Win.UltraWinGrid
 		}
 
 		public int MaxLength { get; set; }
+		public int MinWidth { get; set; }
+		public int MaxWidth { get; set; }
+		public object MinValue { get; set; }
+		public object MaxValue { get; set; }
+		public bool TabStop { get; set; } = true;
+		public CellClickAction CellClickAction { get; set; }
+		public ExcludeFromColumnChooser ExcludeFromColumnChooser { get; set; }
+		public ButtonDisplayStyle ButtonDisplayStyle { get; set; }
+		public FilterOperatorDefaultValue FilterOperatorDefaultValue { get; set; }
+		public FilterOperandStyle FilterOperandStyle { get; set; }
+		public FilterOperandDropDownItems FilterOperandDropDownItems { get; set; }
+		public Component EditorComponent { get; set; }
+
+		public AppearanceBase CellButtonAppearance
+		{
+			get { return cellButtonAppearance ?? (cellButtonAppearance = new Appearance()); }
+			set { cellButtonAppearance = value; }
+		}
 		public CharacterCasing CharacterCasing { get; set; }
 		public int Level { get; set; }
 		public UltraGridGroup Group { get; set; }
@@ -163,7 +182,8 @@ namespace Infragistics.Win.UltraWinGrid
 				: StyleResolved == ColumnStyle.Button ? (DataGridViewColumn)new DataGridViewButtonColumn() : new DataGridViewTextBoxColumn();
 			vc.Name = key;
 			vc.HeaderText = Header.Caption;
-			vc.Width = Math.Max(width, 5);
+			vc.Width = Math.Max(MaxWidth > 0 ? Math.Min(width, MaxWidth) : width, Math.Max(MinWidth, 5));
+			if (MinWidth > 0) vc.MinimumWidth = Math.Min(MinWidth, vc.Width);
 			vc.ValueType = DataType;
 			vc.SortMode = DataGridViewColumnSortMode.Programmatic;
 			vc.HeaderCell.SortGlyphDirection = sortIndicator == SortIndicator.Ascending ? SortOrder.Ascending

@@ -75,6 +75,7 @@ namespace Infragistics.Win.UltraWinGrid
 		public Color SelectionOverlayBorderColor { get; set; }
 		public int SelectionOverlayBorderThickness { get; set; }
 		public bool UseFixedHeaders { get; set; }
+		public TabNavigation TabNavigation { get; set; }
 		public bool ColumnChooserEnabled { get; set; }
 
 		internal void ApplyAppearance()

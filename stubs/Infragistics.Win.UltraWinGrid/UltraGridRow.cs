@@ -38,9 +38,11 @@ namespace Infragistics.Win.UltraWinGrid
 		public object Tag { get; set; }
 		public string ToolTipText { get; set; }
 		public bool Fixed { get; set; }
+		public ShowExpansionIndicator ExpansionIndicator { get; set; }
 		public int RowSpacingAfter { get; set; }
 		public int RowSpacingBefore { get; set; }
 		public bool IsAddRow { get; internal set; }
+		public bool IsTemplateAddRow { get; internal set; }
 		public bool IsDataRow { get { return listObject != null; } }
 		public bool IsFilterRow { get { return false; } }
 		public bool IsSummaryRow { get { return false; } }
@@ -159,7 +161,18 @@ namespace Infragistics.Win.UltraWinGrid
 		public bool Activated
 		{
 			get { UltraGridBase g = Grid; return g != null && g.ActiveRow == this; }
-			set { UltraGridBase g = Grid; if (g != null) g.ActiveRow = value ? this : (g.ActiveRow == this ? null : g.ActiveRow); }
+			set
+			{
+				UltraGridBase g = Grid;
+				if (g == null) return;
+				if (value && IsTemplateAddRow)
+				{
+					UltraGridRow added = parentCollection.AddNewRow();
+					if (added != null) g.ActiveRow = added;
+					return;
+				}
+				g.ActiveRow = value ? this : (g.ActiveRow == this ? null : g.ActiveRow);
+			}
 		}
 
 		public bool Activate()
@@ -178,7 +191,11 @@ namespace Infragistics.Win.UltraWinGrid
 		{
 			if (!edited) return true;
 			UltraGrid grid = Grid as UltraGrid;
-			if (grid != null && !grid.FireBeforeRowUpdate(this)) return false;
+			if (grid != null && !grid.FireBeforeRowUpdate(this))
+			{
+				if (grid.RowUpdateCancelAction == RowUpdateCancelAction.DiscardChanges) CancelUpdate();
+				return false;
+			}
 			var eo = listObject as IEditableObject;
 			if (eo != null) eo.EndEdit();
 			edited = false;

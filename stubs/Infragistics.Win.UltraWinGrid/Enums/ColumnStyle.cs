@@ -14,5 +14,6 @@ namespace Infragistics.Win.UltraWinGrid
 		Image,
 		LongText,
 		WrapText,
+		EmailLink,
 	}
 }

@@ -12,5 +12,6 @@ namespace Infragistics.Win.UltraWinGrid
 		ExtendFirstColumn,
 		SeparateElement,
 		Standard,
+		ColumnChooserButtonAndExtender,
 	}
 }

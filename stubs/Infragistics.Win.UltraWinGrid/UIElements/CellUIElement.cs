@@ -6,5 +6,6 @@ namespace Infragistics.Win.UltraWinGrid
 		internal CellUIElement(UIElement parent, UltraGridCell cell) : base(parent, cell) { Cell = cell; }
 
 		public UltraGridCell Cell { get; private set; }
+		public UltraGridColumn Column { get { return Cell.Column; } }
 	}
 }

@@ -8,8 +8,11 @@ namespace Infragistics.Win.UltraWinGrid
 {
 	public class UltraGridUIElement : UIElement
 	{
+		private readonly UltraGridBase grid;
+
 		internal UltraGridUIElement(UltraGridBase grid) : base(null, grid)
 		{
+			this.grid = grid;
 			DataGridView v = grid.View;
 			Rect = new Rectangle(Point.Empty, grid.ClientSize);
 			if (v.RowHeadersVisible && v.ColumnHeadersVisible)
@@ -23,9 +26,7 @@ namespace Infragistics.Win.UltraWinGrid
 				UltraGridColumn col = grid.ViewColumn(c);
 				Rectangle hr = v.ColumnHeadersVisible ? v.GetCellDisplayRectangle(c, -1, false) : Rectangle.Empty;
 				if (col == null || hr.IsEmpty) continue;
-				var he = new HeaderUIElement(this, col.Header) { Rect = hr };
-				he.ChildElements.Add(new TextUIElement(he, col.Header.Caption) { Rect = hr });
-				ChildElements.Add(he);
+				ChildElements.Add(CreateHeader(this, col, hr, grid));
 			}
 			int first = v.FirstDisplayedScrollingRowIndex;
 			for (int r = first < 0 ? 0 : first, n = 0; r >= 0 && r < v.RowCount && n <= v.DisplayedRowCount(true); r++, n++)
@@ -45,6 +46,24 @@ namespace Infragistics.Win.UltraWinGrid
 				}
 				ChildElements.Add(re);
 			}
+		}
+
+		/// <summary>The element of a column header with its text, passed through the grid's CreationFilter.</summary>
+		internal static HeaderUIElement CreateHeader(UIElement parent, UltraGridColumn col, Rectangle rect, UltraGridBase grid)
+		{
+			var he = new HeaderUIElement(parent, col.Header) { Rect = rect };
+			IUIElementCreationFilter filter = grid is UltraGrid ? ((UltraGrid)grid).CreationFilter : null;
+			if (filter == null || !filter.BeforeCreateChildElements(he))
+				he.ChildElements.Add(new TextUIElement(he, col.Header.Caption) { Rect = rect });
+			if (filter != null) filter.AfterCreateChildElements(he);
+			return he;
+		}
+
+		/// <summary>The grid's rows stand behind every element of it.</summary>
+		protected override object ContextOf(System.Type type)
+		{
+			if (type == typeof(RowsCollection)) return grid.Rows;
+			return base.ContextOf(type);
 		}
 	}
 }
