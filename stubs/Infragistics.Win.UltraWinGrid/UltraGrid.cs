@@ -136,6 +136,7 @@ namespace Infragistics.Win.UltraWinGrid
 				if (row != null && !Syncing && AfterRowResize != null) AfterRowResize(this, new RowEventArgs(row));
 			};
 			View.SelectionChanged += (s, e) => { if (!Syncing) SelectionFromView(); };
+			View.DataError += (s, e) => { if (Error != null) Error(this, new ErrorEventArgs(e.Exception == null ? "" : e.Exception.Message)); };
 		}
 
 		/// <summary>A click on a check box that the CreationFilter put into a header turns it.</summary>

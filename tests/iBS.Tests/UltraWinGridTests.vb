@@ -1,0 +1,84 @@
+' Tests of the Infragistics.Win.UltraWinGrid stand-in, used the way CYLARIA.ENTW.iBS.iBSuGrid (an UltraGrid)
+' is used by the screens: bound to a DataTable, edited by the user, exported to Excel.
+Imports System.IO
+Imports Infragistics.Documents.Excel
+Imports Infragistics.Win.UltraWinGrid
+Imports Infragistics.Win.UltraWinGrid.ExcelExport
+Imports Xunit
+
+Public Class UltraWinGridTests
+
+    Private Shared Function Positionen() As DataTable
+        Dim dt As New DataTable("KAPOS")
+        dt.Columns.Add("POSNR", GetType(String))
+        dt.Columns.Add("MENGE", GetType(Decimal))
+        dt.Rows.Add("0010", 2.5D)
+        dt.Rows.Add("0020", 4D)
+        dt.Rows.Add("0030", 1D)
+        dt.AcceptChanges()
+        Return dt
+    End Function
+
+    Private Shared Function ShownGrid(dt As DataTable, form As Form) As UltraGrid
+        Dim grid As New UltraGrid() With {.Dock = DockStyle.Fill}
+        form.Controls.Add(grid)
+        AddHandler grid.InitializeLayout, Sub(s, e) e.Layout.Bands(0).Columns("MENGE").Header.Caption = "Menge"
+        grid.DataSource = dt
+        form.Show()
+        Return grid
+    End Function
+
+    <Fact>
+    Public Sub CellTypedByTheUserReachesTheBoundTable()
+        Dim dt As DataTable = Positionen()
+        Using form As New Form()
+            Dim grid As UltraGrid = ShownGrid(dt, form)
+            Dim updated As String = Nothing
+            AddHandler grid.AfterCellUpdate, Sub(s, e) updated = e.Cell.Column.Key
+            Dim view As DataGridView = grid.Controls.OfType(Of DataGridView)().Single()
+            Assert.Equal("Menge", view.Columns(1).HeaderText)
+
+            view.CurrentCell = view(1, 1)
+            view.BeginEdit(True)
+            view.EditingControl.Text = "7,25"
+            view.EndEdit()
+            Assert.Equal(grid.Rows(1), grid.ActiveRow)
+            grid.PerformAction(UltraGridAction.NextRow)
+
+            Assert.Equal("MENGE", updated)
+            Assert.Equal(7.25D, dt.Rows(1)("MENGE"))
+            Assert.Equal(DataRowState.Modified, dt.Rows(1).RowState)
+            Assert.Equal(7.25D, grid.Rows(1).Cells("MENGE").Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExcelExportOfTheGridReadsBackWithTheSameRows()
+        Dim dt As DataTable = Positionen()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "ibs_grid_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Using form As New Form()
+            Dim grid As UltraGrid = ShownGrid(dt, form)
+            grid.DisplayLayout.Bands(0).Columns("POSNR").SortIndicator = SortIndicator.Descending
+            Dim exporter As New UltraGridExcelExporter()
+            Dim formats As New List(Of String)
+            AddHandler exporter.InitializeColumn, Sub(s, e) formats.Add(e.Column.Key)
+            exporter.Export(grid, file)
+            Assert.Equal({"POSNR", "MENGE"}, formats.ToArray())
+        End Using
+        Try
+            Dim sheet As Worksheet = Workbook.Load(file).Worksheets(0)
+            Assert.Equal("POSNR", CStr(sheet.Rows(0).Cells(0).Value))
+            Assert.Equal("Menge", CStr(sheet.Rows(0).Cells(1).Value))
+            Dim expected = {"0030", "0020", "0010"}
+            For i As Integer = 0 To 2
+                Dim source As DataRow = dt.Select("POSNR = '" & expected(i) & "'")(0)
+                Assert.Equal(expected(i), CStr(sheet.Rows(i + 1).Cells(0).Value))
+                Assert.Equal(CDec(source("MENGE")), CDec(sheet.Rows(i + 1).Cells(1).Value))
+            Next
+            Assert.Null(sheet.Rows(4).Cells(0).Value)
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+End Class
