@@ -1,8 +1,6 @@
 Partial Public Class frm_jalrinex
     Inherits System.Windows.Forms.Form
 
-    Public Property stufe2 As String
-
     Public Function wert_3_LV(ByVal phase As Integer, ByVal element As String, ByVal wert As String) As Boolean
         ' Values are dispatched on the element name stored when the element opened, not on the
         ' element argument.

@@ -142,9 +142,9 @@ Partial Public Class frm_jalrinex
     ''' <summary>
     ''' Stores the string as given, without trimming or validation.
     ''' </summary>
-    Property Service_tellerio() As String
+    Property Service_ibs() As String
         Get
-            Service_tellerio = _Service_tellerio
+            Service_ibs = _Service_tellerio
         End Get
 
         Set(ByVal Value As String)

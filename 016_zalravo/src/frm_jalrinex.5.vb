@@ -111,6 +111,18 @@ Code:
 
     '********************************************************************************
 
+    ''' <summary>
+    ''' Opens the ibs database over the access chosen by the ASN entry or parameter 5: OracleClient
+    ''' when ora is set, ODBC otherwise. _ok tells GAEB whether the connection is open.
+    ''' </summary>
+    Public Sub ibs_db_connect(ByRef _ok As Boolean)
+        If ora Then
+            _ok = ibsora_conn()
+        Else
+            _ok = ibs_odbc_conn()
+        End If
+    End Sub
+
     Public Function ibsora_conn() As Boolean
 E_Code:
         Dim MsgTitel As String = "ORACLE-Datenzugriff-->Service:" & Service_ibs & " User:" & KA_BENUTZER
@@ -390,8 +402,8 @@ E_Code:
         ' firma, then nummer.
         cmdsql.CommandText = "Select * from KABPRO where firma = ? and nummer = ?"
         cmdsql.Parameters.Clear()
-        cmdsql.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = firma
-        cmdsql.Parameters.Add("NUMMER", Odbc.OdbcType.Char).Value = nummer
+        cmdsql.Parameters.Add("FIRMA", System.Data.Odbc.OdbcType.Int).Value = firma
+        cmdsql.Parameters.Add("NUMMER", System.Data.Odbc.OdbcType.Char).Value = nummer
 
         dakabpro_odbc = New Odbc.OdbcDataAdapter
         dakabpro_odbc.SelectCommand = cmdsql

@@ -175,10 +175,10 @@ Partial Public Class frm_jalrinex
     ''' </summary>
     Public Function kabpoa_ora() As Boolean
         Dim ret_dia As System.Windows.Forms.DialogResult
-        Dim msgboxtitle As String = "ORACLE-->Einlesen der Positionsarten -->Service:" & Service_tellerio & " User:" & KA_BENUTZER
+        Dim msgboxtitle As String = "ORACLE-->Einlesen der Positionsarten -->Service:" & Service_ibs & " User:" & KA_BENUTZER
 
         cmdsql_ora = New OracleClient.OracleCommand
-        cmdsql_ora.Connection = tellerio_ORA
+        cmdsql_ora.Connection = ibs_ORA
 
         cmdsql_ora.CommandText = "Select * from KAVOR where  programm = :programm and benutzer = :benutzer "
         cmdsql_ora.Parameters.Clear()
@@ -202,7 +202,7 @@ Partial Public Class frm_jalrinex
         kavor_lesen()
 
         cmdsql_ora = New OracleClient.OracleCommand
-        cmdsql_ora.Connection = tellerio_ORA
+        cmdsql_ora.Connection = ibs_ORA
         cmdsql_ora.CommandText = "Select * from KABPOA where firma = :firma and projekt = :nummer "
         cmdsql_ora.Parameters.Clear()
         cmdsql_ora.Parameters.Add(":FIRMA", OracleClient.OracleType.Number).Value = firma
@@ -234,11 +234,11 @@ Partial Public Class frm_jalrinex
     ''' </summary>
     Public Function kabpoa_odbc() As Boolean
         Dim ret_dia As System.Windows.Forms.DialogResult
-        Dim msgboxtitle As String = "ODBC-->Einlesen der Positionsarten -->Service:" & Service_tellerio & " User:" & KA_BENUTZER
+        Dim msgboxtitle As String = "ODBC-->Einlesen der Positionsarten -->Service:" & Service_ibs & " User:" & KA_BENUTZER
 
 
         cmdsql = New System.Data.Odbc.OdbcCommand
-        cmdsql.Connection = tellerioODBC
+        cmdsql.Connection = ibsODBC
 
         ' ODBC binds the "?" markers by position, so the parameters must be added in SQL order.
         cmdsql.CommandText = "Select * from KAVOR where  programm = ? and benutzer = ? "
@@ -261,7 +261,7 @@ Partial Public Class frm_jalrinex
         kavor_lesen()
 
         cmdsql = New System.Data.Odbc.OdbcCommand
-        cmdsql.Connection = tellerioODBC
+        cmdsql.Connection = ibsODBC
         cmdsql.CommandText = "Select * from KABPOA where firma = ? and projekt = ? order by nummer"
         cmdsql.Parameters.Clear()
         cmdsql.Parameters.Add("FIRMA", System.Data.Odbc.OdbcType.Int).Value = firma
@@ -371,10 +371,10 @@ Partial Public Class frm_jalrinex
     ''' </summary>
     Public Function kabpos_ora() As Boolean
         Dim ret_dia As System.Windows.Forms.DialogResult
-        Dim msgboxtitle As String = "ORACLE-Datenzugriff-->Service:" & Service_tellerio & " User:" & KA_BENUTZER
+        Dim msgboxtitle As String = "ORACLE-Datenzugriff-->Service:" & Service_ibs & " User:" & KA_BENUTZER
 
         cmdsql_ora = New OracleClient.OracleCommand
-        cmdsql_ora.Connection = tellerio_ORA
+        cmdsql_ora.Connection = ibs_ORA
         cmdsql_ora.CommandText = "Select * from KABPOS where firma = :firma and projekt = :nummer"
 
         cmdsql_ora.Parameters.Clear()
@@ -417,10 +417,10 @@ Partial Public Class frm_jalrinex
     Public Function Okabpos_ora() As Boolean
         Dim ret_dia As MsgBoxResult
         Dim msg_style As MsgBoxStyle
-        Dim msgboxtitle As String = "ORACLE-Datenzugriff-->Service:" & Service_tellerio & " User:" & KA_BENUTZER
+        Dim msgboxtitle As String = "ORACLE-Datenzugriff-->Service:" & Service_ibs & " User:" & KA_BENUTZER
 
         cmdsql_ora = New OracleClient.OracleCommand
-        cmdsql_ora.Connection = tellerio_ORA
+        cmdsql_ora.Connection = ibs_ORA
         cmdsql_ora.CommandText = "Select * from OKABPOS where firma = :firma and projekt = :nummer"
 
         cmdsql_ora.Parameters.Clear()
@@ -450,10 +450,10 @@ Partial Public Class frm_jalrinex
     Public Function kabpos_odbc() As Boolean
         Dim ret_dia As System.Windows.Forms.DialogResult
 
-        Dim msgboxtitle As String = "ODBC-Datenzugriff-->Service:" & Service_tellerio & " User:" & KA_BENUTZER
+        Dim msgboxtitle As String = "ODBC-Datenzugriff-->Service:" & Service_ibs & " User:" & KA_BENUTZER
 
         cmdsql = New System.Data.Odbc.OdbcCommand
-        cmdsql.Connection = tellerioODBC
+        cmdsql.Connection = ibsODBC
         cmdsql.CommandText = "Select * from KABPOS where firma = ? and projekt = ?"
         cmdsql.CommandType = CommandType.Text
 
@@ -488,10 +488,10 @@ Partial Public Class frm_jalrinex
     Public Function Okabpos_odbc() As Boolean
         Dim ret_dia As System.Windows.Forms.DialogResult
 
-        Dim msgboxtitle As String = "ORACLE-Datenzugriff-->Service:" & Service_tellerio & " User:" & KA_BENUTZER
+        Dim msgboxtitle As String = "ORACLE-Datenzugriff-->Service:" & Service_ibs & " User:" & KA_BENUTZER
 
         cmdsql = New System.Data.Odbc.OdbcCommand
-        cmdsql.Connection = tellerioODBC
+        cmdsql.Connection = ibsODBC
         cmdsql.CommandText = "Select * from OKABPOS where firma = ? and projekt = ?"
 
         cmdsql.Parameters.Clear()
@@ -519,10 +519,10 @@ Partial Public Class frm_jalrinex
     Public Function kabpot_ora() As Boolean
         Dim ret_dia As MsgBoxResult
         Dim msg_style As MsgBoxStyle
-        Dim msgboxtitle As String = "ORACLE-Datenzugriff-->Service:" & Service_tellerio & " User:" & KA_BENUTZER
+        Dim msgboxtitle As String = "ORACLE-Datenzugriff-->Service:" & Service_ibs & " User:" & KA_BENUTZER
 
         cmdsql_ora = New OracleClient.OracleCommand
-        cmdsql_ora.Connection = tellerio_ORA
+        cmdsql_ora.Connection = ibs_ORA
         cmdsql_ora.CommandText = "Select * from KABPOT where firma = :firma and projekt = :nummer"
         cmdsql_ora.Parameters.Clear()
         cmdsql_ora.Parameters.Add(":FIRMA", OracleClient.OracleType.Number).Value = firma
@@ -550,11 +550,11 @@ Partial Public Class frm_jalrinex
     ''' </summary>
     Public Function kabpot_odbc() As Boolean
         Dim ret_dia As System.Windows.Forms.DialogResult
-        Dim msgboxtitle As String = "ODBC-Datenzugriff-->Service:" & Service_tellerio & " User:" & KA_BENUTZER
+        Dim msgboxtitle As String = "ODBC-Datenzugriff-->Service:" & Service_ibs & " User:" & KA_BENUTZER
 
 
         cmdsql = New System.Data.Odbc.OdbcCommand
-        cmdsql.Connection = tellerioODBC
+        cmdsql.Connection = ibsODBC
         cmdsql.CommandText = "Select * from KABPOT where firma = ? and projekt = ?"
 
         cmdsql.Parameters.Clear()

@@ -20,16 +20,12 @@ Partial Public Class frm_jalrinex
 
 #Region "   phase 5 stf"
 
-    Public Property stufe2 As String
 
 #End Region 'phase stf
 
 #Region "   phase 6 pos"
 
-    Public Property kabpos_schreiben As Boolean ' Kennzeichen "Kp_nr" in kabpos erzeugen
-    ' false=nicht festgelegt
 
-    Public Property sb_hinweis_texte As StringBuilder
 
     ''' <summary>
     ''' phase is ByRef, so the caller sees the new phase. phase_alt keeps the previous phase so the

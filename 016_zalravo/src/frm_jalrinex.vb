@@ -308,8 +308,7 @@ Partial Public Class frm_jalrinex
     Dim poa_vor As New telleRioFunktionen
     Dim kavor_posarten As String
     '+-------------------------------------------------------------------------------+
-    Public pa01, pa02, pa03, pa04, pa05, pa06, pa07, pa08, pa09,
-           pa10 As String
+    Public pa01 As String
 
     ' Projektvorgabe in den Texten vom Projekt
 
@@ -388,8 +387,8 @@ Partial Public Class frm_jalrinex
 
     Dim dtkabgoz As DataTable
     ' Frage Einheitspreisberechnung
-    Public da84_OK, da84_cancel, da84_ep_POS, da84_ep_ZEP, da84_ep_FAKT,
-    da84_ep_loe, da84_ep_ekt, da84_ep_gew As Boolean
+    Public da84_OK, da84_ep_ZEP, da84_ep_FAKT,
+    da84_ep_loe As Boolean
     ' showen Feld Bezeichnungen
     Public col As DataColumn
 
