@@ -363,14 +363,23 @@ Partial Public Class frm_jalrinex
         Dim titel As String = arguments(4)
         Dim test_zip As String = arguments(0)
         Dim ion_dll_path As String = arguments(0)
-        ' The zip file and Ionic.Zip.dll are placed beside the program, e.g. "jalrinex.exe" gives
+        ' The zip file and the zip component DotNetZip.dll are placed beside the program, e.g. "jalrinex.exe" gives
         ' "jalrinex.zip".
         If test_zip.EndsWith("exe") Then
             test_zip = Mid(test_zip, 1, test_zip.Length - 3) & "zip"        ' zipdatei
             ion_dll_path = IO.Path.GetDirectoryName(ion_dll_path)
-            ion_dll_path = ion_dll_path & "\Ionic.Zip.dll"                  ' für ZIP.dll
+            ion_dll_path = ion_dll_path & "\DotNetZip.dll"                  ' für ZIP.dll
         End If
         ' ============================================================
+        ' With the zip component beside the program, the imported file goes into the archive in a
+        ' folder per import: user, date, time, company and project.
+        If test_zip.EndsWith("zip") AndAlso File.Exists(ion_dll_path) Then
+            Using zip As New Ionic.Zip.ZipFile(test_zip)
+                zip.UpdateFile(msg, titel & "\" & Format(Now, "yyyyMMdd") & "\" & Format(Now, "HHmmss") & "\" & arguments(2) & "\" & arguments(3))
+                zip.Save()
+            End Using
+            gezippt = True
+        End If
     End Function
 
     ' ==========================================================================

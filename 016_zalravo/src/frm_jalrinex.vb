@@ -224,7 +224,7 @@ Partial Public Class frm_jalrinex
     ''' </summary>
     Public cult_DE As New System.Globalization.CultureInfo(1031)
     Public firma As Integer = 98
-    Public _nummer As String
+    Public _nummer As String = ""
     ''' <summary>
     ''' Set once when the form instance is created, so later time spans measure from construction,
     ''' not from the start of the import.
@@ -593,9 +593,28 @@ Partial Public Class frm_jalrinex
     ' INI - Datei Lesen Deklaration ########################
     '  Deklarationen für DLL Funktionen im Modul auffführen, da 
     '  sie vom Metafile Server in der gleichen Datei sein müssen
-    Public Declare Function IniLesen Lib "kernel32" Alias "GetPrivateProfileStringA" _
-    (ByVal Sektion As String, ByVal Eintrag As String, ByVal DefaultWert As String, _
-    ByVal Ergebnis As String, ByVal Anzahl As Int32, ByVal Datei As String) As Int32
+    ' Managed form of kernel32 GetPrivateProfileStringA (no kernel32 under Mono): the value of
+    ' Eintrag in [Sektion] of Datei, or DefaultWert, goes into Ergebnis ending in Chr(0); the
+    ' result is its length.
+    Public Shared Function IniLesen(ByVal Sektion As String, ByVal Eintrag As String, ByVal DefaultWert As String, _
+    ByRef Ergebnis As String, ByVal Anzahl As Int32, ByVal Datei As String) As Int32
+        Dim abschnitt As String = "", wert As String = DefaultWert
+        If File.Exists(Datei) Then
+            For Each zeile As String In File.ReadAllLines(Datei, Encoding.Default)
+                zeile = zeile.Trim
+                If zeile.StartsWith("[") Then
+                    abschnitt = zeile.Trim("["c, "]"c).Trim
+                ElseIf zeile.Contains("=") AndAlso String.Equals(abschnitt, Sektion, StringComparison.OrdinalIgnoreCase) _
+                    AndAlso String.Equals(zeile.Split("="c)(0).Trim, Eintrag, StringComparison.OrdinalIgnoreCase) Then
+                    wert = zeile.Substring(zeile.IndexOf("="c) + 1).Trim
+                    Exit For
+                End If
+            Next
+        End If
+        If wert.Length > Anzahl - 1 Then wert = wert.Substring(0, Anzahl - 1)
+        Ergebnis = wert & Chr(0)
+        Return wert.Length
+    End Function
 
     ''' <summary>
     ''' Returns nonzero on success. Passing Nothing as Wert deletes the entry, and passing Nothing
