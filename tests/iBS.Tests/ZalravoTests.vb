@@ -111,6 +111,17 @@ Public Class ZalravoTests
     End Sub
 
     <Fact>
+    Public Sub ImportWithAsnFileTakesTheConnectionFromItsDatkEntry()
+        Dim asn = Path.Combine(Path.GetTempPath(), "zalravo_test.asn")
+        File.WriteAllLines(asn, {"[Logicals]", "ARCHIV=" & Path.GetTempPath(), "[PATHS]", "; Datenbank", "$DATK=ODBC:KAIBS|IBS|ibs"})
+
+        Dim frm = Importieren(DialogResult.OK, Path.Combine(Daten, "zalravo_lv.x83"), "1", Projekt, "ZTEST", asn, "JNJNJN")
+
+        Assert.Equal({"KAIBS", "IBS"}, {frm.Service_ibs, frm.KA_BENUTZER})
+        Assert.Equal(5, Positionen().Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub FileThatIsNotGaebStopsWithMessageAndWritesNothing()
         Importieren(DialogResult.OK, Path.Combine(Daten, "zalravo_kein_gaeb.xml"), "1", Projekt, "ZTEST", ":KAIBS|IBS|ibs", "JNJNJN")
 
