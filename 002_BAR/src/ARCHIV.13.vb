@@ -1,7 +1,7 @@
 Imports System.Data.Odbc
 
 Partial Friend Class ARCHIV
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     '08.02.2023 Neukalkulation KABULV
     Private Sub L_REARCHIV_KABULV(_satz As String)
@@ -15,7 +15,7 @@ Partial Friend Class ARCHIV
 
         Try
 
-            Dim _Projekt As String = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "PROJEKT")).Trim
+            Dim _Projekt As String = GL.iBSStr(GL.UFModule.GetItemID(_satz, "PROJEKT")).Trim
             ' An empty PR_NEU keeps the archived project. Otherwise the line item is redirected to
             ' PR_NEU.
             If PR_NEU = "" Then '1311040179 -> Projekt geändert
@@ -28,8 +28,8 @@ Partial Friend Class ARCHIV
             row = dtKABULV.NewRow
             row.Item("FIRMA") = FA_NEU
             row.Item("PROJEKT") = _Projekt
-            row.Item("VERFAHREN") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "VERFAHREN")).Trim
-            row.Item("NUMMER") = GL.telleRioInt(GL.UFModule.GetItemID(_satz, "NUMMER"))
+            row.Item("VERFAHREN") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "VERFAHREN")).Trim
+            row.Item("NUMMER") = GL.iBSInt(GL.UFModule.GetItemID(_satz, "NUMMER"))
 
             ' Any existing entry with the same FIRMA, PROJEKT, VERFAHREN and NUMMER in the target
             ' is deleted first. Keys use FA_NEU and the redirected project. A failed delete is
@@ -44,7 +44,7 @@ Partial Friend Class ARCHIV
                         cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = FA_NEU
                         cmd.Parameters.Add("PROJEKT", OdbcType.Char).Value = _Projekt
                         cmd.Parameters.Add("VERFAHREN", OdbcType.Char).Value = row.Item("VERFAHREN")
-                        cmd.Parameters.Add("NUMMER", OdbcType.Int).Value = GL.telleRioInt(GL.UFModule.GetItemID(_satz, "NUMMER"))
+                        cmd.Parameters.Add("NUMMER", OdbcType.Int).Value = GL.iBSInt(GL.UFModule.GetItemID(_satz, "NUMMER"))
                         cmd.CommandType = CommandType.Text
                         cmd.ExecuteNonQuery()
                     Catch ex As Exception
@@ -55,66 +55,66 @@ Partial Friend Class ARCHIV
             Else
             End If
 
-            row.Item("BEZ") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "BEZ")).Trim
-            row.Item("ART") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "ART")).Trim
-            row.Item("KA") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "KA")).Trim
+            row.Item("BEZ") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "BEZ")).Trim
+            row.Item("ART") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "ART")).Trim
+            row.Item("KA") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "KA")).Trim
             Try
                 ' Decimal points become commas, so "12.5" is stored as "12,5". If reading the
                 ' value fails, "0" is stored instead. FAK, PRO and KOS follow the same rule.
-                row.Item("ANZ") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "ANZ")).Replace(".", ",")
+                row.Item("ANZ") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "ANZ")).Replace(".", ",")
             Catch ex As Exception
                 row.Item("ANZ") = "0"
             End Try
             Try
-                row.Item("FAK") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "FAK")).Replace(".", ",")
+                row.Item("FAK") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "FAK")).Replace(".", ",")
             Catch ex As Exception
                 row.Item("FAK") = "0"
             End Try
             Try
-                row.Item("PRO") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "PRO")).Replace(".", ",")
+                row.Item("PRO") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "PRO")).Replace(".", ",")
             Catch ex As Exception
                 row.Item("PRO") = "0"
             End Try
             Try
-                row.Item("KOS") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "KOS")).Replace(".", ",")
+                row.Item("KOS") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "KOS")).Replace(".", ",")
             Catch ex As Exception
                 row.Item("KOS") = "0"
             End Try
-            row.Item("ADD01") = GL.telleRioInt(GL.UFModule.GetItemID(_satz, "ADD01"))
-            row.Item("ADD02") = GL.telleRioInt(GL.UFModule.GetItemID(_satz, "ADD02"))
-            row.Item("ADD03") = GL.telleRioInt(GL.UFModule.GetItemID(_satz, "ADD03"))
-            row.Item("ADD04") = GL.telleRioInt(GL.UFModule.GetItemID(_satz, "ADD04"))
-            row.Item("ADD05") = GL.telleRioInt(GL.UFModule.GetItemID(_satz, "ADD05"))
-            row.Item("ADD06") = GL.telleRioInt(GL.UFModule.GetItemID(_satz, "ADD06"))
-            row.Item("ADD07") = GL.telleRioInt(GL.UFModule.GetItemID(_satz, "ADD07"))
-            row.Item("ADD08") = GL.telleRioInt(GL.UFModule.GetItemID(_satz, "ADD08"))
-            row.Item("ADD09") = GL.telleRioInt(GL.UFModule.GetItemID(_satz, "ADD09"))
-            row.Item("ADD10") = GL.telleRioInt(GL.UFModule.GetItemID(_satz, "ADD10"))
+            row.Item("ADD01") = GL.iBSInt(GL.UFModule.GetItemID(_satz, "ADD01"))
+            row.Item("ADD02") = GL.iBSInt(GL.UFModule.GetItemID(_satz, "ADD02"))
+            row.Item("ADD03") = GL.iBSInt(GL.UFModule.GetItemID(_satz, "ADD03"))
+            row.Item("ADD04") = GL.iBSInt(GL.UFModule.GetItemID(_satz, "ADD04"))
+            row.Item("ADD05") = GL.iBSInt(GL.UFModule.GetItemID(_satz, "ADD05"))
+            row.Item("ADD06") = GL.iBSInt(GL.UFModule.GetItemID(_satz, "ADD06"))
+            row.Item("ADD07") = GL.iBSInt(GL.UFModule.GetItemID(_satz, "ADD07"))
+            row.Item("ADD08") = GL.iBSInt(GL.UFModule.GetItemID(_satz, "ADD08"))
+            row.Item("ADD09") = GL.iBSInt(GL.UFModule.GetItemID(_satz, "ADD09"))
+            row.Item("ADD10") = GL.iBSInt(GL.UFModule.GetItemID(_satz, "ADD10"))
 
-            row.Item("BASZEI") = GL.telleRioInt(GL.UFModule.GetItemID(_satz, "BASZEI"))
+            row.Item("BASZEI") = GL.iBSInt(GL.UFModule.GetItemID(_satz, "BASZEI"))
             ' Only "True" or "T" counts as set. Any other value, including empty, stores false.
             ' KZ_H follows the same rule.
-            If GL.telleRioStr(GL.UFModule.GetItemID(_satz, "EPB")).Trim() = "True" Or GL.telleRioStr(GL.UFModule.GetItemID(_satz, "EPB")).Trim() = "T" Then
+            If GL.iBSStr(GL.UFModule.GetItemID(_satz, "EPB")).Trim() = "True" Or GL.iBSStr(GL.UFModule.GetItemID(_satz, "EPB")).Trim() = "T" Then
                 row.Item("EPB") = GL.iBSDBBool(True)
             Else
                 row.Item("EPB") = GL.iBSDBBool(False)
             End If
-            If GL.telleRioStr(GL.UFModule.GetItemID(_satz, "KZ_H")).Trim() = "True" Or GL.telleRioStr(GL.UFModule.GetItemID(_satz, "KZ_H")).Trim() = "T" Then
+            If GL.iBSStr(GL.UFModule.GetItemID(_satz, "KZ_H")).Trim() = "True" Or GL.iBSStr(GL.UFModule.GetItemID(_satz, "KZ_H")).Trim() = "T" Then
                 row.Item("KZ_H") = GL.iBSDBBool(True)
             Else
                 row.Item("KZ_H") = GL.iBSDBBool(False)
             End If
-            row.Item("FORMEL") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "FORMEL")).Trim()
-            row.Item("SS1") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "SS1")).Trim()
-            row.Item("SS2") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "SS2")).Trim()
-            row.Item("SS3") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "SS3")).Trim()
-            row.Item("SS4") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "SS4")).Trim()
+            row.Item("FORMEL") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "FORMEL")).Trim()
+            row.Item("SS1") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "SS1")).Trim()
+            row.Item("SS2") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "SS2")).Trim()
+            row.Item("SS3") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "SS3")).Trim()
+            row.Item("SS4") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "SS4")).Trim()
 
-            row.Item("ML_KA") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "ML_KA")).Trim()
-            row.Item("UE") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "UE")).Trim()
+            row.Item("ML_KA") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "ML_KA")).Trim()
+            row.Item("UE") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "UE")).Trim()
             ' A "|" in the archived comment becomes a line break.
-            row.Item("KOM") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "KOM")).Trim().Replace("|", vbNewLine)
-            row.Item("U_VERSION") = GL.telleRioStr(GL.UFModule.GetItemID(_satz, "U_VERSION")).Trim()
+            row.Item("KOM") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "KOM")).Trim().Replace("|", vbNewLine)
+            row.Item("U_VERSION") = GL.iBSStr(GL.UFModule.GetItemID(_satz, "U_VERSION")).Trim()
 
             dtKABULV.Rows.Add(row)
 

@@ -1,7 +1,7 @@
 Imports GL
 
 Partial Friend Class ARCHIV
-  Inherits CYLARIA.ENTW.telleRio.telleRioForm
+  Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Projekt-Tabelle"
 
@@ -42,7 +42,7 @@ Partial Friend Class ARCHIV
 
       Try
         ' An empty PR_NEU keeps the archived project; otherwise every record goes to PR_NEU.
-        gefpr = telleRioStr(GetItemID(_satz, "PROJEKT")).Trim
+        gefpr = iBSStr(GetItemID(_satz, "PROJEKT")).Trim
         If PR_NEU = "" Then
         Else
           gefpr = PR_NEU
@@ -55,8 +55,8 @@ Partial Friend Class ARCHIV
         ' The company always comes from FA_NEU, never from the archive.
         dr.Item("FIRMA") = FA_NEU
         dr.Item("PROJEKT") = pr
-        dr.Item("BLATT") = telleRioStr(GetItemID(_satz, "BLATT")).Trim
-        dr.Item("ADRESSE") = telleRioStr(GetItemID(_satz, "ADRESSE")).Trim
+        dr.Item("BLATT") = iBSStr(GetItemID(_satz, "BLATT")).Trim
+        dr.Item("ADRESSE") = iBSStr(GetItemID(_satz, "ADRESSE")).Trim
 
         ' ADRESSE must already be in dr, because the delete reads it from there.
         If Projekt_überschreiben = True Then
@@ -77,78 +77,78 @@ Partial Friend Class ARCHIV
         End If
 
         ' OZ is kept untrimmed, unlike the other text fields.
-        dr.Item("OZ") = telleRioStr(GetItemID(_satz, "OZ"))
-        dr.Item("KZ") = telleRioStr(GetItemID(_satz, "KZ")).Trim
-        dr.Item("KOMMENTAR") = telleRioStr(GetItemID(_satz, "KOMMENTAR")).Trim
-        dr.Item("VZ") = telleRioStr(GetItemID(_satz, "VZ")).Trim
+        dr.Item("OZ") = iBSStr(GetItemID(_satz, "OZ"))
+        dr.Item("KZ") = iBSStr(GetItemID(_satz, "KZ")).Trim
+        dr.Item("KOMMENTAR") = iBSStr(GetItemID(_satz, "KOMMENTAR")).Trim
+        dr.Item("VZ") = iBSStr(GetItemID(_satz, "VZ")).Trim
         Try
           ' The archive uses a decimal point and the column expects a comma, so "12.5" becomes
           ' "12,5". If the value cannot be stored, "0" is stored instead.
-          dr.Item("FAKTOR") = telleRioStr(GetItemID(_satz, "FAKTOR")).Replace(".", ",")
+          dr.Item("FAKTOR") = iBSStr(GetItemID(_satz, "FAKTOR")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("FAKTOR") = "0"
         End Try
-        dr.Item("FORMEL") = telleRioInt(GetItemID(_satz, "FORMEL"))
+        dr.Item("FORMEL") = iBSInt(GetItemID(_satz, "FORMEL"))
         Try
-          dr.Item("WERT1") = telleRioStr(GetItemID(_satz, "WERT1")).Replace(".", ",")
+          dr.Item("WERT1") = iBSStr(GetItemID(_satz, "WERT1")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("WERT1") = "0"
         End Try
         Try
-          dr.Item("WERT2") = telleRioStr(GetItemID(_satz, "WERT2")).Replace(".", ",")
+          dr.Item("WERT2") = iBSStr(GetItemID(_satz, "WERT2")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("WERT2") = "0"
         End Try
         Try
-          dr.Item("WERT3") = telleRioStr(GetItemID(_satz, "WERT3")).Replace(".", ",")
+          dr.Item("WERT3") = iBSStr(GetItemID(_satz, "WERT3")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("WERT3") = "0"
         End Try
         Try
-          dr.Item("WERT4") = telleRioStr(GetItemID(_satz, "WERT4")).Replace(".", ",")
+          dr.Item("WERT4") = iBSStr(GetItemID(_satz, "WERT4")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("WERT4") = "0"
         End Try
         Try
-          dr.Item("WERT5") = telleRioStr(GetItemID(_satz, "WERT5")).Replace(".", ",")
+          dr.Item("WERT5") = iBSStr(GetItemID(_satz, "WERT5")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("WERT5") = "0"
         End Try
-        dr.Item("ADR1") = telleRioStr(GetItemID(_satz, "ADR1")).Trim
-        dr.Item("ADR2") = telleRioStr(GetItemID(_satz, "ADR2")).Trim
-        dr.Item("ADR3") = telleRioStr(GetItemID(_satz, "ADR3")).Trim
-        dr.Item("ADR4") = telleRioStr(GetItemID(_satz, "ADR4")).Trim
-        dr.Item("ADR5") = telleRioStr(GetItemID(_satz, "ADR5")).Trim
-        dr.Item("RZ1") = telleRioStr(GetItemID(_satz, "RZ1")).Trim
-        dr.Item("RZ2") = telleRioStr(GetItemID(_satz, "RZ2")).Trim
-        dr.Item("RZ3") = telleRioStr(GetItemID(_satz, "RZ3")).Trim
-        dr.Item("RZ4") = telleRioStr(GetItemID(_satz, "RZ4")).Trim
-        dr.Item("RZ5") = telleRioStr(GetItemID(_satz, "RZ5")).Trim
+        dr.Item("ADR1") = iBSStr(GetItemID(_satz, "ADR1")).Trim
+        dr.Item("ADR2") = iBSStr(GetItemID(_satz, "ADR2")).Trim
+        dr.Item("ADR3") = iBSStr(GetItemID(_satz, "ADR3")).Trim
+        dr.Item("ADR4") = iBSStr(GetItemID(_satz, "ADR4")).Trim
+        dr.Item("ADR5") = iBSStr(GetItemID(_satz, "ADR5")).Trim
+        dr.Item("RZ1") = iBSStr(GetItemID(_satz, "RZ1")).Trim
+        dr.Item("RZ2") = iBSStr(GetItemID(_satz, "RZ2")).Trim
+        dr.Item("RZ3") = iBSStr(GetItemID(_satz, "RZ3")).Trim
+        dr.Item("RZ4") = iBSStr(GetItemID(_satz, "RZ4")).Trim
+        dr.Item("RZ5") = iBSStr(GetItemID(_satz, "RZ5")).Trim
         ' All "|" characters are removed from TERM, which KABME4 does not do.
-        dr.Item("TERM") = telleRioStr(GetItemID(_satz, "TERM")).Trim.Replace("|", "")
+        dr.Item("TERM") = iBSStr(GetItemID(_satz, "TERM")).Trim.Replace("|", "")
         Try
-          dr.Item("ERG") = telleRioStr(GetItemID(_satz, "ERG")).Replace(".", ",")
+          dr.Item("ERG") = iBSStr(GetItemID(_satz, "ERG")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("ERG") = "0"
         End Try
         Try
-          dr.Item("ERG1") = telleRioStr(GetItemID(_satz, "ERG1")).Replace(".", ",")
+          dr.Item("ERG1") = iBSStr(GetItemID(_satz, "ERG1")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("ERG1") = "0"
         End Try
         Try
-          dr.Item("ERG2") = telleRioStr(GetItemID(_satz, "ERG2")).Replace(".", ",")
+          dr.Item("ERG2") = iBSStr(GetItemID(_satz, "ERG2")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("ERG2") = "0"
         End Try
         Try
-          dr.Item("ZSU") = telleRioStr(GetItemID(_satz, "ZSU")).Replace(".", ",")
+          dr.Item("ZSU") = iBSStr(GetItemID(_satz, "ZSU")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("ZSU") = "0"
         End Try
 
         Try
-          dat = telleRioStr(GetItemID(_satz, "LIDAT"))
+          dat = iBSStr(GetItemID(_satz, "LIDAT"))
           ' The archived form is yyyyMMdd and is rebuilt as dd/MM/yyyy: characters 6-7 give the
           ' day, 4-5 the month and 0-3 the year. A value shorter than eight characters throws and
           ' stores DBNull.
@@ -157,21 +157,21 @@ Partial Friend Class ARCHIV
           dr.Item("LIDAT") = DBNull.Value
         End Try
 
-        dr.Item("LINR") = telleRioInt(GetItemID(_satz, "LINR"))
-        dr.Item("ADRVOR") = telleRioStr(GetItemID(_satz, "ADRVOR")).Trim
-        dr.Item("ADRNAE") = telleRioStr(GetItemID(_satz, "ADRNAE")).Trim
-        dr.Item("KTR") = telleRioStr(GetItemID(_satz, "KTR")).Trim
-        dr.Item("ORT") = telleRioStr(GetItemID(_satz, "ORT")).Trim
-        dr.Item("KOM") = telleRioStr(GetItemID(_satz, "KOM")).Trim
-        dr.Item("MKZ") = telleRioInt(GetItemID(_satz, "MKZ"))
-        dr.Item("ERFASSER") = telleRioStr(GetItemID(_satz, "ERFASSER")).Trim
+        dr.Item("LINR") = iBSInt(GetItemID(_satz, "LINR"))
+        dr.Item("ADRVOR") = iBSStr(GetItemID(_satz, "ADRVOR")).Trim
+        dr.Item("ADRNAE") = iBSStr(GetItemID(_satz, "ADRNAE")).Trim
+        dr.Item("KTR") = iBSStr(GetItemID(_satz, "KTR")).Trim
+        dr.Item("ORT") = iBSStr(GetItemID(_satz, "ORT")).Trim
+        dr.Item("KOM") = iBSStr(GetItemID(_satz, "KOM")).Trim
+        dr.Item("MKZ") = iBSInt(GetItemID(_satz, "MKZ"))
+        dr.Item("ERFASSER") = iBSStr(GetItemID(_satz, "ERFASSER")).Trim
         Try
-          dat = telleRioStr(GetItemID(_satz, "DATUM"))
+          dat = iBSStr(GetItemID(_satz, "DATUM"))
           dr.Item("DATUM") = dat.Substring(6, 2) + "/" + dat.Substring(4, 2) + "/" + dat.Substring(0, 4)
         Catch ex As Exception
           dr.Item("DATUM") = DBNull.Value
         End Try
-        dr.Item("IV") = telleRioInt(GetItemID(_satz, "IV"))
+        dr.Item("IV") = iBSInt(GetItemID(_satz, "IV"))
 
         ' Update sends only rows still marked as added, so the rows kept from earlier records are
         ' not inserted again.
@@ -210,7 +210,7 @@ Partial Friend Class ARCHIV
       Dim dat As String
 
       Try
-        gefpr = telleRioStr(GetItemID(_satz, "PROJEKT")).Trim
+        gefpr = iBSStr(GetItemID(_satz, "PROJEKT")).Trim
         If PR_NEU = "" Then
         Else
           gefpr = PR_NEU
@@ -222,9 +222,9 @@ Partial Friend Class ARCHIV
         dr = dtKABME4.NewRow
         dr.Item("FIRMA") = FA_NEU
         dr.Item("PROJEKT") = pr
-        dr.Item("BLATT") = telleRioStr(GetItemID(_satz, "BLATT")).Trim
+        dr.Item("BLATT") = iBSStr(GetItemID(_satz, "BLATT")).Trim
         ' This is read before the delete below, which matches on it.
-        dr.Item("ADRESSE") = telleRioInt(GetItemID(_satz, "ADRESSE"))
+        dr.Item("ADRESSE") = iBSInt(GetItemID(_satz, "ADRESSE"))
 
         If Projekt_überschreiben = True Then
           Using mycmd As New Odbc.OdbcCommand
@@ -243,77 +243,77 @@ Partial Friend Class ARCHIV
           End Using
         End If
 
-        dr.Item("OZ") = telleRioStr(GetItemID(_satz, "OZ"))
-        dr.Item("ADRVOR") = telleRioInt(GetItemID(_satz, "ADRVOR"))
-        dr.Item("ADRNAE") = telleRioInt(GetItemID(_satz, "ADRNAE"))
-        dr.Item("KZ") = telleRioStr(GetItemID(_satz, "KZ")).Trim
-        dr.Item("KOMMENTAR") = telleRioStr(GetItemID(_satz, "KOMMENTAR")).Trim
-        dr.Item("VZ") = telleRioStr(GetItemID(_satz, "VZ")).Trim
+        dr.Item("OZ") = iBSStr(GetItemID(_satz, "OZ"))
+        dr.Item("ADRVOR") = iBSInt(GetItemID(_satz, "ADRVOR"))
+        dr.Item("ADRNAE") = iBSInt(GetItemID(_satz, "ADRNAE"))
+        dr.Item("KZ") = iBSStr(GetItemID(_satz, "KZ")).Trim
+        dr.Item("KOMMENTAR") = iBSStr(GetItemID(_satz, "KOMMENTAR")).Trim
+        dr.Item("VZ") = iBSStr(GetItemID(_satz, "VZ")).Trim
         Try
-          dr.Item("FAKTOR") = telleRioStr(GetItemID(_satz, "FAKTOR")).Replace(".", ",")
+          dr.Item("FAKTOR") = iBSStr(GetItemID(_satz, "FAKTOR")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("FAKTOR") = "0"
         End Try
-        dr.Item("FORMEL") = telleRioInt(GetItemID(_satz, "FORMEL"))
-        dr.Item("TERM") = telleRioStr(GetItemID(_satz, "TERM")).Trim
+        dr.Item("FORMEL") = iBSInt(GetItemID(_satz, "FORMEL"))
+        dr.Item("TERM") = iBSStr(GetItemID(_satz, "TERM")).Trim
         Try
-          dr.Item("WERT1") = telleRioStr(GetItemID(_satz, "WERT1")).Replace(".", ",")
+          dr.Item("WERT1") = iBSStr(GetItemID(_satz, "WERT1")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("WERT1") = "0"
         End Try
         Try
-          dr.Item("WERT2") = telleRioStr(GetItemID(_satz, "WERT2")).Replace(".", ",")
+          dr.Item("WERT2") = iBSStr(GetItemID(_satz, "WERT2")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("WERT2") = "0"
         End Try
         Try
-          dr.Item("WERT3") = telleRioStr(GetItemID(_satz, "WERT3")).Replace(".", ",")
+          dr.Item("WERT3") = iBSStr(GetItemID(_satz, "WERT3")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("WERT3") = "0"
         End Try
         Try
-          dr.Item("WERT4") = telleRioStr(GetItemID(_satz, "WERT4")).Replace(".", ",")
+          dr.Item("WERT4") = iBSStr(GetItemID(_satz, "WERT4")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("WERT4") = "0"
         End Try
         Try
-          dr.Item("WERT5") = telleRioStr(GetItemID(_satz, "WERT5")).Replace(".", ",")
+          dr.Item("WERT5") = iBSStr(GetItemID(_satz, "WERT5")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("WERT5") = "0"
         End Try
-        dr.Item("ADR1") = telleRioInt(GetItemID(_satz, "ADR1"))
-        dr.Item("ADR2") = telleRioInt(GetItemID(_satz, "ADR2"))
-        dr.Item("ADR3") = telleRioInt(GetItemID(_satz, "ADR3"))
-        dr.Item("ADR4") = telleRioInt(GetItemID(_satz, "ADR4"))
-        dr.Item("ADR5") = telleRioInt(GetItemID(_satz, "ADR5"))
-        dr.Item("RZ1") = telleRioStr(GetItemID(_satz, "RZ1")).Trim
-        dr.Item("RZ2") = telleRioStr(GetItemID(_satz, "RZ2")).Trim
-        dr.Item("RZ3") = telleRioStr(GetItemID(_satz, "RZ3")).Trim
-        dr.Item("RZ4") = telleRioStr(GetItemID(_satz, "RZ4")).Trim
-        dr.Item("RZ5") = telleRioStr(GetItemID(_satz, "RZ5")).Trim
+        dr.Item("ADR1") = iBSInt(GetItemID(_satz, "ADR1"))
+        dr.Item("ADR2") = iBSInt(GetItemID(_satz, "ADR2"))
+        dr.Item("ADR3") = iBSInt(GetItemID(_satz, "ADR3"))
+        dr.Item("ADR4") = iBSInt(GetItemID(_satz, "ADR4"))
+        dr.Item("ADR5") = iBSInt(GetItemID(_satz, "ADR5"))
+        dr.Item("RZ1") = iBSStr(GetItemID(_satz, "RZ1")).Trim
+        dr.Item("RZ2") = iBSStr(GetItemID(_satz, "RZ2")).Trim
+        dr.Item("RZ3") = iBSStr(GetItemID(_satz, "RZ3")).Trim
+        dr.Item("RZ4") = iBSStr(GetItemID(_satz, "RZ4")).Trim
+        dr.Item("RZ5") = iBSStr(GetItemID(_satz, "RZ5")).Trim
         Try
-          dr.Item("ERG") = telleRioStr(GetItemID(_satz, "ERG")).Replace(".", ",")
+          dr.Item("ERG") = iBSStr(GetItemID(_satz, "ERG")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("ERG") = "0"
         End Try
         Try
-          dr.Item("ERG1") = telleRioStr(GetItemID(_satz, "ERG1")).Replace(".", ",")
+          dr.Item("ERG1") = iBSStr(GetItemID(_satz, "ERG1")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("ERG1") = "0"
         End Try
         Try
-          dr.Item("ERG2") = telleRioStr(GetItemID(_satz, "ERG2")).Replace(".", ",")
+          dr.Item("ERG2") = iBSStr(GetItemID(_satz, "ERG2")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("ERG2") = "0"
         End Try
         Try
-          dr.Item("ZSU") = telleRioStr(GetItemID(_satz, "ZSU")).Replace(".", ",")
+          dr.Item("ZSU") = iBSStr(GetItemID(_satz, "ZSU")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("ZSU") = "0"
         End Try
-        dr.Item("ZUORD") = telleRioStr(GetItemID(_satz, "ZUORD")).Trim
+        dr.Item("ZUORD") = iBSStr(GetItemID(_satz, "ZUORD")).Trim
         Try
-          dat = telleRioStr(GetItemID(_satz, "LIDAT"))
+          dat = iBSStr(GetItemID(_satz, "LIDAT"))
           ' When the date is unreadable the column is left at its default rather than set to
           ' DBNull.
           dr.Item("LIDAT") = dat.Substring(6, 2) + "/" + dat.Substring(4, 2) + "/" + dat.Substring(0, 4)
@@ -321,22 +321,22 @@ Partial Friend Class ARCHIV
 
         End Try
 
-        dr.Item("LINR") = telleRioInt(GetItemID(_satz, "LINR"))
-        dr.Item("KTR") = telleRioStr(GetItemID(_satz, "KTR")).Trim
-        dr.Item("ORT") = telleRioStr(GetItemID(_satz, "ORT")).Trim
-        dr.Item("KOM") = telleRioStr(GetItemID(_satz, "KOM")).Trim
-        dr.Item("DDUE") = telleRioInt(GetItemID(_satz, "DDUE"))
-        dr.Item("ZBV") = telleRioStr(GetItemID(_satz, "ZBV")).Trim
-        dr.Item("MKZ") = telleRioInt(GetItemID(_satz, "MKZ"))
-        dr.Item("ERFASSER") = telleRioStr(GetItemID(_satz, "ERFASSER")).Trim
+        dr.Item("LINR") = iBSInt(GetItemID(_satz, "LINR"))
+        dr.Item("KTR") = iBSStr(GetItemID(_satz, "KTR")).Trim
+        dr.Item("ORT") = iBSStr(GetItemID(_satz, "ORT")).Trim
+        dr.Item("KOM") = iBSStr(GetItemID(_satz, "KOM")).Trim
+        dr.Item("DDUE") = iBSInt(GetItemID(_satz, "DDUE"))
+        dr.Item("ZBV") = iBSStr(GetItemID(_satz, "ZBV")).Trim
+        dr.Item("MKZ") = iBSInt(GetItemID(_satz, "MKZ"))
+        dr.Item("ERFASSER") = iBSStr(GetItemID(_satz, "ERFASSER")).Trim
         Try
-          dat = telleRioStr(GetItemID(_satz, "DATUM"))
+          dat = iBSStr(GetItemID(_satz, "DATUM"))
           ' When the date is unreadable the column is left at its default.
           dr.Item("DATUM") = dat.Substring(6, 2) + "/" + dat.Substring(4, 2) + "/" + dat.Substring(0, 4)
         Catch ex As Exception
 
         End Try
-        dr.Item("IV") = telleRioInt(GetItemID(_satz, "IV"))
+        dr.Item("IV") = iBSInt(GetItemID(_satz, "IV"))
 
         dtKABME4.Rows.Add(dr)
         Try
@@ -372,7 +372,7 @@ Partial Friend Class ARCHIV
       Dim dr As DataRow
 
       Try
-        gefpr = telleRioStr(GetItemID(_satz, "PROJEKT")).Trim
+        gefpr = iBSStr(GetItemID(_satz, "PROJEKT")).Trim
         If PR_NEU = "" Then
         Else
           gefpr = PR_NEU
@@ -386,9 +386,9 @@ Partial Friend Class ARCHIV
         dr.Item("PROJEKT") = pr
         ' BLATT, OZ and KTR must be set before the delete, because they form its match key. OZ is
         ' compared untrimmed.
-        dr.Item("BLATT") = telleRioStr(GetItemID(_satz, "BLATT")).Trim
-        dr.Item("OZ") = telleRioStr(GetItemID(_satz, "OZ"))
-        dr.Item("KTR") = telleRioStr(GetItemID(_satz, "KTR")).Trim
+        dr.Item("BLATT") = iBSStr(GetItemID(_satz, "BLATT")).Trim
+        dr.Item("OZ") = iBSStr(GetItemID(_satz, "OZ"))
+        dr.Item("KTR") = iBSStr(GetItemID(_satz, "KTR")).Trim
 
         If Projekt_überschreiben = True Then
           Using mycmd As New Odbc.OdbcCommand
@@ -412,12 +412,12 @@ Partial Friend Class ARCHIV
         Try
           ' The decimal point becomes a comma, so "3.75" becomes "3,75". If the value cannot be
           ' stored, "0" is stored instead.
-          dr.Item("NEU") = telleRioStr(GetItemID(_satz, "NEU")).Replace(".", ",")
+          dr.Item("NEU") = iBSStr(GetItemID(_satz, "NEU")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("NEU") = "0"
         End Try
         Try
-          dr.Item("BISHER") = telleRioStr(GetItemID(_satz, "BISHER")).Replace(".", ",")
+          dr.Item("BISHER") = iBSStr(GetItemID(_satz, "BISHER")).Replace(".", ",")
         Catch ex As Exception
           dr.Item("BISHER") = "0"
         End Try

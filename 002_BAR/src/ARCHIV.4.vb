@@ -1,9 +1,9 @@
 Imports System.Math
 Imports GL
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 
 Partial Friend Class ARCHIV
-    Inherits telleRioForm
+    Inherits iBSForm
 
     ''' <summary>
     ''' Writes one line per KABPRI row. A failed query ends the method silently, with no message and
@@ -15,7 +15,7 @@ Partial Friend Class ARCHIV
         ' are always queried.
         If kabpri_fehlt = True Then Exit Sub
 
-        telleRio_SetStatusText("Archivierung Submissionen aktiv...")
+        iBS_SetStatusText("Archivierung Submissionen aktiv...")
         ' Refresh so the status text is painted before the blocking query runs.
         Me.Refresh()
 
@@ -65,16 +65,16 @@ Partial Friend Class ARCHIV
                     If spalte = "FIRMA" Then
                         ' FIRMA is stored under a table-specific key, so the line shows which
                         ' table it came from; other columns keep their plain names.
-                        PutItemID(liste, "TELLERIO_PRI:FIRMA", telleRioStr(dtKABPRI.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "TELLERIO_PRI:FIRMA", iBSStr(dtKABPRI.Rows(z).Item(column)).Trim)
                     ElseIf spalte = "AN_SUMME" Or spalte = "ANGEBOT_PR" Or spalte = "ANGEBOT_BT" Or spalte = "AB_SUMME" Then
                         ' Zero-padded to ten integer digits with two decimals, comma turned into a
                         ' point, then leading zeros stripped, e.g. 1234.5 gives "0000001234.50",
                         ' then "1234.50". Zero comes out as ".00".
-                        betrag = telleRioDec(dtKABPRI.Rows(z).Item(column)).ToString("0000000000.00").Replace(",", ".").TrimStart("0"c)
+                        betrag = iBSDec(dtKABPRI.Rows(z).Item(column)).ToString("0000000000.00").Replace(",", ".").TrimStart("0"c)
                         PutItemID(liste, spalte, betrag)
                     Else
                         ' allgemein alle Strings  können Returns enthalten, die umgewandelt werden müssen
-                        satz = telleRioStr(dtKABPRI.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
+                        satz = iBSStr(dtKABPRI.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
                         PutItemID(liste, spalte, satz)
                     End If
                 Catch ex As Exception
@@ -91,7 +91,7 @@ Partial Friend Class ARCHIV
 
         If kabprn_fehlt = True Then Exit Sub
 
-        telleRio_SetStatusText("Archivierung Projekttexte aktiv...")
+        iBS_SetStatusText("Archivierung Projekttexte aktiv...")
         Me.Refresh()
 
         Dim cmdKABPRN As New Odbc.OdbcCommand
@@ -131,11 +131,11 @@ Partial Friend Class ARCHIV
                 Try
                     spalte = column.ToString().ToUpper
                     If spalte = "FIRMA" Then
-                        PutItemID(liste, "TELLERIO_PRN:FIRMA", telleRioStr(dtKABPRN.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "TELLERIO_PRN:FIRMA", iBSStr(dtKABPRN.Rows(z).Item(column)).Trim)
                     ElseIf spalte = "DAT_ANL" Or spalte = "DAT_AEN" Or spalte = "DAT_VOR" Or spalte = "DAT_ERL" Then
                         ' Expects "dd.mm.yyyy" at the start and writes "yyyymmdd". Values of eight
                         ' characters or fewer are written as empty.
-                        datum_ = telleRioStr(dtKABPRN.Rows(z).Item(column)).Trim
+                        datum_ = iBSStr(dtKABPRN.Rows(z).Item(column)).Trim
                         l = datum_.Length
                         If l > 8 Then
                             PutItemID(liste, spalte, datum_.Substring(6, 4) & datum_.Substring(3, 2) & datum_.Substring(0, 2))
@@ -144,7 +144,7 @@ Partial Friend Class ARCHIV
                         End If
                     Else
                         ' allgemein alle Strings können Returns enthalten, die umgewandelt werden müssen
-                        satz = telleRioStr(dtKABPRN.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
+                        satz = iBSStr(dtKABPRN.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
                         PutItemID(liste, spalte, satz)
                     End If
                 Catch ex As Exception
@@ -161,7 +161,7 @@ Partial Friend Class ARCHIV
 
         If kabprt_fehlt = True Then Exit Sub
 
-        telleRio_SetStatusText("Archivierung Projektanschriften aktiv...")
+        iBS_SetStatusText("Archivierung Projektanschriften aktiv...")
         Me.Refresh()
 
         Dim cmdKABPRT As New Odbc.OdbcCommand
@@ -199,10 +199,10 @@ Partial Friend Class ARCHIV
                 Try
                     spalte = column.ToString().ToUpper
                     If spalte = "FIRMA" Then
-                        PutItemID(liste, "TELLERIO_PRT:FIRMA", telleRioStr(dtKABPRT.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "TELLERIO_PRT:FIRMA", iBSStr(dtKABPRT.Rows(z).Item(column)).Trim)
                     Else
                         ' allgemein alle Strings  können Returns enthalten, die umgewandelt werden müssen
-                        satz = telleRioStr(dtKABPRT.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
+                        satz = iBSStr(dtKABPRT.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
                         PutItemID(liste, spalte, satz)
                     End If
                 Catch ex As Exception
@@ -217,7 +217,7 @@ Partial Friend Class ARCHIV
 
     Private Sub L_ARCHIV_KABPOS()  ' Daten aus Kopf tabelle KABPOS lesen
 
-        telleRio_SetStatusText("Archivierung Positionen aktiv...")
+        iBS_SetStatusText("Archivierung Positionen aktiv...")
         Me.Refresh()
 
         Dim cmdKABPOS As New Odbc.OdbcCommand
@@ -256,35 +256,35 @@ Partial Friend Class ARCHIV
                 Try
                     spalte = column.ToString().ToUpper
                     If spalte = "FIRMA" Then
-                        PutItemID(liste, "TELLERIO_POS:FIRMA", telleRioStr(dtKABPOS.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "TELLERIO_POS:FIRMA", iBSStr(dtKABPOS.Rows(z).Item(column)).Trim)
                     ElseIf spalte = "OZ" Then                 ' OZ bleibt immer gleich
                         ' OZ is written untrimmed so its padding stays as stored.
-                        satz = telleRioStr(dtKABPOS.Rows(z).Item(column))
+                        satz = iBSStr(dtKABPOS.Rows(z).Item(column))
                         PutItemID(liste, spalte, satz)
 
                     ElseIf spalte = "EP_KAL" Or spalte = "EP_FAK" Or spalte = "EP_ZIEL" Or spalte = "GP_KAL" Or spalte = "GP_FAK" Or spalte = "PROZENT" Or spalte = "ARGE_EP" Or spalte = "ARGE_RAB" Then
-                        betrag = telleRioDec(dtKABPOS.Rows(z).Item(column)).ToString("0000000000.00").Replace(",", ".").TrimStart("0"c)
+                        betrag = iBSDec(dtKABPOS.Rows(z).Item(column)).ToString("0000000000.00").Replace(",", ".").TrimStart("0"c)
                         PutItemID(liste, spalte, betrag)
 
                     ElseIf spalte = "LV_MENGE" Or spalte = "FA_MENGE" Or spalte = "FP_MENGE" Or spalte = "SF_MENGE" Or spalte = "VA_MENGE" Then
                         ' Quantities keep three decimals, e.g. 2.5 gives "2.500".
-                        betrag = telleRioDec(dtKABPOS.Rows(z).Item(column)).ToString("0000000000.000").Replace(",", ".").TrimStart("0"c)
+                        betrag = iBSDec(dtKABPOS.Rows(z).Item(column)).ToString("0000000000.000").Replace(",", ".").TrimStart("0"c)
                         PutItemID(liste, spalte, betrag)
 
                     ElseIf spalte = "STD_VOR" Or spalte = "STD_IST" Or spalte = "LGK_FAK" Or spalte = "LGK_AEN" Then
                         ' Hours and LGK values keep four decimals, e.g. 1.25 gives "1.2500".
-                        betrag = telleRioDec(dtKABPOS.Rows(z).Item(column)).ToString("0000000000.0000").Replace(",", ".").TrimStart("0"c)
+                        betrag = iBSDec(dtKABPOS.Rows(z).Item(column)).ToString("0000000000.0000").Replace(",", ".").TrimStart("0"c)
                         PutItemID(liste, spalte, betrag)
 
                     ElseIf spalte = "SCHUETTELN" Then
                         ' Three padded integer digits with eight decimals, e.g. 1.5 gives
                         ' "001.50000000", then "1.50000000". Larger integer parts still print in
                         ' full.
-                        betrag = telleRioDec(dtKABPOS.Rows(z).Item(column)).ToString("000.00000000").Replace(",", ".").TrimStart("0"c)
+                        betrag = iBSDec(dtKABPOS.Rows(z).Item(column)).ToString("000.00000000").Replace(",", ".").TrimStart("0"c)
                         PutItemID(liste, spalte, betrag)
 
                     ElseIf spalte = "DAT_ANL" Or spalte = "DAT_FAK" Then
-                        datum_ = telleRioStr(dtKABPOS.Rows(z).Item(column)).Trim
+                        datum_ = iBSStr(dtKABPOS.Rows(z).Item(column)).Trim
                         l = datum_.Length
                         If l > 8 Then
                             PutItemID(liste, spalte, datum_.Substring(6, 4) & datum_.Substring(3, 2) & datum_.Substring(0, 2))
@@ -292,7 +292,7 @@ Partial Friend Class ARCHIV
                             PutItemID(liste, spalte, "")
                         End If
                     ElseIf spalte = "UHR_ANL" Then
-                        uhrzei = telleRioStr(dtKABPOS.Rows(z).Item(column)).Trim
+                        uhrzei = iBSStr(dtKABPOS.Rows(z).Item(column)).Trim
                         ' Takes hours at position 11 and minutes at 14, as in "dd.mm.yyyy
                         ' hh:mm:ss", and writes 16 characters: eight zeros, hhmm, four zeros. A
                         ' shorter value throws and the outer guard drops the item.
@@ -307,7 +307,7 @@ Partial Friend Class ARCHIV
                         End Try
                     Else
                         ' allgemein alle Strings können Returns enthalten, die umgewandelt werden müssen
-                        satz = telleRioStr(dtKABPOS.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
+                        satz = iBSStr(dtKABPOS.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
                         PutItemID(liste, spalte, satz)
                     End If
                 Catch ex As Exception
@@ -322,7 +322,7 @@ Partial Friend Class ARCHIV
 
     Private Sub L_ARCHIV_OKABPOS()  ' Daten aus Kopf tabelle OKABPOS lesen
 
-        telleRio_SetStatusText("Archivierung Positionen [O...] aktiv...")
+        iBS_SetStatusText("Archivierung Positionen [O...] aktiv...")
         Me.Refresh()
 
         Dim cmdOKABPOS As New Odbc.OdbcCommand
@@ -362,13 +362,13 @@ Partial Friend Class ARCHIV
                 Try
                     spalte = column.ToString().ToUpper
                     If spalte = "FIRMA" Then
-                        PutItemID(liste, "TELLERIO_OPO:FIRMA", telleRioStr(dtOKABPOS.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "TELLERIO_OPO:FIRMA", iBSStr(dtOKABPOS.Rows(z).Item(column)).Trim)
                     ElseIf spalte = "OZ" Then
-                        satz = telleRioStr(dtOKABPOS.Rows(z).Item(column))
+                        satz = iBSStr(dtOKABPOS.Rows(z).Item(column))
                         PutItemID(liste, spalte, satz)
                     Else
                         ' allgemein alle Strings  können Returns enthalten, die umgewandelt werden müssen
-                        satz = telleRioStr(dtOKABPOS.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
+                        satz = iBSStr(dtOKABPOS.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
                         PutItemID(liste, spalte, satz)
                     End If
                 Catch ex As Exception
@@ -385,7 +385,7 @@ Partial Friend Class ARCHIV
 
         If kabpon_fehlt = True Then Exit Sub
 
-        telleRio_SetStatusText("Archivierung Positionsnotizen aktiv...")
+        iBS_SetStatusText("Archivierung Positionsnotizen aktiv...")
         Me.Refresh()
 
         Dim cmdKABPON As New Odbc.OdbcCommand
@@ -425,13 +425,13 @@ Partial Friend Class ARCHIV
                 Try
                     spalte = column.ToString().ToUpper
                     If spalte = "FIRMA" Then
-                        PutItemID(liste, "TELLERIO_PON:FIRMA", telleRioStr(dtKABPON.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "TELLERIO_PON:FIRMA", iBSStr(dtKABPON.Rows(z).Item(column)).Trim)
                     ElseIf spalte = "OZ" Then
-                        satz = telleRioStr(dtKABPON.Rows(z).Item(column))
+                        satz = iBSStr(dtKABPON.Rows(z).Item(column))
                         PutItemID(liste, spalte, satz)
                     Else
                         ' allgemein alle Strings  können Returns enthalten, die umgewandelt werden müssen
-                        satz = telleRioStr(dtKABPON.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
+                        satz = iBSStr(dtKABPON.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
                         PutItemID(liste, spalte, satz)
                     End If
                 Catch ex As Exception
@@ -449,7 +449,7 @@ Partial Friend Class ARCHIV
 
         If kabpot_fehlt = True Then Exit Sub
 
-        telleRio_SetStatusText("Archivierung Textergänzungen aktiv...")
+        iBS_SetStatusText("Archivierung Textergänzungen aktiv...")
         Me.Refresh()
 
         Dim cmdKABPOT As New Odbc.OdbcCommand
@@ -493,13 +493,13 @@ Partial Friend Class ARCHIV
                 Try
                     spalte = column.ToString().ToUpper
                     If spalte = "FIRMA" Then
-                        PutItemID(liste, "TELLERIO_POT:FIRMA", telleRioStr(dtKABPOT.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "TELLERIO_POT:FIRMA", iBSStr(dtKABPOT.Rows(z).Item(column)).Trim)
                     ElseIf spalte = "OZ" Then
-                        satz = telleRioStr(dtKABPOT.Rows(z).Item(column))
+                        satz = iBSStr(dtKABPOT.Rows(z).Item(column))
                         PutItemID(liste, spalte, satz)
                     Else
                         ' allgemein alle Strings  können Returns enthalten, die umgewandelt werden müssen
-                        satz = telleRioStr(dtKABPOT.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
+                        satz = iBSStr(dtKABPOT.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
                         PutItemID(liste, spalte, satz)
                     End If
                 Catch ex As Exception

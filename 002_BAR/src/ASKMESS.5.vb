@@ -238,7 +238,7 @@ Partial Public Class ASKMESS
             For Each dr As DataRow In dtKASBKR.Rows
                 ' The key is built as JAHR & "." & BKR, for example JAHR 24 and BKR 3 give "24.3".
                 ' L_NR_HOCH splits it back on the dot.
-                Call dtBAR.Rows.Add(telleRioInt(dr.Item("JAHR")) & "." & telleRioInt(dr.Item("BKR")), telleRioStr(dr.Item("BEZ")).Trim, telleRioStr(dr.Item("P01")).Trim)
+                Call dtBAR.Rows.Add(iBSInt(dr.Item("JAHR")) & "." & iBSInt(dr.Item("BKR")), iBSStr(dr.Item("BEZ")).Trim, iBSStr(dr.Item("P01")).Trim)
             Next
 
         Catch ex As Exception
@@ -328,8 +328,8 @@ Partial Public Class ASKMESS
             ' A missing value or a key without a dot throws here. The method then exits quietly
             ' and leaves RNR and DollarStatus at their current values.
             Dim arrBKR() As String = DD_BKR.Value.Split(".")
-            int_JAHR = telleRioInt(arrBKR(0))
-            int_BKR = telleRioInt(arrBKR(1))
+            int_JAHR = iBSInt(arrBKR(0))
+            int_BKR = iBSInt(arrBKR(1))
         Catch ex As Exception
             Exit Sub
         End Try
@@ -364,8 +364,8 @@ Partial Public Class ASKMESS
 
         ' The proposal is kept in RNR_300 as well, so it is available even if the field is never
         ' entered and left.
-        RNR.Value = telleRioInt(dtKASBKR.Rows(0).Item("RNR")) + 1
-        RNR_300 = telleRioInt(dtKASBKR.Rows(0).Item("RNR")) + 1
+        RNR.Value = iBSInt(dtKASBKR.Rows(0).Item("RNR")) + 1
+        RNR_300 = iBSInt(dtKASBKR.Rows(0).Item("RNR")) + 1
 
 
     End Sub

@@ -60,13 +60,13 @@ Partial Class ASKMESS
         Dim UltraToolTipInfo5 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.[Default], Nothing, Infragistics.Win.DefaultableBoolean.[Default])
         Dim UltraToolTipInfo6 As Infragistics.Win.UltraWinToolTip.UltraToolTipInfo = New Infragistics.Win.UltraWinToolTip.UltraToolTipInfo("", Infragistics.Win.ToolTipImage.[Default], Nothing, Infragistics.Win.DefaultableBoolean.[Default])
         Dim Appearance45 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
-        Me.ASKMESS_TEXT = New CYLARIA.ENTW.telleRio.telleRioLabel
-        Me.DATUM = New CYLARIA.ENTW.telleRio.iBSuDateTimeEditor
-        Me.LB_Datum = New CYLARIA.ENTW.telleRio.telleRioLabel
-        Me.LB_RNR = New CYLARIA.ENTW.telleRio.telleRioLabel
-        Me.RNR = New CYLARIA.ENTW.telleRio.iBSuTextEditor
-        Me.LB_BKR = New CYLARIA.ENTW.telleRio.telleRioLabel
-        Me.DD_BKR = New CYLARIA.ENTW.telleRio.iBSuCombo
+        Me.ASKMESS_TEXT = New CYLARIA.ENTW.iBS.iBSLabel
+        Me.DATUM = New CYLARIA.ENTW.iBS.iBSuDateTimeEditor
+        Me.LB_Datum = New CYLARIA.ENTW.iBS.iBSLabel
+        Me.LB_RNR = New CYLARIA.ENTW.iBS.iBSLabel
+        Me.RNR = New CYLARIA.ENTW.iBS.iBSuTextEditor
+        Me.LB_BKR = New CYLARIA.ENTW.iBS.iBSLabel
+        Me.DD_BKR = New CYLARIA.ENTW.iBS.iBSuCombo
         Me.F1 = New Infragistics.Win.Misc.UltraButton
         Me.F2 = New Infragistics.Win.Misc.UltraButton
         Me.F3 = New Infragistics.Win.Misc.UltraButton
@@ -176,15 +176,15 @@ Partial Class ASKMESS
         Me.ToolStripSeparator27 = New System.Windows.Forms.ToolStripSeparator
         Me.SPLITTER_HOR = New System.Windows.Forms.SplitContainer
         Me.SPLITTER_VER = New System.Windows.Forms.SplitContainer
-        Me.ASKMESS_EIN = New CYLARIA.ENTW.telleRio.iBSuTextEditor
-        Me.DD_ART = New CYLARIA.ENTW.telleRio.iBSuCombo
-        Me.CB_GUT = New CYLARIA.ENTW.telleRio.telleRioCheckBox
-        Me.LB_P1 = New CYLARIA.ENTW.telleRio.telleRioLabel
-        Me.LB_P2 = New CYLARIA.ENTW.telleRio.telleRioLabel
-        Me.DD_UST = New CYLARIA.ENTW.telleRio.iBSuCombo
-        Me.LEI = New CYLARIA.ENTW.telleRio.iBSuTextEditor
-        Me.LB_PASSWORT = New CYLARIA.ENTW.telleRio.telleRioLabel
-        Me.PASSWORT = New CYLARIA.ENTW.telleRio.iBSuTextEditor
+        Me.ASKMESS_EIN = New CYLARIA.ENTW.iBS.iBSuTextEditor
+        Me.DD_ART = New CYLARIA.ENTW.iBS.iBSuCombo
+        Me.CB_GUT = New CYLARIA.ENTW.iBS.iBSCheckBox
+        Me.LB_P1 = New CYLARIA.ENTW.iBS.iBSLabel
+        Me.LB_P2 = New CYLARIA.ENTW.iBS.iBSLabel
+        Me.DD_UST = New CYLARIA.ENTW.iBS.iBSuCombo
+        Me.LEI = New CYLARIA.ENTW.iBS.iBSuTextEditor
+        Me.LB_PASSWORT = New CYLARIA.ENTW.iBS.iBSLabel
+        Me.PASSWORT = New CYLARIA.ENTW.iBS.iBSuTextEditor
         Me.UTOOLTIP = New Infragistics.Win.UltraWinToolTip.UltraToolTipManager(Me.components)
         CType(Me.DATUM, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.RNR, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -208,8 +208,8 @@ Partial Class ASKMESS
         'ASKMESS_TEXT
         '
         Me.ASKMESS_TEXT.BackColor = System.Drawing.Color.White
-        Me.ASKMESS_TEXT.telleRioMerkmal01 = Nothing
-        Me.ASKMESS_TEXT.telleRioMerkmal02 = Nothing
+        Me.ASKMESS_TEXT.iBSMerkmal01 = Nothing
+        Me.ASKMESS_TEXT.iBSMerkmal02 = Nothing
         Me.ASKMESS_TEXT.ImageAlign = System.Drawing.ContentAlignment.TopRight
         Me.ASKMESS_TEXT.Location = New System.Drawing.Point(14, 18)
         Me.ASKMESS_TEXT.Name = "ASKMESS_TEXT"
@@ -220,11 +220,11 @@ Partial Class ASKMESS
         '
         Me.DATUM.AutoFillDate = Infragistics.Win.UltraWinMaskedEdit.AutoFillDate.MonthAndYear
         Me.DATUM.AutoSize = False
-        Me.DATUM.telleRioAutoSelect = True
+        Me.DATUM.iBSAutoSelect = True
         Me.DATUM.iBSFNr = 0
-        Me.DATUM.telleRioMerkmal01 = Nothing
-        Me.DATUM.telleRioMerkmal02 = Nothing
-        Me.DATUM.telleRioPruefStatus = Nothing
+        Me.DATUM.iBSMerkmal01 = Nothing
+        Me.DATUM.iBSMerkmal02 = Nothing
+        Me.DATUM.iBSPruefStatus = Nothing
         Me.DATUM.iBSSMOD_ok = False
         Me.DATUM.Location = New System.Drawing.Point(136, 6)
         Me.DATUM.Name = "DATUM"
@@ -236,8 +236,8 @@ Partial Class ASKMESS
         '
         'LB_Datum
         '
-        Me.LB_Datum.telleRioMerkmal01 = Nothing
-        Me.LB_Datum.telleRioMerkmal02 = Nothing
+        Me.LB_Datum.iBSMerkmal01 = Nothing
+        Me.LB_Datum.iBSMerkmal02 = Nothing
         Me.LB_Datum.Location = New System.Drawing.Point(10, 6)
         Me.LB_Datum.Margin = New System.Windows.Forms.Padding(2, 0, 2, 0)
         Me.LB_Datum.Name = "LB_Datum"
@@ -248,8 +248,8 @@ Partial Class ASKMESS
         '
         'LB_RNR
         '
-        Me.LB_RNR.telleRioMerkmal01 = Nothing
-        Me.LB_RNR.telleRioMerkmal02 = Nothing
+        Me.LB_RNR.iBSMerkmal01 = Nothing
+        Me.LB_RNR.iBSMerkmal02 = Nothing
         Me.LB_RNR.Location = New System.Drawing.Point(10, 46)
         Me.LB_RNR.Margin = New System.Windows.Forms.Padding(2, 0, 2, 0)
         Me.LB_RNR.Name = "LB_RNR"
@@ -264,11 +264,11 @@ Partial Class ASKMESS
                     Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.RNR.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
         Me.RNR.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.RNR.telleRioAutoSelect = False
+        Me.RNR.iBSAutoSelect = False
         Me.RNR.iBSFNr = 0
-        Me.RNR.telleRioMerkmal01 = Nothing
-        Me.RNR.telleRioMerkmal02 = Nothing
-        Me.RNR.telleRioPruefStatus = Nothing
+        Me.RNR.iBSMerkmal01 = Nothing
+        Me.RNR.iBSMerkmal02 = Nothing
+        Me.RNR.iBSPruefStatus = Nothing
         Me.RNR.iBSSMOD_ok = False
         Me.RNR.Location = New System.Drawing.Point(136, 46)
         Me.RNR.MaxLength = 10
@@ -279,8 +279,8 @@ Partial Class ASKMESS
         '
         'LB_BKR
         '
-        Me.LB_BKR.telleRioMerkmal01 = Nothing
-        Me.LB_BKR.telleRioMerkmal02 = Nothing
+        Me.LB_BKR.iBSMerkmal01 = Nothing
+        Me.LB_BKR.iBSMerkmal02 = Nothing
         Me.LB_BKR.Location = New System.Drawing.Point(10, 26)
         Me.LB_BKR.Margin = New System.Windows.Forms.Padding(2, 0, 2, 0)
         Me.LB_BKR.Name = "LB_BKR"
@@ -349,8 +349,8 @@ Partial Class ASKMESS
         Me.DD_BKR.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.DD_BKR.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
         Me.DD_BKR.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.DD_BKR.telleRioMerkmal01 = Nothing
-        Me.DD_BKR.telleRioMerkmal02 = Nothing
+        Me.DD_BKR.iBSMerkmal01 = Nothing
+        Me.DD_BKR.iBSMerkmal02 = Nothing
         Me.DD_BKR.Location = New System.Drawing.Point(136, 26)
         Me.DD_BKR.Name = "DD_BKR"
         Me.DD_BKR.Size = New System.Drawing.Size(320, 20)
@@ -1203,11 +1203,11 @@ Partial Class ASKMESS
         'ASKMESS_EIN
         '
         Me.ASKMESS_EIN.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ASKMESS_EIN.telleRioAutoSelect = False
+        Me.ASKMESS_EIN.iBSAutoSelect = False
         Me.ASKMESS_EIN.iBSFNr = 0
-        Me.ASKMESS_EIN.telleRioMerkmal01 = Nothing
-        Me.ASKMESS_EIN.telleRioMerkmal02 = Nothing
-        Me.ASKMESS_EIN.telleRioPruefStatus = Nothing
+        Me.ASKMESS_EIN.iBSMerkmal01 = Nothing
+        Me.ASKMESS_EIN.iBSMerkmal02 = Nothing
+        Me.ASKMESS_EIN.iBSPruefStatus = Nothing
         Me.ASKMESS_EIN.iBSSMOD_ok = False
         Me.ASKMESS_EIN.Location = New System.Drawing.Point(38, 34)
         Me.ASKMESS_EIN.Multiline = True
@@ -1278,8 +1278,8 @@ Partial Class ASKMESS
         Me.DD_ART.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.DD_ART.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
         Me.DD_ART.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.DD_ART.telleRioMerkmal01 = Nothing
-        Me.DD_ART.telleRioMerkmal02 = Nothing
+        Me.DD_ART.iBSMerkmal01 = Nothing
+        Me.DD_ART.iBSMerkmal02 = Nothing
         Me.DD_ART.Location = New System.Drawing.Point(238, 67)
         Me.DD_ART.Margin = New System.Windows.Forms.Padding(2)
         Me.DD_ART.Name = "DD_ART"
@@ -1291,8 +1291,8 @@ Partial Class ASKMESS
         '
         'CB_GUT
         '
-        Me.CB_GUT.telleRioMerkmal01 = Nothing
-        Me.CB_GUT.telleRioMerkmal02 = Nothing
+        Me.CB_GUT.iBSMerkmal01 = Nothing
+        Me.CB_GUT.iBSMerkmal02 = Nothing
         Me.CB_GUT.Location = New System.Drawing.Point(459, 66)
         Me.CB_GUT.Name = "CB_GUT"
         Me.CB_GUT.RightToLeft = System.Windows.Forms.RightToLeft.Yes
@@ -1306,8 +1306,8 @@ Partial Class ASKMESS
         '
         'LB_P1
         '
-        Me.LB_P1.telleRioMerkmal01 = Nothing
-        Me.LB_P1.telleRioMerkmal02 = Nothing
+        Me.LB_P1.iBSMerkmal01 = Nothing
+        Me.LB_P1.iBSMerkmal02 = Nothing
         Me.LB_P1.Location = New System.Drawing.Point(230, 6)
         Me.LB_P1.Margin = New System.Windows.Forms.Padding(2, 0, 2, 0)
         Me.LB_P1.Name = "LB_P1"
@@ -1318,8 +1318,8 @@ Partial Class ASKMESS
         '
         'LB_P2
         '
-        Me.LB_P2.telleRioMerkmal01 = Nothing
-        Me.LB_P2.telleRioMerkmal02 = Nothing
+        Me.LB_P2.iBSMerkmal01 = Nothing
+        Me.LB_P2.iBSMerkmal02 = Nothing
         Me.LB_P2.Location = New System.Drawing.Point(230, 46)
         Me.LB_P2.Margin = New System.Windows.Forms.Padding(2, 0, 2, 0)
         Me.LB_P2.Name = "LB_P2"
@@ -1386,8 +1386,8 @@ Partial Class ASKMESS
         Me.DD_UST.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.DD_UST.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
         Me.DD_UST.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.DD_UST.telleRioMerkmal01 = Nothing
-        Me.DD_UST.telleRioMerkmal02 = Nothing
+        Me.DD_UST.iBSMerkmal01 = Nothing
+        Me.DD_UST.iBSMerkmal02 = Nothing
         Me.DD_UST.Location = New System.Drawing.Point(238, 46)
         Me.DD_UST.Margin = New System.Windows.Forms.Padding(2)
         Me.DD_UST.Name = "DD_UST"
@@ -1399,11 +1399,11 @@ Partial Class ASKMESS
         'LEI
         '
         Me.LEI.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LEI.telleRioAutoSelect = False
+        Me.LEI.iBSAutoSelect = False
         Me.LEI.iBSFNr = 0
-        Me.LEI.telleRioMerkmal01 = Nothing
-        Me.LEI.telleRioMerkmal02 = Nothing
-        Me.LEI.telleRioPruefStatus = Nothing
+        Me.LEI.iBSMerkmal01 = Nothing
+        Me.LEI.iBSMerkmal02 = Nothing
+        Me.LEI.iBSPruefStatus = Nothing
         Me.LEI.iBSSMOD_ok = False
         Me.LEI.Location = New System.Drawing.Point(238, 6)
         Me.LEI.Multiline = True
@@ -1419,8 +1419,8 @@ Partial Class ASKMESS
         '
         'LB_PASSWORT
         '
-        Me.LB_PASSWORT.telleRioMerkmal01 = Nothing
-        Me.LB_PASSWORT.telleRioMerkmal02 = Nothing
+        Me.LB_PASSWORT.iBSMerkmal01 = Nothing
+        Me.LB_PASSWORT.iBSMerkmal02 = Nothing
         Me.LB_PASSWORT.Location = New System.Drawing.Point(10, 66)
         Me.LB_PASSWORT.Margin = New System.Windows.Forms.Padding(2, 0, 2, 0)
         Me.LB_PASSWORT.Name = "LB_PASSWORT"
@@ -1436,11 +1436,11 @@ Partial Class ASKMESS
                     Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.PASSWORT.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
         Me.PASSWORT.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.PASSWORT.telleRioAutoSelect = False
+        Me.PASSWORT.iBSAutoSelect = False
         Me.PASSWORT.iBSFNr = 0
-        Me.PASSWORT.telleRioMerkmal01 = Nothing
-        Me.PASSWORT.telleRioMerkmal02 = Nothing
-        Me.PASSWORT.telleRioPruefStatus = Nothing
+        Me.PASSWORT.iBSMerkmal01 = Nothing
+        Me.PASSWORT.iBSMerkmal02 = Nothing
+        Me.PASSWORT.iBSPruefStatus = Nothing
         Me.PASSWORT.iBSSMOD_ok = False
         Me.PASSWORT.Location = New System.Drawing.Point(136, 66)
         Me.PASSWORT.MaxLength = 10

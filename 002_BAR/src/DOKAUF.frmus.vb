@@ -1,8 +1,8 @@
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports GL.GLEXPORT
 Imports GL.iBSKOMPLETT
 Imports GL.GLModule
-Imports GL.telleRioTranslate
+Imports GL.iBSTranslate
 Imports Infragistics.Win.Printing
 Imports Infragistics.Win.UltraWinGrid.ExcelExport
 Imports Infragistics.Win.UltraWinGrid.DocumentExport
@@ -12,13 +12,13 @@ Imports Microsoft.Win32
 Imports Infragistics.Win.UltraWinGrid
 
 Partial Public Class KABUR255
-    Inherits telleRioForm
+    Inherits iBSForm
 
     Private Sub DRANZ_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles DRANZ.InitializeLayout
 
         ' Refresh repaints at once so the status text is visible before the long layout pass
         ' blocks the window.
-        MyBase.telleRio_SetStatusText("Aufbereiten Positionsanzeige...")
+        MyBase.iBS_SetStatusText("Aufbereiten Positionsanzeige...")
         Me.Refresh()
 
         ' Held True for the whole layout pass and set back to False only at the end of this
@@ -501,7 +501,7 @@ Partial Public Class KABUR255
             For Each row As UltraWinGrid.UltraGridRow In DRANZ.Rows
 
                 ' Z rows are coloured only in the tsm_TLANZ view.
-                If telleRioStr(row.Cells("TYP").Value) = "Z" Then
+                If iBSStr(row.Cells("TYP").Value) = "Z" Then
                     row.Cells("DOZ").Appearance.ForeColor = FARBE_WIF_V
                     row.Cells("DOZ").Appearance.BackColor = FARBE_WIF_H
                     row.Cells("LVM").Appearance.ForeColor = FARBE_WIF_V
@@ -545,7 +545,7 @@ Partial Public Class KABUR255
                     ' Bold or Italic.
                     row.Cells("BEZ").Appearance.FontData.Bold = DefaultableBoolean.True
 
-                ElseIf telleRioStr(row.Cells("TYP").Value) = "Ü" Then 'Kopftext
+                ElseIf iBSStr(row.Cells("TYP").Value) = "Ü" Then 'Kopftext
                     ' Ü rows use the same colours as Z, S and G rows. They differ only in which
                     ' cells are bold.
                     row.Cells("DOZ").Appearance.ForeColor = FARBE_WIF_V
@@ -592,7 +592,7 @@ Partial Public Class KABUR255
                     row.Cells("BEZ").Appearance.FontData.Bold = DefaultableBoolean.True
 
 
-                ElseIf telleRioStr(row.Cells("TYP").Value) = "S" Then
+                ElseIf iBSStr(row.Cells("TYP").Value) = "S" Then
                     row.Cells("DOZ").Appearance.ForeColor = FARBE_WIF_V
                     row.Cells("DOZ").Appearance.BackColor = FARBE_WIF_H
                     row.Cells("LVM").Appearance.ForeColor = FARBE_WIF_V
@@ -636,7 +636,7 @@ Partial Public Class KABUR255
                     row.Cells("GP_").Appearance.FontData.Bold = DefaultableBoolean.True
                     row.Cells("BEZ").Appearance.FontData.Bold = DefaultableBoolean.True
 
-                ElseIf telleRioStr(row.Cells("TYP").Value) = "P" Or telleRioStr(row.Cells("TYP").Value) = "Q" Then
+                ElseIf iBSStr(row.Cells("TYP").Value) = "P" Or iBSStr(row.Cells("TYP").Value) = "Q" Then
 
                     ' P and Q rows are coloured and styled the same way.
                     row.Cells("DOZ").Appearance.ForeColor = POANZ_FARBE_V2
@@ -681,7 +681,7 @@ Partial Public Class KABUR255
                     row.Cells("EP_").Appearance.FontData.Bold = DefaultableBoolean.True
                     row.Cells("GP_").Appearance.FontData.Bold = DefaultableBoolean.True
 
-                ElseIf telleRioStr(row.Cells("TYP").Value) = "T" Then
+                ElseIf iBSStr(row.Cells("TYP").Value) = "T" Then
                     ' T rows use the third position colour pair; RAF and RAL are shown in italics.
                     row.Cells("DOZ").Appearance.ForeColor = POANZ_FARBE_V3
                     row.Cells("DOZ").Appearance.BackColor = POANZ_FARBE_H3
@@ -728,7 +728,7 @@ Partial Public Class KABUR255
                     ' T rows use a fixed 8 points for BEZ, whatever font size the menu selects.
                     row.Cells("BEZ").Appearance.FontData.SizeInPoints = 8
 
-                ElseIf telleRioStr(row.Cells("TYP").Value) = "E" Then
+                ElseIf iBSStr(row.Cells("TYP").Value) = "E" Then
                     ' E rows and V or N rows share the TLANZ colour pair and the italic RAF and
                     ' RAL.
                     row.Cells("DOZ").Appearance.ForeColor = TLANZ_FARBE_V
@@ -774,7 +774,7 @@ Partial Public Class KABUR255
                     row.Cells("RAF").Appearance.FontData.Italic = DefaultableBoolean.True
                     row.Cells("RAL").Appearance.FontData.Italic = DefaultableBoolean.True
 
-                ElseIf telleRioStr(row.Cells("TYP").Value) = "G" Then
+                ElseIf iBSStr(row.Cells("TYP").Value) = "G" Then
 
                     row.Cells("DOZ").Appearance.ForeColor = FARBE_WIF_V
                     row.Cells("DOZ").Appearance.BackColor = FARBE_WIF_H
@@ -820,7 +820,7 @@ Partial Public Class KABUR255
                     row.Cells("GP_").Appearance.FontData.Bold = DefaultableBoolean.True
                     row.Cells("BEZ").Appearance.FontData.Bold = DefaultableBoolean.True
 
-                ElseIf telleRioStr(row.Cells("TYP").Value) = "V" Or telleRioStr(row.Cells("TYP").Value) = "N" Then
+                ElseIf iBSStr(row.Cells("TYP").Value) = "V" Or iBSStr(row.Cells("TYP").Value) = "N" Then
                     ' V and N rows are styled exactly like E rows.
                     row.Cells("DOZ").Appearance.ForeColor = TLANZ_FARBE_V
                     row.Cells("DOZ").Appearance.BackColor = TLANZ_FARBE_H
@@ -1108,7 +1108,7 @@ Partial Public Class KABUR255
             ' the default look in this view.
             For Each row As UltraWinGrid.UltraGridRow In DRANZ.Rows
 
-                If telleRioStr(row.Cells("TYP").Value) = "Ü" Then
+                If iBSStr(row.Cells("TYP").Value) = "Ü" Then
                     row.Cells("DOZ").Appearance.ForeColor = FARBE_WIF_V
                     row.Cells("DOZ").Appearance.BackColor = FARBE_WIF_H
                     row.Cells("LVM").Appearance.ForeColor = FARBE_WIF_V
@@ -1141,7 +1141,7 @@ Partial Public Class KABUR255
                     row.Cells("DOZ").Appearance.FontData.Bold = DefaultableBoolean.True
                     row.Cells("GP_").Appearance.FontData.Bold = DefaultableBoolean.True
                     row.Cells("BEZ").Appearance.FontData.Bold = DefaultableBoolean.True
-                ElseIf telleRioStr(row.Cells("TYP").Value) = "S" Then
+                ElseIf iBSStr(row.Cells("TYP").Value) = "S" Then
 
                     row.Cells("DOZ").Appearance.ForeColor = FARBE_WIF_V
                     row.Cells("DOZ").Appearance.BackColor = FARBE_WIF_H
@@ -1179,7 +1179,7 @@ Partial Public Class KABUR255
                     row.Cells("GP_").Appearance.FontData.Bold = DefaultableBoolean.True
                     row.Cells("BEZ").Appearance.FontData.Bold = DefaultableBoolean.True
 
-                ElseIf telleRioStr(row.Cells("TYP").Value) = "P" Or telleRioStr(row.Cells("TYP").Value) = "Q" Then
+                ElseIf iBSStr(row.Cells("TYP").Value) = "P" Or iBSStr(row.Cells("TYP").Value) = "Q" Then
                     ' P and Q rows are treated the same way here as well.
                     row.Cells("DOZ").Appearance.ForeColor = POANZ_FARBE_V2
                     row.Cells("DOZ").Appearance.BackColor = POANZ_FARBE_H2
@@ -1213,7 +1213,7 @@ Partial Public Class KABUR255
                     row.Cells("EP_").Appearance.FontData.Bold = DefaultableBoolean.True
                     row.Cells("GP_").Appearance.FontData.Bold = DefaultableBoolean.True
 
-                ElseIf telleRioStr(row.Cells("TYP").Value) = "T" Then
+                ElseIf iBSStr(row.Cells("TYP").Value) = "T" Then
                     ' T rows additionally show EIN in italics, a column that only exists in this
                     ' view.
                     row.Cells("DOZ").Appearance.ForeColor = POANZ_FARBE_V3
@@ -1250,7 +1250,7 @@ Partial Public Class KABUR255
 
                     row.Cells("EIN").Appearance.FontData.Italic = DefaultableBoolean.True
 
-                ElseIf telleRioStr(row.Cells("TYP").Value) = "E" Then
+                ElseIf iBSStr(row.Cells("TYP").Value) = "E" Then
                     row.Cells("DOZ").Appearance.ForeColor = TLANZ_FARBE_V
                     row.Cells("DOZ").Appearance.BackColor = TLANZ_FARBE_H
                     row.Cells("LVM").Appearance.ForeColor = TLANZ_FARBE_V
@@ -1283,7 +1283,7 @@ Partial Public Class KABUR255
                     row.Cells("RAF").Appearance.FontData.Italic = DefaultableBoolean.True
                     row.Cells("RAL").Appearance.FontData.Italic = DefaultableBoolean.True
 
-                ElseIf telleRioStr(row.Cells("TYP").Value) = "G" Then
+                ElseIf iBSStr(row.Cells("TYP").Value) = "G" Then
 
 
                     row.Cells("DOZ").Appearance.ForeColor = FARBE_WIF_V
@@ -1322,7 +1322,7 @@ Partial Public Class KABUR255
                     row.Cells("GP_").Appearance.FontData.Bold = DefaultableBoolean.True
                     row.Cells("BEZ").Appearance.FontData.Bold = DefaultableBoolean.True
 
-                ElseIf telleRioStr(row.Cells("TYP").Value) = "V" Or telleRioStr(row.Cells("TYP").Value) = "N" Then
+                ElseIf iBSStr(row.Cells("TYP").Value) = "V" Or iBSStr(row.Cells("TYP").Value) = "N" Then
 
 
                     row.Cells("DOZ").Appearance.ForeColor = TLANZ_FARBE_V
@@ -1369,10 +1369,10 @@ Partial Public Class KABUR255
 
         ' Runs after every width, caption, position and hidden flag set above, so whatever it
         ' applies takes precedence over them.
-        If DRANZ.telleRioLayoutVerwalten Then DRANZ.telleRioLayoutLaden()
+        If DRANZ.iBSLayoutVerwalten Then DRANZ.iBSLayoutLaden()
 
         ' Runs after all captions above have been set.
-        telleRioTranslateGrid(DRANZ)
+        iBSTranslateGrid(DRANZ)
         ' The grid is shown only after layout, saved settings and translation have been applied.
         DRANZ.Show()
         Me.Refresh()

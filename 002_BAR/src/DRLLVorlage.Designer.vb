@@ -35,13 +35,13 @@ Partial Class DRLLVorlage
         Me.tipFTaste = New System.Windows.Forms.ToolTip(Me.components)
         Me.mnuPGM = New System.Windows.Forms.MenuStrip()
         Me.ugLL = New Infragistics.Win.UltraWinGrid.UltraGrid()
-        Me.uteKOMMENTAR = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
+        Me.uteKOMMENTAR = New CYLARIA.ENTW.iBS.iBSuTextEditor()
         Me.btnNeu = New System.Windows.Forms.Button()
         Me.btnCopy = New System.Windows.Forms.Button()
         Me.btnKOMMENTAR = New System.Windows.Forms.Button()
         Me.uosAusgabeFormat = New Infragistics.Win.UltraWinEditors.UltraOptionSet()
         Me.lblAusgabeFormat = New System.Windows.Forms.Label()
-        Me.uteLLPfad = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
+        Me.uteLLPfad = New CYLARIA.ENTW.iBS.iBSuTextEditor()
         Me.lblLLPfad = New System.Windows.Forms.Label()
         Me.lblAnzahl = New System.Windows.Forms.Label()
         Me.uneAnzahl = New Infragistics.Win.UltraWinEditors.UltraNumericEditor()
@@ -145,11 +145,11 @@ Partial Class DRLLVorlage
         Me.uteKOMMENTAR.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.uteKOMMENTAR.telleRioAutoSelect = False
+        Me.uteKOMMENTAR.iBSAutoSelect = False
         Me.uteKOMMENTAR.iBSFNr = 0
-        Me.uteKOMMENTAR.telleRioMerkmal01 = Nothing
-        Me.uteKOMMENTAR.telleRioMerkmal02 = Nothing
-        Me.uteKOMMENTAR.telleRioPruefStatus = Nothing
+        Me.uteKOMMENTAR.iBSMerkmal01 = Nothing
+        Me.uteKOMMENTAR.iBSMerkmal02 = Nothing
+        Me.uteKOMMENTAR.iBSPruefStatus = Nothing
         Me.uteKOMMENTAR.iBSSMOD_ok = False
         Me.uteKOMMENTAR.Location = New System.Drawing.Point(11, 5)
         Me.uteKOMMENTAR.Multiline = True
@@ -216,11 +216,11 @@ Partial Class DRLLVorlage
         '
         Me.uteLLPfad.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.uteLLPfad.telleRioAutoSelect = False
+        Me.uteLLPfad.iBSAutoSelect = False
         Me.uteLLPfad.iBSFNr = 0
-        Me.uteLLPfad.telleRioMerkmal01 = Nothing
-        Me.uteLLPfad.telleRioMerkmal02 = Nothing
-        Me.uteLLPfad.telleRioPruefStatus = Nothing
+        Me.uteLLPfad.iBSMerkmal01 = Nothing
+        Me.uteLLPfad.iBSMerkmal02 = Nothing
+        Me.uteLLPfad.iBSPruefStatus = Nothing
         Me.uteLLPfad.iBSSMOD_ok = False
         Me.uteLLPfad.Location = New System.Drawing.Point(82, 5)
         Me.uteLLPfad.Name = "uteLLPfad"
@@ -448,13 +448,13 @@ Partial Class DRLLVorlage
     Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
     Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
     Friend WithEvents ugLL As Infragistics.Win.UltraWinGrid.UltraGrid
-    Friend WithEvents uteKOMMENTAR As CYLARIA.ENTW.telleRio.iBSuTextEditor
+    Friend WithEvents uteKOMMENTAR As CYLARIA.ENTW.iBS.iBSuTextEditor
     Friend WithEvents btnNeu As System.Windows.Forms.Button
     Friend WithEvents btnCopy As System.Windows.Forms.Button
     Friend WithEvents btnKOMMENTAR As System.Windows.Forms.Button
     Friend WithEvents uosAusgabeFormat As Infragistics.Win.UltraWinEditors.UltraOptionSet
     Friend WithEvents lblAusgabeFormat As System.Windows.Forms.Label
-    Friend WithEvents uteLLPfad As CYLARIA.ENTW.telleRio.iBSuTextEditor
+    Friend WithEvents uteLLPfad As CYLARIA.ENTW.iBS.iBSuTextEditor
     Friend WithEvents lblLLPfad As System.Windows.Forms.Label
     Friend WithEvents lblAnzahl As System.Windows.Forms.Label
     Friend WithEvents uneAnzahl As Infragistics.Win.UltraWinEditors.UltraNumericEditor

@@ -650,14 +650,14 @@ Public Class DRLLVorlage
                     Nur1Satz = True
                     RueckLLPfad = dtAnzeige.Rows(0).Item("PFAD").ToString
                     ' Copies outside 1 to 9 fall back to 1, the same range as uneAnzahl.
-                    If GL.GLModule.telleRioInt(uneAnzahl.Value) >= 1 AndAlso Not GL.GLModule.telleRioInt(uneAnzahl.Value) > 9 Then
+                    If GL.GLModule.iBSInt(uneAnzahl.Value) >= 1 AndAlso Not GL.GLModule.iBSInt(uneAnzahl.Value) > 9 Then
                         RueckAnzahl = CInt(uneAnzahl.Value)
                     Else
                         RueckAnzahl = 1
                     End If
                     ' First label outside 1 to 99 falls back to 1, the same range as
                     ' uneErsterAufkleber.
-                    If GL.GLModule.telleRioInt(uneErsterAufkleber.Value) >= 1 AndAlso Not GL.GLModule.telleRioInt(uneErsterAufkleber.Value) > 99 Then
+                    If GL.GLModule.iBSInt(uneErsterAufkleber.Value) >= 1 AndAlso Not GL.GLModule.iBSInt(uneErsterAufkleber.Value) > 99 Then
                         RueckErsterAufkleber = CInt(uneErsterAufkleber.Value)
                     Else
                         RueckErsterAufkleber = 1
@@ -768,12 +768,12 @@ Public Class DRLLVorlage
                     If Nur1Satz = False Then
                         RueckLLPfad = ugLL.ActiveRow.Cells("PFAD").Value.ToString
                     End If
-                    If GL.GLModule.telleRioInt(uneAnzahl.Value) >= 1 AndAlso Not GL.GLModule.telleRioInt(uneAnzahl.Value) > 9 Then
+                    If GL.GLModule.iBSInt(uneAnzahl.Value) >= 1 AndAlso Not GL.GLModule.iBSInt(uneAnzahl.Value) > 9 Then
                         RueckAnzahl = CInt(uneAnzahl.Value)
                     Else
                         RueckAnzahl = 1
                     End If
-                    If GL.GLModule.telleRioInt(uneErsterAufkleber.Value) >= 1 AndAlso Not GL.GLModule.telleRioInt(uneErsterAufkleber.Value) > 99 Then
+                    If GL.GLModule.iBSInt(uneErsterAufkleber.Value) >= 1 AndAlso Not GL.GLModule.iBSInt(uneErsterAufkleber.Value) > 99 Then
                         RueckErsterAufkleber = CInt(uneErsterAufkleber.Value)
                     Else
                         RueckErsterAufkleber = 1
@@ -925,7 +925,7 @@ Public Class DRLLVorlage
         e.Layout.Bands(0).Columns("KOMMENTAR").Header.VisiblePosition = intPos
         intPos += 1
 
-        GL.telleRioTranslate.telleRioTranslateGrid(ugLL)
+        GL.iBSTranslate.iBSTranslateGrid(ugLL)
 
     End Sub
     Private Sub btnNeuCopy_Click(sender As System.Object, e As System.EventArgs) Handles btnNeu.Click, btnCopy.Click

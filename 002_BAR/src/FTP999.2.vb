@@ -15,7 +15,7 @@ Imports Infragistics.Documents.Excel
 Imports GL
 
 Partial Public Class FTP999
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Vom Windows Form-Designer generierter Code"
 
@@ -53,13 +53,13 @@ Partial Public Class FTP999
         TEXT_ANZ.Value = "Start der Datensicherung auf Laufwerk '" & _lw & "' " & DateTime.Now & vbCrLf
         ' The copy runs on the UI thread, so the form only shows progress where Refresh is called.
         Refresh()
-        telleRio_SetStatusText("Start der Datensicherung auf Laufwerk '" & _lw & "' " & DateTime.Now)
+        iBS_SetStatusText("Start der Datensicherung auf Laufwerk '" & _lw & "' " & DateTime.Now)
         Refresh()
 
 
         TEXT_ANZ.Value = TEXT_ANZ.Value & vbCrLf & "Kopiere BAU-->" & _lw
         Refresh()
-        telleRio_SetStatusText("Kopiere BAU-->" & _lw)
+        iBS_SetStatusText("Kopiere BAU-->" & _lw)
         Refresh()
         ' Each folder has its own Try, so one failed folder is reported and the remaining folders
         ' are still copied.
@@ -72,7 +72,7 @@ Partial Public Class FTP999
         End Try
         TEXT_ANZ.Value = TEXT_ANZ.Value & vbCrLf & "Kopiere DOTNET-->" & _lw
         Refresh()
-        telleRio_SetStatusText("Kopiere DOTNET-->" & _lw)
+        iBS_SetStatusText("Kopiere DOTNET-->" & _lw)
         Refresh()
         Try
             Microsoft.VisualBasic.FileIO.FileSystem.CopyDirectory("C:\DOTNET", (_lw & ":\DOTNET"), True)
@@ -82,7 +82,7 @@ Partial Public Class FTP999
         End Try
         TEXT_ANZ.Value = TEXT_ANZ.Value & vbCrLf & "Kopiere DOS-->" & _lw
         Refresh()
-        telleRio_SetStatusText("Kopiere DOS-->" & _lw)
+        iBS_SetStatusText("Kopiere DOS-->" & _lw)
         Refresh()
         Try
             Microsoft.VisualBasic.FileIO.FileSystem.CopyDirectory("C:\DOS", (_lw & ":\DOS"), True)
@@ -93,7 +93,7 @@ Partial Public Class FTP999
 
         TEXT_ANZ.Value = TEXT_ANZ.Value & vbCrLf & vbCrLf & "Ende der Datensicherung " & DateTime.Now
         Refresh()
-        telleRio_SetStatusText("Ende der Datensicherung " & DateTime.Now)
+        iBS_SetStatusText("Ende der Datensicherung " & DateTime.Now)
         Refresh()
 
     End Sub
@@ -191,7 +191,7 @@ LA:     Dim dr As New IO.DriveInfo(l & ":\")
         ' Only the first five characters of the long time are kept, so 14:05:33 shows as 14:05.
         Text = Me_Text & " [" & DateTime.Now.ToLongDateString & " / " & DateTime.Now.ToLongTimeString.Substring(0, 5) & "]"
 
-        telleRio_SetStatusTextWidth(9999)
+        iBS_SetStatusTextWidth(9999)
 
     End Sub
 

@@ -8,7 +8,7 @@ Imports Infragistics.Win.Misc
 Imports Infragistics.Shared
 Imports GL
 Partial Friend Class KABAD111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Opens the tax key dialog only if the current firm's GLFIRMA row does not have KZ_FIBU set to
@@ -33,7 +33,7 @@ Partial Friend Class KABAD111
                 If dtGLFIRMA.Rows.Count > 0 Then
                     ' The flag is compared after trimming, so a padded value such as "E " also
                     ' blocks the dialog.
-                    If telleRioStr(dtGLFIRMA.Rows(0).Item("KZ_FIBU")).Trim = "E" Then
+                    If iBSStr(dtGLFIRMA.Rows(0).Item("KZ_FIBU")).Trim = "E" Then
                         ' ASKText is rebuilt from empty, so only the entries set below reach ASK.
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Sie können dieses Programm nicht aufrufen, da Sie eine angeschlossene Fianzbuchhaltung haben [-->GLFIRMA]!" & vbCrLf & vbCrLf & "Wenden Sie sich bitte an die Finanzbuchhaltung.")
@@ -110,7 +110,7 @@ Partial Friend Class KABAD111
                 dtGLFIRMA.Clear()
                 daGLFIRMA.Fill(dtGLFIRMA)
                 If dtGLFIRMA.Rows.Count > 0 Then
-                    If telleRioStr(dtGLFIRMA.Rows(0).Item("KZ_FIBU")).Trim = "E" Then
+                    If iBSStr(dtGLFIRMA.Rows(0).Item("KZ_FIBU")).Trim = "E" Then
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Sie können dieses Programm nicht aufrufen, da Sie eine angeschlossene Fianzbuchhaltung haben [-->GLFIRMA]!" & vbCrLf & vbCrLf & "Wenden Sie sich bitte an die Finanzbuchhaltung.")
                         PutItemID(ASKText, "T1", "")
@@ -193,7 +193,7 @@ Partial Friend Class KABAD111
     ''' Highlights the letterhead path field and shows its purpose in the status bar.
     ''' </summary>
     Private Sub BRIEFBOGEN_Enter(sender As Object, e As EventArgs) Handles BRIEFBOGEN.Enter
-        telleRio_SetStatusText("Pfadname des Briefbogens für die Angebots- und/oder Rechnungsschreibung.")
+        iBS_SetStatusText("Pfadname des Briefbogens für die Angebots- und/oder Rechnungsschreibung.")
         Me.Refresh()
         BRIEFBOGEN.Appearance.ForeColor = FARBE_AKT_V
         BRIEFBOGEN.Appearance.BackColor = FARBE_AKT_H
@@ -229,7 +229,7 @@ Partial Friend Class KABAD111
     Private Sub BRIEFBOGEN_Leave(sender As Object, e As EventArgs) Handles BRIEFBOGEN.Leave
         BRIEFBOGEN.Appearance.ForeColor = FARBE_ANZ_V
         BRIEFBOGEN.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
     End Sub
 
@@ -238,7 +238,7 @@ Partial Friend Class KABAD111
     ''' characters the shown remainder becomes negative.
     ''' </summary>
     Private Sub BRIEFBOGEN_TextChanged(sender As Object, e As EventArgs) Handles BRIEFBOGEN.TextChanged
-        telleRio_SetStatusText("Es können noch " & CStr(255 - BRIEFBOGEN.TextLength) & " Zeichen eingegeben werden [" & CStr(BRIEFBOGEN.TextLength) & " Zeichen bisher].")
+        iBS_SetStatusText("Es können noch " & CStr(255 - BRIEFBOGEN.TextLength) & " Zeichen eingegeben werden [" & CStr(BRIEFBOGEN.TextLength) & " Zeichen bisher].")
     End Sub
 
     ''' <summary>
@@ -349,7 +349,7 @@ Partial Friend Class KABAD111
     End Sub
 
     Private Sub Monatskalender_Enter(sender As Object, e As EventArgs) Handles Monatskalender.Enter
-        telleRio_SetStatusText("Monatskalender")
+        iBS_SetStatusText("Monatskalender")
         Me.Refresh()
     End Sub
 
@@ -378,7 +378,7 @@ Partial Friend Class KABAD111
         BLANZ.Hide()
         Leitlinien_ID.Appearance.ForeColor = FARBE_AKT_V
         Leitlinien_ID.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Leitlinien ID des AG für XRechnungen.")
+        iBS_SetStatusText("Leitlinien ID des AG für XRechnungen.")
         ' Refresh repaints at once so the new status text and colours show before further input is
         ' handled.
         Me.Refresh()
@@ -409,7 +409,7 @@ Partial Friend Class KABAD111
     Private Sub Leitlinien_ID_Leave(sender As Object, e As EventArgs) Handles Leitlinien_ID.Leave
         Leitlinien_ID.Appearance.ForeColor = FARBE_ANZ_V
         Leitlinien_ID.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
     End Sub
 
@@ -427,7 +427,7 @@ Partial Friend Class KABAD111
         BLANZ.Hide()
         Bestellnummer.Appearance.ForeColor = FARBE_AKT_V
         Bestellnummer.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Bestellnummer des AG für XRechnungen.")
+        iBS_SetStatusText("Bestellnummer des AG für XRechnungen.")
         Me.Refresh()
         AKT_FELD = "Bestellnummer"
     End Sub
@@ -457,7 +457,7 @@ Partial Friend Class KABAD111
     Private Sub Bestellnummer_Leave(sender As Object, e As EventArgs) Handles Bestellnummer.Leave
         Bestellnummer.Appearance.ForeColor = FARBE_ANZ_V
         Bestellnummer.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
     End Sub
 
@@ -471,7 +471,7 @@ Partial Friend Class KABAD111
         BLANZ.Hide()
         Vertragsnummer.Appearance.ForeColor = FARBE_AKT_V
         Vertragsnummer.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Vertragsnummer des AG für XRechnungen.")
+        iBS_SetStatusText("Vertragsnummer des AG für XRechnungen.")
         Me.Refresh()
         AKT_FELD = "Vertragsnummer"
     End Sub
@@ -500,7 +500,7 @@ Partial Friend Class KABAD111
     Private Sub Vertragsnummer_Leave(sender As Object, e As EventArgs) Handles Vertragsnummer.Leave
         Vertragsnummer.Appearance.ForeColor = FARBE_ANZ_V
         Vertragsnummer.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
     End Sub
 
@@ -517,7 +517,7 @@ Partial Friend Class KABAD111
         BLANZ.Hide()
         Ansprechpartner.Appearance.ForeColor = FARBE_AKT_V
         Ansprechpartner.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Ansprechpartner des Bieters für XRechnungen.")
+        iBS_SetStatusText("Ansprechpartner des Bieters für XRechnungen.")
         Me.Refresh()
         AKT_FELD = "Ansprechpartner"
     End Sub
@@ -546,7 +546,7 @@ Partial Friend Class KABAD111
     Private Sub Ansprechpartner_Leave(sender As Object, e As EventArgs) Handles Ansprechpartner.Leave
         Ansprechpartner.Appearance.ForeColor = FARBE_ANZ_V
         Ansprechpartner.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
     End Sub
 
@@ -563,7 +563,7 @@ Partial Friend Class KABAD111
         BLANZ.Hide()
         Telefon.Appearance.ForeColor = FARBE_AKT_V
         Telefon.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Telefon des Ansprechpartner des Bieters für XRechnungen.")
+        iBS_SetStatusText("Telefon des Ansprechpartner des Bieters für XRechnungen.")
         Me.Refresh()
         AKT_FELD = "Telefon"
     End Sub
@@ -592,7 +592,7 @@ Partial Friend Class KABAD111
     Private Sub Telefon_Leave(sender As Object, e As EventArgs) Handles Telefon.Leave
         Telefon.Appearance.ForeColor = FARBE_ANZ_V
         Telefon.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
     End Sub
 
@@ -609,7 +609,7 @@ Partial Friend Class KABAD111
         BLANZ.Hide()
         eMail.Appearance.ForeColor = FARBE_AKT_V
         eMail.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("eMail des Ansprechpartner des Bieters für XRechnungen.")
+        iBS_SetStatusText("eMail des Ansprechpartner des Bieters für XRechnungen.")
         Me.Refresh()
         AKT_FELD = "Telefon"
     End Sub
@@ -638,7 +638,7 @@ Partial Friend Class KABAD111
     Private Sub eMail_Leave(sender As Object, e As EventArgs) Handles eMail.Leave
         eMail.Appearance.ForeColor = FARBE_ANZ_V
         eMail.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
     End Sub
 
@@ -656,7 +656,7 @@ Partial Friend Class KABAD111
         BLANZ.Hide()
         Ansprechpartner_AG.Appearance.ForeColor = FARBE_AKT_V
         Ansprechpartner_AG.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Ansprechpartner des Auftraggebers für XRechnungen.")
+        iBS_SetStatusText("Ansprechpartner des Auftraggebers für XRechnungen.")
         Me.Refresh()
         AKT_FELD = "Ansprechpartner (AG)"
     End Sub

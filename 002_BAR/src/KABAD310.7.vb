@@ -1,8 +1,8 @@
 Imports GL
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 
 Partial Friend Class KABAD310
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Die vor dem Ändern markierte TEXT-Zeile
 
@@ -17,16 +17,16 @@ Partial Friend Class KABAD310
             Exit Sub
         End If
 
-        Dim KZ_ As String = telleRioStr(ADANZ.ActiveRow.Cells("KZ_").Value).Trim
-        Dim ADRX As String = telleRioStr(ADANZ.ActiveRow.Cells("ADR").Value).Trim
-        Dim TEX_ As String = telleRioStr(ADANZ.ActiveRow.Cells("TEX").Value).Trim
-        Dim AKZ_ As String = telleRioStr(ADANZ.ActiveRow.Cells("AKZ").Value).Trim
+        Dim KZ_ As String = iBSStr(ADANZ.ActiveRow.Cells("KZ_").Value).Trim
+        Dim ADRX As String = iBSStr(ADANZ.ActiveRow.Cells("ADR").Value).Trim
+        Dim TEX_ As String = iBSStr(ADANZ.ActiveRow.Cells("TEX").Value).Trim
+        Dim AKZ_ As String = iBSStr(ADANZ.ActiveRow.Cells("AKZ").Value).Trim
 
         ' This check runs before the column is looked at, so nothing below happens while the
         ' trimmed TEX text still equals TermOrg.
         If TermOrg = TEX_ Then Exit Sub
 
-        Dim FN As Integer = telleRioInt(ADANZ.ActiveRow.Cells("FNR").Value)
+        Dim FN As Integer = iBSInt(ADANZ.ActiveRow.Cells("FNR").Value)
         Select Case ADANZ.ActiveCell.Column.Key
             Case "TEX"
                 If KZ_ = "*" Then '<-- TEXTZEILE
@@ -141,9 +141,9 @@ Partial Friend Class KABAD310
             Case "ADV"
                 ' The replace question only comes up when the trimmed new value differs from
                 ' AdresseVor.
-                If telleRioStr(ADANZ.ActiveRow.Cells("ADV").Value).Trim <> AdresseVor Then
+                If iBSStr(ADANZ.ActiveRow.Cells("ADV").Value).Trim <> AdresseVor Then
                     ASKText = ""
-                    PutItemID(ASKText, "T0", "Soll die Adresse '" & AdresseVor & "' durch die Adresse '" & telleRioStr(ADANZ.ActiveRow.Cells("ADV").Value).Trim & "' ersetzt werden?")
+                    PutItemID(ASKText, "T0", "Soll die Adresse '" & AdresseVor & "' durch die Adresse '" & iBSStr(ADANZ.ActiveRow.Cells("ADV").Value).Trim & "' ersetzt werden?")
                     PutItemID(ASKText, "T1", "")
                     PutItemID(ASKText, "T2", "")
                     PutItemID(ASKText, "T3", "")
@@ -177,12 +177,12 @@ Partial Friend Class KABAD310
                                     .CommandText = "UPDATE KABMED SET ADRVOR = ? " & _
                                     "WHERE FIRMA = ? AND PROJEKT = ? AND ADRESSE = ?"
 
-                                    .Parameters.Add("ADRVOR", Odbc.OdbcType.Char).Value = telleRioStr(ADANZ.ActiveRow.Cells("ADV").Text).Trim
+                                    .Parameters.Add("ADRVOR", Odbc.OdbcType.Char).Value = iBSStr(ADANZ.ActiveRow.Cells("ADV").Text).Trim
                                     .Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
                                     .Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
                                     ' The row is found by its own address ADR within the current
                                     ' firm and project.
-                                    .Parameters.Add("ADRESSE", Odbc.OdbcType.Char).Value = telleRioStr(ADANZ.ActiveRow.Cells("ADR").Value).Trim
+                                    .Parameters.Add("ADRESSE", Odbc.OdbcType.Char).Value = iBSStr(ADANZ.ActiveRow.Cells("ADR").Value).Trim
                                     .CommandType = CommandType.Text
                                     .ExecuteNonQuery()
                                 End With
@@ -200,9 +200,9 @@ Partial Friend Class KABAD310
 
             Case "ADN"
                 ' Same flow as ADV, compared against AdresseNae and written to column ADRNAE.
-                If telleRioStr(ADANZ.ActiveRow.Cells("ADN").Value).Trim <> AdresseNae Then
+                If iBSStr(ADANZ.ActiveRow.Cells("ADN").Value).Trim <> AdresseNae Then
                     ASKText = ""
-                    PutItemID(ASKText, "T0", "Soll die Adresse '" & AdresseNae & "' durch die Adresse '" & telleRioStr(ADANZ.ActiveRow.Cells("ADN").Value).Trim & "' ersetzt werden?")
+                    PutItemID(ASKText, "T0", "Soll die Adresse '" & AdresseNae & "' durch die Adresse '" & iBSStr(ADANZ.ActiveRow.Cells("ADN").Value).Trim & "' ersetzt werden?")
                     PutItemID(ASKText, "T1", "")
                     PutItemID(ASKText, "T2", "")
                     PutItemID(ASKText, "T3", "")
@@ -231,10 +231,10 @@ Partial Friend Class KABAD310
                                     .CommandText = "UPDATE KABMED SET ADRNAE = ? " & _
                                     "WHERE FIRMA = ? AND PROJEKT = ? AND ADRESSE = ?"
 
-                                    .Parameters.Add("ADRNAE", Odbc.OdbcType.Char).Value = telleRioStr(ADANZ.ActiveRow.Cells("ADN").Text).Trim
+                                    .Parameters.Add("ADRNAE", Odbc.OdbcType.Char).Value = iBSStr(ADANZ.ActiveRow.Cells("ADN").Text).Trim
                                     .Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
                                     .Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
-                                    .Parameters.Add("ADRESSE", Odbc.OdbcType.Char).Value = telleRioStr(ADANZ.ActiveRow.Cells("ADR").Value).Trim
+                                    .Parameters.Add("ADRESSE", Odbc.OdbcType.Char).Value = iBSStr(ADANZ.ActiveRow.Cells("ADR").Value).Trim
                                     .CommandType = CommandType.Text
                                     .ExecuteNonQuery()
                                 End With

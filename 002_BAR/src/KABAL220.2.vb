@@ -1,6 +1,6 @@
 Imports telleRio.DB.DBServer
 Partial Friend Class KABAL220
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Lists the open items, then passes grid rows one by one to L_HOLE_OZ until a call returns

@@ -3,7 +3,7 @@ Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
 
 Partial Friend Class KABAR700
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Builds the project grid's layout each time the grid raises InitializeLayout. Any exception
@@ -13,7 +13,7 @@ Partial Friend Class KABAR700
     Private Sub PRANZ_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles PRANZ.InitializeLayout
 
         '.....................................................................................
-        telleRio_SetStatusText("Aufbereiten Projektanzeige...")
+        iBS_SetStatusText("Aufbereiten Projektanzeige...")
         ' Repaints now so the status text shows before the layout work begins.
         Refresh()
 
@@ -298,11 +298,11 @@ Partial Friend Class KABAR700
 
         '................................................................................
 
-        If PRANZ.telleRioLayoutVerwalten = True Then PRANZ.telleRioLayoutLaden()
+        If PRANZ.iBSLayoutVerwalten = True Then PRANZ.iBSLayoutLaden()
         ' Any stored user layout has already been loaded over the defaults set above.
         PRANZ.Show()
         ' Translation runs last, so it applies to the captions as they finally stand.
-        GL.telleRioTranslate.telleRioTranslateGrid(PRANZ)
+        GL.iBSTranslate.iBSTranslateGrid(PRANZ)
     End Sub
     ''' <summary>
     ''' Shows or hides the progress bar. ART "AUS" hides it; any other value resets the bar to 0 and
@@ -455,8 +455,8 @@ Partial Friend Class KABAR700
                 strXXXX = dtKAVOR.Rows(0).Item("DRVOR")
             End If
 
-            X_POS = telleRioInt(GetItemID(strXXXX, "X_POS"))
-            Y_POS = telleRioInt(GetItemID(strXXXX, "Y_POS"))
+            X_POS = iBSInt(GetItemID(strXXXX, "X_POS"))
+            Y_POS = iBSInt(GetItemID(strXXXX, "Y_POS"))
 
             ' An X position of 0 means "centre", and Y_POS is then ignored. StartPosition only
             ' takes effect if it is set before the form is first shown.
@@ -467,7 +467,7 @@ Partial Friend Class KABAR700
                 SetDesktopBounds(X_POS, Y_POS, Width, Height)
             End If
 
-            ARCHIV.Value = telleRioStr(GetItemID(strXXXX, "ARCHIV"))
+            ARCHIV.Value = iBSStr(GetItemID(strXXXX, "ARCHIV"))
 
             ' This check also runs after the no-entry message above, so a missing settings row can
             ' show two messages in a row.

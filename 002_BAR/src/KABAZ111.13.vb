@@ -10,8 +10,8 @@ Partial Friend Class KABAZ111
 
     Dim Me_Text As String = "Rechnungen [15.05.2024]" & " [" & PROJEKT_ANZ & "]"
 
-    Dim AppVar As New GL.AppVariable
-    Dim AppFarbe As New GL.AppFarben
+    Dim AppVar As New AppVariable
+    Dim AppFarbe As New AppFarben
     Dim cnnPGMDBIBS As New System.Data.Odbc.OdbcConnection
     Dim cnnPGMKAIBS As New System.Data.Odbc.OdbcConnection
 

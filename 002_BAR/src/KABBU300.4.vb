@@ -10,7 +10,7 @@ Imports Infragistics.Win.UltraWinEditors
 Imports System.Data
 Imports System.Data.Odbc
 Partial Public Class KABBU300
-    Inherits Global.CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits Global.CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Funktionen"
 
@@ -81,7 +81,7 @@ Partial Public Class KABBU300
 
 		Try
 			For i As Integer = 0 To dtKABRDA.Rows.Count - 1
-				art = telleRioStr(dtKABRDA.Rows(i)("KZ"))
+				art = iBSStr(dtKABRDA.Rows(i)("KZ"))
 				If art = "#" _
 					Or art = "Z" _
 					Or art = "*" _
@@ -92,47 +92,47 @@ Partial Public Class KABBU300
 				End If
 
 				'Sachkontonummer holen
-				If telleRioInt(dtKABRDA.Rows(i)("ELKO")) = 0 Then
+				If iBSInt(dtKABRDA.Rows(i)("ELKO")) = 0 Then
 					' A zero on the detail line falls back to the invoice header, so dtKABRKO must
 					' hold at least one row.
-					sako = telleRioInt(dtKABRKO.Rows(0)("SAKO"))
+					sako = iBSInt(dtKABRKO.Rows(0)("SAKO"))
 				Else
-					sako = telleRioInt(dtKABRDA.Rows(i)("ELKO"))
+					sako = iBSInt(dtKABRDA.Rows(i)("ELKO"))
 				End If
 
 				'Kostenstelle holen
-				If telleRioInt(dtKABRDA.Rows(i)("KOST")) = 0 Then
-					kost = telleRioInt(dtKABRKO.Rows(0)("KOST"))
+				If iBSInt(dtKABRDA.Rows(i)("KOST")) = 0 Then
+					kost = iBSInt(dtKABRKO.Rows(0)("KOST"))
 				Else
-					kost = telleRioInt(dtKABRDA.Rows(i)("KOST"))
+					kost = iBSInt(dtKABRDA.Rows(i)("KOST"))
 				End If
 
 				'wenn Kostenstelle eingegeben wurde, soll sie auch nach "#"-Zeile 
 				If kost > 0 Then Letzte_Kostenstelle = kost
 
 				'Umsatzsteuernummer holen
-				If telleRioInt(dtKABRDA.Rows(i)("UST")) = 0 Then
-					ust = telleRioInt(dtKABRKO.Rows(0)("USTNR"))
+				If iBSInt(dtKABRDA.Rows(i)("UST")) = 0 Then
+					ust = iBSInt(dtKABRKO.Rows(0)("USTNR"))
 				Else
-					ust = telleRioInt(dtKABRDA.Rows(i)("UST"))
+					ust = iBSInt(dtKABRDA.Rows(i)("UST"))
 				End If
 
-				kstr = telleRioInt(dtKABRDA.Rows(i)("BMENGE"))
+				kstr = iBSInt(dtKABRDA.Rows(i)("BMENGE"))
 
-				art = telleRioStr(dtKABRDA.Rows(i)("KZ"))
-				wert = telleRioDec(dtKABRDA.Rows(i)("MENGE"))
+				art = iBSStr(dtKABRDA.Rows(i)("KZ"))
+				wert = iBSDec(dtKABRDA.Rows(i)("MENGE"))
 				If wert = 0 Then wert = 1
-				vwert = telleRioDec(dtKABRDA.Rows(i)("FAKTOR"))
-				DP = telleRioDec(dtKABRDA.Rows(i)("PROZENT"))
+				vwert = iBSDec(dtKABRDA.Rows(i)("FAKTOR"))
+				DP = iBSDec(dtKABRDA.Rows(i)("PROZENT"))
 				If art = "Z" Then
-					DP = telleRioDec(dtKABRDA.Rows(i)("PROZENT"))
-					zsumme_mwst = telleRioDec(dtKABRDA.Rows(i)("PROZENT"))
+					DP = iBSDec(dtKABRDA.Rows(i)("PROZENT"))
+					zsumme_mwst = iBSDec(dtKABRDA.Rows(i)("PROZENT"))
 					wert = 0
 				ElseIf art = "P" Then
 					'Prozentzeile
 					SumF = Math.Round(-vwert * DP / 100, 2, MidpointRounding.AwayFromZero)
 				ElseIf art = "#" Then
-					If telleRioStr(dtKABRDA.Rows(i)("TEXT")).Trim.ToLower.IndexOf("!") < 0 Then
+					If iBSStr(dtKABRDA.Rows(i)("TEXT")).Trim.ToLower.IndexOf("!") < 0 Then
 						SumF = Math.Round(vwert * -1, 2, MidpointRounding.AwayFromZero)
 					End If
 				Else
@@ -155,14 +155,14 @@ Partial Public Class KABBU300
 					' from BMENGE). Lines with the same four values are summed into one booking
 					' row.
 					For Each r1 As DataRow In dtF1.Rows
-						If telleRioInt(r1("SAKO")) = sako _
-							And telleRioInt(r1("KOST")) = kost _
-							And telleRioInt(r1("USNR")) = ust _
-							And telleRioInt(r1("KSTR")) = kstr Then
+						If iBSInt(r1("SAKO")) = sako _
+							And iBSInt(r1("KOST")) = kost _
+							And iBSInt(r1("USNR")) = ust _
+							And iBSInt(r1("KSTR")) = kstr Then
 							r1("NSUM") += SumF
 							' Tax for a merged line uses the rate stored on the group row, rounded
 							' per line before adding.
-							r1("MSUM") += Math.Round((SumF * telleRioDec(r1("MWST"))) / 100, 2, MidpointRounding.AwayFromZero)
+							r1("MSUM") += Math.Round((SumF * iBSDec(r1("MWST"))) / 100, 2, MidpointRounding.AwayFromZero)
 							f_found = True
 							Exit For
 						End If
@@ -181,8 +181,8 @@ Partial Public Class KABBU300
 						Try
 							' The surcharge percentage is deducted only when a group is first
 							' created. Example: SumF 100.00 with ZUSCHLAG_PR 10 gives 90.00.
-							If telleRioDec(dtKABRKO.Rows(0)("ZUSCHLAG_PR")) <> 0 Then
-								SumF = Math.Round(SumF - (SumF * telleRioDec(dtKABRKO.Rows(0)("ZUSCHLAG_PR")) / 100), 2, MidpointRounding.AwayFromZero)
+							If iBSDec(dtKABRKO.Rows(0)("ZUSCHLAG_PR")) <> 0 Then
+								SumF = Math.Round(SumF - (SumF * iBSDec(dtKABRKO.Rows(0)("ZUSCHLAG_PR")) / 100), 2, MidpointRounding.AwayFromZero)
 							End If
 						Catch ex As Exception
 						End Try
@@ -204,8 +204,8 @@ Partial Public Class KABBU300
 
 		If zsumme_mwst <> 0 Then
 			For Each r In dtF1.Rows
-				r("NSUM") = Math.Round(telleRioDec(r("NSUM")) + (telleRioDec(r("NSUM")) * zsumme_mwst / 100), 2, MidpointRounding.AwayFromZero)
-				r("MSUM") = Math.Round(telleRioDec(r("MSUM")) + (telleRioDec(r("MSUM")) * zsumme_mwst / 100), 2, MidpointRounding.AwayFromZero)
+				r("NSUM") = Math.Round(iBSDec(r("NSUM")) + (iBSDec(r("NSUM")) * zsumme_mwst / 100), 2, MidpointRounding.AwayFromZero)
+				r("MSUM") = Math.Round(iBSDec(r("MSUM")) + (iBSDec(r("MSUM")) * zsumme_mwst / 100), 2, MidpointRounding.AwayFromZero)
 			Next
 		End If
 
@@ -239,7 +239,7 @@ Partial Public Class KABBU300
 							dtFIEINMAL.Rows(0)("ME") = System.DBNull.Value
 							' Fills the cost centre only when the existing booking has none. It
 							' uses the last non-zero cost centre seen in the detail lines.
-							If telleRioDec(dtFIEINMAL.Rows(0)("KOSTENSTELLE")) = 0 Then
+							If iBSDec(dtFIEINMAL.Rows(0)("KOSTENSTELLE")) = 0 Then
 								dtFIEINMAL.Rows(0)("KOSTENSTELLE") = Letzte_Kostenstelle
 							End If
 							daFIEINMAL.Update(dtFIEINMAL)
@@ -272,15 +272,15 @@ Partial Public Class KABBU300
 			nr("FIRMA") = FIRMA.Value
 			nr("LFD_NR_UEB") = Uebergabe_Nr
 			nr("LFD_NR") = lfd_nr
-			nr("BUMO") = telleRioDate(BUMO.Value).Month.ToString("00") & "." & telleRioDate(BUMO.Value).Year.ToString("0000")
-			nr("BUMO_MM") = telleRioInt(telleRioDate(BUMO.Value).Month)
-			nr("BUMO_JJJJ") = telleRioInt(telleRioDate(BUMO.Value).Year)
+			nr("BUMO") = iBSDate(BUMO.Value).Month.ToString("00") & "." & iBSDate(BUMO.Value).Year.ToString("0000")
+			nr("BUMO_MM") = iBSInt(iBSDate(BUMO.Value).Month)
+			nr("BUMO_JJJJ") = iBSInt(iBSDate(BUMO.Value).Year)
 
 			' ART picks the document type and numbering circle. For N and G under mixed tax, the
 			' _GEM type is used unless it is zero.
-			If telleRioStr(dtKABRKO.Rows(0)("ART")).Trim = "N" Then
+			If iBSStr(dtKABRKO.Rows(0)("ART")).Trim = "N" Then
 				If misch_steuer = True Then
-					If telleRioInt(BA_SK_GEM.Value) = 0 Then
+					If iBSInt(BA_SK_GEM.Value) = 0 Then
 						nr("BELA") = BA_SK.Value
 					Else
 						nr("BELA") = BA_SK_GEM.Value
@@ -289,9 +289,9 @@ Partial Public Class KABBU300
 					nr("BELA") = BA_SK.Value
 				End If
 				nr("BELKR") = BELEGKREIS.Value
-			ElseIf telleRioStr(dtKABRKO.Rows(0)("ART")).Trim = "G" Then
+			ElseIf iBSStr(dtKABRKO.Rows(0)("ART")).Trim = "G" Then
 				If misch_steuer = True Then
-					If telleRioInt(BA_SKG_GEM.Value) = 0 Then
+					If iBSInt(BA_SKG_GEM.Value) = 0 Then
 						nr("BELA") = BA_SKG.Value
 					Else
 						nr("BELA") = BA_SKG_GEM.Value
@@ -300,10 +300,10 @@ Partial Public Class KABBU300
 					nr("BELA") = BA_SKG.Value
 				End If
 				nr("BELKR") = BELEGKREIS.Value
-			ElseIf telleRioStr(dtKABRKO.Rows(0)("ART")).Trim = "A" Then
+			ElseIf iBSStr(dtKABRKO.Rows(0)("ART")).Trim = "A" Then
 				nr("BELA") = BA_ARS.Value
 				nr("BELKR") = BELEGKREIS_AR.Value
-			ElseIf telleRioStr(dtKABRKO.Rows(0)("ART")).Trim = "S" Then
+			ElseIf iBSStr(dtKABRKO.Rows(0)("ART")).Trim = "S" Then
 				nr("BELA") = BA_SRS.Value
 				nr("BELKR") = BELEGKREIS_SR.Value
 			Else
@@ -312,18 +312,18 @@ Partial Public Class KABBU300
 			End If
 
 			nr("BELEG") = _renr
-			nr("DAT_BELEG") = telleRioStr(dtKABRKO.Rows(0)("RDATUM"))
+			nr("DAT_BELEG") = iBSStr(dtKABRKO.Rows(0)("RDATUM"))
 
-			nr("KTO") = telleRioInt(r("SAKO"))
+			nr("KTO") = iBSInt(r("SAKO"))
 			nr("GKTO") = System.DBNull.Value
 			nr("BETRAG") = System.DBNull.Value
-			nr("BETRAG_EU") = telleRioDec(r("NSUM"))
+			nr("BETRAG_EU") = iBSDec(r("NSUM"))
 			nr("BETRAG_FW") = System.DBNull.Value
-			nr("SL_UST") = telleRioInt(r("USNR"))
+			nr("SL_UST") = iBSInt(r("USNR"))
 			nr("UST_BETRAG") = System.DBNull.Value
-			nr("UST_BETRAG_EU") = telleRioDec(r("MSUM"))
+			nr("UST_BETRAG_EU") = iBSDec(r("MSUM"))
 			' Collects the tax of every row for the mixed-tax counter-entry update below.
-			ust_sum = ust_sum + telleRioDec(r("MSUM"))
+			ust_sum = ust_sum + iBSDec(r("MSUM"))
 			nr("UST_BETRAG_FW") = System.DBNull.Value
 
 			If bu_text.Length > 35 Then
@@ -332,7 +332,7 @@ Partial Public Class KABBU300
 				nr("TEXT") = bu_text
 			End If
 
-			nr("KOSTENSTELLE") = telleRioInt(r("KOST"))
+			nr("KOSTENSTELLE") = iBSInt(r("KOST"))
 
 			nr("GEWERK") = 1
 			nr("ABRECHNUNG") = 1
@@ -340,14 +340,14 @@ Partial Public Class KABBU300
 			nr("ANZ_NR") = 0
 			nr("ME") = System.DBNull.Value
 			nr("MENGE") = System.DBNull.Value
-			nr("KSTR") = telleRioInt(r("KSTR"))
+			nr("KSTR") = iBSInt(r("KSTR"))
 			' Last day of the booking month as DD.MM.YYYY. For February of a leap year, the day is
 			' 29.
-			nr("LEMO") = DateTime.DaysInMonth(telleRioDate(BUMO.Value).Year, telleRioDate(BUMO.Value).Month) & "." & telleRioDate(BUMO.Value).Month.ToString("00") & "." & telleRioDate(BUMO.Value).Year.ToString("0000")
+			nr("LEMO") = DateTime.DaysInMonth(iBSDate(BUMO.Value).Year, iBSDate(BUMO.Value).Month) & "." & iBSDate(BUMO.Value).Month.ToString("00") & "." & iBSDate(BUMO.Value).Year.ToString("0000")
 			nr("NR_GER") = System.DBNull.Value
 			nr("REF") = System.DBNull.Value
 
-			nr("ZB") = telleRioInt(dtKABRKO.Rows(0)("ZB"))
+			nr("ZB") = iBSInt(dtKABRKO.Rows(0)("ZB"))
 			nr("ZB_TAGE") = System.DBNull.Value
 			nr("ZB_PROZ") = System.DBNull.Value
 			nr("ZB_BETRAG") = System.DBNull.Value
@@ -428,7 +428,7 @@ Partial Public Class KABBU300
 						' written above, and its tax amount is replaced by that total. Example:
 						' BETRAG_EU 1000.00 with ust_sum 190.00 becomes 1190.00, with
 						' UST_BETRAG_EU 190.00.
-						dtFIEINMAL.Rows(0)("BETRAG_EU") = Math.Round(telleRioDec(dtFIEINMAL.Rows(0)("BETRAG_EU")) + ust_sum, 2, MidpointRounding.AwayFromZero)
+						dtFIEINMAL.Rows(0)("BETRAG_EU") = Math.Round(iBSDec(dtFIEINMAL.Rows(0)("BETRAG_EU")) + ust_sum, 2, MidpointRounding.AwayFromZero)
 						dtFIEINMAL.Rows(0)("UST_BETRAG_EU") = ust_sum
 						daFIEINMAL.Update(dtFIEINMAL)
 					End If

@@ -29,7 +29,7 @@ Imports ENTW.TELLERIO_CS
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Friend Class KABDT111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Components created with this container as their owner are tracked here, so they can be
@@ -37,7 +37,7 @@ Partial Friend Class KABDT111
     ''' </summary>
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.telleRio.telleRioLabel
+    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.iBS.iBSLabel
     Friend WithEvents tsm_I_Beck As System.Windows.Forms.ToolStripMenuItem
 
     '------------------------------------------------------------------------------------------------

@@ -1,5 +1,5 @@
 Partial Class KABEA111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
     'Das Bearbeiten ist mit dem Windows Form-Designer möglich. Das Bearbeiten mit dem Code-Editor ist nicht möglich.
@@ -49,19 +49,19 @@ Partial Class KABEA111
         Me.tsmiLoeschen = New System.Windows.Forms.ToolStripMenuItem()
         Me.EP = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.tipFTaste = New System.Windows.Forms.ToolTip(Me.components)
-        Me.KUBEZ1_Label = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel1 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel2 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel3 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel4 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel5 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel6 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel7 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel8 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.F8 = New CYLARIA.ENTW.telleRio.telleRioButton()
-        Me.CB_EPAUF_STD = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
-        Me.CB_EFB = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
-        Me.CB_KA0 = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
+        Me.KUBEZ1_Label = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.IBSLabel1 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.IBSLabel2 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.IBSLabel3 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.IBSLabel4 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.IBSLabel5 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.IBSLabel6 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.IBSLabel7 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.IBSLabel8 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.F8 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.CB_EPAUF_STD = New CYLARIA.ENTW.iBS.iBSCheckBox()
+        Me.CB_EFB = New CYLARIA.ENTW.iBS.iBSCheckBox()
+        Me.CB_KA0 = New CYLARIA.ENTW.iBS.iBSCheckBox()
         Me.cnm218 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cnm218_Rechner = New System.Windows.Forms.ToolStripMenuItem()
         Me.cnm218_Editor = New System.Windows.Forms.ToolStripMenuItem()
@@ -71,20 +71,20 @@ Partial Class KABEA111
         Me.cnm_PASTE = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator9 = New System.Windows.Forms.ToolStripSeparator()
         Me.tsmFernwartung = New System.Windows.Forms.ToolStripMenuItem()
-        Me.START_GE = New CYLARIA.ENTW.telleRio.telleRioButton()
-        Me.F7 = New CYLARIA.ENTW.telleRio.telleRioButton()
+        Me.START_GE = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.F7 = New CYLARIA.ENTW.iBS.iBSButton()
         Me.UltraGridExcelExporter1 = New Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter(Me.components)
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.SPLITTER_VER = New System.Windows.Forms.SplitContainer()
-        Me.KAANZ = New CYLARIA.ENTW.telleRio.iBSuGrid()
-        Me.IBSuGroupBox3 = New CYLARIA.ENTW.telleRio.iBSuGroupBox()
-        Me.EPAUF_VER = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.EPAUF_KA6 = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.EPAUF_KA5 = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.EPAUF_KA4 = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.EPAUF_KA3 = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.EPAUF_KA2 = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.EPAUF_KA1 = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
+        Me.KAANZ = New CYLARIA.ENTW.iBS.iBSuGrid()
+        Me.IBSuGroupBox3 = New CYLARIA.ENTW.iBS.iBSuGroupBox()
+        Me.EPAUF_VER = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.EPAUF_KA6 = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.EPAUF_KA5 = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.EPAUF_KA4 = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.EPAUF_KA3 = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.EPAUF_KA2 = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.EPAUF_KA1 = New CYLARIA.ENTW.iBS.iBSuTextEditor()
         Me.UTOOLTIP = New Infragistics.Win.UltraWinToolTip.UltraToolTipManager(Me.components)
         Me.ToolStripSeparator11 = New System.Windows.Forms.ToolStripSeparator()
         Me.toolstripPGM.SuspendLayout()
@@ -282,8 +282,8 @@ Partial Class KABEA111
         '
         'KUBEZ1_Label
         '
-        Me.KUBEZ1_Label.telleRioMerkmal01 = Nothing
-        Me.KUBEZ1_Label.telleRioMerkmal02 = Nothing
+        Me.KUBEZ1_Label.iBSMerkmal01 = Nothing
+        Me.KUBEZ1_Label.iBSMerkmal02 = Nothing
         Me.KUBEZ1_Label.Location = New System.Drawing.Point(111, 0)
         Me.KUBEZ1_Label.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.KUBEZ1_Label.Name = "KUBEZ1_Label"
@@ -295,107 +295,107 @@ Partial Class KABEA111
         '
         'TELLERIOLabel1
         '
-        Me.TELLERIOLabel1.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel1.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel1.Location = New System.Drawing.Point(4, 34)
-        Me.TELLERIOLabel1.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel1.Name = "TELLERIOLabel1"
-        Me.TELLERIOLabel1.Size = New System.Drawing.Size(84, 25)
-        Me.TELLERIOLabel1.TabIndex = 296
-        Me.TELLERIOLabel1.Text = "Ausgabe 1"
-        Me.TELLERIOLabel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.tipFTaste.SetToolTip(Me.TELLERIOLabel1, "Nachlaß, Sicherheitseingehalt...")
+        Me.IBSLabel1.iBSMerkmal01 = Nothing
+        Me.IBSLabel1.iBSMerkmal02 = Nothing
+        Me.IBSLabel1.Location = New System.Drawing.Point(4, 34)
+        Me.IBSLabel1.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel1.Name = "TELLERIOLabel1"
+        Me.IBSLabel1.Size = New System.Drawing.Size(84, 25)
+        Me.IBSLabel1.TabIndex = 296
+        Me.IBSLabel1.Text = "Ausgabe 1"
+        Me.IBSLabel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.tipFTaste.SetToolTip(Me.IBSLabel1, "Nachlaß, Sicherheitseingehalt...")
         '
         'TELLERIOLabel2
         '
-        Me.TELLERIOLabel2.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel2.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel2.Location = New System.Drawing.Point(4, 204)
-        Me.TELLERIOLabel2.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel2.Name = "TELLERIOLabel2"
-        Me.TELLERIOLabel2.Size = New System.Drawing.Size(84, 25)
-        Me.TELLERIOLabel2.TabIndex = 297
-        Me.TELLERIOLabel2.Text = "Ausgabe 6"
-        Me.TELLERIOLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.tipFTaste.SetToolTip(Me.TELLERIOLabel2, "Nachlaß, Sicherheitseingehalt...")
+        Me.IBSLabel2.iBSMerkmal01 = Nothing
+        Me.IBSLabel2.iBSMerkmal02 = Nothing
+        Me.IBSLabel2.Location = New System.Drawing.Point(4, 204)
+        Me.IBSLabel2.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel2.Name = "TELLERIOLabel2"
+        Me.IBSLabel2.Size = New System.Drawing.Size(84, 25)
+        Me.IBSLabel2.TabIndex = 297
+        Me.IBSLabel2.Text = "Ausgabe 6"
+        Me.IBSLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.tipFTaste.SetToolTip(Me.IBSLabel2, "Nachlaß, Sicherheitseingehalt...")
         '
         'TELLERIOLabel3
         '
-        Me.TELLERIOLabel3.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel3.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel3.Location = New System.Drawing.Point(4, 68)
-        Me.TELLERIOLabel3.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel3.Name = "TELLERIOLabel3"
-        Me.TELLERIOLabel3.Size = New System.Drawing.Size(84, 25)
-        Me.TELLERIOLabel3.TabIndex = 298
-        Me.TELLERIOLabel3.Text = "Ausgabe 2"
-        Me.TELLERIOLabel3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.tipFTaste.SetToolTip(Me.TELLERIOLabel3, "Nachlaß, Sicherheitseingehalt...")
+        Me.IBSLabel3.iBSMerkmal01 = Nothing
+        Me.IBSLabel3.iBSMerkmal02 = Nothing
+        Me.IBSLabel3.Location = New System.Drawing.Point(4, 68)
+        Me.IBSLabel3.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel3.Name = "TELLERIOLabel3"
+        Me.IBSLabel3.Size = New System.Drawing.Size(84, 25)
+        Me.IBSLabel3.TabIndex = 298
+        Me.IBSLabel3.Text = "Ausgabe 2"
+        Me.IBSLabel3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.tipFTaste.SetToolTip(Me.IBSLabel3, "Nachlaß, Sicherheitseingehalt...")
         '
         'TELLERIOLabel4
         '
-        Me.TELLERIOLabel4.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel4.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel4.Location = New System.Drawing.Point(4, 102)
-        Me.TELLERIOLabel4.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel4.Name = "TELLERIOLabel4"
-        Me.TELLERIOLabel4.Size = New System.Drawing.Size(84, 25)
-        Me.TELLERIOLabel4.TabIndex = 299
-        Me.TELLERIOLabel4.Text = "Ausgabe 3"
-        Me.TELLERIOLabel4.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.tipFTaste.SetToolTip(Me.TELLERIOLabel4, "Nachlaß, Sicherheitseingehalt...")
+        Me.IBSLabel4.iBSMerkmal01 = Nothing
+        Me.IBSLabel4.iBSMerkmal02 = Nothing
+        Me.IBSLabel4.Location = New System.Drawing.Point(4, 102)
+        Me.IBSLabel4.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel4.Name = "TELLERIOLabel4"
+        Me.IBSLabel4.Size = New System.Drawing.Size(84, 25)
+        Me.IBSLabel4.TabIndex = 299
+        Me.IBSLabel4.Text = "Ausgabe 3"
+        Me.IBSLabel4.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.tipFTaste.SetToolTip(Me.IBSLabel4, "Nachlaß, Sicherheitseingehalt...")
         '
         'TELLERIOLabel5
         '
-        Me.TELLERIOLabel5.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel5.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel5.Location = New System.Drawing.Point(4, 136)
-        Me.TELLERIOLabel5.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel5.Name = "TELLERIOLabel5"
-        Me.TELLERIOLabel5.Size = New System.Drawing.Size(84, 25)
-        Me.TELLERIOLabel5.TabIndex = 300
-        Me.TELLERIOLabel5.Text = "Ausgabe 4"
-        Me.TELLERIOLabel5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.tipFTaste.SetToolTip(Me.TELLERIOLabel5, "Nachlaß, Sicherheitseingehalt...")
+        Me.IBSLabel5.iBSMerkmal01 = Nothing
+        Me.IBSLabel5.iBSMerkmal02 = Nothing
+        Me.IBSLabel5.Location = New System.Drawing.Point(4, 136)
+        Me.IBSLabel5.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel5.Name = "TELLERIOLabel5"
+        Me.IBSLabel5.Size = New System.Drawing.Size(84, 25)
+        Me.IBSLabel5.TabIndex = 300
+        Me.IBSLabel5.Text = "Ausgabe 4"
+        Me.IBSLabel5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.tipFTaste.SetToolTip(Me.IBSLabel5, "Nachlaß, Sicherheitseingehalt...")
         '
         'TELLERIOLabel6
         '
-        Me.TELLERIOLabel6.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel6.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel6.Location = New System.Drawing.Point(4, 170)
-        Me.TELLERIOLabel6.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel6.Name = "TELLERIOLabel6"
-        Me.TELLERIOLabel6.Size = New System.Drawing.Size(84, 25)
-        Me.TELLERIOLabel6.TabIndex = 301
-        Me.TELLERIOLabel6.Text = "Ausgabe 5"
-        Me.TELLERIOLabel6.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.tipFTaste.SetToolTip(Me.TELLERIOLabel6, "Nachlaß, Sicherheitseingehalt...")
+        Me.IBSLabel6.iBSMerkmal01 = Nothing
+        Me.IBSLabel6.iBSMerkmal02 = Nothing
+        Me.IBSLabel6.Location = New System.Drawing.Point(4, 170)
+        Me.IBSLabel6.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel6.Name = "TELLERIOLabel6"
+        Me.IBSLabel6.Size = New System.Drawing.Size(84, 25)
+        Me.IBSLabel6.TabIndex = 301
+        Me.IBSLabel6.Text = "Ausgabe 5"
+        Me.IBSLabel6.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.tipFTaste.SetToolTip(Me.IBSLabel6, "Nachlaß, Sicherheitseingehalt...")
         '
         'TELLERIOLabel7
         '
-        Me.TELLERIOLabel7.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel7.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel7.Location = New System.Drawing.Point(195, 246)
-        Me.TELLERIOLabel7.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel7.Name = "TELLERIOLabel7"
-        Me.TELLERIOLabel7.Size = New System.Drawing.Size(367, 50)
-        Me.TELLERIOLabel7.TabIndex = 311
-        Me.TELLERIOLabel7.Text = "Auf diese Kostenart werden die nicht angegebenen Kostenarten verrechnet!"
-        Me.TELLERIOLabel7.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.tipFTaste.SetToolTip(Me.TELLERIOLabel7, "Nachlaß, Sicherheitseingehalt...")
+        Me.IBSLabel7.iBSMerkmal01 = Nothing
+        Me.IBSLabel7.iBSMerkmal02 = Nothing
+        Me.IBSLabel7.Location = New System.Drawing.Point(195, 246)
+        Me.IBSLabel7.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel7.Name = "TELLERIOLabel7"
+        Me.IBSLabel7.Size = New System.Drawing.Size(367, 50)
+        Me.IBSLabel7.TabIndex = 311
+        Me.IBSLabel7.Text = "Auf diese Kostenart werden die nicht angegebenen Kostenarten verrechnet!"
+        Me.IBSLabel7.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.tipFTaste.SetToolTip(Me.IBSLabel7, "Nachlaß, Sicherheitseingehalt...")
         '
         'TELLERIOLabel8
         '
-        Me.TELLERIOLabel8.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel8.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel8.Location = New System.Drawing.Point(4, 259)
-        Me.TELLERIOLabel8.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel8.Name = "TELLERIOLabel8"
-        Me.TELLERIOLabel8.Size = New System.Drawing.Size(84, 25)
-        Me.TELLERIOLabel8.TabIndex = 840
-        Me.TELLERIOLabel8.Text = "Rest-KA"
-        Me.TELLERIOLabel8.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.tipFTaste.SetToolTip(Me.TELLERIOLabel8, "Nachlaß, Sicherheitseingehalt...")
+        Me.IBSLabel8.iBSMerkmal01 = Nothing
+        Me.IBSLabel8.iBSMerkmal02 = Nothing
+        Me.IBSLabel8.Location = New System.Drawing.Point(4, 259)
+        Me.IBSLabel8.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel8.Name = "TELLERIOLabel8"
+        Me.IBSLabel8.Size = New System.Drawing.Size(84, 25)
+        Me.IBSLabel8.TabIndex = 840
+        Me.IBSLabel8.Text = "Rest-KA"
+        Me.IBSLabel8.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.tipFTaste.SetToolTip(Me.IBSLabel8, "Nachlaß, Sicherheitseingehalt...")
         '
         'F8
         '
@@ -414,8 +414,8 @@ Partial Class KABEA111
         'CB_EPAUF_STD
         '
         Me.CB_EPAUF_STD.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.CB_EPAUF_STD.telleRioMerkmal01 = Nothing
-        Me.CB_EPAUF_STD.telleRioMerkmal02 = Nothing
+        Me.CB_EPAUF_STD.iBSMerkmal01 = Nothing
+        Me.CB_EPAUF_STD.iBSMerkmal02 = Nothing
         Me.CB_EPAUF_STD.Location = New System.Drawing.Point(434, 35)
         Me.CB_EPAUF_STD.Margin = New System.Windows.Forms.Padding(4)
         Me.CB_EPAUF_STD.Name = "CB_EPAUF_STD"
@@ -432,8 +432,8 @@ Partial Class KABEA111
         'CB_EFB
         '
         Me.CB_EFB.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.CB_EFB.telleRioMerkmal01 = Nothing
-        Me.CB_EFB.telleRioMerkmal02 = Nothing
+        Me.CB_EFB.iBSMerkmal01 = Nothing
+        Me.CB_EFB.iBSMerkmal02 = Nothing
         Me.CB_EFB.Location = New System.Drawing.Point(434, 69)
         Me.CB_EFB.Margin = New System.Windows.Forms.Padding(4)
         Me.CB_EFB.Name = "CB_EFB"
@@ -450,8 +450,8 @@ Partial Class KABEA111
         'CB_KA0
         '
         Me.CB_KA0.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.CB_KA0.telleRioMerkmal01 = Nothing
-        Me.CB_KA0.telleRioMerkmal02 = Nothing
+        Me.CB_KA0.iBSMerkmal01 = Nothing
+        Me.CB_KA0.iBSMerkmal02 = Nothing
         Me.CB_KA0.Location = New System.Drawing.Point(431, 103)
         Me.CB_KA0.Margin = New System.Windows.Forms.Padding(4)
         Me.CB_KA0.Name = "CB_KA0"
@@ -570,10 +570,10 @@ Partial Class KABEA111
         '
         'SPLITTER_VER.Panel2
         '
-        Me.SPLITTER_VER.Panel2.Controls.Add(Me.TELLERIOLabel8)
+        Me.SPLITTER_VER.Panel2.Controls.Add(Me.IBSLabel8)
         Me.SPLITTER_VER.Panel2.Controls.Add(Me.IBSuGroupBox3)
         Me.SPLITTER_VER.Panel2.Controls.Add(Me.EPAUF_VER)
-        Me.SPLITTER_VER.Panel2.Controls.Add(Me.TELLERIOLabel7)
+        Me.SPLITTER_VER.Panel2.Controls.Add(Me.IBSLabel7)
         Me.SPLITTER_VER.Panel2.Controls.Add(Me.CB_KA0)
         Me.SPLITTER_VER.Panel2.Controls.Add(Me.CB_EFB)
         Me.SPLITTER_VER.Panel2.Controls.Add(Me.CB_EPAUF_STD)
@@ -582,12 +582,12 @@ Partial Class KABEA111
         Me.SPLITTER_VER.Panel2.Controls.Add(Me.EPAUF_KA4)
         Me.SPLITTER_VER.Panel2.Controls.Add(Me.EPAUF_KA3)
         Me.SPLITTER_VER.Panel2.Controls.Add(Me.EPAUF_KA2)
-        Me.SPLITTER_VER.Panel2.Controls.Add(Me.TELLERIOLabel6)
-        Me.SPLITTER_VER.Panel2.Controls.Add(Me.TELLERIOLabel5)
-        Me.SPLITTER_VER.Panel2.Controls.Add(Me.TELLERIOLabel4)
-        Me.SPLITTER_VER.Panel2.Controls.Add(Me.TELLERIOLabel3)
-        Me.SPLITTER_VER.Panel2.Controls.Add(Me.TELLERIOLabel2)
-        Me.SPLITTER_VER.Panel2.Controls.Add(Me.TELLERIOLabel1)
+        Me.SPLITTER_VER.Panel2.Controls.Add(Me.IBSLabel6)
+        Me.SPLITTER_VER.Panel2.Controls.Add(Me.IBSLabel5)
+        Me.SPLITTER_VER.Panel2.Controls.Add(Me.IBSLabel4)
+        Me.SPLITTER_VER.Panel2.Controls.Add(Me.IBSLabel3)
+        Me.SPLITTER_VER.Panel2.Controls.Add(Me.IBSLabel2)
+        Me.SPLITTER_VER.Panel2.Controls.Add(Me.IBSLabel1)
         Me.SPLITTER_VER.Panel2.Controls.Add(Me.EPAUF_KA1)
         Me.SPLITTER_VER.Panel2.Controls.Add(Me.KUBEZ1_Label)
         Me.SPLITTER_VER.Size = New System.Drawing.Size(894, 313)
@@ -655,9 +655,9 @@ Partial Class KABEA111
         Me.KAANZ.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
         Me.KAANZ.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.KAANZ.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
-        Me.KAANZ.telleRioHilfe_Einsprung = Nothing
-        Me.KAANZ.telleRioMerkmal01 = Nothing
-        Me.KAANZ.telleRioMerkmal02 = Nothing
+        Me.KAANZ.iBSHilfe_Einsprung = Nothing
+        Me.KAANZ.iBSMerkmal01 = Nothing
+        Me.KAANZ.iBSMerkmal02 = Nothing
         Me.KAANZ.Location = New System.Drawing.Point(0, 0)
         Me.KAANZ.Margin = New System.Windows.Forms.Padding(4)
         Me.KAANZ.Name = "KAANZ"
@@ -669,9 +669,9 @@ Partial Class KABEA111
         '
         Me.IBSuGroupBox3.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.IBSuGroupBox3.telleRioHilfe_Einsprung = Nothing
-        Me.IBSuGroupBox3.telleRioMerkmal01 = Nothing
-        Me.IBSuGroupBox3.telleRioMerkmal02 = Nothing
+        Me.IBSuGroupBox3.iBSHilfe_Einsprung = Nothing
+        Me.IBSuGroupBox3.iBSMerkmal01 = Nothing
+        Me.IBSuGroupBox3.iBSMerkmal02 = Nothing
         Me.IBSuGroupBox3.Location = New System.Drawing.Point(4, 241)
         Me.IBSuGroupBox3.Name = "IBSuGroupBox3"
         Me.IBSuGroupBox3.Size = New System.Drawing.Size(617, 2)
@@ -681,11 +681,11 @@ Partial Class KABEA111
         '
         Me.EPAUF_VER.AutoSize = False
         Me.EPAUF_VER.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.EPAUF_VER.telleRioAutoSelect = True
+        Me.EPAUF_VER.iBSAutoSelect = True
         Me.EPAUF_VER.iBSFNr = 0
-        Me.EPAUF_VER.telleRioMerkmal01 = Nothing
-        Me.EPAUF_VER.telleRioMerkmal02 = Nothing
-        Me.EPAUF_VER.telleRioPruefStatus = Nothing
+        Me.EPAUF_VER.iBSMerkmal01 = Nothing
+        Me.EPAUF_VER.iBSMerkmal02 = Nothing
+        Me.EPAUF_VER.iBSPruefStatus = Nothing
         Me.EPAUF_VER.iBSSMOD_ok = False
         Me.EPAUF_VER.Location = New System.Drawing.Point(108, 259)
         Me.EPAUF_VER.Margin = New System.Windows.Forms.Padding(4)
@@ -699,11 +699,11 @@ Partial Class KABEA111
         '
         Me.EPAUF_KA6.AutoSize = False
         Me.EPAUF_KA6.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.EPAUF_KA6.telleRioAutoSelect = True
+        Me.EPAUF_KA6.iBSAutoSelect = True
         Me.EPAUF_KA6.iBSFNr = 0
-        Me.EPAUF_KA6.telleRioMerkmal01 = Nothing
-        Me.EPAUF_KA6.telleRioMerkmal02 = Nothing
-        Me.EPAUF_KA6.telleRioPruefStatus = Nothing
+        Me.EPAUF_KA6.iBSMerkmal01 = Nothing
+        Me.EPAUF_KA6.iBSMerkmal02 = Nothing
+        Me.EPAUF_KA6.iBSPruefStatus = Nothing
         Me.EPAUF_KA6.iBSSMOD_ok = False
         Me.EPAUF_KA6.Location = New System.Drawing.Point(108, 199)
         Me.EPAUF_KA6.Margin = New System.Windows.Forms.Padding(4)
@@ -717,11 +717,11 @@ Partial Class KABEA111
         '
         Me.EPAUF_KA5.AutoSize = False
         Me.EPAUF_KA5.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.EPAUF_KA5.telleRioAutoSelect = True
+        Me.EPAUF_KA5.iBSAutoSelect = True
         Me.EPAUF_KA5.iBSFNr = 0
-        Me.EPAUF_KA5.telleRioMerkmal01 = Nothing
-        Me.EPAUF_KA5.telleRioMerkmal02 = Nothing
-        Me.EPAUF_KA5.telleRioPruefStatus = Nothing
+        Me.EPAUF_KA5.iBSMerkmal01 = Nothing
+        Me.EPAUF_KA5.iBSMerkmal02 = Nothing
+        Me.EPAUF_KA5.iBSPruefStatus = Nothing
         Me.EPAUF_KA5.iBSSMOD_ok = False
         Me.EPAUF_KA5.Location = New System.Drawing.Point(108, 166)
         Me.EPAUF_KA5.Margin = New System.Windows.Forms.Padding(4)
@@ -735,11 +735,11 @@ Partial Class KABEA111
         '
         Me.EPAUF_KA4.AutoSize = False
         Me.EPAUF_KA4.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.EPAUF_KA4.telleRioAutoSelect = True
+        Me.EPAUF_KA4.iBSAutoSelect = True
         Me.EPAUF_KA4.iBSFNr = 0
-        Me.EPAUF_KA4.telleRioMerkmal01 = Nothing
-        Me.EPAUF_KA4.telleRioMerkmal02 = Nothing
-        Me.EPAUF_KA4.telleRioPruefStatus = Nothing
+        Me.EPAUF_KA4.iBSMerkmal01 = Nothing
+        Me.EPAUF_KA4.iBSMerkmal02 = Nothing
+        Me.EPAUF_KA4.iBSPruefStatus = Nothing
         Me.EPAUF_KA4.iBSSMOD_ok = False
         Me.EPAUF_KA4.Location = New System.Drawing.Point(108, 133)
         Me.EPAUF_KA4.Margin = New System.Windows.Forms.Padding(4)
@@ -753,11 +753,11 @@ Partial Class KABEA111
         '
         Me.EPAUF_KA3.AutoSize = False
         Me.EPAUF_KA3.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.EPAUF_KA3.telleRioAutoSelect = True
+        Me.EPAUF_KA3.iBSAutoSelect = True
         Me.EPAUF_KA3.iBSFNr = 0
-        Me.EPAUF_KA3.telleRioMerkmal01 = Nothing
-        Me.EPAUF_KA3.telleRioMerkmal02 = Nothing
-        Me.EPAUF_KA3.telleRioPruefStatus = Nothing
+        Me.EPAUF_KA3.iBSMerkmal01 = Nothing
+        Me.EPAUF_KA3.iBSMerkmal02 = Nothing
+        Me.EPAUF_KA3.iBSPruefStatus = Nothing
         Me.EPAUF_KA3.iBSSMOD_ok = False
         Me.EPAUF_KA3.Location = New System.Drawing.Point(108, 100)
         Me.EPAUF_KA3.Margin = New System.Windows.Forms.Padding(4)
@@ -771,11 +771,11 @@ Partial Class KABEA111
         '
         Me.EPAUF_KA2.AutoSize = False
         Me.EPAUF_KA2.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.EPAUF_KA2.telleRioAutoSelect = True
+        Me.EPAUF_KA2.iBSAutoSelect = True
         Me.EPAUF_KA2.iBSFNr = 0
-        Me.EPAUF_KA2.telleRioMerkmal01 = Nothing
-        Me.EPAUF_KA2.telleRioMerkmal02 = Nothing
-        Me.EPAUF_KA2.telleRioPruefStatus = Nothing
+        Me.EPAUF_KA2.iBSMerkmal01 = Nothing
+        Me.EPAUF_KA2.iBSMerkmal02 = Nothing
+        Me.EPAUF_KA2.iBSPruefStatus = Nothing
         Me.EPAUF_KA2.iBSSMOD_ok = False
         Me.EPAUF_KA2.Location = New System.Drawing.Point(108, 67)
         Me.EPAUF_KA2.Margin = New System.Windows.Forms.Padding(4)
@@ -789,11 +789,11 @@ Partial Class KABEA111
         '
         Me.EPAUF_KA1.AutoSize = False
         Me.EPAUF_KA1.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.EPAUF_KA1.telleRioAutoSelect = True
+        Me.EPAUF_KA1.iBSAutoSelect = True
         Me.EPAUF_KA1.iBSFNr = 0
-        Me.EPAUF_KA1.telleRioMerkmal01 = Nothing
-        Me.EPAUF_KA1.telleRioMerkmal02 = Nothing
-        Me.EPAUF_KA1.telleRioPruefStatus = Nothing
+        Me.EPAUF_KA1.iBSMerkmal01 = Nothing
+        Me.EPAUF_KA1.iBSMerkmal02 = Nothing
+        Me.EPAUF_KA1.iBSPruefStatus = Nothing
         Me.EPAUF_KA1.iBSSMOD_ok = False
         Me.EPAUF_KA1.Location = New System.Drawing.Point(108, 34)
         Me.EPAUF_KA1.Margin = New System.Windows.Forms.Padding(4)
@@ -825,8 +825,8 @@ Partial Class KABEA111
         Me.Controls.Add(Me.START_GE)
         Me.Controls.Add(Me.toolstripPGM)
         Me.Controls.Add(Me.mnuPGM)
-        Me.telleRioExakteBreite = 100.0R
-        Me.telleRioRelease = "01.01"
+        Me.iBSExakteBreite = 100.0R
+        Me.iBSRelease = "01.01"
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.ImeMode = System.Windows.Forms.ImeMode.Off
         Me.MainMenuStrip = Me.mnuPGM

@@ -4,12 +4,12 @@ Imports System.Drawing
 Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Documents.Excel
 Imports Infragistics.Shared
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports GL
 
 
 Partial Friend Class KABEN220
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Configures the two-level grid whenever its layout is initialised. Band 0 holds the partial
@@ -19,12 +19,12 @@ Partial Friend Class KABEN220
     Private Sub TLEKT_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles TLEKT.InitializeLayout
 
         Try
-            Dim grid As CYLARIA.ENTW.telleRio.iBSuGrid
+            Dim grid As CYLARIA.ENTW.iBS.iBSuGrid
             grid = Nothing
             ' The sender must be an iBSuGrid. Otherwise CType throws, the outer Catch ends the
             ' handler, and the colouring, translation, layout loading and Show at the end never
             ' run.
-            grid = CType(sender, CYLARIA.ENTW.telleRio.iBSuGrid)
+            grid = CType(sender, CYLARIA.ENTW.iBS.iBSuGrid)
             Dim Band0 As UltraGridBand = grid.DisplayLayout.Bands(0)
             Band0.ColHeadersVisible = True
             Band0.Layout.Appearance.ForeColor = TLANZ_V
@@ -383,7 +383,7 @@ Partial Friend Class KABEN220
             ' This pass covers only the top-level rows. A partial service whose TEP is below zero
             ' gets black text on red; zero is not marked here.
             For Each row As UltraGridRow In TLEKT.Rows
-                If telleRioDec(row.Cells("TEP").Value) < 0 Then
+                If iBSDec(row.Cells("TEP").Value) < 0 Then
                     row.Cells("TEP").Appearance.ForeColor = Color.Black
                     row.Cells("TEP").Appearance.BackColor = Color.Red
                 End If
@@ -653,7 +653,7 @@ Partial Friend Class KABEN220
                     For Each rowc As UltraGridRow In band.Rows
                         ' EP_ and BEZ must exist in the child band, otherwise the cell lookup
                         ' throws.
-                        If telleRioDec(rowc.Cells("EP_").Value) < 0 Then
+                        If iBSDec(rowc.Cells("EP_").Value) < 0 Then
                             rowc.Cells("BEZ").Appearance.BackColor = Color.Red
                             rowc.Cells("EP_").Appearance.BackColor = Color.Red
                         End If
@@ -669,7 +669,7 @@ Partial Friend Class KABEN220
             If row.HasChild Then
                 For Each band As UltraGridChildBand In row.ChildBands
                     For Each rowc As UltraGridRow In band.Rows
-                        If telleRioDec(rowc.Cells("EP_").Value) = 0 Then
+                        If iBSDec(rowc.Cells("EP_").Value) = 0 Then
                             rowc.Cells("BEZ").Appearance.BackColor = Color.Pink
                             rowc.Cells("KOF").Appearance.BackColor = Color.Pink
                             rowc.Cells("EP_").Appearance.BackColor = Color.Pink
@@ -679,11 +679,11 @@ Partial Friend Class KABEN220
             End If
         Next
         ' Translation runs after all captions and tooltips above have been set.
-        telleRioTranslateGrid(TLEKT)
+        iBSTranslateGrid(TLEKT)
         ' The saved layout is loaded only when layout management is switched on for this grid. It
         ' runs after every default in this handler, so nothing set above overwrites what it
         ' applies.
-        If TLEKT.telleRioLayoutVerwalten Then TLEKT.telleRioLayoutLaden()
+        If TLEKT.iBSLayoutVerwalten Then TLEKT.iBSLayoutLaden()
         ' The grid is shown only when the handler gets this far, so an exception in the Try above
         ' leaves this call unreached.
         TLEKT.Show()

@@ -6,7 +6,7 @@ Imports GL.UFModule
 Imports VB = Microsoft.VisualBasic
 
 Partial Friend Class KABEN220
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region " SUBs "
 
@@ -92,7 +92,7 @@ Partial Friend Class KABEN220
     ''' </summary>
     Private Sub L_LO_GRU()
 
-        telleRio_SetStatusText("Einlesen Lohngruppen aktiv...")
+        iBS_SetStatusText("Einlesen Lohngruppen aktiv...")
         ' Keeps later L_LO_TREE calls in group view.
         logru = True
 
@@ -179,8 +179,8 @@ Partial Friend Class KABEN220
         Dim i As Integer
         For i = 0 To dtKASGEW.Rows.Count - 1
 
-            tx2 = telleRioStr(dtKASGEW.Rows(i).Item("NUMMER")).Trim
-            myTX = telleRioStr(dtKASGEW.Rows(i).Item("BEZ1")).Trim
+            tx2 = iBSStr(dtKASGEW.Rows(i).Item("NUMMER")).Trim
+            myTX = iBSStr(dtKASGEW.Rows(i).Item("BEZ1")).Trim
             myTX = tx2 & " " & myTX
 
             myPARENTTable.Rows.Add(New Object() {tx2, myTX})
@@ -224,10 +224,10 @@ Partial Friend Class KABEN220
             For j = 0 To dtKASLON_ALL.Rows.Count - 1
                 UPB.PerformStep()
 
-                lonz = telleRioStr(dtKASLON_ALL.Rows(j).Item("GRUPPE")).Trim
-                tx2 = telleRioStr(dtKASLON_ALL.Rows(j).Item("NUMMER")).Trim
-                myTX = telleRioStr(dtKASLON_ALL.Rows(j).Item("BEZ")).Trim
-                [ME] = telleRioStr(dtKASLON_ALL.Rows(j).Item("ME")).Trim
+                lonz = iBSStr(dtKASLON_ALL.Rows(j).Item("GRUPPE")).Trim
+                tx2 = iBSStr(dtKASLON_ALL.Rows(j).Item("NUMMER")).Trim
+                myTX = iBSStr(dtKASLON_ALL.Rows(j).Item("BEZ")).Trim
+                [ME] = iBSStr(dtKASLON_ALL.Rows(j).Item("ME")).Trim
 
                 myTX = tx2 & " " & myTX
 
@@ -282,7 +282,7 @@ Partial Friend Class KABEN220
     ''' </summary>
     Private Sub L_LO_EIN()
 
-        telleRio_SetStatusText("Einlesen Lohn aktiv...")
+        iBS_SetStatusText("Einlesen Lohn aktiv...")
         Me.Refresh()
 
         Dim cmd1 As New Odbc.OdbcCommand()
@@ -327,16 +327,16 @@ Partial Friend Class KABEN220
                 Dim dtrow As DataRow = dtKASLON_ALL.Rows(i)
                 tno = dtKASLON_ALL.Rows.Count
 
-                dtrow("OZ") = telleRioStr(dtKASLON_ALL.Rows(i).Item("NUMMER")).Trim
-                dtrow("BZ") = telleRioStr(dtKASLON_ALL.Rows(i).Item("BEZ")).Trim
+                dtrow("OZ") = iBSStr(dtKASLON_ALL.Rows(i).Item("NUMMER")).Trim
+                dtrow("BZ") = iBSStr(dtKASLON_ALL.Rows(i).Item("BEZ")).Trim
                 ' ME and KA are overwritten in place, so SELECT * must return both columns. A
                 ' missing one throws into the error handler.
-                dtrow("ME") = telleRioStr(dtKASLON_ALL.Rows(i).Item("ME")).Trim
-                dtrow("KA") = telleRioStr(dtKASLON_ALL.Rows(i).Item("KA")).Trim
+                dtrow("ME") = iBSStr(dtKASLON_ALL.Rows(i).Item("ME")).Trim
+                dtrow("KA") = iBSStr(dtKASLON_ALL.Rows(i).Item("KA")).Trim
                 ' Four decimals with group separators, e.g. 1234.5 becomes "1,234.5000" in an
                 ' English culture. A zero value is shown as empty text.
-                dtrow("EK") = telleRioDec(dtKASLON_ALL.Rows(i).Item("STD")).ToString("###,###,##0.0000")
-                If telleRioDec(dtKASLON_ALL.Rows(i).Item("STD")) = 0 Then
+                dtrow("EK") = iBSDec(dtKASLON_ALL.Rows(i).Item("STD")).ToString("###,###,##0.0000")
+                If iBSDec(dtKASLON_ALL.Rows(i).Item("STD")) = 0 Then
                     dtrow("EK") = ""
                 End If
             Next i
@@ -358,7 +358,7 @@ Partial Friend Class KABEN220
 
         End Try
 
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
     End Sub
@@ -397,11 +397,11 @@ Partial Friend Class KABEN220
             Dim i As Integer
             For i = 0 To dtKASLON_ALL.Rows.Count - 1
 
-                Dim tx1 As String = telleRioStr(dtKASLON_ALL.Rows(i).Item("NUMMER")).Trim
-                Dim myTX As String = telleRioStr(dtKASLON_ALL.Rows(i).Item("BEZ")).Trim
+                Dim tx1 As String = iBSStr(dtKASLON_ALL.Rows(i).Item("NUMMER")).Trim
+                Dim myTX As String = iBSStr(dtKASLON_ALL.Rows(i).Item("BEZ")).Trim
                 Dim myTX2 As String = tx1 & " " & myTX
-                Dim [ME] As String = telleRioStr(dtKASLON_ALL.Rows(i).Item("ME")).Trim
-                Dim EK As Double = CDbl(telleRioDec(dtKASLON_ALL.Rows(i).Item("STD")).ToString("###,###,##0.0000"))
+                Dim [ME] As String = iBSStr(dtKASLON_ALL.Rows(i).Item("ME")).Trim
+                Dim EK As Double = CDbl(iBSDec(dtKASLON_ALL.Rows(i).Item("STD")).ToString("###,###,##0.0000"))
 
                 ' With lost1 = 2, "0105" gives group "01" and position "05", while "01" alone
                 ' becomes a group row. A number shorter than lost1 makes Substring throw.
@@ -494,10 +494,10 @@ Partial Friend Class KABEN220
             Dim i As Integer
             For i = 0 To dtKASLON_ALL.Rows.Count - 1
 
-                Dim tx1 As String = telleRioStr(dtKASLON_ALL.Rows(i).Item("NUMMER")).Trim
-                Dim myTX As String = telleRioStr(dtKASLON_ALL.Rows(i).Item("BEZ")).Trim
-                Dim [ME] As String = telleRioStr(dtKASLON_ALL.Rows(i).Item("ME")).Trim
-                Dim EK As Double = CDbl(telleRioDec(dtKASLON_ALL.Rows(i).Item("STD")).ToString("###,###,##0.0000"))
+                Dim tx1 As String = iBSStr(dtKASLON_ALL.Rows(i).Item("NUMMER")).Trim
+                Dim myTX As String = iBSStr(dtKASLON_ALL.Rows(i).Item("BEZ")).Trim
+                Dim [ME] As String = iBSStr(dtKASLON_ALL.Rows(i).Item("ME")).Trim
+                Dim EK As Double = CDbl(iBSDec(dtKASLON_ALL.Rows(i).Item("STD")).ToString("###,###,##0.0000"))
 
                 Dim myTX2 As String = tx1 & " " & myTX
 

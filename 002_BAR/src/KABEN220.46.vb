@@ -2,14 +2,14 @@ Imports BAR.BAR_Subs
 Imports BAR.BAR_Global
 Imports BAR.KAS210
 Imports BAR.KAS212
-Imports CYLARIA.ENTW.telleRio.BAU
+Imports CYLARIA.ENTW.iBS.BAU
 
 Imports GL.UFModule
 Imports GL.GLModule
 Imports Infragistics.Win.UltraWinGrid
 
 Partial Class KABEN220
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     '*****************************************************************************
     '*                     L_HOLE_LO
@@ -52,7 +52,7 @@ Partial Class KABEN220
                 Else
                     For Each LOANZrow As UltraGridRow In LOANZ.Rows
                         Try
-                            If telleRioStr(LOANZrow.Cells("NUMMER").Value).Trim < SNR Then
+                            If iBSStr(LOANZrow.Cells("NUMMER").Value).Trim < SNR Then
                             Else
                                 LOANZrow.Activated = True : DollarStatus = -1 : Exit Sub
                             End If
@@ -71,10 +71,10 @@ Partial Class KABEN220
             End If
             ' Only the first row is used; NUMMER is fixed by the query, so ORDER BY does not pick
             ' among variants. _MENGE holds the catalogue BEZ, not a quantity.
-            _MENGE = telleRioStr(dtKASLON.Rows(0).Item("BEZ")).Trim
-            _EINHEIT = telleRioStr(dtKASLON.Rows(0).Item("ME")).Trim
-            _KOSTENART = telleRioStr(dtKASLON.Rows(0).Item("KA")).Trim
-            _stunden = telleRioDec(dtKASLON.Rows(0).Item("STD"))
+            _MENGE = iBSStr(dtKASLON.Rows(0).Item("BEZ")).Trim
+            _EINHEIT = iBSStr(dtKASLON.Rows(0).Item("ME")).Trim
+            _KOSTENART = iBSStr(dtKASLON.Rows(0).Item("KA")).Trim
+            _stunden = iBSDec(dtKASLON.Rows(0).Item("STD"))
         Catch ex As Exception
             ' On a database error the error is reported and the method returns before any grid or
             ' button changes.
@@ -101,7 +101,7 @@ Partial Class KABEN220
                 If ROW.HasChild Then
                     For Each ChildBand As UltraGridChildBand In ROW.ChildBands
                         For Each ChildRow As UltraGridRow In ChildBand.Rows
-                            If telleRioStr(ChildRow.Cells("TNR").Value) = telleRioStr(SNR).Trim Then
+                            If iBSStr(ChildRow.Cells("TNR").Value) = iBSStr(SNR).Trim Then
                                 ChildRow.Activated = True : ChildRow.Selected = True : GoTo Weiter
                             Else
                                 ChildRow.Activated = False : ChildRow.Selected = False
@@ -109,7 +109,7 @@ Partial Class KABEN220
                         Next
                     Next
                 Else
-                    If telleRioStr(ROW.Cells("OZ").Value).Trim = telleRioStr(SNR).Trim Then
+                    If iBSStr(ROW.Cells("OZ").Value).Trim = iBSStr(SNR).Trim Then
                         ROW.Activated = True : ROW.Selected = True
                     Else
                         ROW.Activated = False : ROW.Selected = False
@@ -129,10 +129,10 @@ Weiter:
             PutItemID(ASKText, "B0", "OK") : PutItemID(ASKText, "B1", "") : PutItemID(ASKText, "B2", "") : PutItemID(ASKText, "B3", "") : PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "")
             PutItemID(ASKText, "BI", "F") : DollarStatus = 0 : ASK()
         Else
-            Dim _ART As String = telleRioStr(dtKABKOA_ALLE.Rows(ZEILE).Item("ART")).Trim
-            Dim _METR As Decimal = telleRioDec(dtKABKOA_ALLE.Rows(ZEILE).Item("ML"))
-            Dim _FAKTOR As Decimal = telleRioDec(dtKABKOA_ALLE.Rows(ZEILE).Item("ZFAK"))
-            Dim _KOVOR As Decimal = telleRioDec(dtKABKOA_ALLE.Rows(ZEILE).Item("BFAK"))
+            Dim _ART As String = iBSStr(dtKABKOA_ALLE.Rows(ZEILE).Item("ART")).Trim
+            Dim _METR As Decimal = iBSDec(dtKABKOA_ALLE.Rows(ZEILE).Item("ML"))
+            Dim _FAKTOR As Decimal = iBSDec(dtKABKOA_ALLE.Rows(ZEILE).Item("ZFAK"))
+            Dim _KOVOR As Decimal = iBSDec(dtKABKOA_ALLE.Rows(ZEILE).Item("BFAK"))
             ' Worked example: ML 40, BFAK 1.25, ZFAK 1.1 and STD 2.5 give ZFA 50.00, ZST 110.00
             ' and ZEP 125.00, each rounded half away from zero to two places.
             Dim ZFA As Decimal = Math.Round((_METR * _KOVOR), 2, MidpointRounding.AwayFromZero)
@@ -148,7 +148,7 @@ Weiter:
                     End If
                     ' An empty _MENGE is found at index 0, so it never triggers the question and
                     ' never overwrites BEZ.
-                    If telleRioStr(TLEIN.Rows(0).Cells("BEZ").Value).Trim.IndexOf(_MENGE) >= 0 Then
+                    If iBSStr(TLEIN.Rows(0).Cells("BEZ").Value).Trim.IndexOf(_MENGE) >= 0 Then
                         GoTo weier
                     Else
                         ASKText = "" : PutItemID(ASKText, "T0", "Soll die Bezeichnung des EKT's in die TL übernommen werden?")
@@ -188,8 +188,8 @@ weier:
                     EKEIN.ActiveRow.Cells("KOX").Value = ZST.ToString("###,###,##0.00")
                     EKEIN.ActiveRow.Cells("EP_").Value = ZEP.ToString("###,###,##0.00")
                     EKEIN.ActiveRow.Cells("KAT").Value = ""
-                    EKEIN.ActiveRow.Cells("FAK").Value = telleRioDec(_fak)
-                    EKEIN.ActiveRow.Cells("LEI").Value = telleRioDec(_lei)
+                    EKEIN.ActiveRow.Cells("FAK").Value = iBSDec(_fak)
+                    EKEIN.ActiveRow.Cells("LEI").Value = iBSDec(_lei)
                 Else
                     ' Only the first row with an empty KA_ or EP_ is filled. If every row is
                     ' complete, nothing is written, but recalculation still runs below.
@@ -211,8 +211,8 @@ weier:
                             ROW.Cells("KOX").Value = ZST.ToString("###,###,##0.00")
                             ROW.Cells("EP_").Value = ZEP.ToString("###,###,##0.00")
                             ROW.Cells("KAT").Value = ""
-                            ROW.Cells("FAK").Value = telleRioDec(_fak)
-                            ROW.Cells("LEI").Value = telleRioDec(_lei)
+                            ROW.Cells("FAK").Value = iBSDec(_fak)
+                            ROW.Cells("LEI").Value = iBSDec(_lei)
                             Exit For
                         End If
                     Next
@@ -271,16 +271,16 @@ weier:
                 ' The blank entry is added once, ahead of the first real type, so the list offers
                 ' an empty choice.
                 If ZEILE = 0 Then eVLI.Add("", "")
-                nr = telleRioStr(dtKASSDA.Rows(ZEILE).Item("NUMMER")).Trim
-                bz = telleRioStr(dtKASSDA.Rows(ZEILE).Item("BEZ")).Trim
+                nr = iBSStr(dtKASSDA.Rows(ZEILE).Item("NUMMER")).Trim
+                bz = iBSStr(dtKASSDA.Rows(ZEILE).Item("BEZ")).Trim
                 ' Each of art_g, art_m and art_l takes the first NUMMER of its TABELLE in NUMMER
                 ' order. For TABELLE M, a row with NUMMER "M" overrides that choice.
-                If telleRioStr(dtKASSDA.Rows(ZEILE).Item("TABELLE")).Trim = "G" Then
+                If iBSStr(dtKASSDA.Rows(ZEILE).Item("TABELLE")).Trim = "G" Then
                     If art_g = "" Then art_g = nr
-                ElseIf telleRioStr(dtKASSDA.Rows(ZEILE).Item("TABELLE")).Trim = "M" Then
+                ElseIf iBSStr(dtKASSDA.Rows(ZEILE).Item("TABELLE")).Trim = "M" Then
                     If art_m = "" Then art_m = nr
                     If nr = "M" Then art_m = "M"
-                ElseIf telleRioStr(dtKASSDA.Rows(ZEILE).Item("TABELLE")).Trim = "L" Then
+                ElseIf iBSStr(dtKASSDA.Rows(ZEILE).Item("TABELLE")).Trim = "L" Then
                     If art_l = "" Then art_l = nr
                 End If
                 ' Every row is listed whatever its TABELLE, including values other than G, M or L.

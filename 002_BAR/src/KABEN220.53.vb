@@ -1,7 +1,7 @@
 Imports System.Data.Odbc
 Imports GL
 Partial Friend Class KABEN220
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 #Region "Methoden"
 
     ''' <summary>
@@ -33,7 +33,7 @@ Partial Friend Class KABEN220
             ' before any header field is set.
             If dtKABPRO.Rows.Count = 0 Then
                 ASKText = ""
-                PutItemID(ASKText, "T0", "Projekt " & telleRioStr(dtKAUSER.Rows(0).Item("PROJEKT")) & " nicht gefunden !")
+                PutItemID(ASKText, "T0", "Projekt " & iBSStr(dtKAUSER.Rows(0).Item("PROJEKT")) & " nicht gefunden !")
                 PutItemID(ASKText, "T1", "Programmabbruch!")
                 PutItemID(ASKText, "T2", "")
                 PutItemID(ASKText, "T3", "")
@@ -52,10 +52,10 @@ Partial Friend Class KABEN220
                 Exit Sub
             End If
 
-            strPRNR = Trim(telleRioStr(dtKABPRO.Rows(0).Item("NUMMER")))
-            strPRKZ1 = Trim(telleRioStr(dtKABPRO.Rows(0).Item("KUBEZ1")))
-            strPRKZ2 = Trim(telleRioStr(dtKABPRO.Rows(0).Item("KUBEZ2")))
-            strPRKZ3 = Trim(telleRioStr(dtKABPRO.Rows(0).Item("KUBEZ3")))
+            strPRNR = Trim(iBSStr(dtKABPRO.Rows(0).Item("NUMMER")))
+            strPRKZ1 = Trim(iBSStr(dtKABPRO.Rows(0).Item("KUBEZ1")))
+            strPRKZ2 = Trim(iBSStr(dtKABPRO.Rows(0).Item("KUBEZ2")))
+            strPRKZ3 = Trim(iBSStr(dtKABPRO.Rows(0).Item("KUBEZ3")))
 
             ' The four-part form is chosen whenever KZ3 is set, even if KZ2 is empty. Example:
             ' number 4711 with KZ1 "Hall", KZ2 "North" and no KZ3 gives "4711 - Hall - North".
@@ -71,13 +71,13 @@ Partial Friend Class KABEN220
 
             ' Digit counts for each numbering level (S5 down to S1, position, index) of the
             ' project's OZ layout are kept in the G_OZ globals.
-            G_OZST5 = telleRioInt(dtKABPRO.Rows(0).Item("OZ_S5_STELLEN"))
-            G_OZST4 = telleRioInt(dtKABPRO.Rows(0).Item("OZ_S4_STELLEN"))
-            G_OZST3 = telleRioInt(dtKABPRO.Rows(0).Item("OZ_S3_STELLEN"))
-            G_OZST2 = telleRioInt(dtKABPRO.Rows(0).Item("OZ_S2_STELLEN"))
-            G_OZST1 = telleRioInt(dtKABPRO.Rows(0).Item("OZ_S1_STELLEN"))
-            G_OZPOS = telleRioInt(dtKABPRO.Rows(0).Item("OZ_PO_STELLEN"))
-            G_OZIND = telleRioInt(dtKABPRO.Rows(0).Item("OZ_IX_STELLEN"))
+            G_OZST5 = iBSInt(dtKABPRO.Rows(0).Item("OZ_S5_STELLEN"))
+            G_OZST4 = iBSInt(dtKABPRO.Rows(0).Item("OZ_S4_STELLEN"))
+            G_OZST3 = iBSInt(dtKABPRO.Rows(0).Item("OZ_S3_STELLEN"))
+            G_OZST2 = iBSInt(dtKABPRO.Rows(0).Item("OZ_S2_STELLEN"))
+            G_OZST1 = iBSInt(dtKABPRO.Rows(0).Item("OZ_S1_STELLEN"))
+            G_OZPOS = iBSInt(dtKABPRO.Rows(0).Item("OZ_PO_STELLEN"))
+            G_OZIND = iBSInt(dtKABPRO.Rows(0).Item("OZ_IX_STELLEN"))
 
         Catch ex As Exception
             ' Any error while loading the project also ends the program via L_ENDE.
@@ -90,10 +90,10 @@ Partial Friend Class KABEN220
 
         ' Rows(0) is always present here, because both the no-row branch and the error handler
         ' call L_ENDE and leave before this line.
-        If telleRioStr(dtKABPRO.Rows(0).Item("REFERENZ")).Trim <> "" Then PROJEKT_REF = telleRioStr(dtKABPRO.Rows(0).Item("REFERENZ")).Trim
+        If iBSStr(dtKABPRO.Rows(0).Item("REFERENZ")).Trim <> "" Then PROJEKT_REF = iBSStr(dtKABPRO.Rows(0).Item("REFERENZ")).Trim
 
         'Projekt-Status prüfen und ggf. Eingaben sperren (ev. Rechnungskopien??)
-        If telleRioStr(dtKABPRO.Rows(0).Item("STATUS")).Trim <> "" Then
+        If iBSStr(dtKABPRO.Rows(0).Item("STATUS")).Trim <> "" Then
             ' The status lookup runs only when the project has a status. It uses ST_FIRMA, not
             ' PR_FIRMA. A status without a KASPST row leaves editing unlocked, and a failing
             ' lookup is reported while loading continues.
@@ -104,7 +104,7 @@ Partial Friend Class KABEN220
                     .Connection = cnnPGMKAIBS
                     .CommandText = "SELECT * FROM KASPST WHERE FIRMA = ? AND STATUS = ?"
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = ST_FIRMA
-                    .Parameters.Add("STATUS", OdbcType.Char).Value = telleRioStr(dtKABPRO.Rows(0).Item("STATUS")).Trim
+                    .Parameters.Add("STATUS", OdbcType.Char).Value = iBSStr(dtKABPRO.Rows(0).Item("STATUS")).Trim
                     .CommandType = CommandType.Text
                 End With
                 daKASPST.SelectCommand = cmddb2
@@ -112,11 +112,11 @@ Partial Friend Class KABEN220
                 dtKASPST = New DataTable
                 daKASPST.Fill(dtKASPST)
                 If dtKASPST.Rows.Count > 0 Then
-                    If telleRioStr(dtKASPST.Rows(0).Item("ARCHIV")).Trim = "T" Then
+                    If iBSStr(dtKASPST.Rows(0).Item("ARCHIV")).Trim = "T" Then
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Die Zuschläge und Kosten des Projektes '" & PROJEKT_NR & "' sind geschützt!")
                         PutItemID(ASKText, "T1", "")
-                        PutItemID(ASKText, "T2", "-->siehe Projektstatus für dieses Projekt (=" & telleRioStr(dtKABPRO.Rows(0).Item("STATUS")).Trim & ")")
+                        PutItemID(ASKText, "T2", "-->siehe Projektstatus für dieses Projekt (=" & iBSStr(dtKABPRO.Rows(0).Item("STATUS")).Trim & ")")
                         PutItemID(ASKText, "T3", "")
                         PutItemID(ASKText, "T4", "")
                         PutItemID(ASKText, "T5", "")
@@ -168,8 +168,8 @@ Partial Friend Class KABEN220
 
             Dim strStatus As String = ""
             If dtKAVOR.Rows.Count > 0 Then
-                strStatus = telleRioStr(dtKAVOR.Rows(0).Item("DRVOR")).Trim
-                If (telleRioStr(GetItemID(strStatus, "KAL_L"))).Trim = "T" Then
+                strStatus = iBSStr(dtKAVOR.Rows(0).Item("DRVOR")).Trim
+                If (iBSStr(GetItemID(strStatus, "KAL_L"))).Trim = "T" Then
                     F8.Enabled = False
                     F12.Visible = False
                 End If
@@ -316,7 +316,7 @@ Partial Friend Class KABEN220
             ' row, is ignored, and the key keeps its previous value.
             If Not P_TREE Then
                 Try
-                    PutItemID(strDRVOR, "OZANZ_ZH", telleRioInt(OZANZ.ActiveRow.Height))       'Zeilenhöhe OZAnzeige
+                    PutItemID(strDRVOR, "OZANZ_ZH", iBSInt(OZANZ.ActiveRow.Height))       'Zeilenhöhe OZAnzeige
                 Catch
                 End Try
             End If
@@ -603,7 +603,7 @@ Partial Friend Class KABEN220
                 PutItemID(strDRVOR, "F8", "F")
             End If
             Try
-                PutItemID(strDRVOR, "tstb_ZEILE", telleRioStr(tstb_ZEILE.Text).Trim)
+                PutItemID(strDRVOR, "tstb_ZEILE", iBSStr(tstb_ZEILE.Text).Trim)
             Catch ex As Exception
             End Try
 

@@ -1,9 +1,9 @@
 Imports GL
 Imports Infragistics.Win.UltraWinGrid
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 
 Partial Class KABEN220
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Class Atribute"
 
@@ -50,7 +50,7 @@ Partial Class KABEN220
                     aurwe = auband.Rows.GetEnumerator
                     While aurwe.MoveNext
                         aurw = aurwe.Current
-                        If telleRioStr(aurw.Cells("OZ").Value) = _snr Then
+                        If iBSStr(aurw.Cells("OZ").Value) = _snr Then
                             aurw.Activated = True
                             aurw.Selected = True
                             TLANZ.ActiveRow.Expanded = True
@@ -66,7 +66,7 @@ Partial Class KABEN220
                     End While
                 Next
             Else
-                If telleRioStr(udr.Cells("OZ").Value) = _snr Then
+                If iBSStr(udr.Cells("OZ").Value) = _snr Then
                     udr.Activated = True
                     udr.Selected = True
                     TLANZ.ActiveRow.Expanded = True

@@ -1,5 +1,5 @@
 Partial Class KABEN220
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
     'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
@@ -44,11 +44,11 @@ Partial Class KABEN220
         Me.LANG.Appearance = Appearance109
         Me.LANG.AutoSize = false
         Me.LANG.BackColor = System.Drawing.Color.White
-        Me.LANG.telleRioAutoSelect = false
+        Me.LANG.iBSAutoSelect = false
         Me.LANG.iBSFNr = 0
-        Me.LANG.telleRioMerkmal01 = Nothing
-        Me.LANG.telleRioMerkmal02 = Nothing
-        Me.LANG.telleRioPruefStatus = Nothing
+        Me.LANG.iBSMerkmal01 = Nothing
+        Me.LANG.iBSMerkmal02 = Nothing
+        Me.LANG.iBSPruefStatus = Nothing
         Me.LANG.iBSSMOD_ok = false
         Me.LANG.Location = New System.Drawing.Point(0, 0)
         Me.LANG.Margin = New System.Windows.Forms.Padding(4)
@@ -99,13 +99,13 @@ Partial Class KABEN220
         '
         Me.KAANZ_Panel.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.KAANZ_Panel.Controls.Add(Me.B_ANZ_ED)
-        Me.KAANZ_Panel.Controls.Add(Me.TELLERIOLabel1)
+        Me.KAANZ_Panel.Controls.Add(Me.IBSLabel1)
         Me.KAANZ_Panel.Controls.Add(Me.KAANZ_AOZ)
         Me.KAANZ_Panel.Controls.Add(Me.KAANZ_OEP)
-        Me.KAANZ_Panel.Controls.Add(Me.TELLERIOLabel2)
+        Me.KAANZ_Panel.Controls.Add(Me.IBSLabel2)
         Me.KAANZ_Panel.Controls.Add(Me.EKSAM_Panel)
         Me.KAANZ_Panel.Controls.Add(Me.KAANZ_MEP)
-        Me.KAANZ_Panel.Controls.Add(Me.TELLERIOLabel3)
+        Me.KAANZ_Panel.Controls.Add(Me.IBSLabel3)
         Me.KAANZ_Panel.Controls.Add(Me.KAANZ_EKS)
         Me.KAANZ_Panel.Controls.Add(Me.KAANZ_EK9)
         Me.KAANZ_Panel.Controls.Add(Me.KAANZ_EK8)
@@ -118,7 +118,7 @@ Partial Class KABEN220
         Me.KAANZ_Panel.Controls.Add(Me.KAANZ_ES1)
         Me.KAANZ_Panel.Controls.Add(Me.KAANZ_EK1)
         Me.KAANZ_Panel.Controls.Add(Me.KAANZ_SUM)
-        Me.KAANZ_Panel.Controls.Add(Me.TELLERIOLabel5)
+        Me.KAANZ_Panel.Controls.Add(Me.IBSLabel5)
         Me.KAANZ_Panel.Controls.Add(Me.KAANZ_SU2)
         Me.KAANZ_Panel.Controls.Add(Me.KAANZ_SU3)
         Me.KAANZ_Panel.Controls.Add(Me.KAANZ_SU4)
@@ -145,21 +145,21 @@ Partial Class KABEN220
         '
         'TELLERIOLabel1
         '
-        Me.TELLERIOLabel1.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel1.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel1.Location = New System.Drawing.Point(20, 348)
-        Me.TELLERIOLabel1.Name = "TELLERIOLabel1"
-        Me.TELLERIOLabel1.Size = New System.Drawing.Size(80, 26)
-        Me.TELLERIOLabel1.TabIndex = 913
-        Me.TELLERIOLabel1.Text = "Gesamt"
-        Me.TELLERIOLabel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel1.iBSMerkmal01 = Nothing
+        Me.IBSLabel1.iBSMerkmal02 = Nothing
+        Me.IBSLabel1.Location = New System.Drawing.Point(20, 348)
+        Me.IBSLabel1.Name = "TELLERIOLabel1"
+        Me.IBSLabel1.Size = New System.Drawing.Size(80, 26)
+        Me.IBSLabel1.TabIndex = 913
+        Me.IBSLabel1.Text = "Gesamt"
+        Me.IBSLabel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'KAANZ_AOZ
         '
         Me.KAANZ_AOZ.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
         Me.KAANZ_AOZ.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
-        Me.KAANZ_AOZ.telleRioMerkmal01 = Nothing
-        Me.KAANZ_AOZ.telleRioMerkmal02 = Nothing
+        Me.KAANZ_AOZ.iBSMerkmal01 = Nothing
+        Me.KAANZ_AOZ.iBSMerkmal02 = Nothing
         Me.KAANZ_AOZ.Location = New System.Drawing.Point(128, 348)
         Me.KAANZ_AOZ.Name = "KAANZ_AOZ"
         Me.KAANZ_AOZ.Size = New System.Drawing.Size(100, 26)
@@ -169,8 +169,8 @@ Partial Class KABEN220
         'KAANZ_OEP
         '
         Me.KAANZ_OEP.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_OEP.telleRioMerkmal01 = Nothing
-        Me.KAANZ_OEP.telleRioMerkmal02 = Nothing
+        Me.KAANZ_OEP.iBSMerkmal01 = Nothing
+        Me.KAANZ_OEP.iBSMerkmal02 = Nothing
         Me.KAANZ_OEP.Location = New System.Drawing.Point(128, 322)
         Me.KAANZ_OEP.Name = "KAANZ_OEP"
         Me.KAANZ_OEP.Size = New System.Drawing.Size(100, 26)
@@ -179,14 +179,14 @@ Partial Class KABEN220
         '
         'TELLERIOLabel2
         '
-        Me.TELLERIOLabel2.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel2.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel2.Location = New System.Drawing.Point(20, 322)
-        Me.TELLERIOLabel2.Name = "TELLERIOLabel2"
-        Me.TELLERIOLabel2.Size = New System.Drawing.Size(80, 26)
-        Me.TELLERIOLabel2.TabIndex = 910
-        Me.TELLERIOLabel2.Text = "Ohne EP"
-        Me.TELLERIOLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel2.iBSMerkmal01 = Nothing
+        Me.IBSLabel2.iBSMerkmal02 = Nothing
+        Me.IBSLabel2.Location = New System.Drawing.Point(20, 322)
+        Me.IBSLabel2.Name = "TELLERIOLabel2"
+        Me.IBSLabel2.Size = New System.Drawing.Size(80, 26)
+        Me.IBSLabel2.TabIndex = 910
+        Me.IBSLabel2.Text = "Ohne EP"
+        Me.IBSLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'EKSAM_Panel
         '
@@ -201,8 +201,8 @@ Partial Class KABEN220
         'KAANZ_MEP
         '
         Me.KAANZ_MEP.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_MEP.telleRioMerkmal01 = Nothing
-        Me.KAANZ_MEP.telleRioMerkmal02 = Nothing
+        Me.KAANZ_MEP.iBSMerkmal01 = Nothing
+        Me.KAANZ_MEP.iBSMerkmal02 = Nothing
         Me.KAANZ_MEP.Location = New System.Drawing.Point(128, 296)
         Me.KAANZ_MEP.Name = "KAANZ_MEP"
         Me.KAANZ_MEP.Size = New System.Drawing.Size(100, 26)
@@ -211,20 +211,20 @@ Partial Class KABEN220
         '
         'TELLERIOLabel3
         '
-        Me.TELLERIOLabel3.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel3.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel3.Location = New System.Drawing.Point(20, 296)
-        Me.TELLERIOLabel3.Name = "TELLERIOLabel3"
-        Me.TELLERIOLabel3.Size = New System.Drawing.Size(100, 26)
-        Me.TELLERIOLabel3.TabIndex = 908
-        Me.TELLERIOLabel3.Text = "Mit EP"
-        Me.TELLERIOLabel3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel3.iBSMerkmal01 = Nothing
+        Me.IBSLabel3.iBSMerkmal02 = Nothing
+        Me.IBSLabel3.Location = New System.Drawing.Point(20, 296)
+        Me.IBSLabel3.Name = "TELLERIOLabel3"
+        Me.IBSLabel3.Size = New System.Drawing.Size(100, 26)
+        Me.IBSLabel3.TabIndex = 908
+        Me.IBSLabel3.Text = "Mit EP"
+        Me.IBSLabel3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'KAANZ_EKS
         '
         Me.KAANZ_EKS.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_EKS.telleRioMerkmal01 = Nothing
-        Me.KAANZ_EKS.telleRioMerkmal02 = Nothing
+        Me.KAANZ_EKS.iBSMerkmal01 = Nothing
+        Me.KAANZ_EKS.iBSMerkmal02 = Nothing
         Me.KAANZ_EKS.Location = New System.Drawing.Point(335, 255)
         Me.KAANZ_EKS.Name = "KAANZ_EKS"
         Me.KAANZ_EKS.Size = New System.Drawing.Size(100, 26)
@@ -235,8 +235,8 @@ Partial Class KABEN220
         'KAANZ_EK9
         '
         Me.KAANZ_EK9.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_EK9.telleRioMerkmal01 = Nothing
-        Me.KAANZ_EK9.telleRioMerkmal02 = Nothing
+        Me.KAANZ_EK9.iBSMerkmal01 = Nothing
+        Me.KAANZ_EK9.iBSMerkmal02 = Nothing
         Me.KAANZ_EK9.Location = New System.Drawing.Point(335, 214)
         Me.KAANZ_EK9.Name = "KAANZ_EK9"
         Me.KAANZ_EK9.Size = New System.Drawing.Size(100, 26)
@@ -247,8 +247,8 @@ Partial Class KABEN220
         'KAANZ_EK8
         '
         Me.KAANZ_EK8.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_EK8.telleRioMerkmal01 = Nothing
-        Me.KAANZ_EK8.telleRioMerkmal02 = Nothing
+        Me.KAANZ_EK8.iBSMerkmal01 = Nothing
+        Me.KAANZ_EK8.iBSMerkmal02 = Nothing
         Me.KAANZ_EK8.Location = New System.Drawing.Point(335, 188)
         Me.KAANZ_EK8.Name = "KAANZ_EK8"
         Me.KAANZ_EK8.Size = New System.Drawing.Size(100, 26)
@@ -259,8 +259,8 @@ Partial Class KABEN220
         'KAANZ_EK7
         '
         Me.KAANZ_EK7.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_EK7.telleRioMerkmal01 = Nothing
-        Me.KAANZ_EK7.telleRioMerkmal02 = Nothing
+        Me.KAANZ_EK7.iBSMerkmal01 = Nothing
+        Me.KAANZ_EK7.iBSMerkmal02 = Nothing
         Me.KAANZ_EK7.Location = New System.Drawing.Point(335, 162)
         Me.KAANZ_EK7.Name = "KAANZ_EK7"
         Me.KAANZ_EK7.Size = New System.Drawing.Size(100, 26)
@@ -271,8 +271,8 @@ Partial Class KABEN220
         'KAANZ_EK6
         '
         Me.KAANZ_EK6.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_EK6.telleRioMerkmal01 = Nothing
-        Me.KAANZ_EK6.telleRioMerkmal02 = Nothing
+        Me.KAANZ_EK6.iBSMerkmal01 = Nothing
+        Me.KAANZ_EK6.iBSMerkmal02 = Nothing
         Me.KAANZ_EK6.Location = New System.Drawing.Point(335, 136)
         Me.KAANZ_EK6.Name = "KAANZ_EK6"
         Me.KAANZ_EK6.Size = New System.Drawing.Size(100, 26)
@@ -283,8 +283,8 @@ Partial Class KABEN220
         'KAANZ_EK5
         '
         Me.KAANZ_EK5.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_EK5.telleRioMerkmal01 = Nothing
-        Me.KAANZ_EK5.telleRioMerkmal02 = Nothing
+        Me.KAANZ_EK5.iBSMerkmal01 = Nothing
+        Me.KAANZ_EK5.iBSMerkmal02 = Nothing
         Me.KAANZ_EK5.Location = New System.Drawing.Point(335, 110)
         Me.KAANZ_EK5.Name = "KAANZ_EK5"
         Me.KAANZ_EK5.Size = New System.Drawing.Size(100, 26)
@@ -295,8 +295,8 @@ Partial Class KABEN220
         'KAANZ_EK4
         '
         Me.KAANZ_EK4.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_EK4.telleRioMerkmal01 = Nothing
-        Me.KAANZ_EK4.telleRioMerkmal02 = Nothing
+        Me.KAANZ_EK4.iBSMerkmal01 = Nothing
+        Me.KAANZ_EK4.iBSMerkmal02 = Nothing
         Me.KAANZ_EK4.Location = New System.Drawing.Point(335, 84)
         Me.KAANZ_EK4.Name = "KAANZ_EK4"
         Me.KAANZ_EK4.Size = New System.Drawing.Size(100, 26)
@@ -307,8 +307,8 @@ Partial Class KABEN220
         'KAANZ_EK3
         '
         Me.KAANZ_EK3.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_EK3.telleRioMerkmal01 = Nothing
-        Me.KAANZ_EK3.telleRioMerkmal02 = Nothing
+        Me.KAANZ_EK3.iBSMerkmal01 = Nothing
+        Me.KAANZ_EK3.iBSMerkmal02 = Nothing
         Me.KAANZ_EK3.Location = New System.Drawing.Point(335, 58)
         Me.KAANZ_EK3.Name = "KAANZ_EK3"
         Me.KAANZ_EK3.Size = New System.Drawing.Size(100, 26)
@@ -319,8 +319,8 @@ Partial Class KABEN220
         'KAANZ_EK2
         '
         Me.KAANZ_EK2.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_EK2.telleRioMerkmal01 = Nothing
-        Me.KAANZ_EK2.telleRioMerkmal02 = Nothing
+        Me.KAANZ_EK2.iBSMerkmal01 = Nothing
+        Me.KAANZ_EK2.iBSMerkmal02 = Nothing
         Me.KAANZ_EK2.Location = New System.Drawing.Point(335, 32)
         Me.KAANZ_EK2.Name = "KAANZ_EK2"
         Me.KAANZ_EK2.Size = New System.Drawing.Size(100, 26)
@@ -331,8 +331,8 @@ Partial Class KABEN220
         'KAANZ_ES1
         '
         Me.KAANZ_ES1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(255,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_ES1.telleRioMerkmal01 = Nothing
-        Me.KAANZ_ES1.telleRioMerkmal02 = Nothing
+        Me.KAANZ_ES1.iBSMerkmal01 = Nothing
+        Me.KAANZ_ES1.iBSMerkmal02 = Nothing
         Me.KAANZ_ES1.Location = New System.Drawing.Point(435, 6)
         Me.KAANZ_ES1.Name = "KAANZ_ES1"
         Me.KAANZ_ES1.Size = New System.Drawing.Size(100, 26)
@@ -344,8 +344,8 @@ Partial Class KABEN220
         'KAANZ_EK1
         '
         Me.KAANZ_EK1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_EK1.telleRioMerkmal01 = Nothing
-        Me.KAANZ_EK1.telleRioMerkmal02 = Nothing
+        Me.KAANZ_EK1.iBSMerkmal01 = Nothing
+        Me.KAANZ_EK1.iBSMerkmal02 = Nothing
         Me.KAANZ_EK1.Location = New System.Drawing.Point(335, 6)
         Me.KAANZ_EK1.Name = "KAANZ_EK1"
         Me.KAANZ_EK1.Size = New System.Drawing.Size(100, 26)
@@ -357,8 +357,8 @@ Partial Class KABEN220
         '
         Me.KAANZ_SUM.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
         Me.KAANZ_SUM.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, CType((System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Underline),System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0,Byte))
-        Me.KAANZ_SUM.telleRioMerkmal01 = Nothing
-        Me.KAANZ_SUM.telleRioMerkmal02 = Nothing
+        Me.KAANZ_SUM.iBSMerkmal01 = Nothing
+        Me.KAANZ_SUM.iBSMerkmal02 = Nothing
         Me.KAANZ_SUM.Location = New System.Drawing.Point(128, 255)
         Me.KAANZ_SUM.Name = "KAANZ_SUM"
         Me.KAANZ_SUM.Size = New System.Drawing.Size(100, 26)
@@ -367,21 +367,21 @@ Partial Class KABEN220
         '
         'TELLERIOLabel5
         '
-        Me.TELLERIOLabel5.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
-        Me.TELLERIOLabel5.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel5.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel5.Location = New System.Drawing.Point(20, 255)
-        Me.TELLERIOLabel5.Name = "TELLERIOLabel5"
-        Me.TELLERIOLabel5.Size = New System.Drawing.Size(100, 26)
-        Me.TELLERIOLabel5.TabIndex = 895
-        Me.TELLERIOLabel5.Text = "Gesamt"
-        Me.TELLERIOLabel5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel5.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.IBSLabel5.iBSMerkmal01 = Nothing
+        Me.IBSLabel5.iBSMerkmal02 = Nothing
+        Me.IBSLabel5.Location = New System.Drawing.Point(20, 255)
+        Me.IBSLabel5.Name = "TELLERIOLabel5"
+        Me.IBSLabel5.Size = New System.Drawing.Size(100, 26)
+        Me.IBSLabel5.TabIndex = 895
+        Me.IBSLabel5.Text = "Gesamt"
+        Me.IBSLabel5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'KAANZ_SU2
         '
         Me.KAANZ_SU2.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_SU2.telleRioMerkmal01 = Nothing
-        Me.KAANZ_SU2.telleRioMerkmal02 = Nothing
+        Me.KAANZ_SU2.iBSMerkmal01 = Nothing
+        Me.KAANZ_SU2.iBSMerkmal02 = Nothing
         Me.KAANZ_SU2.Location = New System.Drawing.Point(128, 32)
         Me.KAANZ_SU2.Name = "KAANZ_SU2"
         Me.KAANZ_SU2.Size = New System.Drawing.Size(100, 26)
@@ -391,8 +391,8 @@ Partial Class KABEN220
         'KAANZ_SU3
         '
         Me.KAANZ_SU3.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_SU3.telleRioMerkmal01 = Nothing
-        Me.KAANZ_SU3.telleRioMerkmal02 = Nothing
+        Me.KAANZ_SU3.iBSMerkmal01 = Nothing
+        Me.KAANZ_SU3.iBSMerkmal02 = Nothing
         Me.KAANZ_SU3.Location = New System.Drawing.Point(128, 58)
         Me.KAANZ_SU3.Name = "KAANZ_SU3"
         Me.KAANZ_SU3.Size = New System.Drawing.Size(100, 26)
@@ -402,8 +402,8 @@ Partial Class KABEN220
         'KAANZ_SU4
         '
         Me.KAANZ_SU4.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_SU4.telleRioMerkmal01 = Nothing
-        Me.KAANZ_SU4.telleRioMerkmal02 = Nothing
+        Me.KAANZ_SU4.iBSMerkmal01 = Nothing
+        Me.KAANZ_SU4.iBSMerkmal02 = Nothing
         Me.KAANZ_SU4.Location = New System.Drawing.Point(128, 84)
         Me.KAANZ_SU4.Name = "KAANZ_SU4"
         Me.KAANZ_SU4.Size = New System.Drawing.Size(100, 26)
@@ -413,8 +413,8 @@ Partial Class KABEN220
         'KAANZ_SU5
         '
         Me.KAANZ_SU5.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_SU5.telleRioMerkmal01 = Nothing
-        Me.KAANZ_SU5.telleRioMerkmal02 = Nothing
+        Me.KAANZ_SU5.iBSMerkmal01 = Nothing
+        Me.KAANZ_SU5.iBSMerkmal02 = Nothing
         Me.KAANZ_SU5.Location = New System.Drawing.Point(128, 110)
         Me.KAANZ_SU5.Name = "KAANZ_SU5"
         Me.KAANZ_SU5.Size = New System.Drawing.Size(100, 26)
@@ -424,8 +424,8 @@ Partial Class KABEN220
         'KAANZ_SU9
         '
         Me.KAANZ_SU9.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_SU9.telleRioMerkmal01 = Nothing
-        Me.KAANZ_SU9.telleRioMerkmal02 = Nothing
+        Me.KAANZ_SU9.iBSMerkmal01 = Nothing
+        Me.KAANZ_SU9.iBSMerkmal02 = Nothing
         Me.KAANZ_SU9.Location = New System.Drawing.Point(128, 214)
         Me.KAANZ_SU9.Name = "KAANZ_SU9"
         Me.KAANZ_SU9.Size = New System.Drawing.Size(100, 26)
@@ -435,8 +435,8 @@ Partial Class KABEN220
         'KAANZ_SU8
         '
         Me.KAANZ_SU8.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_SU8.telleRioMerkmal01 = Nothing
-        Me.KAANZ_SU8.telleRioMerkmal02 = Nothing
+        Me.KAANZ_SU8.iBSMerkmal01 = Nothing
+        Me.KAANZ_SU8.iBSMerkmal02 = Nothing
         Me.KAANZ_SU8.Location = New System.Drawing.Point(128, 188)
         Me.KAANZ_SU8.Name = "KAANZ_SU8"
         Me.KAANZ_SU8.Size = New System.Drawing.Size(100, 26)
@@ -446,8 +446,8 @@ Partial Class KABEN220
         'KAANZ_SU7
         '
         Me.KAANZ_SU7.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_SU7.telleRioMerkmal01 = Nothing
-        Me.KAANZ_SU7.telleRioMerkmal02 = Nothing
+        Me.KAANZ_SU7.iBSMerkmal01 = Nothing
+        Me.KAANZ_SU7.iBSMerkmal02 = Nothing
         Me.KAANZ_SU7.Location = New System.Drawing.Point(128, 162)
         Me.KAANZ_SU7.Name = "KAANZ_SU7"
         Me.KAANZ_SU7.Size = New System.Drawing.Size(100, 26)
@@ -457,8 +457,8 @@ Partial Class KABEN220
         'KAANZ_SU6
         '
         Me.KAANZ_SU6.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_SU6.telleRioMerkmal01 = Nothing
-        Me.KAANZ_SU6.telleRioMerkmal02 = Nothing
+        Me.KAANZ_SU6.iBSMerkmal01 = Nothing
+        Me.KAANZ_SU6.iBSMerkmal02 = Nothing
         Me.KAANZ_SU6.Location = New System.Drawing.Point(128, 136)
         Me.KAANZ_SU6.Name = "KAANZ_SU6"
         Me.KAANZ_SU6.Size = New System.Drawing.Size(100, 26)
@@ -468,8 +468,8 @@ Partial Class KABEN220
         'KAANZ_ST1
         '
         Me.KAANZ_ST1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(255,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_ST1.telleRioMerkmal01 = Nothing
-        Me.KAANZ_ST1.telleRioMerkmal02 = Nothing
+        Me.KAANZ_ST1.iBSMerkmal01 = Nothing
+        Me.KAANZ_ST1.iBSMerkmal02 = Nothing
         Me.KAANZ_ST1.Location = New System.Drawing.Point(228, 6)
         Me.KAANZ_ST1.Name = "KAANZ_ST1"
         Me.KAANZ_ST1.Size = New System.Drawing.Size(100, 26)
@@ -480,8 +480,8 @@ Partial Class KABEN220
         'KAANZ_SU1
         '
         Me.KAANZ_SU1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(224,Byte),Integer), CType(CType(192,Byte),Integer))
-        Me.KAANZ_SU1.telleRioMerkmal01 = Nothing
-        Me.KAANZ_SU1.telleRioMerkmal02 = Nothing
+        Me.KAANZ_SU1.iBSMerkmal01 = Nothing
+        Me.KAANZ_SU1.iBSMerkmal02 = Nothing
         Me.KAANZ_SU1.Location = New System.Drawing.Point(128, 6)
         Me.KAANZ_SU1.Name = "KAANZ_SU1"
         Me.KAANZ_SU1.Size = New System.Drawing.Size(100, 26)
@@ -490,8 +490,8 @@ Partial Class KABEN220
         '
         'KAANZ_KA9
         '
-        Me.KAANZ_KA9.telleRioMerkmal01 = Nothing
-        Me.KAANZ_KA9.telleRioMerkmal02 = Nothing
+        Me.KAANZ_KA9.iBSMerkmal01 = Nothing
+        Me.KAANZ_KA9.iBSMerkmal02 = Nothing
         Me.KAANZ_KA9.Location = New System.Drawing.Point(20, 214)
         Me.KAANZ_KA9.Name = "KAANZ_KA9"
         Me.KAANZ_KA9.Size = New System.Drawing.Size(100, 26)
@@ -501,8 +501,8 @@ Partial Class KABEN220
         '
         'KAANZ_KA3
         '
-        Me.KAANZ_KA3.telleRioMerkmal01 = Nothing
-        Me.KAANZ_KA3.telleRioMerkmal02 = Nothing
+        Me.KAANZ_KA3.iBSMerkmal01 = Nothing
+        Me.KAANZ_KA3.iBSMerkmal02 = Nothing
         Me.KAANZ_KA3.Location = New System.Drawing.Point(20, 58)
         Me.KAANZ_KA3.Name = "KAANZ_KA3"
         Me.KAANZ_KA3.Size = New System.Drawing.Size(100, 26)
@@ -512,8 +512,8 @@ Partial Class KABEN220
         '
         'KAANZ_KA4
         '
-        Me.KAANZ_KA4.telleRioMerkmal01 = Nothing
-        Me.KAANZ_KA4.telleRioMerkmal02 = Nothing
+        Me.KAANZ_KA4.iBSMerkmal01 = Nothing
+        Me.KAANZ_KA4.iBSMerkmal02 = Nothing
         Me.KAANZ_KA4.Location = New System.Drawing.Point(20, 84)
         Me.KAANZ_KA4.Name = "KAANZ_KA4"
         Me.KAANZ_KA4.Size = New System.Drawing.Size(100, 26)
@@ -523,8 +523,8 @@ Partial Class KABEN220
         '
         'KAANZ_KA5
         '
-        Me.KAANZ_KA5.telleRioMerkmal01 = Nothing
-        Me.KAANZ_KA5.telleRioMerkmal02 = Nothing
+        Me.KAANZ_KA5.iBSMerkmal01 = Nothing
+        Me.KAANZ_KA5.iBSMerkmal02 = Nothing
         Me.KAANZ_KA5.Location = New System.Drawing.Point(20, 110)
         Me.KAANZ_KA5.Name = "KAANZ_KA5"
         Me.KAANZ_KA5.Size = New System.Drawing.Size(100, 26)
@@ -534,8 +534,8 @@ Partial Class KABEN220
         '
         'KAANZ_KA6
         '
-        Me.KAANZ_KA6.telleRioMerkmal01 = Nothing
-        Me.KAANZ_KA6.telleRioMerkmal02 = Nothing
+        Me.KAANZ_KA6.iBSMerkmal01 = Nothing
+        Me.KAANZ_KA6.iBSMerkmal02 = Nothing
         Me.KAANZ_KA6.Location = New System.Drawing.Point(20, 136)
         Me.KAANZ_KA6.Name = "KAANZ_KA6"
         Me.KAANZ_KA6.Size = New System.Drawing.Size(100, 26)
@@ -545,8 +545,8 @@ Partial Class KABEN220
         '
         'KAANZ_KA7
         '
-        Me.KAANZ_KA7.telleRioMerkmal01 = Nothing
-        Me.KAANZ_KA7.telleRioMerkmal02 = Nothing
+        Me.KAANZ_KA7.iBSMerkmal01 = Nothing
+        Me.KAANZ_KA7.iBSMerkmal02 = Nothing
         Me.KAANZ_KA7.Location = New System.Drawing.Point(20, 162)
         Me.KAANZ_KA7.Name = "KAANZ_KA7"
         Me.KAANZ_KA7.Size = New System.Drawing.Size(100, 26)
@@ -556,8 +556,8 @@ Partial Class KABEN220
         '
         'KAANZ_KA8
         '
-        Me.KAANZ_KA8.telleRioMerkmal01 = Nothing
-        Me.KAANZ_KA8.telleRioMerkmal02 = Nothing
+        Me.KAANZ_KA8.iBSMerkmal01 = Nothing
+        Me.KAANZ_KA8.iBSMerkmal02 = Nothing
         Me.KAANZ_KA8.Location = New System.Drawing.Point(20, 188)
         Me.KAANZ_KA8.Name = "KAANZ_KA8"
         Me.KAANZ_KA8.Size = New System.Drawing.Size(100, 26)
@@ -567,8 +567,8 @@ Partial Class KABEN220
         '
         'KAANZ_KA2
         '
-        Me.KAANZ_KA2.telleRioMerkmal01 = Nothing
-        Me.KAANZ_KA2.telleRioMerkmal02 = Nothing
+        Me.KAANZ_KA2.iBSMerkmal01 = Nothing
+        Me.KAANZ_KA2.iBSMerkmal02 = Nothing
         Me.KAANZ_KA2.Location = New System.Drawing.Point(20, 32)
         Me.KAANZ_KA2.Name = "KAANZ_KA2"
         Me.KAANZ_KA2.Size = New System.Drawing.Size(100, 26)
@@ -578,8 +578,8 @@ Partial Class KABEN220
         '
         'KAANZ_KA1
         '
-        Me.KAANZ_KA1.telleRioMerkmal01 = Nothing
-        Me.KAANZ_KA1.telleRioMerkmal02 = Nothing
+        Me.KAANZ_KA1.iBSMerkmal01 = Nothing
+        Me.KAANZ_KA1.iBSMerkmal02 = Nothing
         Me.KAANZ_KA1.Location = New System.Drawing.Point(20, 6)
         Me.KAANZ_KA1.Name = "KAANZ_KA1"
         Me.KAANZ_KA1.Size = New System.Drawing.Size(100, 26)
@@ -643,9 +643,9 @@ Partial Class KABEN220
         Me.TLEKT.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
         Me.TLEKT.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.TLEKT.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
-        Me.TLEKT.telleRioHilfe_Einsprung = Nothing
-        Me.TLEKT.telleRioMerkmal01 = Nothing
-        Me.TLEKT.telleRioMerkmal02 = Nothing
+        Me.TLEKT.iBSHilfe_Einsprung = Nothing
+        Me.TLEKT.iBSMerkmal01 = Nothing
+        Me.TLEKT.iBSMerkmal02 = Nothing
         Me.TLEKT.Location = New System.Drawing.Point(0, 0)
         Me.TLEKT.Margin = New System.Windows.Forms.Padding(4)
         Me.TLEKT.Name = "TLEKT"
@@ -795,9 +795,9 @@ Partial Class KABEN220
         Me.KAANZ.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
         Me.KAANZ.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.KAANZ.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
-        Me.KAANZ.telleRioHilfe_Einsprung = Nothing
-        Me.KAANZ.telleRioMerkmal01 = Nothing
-        Me.KAANZ.telleRioMerkmal02 = Nothing
+        Me.KAANZ.iBSHilfe_Einsprung = Nothing
+        Me.KAANZ.iBSMerkmal01 = Nothing
+        Me.KAANZ.iBSMerkmal02 = Nothing
         Me.KAANZ.Location = New System.Drawing.Point(53, 505)
         Me.KAANZ.Margin = New System.Windows.Forms.Padding(4)
         Me.KAANZ.Name = "KAANZ"

@@ -4,7 +4,7 @@ Imports IW = Infragistics.Win
 Imports GL
 
 Partial Friend Class KABEN220
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private Sub EKEIN_MouseDown(sender As Object, e As MouseEventArgs) Handles EKEIN.MouseDown
         ' While NichtsMachen is set, no mouse button opens the dialog.
@@ -58,10 +58,10 @@ Partial Friend Class KABEN220
                     ' The first selected row in grid order with a non-blank RAF is the source. Its
                     ' FAK is copied as read, even when it is zero. Rows with a blank RAF are
                     ' skipped.
-                    If telleRioStr(zeile1.Cells("RAF").Value).Trim = "" Then
+                    If iBSStr(zeile1.Cells("RAF").Value).Trim = "" Then
                     Else
-                        RAF = telleRioStr(zeile1.Cells("RAF").Value).Trim
-                        FAK = telleRioDec(zeile1.Cells("FAK").Value)
+                        RAF = iBSStr(zeile1.Cells("RAF").Value).Trim
+                        FAK = iBSDec(zeile1.Cells("FAK").Value)
                         Exit For
                     End If
                 End If
@@ -111,10 +111,10 @@ Partial Friend Class KABEN220
             ' Same rule as the factor path, using RAL and LEI.
             For Each zeile1 As IW.UltraWinGrid.UltraGridRow In EKEIN.Rows
                 If zeile1.Selected = True Then
-                    If telleRioStr(zeile1.Cells("RAL").Value).Trim = "" Then
+                    If iBSStr(zeile1.Cells("RAL").Value).Trim = "" Then
                     Else
-                        RAL = telleRioStr(zeile1.Cells("RAL").Value).Trim
-                        LEI = telleRioDec(zeile1.Cells("LEI").Value)
+                        RAL = iBSStr(zeile1.Cells("RAL").Value).Trim
+                        LEI = iBSDec(zeile1.Cells("LEI").Value)
                         Exit For
                     End If
                 End If

@@ -3,13 +3,13 @@ Partial Class KABEN220
 
 #Region "Vom Windows Form-Designer generierter Code"
 
-    Friend WithEvents SUANZ As CYLARIA.ENTW.iBS.uiBSGrid
-    Friend WithEvents GEANZ As CYLARIA.ENTW.iBS.uiBSGrid
-    Friend WithEvents LOANZ As CYLARIA.ENTW.iBS.uiBSGrid
-    Friend WithEvents MAANZ As CYLARIA.ENTW.iBS.uiBSGrid
-    Friend WithEvents TLANZ As CYLARIA.ENTW.iBS.uiBSGrid
-    Friend WithEvents PVANZ As CYLARIA.ENTW.iBS.uiBSGrid
-    Friend WithEvents GB_ART As CYLARIA.ENTW.iBS.uiBSGroupBox
+    Friend WithEvents SUANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents GEANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents LOANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents MAANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents TLANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents PVANZ As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents GB_ART As CYLARIA.ENTW.iBS.iBSuGroupBox
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents ToolStripSeparator54 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tsb_KAL250 As System.Windows.Forms.ToolStripButton

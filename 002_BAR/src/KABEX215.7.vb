@@ -14,7 +14,7 @@ Imports BAR.BAR_Global
 
 
 Partial Friend Class KABEX215
-    Inherits VS.ENTW.iBS.iBSForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 
 #Region "Form- and Func Sub´s"
@@ -30,8 +30,8 @@ Partial Friend Class KABEX215
         Try
             ' DirectCast throws if sender is not an iBSuGrid. The Catch below handles that like
             ' any other failure.
-            Dim ug_Grid As VS.ENTW.iBS.iBSuGrid = Nothing
-            ug_Grid = DirectCast(sender, VS.ENTW.iBS.iBSuGrid)
+            Dim ug_Grid As CYLARIA.ENTW.iBS.iBSuGrid = Nothing
+            ug_Grid = DirectCast(sender, CYLARIA.ENTW.iBS.iBSuGrid)
             Dim Teilleistungen As Infragistics.Win.UltraWinGrid.UltraGridBand = ug_Grid.DisplayLayout.Bands(0)
             ' Column headers of the work item band are shown only while the tsm_UETL menu item is
             ' checked. Its state is read here, at layout time.

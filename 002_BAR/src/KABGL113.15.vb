@@ -1,10 +1,10 @@
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports GL.UFModule
 Imports GL.GLModule
 Imports Infragistics.Win.UltraWinGrid
 
 Partial Friend Class KABGL113
-    Inherits telleRioForm
+    Inherits iBSForm
     ' Datenbankverbindungen------------------------------------------------------------------------------------------------------------------------------------------------------------
     ' Datenadapter aus Command-Objekten und Datentabellen
 
@@ -14,7 +14,7 @@ Partial Friend Class KABGL113
             .Appearance.ForeColor = FARBE_ANZ_V
             .Appearance.BackColor = FARBE_ANZ_H
         End With
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         ' An empty stage number is left as it is and not checked.
         If H_ST1.Value = "" Then Exit Sub
@@ -157,7 +157,7 @@ Partial Friend Class KABGL113
         ' once per marked row, so both counts must come from the same MARK test.
         L_PB_ANZ("EIN", i)
         LoeschenAktiv = True
-        telleRio_SetStatusText("Löschen der Position aktiv...")
+        iBS_SetStatusText("Löschen der Position aktiv...")
         Refresh()
         ' While deleting, F7 is labelled as the cancel key. The label is set back after the loop.
         F7.Text = "F7: Abbrechen"
@@ -199,7 +199,7 @@ Partial Friend Class KABGL113
                     ' The status text on the next line shows G_DROZ as it stands after this call
                     ' for the row's OZ__, so the call must come first.
                     KAS113.KAS113_LSHIFT(row.Cells("OZ__").Value, G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
-                    telleRio_SetStatusText("Löschen der Positionen [" & G_DROZ & "] aktiv...")
+                    iBS_SetStatusText("Löschen der Positionen [" & G_DROZ & "] aktiv...")
                     Refresh()
                     KAS113.KAS113_LOEPOS(PROJEKT_NR, row.Cells("OZ__").Value)
                 Else
@@ -291,7 +291,7 @@ Partial Friend Class KABGL113
             .Appearance.ForeColor = FARBE_AKT_V
             .Appearance.BackColor = FARBE_AKT_H
         End With
-        telleRio_SetStatusText("Nummer des Nachtrages.")
+        iBS_SetStatusText("Nummer des Nachtrages.")
         Refresh()
     End Sub
     Private Sub NANR_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles NANR.KeyDown
@@ -310,11 +310,11 @@ Partial Friend Class KABGL113
         With NANR
             ' The supplement number is normalised to an integer when the field is left. L_NANR
             ' converts it again before writing NACH_NR.
-            .Value = telleRioInt(.Value)
+            .Value = iBSInt(.Value)
             .Appearance.ForeColor = FARBE_WIF_V
             .Appearance.BackColor = FARBE_WIF_H
         End With
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
     End Sub
     Private Sub B_NANR_Click(sender As System.Object, e As System.EventArgs) Handles B_NANR.Click
@@ -367,7 +367,7 @@ Partial Friend Class KABGL113
         DollarStatus = 0
         ASK()
         If DollarStatus = 2 Then Exit Sub
-        telleRio_SetStatusText("Nachtragsübernahme der Positionen aktiv...")
+        iBS_SetStatusText("Nachtragsübernahme der Positionen aktiv...")
         Refresh()
         Dim strOZ As String = ""
         Dim cmdNRANR As New Odbc.OdbcCommand
@@ -381,7 +381,7 @@ Partial Friend Class KABGL113
                 row.Activated = True
                 row.Selected = False
                 Refresh()
-                strOZ = telleRioStr(row.Cells("OZ__").Value)
+                strOZ = iBSStr(row.Cells("OZ__").Value)
                 ' The command object is reused for every marked row, and Parameters.Add appends to
                 ' the list. The parameters must therefore be cleared before the three are added
                 ' again.
@@ -402,7 +402,7 @@ Partial Friend Class KABGL113
                 Catch ex As Exception
                 End Try
                 ' Rows(0) assumes the select returned the record for strOZ.
-                dtKABPOS.Rows(0)!NACH_NR = telleRioInt(NANR.Value)
+                dtKABPOS.Rows(0)!NACH_NR = iBSInt(NANR.Value)
                 Try
                     daKABPOS.Update(dtKABPOS)
                 Catch ex As Exception

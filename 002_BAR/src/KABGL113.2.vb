@@ -13,7 +13,7 @@ Imports GL
 Imports GL.Checker
 
 Partial Friend Class KABGL113
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Neunummerierung"
 
@@ -116,7 +116,7 @@ Partial Friend Class KABGL113
             If DollarStatus = 2 Then Exit Sub
         End If
 
-        telleRio_SetStatusText("Neunummerierung der Positionen aktiv...")
+        iBS_SetStatusText("Neunummerierung der Positionen aktiv...")
         Me.Refresh()
 
         'Vorher automatisch Archivieren...
@@ -271,7 +271,7 @@ Partial Friend Class KABGL113
             rowOZ.Selected = False
         Next
 
-        telleRio_SetStatusText("Normierung der Positionen aktiv...")
+        iBS_SetStatusText("Normierung der Positionen aktiv...")
         Me.Refresh()
 
         'Wenn Fehler aufgetreten sind, dann Datei-Informationen löschen (Kopierten Inhalt auf Standardfirma löschen!)
@@ -805,7 +805,7 @@ Partial Friend Class KABGL113
             SWPROT.Write("Protokoll Neunummerierung: " & Date.Now & " von: " & AppVar.BENUTZERNAME & vbCrLf)
             ' Needs the project in row 0 of dtKABPRO. An empty table throws here after the file
             ' has been created and before it is closed.
-            SWPROT.Write("Projekt: " & GLModule.telleRioStr(PROJEKT_NR).Trim & " - " & GLModule.telleRioStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim & vbCrLf & vbCrLf)
+            SWPROT.Write("Projekt: " & GLModule.iBSStr(PROJEKT_NR).Trim & " - " & GLModule.iBSStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim & vbCrLf & vbCrLf)
             For Each row As DataRow In dtPROT.Rows
                 SWPROT.Write(row("TEXT") & vbCrLf)
             Next

@@ -1,14 +1,14 @@
 Imports telleRioWindowsControls2
 Imports CYLARIA.ENTW
 Imports VS.SHARED
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports GL
 Imports GL.globals.telleRioInit
 Imports GL.globals.telleRioConst
 Imports GL.globals.telleRioVar
 
 Partial Class KABGR310
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Drucken"
     Private Sub tsb_DRUCKEN_Click(sender As Object, e As EventArgs) Handles tsb_DRUCKEN.Click
@@ -385,7 +385,7 @@ Partial Class KABGR310
     Private Sub BHOEHE_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles BHOEHE.Enter
         BHOEHE.ForeColor = FARBE_AKT_V
         BHOEHE.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Relative Bezugshöhe ( z.B. 100m, 200...).")
+        iBS_SetStatusText("Relative Bezugshöhe ( z.B. 100m, 200...).")
     End Sub
 
     Private Sub BHOEHE_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles BHOEHE.KeyDown
@@ -416,13 +416,13 @@ Partial Class KABGR310
     Private Sub BHOEHE_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles BHOEHE.Leave
         BHOEHE.ForeColor = FARBE_WIF_V
         BHOEHE.BackColor = FARBE_WIF_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
     End Sub
 
     Private Sub KOMMENTAR_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles KOMMENTAR.Enter
         KOMMENTAR.ForeColor = FARBE_AKT_V
         KOMMENTAR.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Beliebiger Kommentar.")
+        iBS_SetStatusText("Beliebiger Kommentar.")
     End Sub
 
     Private Sub KOMMENTAR_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KOMMENTAR.KeyDown
@@ -453,7 +453,7 @@ Partial Class KABGR310
         ' input colours that BHOEHE uses.
         KOMMENTAR.ForeColor = FARBE_ANZ_V
         KOMMENTAR.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
     End Sub
 #End Region
 
@@ -472,9 +472,9 @@ Partial Class KABGR310
             DollarStatus = -999
         End Try
         Me.Text = Me_Text ' als Titel den Menütext des Startprogrammes
-        telleRio_SetStatusTextWidth(9999)                                       ' telleRio Breite der Statusanzeige auf 9999 Pixel setzen
-        telleRio_StatusStrip.ForeColor = STATUS_FARBE_V                             ' telleRio Statusanzeige Schriftfarbe
-        telleRio_StatusStrip.BackColor = STATUS_FARBE_H                            ' telleRio Statusanzeige Hintergrundfarbe
+        iBS_SetStatusTextWidth(9999)                                       ' telleRio Breite der Statusanzeige auf 9999 Pixel setzen
+        iBS_StatusStrip.ForeColor = STATUS_FARBE_V                             ' telleRio Statusanzeige Schriftfarbe
+        iBS_StatusStrip.BackColor = STATUS_FARBE_H                            ' telleRio Statusanzeige Hintergrundfarbe
 
         Me.AutoScaleMode = Windows.Forms.AutoScaleMode.Dpi
         ' Setzen der Vorgaben
@@ -550,14 +550,14 @@ Partial Class KABGR310
             End If
 
             ' Maximieren ?
-            If telleRioStr(GetItemID(VStr, "MERKER_MAX")) = "T" Then
+            If iBSStr(GetItemID(VStr, "MERKER_MAX")) = "T" Then
                 Me.WindowState = FormWindowState.Maximized   ' Maximieren
             Else
                 Dim Dx As Integer = 700
                 Dim Dy As Integer = 450
                 Try
-                    Dx = telleRioInt(GetItemID(VStr, "ME_X"))
-                    Dy = telleRioInt(GetItemID(VStr, "ME_Y"))
+                    Dx = iBSInt(GetItemID(VStr, "ME_X"))
+                    Dy = iBSInt(GetItemID(VStr, "ME_Y"))
                     ' Sizes under 200 pixels, or values that fail to convert, fall back to 700 x
                     ' 450. A stored ME_X of 150 opens the window 700 wide.
                     If Dx < 200 Then Dx = 700                   ' Größe von X
@@ -565,8 +565,8 @@ Partial Class KABGR310
                 Catch ex As Exception
                     Dx = 700 : Dy = 450
                 End Try
-                X_POS = telleRioInt(GetItemID(VStr, "X_POS"))
-                Y_POS = telleRioInt(GetItemID(VStr, "Y_POS"))
+                X_POS = iBSInt(GetItemID(VStr, "X_POS"))
+                Y_POS = iBSInt(GetItemID(VStr, "Y_POS"))
                 ' An X position of 0 centres the window and ignores Y_POS. Dx and Dy only reach
                 ' the form through SetDesktopBounds, so a centred window keeps its designed size.
                 If X_POS = 0 Then
@@ -605,86 +605,86 @@ Partial Class KABGR310
                 tsm_NORM.PerformClick()
                 StartMerker = -1
             End If
-            BHOEHE.Value = telleRioStr(GetItemID(VStr, "YB"))
-            tsb_ANI.Text = telleRioStr(GetItemID(VStr, "ANI"))
+            BHOEHE.Value = iBSStr(GetItemID(VStr, "YB"))
+            tsb_ANI.Text = iBSStr(GetItemID(VStr, "ANI"))
             ' A stored "040" is read as 40. Empty gives 140 and any other unlisted text gives 40,
             ' so x0 always starts within the range the browse buttons step through.
-            If telleRioStr(GetItemID(VStr, "X0")) = "" Then
+            If iBSStr(GetItemID(VStr, "X0")) = "" Then
                 x0 = 140
-            ElseIf telleRioStr(GetItemID(VStr, "X0")) = "340" Then
+            ElseIf iBSStr(GetItemID(VStr, "X0")) = "340" Then
                 x0 = 340
-            ElseIf telleRioStr(GetItemID(VStr, "X0")) = "240" Then
+            ElseIf iBSStr(GetItemID(VStr, "X0")) = "240" Then
                 x0 = 240
-            ElseIf telleRioStr(GetItemID(VStr, "X0")) = "140" Then
+            ElseIf iBSStr(GetItemID(VStr, "X0")) = "140" Then
                 x0 = 140
-            ElseIf telleRioStr(GetItemID(VStr, "X0")) = "040" Then
+            ElseIf iBSStr(GetItemID(VStr, "X0")) = "040" Then
                 x0 = 40
             Else
                 x0 = 40
             End If
             ' Setting Checked here does not raise the menu items' Click handlers. Loading the
             ' settings therefore neither redraws the chart nor unchecks the other items.
-            If telleRioStr(GetItemID(VStr, "STIFT")) = "1" Then
+            If iBSStr(GetItemID(VStr, "STIFT")) = "1" Then
                 tsm_01.Checked = True
                 Stift = 1
-            ElseIf telleRioStr(GetItemID(VStr, "STIFT")) = "2" Then
+            ElseIf iBSStr(GetItemID(VStr, "STIFT")) = "2" Then
                 tsm_02.Checked = True
                 Stift = 2
-            ElseIf telleRioStr(GetItemID(VStr, "STIFT")) = "3" Then
+            ElseIf iBSStr(GetItemID(VStr, "STIFT")) = "3" Then
                 tsm_03.Checked = True
                 Stift = 3
-            ElseIf telleRioStr(GetItemID(VStr, "STIFT")) = "4" Then
+            ElseIf iBSStr(GetItemID(VStr, "STIFT")) = "4" Then
                 tsm_04.Checked = True
                 Stift = 4
-            ElseIf telleRioStr(GetItemID(VStr, "STIFT")) = "5" Then
+            ElseIf iBSStr(GetItemID(VStr, "STIFT")) = "5" Then
                 tsm_05.Checked = True
                 Stift = 5
             Else
                 tsm_01.Checked = True
                 Stift = 1
             End If
-            If telleRioStr(GetItemID(VStr, "STFAR")) = "1" Then
+            If iBSStr(GetItemID(VStr, "STFAR")) = "1" Then
                 tsm_STFAR_01.Checked = True
-            ElseIf telleRioStr(GetItemID(VStr, "STFAR")) = "2" Then
+            ElseIf iBSStr(GetItemID(VStr, "STFAR")) = "2" Then
                 tsm_STFAR_02.Checked = True
-            ElseIf telleRioStr(GetItemID(VStr, "STFAR")) = "3" Then
+            ElseIf iBSStr(GetItemID(VStr, "STFAR")) = "3" Then
                 tsm_STFAR_03.Checked = True
             Else
                 tsm_STFAR_02.Checked = True
             End If
-            If telleRioStr(GetItemID(VStr, "X")) = "10" Then
+            If iBSStr(GetItemID(VStr, "X")) = "10" Then
                 tsm_X10.Checked = True
-            ElseIf telleRioStr(GetItemID(VStr, "X")) = "05" Then
+            ElseIf iBSStr(GetItemID(VStr, "X")) = "05" Then
                 tsm_X05.Checked = True
             Else
                 tsm_X10.Checked = True
             End If
-            If telleRioStr(GetItemID(VStr, "Y")) = "10" Then
+            If iBSStr(GetItemID(VStr, "Y")) = "10" Then
                 tsm_Y10.Checked = True
-            ElseIf telleRioStr(GetItemID(VStr, "Y")) = "05" Then
+            ElseIf iBSStr(GetItemID(VStr, "Y")) = "05" Then
                 tsm_Y05.Checked = True
             Else
                 tsm_Y10.Checked = True
             End If
-            If telleRioStr(GetItemID(VStr, "LEGENDE")) = "" Then
+            If iBSStr(GetItemID(VStr, "LEGENDE")) = "" Then
                 tsm_LEGENDE.Checked = False
-            ElseIf telleRioStr(GetItemID(VStr, "LEGENDE")) = "T" Then
+            ElseIf iBSStr(GetItemID(VStr, "LEGENDE")) = "T" Then
                 tsm_LEGENDE.Checked = True
             Else
                 tsm_LEGENDE.Checked = False
             End If
             ' Untertitel
-            If telleRioStr(GetItemID(VStr, "HINWEIS")) = "" Then
+            If iBSStr(GetItemID(VStr, "HINWEIS")) = "" Then
                 tsm_HINWEIS.Checked = True
-            ElseIf telleRioStr(GetItemID(VStr, "HINWEIS")) = "T" Then
+            ElseIf iBSStr(GetItemID(VStr, "HINWEIS")) = "T" Then
                 tsm_HINWEIS.Checked = True
             Else
                 tsm_HINWEIS.Checked = False
             End If
             ' Füllfarbe
-            If telleRioStr(GetItemID(VStr, "FUELL")) = "" Then
+            If iBSStr(GetItemID(VStr, "FUELL")) = "" Then
                 tsm_FUELL.Checked = False
-            ElseIf telleRioStr(GetItemID(VStr, "FUELL")) = "T" Then
+            ElseIf iBSStr(GetItemID(VStr, "FUELL")) = "T" Then
                 tsm_FUELL.Checked = True
             Else
                 tsm_FUELL.Checked = False
@@ -695,34 +695,34 @@ Partial Class KABGR310
             tsm_FUELL_02.BackColor = Color.Beige
             tsm_FUELL_03.BackColor = Color.LightGreen
             tsm_FUELL_04.BackColor = Color.LightYellow
-            If telleRioStr(GetItemID(VStr, "FUELLFAR")) = "1" Then
+            If iBSStr(GetItemID(VStr, "FUELLFAR")) = "1" Then
                 tsm_FUELL_01.Checked = True
-            ElseIf telleRioStr(GetItemID(VStr, "FUELLFAR")) = "2" Then
+            ElseIf iBSStr(GetItemID(VStr, "FUELLFAR")) = "2" Then
                 tsm_FUELL_02.Checked = True
-            ElseIf telleRioStr(GetItemID(VStr, "FUELLFAR")) = "3" Then
+            ElseIf iBSStr(GetItemID(VStr, "FUELLFAR")) = "3" Then
                 tsm_FUELL_03.Checked = True
-            ElseIf telleRioStr(GetItemID(VStr, "FUELLFAR")) = "4" Then
+            ElseIf iBSStr(GetItemID(VStr, "FUELLFAR")) = "4" Then
                 tsm_FUELL_04.Checked = True
             Else
                 tsm_FUELL_02.Checked = True
             End If
             ' Empty or "50" gives 50. "100" and any other text give 100.
-            If telleRioStr(GetItemID(VStr, "PIXEL")) = "" Then
+            If iBSStr(GetItemID(VStr, "PIXEL")) = "" Then
                 tsm_050.Checked = True
                 Raster = 50
-            ElseIf telleRioStr(GetItemID(VStr, "PIXEL")) = "50" Then
+            ElseIf iBSStr(GetItemID(VStr, "PIXEL")) = "50" Then
                 tsm_050.Checked = True
                 Raster = 50
-            ElseIf telleRioStr(GetItemID(VStr, "PIXEL")) = "100" Then
+            ElseIf iBSStr(GetItemID(VStr, "PIXEL")) = "100" Then
                 tsm_100.Checked = True
                 Raster = 100
             Else
                 tsm_100.Checked = True
                 Raster = 100
             End If
-            If telleRioStr(GetItemID(VStr, "RASTER")) = "" Then
+            If iBSStr(GetItemID(VStr, "RASTER")) = "" Then
                 tsm_RASTER.Checked = False
-            ElseIf telleRioStr(GetItemID(VStr, "RASTER")) = "T" Then
+            ElseIf iBSStr(GetItemID(VStr, "RASTER")) = "T" Then
                 tsm_RASTER.Checked = True
             Else
                 tsm_RASTER.Checked = False

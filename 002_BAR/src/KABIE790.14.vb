@@ -1,10 +1,10 @@
 Imports System.Data.Odbc
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports GL
 Imports VB = Microsoft.VisualBasic
 
 Partial Friend Class KABIE790
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private Sub F8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles F8.Click
 
@@ -171,7 +171,7 @@ Partial Friend Class KABIE790
 
             End If
 
-            If telleRioStr(GetItemID(DRVOR, "MERKER_MAX")) = "T" Then
+            If iBSStr(GetItemID(DRVOR, "MERKER_MAX")) = "T" Then
 
                 MyBase.WindowState = FormWindowState.Maximized
 
@@ -182,8 +182,8 @@ Partial Friend Class KABIE790
 
 
                 Try
-                    ME_X = telleRioInt(GetItemID(DRVOR, "ME_X"))
-                    ME_Y = telleRioInt(GetItemID(DRVOR, "ME_Y"))
+                    ME_X = iBSInt(GetItemID(DRVOR, "ME_X"))
+                    ME_Y = iBSInt(GetItemID(DRVOR, "ME_Y"))
                     ' A stored size below 200 in either direction, or one that cannot be read,
                     ' falls back to 860 x 570.
                     If ME_X < 200 Then ME_X = 860
@@ -192,8 +192,8 @@ Partial Friend Class KABIE790
                     ME_X = 860
                     ME_Y = 570
                 End Try
-                X_POS = telleRioInt(GetItemID(DRVOR, "X_POS"))
-                Y_POS = telleRioInt(GetItemID(DRVOR, "Y_POS"))
+                X_POS = iBSInt(GetItemID(DRVOR, "X_POS"))
+                Y_POS = iBSInt(GetItemID(DRVOR, "Y_POS"))
 
                 ' A saved position below 10 on either axis is replaced by 370 / 80.
                 If X_POS < 10 Then X_POS = 370
@@ -237,11 +237,11 @@ Partial Friend Class KABIE790
 
             ' A missing or non-"T" CB_DEL entry leaves the box unchecked. CB_FNR below follows the
             ' same rule.
-            If telleRioStr(GetItemID(DRVOR, "CB_DEL")) = "" Then
+            If iBSStr(GetItemID(DRVOR, "CB_DEL")) = "" Then
                 CB_DEL.Checked = False
 
             Else
-                If telleRioStr(GetItemID(DRVOR, "CB_DEL")) = "T" Then
+                If iBSStr(GetItemID(DRVOR, "CB_DEL")) = "T" Then
                     CB_DEL.Checked = True
 
                 Else
@@ -249,11 +249,11 @@ Partial Friend Class KABIE790
                 End If
             End If
 
-            If telleRioStr(GetItemID(DRVOR, "CB_FNR")) = "" Then
+            If iBSStr(GetItemID(DRVOR, "CB_FNR")) = "" Then
                 CB_FNR.Checked = False
 
             Else
-                If telleRioStr(GetItemID(DRVOR, "CB_FNR")) = "T" Then
+                If iBSStr(GetItemID(DRVOR, "CB_FNR")) = "T" Then
                     CB_FNR.Checked = True
 
                 Else
@@ -261,12 +261,12 @@ Partial Friend Class KABIE790
                 End If
             End If
 
-            If telleRioStr(GetItemID(DRVOR, "tsm_SCHRIST")) = "" Then
+            If iBSStr(GetItemID(DRVOR, "tsm_SCHRIST")) = "" Then
                 tsm_SCHRIST.Checked = False
             Else
                 ' The font is applied again here because L_START ran L_SCHRIST before the saved
                 ' menu state was known.
-                If telleRioStr(GetItemID(DRVOR, "tsm_SCHRIST")) = "T" Then
+                If iBSStr(GetItemID(DRVOR, "tsm_SCHRIST")) = "T" Then
                     tsm_SCHRIST.Checked = True
                     L_SCHRIST()
                 Else
@@ -278,11 +278,11 @@ Partial Friend Class KABIE790
 
             ' Unlike the other flags, a missing tsm_TT entry means tooltips on. Only an explicit
             ' non-"T" value turns them off.
-            If telleRioStr(GetItemID(DRVOR, "tsm_TT")) = "" Then
+            If iBSStr(GetItemID(DRVOR, "tsm_TT")) = "" Then
                 tsm_TT.Checked = True
 
             Else
-                If telleRioStr(GetItemID(DRVOR, "tsm_TT")) = "T" Then
+                If iBSStr(GetItemID(DRVOR, "tsm_TT")) = "T" Then
                     tsm_TT.Checked = True
 
                 Else
@@ -290,12 +290,12 @@ Partial Friend Class KABIE790
                 End If
             End If
             'ENDE Merker()
-            ExportDatei = telleRioStr(GetItemID(DRVOR, "ExportDatei"))
+            ExportDatei = iBSStr(GetItemID(DRVOR, "ExportDatei"))
             ' Date.Today is joined as text in the current culture's short date form, so the
             ' default name differs each day.
             If ExportDatei = "" Then ExportDatei = "I:\DOTNET\iBSBAR\TMP\EXPORT_" & Date.Today
 
-            ImportDatei = telleRioStr(GetItemID(DRVOR, "ImportDatei"))
+            ImportDatei = iBSStr(GetItemID(DRVOR, "ImportDatei"))
             If ImportDatei = "" Then ImportDatei = "I:\DOTNET\iBSBAR\TMP\EXPORT"
         Catch ex As Exception
             ' Any failure leaves the method before the F7/F8 colours are set.
@@ -480,9 +480,9 @@ Partial Friend Class KABIE790
         Text = Me_Text & " [" & AppVar.FIRMA & " · " & AppVar.BEZ_FIRMA & "]"
 
         AutoScroll = True
-        telleRio_SetStatusTextWidth(9999)
-        telleRio_StatusStrip.ForeColor = STATUS_FARBE_V
-        telleRio_StatusStrip.BackColor = STATUS_FARBE_H
+        iBS_SetStatusTextWidth(9999)
+        iBS_StatusStrip.ForeColor = STATUS_FARBE_V
+        iBS_StatusStrip.BackColor = STATUS_FARBE_H
 
         AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
 

@@ -1,5 +1,5 @@
 Imports telleRio.DAO.DAOProjekt
-Imports CYLARIA.ENTW.telleRio.DAO.Include
+Imports CYLARIA.ENTW.iBS.DAO.Include
 Imports System.Data.Odbc
 Imports Infragistics.Excel
 Imports Infragistics.Win.UltraWinGrid
@@ -13,36 +13,36 @@ Imports System.Runtime.Versioning
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Friend Class KABKA111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Wird vom Windows Form-Designer benötigt.
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents TELLERIOLabel54 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel6 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel9 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel11 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel19 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel17 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel16 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel15 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel14 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel13 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel20 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel24 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel23 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel22 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel21 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel10 As CYLARIA.ENTW.telleRio.telleRioLabel
+    Friend WithEvents TELLERIOLabel54 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel6 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel9 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel11 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel19 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel17 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel16 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel15 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel14 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel13 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel20 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel24 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel23 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel22 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel21 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel10 As CYLARIA.ENTW.iBS.iBSLabel
     Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tsm_ENDE As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents LN_PRO As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents SK_PRO As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents LB_PRO As CYLARIA.ENTW.telleRio.telleRioLabel
+    Friend WithEvents LN_PRO As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents SK_PRO As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents LB_PRO As CYLARIA.ENTW.iBS.iBSLabel
     Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tsb_SUKA As System.Windows.Forms.ToolStripButton

@@ -3,7 +3,7 @@ Imports System.Threading
 Imports GL
 
 Partial Public Class KABKK213
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Deklarationen"
     Dim Me_Text As String = "213 Kurzkalkulation [03.03.2024]"

@@ -124,7 +124,7 @@ Partial Class KABKO500
     Private oz_von As String
     Private oz_bis As String
     ' ■ für Druck 
-    Private iBSDruck As GL.iBSDruck
+    Private iBSDruck As GL.telleRioDruck
     Private LL_LSTName As String
     Private PfadLLVorlage As String
     Private LLdsDRUCK As System.Data.DataSet

@@ -4,7 +4,7 @@ Imports GL
 Imports Infragistics.Win
 
 Partial Public Class KABKR215
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Referenzprojekt Anzeigen
 
@@ -127,7 +127,7 @@ Partial Public Class KABKR215
                 ' read.
                 If c = 0 And i > 0 Then
                     UPB.PerformStep()
-                    telleRio_SetStatusText("Einlesen der Positionen ['" & i & "' von'" & dtKABPOS.Rows.Count & "'] aktiv...")
+                    iBS_SetStatusText("Einlesen der Positionen ['" & i & "' von'" & dtKABPOS.Rows.Count & "'] aktiv...")
                     ' The loop runs on the UI thread, so without an explicit repaint the bar and
                     ' status text would not update until loading ends.
                     Me.Refresh()
@@ -135,7 +135,7 @@ Partial Public Class KABKR215
 
                 Dim drKABPOS As DataRow = dtKABPOS.Rows(i)
 
-                Dim REF_OZ As String = telleRioStr(dtKABPOS.Rows(i)("OZ"))
+                Dim REF_OZ As String = iBSStr(dtKABPOS.Rows(i)("OZ"))
 
                 ' The REF_ fields are shared by the whole form and are overwritten for each row.
                 ' They are read right after this call as that row's parts.
@@ -143,8 +143,8 @@ Partial Public Class KABKR215
                                 REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST1, REF_POS, REF_IND, REF_DROZ)
 
                 drKABPOS("DROZ") = REF_DROZ
-                drKABPOS("KURZ") = telleRioStr(dtKABPOS.Rows(i)("TEXT")).Trim
-                drKABPOS("PRNR") = telleRioStr(dtKABPOS.Rows(i)("PROJEKT")).Trim
+                drKABPOS("KURZ") = iBSStr(dtKABPOS.Rows(i)("TEXT")).Trim
+                drKABPOS("PRNR") = iBSStr(dtKABPOS.Rows(i)("PROJEKT")).Trim
             Next
 
             Me.OZANZ.DataSource = dtKABPOS.DefaultView
@@ -167,7 +167,7 @@ Partial Public Class KABKR215
     ''' a tree, depending on P_TRE and the number of levels.
     ''' </summary>
     Private Sub L_OZ_TREE()
-        telleRio_SetStatusText("Einlesen Positionen aktiv...")
+        iBS_SetStatusText("Einlesen Positionen aktiv...")
         Me.Refresh()
 
         Dim cmdDB As New Odbc.OdbcCommand
@@ -210,15 +210,15 @@ Partial Public Class KABKR215
 
             ' These digit counts drive KAS113_LSHIFT_REF in every loader. They must be read before
             ' L_OZ_LIST or any tree builder runs.
-            REF_OZST5 = telleRioInt(dtKABPRO.Rows(0)("OZ_S5_STELLEN"))
-            REF_OZST4 = telleRioInt(dtKABPRO.Rows(0)("OZ_S4_STELLEN"))
-            REF_OZST3 = telleRioInt(dtKABPRO.Rows(0)("OZ_S3_STELLEN"))
-            REF_OZST2 = telleRioInt(dtKABPRO.Rows(0)("OZ_S2_STELLEN"))
-            REF_OZST1 = telleRioInt(dtKABPRO.Rows(0)("OZ_S1_STELLEN"))
-            REF_OZPOS = telleRioInt(dtKABPRO.Rows(0)("OZ_PO_STELLEN"))
-            REF_OZIND = telleRioInt(dtKABPRO.Rows(0)("OZ_IX_STELLEN"))
+            REF_OZST5 = iBSInt(dtKABPRO.Rows(0)("OZ_S5_STELLEN"))
+            REF_OZST4 = iBSInt(dtKABPRO.Rows(0)("OZ_S4_STELLEN"))
+            REF_OZST3 = iBSInt(dtKABPRO.Rows(0)("OZ_S3_STELLEN"))
+            REF_OZST2 = iBSInt(dtKABPRO.Rows(0)("OZ_S2_STELLEN"))
+            REF_OZST1 = iBSInt(dtKABPRO.Rows(0)("OZ_S1_STELLEN"))
+            REF_OZPOS = iBSInt(dtKABPRO.Rows(0)("OZ_PO_STELLEN"))
+            REF_OZIND = iBSInt(dtKABPRO.Rows(0)("OZ_IX_STELLEN"))
 
-            OZ_MASKE = telleRioInt(dtKABPRO.Rows(0)("OZ_MASKE"))
+            OZ_MASKE = iBSInt(dtKABPRO.Rows(0)("OZ_MASKE"))
 
         Catch ex As Exception
             Dim st As New StackTrace()
@@ -353,12 +353,12 @@ Partial Public Class KABKR215
 
                 If c = 0 And i > 0 Then
                     UPB.PerformStep()
-                    telleRio_SetStatusText("Einlesen der Positionen ['" & i & "' von'" & dtKABPOS.Rows.Count & "'] aktiv...")
+                    iBS_SetStatusText("Einlesen der Positionen ['" & i & "' von'" & dtKABPOS.Rows.Count & "'] aktiv...")
                     Me.Refresh()
                 End If
 
-                Dim REF_OZ As String = telleRioStr(dtKABPOS.Rows(i)("OZ"))
-                Dim REF_TEXT As String = telleRioStr(dtKABPOS.Rows(i)("TEXT"))
+                Dim REF_OZ As String = iBSStr(dtKABPOS.Rows(i)("OZ"))
+                Dim REF_TEXT As String = iBSStr(dtKABPOS.Rows(i)("TEXT"))
 
                 KAS113_LSHIFT_REF(REF_OZ, REF_OZST5, REF_OZST4, REF_OZST3, REF_OZST2, REF_OZST1, REF_OZPOS, REF_OZIND, _
                                 REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST1, REF_POS, REF_IND, REF_DROZ)
@@ -384,7 +384,7 @@ Partial Public Class KABKR215
                 End If
             Next
 
-            telleRio_SetStatusText("Positionen aufbereiten aktiv...")
+            iBS_SetStatusText("Positionen aufbereiten aktiv...")
 
             Dim parentColumn1 As DataColumn() = New DataColumn() {dsPOS.Tables("st1").Columns("S1")}
 
@@ -491,12 +491,12 @@ Partial Public Class KABKR215
 
                 If c = 0 And i > 0 Then
                     UPB.PerformStep()
-                    telleRio_SetStatusText("Einlesen der Positionen ['" & i & "' von'" & dtKABPOS.Rows.Count & "'] aktiv...")
+                    iBS_SetStatusText("Einlesen der Positionen ['" & i & "' von'" & dtKABPOS.Rows.Count & "'] aktiv...")
                     Me.Refresh()
                 End If
 
-                Dim REF_OZ As String = telleRioStr(dtKABPOS.Rows(i)("OZ"))
-                Dim REF_TEXT As String = telleRioStr(dtKABPOS.Rows(i)("TEXT"))
+                Dim REF_OZ As String = iBSStr(dtKABPOS.Rows(i)("OZ"))
+                Dim REF_TEXT As String = iBSStr(dtKABPOS.Rows(i)("TEXT"))
 
                 KAS113_LSHIFT_REF(REF_OZ, REF_OZST5, REF_OZST4, REF_OZST3, REF_OZST2, REF_OZST1, REF_OZPOS, REF_OZIND, _
                                 REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST1, REF_POS, REF_IND, REF_DROZ)
@@ -532,7 +532,7 @@ Partial Public Class KABKR215
                 End If
             Next
 
-            telleRio_SetStatusText("Positionen aufbereiten aktiv...")
+            iBS_SetStatusText("Positionen aufbereiten aktiv...")
 
             Dim parentColumn2 As DataColumn() = New DataColumn() {dsPOS.Tables("st2").Columns("S2")}
             Dim childColumns2 As DataColumn() = New DataColumn() {dsPOS.Tables("st1").Columns("S2")}

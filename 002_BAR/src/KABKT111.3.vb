@@ -9,7 +9,7 @@ Imports System.Globalization.CultureInfo
 Imports GL
 
 Partial Friend Class KABKT111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Subs"
     ''' <summary>
@@ -34,7 +34,7 @@ Partial Friend Class KABKT111
                     .Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_AKT
                     ' The number is trimmed here and when read back, so padded input still
                     ' matches.
-                    .Parameters.Add("NUMMER", Odbc.OdbcType.Char).Value = telleRioStr(H_NUMMER.Value).Trim
+                    .Parameters.Add("NUMMER", Odbc.OdbcType.Char).Value = iBSStr(H_NUMMER.Value).Trim
                     .CommandType = CommandType.Text
                 End With
                 daKABKTR.SelectCommand = cmdAnz
@@ -78,7 +78,7 @@ Partial Friend Class KABKT111
             H_NUMMER.Appearance.BackColor = FARBE_WIF_H
             ' Rows(0) throws when dtKABKTR has no row, which leads to the "does not exist"
             ' message below.
-            H_NUMMER.Value = telleRioStr(dtKABKTR.Rows(0).Item("NUMMER")).Trim
+            H_NUMMER.Value = iBSStr(dtKABKTR.Rows(0).Item("NUMMER")).Trim
         Catch ex As Exception
             ASKText = ""
             PutItemID(ASKText, "T0", "Der Kostenträger '" & H_NUMMER.Value & "'existiert nicht.")
@@ -103,108 +103,108 @@ Partial Friend Class KABKT111
         End Try
         H_BEZ1.Appearance.ForeColor = FARBE_ANZ_V
         H_BEZ1.Appearance.BackColor = FARBE_ANZ_H
-        H_BEZ1.Value = telleRioStr(dtKABKTR.Rows(0).Item("BEZ")).Trim
+        H_BEZ1.Value = iBSStr(dtKABKTR.Rows(0).Item("BEZ")).Trim
         H_BEZ2.Appearance.ForeColor = FARBE_ANZ_V
         H_BEZ2.Appearance.BackColor = FARBE_ANZ_H
-        H_BEZ2.Value = telleRioStr(dtKABKTR.Rows(0).Item("BEZ2")).Trim
+        H_BEZ2.Value = iBSStr(dtKABKTR.Rows(0).Item("BEZ2")).Trim
         H_BEZ3.Appearance.ForeColor = FARBE_ANZ_V
         H_BEZ3.Appearance.BackColor = FARBE_ANZ_H
-        H_BEZ3.Value = telleRioStr(dtKABKTR.Rows(0).Item("BEZ3")).Trim
+        H_BEZ3.Value = iBSStr(dtKABKTR.Rows(0).Item("BEZ3")).Trim
 
         KDNR.Appearance.ForeColor = FARBE_ANZ_V
         KDNR.Appearance.BackColor = FARBE_ANZ_H
-        KDNR.Value = telleRioInt(dtKABKTR.Rows(0).Item("AG"))
+        KDNR.Value = iBSInt(dtKABKTR.Rows(0).Item("AG"))
         AG_ANREDE.Appearance.ForeColor = FARBE_ANZ_V
         AG_ANREDE.Appearance.BackColor = FARBE_ANZ_H
-        AG_ANREDE.Value = telleRioStr(dtKABKTR.Rows(0).Item("AG_ANREDE")).Trim
-        AG_NAME1.Value = telleRioStr(dtKABKTR.Rows(0).Item("AG_NAME1")).Trim
-        AG_NAME2.Value = telleRioStr(dtKABKTR.Rows(0).Item("AG_NAME2")).Trim
-        AG_NAME3.Value = telleRioStr(dtKABKTR.Rows(0).Item("AG_NAME_3")).Trim
-        AG_NAME4.Value = telleRioStr(dtKABKTR.Rows(0).Item("AG_NAME_4")).Trim
-        AG_STR.Value = telleRioStr(dtKABKTR.Rows(0).Item("AG_STR")).Trim
-        AG_LKZ.Value = telleRioStr(dtKABKTR.Rows(0).Item("AG_LKZ")).Trim
-        AG_PLZ.Value = telleRioStr(dtKABKTR.Rows(0).Item("AG_PLZ")).Trim
-        AG_ORT.Value = telleRioStr(dtKABKTR.Rows(0).Item("AG_ORT")).Trim
+        AG_ANREDE.Value = iBSStr(dtKABKTR.Rows(0).Item("AG_ANREDE")).Trim
+        AG_NAME1.Value = iBSStr(dtKABKTR.Rows(0).Item("AG_NAME1")).Trim
+        AG_NAME2.Value = iBSStr(dtKABKTR.Rows(0).Item("AG_NAME2")).Trim
+        AG_NAME3.Value = iBSStr(dtKABKTR.Rows(0).Item("AG_NAME_3")).Trim
+        AG_NAME4.Value = iBSStr(dtKABKTR.Rows(0).Item("AG_NAME_4")).Trim
+        AG_STR.Value = iBSStr(dtKABKTR.Rows(0).Item("AG_STR")).Trim
+        AG_LKZ.Value = iBSStr(dtKABKTR.Rows(0).Item("AG_LKZ")).Trim
+        AG_PLZ.Value = iBSStr(dtKABKTR.Rows(0).Item("AG_PLZ")).Trim
+        AG_ORT.Value = iBSStr(dtKABKTR.Rows(0).Item("AG_ORT")).Trim
         ' Two decimals with the current culture's separator, e.g. 5 becomes "5.00" ("5,00"
         ' under German settings).
-        PROZENT.Value = telleRioDec(dtKABKTR.Rows(0).Item("PROZENT")).ToString("#0.00")
+        PROZENT.Value = iBSDec(dtKABKTR.Rows(0).Item("PROZENT")).ToString("#0.00")
         ZB.Appearance.ForeColor = FARBE_ANZ_V
         ZB.Appearance.BackColor = FARBE_ANZ_H
-        ZB.Value = telleRioInt(dtKABKTR.Rows(0).Item("ZB"))
+        ZB.Value = iBSInt(dtKABKTR.Rows(0).Item("ZB"))
         ZB_SR.Appearance.ForeColor = FARBE_ANZ_V
         ZB_SR.Appearance.BackColor = FARBE_ANZ_H
-        ZB_SR.Value = telleRioInt(dtKABKTR.Rows(0).Item("ZB_SR"))
+        ZB_SR.Value = iBSInt(dtKABKTR.Rows(0).Item("ZB_SR"))
         SAKO.Appearance.ForeColor = FARBE_ANZ_V
         SAKO.Appearance.BackColor = FARBE_ANZ_H
-        SAKO.Value = telleRioInt(dtKABKTR.Rows(0).Item("SAKO"))
+        SAKO.Value = iBSInt(dtKABKTR.Rows(0).Item("SAKO"))
         'neue Felder
         Try
             Leitweg_ID.Appearance.ForeColor = FARBE_ANZ_V
             Leitweg_ID.Appearance.BackColor = FARBE_ANZ_H
-            Leitweg_ID.Value = telleRioStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Leitlinien_ID")).Trim
+            Leitweg_ID.Value = iBSStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Leitlinien_ID")).Trim
         Catch ex As Exception
             Leitweg_ID.Value = ""
         End Try
         Try
             Bestellnummer.Appearance.ForeColor = FARBE_ANZ_V
             Bestellnummer.Appearance.BackColor = FARBE_ANZ_H
-            Bestellnummer.Value = telleRioStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Bestellnummer")).Trim
+            Bestellnummer.Value = iBSStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Bestellnummer")).Trim
         Catch ex As Exception
             Bestellnummer.Value = ""
         End Try
         Try
             Vertragsnummer.Appearance.ForeColor = FARBE_ANZ_V
             Vertragsnummer.Appearance.BackColor = FARBE_ANZ_H
-            Vertragsnummer.Value = telleRioStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Vertragsnummer")).Trim
+            Vertragsnummer.Value = iBSStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Vertragsnummer")).Trim
         Catch ex As Exception
             Vertragsnummer.Value = ""
         End Try
         Try
             Ansprechpartner.Appearance.ForeColor = FARBE_ANZ_V
             Ansprechpartner.Appearance.BackColor = FARBE_ANZ_H
-            Ansprechpartner.Value = telleRioStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Ansprechpartner")).Trim
+            Ansprechpartner.Value = iBSStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Ansprechpartner")).Trim
         Catch ex As Exception
             Ansprechpartner.Value = ""
         End Try
         Try
             Telefon.Appearance.ForeColor = FARBE_ANZ_V
             Telefon.Appearance.BackColor = FARBE_ANZ_H
-            Telefon.Value = telleRioStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Telefon")).Trim
+            Telefon.Value = iBSStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Telefon")).Trim
         Catch ex As Exception
             Telefon.Value = ""
         End Try
         Try
             eMail.Appearance.ForeColor = FARBE_ANZ_V
             eMail.Appearance.BackColor = FARBE_ANZ_H
-            eMail.Value = telleRioStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "eMail")).Trim
+            eMail.Value = iBSStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "eMail")).Trim
         Catch ex As Exception
             eMail.Value = ""
         End Try
         Try
             Ansprechpartner_AG.Appearance.ForeColor = FARBE_ANZ_V
             Ansprechpartner_AG.Appearance.BackColor = FARBE_ANZ_H
-            Ansprechpartner_AG.Value = telleRioStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Ansprechpartner_AG")).Trim
+            Ansprechpartner_AG.Value = iBSStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Ansprechpartner_AG")).Trim
         Catch ex As Exception
             Ansprechpartner_AG.Value = ""
         End Try
         Try
             Telefon_AG.Appearance.ForeColor = FARBE_ANZ_V
             Telefon_AG.Appearance.BackColor = FARBE_ANZ_H
-            Telefon_AG.Value = telleRioStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Telefon_AG")).Trim
+            Telefon_AG.Value = iBSStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "Telefon_AG")).Trim
         Catch ex As Exception
             Telefon_AG.Value = ""
         End Try
         Try
             eMail_AG.Appearance.ForeColor = FARBE_ANZ_V
             eMail_AG.Appearance.BackColor = FARBE_ANZ_H
-            eMail_AG.Value = telleRioStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "eMail_AG")).Trim
+            eMail_AG.Value = iBSStr(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "eMail_AG")).Trim
         Catch ex As Exception
             eMail_AG.Value = ""
         End Try
         Try
             BANR.Appearance.ForeColor = FARBE_ANZ_V
             BANR.Appearance.BackColor = FARBE_ANZ_H
-            BANR.Value = telleRioInt(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "BANR"))
+            BANR.Value = iBSInt(GetItemID(dtKABKTR.Rows(0).Item("DATEN"), "BANR"))
         Catch ex As Exception
             ' BANR is numeric, so its fallback is 0 rather than "".
             BANR.Value = 0
@@ -232,7 +232,7 @@ Partial Friend Class KABKT111
             ' DATEN are left unset in the new row.
             tmpDataRow.Item("FIRMA") = PR_FIRMA
             tmpDataRow.Item("PROJEKT") = PROJEKT_AKT
-            tmpDataRow.Item("NUMMER") = telleRioStr(H_NUMMER.Value).Trim
+            tmpDataRow.Item("NUMMER") = iBSStr(H_NUMMER.Value).Trim
             ' BEZ alone falls back to an empty string if taking the field value fails.
             Try
                 tmpDataRow.Item("BEZ") = H_BEZ1.Value
@@ -241,7 +241,7 @@ Partial Friend Class KABKT111
             End Try
             tmpDataRow.Item("BEZ2") = H_BEZ2.Value
             tmpDataRow.Item("BEZ3") = H_BEZ3.Value
-            tmpDataRow.Item("AG") = telleRioInt(KDNR.Value)
+            tmpDataRow.Item("AG") = iBSInt(KDNR.Value)
             tmpDataRow.Item("AG_ANREDE") = AG_ANREDE.Value
             tmpDataRow.Item("AG_NAME1") = AG_NAME1.Value
             tmpDataRow.Item("AG_NAME2") = AG_NAME2.Value
@@ -294,7 +294,7 @@ Partial Friend Class KABKT111
 
         ' The number is kept and written back after the reload, so L_ANZ and the grid search
         ' use the newly created number whatever the reload leaves in H_NUMMER.
-        SaveNummer = telleRioStr(H_NUMMER.Value).Trim
+        SaveNummer = iBSStr(H_NUMMER.Value).Trim
         L_HOLE_KT()
         H_NUMMER.Value = SaveNummer
         StartMerker = False
@@ -308,7 +308,7 @@ Partial Friend Class KABKT111
         For Each Row As Infragistics.Win.UltraWinGrid.UltraGridRow In KTANZ.Rows
             ' Rows are compared on trimmed numbers. Rows before the match are deactivated,
             ' rows after it are not touched, and with no match every row ends up deactivated.
-            If telleRioStr(Row.Cells("NUMMER").Value).Trim = telleRioStr(H_NUMMER.Value).Trim Then
+            If iBSStr(Row.Cells("NUMMER").Value).Trim = iBSStr(H_NUMMER.Value).Trim Then
                 Row.Activated = True
                 Exit For
             Else

@@ -15,14 +15,14 @@ Imports VBA
 ''' </summary>
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Friend Class KABLE220
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Vom Windows Form-Designer generierter Code"
     'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
     'Das Bearbeiten ist mit dem Windows Form-Designer möglich. "
     'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
     Private components As System.ComponentModel.IContainer
-    Friend WithEvents TELLERIOLabel6 As CYLARIA.ENTW.telleRio.telleRioLabel
+    Friend WithEvents TELLERIOLabel6 As CYLARIA.ENTW.iBS.iBSLabel
 #End Region
 
 #Region "Declarations"

@@ -10,7 +10,7 @@ Imports Infragistics.Win.Misc
 Imports GL
 
 Partial Friend Class KABME310
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Public Sub L_START()
         Dim LongTimeString As String
@@ -46,7 +46,7 @@ Partial Friend Class KABME310
             Exit Sub
         End If
 
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
         KASOUT.START_INI()
 
@@ -112,9 +112,9 @@ Partial Friend Class KABME310
         Me.Text = Me_Text
         Me.AutoScroll = True
 
-        telleRio_SetStatusTextWidth(9999)
-        telleRio_StatusStrip.ForeColor = STATUS_FARBE_V
-        telleRio_StatusStrip.BackColor = STATUS_FARBE_H
+        iBS_SetStatusTextWidth(9999)
+        iBS_StatusStrip.ForeColor = STATUS_FARBE_V
+        iBS_StatusStrip.BackColor = STATUS_FARBE_H
 
         ' On screens under 1024 pixels high, the form is shortened by 50 pixels and two check
         ' boxes narrowed to 50. CB_OFF keeps width 160 and its position.
@@ -124,28 +124,28 @@ Partial Friend Class KABME310
             CB_FOWI.Width = 50
         End If
 
-        telleRio_SetStatusText("L_PB_ANZ")
+        iBS_SetStatusText("L_PB_ANZ")
         Me.Refresh()
         L_PB_ANZ("AUS", 0)
 
-        telleRio_SetStatusText("Lesen der Benutzervorgaben...")
+        iBS_SetStatusText("Lesen der Benutzervorgaben...")
         Me.Refresh()
         Call L_HOLE_VG()
 
         Call L_HOLE_VG_KAL350()
 
-        telleRio_SetStatusText("L_HOLE_MT")
+        iBS_SetStatusText("L_HOLE_MT")
         Me.Refresh()
 
         Call L_HOLE_MT()
 
         B_ADRESSE.Text = LB_Adresse
 
-        telleRio_SetStatusText("Lesen der Projektdaten...")
+        iBS_SetStatusText("Lesen der Projektdaten...")
         Me.Refresh()
         Call L_HOLE_PR()
 
-        telleRio_SetStatusText("Lesen der Kostenträger...")
+        iBS_SetStatusText("Lesen der Kostenträger...")
         Me.Refresh()
         Call L_HOLE_KT()
 
@@ -157,7 +157,7 @@ Partial Friend Class KABME310
             Exit Sub
         End If
 
-        telleRio_SetStatusText("Lesen der Aufmaßblätter...")
+        iBS_SetStatusText("Lesen der Aufmaßblätter...")
         Me.Refresh()
         Call L_HOLE_BL()
 
@@ -179,7 +179,7 @@ Partial Friend Class KABME310
             If i = 0 Then
                 Zeile.Selected = True
                 Zeile.Activated = True
-                BLATT.Value = telleRioStr(Zeile.Cells("BNR").Value).Trim
+                BLATT.Value = iBSStr(Zeile.Cells("BNR").Value).Trim
             Else
                 Zeile.Selected = False
                 Zeile.Activated = False
@@ -187,7 +187,7 @@ Partial Friend Class KABME310
             i = i + 1
         Next Zeile
 
-        telleRio_SetStatusText("Lesen der Aufmaßblattpositionen...")
+        iBS_SetStatusText("Lesen der Aufmaßblattpositionen...")
         Me.Refresh()
 
         Call L_HOLE_BP()
@@ -231,7 +231,7 @@ Partial Friend Class KABME310
             P_TREE = False
         End If
 
-        telleRio_SetStatusText("Einlesen der Positionen aktiv...")
+        iBS_SetStatusText("Einlesen der Positionen aktiv...")
         Me.Refresh()
         Call L_OZ_TREE()
 
@@ -289,7 +289,7 @@ Partial Friend Class KABME310
             PIBOX_LOE.Visible = False
         End If
 
-        telleRio_SetStatusText("...")
+        iBS_SetStatusText("...")
         Me.Refresh()
 
         dtKOM = New DataTable()
@@ -298,7 +298,7 @@ Partial Friend Class KABME310
         ' Needs at least one row in dtKABPRO. With AUTOBLATT set, startup ends here: the last
         ' item, the tab order, the RTF setting and the last sheet are not restored, so StartMerker
         ' is cleared before this exit as well.
-        If telleRioBool(dtKABPRO.Rows(0)("AUTOBLATT")) Then
+        If iBSBool(dtKABPRO.Rows(0)("AUTOBLATT")) Then
             MEANZ.Hide()
             BAR_Global.ASKText = ""
             PutItemID(BAR_Global.ASKText, "T0", "Die automatische Blattnummerermittlung ist aktiviert.")
@@ -430,7 +430,7 @@ Partial Friend Class KABME310
 
                 If dtKAVOR.Rows.Count > 0 Then
                     DRVOR = CType(dtKAVOR.Rows(0).Item("DRVOR"), String)
-                    If telleRioStr(GetItemID(DRVOR, "RTF")).Trim = "T" Then
+                    If iBSStr(GetItemID(DRVOR, "RTF")).Trim = "T" Then
                         RTF_AKTIV = True
                     End If
                 End If
@@ -464,13 +464,13 @@ Partial Friend Class KABME310
         ' The last sheet is restored only for the same project and a non-blank sheet number. It
         ' replaces the first-row choice made above, and again exactly one BLANZ row stays
         ' selected.
-        If telleRioStr(PRZuLetzt).Trim = telleRioStr(PROJEKT_NR).Trim And
-           telleRioStr(BLZuLetzt).Trim <> "" Then
+        If iBSStr(PRZuLetzt).Trim = iBSStr(PROJEKT_NR).Trim And
+           iBSStr(BLZuLetzt).Trim <> "" Then
 
-            BLATT.Value = telleRioStr(BLZuLetzt).Trim
+            BLATT.Value = iBSStr(BLZuLetzt).Trim
 
             For Each Zeile As UltraGridRow In BLANZ.Rows
-                If BLATT.Value = telleRioStr(Zeile.Cells("BNR").Value).Trim Then
+                If BLATT.Value = iBSStr(Zeile.Cells("BNR").Value).Trim Then
                     Zeile.Selected = True
                     Zeile.Activated = True
                 Else

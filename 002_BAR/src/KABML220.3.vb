@@ -7,7 +7,7 @@ Imports Infragistics.Win.UltraWinGrid
 Imports System.Drawing.Printing
 
 Partial Friend Class KABML220
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private Sub L_ANL_ML(ByVal _vorlage As String)
         ASKText = ""
@@ -125,8 +125,8 @@ Partial Friend Class KABML220
                     ' Rows with an empty BEZ are skipped even if ANZ or FAK hold values. VB treats
                     ' an empty string as equal to Nothing here.
                     If row1.Cells("BEZ").Value = Nothing Then Continue For
-                    dAnz = telleRioDec(row1.Cells("ANZ").Value)
-                    dFak = telleRioDec(row1.Cells("FAK").Value)
+                    dAnz = iBSDec(row1.Cells("ANZ").Value)
+                    dFak = iBSDec(row1.Cells("FAK").Value)
                     dSumStunden = dSumStunden + dAnz
                     ' With CB_ANZ checked, a count below 1 (including 0) adds the full rate, not
                     ' count × rate. Example: ANZ 0.5 and FAK 20.00 give 20.00, not 10.00. The
@@ -160,18 +160,18 @@ Partial Friend Class KABML220
 
         ' The surcharge total starts from the rounded ML_N1, not the unrounded average, so ML_N2
         ' is ML_N1 plus all surcharge rows.
-        dSumErg = telleRioDec(ML_N1.Value)
+        dSumErg = iBSDec(ML_N1.Value)
         Try
             For Each row1 As UltraGridRow In ZLEIN.Rows
                 Try
                     If row1.Cells("BEZ").Value = Nothing Then Continue For
-                    dAnz = telleRioDec(row1.Cells("ANZ").Value)
+                    dAnz = iBSDec(row1.Cells("ANZ").Value)
                     ' Zero values are blanked so the grid shows empty cells. The zero still enters
                     ' the calculation.
                     If dAnz = 0 Then row1.Cells("ANZ").Value = ""
-                    dFak = telleRioDec(row1.Cells("FAK").Value)
+                    dFak = iBSDec(row1.Cells("FAK").Value)
                     If dFak = 0 Then row1.Cells("FAK").Value = ""
-                    dProz = telleRioDec(row1.Cells("PRO").Value)
+                    dProz = iBSDec(row1.Cells("PRO").Value)
                     If dProz = 0 Then row1.Cells("PRO").Value = ""
                     ' A percentage takes precedence. When PRO is set, ANZ and FAK of that row are
                     ' ignored and the surcharge is ML_N1 × PRO / 100.
@@ -193,12 +193,12 @@ Partial Friend Class KABML220
         End Try
 
         ML_N2.Value = dSumErg.ToString("##0.00")
-        H_SKB.Value = Math.Round(dSumErg * telleRioDec(SK_PRO.Value) / 100, 2, MidpointRounding.AwayFromZero).ToString("##0.00")
-        H_LNB.Value = Math.Round(dSumErg * telleRioDec(LN_PRO.Value) / 100, 2, MidpointRounding.AwayFromZero).ToString("##0.00")
+        H_SKB.Value = Math.Round(dSumErg * iBSDec(SK_PRO.Value) / 100, 2, MidpointRounding.AwayFromZero).ToString("##0.00")
+        H_LNB.Value = Math.Round(dSumErg * iBSDec(LN_PRO.Value) / 100, 2, MidpointRounding.AwayFromZero).ToString("##0.00")
         ' ML_B is the base plus both percentages, rounded to six places and shown with two. It can
         ' differ by a cent from ML_N2 + H_SKB + H_LNB, which are each rounded on their own.
         ' Example: base 25.00, SK_PRO 10 and LN_PRO 80 give 25.00 + 22.50 = 47.50.
-        dSumStunden = Math.Round(dSumErg + (dSumErg * (telleRioDec(SK_PRO.Value) + telleRioDec(LN_PRO.Value)) / 100), 6, MidpointRounding.AwayFromZero)
+        dSumStunden = Math.Round(dSumErg + (dSumErg * (iBSDec(SK_PRO.Value) + iBSDec(LN_PRO.Value)) / 100), 6, MidpointRounding.AwayFromZero)
         ML_B.Value = dSumStunden.ToString("##0.00")
 
     End Sub
@@ -264,10 +264,10 @@ Partial Friend Class KABML220
         Select Case MLEIN.ActiveCell.Column.Key
             Case "ANZ"
                 ' The entry is normalized to two decimals before the whole calculation is rerun.
-                MLEIN.ActiveCell.Value = telleRioDec(MLEIN.ActiveCell.Value).ToString("##0.00")
+                MLEIN.ActiveCell.Value = iBSDec(MLEIN.ActiveCell.Value).ToString("##0.00")
                 L_RECHNEN()
             Case "FAK"
-                MLEIN.ActiveCell.Value = telleRioDec(MLEIN.ActiveCell.Value).ToString("##0.00")
+                MLEIN.ActiveCell.Value = iBSDec(MLEIN.ActiveCell.Value).ToString("##0.00")
                 L_RECHNEN()
         End Select
     End Sub
@@ -281,13 +281,13 @@ Partial Friend Class KABML220
         End Try
         Select Case MLEIN.ActiveCell.Column.Key
             Case "BEZ"
-                MyBase.telleRio_SetStatusText("Bezeichnung, z.B. Polier...")
+                MyBase.iBS_SetStatusText("Bezeichnung, z.B. Polier...")
                 MLEIN.PerformAction(UltraGridAction.EnterEditMode, False, False)
             Case "ANZ"
-                MyBase.telleRio_SetStatusText("Anzahl z.B. 2 Maschinisten")
+                MyBase.iBS_SetStatusText("Anzahl z.B. 2 Maschinisten")
                 MLEIN.PerformAction(UltraGridAction.EnterEditMode, False, False)
             Case "FAK"
-                MyBase.telleRio_SetStatusText("Stundenlohn lt. Tariftabelle")
+                MyBase.iBS_SetStatusText("Stundenlohn lt. Tariftabelle")
                 MLEIN.PerformAction(UltraGridAction.EnterEditMode, False, False)
             ' ERG is calculated, so activating it sends focus back to BEZ of the same row.
             Case "ERG"

@@ -1,7 +1,7 @@
 Imports CYLARIA.ENTW.iBS
 Imports CYLARIA.ENTW.iBS.GL
 Imports CT = CYLARIA.ENTW.iBS.CT
-Imports iBS = CYLARIA.ENTW.iBS.GL.GLModule
+Imports iBS = GL.GLModule
 Imports System.Data.Odbc
 
 Partial Friend Class KABNO220

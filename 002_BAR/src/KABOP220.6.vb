@@ -7,7 +7,7 @@ Imports Infragistics.Win.UltraWinGrid
 
 
 Partial Class KABOP220
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Windows Form Designer generated code"
 
@@ -20,7 +20,7 @@ Partial Class KABOP220
     Private Sub OZANZ_InitializeLayout(sender As Object, e As InitializeLayoutEventArgs) Handles OZANZ.InitializeLayout
         ' Refresh paints the status text before the layout work, which runs on the UI thread,
         ' starts.
-        telleRio_SetStatusText("Aufbereiten Positionsanzeige...")
+        iBS_SetStatusText("Aufbereiten Positionsanzeige...")
         Me.Refresh()
         ' In zebra mode iBSuGrid_InitFarben supplies the alternating colours. The per-column
         ' ForeColor/BackColor assignments below are therefore applied only when zebra mode is off,
@@ -653,23 +653,23 @@ Partial Class KABOP220
             With rows_enum.Current
                 ' IndexOf matches the marker anywhere in the trimmed text and is case-sensitive,
                 ' so a different casing of the marker is not highlighted.
-                If Not telleRioStr(.Cells("KURZ").Value()).Trim().IndexOf("***Gesamtsumm") < 0 Then
+                If Not iBSStr(.Cells("KURZ").Value()).Trim().IndexOf("***Gesamtsumm") < 0 Then
                     .Appearance.FontData.Bold = DefaultableBoolean.True
                     .Appearance.ForeColor = FARBE_WIF_V
                     .Appearance.BackColor = FARBE_WIF_H
-                ElseIf telleRioStr(.Cells("TYP").Value()).Trim() = "S" Then
+                ElseIf iBSStr(.Cells("TYP").Value()).Trim() = "S" Then
                     .Appearance.FontData.Bold = DefaultableBoolean.True
                     .Appearance.ForeColor = FARBE_WIF_V
                     .Appearance.BackColor = FARBE_WIF_H
-                ElseIf telleRioStr(.Cells("TYP").Value()).Trim() = "T" Then
+                ElseIf iBSStr(.Cells("TYP").Value()).Trim() = "T" Then
                     .Appearance.FontData.Bold = DefaultableBoolean.True
                 End If
             End With
         Loop
         ' The saved layout is loaded after all defaults above have been applied, so when
         ' telleRioLayoutVerwalten returns True the stored settings take precedence over them.
-        If OZANZ.telleRioLayoutVerwalten() Then
-            OZANZ.telleRioLayoutLaden()
+        If OZANZ.iBSLayoutVerwalten() Then
+            OZANZ.iBSLayoutLaden()
         End If
 
         ' The grid is shown only after its layout and highlighting are complete.

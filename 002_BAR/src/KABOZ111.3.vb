@@ -3,7 +3,7 @@ Imports CYLARIA.ENTW
 Imports CYLARIA.ENTW.WINXX
 Imports CYLARIA.ENTW.iBS
 Imports CYLARIA.ENTW.iBS.GL
-Imports CYLARIA.ENTW.iBS.GL.GLModule
+Imports GL.GLModule
 
 Partial Friend Class KABOZ111
     Inherits CYLARIA.ENTW.iBS.iBSForm

@@ -1,13 +1,13 @@
 Imports System.Data.Odbc
 Imports GL
-Imports GL.telleRioTranslate
+Imports GL.iBSTranslate
 Imports GL.GLModule
 Imports GL.UFModule
 Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
 
 Partial Class KABOZ111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Declarations
 
@@ -19,7 +19,7 @@ Partial Class KABOZ111
     Private Sub OZ_S4_STELLEN_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OZ_S4_STELLEN.Leave
         OZ_S4_STELLEN.Appearance.ForeColor = FARBE_ANZ_V
         OZ_S4_STELLEN.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         ' An empty field is stored as "0" before the range check, so a blank level counts as zero
         ' digits.
@@ -51,7 +51,7 @@ Partial Class KABOZ111
     Private Sub OZ_S5_STELLEN_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OZ_S5_STELLEN.Enter
         OZ_S5_STELLEN.Appearance.ForeColor = FARBE_AKT_V
         OZ_S5_STELLEN.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Stellenanzahl der Stufe [Titel...] 0-3 Stellen.")
+        iBS_SetStatusText("Stellenanzahl der Stufe [Titel...] 0-3 Stellen.")
         Refresh()
     End Sub
     Private Sub OZ_S5_STELLEN_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles OZ_S5_STELLEN.KeyDown
@@ -77,7 +77,7 @@ Partial Class KABOZ111
     Private Sub OZ_S5_STELLEN_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OZ_S5_STELLEN.Leave
         OZ_S5_STELLEN.Appearance.ForeColor = FARBE_ANZ_V
         OZ_S5_STELLEN.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         If OZ_S5_STELLEN.Value = Nothing Then OZ_S5_STELLEN.Value = "0"
         If OZ_S5_STELLEN.Value < "0" Or OZ_S5_STELLEN.Value > "3" Then
@@ -118,9 +118,9 @@ Partial Class KABOZ111
         '2. ----------TITELZEILE ANPASSEN ---------------------
         Me.Text = Me_Text
         Me.AutoScroll = True
-        telleRio_SetStatusTextWidth(9999)
-        telleRio_StatusStrip.ForeColor = STATUS_FARBE_V
-        telleRio_StatusStrip.BackColor = STATUS_FARBE_H
+        iBS_SetStatusTextWidth(9999)
+        iBS_StatusStrip.ForeColor = STATUS_FARBE_V
+        iBS_StatusStrip.BackColor = STATUS_FARBE_H
         Me.AutoScaleMode = Windows.Forms.AutoScaleMode.Dpi
 
         L_HOLE_VG()
@@ -275,7 +275,7 @@ Partial Class KABOZ111
 
         ' The ART strings tested here must match the ART values added in L_START exactly, after
         ' Trim; an unmatched code changes no field but still deactivates the row.
-        If telleRioStr(OMANZ.ActiveRow.Cells("ART").Value).Trim = "000224" Then
+        If iBSStr(OMANZ.ActiveRow.Cells("ART").Value).Trim = "000224" Then
             ' Each branch sets all seven fields, so nothing from an earlier choice remains.
             ' Example: "01.01.0010" gives two levels of 2 digits and a 4-digit position (S2=2,
             ' S1=2, PO=4), with IX=1.
@@ -286,7 +286,7 @@ Partial Class KABOZ111
             OZ_S1_STELLEN.Value = 2
             OZ_PO_STELLEN.Value = 4
             OZ_IX_STELLEN.Value = 1
-        ElseIf telleRioStr(OMANZ.ActiveRow.Cells("ART").Value).Trim = "000023" Then
+        ElseIf iBSStr(OMANZ.ActiveRow.Cells("ART").Value).Trim = "000023" Then
             OZ_S5_STELLEN.Value = 0
             OZ_S4_STELLEN.Value = 0
             OZ_S3_STELLEN.Value = 0
@@ -294,7 +294,7 @@ Partial Class KABOZ111
             OZ_S1_STELLEN.Value = 2
             OZ_PO_STELLEN.Value = 3
             OZ_IX_STELLEN.Value = 0
-        ElseIf telleRioStr(OMANZ.ActiveRow.Cells("ART").Value).Trim = "000004" Then
+        ElseIf iBSStr(OMANZ.ActiveRow.Cells("ART").Value).Trim = "000004" Then
             OZ_S5_STELLEN.Value = 0
             OZ_S4_STELLEN.Value = 0
             OZ_S3_STELLEN.Value = 0
@@ -302,7 +302,7 @@ Partial Class KABOZ111
             OZ_S1_STELLEN.Value = 0
             OZ_PO_STELLEN.Value = 4
             OZ_IX_STELLEN.Value = 0
-        ElseIf telleRioStr(OMANZ.ActiveRow.Cells("ART").Value).Trim = "001232" Then
+        ElseIf iBSStr(OMANZ.ActiveRow.Cells("ART").Value).Trim = "001232" Then
             OZ_S5_STELLEN.Value = 0
             OZ_S4_STELLEN.Value = 0
             OZ_S3_STELLEN.Value = 1
@@ -403,7 +403,7 @@ Partial Class KABOZ111
 
         e.Layout.Override.ActiveCellAppearance.BackColor = Color.Tomato
         ' Translation runs last so it sees the captions set above.
-        GL.telleRioTranslate.telleRioTranslateGrid(OMANZ)
+        GL.iBSTranslate.iBSTranslateGrid(OMANZ)
 
     End Sub
 #End Region
@@ -447,7 +447,7 @@ Partial Class KABOZ111
         Return True
     End Function
 
-    Private Sub DB2UCBOInteger(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.telleRio.iBSuCombo)
+    Private Sub DB2UCBOInteger(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.iBS.iBSuCombo)
         ' DBNull gives "" through ToString, so a null field clears the combo. CInt on non-numeric
         ' text throws.
         If ue_dr.Item(ue_FeldName).ToString <> "" Then
@@ -456,7 +456,7 @@ Partial Class KABOZ111
             ue_UCBO.Value = Nothing
         End If
     End Sub
-    Private Sub DB2UNEDouble(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNEDouble(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
         If ue_dr.Item(ue_FeldName).ToString <> "" Then
             ' Nothing compared as a Double is 0, so a stored zero goes through the else branch and
             ' ends up as 0 anyway. Empty or null fields give 0 here, not Nothing as in

@@ -1,9 +1,9 @@
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports GL
 Imports Infragistics.Win.UltraWinGrid
 
 Partial Class KABPA218
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Writes _kos as the purchase price of item _snr in KASMAT, stamped with today's date. A
@@ -47,7 +47,7 @@ Partial Class KABPA218
         Try
             ' Only the first matching row is changed.
             dtKASMAT.Rows(0)("KPREIS") = _kos
-            dtKASMAT.Rows(0)("KPREIS_VOM") = telleRioDate(Date.Now)
+            dtKASMAT.Rows(0)("KPREIS_VOM") = iBSDate(Date.Now)
 
             daKASMAT.Update(dtKASMAT)
 
@@ -136,8 +136,8 @@ Partial Class KABPA218
                             ' Rewrites the cell in the fixed two-decimal format before reading it
                             ' back, so eko_neu is the rounded value the user sees, e.g. 12.345
                             ' becomes 12.35.
-                            EKANZ.ActiveRow.Cells("EKO").Value = telleRioDec(EKANZ.ActiveRow.Cells("EKO").Text).ToString("###,###,##0.00")
-                            Dim eko_neu As Decimal = telleRioDec(EKANZ.ActiveRow.Cells("EKO").Value)
+                            EKANZ.ActiveRow.Cells("EKO").Value = iBSDec(EKANZ.ActiveRow.Cells("EKO").Text).ToString("###,###,##0.00")
+                            Dim eko_neu As Decimal = iBSDec(EKANZ.ActiveRow.Cells("EKO").Value)
 
                             ' An unchanged price skips the database completely.
                             If eko_neu = eko_alt Then
@@ -146,7 +146,7 @@ Partial Class KABPA218
                                 ' Only the part before the first "-" is used, and it is passed as
                                 ' both lower and upper bound, so the query selects one cost type:
                                 ' "4100-Material" gives KA = '4100'.
-                                Dim LL() As String = telleRioStr(EKANZ.ActiveRow.Cells("KA_").Value).Trim.Split("-")
+                                Dim LL() As String = iBSStr(EKANZ.ActiveRow.Cells("KA_").Value).Trim.Split("-")
 
                                 'wenn ja, dann fragen ob alle Eintraege dieser KA sollen angaendert werden
                                 Dim cmdA2 As New Odbc.OdbcCommand
@@ -157,8 +157,8 @@ Partial Class KABPA218
                                         .CommandText = "SELECT * FROM KABEKT WHERE FIRMA = ? AND PROJEKT = ? AND (KA >= ? AND KA <= ?) ORDER BY NR"
                                         .Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
                                         .Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
-                                        .Parameters.Add("KA", Odbc.OdbcType.Char).Value = telleRioStr(LL(0)).Trim
-                                        .Parameters.Add("KA", Odbc.OdbcType.Char).Value = telleRioStr(LL(0)).Trim
+                                        .Parameters.Add("KA", Odbc.OdbcType.Char).Value = iBSStr(LL(0)).Trim
+                                        .Parameters.Add("KA", Odbc.OdbcType.Char).Value = iBSStr(LL(0)).Trim
                                         .CommandType = System.Data.CommandType.Text
                                         daKABEKT_UP.SelectCommand = cmdA2
                                         dtKABEKT_UP.Clear()
@@ -170,12 +170,12 @@ Partial Class KABPA218
                                         ' KaVon and KaBis.
                                         If dtKABEKT_UP.Rows.Count = 0 Then
                                             ASKText = ""
-                                            PutItemID(ASKText, "T0", "Kann die EKT's '" & telleRioStr(EKANZ.ActiveRow.Cells("BEZ").Value).Trim & "' nicht lesen!")
+                                            PutItemID(ASKText, "T0", "Kann die EKT's '" & iBSStr(EKANZ.ActiveRow.Cells("BEZ").Value).Trim & "' nicht lesen!")
                                             PutItemID(ASKText, "T1", "")
                                             PutItemID(ASKText, "T2", "Kostenart Von: " & KaVon)
                                             PutItemID(ASKText, "T3", "Kostenart Bis: " & KaBis)
                                             PutItemID(ASKText, "T4", "")
-                                            PutItemID(ASKText, "T5", "Tip: Stellen Sie die Anzeige um auf die entsprechende Kostenart, z.B. '" & telleRioStr(EKANZ.ActiveRow.Cells("KA_").Value).Trim & "'")
+                                            PutItemID(ASKText, "T5", "Tip: Stellen Sie die Anzeige um auf die entsprechende Kostenart, z.B. '" & iBSStr(EKANZ.ActiveRow.Cells("KA_").Value).Trim & "'")
                                             PutItemID(ASKText, "B0", "OK")
                                             PutItemID(ASKText, "B1", "")
                                             PutItemID(ASKText, "B2", "")
@@ -225,12 +225,12 @@ Partial Class KABPA218
                                 ' Select, so the cursor still moves to the next row.
                                 If DollarStatus = 1 Then
                                 Else
-                                    EKANZ.ActiveRow.Cells("EKO").Value = telleRioDec(eko_alt).ToString("###,###,##0.00")
+                                    EKANZ.ActiveRow.Cells("EKO").Value = iBSDec(eko_alt).ToString("###,###,##0.00")
                                     Exit Select
                                 End If
 
-                                Dim kos_neu As Decimal = telleRioDec(EKANZ.ActiveRow.Cells("EKO").Value)
-                                Dim snr_neu As String = telleRioStr(EKANZ.ActiveRow.Cells("SNR").Value).Trim
+                                Dim kos_neu As Decimal = iBSDec(EKANZ.ActiveRow.Cells("EKO").Value)
+                                Dim snr_neu As String = iBSStr(EKANZ.ActiveRow.Cells("SNR").Value).Trim
                                 Dim ii As Integer = 0
 
                                 ' A new price of zero never overwrites entries; the update still
@@ -238,7 +238,7 @@ Partial Class KABPA218
                                 If kos_neu = 0 Then
                                 Else
                                     For i = 0 To dtKABEKT_UP.Rows.Count - 1
-                                        Dim KOS As Decimal = telleRioDec(dtKABEKT_UP.Rows(i)("KOS"))
+                                        Dim KOS As Decimal = iBSDec(dtKABEKT_UP.Rows(i)("KOS"))
                                         ' Entries already at the new price are neither written nor
                                         ' counted.
                                         If KOS = kos_neu Then
@@ -246,7 +246,7 @@ Partial Class KABPA218
                                         Else
 
                                             'nur die angefaste KA updaten
-                                            If telleRioStr(dtKABEKT_UP.Rows(i)("KA")).Trim >= KaVon And telleRioStr(dtKABEKT_UP.Rows(i)("KA")).Trim <= KaBis Then
+                                            If iBSStr(dtKABEKT_UP.Rows(i)("KA")).Trim >= KaVon And iBSStr(dtKABEKT_UP.Rows(i)("KA")).Trim <= KaBis Then
                                                 dtKABEKT_UP.Rows(i)("KOS") = kos_neu
                                                 ii = ii + 1
                                             End If
@@ -351,7 +351,7 @@ Partial Class KABPA218
             ' Any other double-click on an EKT row hands its OZ_ value over in POSUCH_OZ and ends
             ' via L_ENDE.
             If EKANZ.ActiveRow.Cells("ART").Value = "EKT" Then
-                POSUCH_OZ = telleRioStr(EKANZ.ActiveRow.Cells("OZ_").Value)
+                POSUCH_OZ = iBSStr(EKANZ.ActiveRow.Cells("OZ_").Value)
                 L_ENDE()
                 Exit Sub
             End If

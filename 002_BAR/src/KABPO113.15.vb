@@ -1,7 +1,7 @@
 Imports GL
 
 Partial Friend Class KABPO113
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 
 #Region "Read RO"
@@ -86,7 +86,7 @@ Partial Friend Class KABPO113
                         intSNR = CNT Mod 1000
                     End If
                     If intSNR = 0 And CNT > 0 Then
-                        MyBase.telleRio_SetStatusText("Einlesen der Positionen ['" & CNT & "' von'" & dtKABPOS_REF.Rows.Count & "'] aktiv...")
+                        MyBase.iBS_SetStatusText("Einlesen der Positionen ['" & CNT & "' von'" & dtKABPOS_REF.Rows.Count & "'] aktiv...")
                         Me.Refresh()
                     End If
 
@@ -94,7 +94,7 @@ Partial Friend Class KABPO113
                     Dim intCntRows As Integer = dtKABPOS_REF.Rows.Count
 
 
-                    Dim strOZ As String = telleRioStr(dtKABPOS_REF.Rows(CNT).Item("OZ"))
+                    Dim strOZ As String = iBSStr(dtKABPOS_REF.Rows(CNT).Item("OZ"))
                     ' KAS113_LSHIFT_REF overwrites the REF_ level fields, REF_POS, REF_IND and
                     ' REF_DROZ for each row, so they only hold the row just read.
                     Call KAS113_LSHIFT_REF(strOZ,
@@ -104,13 +104,13 @@ Partial Friend Class KABPO113
                     ' A row without a position part is a level heading and shows only its text,
                     ' with CR/LF turned into spaces to keep the grid cell on one line.
                     If REF_POS = "" Then
-                        row.Item("KURZ") = telleRioStr(dtKABPOS_REF.Rows(CNT).Item("TEXT")).Trim.Replace(Chr(13) & Chr(10), " ")
+                        row.Item("KURZ") = iBSStr(dtKABPOS_REF.Rows(CNT).Item("TEXT")).Trim.Replace(Chr(13) & Chr(10), " ")
                     Else
                         ' Positions prefix quantity and unit, e.g. "[1,234.500 m3] · text", using
                         ' the current culture's separators.
-                        row.Item("KURZ") = "[" & telleRioDec(dtKABPOS_REF.Rows(CNT).Item("LV_MENGE")).ToString("###,###,##0.000") & " " & telleRioStr(dtKABPOS_REF.Rows(CNT).Item("DIM")).Trim & "] · " & telleRioStr(dtKABPOS_REF.Rows(CNT).Item("TEXT")).Trim.Replace(Chr(13) & Chr(10), " ")
+                        row.Item("KURZ") = "[" & iBSDec(dtKABPOS_REF.Rows(CNT).Item("LV_MENGE")).ToString("###,###,##0.000") & " " & iBSStr(dtKABPOS_REF.Rows(CNT).Item("DIM")).Trim & "] · " & iBSStr(dtKABPOS_REF.Rows(CNT).Item("TEXT")).Trim.Replace(Chr(13) & Chr(10), " ")
                     End If
-                    row.Item("PRNR") = telleRioStr(dtKABPOS_REF.Rows(CNT).Item("PROJEKT")).Trim
+                    row.Item("PRNR") = iBSStr(dtKABPOS_REF.Rows(CNT).Item("PROJEKT")).Trim
                 Next
                 ' While rltre is False, L_RO_TREE returns to this flat list instead of building a
                 ' tree.
@@ -167,7 +167,7 @@ Partial Friend Class KABPO113
                         intPRS = CNT Mod 1000
                     End If
                     If intPRS = 0 And CNT > 0 Then
-                        MyBase.telleRio_SetStatusText("Einlesen der Positionen ['" & CNT & "' von'" & dtKABPOS_REF.Rows.Count & "'] aktiv...")
+                        MyBase.iBS_SetStatusText("Einlesen der Positionen ['" & CNT & "' von'" & dtKABPOS_REF.Rows.Count & "'] aktiv...")
                         Me.Refresh()
                     End If
 
@@ -175,17 +175,17 @@ Partial Friend Class KABPO113
                     Dim intCntRows As Integer = dtKABPOS_REF.Rows.Count
 
 
-                    Dim strOZ As String = telleRioStr(dtKABPOS_REF.Rows(CNT).Item("OZ"))
+                    Dim strOZ As String = iBSStr(dtKABPOS_REF.Rows(CNT).Item("OZ"))
                     Call KAS113_LSHIFT_REF(strOZ,
                            REF_OZST5, REF_OZST4, REF_OZST3, REF_OZST2, REF_OZST1, REF_OZPOS, REF_OZIND,
                            REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST1, REF_POS, REF_IND, REF_DROZ)
                     row.Item("DROZ") = REF_DROZ
                     If REF_POS = "" Then
-                        row.Item("KURZ") = telleRioStr(dtKABPOS_REF.Rows(CNT).Item("TEXT")).Trim.Replace(Chr(13) & Chr(10), " ")
+                        row.Item("KURZ") = iBSStr(dtKABPOS_REF.Rows(CNT).Item("TEXT")).Trim.Replace(Chr(13) & Chr(10), " ")
                     Else
-                        row.Item("KURZ") = "[" & telleRioDec(dtKABPOS_REF.Rows(CNT).Item("LV_MENGE")).ToString("###,###,##0.000") & " " & telleRioStr(dtKABPOS_REF.Rows(CNT).Item("DIM")).Trim & "] · " & telleRioStr(dtKABPOS_REF.Rows(CNT).Item("TEXT")).Trim.Replace(Chr(13) & Chr(10), " ")
+                        row.Item("KURZ") = "[" & iBSDec(dtKABPOS_REF.Rows(CNT).Item("LV_MENGE")).ToString("###,###,##0.000") & " " & iBSStr(dtKABPOS_REF.Rows(CNT).Item("DIM")).Trim & "] · " & iBSStr(dtKABPOS_REF.Rows(CNT).Item("TEXT")).Trim.Replace(Chr(13) & Chr(10), " ")
                     End If
-                    row.Item("PRNR") = telleRioStr(dtKABPOS_REF.Rows(CNT).Item("PROJEKT")).Trim
+                    row.Item("PRNR") = iBSStr(dtKABPOS_REF.Rows(CNT).Item("PROJEKT")).Trim
                 Next
 
                 rltre = False
@@ -220,7 +220,7 @@ Partial Friend Class KABPO113
             Exit Sub
         End If
 
-        Call MyBase.telleRio_SetStatusText("Einlesen Referenzpositionen aktiv...")
+        Call MyBase.iBS_SetStatusText("Einlesen Referenzpositionen aktiv...")
         Me.Refresh()
 
         ' The tree is built only when rltre is True and the range view is off; otherwise the flat
@@ -272,13 +272,13 @@ Partial Friend Class KABPO113
                 Exit Sub
             End If
 
-            REF_OZST5 = telleRioInt(dtKABPRO.Rows(0).Item("OZ_S5_STELLEN"))
-            REF_OZST4 = telleRioInt(dtKABPRO.Rows(0).Item("OZ_S4_STELLEN"))
-            REF_OZST3 = telleRioInt(dtKABPRO.Rows(0).Item("OZ_S3_STELLEN"))
-            REF_OZST2 = telleRioInt(dtKABPRO.Rows(0).Item("OZ_S2_STELLEN"))
-            REF_OZST1 = telleRioInt(dtKABPRO.Rows(0).Item("OZ_S1_STELLEN"))
-            REF_OZPOS = telleRioInt(dtKABPRO.Rows(0).Item("OZ_PO_STELLEN"))
-            REF_OZIND = telleRioInt(dtKABPRO.Rows(0).Item("OZ_IX_STELLEN"))
+            REF_OZST5 = iBSInt(dtKABPRO.Rows(0).Item("OZ_S5_STELLEN"))
+            REF_OZST4 = iBSInt(dtKABPRO.Rows(0).Item("OZ_S4_STELLEN"))
+            REF_OZST3 = iBSInt(dtKABPRO.Rows(0).Item("OZ_S3_STELLEN"))
+            REF_OZST2 = iBSInt(dtKABPRO.Rows(0).Item("OZ_S2_STELLEN"))
+            REF_OZST1 = iBSInt(dtKABPRO.Rows(0).Item("OZ_S1_STELLEN"))
+            REF_OZPOS = iBSInt(dtKABPRO.Rows(0).Item("OZ_PO_STELLEN"))
+            REF_OZIND = iBSInt(dtKABPRO.Rows(0).Item("OZ_IX_STELLEN"))
 
         Catch exc As Exception
             Dim st As New System.Diagnostics.StackTrace()
@@ -393,12 +393,12 @@ Partial Friend Class KABPO113
                     intSNR = CNT Mod 1000
                 End If
                 If intSNR = 0 And CNT > 0 Then
-                    MyBase.telleRio_SetStatusText("Einlesen der Referenzpositionen ['" & CNT & "' von'" & dtKABPOS_REF.Rows.Count & "'] aktiv...")
+                    MyBase.iBS_SetStatusText("Einlesen der Referenzpositionen ['" & CNT & "' von'" & dtKABPOS_REF.Rows.Count & "'] aktiv...")
                     Me.Refresh()
                 End If
 
-                STMP_OZ = telleRioStr(dtKABPOS_REF.Rows(CNT).Item("OZ"))
-                TX_OZ = telleRioStr(dtKABPOS_REF.Rows(CNT).Item("TEXT")).Trim.Replace(Chr(13) & Chr(10), " ")
+                STMP_OZ = iBSStr(dtKABPOS_REF.Rows(CNT).Item("OZ"))
+                TX_OZ = iBSStr(dtKABPOS_REF.Rows(CNT).Item("TEXT")).Trim.Replace(Chr(13) & Chr(10), " ")
 
                 Call KAS113_LSHIFT_REF(STMP_OZ,
                    REF_OZST5, REF_OZST4, REF_OZST3, REF_OZST2, REF_OZST1, REF_OZPOS, REF_OZIND,
@@ -410,8 +410,8 @@ Partial Friend Class KABPO113
 
                 If REF_POS <> "" Then
                     hROKURZ = REF_DROZ & " · " &
-                          "[" & telleRioDec(dtKABPOS_REF.Rows(CNT).Item("LV_MENGE")).ToString("###,###,##0.000") &
-                          " " & telleRioStr(dtKABPOS_REF.Rows(CNT).Item("DIM")).Trim & "] · " &
+                          "[" & iBSDec(dtKABPOS_REF.Rows(CNT).Item("LV_MENGE")).ToString("###,###,##0.000") &
+                          " " & iBSStr(dtKABPOS_REF.Rows(CNT).Item("DIM")).Trim & "] · " &
                           TX_OZ
                     ' String comparison with Nothing is also true for "", so an empty index gives
                     ' the plain position key. Otherwise the key is position "_" index.

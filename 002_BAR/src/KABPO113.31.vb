@@ -2,7 +2,7 @@ Imports GL
 Imports Infragistics.Win
 
 Partial Friend Class KABPO113
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 #Region "TAB"
     ''' <summary>
     ''' Sets tab stops for three input modes: tsdd_RF_1, tsdd_RF_2, or neither. Fields a mode does
@@ -130,7 +130,7 @@ Partial Friend Class KABPO113
         LV_MENGE.Appearance.ForeColor = FARBE_AKT_V
         LV_MENGE.Appearance.BackColor = FARBE_AKT_H
 
-        Me.telleRio_SetStatusText("LV Menge der Position")
+        Me.iBS_SetStatusText("LV Menge der Position")
         Refresh()
 
         ' The first field entered while ebene is 1 moves the form to ebene 2 and calls L_SCHALTEN
@@ -170,19 +170,19 @@ Partial Friend Class KABPO113
     Private Sub LV_MENGE_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LV_MENGE.Leave
         ' The value is reformatted to three decimals with the current culture's grouping. For
         ' example, 1234.5 becomes "1,234.500" in en-US, and zero becomes "0.000".
-        LV_MENGE.Value = telleRioDec(LV_MENGE.Value).ToString("###,###,##0.000")
+        LV_MENGE.Value = iBSDec(LV_MENGE.Value).ToString("###,###,##0.000")
 
         LV_MENGE.Appearance.ForeColor = FARBE_WIF_V
         LV_MENGE.Appearance.BackColor = FARBE_WIF_H
 
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
     End Sub
     Private Sub LFNR_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LFNR.Enter
         LFNR.Appearance.ForeColor = FARBE_AKT_V
         LFNR.Appearance.BackColor = FARBE_AKT_H
 
-        Me.telleRio_SetStatusText("Geben Sie hier die laufende Nummer zum Kopieren aus dem aktuellen Projekt ein.")
+        Me.iBS_SetStatusText("Geben Sie hier die laufende Nummer zum Kopieren aus dem aktuellen Projekt ein.")
         Refresh()
 
         If ebene = 1 Then
@@ -210,22 +210,22 @@ Partial Friend Class KABPO113
         LFNR.Appearance.ForeColor = FARBE_WIF_V
         LFNR.Appearance.BackColor = FARBE_WIF_H
 
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
 
         ' A running number of 0 copies nothing and only empties the field.
-        If telleRioInt(LFNR.Value) = 0 Then
+        If iBSInt(LFNR.Value) = 0 Then
             LFNR.Value = "" : Exit Sub
         End If
 
         Try
             ' The running number starts at 1 while grid rows start at 0, so entering 5 reads the
             ' OZ of row 4. A number past the last row throws and ends up in the message below.
-            OZ_REF = OZANZ.Rows(telleRioInt(LFNR.Value) - 1).Cells("OZ").Value
+            OZ_REF = OZANZ.Rows(iBSInt(LFNR.Value) - 1).Cells("OZ").Value
             PROJEKT_REF = PROJEKT_NR
         Catch ex As Exception
             ASKText = ""
-            PutItemID(ASKText, "T0", "Die Position mit der laufenden Nummer '" & telleRioInt(LFNR.Value) & "' ist nicht vorhanden!")
+            PutItemID(ASKText, "T0", "Die Position mit der laufenden Nummer '" & iBSInt(LFNR.Value) & "' ist nicht vorhanden!")
             PutItemID(ASKText, "T1", "")
             PutItemID(ASKText, "T2", "")
             PutItemID(ASKText, "T3", "")
@@ -293,7 +293,7 @@ Partial Friend Class KABPO113
         H_ME.Appearance.ForeColor = FARBE_AKT_V
         H_ME.Appearance.BackColor = FARBE_AKT_H
 
-        Me.telleRio_SetStatusText("Mengeneinheit der Position")
+        Me.iBS_SetStatusText("Mengeneinheit der Position")
         Refresh()
 
         If ebene = 1 Then
@@ -318,7 +318,7 @@ Partial Friend Class KABPO113
         H_ME.Appearance.ForeColor = FARBE_ANZ_V
         H_ME.Appearance.BackColor = FARBE_ANZ_H
 
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
 
         ' Both options are checked in turn, so if both are set, lower case wins.
@@ -329,13 +329,13 @@ Partial Friend Class KABPO113
         ' A number typed into the unit field is read as a KZ_ME code and replaced by that row's
         ' unit text. For example, 3 shows the ME of the row whose KZ_ME is 3. Text that gives 0 is
         ' kept as typed.
-        Dim NEUME_KZ As Integer = telleRioInt(H_ME.Text)
+        Dim NEUME_KZ As Integer = iBSInt(H_ME.Text)
         If NEUME_KZ = 0 Then
             Exit Sub
         Else
             For Each ROW As UltraWinGrid.UltraGridRow In H_ME.Rows
-                If telleRioInt(ROW.Cells("KZ_ME").Value) = NEUME_KZ Then
-                    H_ME.Text = telleRioStr(ROW.Cells("ME").Value).Trim
+                If iBSInt(ROW.Cells("KZ_ME").Value) = NEUME_KZ Then
+                    H_ME.Text = iBSStr(ROW.Cells("ME").Value).Trim
                     Exit Sub
                 End If
             Next
@@ -365,7 +365,7 @@ Partial Friend Class KABPO113
     Private Sub DD_PA_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DD_PA.Enter
         DD_PA.Appearance.ForeColor = FARBE_AKT_V
         DD_PA.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Positionsart der Position")
+        iBS_SetStatusText("Positionsart der Position")
         Refresh()
 
         If ebene = 1 Then
@@ -399,7 +399,7 @@ Partial Friend Class KABPO113
         DD_PA.Appearance.ForeColor = FARBE_ANZ_V
         DD_PA.Appearance.BackColor = FARBE_ANZ_H
 
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
 
     End Sub
@@ -413,7 +413,7 @@ Partial Friend Class KABPO113
         H_TEXT.Appearance.ForeColor = FARBE_AKT_V
         H_TEXT.Appearance.BackColor = FARBE_AKT_H
 
-        Me.telleRio_SetStatusText("Kurztext der Position")
+        Me.iBS_SetStatusText("Kurztext der Position")
         Refresh()
 
         If ebene = 1 Then
@@ -458,21 +458,21 @@ Partial Friend Class KABPO113
             ASK()
         Else
             ' For example, 200 characters typed gives "noch 55 Zeichen".
-            telleRio_SetStatusText("Es können noch " & 255 - H_TEXT.TextLength & " Zeichen eingegeben werden [" & H_TEXT.TextLength & " Zeichen bisher].")
+            iBS_SetStatusText("Es können noch " & 255 - H_TEXT.TextLength & " Zeichen eingegeben werden [" & H_TEXT.TextLength & " Zeichen bisher].")
         End If
     End Sub
     Private Sub H_TEXT_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles H_TEXT.Leave
         H_TEXT.Appearance.ForeColor = FARBE_ANZ_V
         H_TEXT.Appearance.BackColor = FARBE_ANZ_H
 
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
     End Sub
 
     Private Sub DD_PAneu_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DD_PAneu.Enter
         DD_PAneu.ForeColor = FARBE_AKT_V
         DD_PAneu.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Positionsart der Position")
+        iBS_SetStatusText("Positionsart der Position")
         Refresh()
 
         If ebene = 1 Then

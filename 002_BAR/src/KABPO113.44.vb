@@ -1,4 +1,4 @@
-Imports CYLARIA.ENTW.iBS.GL.UFModule
+Imports GL.UFModule
 Imports CYLARIA.ENTW.iBS
 Imports combit.ListLabel27
 Imports Infragistics.Win.UltraWinGrid

@@ -150,7 +150,7 @@ Partial Friend Class KABPO113
     '########################################################################
     'GL-Wert - Private
     '########################################################################
-    Private iBSDruck As GL.iBSDruck
+    Private iBSDruck As GL.telleRioDruck
 
     '###########################################################
     'POX-Farben - Wert

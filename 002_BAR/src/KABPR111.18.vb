@@ -10,7 +10,7 @@ Imports Infragistics.Win.UltraWinEditors
 Imports System.Data.Odbc
 
 Partial Friend Class KABPR111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
     '******************************************************************************************
     '*** Parameter
     '******************************************************************************************
@@ -107,10 +107,10 @@ Partial Friend Class KABPR111
         '***
         '*** FIRMA-WECHSEL (Vollversion)
         '***
-        If telleRioInt(proArray(0)) <> AppVar.FIRMA Then
+        If GL.GLModule.iBSInt(proArray(0)) <> AppVar.FIRMA Then
             ' Set before the query because the command parameter reads the new company number from
             ' AppVar.
-            AppVar.FIRMA = telleRioInt(proArray(0))
+            AppVar.FIRMA = GL.GLModule.iBSInt(proArray(0))
             Dim cmdGLFIRMA = New OdbcCommand
             Try
                 cmdGLFIRMA.Parameters.Clear()
@@ -124,7 +124,7 @@ Partial Friend Class KABPR111
                 daGLFIRMA.Fill(dtGLFIRMA)
                 ' With no GLFIRMA row for the number, BEZ_FIRMA keeps the previous company's name.
                 If dtGLFIRMA.Rows.Count > 0 Then
-                    AppVar.BEZ_FIRMA = telleRioStr(dtGLFIRMA.Rows(0).Item("BEZ1")).Trim
+                    AppVar.BEZ_FIRMA = GL.GLModule.iBSStr(dtGLFIRMA.Rows(0).Item("BEZ1")).Trim
                 End If
             Catch ex As Exception
                 Dim objFM As GL.Fehlermeldung
@@ -139,7 +139,7 @@ Partial Friend Class KABPR111
         End If
         '***
         '*** ANZ_PRO setzen 
-        L_ANZ_PRO(telleRioStr(proArray(1)).Trim)
+        L_ANZ_PRO(GL.GLModule.iBSStr(proArray(1)).Trim)
        
 
         '***
@@ -166,7 +166,7 @@ Partial Friend Class KABPR111
             Try
                 ' Substring match on the project number, so the first row whose text contains it
                 ' is highlighted and the loop stops there.
-                If telleRioStr(PVANZ.Rows(i).Cells("PRO").Value).Trim.IndexOf(BAR_Global.PROJEKT_NR) >= 0 Then
+                If GL.GLModule.iBSStr(PVANZ.Rows(i).Cells("PRO").Value).Trim.IndexOf(BAR_Global.PROJEKT_NR) >= 0 Then
                     PVANZ.Rows(i).Activated = True
                     PVANZ.Rows(i).Selected = True
                     Exit For
@@ -181,7 +181,7 @@ Partial Friend Class KABPR111
 
         ' Remembers the resized height so InitializeLayout can use it as the default row height;
         ' skipped while StartMerker is set.
-        PVANZ_ZH = telleRioInt(PVANZ.Rows(0).Height)
+        PVANZ_ZH = GL.GLModule.iBSInt(PVANZ.Rows(0).Height)
 
     End Sub
     Private Sub PVANZ_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PVANZ.MouseMove
@@ -372,7 +372,7 @@ Partial Friend Class KABPR111
         End Try
 
         ' Translation runs after the captions are set so it works on the final header texts.
-        GL.telleRioTranslate.telleRioTranslateGrid(Me.PVANZ)
+        GL.iBSTranslate.iBSTranslateGrid(Me.PVANZ)
 
 
     End Sub
@@ -446,8 +446,8 @@ Partial Friend Class KABPR111
         '***
         '*** FIRMA-WECHSEL (Vollversion)
         '***
-        If telleRioInt(proArray(0)) <> AppVar.FIRMA Then
-            AppVar.FIRMA = telleRioInt(proArray(0))
+        If GL.GLModule.iBSInt(proArray(0)) <> AppVar.FIRMA Then
+            AppVar.FIRMA = GL.GLModule.iBSInt(proArray(0))
             Dim cmdGLFIRMA = New OdbcCommand
             Try
                 cmdGLFIRMA.Parameters.Clear()
@@ -460,7 +460,7 @@ Partial Friend Class KABPR111
                 dtGLFIRMA.Clear()
                 daGLFIRMA.Fill(dtGLFIRMA)
                 If dtGLFIRMA.Rows.Count > 0 Then
-                    AppVar.BEZ_FIRMA = telleRioStr(dtGLFIRMA.Rows(0).Item("BEZ1")).Trim
+                    AppVar.BEZ_FIRMA = GL.GLModule.iBSStr(dtGLFIRMA.Rows(0).Item("BEZ1")).Trim
                 End If
             Catch ex As Exception
                 Dim objFM As GL.Fehlermeldung
@@ -473,7 +473,7 @@ Partial Friend Class KABPR111
         End If
         '***
         '*** ANZ_PRO setzen 
-        L_ANZ_PRO(telleRioStr(proArray(1)).Trim)
+        L_ANZ_PRO(GL.GLModule.iBSStr(proArray(1)).Trim)
 
 
         '***
@@ -496,7 +496,7 @@ Partial Friend Class KABPR111
 
         For i As Integer = 0 To PVANZ_alt.Rows.Count - 1
             Try
-                If telleRioStr(PVANZ_alt.Rows(i).Cells("PRO").Value).Trim.IndexOf(BAR_Global.PROJEKT_NR) >= 0 Then
+                If GL.GLModule.iBSStr(PVANZ_alt.Rows(i).Cells("PRO").Value).Trim.IndexOf(BAR_Global.PROJEKT_NR) >= 0 Then
                     PVANZ_alt.Rows(i).Activated = True
                     PVANZ_alt.Rows(i).Selected = True
                     Exit For
@@ -511,7 +511,7 @@ Partial Friend Class KABPR111
 
         ' Shares PVANZ_ZH with the PVANZ grid, so a resize in either grid sets the default height
         ' for both.
-        PVANZ_ZH = telleRioInt(PVANZ_alt.Rows(0).Height)
+        PVANZ_ZH = GL.GLModule.iBSInt(PVANZ_alt.Rows(0).Height)
 
     End Sub
     Private Sub PVANZ_alt_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PVANZ_alt.MouseMove

@@ -1,7 +1,7 @@
 Imports System.Data.Odbc
 Imports System.IO
 Imports GL
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports System.Drawing.Printing
 
 Imports Ionic.Zip
@@ -11,7 +11,7 @@ Imports Infragistics.Win.UltraWinEditors
 Imports Infragistics.Win
 
 Partial Class KABPR111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ' DB - Connection
 
@@ -76,7 +76,7 @@ Partial Class KABPR111
 
                     cmd.Connection = cnnPGMDBIBS
                     cmd.CommandText = "SELECT * FROM GLFIRMA WHERE FIRMA = ?"
-                    cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = GLModule.telleRioInt(dtADFAUSER.Rows(i).Item("FIRMA"))
+                    cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = GLModule.iBSInt(dtADFAUSER.Rows(i).Item("FIRMA"))
                     cmd.CommandType = CommandType.Text
 
                     ' The adapter's select command is replaced on each pass, so daGLFIRMA only
@@ -88,8 +88,8 @@ Partial Class KABPR111
                     daGLFIRMA.Fill(dtGLFIRMA)
 
                     If dtGLFIRMA.Rows.Count > 0 Then
-                        FIRMA = GLModule.telleRioInt(dtGLFIRMA.Rows(0).Item("FIRMA"))
-                        BEZ = GLModule.telleRioStr(dtGLFIRMA.Rows(0).Item("BEZ1")).Trim
+                        FIRMA = GLModule.iBSInt(dtGLFIRMA.Rows(0).Item("FIRMA"))
+                        BEZ = GLModule.iBSStr(dtGLFIRMA.Rows(0).Item("BEZ1")).Trim
 
                         ' Firmenliste
                         tscb_FIRMA.Items.Add(FIRMA & " - " & BEZ)
@@ -122,7 +122,7 @@ Partial Class KABPR111
         For j = 0 To dtADFAUSER.Rows.Count - 1
             Try
                 Dim x() As String = Me.tscb_FIRMA.ComboBox.Items(j).split("-")
-                If GLModule.telleRioInt(x(0)) = AppVar.FIRMA Then
+                If GLModule.iBSInt(x(0)) = AppVar.FIRMA Then
                     ' Setting Text raises tscb_FIRMA_TextChanged, which switches the company
                     ' unless StartMerker is set.
                     Me.tscb_FIRMA.Text = Me.tscb_FIRMA.ComboBox.Items(j)
@@ -151,10 +151,10 @@ Partial Class KABPR111
         TX = Me.tscb_FIRMA.Text.Split("-")
 
         Try
-            AppVar.FIRMA = GLModule.telleRioInt(TX(0))
-            AppVar.BEZ_FIRMA = GLModule.telleRioStr(TX(1)).Trim
+            AppVar.FIRMA = GLModule.iBSInt(TX(0))
+            AppVar.BEZ_FIRMA = GLModule.iBSStr(TX(1)).Trim
         Catch ex As Exception
-            AppVar.BEZ_FIRMA = GLModule.telleRioStr(TX(2)).Trim
+            AppVar.BEZ_FIRMA = GLModule.iBSStr(TX(2)).Trim
         End Try
 
         L_FIRMENWECHSEL()
@@ -166,7 +166,7 @@ Partial Class KABPR111
     ''' mode, and resets the selected project to "0".
     ''' </summary>
     Private Sub L_FIRMENWECHSEL()
-        telleRio_SetStatusText("Firmenwechsel...")
+        iBS_SetStatusText("Firmenwechsel...")
         ' Repaints before the blocking database work so the status text is visible.
         Me.Refresh()
         Cursor.Current = Cursors.WaitCursor
@@ -283,25 +283,25 @@ Partial Class KABPR111
                 ST_FIRMA = AppVar.FIRMA
                 UV_FIRMA = AppVar.FIRMA
             Else
-                PR_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("PR_FIRMA")))
-                SD_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("SD_FIRMA")))
-                MA_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("MA_FIRMA")))
-                KT_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("KT_FIRMA")))
-                FA_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("FA_FIRMA")))
-                US_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("US_FIRMA")))
-                EH_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("EH_FIRMA")))
-                ZB_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("ZB_FIRMA")))
-                PA_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("PA_FIRMA")))
-                KA_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("KA_FIRMA")))
-                GE_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("GE_FIRMA")))
-                LO_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("LO_FIRMA")))
-                TL_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("TL_FIRMA")))
-                GW_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("GW_FIRMA")))
-                ST_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("ST_FIRMA")))
-                UV_FIRMA = GLModule.telleRioInt((dtKASFIT.Rows(0).Item("UV_FIRMA")))
+                PR_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("PR_FIRMA")))
+                SD_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("SD_FIRMA")))
+                MA_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("MA_FIRMA")))
+                KT_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("KT_FIRMA")))
+                FA_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("FA_FIRMA")))
+                US_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("US_FIRMA")))
+                EH_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("EH_FIRMA")))
+                ZB_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("ZB_FIRMA")))
+                PA_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("PA_FIRMA")))
+                KA_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("KA_FIRMA")))
+                GE_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("GE_FIRMA")))
+                LO_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("LO_FIRMA")))
+                TL_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("TL_FIRMA")))
+                GW_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("GW_FIRMA")))
+                ST_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("ST_FIRMA")))
+                UV_FIRMA = GLModule.iBSInt((dtKASFIT.Rows(0).Item("UV_FIRMA")))
                 ' An empty BAUAKTE in KASFIT falls back to the global KAVOR row (PROGRAMM
                 ' "GLOBAL", BENUTZER "ALLE").
-                If GLModule.telleRioStr(dtKASFIT.Rows(0).Item("BAUAKTE")).Trim = "" Then
+                If GLModule.iBSStr(dtKASFIT.Rows(0).Item("BAUAKTE")).Trim = "" Then
                     Dim cmdBAK As New OdbcCommand()
 
                     Try
@@ -322,7 +322,7 @@ Partial Class KABPR111
                         ' If the global row is missing, Rows(0) throws and is swallowed, so
                         ' BAUAKTE and GB_BAK keep their previous values.
                         Dim DRVOR As String = dtKAVOR.Rows(0).Item("DRVOR")
-                        BAUAKTE = GLModule.telleRioStr(GetItemID(DRVOR, "BAUAKTE")).Trim
+                        BAUAKTE = GLModule.iBSStr(GetItemID(DRVOR, "BAUAKTE")).Trim
                         GB_BAK.Text = "Bauakte: " & BAUAKTE
                     Catch ex As Exception
                     Finally
@@ -331,7 +331,7 @@ Partial Class KABPR111
                         End If
                     End Try
                 Else
-                    BAUAKTE = GLModule.telleRioStr(dtKASFIT.Rows(0).Item("BAUAKTE")).Trim
+                    BAUAKTE = GLModule.iBSStr(dtKASFIT.Rows(0).Item("BAUAKTE")).Trim
                     GB_BAK.Text = "Bauakte: " & BAUAKTE
                 End If
             End If
@@ -421,7 +421,7 @@ Partial Class KABPR111
         WV.Columns.Add("TEXT", GetType(String))
 
         Dim DATUM As String
-        DATUM = GLModule.telleRioDate(DateTime.Today)
+        DATUM = GLModule.iBSDate(DateTime.Today)
         Dim ANZ As Integer = 0
         Dim TXT As String = ""
         Dim BIETER As String = ""
@@ -438,15 +438,15 @@ Partial Class KABPR111
             If tsm_ANZ_LI.Checked Or tsm_ANZ_GR.Checked Then
                 Dim row As UltraGridRow
                 For Each row In PRANZ.Rows
-                    If GLModule.telleRioStr(row.Cells("NUMMER").Value).Trim = GLModule.telleRioStr(dtKABPRI.Rows(i).Item("PROJEKT")).Trim Then
-                        BIETER = GLModule.telleRioStr(dtKABPRI.Rows(i).Item("BIETER")).Trim
-                        TXT = GLModule.telleRioStr(dtKABPRI.Rows(i).Item("KOMMENTAR")).Trim
-                        WV.Rows.Add(GLModule.telleRioStr(row.Cells("NUMMER").Value).Trim & "-" & GLModule.telleRioStr(row.Cells("KUBEZ1").Value).Trim & "-->" & BIETER & "-->" & TXT)
+                    If GLModule.iBSStr(row.Cells("NUMMER").Value).Trim = GLModule.iBSStr(dtKABPRI.Rows(i).Item("PROJEKT")).Trim Then
+                        BIETER = GLModule.iBSStr(dtKABPRI.Rows(i).Item("BIETER")).Trim
+                        TXT = GLModule.iBSStr(dtKABPRI.Rows(i).Item("KOMMENTAR")).Trim
+                        WV.Rows.Add(GLModule.iBSStr(row.Cells("NUMMER").Value).Trim & "-" & GLModule.iBSStr(row.Cells("KUBEZ1").Value).Trim & "-->" & BIETER & "-->" & TXT)
                         Exit For
                     End If
                 Next
             Else
-                WV.Rows.Add(GLModule.telleRioStr(GLModule.telleRioStr(dtKABPRI.Rows(i).Item("PROJEKT")).Trim & "-->" & GLModule.telleRioStr(dtKABPRI.Rows(i).Item("KOMMENTAR")).Trim))
+                WV.Rows.Add(GLModule.iBSStr(GLModule.iBSStr(dtKABPRI.Rows(i).Item("PROJEKT")).Trim & "-->" & GLModule.iBSStr(dtKABPRI.Rows(i).Item("KOMMENTAR")).Trim))
             End If
 
 
@@ -530,25 +530,25 @@ Partial Class KABPR111
 
             ' A flag is on only when its value is exactly "T" after trimming. Any other value
             ' switches it off.
-            If GLModule.telleRioStr(GetItemID(DRVOR, "KAL")).Trim = "T" Then
+            If GLModule.iBSStr(GetItemID(DRVOR, "KAL")).Trim = "T" Then
                 FM_KAL = True
             Else
                 FM_KAL = False
             End If
 
-            If GLModule.telleRioStr(GetItemID(DRVOR, "AUS")).Trim = "T" Then
+            If GLModule.iBSStr(GetItemID(DRVOR, "AUS")).Trim = "T" Then
                 FM_AUS = True
             Else
                 FM_AUS = False
             End If
 
-            If GLModule.telleRioStr(GetItemID(DRVOR, "MAS")).Trim = "T" Then
+            If GLModule.iBSStr(GetItemID(DRVOR, "MAS")).Trim = "T" Then
                 FM_MAS = True
             Else
                 FM_MAS = False
             End If
 
-            If GLModule.telleRioStr(GetItemID(DRVOR, "ALF")).Trim = "T" Then
+            If GLModule.iBSStr(GetItemID(DRVOR, "ALF")).Trim = "T" Then
                 FM_ALF = True
             Else
                 FM_ALF = False

@@ -3,7 +3,7 @@ Imports GL
 Imports VS = V100.Steuerelemente
 
 Partial Friend Class KABPR111
-    Inherits VS.ENTW.iBS.iBSForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Re-reads the project's KABPRO row and changes only the field named by _akt. An unknown _akt

@@ -3,7 +3,7 @@ Imports GL.GLModule
 
 
 Partial Friend Class KABPR111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Picks the planning office from the address list. The number goes into BAUHERR2 and a
@@ -42,12 +42,12 @@ Partial Friend Class KABPR111
             ' cleared rather than left showing a previous address.
             If DollarStatus = 0 Then
                 '** Adresse ausgewählt
-                If telleRioStr(dtGLADRES.Rows(0).Item("NAME2")).Trim = "" Then
+                If iBSStr(dtGLADRES.Rows(0).Item("NAME2")).Trim = "" Then
                     ' Without NAME2 the line is "NAME1 · STR · PLZ_STR ORT", for example "A · B ·
                     ' 12345 C". With NAME2 it goes in as its own " · " part after NAME1.
-                    PLANUNG.Value = telleRioStr(dtGLADRES.Rows(0).Item("NAME1")).Trim + " · " + telleRioStr(dtGLADRES.Rows(0).Item("STR")).Trim + " · " + telleRioStr(dtGLADRES.Rows(0).Item("PLZ_STR")).Trim + " " + telleRioStr(dtGLADRES.Rows(0).Item("ORT")).Trim
+                    PLANUNG.Value = iBSStr(dtGLADRES.Rows(0).Item("NAME1")).Trim + " · " + iBSStr(dtGLADRES.Rows(0).Item("STR")).Trim + " · " + iBSStr(dtGLADRES.Rows(0).Item("PLZ_STR")).Trim + " " + iBSStr(dtGLADRES.Rows(0).Item("ORT")).Trim
                 Else
-                    PLANUNG.Value = telleRioStr(dtGLADRES.Rows(0).Item("NAME1")).Trim + " · " + telleRioStr(dtGLADRES.Rows(0).Item("NAME2")).Trim + " · " + telleRioStr(dtGLADRES.Rows(0).Item("STR")).Trim + " · " + telleRioStr(dtGLADRES.Rows(0).Item("PLZ_STR")).Trim + " " + telleRioStr(dtGLADRES.Rows(0).Item("ORT")).Trim
+                    PLANUNG.Value = iBSStr(dtGLADRES.Rows(0).Item("NAME1")).Trim + " · " + iBSStr(dtGLADRES.Rows(0).Item("NAME2")).Trim + " · " + iBSStr(dtGLADRES.Rows(0).Item("STR")).Trim + " · " + iBSStr(dtGLADRES.Rows(0).Item("PLZ_STR")).Trim + " " + iBSStr(dtGLADRES.Rows(0).Item("ORT")).Trim
                 End If
 
             Else
@@ -72,7 +72,7 @@ Partial Friend Class KABPR111
         ADNR = 0
         PLANUNG.Appearance.ForeColor = FARBE_AKT_V
         PLANUNG.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Adresse des Planungsbüro's oder Ingenieurbüro's.[Hinweis: 'B'<Enter> zeigt alle Anschriften mit 'B' beginnend an]")
+        iBS_SetStatusText("Adresse des Planungsbüro's oder Ingenieurbüro's.[Hinweis: 'B'<Enter> zeigt alle Anschriften mit 'B' beginnend an]")
         Refresh()
         ' The WIF flag overrides the highlight colour. It is applied after Refresh, and Leave
         ' applies it again after resetting the display colours.
@@ -171,7 +171,7 @@ Partial Friend Class KABPR111
 
         PLANUNG.Appearance.ForeColor = FARBE_ANZ_V
         PLANUNG.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
 
         ' Reset before the lookup so an empty field returns 0 and the caller never acts on a -1
@@ -192,7 +192,7 @@ Partial Friend Class KABPR111
     Private Sub PLANUNG_Leave(sender As Object, e As EventArgs) Handles PLANUNG.Leave
         PLANUNG.Appearance.ForeColor = FARBE_ANZ_V
         PLANUNG.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
 
         ' Reapplied after the reset above so a field marked by tsm_WIF_PLA keeps WIFFarbe when it
@@ -243,10 +243,10 @@ Partial Friend Class KABPR111
             L_LESE_ADI(BIETER.Value)
             If DollarStatus = 0 Then
                 '** Adresse ausgewählt
-                If telleRioStr(dtGLADRES.Rows(0).Item("NAME2")).Trim = "" Then
-                    H_BIETER.Value = telleRioStr(dtGLADRES.Rows(0).Item("NAME1")).Trim + " · " + telleRioStr(dtGLADRES.Rows(0).Item("STR")).Trim + " · " + telleRioStr(dtGLADRES.Rows(0).Item("PLZ_STR")).Trim + " " + telleRioStr(dtGLADRES.Rows(0).Item("ORT")).Trim
+                If iBSStr(dtGLADRES.Rows(0).Item("NAME2")).Trim = "" Then
+                    H_BIETER.Value = iBSStr(dtGLADRES.Rows(0).Item("NAME1")).Trim + " · " + iBSStr(dtGLADRES.Rows(0).Item("STR")).Trim + " · " + iBSStr(dtGLADRES.Rows(0).Item("PLZ_STR")).Trim + " " + iBSStr(dtGLADRES.Rows(0).Item("ORT")).Trim
                 Else
-                    H_BIETER.Value = telleRioStr(dtGLADRES.Rows(0).Item("NAME1")).Trim + " · " + telleRioStr(dtGLADRES.Rows(0).Item("NAME2")).Trim + " · " + telleRioStr(dtGLADRES.Rows(0).Item("STR")).Trim + " · " + telleRioStr(dtGLADRES.Rows(0).Item("PLZ_STR")).Trim + " " + telleRioStr(dtGLADRES.Rows(0).Item("ORT")).Trim
+                    H_BIETER.Value = iBSStr(dtGLADRES.Rows(0).Item("NAME1")).Trim + " · " + iBSStr(dtGLADRES.Rows(0).Item("NAME2")).Trim + " · " + iBSStr(dtGLADRES.Rows(0).Item("STR")).Trim + " · " + iBSStr(dtGLADRES.Rows(0).Item("PLZ_STR")).Trim + " " + iBSStr(dtGLADRES.Rows(0).Item("ORT")).Trim
                 End If
             Else
                 H_BIETER.Value = ""
@@ -267,7 +267,7 @@ Partial Friend Class KABPR111
         ADNR = 0
         H_BIETER.Appearance.ForeColor = FARBE_AKT_V
         H_BIETER.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Adresse des Bieters. [Hinweis: 'B'<Enter> zeigt alle Anschriften mit 'B' beginnend an] [Kein Eintrag, dann wird die Firmenanschrift übernommen]")
+        iBS_SetStatusText("Adresse des Bieters. [Hinweis: 'B'<Enter> zeigt alle Anschriften mit 'B' beginnend an] [Kein Eintrag, dann wird die Firmenanschrift übernommen]")
         Refresh()
         If tsm_WIF_BIE.Checked = True Then
             H_BIETER.Appearance.BackColor = WIFFarbe
@@ -356,7 +356,7 @@ Partial Friend Class KABPR111
 
         H_BIETER.Appearance.ForeColor = FARBE_ANZ_V
         H_BIETER.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
 
 
@@ -379,7 +379,7 @@ Partial Friend Class KABPR111
 
         H_BIETER.Appearance.ForeColor = FARBE_ANZ_V
         H_BIETER.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         If tsm_WIF_BIE.Checked = True Then
             H_BIETER.Appearance.BackColor = WIFFarbe
@@ -412,7 +412,7 @@ Partial Friend Class KABPR111
         ' AKT_FELD is set to "KZ_RE" here, the same value CB_KZ_RE_Enter uses.
         AKT_FELD = "KZ_RE"
 
-        telleRio_SetStatusText("Aktiviert: Anschrift Planung wird bei Angebots- und Rechnungsdruck 'LINKS' gedruckt.")
+        iBS_SetStatusText("Aktiviert: Anschrift Planung wird bei Angebots- und Rechnungsdruck 'LINKS' gedruckt.")
         Refresh()
 
         CB_KZ_LI.BackColor = FARBE_AKT_H
@@ -448,7 +448,7 @@ Partial Friend Class KABPR111
     End Sub
 
     Private Sub CB_KZ_LI_Leave(sender As Object, e As EventArgs) Handles CB_KZ_LI.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         ' The checkbox is reset to a fixed light grey, not to a saved colour, so a designer change
         ' to its BackColor is lost after the first focus.
@@ -479,7 +479,7 @@ Partial Friend Class KABPR111
 
         AKT_FELD = "KZ_RE"
 
-        telleRio_SetStatusText("Aktiviert: Anschrift Planung wird bei Angebots- und Rechnungsdruck 'RECHTS' gedruckt.")
+        iBS_SetStatusText("Aktiviert: Anschrift Planung wird bei Angebots- und Rechnungsdruck 'RECHTS' gedruckt.")
         Refresh()
 
         CB_KZ_RE.BackColor = FARBE_AKT_H
@@ -513,7 +513,7 @@ Partial Friend Class KABPR111
     End Sub
 
     Private Sub CB_KZ_RE_Leave(sender As Object, e As EventArgs) Handles CB_KZ_RE.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         CB_KZ_RE.BackColor = Color.FromArgb(255, 240, 240, 240)
     End Sub
@@ -540,7 +540,7 @@ Partial Friend Class KABPR111
 
         AKT_FELD = "KZ_IN"
 
-        telleRio_SetStatusText("Aktiviert: Anschrift Planung dient nur der Information und wird nicht gedruckt.")
+        iBS_SetStatusText("Aktiviert: Anschrift Planung dient nur der Information und wird nicht gedruckt.")
         Refresh()
 
         CB_KZ_IN.BackColor = FARBE_AKT_H
@@ -574,7 +574,7 @@ Partial Friend Class KABPR111
     End Sub
 
     Private Sub CB_KZ_IN_Leave(sender As Object, e As EventArgs) Handles CB_KZ_IN.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         CB_KZ_IN.BackColor = Color.FromArgb(255, 240, 240, 240)
     End Sub
@@ -587,7 +587,7 @@ Partial Friend Class KABPR111
         End If
 
         AKT_FELD = "KALKULATOR"
-        telleRio_SetStatusText("Name des Kalkulators")
+        iBS_SetStatusText("Name des Kalkulators")
         Refresh()
         KALKULATOR.Appearance.ForeColor = FARBE_AKT_V
         KALKULATOR.Appearance.BackColor = FARBE_AKT_H
@@ -625,7 +625,7 @@ Partial Friend Class KABPR111
 
         KALKULATOR.Appearance.ForeColor = FARBE_ANZ_V
         KALKULATOR.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         If tsm_WIF_KAL.Checked = True Then
             KALKULATOR.Appearance.BackColor = WIFFarbe
@@ -640,7 +640,7 @@ Partial Friend Class KABPR111
         End If
 
         AKT_FELD = "BAULEITER"
-        telleRio_SetStatusText("Name des Bauleiters.")
+        iBS_SetStatusText("Name des Bauleiters.")
         Refresh()
         BAULEITER.Appearance.ForeColor = FARBE_AKT_V
         BAULEITER.Appearance.BackColor = FARBE_AKT_H
@@ -677,7 +677,7 @@ Partial Friend Class KABPR111
     Private Sub BAULEITER_Leave(sender As Object, e As EventArgs) Handles BAULEITER.Leave
         BAULEITER.Appearance.ForeColor = FARBE_ANZ_V
         BAULEITER.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         If tsm_WIF_BLE.Checked = True Then
             BAULEITER.Appearance.BackColor = WIFFarbe
@@ -692,7 +692,7 @@ Partial Friend Class KABPR111
         End If
 
         AKT_FELD = "SUBMISSION"
-        telleRio_SetStatusText("Submissionsdatum")
+        iBS_SetStatusText("Submissionsdatum")
         Refresh()
         SUBMISSION.Appearance.ForeColor = FARBE_AKT_V
         SUBMISSION.Appearance.BackColor = FARBE_AKT_H
@@ -730,7 +730,7 @@ Partial Friend Class KABPR111
     Private Sub SUBMISSION_Leave(sender As Object, e As EventArgs) Handles SUBMISSION.Leave
         SUBMISSION.Appearance.ForeColor = FARBE_ANZ_V
         SUBMISSION.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         If tsm_WIF_SUB.Checked = True Then
             SUBMISSION.Appearance.BackColor = WIFFarbe
@@ -745,7 +745,7 @@ Partial Friend Class KABPR111
         End If
 
         AKT_FELD = "UHRZEIT"
-        telleRio_SetStatusText("Submission: Uhrzeit: Geben Sie die Uhrzeit bitte über die Tastatur ein.")
+        iBS_SetStatusText("Submission: Uhrzeit: Geben Sie die Uhrzeit bitte über die Tastatur ein.")
         Refresh()
         UHRZEIT.ForeColor = FARBE_AKT_V
         UHRZEIT.BackColor = FARBE_AKT_H

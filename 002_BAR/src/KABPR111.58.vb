@@ -1,7 +1,7 @@
 Imports System.IO
 Imports GL
 Partial Class KABPR111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private Sub tsm_LOESCHEN_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsm_LOESCHEN.Click
 
@@ -146,7 +146,7 @@ Partial Class KABPR111
         F5.PerformClick()
 
 
-        telleRio_SetStatusText("Projekt '" & PR_Nummer & "' wird gelöscht...")
+        iBS_SetStatusText("Projekt '" & PR_Nummer & "' wird gelöscht...")
         ' Refresh paints the status text before the delete starts, as the form is not redrawn
         ' while it runs.
         Me.Refresh()
@@ -186,7 +186,7 @@ Partial Class KABPR111
         End Try
 
         ' The message names the user even when the step above could not reset the PRO cell.
-        Me.telleRio_SetStatusText("Das Projekt '" & PR_Nummer & "' wurde von: " & AppVar.BENUTZERNAME & " gelöscht!")
+        Me.iBS_SetStatusText("Das Projekt '" & PR_Nummer & "' wurde von: " & AppVar.BENUTZERNAME & " gelöscht!")
         Me.Refresh()
 
 

@@ -3,7 +3,7 @@ Imports System.Drawing.Printing
 Imports System.Drawing
 Imports System.Data
 Partial Class KABPR111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Lets the user pick a colour, starting from the current r, g, b, and writes the choice back
@@ -521,7 +521,7 @@ Partial Class KABPR111
             Return
         End Try
 
-        Dim _ZAHL As Integer = telleRioInt(_NUM) '3 Stellen
+        Dim _ZAHL As Integer = GL.GLModule.iBSInt(_NUM) '3 Stellen
         ' The output width comes from the number of tail digits, not from their value, so leading
         ' zeros survive: "AB-017" gives "AB-018". ToString only pads and never truncates, so
         ' "AB-999" becomes "AB-1000".
@@ -599,7 +599,7 @@ Partial Class KABPR111
             Dim _s As String = ""
             ' Only the first row's DRVOR is read; the pattern is its "Projektkennung" item.
             _s = CStr(dtKAVOR.Rows(0).Item("DRVOR"))
-            tst_NEU.Text = telleRioStr(GetItemID(_s, "Projektkennung"))
+            tst_NEU.Text = GL.GLModule.iBSStr(GetItemID(_s, "Projektkennung"))
             If tst_NEU.Text = "" Then
                 A_PROJEKT.Location = New Point(236, 7)
                 A_PROJEKT.Width = A_PROJEKT.Width + 36

@@ -15,7 +15,7 @@ Imports GL
 
 
 Partial Friend Class KABPR111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Right-click on favourite slot 9 offers remove, move right or move left. A left click does
@@ -137,19 +137,19 @@ Partial Friend Class KABPR111
                     Dim Temp As String = CType(dtKAUSERZ.Rows(0)!DATEN, String)
                     Dim Row As DataRow = dtKAUSERZ.Rows(0)
                     ' Slot 9 is read before any write so the values below are still the originals.
-                    Dim pn09 As String = telleRioStr(GetItemID(Temp, "PROG_N09"))
-                    Dim pb09 As String = telleRioStr(GetItemID(Temp, "PROG_B09"))
+                    Dim pn09 As String = iBSStr(GetItemID(Temp, "PROG_N09"))
+                    Dim pb09 As String = iBSStr(GetItemID(Temp, "PROG_B09"))
                     ' Slot 10 counts as empty when its B entry is empty. In that case slot 9 moves
                     ' into 10 and 9 is cleared. Otherwise the two swap, e.g. 9=A, 10=B becomes
                     ' 9=B, 10=A.
-                    If telleRioStr(GetItemID(Temp, "PROG_B10")) = "" Then
+                    If iBSStr(GetItemID(Temp, "PROG_B10")) = "" Then
                         PutItemID(Temp, "PROG_N10", pn09)
                         PutItemID(Temp, "PROG_B10", pb09)
                         PutItemID(Temp, "PROG_N09", "")
                         PutItemID(Temp, "PROG_B09", "")
                     Else
-                        PutItemID(Temp, "PROG_N09", telleRioStr(GetItemID(Temp, "PROG_N10")))
-                        PutItemID(Temp, "PROG_B09", telleRioStr(GetItemID(Temp, "PROG_B10")))
+                        PutItemID(Temp, "PROG_N09", iBSStr(GetItemID(Temp, "PROG_N10")))
+                        PutItemID(Temp, "PROG_B09", iBSStr(GetItemID(Temp, "PROG_B10")))
                         PutItemID(Temp, "PROG_N10", pn09)
                         PutItemID(Temp, "PROG_B10", pb09)
                     End If
@@ -194,19 +194,19 @@ Partial Friend Class KABPR111
                     Dim Temp As String = CType(dtKAUSERZ.Rows(0)!DATEN, String)
                     Dim Row As DataRow = dtKAUSERZ.Rows(0)
                     ' Read before any write, as in the move to the right.
-                    Dim pn09 As String = telleRioStr(GetItemID(Temp, "PROG_N09"))
-                    Dim pb09 As String = telleRioStr(GetItemID(Temp, "PROG_B09"))
+                    Dim pn09 As String = iBSStr(GetItemID(Temp, "PROG_N09"))
+                    Dim pb09 As String = iBSStr(GetItemID(Temp, "PROG_B09"))
 
                     ' Same rule with slot 8: an empty B08 takes slot 9 and 9 is cleared, otherwise
                     ' 8 and 9 swap.
-                    If telleRioStr(GetItemID(Temp, "PROG_B08")) = "" Then
+                    If iBSStr(GetItemID(Temp, "PROG_B08")) = "" Then
                         PutItemID(Temp, "PROG_N08", pn09)
                         PutItemID(Temp, "PROG_B08", pb09)
                         PutItemID(Temp, "PROG_N09", "")
                         PutItemID(Temp, "PROG_B09", "")
                     Else
-                        PutItemID(Temp, "PROG_N09", telleRioStr(GetItemID(Temp, "PROG_N08")))
-                        PutItemID(Temp, "PROG_B09", telleRioStr(GetItemID(Temp, "PROG_B08")))
+                        PutItemID(Temp, "PROG_N09", iBSStr(GetItemID(Temp, "PROG_N08")))
+                        PutItemID(Temp, "PROG_B09", iBSStr(GetItemID(Temp, "PROG_B08")))
                         PutItemID(Temp, "PROG_N08", pn09)
                         PutItemID(Temp, "PROG_B08", pb09)
                     End If
@@ -332,19 +332,19 @@ Partial Friend Class KABPR111
                     Dim Temp As String = CType(dtKAUSERZ.Rows(0)!DATEN, String)
                     Dim Row As DataRow = dtKAUSERZ.Rows(0)
                     ' Slot 10 is read before any write so the swap keeps the original values.
-                    Dim pn10 As String = telleRioStr(GetItemID(Temp, "PROG_N10"))
-                    Dim pb10 As String = telleRioStr(GetItemID(Temp, "PROG_B10"))
+                    Dim pn10 As String = iBSStr(GetItemID(Temp, "PROG_N10"))
+                    Dim pb10 As String = iBSStr(GetItemID(Temp, "PROG_B10"))
 
                     ' An empty B09 takes slot 10 and 10 is cleared. Otherwise 9 and 10 swap, e.g.
                     ' 9=A, 10=B becomes 9=B, 10=A.
-                    If telleRioStr(GetItemID(Temp, "PROG_B09")) = "" Then
+                    If iBSStr(GetItemID(Temp, "PROG_B09")) = "" Then
                         PutItemID(Temp, "PROG_N09", pn10)
                         PutItemID(Temp, "PROG_B09", pb10)
                         PutItemID(Temp, "PROG_N10", "")
                         PutItemID(Temp, "PROG_B10", "")
                     Else
-                        PutItemID(Temp, "PROG_N10", telleRioStr(GetItemID(Temp, "PROG_N09")))
-                        PutItemID(Temp, "PROG_B10", telleRioStr(GetItemID(Temp, "PROG_B09")))
+                        PutItemID(Temp, "PROG_N10", iBSStr(GetItemID(Temp, "PROG_N09")))
+                        PutItemID(Temp, "PROG_B10", iBSStr(GetItemID(Temp, "PROG_B09")))
                         PutItemID(Temp, "PROG_N09", pn10)
                         PutItemID(Temp, "PROG_B09", pb10)
                     End If
@@ -386,126 +386,126 @@ Partial Friend Class KABPR111
         Dim sav_Firma As Integer = PR_FIRMA 'wird von Prozeduren auf NULL gesetzt
         ' Every branch converts _folge again. Numbers not listed, such as 5, 11 or 21, end in the
         ' warning branch.
-        If telleRioInt(_folge) = 1 Then      'Projektverwaltung
+        If iBSInt(_folge) = 1 Then      'Projektverwaltung
             FolgeProgramm = "KASFT001"
-        ElseIf telleRioInt(_folge) = 2 Then  'Adressen
+        ElseIf iBSInt(_folge) = 2 Then  'Adressen
             FolgeProgramm = "GLADRESSEN"
-        ElseIf telleRioInt(_folge) = 3 Then  'Messen & Regeln
+        ElseIf iBSInt(_folge) = 3 Then  'Messen & Regeln
             FolgeProgramm = "GLME"
-        ElseIf telleRioInt(_folge) = 4 Then  'Positionsverwaltung
+        ElseIf iBSInt(_folge) = 4 Then  'Positionsverwaltung
             FolgeProgramm = "KASPA004"
-        ElseIf telleRioInt(_folge) = 6 Then  'Gewerke
+        ElseIf iBSInt(_folge) = 6 Then  'Gewerke
             FolgeProgramm = "KASGW006"
-        ElseIf telleRioInt(_folge) = 7 Then  'Stammdaten
+        ElseIf iBSInt(_folge) = 7 Then  'Stammdaten
             FolgeProgramm = "KASST007"
-        ElseIf telleRioInt(_folge) = 8 Then  'BKs
+        ElseIf iBSInt(_folge) = 8 Then  'BKs
             FolgeProgramm = "KASBK008"
-        ElseIf telleRioInt(_folge) = 9 Then  'TXs
+        ElseIf iBSInt(_folge) = 9 Then  'TXs
             FolgeProgramm = "KASTX009"
-        ElseIf telleRioInt(_folge) = 10 Then  'Kalkulation
+        ElseIf iBSInt(_folge) = 10 Then  'Kalkulation
             FolgeProgramm = "KASKA010"
-        ElseIf telleRioInt(_folge) = 12 Then  'Abschlagsrechnungen / Stunden
+        ElseIf iBSInt(_folge) = 12 Then  'Abschlagsrechnungen / Stunden
             FolgeProgramm = "KASSA012"
-        ElseIf telleRioInt(_folge) = 15 Then  'LVs
+        ElseIf iBSInt(_folge) = 15 Then  'LVs
             FolgeProgramm = "KASKT015"
-        ElseIf telleRioInt(_folge) = 20 Then          'Angebot schreiben/generieren
+        ElseIf iBSInt(_folge) = 20 Then          'Angebot schreiben/generieren
             FolgeProgramm = "KASMA020"
-        ElseIf telleRioInt(_folge) = 22 Then          'Geräte
+        ElseIf iBSInt(_folge) = 22 Then          'Geräte
             FolgeProgramm = "KASGE022"
-        ElseIf telleRioInt(_folge) = 24 Then          'Lohn
+        ElseIf iBSInt(_folge) = 24 Then          'Lohn
             FolgeProgramm = "KASLO024"
-        ElseIf telleRioInt(_folge) = 25 Then          'Sätze/Mitarbeiter
+        ElseIf iBSInt(_folge) = 25 Then          'Sätze/Mitarbeiter
             FolgeProgramm = "KASSM025"
-        ElseIf telleRioInt(_folge) = 30 Then         'Tagesleistungslisten
+        ElseIf iBSInt(_folge) = 30 Then         'Tagesleistungslisten
             FolgeProgramm = "KASTL030"
-        ElseIf telleRioInt(_folge) = 80 Then         'Formularverwaltung+Textbausteine
+        ElseIf iBSInt(_folge) = 80 Then         'Formularverwaltung+Textbausteine
             FolgeProgramm = "KASFO080"
 
-        ElseIf telleRioInt(_folge) = 113 Then        'Einkauf
+        ElseIf iBSInt(_folge) = 113 Then        'Einkauf
             FolgeProgramm = "KABPO113"
-        ElseIf telleRioInt(_folge) = 115 Then        'Materiallager
+        ElseIf iBSInt(_folge) = 115 Then        'Materiallager
             FolgeProgramm = "KABGO115"
-        ElseIf telleRioInt(_folge) = 280 Then        'Besprechungsprotokolle
+        ElseIf iBSInt(_folge) = 280 Then        'Besprechungsprotokolle
             FolgeProgramm = "KAL280"
-        ElseIf telleRioInt(_folge) = 285 Then        'Bautagebuch
+        ElseIf iBSInt(_folge) = 285 Then        'Bautagebuch
             FolgeProgramm = "KAL285"
 
-        ElseIf telleRioInt(_folge) = 210 Then        'Abbuchungen
+        ElseIf iBSInt(_folge) = 210 Then        'Abbuchungen
             FolgeProgramm = "KABSK210"
-        ElseIf telleRioInt(_folge) = 213 Then        'Kontakte
+        ElseIf iBSInt(_folge) = 213 Then        'Kontakte
             FolgeProgramm = "KABKK213"
-        ElseIf telleRioInt(_folge) = 215 Then        'Listen
+        ElseIf iBSInt(_folge) = 215 Then        'Listen
             FolgeProgramm = "KABTK215"
-        ElseIf telleRioInt(_folge) = 220 Then        'ENTWICKLUNG
+        ElseIf iBSInt(_folge) = 220 Then        'ENTWICKLUNG
             FolgeProgramm = "KABEN220"
-        ElseIf telleRioInt(_folge) = 250 Then        'Anwesenheitsliste
+        ElseIf iBSInt(_folge) = 250 Then        'Anwesenheitsliste
             FolgeProgramm = "KAL250"
-        ElseIf telleRioInt(_folge) = 255 Then        'Urlaubsplanung
+        ElseIf iBSInt(_folge) = 255 Then        'Urlaubsplanung
             FolgeProgramm = "KABUR255"
-        ElseIf telleRioInt(_folge) = 265 Then        'Gehaltsabrechnung
+        ElseIf iBSInt(_folge) = 265 Then        'Gehaltsabrechnung
             FolgeProgramm = "KAL265"
-        ElseIf telleRioInt(_folge) = 266 Then        'Gehaltsabrechnung
+        ElseIf iBSInt(_folge) = 266 Then        'Gehaltsabrechnung
             FolgeProgramm = "KAL266"
-        ElseIf telleRioInt(_folge) = 268 Then        'Gehaltsabrechnung
+        ElseIf iBSInt(_folge) = 268 Then        'Gehaltsabrechnung
             FolgeProgramm = "KAL268"
 
-        ElseIf telleRioInt(_folge) = 300 Then        'Geschäftsmonat buchen
+        ElseIf iBSInt(_folge) = 300 Then        'Geschäftsmonat buchen
             FolgeProgramm = "KABGM300"
-        ElseIf telleRioInt(_folge) = 305 Then        'Terminmonitor
+        ElseIf iBSInt(_folge) = 305 Then        'Terminmonitor
             FolgeProgramm = "KABTM305"
-        ElseIf telleRioInt(_folge) = 310 Then        'Finanzmonitor
+        ElseIf iBSInt(_folge) = 310 Then        'Finanzmonitor
             FolgeProgramm = "KABME310"
-        ElseIf telleRioInt(_folge) = 350 Then        'Grundsicherung
+        ElseIf iBSInt(_folge) = 350 Then        'Grundsicherung
             FolgeProgramm = "KAL350"
-        ElseIf telleRioInt(_folge) = 370 Then        'Kassen-/Bank-Buch
+        ElseIf iBSInt(_folge) = 370 Then        'Kassen-/Bank-Buch
             FolgeProgramm = "KAL370"
-        ElseIf telleRioInt(_folge) = 373 Then        'Soll-Ist-Vergleichsliste
+        ElseIf iBSInt(_folge) = 373 Then        'Soll-Ist-Vergleichsliste
             FolgeProgramm = "KAL373"
-        ElseIf telleRioInt(_folge) = 374 Then        'Privatentnahmen
+        ElseIf iBSInt(_folge) = 374 Then        'Privatentnahmen
             FolgeProgramm = "KAL374"
-        ElseIf telleRioInt(_folge) = 380 Then        'Kassenbuch nach BMF
+        ElseIf iBSInt(_folge) = 380 Then        'Kassenbuch nach BMF
             ' Module names do not always carry the choice number: 380 opens KABRK300 and 720 and
             ' 722 open modules ending in 111. Lookups must go through this table.
             FolgeProgramm = "KABRK300"
 
-        ElseIf telleRioInt(_folge) = 500 Then        'Info Telefon
+        ElseIf iBSInt(_folge) = 500 Then        'Info Telefon
             FolgeProgramm = "KABKO500"
-        ElseIf telleRioInt(_folge) = 510 Then        'NoTiz
+        ElseIf iBSInt(_folge) = 510 Then        'NoTiz
             FolgeProgramm = "KABNK510"
-        ElseIf telleRioInt(_folge) = 600 Then        'Bankeinzug
+        ElseIf iBSInt(_folge) = 600 Then        'Bankeinzug
             FolgeProgramm = "KAL600"
-        ElseIf telleRioInt(_folge) = 601 Then        'DATEV
+        ElseIf iBSInt(_folge) = 601 Then        'DATEV
             FolgeProgramm = "KAL601"
-        ElseIf telleRioInt(_folge) = 602 Then        'Archiv KAZIP
+        ElseIf iBSInt(_folge) = 602 Then        'Archiv KAZIP
             FolgeProgramm = "KAL602"
-        ElseIf telleRioInt(_folge) = 603 Then        'Arbeitnehmer-Sparzulage
+        ElseIf iBSInt(_folge) = 603 Then        'Arbeitnehmer-Sparzulage
             FolgeProgramm = "KAL603"
-        ElseIf telleRioInt(_folge) = 604 Then
+        ElseIf iBSInt(_folge) = 604 Then
             FolgeProgramm = "KAL604"            'Tagesabschluss
-        ElseIf telleRioInt(_folge) = 700 Then        'Archivierung
+        ElseIf iBSInt(_folge) = 700 Then        'Archivierung
             FolgeProgramm = "KABAR700"
-        ElseIf telleRioInt(_folge) = 710 Then        'Datenräume
+        ElseIf iBSInt(_folge) = 710 Then        'Datenräume
             FolgeProgramm = "KABRA710"
-        ElseIf telleRioInt(_folge) = 720 Then        'Datenaustausch
+        ElseIf iBSInt(_folge) = 720 Then        'Datenaustausch
             FolgeProgramm = "KABDT111"
-        ElseIf telleRioInt(_folge) = 722 Then        'Uebertragungen
+        ElseIf iBSInt(_folge) = 722 Then        'Uebertragungen
             FolgeProgramm = "KABEU111"
-        ElseIf telleRioInt(_folge) = 730 Then        'ZUFeRD-Rechnungen
+        ElseIf iBSInt(_folge) = 730 Then        'ZUFeRD-Rechnungen
             FolgeProgramm = "KABA8730"
-        ElseIf telleRioInt(_folge) = 790 Then        'Mastertable
+        ElseIf iBSInt(_folge) = 790 Then        'Mastertable
             FolgeProgramm = "KABIE790"
-        ElseIf telleRioInt(_folge) = 795 Then        'Adressbuch-Upload
+        ElseIf iBSInt(_folge) = 795 Then        'Adressbuch-Upload
             FolgeProgramm = "KABUB795"
-        ElseIf telleRioInt(_folge) = 900 Then
+        ElseIf iBSInt(_folge) = 900 Then
             ' 900 runs its menu item and leaves at once. It is never stored as the last variant
             ' and L_AUFRUF_QUICKY is not called for it.
             tsm_KADFA900.PerformClick()
             Exit Sub
-        ElseIf telleRioInt(_folge) = 920 Then
+        ElseIf iBSInt(_folge) = 920 Then
             FolgeProgramm = "KADGL920"
-        ElseIf telleRioInt(_folge) = 995 Then
+        ElseIf iBSInt(_folge) = 995 Then
             FolgeProgramm = "KADPP995"          'Präferenzen
-        ElseIf telleRioInt(_folge) = 999 Then
+        ElseIf iBSInt(_folge) = 999 Then
             FolgeProgramm = "FTP999"            'Zugangsdescriptor FTP
         Else
             ' The warning shows _folge exactly as passed in. With only an OK button, the method

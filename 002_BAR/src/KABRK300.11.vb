@@ -1,7 +1,7 @@
 Imports System.Data.Odbc
 Imports CALNORA.MiscGlobal
 Partial Public Class KABRK300
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 
 #Region "Events"
@@ -53,7 +53,7 @@ Partial Public Class KABRK300
                             ' Catch then clears KD, keeps focus there and leaves the Select, so
                             ' AG_NAME1 does not get focus.
                             Try
-                                If telleRioStr(FIANZ.ActiveRow.Cells("BSP").Value).Trim = "X" Then
+                                If GL.GLModule.iBSStr(FIANZ.ActiveRow.Cells("BSP").Value).Trim = "X" Then
                                     ' ASKText is emptied first so no entries from an earlier
                                     ' message remain.
                                     ASKText = ""
@@ -84,11 +84,11 @@ Partial Public Class KABRK300
                             ' If the typed text is as long as the active row's KNR, the active
                             ' row's number replaces it. Otherwise the row is found by integer
                             ' value, so typing "042" selects the row with KNR 42.
-                            If KD.TextLength = telleRioStr(FIANZ.ActiveRow.Cells("KNR").Value).Trim.Length Then
-                                KD.Value = telleRioStr(FIANZ.ActiveRow.Cells("KNR").Value).Trim
+                            If KD.TextLength = GL.GLModule.iBSStr(FIANZ.ActiveRow.Cells("KNR").Value).Trim.Length Then
+                                KD.Value = GL.GLModule.iBSStr(FIANZ.ActiveRow.Cells("KNR").Value).Trim
                             Else
                                 For Each row As Infragistics.Win.UltraWinGrid.UltraGridRow In Me.FIANZ.Rows
-                                    If telleRioInt(row.Cells("KNR").Value) = telleRioInt(KD.Value) Then
+                                    If GL.GLModule.iBSInt(row.Cells("KNR").Value) = GL.GLModule.iBSInt(KD.Value) Then
                                         row.Activated = True
                                         row.Selected = True
                                         FIANZ.ActiveRowScrollRegion.ScrollRowIntoView(FIANZ.ActiveRow)
@@ -101,17 +101,17 @@ Partial Public Class KABRK300
                             SUCHEN(dvFIPERS, "", False)
 
                             ' Lese Adresse
-                            L_LESE_AD(telleRioInt(FIANZ.ActiveRow.Cells("INR").Value))
+                            L_LESE_AD(GL.GLModule.iBSInt(FIANZ.ActiveRow.Cells("INR").Value))
 
                             '  ZB = Rechnung_Nr.
-                            ZB.Value = telleRioInt(FIANZ.ActiveRow.Cells("ZB_").Value)
+                            ZB.Value = GL.GLModule.iBSInt(FIANZ.ActiveRow.Cells("ZB_").Value)
 
 
                             ' Rows before the match are deactivated and deselected, and rows after
                             ' it are left as they are. If nothing matches, every row ends up
                             ' deselected. Only KD is trimmed here, not the row's KNR.
                             For Each row As Infragistics.Win.UltraWinGrid.UltraGridRow In Me.FIANZ.Rows
-                                If telleRioStr(row.Cells("KNR").Value) = telleRioStr(KD.Value).Trim Then
+                                If GL.GLModule.iBSStr(row.Cells("KNR").Value) = GL.GLModule.iBSStr(KD.Value).Trim Then
                                     row.Activated = True
                                     row.Selected = True
                                     Me.FIANZ.ActiveRowScrollRegion.ScrollRowIntoView(Me.FIANZ.ActiveRow)
@@ -157,7 +157,7 @@ Partial Public Class KABRK300
                             Try
                                 ' Under Tab a blocked account also clears KD and stops. Under
                                 ' Enter the same warning is shown and the lookup continues.
-                                If telleRioStr(FIANZ.ActiveRow.Cells("BSP").Value).Trim = "X" Then
+                                If GL.GLModule.iBSStr(FIANZ.ActiveRow.Cells("BSP").Value).Trim = "X" Then
 
                                     ASKText = ""
 
@@ -190,18 +190,18 @@ Partial Public Class KABRK300
 
                             ' Tab always takes the active row's KNR. It does not do the length
                             ' check or integer search that Enter does.
-                            KD.Value = telleRioStr(FIANZ.ActiveRow.Cells("KNR").Value).Trim
+                            KD.Value = GL.GLModule.iBSStr(FIANZ.ActiveRow.Cells("KNR").Value).Trim
                             ' DS suchen !!
                             SUCHEN(dvFIPERS, "", False)
 
                             ' Lese Adresse
-                            L_LESE_AD(telleRioInt(FIANZ.ActiveRow.Cells("INR").Value))
+                            L_LESE_AD(GL.GLModule.iBSInt(FIANZ.ActiveRow.Cells("INR").Value))
 
                             '  ZB = Rechnung_Nr.
-                            ZB.Value = telleRioInt(FIANZ.ActiveRow.Cells("ZB_").Value)
+                            ZB.Value = GL.GLModule.iBSInt(FIANZ.ActiveRow.Cells("ZB_").Value)
 
                             For Each row As Infragistics.Win.UltraWinGrid.UltraGridRow In Me.FIANZ.Rows
-                                If telleRioStr(row.Cells("KNR").Value) = telleRioStr(KD.Value).Trim Then
+                                If GL.GLModule.iBSStr(row.Cells("KNR").Value) = GL.GLModule.iBSStr(KD.Value).Trim Then
                                     row.Activated = True
                                     row.Selected = True
                                     Me.FIANZ.ActiveRowScrollRegion.ScrollRowIntoView(Me.FIANZ.ActiveRow)
@@ -254,7 +254,7 @@ Partial Public Class KABRK300
 
         KD.Appearance.ForeColor = FARBE_ANZ_V
         KD.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
         ' The WIF colour replaces the display background that was just set.
@@ -265,7 +265,7 @@ Partial Public Class KABRK300
         Try
             ' Only a positive number triggers the query. Zero, empty or non-numeric input leaves
             ' the remark box as it is.
-            If telleRioInt(KD.Value) > 0 Then
+            If GL.GLModule.iBSInt(KD.Value) > 0 Then
 
                 Dim SqlCmd As New OdbcCommand
 
@@ -278,7 +278,7 @@ Partial Public Class KABRK300
                     ' must stay in the same order as FIRMA, KTOA, KTO in the SQL.
                     SqlCmd.Parameters.Add("FIRMA", OdbcType.Int).Value = AppVar.FIRMA
                     SqlCmd.Parameters.Add("KTOA", OdbcType.Char).Value = "D"
-                    SqlCmd.Parameters.Add("KTO", OdbcType.Int).Value = telleRioInt(KD.Value)
+                    SqlCmd.Parameters.Add("KTO", OdbcType.Int).Value = GL.GLModule.iBSInt(KD.Value)
 
                     SqlCmd.CommandType = CommandType.Text
                     daFIPERS1.SelectCommand = SqlCmd
@@ -289,11 +289,11 @@ Partial Public Class KABRK300
                     If dtFIPERS1.Rows.Count > 0 Then
                         ' BEMERKUNG is stored as RTF. Text that is not valid RTF makes the Rtf
                         ' setter throw, and the Catch below ends the lookup.
-                        RichTextBox1.Rtf = telleRioStr(dtFIPERS1.Rows(0).Item("BEMERKUNG")).Trim
+                        RichTextBox1.Rtf = GL.GLModule.iBSStr(dtFIPERS1.Rows(0).Item("BEMERKUNG")).Trim
 
                         ' The test is made on the plain text, so a remark with only formatting and
                         ' no characters does not click B_BEM.
-                        If telleRioStr(RichTextBox1.Text <> "").Trim Then
+                        If GL.GLModule.iBSStr(RichTextBox1.Text <> "").Trim Then
                             B_BEM.PerformClick()
                         End If
                     End If
@@ -362,7 +362,7 @@ Partial Public Class KABRK300
         AG_ANREDE.Appearance.ForeColor = FARBE_AKT_V
         AG_ANREDE.Appearance.BackColor = FARBE_AKT_H
 
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
         L_GRID_EA()
@@ -392,7 +392,7 @@ Partial Public Class KABRK300
     Private Sub AG_ANREDE_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AG_ANREDE.Leave
         AG_ANREDE.Appearance.ForeColor = FARBE_ANZ_V
         AG_ANREDE.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
     End Sub
 
@@ -444,7 +444,7 @@ Partial Public Class KABRK300
         AG_NAME1.Appearance.ForeColor = FARBE_AKT_V
         AG_NAME1.Appearance.BackColor = FARBE_AKT_H
 
-        telleRio_SetStatusText("Name oder nur Identnummer eingeben.")
+        iBS_SetStatusText("Name oder nur Identnummer eingeben.")
         Me.Refresh()
 
         L_GRID_EA()

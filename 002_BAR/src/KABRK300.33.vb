@@ -1,7 +1,7 @@
 Option Explicit On
 
 Imports GL.GLModule
-Imports GL.telleRioVariable
+Imports GL.iBSVariable
 Imports System.Data.SqlClient
 Imports System.Data.Odbc
 Imports Infragistics.Win
@@ -12,7 +12,7 @@ Imports Infragistics.Win.UltraWinGrid.ExcelExport
 Imports System.Resources
 
 Partial Public Class KABRK300
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 
 
@@ -203,14 +203,14 @@ Partial Public Class KABRK300
 
         ' A saved layout is loaded after the defaults so that it overrides them; translation runs
         ' last and applies to the final headers.
-        If FSANZ.telleRioLayoutVerwalten Then
-            FSANZ.telleRioLayoutLaden()
+        If FSANZ.iBSLayoutVerwalten Then
+            FSANZ.iBSLayoutLaden()
         End If
-        Call GL.telleRioTranslate.telleRioTranslateGrid(FSANZ)
+        Call GL.iBSTranslate.iBSTranslateGrid(FSANZ)
     End Sub
 
     Private Sub L_HOLE_KS()
-        Me.telleRio_SetStatusText("Einlesen Kostenstellen...")
+        Me.iBS_SetStatusText("Einlesen Kostenstellen...")
 
         Me.Refresh()
         Cursor.Current = Cursors.WaitCursor
@@ -281,8 +281,8 @@ Partial Public Class KABRK300
 
                     ' KNR holds the integer value of KST as text, so it carries no padding and is
                     ' compared untrimmed further down.
-                    .Item("KNR") = telleRioInt(dtBBKSTK.Rows(i).Item("KST"))
-                    .Item("BEZ") = telleRioStr(dtBBKSTK.Rows(i).Item("TEXT3")).Trim()
+                    .Item("KNR") = iBSInt(dtBBKSTK.Rows(i).Item("KST"))
+                    .Item("BEZ") = iBSStr(dtBBKSTK.Rows(i).Item("TEXT3")).Trim()
 
                     ' ALL joins KNR with the untrimmed TEXT3, not with BEZ; KNR "1200" and TEXT3
                     ' "Lager" give "1200Lager".
@@ -369,16 +369,16 @@ Partial Public Class KABRK300
                     If RDANZ.ActiveCell.Column.Key <> "KST" Then
                         Exit Sub
                     End If
-                    If telleRioStr(KSANZ.ActiveRow.Cells("KNR").Value).Trim() = "" Then
+                    If iBSStr(KSANZ.ActiveRow.Cells("KNR").Value).Trim() = "" Then
                         Exit Sub
                     End If
-                    RDANZ.ActiveCell.Value = telleRioStr(KSANZ.ActiveRow.Cells("KNR").Value).Trim()
+                    RDANZ.ActiveCell.Value = iBSStr(KSANZ.ActiveRow.Cells("KNR").Value).Trim()
                     Call SUCHEN(dvBBKSTK, "", False)
                     ' The grid is scanned again to activate and scroll to the row matching the
                     ' taken value; rows before the match are deactivated, rows after it are left
                     ' as they are.
                     For Each aktRow As UltraGridRow In KSANZ.Rows
-                        If telleRioStr(RDANZ.ActiveCell.Value).Trim() = telleRioStr(aktRow.Cells("KNR").Value).Trim() Then
+                        If iBSStr(RDANZ.ActiveCell.Value).Trim() = iBSStr(aktRow.Cells("KNR").Value).Trim() Then
                             aktRow.Activated = True
                             aktRow.Selected = True
                             Me.KSANZ.ActiveRowScrollRegion.ScrollRowIntoView(Me.KSANZ.ActiveRow)
@@ -401,10 +401,10 @@ Partial Public Class KABRK300
                     ' An empty KOST takes nothing over, but focus still moves on to PROJEKT below.
                     If KOST.Value = "" Then
                     Else
-                        KOST.Value = telleRioStr(KSANZ.ActiveRow.Cells("KNR").Value).Trim()
+                        KOST.Value = iBSStr(KSANZ.ActiveRow.Cells("KNR").Value).Trim()
                         Call SUCHEN(dvBBKSTK, "", False)
                         For Each aktRow As UltraGridRow In KSANZ.Rows
-                            If telleRioStr(aktRow.Cells("KNR").Value) = telleRioStr(KOST.Value).Trim() Then
+                            If iBSStr(aktRow.Cells("KNR").Value) = iBSStr(KOST.Value).Trim() Then
                                 aktRow.Activated = True
                                 aktRow.Selected = True
                                 Me.KSANZ.ActiveRowScrollRegion.ScrollRowIntoView(Me.KSANZ.ActiveRow)

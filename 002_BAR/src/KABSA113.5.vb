@@ -3,7 +3,7 @@ Imports Infragistics.Win.UltraWinGrid  'für UltraGrid
 Imports GL
 
 Partial Friend Class KABSA113
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Vom Windows Form Designer generierter Code"
 
@@ -19,8 +19,8 @@ Partial Friend Class KABSA113
         If udr.HasChild Then
             For Each ubdC As UltraGridChildBand In udr.ChildBands
                 For Each udrx As UltraGridRow In ubdC.Rows
-                    Dim abc As String = telleRioStr(udrx.Cells("OZ").Value)
-                    If telleRioStr(udrx.Cells("OZ").Value) = LEPO Then
+                    Dim abc As String = iBSStr(udrx.Cells("OZ").Value)
+                    If iBSStr(udrx.Cells("OZ").Value) = LEPO Then
                         udrx.Activated = True
                         Return True
                     Else
@@ -31,7 +31,7 @@ Partial Friend Class KABSA113
                 Next
             Next
         Else
-            If telleRioStr(udr.Cells("OZ").Value) = LEPO Then
+            If iBSStr(udr.Cells("OZ").Value) = LEPO Then
                 udr.Activated = True
             End If
         End If
@@ -135,10 +135,10 @@ Partial Friend Class KABSA113
 
         Me.Text = Me_Text
 
-        telleRio_SetStatusTextWidth(9999)
+        iBS_SetStatusTextWidth(9999)
 
-        telleRio_StatusStrip.ForeColor = STATUS_FARBE_V
-        telleRio_StatusStrip.BackColor = STATUS_FARBE_H
+        iBS_StatusStrip.ForeColor = STATUS_FARBE_V
+        iBS_StatusStrip.BackColor = STATUS_FARBE_H
 
         Me.AutoScaleMode = Windows.Forms.AutoScaleMode.Dpi
 
@@ -329,7 +329,7 @@ Partial Friend Class KABSA113
         InitPGM = True
     End Function
 
-    Private Sub DB2UCBOInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.telleRio.iBSuCombo)
+    Private Sub DB2UCBOInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.iBS.iBSuCombo)
 
         ' DBNull converts to an empty string, so null and empty both clear the combo.
         If ue_dr.Item(ue_FeldName).ToString <> "" Then
@@ -340,7 +340,7 @@ Partial Friend Class KABSA113
 
     End Sub
 
-    Private Sub DB2UNEDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNEDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
 
         ' Empty and zero both load as 0 here, while the Integer and Long variants show them as
         ' Nothing (blank).
@@ -352,7 +352,7 @@ Partial Friend Class KABSA113
 
     End Sub
 
-    Private Sub DB2UNEInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNEInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
 
         If ue_dr.Item(ue_FeldName).ToString <> "" AndAlso CInt(ue_dr.Item(ue_FeldName)) <> 0 Then
             ue_UNE.Value = CInt(ue_dr.Item(ue_FeldName))
@@ -362,7 +362,7 @@ Partial Friend Class KABSA113
 
     End Sub
 
-    Private Sub DB2UNELong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNELong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
 
         If ue_dr.Item(ue_FeldName).ToString <> "" AndAlso CLng(ue_dr.Item(ue_FeldName)) <> 0 Then
             ue_UNE.Value = CLng(ue_dr.Item(ue_FeldName))
@@ -372,7 +372,7 @@ Partial Friend Class KABSA113
 
     End Sub
 
-    Private Sub UCBO2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.telleRio.iBSuCombo, ue_DBNull As Boolean, ue_Wert As Integer)
+    Private Sub UCBO2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.iBS.iBSuCombo, ue_DBNull As Boolean, ue_Wert As Integer)
 
         If Not ue_UCBO.Value Is Nothing Then
             ue_dr.Item(ue_FeldName) = CInt(ue_UCBO.Value)
@@ -384,7 +384,7 @@ Partial Friend Class KABSA113
 
     End Sub
 
-    Private Sub UNE2DBDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, ue_DBNull As Boolean, ue_Wert As Double)
+    Private Sub UNE2DBDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, ue_DBNull As Boolean, ue_Wert As Double)
 
         ' Nothing, empty and zero are treated alike: they store DBNull when ue_DBNull is True,
         ' otherwise ue_Wert. For example, 0 with ue_DBNull False and ue_Wert 5 writes 5.
@@ -398,7 +398,7 @@ Partial Friend Class KABSA113
 
     End Sub
 
-    Private Sub UNE2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, ue_DBNull As Boolean, ue_Wert As Integer)
+    Private Sub UNE2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, ue_DBNull As Boolean, ue_Wert As Integer)
 
         ' The test converts with CDbl but the value is stored with CInt, which rounds half to
         ' even, e.g. 2.5 becomes 2 and 3.5 becomes 4.
@@ -412,7 +412,7 @@ Partial Friend Class KABSA113
 
     End Sub
 
-    Private Sub UNE2DBLong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, ue_DBNull As Boolean, ue_Wert As Long)
+    Private Sub UNE2DBLong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, ue_DBNull As Boolean, ue_Wert As Long)
 
         If Not ue_UNE.Value Is Nothing AndAlso ue_UNE.Value.ToString <> "" AndAlso CLng(ue_UNE.Value) <> 0 Then
             ue_dr.Item(ue_FeldName) = CLng(ue_UNE.Value)
@@ -427,7 +427,7 @@ Partial Friend Class KABSA113
     Private Sub KABSA113_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Translation runs after L_START so that the caption set there is translated as well.
         Call L_START()
-        telleRioTranslate.telleRioTranslateControl(Me)
+        iBSTranslate.iBSTranslateControl(Me)
     End Sub
 
     Private Sub L_PB_ANZ(ByVal ART As String, ByVal V_MAX As Integer)

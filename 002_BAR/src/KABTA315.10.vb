@@ -1,7 +1,7 @@
 Imports Infragistics.Win.UltraWinMaskedEdit
 Imports Infragistics.Win.UltraWinGrid
-Imports CYLARIA.ENTW.iBS.GL.GLModule
-Imports CYLARIA.ENTW.iBS.GL.UFModule
+Imports GL.GLModule
+Imports GL.UFModule
 Imports Infragistics.Win
 
 Partial Public Class KABTA315

@@ -17,7 +17,7 @@ Imports Infragistics.Win.UltraWinGrid.RowLayout
 Imports GL
 
 Partial Public Class KABTK215
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Subs / Funktionen"
 
@@ -71,22 +71,22 @@ Partial Public Class KABTK215
             For ROW As Integer = 0 To dtKABPOS_REF.Rows.Count - 1 Step 1
 
                 Dim REF_OZ As String
-                REF_OZ = telleRioStr(dtKABPOS_REF.Rows(ROW)("OZ"))
+                REF_OZ = iBSStr(dtKABPOS_REF.Rows(ROW)("OZ"))
 
                 Dim REF_POSTEXT As String
                 ' Line breaks inside the text become spaces so each tree row stays on one line.
                 ' Trimming happens first, and only CR LF pairs are replaced.
-                REF_POSTEXT = telleRioStr(dtKABPOS_REF.Rows(ROW)("TEXT")).Trim.Replace(vbNewLine, " ")
+                REF_POSTEXT = iBSStr(dtKABPOS_REF.Rows(ROW)("TEXT")).Trim.Replace(vbNewLine, " ")
 
                 ' Level rows (KZ_STUFE set) carry no price. Items show EP_KAL; when EP_KAL is 0,
                 ' EP_ZIEL is shown instead with the prefix FP. Separators follow the current
                 ' culture, so 1234.5 becomes "1.234,50" under German settings. The trailing "0.00"
                 ' makes a zero show as "0.00", not as an empty string.
-                If telleRioBool(dtKABPOS_REF.Rows(ROW)("KZ_STUFE")) = False Then
-                    If telleRioDec(dtKABPOS_REF.Rows(ROW)("EP_KAL")) = 0 Then
-                        REF_POSTEXT = "[FP" & telleRioDec(dtKABPOS_REF.Rows(ROW)("EP_ZIEL")).ToString("###,###,##0.00") & " €] " & REF_POSTEXT
+                If iBSBool(dtKABPOS_REF.Rows(ROW)("KZ_STUFE")) = False Then
+                    If iBSDec(dtKABPOS_REF.Rows(ROW)("EP_KAL")) = 0 Then
+                        REF_POSTEXT = "[FP" & iBSDec(dtKABPOS_REF.Rows(ROW)("EP_ZIEL")).ToString("###,###,##0.00") & " €] " & REF_POSTEXT
                     Else
-                        REF_POSTEXT = "[" & telleRioDec(dtKABPOS_REF.Rows(ROW)("EP_KAL")).ToString("###,###,##0.00") & " €] " & REF_POSTEXT
+                        REF_POSTEXT = "[" & iBSDec(dtKABPOS_REF.Rows(ROW)("EP_KAL")).ToString("###,###,##0.00") & " €] " & REF_POSTEXT
                     End If
 
                 End If
@@ -258,16 +258,16 @@ Partial Public Class KABTK215
             For ROW As Integer = 0 To dtKABPOS_REF.Rows.Count - 1 Step 1
 
                 Dim REF_OZ As String
-                REF_OZ = telleRioStr(dtKABPOS_REF.Rows(ROW)("OZ"))
+                REF_OZ = iBSStr(dtKABPOS_REF.Rows(ROW)("OZ"))
 
                 Dim REF_POSTEXT As String
-                REF_POSTEXT = telleRioStr(dtKABPOS_REF.Rows(ROW)("TEXT")).Trim.Replace(vbNewLine, " ")
+                REF_POSTEXT = iBSStr(dtKABPOS_REF.Rows(ROW)("TEXT")).Trim.Replace(vbNewLine, " ")
 
-                If telleRioBool(dtKABPOS_REF.Rows(ROW)("KZ_STUFE")) = False Then
-                    If telleRioDec(dtKABPOS_REF.Rows(ROW)("EP_KAL")) = 0 Then
-                        REF_POSTEXT = "[FP" & telleRioDec(dtKABPOS_REF.Rows(ROW)("EP_ZIEL")).ToString("###,###,##0.00") & " €] " & REF_POSTEXT
+                If iBSBool(dtKABPOS_REF.Rows(ROW)("KZ_STUFE")) = False Then
+                    If iBSDec(dtKABPOS_REF.Rows(ROW)("EP_KAL")) = 0 Then
+                        REF_POSTEXT = "[FP" & iBSDec(dtKABPOS_REF.Rows(ROW)("EP_ZIEL")).ToString("###,###,##0.00") & " €] " & REF_POSTEXT
                     Else
-                        REF_POSTEXT = "[" & telleRioDec(dtKABPOS_REF.Rows(ROW)("EP_KAL")).ToString("###,###,##0.00") & " €] " & REF_POSTEXT
+                        REF_POSTEXT = "[" & iBSDec(dtKABPOS_REF.Rows(ROW)("EP_KAL")).ToString("###,###,##0.00") & " €] " & REF_POSTEXT
                     End If
 
                 End If
@@ -463,16 +463,16 @@ Partial Public Class KABTK215
             For ROW As Integer = 0 To dtKABPOS_REF.Rows.Count - 1 Step 1
 
                 Dim REF_OZ As String
-                REF_OZ = telleRioStr(dtKABPOS_REF.Rows(ROW)("OZ"))
+                REF_OZ = iBSStr(dtKABPOS_REF.Rows(ROW)("OZ"))
 
                 Dim REF_POSTEXT As String
-                REF_POSTEXT = telleRioStr(dtKABPOS_REF.Rows(ROW)("TEXT")).Trim.Replace(vbNewLine, " ")
+                REF_POSTEXT = iBSStr(dtKABPOS_REF.Rows(ROW)("TEXT")).Trim.Replace(vbNewLine, " ")
 
-                If telleRioBool(dtKABPOS_REF.Rows(ROW)("KZ_STUFE")) = False Then
-                    If telleRioDec(dtKABPOS_REF.Rows(ROW)("EP_KAL")) = 0 Then
-                        REF_POSTEXT = "[FP" & telleRioDec(dtKABPOS_REF.Rows(ROW)("EP_ZIEL")).ToString("###,###,##0.00") & " €] " & REF_POSTEXT
+                If iBSBool(dtKABPOS_REF.Rows(ROW)("KZ_STUFE")) = False Then
+                    If iBSDec(dtKABPOS_REF.Rows(ROW)("EP_KAL")) = 0 Then
+                        REF_POSTEXT = "[FP" & iBSDec(dtKABPOS_REF.Rows(ROW)("EP_ZIEL")).ToString("###,###,##0.00") & " €] " & REF_POSTEXT
                     Else
-                        REF_POSTEXT = "[" & telleRioDec(dtKABPOS_REF.Rows(ROW)("EP_KAL")).ToString("###,###,##0.00") & " €] " & REF_POSTEXT
+                        REF_POSTEXT = "[" & iBSDec(dtKABPOS_REF.Rows(ROW)("EP_KAL")).ToString("###,###,##0.00") & " €] " & REF_POSTEXT
                     End If
 
                 End If

@@ -1,7 +1,7 @@
 Imports GL
 
 Partial Public Class KABTK215
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Standard-Lohn"
 
@@ -14,8 +14,8 @@ Partial Public Class KABTK215
         gb_std = ""
         ' Every routine reads only the first row of dtKASGER, so it must hold at least one row
         ' before any of them is called.
-        ge_gru = telleRioStr(dtKASGER.Rows(0).Item("LO_GRU")).Trim
-        ge_std = telleRioDec(dtKASGER.Rows(0).Item("LO_STD"))
+        ge_gru = iBSStr(dtKASGER.Rows(0).Item("LO_GRU")).Trim
+        ge_std = iBSDec(dtKASGER.Rows(0).Item("LO_STD"))
 
         ' With neither a wage group nor wage hours there is nothing to add, and KA1 stays
         ' unchanged.
@@ -24,8 +24,8 @@ Partial Public Class KABTK215
         End If
 
         If ge_gru = "" Then
-            ge_std = telleRioDec(dtKASGER.Rows(0).Item("LO_STD"))
-            gk_std = telleRioDec(dtKASGER.Rows(0).Item("LO_KA"))
+            ge_std = iBSDec(dtKASGER.Rows(0).Item("LO_STD"))
+            gk_std = iBSDec(dtKASGER.Rows(0).Item("LO_KA"))
         Else
             ' die Lohngrundnummer aus KASLON (Lohn Stamm) holen
             Using cmdCOM As New Odbc.OdbcCommand
@@ -82,9 +82,9 @@ Partial Public Class KABTK215
 
                     End If
 
-                    ge_std = telleRioDec(dtKASLON.Rows(0).Item("STD"))
-                    gk_std = telleRioDec(dtKASLON.Rows(0).Item("KA"))
-                    gb_std = telleRioStr(dtKASLON.Rows(0).Item("BEZ")).Trim
+                    ge_std = iBSDec(dtKASLON.Rows(0).Item("STD"))
+                    gk_std = iBSDec(dtKASLON.Rows(0).Item("KA"))
+                    gb_std = iBSStr(dtKASLON.Rows(0).Item("BEZ")).Trim
 
                 Catch ex As Exception
 
@@ -115,8 +115,8 @@ Partial Public Class KABTK215
 
     Private Sub L_HOLE_GE_AFA()
 
-        gk_ger = telleRioStr(dtKASGER.Rows(0).Item("KA_AFA")).Trim
-        ge_afa = telleRioDec(dtKASGER.Rows(0).Item("AFA"))
+        gk_ger = iBSStr(dtKASGER.Rows(0).Item("KA_AFA")).Trim
+        ge_afa = iBSDec(dtKASGER.Rows(0).Item("AFA"))
 
         ' A missing category or a zero amount skips depreciation completely.
         If gk_ger = "" Or ge_afa = 0 Then
@@ -125,11 +125,11 @@ Partial Public Class KABTK215
 
         Dim ge_std_mon As Decimal
 
-        ge_std_mon = telleRioDec(dtKASGER.Rows(0).Item("STD_MON"))
+        ge_std_mon = iBSDec(dtKASGER.Rows(0).Item("STD_MON"))
 
         Dim ge_faktor_afa As Decimal
 
-        ge_faktor_afa = telleRioDec(dtKASGER.Rows(0).Item("FAKTOR_AFA"))
+        ge_faktor_afa = iBSDec(dtKASGER.Rows(0).Item("FAKTOR_AFA"))
 
         ' A factor of 0 is treated as 1, so an unset factor leaves the amount unchanged.
         If ge_faktor_afa = 0 Then ge_faktor_afa = 1
@@ -181,15 +181,15 @@ Partial Public Class KABTK215
         Dim ge_std_mon As Decimal
         Dim ge_faktor_rep As Decimal
 
-        kaRep = telleRioStr(dtKASGER.Rows(0).Item("KA_REP")).Trim
-        ge_rep = telleRioDec(dtKASGER.Rows(0).Item("REP"))
+        kaRep = iBSStr(dtKASGER.Rows(0).Item("KA_REP")).Trim
+        ge_rep = iBSDec(dtKASGER.Rows(0).Item("REP"))
 
         If kaRep = "" Or ge_rep = 0 Then
             Exit Sub
         End If
 
-        ge_std_mon = telleRioDec(dtKASGER.Rows(0).Item("STD_MON"))
-        ge_faktor_rep = telleRioDec(dtKASGER.Rows(0).Item("FAKTOR_REP"))
+        ge_std_mon = iBSDec(dtKASGER.Rows(0).Item("STD_MON"))
+        ge_faktor_rep = iBSDec(dtKASGER.Rows(0).Item("FAKTOR_REP"))
         ' As with depreciation, a factor of 0 counts as 1.
         If ge_faktor_rep = 0 Then ge_faktor_rep = 1
 
@@ -237,15 +237,15 @@ Partial Public Class KABTK215
         Dim ge_std_mon As Decimal
         Dim ge_faktor_steuer As Decimal
 
-        kaSteuer = telleRioStr(dtKASGER.Rows(0).Item("KA_STEUER")).Trim
-        ge_ste = telleRioDec(dtKASGER.Rows(0).Item("STEUER"))
+        kaSteuer = iBSStr(dtKASGER.Rows(0).Item("KA_STEUER")).Trim
+        ge_ste = iBSDec(dtKASGER.Rows(0).Item("STEUER"))
 
         If kaSteuer = "" Or ge_ste = 0 Then
             Exit Sub
         End If
 
-        ge_std_mon = telleRioDec(dtKASGER.Rows(0).Item("STD_MON"))
-        ge_faktor_steuer = telleRioDec(dtKASGER.Rows(0).Item("FAKTOR_STEUER"))
+        ge_std_mon = iBSDec(dtKASGER.Rows(0).Item("STD_MON"))
+        ge_faktor_steuer = iBSDec(dtKASGER.Rows(0).Item("FAKTOR_STEUER"))
         ' A factor of 0 counts as 1.
         If ge_faktor_steuer = 0 Then ge_faktor_steuer = 1
 
@@ -286,15 +286,15 @@ Partial Public Class KABTK215
         Dim ge_std_mon As Decimal
         Dim ge_faktor_zinse As Decimal
 
-        kaZins = telleRioStr(dtKASGER.Rows(0).Item("KA_ZINS")).Trim
-        ge_zin = telleRioDec(dtKASGER.Rows(0).Item("ZINS"))
+        kaZins = iBSStr(dtKASGER.Rows(0).Item("KA_ZINS")).Trim
+        ge_zin = iBSDec(dtKASGER.Rows(0).Item("ZINS"))
 
         If kaZins = "" Or ge_zin = 0 Then
             Exit Sub
         End If
 
-        ge_std_mon = telleRioDec(dtKASGER.Rows(0).Item("STD_MON"))
-        ge_faktor_zinse = telleRioDec(dtKASGER.Rows(0).Item("FAKTOR_ZINS"))
+        ge_std_mon = iBSDec(dtKASGER.Rows(0).Item("STD_MON"))
+        ge_faktor_zinse = iBSDec(dtKASGER.Rows(0).Item("FAKTOR_ZINS"))
         ' A factor of 0 counts as 1.
         If ge_faktor_zinse = 0 Then ge_faktor_zinse = 1
 
@@ -335,15 +335,15 @@ Partial Public Class KABTK215
         Dim ge_std_mon As Decimal
         Dim ge_faktor_versi As Decimal
 
-        kaVersi = telleRioStr(dtKASGER.Rows(0).Item("KA_VERSI")).Trim
-        ge_vsi = telleRioDec(dtKASGER.Rows(0).Item("VERSI"))
+        kaVersi = iBSStr(dtKASGER.Rows(0).Item("KA_VERSI")).Trim
+        ge_vsi = iBSDec(dtKASGER.Rows(0).Item("VERSI"))
 
         If kaVersi = "" Or ge_vsi = 0 Then
             Exit Sub
         End If
 
-        ge_std_mon = telleRioDec(dtKASGER.Rows(0).Item("STD_MON"))
-        ge_faktor_versi = telleRioDec(dtKASGER.Rows(0).Item("FAKTOR_VERSI"))
+        ge_std_mon = iBSDec(dtKASGER.Rows(0).Item("STD_MON"))
+        ge_faktor_versi = iBSDec(dtKASGER.Rows(0).Item("FAKTOR_VERSI"))
         ' A factor of 0 counts as 1.
         If ge_faktor_versi = 0 Then ge_faktor_versi = 1
 
@@ -385,16 +385,16 @@ Partial Public Class KABTK215
         Dim ge_std_reifen As Decimal
         Dim ge_faktor_reifen As Decimal
 
-        kaReifen = telleRioStr(dtKASGER.Rows(0).Item("KA_REIFEN")).Trim
-        ge_rei = telleRioDec(dtKASGER.Rows(0).Item("REIFEN"))
+        kaReifen = iBSStr(dtKASGER.Rows(0).Item("KA_REIFEN")).Trim
+        ge_rei = iBSDec(dtKASGER.Rows(0).Item("REIFEN"))
 
         If kaReifen = "" Or ge_rei = 0 Then
             Exit Sub
         End If
 
         ' Tyres are spread over their own hours in STD_REIFEN, not over STD_MON.
-        ge_std_reifen = telleRioDec(dtKASGER.Rows(0).Item("STD_REIFEN"))
-        ge_faktor_reifen = telleRioDec(dtKASGER.Rows(0).Item("FAKTOR_REIFEN"))
+        ge_std_reifen = iBSDec(dtKASGER.Rows(0).Item("STD_REIFEN"))
+        ge_faktor_reifen = iBSDec(dtKASGER.Rows(0).Item("FAKTOR_REIFEN"))
         If ge_faktor_reifen = 0 Then ge_faktor_reifen = 1
 
         ge_rei = Math.Round(ge_rei * ge_faktor_reifen, 2, MidpointRounding.AwayFromZero)
@@ -440,8 +440,8 @@ Partial Public Class KABTK215
         Dim SQL As String
 
         ' This overwrites the wage group left in ge_gru by L_HOLE_GE_LO.
-        ge_gru = telleRioStr(dtKASGER.Rows(0).Item("MA_GRU")).Trim
-        ge_bst = telleRioDec(dtKASGER.Rows(0).Item("MA"))
+        ge_gru = iBSStr(dtKASGER.Rows(0).Item("MA_GRU")).Trim
+        ge_bst = iBSDec(dtKASGER.Rows(0).Item("MA"))
 
         If ge_gru = "" And ge_bst = 0 Then
             Exit Sub
@@ -463,11 +463,11 @@ Partial Public Class KABTK215
         ' the equipment record itself.
         If ge_gru = "" Then
 
-            ma_nr = telleRioStr(dtKASGER.Rows(0).Item("NUMMER")).Trim
-            ma_bez = telleRioStr(dtKASGER.Rows(0).Item("BEZ")).Trim
-            ma_me = telleRioStr(dtKASGER.Rows(0).Item("ME")).Trim
-            ma_ka = telleRioStr(dtKASGER.Rows(0).Item("MA_KA")).Trim
-            ge_bst = telleRioDec(dtKASGER.Rows(0).Item("MA"))
+            ma_nr = iBSStr(dtKASGER.Rows(0).Item("NUMMER")).Trim
+            ma_bez = iBSStr(dtKASGER.Rows(0).Item("BEZ")).Trim
+            ma_me = iBSStr(dtKASGER.Rows(0).Item("ME")).Trim
+            ma_ka = iBSStr(dtKASGER.Rows(0).Item("MA_KA")).Trim
+            ge_bst = iBSDec(dtKASGER.Rows(0).Item("MA"))
 
         Else
 
@@ -525,13 +525,13 @@ Partial Public Class KABTK215
 
                     End If
 
-                    ma_nr = telleRioStr(dtKASMAT.Rows(0).Item("NUMMER")).Trim
-                    ma_bez = telleRioStr(dtKASMAT.Rows(0).Item("KBEZ")).Trim
-                    ma_me = telleRioStr(dtKASMAT.Rows(0).Item("ME")).Trim
-                    ma_ka = telleRioStr(dtKASMAT.Rows(0).Item("KA")).Trim
+                    ma_nr = iBSStr(dtKASMAT.Rows(0).Item("NUMMER")).Trim
+                    ma_bez = iBSStr(dtKASMAT.Rows(0).Item("KBEZ")).Trim
+                    ma_me = iBSStr(dtKASMAT.Rows(0).Item("ME")).Trim
+                    ma_ka = iBSStr(dtKASMAT.Rows(0).Item("KA")).Trim
                     ' The catalogue price KPREIS replaces the MA amount read from the equipment
                     ' record.
-                    ge_bst = telleRioDec(dtKASMAT.Rows(0).Item("KPREIS"))
+                    ge_bst = iBSDec(dtKASMAT.Rows(0).Item("KPREIS"))
 
                 Catch ex As Exception
 
@@ -545,9 +545,9 @@ Partial Public Class KABTK215
 
         End If
 
-        MA_Lstg = telleRioDec(dtKASGER.Rows(0).Item("LSTG"))
-        MA_Verb = telleRioDec(dtKASGER.Rows(0).Item("VERBRAUCH"))
-        MA_Schmikmi = telleRioDec(dtKASGER.Rows(0).Item("SCHMIFA"))
+        MA_Lstg = iBSDec(dtKASGER.Rows(0).Item("LSTG"))
+        MA_Verb = iBSDec(dtKASGER.Rows(0).Item("VERBRAUCH"))
+        MA_Schmikmi = iBSDec(dtKASGER.Rows(0).Item("SCHMIFA"))
         ' The consumables category comes from the material data, either from the equipment record
         ' or from KASMAT.
         gk_bst = ma_ka

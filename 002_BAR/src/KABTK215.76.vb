@@ -7,7 +7,7 @@ Imports BAR.BAR_Subs
 Imports BAR.BAR_Global
 
 Partial Public Class KABTK215
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private Sub tsm_FAVI_Click(sender As Object, e As EventArgs) Handles tsm_FAVI.Click
         KAS111_FASTVIEWER_CLIENT()
@@ -78,7 +78,7 @@ Partial Public Class KABTK215
             ' Only the first settings row is read.
             DRVOR = dtKAVOR.Rows(0).Item("DRVOR")
             pfad1 = GetItemID(DRVOR, "INFO")
-            PROGRAMM_INFO = telleRioStr(pfad1).Trim & "\" & "215 TL-Kalkulation"
+            PROGRAMM_INFO = iBSStr(pfad1).Trim & "\" & "215 TL-Kalkulation"
 
 
         Catch ex As Exception
@@ -279,16 +279,16 @@ Partial Public Class KABTK215
             If dtKABTL.Rows.Count > 0 Then
 
                 Try
-                    TLEKT.ActiveRow.Cells("TNR").Value = telleRioStr(dtKABTL.Rows(0).Item("NR")).Trim
-                    TLEKT.ActiveRow.Cells("SNR").Value = telleRioStr(dtKABTL.Rows(0).Item("STAMM")).Trim
-                    TLEKT.ActiveRow.Cells("BEZ").Value = telleRioStr(dtKABTL.Rows(0).Item("BEZ")).Trim
-                    TLEKT.ActiveRow.Cells("ME_").Value = telleRioStr(dtKABTL.Rows(0).Item("ME")).Trim
-                    TLEKT.ActiveRow.Cells("RAF").Value = telleRioStr(dtKABTL.Rows(0).Item("RAF")).Trim
-                    TLEKT.ActiveRow.Cells("RAL").Value = telleRioStr(dtKABTL.Rows(0).Item("RAL")).Trim
-                    TLEKT.ActiveRow.Cells("FAK").Value = telleRioDec(dtKABTL.Rows(0).Item("FAK"))
-                    TLEKT.ActiveRow.Cells("LEI").Value = telleRioDec(dtKABTL.Rows(0).Item("LEI"))
-                    TLEKT.ActiveRow.Cells("STD").Value = telleRioDec(dtKABTL.Rows(0).Item("STD"))
-                    TLEKT.ActiveRow.Cells("EP_").Value = telleRioDec(dtKABTL.Rows(0).Item("KOS"))
+                    TLEKT.ActiveRow.Cells("TNR").Value = iBSStr(dtKABTL.Rows(0).Item("NR")).Trim
+                    TLEKT.ActiveRow.Cells("SNR").Value = iBSStr(dtKABTL.Rows(0).Item("STAMM")).Trim
+                    TLEKT.ActiveRow.Cells("BEZ").Value = iBSStr(dtKABTL.Rows(0).Item("BEZ")).Trim
+                    TLEKT.ActiveRow.Cells("ME_").Value = iBSStr(dtKABTL.Rows(0).Item("ME")).Trim
+                    TLEKT.ActiveRow.Cells("RAF").Value = iBSStr(dtKABTL.Rows(0).Item("RAF")).Trim
+                    TLEKT.ActiveRow.Cells("RAL").Value = iBSStr(dtKABTL.Rows(0).Item("RAL")).Trim
+                    TLEKT.ActiveRow.Cells("FAK").Value = iBSDec(dtKABTL.Rows(0).Item("FAK"))
+                    TLEKT.ActiveRow.Cells("LEI").Value = iBSDec(dtKABTL.Rows(0).Item("LEI"))
+                    TLEKT.ActiveRow.Cells("STD").Value = iBSDec(dtKABTL.Rows(0).Item("STD"))
+                    TLEKT.ActiveRow.Cells("EP_").Value = iBSDec(dtKABTL.Rows(0).Item("KOS"))
 
                 Catch ex As Exception
                     ' Leaves TLEKT disabled, since the re-enable below is not reached.
@@ -352,7 +352,7 @@ Partial Public Class KABTK215
         Try
             ' A failure reading the ARCHIV flag, for example when dtKASPST has no row, is ignored
             ' and the dialog still opens.
-            If telleRioStr(dtKASPST.Rows(0).Item("ARCHIV")).Trim = "T" Then Exit Sub
+            If iBSStr(dtKASPST.Rows(0).Item("ARCHIV")).Trim = "T" Then Exit Sub
         Catch ex As Exception
         End Try
 
@@ -396,7 +396,7 @@ Partial Public Class KABTK215
     ''' zero and writes them back. The status text stays set if the load or the write fails.
     ''' </summary>
     Public Sub L_KA_UP()
-        telleRio_SetStatusText("Nullsetzen der Kostenarten aktiv...")
+        iBS_SetStatusText("Nullsetzen der Kostenarten aktiv...")
         Refresh()
 
         Dim cmdDB As New OdbcCommand
@@ -480,7 +480,7 @@ Partial Public Class KABTK215
             Exit Sub
         End Try
 
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
 
     End Sub
@@ -630,7 +630,7 @@ Partial Public Class KABTK215
     End Sub
 
     Private Sub OZ_DROZ_Enter(sender As Object, e As EventArgs) Handles OZ_DROZ.Enter
-        telleRio_SetStatusText("Mit einzugebener Ordnungszahl aufsetzen [Kommas werden in Punkte umgesetzt!]")
+        iBS_SetStatusText("Mit einzugebener Ordnungszahl aufsetzen [Kommas werden in Punkte umgesetzt!]")
         Refresh()
     End Sub
 End Class

@@ -2,7 +2,7 @@ Imports GL
 Imports Infragistics.Win
 
 Partial Public Class KABTK215
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region " Menü "
 
@@ -17,7 +17,7 @@ Partial Public Class KABTK215
         Try
             ' An owner that converts to blank text, or any exception here, including X_POSUCH
             ' being Nothing, drops the reference so a new window is created below.
-            If GL.GLModule.telleRioStr(X_POSUCH.Owner).Trim = Nothing Then
+            If GL.GLModule.iBSStr(X_POSUCH.Owner).Trim = Nothing Then
                 X_POSUCH = Nothing
             End If
         Catch ex As Exception
@@ -232,7 +232,7 @@ Partial Public Class KABTK215
                 ' The starting OZ is the first row of the last loaded dtKABPOS. If that read
                 ' fails, OZAktuell keeps its value, and the handler stops only when that value is
                 ' empty.
-                OZAktuell = telleRioStr(dtKABPOS.Rows(0).Item("OZ"))
+                OZAktuell = iBSStr(dtKABPOS.Rows(0).Item("OZ"))
             Catch ex As Exception
                 If OZAktuell = "" Then
                     Exit Sub
@@ -270,10 +270,10 @@ Partial Public Class KABTK215
                         Exit Sub
                     End If
 
-                    KAS113.KAS113_LSHIFT(telleRioStr(dtKABPOS.Rows(0).Item("OZ")), G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
+                    KAS113.KAS113_LSHIFT(iBSStr(dtKABPOS.Rows(0).Item("OZ")), G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
 
                     ' The next pass searches below the row just found, not below the original OZ.
-                    OZ_HOCHKOPIE = telleRioStr(dtKABPOS.Rows(0).Item("OZ"))
+                    OZ_HOCHKOPIE = iBSStr(dtKABPOS.Rows(0).Item("OZ"))
                 Catch ex As Exception
                 Finally
                     KABPOS_BAS.Dispose()
@@ -281,7 +281,7 @@ Partial Public Class KABTK215
             Loop
 
             Try
-                OZAktuell = telleRioStr(dtKABPOS.Rows(0).Item("OZ"))
+                OZAktuell = iBSStr(dtKABPOS.Rows(0).Item("OZ"))
                 LEPO = OZAktuell
                 L_ANZ_OZ(OZAktuell)
             Catch ex As Exception
@@ -301,16 +301,16 @@ Partial Public Class KABTK215
         StartMerker = False
 
         Try
-            OZAktuell = telleRioStr(OZANZ.ActiveRow.Cells.Item("OZ").Value)
+            OZAktuell = iBSStr(OZANZ.ActiveRow.Cells.Item("OZ").Value)
             KAS113.KAS113_LSHIFT_REF(OZAktuell, REF_OZST5, REF_OZST4, REF_OZST3, REF_OZST2, REF_OZST1, REF_OZPOS, REF_OZIND, REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST1, REF_POS, REF_IND, REF_DROZ)
 
             Try
                 ' An index part of exactly two characters starting with "ht" makes the grid step
                 ' one more row in the same direction. This happens only once.
-                If telleRioStr(REF_IND.Length).Trim = 2 Then
+                If iBSStr(REF_IND.Length).Trim = 2 Then
                     If REF_IND.ToLower.Substring(0, 2) = "ht" Then
                         OZANZ.PerformAction(UltraWinGrid.UltraGridAction.AboveRow)
-                        OZAktuell = telleRioStr(OZANZ.ActiveRow.Cells.Item("OZ").Value)
+                        OZAktuell = iBSStr(OZANZ.ActiveRow.Cells.Item("OZ").Value)
                         KAS113.KAS113_LSHIFT_REF(OZAktuell, REF_OZST5, REF_OZST4, REF_OZST3, REF_OZST2, REF_OZST1, REF_OZPOS, REF_OZIND, REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST1, REF_POS, REF_IND, REF_DROZ)
                     End If
                 End If
@@ -351,7 +351,7 @@ Partial Public Class KABTK215
         If tsm_STUSU.Checked = False Then
 
             Try
-                OZAktuell = telleRioStr(dtKABPOS.Rows(0).Item("OZ"))
+                OZAktuell = iBSStr(dtKABPOS.Rows(0).Item("OZ"))
             Catch ex As Exception
                 OZAktuell = ZPZ
             End Try
@@ -400,9 +400,9 @@ Partial Public Class KABTK215
                         Exit Sub
                     End If
 
-                    KAS113.KAS113_LSHIFT(telleRioStr(dtKABPOS.Rows(0).Item("OZ")), G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
+                    KAS113.KAS113_LSHIFT(iBSStr(dtKABPOS.Rows(0).Item("OZ")), G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
 
-                    OZ_HOCHKOPIE = telleRioStr(dtKABPOS.Rows(0).Item("OZ"))
+                    OZ_HOCHKOPIE = iBSStr(dtKABPOS.Rows(0).Item("OZ"))
                 Catch ex As Exception
                 Finally
                     KABPOS_BAS.Dispose()
@@ -410,7 +410,7 @@ Partial Public Class KABTK215
             Loop
 
             Try
-                OZAktuell = telleRioStr(dtKABPOS.Rows(0).Item("OZ"))
+                OZAktuell = iBSStr(dtKABPOS.Rows(0).Item("OZ"))
                 LEPO = OZAktuell
                 L_ANZ_OZ(OZAktuell)
             Catch ex As Exception
@@ -429,14 +429,14 @@ Partial Public Class KABTK215
 
 
         Try
-            OZAktuell = telleRioStr(OZANZ.ActiveRow.Cells.Item("OZ").Value)
+            OZAktuell = iBSStr(OZANZ.ActiveRow.Cells.Item("OZ").Value)
             KAS113.KAS113_LSHIFT_REF(OZAktuell, REF_OZST5, REF_OZST4, REF_OZST3, REF_OZST2, REF_OZST1, REF_OZPOS, REF_OZIND, REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST1, REF_POS, REF_IND, REF_DROZ)
 
             Try
-                If telleRioStr(REF_IND.Length).Trim = 2 Then
+                If iBSStr(REF_IND.Length).Trim = 2 Then
                     If REF_IND.ToLower.Substring(0, 2) = "ht" Then
                         OZANZ.PerformAction(UltraWinGrid.UltraGridAction.BelowRow)
-                        OZAktuell = telleRioStr(OZANZ.ActiveRow.Cells.Item("OZ").Value)
+                        OZAktuell = iBSStr(OZANZ.ActiveRow.Cells.Item("OZ").Value)
                         KAS113.KAS113_LSHIFT_REF(OZAktuell, REF_OZST5, REF_OZST4, REF_OZST3, REF_OZST2, REF_OZST1, REF_OZPOS, REF_OZIND, REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST1, REF_POS, REF_IND, REF_DROZ)
                     End If
                 End If

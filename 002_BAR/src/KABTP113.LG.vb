@@ -6,7 +6,7 @@ Imports System.Threading
 Imports GL
 
 Partial Public Class KABTP113
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Loads the position with the given OZ for the current firm and project into the fields. If no
@@ -30,26 +30,26 @@ Partial Public Class KABTP113
             dtKABPOS1 = New DataTable
             daKABPOS1.Fill(dtKABPOS1)
 
-            KURZ.Value = telleRioStr(dtKABPOS1.Rows(0)("TEXT")).Trim()
+            KURZ.Value = iBSStr(dtKABPOS1.Rows(0)("TEXT")).Trim()
             LV_MENGE.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
             LV_MENGE.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-            LV_MENGE.Value = telleRioDec(dtKABPOS1.Rows(0)("LV_MENGE")).ToString("###,###,##0.000")
+            LV_MENGE.Value = iBSDec(dtKABPOS1.Rows(0)("LV_MENGE")).ToString("###,###,##0.000")
             H_ME.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
             H_ME.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-            H_ME.Value = telleRioStr(dtKABPOS1.Rows(0)("DIM")).Trim()
+            H_ME.Value = iBSStr(dtKABPOS1.Rows(0)("DIM")).Trim()
             PROZENT.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
             PROZENT.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-            PROZENT.Value = telleRioDec(dtKABPOS1.Rows(0)("PROZENT")).ToString("###,###,##0.00")
-            Dim _ep As Decimal = telleRioDec(dtKABPOS1.Rows(0)("EP_ZIEL"))
-            Dim _newProz As Decimal = telleRioDec(dtKABPOS1.Rows(0)("PROZENT"))
+            PROZENT.Value = iBSDec(dtKABPOS1.Rows(0)("PROZENT")).ToString("###,###,##0.00")
+            Dim _ep As Decimal = iBSDec(dtKABPOS1.Rows(0)("EP_ZIEL"))
+            Dim _newProz As Decimal = iBSDec(dtKABPOS1.Rows(0)("PROZENT"))
 
             ' A surcharge above 100 or below -100 is added to the unit price as an amount, not as
             ' a percent, as the PROZENT status text says. With EP_ZIEL 50.00: 10 gives 55.00, -10
             ' gives 45.00, 150 gives 200.00.
             If _newProz > 100 Or _newProz < -100 Then
-                EP_NEU.Value = telleRioDec(_ep + _newProz).ToString("###,###,##0.00") & " €"
+                EP_NEU.Value = iBSDec(_ep + _newProz).ToString("###,###,##0.00") & " €"
             Else
-                EP_NEU.Value = telleRioDec(Math.Round((_ep + (_ep * _newProz) / 100), 2, MidpointRounding.AwayFromZero)).ToString("###,###,##0.00") & " €"
+                EP_NEU.Value = iBSDec(Math.Round((_ep + (_ep * _newProz) / 100), 2, MidpointRounding.AwayFromZero)).ToString("###,###,##0.00") & " €"
             End If
 
             If tsm_OHNE.Checked = True Then
@@ -68,9 +68,9 @@ Partial Public Class KABTP113
                     ' plain LANG text.
                     Try
                         If dtKABPOS1.Rows(0)("RTF_LANG") = Nothing Then
-                            If telleRioStr(dtKABPOS1.Rows(0)("LANG")).Trim() = "" Then
+                            If iBSStr(dtKABPOS1.Rows(0)("LANG")).Trim() = "" Then
                             Else
-                                RTF_TEXT.Content = telleRioStr(dtKABPOS1.Rows(0)("LANG")).Trim()
+                                RTF_TEXT.Content = iBSStr(dtKABPOS1.Rows(0)("LANG")).Trim()
                             End If
                         Else
                             RTF_TEXT.Content = CStr(dtKABPOS1.Rows(0)("RTF_LANG"))
@@ -80,14 +80,14 @@ Partial Public Class KABTP113
 
                     Catch ex As Exception
 
-                        RTF_TEXT.Content = telleRioStr(dtKABPOS1.Rows(0)("LANG")).Trim()
+                        RTF_TEXT.Content = iBSStr(dtKABPOS1.Rows(0)("LANG")).Trim()
 
                     End Try
                 Else
                     RTF_TEXT.Hide()
                     LANG.Show()
                     LANG.Dock = DockStyle.Fill
-                    LANG.Value = telleRioStr(dtKABPOS1.Rows(0)("LANG")).Trim()
+                    LANG.Value = iBSStr(dtKABPOS1.Rows(0)("LANG")).Trim()
                 End If
 
             End If
@@ -156,28 +156,28 @@ Partial Public Class KABTP113
         End Try
 
         dtKABPOS1.Rows(0)("TEXT") = KURZ.Value
-        dtKABPOS1.Rows(0)("LV_MENGE") = telleRioDec(LV_MENGE.Value)
-        dtKABPOS1.Rows(0)("DIM") = telleRioStr(H_ME.Value).Trim()
-        dtKABPOS1.Rows(0)("PROZENT") = telleRioDec(PROZENT.Value)
+        dtKABPOS1.Rows(0)("LV_MENGE") = iBSDec(LV_MENGE.Value)
+        dtKABPOS1.Rows(0)("DIM") = iBSStr(H_ME.Value).Trim()
+        dtKABPOS1.Rows(0)("PROZENT") = iBSDec(PROZENT.Value)
 
         ' EP_NEU is computed from the stored EP_ZIEL, before it is replaced further down with the
         ' grid's EPZI value.
-        Dim _ep As Decimal = telleRioDec(dtKABPOS1.Rows(0)("EP_ZIEL"))
-        Dim _newProz As Decimal = telleRioDec(dtKABPOS1.Rows(0)("PROZENT"))
+        Dim _ep As Decimal = iBSDec(dtKABPOS1.Rows(0)("EP_ZIEL"))
+        Dim _newProz As Decimal = iBSDec(dtKABPOS1.Rows(0)("PROZENT"))
 
         If _newProz > 100 Or _newProz < -100 Then
-            EP_NEU.Value = telleRioDec(_ep + _newProz).ToString("###,###,##0.00") & " €"
+            EP_NEU.Value = iBSDec(_ep + _newProz).ToString("###,###,##0.00") & " €"
         Else
-            EP_NEU.Value = telleRioDec(Math.Round((_ep + (_ep * _newProz) / 100), 2, MidpointRounding.AwayFromZero)).ToString("###,###,##0.00") & " €"
+            EP_NEU.Value = iBSDec(Math.Round((_ep + (_ep * _newProz) / 100), 2, MidpointRounding.AwayFromZero)).ToString("###,###,##0.00") & " €"
         End If
 
         OZANZ.ActiveRow.Cells("KURZ").Value = KURZ.Value
-        OZANZ.ActiveRow.Cells("LVME").Value = telleRioDec(LV_MENGE.Value).ToString("###,###,##0.000")
-        OZANZ.ActiveRow.Cells("LVMN").Value = telleRioDec(LV_MENGE.Value)
+        OZANZ.ActiveRow.Cells("LVME").Value = iBSDec(LV_MENGE.Value).ToString("###,###,##0.000")
+        OZANZ.ActiveRow.Cells("LVMN").Value = iBSDec(LV_MENGE.Value)
         OZANZ.ActiveRow.Cells("DIMA").Value = H_ME.Value
 
         ' A part marked NEP contributes a total price of 0 for its positions.
-        If telleRioBool(PART.ActiveRow.Cells("NEP").Value) = True Then
+        If iBSBool(PART.ActiveRow.Cells("NEP").Value) = True Then
             dtKABPOS1.Rows(0)("GP_KAL") = 0
         Else
             Try
@@ -190,7 +190,7 @@ Partial Public Class KABTP113
             End Try
         End If
 
-        dtKABPOS1.Rows(0)("EP_ZIEL") = telleRioDec(OZANZ.ActiveRow.Cells("EPZI").Value)
+        dtKABPOS1.Rows(0)("EP_ZIEL") = iBSDec(OZANZ.ActiveRow.Cells("EPZI").Value)
 
         ' With RTF active only RTF_LANG is written, and the LANG column stays as loaded. The LANG
         ' field gets the plain text of the rich content.
@@ -241,7 +241,7 @@ Partial Public Class KABTP113
             cmdSum.Parameters.Add("FIRMA", OdbcType.Int).Value = BAR_Global.PR_FIRMA
             cmdSum.Parameters.Add("PROJEKT", OdbcType.Char).Value = BAR_Global.PROJEKT_NR
             cmdSum.CommandType = CommandType.Text
-            GESAMT_B.Value = telleRioDec(cmdSum.ExecuteScalar).ToString("###,###,###,##0.00") & " €"
+            GESAMT_B.Value = iBSDec(cmdSum.ExecuteScalar).ToString("###,###,###,##0.00") & " €"
 
         Catch ex As Exception
 
@@ -272,7 +272,7 @@ Partial Public Class KABTP113
 
         LV_MENGE.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         LV_MENGE.Appearance.BackColor = BAR_Global.FARBE_AKT_H
-        telleRio_SetStatusText("LV Menge der Position")
+        iBS_SetStatusText("LV Menge der Position")
         Me.Refresh()
 
     End Sub
@@ -304,8 +304,8 @@ Partial Public Class KABTP113
         LV_MENGE.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
         ' Reformats to three decimals with the current culture's separators. For example, 1234.5
         ' shows as 1,234.500 under an English culture.
-        LV_MENGE.Value = telleRioDec(LV_MENGE.Value).ToString("###,###,##0.000")
-        telleRio_SetStatusText("")
+        LV_MENGE.Value = iBSDec(LV_MENGE.Value).ToString("###,###,##0.000")
+        iBS_SetStatusText("")
         Me.Refresh()
 
     End Sub
@@ -315,7 +315,7 @@ Partial Public Class KABTP113
         PROZENT.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         PROZENT.Appearance.BackColor = BAR_Global.FARBE_AKT_H
         ' The warning about '>100' matches the rule used when the unit price is computed.
-        telleRio_SetStatusText("Prozentualer Zuschlag/Nachlass [negativ] auf die Position bzw. auf die Stufe [Angebots-Rechnungsschreibung]. Achtung: Bei einer Eingabe '>100' wird die Eingabe als Betrag interpretiert!")
+        iBS_SetStatusText("Prozentualer Zuschlag/Nachlass [negativ] auf die Position bzw. auf die Stufe [Angebots-Rechnungsschreibung]. Achtung: Bei einer Eingabe '>100' wird die Eingabe als Betrag interpretiert!")
         Me.Refresh()
 
     End Sub

@@ -1,5 +1,5 @@
 Partial Class KABUB795
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
     Friend WithEvents tsbHardCopy As System.Windows.Forms.ToolStripButton
@@ -8,7 +8,7 @@ Partial Class KABUB795
     Friend WithEvents tsmiLoeschen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EP As System.Windows.Forms.ErrorProvider
     Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
-    Friend WithEvents START_GE As CYLARIA.ENTW.telleRio.telleRioButton
+    Friend WithEvents START_GE As CYLARIA.ENTW.iBS.iBSButton
     Friend WithEvents cnm218 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents cnm218_Rechner As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents cnm218_Editor As System.Windows.Forms.ToolStripMenuItem
@@ -30,12 +30,12 @@ Partial Class KABUB795
     Friend WithEvents tsm_TT As ToolStripMenuItem
     Friend WithEvents tsm_HILFE As ToolStripMenuItem
     Friend WithEvents tsm_INFO As ToolStripMenuItem
-    Friend WithEvents F2 As CYLARIA.ENTW.telleRio.telleRioButton
-    Friend WithEvents F8 As CYLARIA.ENTW.telleRio.telleRioButton
-    Friend WithEvents F7 As CYLARIA.ENTW.telleRio.telleRioButton
+    Friend WithEvents F2 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
     Friend WithEvents FBD As FolderBrowserDialog
     Friend WithEvents Panel1 As Panel
-    Friend WithEvents PRANZ As CYLARIA.ENTW.telleRio.iBSuGrid
+    Friend WithEvents PRANZ As CYLARIA.ENTW.iBS.iBSuGrid
     Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
     Friend WithEvents tsm_FAVI As ToolStripMenuItem

@@ -2,10 +2,10 @@ Imports GL
 Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
 Partial Friend Class KABUB795
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private Sub PRANZ_InitializeLayout(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles PRANZ.InitializeLayout
-        Me.telleRio_SetStatusText("Aufbereiten Projektanzeige...")
+        Me.iBS_SetStatusText("Aufbereiten Projektanzeige...")
         Me.Refresh()
         ' Initialisierung des Grids
         If ZEBRA_EIN Then
@@ -169,10 +169,10 @@ Partial Friend Class KABUB795
         End If
         ' The stored user layout is loaded after the defaults above, so its settings override
         ' them.
-        If Me.PRANZ.telleRioLayoutVerwalten Then Me.PRANZ.telleRioLayoutLaden()
+        If Me.PRANZ.iBSLayoutVerwalten Then Me.PRANZ.iBSLayoutLaden()
         Me.PRANZ.Show()
         ' The translation runs last, so that it works on the German captions set above.
-        telleRioTranslate.telleRioTranslateGrid(Me.PRANZ)
+        iBSTranslate.iBSTranslateGrid(Me.PRANZ)
     End Sub
 
     Private Sub L_PB_ANZ(ByVal ART As String, ByVal V_MAX As Integer)
@@ -202,12 +202,12 @@ Partial Friend Class KABUB795
     End Sub
 
     Private Sub L_HOLE_VG() 'telleRio.telleRioAppvariables 
-        Me.PRANZ.telleRioFirma = AppVar.FIRMA ' eintragen
-        Me.PRANZ.telleRioProgramm = Me.Name  ' eintragen
-        Me.PRANZ.telleRioBenutzer = AppVar.BENUTZER  ' eintragen
-        Me.PRANZ.telleRioLayoutName = "STANDARD" ' immer
-        Me.PRANZ.telleRioConnectionString = AppVar.cnnStrgDBIBS ' immer
-        Me.PRANZ.telleRioLayoutVerwalten = AppVar.LayoutVerwalten ' immer
+        Me.PRANZ.iBSFirma = AppVar.FIRMA ' eintragen
+        Me.PRANZ.iBSProgramm = Me.Name  ' eintragen
+        Me.PRANZ.iBSBenutzer = AppVar.BENUTZER  ' eintragen
+        Me.PRANZ.iBSLayoutName = "STANDARD" ' immer
+        Me.PRANZ.iBSConnectionString = AppVar.cnnStrgDBIBS ' immer
+        Me.PRANZ.iBSLayoutVerwalten = AppVar.LayoutVerwalten ' immer
 
         Dim comPGMKAIBS As New Odbc.OdbcCommand
         ' ******* Parameterliste löschen
@@ -255,22 +255,22 @@ Partial Friend Class KABUB795
                 DRVOR = CStr(dtKAVOR.Rows(0)("DRVOR"))
             End If
 
-            If telleRioStr(GetItemID(DRVOR, "MERKER_MAX")) = "T" Then
+            If iBSStr(GetItemID(DRVOR, "MERKER_MAX")) = "T" Then
                 Me.WindowState = FormWindowState.Maximized
             Else
                 Dim ME_X As Integer = 818                         'Breite Fenster
                 Dim ME_Y As Integer = 873                         'Höhe Fenster
                 Try
-                    ME_X = telleRioInt(GetItemID(DRVOR, "ME_X"))                     'Breite Fenster
-                    ME_Y = telleRioInt(GetItemID(DRVOR, "ME_Y"))                     'Höhe Fenster
+                    ME_X = iBSInt(GetItemID(DRVOR, "ME_X"))                     'Breite Fenster
+                    ME_Y = iBSInt(GetItemID(DRVOR, "ME_Y"))                     'Höhe Fenster
                     If ME_X < 200 Then ME_X = 818
                     If ME_Y < 200 Then ME_Y = 873
                 Catch exc As Exception
                     ME_X = 818
                     ME_Y = 873
                 End Try
-                X_POS = telleRioInt(GetItemID(DRVOR, "X_POS"))                       'X-Lage Fenster
-                Y_POS = telleRioInt(GetItemID(DRVOR, "Y_POS"))                       'Y-Lage Fenster
+                X_POS = iBSInt(GetItemID(DRVOR, "X_POS"))                       'X-Lage Fenster
+                Y_POS = iBSInt(GetItemID(DRVOR, "Y_POS"))                       'Y-Lage Fenster
                 ' A position below 10 on either axis falls back to 370 / 80, the same values
                 ' written as defaults above.
                 If X_POS < 10 Then X_POS = 370
@@ -313,9 +313,9 @@ Partial Friend Class KABUB795
             End If
             ' An empty or unknown value leaves tsm_SCHRIST unchecked. L_SCHRIST runs only when the
             ' value is exactly "T".
-            If telleRioStr(GetItemID(DRVOR, "tsm_SCHRIST")) = "" Then
+            If iBSStr(GetItemID(DRVOR, "tsm_SCHRIST")) = "" Then
                 Me.tsm_SCHRIST.Checked = False
-            ElseIf telleRioStr(GetItemID(DRVOR, "tsm_SCHRIST")) = "T" Then
+            ElseIf iBSStr(GetItemID(DRVOR, "tsm_SCHRIST")) = "T" Then
                 Me.tsm_SCHRIST.Checked = True
                 L_SCHRIST()
             Else
@@ -323,10 +323,10 @@ Partial Friend Class KABUB795
             End If
             ' Unlike tsm_SCHRIST, an empty value here means checked. Only a stored value other
             ' than "T" unchecks it.
-            If telleRioStr(GetItemID(DRVOR, "tsm_TT")) = "" Then
+            If iBSStr(GetItemID(DRVOR, "tsm_TT")) = "" Then
                 Me.tsm_TT.Checked = True
             Else
-                If telleRioStr(GetItemID(DRVOR, "tsm_TT")) = "T" Then
+                If iBSStr(GetItemID(DRVOR, "tsm_TT")) = "T" Then
                     Me.tsm_TT.Checked = True
                 Else
                     Me.tsm_TT.Checked = False
@@ -334,10 +334,10 @@ Partial Friend Class KABUB795
             End If
             ' With no stored FIRMA, the application's company is used. The "##0" format shows the
             ' number without leading zeros and shows 0 for zero.
-            If telleRioStr(GetItemID(DRVOR, "FIRMA")) = "" Then
-                Me.TST_FIRMA.Text = telleRioInt(AppVar.FIRMA).ToString("##0")
+            If iBSStr(GetItemID(DRVOR, "FIRMA")) = "" Then
+                Me.TST_FIRMA.Text = iBSInt(AppVar.FIRMA).ToString("##0")
             Else
-                Me.TST_FIRMA.Text = telleRioInt(telleRioStr(GetItemID(DRVOR, "FIRMA"))).ToString("##0")
+                Me.TST_FIRMA.Text = iBSInt(iBSStr(GetItemID(DRVOR, "FIRMA"))).ToString("##0")
             End If
         Catch ex As Exception
             Exit Sub

@@ -1,7 +1,7 @@
 Imports System.Math
 Imports System.Data.Odbc
 Partial Class KABUM218
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Public Sub L_START()
 
@@ -30,9 +30,9 @@ Partial Class KABUM218
 
         Me.Text = Me_Text
 
-        Me.telleRio_SetStatusTextWidth(9999)
-        telleRio_StatusStrip.ForeColor = STATUS_FARBE_V
-        telleRio_StatusStrip.BackColor = STATUS_FARBE_H
+        Me.iBS_SetStatusTextWidth(9999)
+        iBS_StatusStrip.ForeColor = STATUS_FARBE_V
+        iBS_StatusStrip.BackColor = STATUS_FARBE_H
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
 
         ' On a small screen the form is shortened, for example 900 becomes 850. The panel loses
@@ -344,7 +344,7 @@ Partial Class KABUM218
 
     End Function
 
-    Private Sub DB2UCBOInteger(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.telleRio.iBSuCombo)
+    Private Sub DB2UCBOInteger(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.iBS.iBSuCombo)
 
         ' DBNull.ToString yields "", so a NULL column clears the combo instead of failing in CInt.
         If ue_dr(ue_FeldName).ToString <> "" Then
@@ -355,7 +355,7 @@ Partial Class KABUM218
 
     End Sub
 
-    Private Sub DB2UNEDouble(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNEDouble(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
 
         ' An empty field or a zero both show as 0 here. The Integer and Long variants below show
         ' both as an empty editor instead.
@@ -367,7 +367,7 @@ Partial Class KABUM218
 
     End Sub
 
-    Private Sub DB2UNEInteger(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNEInteger(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
 
         If ue_dr(ue_FeldName).ToString <> "" AndAlso CInt(ue_dr(ue_FeldName)) <> 0 Then
             ue_UNE.Value = CInt(ue_dr(ue_FeldName))
@@ -377,7 +377,7 @@ Partial Class KABUM218
         End If
 
     End Sub
-    Private Sub DB2UNELong(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNELong(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
 
         If ue_dr(ue_FeldName).ToString <> "" AndAlso CLng(ue_dr(ue_FeldName)) <> 0 Then
             ue_UNE.Value = CLng(ue_dr(ue_FeldName))
@@ -388,7 +388,7 @@ Partial Class KABUM218
 
     End Sub
 
-    Private Sub UCBO2DBInteger(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.telleRio.iBSuCombo, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
+    Private Sub UCBO2DBInteger(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.iBS.iBSuCombo, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
 
         If ue_UCBO.Value IsNot Nothing Then
             ue_dr(ue_FeldName) = CInt(ue_UCBO.Value)
@@ -402,7 +402,7 @@ Partial Class KABUM218
 
     End Sub
 
-    Private Sub UNE2DBDouble(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Double)
+    Private Sub UNE2DBDouble(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Double)
 
         ' A null, empty or zero editor value is never stored as 0. It becomes DBNull or ue_Wert,
         ' depending on ue_DBNull.
@@ -418,7 +418,7 @@ Partial Class KABUM218
 
     End Sub
 
-    Private Sub UNE2DBInteger(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
+    Private Sub UNE2DBInteger(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
 
         ' The zero test uses CDbl but the stored value uses CInt. For example, 0.4 passes the test
         ' and is written as 0, and 2.5 is written as 2, because CInt rounds halves to even.
@@ -434,7 +434,7 @@ Partial Class KABUM218
 
     End Sub
 
-    Private Sub UNE2DBLong(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Long)
+    Private Sub UNE2DBLong(ByVal ue_dr As System.Data.DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Long)
 
         If ue_UNE.Value IsNot Nothing AndAlso ue_UNE.Value.ToString <> "" AndAlso CLng(ue_UNE.Value) <> 0 Then
             ue_dr(ue_FeldName) = CLng(ue_UNE.Value)
@@ -452,7 +452,7 @@ Partial Class KABUM218
 
         ' L_START sets the form title and control texts before the translation pass runs.
         L_START()
-        GL.telleRioTranslate.telleRioTranslateControl(Me)
+        GL.iBSTranslate.iBSTranslateControl(Me)
 
 
     End Sub

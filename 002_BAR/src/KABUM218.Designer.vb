@@ -1,5 +1,5 @@
 Partial Friend Class KABUM218
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
     'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
@@ -108,15 +108,15 @@ Partial Friend Class KABUM218
         Me.tsmiLoeschen = New System.Windows.Forms.ToolStripMenuItem()
         Me.EP = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.tipFTaste = New System.Windows.Forms.ToolTip(Me.components)
-        Me.ANZ_OZ = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.A_PROJEKT = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.IBSuTextEditor3 = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.UMBE = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.F11 = New CYLARIA.ENTW.telleRio.telleRioButton()
-        Me.LANG = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.F5 = New CYLARIA.ENTW.telleRio.telleRioButton()
-        Me.F7 = New CYLARIA.ENTW.telleRio.telleRioButton()
-        Me.F8 = New CYLARIA.ENTW.telleRio.telleRioButton()
+        Me.ANZ_OZ = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.A_PROJEKT = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.IBSuTextEditor3 = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.UMBE = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.F11 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.LANG = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.F5 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.F7 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.F8 = New CYLARIA.ENTW.iBS.iBSButton()
         Me.cnm218 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cnm218_Rechner = New System.Windows.Forms.ToolStripMenuItem()
         Me.cnm218_Editor = New System.Windows.Forms.ToolStripMenuItem()
@@ -126,24 +126,24 @@ Partial Friend Class KABUM218
         Me.cnm_PASTE = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator9 = New System.Windows.Forms.ToolStripSeparator()
         Me.tsmFernwartung = New System.Windows.Forms.ToolStripMenuItem()
-        Me.START_GE = New CYLARIA.ENTW.telleRio.telleRioButton()
+        Me.START_GE = New CYLARIA.ENTW.iBS.iBSButton()
         Me.UltraGridExcelExporter = New Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter(Me.components)
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.SPLITTER_VER = New System.Windows.Forms.SplitContainer()
         Me.DRANZ_PANEL = New System.Windows.Forms.Panel()
-        Me.DRANZ = New CYLARIA.ENTW.telleRio.iBSuGrid()
-        Me.OZANZ = New CYLARIA.ENTW.telleRio.iBSuGrid()
+        Me.DRANZ = New CYLARIA.ENTW.iBS.iBSuGrid()
+        Me.OZANZ = New CYLARIA.ENTW.iBS.iBSuGrid()
         Me.SPLITTER_HOR = New System.Windows.Forms.SplitContainer()
-        Me.KAANZ = New CYLARIA.ENTW.telleRio.iBSuGrid()
-        Me.IBSuGroupBox1 = New CYLARIA.ENTW.telleRio.iBSuGroupBox()
-        Me.NL_Label = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.GB_PROJEKT = New CYLARIA.ENTW.telleRio.iBSuGroupBox()
-        Me.PART = New CYLARIA.ENTW.telleRio.iBSuCombo()
+        Me.KAANZ = New CYLARIA.ENTW.iBS.iBSuGrid()
+        Me.IBSuGroupBox1 = New CYLARIA.ENTW.iBS.iBSuGroupBox()
+        Me.NL_Label = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.GB_PROJEKT = New CYLARIA.ENTW.iBS.iBSuGroupBox()
+        Me.PART = New CYLARIA.ENTW.iBS.iBSuCombo()
         Me.UPB = New Infragistics.Win.UltraWinProgressBar.UltraProgressBar()
-        Me.F2 = New CYLARIA.ENTW.telleRio.telleRioButton()
-        Me.F3 = New CYLARIA.ENTW.telleRio.telleRioButton()
+        Me.F2 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.F3 = New CYLARIA.ENTW.iBS.iBSButton()
         Me.UTOOLTIP = New Infragistics.Win.UltraWinToolTip.UltraToolTipManager(Me.components)
-        Me.F12 = New CYLARIA.ENTW.telleRio.telleRioButton()
+        Me.F12 = New CYLARIA.ENTW.iBS.iBSButton()
         Me.UltraGridDocumentExporter = New Infragistics.Win.UltraWinGrid.DocumentExport.UltraGridDocumentExporter(Me.components)
         Me.ToolStripSeparator15 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripSeparator16 = New System.Windows.Forms.ToolStripSeparator()
@@ -467,11 +467,11 @@ Partial Friend Class KABUM218
         'ANZ_OZ
         '
         Me.ANZ_OZ.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.ANZ_OZ.telleRioAutoSelect = False
+        Me.ANZ_OZ.iBSAutoSelect = False
         Me.ANZ_OZ.iBSFNr = 0
-        Me.ANZ_OZ.telleRioMerkmal01 = Nothing
-        Me.ANZ_OZ.telleRioMerkmal02 = Nothing
-        Me.ANZ_OZ.telleRioPruefStatus = Nothing
+        Me.ANZ_OZ.iBSMerkmal01 = Nothing
+        Me.ANZ_OZ.iBSMerkmal02 = Nothing
+        Me.ANZ_OZ.iBSPruefStatus = Nothing
         Me.ANZ_OZ.iBSSMOD_ok = False
         Me.ANZ_OZ.Location = New System.Drawing.Point(1872, 14)
         Me.ANZ_OZ.Margin = New System.Windows.Forms.Padding(4)
@@ -491,11 +491,11 @@ Partial Friend Class KABUM218
         Me.A_PROJEKT.AutoSize = False
         Me.A_PROJEKT.BackColor = System.Drawing.Color.White
         Me.A_PROJEKT.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.A_PROJEKT.telleRioAutoSelect = False
+        Me.A_PROJEKT.iBSAutoSelect = False
         Me.A_PROJEKT.iBSFNr = 0
-        Me.A_PROJEKT.telleRioMerkmal01 = Nothing
-        Me.A_PROJEKT.telleRioMerkmal02 = Nothing
-        Me.A_PROJEKT.telleRioPruefStatus = Nothing
+        Me.A_PROJEKT.iBSMerkmal01 = Nothing
+        Me.A_PROJEKT.iBSMerkmal02 = Nothing
+        Me.A_PROJEKT.iBSPruefStatus = Nothing
         Me.A_PROJEKT.iBSSMOD_ok = False
         Me.A_PROJEKT.Location = New System.Drawing.Point(9, 12)
         Me.A_PROJEKT.Margin = New System.Windows.Forms.Padding(4)
@@ -509,11 +509,11 @@ Partial Friend Class KABUM218
         'IBSuTextEditor3
         '
         Me.IBSuTextEditor3.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.IBSuTextEditor3.telleRioAutoSelect = False
+        Me.IBSuTextEditor3.iBSAutoSelect = False
         Me.IBSuTextEditor3.iBSFNr = 0
-        Me.IBSuTextEditor3.telleRioMerkmal01 = Nothing
-        Me.IBSuTextEditor3.telleRioMerkmal02 = Nothing
-        Me.IBSuTextEditor3.telleRioPruefStatus = Nothing
+        Me.IBSuTextEditor3.iBSMerkmal01 = Nothing
+        Me.IBSuTextEditor3.iBSMerkmal02 = Nothing
+        Me.IBSuTextEditor3.iBSPruefStatus = Nothing
         Me.IBSuTextEditor3.iBSSMOD_ok = False
         Me.IBSuTextEditor3.Location = New System.Drawing.Point(1123, 14)
         Me.IBSuTextEditor3.Margin = New System.Windows.Forms.Padding(4)
@@ -528,11 +528,11 @@ Partial Friend Class KABUM218
         Me.UMBE.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.UMBE.AutoSize = False
         Me.UMBE.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.UMBE.telleRioAutoSelect = False
+        Me.UMBE.iBSAutoSelect = False
         Me.UMBE.iBSFNr = 0
-        Me.UMBE.telleRioMerkmal01 = Nothing
-        Me.UMBE.telleRioMerkmal02 = Nothing
-        Me.UMBE.telleRioPruefStatus = Nothing
+        Me.UMBE.iBSMerkmal01 = Nothing
+        Me.UMBE.iBSMerkmal02 = Nothing
+        Me.UMBE.iBSPruefStatus = Nothing
         Me.UMBE.iBSSMOD_ok = False
         Me.UMBE.Location = New System.Drawing.Point(350, 11)
         Me.UMBE.Margin = New System.Windows.Forms.Padding(4)
@@ -567,11 +567,11 @@ Partial Friend Class KABUM218
         Me.LANG.Appearance = Appearance207
         Me.LANG.AutoSize = False
         Me.LANG.BackColor = System.Drawing.Color.Gainsboro
-        Me.LANG.telleRioAutoSelect = True
+        Me.LANG.iBSAutoSelect = True
         Me.LANG.iBSFNr = 0
-        Me.LANG.telleRioMerkmal01 = Nothing
-        Me.LANG.telleRioMerkmal02 = Nothing
-        Me.LANG.telleRioPruefStatus = Nothing
+        Me.LANG.iBSMerkmal01 = Nothing
+        Me.LANG.iBSMerkmal02 = Nothing
+        Me.LANG.iBSPruefStatus = Nothing
         Me.LANG.iBSSMOD_ok = False
         Me.LANG.Location = New System.Drawing.Point(0, 0)
         Me.LANG.Margin = New System.Windows.Forms.Padding(4)
@@ -794,9 +794,9 @@ Partial Friend Class KABUM218
         Me.DRANZ.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
         Me.DRANZ.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.DRANZ.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
-        Me.DRANZ.telleRioHilfe_Einsprung = Nothing
-        Me.DRANZ.telleRioMerkmal01 = Nothing
-        Me.DRANZ.telleRioMerkmal02 = Nothing
+        Me.DRANZ.iBSHilfe_Einsprung = Nothing
+        Me.DRANZ.iBSMerkmal01 = Nothing
+        Me.DRANZ.iBSMerkmal02 = Nothing
         Me.DRANZ.Location = New System.Drawing.Point(0, 0)
         Me.DRANZ.Margin = New System.Windows.Forms.Padding(4)
         Me.DRANZ.Name = "DRANZ"
@@ -860,9 +860,9 @@ Partial Friend Class KABUM218
         Me.OZANZ.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
         Me.OZANZ.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.OZANZ.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
-        Me.OZANZ.telleRioHilfe_Einsprung = Nothing
-        Me.OZANZ.telleRioMerkmal01 = Nothing
-        Me.OZANZ.telleRioMerkmal02 = Nothing
+        Me.OZANZ.iBSHilfe_Einsprung = Nothing
+        Me.OZANZ.iBSMerkmal01 = Nothing
+        Me.OZANZ.iBSMerkmal02 = Nothing
         Me.OZANZ.ImeMode = System.Windows.Forms.ImeMode.NoControl
         Me.OZANZ.Location = New System.Drawing.Point(0, 0)
         Me.OZANZ.Margin = New System.Windows.Forms.Padding(4)
@@ -952,9 +952,9 @@ Partial Friend Class KABUM218
         Me.KAANZ.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
         Me.KAANZ.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.KAANZ.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
-        Me.KAANZ.telleRioHilfe_Einsprung = Nothing
-        Me.KAANZ.telleRioMerkmal01 = Nothing
-        Me.KAANZ.telleRioMerkmal02 = Nothing
+        Me.KAANZ.iBSHilfe_Einsprung = Nothing
+        Me.KAANZ.iBSMerkmal01 = Nothing
+        Me.KAANZ.iBSMerkmal02 = Nothing
         Me.KAANZ.Location = New System.Drawing.Point(0, 0)
         Me.KAANZ.Margin = New System.Windows.Forms.Padding(4)
         Me.KAANZ.Name = "KAANZ"
@@ -969,9 +969,9 @@ Partial Friend Class KABUM218
         Me.IBSuGroupBox1.Controls.Add(Me.NL_Label)
         Me.IBSuGroupBox1.Controls.Add(Me.F11)
         Me.IBSuGroupBox1.Controls.Add(Me.IBSuTextEditor3)
-        Me.IBSuGroupBox1.telleRioHilfe_Einsprung = Nothing
-        Me.IBSuGroupBox1.telleRioMerkmal01 = Nothing
-        Me.IBSuGroupBox1.telleRioMerkmal02 = Nothing
+        Me.IBSuGroupBox1.iBSHilfe_Einsprung = Nothing
+        Me.IBSuGroupBox1.iBSMerkmal01 = Nothing
+        Me.IBSuGroupBox1.iBSMerkmal02 = Nothing
         Me.IBSuGroupBox1.Location = New System.Drawing.Point(4, 6)
         Me.IBSuGroupBox1.Margin = New System.Windows.Forms.Padding(4)
         Me.IBSuGroupBox1.Name = "IBSuGroupBox1"
@@ -980,8 +980,8 @@ Partial Friend Class KABUM218
         '
         'NL_Label
         '
-        Me.NL_Label.telleRioMerkmal01 = Nothing
-        Me.NL_Label.telleRioMerkmal02 = Nothing
+        Me.NL_Label.iBSMerkmal01 = Nothing
+        Me.NL_Label.iBSMerkmal02 = Nothing
         Me.NL_Label.Location = New System.Drawing.Point(4, 11)
         Me.NL_Label.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.NL_Label.Name = "NL_Label"
@@ -997,9 +997,9 @@ Partial Friend Class KABUM218
         Me.GB_PROJEKT.Controls.Add(Me.PART)
         Me.GB_PROJEKT.Controls.Add(Me.ANZ_OZ)
         Me.GB_PROJEKT.Controls.Add(Me.A_PROJEKT)
-        Me.GB_PROJEKT.telleRioHilfe_Einsprung = Nothing
-        Me.GB_PROJEKT.telleRioMerkmal01 = Nothing
-        Me.GB_PROJEKT.telleRioMerkmal02 = Nothing
+        Me.GB_PROJEKT.iBSHilfe_Einsprung = Nothing
+        Me.GB_PROJEKT.iBSMerkmal01 = Nothing
+        Me.GB_PROJEKT.iBSMerkmal02 = Nothing
         Me.GB_PROJEKT.Location = New System.Drawing.Point(0, 0)
         Me.GB_PROJEKT.Margin = New System.Windows.Forms.Padding(4)
         Me.GB_PROJEKT.Name = "GB_PROJEKT"
@@ -1064,8 +1064,8 @@ Partial Friend Class KABUM218
         Me.PART.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
         Me.PART.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.PART.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
-        Me.PART.telleRioMerkmal01 = Nothing
-        Me.PART.telleRioMerkmal02 = Nothing
+        Me.PART.iBSMerkmal01 = Nothing
+        Me.PART.iBSMerkmal02 = Nothing
         Me.PART.Location = New System.Drawing.Point(647, 11)
         Me.PART.Margin = New System.Windows.Forms.Padding(4)
         Me.PART.Name = "PART"
@@ -1149,8 +1149,8 @@ Partial Friend Class KABUM218
         Me.Controls.Add(Me.START_GE)
         Me.Controls.Add(Me.toolstripPGM)
         Me.Controls.Add(Me.mnuPGM)
-        Me.telleRioExakteBreite = 100.0R
-        Me.telleRioRelease = "01.01"
+        Me.iBSExakteBreite = 100.0R
+        Me.iBSRelease = "01.01"
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.ImeMode = System.Windows.Forms.ImeMode.Off
         Me.MainMenuStrip = Me.mnuPGM

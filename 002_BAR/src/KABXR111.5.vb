@@ -1,7 +1,7 @@
 Imports GL
 
 Partial Friend Class KABXR111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Dim Me_Text As String = "XRechnung | ZUGFeRD [10.06.2024]"
     Dim AppVar As New AppVariable
@@ -83,12 +83,12 @@ Partial Friend Class KABXR111
     ''' from KAUSER.
     ''' </summary>
     Private Sub L_HOLE_VG()
-        BAANZ.telleRioFirma = AppVar.FIRMA
-        BAANZ.telleRioProgramm = Me.Name
-        BAANZ.telleRioBenutzer = AppVar.BENUTZER
-        BAANZ.telleRioLayoutName = "STANDARD"
-        BAANZ.telleRioConnectionString = AppVar.cnnStrgDBIBS
-        BAANZ.telleRioLayoutVerwalten = AppVar.LayoutVerwalten
+        BAANZ.iBSFirma = AppVar.FIRMA
+        BAANZ.iBSProgramm = Me.Name
+        BAANZ.iBSBenutzer = AppVar.BENUTZER
+        BAANZ.iBSLayoutName = "STANDARD"
+        BAANZ.iBSConnectionString = AppVar.cnnStrgDBIBS
+        BAANZ.iBSLayoutVerwalten = AppVar.LayoutVerwalten
         Using cmdKAVOR As New System.Data.Odbc.OdbcCommand()
             cmdKAVOR.Parameters.Clear()
             Try
@@ -128,14 +128,14 @@ Partial Friend Class KABXR111
                     V_ = dtKAVOR.Rows(0)("DRVOR")
                 End If
                 ' A maximized window skips the stored size and position entirely.
-                If telleRioStr(GetItemID(V_, "MERKER_MAX")) = "T" Then
+                If iBSStr(GetItemID(V_, "MERKER_MAX")) = "T" Then
                     Me.WindowState = FormWindowState.Maximized
                 Else
                     Dim ME_X As Integer = 1180 'd290111
                     Dim ME_Y As Integer = 800
                     Try
-                        ME_X = telleRioInt(GetItemID(V_, "ME_X"))
-                        ME_Y = telleRioInt(GetItemID(V_, "ME_Y"))
+                        ME_X = iBSInt(GetItemID(V_, "ME_X"))
+                        ME_Y = iBSInt(GetItemID(V_, "ME_Y"))
                         If ME_X < 200 Then ME_X = 750
                         ' Any stored height of 600 or less is replaced by 800, and a width under
                         ' 200 by 750.
@@ -146,8 +146,8 @@ Partial Friend Class KABXR111
                         ME_X = 1180
                         ME_Y = 800
                     End Try
-                    X_POS = telleRioInt(GetItemID(V_, "X_POS"))
-                    Y_POS = telleRioInt(GetItemID(V_, "Y_POS"))
+                    X_POS = iBSInt(GetItemID(V_, "X_POS"))
+                    Y_POS = iBSInt(GetItemID(V_, "Y_POS"))
                     ' Values under 10 fall back to the default position, for example a stored
                     ' 5,300 becomes 275,300.
                     If X_POS < 10 Then X_POS = 275
@@ -190,7 +190,7 @@ Partial Friend Class KABXR111
                 Dim rsplitter As Integer = 0
 
                 Try
-                    rsplitter = telleRioInt(GetItemID(V_, "SPLITTER_VER"))
+                    rsplitter = iBSInt(GetItemID(V_, "SPLITTER_VER"))
                     ' A stored 0 gives 360, while an unreadable value gives 250.
                     If rsplitter = 0 Then rsplitter = 360
                     SPLITTER_VER.SplitterDistance = rsplitter
@@ -199,10 +199,10 @@ Partial Friend Class KABXR111
                     Exit Sub
                 End Try
                 SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
-                If telleRioStr(GetItemID(V_, "tsm_SCHRIST")) = "" Then
+                If iBSStr(GetItemID(V_, "tsm_SCHRIST")) = "" Then
                     tsm_SCHRIST.Checked = False
                 Else
-                    If telleRioStr(GetItemID(V_, "tsm_SCHRIST")) = "T" Then
+                    If iBSStr(GetItemID(V_, "tsm_SCHRIST")) = "T" Then
                         tsm_SCHRIST.Checked = True
                         ' L_SCHRIST is called here directly because the CheckedChanged handler
                         ' returns at once while StartMerker is True.
@@ -213,10 +213,10 @@ Partial Friend Class KABXR111
                 End If
                 ' With no stored value the tooltips default to on, while an empty tsm_SCHRIST
                 ' defaults to off.
-                If telleRioStr(GetItemID(V_, "tsm_TT")) = "" Then
+                If iBSStr(GetItemID(V_, "tsm_TT")) = "" Then
                     tsm_TT.Checked = True
                 Else
-                    If telleRioStr(GetItemID(V_, "tsm_TT")) = "T" Then
+                    If iBSStr(GetItemID(V_, "tsm_TT")) = "T" Then
                         tsm_TT.Checked = True
                     Else
                         tsm_TT.Checked = False
@@ -238,7 +238,7 @@ Partial Friend Class KABXR111
                 daKAUSER.Fill(dtKAUSER)
                 ' A user with no KAUSER row makes Rows(0) fail, which is reported through
                 ' Fehlermeldung and skips the button colours.
-                PROJEKT_NR = telleRioStr(dtKAUSER.Rows(0)("PROJEKT")).Trim
+                PROJEKT_NR = iBSStr(dtKAUSER.Rows(0)("PROJEKT")).Trim
                 Dim cbKAUSER As New Odbc.OdbcCommandBuilder(daKAUSER)
 
                 daKAUSER.InsertCommand = cbKAUSER.GetInsertCommand(True)
@@ -420,7 +420,7 @@ Partial Friend Class KABXR111
         Dim X As Integer = Me.Location.X
         Dim Y As Integer = Me.Location.Y
         ' Shows the current position in the status line while the window is moved.
-        Me.telleRio_SetStatusText("X=" & X & " Y=" & Y)
+        Me.iBS_SetStatusText("X=" & X & " Y=" & Y)
         Me.Refresh()
     End Sub
     Private Sub tsm_TT_Click(sender As Object, e As EventArgs) Handles tsm_TT.Click
@@ -480,7 +480,7 @@ Partial Friend Class KABXR111
                 V_ = dtKAVOR.Rows(0)("DRVOR")
 
                 ' The help path is the INFO directory plus the subfolder Auftragsdaten.
-                PROGRAMM_INFO = telleRioStr(GetItemID(V_, "INFO")).Trim & "\" & "Auftragsdaten"
+                PROGRAMM_INFO = iBSStr(GetItemID(V_, "INFO")).Trim & "\" & "Auftragsdaten"
 
 
             Catch ex As Exception
@@ -514,7 +514,7 @@ Partial Friend Class KABXR111
         ' Leave.
         Leitweg_ID.Appearance.ForeColor = FARBE_AKT_V
         Leitweg_ID.Appearance.BackColor = FARBE_AKT_H
-        Me.telleRio_SetStatusText("Leitweg ID des AG für XRechnungen.")
+        Me.iBS_SetStatusText("Leitweg ID des AG für XRechnungen.")
         Me.Refresh()
         ' AKT_FELD holds the name of the field that has the focus.
         AKT_FELD = "Leitweg_ID"
@@ -550,13 +550,13 @@ Partial Friend Class KABXR111
     Private Sub Leitweg_ID_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Leitweg_ID.Leave
         Leitweg_ID.Appearance.ForeColor = FARBE_ANZ_V
         Leitweg_ID.Appearance.BackColor = FARBE_ANZ_H
-        Me.telleRio_SetStatusText("")
+        Me.iBS_SetStatusText("")
         Me.Refresh()
     End Sub
     Private Sub Bestellnummer_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Bestellnummer.Enter
         Bestellnummer.Appearance.ForeColor = FARBE_AKT_V
         Bestellnummer.Appearance.BackColor = FARBE_AKT_H
-        Me.telleRio_SetStatusText("Bestellnummer des AG für XRechnungen.")
+        Me.iBS_SetStatusText("Bestellnummer des AG für XRechnungen.")
         Me.Refresh()
         AKT_FELD = "Bestellnummer"
     End Sub
@@ -588,13 +588,13 @@ Partial Friend Class KABXR111
     Private Sub Bestellnummer_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Bestellnummer.Leave
         Bestellnummer.Appearance.ForeColor = FARBE_ANZ_V
         Bestellnummer.Appearance.BackColor = FARBE_ANZ_H
-        Me.telleRio_SetStatusText("")
+        Me.iBS_SetStatusText("")
         Me.Refresh()
     End Sub
     Private Sub Vertragsnummer_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Vertragsnummer.Enter
         Vertragsnummer.Appearance.ForeColor = FARBE_AKT_V
         Vertragsnummer.Appearance.BackColor = FARBE_AKT_H
-        Me.telleRio_SetStatusText("Vertragsnummer des AG für XRechnungen.")
+        Me.iBS_SetStatusText("Vertragsnummer des AG für XRechnungen.")
         Me.Refresh()
         AKT_FELD = "Vertragsnummer"
     End Sub
@@ -626,13 +626,13 @@ Partial Friend Class KABXR111
     Private Sub Vertragsnummer_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Vertragsnummer.Leave
         Vertragsnummer.Appearance.ForeColor = FARBE_ANZ_V
         Vertragsnummer.Appearance.BackColor = FARBE_ANZ_H
-        Me.telleRio_SetStatusText("")
+        Me.iBS_SetStatusText("")
         Me.Refresh()
     End Sub
     Private Sub Vertragvom_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Vertragvom.Enter
         Vertragvom.Appearance.ForeColor = FARBE_AKT_V
         Vertragvom.Appearance.BackColor = FARBE_AKT_H
-        Me.telleRio_SetStatusText("Vertrag vom.")
+        Me.iBS_SetStatusText("Vertrag vom.")
         Me.Refresh()
         AKT_FELD = "Vertragvom"
     End Sub

@@ -3,7 +3,7 @@ Imports GL
 Imports Infragistics.Win
 
 Partial Class KABXR111
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private Sub Vertragvom_KeyDown(sender As Object, e As KeyEventArgs) Handles Vertragvom.KeyDown
 
@@ -39,7 +39,7 @@ Partial Class KABXR111
 
         Vertragvom.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         Vertragvom.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ' Refresh repaints at once, so the colour change shows before any further work in the
         ' handler.
         Me.Refresh()
@@ -54,7 +54,7 @@ Partial Class KABXR111
 
         Ansprechpartner.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         Ansprechpartner.Appearance.BackColor = BAR_Global.FARBE_AKT_H
-        telleRio_SetStatusText("Ansprechpartner des Bieters (AN) für XRechnungen.")
+        iBS_SetStatusText("Ansprechpartner des Bieters (AN) für XRechnungen.")
         Me.Refresh()
         ' AKT_FELD holds the name of the field that last got focus. It is only set here and in the
         ' other Enter handlers.
@@ -86,7 +86,7 @@ Partial Class KABXR111
 
         Ansprechpartner.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         Ansprechpartner.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
     End Sub
@@ -95,7 +95,7 @@ Partial Class KABXR111
 
         Telefon.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         Telefon.Appearance.BackColor = BAR_Global.FARBE_AKT_H
-        telleRio_SetStatusText("Telefonnummer des Ansprechpartner des Bieters (AN) für XRechnungen.")
+        iBS_SetStatusText("Telefonnummer des Ansprechpartner des Bieters (AN) für XRechnungen.")
         Me.Refresh()
         AKT_FELD = "Telefon"
 
@@ -125,7 +125,7 @@ Partial Class KABXR111
 
         Telefon.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         Telefon.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
     End Sub
@@ -134,7 +134,7 @@ Partial Class KABXR111
 
         eMail.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         eMail.Appearance.BackColor = BAR_Global.FARBE_AKT_H
-        telleRio_SetStatusText("eMail des Ansprechpartner des Bieters (AN) für XRechnungen.")
+        iBS_SetStatusText("eMail des Ansprechpartner des Bieters (AN) für XRechnungen.")
         Me.Refresh()
         AKT_FELD = "Telefon"
 
@@ -164,7 +164,7 @@ Partial Class KABXR111
 
         eMail.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         eMail.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
     End Sub
@@ -173,7 +173,7 @@ Partial Class KABXR111
 
         Ansprechpartner_AG.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         Ansprechpartner_AG.Appearance.BackColor = BAR_Global.FARBE_AKT_H
-        telleRio_SetStatusText("Ansprechpartner des Auftraggebers (AG) für XRechnungen.")
+        iBS_SetStatusText("Ansprechpartner des Auftraggebers (AG) für XRechnungen.")
         Me.Refresh()
         AKT_FELD = "Ansprechpartner (AG)"
 
@@ -203,7 +203,7 @@ Partial Class KABXR111
 
         Ansprechpartner_AG.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         Ansprechpartner_AG.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
     End Sub
@@ -212,7 +212,7 @@ Partial Class KABXR111
 
         Telefon_AG.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         Telefon_AG.Appearance.BackColor = BAR_Global.FARBE_AKT_H
-        telleRio_SetStatusText("Telefonnummer des Ansprechpartner des Auftraggebers (AG) für XRechnungen.")
+        iBS_SetStatusText("Telefonnummer des Ansprechpartner des Auftraggebers (AG) für XRechnungen.")
         Me.Refresh()
         AKT_FELD = "Telefon (AG)"
 
@@ -242,7 +242,7 @@ Partial Class KABXR111
 
         Telefon_AG.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         Telefon_AG.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
     End Sub
@@ -251,7 +251,7 @@ Partial Class KABXR111
 
         eMail_AG.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         eMail_AG.Appearance.BackColor = BAR_Global.FARBE_AKT_H
-        telleRio_SetStatusText("eMail des Ansprechpartner des Auftraggebers (AG) für XRechnungen.")
+        iBS_SetStatusText("eMail des Ansprechpartner des Auftraggebers (AG) für XRechnungen.")
         Me.Refresh()
         AKT_FELD = "Telefon (AG)"
 
@@ -281,7 +281,7 @@ Partial Class KABXR111
 
         eMail_AG.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         eMail_AG.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
     End Sub
@@ -295,7 +295,7 @@ Partial Class KABXR111
         BAANZ.Visible = True
         BANR.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         BANR.Appearance.BackColor = BAR_Global.FARBE_AKT_H
-        telleRio_SetStatusText("Bankverbindung für die XRechnung.")
+        iBS_SetStatusText("Bankverbindung für die XRechnung.")
         Me.Refresh()
         AKT_FELD = "BANR"
         ' Aktuellen Eintrag im Grid aufrufen
@@ -345,7 +345,7 @@ Partial Class KABXR111
 
         BANR.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         BANR.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
         ' Aktuellen Eintrag im Grid aufrufen
@@ -431,7 +431,7 @@ Partial Class KABXR111
     ''' </summary>
     Private Sub PDF_DATEI_Enter(sender As Object, e As EventArgs) Handles PDF_DATEI.Enter
 
-        telleRio_SetStatusText("Pfadname der einzubettenden Datei (PDF, CSV...).")
+        iBS_SetStatusText("Pfadname der einzubettenden Datei (PDF, CSV...).")
         Me.Refresh()
         PDF_DATEI.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         PDF_DATEI.Appearance.BackColor = BAR_Global.FARBE_AKT_H
@@ -467,18 +467,18 @@ Partial Class KABXR111
 
         PDF_DATEI.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         PDF_DATEI.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
         ' The value is passed through telleRioStr and trimmed. A path of only blanks therefore
         ' counts as empty and is accepted.
-        If telleRioStr(PDF_DATEI.Value).Trim() = "" Then
+        If iBSStr(PDF_DATEI.Value).Trim() = "" Then
         Else
-            If Not File.Exists(telleRioStr(PDF_DATEI.Value).Trim()) Then
+            If Not File.Exists(iBSStr(PDF_DATEI.Value).Trim()) Then
                 ASKText = ""
                 ' The trimmed path is quoted in the message, so the user sees exactly what was
                 ' checked.
-                PutItemID(ASKText, "T0", "Die einzubettende PDFDatei '" + telleRioStr(PDF_DATEI.Value).Trim() + "' ist nicht vorhanden!")
+                PutItemID(ASKText, "T0", "Die einzubettende PDFDatei '" + iBSStr(PDF_DATEI.Value).Trim() + "' ist nicht vorhanden!")
                 PutItemID(ASKText, "T1", "")
                 PutItemID(ASKText, "T2", "")
                 PutItemID(ASKText, "T3", "")
@@ -505,7 +505,7 @@ Partial Class KABXR111
     ''' </summary>
     Private Sub PDF_DATEI_TextChanged(sender As Object, e As EventArgs) Handles PDF_DATEI.TextChanged
 
-        telleRio_SetStatusText("Es können noch " + CStr(255 - PDF_DATEI.TextLength) + " Zeichen eingegeben werden [" + CStr(PDF_DATEI.TextLength) + " Zeichen bisher].")
+        iBS_SetStatusText("Es können noch " + CStr(255 - PDF_DATEI.TextLength) + " Zeichen eingegeben werden [" + CStr(PDF_DATEI.TextLength) + " Zeichen bisher].")
 
     End Sub
 
@@ -515,7 +515,7 @@ Partial Class KABXR111
     ''' </summary>
     Private Sub Bemerkung_Enter(sender As Object, e As EventArgs) Handles Bemerkung.Enter
 
-        telleRio_SetStatusText("Bemerkung für diese Rechnung, z.B. Die Leistungen wurden im Namen und für Rechnung ... erbracht.")
+        iBS_SetStatusText("Bemerkung für diese Rechnung, z.B. Die Leistungen wurden im Namen und für Rechnung ... erbracht.")
         Me.Refresh()
         Bemerkung.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         Bemerkung.Appearance.BackColor = BAR_Global.FARBE_AKT_H
@@ -546,7 +546,7 @@ Partial Class KABXR111
 
         Bemerkung.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         Bemerkung.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
     End Sub
@@ -556,7 +556,7 @@ Partial Class KABXR111
     ''' </summary>
     Private Sub Bemerkung_TextChanged(sender As Object, e As EventArgs) Handles Bemerkung.TextChanged
 
-        telleRio_SetStatusText("Es können noch " + CStr(255 - Bemerkung.TextLength) + " Zeichen eingegeben werden [" + CStr(Bemerkung.TextLength) + " Zeichen bisher].")
+        iBS_SetStatusText("Es können noch " + CStr(255 - Bemerkung.TextLength) + " Zeichen eingegeben werden [" + CStr(Bemerkung.TextLength) + " Zeichen bisher].")
 
     End Sub
 
@@ -568,7 +568,7 @@ Partial Class KABXR111
 
         DB_Name.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         DB_Name.Appearance.BackColor = BAR_Global.FARBE_AKT_H
-        telleRio_SetStatusText("Lieferanschrift: Name.")
+        iBS_SetStatusText("Lieferanschrift: Name.")
         Me.Refresh()
         AKT_FELD = "DB_Name"
 
@@ -598,7 +598,7 @@ Partial Class KABXR111
 
         DB_Name.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         DB_Name.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
     End Sub
@@ -607,7 +607,7 @@ Partial Class KABXR111
 
         DB_Strasse.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         DB_Strasse.Appearance.BackColor = BAR_Global.FARBE_AKT_H
-        telleRio_SetStatusText("Lieferanschrift: Straße.")
+        iBS_SetStatusText("Lieferanschrift: Straße.")
         Me.Refresh()
         AKT_FELD = "DB_Straße"
 
@@ -637,7 +637,7 @@ Partial Class KABXR111
 
         DB_Strasse.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         DB_Strasse.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
     End Sub
@@ -646,7 +646,7 @@ Partial Class KABXR111
 
         DB_PLZ.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         DB_PLZ.Appearance.BackColor = BAR_Global.FARBE_AKT_H
-        telleRio_SetStatusText("Lieferanschrift: PLZ.")
+        iBS_SetStatusText("Lieferanschrift: PLZ.")
         Me.Refresh()
         AKT_FELD = "DB_PLZ"
 
@@ -676,7 +676,7 @@ Partial Class KABXR111
 
         DB_PLZ.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         DB_PLZ.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
     End Sub
@@ -685,7 +685,7 @@ Partial Class KABXR111
 
         DB_Ort.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         DB_Ort.Appearance.BackColor = BAR_Global.FARBE_AKT_H
-        telleRio_SetStatusText("Lieferanschrift: Ort.")
+        iBS_SetStatusText("Lieferanschrift: Ort.")
         Me.Refresh()
         AKT_FELD = "DB_Ort"
 

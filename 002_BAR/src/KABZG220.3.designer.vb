@@ -1,15 +1,15 @@
 Partial Class KABZG220
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
-    Friend WithEvents SK_PRO As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents LN_PRO As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents CB_HKA As CYLARIA.ENTW.telleRio.telleRioCheckBox
+    Friend WithEvents SK_PRO As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents LN_PRO As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents CB_HKA As CYLARIA.ENTW.iBS.iBSCheckBox
     Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UTOOLTIP As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
     Friend WithEvents tsm_EXCEL As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents DRANZ_PANEL As System.Windows.Forms.Panel
-    Friend WithEvents DRANZ As CYLARIA.ENTW.telleRio.iBSuGrid
+    Friend WithEvents DRANZ As CYLARIA.ENTW.iBS.iBSuGrid
     Friend WithEvents tsm_TT As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
     Friend WithEvents tsm_HILFE As System.Windows.Forms.ToolStripMenuItem
@@ -33,28 +33,28 @@ Partial Class KABZG220
     Friend WithEvents ToolStripSeparator13 As Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As Windows.Forms.ToolStripSeparator
     Friend WithEvents tsb_EDITOR As Windows.Forms.ToolStripButton
-    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents KA_GES As CYLARIA.ENTW.telleRio.iBSuTextEditor
-    Friend WithEvents GB_SUM As CYLARIA.ENTW.telleRio.iBSuGroupBox
-    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents KA_DIF As CYLARIA.ENTW.telleRio.iBSuTextEditor
-    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents KA_NET As CYLARIA.ENTW.telleRio.iBSuTextEditor
-    Friend WithEvents TELLERIOLabel4 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents KA_GEM As CYLARIA.ENTW.telleRio.iBSuTextEditor
-    Friend WithEvents tellerio_label_wug As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents KA_WUG As CYLARIA.ENTW.telleRio.iBSuTextEditor
-    Friend WithEvents TELLERIOLabel6 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents KA_AGK As CYLARIA.ENTW.telleRio.iBSuTextEditor
-    Friend WithEvents TELLERIOLabel5 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents KA_BGK As CYLARIA.ENTW.telleRio.iBSuTextEditor
-    Friend WithEvents CB_KA0 As CYLARIA.ENTW.telleRio.telleRioCheckBox
+    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KA_GES As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents GB_SUM As CYLARIA.ENTW.iBS.iBSuGroupBox
+    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KA_DIF As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KA_NET As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents TELLERIOLabel4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KA_GEM As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents tellerio_label_wug As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KA_WUG As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents TELLERIOLabel6 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KA_AGK As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents TELLERIOLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents KA_BGK As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents CB_KA0 As CYLARIA.ENTW.iBS.iBSCheckBox
     Friend WithEvents ToolStripSeparator3 As Windows.Forms.ToolStripSeparator
-    Friend WithEvents F11 As CYLARIA.ENTW.telleRio.telleRioButton
+    Friend WithEvents F11 As CYLARIA.ENTW.iBS.iBSButton
     Friend WithEvents PANEL_DRUCK As Windows.Forms.Panel
     Friend WithEvents GB_DRUCK As Windows.Forms.GroupBox
-    Friend WithEvents TELLERIOLabel7 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents LB_Druckvorlagen As CYLARIA.ENTW.telleRio.telleRioLabel
+    Friend WithEvents TELLERIOLabel7 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents LB_Druckvorlagen As CYLARIA.ENTW.iBS.iBSLabel
     Friend WithEvents DD_DRU As Windows.Forms.ComboBox
-    Friend WithEvents CB_VOR As CYLARIA.ENTW.telleRio.telleRioCheckBox
+    Friend WithEvents CB_VOR As CYLARIA.ENTW.iBS.iBSCheckBox
 End Class

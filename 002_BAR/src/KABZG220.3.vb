@@ -1,13 +1,13 @@
 Imports GL
 
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 
 Imports System.Math
 Imports System.Data.Odbc
 
 
 Partial Friend Class KABZG220
-	Inherits CYLARIA.ENTW.telleRio.telleRioForm
+	Inherits CYLARIA.ENTW.iBS.iBSForm
 
 
 	Private Sub L_HOLE_KA()
@@ -113,29 +113,29 @@ Partial Friend Class KABZG220
 
 				UPB.PerformStep()
 
-				str_Art = telleRioStr(dtKABKOA.Rows(Row).Item("ART")).Trim
+				str_Art = iBSStr(dtKABKOA.Rows(Row).Item("ART")).Trim
 
 				With dtKABKOA.Rows(Row)
-					.Item("KNR") = telleRioStr(dtKABKOA.Rows(Row).Item("NUMMER")).Trim
-					.Item("KBZ") = telleRioStr(dtKABKOA.Rows(Row).Item("KBEZ")).Trim
-					.Item("MLA") = telleRioDec(dtKABKOA.Rows(Row).Item("ML")).ToString("###,###,##0.00")
-					KMG = Math.Round(telleRioDec(dtKABKOA.Rows(Row).Item("ML")) * telleRioDec(dtKABKOA.Rows(Row).Item("ZFAK")), 2, MidpointRounding.AwayFromZero)
-					.Item("MLZ") = telleRioDec(KMG).ToString("###,###,##0.00")
+					.Item("KNR") = iBSStr(dtKABKOA.Rows(Row).Item("NUMMER")).Trim
+					.Item("KBZ") = iBSStr(dtKABKOA.Rows(Row).Item("KBEZ")).Trim
+					.Item("MLA") = iBSDec(dtKABKOA.Rows(Row).Item("ML")).ToString("###,###,##0.00")
+					KMG = Math.Round(iBSDec(dtKABKOA.Rows(Row).Item("ML")) * iBSDec(dtKABKOA.Rows(Row).Item("ZFAK")), 2, MidpointRounding.AwayFromZero)
+					.Item("MLZ") = iBSDec(KMG).ToString("###,###,##0.00")
 
 					If str_Art = "S" Then
 						' For type S rows, BFAK is divided by ZFAK and written back with six
 						' decimals. MLB = KMG * BFAK, so ZFAK cancels out: ML 10, ZFAK 1.2 and
 						' BFAK 1.5 give KMG 12, BFAK 1.25 and MLB 15.
-						BFAK = Math.Round(telleRioDec(dtKABKOA.Rows(Row).Item("BFAK")) / telleRioDec(dtKABKOA.Rows(Row).Item("ZFAK")), 6, MidpointRounding.AwayFromZero)
-						.Item("BFAK") = telleRioDec(BFAK).ToString("##0.000000")
+						BFAK = Math.Round(iBSDec(dtKABKOA.Rows(Row).Item("BFAK")) / iBSDec(dtKABKOA.Rows(Row).Item("ZFAK")), 6, MidpointRounding.AwayFromZero)
+						.Item("BFAK") = iBSDec(BFAK).ToString("##0.000000")
 					Else
-						BFAK = telleRioDec(dtKABKOA.Rows(Row).Item("BFAK"))
+						BFAK = iBSDec(dtKABKOA.Rows(Row).Item("BFAK"))
 						.Item("MLA") = ""
 						.Item("MLB") = ""
 						.Item("MLZ") = ""
 					End If
 
-					ML_SUM = telleRioDec(dtKABKOA.Rows(Row).Item("ML"))
+					ML_SUM = iBSDec(dtKABKOA.Rows(Row).Item("ML"))
 					.Item("MLB") = Math.Round(KMG * BFAK, 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00")
 					' Zero values are shown blank. The check only matches where the current
 					' culture writes a decimal comma.
@@ -151,31 +151,31 @@ Partial Friend Class KABZG220
 					End Try
 
 
-					KFAK = telleRioDec(dtKABKOA.Rows(Row).Item("KFAK"))
-					ZFAK = telleRioDec(dtKABKOA.Rows(Row).Item("ZFAK"))
-					BGK = telleRioDec(dtKABKOA.Rows(Row).Item("BGK"))
-					AGK = telleRioDec(dtKABKOA.Rows(Row).Item("AGK"))
-					WUG = telleRioDec(dtKABKOA.Rows(Row).Item("WUG"))
-					.Item("NUMMER") = (telleRioStr(dtKABKOA.Rows(Row).Item("NUMMER"))).Trim
+					KFAK = iBSDec(dtKABKOA.Rows(Row).Item("KFAK"))
+					ZFAK = iBSDec(dtKABKOA.Rows(Row).Item("ZFAK"))
+					BGK = iBSDec(dtKABKOA.Rows(Row).Item("BGK"))
+					AGK = iBSDec(dtKABKOA.Rows(Row).Item("AGK"))
+					WUG = iBSDec(dtKABKOA.Rows(Row).Item("WUG"))
+					.Item("NUMMER") = (iBSStr(dtKABKOA.Rows(Row).Item("NUMMER"))).Trim
 
 					If tsm_MH_FA.Checked = True Then
-						.Item("STD") = telleRioDec(dtKABKOA.Rows(Row).Item("STD_FA")).ToString("###,###,##0.00")
+						.Item("STD") = iBSDec(dtKABKOA.Rows(Row).Item("STD_FA")).ToString("###,###,##0.00")
 						If .Item("STD") = "0,00" Then .Item("STD") = ""
-						STD = telleRioDec(dtKABKOA.Rows(Row).Item("STD_FA"))
-						KOS = telleRioDec(dtKABKOA.Rows(Row).Item("KOS_FA"))
-						NEP = telleRioDec(dtKABKOA.Rows(Row).Item("KOS_NEP"))
+						STD = iBSDec(dtKABKOA.Rows(Row).Item("STD_FA"))
+						KOS = iBSDec(dtKABKOA.Rows(Row).Item("KOS_FA"))
+						NEP = iBSDec(dtKABKOA.Rows(Row).Item("KOS_NEP"))
 					ElseIf tsm_MH_VA.Checked = True Then
-						.Item("STD") = telleRioDec(dtKABKOA.Rows(Row).Item("STD_VA")).ToString("###,###,##0.00")
+						.Item("STD") = iBSDec(dtKABKOA.Rows(Row).Item("STD_VA")).ToString("###,###,##0.00")
 						If .Item("STD") = "0,00" Then .Item("STD") = ""
-						STD = telleRioDec(dtKABKOA.Rows(Row).Item("STD_VA"))
-						KOS = telleRioDec(dtKABKOA.Rows(Row).Item("KOS_VA"))
-						NEP = telleRioDec(dtKABKOA.Rows(Row).Item("KOS_NEP"))
+						STD = iBSDec(dtKABKOA.Rows(Row).Item("STD_VA"))
+						KOS = iBSDec(dtKABKOA.Rows(Row).Item("KOS_VA"))
+						NEP = iBSDec(dtKABKOA.Rows(Row).Item("KOS_NEP"))
 					Else
-						.Item("STD") = telleRioDec(dtKABKOA.Rows(Row).Item("STUNDEN")).ToString("###,###,##0.00")
+						.Item("STD") = iBSDec(dtKABKOA.Rows(Row).Item("STUNDEN")).ToString("###,###,##0.00")
 						If .Item("STD") = "0,00" Then .Item("STD") = ""
-						STD = telleRioDec(dtKABKOA.Rows(Row).Item("STUNDEN"))
-						KOS = telleRioDec(dtKABKOA.Rows(Row).Item("KOS_D"))
-						NEP = telleRioDec(dtKABKOA.Rows(Row).Item("KOS_NEP"))
+						STD = iBSDec(dtKABKOA.Rows(Row).Item("STUNDEN"))
+						KOS = iBSDec(dtKABKOA.Rows(Row).Item("KOS_D"))
+						NEP = iBSDec(dtKABKOA.Rows(Row).Item("KOS_NEP"))
 					End If
 
 					' The net price total adds KOS_NEP for every row, before any correction
@@ -253,7 +253,7 @@ Partial Friend Class KABZG220
 					.Item("UPR") = UPR.ToString("##0.00")
 					If .Item("UPR") = "0,00" Then .Item("UPR") = ""
 
-					.Item("HKA") = telleRioStr(dtKABKOA.Rows(Row).Item("KA_SUM")).Trim
+					.Item("HKA") = iBSStr(dtKABKOA.Rows(Row).Item("KA_SUM")).Trim
 					' This flag is only ever set to True here, never reset.
 					If .Item("HKA") <> "" Then UkaVorhanden = True
 

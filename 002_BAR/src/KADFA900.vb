@@ -2,32 +2,32 @@ Imports System.Data.Odbc
 Imports CYLARIA.ENTW
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class KADFA900
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private components As System.ComponentModel.IContainer
-    Friend WithEvents TELLERIOLabel6 As telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel12 As telleRio.telleRioLabel
-    Friend WithEvents TELLERIOButton1 As telleRio.telleRioButton
-    Friend WithEvents TELLERIOLabel1 As telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel13 As telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel2 As telleRio.telleRioLabel
-    Friend WithEvents CB_TMP As telleRio.telleRioCheckBox
+    Friend WithEvents TELLERIOLabel6 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel12 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOButton1 As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel13 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents CB_TMP As CYLARIA.ENTW.iBS.iBSCheckBox
     Friend WithEvents tsm_FUNKTIONEN As Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator4 As Windows.Forms.ToolStripSeparator
     Friend WithEvents tsm_ENDE As Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator10 As Windows.Forms.ToolStripSeparator
     Friend WithEvents tsm_NORM As Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator3 As Windows.Forms.ToolStripSeparator
-    Friend WithEvents B_LOESCH As telleRio.telleRioButton
-    Friend WithEvents CB_KAL_L As telleRio.telleRioCheckBox
-    Friend WithEvents TELLERIOLabel3 As telleRio.telleRioLabel
+    Friend WithEvents B_LOESCH As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents CB_KAL_L As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.iBS.iBSLabel
     Friend WithEvents DD_LKA As Windows.Forms.ComboBox
-    Friend WithEvents CB_WORD As telleRio.telleRioCheckBox
-    Friend WithEvents B_PDFVIEWER As telleRio.telleRioButton
-    Friend WithEvents PDFVIEWER As telleRio.iBSuTextEditor
-    Friend WithEvents LB_PDFVIEWER As telleRio.telleRioLabel
+    Friend WithEvents CB_WORD As CYLARIA.ENTW.iBS.iBSCheckBox
+    Friend WithEvents B_PDFVIEWER As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents PDFVIEWER As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents LB_PDFVIEWER As CYLARIA.ENTW.iBS.iBSLabel
     Friend WithEvents OFD As Windows.Forms.OpenFileDialog
-    Friend WithEvents PR_GRUPPE_N As telleRio.iBSuTextEditor
+    Friend WithEvents PR_GRUPPE_N As CYLARIA.ENTW.iBS.iBSuTextEditor
 
     ''' <summary>
     ''' A class-level Dim declares a Private field, the same as the Private declarations below.

@@ -3,7 +3,7 @@ Imports GL.UFModule
 Imports System.Data.Odbc
 
 Partial Public Class KAL250
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Copies the current position into the "from" range fields. The "to" handler below does the
@@ -92,7 +92,7 @@ Partial Public Class KAL250
             cmdDBIBS.CommandText = "SELECT * FROM KABPOA WHERE FIRMA = ? AND PROJEKT = ? AND (NUMMER = ? OR KURZ = ?)"
             cmdDBIBS.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
             cmdDBIBS.Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
-            cmdDBIBS.Parameters.Add("NUMMER", OdbcType.Int).Value = telleRioInt(_part)
+            cmdDBIBS.Parameters.Add("NUMMER", OdbcType.Int).Value = iBSInt(_part)
             cmdDBIBS.Parameters.Add("KURZ", OdbcType.Char).Value = _part
             cmdDBIBS.CommandType = CommandType.Text
             daKABPOA.SelectCommand = cmdDBIBS
@@ -103,21 +103,21 @@ Partial Public Class KAL250
             End If
             ' Any one of NEP, NURTEXT or FIKTIV sets _nep. _nep is never set back to False here,
             ' so the caller's starting value stays when no flag is set or no row is found.
-            If telleRioBool(dtKABPOA.Rows(0)("NEP")) Then
+            If iBSBool(dtKABPOA.Rows(0)("NEP")) Then
                 _nep = True
             End If
-            If telleRioBool(dtKABPOA.Rows(0)("NURTEXT")) Then
+            If iBSBool(dtKABPOA.Rows(0)("NURTEXT")) Then
                 _nep = True
             End If
-            If telleRioBool(dtKABPOA.Rows(0)("FIKTIV")) Then
+            If iBSBool(dtKABPOA.Rows(0)("FIKTIV")) Then
                 _nep = True
             End If
             ' The flags above are already evaluated, so a position without DRUCKBEZ still marks
             ' _nep but returns an empty label.
-            If Not telleRioBool(dtKABPOA.Rows(0)("DRUCKBEZ")) Then
+            If Not iBSBool(dtKABPOA.Rows(0)("DRUCKBEZ")) Then
                 Exit Sub
             End If
-            _pabez = telleRioStr(dtKABPOA.Rows(0)("BEZEICHNUNG")).Trim
+            _pabez = iBSStr(dtKABPOA.Rows(0)("BEZEICHNUNG")).Trim
         Catch ex As Exception
             Dim FEHLER As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
             Exit Sub
@@ -157,24 +157,24 @@ Partial Public Class KAL250
         End Try
         ' This point is reached only when the fill succeeded with at least one row, and only row 0
         ' is used.
-        _anrede = telleRioStr(dtGLADRES.Rows(0)("ANREDE")).Trim
-        _vname = telleRioStr(dtGLADRES.Rows(0)("VNAME")).Trim
-        _name1 = telleRioStr(dtGLADRES.Rows(0)("NAME1")).Trim
-        _name2 = telleRioStr(dtGLADRES.Rows(0)("NAME2")).Trim
-        _strase = telleRioStr(dtGLADRES.Rows(0)("STR")).Trim
-        _lkz = telleRioStr(dtGLADRES.Rows(0)("LKZ")).Trim
-        _plz_str = telleRioStr(dtGLADRES.Rows(0)("PLZ_STR")).Trim
-        _ort = telleRioStr(dtGLADRES.Rows(0)("ORT")).Trim
-        _plz_pf = telleRioStr(dtGLADRES.Rows(0)("PLZ_PF")).Trim
-        _ort_pf = telleRioStr(dtGLADRES.Rows(0)("ORT_PF")).Trim
-        _pf = telleRioStr(dtGLADRES.Rows(0)("PF")).Trim
+        _anrede = iBSStr(dtGLADRES.Rows(0)("ANREDE")).Trim
+        _vname = iBSStr(dtGLADRES.Rows(0)("VNAME")).Trim
+        _name1 = iBSStr(dtGLADRES.Rows(0)("NAME1")).Trim
+        _name2 = iBSStr(dtGLADRES.Rows(0)("NAME2")).Trim
+        _strase = iBSStr(dtGLADRES.Rows(0)("STR")).Trim
+        _lkz = iBSStr(dtGLADRES.Rows(0)("LKZ")).Trim
+        _plz_str = iBSStr(dtGLADRES.Rows(0)("PLZ_STR")).Trim
+        _ort = iBSStr(dtGLADRES.Rows(0)("ORT")).Trim
+        _plz_pf = iBSStr(dtGLADRES.Rows(0)("PLZ_PF")).Trim
+        _ort_pf = iBSStr(dtGLADRES.Rows(0)("ORT_PF")).Trim
+        _pf = iBSStr(dtGLADRES.Rows(0)("PF")).Trim
         _name3 = ""
         _name4 = ""
         ' NAME3 and NAME4 are read on their own, so a table without these columns leaves them
         ' empty and does not stop the read.
         Try
-            _name3 = telleRioStr(dtGLADRES.Rows(0)("NAME3")).Trim
-            _name4 = telleRioStr(dtGLADRES.Rows(0)("NAME4")).Trim
+            _name3 = iBSStr(dtGLADRES.Rows(0)("NAME3")).Trim
+            _name4 = iBSStr(dtGLADRES.Rows(0)("NAME4")).Trim
         Catch ex As Exception
         End Try
 
@@ -183,13 +183,13 @@ Partial Public Class KAL250
         ' mail_an is set.
         If _typ = "BI" Then
             '-- für Bieterliste haben wir noch anderes vor
-            bi_name1 = telleRioStr(dtGLADRES.Rows(0)("NAME1")).Trim
-            bi_name2 = telleRioStr(dtGLADRES.Rows(0)("NAME2")).Trim
-            bi_ort__ = telleRioStr(dtGLADRES.Rows(0)("ORT")).Trim
-            bi_strase = telleRioStr(dtGLADRES.Rows(0)("STR")).Trim
-            bi_tel__ = telleRioStr(dtGLADRES.Rows(0)("TEL")).Trim
-            bi_fax__ = telleRioStr(dtGLADRES.Rows(0)("FAX")).Trim
-            bi_mail_ = telleRioStr(dtGLADRES.Rows(0)("E_MAIL1")).Trim
+            bi_name1 = iBSStr(dtGLADRES.Rows(0)("NAME1")).Trim
+            bi_name2 = iBSStr(dtGLADRES.Rows(0)("NAME2")).Trim
+            bi_ort__ = iBSStr(dtGLADRES.Rows(0)("ORT")).Trim
+            bi_strase = iBSStr(dtGLADRES.Rows(0)("STR")).Trim
+            bi_tel__ = iBSStr(dtGLADRES.Rows(0)("TEL")).Trim
+            bi_fax__ = iBSStr(dtGLADRES.Rows(0)("FAX")).Trim
+            bi_mail_ = iBSStr(dtGLADRES.Rows(0)("E_MAIL1")).Trim
             If _name2 = "" Then
                 If _lkz = "" Then
                     BIETER.Value = _name1 & " · " & _strase & " · " & _plz_str & " " & _ort
@@ -206,8 +206,8 @@ Partial Public Class KAL250
             ' With tsm_BIE checked, the bidder field is emptied but the name fields are still
             ' filled.
             If tsm_BIE.Checked Then
-                bi_name1 = telleRioStr(dtGLADRES.Rows(0)("NAME1")).Trim
-                bi_name2 = telleRioStr(dtGLADRES.Rows(0)("NAME2")).Trim
+                bi_name1 = iBSStr(dtGLADRES.Rows(0)("NAME1")).Trim
+                bi_name2 = iBSStr(dtGLADRES.Rows(0)("NAME2")).Trim
                 BIETER.Value = ""
             End If
             Exit Sub
@@ -258,16 +258,16 @@ Partial Public Class KAL250
             bh_lkz = _lkz
             bh_name3 = _name3
             bh_name4 = _name4
-            bh_tel__ = telleRioStr(dtGLADRES.Rows(0)("TEL")).Trim
-            bh_fax__ = telleRioStr(dtGLADRES.Rows(0)("FAX")).Trim
-            bh_mail_ = telleRioStr(dtGLADRES.Rows(0)("E_MAIL1")).Trim
+            bh_tel__ = iBSStr(dtGLADRES.Rows(0)("TEL")).Trim
+            bh_fax__ = iBSStr(dtGLADRES.Rows(0)("FAX")).Trim
+            bh_mail_ = iBSStr(dtGLADRES.Rows(0)("E_MAIL1")).Trim
         Else
             PLANER.Text = _anschrift
-            pl_tel__ = telleRioStr(dtGLADRES.Rows(0)("TEL")).Trim
-            pl_fax__ = telleRioStr(dtGLADRES.Rows(0)("FAX")).Trim
-            pl_mail_ = telleRioStr(dtGLADRES.Rows(0)("E_MAIL1")).Trim
+            pl_tel__ = iBSStr(dtGLADRES.Rows(0)("TEL")).Trim
+            pl_fax__ = iBSStr(dtGLADRES.Rows(0)("FAX")).Trim
+            pl_mail_ = iBSStr(dtGLADRES.Rows(0)("E_MAIL1")).Trim
         End If
-        mail_an = telleRioStr(dtGLADRES.Rows(0)("E_MAIL1")).Trim
+        mail_an = iBSStr(dtGLADRES.Rows(0)("E_MAIL1")).Trim
 
         If _typ = "BI" Then Exit Sub
 
@@ -300,15 +300,15 @@ Partial Public Class KAL250
             For MERK_zl As Integer = 0 To dtGLADPOST.Rows.Count - 1
                 If _typ = "BH" Then
                     If BAUHERR.Text = "" Then
-                        BAUHERR.Text = telleRioStr(dtGLADPOST.Rows(MERK_zl)("TEXT")).Trim
+                        BAUHERR.Text = iBSStr(dtGLADPOST.Rows(MERK_zl)("TEXT")).Trim
                     Else
-                        BAUHERR.Text += Chr(13) & Chr(10) & telleRioStr(dtGLADPOST.Rows(MERK_zl)("TEXT")).Trim
+                        BAUHERR.Text += Chr(13) & Chr(10) & iBSStr(dtGLADPOST.Rows(MERK_zl)("TEXT")).Trim
                     End If
                 Else
                     If PLANER.Text = "" Then
-                        PLANER.Text = telleRioStr(dtGLADPOST.Rows(MERK_zl)("TEXT")).Trim
+                        PLANER.Text = iBSStr(dtGLADPOST.Rows(MERK_zl)("TEXT")).Trim
                     Else
-                        PLANER.Text += Chr(13) & Chr(10) & telleRioStr(dtGLADPOST.Rows(MERK_zl)("TEXT")).Trim
+                        PLANER.Text += Chr(13) & Chr(10) & iBSStr(dtGLADPOST.Rows(MERK_zl)("TEXT")).Trim
                     End If
                 End If
             Next
@@ -365,17 +365,17 @@ Partial Public Class KAL250
         Finally
             cmdDBIBS.Dispose()
         End Try
-        _bez1 = telleRioStr(dtGLFIRMA.Rows(0)("BEZ1")).Trim
-        _bez2 = telleRioStr(dtGLFIRMA.Rows(0)("BEZ2")).Trim
-        _strasse = telleRioStr(dtGLFIRMA.Rows(0)("STRASSE")).Trim
-        _lkz = telleRioStr(dtGLFIRMA.Rows(0)("LKZ")).Trim
-        _plz = telleRioStr(dtGLFIRMA.Rows(0)("PLZ")).Trim
-        _ort = telleRioStr(dtGLFIRMA.Rows(0)("ORT")).Trim
+        _bez1 = iBSStr(dtGLFIRMA.Rows(0)("BEZ1")).Trim
+        _bez2 = iBSStr(dtGLFIRMA.Rows(0)("BEZ2")).Trim
+        _strasse = iBSStr(dtGLFIRMA.Rows(0)("STRASSE")).Trim
+        _lkz = iBSStr(dtGLFIRMA.Rows(0)("LKZ")).Trim
+        _plz = iBSStr(dtGLFIRMA.Rows(0)("PLZ")).Trim
+        _ort = iBSStr(dtGLFIRMA.Rows(0)("ORT")).Trim
         ' Telephone, fax and mail are cleared because GLFIRMA supplies none here. bi_strase is not
         ' set here and keeps its earlier value.
-        bi_name1 = telleRioStr(dtGLFIRMA.Rows(0)("BEZ1")).Trim
-        bi_name2 = telleRioStr(dtGLFIRMA.Rows(0)("BEZ2")).Trim
-        bi_ort__ = telleRioStr(dtGLFIRMA.Rows(0)("ORT")).Trim
+        bi_name1 = iBSStr(dtGLFIRMA.Rows(0)("BEZ1")).Trim
+        bi_name2 = iBSStr(dtGLFIRMA.Rows(0)("BEZ2")).Trim
+        bi_ort__ = iBSStr(dtGLFIRMA.Rows(0)("ORT")).Trim
         bi_tel__ = ""
         bi_fax__ = ""
         bi_mail_ = ""

@@ -1,12 +1,12 @@
 Imports GL
 
 Partial Friend Class KAL265
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private Sub H_MA_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles H_MA.Leave
         H_MA.Appearance.ForeColor = FARBE_ANZ_V
         H_MA.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
 
         ' The total is only recalculated when a share field loses focus, so it lags while the user
@@ -18,7 +18,7 @@ Partial Friend Class KAL265
     Private Sub H_GE_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles H_GE.Enter
         H_GE.Appearance.ForeColor = FARBE_AKT_V
         H_GE.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Prozentanteil am Gerät")
+        iBS_SetStatusText("Prozentanteil am Gerät")
         Refresh()
     End Sub
 
@@ -46,7 +46,7 @@ Partial Friend Class KAL265
     Private Sub H_GE_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles H_GE.Leave
         H_GE.Appearance.ForeColor = FARBE_ANZ_V
         H_GE.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         H_SUM.Value = CObj(H_LO.Value) + CObj(H_MA.Value) + CObj(H_GE.Value) + CObj(H_SO.Value) + CObj(H_NU.Value)
 
@@ -55,7 +55,7 @@ Partial Friend Class KAL265
     Private Sub H_SO_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles H_SO.Enter
         H_SO.Appearance.ForeColor = FARBE_AKT_V
         H_SO.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Prozentanteil an Sonstiges")
+        iBS_SetStatusText("Prozentanteil an Sonstiges")
         Refresh()
     End Sub
 
@@ -78,7 +78,7 @@ Partial Friend Class KAL265
     Private Sub H_SO_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles H_SO.Leave
         H_SO.Appearance.ForeColor = FARBE_ANZ_V
         H_SO.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
 
         H_SUM.Value = CObj(H_LO.Value) + CObj(H_MA.Value) + CObj(H_GE.Value) + CObj(H_SO.Value) + CObj(H_NU.Value)
@@ -87,7 +87,7 @@ Partial Friend Class KAL265
     Private Sub H_NU_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles H_NU.Enter
         H_NU.Appearance.ForeColor = FARBE_AKT_V
         H_NU.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Prozentanteil Nachunternehmerleistung")
+        iBS_SetStatusText("Prozentanteil Nachunternehmerleistung")
         Refresh()
     End Sub
 
@@ -112,7 +112,7 @@ Partial Friend Class KAL265
     Private Sub H_NU_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles H_NU.Leave
         H_NU.Appearance.ForeColor = FARBE_ANZ_V
         H_NU.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         H_SUM.Value = CObj(H_LO.Value) + CObj(H_MA.Value) + CObj(H_GE.Value) + CObj(H_SO.Value) + CObj(H_NU.Value)
     End Sub
@@ -316,7 +316,7 @@ Wiederhole:
                 L_HOLE_BA()
             End If
         End If
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
     End Sub
 

@@ -1,7 +1,7 @@
 Imports combit.ListLabel27
 Imports Infragistics
 Imports Infragistics.Win.UltraWinGrid
-Imports Vs.Entw.iBS
+Imports CYLARIA.ENTW.iBS
 Imports CYLARIA.ENTW.iBS.iBSuControls
 
 Partial Public Class KAL266

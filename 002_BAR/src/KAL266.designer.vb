@@ -1,5 +1,5 @@
 Partial Class KAL266
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
     'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
@@ -63,56 +63,56 @@ Partial Class KAL266
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(KAL266))
         Me.EP = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.tipFTaste = New System.Windows.Forms.ToolTip(Me.components)
-        Me.START_GE = New CYLARIA.ENTW.telleRio.telleRioButton()
+        Me.START_GE = New CYLARIA.ENTW.iBS.iBSButton()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.LB_Drucker = New CYLARIA.ENTW.telleRio.telleRioLabel()
+        Me.LB_Drucker = New CYLARIA.ENTW.iBS.iBSLabel()
         Me.DD_DRU = New System.Windows.Forms.ComboBox()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.CB_KAX266 = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
-        Me.CB_DRW = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
-        Me.BA_ANZ = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.CB_VOR = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
-        Me.CB_EXL = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
-        Me.CB_PDF = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
-        Me.CB_DRD = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
-        Me.CB_BA = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
-        Me.GB_SON = New CYLARIA.ENTW.telleRio.iBSuGroupBox()
-        Me.B_KABSA113 = New CYLARIA.ENTW.telleRio.telleRioButton()
+        Me.CB_KAX266 = New CYLARIA.ENTW.iBS.iBSCheckBox()
+        Me.CB_DRW = New CYLARIA.ENTW.iBS.iBSCheckBox()
+        Me.BA_ANZ = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.CB_VOR = New CYLARIA.ENTW.iBS.iBSCheckBox()
+        Me.CB_EXL = New CYLARIA.ENTW.iBS.iBSCheckBox()
+        Me.CB_PDF = New CYLARIA.ENTW.iBS.iBSCheckBox()
+        Me.CB_DRD = New CYLARIA.ENTW.iBS.iBSCheckBox()
+        Me.CB_BA = New CYLARIA.ENTW.iBS.iBSCheckBox()
+        Me.GB_SON = New CYLARIA.ENTW.iBS.iBSuGroupBox()
+        Me.B_KABSA113 = New CYLARIA.ENTW.iBS.iBSButton()
         Me.H_DATUM = New Infragistics.Win.UltraWinEditors.UltraDateTimeEditor()
-        Me.TELLERIOLabel18 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.H_VNR = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.TELLERIOLabel16 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.GB_ZUS = New CYLARIA.ENTW.telleRio.iBSuGroupBox()
-        Me.CB_SCHUETTELN = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
-        Me.TELLERIOLabel1 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.CB_NU4 = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
-        Me.CB_NUA = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
-        Me.GB_AUS = New CYLARIA.ENTW.telleRio.iBSuGroupBox()
-        Me.KAANZ = New CYLARIA.ENTW.telleRio.iBSuGrid()
-        Me.CB_2008 = New CYLARIA.ENTW.telleRio.telleRioCheckBox()
-        Me.GB_PRO = New CYLARIA.ENTW.telleRio.iBSuGroupBox()
-        Me.H_LO = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.TELLERIOLabel15 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel14 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel13 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel12 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel11 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel5 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.H_SUM = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.TELLERIOLabel9 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.H_NU = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.TELLERIOLabel6 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.H_GE = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.TELLERIOLabel8 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.H_MA = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.TELLERIOLabel7 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.LB_Druckvorlagen = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.DRUVOR_KOM = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.DD_DV = New CYLARIA.ENTW.telleRio.iBSuCombo()
+        Me.IBSLabel18 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.H_VNR = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.IBSLabel16 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.GB_ZUS = New CYLARIA.ENTW.iBS.iBSuGroupBox()
+        Me.CB_SCHUETTELN = New CYLARIA.ENTW.iBS.iBSCheckBox()
+        Me.IBSLabel1 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.CB_NU4 = New CYLARIA.ENTW.iBS.iBSCheckBox()
+        Me.CB_NUA = New CYLARIA.ENTW.iBS.iBSCheckBox()
+        Me.GB_AUS = New CYLARIA.ENTW.iBS.iBSuGroupBox()
+        Me.KAANZ = New CYLARIA.ENTW.iBS.iBSuGrid()
+        Me.CB_2008 = New CYLARIA.ENTW.iBS.iBSCheckBox()
+        Me.GB_PRO = New CYLARIA.ENTW.iBS.iBSuGroupBox()
+        Me.H_LO = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.IBSLabel15 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.IBSLabel14 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.IBSLabel13 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.IBSLabel12 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.IBSLabel11 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.IBSLabel5 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.H_SUM = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.IBSLabel9 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.H_NU = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.IBSLabel6 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.H_GE = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.IBSLabel8 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.H_MA = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.IBSLabel7 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.LB_Druckvorlagen = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.DRUVOR_KOM = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.DD_DV = New CYLARIA.ENTW.iBS.iBSuCombo()
         Me.UPB = New Infragistics.Win.UltraWinProgressBar.UltraProgressBar()
-        Me.F8 = New CYLARIA.ENTW.telleRio.telleRioButton()
+        Me.F8 = New CYLARIA.ENTW.iBS.iBSButton()
         Me.UTOOLTIP = New Infragistics.Win.UltraWinToolTip.UltraToolTipManager(Me.components)
-        Me.DD_DIFF = New CYLARIA.ENTW.telleRio.iBSuCombo()
+        Me.DD_DIFF = New CYLARIA.ENTW.iBS.iBSuCombo()
         Me.mnuPGM = New System.Windows.Forms.MenuStrip()
         Me.tsm_FUNKTIONEN = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
@@ -143,8 +143,8 @@ Partial Class KAL266
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.tsb_NORM = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.F7 = New CYLARIA.ENTW.telleRio.telleRioButton()
-        Me.F5 = New CYLARIA.ENTW.telleRio.telleRioButton()
+        Me.F7 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.F5 = New CYLARIA.ENTW.iBS.iBSButton()
         Me.UltraGridExcelExporter = New Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter(Me.components)
         CType(Me.EP, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Panel1.SuspendLayout()
@@ -213,8 +213,8 @@ Partial Class KAL266
         '
         'LB_Drucker
         '
-        Me.LB_Drucker.telleRioMerkmal01 = Nothing
-        Me.LB_Drucker.telleRioMerkmal02 = Nothing
+        Me.LB_Drucker.iBSMerkmal01 = Nothing
+        Me.LB_Drucker.iBSMerkmal02 = Nothing
         Me.LB_Drucker.Location = New System.Drawing.Point(510, 381)
         Me.LB_Drucker.Name = "LB_Drucker"
         Me.LB_Drucker.Size = New System.Drawing.Size(150, 25)
@@ -254,8 +254,8 @@ Partial Class KAL266
         '
         'CB_KAX266
         '
-        Me.CB_KAX266.telleRioMerkmal01 = Nothing
-        Me.CB_KAX266.telleRioMerkmal02 = Nothing
+        Me.CB_KAX266.iBSMerkmal01 = Nothing
+        Me.CB_KAX266.iBSMerkmal02 = Nothing
         Me.CB_KAX266.Location = New System.Drawing.Point(435, 21)
         Me.CB_KAX266.Name = "CB_KAX266"
         Me.CB_KAX266.Size = New System.Drawing.Size(20, 25)
@@ -266,8 +266,8 @@ Partial Class KAL266
         '
         'CB_DRW
         '
-        Me.CB_DRW.telleRioMerkmal01 = Nothing
-        Me.CB_DRW.telleRioMerkmal02 = Nothing
+        Me.CB_DRW.iBSMerkmal01 = Nothing
+        Me.CB_DRW.iBSMerkmal02 = Nothing
         Me.CB_DRW.Location = New System.Drawing.Point(179, 21)
         Me.CB_DRW.Name = "CB_DRW"
         Me.CB_DRW.Size = New System.Drawing.Size(20, 25)
@@ -282,11 +282,11 @@ Partial Class KAL266
         '
         Me.BA_ANZ.AutoSize = False
         Me.BA_ANZ.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.2!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.BA_ANZ.telleRioAutoSelect = False
+        Me.BA_ANZ.iBSAutoSelect = False
         Me.BA_ANZ.iBSFNr = 0
-        Me.BA_ANZ.telleRioMerkmal01 = Nothing
-        Me.BA_ANZ.telleRioMerkmal02 = Nothing
-        Me.BA_ANZ.telleRioPruefStatus = Nothing
+        Me.BA_ANZ.iBSMerkmal01 = Nothing
+        Me.BA_ANZ.iBSMerkmal02 = Nothing
+        Me.BA_ANZ.iBSPruefStatus = Nothing
         Me.BA_ANZ.iBSSMOD_ok = False
         Me.BA_ANZ.Location = New System.Drawing.Point(596, 21)
         Me.BA_ANZ.Margin = New System.Windows.Forms.Padding(4)
@@ -299,8 +299,8 @@ Partial Class KAL266
         '
         'CB_VOR
         '
-        Me.CB_VOR.telleRioMerkmal01 = Nothing
-        Me.CB_VOR.telleRioMerkmal02 = Nothing
+        Me.CB_VOR.iBSMerkmal01 = Nothing
+        Me.CB_VOR.iBSMerkmal02 = Nothing
         Me.CB_VOR.Location = New System.Drawing.Point(235, 21)
         Me.CB_VOR.Name = "CB_VOR"
         Me.CB_VOR.RightToLeft = System.Windows.Forms.RightToLeft.Yes
@@ -313,8 +313,8 @@ Partial Class KAL266
         '
         'CB_EXL
         '
-        Me.CB_EXL.telleRioMerkmal01 = Nothing
-        Me.CB_EXL.telleRioMerkmal02 = Nothing
+        Me.CB_EXL.iBSMerkmal01 = Nothing
+        Me.CB_EXL.iBSMerkmal02 = Nothing
         Me.CB_EXL.Location = New System.Drawing.Point(335, 21)
         Me.CB_EXL.Name = "CB_EXL"
         Me.CB_EXL.RightToLeft = System.Windows.Forms.RightToLeft.Yes
@@ -327,8 +327,8 @@ Partial Class KAL266
         '
         'CB_PDF
         '
-        Me.CB_PDF.telleRioMerkmal01 = Nothing
-        Me.CB_PDF.telleRioMerkmal02 = Nothing
+        Me.CB_PDF.iBSMerkmal01 = Nothing
+        Me.CB_PDF.iBSMerkmal02 = Nothing
         Me.CB_PDF.Location = New System.Drawing.Point(19, 21)
         Me.CB_PDF.Name = "CB_PDF"
         Me.CB_PDF.RightToLeft = System.Windows.Forms.RightToLeft.Yes
@@ -341,8 +341,8 @@ Partial Class KAL266
         '
         'CB_DRD
         '
-        Me.CB_DRD.telleRioMerkmal01 = Nothing
-        Me.CB_DRD.telleRioMerkmal02 = Nothing
+        Me.CB_DRD.iBSMerkmal01 = Nothing
+        Me.CB_DRD.iBSMerkmal02 = Nothing
         Me.CB_DRD.Location = New System.Drawing.Point(79, 21)
         Me.CB_DRD.Name = "CB_DRD"
         Me.CB_DRD.RightToLeft = System.Windows.Forms.RightToLeft.Yes
@@ -355,8 +355,8 @@ Partial Class KAL266
         '
         'CB_BA
         '
-        Me.CB_BA.telleRioMerkmal01 = Nothing
-        Me.CB_BA.telleRioMerkmal02 = Nothing
+        Me.CB_BA.iBSMerkmal01 = Nothing
+        Me.CB_BA.iBSMerkmal02 = Nothing
         Me.CB_BA.Location = New System.Drawing.Point(500, 21)
         Me.CB_BA.Name = "CB_BA"
         Me.CB_BA.RightToLeft = System.Windows.Forms.RightToLeft.Yes
@@ -374,12 +374,12 @@ Partial Class KAL266
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.GB_SON.Controls.Add(Me.B_KABSA113)
         Me.GB_SON.Controls.Add(Me.H_DATUM)
-        Me.GB_SON.Controls.Add(Me.TELLERIOLabel18)
+        Me.GB_SON.Controls.Add(Me.IBSLabel18)
         Me.GB_SON.Controls.Add(Me.H_VNR)
-        Me.GB_SON.Controls.Add(Me.TELLERIOLabel16)
-        Me.GB_SON.telleRioHilfe_Einsprung = Nothing
-        Me.GB_SON.telleRioMerkmal01 = Nothing
-        Me.GB_SON.telleRioMerkmal02 = Nothing
+        Me.GB_SON.Controls.Add(Me.IBSLabel16)
+        Me.GB_SON.iBSHilfe_Einsprung = Nothing
+        Me.GB_SON.iBSMerkmal01 = Nothing
+        Me.GB_SON.iBSMerkmal02 = Nothing
         Me.GB_SON.Location = New System.Drawing.Point(6, 237)
         Me.GB_SON.Name = "GB_SON"
         Me.GB_SON.Size = New System.Drawing.Size(973, 88)
@@ -413,24 +413,24 @@ Partial Class KAL266
         '
         'TELLERIOLabel18
         '
-        Me.TELLERIOLabel18.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel18.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel18.Location = New System.Drawing.Point(13, 49)
-        Me.TELLERIOLabel18.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel18.Name = "TELLERIOLabel18"
-        Me.TELLERIOLabel18.Size = New System.Drawing.Size(94, 25)
-        Me.TELLERIOLabel18.TabIndex = 408
-        Me.TELLERIOLabel18.Text = "Druckdatum"
-        Me.TELLERIOLabel18.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel18.iBSMerkmal01 = Nothing
+        Me.IBSLabel18.iBSMerkmal02 = Nothing
+        Me.IBSLabel18.Location = New System.Drawing.Point(13, 49)
+        Me.IBSLabel18.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel18.Name = "TELLERIOLabel18"
+        Me.IBSLabel18.Size = New System.Drawing.Size(94, 25)
+        Me.IBSLabel18.TabIndex = 408
+        Me.IBSLabel18.Text = "Druckdatum"
+        Me.IBSLabel18.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'H_VNR
         '
         Me.H_VNR.AutoSize = False
-        Me.H_VNR.telleRioAutoSelect = False
+        Me.H_VNR.iBSAutoSelect = False
         Me.H_VNR.iBSFNr = 0
-        Me.H_VNR.telleRioMerkmal01 = Nothing
-        Me.H_VNR.telleRioMerkmal02 = Nothing
-        Me.H_VNR.telleRioPruefStatus = Nothing
+        Me.H_VNR.iBSMerkmal01 = Nothing
+        Me.H_VNR.iBSMerkmal02 = Nothing
+        Me.H_VNR.iBSPruefStatus = Nothing
         Me.H_VNR.iBSSMOD_ok = False
         Me.H_VNR.Location = New System.Drawing.Point(194, 24)
         Me.H_VNR.MaxLength = 20
@@ -442,27 +442,27 @@ Partial Class KAL266
         '
         'TELLERIOLabel16
         '
-        Me.TELLERIOLabel16.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel16.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel16.Location = New System.Drawing.Point(13, 24)
-        Me.TELLERIOLabel16.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel16.Name = "TELLERIOLabel16"
-        Me.TELLERIOLabel16.Size = New System.Drawing.Size(163, 25)
-        Me.TELLERIOLabel16.TabIndex = 404
-        Me.TELLERIOLabel16.Text = "Vergabenummer"
-        Me.TELLERIOLabel16.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel16.iBSMerkmal01 = Nothing
+        Me.IBSLabel16.iBSMerkmal02 = Nothing
+        Me.IBSLabel16.Location = New System.Drawing.Point(13, 24)
+        Me.IBSLabel16.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel16.Name = "TELLERIOLabel16"
+        Me.IBSLabel16.Size = New System.Drawing.Size(163, 25)
+        Me.IBSLabel16.TabIndex = 404
+        Me.IBSLabel16.Text = "Vergabenummer"
+        Me.IBSLabel16.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'GB_ZUS
         '
         Me.GB_ZUS.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.GB_ZUS.Controls.Add(Me.CB_SCHUETTELN)
-        Me.GB_ZUS.Controls.Add(Me.TELLERIOLabel1)
+        Me.GB_ZUS.Controls.Add(Me.IBSLabel1)
         Me.GB_ZUS.Controls.Add(Me.CB_NU4)
         Me.GB_ZUS.Controls.Add(Me.CB_NUA)
-        Me.GB_ZUS.telleRioHilfe_Einsprung = Nothing
-        Me.GB_ZUS.telleRioMerkmal01 = Nothing
-        Me.GB_ZUS.telleRioMerkmal02 = Nothing
+        Me.GB_ZUS.iBSHilfe_Einsprung = Nothing
+        Me.GB_ZUS.iBSMerkmal01 = Nothing
+        Me.GB_ZUS.iBSMerkmal02 = Nothing
         Me.GB_ZUS.Location = New System.Drawing.Point(6, 135)
         Me.GB_ZUS.Name = "GB_ZUS"
         Me.GB_ZUS.Size = New System.Drawing.Size(742, 101)
@@ -471,8 +471,8 @@ Partial Class KAL266
         '
         'CB_SCHUETTELN
         '
-        Me.CB_SCHUETTELN.telleRioMerkmal01 = Nothing
-        Me.CB_SCHUETTELN.telleRioMerkmal02 = Nothing
+        Me.CB_SCHUETTELN.iBSMerkmal01 = Nothing
+        Me.CB_SCHUETTELN.iBSMerkmal02 = Nothing
         Me.CB_SCHUETTELN.Location = New System.Drawing.Point(13, 72)
         Me.CB_SCHUETTELN.Name = "CB_SCHUETTELN"
         Me.CB_SCHUETTELN.RightToLeft = System.Windows.Forms.RightToLeft.Yes
@@ -486,22 +486,22 @@ Partial Class KAL266
         '
         'TELLERIOLabel1
         '
-        Me.TELLERIOLabel1.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.2!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.TELLERIOLabel1.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel1.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel1.Location = New System.Drawing.Point(211, 47)
-        Me.TELLERIOLabel1.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel1.Name = "TELLERIOLabel1"
-        Me.TELLERIOLabel1.Size = New System.Drawing.Size(524, 25)
-        Me.TELLERIOLabel1.TabIndex = 410
-        Me.TELLERIOLabel1.Text = "[Wenn der EP gleich den 'Sonstigen Kosten' ist, in die Spalte 'Sonst.' nichts dru" &
+        Me.IBSLabel1.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.2!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.IBSLabel1.iBSMerkmal01 = Nothing
+        Me.IBSLabel1.iBSMerkmal02 = Nothing
+        Me.IBSLabel1.Location = New System.Drawing.Point(211, 47)
+        Me.IBSLabel1.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel1.Name = "TELLERIOLabel1"
+        Me.IBSLabel1.Size = New System.Drawing.Size(524, 25)
+        Me.IBSLabel1.TabIndex = 410
+        Me.IBSLabel1.Text = "[Wenn der EP gleich den 'Sonstigen Kosten' ist, in die Spalte 'Sonst.' nichts dru" &
     "cken!]"
-        Me.TELLERIOLabel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'CB_NU4
         '
-        Me.CB_NU4.telleRioMerkmal01 = Nothing
-        Me.CB_NU4.telleRioMerkmal02 = Nothing
+        Me.CB_NU4.iBSMerkmal01 = Nothing
+        Me.CB_NU4.iBSMerkmal02 = Nothing
         Me.CB_NU4.Location = New System.Drawing.Point(13, 47)
         Me.CB_NU4.Name = "CB_NU4"
         Me.CB_NU4.RightToLeft = System.Windows.Forms.RightToLeft.Yes
@@ -516,8 +516,8 @@ Partial Class KAL266
         '
         'CB_NUA
         '
-        Me.CB_NUA.telleRioMerkmal01 = Nothing
-        Me.CB_NUA.telleRioMerkmal02 = Nothing
+        Me.CB_NUA.iBSMerkmal01 = Nothing
+        Me.CB_NUA.iBSMerkmal02 = Nothing
         Me.CB_NUA.Location = New System.Drawing.Point(13, 22)
         Me.CB_NUA.Name = "CB_NUA"
         Me.CB_NUA.RightToLeft = System.Windows.Forms.RightToLeft.Yes
@@ -535,9 +535,9 @@ Partial Class KAL266
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.GB_AUS.Controls.Add(Me.KAANZ)
         Me.GB_AUS.Controls.Add(Me.CB_2008)
-        Me.GB_AUS.telleRioHilfe_Einsprung = Nothing
-        Me.GB_AUS.telleRioMerkmal01 = Nothing
-        Me.GB_AUS.telleRioMerkmal02 = Nothing
+        Me.GB_AUS.iBSHilfe_Einsprung = Nothing
+        Me.GB_AUS.iBSMerkmal01 = Nothing
+        Me.GB_AUS.iBSMerkmal02 = Nothing
         Me.GB_AUS.Location = New System.Drawing.Point(6, 60)
         Me.GB_AUS.Name = "GB_AUS"
         Me.GB_AUS.Size = New System.Drawing.Size(742, 73)
@@ -600,9 +600,9 @@ Partial Class KAL266
         Me.KAANZ.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
         Me.KAANZ.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.KAANZ.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
-        Me.KAANZ.telleRioHilfe_Einsprung = Nothing
-        Me.KAANZ.telleRioMerkmal01 = Nothing
-        Me.KAANZ.telleRioMerkmal02 = Nothing
+        Me.KAANZ.iBSHilfe_Einsprung = Nothing
+        Me.KAANZ.iBSMerkmal01 = Nothing
+        Me.KAANZ.iBSMerkmal02 = Nothing
         Me.KAANZ.ImeMode = System.Windows.Forms.ImeMode.NoControl
         Me.KAANZ.Location = New System.Drawing.Point(285, 25)
         Me.KAANZ.Name = "KAANZ"
@@ -612,8 +612,8 @@ Partial Class KAL266
         '
         'CB_2008
         '
-        Me.CB_2008.telleRioMerkmal01 = Nothing
-        Me.CB_2008.telleRioMerkmal02 = Nothing
+        Me.CB_2008.iBSMerkmal01 = Nothing
+        Me.CB_2008.iBSMerkmal02 = Nothing
         Me.CB_2008.Location = New System.Drawing.Point(13, 30)
         Me.CB_2008.Name = "CB_2008"
         Me.CB_2008.RightToLeft = System.Windows.Forms.RightToLeft.Yes
@@ -628,23 +628,23 @@ Partial Class KAL266
         Me.GB_PRO.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.GB_PRO.Controls.Add(Me.H_LO)
-        Me.GB_PRO.Controls.Add(Me.TELLERIOLabel15)
-        Me.GB_PRO.Controls.Add(Me.TELLERIOLabel14)
-        Me.GB_PRO.Controls.Add(Me.TELLERIOLabel13)
-        Me.GB_PRO.Controls.Add(Me.TELLERIOLabel12)
-        Me.GB_PRO.Controls.Add(Me.TELLERIOLabel11)
-        Me.GB_PRO.Controls.Add(Me.TELLERIOLabel5)
+        Me.GB_PRO.Controls.Add(Me.IBSLabel15)
+        Me.GB_PRO.Controls.Add(Me.IBSLabel14)
+        Me.GB_PRO.Controls.Add(Me.IBSLabel13)
+        Me.GB_PRO.Controls.Add(Me.IBSLabel12)
+        Me.GB_PRO.Controls.Add(Me.IBSLabel11)
+        Me.GB_PRO.Controls.Add(Me.IBSLabel5)
         Me.GB_PRO.Controls.Add(Me.H_SUM)
-        Me.GB_PRO.Controls.Add(Me.TELLERIOLabel9)
+        Me.GB_PRO.Controls.Add(Me.IBSLabel9)
         Me.GB_PRO.Controls.Add(Me.H_NU)
-        Me.GB_PRO.Controls.Add(Me.TELLERIOLabel6)
+        Me.GB_PRO.Controls.Add(Me.IBSLabel6)
         Me.GB_PRO.Controls.Add(Me.H_GE)
-        Me.GB_PRO.Controls.Add(Me.TELLERIOLabel8)
+        Me.GB_PRO.Controls.Add(Me.IBSLabel8)
         Me.GB_PRO.Controls.Add(Me.H_MA)
-        Me.GB_PRO.Controls.Add(Me.TELLERIOLabel7)
-        Me.GB_PRO.telleRioHilfe_Einsprung = Nothing
-        Me.GB_PRO.telleRioMerkmal01 = Nothing
-        Me.GB_PRO.telleRioMerkmal02 = Nothing
+        Me.GB_PRO.Controls.Add(Me.IBSLabel7)
+        Me.GB_PRO.iBSHilfe_Einsprung = Nothing
+        Me.GB_PRO.iBSMerkmal01 = Nothing
+        Me.GB_PRO.iBSMerkmal02 = Nothing
         Me.GB_PRO.Location = New System.Drawing.Point(754, 60)
         Me.GB_PRO.Name = "GB_PRO"
         Me.GB_PRO.Size = New System.Drawing.Size(226, 176)
@@ -655,11 +655,11 @@ Partial Class KAL266
         '
         Me.H_LO.AutoSize = False
         Me.H_LO.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.H_LO.telleRioAutoSelect = True
+        Me.H_LO.iBSAutoSelect = True
         Me.H_LO.iBSFNr = 0
-        Me.H_LO.telleRioMerkmal01 = Nothing
-        Me.H_LO.telleRioMerkmal02 = Nothing
-        Me.H_LO.telleRioPruefStatus = Nothing
+        Me.H_LO.iBSMerkmal01 = Nothing
+        Me.H_LO.iBSMerkmal02 = Nothing
+        Me.H_LO.iBSPruefStatus = Nothing
         Me.H_LO.iBSSMOD_ok = False
         Me.H_LO.Location = New System.Drawing.Point(108, 40)
         Me.H_LO.MaskInput = "nnn"
@@ -673,85 +673,85 @@ Partial Class KAL266
         '
         'TELLERIOLabel15
         '
-        Me.TELLERIOLabel15.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel15.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel15.Location = New System.Drawing.Point(158, 125)
-        Me.TELLERIOLabel15.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel15.Name = "TELLERIOLabel15"
-        Me.TELLERIOLabel15.Size = New System.Drawing.Size(20, 25)
-        Me.TELLERIOLabel15.TabIndex = 420
-        Me.TELLERIOLabel15.Text = "%"
-        Me.TELLERIOLabel15.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel15.iBSMerkmal01 = Nothing
+        Me.IBSLabel15.iBSMerkmal02 = Nothing
+        Me.IBSLabel15.Location = New System.Drawing.Point(158, 125)
+        Me.IBSLabel15.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel15.Name = "TELLERIOLabel15"
+        Me.IBSLabel15.Size = New System.Drawing.Size(20, 25)
+        Me.IBSLabel15.TabIndex = 420
+        Me.IBSLabel15.Text = "%"
+        Me.IBSLabel15.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'TELLERIOLabel14
         '
-        Me.TELLERIOLabel14.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel14.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel14.Location = New System.Drawing.Point(158, 100)
-        Me.TELLERIOLabel14.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel14.Name = "TELLERIOLabel14"
-        Me.TELLERIOLabel14.Size = New System.Drawing.Size(20, 25)
-        Me.TELLERIOLabel14.TabIndex = 419
-        Me.TELLERIOLabel14.Text = "%"
-        Me.TELLERIOLabel14.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel14.iBSMerkmal01 = Nothing
+        Me.IBSLabel14.iBSMerkmal02 = Nothing
+        Me.IBSLabel14.Location = New System.Drawing.Point(158, 100)
+        Me.IBSLabel14.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel14.Name = "TELLERIOLabel14"
+        Me.IBSLabel14.Size = New System.Drawing.Size(20, 25)
+        Me.IBSLabel14.TabIndex = 419
+        Me.IBSLabel14.Text = "%"
+        Me.IBSLabel14.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'TELLERIOLabel13
         '
-        Me.TELLERIOLabel13.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel13.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel13.Location = New System.Drawing.Point(158, 75)
-        Me.TELLERIOLabel13.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel13.Name = "TELLERIOLabel13"
-        Me.TELLERIOLabel13.Size = New System.Drawing.Size(20, 25)
-        Me.TELLERIOLabel13.TabIndex = 418
-        Me.TELLERIOLabel13.Text = "%"
-        Me.TELLERIOLabel13.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel13.iBSMerkmal01 = Nothing
+        Me.IBSLabel13.iBSMerkmal02 = Nothing
+        Me.IBSLabel13.Location = New System.Drawing.Point(158, 75)
+        Me.IBSLabel13.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel13.Name = "TELLERIOLabel13"
+        Me.IBSLabel13.Size = New System.Drawing.Size(20, 25)
+        Me.IBSLabel13.TabIndex = 418
+        Me.IBSLabel13.Text = "%"
+        Me.IBSLabel13.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'TELLERIOLabel12
         '
-        Me.TELLERIOLabel12.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel12.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel12.Location = New System.Drawing.Point(158, 50)
-        Me.TELLERIOLabel12.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel12.Name = "TELLERIOLabel12"
-        Me.TELLERIOLabel12.Size = New System.Drawing.Size(20, 25)
-        Me.TELLERIOLabel12.TabIndex = 417
-        Me.TELLERIOLabel12.Text = "%"
-        Me.TELLERIOLabel12.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel12.iBSMerkmal01 = Nothing
+        Me.IBSLabel12.iBSMerkmal02 = Nothing
+        Me.IBSLabel12.Location = New System.Drawing.Point(158, 50)
+        Me.IBSLabel12.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel12.Name = "TELLERIOLabel12"
+        Me.IBSLabel12.Size = New System.Drawing.Size(20, 25)
+        Me.IBSLabel12.TabIndex = 417
+        Me.IBSLabel12.Text = "%"
+        Me.IBSLabel12.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'TELLERIOLabel11
         '
-        Me.TELLERIOLabel11.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel11.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel11.Location = New System.Drawing.Point(158, 25)
-        Me.TELLERIOLabel11.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel11.Name = "TELLERIOLabel11"
-        Me.TELLERIOLabel11.Size = New System.Drawing.Size(20, 25)
-        Me.TELLERIOLabel11.TabIndex = 416
-        Me.TELLERIOLabel11.Text = "%"
-        Me.TELLERIOLabel11.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel11.iBSMerkmal01 = Nothing
+        Me.IBSLabel11.iBSMerkmal02 = Nothing
+        Me.IBSLabel11.Location = New System.Drawing.Point(158, 25)
+        Me.IBSLabel11.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel11.Name = "TELLERIOLabel11"
+        Me.IBSLabel11.Size = New System.Drawing.Size(20, 25)
+        Me.IBSLabel11.TabIndex = 416
+        Me.IBSLabel11.Text = "%"
+        Me.IBSLabel11.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'TELLERIOLabel5
         '
-        Me.TELLERIOLabel5.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel5.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel5.Location = New System.Drawing.Point(18, 40)
-        Me.TELLERIOLabel5.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel5.Name = "TELLERIOLabel5"
-        Me.TELLERIOLabel5.Size = New System.Drawing.Size(90, 25)
-        Me.TELLERIOLabel5.TabIndex = 406
-        Me.TELLERIOLabel5.Text = "Lohn"
-        Me.TELLERIOLabel5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel5.iBSMerkmal01 = Nothing
+        Me.IBSLabel5.iBSMerkmal02 = Nothing
+        Me.IBSLabel5.Location = New System.Drawing.Point(18, 40)
+        Me.IBSLabel5.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel5.Name = "TELLERIOLabel5"
+        Me.IBSLabel5.Size = New System.Drawing.Size(90, 25)
+        Me.IBSLabel5.TabIndex = 406
+        Me.IBSLabel5.Text = "Lohn"
+        Me.IBSLabel5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'H_SUM
         '
         Me.H_SUM.AutoSize = False
         Me.H_SUM.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.H_SUM.telleRioAutoSelect = True
+        Me.H_SUM.iBSAutoSelect = True
         Me.H_SUM.iBSFNr = 0
-        Me.H_SUM.telleRioMerkmal01 = Nothing
-        Me.H_SUM.telleRioMerkmal02 = Nothing
-        Me.H_SUM.telleRioPruefStatus = Nothing
+        Me.H_SUM.iBSMerkmal01 = Nothing
+        Me.H_SUM.iBSMerkmal02 = Nothing
+        Me.H_SUM.iBSPruefStatus = Nothing
         Me.H_SUM.iBSSMOD_ok = False
         Me.H_SUM.Location = New System.Drawing.Point(108, 140)
         Me.H_SUM.MaskInput = "nnn"
@@ -764,25 +764,25 @@ Partial Class KAL266
         '
         'TELLERIOLabel9
         '
-        Me.TELLERIOLabel9.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel9.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel9.Location = New System.Drawing.Point(18, 140)
-        Me.TELLERIOLabel9.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel9.Name = "TELLERIOLabel9"
-        Me.TELLERIOLabel9.Size = New System.Drawing.Size(90, 25)
-        Me.TELLERIOLabel9.TabIndex = 410
-        Me.TELLERIOLabel9.Text = "Summe"
-        Me.TELLERIOLabel9.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel9.iBSMerkmal01 = Nothing
+        Me.IBSLabel9.iBSMerkmal02 = Nothing
+        Me.IBSLabel9.Location = New System.Drawing.Point(18, 140)
+        Me.IBSLabel9.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel9.Name = "TELLERIOLabel9"
+        Me.IBSLabel9.Size = New System.Drawing.Size(90, 25)
+        Me.IBSLabel9.TabIndex = 410
+        Me.IBSLabel9.Text = "Summe"
+        Me.IBSLabel9.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'H_NU
         '
         Me.H_NU.AutoSize = False
         Me.H_NU.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.H_NU.telleRioAutoSelect = True
+        Me.H_NU.iBSAutoSelect = True
         Me.H_NU.iBSFNr = 0
-        Me.H_NU.telleRioMerkmal01 = Nothing
-        Me.H_NU.telleRioMerkmal02 = Nothing
-        Me.H_NU.telleRioPruefStatus = Nothing
+        Me.H_NU.iBSMerkmal01 = Nothing
+        Me.H_NU.iBSMerkmal02 = Nothing
+        Me.H_NU.iBSPruefStatus = Nothing
         Me.H_NU.iBSSMOD_ok = False
         Me.H_NU.Location = New System.Drawing.Point(108, 115)
         Me.H_NU.MaskInput = "nnn"
@@ -794,25 +794,25 @@ Partial Class KAL266
         '
         'TELLERIOLabel6
         '
-        Me.TELLERIOLabel6.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel6.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel6.Location = New System.Drawing.Point(18, 65)
-        Me.TELLERIOLabel6.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel6.Name = "TELLERIOLabel6"
-        Me.TELLERIOLabel6.Size = New System.Drawing.Size(90, 25)
-        Me.TELLERIOLabel6.TabIndex = 407
-        Me.TELLERIOLabel6.Text = "Material"
-        Me.TELLERIOLabel6.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel6.iBSMerkmal01 = Nothing
+        Me.IBSLabel6.iBSMerkmal02 = Nothing
+        Me.IBSLabel6.Location = New System.Drawing.Point(18, 65)
+        Me.IBSLabel6.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel6.Name = "TELLERIOLabel6"
+        Me.IBSLabel6.Size = New System.Drawing.Size(90, 25)
+        Me.IBSLabel6.TabIndex = 407
+        Me.IBSLabel6.Text = "Material"
+        Me.IBSLabel6.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'H_GE
         '
         Me.H_GE.AutoSize = False
         Me.H_GE.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.H_GE.telleRioAutoSelect = True
+        Me.H_GE.iBSAutoSelect = True
         Me.H_GE.iBSFNr = 0
-        Me.H_GE.telleRioMerkmal01 = Nothing
-        Me.H_GE.telleRioMerkmal02 = Nothing
-        Me.H_GE.telleRioPruefStatus = Nothing
+        Me.H_GE.iBSMerkmal01 = Nothing
+        Me.H_GE.iBSMerkmal02 = Nothing
+        Me.H_GE.iBSPruefStatus = Nothing
         Me.H_GE.iBSSMOD_ok = False
         Me.H_GE.Location = New System.Drawing.Point(108, 90)
         Me.H_GE.MaskInput = "nnn"
@@ -824,25 +824,25 @@ Partial Class KAL266
         '
         'TELLERIOLabel8
         '
-        Me.TELLERIOLabel8.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel8.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel8.Location = New System.Drawing.Point(18, 115)
-        Me.TELLERIOLabel8.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel8.Name = "TELLERIOLabel8"
-        Me.TELLERIOLabel8.Size = New System.Drawing.Size(90, 25)
-        Me.TELLERIOLabel8.TabIndex = 409
-        Me.TELLERIOLabel8.Text = "NU/SO"
-        Me.TELLERIOLabel8.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel8.iBSMerkmal01 = Nothing
+        Me.IBSLabel8.iBSMerkmal02 = Nothing
+        Me.IBSLabel8.Location = New System.Drawing.Point(18, 115)
+        Me.IBSLabel8.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel8.Name = "TELLERIOLabel8"
+        Me.IBSLabel8.Size = New System.Drawing.Size(90, 25)
+        Me.IBSLabel8.TabIndex = 409
+        Me.IBSLabel8.Text = "NU/SO"
+        Me.IBSLabel8.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'H_MA
         '
         Me.H_MA.AutoSize = False
         Me.H_MA.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.H_MA.telleRioAutoSelect = True
+        Me.H_MA.iBSAutoSelect = True
         Me.H_MA.iBSFNr = 0
-        Me.H_MA.telleRioMerkmal01 = Nothing
-        Me.H_MA.telleRioMerkmal02 = Nothing
-        Me.H_MA.telleRioPruefStatus = Nothing
+        Me.H_MA.iBSMerkmal01 = Nothing
+        Me.H_MA.iBSMerkmal02 = Nothing
+        Me.H_MA.iBSPruefStatus = Nothing
         Me.H_MA.iBSSMOD_ok = False
         Me.H_MA.Location = New System.Drawing.Point(108, 65)
         Me.H_MA.MaskInput = "nnn"
@@ -854,20 +854,20 @@ Partial Class KAL266
         '
         'TELLERIOLabel7
         '
-        Me.TELLERIOLabel7.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel7.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel7.Location = New System.Drawing.Point(18, 90)
-        Me.TELLERIOLabel7.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TELLERIOLabel7.Name = "TELLERIOLabel7"
-        Me.TELLERIOLabel7.Size = New System.Drawing.Size(90, 25)
-        Me.TELLERIOLabel7.TabIndex = 408
-        Me.TELLERIOLabel7.Text = "Gerät"
-        Me.TELLERIOLabel7.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.IBSLabel7.iBSMerkmal01 = Nothing
+        Me.IBSLabel7.iBSMerkmal02 = Nothing
+        Me.IBSLabel7.Location = New System.Drawing.Point(18, 90)
+        Me.IBSLabel7.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.IBSLabel7.Name = "TELLERIOLabel7"
+        Me.IBSLabel7.Size = New System.Drawing.Size(90, 25)
+        Me.IBSLabel7.TabIndex = 408
+        Me.IBSLabel7.Text = "Gerät"
+        Me.IBSLabel7.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'LB_Druckvorlagen
         '
-        Me.LB_Druckvorlagen.telleRioMerkmal01 = Nothing
-        Me.LB_Druckvorlagen.telleRioMerkmal02 = Nothing
+        Me.LB_Druckvorlagen.iBSMerkmal01 = Nothing
+        Me.LB_Druckvorlagen.iBSMerkmal02 = Nothing
         Me.LB_Druckvorlagen.Location = New System.Drawing.Point(3, 381)
         Me.LB_Druckvorlagen.Name = "LB_Druckvorlagen"
         Me.LB_Druckvorlagen.Size = New System.Drawing.Size(314, 25)
@@ -879,11 +879,11 @@ Partial Class KAL266
         '
         Me.DRUVOR_KOM.AutoSize = False
         Me.DRUVOR_KOM.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.8!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.DRUVOR_KOM.telleRioAutoSelect = False
+        Me.DRUVOR_KOM.iBSAutoSelect = False
         Me.DRUVOR_KOM.iBSFNr = 0
-        Me.DRUVOR_KOM.telleRioMerkmal01 = Nothing
-        Me.DRUVOR_KOM.telleRioMerkmal02 = Nothing
-        Me.DRUVOR_KOM.telleRioPruefStatus = Nothing
+        Me.DRUVOR_KOM.iBSMerkmal01 = Nothing
+        Me.DRUVOR_KOM.iBSMerkmal02 = Nothing
+        Me.DRUVOR_KOM.iBSPruefStatus = Nothing
         Me.DRUVOR_KOM.iBSSMOD_ok = False
         Me.DRUVOR_KOM.Location = New System.Drawing.Point(337, 409)
         Me.DRUVOR_KOM.MaxLength = 255
@@ -950,8 +950,8 @@ Partial Class KAL266
         Me.DD_DV.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
         Me.DD_DV.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.DD_DV.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
-        Me.DD_DV.telleRioMerkmal01 = Nothing
-        Me.DD_DV.telleRioMerkmal02 = Nothing
+        Me.DD_DV.iBSMerkmal01 = Nothing
+        Me.DD_DV.iBSMerkmal02 = Nothing
         Me.DD_DV.Location = New System.Drawing.Point(3, 409)
         Me.DD_DV.Name = "DD_DV"
         Me.DD_DV.Size = New System.Drawing.Size(314, 25)
@@ -1038,8 +1038,8 @@ Partial Class KAL266
         Me.DD_DIFF.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
         Me.DD_DIFF.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.DD_DIFF.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
-        Me.DD_DIFF.telleRioMerkmal01 = Nothing
-        Me.DD_DIFF.telleRioMerkmal02 = Nothing
+        Me.DD_DIFF.iBSMerkmal01 = Nothing
+        Me.DD_DIFF.iBSMerkmal02 = Nothing
         Me.DD_DIFF.Location = New System.Drawing.Point(400, 100)
         Me.DD_DIFF.Name = "DD_DIFF"
         Me.DD_DIFF.Size = New System.Drawing.Size(147, 200)
@@ -1295,8 +1295,8 @@ Partial Class KAL266
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.START_GE)
         Me.Controls.Add(Me.UPB)
-        Me.telleRioExakteBreite = 100.0R
-        Me.telleRioRelease = "01.01"
+        Me.iBSExakteBreite = 100.0R
+        Me.iBSRelease = "01.01"
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.ImeMode = System.Windows.Forms.ImeMode.Off
         Me.Margin = New System.Windows.Forms.Padding(5)

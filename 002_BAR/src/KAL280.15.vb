@@ -11,7 +11,7 @@ Imports System.Threading.Thread
 Imports System.IO
 Imports System.IO.Stream
 Partial Public Class KAL280
-    Inherits VS.ENTW.iBS.iBSForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Dim Me_Text As String = "280 Druck Ausschreibung [03.03.2024]"
     Dim AppVar As New AppVariable

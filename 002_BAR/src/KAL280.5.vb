@@ -1,7 +1,7 @@
 Imports System.Math
 Imports GL
 Partial Public Class KAL280
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Druck"
     Private Sub L_DRUCK_ENDE()
@@ -106,7 +106,7 @@ Partial Public Class KAL280
             Else
                 prozessart = GL.LLAufruf.CLSAusgabeFormat.Drucker
             End If
-            GL.telleRioVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN
+            GL.iBSVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN
             Dim innenbez() As String = DD_DV.Value.split("-->")
             ' The first piece of the split selection names the .LST template in DRUCKVORLAGEN.
             Dim strVorlage As String = DRUCKVORLAGEN & "\" & innenbez(0) & ".LST"
@@ -265,7 +265,7 @@ Partial Public Class KAL280
             End If
 
             Cursor.Current = Cursors.WaitCursor
-            telleRio_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
+            iBS_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
             Me.Refresh()
 
             ' In designer mode the template is opened for editing and the data tables are
@@ -276,7 +276,7 @@ Partial Public Class KAL280
                 dtPOSITION.Dispose()
                 LLDRUCK.Dispose()
             Else
-                telleRio_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
+                iBS_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
                 Me.Refresh()
 
                 Dim myLLAufruf As New GL.LLAufruf
@@ -292,7 +292,7 @@ Partial Public Class KAL280
                         Emailversand.EmailBCC = ""
                         Emailversand.EmailVersand = True
                         Emailversand.EmailEmpfaenger = mail_an
-                        strEmailBetreff = "Preisanfrage: " & GLModule.telleRioStr(PROJEKT_NR).Trim() & " - " & GLModule.telleRioStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim()
+                        strEmailBetreff = "Preisanfrage: " & GLModule.iBSStr(PROJEKT_NR).Trim() & " - " & GLModule.iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim()
                         Emailversand.EmailBetreff = strEmailBetreff
 
                         Emailversand.EmailText = System.IO.File.ReadAllText(PfadnameMail)
@@ -345,7 +345,7 @@ Partial Public Class KAL280
                 ' KOPF is the master table with its fields as variables. Starten returns False if
                 ' the output could not be produced, and then no preview, Word or mail step for the
                 ' PDF follows.
-                If myLLAufruf.Starten(GL.telleRioVariable.GLDLLVar.LL_LicensingInfo, GL.telleRioVariable.GLDLLVar.Benutzer, strVorlage, LLDRUCK, "KOPF", combit.Reporting.LlProject.List, combit.Reporting.LlAutoMasterMode.AsFields, prozessart, strDruckname) = False Then
+                If myLLAufruf.Starten(GL.iBSVariable.GLDLLVar.LL_LicensingInfo, GL.iBSVariable.GLDLLVar.Benutzer, strVorlage, LLDRUCK, "KOPF", combit.Reporting.LlProject.List, combit.Reporting.LlAutoMasterMode.AsFields, prozessart, strDruckname) = False Then
                     ASKText = ""
                     PutItemID(ASKText, "T0", "Fehler beim Erzeugen der Druckdatei (Vorhandensein des Verzeichnisses?/Dateizugriff?/Berechtigung?)")
                     PutItemID(ASKText, "T1", "(Eventuell ist auch kein Standarddrucker definiert!?)")
@@ -449,8 +449,8 @@ Partial Public Class KAL280
                         ' flag is cleared in the grid so that the next loop leaves it out of the
                         ' BCC list. Errors while reading the grid are ignored.
                         For v As Integer = 0 To BIANZ.Rows.Count - 1
-                            If GLModule.telleRioBool(BIANZ.Rows(v).Cells("BCC").Value) = True Then
-                                mail_an = GLModule.telleRioStr(BIANZ.Rows(v).Cells("mai").Value).Trim
+                            If GLModule.iBSBool(BIANZ.Rows(v).Cells("BCC").Value) = True Then
+                                mail_an = GLModule.iBSStr(BIANZ.Rows(v).Cells("mai").Value).Trim
                                 BIANZ.Rows(v).Cells("BCC").Value = False
                                 Exit For
                             End If
@@ -476,7 +476,7 @@ Partial Public Class KAL280
 
                     ' OUTMAIL reports problems through DollarStatus: -1 means the cover letter
                     ' file is missing, -2 the PDF attachment and -3 the extra attachment.
-                    KASOUT.OUTMAIL(mail_an, strDruckname, PfadnameMail, PfadnameAnhang, "Projekt: " & GLModule.telleRioStr(PROJEKT_NR).Trim & " - " & GLModule.telleRioStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim(), mailBCC)
+                    KASOUT.OUTMAIL(mail_an, strDruckname, PfadnameMail, PfadnameAnhang, "Projekt: " & GLModule.iBSStr(PROJEKT_NR).Trim & " - " & GLModule.iBSStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim(), mailBCC)
                     If DollarStatus = -1 Then
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Die Anschreibendatei '" & PfadnameMail & "' ist nicht vorhanden!")

@@ -25,7 +25,7 @@ Imports Infragistics.Documents.Excel
 
 
 Partial Public Class KAL350
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Asks for confirmation and then restores the pre-run data of the active invoice through
@@ -51,10 +51,10 @@ Partial Public Class KAL350
         BAR_Global.ASKText = ""
         ' If KTR is empty or "0", the prompt names only AZNR and BNR. Otherwise KTR is added as a
         ' third part.
-        If (telleRioStr(REANZ.ActiveRow.Cells("KTR").Value).Trim = "") Or (telleRioStr(REANZ.ActiveRow.Cells("KTR").Value).Trim = "0") Then
-            PutItemID(BAR_Global.ASKText, "T0", "Sollen die Vorlaufdaten aus der Rechnung '" & telleRioStr(REANZ.ActiveRow.Cells("AZNR").Value).Trim & " · " & telleRioStr(REANZ.ActiveRow.Cells("BNR").Value).Trim & "' wieder hergestellt werden?")
+        If (iBSStr(REANZ.ActiveRow.Cells("KTR").Value).Trim = "") Or (iBSStr(REANZ.ActiveRow.Cells("KTR").Value).Trim = "0") Then
+            PutItemID(BAR_Global.ASKText, "T0", "Sollen die Vorlaufdaten aus der Rechnung '" & iBSStr(REANZ.ActiveRow.Cells("AZNR").Value).Trim & " · " & iBSStr(REANZ.ActiveRow.Cells("BNR").Value).Trim & "' wieder hergestellt werden?")
         Else
-            PutItemID(BAR_Global.ASKText, "T0", "Sollen die Vorlaufdaten aus der Rechnung '" & telleRioStr(REANZ.ActiveRow.Cells("AZNR").Value).Trim & " · " & telleRioStr(REANZ.ActiveRow.Cells("BNR").Value).Trim & " · " & telleRioStr(REANZ.ActiveRow.Cells("KTR").Value).Trim & "' wieder hergestellt werden?")
+            PutItemID(BAR_Global.ASKText, "T0", "Sollen die Vorlaufdaten aus der Rechnung '" & iBSStr(REANZ.ActiveRow.Cells("AZNR").Value).Trim & " · " & iBSStr(REANZ.ActiveRow.Cells("BNR").Value).Trim & " · " & iBSStr(REANZ.ActiveRow.Cells("KTR").Value).Trim & "' wieder hergestellt werden?")
         End If
 
         ' Only T0, B0 "OK", B1 "Abbruch" and BI "?" carry content. All other text and button slots
@@ -85,7 +85,7 @@ Partial Public Class KAL350
             ' L_LESE_RN once more. A second failure is not caught here and leaves the click
             ' handler.
             Try
-                L_LESE_RN(telleRioInt(REANZ.ActiveRow.Cells("AZNR").Value), telleRioStr(REANZ.ActiveRow.Cells("KTR").Value).Trim)
+                L_LESE_RN(iBSInt(REANZ.ActiveRow.Cells("AZNR").Value), iBSStr(REANZ.ActiveRow.Cells("KTR").Value).Trim)
             Catch ex As Exception
                 If REANZ.ActiveRow.Expanded Then
                     REANZ.PerformAction(UltraGridAction.CollapseRow, False, False)
@@ -93,7 +93,7 @@ Partial Public Class KAL350
                     ' Die (akt.) Gruppe auseinander ziehen
                     REANZ.PerformAction(UltraGridAction.FirstRowInBand, False, False)
                     REANZ.PerformAction(UltraGridAction.ExpandRow, False, False)
-                    L_LESE_RN(telleRioInt(REANZ.ActiveRow.Cells("AZNR").Value), telleRioStr(REANZ.ActiveRow.Cells("KTR").Value).Trim)
+                    L_LESE_RN(iBSInt(REANZ.ActiveRow.Cells("AZNR").Value), iBSStr(REANZ.ActiveRow.Cells("KTR").Value).Trim)
                 End If
 
             End Try
@@ -103,7 +103,7 @@ Partial Public Class KAL350
     End Sub
 
     Private Sub REANZ_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles REANZ.InitializeLayout
-        telleRio_SetStatusText("Aufbereiten ...")
+        iBS_SetStatusText("Aufbereiten ...")
         Me.Refresh()
 
         ' In zebra mode the colours come from iBSuGrid_InitFarben. Otherwise solid borders are
@@ -268,10 +268,10 @@ Partial Public Class KAL350
         End If
 
         ' Gespeicherten Zustand laden
-        If REANZ.telleRioLayoutVerwalten Then REANZ.telleRioLayoutLaden()
+        If REANZ.iBSLayoutVerwalten Then REANZ.iBSLayoutLaden()
 
         'Translation
-        telleRioTranslate.telleRioTranslateGrid(REANZ)
+        iBSTranslate.iBSTranslateGrid(REANZ)
 
     End Sub
 
@@ -398,10 +398,10 @@ Partial Public Class KAL350
                 ' bkr_1 is set only while it is empty, so the default is the first row of the
                 ' sort: the lowest JAHR, then the lowest BKR. bkr_1 is a field and is not reset
                 ' here, so a later call keeps the earlier default.
-                If bkr_1 = "" Then bkr_1 = telleRioInt(rowKASBKR("JAHR")) & "." & telleRioInt(rowKASBKR("BKR"))
+                If bkr_1 = "" Then bkr_1 = iBSInt(rowKASBKR("JAHR")) & "." & iBSInt(rowKASBKR("BKR"))
                 ' The key is JAHR and BKR as integers joined by a dot. For example, JAHR 7 and BKR
                 ' 3 give "7.3". This string must match bkr_1 for the default to be selected.
-                bkrDT.Rows.Add(telleRioInt(rowKASBKR("JAHR")) & "." & telleRioInt(rowKASBKR("BKR")), telleRioStr(rowKASBKR("BEZ")).Trim)
+                bkrDT.Rows.Add(iBSInt(rowKASBKR("JAHR")) & "." & iBSInt(rowKASBKR("BKR")), iBSStr(rowKASBKR("BEZ")).Trim)
             Next
 
         Catch ex As Exception

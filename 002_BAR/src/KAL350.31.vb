@@ -1,15 +1,15 @@
 Imports GL
 Imports System.Data.Odbc
-Imports telleRio = GL.telleRioTranslate
+Imports telleRio = GL.iBSTranslate
 Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win
 Partial Public Class KAL350
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private Sub BLANZ_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles BLANZ.InitializeLayout
 
         ' Refresh paints the status text before the layout work starts.
-        Me.telleRio_SetStatusText("Aufbereiten ...")
+        Me.iBS_SetStatusText("Aufbereiten ...")
         Me.Refresh()
 
         ' Zebra mode uses alternating colours. Otherwise solid borders and per-column colours are
@@ -194,10 +194,10 @@ Partial Public Class KAL350
 
         ' The user's saved layout is loaded after the defaults above, so its settings take
         ' precedence. Translation runs last.
-        If BLANZ.telleRioLayoutVerwalten = True Then
-            BLANZ.telleRioLayoutLaden()
+        If BLANZ.iBSLayoutVerwalten = True Then
+            BLANZ.iBSLayoutLaden()
         End If
-        telleRio.telleRioTranslateGrid(Me.BLANZ)
+        telleRio.iBSTranslateGrid(Me.BLANZ)
 
     End Sub
 
@@ -316,7 +316,7 @@ Partial Public Class KAL350
 
                 ' In plain mode the trimmed catalogue text replaces the whole box content without
                 ' formatting.
-                H_TB.Text = telleRioStr(dtKASTEX.Rows(0).Item("TEXT")).Trim
+                H_TB.Text = iBSStr(dtKASTEX.Rows(0).Item("TEXT")).Trim
 
             End If
 

@@ -1,7 +1,7 @@
 Imports Aloaha_ZUGFeRD
 Imports System.Drawing.Printing
 Partial Public Class KAL350
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 #Region "Form Load"
 
     Public Sub L_START()
@@ -35,7 +35,7 @@ Partial Public Class KAL350
 
 
             Cursor = Cursors.WaitCursor
-            telleRio_SetStatusText("")
+            iBS_SetStatusText("")
             Refresh()
 
             ' Progress calls are wrapped so that a failing progress display never stops start-up.
@@ -114,9 +114,9 @@ Partial Public Class KAL350
 
             Me.Text = Me_Text
 
-            Me.telleRio_SetStatusTextWidth(9999)
-            telleRio_StatusStrip.ForeColor = STATUS_FARBE_V
-            telleRio_StatusStrip.BackColor = STATUS_FARBE_H
+            Me.iBS_SetStatusTextWidth(9999)
+            iBS_StatusStrip.ForeColor = STATUS_FARBE_V
+            iBS_StatusStrip.BackColor = STATUS_FARBE_H
 
             ' On screens lower than 850 pixels, the form is sized from the screen height and
             ' Panel1 is no longer anchored at the bottom.
@@ -176,7 +176,7 @@ Partial Public Class KAL350
             Catch ex As Exception
             End Try
 
-            telleRio_SetStatusText("Lesen der Benutzervorgaben...")
+            iBS_SetStatusText("Lesen der Benutzervorgaben...")
             Refresh()
 
             L_HOLE_VG()
@@ -194,7 +194,7 @@ Partial Public Class KAL350
                 KABPR111.L_PB_KAL("STEP", 0, "Lesen der Verteilerliste...")
             Catch ex As Exception
             End Try
-            telleRio_SetStatusText("Lesen der Verteilerliste...")
+            iBS_SetStatusText("Lesen der Verteilerliste...")
             Refresh()
             L_HOLE_VT()
 
@@ -204,7 +204,7 @@ Partial Public Class KAL350
             Catch ex As Exception
             End Try
 
-            telleRio_SetStatusText("Lesen der Textbausteine...")
+            iBS_SetStatusText("Lesen der Textbausteine...")
             Refresh()
 
             Try
@@ -212,7 +212,7 @@ Partial Public Class KAL350
             Catch ex As Exception
             End Try
 
-            telleRio_SetStatusText("Lesen der Maskentexte...")
+            iBS_SetStatusText("Lesen der Maskentexte...")
             Refresh()
             L_HOLE_MT()
 
@@ -221,7 +221,7 @@ Partial Public Class KAL350
                 KABPR111.L_PB_KAL("STEP", 0, "Lesen der Druckvorlagen...")
             Catch ex As Exception
             End Try
-            telleRio_SetStatusText("Lesen der Druckvorlagen...")
+            iBS_SetStatusText("Lesen der Druckvorlagen...")
             Refresh()
             L_HOLE_DV()
 
@@ -231,7 +231,7 @@ Partial Public Class KAL350
                 KABPR111.L_PB_KAL("STEP", 0, "Lesen der Projektdaten...")
             Catch ex As Exception
             End Try
-            telleRio_SetStatusText("Lesen der Projektdaten...")
+            iBS_SetStatusText("Lesen der Projektdaten...")
             Refresh()
             L_HOLE_PR()
 
@@ -240,7 +240,7 @@ Partial Public Class KAL350
                 ' This reads row 0 of dtKABPRZ, so it must stay after the loaders above. An empty
                 ' table or a missing DATEN value goes to the catch and leaves the menu item
                 ' unchanged; only "T" checks it.
-                If telleRioStr(GetItemID(dtKABPRZ.Rows(0).Item("DATEN"), "P13")).Trim = "T" Then
+                If GL.GLModule.iBSStr(GetItemID(dtKABPRZ.Rows(0).Item("DATEN"), "P13")).Trim = "T" Then
                     TSM_P13.Checked = True
                 Else
                     TSM_P13.Checked = False
@@ -248,7 +248,7 @@ Partial Public Class KAL350
             Catch ex As Exception
             End Try
             Try
-                If telleRioStr(GetItemID(dtKABPRZ.Rows(0).Item("DATEN"), "P14")).Trim = "T" Then
+                If GL.GLModule.iBSStr(GetItemID(dtKABPRZ.Rows(0).Item("DATEN"), "P14")).Trim = "T" Then
                     TSM_P14.Checked = True
                 Else
                     TSM_P14.Checked = False
@@ -262,7 +262,7 @@ Partial Public Class KAL350
                 KABPR111.L_PB_KAL("STEP", 0, "Lesen der Belegkreise...")
             Catch ex As Exception
             End Try
-            telleRio_SetStatusText("Lesen der Belegkreise...")
+            iBS_SetStatusText("Lesen der Belegkreise...")
             Refresh()
             L_HOLE_BK()
 
@@ -271,7 +271,7 @@ Partial Public Class KAL350
                 KABPR111.L_PB_KAL("STEP", 0, "Lesen der Bauakte...")
             Catch ex As Exception
             End Try
-            telleRio_SetStatusText("Lesen der Bauakte...")
+            iBS_SetStatusText("Lesen der Bauakte...")
             Refresh()
             L_HOLE_BA()
 
@@ -280,7 +280,7 @@ Partial Public Class KAL350
                 KABPR111.L_PB_KAL("STEP", 0, "Lesen der Aufmaßblätter...")
             Catch ex As Exception
             End Try
-            telleRio_SetStatusText("Lesen der Aufmaßblätter...")
+            iBS_SetStatusText("Lesen der Aufmaßblätter...")
             Refresh()
             L_HOLE_BL()
 
@@ -289,7 +289,7 @@ Partial Public Class KAL350
                 KABPR111.L_PB_KAL("STEP", 0, "Lesen der Kostenträger...")
             Catch ex As Exception
             End Try
-            telleRio_SetStatusText("Lesen der Kostenträger...")
+            iBS_SetStatusText("Lesen der Kostenträger...")
             Refresh()
             L_HOLE_KT()
 
@@ -298,7 +298,7 @@ Partial Public Class KAL350
                 KABPR111.L_PB_KAL("STEP", 0, "Lesen der Rechnungsdaten...")
             Catch ex As Exception
             End Try
-            telleRio_SetStatusText("Lesen der Rechnungsdaten...")
+            iBS_SetStatusText("Lesen der Rechnungsdaten...")
             Refresh()
             Hole_RN_Merker = False
             L_HOLE_RN()
@@ -308,7 +308,7 @@ Partial Public Class KAL350
                 KABPR111.L_PB_KAL("STEP", 0, "Lesen der Buchungsdaten...")
             Catch ex As Exception
             End Try
-            telleRio_SetStatusText("Lesen der Buchungsdaten...")
+            iBS_SetStatusText("Lesen der Buchungsdaten...")
             Refresh()
             L_HOLE_BD()
 
@@ -344,7 +344,7 @@ Partial Public Class KAL350
                 KABPR111.L_PB_KAL("STEP", 0, "Tabellen initialisieren...")
             Catch ex As Exception
             End Try
-            telleRio_SetStatusText("Tabellen initialisieren...")
+            iBS_SetStatusText("Tabellen initialisieren...")
             Refresh()
             UPB.PerformStep()
 
@@ -611,10 +611,10 @@ Partial Public Class KAL350
                     .CommandText = "SELECT * FROM FIFIRMA WHERE FIRMA = ?"
                     ' A value of 0 in the menu entry means the logged-in company AppVar.FIRMA is
                     ' used.
-                    If telleRioInt(TSM_BD_FA_EIN.Text) = 0 Then
+                    If GL.GLModule.iBSInt(TSM_BD_FA_EIN.Text) = 0 Then
                         .Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = AppVar.FIRMA
                     Else
-                        .Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = telleRioInt(TSM_BD_FA_EIN.Text)
+                        .Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = GL.GLModule.iBSInt(TSM_BD_FA_EIN.Text)
                     End If
                     .CommandType = CommandType.Text
                 End With
@@ -626,10 +626,10 @@ Partial Public Class KAL350
                 ' catch hides BUMO without a message.
                 If dtFIFIRMA.Rows.Count = 0 And TSM_BUCHEN.Checked Then
                     Dim FNR As Integer = 0
-                    If telleRioInt(TSM_BD_FA_EIN.Text) = 0 Then
+                    If GL.GLModule.iBSInt(TSM_BD_FA_EIN.Text) = 0 Then
                         FNR = AppVar.FIRMA
                     Else
-                        FNR = telleRioInt(TSM_BD_FA_EIN.Text)
+                        FNR = GL.GLModule.iBSInt(TSM_BD_FA_EIN.Text)
                     End If
                     ASKText = ""
                     PutItemID(ASKText, "T0", "Keinen Satz in der FIFIRMA [=" & FNR & "] für Buchungsmonat gefunden!")
@@ -649,7 +649,7 @@ Partial Public Class KAL350
                     ASK()
                     BUMO.Visible = False
                 Else
-                    BUMO.Value = telleRioDate(dtFIFIRMA.Rows(0).Item("BUMO"))
+                    BUMO.Value = GL.GLModule.iBSDate(dtFIFIRMA.Rows(0).Item("BUMO"))
                 End If
 
 
@@ -670,7 +670,7 @@ Partial Public Class KAL350
             End If
 
 
-            BUMO.Value = telleRioDate(Date.Today)
+            BUMO.Value = GL.GLModule.iBSDate(Date.Today)
             BUMO.Visible = True
 
 
@@ -680,7 +680,7 @@ Partial Public Class KAL350
             End Try
             L_PB_ANZ("AUS", 0)
 
-            telleRio_SetStatusText("Fertig")
+            iBS_SetStatusText("Fertig")
             Refresh()
             Me.Cursor = Cursors.Default
             Me.Enabled = True
@@ -729,7 +729,7 @@ Partial Public Class KAL350
 
             StartMerker = False
 
-            If GL.telleRioVariable.GLDLLVar.KundenKuerzel = "TESSARO" Then
+            If GL.iBSVariable.GLDLLVar.KundenKuerzel = "TESSARO" Then
 
 
             End If
@@ -812,7 +812,7 @@ L1:
                     Dim DRVOR As String = ""
                     If dtKAVOR.Rows.Count > 0 Then
                         DRVOR = dtKAVOR.Rows(0).Item("DRVOR")
-                        If telleRioStr(GetItemID(DRVOR, "RTF")).Trim = "T" Then RTF_AKTIV = True
+                        If GL.GLModule.iBSStr(GetItemID(DRVOR, "RTF")).Trim = "T" Then RTF_AKTIV = True
 
                     End If
 
@@ -834,7 +834,7 @@ L1:
                     ZTANZ.Location = New Point(H_TB.Location.X, H_TB.Location.Y)
                     ZTANZ.Width = H_TB.Width
                     ZTANZ.Height = H_TB.Height
-                    TELLERIOLabel1.Visible = False
+                    IBSLabel1.Visible = False
                     TBNR.Visible = False
                     B_VONBIS.Visible = False
                     B_TB_LOE.Visible = False
@@ -848,9 +848,9 @@ L1:
                     Dim TMP As New DataTable
                     TMP.Columns.Add("NR", GetType(String))
                     TMP.Columns.Add("TX", GetType(String))
-                    TMP.Rows.Add("1", telleRioStr(dtKABPRO.Rows(0).Item("AD_TEXT1")).Trim)
-                    TMP.Rows.Add("2", telleRioStr(dtKABPRO.Rows(0).Item("AD_TEXT2")).Trim)
-                    TMP.Rows.Add("3", telleRioStr(dtKABPRO.Rows(0).Item("AD_TEXT3")).Trim)
+                    TMP.Rows.Add("1", GL.GLModule.iBSStr(dtKABPRO.Rows(0).Item("AD_TEXT1")).Trim)
+                    TMP.Rows.Add("2", GL.GLModule.iBSStr(dtKABPRO.Rows(0).Item("AD_TEXT2")).Trim)
+                    TMP.Rows.Add("3", GL.GLModule.iBSStr(dtKABPRO.Rows(0).Item("AD_TEXT3")).Trim)
                     TMP.Rows.Add("4", AD_TEXT4)
                     TMP.Rows.Add("5", AD_TEXT5)
 

@@ -17,7 +17,7 @@ Imports GL.DATUMMODUL
 Imports GL.STAMMTABELLENMODULE
 
 Partial Public Class KAL350
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 
 #Region "Listlabel"
@@ -34,7 +34,7 @@ Partial Public Class KAL350
             ' they never reach the designer error dialog.
             Try
                 _LL = New combit.Reporting.ListLabel
-                _LL.LicensingInfo = GL.telleRioVariable.GLDLLVar.LL_LicensingInfo
+                _LL.LicensingInfo = GL.iBSVariable.GLDLLVar.LL_LicensingInfo
             Catch ex As Exception
                 Dim hf As New GL.Fehlermeldung(New StackTrace(), ex, False, "")
                 Exit Sub

@@ -5,7 +5,7 @@ Imports GL
 
 
 Partial Public Class KAL370
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Sets up the OZANZ grid. With P_TRE set, each hierarchy level shows only its text column.
@@ -19,11 +19,11 @@ Partial Public Class KAL370
 
         If P_TRE Then
 
-            telleRio_SetStatusText("Baumstruktur aufbereiten aktiv...")
+            iBS_SetStatusText("Baumstruktur aufbereiten aktiv...")
 
             Try
 
-                Dim dasGrid As CYLARIA.ENTW.telleRio.iBSuGrid
+                Dim dasGrid As CYLARIA.ENTW.iBS.iBSuGrid
                 dasGrid = Nothing
 
                 ' The Object sender is assigned straight to the typed grid variable, which
@@ -431,7 +431,7 @@ Partial Public Class KAL370
                 End If
                 ' This status text is only set when the whole tree setup finished without an
                 ' exception.
-                telleRio_SetStatusText("Fertig...")
+                iBS_SetStatusText("Fertig...")
 
             Catch ex As Exception
                 ' Exit Sub skips the translation and Show at the end, so after an error the grid
@@ -442,7 +442,7 @@ Partial Public Class KAL370
             End Try
 
         Else
-            telleRio_SetStatusText("Aufbereiten Positionsanzeige...")
+            iBS_SetStatusText("Aufbereiten Positionsanzeige...")
             ' The form is repainted here so the new status text is visible while the layout is
             ' prepared.
             Me.Refresh()
@@ -592,7 +592,7 @@ Partial Public Class KAL370
 
         ' Both modes reach this point only when no exception occurred. Translation runs after all
         ' captions are set, so the captions assigned above are the ones passed to it.
-        GL.telleRioTranslate.telleRioTranslateGrid(Me.OZANZ)
+        GL.iBSTranslate.iBSTranslateGrid(Me.OZANZ)
         Me.OZANZ.Show()
 
     End Sub

@@ -12,7 +12,7 @@ Imports combit.ListLabel27.DataProviders
 Imports GL
 
 Partial Public Class KAL370
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Drucken"
     Private Sub L_DRUCKEN()
@@ -251,7 +251,7 @@ MB_OK:
 
         ' Kostenträger (Massenblatt) Ende 
 
-        telleRio_SetStatusText("Drucken der Mengenermittlung aktiv...")
+        iBS_SetStatusText("Drucken der Mengenermittlung aktiv...")
         F7.Text = "F7: Abbrechen"
         Cursor.Current = Cursors.WaitCursor
 
@@ -345,7 +345,7 @@ MB_OK:
 
                     If REM_ = 0 And i > 0 Then
 
-                        telleRio_SetStatusText("Drucken der Positionen ['" & i & "' von'" & dtKABPOS.Rows.Count & "'] aktiv...")
+                        iBS_SetStatusText("Drucken der Positionen ['" & i & "' von'" & dtKABPOS.Rows.Count & "'] aktiv...")
                         Me.Refresh()
 
                     End If
@@ -356,7 +356,7 @@ MB_OK:
 
                     If tsm_OZANZ.Checked Then
 
-                        telleRio_SetStatusText("Aktuelle Position: " & G_DROZ)
+                        iBS_SetStatusText("Aktuelle Position: " & G_DROZ)
                         Me.Refresh()
 
                     End If
@@ -365,7 +365,7 @@ MB_OK:
 
                     drKABPOS = dtKABPOS.Rows(i)
 
-                    L_LESE_ME(telleRioStr(dtKABPOS.Rows(i).Item("DIM")).Trim)
+                    L_LESE_ME(iBSStr(dtKABPOS.Rows(i).Item("DIM")).Trim)
 
                     ' Mengenübernahme von SF nach LV bzw. von VA nach LV
                     If verteiler_nr = 1 Then
@@ -378,13 +378,13 @@ MB_OK:
 
                             If tsm_MÜ_LV.Checked Then
                                 MÜ_Meldung = ": Alte LV Menge = "
-                                drPROT("TEXT") = G_DROZ & MÜ_Meldung & telleRioDec(dtKABPOS.Rows(i).Item("LV_MENGE")).ToString("###,###,##0.000")
+                                drPROT("TEXT") = G_DROZ & MÜ_Meldung & iBSDec(dtKABPOS.Rows(i).Item("LV_MENGE")).ToString("###,###,##0.000")
                             ElseIf tsm_MÜ_SF.Checked Then
                                 MÜ_Meldung = ": Alte SF Menge = "
-                                drPROT("TEXT") = G_DROZ & MÜ_Meldung & telleRioDec(dtKABPOS.Rows(i).Item("SF_MENGE")).ToString("###,###,##0.000")
+                                drPROT("TEXT") = G_DROZ & MÜ_Meldung & iBSDec(dtKABPOS.Rows(i).Item("SF_MENGE")).ToString("###,###,##0.000")
                             Else
                                 MÜ_Meldung = ": Alte VA Menge = "
-                                drPROT("TEXT") = G_DROZ & MÜ_Meldung & telleRioDec(dtKABPOS.Rows(i).Item("VA_MENGE")).ToString("###,###,##0.000")
+                                drPROT("TEXT") = G_DROZ & MÜ_Meldung & iBSDec(dtKABPOS.Rows(i).Item("VA_MENGE")).ToString("###,###,##0.000")
                             End If
 
                             dtPROT.Rows.Add(drPROT)
@@ -537,7 +537,7 @@ MB_OK:
                 ' the remaining recipients are skipped as well.
                 If kabmed_zeilen = 0 Then
 
-                    telleRio_SetStatusText("")
+                    iBS_SetStatusText("")
                     Me.Refresh()
 
                     ASKText = ""
@@ -564,7 +564,7 @@ MB_OK:
                 End If
 
                 Cursor.Current = Cursors.WaitCursor
-                telleRio_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
+                iBS_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
                 Me.Refresh()
 
                 ' In designer mode the first recipient's data is passed once and processing stops.
@@ -572,7 +572,7 @@ MB_OK:
 
                     L_AUSGABE()
 
-                    telleRio_SetStatusText("")
+                    iBS_SetStatusText("")
                     Me.Refresh()
 
                     Exit Sub
@@ -603,7 +603,7 @@ MB_OK:
                     End If
 
                     ASKText = ""
-                    UFModule.PutItemID(ASKText, "T0", "Der Verteiler '" & telleRioStr(drVT.Item("BEZ")).Trim & "' ist gedruckt worden.")
+                    UFModule.PutItemID(ASKText, "T0", "Der Verteiler '" & iBSStr(drVT.Item("BEZ")).Trim & "' ist gedruckt worden.")
                     UFModule.PutItemID(ASKText, "T1", "")
                     UFModule.PutItemID(ASKText, "T2", "")
                     UFModule.PutItemID(ASKText, "T3", "")
@@ -661,7 +661,7 @@ MB_OK:
                     End If
 
                     ' Pause between recipients, in milliseconds, taken from tst_SLEEP.
-                    System.Threading.Thread.Sleep(telleRioInt(tst_SLEEP.Text))
+                    System.Threading.Thread.Sleep(iBSInt(tst_SLEEP.Text))
 
                     Dim DruckenDS As New DataSet
                     L_DEF_TAB()
@@ -676,7 +676,7 @@ MB_OK:
                 L_PB_ANZ("AUS", 0)
                 L_PB_ANZ("EIN", dtKABPOS.Rows.Count)
 
-                telleRio_SetStatusText("Warten auf Verteiler '" & verteiler_nr & "'")
+                iBS_SetStatusText("Warten auf Verteiler '" & verteiler_nr & "'")
                 Me.Refresh()
 
             End If

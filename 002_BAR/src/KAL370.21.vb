@@ -5,7 +5,7 @@ Imports System.Threading
 Imports GL
 
 Partial Public Class KAL370
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     '----------------------------------------------------------------
     '------   ***************************************************  --
@@ -47,7 +47,7 @@ Partial Public Class KAL370
         PALAB(Me)
 
         Me.Cursor = Cursors.WaitCursor
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
 
         UTOOLTIP.InitialDelay = TT_DELAY
@@ -69,9 +69,9 @@ Partial Public Class KAL370
 
         Me.Text = Me_Text
 
-        telleRio_SetStatusTextWidth(9999)
-        telleRio_StatusStrip.ForeColor = STATUS_FARBE_V
-        telleRio_StatusStrip.BackColor = STATUS_FARBE_H
+        iBS_SetStatusTextWidth(9999)
+        iBS_StatusStrip.ForeColor = STATUS_FARBE_V
+        iBS_StatusStrip.BackColor = STATUS_FARBE_H
 
         ' On screens lower than 850, the height is SCREEN_VER + 50 (for example 768 gives 818) and
         ' the panel stretches with the width.
@@ -88,7 +88,7 @@ Partial Public Class KAL370
         DRUVOR_KOM.Appearance.ForeColor = FARBE_ANZ_V
         DRUVOR_KOM.Appearance.BackColor = FARBE_ANZ_H
 
-        telleRio_SetStatusText("Lesen der Benutzervorgaben...")
+        iBS_SetStatusText("Lesen der Benutzervorgaben...")
         Me.Refresh()
 
         L_HOLE_VG()
@@ -99,39 +99,39 @@ Partial Public Class KAL370
         Me.Enabled = False
 
         L_PB_ANZ("EIN", 10) : UPB.PerformStep()
-        telleRio_SetStatusText("Lesen der Verteiler...")
+        iBS_SetStatusText("Lesen der Verteiler...")
         Me.Refresh()
         L_HOLE_VT()
         UPB.PerformStep()
-        telleRio_SetStatusText("Lesen der Kostenträger...")
+        iBS_SetStatusText("Lesen der Kostenträger...")
         Me.Refresh()
         L_HOLE_KT()
         UPB.PerformStep()
-        telleRio_SetStatusText("Lesen der Textbausteine...")
+        iBS_SetStatusText("Lesen der Textbausteine...")
         Me.Refresh()
         L_HOLE_TX()
         UPB.PerformStep()
-        telleRio_SetStatusText("Lesen der Maskentexte...")
+        iBS_SetStatusText("Lesen der Maskentexte...")
         Me.Refresh()
         L_HOLE_MT()
         UPB.PerformStep()
-        telleRio_SetStatusText("Lesen der Druckvorlagen...")
+        iBS_SetStatusText("Lesen der Druckvorlagen...")
         Me.Refresh()
         L_HOLE_DV()
         UPB.PerformStep()
-        telleRio_SetStatusText("Lesen der Projektdaten...")
+        iBS_SetStatusText("Lesen der Projektdaten...")
         Me.Refresh()
         L_HOLE_PR()
         UPB.PerformStep()
-        telleRio_SetStatusText("Lesen der Bauakte...")
+        iBS_SetStatusText("Lesen der Bauakte...")
         Me.Refresh()
         L_HOLE_BA()
         UPB.PerformStep()
-        telleRio_SetStatusText("Lesen der Aufmaßblätter...")
+        iBS_SetStatusText("Lesen der Aufmaßblätter...")
         Me.Refresh()
         L_HOLE_BL()
         UPB.PerformStep()
-        telleRio_SetStatusText("Lesen der Positionen...")
+        iBS_SetStatusText("Lesen der Positionen...")
         Me.Refresh()
         L_HOLE_OZ()
         UPB.PerformStep()
@@ -163,7 +163,7 @@ Partial Public Class KAL370
         End If
 
 
-        telleRio_SetStatusText("Tabellen initialisieren...")
+        iBS_SetStatusText("Tabellen initialisieren...")
         Me.Refresh()
         UPB.PerformStep()
 
@@ -303,7 +303,7 @@ Partial Public Class KAL370
 
         L_PB_ANZ("AUS", 0)
 
-        telleRio_SetStatusText("Fertig")
+        iBS_SetStatusText("Fertig")
         Me.Refresh()
 
         Me.Cursor = Cursors.Default
@@ -391,7 +391,7 @@ Partial Public Class KAL370
                     ' A null DRVOR cannot be assigned to a String. The exception lands in the
                     ' empty Catch and leaves RTF_AKTIV unchanged.
                     LongDRUVOR = dtKAVOR.Rows(0).Item("DRVOR")
-                    LLCODE = GL.telleRioStr(GL.GetItemID(LongDRUVOR, "RTF")).Trim
+                    LLCODE = GL.iBSStr(GL.GetItemID(LongDRUVOR, "RTF")).Trim
                     If LLCODE = "T" Then
                         RTF_AKTIV = True
                     End If
@@ -504,7 +504,7 @@ Partial Public Class KAL370
         L_START()
 
         ' Translation runs after L_START, including when L_START returned early.
-        Call telleRioTranslate.telleRioTranslateControl(Me)
+        Call iBSTranslate.iBSTranslateControl(Me)
 
     End Sub
 

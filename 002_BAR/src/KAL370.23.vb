@@ -1,7 +1,7 @@
 Imports GL
 
 Partial Class KAL370
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 #Region "Windows-Funktionen"
 
     ''' <summary>
@@ -34,7 +34,7 @@ Partial Class KAL370
         LB_Druckvorlagen.Text = "Kommentar zu der aktuellen Druckvorlage"
         DRUVOR_KOM.Appearance.ForeColor = FARBE_AKT_V
         DRUVOR_KOM.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Zusatzkommentar für diese Druckvorlage eingeben, dann mit 'Enter' auslösen.")
+        iBS_SetStatusText("Zusatzkommentar für diese Druckvorlage eingeben, dann mit 'Enter' auslösen.")
         Me.Refresh()
     End Sub
     Private Sub DRUVOR_KOM_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DRUVOR_KOM.KeyDown
@@ -58,7 +58,7 @@ Partial Class KAL370
     Private Sub DRUVOR_KOM_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles DRUVOR_KOM.Leave
         DRUVOR_KOM.Appearance.ForeColor = FARBE_ANZ_V
         DRUVOR_KOM.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
         ' tmp(0), the leading part of the selected entry, names the template both in the question
         ' and in the file path written below.
@@ -95,7 +95,7 @@ Partial Class KAL370
             Dim meldung As String = ""
             ' The comment is written into the .LST file in DRUCKVORLAGEN that carries the name
             ' tmp(0).
-            LLHand.SchreibeKommentar(DRUCKVORLAGEN & "\" & tmp(0) & ".LST", GL.telleRioVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, meldung)
+            LLHand.SchreibeKommentar(DRUCKVORLAGEN & "\" & tmp(0) & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, meldung)
         End If
     End Sub
 
@@ -216,7 +216,7 @@ Partial Class KAL370
         If G_OZST5 = 0 Then
             ST4_VON.Focus()
         Else
-            telleRio_SetStatusText("Positionsnummer")
+            iBS_SetStatusText("Positionsnummer")
             ST5_VON.Appearance.ForeColor = FARBE_AKT_V
             ST5_VON.Appearance.BackColor = FARBE_AKT_H
             ' Input is limited to the level width that Leave pads to, so padding only ever adds
@@ -245,7 +245,7 @@ Partial Class KAL370
     End Sub
 
     Private Sub ST5_VON_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ST5_VON.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ST5_VON.Appearance.ForeColor = FARBE_ANZ_V
         ST5_VON.Appearance.BackColor = FARBE_ANZ_H
         ' Left-pads with zeros to the level width, so width 3 and input 7 give 007. An empty field
@@ -268,7 +268,7 @@ Partial Class KAL370
         If G_OZST4 = 0 Then
             ST3_VON.Focus()
         Else
-            telleRio_SetStatusText("Positionsnummer")
+            iBS_SetStatusText("Positionsnummer")
             ST4_VON.Appearance.ForeColor = FARBE_AKT_V
             ST4_VON.Appearance.BackColor = FARBE_AKT_H
             ST4_VON.MaxLength = G_OZST4
@@ -293,7 +293,7 @@ Partial Class KAL370
     End Sub
 
     Private Sub ST4_VON_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ST4_VON.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ST4_VON.Appearance.ForeColor = FARBE_ANZ_V
         ST4_VON.Appearance.BackColor = FARBE_ANZ_H
         If ST4_VON.Value <> "" Then
@@ -310,7 +310,7 @@ Partial Class KAL370
         If G_OZST3 = 0 Then
             ST2_VON.Focus()
         Else
-            telleRio_SetStatusText("Positionsnummer")
+            iBS_SetStatusText("Positionsnummer")
             ST3_VON.Appearance.ForeColor = FARBE_AKT_V
             ST3_VON.Appearance.BackColor = FARBE_AKT_H
             ST3_VON.MaxLength = G_OZST3
@@ -335,7 +335,7 @@ Partial Class KAL370
     End Sub
 
     Private Sub ST3_VON_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ST3_VON.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ST3_VON.Appearance.ForeColor = FARBE_ANZ_V
         ST3_VON.Appearance.BackColor = FARBE_ANZ_H
         If ST3_VON.Value <> "" Then
@@ -352,7 +352,7 @@ Partial Class KAL370
         If G_OZST2 = 0 Then
             ST1_VON.Focus()
         Else
-            telleRio_SetStatusText("Positionsnummer")
+            iBS_SetStatusText("Positionsnummer")
             ST2_VON.Appearance.ForeColor = FARBE_AKT_V
             ST2_VON.Appearance.BackColor = FARBE_AKT_H
             ST2_VON.MaxLength = G_OZST2
@@ -378,7 +378,7 @@ Partial Class KAL370
     End Sub
 
     Private Sub ST2_VON_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ST2_VON.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ST2_VON.Appearance.ForeColor = FARBE_ANZ_V
         ST2_VON.Appearance.BackColor = FARBE_ANZ_H
         If ST2_VON.Value <> "" Then
@@ -395,7 +395,7 @@ Partial Class KAL370
         If G_OZST1 = 0 Then
             POS_VON.Focus()
         Else
-            telleRio_SetStatusText("Positionsnummer")
+            iBS_SetStatusText("Positionsnummer")
             ST1_VON.Appearance.ForeColor = FARBE_AKT_V
             ST1_VON.Appearance.BackColor = FARBE_AKT_H
             ST1_VON.MaxLength = G_OZST1
@@ -421,7 +421,7 @@ Partial Class KAL370
     End Sub
 
     Private Sub ST1_VON_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ST1_VON.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ST1_VON.Appearance.ForeColor = FARBE_ANZ_V
         ST1_VON.Appearance.BackColor = FARBE_ANZ_H
         If ST1_VON.Value <> "" Then
@@ -435,7 +435,7 @@ Partial Class KAL370
     End Sub
     Private Sub POS_VON_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles POS_VON.Enter
         L_SCHALTEN()
-        telleRio_SetStatusText("Positionsnummer")
+        iBS_SetStatusText("Positionsnummer")
         POS_VON.Appearance.ForeColor = FARBE_AKT_V
         POS_VON.Appearance.BackColor = FARBE_AKT_H
         POS_VON.MaxLength = G_OZPOS
@@ -459,7 +459,7 @@ Partial Class KAL370
     End Sub
 
     Private Sub POS_VON_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles POS_VON.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         POS_VON.Appearance.ForeColor = FARBE_ANZ_V
         POS_VON.Appearance.BackColor = FARBE_ANZ_H
         If POS_VON.Value <> "" Then
@@ -473,7 +473,7 @@ Partial Class KAL370
     End Sub
     Private Sub IND_VON_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles IND_VON.Enter
         L_SCHALTEN()
-        telleRio_SetStatusText("Index")
+        iBS_SetStatusText("Index")
         IND_VON.Appearance.ForeColor = FARBE_AKT_V
         IND_VON.Appearance.BackColor = FARBE_AKT_H
         IND_VON.MaxLength = G_OZIND
@@ -528,7 +528,7 @@ Partial Class KAL370
     ''' leave.
     ''' </summary>
     Private Sub IND_VON_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles IND_VON.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         IND_VON.Appearance.ForeColor = FARBE_ANZ_V
         IND_VON.Appearance.BackColor = FARBE_ANZ_H
     End Sub

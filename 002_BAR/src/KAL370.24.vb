@@ -3,7 +3,7 @@ Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinEditors
 
 Partial Public Class KAL370
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Every field follows the same pattern. Enter shows the FARBE_AKT_* colours and a status hint.
@@ -25,7 +25,7 @@ Partial Public Class KAL370
         End If
 
 
-        telleRio_SetStatusText("Positionsnummer")
+        iBS_SetStatusText("Positionsnummer")
         ST5_BIS.Appearance.ForeColor = FARBE_AKT_V
         ST5_BIS.Appearance.BackColor = FARBE_AKT_H
         ' MaxLength is only set for a field that is used, and it limits typing to G_OZST5
@@ -54,7 +54,7 @@ Partial Public Class KAL370
         End Select
     End Sub
     Private Sub ST5_BIS_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ST5_BIS.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ST5_BIS.Appearance.ForeColor = FARBE_ANZ_V
         ST5_BIS.Appearance.BackColor = FARBE_ANZ_H
         ' Left-pads a non-empty entry with zeros to G_OZST5 characters. With G_OZST5 = 3, "7"
@@ -77,7 +77,7 @@ Partial Public Class KAL370
             Exit Sub
         End If
 
-        telleRio_SetStatusText("Positionsnummer")
+        iBS_SetStatusText("Positionsnummer")
         ST4_BIS.Appearance.ForeColor = FARBE_AKT_V
         ST4_BIS.Appearance.BackColor = FARBE_AKT_H
         ST4_BIS.MaxLength = G_OZST4
@@ -100,7 +100,7 @@ Partial Public Class KAL370
         End Select
     End Sub
     Private Sub ST4_BIS_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ST4_BIS.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ST4_BIS.Appearance.ForeColor = FARBE_ANZ_V
         ST4_BIS.Appearance.BackColor = FARBE_ANZ_H
         ' Pads to G_OZST4 characters with leading zeros, following the rule in ST5_BIS_Leave.
@@ -120,7 +120,7 @@ Partial Public Class KAL370
             Exit Sub
         End If
 
-        telleRio_SetStatusText("Positionsnummer")
+        iBS_SetStatusText("Positionsnummer")
         ST3_BIS.Appearance.ForeColor = FARBE_AKT_V
         ST3_BIS.Appearance.BackColor = FARBE_AKT_H
         ST3_BIS.MaxLength = G_OZST3
@@ -143,7 +143,7 @@ Partial Public Class KAL370
         End Select
     End Sub
     Private Sub ST3_BIS_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ST3_BIS.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ST3_BIS.Appearance.ForeColor = FARBE_ANZ_V
         ST3_BIS.Appearance.BackColor = FARBE_ANZ_H
         If ST3_BIS.Value <> "" Then
@@ -162,7 +162,7 @@ Partial Public Class KAL370
             Exit Sub
         End If
 
-        telleRio_SetStatusText("Positionsnummer")
+        iBS_SetStatusText("Positionsnummer")
         ST2_BIS.Appearance.ForeColor = FARBE_AKT_V
         ST2_BIS.Appearance.BackColor = FARBE_AKT_H
         ST2_BIS.MaxLength = G_OZST2
@@ -185,7 +185,7 @@ Partial Public Class KAL370
         End Select
     End Sub
     Private Sub ST2_BIS_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ST2_BIS.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ST2_BIS.Appearance.ForeColor = FARBE_ANZ_V
         ST2_BIS.Appearance.BackColor = FARBE_ANZ_H
         If ST2_BIS.Value <> "" Then
@@ -204,7 +204,7 @@ Partial Public Class KAL370
             Exit Sub
         End If
 
-        telleRio_SetStatusText("Positionsnummer")
+        iBS_SetStatusText("Positionsnummer")
         ST1_BIS.Appearance.ForeColor = FARBE_AKT_V
         ST1_BIS.Appearance.BackColor = FARBE_AKT_H
         ST1_BIS.MaxLength = G_OZST1
@@ -227,7 +227,7 @@ Partial Public Class KAL370
         End Select
     End Sub
     Private Sub ST1_BIS_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ST1_BIS.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ST1_BIS.Appearance.ForeColor = FARBE_ANZ_V
         ST1_BIS.Appearance.BackColor = FARBE_ANZ_H
         If ST1_BIS.Value <> "" Then
@@ -243,7 +243,7 @@ Partial Public Class KAL370
     Private Sub POS_BIS_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles POS_BIS.Enter
         L_SCHALTEN()
 
-        telleRio_SetStatusText("Positionsnummer")
+        iBS_SetStatusText("Positionsnummer")
         POS_BIS.Appearance.ForeColor = FARBE_AKT_V
         POS_BIS.Appearance.BackColor = FARBE_AKT_H
         POS_BIS.MaxLength = G_OZPOS
@@ -265,7 +265,7 @@ Partial Public Class KAL370
         End Select
     End Sub
     Private Sub POS_BIS_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles POS_BIS.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         POS_BIS.Appearance.ForeColor = FARBE_ANZ_V
         POS_BIS.Appearance.BackColor = FARBE_ANZ_H
         ' Pads to G_OZPOS characters. With G_OZPOS = 4, "12" becomes "0012".
@@ -279,7 +279,7 @@ Partial Public Class KAL370
     Private Sub IND_BIS_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles IND_BIS.Enter
         L_SCHALTEN()
 
-        telleRio_SetStatusText("Index")
+        iBS_SetStatusText("Index")
         IND_BIS.Appearance.ForeColor = FARBE_AKT_V
         IND_BIS.Appearance.BackColor = FARBE_AKT_H
         IND_BIS.MaxLength = G_OZIND
@@ -305,7 +305,7 @@ Partial Public Class KAL370
     ''' Unlike the position fields, the index is kept as typed and is not zero-padded.
     ''' </summary>
     Private Sub IND_BIS_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles IND_BIS.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         IND_BIS.Appearance.ForeColor = FARBE_ANZ_V
         IND_BIS.Appearance.BackColor = FARBE_ANZ_H
     End Sub
@@ -318,7 +318,7 @@ Partial Public Class KAL370
         ' properties.
         ADR_VON.ForeColor = FARBE_AKT_V
         ADR_VON.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Die Mengen werden ab dieser Adresse berücksichtigt.")
+        iBS_SetStatusText("Die Mengen werden ab dieser Adresse berücksichtigt.")
     End Sub
     Private Sub ADR_VON_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ADR_VON.KeyDown
         Select Case e.KeyValue
@@ -339,7 +339,7 @@ Partial Public Class KAL370
     Private Sub ADR_VON_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ADR_VON.Leave
         ADR_VON.ForeColor = FARBE_ANZ_V
         ADR_VON.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ' Pads entries of 3 to 5 characters to six with leading zeros. For example, "1234" becomes
         ' "001234" and "123" becomes "000123". Entries of 1 or 2 characters, empty entries and
         ' entries of 6 or more characters are left unchanged.
@@ -357,7 +357,7 @@ Partial Public Class KAL370
 
         ADR_BIS.ForeColor = FARBE_AKT_V
         ADR_BIS.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Die Mengen werden bis zu dieser Adresse berücksichtigt.")
+        iBS_SetStatusText("Die Mengen werden bis zu dieser Adresse berücksichtigt.")
     End Sub
     Private Sub ADR_BIS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ADR_BIS.KeyDown
         Select Case e.KeyValue
@@ -378,7 +378,7 @@ Partial Public Class KAL370
     Private Sub ADR_BIS_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ADR_BIS.Leave
         ADR_BIS.ForeColor = FARBE_ANZ_V
         ADR_BIS.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ' Pads to six characters using the same rule as ADR_VON_Leave.
         If ADR_BIS.TextLength = 5 Then
             ADR_BIS.Value = "0" & ADR_BIS.Value
@@ -394,7 +394,7 @@ Partial Public Class KAL370
 
         H_BLVON.ForeColor = FARBE_AKT_V
         H_BLVON.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Die Mengen werden ab diesem Aufmaßblatt/Abrechnungseinheit berücksichtigt.")
+        iBS_SetStatusText("Die Mengen werden ab diesem Aufmaßblatt/Abrechnungseinheit berücksichtigt.")
     End Sub
     Private Sub H_BLVON_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles H_BLVON.KeyDown
         Select Case e.KeyValue
@@ -415,7 +415,7 @@ Partial Public Class KAL370
     Private Sub H_BLVON_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles H_BLVON.Leave
         H_BLVON.ForeColor = FARBE_ANZ_V
         H_BLVON.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
     End Sub
 
     Private Sub H_BLBIS_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles H_BLBIS.Enter
@@ -423,7 +423,7 @@ Partial Public Class KAL370
 
         H_BLBIS.ForeColor = FARBE_AKT_V
         H_BLBIS.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Die Mengen werden bis zu diesem Aufmaßblatt/Abrechnungseinheit berücksichtigt.")
+        iBS_SetStatusText("Die Mengen werden bis zu diesem Aufmaßblatt/Abrechnungseinheit berücksichtigt.")
     End Sub
     Private Sub H_BLBIS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles H_BLBIS.KeyDown
         Select Case e.KeyValue
@@ -444,7 +444,7 @@ Partial Public Class KAL370
     Private Sub H_BLBIS_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles H_BLBIS.Leave
         H_BLBIS.ForeColor = FARBE_ANZ_V
         H_BLBIS.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
     End Sub
 
     Private Sub FILTER_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles FILTER.Enter
@@ -453,7 +453,7 @@ Partial Public Class KAL370
 
         FILTER.ForeColor = FARBE_AKT_V
         FILTER.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Es werden nur Aufmaßblätter gedruckt, in denen im Aufmassblattkopf, 1.Zeile, dieses Textmuster vorkommt.")
+        iBS_SetStatusText("Es werden nur Aufmaßblätter gedruckt, in denen im Aufmassblattkopf, 1.Zeile, dieses Textmuster vorkommt.")
     End Sub
     Private Sub FILTER_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles FILTER.KeyDown
         Select Case e.KeyValue
@@ -475,7 +475,7 @@ Partial Public Class KAL370
     Private Sub FILTER_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles FILTER.Leave
         FILTER.ForeColor = FARBE_ANZ_V
         FILTER.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
     End Sub
 
     Private Sub CB_VORTRAG_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_VORTRAG.Enter
@@ -483,7 +483,7 @@ Partial Public Class KAL370
 
 
         ' The check box only gets the active background colour; its ForeColor is never changed.
-        telleRio_SetStatusText("Aktiviert: Es wird die Gesamtmenge der Positionen aus vorigen Aufmaßblättern ermittelt.")
+        iBS_SetStatusText("Aktiviert: Es wird die Gesamtmenge der Positionen aus vorigen Aufmaßblättern ermittelt.")
         CB_VORTRAG.BackColor = FARBE_AKT_H
     End Sub
     Private Sub CB_VORTRAG_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CB_VORTRAG.KeyDown
@@ -517,14 +517,14 @@ Partial Public Class KAL370
         End Select
     End Sub
     Private Sub CB_VORTRAG_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_VORTRAG.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ' Check boxes are reset to a fixed grey (240, 240, 240), not to FARBE_ANZ_H as the text
         ' fields are.
         CB_VORTRAG.BackColor = Drawing.Color.FromArgb(240, 240, 240)
     End Sub
 
     Private Sub CB_1OZ_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_1OZ.Enter
-        telleRio_SetStatusText("Aktiviert: Nach jeder Position wird eine neue Seite begonnen.")
+        iBS_SetStatusText("Aktiviert: Nach jeder Position wird eine neue Seite begonnen.")
         CB_1OZ.BackColor = FARBE_AKT_H
     End Sub
     Private Sub CB_1OZ_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CB_1OZ.KeyDown
@@ -544,13 +544,13 @@ Partial Public Class KAL370
         End Select
     End Sub
     Private Sub CB_1OZ_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_1OZ.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ' Resets to the same fixed grey as CB_VORTRAG.
         CB_1OZ.BackColor = Drawing.Color.FromArgb(240, 240, 240)
     End Sub
 
     Private Sub CB_1BL_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_1BL.Enter
-        telleRio_SetStatusText("Aktiviert: Seitenwechsel nach (REB!) Aufmassblatt.")
+        iBS_SetStatusText("Aktiviert: Seitenwechsel nach (REB!) Aufmassblatt.")
         CB_1BL.BackColor = FARBE_AKT_H
     End Sub
     Private Sub CB_1BL_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CB_1BL.KeyDown

@@ -3,7 +3,7 @@ Imports Infragistics.Win.UltraWinGrid
 Imports GL
 
 Partial Public Class KAL370
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 
 #Region "Subs zu KAL002"
@@ -18,12 +18,12 @@ Partial Public Class KAL370
 
         ' Formulas 4 and 5 print zero values 2 to 5 as blanks. This runs before the address scan,
         ' so a blanked value is not scanned.
-        If telleRioInt(_fnr) = 4 Then
+        If iBSInt(_fnr) = 4 Then
             If _we2 = "0,000" Then _we2 = ""
             If _we3 = "0,000" Then _we3 = ""
             If _we4 = "0,000" Then _we4 = ""
             If _we5 = "0,000" Then _we5 = ""
-        ElseIf telleRioInt(_fnr) = 5 Then
+        ElseIf iBSInt(_fnr) = 5 Then
             If _we2 = "0,000" Then _we2 = ""
             If _we3 = "0,000" Then _we3 = ""
             If _we4 = "0,000" Then _we4 = ""
@@ -196,15 +196,15 @@ Partial Public Class KAL370
                 LLDRUCK.Tables("POSITION").Rows.Add(neu)
             End If
             anz_52 = anz_52 + 1
-            sum_52 = sum_52 + telleRioDec(_erg)
+            sum_52 = sum_52 + iBSDec(_erg)
             If anz_52 = 1 Then
-                st1 = telleRioDec(_we1)
-                b11 = telleRioDec(_we2)
-                b12 = telleRioDec(_we3)
+                st1 = iBSDec(_we1)
+                b11 = iBSDec(_we2)
+                b12 = iBSDec(_we3)
             Else
-                st2 = telleRioDec(_we1)
-                b21 = telleRioDec(_we2)
-                b22 = telleRioDec(_we3)
+                st2 = iBSDec(_we1)
+                b21 = iBSDec(_we2)
+                b22 = iBSDec(_we3)
                 neu = LLDRUCK.Tables("POSITION").NewRow
                 neu.Item("Verbindung") = Verbindung
                 neu.Item("Verteiler") = verteiler_nr
@@ -304,17 +304,17 @@ Partial Public Class KAL370
                 LLDRUCK.Tables("POSITION").Rows.Add(neu)
             End If
             anz_54 = anz_54 + 1
-            sum_54 = sum_54 + telleRioDec(_erg)
+            sum_54 = sum_54 + iBSDec(_erg)
             If anz_54 = 1 Then
-                st1 = telleRioDec(_we1)
-                b1 = telleRioDec(_we2)
-                t11 = telleRioDec(_we3)
-                t12 = telleRioDec(_we4)
+                st1 = iBSDec(_we1)
+                b1 = iBSDec(_we2)
+                t11 = iBSDec(_we3)
+                t12 = iBSDec(_we4)
             Else
-                st2 = telleRioDec(_we1)
-                b2 = telleRioDec(_we2)
-                t21 = telleRioDec(_we3)
-                t22 = telleRioDec(_we4)
+                st2 = iBSDec(_we1)
+                b2 = iBSDec(_we2)
+                t21 = iBSDec(_we3)
+                t22 = iBSDec(_we4)
                 neu = LLDRUCK.Tables("POSITION").NewRow
                 neu.Item("Verbindung") = Verbindung
                 neu.Item("Verteiler") = verteiler_nr
@@ -425,18 +425,18 @@ Partial Public Class KAL370
                     Try
                         If _we2 <> "" And _we3 <> "" Then
                             drKOORDINATEN = dtKOORDINATEN.NewRow
-                            drKOORDINATEN.Item("X") = telleRioDec(_we2)
+                            drKOORDINATEN.Item("X") = iBSDec(_we2)
 
-                            drKOORDINATEN.Item("Y") = telleRioDec(_we3)
+                            drKOORDINATEN.Item("Y") = iBSDec(_we3)
                             dtKOORDINATEN.Rows.Add(drKOORDINATEN)
-                            F22_1X = telleRioDec(_we2)
-                            F22_1Y = telleRioDec(_we3)
+                            F22_1X = iBSDec(_we2)
+                            F22_1Y = iBSDec(_we3)
                         End If
                         If _we4 <> "" And _we5 <> "" Then
                             drKOORDINATEN = dtKOORDINATEN.NewRow
-                            drKOORDINATEN.Item("X") = telleRioDec(_we4)
+                            drKOORDINATEN.Item("X") = iBSDec(_we4)
 
-                            drKOORDINATEN.Item("Y") = telleRioDec(_we5)
+                            drKOORDINATEN.Item("Y") = iBSDec(_we5)
                             dtKOORDINATEN.Rows.Add(drKOORDINATEN)
 
                         End If
@@ -447,9 +447,9 @@ Partial Public Class KAL370
                     Try
                         If _we2 <> "" And _we3 <> "" Then
                             drKOORDINATEN = dtKOORDINATEN.NewRow
-                            drKOORDINATEN.Item("X") = telleRioDec(_we2)
+                            drKOORDINATEN.Item("X") = iBSDec(_we2)
 
-                            drKOORDINATEN.Item("Y") = telleRioDec(_we3)
+                            drKOORDINATEN.Item("Y") = iBSDec(_we3)
                             dtKOORDINATEN.Rows.Add(drKOORDINATEN)
                         End If
                         ' A point equal to the first point closes the polygon. The dialog gets the
@@ -457,11 +457,11 @@ Partial Public Class KAL370
                         ' group 265 row then points to that path plus ".bmp". F22_Merker goes back
                         ' to 0, which also skips the second point of this line below. -9999 is
                         ' stored as the first point until the next polygon starts.
-                        If F22_1X = telleRioDec(_we2) And F22_1Y = telleRioDec(_we3) Then
+                        If F22_1X = iBSDec(_we2) And F22_1Y = iBSDec(_we3) Then
                             Dim dlg As New KABGR310
                             dlg.ShowInTaskbar = False
                             dlg.GR310_Aktion = "KAL370"
-                            dlg.GR310_Fläche = "Fläche = " & telleRioDec(_erg).ToString("###,##0.000") & " Qm"
+                            dlg.GR310_Fläche = "Fläche = " & iBSDec(_erg).ToString("###,##0.000") & " Qm"
 
                             F22_NR = F22_NR + 1
 
@@ -491,17 +491,17 @@ Partial Public Class KAL370
                         If F22_Merker > 0 Then
                             If _we4 <> "" And _we5 <> "" Then
                                 drKOORDINATEN = dtKOORDINATEN.NewRow
-                                drKOORDINATEN.Item("X") = telleRioDec(_we4)
+                                drKOORDINATEN.Item("X") = iBSDec(_we4)
 
-                                drKOORDINATEN.Item("Y") = telleRioDec(_we5)
+                                drKOORDINATEN.Item("Y") = iBSDec(_we5)
                                 dtKOORDINATEN.Rows.Add(drKOORDINATEN)
 
                             End If
-                            If F22_1X = telleRioDec(_we4) And F22_1Y = telleRioDec(_we5) Then
+                            If F22_1X = iBSDec(_we4) And F22_1Y = iBSDec(_we5) Then
                                 Dim dlg As New KABGR310
                                 dlg.ShowInTaskbar = False
                                 dlg.GR310_Aktion = "KAL370"
-                                dlg.GR310_Fläche = "Fläche = " & telleRioDec(_erg).ToString("###,##0.000") & " Qm"
+                                dlg.GR310_Fläche = "Fläche = " & iBSDec(_erg).ToString("###,##0.000") & " Qm"
 
                                 F22_NR = F22_NR + 1
 
@@ -556,7 +556,7 @@ Partial Public Class KAL370
                 neu.Item("WERT5") = ""
             End If
             neu.Item("WERTE") = _we1 & "  " & _we2 & "    " & _we3 & "  " & _rz3 & "  " & _we4 & "  " & _we5 & "  " & _rz5
-            Summe_23 += telleRioDec(_erg)
+            Summe_23 += iBSDec(_erg)
             If _rz1 = "=" Or _rz2 = "=" Or _rz3 = "=" Or _rz4 = "=" Or _rz5 = "=" Then
                 ' Has to run before Hilfsergebnis is overwritten with the sum.
                 neu.Item("Hilfsergebnis_Summe23_E") = neu.Item("Hilfsergebnis")
@@ -611,7 +611,7 @@ Partial Public Class KAL370
         End If
 
         ' A non-zero subtotal also gets its own group 260 row after the position rows.
-        If telleRioDec(_zsu) <> 0 Then
+        If iBSDec(_zsu) <> 0 Then
             neu = LLDRUCK.Tables("POSITION").NewRow
             neu.Item("Verbindung") = Verbindung
             neu.Item("Verteiler") = verteiler_nr

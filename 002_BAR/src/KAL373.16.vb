@@ -1,26 +1,26 @@
 Imports Infragistics.Win.UltraWinGrid
 Imports CYLARIA.ENTW
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports Infragistics.Win
 Imports GL
 
 Partial Public Class KAL373
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "MEME"
     Private Sub MEME_Leave(sender As Object, e As System.EventArgs) Handles MEME.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         MEME.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         MEME.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
         ' This normalizes the value to two decimals, for example 3.5 becomes "3.50" and .5 becomes
         ' "0.50". The decimal separator follows the current culture.
-        MEME.Value = GL.telleRioDec(MEME.Value).ToString("#0.00")
+        MEME.Value = GL.iBSDec(MEME.Value).ToString("#0.00")
     End Sub
 #End Region
 
 #Region "CB_MIT_NA"
     Private Sub CB_MIT_NA_Enter(sender As Object, e As System.EventArgs) Handles CB_MIT_NA.Enter
-        telleRio_SetStatusText("Aktiviert: Nachträge werden ausgewiesen.")
+        iBS_SetStatusText("Aktiviert: Nachträge werden ausgewiesen.")
         ' Refresh repaints the new status text at once. The colour change after it is repainted on
         ' the next paint.
         Refresh()
@@ -47,7 +47,7 @@ Partial Public Class KAL373
     End Sub
 
     Private Sub CB_MIT_NA_Leave(sender As Object, e As System.EventArgs) Handles CB_MIT_NA.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         ' The fixed grey overwrites whatever BackColor the designer set, so the designer colour
         ' must match it.
@@ -57,7 +57,7 @@ Partial Public Class KAL373
 
 #Region "NUR_SB"
     Private Sub CB_NUR_SB_Enter(sender As Object, e As System.EventArgs) Handles CB_NUR_SB.Enter
-        telleRio_SetStatusText("Aktiviert: Es wird nur das Schlußblatt ausgewiesen.")
+        iBS_SetStatusText("Aktiviert: Es wird nur das Schlußblatt ausgewiesen.")
         Refresh()
         CB_NUR_SB.BackColor = BAR_Global.FARBE_AKT_H
     End Sub
@@ -80,7 +80,7 @@ Partial Public Class KAL373
     End Sub
 
     Private Sub CB_NUR_SB_Leave(sender As Object, e As System.EventArgs) Handles CB_NUR_SB.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         CB_NUR_SB.BackColor = Color.FromArgb(255, 240, 240, 240)
     End Sub
@@ -88,7 +88,7 @@ Partial Public Class KAL373
 
 #Region "CB_MIT_KA"
     Private Sub CB_MIT_KA_Enter(sender As Object, e As System.EventArgs) Handles CB_MIT_KA.Enter
-        telleRio_SetStatusText("Aktiviert: Die Soll/Ist-Werte der Kostenartensummen werden ausgewiesen.")
+        iBS_SetStatusText("Aktiviert: Die Soll/Ist-Werte der Kostenartensummen werden ausgewiesen.")
         Refresh()
         CB_MIT_KA.BackColor = BAR_Global.FARBE_AKT_H
     End Sub
@@ -111,7 +111,7 @@ Partial Public Class KAL373
     End Sub
 
     Private Sub CB_MIT_KA_Leave(sender As Object, e As System.EventArgs) Handles CB_MIT_KA.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         CB_MIT_KA.BackColor = Color.FromArgb(255, 240, 240, 240)
     End Sub
@@ -119,7 +119,7 @@ Partial Public Class KAL373
 
 #Region "CB_SOL"
     Private Sub CB_SOL_Enter(sender As Object, e As System.EventArgs) Handles CB_SOL.Enter
-        telleRio_SetStatusText("Aktiviert: Bei NEP Positionen  werden die Sollmengen berücksichtigt.")
+        iBS_SetStatusText("Aktiviert: Bei NEP Positionen  werden die Sollmengen berücksichtigt.")
         Refresh()
         CB_SOL.BackColor = BAR_Global.FARBE_AKT_H
     End Sub
@@ -144,7 +144,7 @@ Partial Public Class KAL373
     End Sub
 
     Private Sub CB_SOL_Leave(sender As Object, e As System.EventArgs) Handles CB_SOL.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         CB_SOL.BackColor = Color.FromArgb(255, 240, 240, 240)
     End Sub
@@ -152,7 +152,7 @@ Partial Public Class KAL373
 
 #Region "CB_IST"
     Private Sub CB_IST_Enter(sender As Object, e As System.EventArgs) Handles CB_IST.Enter
-        telleRio_SetStatusText("Aktiviert: Bei NEP Positionen  werden die istmengen berücksichtigt.")
+        iBS_SetStatusText("Aktiviert: Bei NEP Positionen  werden die istmengen berücksichtigt.")
         Refresh()
         CB_IST.BackColor = BAR_Global.FARBE_AKT_H
     End Sub
@@ -175,7 +175,7 @@ Partial Public Class KAL373
     End Sub
 
     Private Sub CB_IST_Leave(sender As Object, e As System.EventArgs) Handles CB_IST.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         CB_IST.BackColor = Color.FromArgb(255, 240, 240, 240)
     End Sub
@@ -183,7 +183,7 @@ Partial Public Class KAL373
 #Region "CB_PDF"
     Private Sub CB_PDF_Enter(sender As System.Object, e As System.EventArgs) Handles CB_PDF.Enter
         ' Unlike the options above, the output boxes set their colour without forcing a Refresh.
-        telleRio_SetStatusText("Aktiviert: Es wird eine PDF Datei erzeugt.")
+        iBS_SetStatusText("Aktiviert: Es wird eine PDF Datei erzeugt.")
         CB_PDF.BackColor = BAR_Global.FARBE_AKT_H
     End Sub
 
@@ -209,14 +209,14 @@ Partial Public Class KAL373
     End Sub
 
     Private Sub CB_PDF_Leave(sender As System.Object, e As System.EventArgs) Handles CB_PDF.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         CB_PDF.BackColor = Color.FromArgb(255, 240, 240, 240)
     End Sub
 #End Region
 
 #Region "DRUCKEN"
     Private Sub CB_DRD_Enter(sender As System.Object, e As System.EventArgs) Handles CB_DRD.Enter
-        telleRio_SetStatusText("Aktiviert: Direkte Ausgabe auf den Drucker.")
+        iBS_SetStatusText("Aktiviert: Direkte Ausgabe auf den Drucker.")
         CB_DRD.BackColor = BAR_Global.FARBE_AKT_H
     End Sub
 
@@ -239,7 +239,7 @@ Partial Public Class KAL373
     End Sub
 
     Private Sub CB_DRD_Leave(sender As System.Object, e As System.EventArgs) Handles CB_DRD.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         CB_DRD.BackColor = Color.FromArgb(255, 240, 240, 240)
     End Sub
 
@@ -248,7 +248,7 @@ Partial Public Class KAL373
 
 #Region "VORSCHAU"
     Private Sub CB_VOR_Enter(sender As Object, e As System.EventArgs) Handles CB_VOR.Enter
-        telleRio_SetStatusText("Aktiviert: Vorschau.")
+        iBS_SetStatusText("Aktiviert: Vorschau.")
         CB_VOR.BackColor = BAR_Global.FARBE_AKT_H
     End Sub
 
@@ -272,14 +272,14 @@ Partial Public Class KAL373
     End Sub
 
     Private Sub CB_VOR_Leave(sender As Object, e As System.EventArgs) Handles CB_VOR.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         CB_VOR.BackColor = Color.FromArgb(255, 240, 240, 240)
     End Sub
 #End Region
 
 #Region "CB_BA"
     Private Sub CB_BA_Enter(sender As Object, e As System.EventArgs) Handles CB_BA.Enter
-        telleRio_SetStatusText("Aktiviert: Erzeugen in der Bauakte.")
+        iBS_SetStatusText("Aktiviert: Erzeugen in der Bauakte.")
         CB_BA.BackColor = BAR_Global.FARBE_AKT_H
     End Sub
 
@@ -307,7 +307,7 @@ Partial Public Class KAL373
     End Sub
 
     Private Sub CB_BA_Leave(sender As Object, e As System.EventArgs) Handles CB_BA.Leave
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         CB_BA.BackColor = Color.FromArgb(255, 240, 240, 240)
     End Sub
 #End Region
@@ -345,7 +345,7 @@ Partial Public Class KAL373
         LB_Druckvorlagen.Text = "Kommentar zu der aktuellen Druckvorlage"
         DRUVOR_KOM.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
         DRUVOR_KOM.Appearance.BackColor = BAR_Global.FARBE_AKT_H
-        telleRio_SetStatusText("Zusatzkommentar für diese Druckvorlage eingeben, dann mit 'Enter' auslösen.")
+        iBS_SetStatusText("Zusatzkommentar für diese Druckvorlage eingeben, dann mit 'Enter' auslösen.")
         Refresh()
     End Sub
 
@@ -371,7 +371,7 @@ Partial Public Class KAL373
     Private Sub DRUVOR_KOM_Leave(sender As System.Object, e As System.EventArgs) Handles DRUVOR_KOM.Leave
         DRUVOR_KOM.Appearance.ForeColor = BAR_Global.FARBE_ANZ_V
         DRUVOR_KOM.Appearance.BackColor = BAR_Global.FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Refresh()
         ' Element 0 of the split selection is used both in the question and as the template file
         ' name.

@@ -1,10 +1,10 @@
 Imports System.Data.Odbc
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports GL
 Imports Infragistics.Win.UltraWinGrid
 
 Partial Public Class KAL373
-    Inherits telleRioForm
+    Inherits iBSForm
 
     Private Sub L_HOLE_BL()
 
@@ -70,14 +70,14 @@ Partial Public Class KAL373
         ' Von 2 and Bis 7.
         For Spy = 0 To dtKABMEK.Rows.Count - 1
             If (Spy = 0) Then
-                BNR_BIS = telleRioStr(dtKABMEK.Rows(Spy).Item("BLATT")).Trim
+                BNR_BIS = iBSStr(dtKABMEK.Rows(Spy).Item("BLATT")).Trim
             Else
-                BNR_VON = telleRioStr(dtKABMEK.Rows(Spy).Item("BLATT")).Trim
+                BNR_VON = iBSStr(dtKABMEK.Rows(Spy).Item("BLATT")).Trim
             End If
-            BNR_1 = telleRioStr(dtKABMEK.Rows(Spy).Item("BLATT")).Trim
-            TEX_1 = telleRioStr(dtKABMEK.Rows(Spy).Item("TEXT_01")).Trim
-            T02_1 = telleRioStr(dtKABMEK.Rows(Spy).Item("TEXT_02")).Trim
-            T03_1 = telleRioStr(dtKABMEK.Rows(Spy).Item("TEXT_03")).Trim
+            BNR_1 = iBSStr(dtKABMEK.Rows(Spy).Item("BLATT")).Trim
+            TEX_1 = iBSStr(dtKABMEK.Rows(Spy).Item("TEXT_01")).Trim
+            T02_1 = iBSStr(dtKABMEK.Rows(Spy).Item("TEXT_02")).Trim
+            T03_1 = iBSStr(dtKABMEK.Rows(Spy).Item("TEXT_03")).Trim
             MyDTBL.Rows.Add(BNR_1, TEX_1, T02_1, T03_1)
         Next Spy
 
@@ -99,12 +99,12 @@ Partial Public Class KAL373
         If (StartMerker = True) Then Exit Sub
         If (BLANZ.ActiveCell Is Nothing) Then Exit Sub
         Dim ANRW As String = BLANZ.ActiveCell.Value
-        Dim MyWert As String = telleRioStr(BLANZ.ActiveRow.Cells("BNR").Value).Trim
+        Dim MyWert As String = iBSStr(BLANZ.ActiveRow.Cells("BNR").Value).Trim
 
         Dim BNR_AKT As String = ""
         Try
             ' If the BNR cell cannot be read, BNR_AKT stays empty and the prompt still appears.
-            BNR_AKT = telleRioStr(BLANZ.ActiveRow.Cells("BNR").Value).Trim
+            BNR_AKT = iBSStr(BLANZ.ActiveRow.Cells("BNR").Value).Trim
         Catch ex As Exception
         End Try
 
@@ -149,7 +149,7 @@ Partial Public Class KAL373
     End Sub
     Private Sub BLANZ_InitializeLayout(sender As Object, e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles BLANZ.InitializeLayout
 
-        telleRio_SetStatusText("Aufbereiten ...")
+        iBS_SetStatusText("Aufbereiten ...")
         Me.Refresh()
 
         If (ZEBRA_EIN = True) Then
@@ -258,8 +258,8 @@ Partial Public Class KAL373
 
         ' A stored grid layout is loaded after the defaults above, so its settings win.
         ' Translation runs last so that it also covers captions from that layout.
-        If (BLANZ.telleRioLayoutVerwalten = True) Then BLANZ.telleRioLayoutLaden()
-        Call telleRioTranslate.telleRioTranslateGrid(BLANZ)
+        If (BLANZ.iBSLayoutVerwalten = True) Then BLANZ.iBSLayoutLaden()
+        Call iBSTranslate.iBSTranslateGrid(BLANZ)
 
     End Sub
     Private Sub B_VON_Click(sender As Object, e As EventArgs) Handles B_VON.Click

@@ -1,8 +1,8 @@
 Imports GL
-Imports GL.telleRioVariable
+Imports GL.iBSVariable
 
 Partial Class KAL374
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Vom Windows Form Designer generierter Code"
 
@@ -103,13 +103,13 @@ Partial Class KAL374
         DR("Verteiler_Drucker") = DD_DRU.Text
         DR("Pfadname_Formblatt") = DRUCKVORLAGEN & "\KAL374.PDF"
         DR("Absender_Name1") = AppVar.BEZ_FIRMA
-        DR("Projektnummer") = telleRioStr(PROJEKT_NR).Trim
+        DR("Projektnummer") = iBSStr(PROJEKT_NR).Trim
         ' Rows(0) requires dtKABPRO to hold at least one row. These lines sit outside any Try, so
         ' an empty table throws here.
-        DR("Projektkurzbezeichnis_1") = telleRioStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim
-        DR("Projektnummer - Kubez1") = telleRioStr(PROJEKT_NR).Trim & " - " & telleRioStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim
-        DR("Projektkurzbezeichnis_2") = telleRioStr(dtKABPRO.Rows(0).Item("KUBEZ2")).Trim
-        DR("Projektkurzbezeichnis_3") = telleRioStr(dtKABPRO.Rows(0).Item("KUBEZ3")).Trim
+        DR("Projektkurzbezeichnis_1") = iBSStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim
+        DR("Projektnummer - Kubez1") = iBSStr(PROJEKT_NR).Trim & " - " & iBSStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim
+        DR("Projektkurzbezeichnis_2") = iBSStr(dtKABPRO.Rows(0).Item("KUBEZ2")).Trim
+        DR("Projektkurzbezeichnis_3") = iBSStr(dtKABPRO.Rows(0).Item("KUBEZ3")).Trim
 
 
 
@@ -119,7 +119,7 @@ Partial Class KAL374
                 .Parameters.Clear()
                 .Connection = cnnPGMDBIBS
                 .CommandText = "SELECT * FROM GLADRES WHERE IDENT = ?"
-                .Parameters.Add("IDENT", Odbc.OdbcType.Int).Value = telleRioInt(dtKABPRO.Rows(0).Item("BAUHERR1"))
+                .Parameters.Add("IDENT", Odbc.OdbcType.Int).Value = iBSInt(dtKABPRO.Rows(0).Item("BAUHERR1"))
                 .CommandType = CommandType.Text
             End With
             daGLADRES.SelectCommand = GLADRESOdbc_cmd
@@ -128,9 +128,9 @@ Partial Class KAL374
             ' A missing client address does not stop the print. The head shows a notice with the
             ' looked up ident instead.
             If dtGLADRES.Rows.Count = 0 Then
-                DR("AG Name 1") = "Identnummer: " & CStr(telleRioInt(dtKABPRO.Rows(0).Item("BAUHERR1"))) & " nicht vorhanden!"
+                DR("AG Name 1") = "Identnummer: " & CStr(iBSInt(dtKABPRO.Rows(0).Item("BAUHERR1"))) & " nicht vorhanden!"
             Else
-                DR("AG Name 1") = telleRioStr(dtGLADRES.Rows(0).Item("NAME1")).Trim
+                DR("AG Name 1") = iBSStr(dtGLADRES.Rows(0).Item("NAME1")).Trim
             End If
         Catch ex As Exception
             Dim st As New StackTrace()
@@ -245,7 +245,7 @@ Partial Class KAL374
         ' Only the last row's value survives this loop. With no cost types LET_KA stays empty and
         ' the outer loop below does not run.
         For X As Integer = 0 To dtKABKOA.Rows.Count - 1
-            LET_KA = telleRioStr(dtKABKOA.Rows(X).Item("NUMMER")).Trim
+            LET_KA = iBSStr(dtKABKOA.Rows(X).Item("NUMMER")).Trim
         Next
 
 
@@ -258,7 +258,7 @@ Partial Class KAL374
         DruckenAktiv = True
         For KAZCNT As Integer = 0 To dtKABKOA.Rows.Count - 1
 
-            telleRio_SetStatusText("Kostenart: " & telleRioStr(dtKABKOA.Rows(KAZCNT).Item("NUMMER")).Trim & " · " & telleRioStr(dtKABKOA.Rows(KAZCNT).Item("KBEZ")).Trim)
+            iBS_SetStatusText("Kostenart: " & iBSStr(dtKABKOA.Rows(KAZCNT).Item("NUMMER")).Trim & " · " & iBSStr(dtKABKOA.Rows(KAZCNT).Item("KBEZ")).Trim)
             Refresh()
             ' Stops the cost type loop once a cancel has cleared DruckenAktiv.
             If DruckenAktiv = False Then Exit For
@@ -272,7 +272,7 @@ Partial Class KAL374
             ' The progress bar is reset with the position count for every cost type, because all
             ' positions are scanned again per cost type.
             L_PB_ANZ("EIN", dtKABPOS.Rows.Count)
-            telleRio_SetStatusText("Einlesen der Positionen aktiv...(Abbruch mit F7!)")
+            iBS_SetStatusText("Einlesen der Positionen aktiv...(Abbruch mit F7!)")
             Refresh()
             Dim PB_ANZ_STEP As Integer = 0
             For POSZNT As Integer = 0 To dtKABPOS.Rows.Count - 1
@@ -301,7 +301,7 @@ Partial Class KAL374
                 ' handler clear DruckenAktiv, so a cancel is only noticed at these steps.
                 If PB_ANZ_STEP = 0 And POSZNT > 0 Then
                     UPB.PerformStep()
-                    telleRio_SetStatusText("Einlesen der Positionen ['" & POSZNT & "' von'" & dtKABPOS.Rows.Count & "'] aktiv...")
+                    iBS_SetStatusText("Einlesen der Positionen ['" & POSZNT & "' von'" & dtKABPOS.Rows.Count & "'] aktiv...")
                     Refresh()
                     System.Windows.Forms.Application.DoEvents()
                     If DruckenAktiv = False Then
@@ -338,9 +338,9 @@ Partial Class KAL374
                 ' The checkbox chooses which planned quantity column is compared: LV_MENGE when
                 ' checked, VA_MENGE otherwise.
                 If CB_SOLL_LV.Checked Then
-                    SollMenge = telleRioDec(dtKABPOS.Rows(POSZNT).Item("LV_MENGE"))
+                    SollMenge = iBSDec(dtKABPOS.Rows(POSZNT).Item("LV_MENGE"))
                 Else
-                    SollMenge = telleRioDec(dtKABPOS.Rows(POSZNT).Item("VA_MENGE"))
+                    SollMenge = iBSDec(dtKABPOS.Rows(POSZNT).Item("VA_MENGE"))
                 End If
 
 
@@ -351,7 +351,7 @@ Partial Class KAL374
                 If CB_IST_MAS.Checked Then
                     L_IST(dtKABPOS.Rows(POSZNT).Item("OZ"), IstMenge)
                 Else
-                    IstMenge = telleRioDec(dtKABPOS.Rows(POSZNT).Item("SF_MENGE"))
+                    IstMenge = iBSDec(dtKABPOS.Rows(POSZNT).Item("SF_MENGE"))
                 End If
 
                 ' A planned quantity of zero skips the ratio to avoid dividing by zero, so such
@@ -372,25 +372,25 @@ Partial Class KAL374
                 If WAR_NULL = True Then
                     Dim OZ As String = CStr(dtKABPOS.Rows(POSZNT).Item("OZ"))
 
-                    Dim KURZTEXT As String = telleRioStr(dtKABPOS.Rows(POSZNT).Item("TEXT")).Trim
-                    Dim DIM_ As String = telleRioStr(dtKABPOS.Rows(POSZNT).Item("DIM")).Trim
+                    Dim KURZTEXT As String = iBSStr(dtKABPOS.Rows(POSZNT).Item("TEXT")).Trim
+                    Dim DIM_ As String = iBSStr(dtKABPOS.Rows(POSZNT).Item("DIM")).Trim
 
                     Dim DROZ As String
                     ' An empty print OZ falls back to G_DROZ, which KAS113_LSHIFT filled from this
                     ' position's OZ.
-                    If telleRioStr(dtKABPOS.Rows(POSZNT).Item("DRUCK_OZ")).Trim = "" Then
+                    If iBSStr(dtKABPOS.Rows(POSZNT).Item("DRUCK_OZ")).Trim = "" Then
                         DROZ = G_DROZ
                     Else
-                        DROZ = telleRioStr(dtKABPOS.Rows(POSZNT).Item("DRUCK_OZ")).Trim
+                        DROZ = iBSStr(dtKABPOS.Rows(POSZNT).Item("DRUCK_OZ")).Trim
                     End If
 
                     KACOUNT = KACOUNT + 1
 
-                    KANummer = telleRioStr(dtKABKOA.Rows(KAZCNT).Item("NUMMER")).Trim
-                    KABez = telleRioStr(dtKABKOA.Rows(KAZCNT).Item("BEZ")).Trim
-                    KAArt = telleRioStr(dtKABKOA.Rows(KAZCNT).Item("ART")).Trim
+                    KANummer = iBSStr(dtKABKOA.Rows(KAZCNT).Item("NUMMER")).Trim
+                    KABez = iBSStr(dtKABKOA.Rows(KAZCNT).Item("BEZ")).Trim
+                    KAArt = iBSStr(dtKABKOA.Rows(KAZCNT).Item("ART")).Trim
 
-                    If telleRioStr(dtKABKOA.Rows(KAZCNT).Item("P03")).Trim = "T" Then
+                    If iBSStr(dtKABKOA.Rows(KAZCNT).Item("P03")).Trim = "T" Then
                         KAEFB = True
                     Else
                         KAEFB = False
@@ -399,14 +399,14 @@ Partial Class KAL374
                     ' The flags go to L_GR100 as the strings "T" and "F", not as Booleans.
                     Dim KAFakt As String = "T"
                     Dim KALei As String = "T"
-                    If Not telleRioBool(dtKABKOA.Rows(KAZCNT).Item("MIT_FAK")) Then
+                    If Not iBSBool(dtKABKOA.Rows(KAZCNT).Item("MIT_FAK")) Then
                         KAFakt = "F"
                     End If
-                    If Not telleRioBool(dtKABKOA.Rows(KAZCNT).Item("MIT_LEI")) Then
+                    If Not iBSBool(dtKABKOA.Rows(KAZCNT).Item("MIT_LEI")) Then
                         KALei = "F"
                     End If
 
-                    L_GR100(OZ, DROZ, DIM_, KURZTEXT, IstMenge, SollMenge, telleRioStr(dtKABKOA.Rows(KAZCNT).Item("NUMMER")).Trim, KAFakt, KALei)
+                    L_GR100(OZ, DROZ, DIM_, KURZTEXT, IstMenge, SollMenge, iBSStr(dtKABKOA.Rows(KAZCNT).Item("NUMMER")).Trim, KAFakt, KALei)
 
                 End If
 
@@ -421,7 +421,7 @@ Partial Class KAL374
             ' LET_KA holds the number of the last cost type row. The loop ends after the first
             ' cost type whose number equals it, once that cost type's group 300 output has been
             ' written.
-            If LET_KA = telleRioStr(dtKABKOA.Rows(KAZCNT).Item("NUMMER")).Trim Then Exit For
+            If LET_KA = iBSStr(dtKABKOA.Rows(KAZCNT).Item("NUMMER")).Trim Then Exit For
         Next 'NEXT KA
 
 
@@ -603,7 +603,7 @@ Partial Class KAL374
             End If
 
             Cursor.Current = Cursors.WaitCursor
-            telleRio_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
+            iBS_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
             Refresh()
 
             ' Designer mode only opens the layout, and no print follows.
@@ -612,7 +612,7 @@ Partial Class KAL374
                 Exit Sub
             End If
 
-            telleRio_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
+            iBS_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
             Refresh()
 
             Dim LLAUF As New LLAufruf

@@ -5,7 +5,7 @@ Imports Infragistics.Win
 Imports Infragistics
 
 Partial Public Class KAL374K
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Copies all seven parts of the current item number into the from fields. A range start always
@@ -57,7 +57,7 @@ Partial Public Class KAL374K
                 ' ASKText is emptied first so no keys from an earlier dialog remain. Every text
                 ' and button slot is written explicitly.
                 BAR_Global.ASKText = ""
-                PutItemID(BAR_Global.ASKText, "T0", "Das Projekt " & telleRioStr(BAR_Global.dtKAUSER.Rows(0)("PROJEKT")) & " nicht gefunden!")
+                PutItemID(BAR_Global.ASKText, "T0", "Das Projekt " & iBSStr(BAR_Global.dtKAUSER.Rows(0)("PROJEKT")) & " nicht gefunden!")
                 PutItemID(BAR_Global.ASKText, "T1", "")
                 PutItemID(BAR_Global.ASKText, "T2", "")
                 PutItemID(BAR_Global.ASKText, "T3", "")
@@ -82,10 +82,10 @@ Partial Public Class KAL374K
             Dim KUBEZ3 As String
 
             ' Only the first matching row is read, even if several match.
-            NUMMER = telleRioStr(dtKABPRO.Rows(0)("NUMMER")).Trim
-            KUBEZ1 = telleRioStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim
-            KUBEZ2 = telleRioStr(dtKABPRO.Rows(0)("KUBEZ2")).Trim
-            KUBEZ3 = telleRioStr(dtKABPRO.Rows(0)("KUBEZ3")).Trim
+            NUMMER = iBSStr(dtKABPRO.Rows(0)("NUMMER")).Trim
+            KUBEZ1 = iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim
+            KUBEZ2 = iBSStr(dtKABPRO.Rows(0)("KUBEZ2")).Trim
+            KUBEZ3 = iBSStr(dtKABPRO.Rows(0)("KUBEZ3")).Trim
 
             ' With Me_Text "Kalkulation", NUMMER "123" and KUBEZ1 "Halle" the title becomes
             ' "Kalkulation [123 / Halle]".
@@ -96,13 +96,13 @@ Partial Public Class KAL374K
             BAR_Global.PROJEKT_ANZ = NUMMER & " / " & KUBEZ1
 
             ' Hole Projekt-Global-OZ Stellen
-            BAR_Global.G_OZST5 = telleRioInt(dtKABPRO.Rows(0)("OZ_S5_STELLEN"))
-            BAR_Global.G_OZST4 = telleRioInt(dtKABPRO.Rows(0)("OZ_S4_STELLEN"))
-            BAR_Global.G_OZST3 = telleRioInt(dtKABPRO.Rows(0)("OZ_S3_STELLEN"))
-            BAR_Global.G_OZST2 = telleRioInt(dtKABPRO.Rows(0)("OZ_S2_STELLEN"))
-            BAR_Global.G_OZST1 = telleRioInt(dtKABPRO.Rows(0)("OZ_S1_STELLEN"))
-            BAR_Global.G_OZPOS = telleRioInt(dtKABPRO.Rows(0)("OZ_PO_STELLEN"))
-            BAR_Global.G_OZIND = telleRioInt(dtKABPRO.Rows(0)("OZ_IX_STELLEN"))
+            BAR_Global.G_OZST5 = iBSInt(dtKABPRO.Rows(0)("OZ_S5_STELLEN"))
+            BAR_Global.G_OZST4 = iBSInt(dtKABPRO.Rows(0)("OZ_S4_STELLEN"))
+            BAR_Global.G_OZST3 = iBSInt(dtKABPRO.Rows(0)("OZ_S3_STELLEN"))
+            BAR_Global.G_OZST2 = iBSInt(dtKABPRO.Rows(0)("OZ_S2_STELLEN"))
+            BAR_Global.G_OZST1 = iBSInt(dtKABPRO.Rows(0)("OZ_S1_STELLEN"))
+            BAR_Global.G_OZPOS = iBSInt(dtKABPRO.Rows(0)("OZ_PO_STELLEN"))
+            BAR_Global.G_OZIND = iBSInt(dtKABPRO.Rows(0)("OZ_IX_STELLEN"))
 
         Catch ex As Exception
             ' A database error here also ends the form, the same as a missing project.
@@ -126,26 +126,26 @@ Partial Public Class KAL374K
 
         ' The grid layouts, unlike the KAVOR row, are stored per company, program Name and user
         ' under the layout "STANDARD".
-        OZANZ.telleRioFirma = AppVar.FIRMA
-        OZANZ.telleRioProgramm = Name
-        OZANZ.telleRioBenutzer = AppVar.BENUTZER
-        OZANZ.telleRioLayoutName = "STANDARD"
-        OZANZ.telleRioConnectionString = AppVar.cnnStrgDBIBS
-        OZANZ.telleRioLayoutVerwalten = AppVar.LayoutVerwalten
+        OZANZ.iBSFirma = AppVar.FIRMA
+        OZANZ.iBSProgramm = Name
+        OZANZ.iBSBenutzer = AppVar.BENUTZER
+        OZANZ.iBSLayoutName = "STANDARD"
+        OZANZ.iBSConnectionString = AppVar.cnnStrgDBIBS
+        OZANZ.iBSLayoutVerwalten = AppVar.LayoutVerwalten
 
-        KAANZ.telleRioFirma = AppVar.FIRMA
-        KAANZ.telleRioProgramm = Name
-        KAANZ.telleRioBenutzer = AppVar.BENUTZER
-        KAANZ.telleRioLayoutName = "STANDARD"
-        KAANZ.telleRioConnectionString = AppVar.cnnStrgDBIBS
-        KAANZ.telleRioLayoutVerwalten = AppVar.LayoutVerwalten
+        KAANZ.iBSFirma = AppVar.FIRMA
+        KAANZ.iBSProgramm = Name
+        KAANZ.iBSBenutzer = AppVar.BENUTZER
+        KAANZ.iBSLayoutName = "STANDARD"
+        KAANZ.iBSConnectionString = AppVar.cnnStrgDBIBS
+        KAANZ.iBSLayoutVerwalten = AppVar.LayoutVerwalten
 
-        PAANZ.telleRioFirma = AppVar.FIRMA
-        PAANZ.telleRioProgramm = Name
-        PAANZ.telleRioBenutzer = AppVar.BENUTZER
-        PAANZ.telleRioLayoutName = "STANDARD"
-        PAANZ.telleRioConnectionString = AppVar.cnnStrgDBIBS
-        PAANZ.telleRioLayoutVerwalten = AppVar.LayoutVerwalten
+        PAANZ.iBSFirma = AppVar.FIRMA
+        PAANZ.iBSProgramm = Name
+        PAANZ.iBSBenutzer = AppVar.BENUTZER
+        PAANZ.iBSLayoutName = "STANDARD"
+        PAANZ.iBSConnectionString = AppVar.cnnStrgDBIBS
+        PAANZ.iBSLayoutVerwalten = AppVar.LayoutVerwalten
 
         Dim OdbcCommand As New System.Data.Odbc.OdbcCommand()
         OdbcCommand.Parameters.Clear()
@@ -195,8 +195,8 @@ Partial Public Class KAL374K
                 DRVOR = dtKAVOR.Rows(0)("DRVOR")
             End If
 
-            x_pos = telleRioInt(GetItemID(DRVOR, "X_POS"))
-            y_pos = telleRioInt(GetItemID(DRVOR, "Y_POS"))
+            x_pos = iBSInt(GetItemID(DRVOR, "X_POS"))
+            y_pos = iBSInt(GetItemID(DRVOR, "Y_POS"))
 
             ' X_POS 0 means no saved position, and Y_POS is then ignored. This is also the case
             ' for a freshly created default row.
@@ -244,10 +244,10 @@ Partial Public Class KAL374K
             End If
 
             'SCHRIFT - Einstellungen
-            If telleRioStr(GetItemID(DRVOR, "tsm_SCHRIST")) = "" Then
+            If iBSStr(GetItemID(DRVOR, "tsm_SCHRIST")) = "" Then
                 tsm_SCHRIST.Checked = False
             Else
-                If telleRioStr(GetItemID(DRVOR, "tsm_SCHRIST")) = "T" Then
+                If iBSStr(GetItemID(DRVOR, "tsm_SCHRIST")) = "T" Then
                     tsm_SCHRIST.Checked = True
                     L_SCHRIST()
                 Else
@@ -257,14 +257,14 @@ Partial Public Class KAL374K
 
 
             'Druckname
-            DNAME.Value = telleRioStr(GetItemID(DRVOR, "DName"))
+            DNAME.Value = iBSStr(GetItemID(DRVOR, "DName"))
 
             'Soll Istwerte
 
-            If telleRioStr(GetItemID(DRVOR, "Soll")) = "" Then
+            If iBSStr(GetItemID(DRVOR, "Soll")) = "" Then
                 CB_SOLL_LV.Checked = True
             Else
-                If telleRioStr(GetItemID(DRVOR, "Soll")) = "L" Then
+                If iBSStr(GetItemID(DRVOR, "Soll")) = "L" Then
                     CB_SOLL_LV.Checked = True
                 Else
                     CB_SOLL_VA.Checked = True
@@ -272,10 +272,10 @@ Partial Public Class KAL374K
             End If
 
             ' An empty value or "M" selects CB_IST_MAS; any other value selects CB_IST_SFA.
-            If telleRioStr(GetItemID(DRVOR, "Ist")) = "" Then
+            If iBSStr(GetItemID(DRVOR, "Ist")) = "" Then
                 CB_IST_MAS.Checked = True
             Else
-                If telleRioStr(GetItemID(DRVOR, "Ist")) = "M" Then
+                If iBSStr(GetItemID(DRVOR, "Ist")) = "M" Then
                     CB_IST_MAS.Checked = True
                 Else
                     CB_IST_SFA.Checked = True
@@ -283,10 +283,10 @@ Partial Public Class KAL374K
             End If
 
             ' Only "T" checks CB_UKA.
-            If telleRioStr(GetItemID(DRVOR, "UK")) = "" Then
+            If iBSStr(GetItemID(DRVOR, "UK")) = "" Then
                 CB_UKA.Checked = False
             Else
-                If telleRioStr(GetItemID(DRVOR, "UK")) = "T" Then
+                If iBSStr(GetItemID(DRVOR, "UK")) = "T" Then
                     CB_UKA.Checked = True
                 Else
                     CB_UKA.Checked = False
@@ -295,77 +295,77 @@ Partial Public Class KAL374K
 
 
             ' These are eight groups of five column labels, read under the keys KA11 to KA85.
-            KA11.Value = telleRioStr(GetItemID(DRVOR, "KA11"))
-            KA12.Value = telleRioStr(GetItemID(DRVOR, "KA12"))
-            KA13.Value = telleRioStr(GetItemID(DRVOR, "KA13"))
-            KA14.Value = telleRioStr(GetItemID(DRVOR, "KA14"))
-            KA15.Value = telleRioStr(GetItemID(DRVOR, "KA15"))
+            KA11.Value = iBSStr(GetItemID(DRVOR, "KA11"))
+            KA12.Value = iBSStr(GetItemID(DRVOR, "KA12"))
+            KA13.Value = iBSStr(GetItemID(DRVOR, "KA13"))
+            KA14.Value = iBSStr(GetItemID(DRVOR, "KA14"))
+            KA15.Value = iBSStr(GetItemID(DRVOR, "KA15"))
 
-            KA21.Value = telleRioStr(GetItemID(DRVOR, "KA21"))
-            KA22.Value = telleRioStr(GetItemID(DRVOR, "KA22"))
-            KA23.Value = telleRioStr(GetItemID(DRVOR, "KA23"))
-            KA24.Value = telleRioStr(GetItemID(DRVOR, "KA24"))
-            KA25.Value = telleRioStr(GetItemID(DRVOR, "KA25"))
+            KA21.Value = iBSStr(GetItemID(DRVOR, "KA21"))
+            KA22.Value = iBSStr(GetItemID(DRVOR, "KA22"))
+            KA23.Value = iBSStr(GetItemID(DRVOR, "KA23"))
+            KA24.Value = iBSStr(GetItemID(DRVOR, "KA24"))
+            KA25.Value = iBSStr(GetItemID(DRVOR, "KA25"))
 
-            KA31.Value = telleRioStr(GetItemID(DRVOR, "KA31"))
-            KA32.Value = telleRioStr(GetItemID(DRVOR, "KA32"))
-            KA33.Value = telleRioStr(GetItemID(DRVOR, "KA33"))
-            KA34.Value = telleRioStr(GetItemID(DRVOR, "KA34"))
-            KA35.Value = telleRioStr(GetItemID(DRVOR, "KA35"))
+            KA31.Value = iBSStr(GetItemID(DRVOR, "KA31"))
+            KA32.Value = iBSStr(GetItemID(DRVOR, "KA32"))
+            KA33.Value = iBSStr(GetItemID(DRVOR, "KA33"))
+            KA34.Value = iBSStr(GetItemID(DRVOR, "KA34"))
+            KA35.Value = iBSStr(GetItemID(DRVOR, "KA35"))
 
-            KA41.Value = telleRioStr(GetItemID(DRVOR, "KA41"))
-            KA42.Value = telleRioStr(GetItemID(DRVOR, "KA42"))
-            KA43.Value = telleRioStr(GetItemID(DRVOR, "KA43"))
-            KA44.Value = telleRioStr(GetItemID(DRVOR, "KA44"))
-            KA45.Value = telleRioStr(GetItemID(DRVOR, "KA45"))
+            KA41.Value = iBSStr(GetItemID(DRVOR, "KA41"))
+            KA42.Value = iBSStr(GetItemID(DRVOR, "KA42"))
+            KA43.Value = iBSStr(GetItemID(DRVOR, "KA43"))
+            KA44.Value = iBSStr(GetItemID(DRVOR, "KA44"))
+            KA45.Value = iBSStr(GetItemID(DRVOR, "KA45"))
 
-            KA51.Value = telleRioStr(GetItemID(DRVOR, "KA51"))
-            KA52.Value = telleRioStr(GetItemID(DRVOR, "KA52"))
-            KA53.Value = telleRioStr(GetItemID(DRVOR, "KA53"))
-            KA54.Value = telleRioStr(GetItemID(DRVOR, "KA54"))
-            KA55.Value = telleRioStr(GetItemID(DRVOR, "KA55"))
+            KA51.Value = iBSStr(GetItemID(DRVOR, "KA51"))
+            KA52.Value = iBSStr(GetItemID(DRVOR, "KA52"))
+            KA53.Value = iBSStr(GetItemID(DRVOR, "KA53"))
+            KA54.Value = iBSStr(GetItemID(DRVOR, "KA54"))
+            KA55.Value = iBSStr(GetItemID(DRVOR, "KA55"))
 
-            KA61.Value = telleRioStr(GetItemID(DRVOR, "KA61"))
-            KA62.Value = telleRioStr(GetItemID(DRVOR, "KA62"))
-            KA63.Value = telleRioStr(GetItemID(DRVOR, "KA63"))
-            KA64.Value = telleRioStr(GetItemID(DRVOR, "KA64"))
-            KA65.Value = telleRioStr(GetItemID(DRVOR, "KA65"))
+            KA61.Value = iBSStr(GetItemID(DRVOR, "KA61"))
+            KA62.Value = iBSStr(GetItemID(DRVOR, "KA62"))
+            KA63.Value = iBSStr(GetItemID(DRVOR, "KA63"))
+            KA64.Value = iBSStr(GetItemID(DRVOR, "KA64"))
+            KA65.Value = iBSStr(GetItemID(DRVOR, "KA65"))
 
-            KA71.Value = telleRioStr(GetItemID(DRVOR, "KA71"))
-            KA72.Value = telleRioStr(GetItemID(DRVOR, "KA72"))
-            KA73.Value = telleRioStr(GetItemID(DRVOR, "KA73"))
-            KA74.Value = telleRioStr(GetItemID(DRVOR, "KA74"))
-            KA75.Value = telleRioStr(GetItemID(DRVOR, "KA75"))
+            KA71.Value = iBSStr(GetItemID(DRVOR, "KA71"))
+            KA72.Value = iBSStr(GetItemID(DRVOR, "KA72"))
+            KA73.Value = iBSStr(GetItemID(DRVOR, "KA73"))
+            KA74.Value = iBSStr(GetItemID(DRVOR, "KA74"))
+            KA75.Value = iBSStr(GetItemID(DRVOR, "KA75"))
 
-            KA81.Value = telleRioStr(GetItemID(DRVOR, "KA81"))
-            KA82.Value = telleRioStr(GetItemID(DRVOR, "KA82"))
-            KA83.Value = telleRioStr(GetItemID(DRVOR, "KA83"))
-            KA84.Value = telleRioStr(GetItemID(DRVOR, "KA84"))
-            KA85.Value = telleRioStr(GetItemID(DRVOR, "KA85"))
+            KA81.Value = iBSStr(GetItemID(DRVOR, "KA81"))
+            KA82.Value = iBSStr(GetItemID(DRVOR, "KA82"))
+            KA83.Value = iBSStr(GetItemID(DRVOR, "KA83"))
+            KA84.Value = iBSStr(GetItemID(DRVOR, "KA84"))
+            KA85.Value = iBSStr(GetItemID(DRVOR, "KA85"))
 
-            BPA1.Value = telleRioStr(GetItemID(DRVOR, "BPA1"))
-            BPA2.Value = telleRioStr(GetItemID(DRVOR, "BPA2"))
-            BPA3.Value = telleRioStr(GetItemID(DRVOR, "BPA3"))
-            BPA4.Value = telleRioStr(GetItemID(DRVOR, "BPA4"))
-            BPA5.Value = telleRioStr(GetItemID(DRVOR, "BPA5"))
+            BPA1.Value = iBSStr(GetItemID(DRVOR, "BPA1"))
+            BPA2.Value = iBSStr(GetItemID(DRVOR, "BPA2"))
+            BPA3.Value = iBSStr(GetItemID(DRVOR, "BPA3"))
+            BPA4.Value = iBSStr(GetItemID(DRVOR, "BPA4"))
+            BPA5.Value = iBSStr(GetItemID(DRVOR, "BPA5"))
 
-            APA1.Value = telleRioStr(GetItemID(DRVOR, "APA1"))
-            APA2.Value = telleRioStr(GetItemID(DRVOR, "APA2"))
-            APA3.Value = telleRioStr(GetItemID(DRVOR, "APA3"))
-            APA4.Value = telleRioStr(GetItemID(DRVOR, "APA4"))
-            APA5.Value = telleRioStr(GetItemID(DRVOR, "APA5"))
+            APA1.Value = iBSStr(GetItemID(DRVOR, "APA1"))
+            APA2.Value = iBSStr(GetItemID(DRVOR, "APA2"))
+            APA3.Value = iBSStr(GetItemID(DRVOR, "APA3"))
+            APA4.Value = iBSStr(GetItemID(DRVOR, "APA4"))
+            APA5.Value = iBSStr(GetItemID(DRVOR, "APA5"))
 
-            NPA1.Value = telleRioStr(GetItemID(DRVOR, "NPA1"))
-            NPA2.Value = telleRioStr(GetItemID(DRVOR, "NPA2"))
-            NPA3.Value = telleRioStr(GetItemID(DRVOR, "NPA3"))
-            NPA4.Value = telleRioStr(GetItemID(DRVOR, "NPA4"))
-            NPA5.Value = telleRioStr(GetItemID(DRVOR, "NPA5"))
+            NPA1.Value = iBSStr(GetItemID(DRVOR, "NPA1"))
+            NPA2.Value = iBSStr(GetItemID(DRVOR, "NPA2"))
+            NPA3.Value = iBSStr(GetItemID(DRVOR, "NPA3"))
+            NPA4.Value = iBSStr(GetItemID(DRVOR, "NPA4"))
+            NPA5.Value = iBSStr(GetItemID(DRVOR, "NPA5"))
 
-            EPA1.Value = telleRioStr(GetItemID(DRVOR, "EPA1"))
-            EPA2.Value = telleRioStr(GetItemID(DRVOR, "EPA2"))
-            EPA3.Value = telleRioStr(GetItemID(DRVOR, "EPA3"))
-            EPA4.Value = telleRioStr(GetItemID(DRVOR, "EPA4"))
-            EPA5.Value = telleRioStr(GetItemID(DRVOR, "EPA5"))
+            EPA1.Value = iBSStr(GetItemID(DRVOR, "EPA1"))
+            EPA2.Value = iBSStr(GetItemID(DRVOR, "EPA2"))
+            EPA3.Value = iBSStr(GetItemID(DRVOR, "EPA3"))
+            EPA4.Value = iBSStr(GetItemID(DRVOR, "EPA4"))
+            EPA5.Value = iBSStr(GetItemID(DRVOR, "EPA5"))
 
         Catch ex As Exception
             ' Unlike L_HOLE_PR, an error here leaves the form open. Any fields after the failing

@@ -1,6 +1,6 @@
 Imports GL
-Imports telleRio = CYLARIA.ENTW.telleRio
-Imports CYLARIA.ENTW.telleRio
+Imports telleRio = CYLARIA.ENTW.iBS
+Imports CYLARIA.ENTW.iBS
 Imports CYLARIA.ENTW.Base
 Imports CYLARIA.ENTW.Base.Public
 Imports Infragistics.Win.UltraWinGrid
@@ -19,7 +19,7 @@ Imports combit.ListLabel27DataProviders
 Imports Infragistics.Win.UltraWinGrid.WordWriter
 
 Partial Public Class KAL600
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Fills a one-row List &amp; Label data set with the project header, the client name and every
@@ -178,7 +178,7 @@ Partial Public Class KAL600
         ' assignment fails, the table stays empty and the method exits.
         DR = LLDRUCK.Tables("KOPF").NewRow
         DR("Verbindung") = "Daten"
-        DR("Firma_Bezeichnung") = GL.telleRioVariable.GLDLLVar.Firmenname
+        DR("Firma_Bezeichnung") = GL.iBSVariable.GLDLLVar.Firmenname
         ' The print date is today's date, stored as a dd.MM.yyyy string rather than as a date
         ' value.
         DR("Datum") = System.DateTime.Today.ToString("dd.MM.yyyy")
@@ -187,15 +187,15 @@ Partial Public Class KAL600
         ' selected.
         DR("Pfadname_Formblatt") = DRUCKVORLAGEN & "\KAL600.PDF"
 
-        DR("Projektnummer") = GL.telleRioStr(PROJEKT_NR).Trim
+        DR("Projektnummer") = GL.iBSStr(PROJEKT_NR).Trim
         ' From here on, dtKABPRO must hold the current project in its first row. These reads are
         ' not inside a Try, so an empty table raises an error that leaves this method.
-        DR("Projektkurzbezeichnis_1") = GL.telleRioStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim
+        DR("Projektkurzbezeichnis_1") = GL.iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim
         ' This field combines number and first short name with " - "; for example, "1234" and
         ' "Hall" give "1234 - Hall".
-        DR("Projektnummer - Kubez1") = GL.telleRioStr(PROJEKT_NR).Trim & " - " & GL.telleRioStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim
-        DR("Projektkurzbezeichnis_2") = GL.telleRioStr(dtKABPRO.Rows(0)("KUBEZ2")).Trim
-        DR("Projektkurzbezeichnis_3") = GL.telleRioStr(dtKABPRO.Rows(0)("KUBEZ3")).Trim
+        DR("Projektnummer - Kubez1") = GL.iBSStr(PROJEKT_NR).Trim & " - " & GL.iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim
+        DR("Projektkurzbezeichnis_2") = GL.iBSStr(dtKABPRO.Rows(0)("KUBEZ2")).Trim
+        DR("Projektkurzbezeichnis_3") = GL.iBSStr(dtKABPRO.Rows(0)("KUBEZ3")).Trim
 
         Dim CMD As New Odbc.OdbcCommand
         Try
@@ -204,7 +204,7 @@ Partial Public Class KAL600
                 CMD.Connection = cnnPGMDBIBS
                 CMD.CommandText = "SELECT * FROM GLADRES WHERE IDENT = ?"
                 ' ODBC binds "?" placeholders by position, not by the parameter name.
-                CMD.Parameters.Add("IDENT", System.Data.Odbc.OdbcType.Int).Value = GL.telleRioInt(dtKABPRO.Rows(0)("BAUHERR1"))
+                CMD.Parameters.Add("IDENT", System.Data.Odbc.OdbcType.Int).Value = GL.iBSInt(dtKABPRO.Rows(0)("BAUHERR1"))
 
                 CMD.CommandType = System.Data.CommandType.Text
                 daGLADRES.SelectCommand = CMD
@@ -213,9 +213,9 @@ Partial Public Class KAL600
                 ' A client ident that is not in the address table does not stop the print.
                 ' Instead, the message naming the ident is printed in place of the name.
                 If dtGLADRES.Rows.Count = 0 Then
-                    DR("AG Name 1") = "Identnummer: " & GL.telleRioInt(dtKABPRO.Rows(0)("BAUHERR1")) & " nicht vorhanden!"
+                    DR("AG Name 1") = "Identnummer: " & GL.iBSInt(dtKABPRO.Rows(0)("BAUHERR1")) & " nicht vorhanden!"
                 Else
-                    DR("AG Name 1") = GL.telleRioStr(dtGLADRES.Rows(0)("NAME1")).Trim
+                    DR("AG Name 1") = GL.iBSStr(dtGLADRES.Rows(0)("NAME1")).Trim
                 End If
             Catch ex As Exception
                 Dim st As New StackTrace()
@@ -345,7 +345,7 @@ Partial Public Class KAL600
 
             ' The template folder is set globally before the reporting engine is called, and the
             ' .LST file is taken from that folder.
-            GL.telleRioVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN
+            GL.iBSVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN
             Dim formatdatei As String = DRUCKVORLAGEN & "\" & DruckVorlage & ".LST"
 
             ' The report is filed in the project folder only when a folder is known and the
@@ -464,7 +464,7 @@ Partial Public Class KAL600
             End If
 
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-            telleRio_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
+            iBS_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
             Refresh()
 
             ' In designer mode the selected template is opened for editing. Output format and
@@ -472,12 +472,12 @@ Partial Public Class KAL600
             If LLDesignerAufrufen Then
                 L_LLDESIGNER("", formatdatei)
             Else
-                telleRio_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
+                iBS_SetStatusText("Übergabe des Druckes aktiv. Einen Moment bitte...")
                 Refresh()
                 Dim LLAufruf As New GL.LLAufruf
                 ' A False result means no output was produced. The message then shows the target
                 ' path, so the user can check folder, access and permissions.
-                If LLAufruf.Starten(GL.telleRioVariable.GLDLLVar.LL_LicensingInfo, GL.telleRioVariable.GLDLLVar.Benutzer, formatdatei, LLDRUCK, "KOPF", combit.Reporting.LlProject.List, combit.Reporting.LlAutoMasterMode.AsFields, ausgabeformat, TMPTEXT) = False Then
+                If LLAufruf.Starten(GL.iBSVariable.GLDLLVar.LL_LicensingInfo, GL.iBSVariable.GLDLLVar.Benutzer, formatdatei, LLDRUCK, "KOPF", combit.Reporting.LlProject.List, combit.Reporting.LlAutoMasterMode.AsFields, ausgabeformat, TMPTEXT) = False Then
                     'wenn Starten fehlschlägt....
                     ASKText = ""
                     PutItemID(ASKText, "T0", "Fehler beim Erzeugen der Druckdatei (Vorhandensein des Verzeichnisses?/Dateizugriff?/Berechtigung?)")

@@ -1,4 +1,4 @@
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinEditors
@@ -10,7 +10,7 @@ Imports GL
 Imports System.Runtime.InteropServices
 
 Partial Class KASBK008
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Grid-Anzeige füllen"
     Private Sub BKANZ_AfterRowActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles BKANZ.AfterRowActivate
@@ -23,8 +23,8 @@ Partial Class KASBK008
         Try
             ' BKJ and BKR together identify the cash book (year and number) whose entries L_ANZ
             ' loads.
-            Dim I_BKJ As Int32 = GL.GLModule.telleRioInt(BKANZ.ActiveRow.Cells("BKJ").Value)
-            Dim I_BKR As Int32 = GL.GLModule.telleRioInt(BKANZ.ActiveRow.Cells("BKR").Value)
+            Dim I_BKJ As Int32 = GL.GLModule.iBSInt(BKANZ.ActiveRow.Cells("BKJ").Value)
+            Dim I_BKR As Int32 = GL.GLModule.iBSInt(BKANZ.ActiveRow.Cells("BKR").Value)
 
             L_ANZ(I_BKJ, I_BKR)
         Catch ex As Exception
@@ -38,8 +38,8 @@ Partial Class KASBK008
 
                 ' These cells belong to the row that FirstRowInGrid made active, not to the row
                 ' that failed.
-                Dim I_BKJ As Int32 = GL.GLModule.telleRioInt(BKANZ.ActiveRow.Cells("BKJ").Value)
-                Dim I_BKR As Int32 = GL.GLModule.telleRioInt(BKANZ.ActiveRow.Cells("BKR").Value)
+                Dim I_BKJ As Int32 = GL.GLModule.iBSInt(BKANZ.ActiveRow.Cells("BKJ").Value)
+                Dim I_BKR As Int32 = GL.GLModule.iBSInt(BKANZ.ActiveRow.Cells("BKR").Value)
                 L_ANZ(I_BKJ, I_BKR)
             End If
         End Try
@@ -55,8 +55,8 @@ Partial Class KASBK008
         If BKANZ.ActiveRow Is Nothing Then Exit Sub
 
         Try
-            Dim I_BKJ As Int32 = GL.GLModule.telleRioInt(BKANZ.ActiveRow.Cells("BKJ").Value)
-            Dim I_BKR As Int32 = GL.GLModule.telleRioInt(BKANZ.ActiveRow.Cells("BKR").Value)
+            Dim I_BKJ As Int32 = GL.GLModule.iBSInt(BKANZ.ActiveRow.Cells("BKJ").Value)
+            Dim I_BKR As Int32 = GL.GLModule.iBSInt(BKANZ.ActiveRow.Cells("BKR").Value)
 
             L_ANZ(I_BKJ, I_BKR)
         Catch ex As Exception
@@ -66,8 +66,8 @@ Partial Class KASBK008
                 BKANZ.PerformAction(UltraGridAction.ExitEditMode, False, False)
                 BKANZ.PerformAction(UltraGridAction.FirstRowInGrid, False, False)
 
-                Dim I_BKJ As Int32 = GL.GLModule.telleRioInt(BKANZ.ActiveRow.Cells("BKJ").Value)
-                Dim I_BKR As Int32 = GL.GLModule.telleRioInt(BKANZ.ActiveRow.Cells("BKR").Value)
+                Dim I_BKJ As Int32 = GL.GLModule.iBSInt(BKANZ.ActiveRow.Cells("BKJ").Value)
+                Dim I_BKR As Int32 = GL.GLModule.iBSInt(BKANZ.ActiveRow.Cells("BKR").Value)
                 L_ANZ(I_BKJ, I_BKR)
             End If
         End Try
@@ -225,11 +225,11 @@ Partial Class KASBK008
 
         ' The saved user layout is loaded after the defaults above, so stored widths and positions
         ' override them.
-        If BKANZ.telleRioLayoutVerwalten = True Then
-            Call BKANZ.telleRioLayoutLaden()
+        If BKANZ.iBSLayoutVerwalten = True Then
+            Call BKANZ.iBSLayoutLaden()
         End If
 
-        telleRioTranslateGrid(BKANZ)
+        iBSTranslateGrid(BKANZ)
 
         ' This is the only place the grid is shown again after L_START hides it.
         BKANZ.Show()
@@ -314,9 +314,9 @@ Partial Class KASBK008
         Me.Text = "[" & AppVar.FIRMA & "] · " & Me_Text
         Me.AutoScroll = True
 
-        Call telleRio_SetStatusTextWidth(9999)
-        telleRio_StatusStrip.ForeColor = STATUS_FARBE_V
-        telleRio_StatusStrip.BackColor = STATUS_FARBE_H
+        Call iBS_SetStatusTextWidth(9999)
+        iBS_StatusStrip.ForeColor = STATUS_FARBE_V
+        iBS_StatusStrip.BackColor = STATUS_FARBE_H
 
         Me.AutoScaleMode = Windows.Forms.AutoScaleMode.Dpi
 

@@ -1,6 +1,6 @@
 Imports System.Data.Odbc
 Partial Class KASFO080
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Public Sub New()
         MyBase.New()
@@ -48,19 +48,19 @@ Partial Class KASFO080
 
         ' Both grids get the same company, program, user and layout name "STANDARD", so their
         ' layouts are stored per window and user.
-        FOANZ.telleRioFirma = AppVar.FIRMA
-        FOANZ.telleRioProgramm = Me.Name
-        FOANZ.telleRioBenutzer = AppVar.BENUTZER
-        FOANZ.telleRioLayoutName = "STANDARD"
-        FOANZ.telleRioConnectionString = AppVar.cnnStrgDBIBS
-        FOANZ.telleRioLayoutVerwalten = AppVar.LayoutVerwalten
+        FOANZ.iBSFirma = AppVar.FIRMA
+        FOANZ.iBSProgramm = Me.Name
+        FOANZ.iBSBenutzer = AppVar.BENUTZER
+        FOANZ.iBSLayoutName = "STANDARD"
+        FOANZ.iBSConnectionString = AppVar.cnnStrgDBIBS
+        FOANZ.iBSLayoutVerwalten = AppVar.LayoutVerwalten
 
-        DRANZ.telleRioFirma = AppVar.FIRMA
-        DRANZ.telleRioProgramm = Me.Name
-        DRANZ.telleRioBenutzer = AppVar.BENUTZER
-        DRANZ.telleRioLayoutName = "STANDARD"
-        DRANZ.telleRioConnectionString = AppVar.cnnStrgDBIBS
-        DRANZ.telleRioLayoutVerwalten = AppVar.LayoutVerwalten
+        DRANZ.iBSFirma = AppVar.FIRMA
+        DRANZ.iBSProgramm = Me.Name
+        DRANZ.iBSBenutzer = AppVar.BENUTZER
+        DRANZ.iBSLayoutName = "STANDARD"
+        DRANZ.iBSConnectionString = AppVar.cnnStrgDBIBS
+        DRANZ.iBSLayoutVerwalten = AppVar.LayoutVerwalten
         Dim cmd As New Odbc.OdbcCommand
 
         cmd.Parameters.Clear()
@@ -117,15 +117,15 @@ Partial Class KASFO080
 
             ' A maximised window skips the size and position restore completely. L_SETZE_VG still
             ' writes its location and size.
-            If telleRioStr(GetItemID(drvor, "MERKER_MAX")) = "T" Then
+            If GL.GLModule.iBSStr(GetItemID(drvor, "MERKER_MAX")) = "T" Then
                 Me.WindowState = FormWindowState.Maximized
             Else
                 Dim MeX As Integer = 1100
                 Dim MeY As Integer = 750
 
                 Try
-                    MeX = telleRioInt(GetItemID(drvor, "ME_X"))
-                    MeY = telleRioInt(GetItemID(drvor, "ME_Y"))
+                    MeX = GL.GLModule.iBSInt(GetItemID(drvor, "ME_X"))
+                    MeY = GL.GLModule.iBSInt(GetItemID(drvor, "ME_Y"))
                     ' Stored sizes under 200 fall back to 1100 x 750, so a window saved tiny
                     ' cannot stay unusable.
                     If MeX < 200 Then MeX = 1100
@@ -135,8 +135,8 @@ Partial Class KASFO080
                     MeY = 750
                 End Try
 
-                X_POS = telleRioInt(GetItemID(drvor, "X_POS"))
-                Y_POS = telleRioInt(GetItemID(drvor, "Y_POS"))
+                X_POS = GL.GLModule.iBSInt(GetItemID(drvor, "X_POS"))
+                Y_POS = GL.GLModule.iBSInt(GetItemID(drvor, "Y_POS"))
                 ' A stored X_POS of 0, which is also the default, means centre the window instead
                 ' of using the stored bounds.
                 If X_POS = 0 Then
@@ -177,14 +177,14 @@ Partial Class KASFO080
                 StartMerker = True
             End If
             ' A missing or zero FOANZ_ZH gives the grid row height default of 25.
-            foanz_zh = telleRioInt(GetItemID(drvor, "FOANZ_ZH"))
+            foanz_zh = GL.GLModule.iBSInt(GetItemID(drvor, "FOANZ_ZH"))
             If foanz_zh = 0 Then foanz_zh = 25
             ' A missing key leaves the option off; only "T" turns it on. tsm_TT and EXART_EXCEL
             ' below default to on when missing.
-            If telleRioStr(GetItemID(drvor, "tsm_SCHRIST")) = "" Then
+            If GL.GLModule.iBSStr(GetItemID(drvor, "tsm_SCHRIST")) = "" Then
                 tsm_SCHRIST.Checked = False
             Else
-                If telleRioStr(GetItemID(drvor, "tsm_SCHRIST")) = "T" Then
+                If GL.GLModule.iBSStr(GetItemID(drvor, "tsm_SCHRIST")) = "T" Then
                     tsm_SCHRIST.Checked = True
                     L_SCHRIST()
                 Else
@@ -193,10 +193,10 @@ Partial Class KASFO080
 
             End If
 
-            If telleRioStr(GetItemID(drvor, "tsm_TON")) = "" Then
+            If GL.GLModule.iBSStr(GetItemID(drvor, "tsm_TON")) = "" Then
                 tsm_TON.Checked = False
             Else
-                If telleRioStr(GetItemID(drvor, "tsm_TON")) = "T" Then
+                If GL.GLModule.iBSStr(GetItemID(drvor, "tsm_TON")) = "T" Then
                     tsm_TON.Checked = True
                 Else
                     tsm_TON.Checked = False
@@ -204,10 +204,10 @@ Partial Class KASFO080
 
             End If
 
-            If telleRioStr(GetItemID(drvor, "tsm_TT")) = "" Then
+            If GL.GLModule.iBSStr(GetItemID(drvor, "tsm_TT")) = "" Then
                 tsm_TT.Checked = True
             Else
-                If telleRioStr(GetItemID(drvor, "tsm_TT")) = "T" Then
+                If GL.GLModule.iBSStr(GetItemID(drvor, "tsm_TT")) = "T" Then
                     tsm_TT.Checked = True
                 Else
                     tsm_TT.Checked = False
@@ -215,10 +215,10 @@ Partial Class KASFO080
 
             End If
 
-            If telleRioStr(GetItemID(drvor, "PDF_QUER")) = "" Then
+            If GL.GLModule.iBSStr(GetItemID(drvor, "PDF_QUER")) = "" Then
                 tsm_QUER.Checked = False
             Else
-                If telleRioStr(GetItemID(drvor, "PDF_QUER")) = "T" Then
+                If GL.GLModule.iBSStr(GetItemID(drvor, "PDF_QUER")) = "T" Then
                     tsm_QUER.Checked = True
                 Else
                     tsm_QUER.Checked = False
@@ -226,13 +226,13 @@ Partial Class KASFO080
             End If
             ' GRAD
 
-            If telleRioStr(GetItemID(drvor, "GRAD")) = "9" Then
+            If GL.GLModule.iBSStr(GetItemID(drvor, "GRAD")) = "9" Then
                 tsm_09.Checked = True
-            ElseIf telleRioStr(GetItemID(drvor, "GRAD")) = "10" Then
+            ElseIf GL.GLModule.iBSStr(GetItemID(drvor, "GRAD")) = "10" Then
                 tsm_10.Checked = True
-            ElseIf telleRioStr(GetItemID(drvor, "GRAD")) = "11" Then
+            ElseIf GL.GLModule.iBSStr(GetItemID(drvor, "GRAD")) = "11" Then
                 tsm_11.Checked = True
-            ElseIf telleRioStr(GetItemID(drvor, "GRAD")) = "12" Then
+            ElseIf GL.GLModule.iBSStr(GetItemID(drvor, "GRAD")) = "12" Then
                 tsm_12.Checked = True
             Else
                 tsm_08.Checked = True
@@ -240,10 +240,10 @@ Partial Class KASFO080
 
 
             'SCHWARZ_WEISS
-            If telleRioStr(GetItemID(drvor, "SCHWARZ_WEISS")) = "" Then
+            If GL.GLModule.iBSStr(GetItemID(drvor, "SCHWARZ_WEISS")) = "" Then
                 tsm_SW.Checked = False
             Else
-                If telleRioStr(GetItemID(drvor, "SCHWARZ_WEISS")) = "T" Then
+                If GL.GLModule.iBSStr(GetItemID(drvor, "SCHWARZ_WEISS")) = "T" Then
                     tsm_SW.Checked = True
                 Else
                     tsm_SW.Checked = False
@@ -251,10 +251,10 @@ Partial Class KASFO080
             End If
 
             'EXART_EXCEL
-            If telleRioStr(GetItemID(drvor, "EXART_EXCEL")) = "" Then
+            If GL.GLModule.iBSStr(GetItemID(drvor, "EXART_EXCEL")) = "" Then
                 tsm_EXART_EXCEL.Checked = True
             Else
-                If telleRioStr(GetItemID(drvor, "EXART_EXCEL")) = "T" Then
+                If GL.GLModule.iBSStr(GetItemID(drvor, "EXART_EXCEL")) = "T" Then
                     tsm_EXART_EXCEL.Checked = True
                 Else
                     tsm_EXART_EXCEL.Checked = False
@@ -262,10 +262,10 @@ Partial Class KASFO080
             End If
 
             'EXART_PDF
-            If telleRioStr(GetItemID(drvor, "EXART_PDF")) = "" Then
+            If GL.GLModule.iBSStr(GetItemID(drvor, "EXART_PDF")) = "" Then
                 tsm_EXART_PDF.Checked = False
             Else
-                If telleRioStr(GetItemID(drvor, "EXART_PDF")) = "T" Then
+                If GL.GLModule.iBSStr(GetItemID(drvor, "EXART_PDF")) = "T" Then
                     tsm_EXART_PDF.Checked = True
                 Else
                     tsm_EXART_PDF.Checked = False
@@ -273,12 +273,12 @@ Partial Class KASFO080
             End If
             'PanReLi
 
-            If telleRioStr(GetItemID(drvor, "PanReLi")) = "" Then
+            If GL.GLModule.iBSStr(GetItemID(drvor, "PanReLi")) = "" Then
                 PanReLi = 0
             Else
                 ' PanReLi 1 swaps Panel_LI and Panel_RE between the splitter halves. tsb_PANRELI
                 ' is checked to match.
-                If telleRioInt(GetItemID(drvor, "PanReLi")) = 1 Then
+                If GL.GLModule.iBSInt(GetItemID(drvor, "PanReLi")) = 1 Then
                     Me.SPLITTER_VER.Panel1.Controls.Remove(Me.Panel_LI)
                     Me.SPLITTER_VER.Panel2.Controls.Remove(Me.Panel_RE)
                     Me.SPLITTER_VER.Panel2.Controls.Add(Me.Panel_LI)
@@ -293,7 +293,7 @@ Partial Class KASFO080
             ' A stored 0 or a missing key gives 400. A value the splitter rejects falls to the
             ' Catch, which also uses 400.
             Try
-                rsplitter = telleRioInt(GetItemID(drvor, "SPLITTER_VER"))
+                rsplitter = GL.GLModule.iBSInt(GetItemID(drvor, "SPLITTER_VER"))
                 If rsplitter = 0 Then rsplitter = 400
                 Me.SPLITTER_VER.SplitterDistance = rsplitter
             Catch ex As Exception
@@ -424,14 +424,14 @@ Partial Class KASFO080
             Try
                 ' Without an active grid row this throws. The Catch then keeps the FOANZ_ZH value
                 ' already in drvor.
-                PutItemID(drvor, "FOANZ_ZH", telleRioInt(FOANZ.ActiveRow.Height))
+                PutItemID(drvor, "FOANZ_ZH", GL.GLModule.iBSInt(FOANZ.ActiveRow.Height))
             Catch ex As Exception
 
 
             End Try
 
             ' Stored as "0" or "1", the value L_HOLE_VG compares with 1.
-            PutItemID(drvor, "PanReLi", telleRioStr(PanReLi).Trim)
+            PutItemID(drvor, "PanReLi", GL.GLModule.iBSStr(PanReLi).Trim)
             rowKAVOR.Item("DRVOR") = drvor
             rowKAVOR.Item("PROGRAMM") = Me.Name
             rowKAVOR.Item("BENUTZER") = AppVar.BENUTZER
@@ -657,7 +657,7 @@ Partial Class KASFO080
         Dim x As Integer = Me.Location.X
         Dim y As Integer = Me.Location.Y
         ' Shows the current position in the status bar while the window is moved.
-        telleRio_SetStatusText("X=" & x & " Y=" & y)
+        iBS_SetStatusText("X=" & x & " Y=" & y)
 
         Me.Refresh()
 

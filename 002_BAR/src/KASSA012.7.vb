@@ -2,7 +2,7 @@ Imports System.Diagnostics
 Imports GL
 
 Partial Class KASSA012
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Runs when the dropdown builds its layout for the bound data. Only the cost type column stays

@@ -9,7 +9,7 @@ Imports Infragistics.Win.UltraWinGrid.DocumentExport
 Imports GL
 
 Partial Friend Class KASSA012
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Exports SAANZ to Excel, PDF or both under the user's name in TMPDIR and opens the result.
@@ -80,7 +80,7 @@ Partial Friend Class KASSA012
             ' A failed delete above does not stop the export. If Export or the Excel start fails
             ' here, nothing is reported and the PDF branch still runs.
             Try
-                telleRio_SetStatusText("Starten von Excel aktiv...[-->" & DateiName_EXCEL & "]")
+                iBS_SetStatusText("Starten von Excel aktiv...[-->" & DateiName_EXCEL & "]")
                 ' Exceltabelle erzeugen und Use der verwendeten Datei ermöglichen
                 Me.Refresh()
                 UltraGridExcelExporter.Export(SAANZ, DateiName_EXCEL)
@@ -117,7 +117,7 @@ Partial Friend Class KASSA012
             ' nichts_machen stays True through publishing and the Word prompt and is cleared at
             ' the end of this branch.
             nichts_machen = True
-            telleRio_SetStatusText("Export-->PDF aktiv...[-->" & DateiName_PDF & "]")
+            iBS_SetStatusText("Export-->PDF aktiv...[-->" & DateiName_PDF & "]")
             Me.Refresh()
             ' Open a new report
             Dim pdfReport As Report = New Report()
@@ -246,7 +246,7 @@ Partial Friend Class KASSA012
             End Try
             nichts_machen = False
         End If
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         Me.Refresh()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
         If tsm_SW.Checked Then L_HOLE_SA()
@@ -310,7 +310,7 @@ Partial Friend Class KASSA012
             End If
             GLOBAL_Drive = CStr(dtKAVOR.Rows(0).Item("DRVOR"))
             ' For example, an INFO item of "H:\INFO" gives "H:\INFO\012 Stammdatenarten".
-            PROGRAMM_INFO = telleRioStr(UFModule.GetItemID(GLOBAL_Drive, "INFO")).Trim & "\012 Stammdatenarten"
+            PROGRAMM_INFO = iBSStr(UFModule.GetItemID(GLOBAL_Drive, "INFO")).Trim & "\012 Stammdatenarten"
         Catch ex As Exception
         Finally
             If Not cmd Is Nothing Then

@@ -1,29 +1,29 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Friend Class KASSA012
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel4 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel6 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel5 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel7 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel9 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel8 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel10 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel11 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel12 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel13 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents DD_KA_VERSI As CYLARIA.ENTW.telleRio.iBSuCombo
-    Friend WithEvents TELLERIOLabel14 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents DD_KA_REP As CYLARIA.ENTW.telleRio.iBSuCombo
-    Friend WithEvents TELLERIOLabel15 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents DD_KA_REIFEN As CYLARIA.ENTW.telleRio.iBSuCombo
-    Friend WithEvents TELLERIOLabel16 As CYLARIA.ENTW.telleRio.telleRioLabel
+    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel6 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel7 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel9 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel8 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel10 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel11 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel12 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel13 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DD_KA_VERSI As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents TELLERIOLabel14 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DD_KA_REP As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents TELLERIOLabel15 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents DD_KA_REIFEN As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents TELLERIOLabel16 As CYLARIA.ENTW.iBS.iBSLabel
     Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
     Friend WithEvents tsm_FAVI As ToolStripMenuItem
     Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
@@ -36,7 +36,7 @@ Partial Friend Class KASSA012
     Friend WithEvents ToolStripSeparator13 As ToolStripSeparator
     Friend WithEvents tsm_QUICKY As ToolStripMenuItem
     Friend WithEvents ToolStripSeparator17 As ToolStripSeparator
-    Friend WithEvents F1 As CYLARIA.ENTW.telleRio.telleRioButton
+    Friend WithEvents F1 As CYLARIA.ENTW.iBS.iBSButton
     Friend WithEvents tsb_EDITOR As ToolStripButton
     Friend WithEvents ToolStripSeparator14 As ToolStripSeparator
     Friend WithEvents ToolStripSeparator15 As ToolStripSeparator

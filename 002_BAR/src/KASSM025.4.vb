@@ -4,7 +4,7 @@ Imports combit.ListLabel27
 Imports GL
 
 Partial Public Class KASSM025
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 
 #Region "Locale Variablen"
@@ -140,7 +140,7 @@ Partial Public Class KASSM025
         ' Setup runs before translation so that controls filled by L_START are translated too.
         L_START()
 
-        Call telleRioTranslateControl(Me)
+        Call iBSTranslateControl(Me)
     End Sub
 
     Private Sub KASSM025_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -255,7 +255,7 @@ Partial Public Class KASSM025
         ' display colours plus L_RECHNEN on Leave.
         tl_st5.Appearance.ForeColor = FARBE_AKT_V
         tl_st5.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Stellenanzahl der Stufe 5.")
+        iBS_SetStatusText("Stellenanzahl der Stufe 5.")
     End Sub
 
     Private Sub tl_st5_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles tl_st5.KeyDown
@@ -282,7 +282,7 @@ Partial Public Class KASSM025
     Private Sub tl_st5_Leave(sender As Object, e As System.EventArgs) Handles tl_st5.Leave
         tl_st5.Appearance.ForeColor = FARBE_ANZ_V
         tl_st5.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         ' L_RECHNEN runs on every Leave, so derived values follow each field as it is left, not
         ' only on save.
         L_RECHNEN()
@@ -291,7 +291,7 @@ Partial Public Class KASSM025
     Private Sub tl_st4_Enter(sender As Object, e As System.EventArgs) Handles tl_st4.Enter
         tl_st4.Appearance.ForeColor = FARBE_AKT_V
         tl_st4.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Stellenanzahl der Stufe 4.")
+        iBS_SetStatusText("Stellenanzahl der Stufe 4.")
     End Sub
 
     Private Sub tl_st4_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles tl_st4.KeyDown
@@ -314,14 +314,14 @@ Partial Public Class KASSM025
     Private Sub tl_st4_Leave(sender As Object, e As System.EventArgs) Handles tl_st4.Leave
         tl_st4.Appearance.ForeColor = FARBE_ANZ_V
         tl_st4.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         L_RECHNEN()
     End Sub
 
     Private Sub tl_st3_Enter(sender As Object, e As System.EventArgs) Handles tl_st3.Enter
         tl_st3.Appearance.ForeColor = FARBE_AKT_V
         tl_st3.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Stellenanzahl der Stufe 3.")
+        iBS_SetStatusText("Stellenanzahl der Stufe 3.")
     End Sub
 
     Private Sub tl_st3_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles tl_st3.KeyDown
@@ -344,14 +344,14 @@ Partial Public Class KASSM025
     Private Sub tl_st3_Leave(sender As Object, e As System.EventArgs) Handles tl_st3.Leave
         tl_st3.Appearance.ForeColor = FARBE_ANZ_V
         tl_st3.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         L_RECHNEN()
     End Sub
 
     Private Sub tl_st2_Enter(sender As Object, e As System.EventArgs) Handles tl_st2.Enter
         tl_st2.Appearance.ForeColor = FARBE_AKT_V
         tl_st2.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Stellenanzahl der Stufe 2.")
+        iBS_SetStatusText("Stellenanzahl der Stufe 2.")
     End Sub
 
     Private Sub tl_st2_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles tl_st2.KeyDown
@@ -374,14 +374,14 @@ Partial Public Class KASSM025
     Private Sub tl_st2_Leave(sender As Object, e As System.EventArgs) Handles tl_st2.Leave
         tl_st2.Appearance.ForeColor = FARBE_ANZ_V
         tl_st2.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         L_RECHNEN()
     End Sub
 
     Private Sub tl_st1_Enter(sender As Object, e As System.EventArgs) Handles tl_st1.Enter
         tl_st1.Appearance.ForeColor = FARBE_AKT_V
         tl_st1.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Stellenanzahl der Stufe 1.")
+        iBS_SetStatusText("Stellenanzahl der Stufe 1.")
     End Sub
 
     Private Sub tl_st1_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles tl_st1.KeyDown
@@ -405,7 +405,7 @@ Partial Public Class KASSM025
     Private Sub tl_st1_Leave(sender As Object, e As System.EventArgs) Handles tl_st1.Leave
         tl_st1.Appearance.ForeColor = FARBE_ANZ_V
         tl_st1.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         L_RECHNEN()
         ' Grouping is only kept while level 1 has no digits. Any digit count above 0 here clears
         ' the tl grouping flag.
@@ -415,7 +415,7 @@ Partial Public Class KASSM025
     Private Sub ma_st5_Enter(sender As Object, e As System.EventArgs) Handles ma_st5.Enter
         ma_st5.Appearance.ForeColor = FARBE_AKT_V
         ma_st5.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Stellenanzahl der Stufe 5.")
+        iBS_SetStatusText("Stellenanzahl der Stufe 5.")
     End Sub
 
     Private Sub ma_st5_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles ma_st5.KeyDown
@@ -439,14 +439,14 @@ Partial Public Class KASSM025
     Private Sub ma_st5_Leave(sender As Object, e As System.EventArgs) Handles ma_st5.Leave
         ma_st5.Appearance.ForeColor = FARBE_ANZ_V
         ma_st5.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         L_RECHNEN()
     End Sub
 
     Private Sub ma_st4_Enter(sender As Object, e As System.EventArgs) Handles ma_st4.Enter
         ma_st4.Appearance.ForeColor = FARBE_AKT_V
         ma_st4.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Stellenanzahl der Stufe 4.")
+        iBS_SetStatusText("Stellenanzahl der Stufe 4.")
     End Sub
 
     Private Sub ma_st4_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles ma_st4.KeyDown
@@ -469,14 +469,14 @@ Partial Public Class KASSM025
     Private Sub ma_st4_Leave(sender As Object, e As System.EventArgs) Handles ma_st4.Leave
         ma_st4.Appearance.ForeColor = FARBE_ANZ_V
         ma_st4.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         L_RECHNEN()
     End Sub
 
     Private Sub ma_st3_Enter(sender As Object, e As System.EventArgs) Handles ma_st3.Enter
         ma_st3.Appearance.ForeColor = FARBE_AKT_V
         ma_st3.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Stellenanzahl der Stufe 3.")
+        iBS_SetStatusText("Stellenanzahl der Stufe 3.")
     End Sub
 
     Private Sub ma_st3_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles ma_st3.KeyDown
@@ -499,14 +499,14 @@ Partial Public Class KASSM025
     Private Sub ma_st3_Leave(sender As Object, e As System.EventArgs) Handles ma_st3.Leave
         ma_st3.Appearance.ForeColor = FARBE_ANZ_V
         ma_st3.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         L_RECHNEN()
     End Sub
 
     Private Sub ma_st2_Enter(sender As Object, e As System.EventArgs) Handles ma_st2.Enter
         ma_st2.Appearance.ForeColor = FARBE_AKT_V
         ma_st2.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Stellenanzahl der Stufe 2.")
+        iBS_SetStatusText("Stellenanzahl der Stufe 2.")
     End Sub
 
     Private Sub ma_st2_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles ma_st2.KeyDown
@@ -529,14 +529,14 @@ Partial Public Class KASSM025
     Private Sub ma_st2_Leave(sender As Object, e As System.EventArgs) Handles ma_st2.Leave
         ma_st2.Appearance.ForeColor = FARBE_ANZ_V
         ma_st2.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         L_RECHNEN()
     End Sub
 
     Private Sub ma_st1_Enter(sender As Object, e As System.EventArgs) Handles ma_st1.Enter
         ma_st1.Appearance.ForeColor = FARBE_AKT_V
         ma_st1.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Stellenanzahl der Stufe 1.")
+        iBS_SetStatusText("Stellenanzahl der Stufe 1.")
     End Sub
 
     Private Sub ma_st1_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles ma_st1.KeyDown
@@ -560,7 +560,7 @@ Partial Public Class KASSM025
     Private Sub ma_st1_Leave(sender As Object, e As System.EventArgs) Handles ma_st1.Leave
         ma_st1.Appearance.ForeColor = FARBE_ANZ_V
         ma_st1.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         L_RECHNEN()
         ' Same rule as for tl: a level 1 above 0 clears the ma grouping flag.
         If ma_st1.Value > 0 Then CB_MA.Checked = False
@@ -569,7 +569,7 @@ Partial Public Class KASSM025
     Private Sub ge_st5_Enter(sender As Object, e As System.EventArgs) Handles ge_st5.Enter
         ge_st5.Appearance.ForeColor = FARBE_AKT_V
         ge_st5.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Stellenanzahl der Stufe 5.")
+        iBS_SetStatusText("Stellenanzahl der Stufe 5.")
     End Sub
 
     Private Sub ge_st5_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles ge_st5.KeyDown
@@ -593,14 +593,14 @@ Partial Public Class KASSM025
     Private Sub ge_st5_Leave(sender As Object, e As System.EventArgs) Handles ge_st5.Leave
         ge_st5.Appearance.ForeColor = FARBE_ANZ_V
         ge_st5.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         L_RECHNEN()
     End Sub
 
     Private Sub ge_st4_Enter(sender As Object, e As System.EventArgs) Handles ge_st4.Enter
         ge_st4.Appearance.ForeColor = FARBE_AKT_V
         ge_st4.Appearance.BackColor = FARBE_AKT_H
-        telleRio_SetStatusText("Stellenanzahl der Stufe 4.")
+        iBS_SetStatusText("Stellenanzahl der Stufe 4.")
     End Sub
 
     Private Sub ge_st4_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles ge_st4.KeyDown
@@ -623,7 +623,7 @@ Partial Public Class KASSM025
     Private Sub ge_st4_Leave(sender As Object, e As System.EventArgs) Handles ge_st4.Leave
         ge_st4.Appearance.ForeColor = FARBE_ANZ_V
         ge_st4.Appearance.BackColor = FARBE_ANZ_H
-        telleRio_SetStatusText("")
+        iBS_SetStatusText("")
         L_RECHNEN()
     End Sub
 

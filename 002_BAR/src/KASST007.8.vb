@@ -1,5 +1,5 @@
 Partial Class KASST007
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ' ReSharper disable UnusedParameter.Local
     Private Sub F11_MouseLeave(sender As System.Object, e As System.EventArgs) Handles F11.MouseLeave

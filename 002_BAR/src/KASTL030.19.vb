@@ -1,6 +1,6 @@
 Option Explicit On
 Imports VS
-Imports Vs.ENTW.iBS.VisualStyles
+Imports CYLARIA.ENTW.iBS.VisualStyles
 Imports Infragistics
 Imports Infragistics4.Win.UltraWinGrid.ExcelExport
 Imports Infragistics4.Win.UltraWinGrid

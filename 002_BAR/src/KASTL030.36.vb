@@ -15,7 +15,7 @@ Imports Infragistics.Win.UltraWinGrid
 Imports GL.UFModule
 
 Partial Class KASTL030
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Grid"
     'KeyDown = Click bei UltraGrid

@@ -1,11 +1,11 @@
 Option Explicit On
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports tellerio.LiCo
 Imports GL
 Imports Infragistics.Win
 
 Partial Class KASTL030
-    Inherits telleRioForm
+    Inherits iBSForm
 
 
     ''' <summary>
@@ -52,12 +52,12 @@ Partial Class KASTL030
 
             For r As Integer = 0 To dtKASEKT.Rows.Count - 1
 
-                Art = telleRioStr(dtKASEKT.Rows(r)("ART")).Trim
-                Stamm = telleRioStr(dtKASEKT.Rows(r)("STAMM")).Trim
+                Art = iBSStr(dtKASEKT.Rows(r)("ART")).Trim
+                Stamm = iBSStr(dtKASEKT.Rows(r)("STAMM")).Trim
 
                 ' MAR is false only when the coefficient KOF is exactly zero. Any other value,
                 ' including a negative one, leaves it true.
-                If telleRioDec(dtKASEKT.Rows(r)("KOF")) = 0 Then
+                If iBSDec(dtKASEKT.Rows(r)("KOF")) = 0 Then
                     EKANZ.Rows(r).Cells("MAR").Value = False
                 Else
                     EKANZ.Rows(r).Cells("MAR").Value = True
@@ -78,7 +78,7 @@ Partial Class KASTL030
                 End If
 
                 If _datenblatt = False Then
-                    Dim kostenart As String = telleRioStr(dtKASEKT.Rows(r)("KA")).Trim
+                    Dim kostenart As String = iBSStr(dtKASEKT.Rows(r)("KA")).Trim
                     L_LESE_KASKOA(kostenart)
                     ' A missing cost type shows a message and stops the loop. The totals below
                     ' then cover only the elements processed before it.
@@ -103,35 +103,35 @@ Partial Class KASTL030
                         ASK()
                         Exit For
                     End If
-                    ART_TEXT = telleRioStr(dtKASKOA.Rows(0)("ART")).Trim
-                    Dim KOF As Decimal = telleRioDec(dtKASEKT.Rows(r)("KOF"))
+                    ART_TEXT = iBSStr(dtKASKOA.Rows(0)("ART")).Trim
+                    Dim KOF As Decimal = iBSDec(dtKASEKT.Rows(r)("KOF"))
                     Dim KO_MIT_STD As String = "T"
-                    If Not telleRioBool(dtKASKOA.Rows(0)("MIT_FAK")) Then
+                    If Not iBSBool(dtKASKOA.Rows(0)("MIT_FAK")) Then
                         KO_MIT_STD = "F"
                     End If
                     Dim KO_MIT_RAF As String = "T"
-                    If Not telleRioBool(dtKASKOA.Rows(0)("MIT_LEI")) Then
+                    If Not iBSBool(dtKASKOA.Rows(0)("MIT_LEI")) Then
                         KO_MIT_RAF = "F"
                     End If
-                    Dim FAK As Decimal = telleRioDec(dtKASEKT.Rows(r)("FAK"))
+                    Dim FAK As Decimal = iBSDec(dtKASEKT.Rows(r)("FAK"))
                     ' If the cost type does not use the factor or the performance value, that
                     ' value counts as 1 in the calculation.
                     If KO_MIT_STD = "F" Then
                         FAK = 1
                     End If
-                    Dim LEI As Decimal = telleRioDec(dtKASEKT.Rows(r)("LEI"))
+                    Dim LEI As Decimal = iBSDec(dtKASEKT.Rows(r)("LEI"))
                     If KO_MIT_RAF = "F" Then
                         LEI = 1
                     End If
-                    Dim ML As Decimal = telleRioDec(dtKASKOA.Rows(0)("ML"))
-                    Dim ZFAK As Decimal = telleRioDec(dtKASKOA.Rows(0)("ZFAK"))
-                    Dim BFAK As Decimal = telleRioDec(dtKASKOA.Rows(0)("BFAK"))
+                    Dim ML As Decimal = iBSDec(dtKASKOA.Rows(0)("ML"))
+                    Dim ZFAK As Decimal = iBSDec(dtKASKOA.Rows(0)("ZFAK"))
+                    Dim BFAK As Decimal = iBSDec(dtKASKOA.Rows(0)("BFAK"))
                     ' The hourly rate is the wage ML times the cost-type factor BFAK, rounded to
                     ' cents. For example, ML 40 and BFAK 1.125 give 45.00.
                     Dim _bfaT As Decimal = ML * BFAK
                     _bfaT = Math.Round(_bfaT, 2, MidpointRounding.AwayFromZero)
-                    Dim STD As Decimal = telleRioDec(dtKASEKT.Rows(r)("STD"))
-                    Dim KOS As Decimal = telleRioDec(dtKASEKT.Rows(r)("KOS"))
+                    Dim STD As Decimal = iBSDec(dtKASEKT.Rows(r)("STD"))
+                    Dim KOS As Decimal = iBSDec(dtKASEKT.Rows(r)("KOS"))
                     Dim _ep As Decimal
                     ' LEI is a divisor, so zero is treated as 1 to keep the division defined.
                     If LEI = 0 Then
@@ -175,22 +175,22 @@ Partial Class KASTL030
                             EKANZ.Rows(ekt_i).Cells("BFA").Value = BFAK.ToString("#0.000000")
                         End If
                         EKANZ.Rows(ekt_i).Cells("ART").Value = Art
-                        EKANZ.Rows(ekt_i).Cells("SNR").Value = telleRioStr(dtKASEKT.Rows(r)("STAMM")).Trim
-                        EKANZ.Rows(ekt_i).Cells("KAT").Value = telleRioStr(dtKASEKT.Rows(r)("KATALOG")).Trim
-                        EKANZ.Rows(ekt_i).Cells("BEZ").Value = telleRioStr(dtKASEKT.Rows(r)("BEZ")).Trim
-                        EKANZ.Rows(ekt_i).Cells("ME_").Value = telleRioStr(dtKASEKT.Rows(r)("ME")).Trim
-                        EKANZ.Rows(ekt_i).Cells("KA_").Value = telleRioStr(dtKASEKT.Rows(r)("KA")).Trim
+                        EKANZ.Rows(ekt_i).Cells("SNR").Value = iBSStr(dtKASEKT.Rows(r)("STAMM")).Trim
+                        EKANZ.Rows(ekt_i).Cells("KAT").Value = iBSStr(dtKASEKT.Rows(r)("KATALOG")).Trim
+                        EKANZ.Rows(ekt_i).Cells("BEZ").Value = iBSStr(dtKASEKT.Rows(r)("BEZ")).Trim
+                        EKANZ.Rows(ekt_i).Cells("ME_").Value = iBSStr(dtKASEKT.Rows(r)("ME")).Trim
+                        EKANZ.Rows(ekt_i).Cells("KA_").Value = iBSStr(dtKASEKT.Rows(r)("KA")).Trim
                         EKANZ.Rows(ekt_i).Cells("KOF").Value = KOF.ToString("#0.0000")
                         ' A coefficient of 1 or 0 is left blank in the grid.
                         If KOF = 1 Or KOF = 0 Then
                             EKANZ.Rows(ekt_i).Cells("KOF").Value = ""
                         End If
-                        EKANZ.Rows(ekt_i).Cells("RAF").Value = telleRioStr(dtKASEKT.Rows(r)("RAF")).Trim
+                        EKANZ.Rows(ekt_i).Cells("RAF").Value = iBSStr(dtKASEKT.Rows(r)("RAF")).Trim
                         ' FAK and LEI cells show the stored values, not the 1s substituted in the
                         ' calculation above.
-                        EKANZ.Rows(ekt_i).Cells("FAK").Value = telleRioDec(dtKASEKT.Rows(r)("FAK"))
-                        EKANZ.Rows(ekt_i).Cells("RAL").Value = telleRioStr(dtKASEKT.Rows(r)("RAL")).Trim
-                        EKANZ.Rows(ekt_i).Cells("LEI").Value = telleRioDec(dtKASEKT.Rows(r)("LEI"))
+                        EKANZ.Rows(ekt_i).Cells("FAK").Value = iBSDec(dtKASEKT.Rows(r)("FAK"))
+                        EKANZ.Rows(ekt_i).Cells("RAL").Value = iBSStr(dtKASEKT.Rows(r)("RAL")).Trim
+                        EKANZ.Rows(ekt_i).Cells("LEI").Value = iBSDec(dtKASEKT.Rows(r)("LEI"))
 
                         ' Advanced only after every cell of the row was set. A failure above
                         ' leaves this grid row to be reused by the next element.
@@ -281,14 +281,14 @@ Partial Class KASTL030
         ' Blank placeholder rows are skipped. A zero price is marked pink and a negative price
         ' red, so the zero prices produced by KOF = 0 show up.
         For x As Integer = 0 To EKANZ.Rows.Count - 1
-            If telleRioStr(EKANZ.Rows(x).Cells("BEZ").Value).Trim = "" And telleRioStr(EKANZ.Rows(x).Cells("KA_").Value).Trim = "" Then
+            If iBSStr(EKANZ.Rows(x).Cells("BEZ").Value).Trim = "" And iBSStr(EKANZ.Rows(x).Cells("KA_").Value).Trim = "" Then
                 Continue For
             End If
-            If telleRioDec(EKANZ.Rows(x).Cells("EP_").Value) = 0 Then
+            If iBSDec(EKANZ.Rows(x).Cells("EP_").Value) = 0 Then
                 EKANZ.Rows(x).Cells("BEZ").Appearance.BackColor = Color.Pink
                 EKANZ.Rows(x).Cells("KOF").Appearance.BackColor = Color.Pink
                 EKANZ.Rows(x).Cells("EP_").Appearance.BackColor = Color.Pink
-            ElseIf telleRioDec(EKANZ.Rows(x).Cells("EP_").Value) < 0 Then
+            ElseIf iBSDec(EKANZ.Rows(x).Cells("EP_").Value) < 0 Then
                 EKANZ.Rows(x).Cells("BEZ").Appearance.BackColor = Color.Red
                 EKANZ.Rows(x).Cells("KOF").Appearance.BackColor = Color.Red
                 EKANZ.Rows(x).Cells("EP_").Appearance.BackColor = Color.Red
@@ -362,17 +362,17 @@ Partial Class KASTL030
             Dim VLI As New ValueListItem
             For i1 As Integer = 0 To dtKASSDA_EKT.Rows.Count - 1
                 With EKANZ.DisplayLayout.ValueLists("art").ValueListItems
-                    Dim _n As String = telleRioStr(dtKASSDA_EKT.Rows(i1)("NUMMER")).Trim
-                    Dim _b As String = telleRioStr(dtKASSDA_EKT.Rows(i1)("BEZ")).Trim
+                    Dim _n As String = iBSStr(dtKASSDA_EKT.Rows(i1)("NUMMER")).Trim
+                    Dim _b As String = iBSStr(dtKASSDA_EKT.Rows(i1)("BEZ")).Trim
                     .Add(_n, _n & "-" & _b)
                     ' art_g and art_l take the first number of their table. art_m takes the first
                     ' material number, but the number "M" wins if present.
-                    If telleRioStr(dtKASSDA_EKT.Rows(i1)("TABELLE")).Trim = "G" Then
+                    If iBSStr(dtKASSDA_EKT.Rows(i1)("TABELLE")).Trim = "G" Then
                         If art_g = "" Then art_g = _n
-                    ElseIf telleRioStr(dtKASSDA_EKT.Rows(i1)("TABELLE")).Trim = "M" Then
+                    ElseIf iBSStr(dtKASSDA_EKT.Rows(i1)("TABELLE")).Trim = "M" Then
                         If art_m = "" Then art_m = _n
                         If _n = "M" Then art_m = _n
-                    ElseIf telleRioStr(dtKASSDA_EKT.Rows(i1)("TABELLE")).Trim = "L" Then
+                    ElseIf iBSStr(dtKASSDA_EKT.Rows(i1)("TABELLE")).Trim = "L" Then
                         If art_l = "" Then art_l = _n
                     End If
                 End With
@@ -383,7 +383,7 @@ Partial Class KASTL030
             Dim VLIka As New ValueListItem
             For i2 As Integer = 0 To dtKASKOA_EKT.Rows.Count - 1
                 With EKANZ.DisplayLayout.ValueLists("ka_").ValueListItems
-                    .Add(telleRioStr(dtKASKOA_EKT.Rows(i2)("NUMMER")).Trim, telleRioStr(dtKASKOA_EKT.Rows(i2)("NUMMER")).Trim & "-" & telleRioStr(dtKASKOA_EKT.Rows(i2)("KBEZ")).Trim)
+                    .Add(iBSStr(dtKASKOA_EKT.Rows(i2)("NUMMER")).Trim, iBSStr(dtKASKOA_EKT.Rows(i2)("NUMMER")).Trim & "-" & iBSStr(dtKASKOA_EKT.Rows(i2)("KBEZ")).Trim)
                 End With
             Next
 

@@ -23,7 +23,7 @@ Public Class rechenFunctionen
     ''' </summary>
     Public Function rad(ByRef v As Double) As Double
 
-        grad = Cls_tellerio_global.gl_grad
+        grad = Cls_ibs_global.gl_grad
 
         Select Case grad
 
@@ -46,7 +46,7 @@ Public Class rechenFunctionen
     ''' </summary>
     Public Function bogen_winkel(ByRef bw As Double) As Double
 
-        grad = Cls_tellerio_global.gl_grad
+        grad = Cls_ibs_global.gl_grad
 
         Select Case grad
 

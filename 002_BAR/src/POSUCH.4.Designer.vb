@@ -1,5 +1,5 @@
 Partial Class POSUCH
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Friend WithEvents tsm_FAVI As ToolStripMenuItem
     Friend WithEvents ToolStripSeparator26 As ToolStripSeparator

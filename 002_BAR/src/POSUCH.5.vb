@@ -17,7 +17,7 @@ Imports Infragistics.Win.UltraWinToolTip
 Imports System.Data.OleDb
 
 Partial Public Class POSUCH
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 
     Private Sub L_SUMME()
@@ -29,7 +29,7 @@ Partial Public Class POSUCH
             Try
                 ' Rows with a DRST value and the ***gesamt total rows are never counted, so their
                 ' marks are cleared before counting.
-                If rowX.Cells("MARK").Value = True And telleRioStr(rowX.Cells("DRST").Value).Trim <> "" Then
+                If rowX.Cells("MARK").Value = True And GL.GLModule.iBSStr(rowX.Cells("DRST").Value).Trim <> "" Then
                     rowX.Cells("MARK").Value = False
                 End If
                 If rowX.Cells("KURZ").Text.ToLower.IndexOf("***gesamt") >= 0 Then
@@ -71,11 +71,11 @@ Partial Public Class POSUCH
                 If rowX.Cells("MARK").Value = True Then
                     Try
 
-                        Dec2 = Dec2 + telleRioDec(rowX.Cells("GPLV").Value)
-                        Dec3 = Dec3 + telleRioDec(rowX.Cells("GEST").Value)
+                        Dec2 = Dec2 + GL.GLModule.iBSDec(rowX.Cells("GPLV").Value)
+                        Dec3 = Dec3 + GL.GLModule.iBSDec(rowX.Cells("GEST").Value)
                         ' Fixed-price amount is unit price times quantity, e.g. EPZI 10 and LVME
                         ' 100 add 1000.
-                        Dec4 = Dec4 + telleRioDec(rowX.Cells("EPZI").Value) * telleRioDec(rowX.Cells("LVME").Value)
+                        Dec4 = Dec4 + GL.GLModule.iBSDec(rowX.Cells("EPZI").Value) * GL.GLModule.iBSDec(rowX.Cells("LVME").Value)
 
                     Catch ex As Exception
                     Finally
@@ -146,7 +146,7 @@ Partial Public Class POSUCH
         ' The form is shown and repainted first so the status text is visible while the data
         ' loads.
         Show()
-        telleRio_StatusStrip.Text = "Programmaktivierung..."
+        iBS_StatusStrip.Text = "Programmaktivierung..."
         Refresh()
 
         Call START_INI()
@@ -334,8 +334,8 @@ Partial Public Class POSUCH
         End Try
 
         ' Only the first matching row is used.
-        _tfa = telleRioDec(dtKABTL.Rows(0).Item("FAK"))
-        _tle = telleRioDec(dtKABTL.Rows(0).Item("LEI"))
+        _tfa = GL.GLModule.iBSDec(dtKABTL.Rows(0).Item("FAK"))
+        _tle = GL.GLModule.iBSDec(dtKABTL.Rows(0).Item("LEI"))
 
 
     End Sub
@@ -368,9 +368,9 @@ Partial Public Class POSUCH
         ' Heights set while the grid is built during startup are ignored.
         If StartMerker Then Exit Sub
 
-        ozanz_zh = telleRioInt(OZANZ.ActiveRow.Height)
+        ozanz_zh = GL.GLModule.iBSInt(OZANZ.ActiveRow.Height)
 
-        telleRio_SetStatusText(ozanz_zh)
+        iBS_SetStatusText(ozanz_zh)
         Call L_OZANZ_FONT()
 
     End Sub
@@ -420,7 +420,7 @@ Partial Public Class POSUCH
         Try
             lstr = CStr(OZANZ.ActiveRow.Cells("KURZ").Value)
             lstr = lstr.Replace(vbCrLf, " ")
-            telleRio_SetStatusText(lstr)
+            iBS_SetStatusText(lstr)
         Catch ex As Exception
             Dim myST As New System.Diagnostics.StackTrace()
             Dim myFehler As New Fehlermeldung(myST, ex)

@@ -1,9 +1,9 @@
 Imports GL
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 
 Partial Public Class QUICKY
 
-    Inherits telleRioForm
+    Inherits iBSForm
 
 #Region "Data"
 

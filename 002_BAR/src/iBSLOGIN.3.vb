@@ -23,7 +23,7 @@ Imports GL
 #End Region ' Imports
 
 Partial Public Class iBSLOGIN
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' USER als Eingabe
@@ -199,7 +199,7 @@ Partial Public Class iBSLOGIN
                 blnKeinModulZugeordnet = True
             End If
 
-            If telleRioStr(UFModule.GetItemID(STRDATENFIRMA, "ALF")).Trim = "F" Then blnKeinModulZugeordnet = False
+            If iBSStr(UFModule.GetItemID(STRDATENFIRMA, "ALF")).Trim = "F" Then blnKeinModulZugeordnet = False
 
         Catch ex As Exception
             Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False)
@@ -253,7 +253,7 @@ Partial Public Class iBSLOGIN
                 CB_HOE.Visible = True
                 CB_111.Visible = True
                 ' The ALF checkbox is offered only when the user's record sets ALF to "T".
-                If telleRioStr(UFModule.GetItemID(STRDATEN, "ALF")).Trim = "T" Then CB_ALF.Visible = True
+                If iBSStr(UFModule.GetItemID(STRDATEN, "ALF")).Trim = "T" Then CB_ALF.Visible = True
                 CB_PFO.Visible = True
             End If
             '-------------------------------------------------------
@@ -262,26 +262,26 @@ Partial Public Class iBSLOGIN
             Thread.Sleep(1)
             ' Assigned fresh from V01. V02 to V20 are then appended, each trimmed and with no
             ' separator, so "A", "", "BC" give "ABC".
-            BAR_Global.VerboteneVarianten = telleRioStr(UFModule.GetItemID(STRDATEN, "V01")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V02")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V03")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V04")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V05")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V06")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V07")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V08")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V09")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V10")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V11")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V12")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V13")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V14")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V15")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V16")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V17")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V18")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V19")).Trim
-            BAR_Global.VerboteneVarianten += telleRioStr(UFModule.GetItemID(STRDATEN, "V20")).Trim
+            BAR_Global.VerboteneVarianten = iBSStr(UFModule.GetItemID(STRDATEN, "V01")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V02")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V03")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V04")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V05")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V06")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V07")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V08")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V09")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V10")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V11")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V12")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V13")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V14")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V15")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V16")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V17")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V18")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V19")).Trim
+            BAR_Global.VerboteneVarianten += iBSStr(UFModule.GetItemID(STRDATEN, "V20")).Trim
         Catch ex As Exception
             Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False)
         Finally
@@ -312,7 +312,7 @@ Partial Public Class iBSLOGIN
                 ' an empty value sets the default. The same holds for F7Farbe (default LightCoral)
                 ' and F8Farbe (default LightGreen). With no KABPR111 record, none of the three is
                 ' touched.
-                Select Case telleRioStr(UFModule.GetItemID(STRDATEN, "HeaderFarbe")).Trim
+                Select Case iBSStr(UFModule.GetItemID(STRDATEN, "HeaderFarbe")).Trim
                     Case "PeachPuff" : BAR_Global.HeaderFarbe = Color.PeachPuff
                     Case "Firebrick" : BAR_Global.HeaderFarbe = Color.Firebrick
                     Case "LightBlue" : BAR_Global.HeaderFarbe = Color.LightBlue
@@ -334,7 +334,7 @@ Partial Public Class iBSLOGIN
                     Case "MintCream" : BAR_Global.HeaderFarbe = Color.MintCream
                     Case "" : BAR_Global.HeaderFarbe = Color.PeachPuff
                 End Select
-                Select Case telleRioStr(UFModule.GetItemID(STRDATEN, "F7Farbe")).Trim
+                Select Case iBSStr(UFModule.GetItemID(STRDATEN, "F7Farbe")).Trim
                     Case "Firebrick" : BAR_Global.F7Farbe = Color.Firebrick
                     Case "LightCoral" : BAR_Global.F7Farbe = Color.LightCoral
                     Case "LightCyan" : BAR_Global.F7Farbe = Color.LightCyan
@@ -345,7 +345,7 @@ Partial Public Class iBSLOGIN
                     Case "MintCream" : BAR_Global.F7Farbe = Color.MintCream
                     Case "" : BAR_Global.F7Farbe = Color.LightCoral
                 End Select
-                Select Case telleRioStr(UFModule.GetItemID(STRDATEN, "F8Farbe")).Trim
+                Select Case iBSStr(UFModule.GetItemID(STRDATEN, "F8Farbe")).Trim
                     Case "Yellow" : BAR_Global.F8Farbe = Color.Yellow
                     Case "LightYellow" : BAR_Global.F8Farbe = Color.LightYellow
                     Case "Green" : BAR_Global.F8Farbe = Color.Green
@@ -363,13 +363,13 @@ Partial Public Class iBSLOGIN
             End If
             ' When no KABPR111 record exists, STRDATEN is still empty here, so the sound settings
             ' are read from an empty string.
-            BAR_Global.TonProgrammEnde = telleRioStr(UFModule.GetItemID(STRDATEN, "TON_ENDE"))
-            BAR_Global.TonLogin = telleRioStr(UFModule.GetItemID(STRDATEN, "TON_LOGIN"))
-            BAR_Global.TonProgrammFavorit = telleRioStr(UFModule.GetItemID(STRDATEN, "TON_PROFAV"))
+            BAR_Global.TonProgrammEnde = iBSStr(UFModule.GetItemID(STRDATEN, "TON_ENDE"))
+            BAR_Global.TonLogin = iBSStr(UFModule.GetItemID(STRDATEN, "TON_LOGIN"))
+            BAR_Global.TonProgrammFavorit = iBSStr(UFModule.GetItemID(STRDATEN, "TON_PROFAV"))
             ' Unlike the values above, this one is not trimmed. Case Else maps any unlisted or
             ' padded name to Microsoft Sans Serif, so FTAfx only ever holds one of these eight
             ' fonts.
-            Select Case telleRioStr(UFModule.GetItemID(STRDATEN, "FTA"))
+            Select Case iBSStr(UFModule.GetItemID(STRDATEN, "FTA"))
                 Case "Microsoft Sans Serif" : BAR_Global.FTAfx = "Microsoft Sans Serif"
                 Case "Broadway" : BAR_Global.FTAfx = "Broadway"
                 Case "Comic Sans MS" : BAR_Global.FTAfx = "Comic Sans MS"
@@ -428,11 +428,11 @@ Partial Public Class iBSLOGIN
             Catch ex As Exception
             End Try
             ' Only "T" turns sound off. An empty or any other value leaves it on.
-            If telleRioStr(UFModule.GetItemID(STRDATENBENUTZER, "TON_AUS")).Trim = "" Then
+            If iBSStr(UFModule.GetItemID(STRDATENBENUTZER, "TON_AUS")).Trim = "" Then
                 Me.CB_SOUND_ON.Checked = True
                 BAR_Global.SoundOnOff = True
             Else
-                If telleRioStr(UFModule.GetItemID(STRDATENBENUTZER, "TON_AUS")).Trim = "T" Then
+                If iBSStr(UFModule.GetItemID(STRDATENBENUTZER, "TON_AUS")).Trim = "T" Then
                     Me.CB_SOUND_ON.Checked = False
                     BAR_Global.SoundOnOff = False
                 Else
@@ -441,10 +441,10 @@ Partial Public Class iBSLOGIN
                 End If
             End If
             ' Empty and "T" both mean True. Any other value means False.
-            If telleRioStr(UFModule.GetItemID(STRDATENBENUTZER, "UPB_WIN")).Trim = "" Then
+            If iBSStr(UFModule.GetItemID(STRDATENBENUTZER, "UPB_WIN")).Trim = "" Then
                 BAR_Global.UPB_WiN = True
             Else
-                If telleRioStr(UFModule.GetItemID(STRDATENBENUTZER, "UPB_WIN")).Trim = "T" Then
+                If iBSStr(UFModule.GetItemID(STRDATENBENUTZER, "UPB_WIN")).Trim = "T" Then
                     BAR_Global.UPB_WiN = True
                 Else
                     BAR_Global.UPB_WiN = False
@@ -452,8 +452,8 @@ Partial Public Class iBSLOGIN
             End If
             ' Each component must be between 0 and 255, otherwise Color.FromArgb throws. With no
             ' Try here, that ends the method.
-            BAR_Global.UPB_FARBE_V = Color.FromArgb(255, telleRioInt(UFModule.GetItemID(STRDATENBENUTZER, "UPB_FARBE_VR")), telleRioInt(UFModule.GetItemID(STRDATENBENUTZER, "UPB_FARBE_VG")), telleRioInt(UFModule.GetItemID(STRDATENBENUTZER, "UPB_FARBE_VB")))
-            BAR_Global.UPB_FARBE_H = Color.FromArgb(255, telleRioInt(UFModule.GetItemID(STRDATENBENUTZER, "UPB_FARBE_HR")), telleRioInt(UFModule.GetItemID(STRDATENBENUTZER, "UPB_FARBE_HG")), telleRioInt(UFModule.GetItemID(STRDATENBENUTZER, "UPB_FARBE_HB")))
+            BAR_Global.UPB_FARBE_V = Color.FromArgb(255, iBSInt(UFModule.GetItemID(STRDATENBENUTZER, "UPB_FARBE_VR")), iBSInt(UFModule.GetItemID(STRDATENBENUTZER, "UPB_FARBE_VG")), iBSInt(UFModule.GetItemID(STRDATENBENUTZER, "UPB_FARBE_VB")))
+            BAR_Global.UPB_FARBE_H = Color.FromArgb(255, iBSInt(UFModule.GetItemID(STRDATENBENUTZER, "UPB_FARBE_HR")), iBSInt(UFModule.GetItemID(STRDATENBENUTZER, "UPB_FARBE_HG")), iBSInt(UFModule.GetItemID(STRDATENBENUTZER, "UPB_FARBE_HB")))
 
         End If
 
@@ -503,7 +503,7 @@ Partial Public Class iBSLOGIN
             End If
             '*****************************
 
-            If telleRioStr(UFModule.GetItemID(STRDATENBENUTZER, "CB_ALF")).Trim = "T" Then Me.CB_ALF.Checked = True : BAR_Global.StandardMenue = "ALF"
+            If iBSStr(UFModule.GetItemID(STRDATENBENUTZER, "CB_ALF")).Trim = "T" Then Me.CB_ALF.Checked = True : BAR_Global.StandardMenue = "ALF"
             ' Disables ALF whenever the company record sets ALF to "F", even if the user's own
             ' setting checked it above.
             If blnKeinModulZugeordnet = False Then
@@ -511,9 +511,9 @@ Partial Public Class iBSLOGIN
                 Me.CB_ALF.Text = "Nicht aktiviert: ALF"
                 Me.CB_ALF.Enabled = False
             End If
-            If telleRioStr(UFModule.GetItemID(STRDATENBENUTZER, "CB_BAR")).Trim = "T" Then Me.CB_111.Checked = True : BAR_Global.StandardMenue = "111"
-            If telleRioStr(UFModule.GetItemID(STRDATENBENUTZER, "CB_HOE")).Trim = "T" Then Me.CB_HOE.Checked = True : BAR_Global.StandardMenue = "HOE"
-            If telleRioStr(UFModule.GetItemID(STRDATENBENUTZER, "CB_PFO")).Trim = "T" Then Me.CB_PFO.Checked = True : BAR_Global.StandardMenue = "PFO"
+            If iBSStr(UFModule.GetItemID(STRDATENBENUTZER, "CB_BAR")).Trim = "T" Then Me.CB_111.Checked = True : BAR_Global.StandardMenue = "111"
+            If iBSStr(UFModule.GetItemID(STRDATENBENUTZER, "CB_HOE")).Trim = "T" Then Me.CB_HOE.Checked = True : BAR_Global.StandardMenue = "HOE"
+            If iBSStr(UFModule.GetItemID(STRDATENBENUTZER, "CB_PFO")).Trim = "T" Then Me.CB_PFO.Checked = True : BAR_Global.StandardMenue = "PFO"
 
             ' With no module chosen, 111 is the fallback.
             If CB_111.Checked = False And CB_HOE.Checked = False And CB_ALF.Checked = False And CB_PFO.Checked = False Then

@@ -229,9 +229,9 @@ Partial Public Class iBSMENU
             End If
         End If
 
-        Dim finfo As GL.iBSGlobal
+        Dim finfo As GL.telleRioGlobal
         If keyData = Keys.F1 Then
-            finfo = New GL.iBSGlobal()
+            finfo = New GL.telleRioGlobal()
             finfo.HilfeAufrufen(AppVar.KA_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.Escape Or keyData = Keys.F7 Then

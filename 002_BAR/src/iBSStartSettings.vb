@@ -65,7 +65,7 @@ Public MustInherit Class iBSStartSettings
         App.cnnStrgDBIBS = "uid=" & App.DBIBS_USER + ";" & "dsn=" & App.DBIBS_DSN + ";" & "pwd=" & App.DBIBS_PWD
         App.cnnStrgKAIBS = "uid=" & App.KAIBS_USER + ";" & "dsn=" & App.KAIBS_DSN + ";" & "pwd=" & App.KAIBS_PWD
 
-        Dim glb As New GL.iBSGlobal
+        Dim glb As New GL.telleRioGlobal
         If Not glb.NLS_LANG_ok(App.cnnStrgDBIBS, "DBIBS", App.DBIBS_DBTYP) Then
             Exit Sub
         End If
@@ -240,7 +240,7 @@ Public MustInherit Class iBSStartSettings
             If DLG.ShowDialog = Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
             End If
-            lngAdanmeld = VerwalteADANMELD.iBSAnmeldung()
+            lngAdanmeld = VerwalteADANMELD.telleRioAnmeldung()
         Else
             GL.iBSVariable.GLDLLVar.MitMenueProgramm = False
         End If
@@ -666,7 +666,7 @@ Public MustInherit Class iBSStartSettings
 
         '***Abmelden
         If lngAdanmeld > 0 Then
-            VerwalteADANMELD.iBSAbmeldung(lngAdanmeld)
+            VerwalteADANMELD.telleRioAbmeldung(lngAdanmeld)
         End If
 
         ' This removes the user's BARSTART rows from KAVOR. Errors are ignored. Any earlier Exit

@@ -57,7 +57,7 @@ Module Bebu
             ' structure does not report old values.
             ue_KostenstellenDaten.Init()
 
-            cnnLaDBIBS = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            cnnLaDBIBS = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             cnnLaDBIBS.Open()
 
             cmd = New OdbcCommand
@@ -92,9 +92,9 @@ Module Bebu
 
             ' TrimEnd keeps this value comparable with the trimmed BAUFNR entry below. Otherwise
             ' padded database values would never match.
-            ue_KostenstellenDaten.Bauleiter = telleRioStr(dt.Rows(0)("BAUF")).TrimEnd
-            ue_KostenstellenDaten.BauleiterName = telleRioStr(dt.Rows(0)("XBAUF_TEXT"))
-            ue_KostenstellenDaten.BauleiterEmail = telleRioStr(dt.Rows(0)("XBAUF_EMAIL"))
+            ue_KostenstellenDaten.Bauleiter = iBSStr(dt.Rows(0)("BAUF")).TrimEnd
+            ue_KostenstellenDaten.BauleiterName = iBSStr(dt.Rows(0)("XBAUF_TEXT"))
+            ue_KostenstellenDaten.BauleiterEmail = iBSStr(dt.Rows(0)("XBAUF_EMAIL"))
 
             dt.Dispose()
             da.Dispose()
@@ -103,7 +103,7 @@ Module Bebu
             ' Only for this customer code are name, e-mail, phone and fax taken from user
             ' defaults. The first BBPARAM row whose BAUFNR entry in DATEN equals the cost center's
             ' BAUF wins. If no row matches, the BBTEXTE values from the first query stay.
-            If telleRioVariable.GLDLLVar.KundenKuerzel = "TELVOMEX+DALMEVIA" Then
+            If iBSVariable.GLDLLVar.KundenKuerzel = "TELVOMEX+DALMEVIA" Then
 
                 cmd = New OdbcCommand
                 cmd.Connection = cnnLaDBIBS
@@ -127,15 +127,15 @@ Module Bebu
 
                     ' Users without an e-mail address are skipped, so their entry never replaces
                     ' the BBTEXTE data.
-                    If telleRioStr(cmdReader("BEARBEITER_EMAIL")).Trim = "" Then Continue While
+                    If iBSStr(cmdReader("BEARBEITER_EMAIL")).Trim = "" Then Continue While
 
-                    Dim xKST = GetItemID(telleRioStr(cmdReader("DATEN")), "BAUFNR").Trim
+                    Dim xKST = GetItemID(iBSStr(cmdReader("DATEN")), "BAUFNR").Trim
                     If xKST <> "" Then
                         If xKST = ue_KostenstellenDaten.Bauleiter Then
-                            ue_KostenstellenDaten.BauleiterName = telleRioStr(cmdReader("ADUSER_NAME"))
-                            ue_KostenstellenDaten.BauleiterEmail = telleRioStr(cmdReader("BEARBEITER_EMAIL"))
-                            ue_KostenstellenDaten.BauleiterTelefon = telleRioStr(cmdReader("BEARBEITER_TELEFON"))
-                            ue_KostenstellenDaten.BauleiterTelefax = telleRioStr(cmdReader("BEARBEITER_FAX"))
+                            ue_KostenstellenDaten.BauleiterName = iBSStr(cmdReader("ADUSER_NAME"))
+                            ue_KostenstellenDaten.BauleiterEmail = iBSStr(cmdReader("BEARBEITER_EMAIL"))
+                            ue_KostenstellenDaten.BauleiterTelefon = iBSStr(cmdReader("BEARBEITER_TELEFON"))
+                            ue_KostenstellenDaten.BauleiterTelefax = iBSStr(cmdReader("BEARBEITER_FAX"))
                             Exit While
                         End If
                     End If
@@ -217,7 +217,7 @@ Module Bebu
                 Return False
             End If
 
-            cnnLaDBIBS = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            cnnLaDBIBS = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             cnnLaDBIBS.Open()
 
             cmd = New OdbcCommand
@@ -275,9 +275,9 @@ Module Bebu
             NewKST.Item("SDS_CONTROLLING") = "J"
             NewKST.Item("OBJEKT_NR_FA000") = 0
             NewKST.Item("OBJEKT_NR_FAXXX") = 0
-            NewKST.Item("USER_ANL") = telleRioVariable.GLDLLVar.Benutzer
+            NewKST.Item("USER_ANL") = iBSVariable.GLDLLVar.Benutzer
             NewKST.Item("DAT_ANL") = myNow
-            NewKST.Item("USER_AEND") = telleRioVariable.GLDLLVar.Benutzer
+            NewKST.Item("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
             NewKST.Item("DAT_AEND") = myNow
 
             dt.Rows.Add(NewKST)

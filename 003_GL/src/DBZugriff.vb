@@ -15,7 +15,7 @@ Public Module DBZugriff
                                      ByVal ue_FeldName As String, _
                                      ByVal ue_TrueFalse As Boolean)
         Try
-            If telleRioVariable.GLDLLVar.DBIBS_DBTYP = "MSS" Then
+            If iBSVariable.GLDLLVar.DBIBS_DBTYP = "MSS" Then
                 ue_cmd.Parameters.Add(ue_FeldName, OdbcType.Bit).Value = ue_TrueFalse
             Else
                 If ue_TrueFalse Then
@@ -48,7 +48,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT ADFAUSER.BENUTZER, " & _
@@ -91,7 +91,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT ADFAUSER.FIRMA, " & _
@@ -131,7 +131,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT * " & _
@@ -172,7 +172,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT * FROM ADUSER"
@@ -200,7 +200,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
 
@@ -238,7 +238,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT * " & _
@@ -276,7 +276,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT BBKSTK.*, BBT_BAUF.TEXT AS BAUF_TEXT " & _
@@ -319,7 +319,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT FIPERS.*, " & _
@@ -370,30 +370,30 @@ Public Module DBZugriff
         Try
 
 
-            vbd = New Odbc.OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            vbd = New Odbc.OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             cmd.Connection = vbd
             cmd.CommandText = "SELECT FIRMA_VERBUND,KTO_VERBUND " &
                               "FROM FIPERS " &
                                "WHERE FIRMA = ? AND KTOA = ? AND KTO = ?"
-            cmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = GLModule.telleRioInt(ue_FIRMA)
-            cmd.Parameters.Add("KTOA", Odbc.OdbcType.Char).Value = GLModule.telleRioStr(ue_KTOA)
-            cmd.Parameters.Add("KTO", Odbc.OdbcType.Numeric).Value = GLModule.telleRioLng(ue_KTO)
+            cmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = GLModule.iBSInt(ue_FIRMA)
+            cmd.Parameters.Add("KTOA", Odbc.OdbcType.Char).Value = GLModule.iBSStr(ue_KTOA)
+            cmd.Parameters.Add("KTO", Odbc.OdbcType.Numeric).Value = GLModule.iBSLng(ue_KTO)
             cmd.CommandType = CommandType.Text
             Dim dt As New DataTable
             Dim lAdapter As New Odbc.OdbcDataAdapter
             lAdapter.SelectCommand = cmd
             ' Fill opens and closes the connection by itself. Zero rows means the account has
             ' no FIPERS record and so nothing to link, and dt.Rows(0) below is never reached.
-            If GLModule.telleRioInt(lAdapter.Fill(dt)) = 0 Then
+            If GLModule.iBSInt(lAdapter.Fill(dt)) = 0 Then
                 Return False
             End If
             'ACHTUNG: Hier wird der KTOA des gegenüberliegenden Buchungssatzes gebraucht:
-            Dim strKtoARechnungsbuchung As String = GLModule.telleRioStr(ue_KTOA).Trim.ToUpper()
+            Dim strKtoARechnungsbuchung As String = GLModule.iBSStr(ue_KTOA).Trim.ToUpper()
             ' The linked record sits on the opposite side of the posting, so the account type
             ' is swapped: D and K trade places, as do DA and KA. Any other value is used
             ' trimmed and upper-cased as it stands. Example: " d " becomes "K", " x " becomes
             ' "X".
-            Select Case GLModule.telleRioStr(ue_KTOA).Trim.ToUpper()
+            Select Case GLModule.iBSStr(ue_KTOA).Trim.ToUpper()
                 Case "D"
                     strKtoARechnungsbuchung = "K"
                 Case "DA"
@@ -413,18 +413,18 @@ Public Module DBZugriff
             cmd.Connection = vbd
 
             cmd.CommandText = "SELECT count(*) FROM FIPERS WHERE FIRMA = ? AND KTOA = ? AND KTO = ?"
-            cmd.Parameters.Add("FIRMA", OdbcType.Numeric).Value = GLModule.telleRioInt(drVERBUND("FIRMA_VERBUND"))
+            cmd.Parameters.Add("FIRMA", OdbcType.Numeric).Value = GLModule.iBSInt(drVERBUND("FIRMA_VERBUND"))
             cmd.Parameters.Add("KTOA", OdbcType.Char).Value = strKtoARechnungsbuchung
-            cmd.Parameters.Add("KTO", OdbcType.Numeric).Value = GLModule.telleRioLng(drVERBUND("KTO_VERBUND"))
+            cmd.Parameters.Add("KTO", OdbcType.Numeric).Value = GLModule.iBSLng(drVERBUND("KTO_VERBUND"))
             cmd.CommandType = CommandType.Text
             ' Exactly one match is required. Zero or several matching records leave the
             ' arguments untouched and return False. Example: FIRMA 10, KTOA "D", KTO 4711 with
             ' FIRMA_VERBUND 20 and KTO_VERBUND 700 becomes FIRMA 20, KTOA "K", KTO 700,
             ' provided FIPERS holds one such row in company 20.
-            If GLModule.telleRioInt(cmd.ExecuteScalar()) = 1 Then 'Also gibt es die Buchungssatzposition auch auf der verbundenen Firma
-                ue_FIRMA = GLModule.telleRioInt(drVERBUND("FIRMA_VERBUND"))
+            If GLModule.iBSInt(cmd.ExecuteScalar()) = 1 Then 'Also gibt es die Buchungssatzposition auch auf der verbundenen Firma
+                ue_FIRMA = GLModule.iBSInt(drVERBUND("FIRMA_VERBUND"))
                 ue_KTOA = strKtoARechnungsbuchung
-                ue_KTO = GLModule.telleRioLng(drVERBUND("KTO_VERBUND"))
+                ue_KTO = GLModule.iBSLng(drVERBUND("KTO_VERBUND"))
                 Return True
             Else
                 Return False
@@ -456,7 +456,7 @@ Public Module DBZugriff
         Dim cmd As Odbc.OdbcCommand = Nothing
 
         Try
-            vbd = New Odbc.OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            vbd = New Odbc.OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             cmd = New Odbc.OdbcCommand
             cmd.Connection = vbd
 
@@ -475,7 +475,7 @@ Public Module DBZugriff
             cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = ue_FIRMA
             cmd.Parameters.Add("KTOA", OdbcType.VarChar).Value = ue_KTOA
             cmd.Parameters.Add("KTO", OdbcType.Numeric).Value = ue_KTO
-            Return telleRioLng(cmd.ExecuteScalar())
+            Return iBSLng(cmd.ExecuteScalar())
 
         Catch ex As Exception
             Return 0
@@ -499,7 +499,7 @@ Public Module DBZugriff
         Dim lvbd As OdbcConnection = Nothing
         Try
 
-            lvbd = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            lvbd = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             ' 1 is ConnectionState.Open. Because the connection is opened here, Fill leaves it
             ' open, and the Dispose in Finally closes it.
             If lvbd.State <> 1 Then lvbd.Open()
@@ -507,12 +507,12 @@ Public Module DBZugriff
 
 
             vcmd.CommandText = "SELECT * FROM FIEINMAL_FIRECHBU WHERE FIRMA = ? "
-            vcmd.Parameters.Add("FIRMA", OdbcType.Int).Value = GLModule.telleRioInt(ue_FIRMA)
+            vcmd.Parameters.Add("FIRMA", OdbcType.Int).Value = GLModule.iBSInt(ue_FIRMA)
             vcmd.CommandType = CommandType.Text
             Dim dt As New DataTable
             Dim lAdapter As New Odbc.OdbcDataAdapter
             lAdapter.SelectCommand = vcmd
-            If GLModule.telleRioInt(lAdapter.Fill(dt)) = 0 Then
+            If GLModule.iBSInt(lAdapter.Fill(dt)) = 0 Then
                 Return Nothing
             End If
             Return dt
@@ -536,15 +536,15 @@ Public Module DBZugriff
         Dim lvbd As OdbcConnection = Nothing
         Try
 
-            lvbd = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            lvbd = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             If lvbd.State <> 1 Then lvbd.Open()
             vcmd.Connection = lvbd
 
             vcmd.CommandText = "SELECT * FROM FIEINMAL_FIRECHBU " &
                        " WHERE FIRMA = ? " &
                        " AND ART = ? "
-            vcmd.Parameters.Add("FIRMA", OdbcType.Int).Value = GLModule.telleRioInt(ue_FIRMA)
-            vcmd.Parameters.Add("ART", OdbcType.VarChar).Value = GLModule.telleRioStr(ue_ART)
+            vcmd.Parameters.Add("FIRMA", OdbcType.Int).Value = GLModule.iBSInt(ue_FIRMA)
+            vcmd.Parameters.Add("ART", OdbcType.VarChar).Value = GLModule.iBSStr(ue_ART)
 
             vcmd.CommandType = CommandType.Text
 
@@ -552,7 +552,7 @@ Public Module DBZugriff
             Dim lAdapter As New Odbc.OdbcDataAdapter
             lAdapter.SelectCommand = vcmd
 
-            If GLModule.telleRioInt(lAdapter.Fill(dt)) = 0 Then
+            If GLModule.iBSInt(lAdapter.Fill(dt)) = 0 Then
                 Return Nothing
             End If
 
@@ -576,7 +576,7 @@ Public Module DBZugriff
         Dim lvbd As OdbcConnection = Nothing
         Try
 
-            lvbd = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            lvbd = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             If lvbd.State <> 1 Then lvbd.Open()
             vcmd.Connection = lvbd
 
@@ -585,14 +585,14 @@ Public Module DBZugriff
                                " AND ART = ? " &
                                " AND KEY_FIEINMAL = ? " &
                                " ORDER BY LFDNR"
-            vcmd.Parameters.Add("FIRMA", OdbcType.Numeric).Value = GLModule.telleRioInt(ue_FIRMA)
-            vcmd.Parameters.Add("ART", OdbcType.VarChar).Value = GLModule.telleRioStr(ue_ART)
-            vcmd.Parameters.Add("KEY_FIEINMAL", OdbcType.Numeric).Value = GLModule.telleRioLng(ue_KEY_FIEINMAL)
+            vcmd.Parameters.Add("FIRMA", OdbcType.Numeric).Value = GLModule.iBSInt(ue_FIRMA)
+            vcmd.Parameters.Add("ART", OdbcType.VarChar).Value = GLModule.iBSStr(ue_ART)
+            vcmd.Parameters.Add("KEY_FIEINMAL", OdbcType.Numeric).Value = GLModule.iBSLng(ue_KEY_FIEINMAL)
             vcmd.CommandType = CommandType.Text
 
             ' ExecuteScalar reads only the first column of the first row. With ORDER BY LFDNR
             ' this is the key of the entry with the lowest LFDNR.
-            Dim lKEY_FIRECHBU As Long = GLModule.telleRioLng(vcmd.ExecuteScalar())
+            Dim lKEY_FIRECHBU As Long = GLModule.iBSLng(vcmd.ExecuteScalar())
             If lKEY_FIRECHBU > 0 Then
                 Return lKEY_FIRECHBU
             Else
@@ -619,7 +619,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT * " & _
@@ -660,7 +660,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT * FROM GLADRES WHERE IDENT = ?"
@@ -694,7 +694,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
 
@@ -735,7 +735,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT * FROM GLBANKVERB WHERE IDENT = ?"
@@ -766,7 +766,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
 
@@ -807,7 +807,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT * FROM GLEINSTELL " & _
@@ -846,7 +846,7 @@ Public Module DBZugriff
     ''' row uses company -1. Errors return Nothing without a Fehlermeldung.
     ''' </summary>
     Public Function GET_GLEINSTELL_TabellenSchema() As DataTable
-        Dim Verbindung As New Odbc.OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+        Dim Verbindung As New Odbc.OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
         Dim Kommando As OdbcCommand = Nothing
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
@@ -877,7 +877,7 @@ Public Module DBZugriff
     ''' GetGLEINSTELL_1ROW. Any exception returns False without a Fehlermeldung.
     ''' </summary>
     Public Function UPDATE_GLEINSTELL_1ROW(ByVal ue_drGLEINSTELL As DataRow) As Boolean
-        Dim Verbindung As New Odbc.OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+        Dim Verbindung As New Odbc.OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
         Dim Kommando As OdbcCommand = Nothing
         Dim Adapter As OdbcDataAdapter = Nothing
         Try
@@ -929,7 +929,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT * FROM GLFIRMA"
@@ -958,7 +958,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT * FROM GLFIRMA WHERE FIRMA = ?"
@@ -992,7 +992,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT * FROM GLFW_CODE WHERE FIRMA = ?"
@@ -1022,7 +1022,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
 
@@ -1063,7 +1063,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT * FROM GLPARAM WHERE FIRMA = ? " & _
@@ -1097,7 +1097,7 @@ Public Module DBZugriff
         Dim Adapter As OdbcDataAdapter = Nothing
         Dim Tabelle As New DataTable
         Try
-            Verbindung = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Verbindung = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Kommando = New OdbcCommand
             Kommando.Connection = Verbindung
             Kommando.CommandText = "SELECT * FROM GLPARAM " & _

@@ -1,6 +1,6 @@
 Imports sev.DTA
 Imports System.Data.Odbc
-Imports telleRioVariable
+Imports GL.iBSVariable
 ''' <summary>
 ''' Maps the configured archive system to the archive number lookup in the bookkeeping database and
 ''' to the display call of that system.
@@ -229,11 +229,11 @@ Public Module DMSAllgemein
       If ue_JOURNAL_NR = 0 Then '"Hiermit wird die Abrechnungsnummer aufgeteilt in 4,2,2,4
         ' Padding to 12 digits restores leading zeros, so a short number such as 12345 still
         ' splits at fixed positions into 0, 0, 1 and 2345.
-        Dim l_Abr_Nr As String = telleRioLng(ue_ABR_NR).ToString("000000000000")
-        ue_JOURNAL_NR = telleRioInt(Mid(l_Abr_Nr, 1, 4))
-        ue_BELKR = telleRioInt(Mid(l_Abr_Nr, 5, 2))
-        ue_USER_NR = telleRioInt(Mid(l_Abr_Nr, 7, 2))
-        ue_LFD_NR_USER = telleRioInt(Mid(l_Abr_Nr, 9, 4))
+        Dim l_Abr_Nr As String = iBSLng(ue_ABR_NR).ToString("000000000000")
+        ue_JOURNAL_NR = iBSInt(Mid(l_Abr_Nr, 1, 4))
+        ue_BELKR = iBSInt(Mid(l_Abr_Nr, 5, 2))
+        ue_USER_NR = iBSInt(Mid(l_Abr_Nr, 7, 2))
+        ue_LFD_NR_USER = iBSInt(Mid(l_Abr_Nr, 9, 4))
       End If
 
       cn = New OdbcConnection(GLDLLVar.cnnStrgDBIBS)
@@ -261,14 +261,14 @@ Public Module DMSAllgemein
       ' Zero or several matching postings give "".
       If dt.Rows.Count = 1 Then
         '16.03.2021, LFD_NR_USER_PR nur festmachen, wenn SDS. Bei anderen AS reicht die Prüfung auf die AR-Nummer; die Buchung mit der IDENT_ARCHIV ist die Urbuchung (und bleibt am KTOM), zu einer gleichen Beleg-Gruppe können mehrere Urbilder/IDENT_ARCHIV's auftauchen
-        If (GLDLLVar.Archivsystem = enumArchivsystem.SDS OrElse telleRioStr(dt.Rows(0).Item("LFD_NR_USER_PR")).Trim = "") AndAlso telleRioStr(dt.Rows(0).Item("TEXT2")).TrimEnd <> "" Then
+        If (GLDLLVar.Archivsystem = enumArchivsystem.SDS OrElse iBSStr(dt.Rows(0).Item("LFD_NR_USER_PR")).Trim = "") AndAlso iBSStr(dt.Rows(0).Item("TEXT2")).TrimEnd <> "" Then
           l_IDENT_ARCHIV = dt.Rows(0).Item("TEXT2").ToString.TrimEnd
-          ue_KTOA = telleRioStr(dt.Rows(0).Item("GLBELA_SA_KTO_PRIM"))
+          ue_KTOA = iBSStr(dt.Rows(0).Item("GLBELA_SA_KTO_PRIM"))
         Else
           ' The primary posting is searched in the same journal, BELKR and user. Only LFD_NR_USER
           ' is taken from the row, and only one step is followed.
-          If telleRioInt(dt.Rows(0).Item("JOURNAL_NR_PR")) > 0 Then
-            ue_LFD_NR_USER = telleRioInt(dt.Rows(0).Item("LFD_NR_USER_PR"))
+          If iBSInt(dt.Rows(0).Item("JOURNAL_NR_PR")) > 0 Then
+            ue_LFD_NR_USER = iBSInt(dt.Rows(0).Item("LFD_NR_USER_PR"))
 
             ' The old adapter and command are disposed before the variables are reused, so Finally
             ' only has to dispose the second pair.
@@ -298,7 +298,7 @@ Public Module DMSAllgemein
 
             If dt.Rows.Count = 1 AndAlso dt.Rows(0).Item("TEXT2").ToString.TrimEnd <> "" Then
               l_IDENT_ARCHIV = dt.Rows(0).Item("TEXT2").ToString.TrimEnd
-              ue_KTOA = telleRioStr(dt.Rows(0).Item("GLBELA_SA_KTO_PRIM"))
+              ue_KTOA = iBSStr(dt.Rows(0).Item("GLBELA_SA_KTO_PRIM"))
             End If
 
           End If
@@ -356,7 +356,7 @@ Public Module DMSAllgemein
       cmd.Parameters.Add("ID", OdbcType.Numeric).Value = ue_FIRECHBU_ID
       ' ExecuteScalar takes the first column of the first row. Further rows are ignored, and no
       ' row yields Nothing.
-      l_IDENT_ARCHIV = telleRioStr(cmd.ExecuteScalar)
+      l_IDENT_ARCHIV = iBSStr(cmd.ExecuteScalar)
 
       Return l_IDENT_ARCHIV
 
@@ -403,8 +403,8 @@ Public Module DMSAllgemein
       da = New OdbcDataAdapter(cmd)
       da.Fill(dt)
       If dt.Rows.Count = 1 Then
-        l_IDENT_ARCHIV = telleRioStr(dt.Rows(0).Item("IDENT_ARCHIV"))
-        ue_KTOA = telleRioStr(dt.Rows(0).Item("GLBELA_SA_KTO_PRIM"))
+        l_IDENT_ARCHIV = iBSStr(dt.Rows(0).Item("IDENT_ARCHIV"))
+        ue_KTOA = iBSStr(dt.Rows(0).Item("GLBELA_SA_KTO_PRIM"))
       Else
         l_IDENT_ARCHIV = ""
         ue_KTOA = ""

@@ -1,5 +1,5 @@
 Imports System.Data.Odbc
-Imports telleRioVariable
+Imports GL.iBSVariable
 
 Public Module DMSDIVERSE
 

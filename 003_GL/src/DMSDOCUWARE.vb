@@ -46,24 +46,24 @@ Public Module DMSDOCUWARE
             If Not ue_IDENT_ARCHIV.StartsWith("DMS-") Then
                 DocuWareDokumentAnzeigen = False
             Else
-                If telleRioVariable.GLDLLVar.KundenKuerzel = "RALTEVAN" Then
-                    mStr_cmdLine = telleRioVariable.GLDLLVar.DOCUWARE_PARAMETER1 & "," & Mid(ue_IDENT_ARCHIV.TrimEnd, 5)
+                If iBSVariable.GLDLLVar.KundenKuerzel = "RALTEVAN" Then
+                    mStr_cmdLine = iBSVariable.GLDLLVar.DOCUWARE_PARAMETER1 & "," & Mid(ue_IDENT_ARCHIV.TrimEnd, 5)
                     ' Here the id is appended directly to DOCUWARE_AUFRUFEXE and the result is
                     ' passed to Process.Start as a single string. The shell opens it as one file
                     ' or document name, not as a program plus arguments.
-                    System.Diagnostics.Process.Start(telleRioVariable.GLDLLVar.DOCUWARE_AUFRUFEXE & Mid(ue_IDENT_ARCHIV.TrimEnd, 5))
-                    Call SchreibeADLOGBUCH("", "DMS-DOCUWARE", "Aufrufparameter", telleRioVariable.GLDLLVar.DOCUWARE_AUFRUFEXE & Mid(ue_IDENT_ARCHIV.TrimEnd, 5))
-                ElseIf telleRioVariable.GLDLLVar.KundenKuerzel = "VALVORIA" Then
+                    System.Diagnostics.Process.Start(iBSVariable.GLDLLVar.DOCUWARE_AUFRUFEXE & Mid(ue_IDENT_ARCHIV.TrimEnd, 5))
+                    Call SchreibeADLOGBUCH("", "DMS-DOCUWARE", "Aufrufparameter", iBSVariable.GLDLLVar.DOCUWARE_AUFRUFEXE & Mid(ue_IDENT_ARCHIV.TrimEnd, 5))
+                ElseIf iBSVariable.GLDLLVar.KundenKuerzel = "VALVORIA" Then
                     ' DOCUWARE_AUFRUFEXE may contain the placeholder "##FC##", which is replaced
                     ' by DOCUWARE_ARCHIVNAME before the id is appended.
-                    mStr_cmdLine = telleRioVariable.GLDLLVar.DOCUWARE_AUFRUFEXE.Replace("##FC##", telleRioVariable.GLDLLVar.DOCUWARE_ARCHIVNAME) & Mid(ue_IDENT_ARCHIV.TrimEnd, 5)
+                    mStr_cmdLine = iBSVariable.GLDLLVar.DOCUWARE_AUFRUFEXE.Replace("##FC##", iBSVariable.GLDLLVar.DOCUWARE_ARCHIVNAME) & Mid(ue_IDENT_ARCHIV.TrimEnd, 5)
                     System.Diagnostics.Process.Start(mStr_cmdLine)
                     Call SchreibeADLOGBUCH("", "DMS-DOCUWARE", "Aufruf", mStr_cmdLine)
                 Else
-                    mStr_cmdLine = telleRioVariable.GLDLLVar.DOCUWARE_PARAMETER1 & "," & Mid(ue_IDENT_ARCHIV.TrimEnd, 5)
+                    mStr_cmdLine = iBSVariable.GLDLLVar.DOCUWARE_PARAMETER1 & "," & Mid(ue_IDENT_ARCHIV.TrimEnd, 5)
                     ' Default case: the program is DOCUWARE_AUFRUFEXE and the argument is
                     ' "DOCUWARE_PARAMETER1,id", for example "P1,12345".
-                    System.Diagnostics.Process.Start(telleRioVariable.GLDLLVar.DOCUWARE_AUFRUFEXE, mStr_cmdLine)
+                    System.Diagnostics.Process.Start(iBSVariable.GLDLLVar.DOCUWARE_AUFRUFEXE, mStr_cmdLine)
                     Call SchreibeADLOGBUCH("", "DMS-DOCUWARE", "Aufrufparameter", mStr_cmdLine)
                 End If
 
@@ -74,18 +74,18 @@ Public Module DMSDOCUWARE
 
             ' Each branch logs and shows the same call it attempted, so the user sees exactly what
             ' failed to start.
-            If telleRioVariable.GLDLLVar.KundenKuerzel = "RALTEVAN" Then
-                Call SchreibeADLOGBUCH("", "DMS-DOCUWARE", "Aufrufparameter", telleRioVariable.GLDLLVar.DOCUWARE_AUFRUFEXE & Mid(ue_IDENT_ARCHIV.TrimEnd, 5))
+            If iBSVariable.GLDLLVar.KundenKuerzel = "RALTEVAN" Then
+                Call SchreibeADLOGBUCH("", "DMS-DOCUWARE", "Aufrufparameter", iBSVariable.GLDLLVar.DOCUWARE_AUFRUFEXE & Mid(ue_IDENT_ARCHIV.TrimEnd, 5))
                 MessageBox.Show("Fehler beim Aufruf des DMS-Systems. [" & exFehler.Message & "]", "DMSDocuWare", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                MessageBox.Show("Aufruf: " & telleRioVariable.GLDLLVar.DOCUWARE_AUFRUFEXE & Mid(ue_IDENT_ARCHIV.TrimEnd, 5), "DMSDocuWare", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            ElseIf telleRioVariable.GLDLLVar.KundenKuerzel = "VALVORIA" Then
+                MessageBox.Show("Aufruf: " & iBSVariable.GLDLLVar.DOCUWARE_AUFRUFEXE & Mid(ue_IDENT_ARCHIV.TrimEnd, 5), "DMSDocuWare", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ElseIf iBSVariable.GLDLLVar.KundenKuerzel = "VALVORIA" Then
                 Call SchreibeADLOGBUCH("", "DMS-DOCUWARE", "Aufruf", mStr_cmdLine)
                 MessageBox.Show("Fehler beim Aufruf des DMS-Systems. [" & exFehler.Message & "]", "DMSDocuWare", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 MessageBox.Show("Aufruf: " & mStr_cmdLine, "DMSDocuWare", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 Call SchreibeADLOGBUCH("", "DMS-DOCUWARE", "Aufrufparameter", mStr_cmdLine)
                 MessageBox.Show("Fehler beim Aufruf des DMS-Systems. [" & exFehler.Message & "]", "DMSDocuWare", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                MessageBox.Show("Aufruf: " & telleRioVariable.GLDLLVar.DOCUWARE_AUFRUFEXE & " " & mStr_cmdLine, "DMSDocuWare", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("Aufruf: " & iBSVariable.GLDLLVar.DOCUWARE_AUFRUFEXE & " " & mStr_cmdLine, "DMSDocuWare", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         End Try
 
@@ -109,7 +109,7 @@ Public Module DMSDOCUWARE
 
             ' Nothing is written unless the customer code matches and the object id converts to a
             ' positive number. In that case the function still returns True.
-            If telleRioVariable.GLDLLVar.KundenKuerzel = "RALTEVAN" AndAlso telleRioLng(ue_ObjectId) > 0 Then
+            If iBSVariable.GLDLLVar.KundenKuerzel = "RALTEVAN" AndAlso iBSLng(ue_ObjectId) > 0 Then
                 ' WERT holds "KEY:=value" pairs, each closed by "¿", for example
                 ' "BETRAG:=1.234,50¿SKONTO:=12,34¿".
                 mStr_WERT = "DAT_ZAHL:=" & ue_DocuWareRaltevanZAHLUNG.DAT_ZAHL.ToString("dd.MM.yyyy") & "¿"
@@ -120,7 +120,7 @@ Public Module DMSDOCUWARE
                 mStr_WERT = mStr_WERT & "SKONTO:=" & ue_DocuWareRaltevanZAHLUNG.SKONTO.ToString("N2") & "¿"
                 mStr_WERT = mStr_WERT & "BEZ_BV:=" & ue_DocuWareRaltevanZAHLUNG.BEZ_BV & "¿"
 
-                mCNN_dbibsquery = New System.Data.Odbc.OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+                mCNN_dbibsquery = New System.Data.Odbc.OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
                 mCNN_dbibsquery.Open()
                 mCMD_dbibsquery = New System.Data.Odbc.OdbcCommand
 
@@ -130,10 +130,10 @@ Public Module DMSDOCUWARE
                     .CommandType = CommandType.Text
                     ' ODBC binds "?" markers by position, not by name. Parameters must be added in
                     ' the column order of the statement.
-                    .Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = telleRioLng(ue_ObjectId)
+                    .Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = iBSLng(ue_ObjectId)
                     .Parameters.Add("FUNKTION", Odbc.OdbcType.VarChar).Value = "ZAHLUNG"
                     .Parameters.Add("WERT", Odbc.OdbcType.VarChar).Value = mStr_WERT
-                    .Parameters.Add("USER_ANL", Odbc.OdbcType.VarChar).Value = telleRioVariable.GLDLLVar.Benutzer
+                    .Parameters.Add("USER_ANL", Odbc.OdbcType.VarChar).Value = iBSVariable.GLDLLVar.Benutzer
                     .Parameters.Add("DAT_ANL", Odbc.OdbcType.DateTime).Value = ZeitMarke()
 
                     ' A failed insert is logged as an already existing row and swallowed, so the
@@ -188,8 +188,8 @@ Public Module DMSDOCUWARE
         '
         Try
 
-            If telleRioVariable.GLDLLVar.KundenKuerzel = "VALVORIA" AndAlso telleRioLng(ue_ObjectId) > 0 Then
-                mCNN_dbibsquery = New System.Data.Odbc.OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            If iBSVariable.GLDLLVar.KundenKuerzel = "VALVORIA" AndAlso iBSLng(ue_ObjectId) > 0 Then
+                mCNN_dbibsquery = New System.Data.Odbc.OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
                 mCNN_dbibsquery.Open()
                 mCMD_dbibsquery = New System.Data.Odbc.OdbcCommand
 
@@ -200,10 +200,10 @@ Public Module DMSDOCUWARE
                     .CommandText = "SELECT COUNT(*) FROM GLDOCUWARE WHERE OBJECTID = ? " & _
                         "  AND FUNKTION = ?"
                     .CommandType = CommandType.Text
-                    .Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = telleRioLng(ue_ObjectId)
+                    .Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = iBSLng(ue_ObjectId)
                     .Parameters.Add("FUNKTION", Odbc.OdbcType.VarChar).Value = "REBU2FIBUCH"
 
-                    If telleRioInt(.ExecuteScalar) > 0 Then mInsert = False
+                    If iBSInt(.ExecuteScalar) > 0 Then mInsert = False
 
                 End With
 
@@ -229,21 +229,21 @@ Public Module DMSDOCUWARE
                 If mInsert Then
                     mCMD_dbibsquery.CommandText = "INSERT INTO GLDOCUWARE (OBJECTID, FUNKTION, WERT, USER_ANL, DAT_ANL) VALUES (?, ?, ?, ?, ?)"
                     mCMD_dbibsquery.CommandType = CommandType.Text
-                    mCMD_dbibsquery.Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = telleRioLng(ue_ObjectId)
+                    mCMD_dbibsquery.Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = iBSLng(ue_ObjectId)
                     mCMD_dbibsquery.Parameters.Add("FUNKTION", Odbc.OdbcType.VarChar).Value = "REBU2FIBUCH"
                     mCMD_dbibsquery.Parameters.Add("WERT", Odbc.OdbcType.VarChar).Value = mStr_WERT
-                    mCMD_dbibsquery.Parameters.Add("USER_ANL", Odbc.OdbcType.VarChar).Value = telleRioVariable.GLDLLVar.Benutzer
+                    mCMD_dbibsquery.Parameters.Add("USER_ANL", Odbc.OdbcType.VarChar).Value = iBSVariable.GLDLLVar.Benutzer
                     mCMD_dbibsquery.Parameters.Add("DAT_ANL", Odbc.OdbcType.DateTime).Value = ZeitMarke()
                 Else
                     mCMD_dbibsquery.CommandText = "UPDATE GLDOCUWARE SET WERT = ?, USER_ANL = ?, DAT_ANL = ? WHERE OBJECTID = ? " & _
                         "  AND FUNKTION = ?"
                     mCMD_dbibsquery.CommandType = CommandType.Text
                     mCMD_dbibsquery.Parameters.Add("WERT", Odbc.OdbcType.VarChar).Value = mStr_WERT
-                    mCMD_dbibsquery.Parameters.Add("USER_ANL", Odbc.OdbcType.VarChar).Value = telleRioVariable.GLDLLVar.Benutzer
+                    mCMD_dbibsquery.Parameters.Add("USER_ANL", Odbc.OdbcType.VarChar).Value = iBSVariable.GLDLLVar.Benutzer
                     mCMD_dbibsquery.Parameters.Add("DAT_ANL", Odbc.OdbcType.DateTime).Value = ZeitMarke()
                     ' In the UPDATE the key parameters come last, matching the order of the "?"
                     ' markers in the WHERE clause.
-                    mCMD_dbibsquery.Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = telleRioLng(ue_ObjectId)
+                    mCMD_dbibsquery.Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = iBSLng(ue_ObjectId)
                     mCMD_dbibsquery.Parameters.Add("FUNKTION", Odbc.OdbcType.VarChar).Value = "REBU2FIBUCH"
                 End If
 
@@ -296,8 +296,8 @@ Public Module DMSDOCUWARE
         '
         Try
 
-            If telleRioVariable.GLDLLVar.KundenKuerzel = "VALVORIA" AndAlso telleRioLng(ue_ObjectId) > 0 Then
-                mCNN_dbibsquery = New System.Data.Odbc.OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            If iBSVariable.GLDLLVar.KundenKuerzel = "VALVORIA" AndAlso iBSLng(ue_ObjectId) > 0 Then
+                mCNN_dbibsquery = New System.Data.Odbc.OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
                 mCNN_dbibsquery.Open()
                 mCMD_dbibsquery = New System.Data.Odbc.OdbcCommand
 
@@ -306,10 +306,10 @@ Public Module DMSDOCUWARE
                     .CommandText = "SELECT COUNT(*) FROM GLDOCUWARE WHERE OBJECTID = ? " & _
                         "  AND FUNKTION = ?"
                     .CommandType = CommandType.Text
-                    .Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = telleRioLng(ue_ObjectId)
+                    .Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = iBSLng(ue_ObjectId)
                     .Parameters.Add("FUNKTION", Odbc.OdbcType.VarChar).Value = "ZAHLUNG"
 
-                    If telleRioInt(.ExecuteScalar) > 0 Then mInsert = False
+                    If iBSInt(.ExecuteScalar) > 0 Then mInsert = False
 
                 End With
 
@@ -328,19 +328,19 @@ Public Module DMSDOCUWARE
                 If mInsert Then
                     mCMD_dbibsquery.CommandText = "INSERT INTO GLDOCUWARE (OBJECTID, FUNKTION, WERT, USER_ANL, DAT_ANL) VALUES (?, ?, ?, ?, ?)"
                     mCMD_dbibsquery.CommandType = CommandType.Text
-                    mCMD_dbibsquery.Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = telleRioLng(ue_ObjectId)
+                    mCMD_dbibsquery.Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = iBSLng(ue_ObjectId)
                     mCMD_dbibsquery.Parameters.Add("FUNKTION", Odbc.OdbcType.VarChar).Value = "ZAHLUNG"
                     mCMD_dbibsquery.Parameters.Add("WERT", Odbc.OdbcType.VarChar).Value = mStr_WERT
-                    mCMD_dbibsquery.Parameters.Add("USER_ANL", Odbc.OdbcType.VarChar).Value = telleRioVariable.GLDLLVar.Benutzer
+                    mCMD_dbibsquery.Parameters.Add("USER_ANL", Odbc.OdbcType.VarChar).Value = iBSVariable.GLDLLVar.Benutzer
                     mCMD_dbibsquery.Parameters.Add("DAT_ANL", Odbc.OdbcType.DateTime).Value = ZeitMarke()
                 Else
                     mCMD_dbibsquery.CommandText = "UPDATE GLDOCUWARE SET WERT = ?, USER_ANL = ?, DAT_ANL = ? WHERE OBJECTID = ? " & _
                         "  AND FUNKTION = ?"
                     mCMD_dbibsquery.CommandType = CommandType.Text
                     mCMD_dbibsquery.Parameters.Add("WERT", Odbc.OdbcType.VarChar).Value = mStr_WERT
-                    mCMD_dbibsquery.Parameters.Add("USER_ANL", Odbc.OdbcType.VarChar).Value = telleRioVariable.GLDLLVar.Benutzer
+                    mCMD_dbibsquery.Parameters.Add("USER_ANL", Odbc.OdbcType.VarChar).Value = iBSVariable.GLDLLVar.Benutzer
                     mCMD_dbibsquery.Parameters.Add("DAT_ANL", Odbc.OdbcType.DateTime).Value = ZeitMarke()
-                    mCMD_dbibsquery.Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = telleRioLng(ue_ObjectId)
+                    mCMD_dbibsquery.Parameters.Add("OBJECTID", Odbc.OdbcType.Numeric).Value = iBSLng(ue_ObjectId)
                     mCMD_dbibsquery.Parameters.Add("FUNKTION", Odbc.OdbcType.VarChar).Value = "ZAHLUNG"
                 End If
 

@@ -1,4 +1,4 @@
-Imports telleRioVariable.GLDLLVar
+Imports GL.iBSVariable.GLDLLVar
 
 Public Module DMSDokuBit
 

@@ -14,34 +14,34 @@ Partial Public Module DMSELO
         Try
             ' Callers may call this for every client and value, because these cases end as success
             ' without contacting the archive.
-            If telleRioVariable.GLDLLVar.KundenKuerzel <> "TORTATIX" OrElse ue_Value.Trim = "" Then Return True
+            If iBSVariable.GLDLLVar.KundenKuerzel <> "TORTATIX" OrElse ue_Value.Trim = "" Then Return True
 
             'Eloix.dll
-            If telleRioVariable.GLDLLVar.ELO_IndexserverURL = "" Then Return True
+            If iBSVariable.GLDLLVar.ELO_IndexserverURL = "" Then Return True
 
-            ixConnF = New EloixClient.IndexServer.IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL, "ELO-Tortatix", "1.0")
-            ixConn = ixConnF.Create(telleRioVariable.GLDLLVar.ELO_Benutzer, telleRioVariable.GLDLLVar.ELO_Passwort, "REUTERix", telleRioVariable.GLDLLVar.ELO_RunAs)
+            ixConnF = New EloixClient.IndexServer.IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL, "ELO-Tortatix", "1.0")
+            ixConn = ixConnF.Create(iBSVariable.GLDLLVar.ELO_Benutzer, iBSVariable.GLDLLVar.ELO_Passwort, "REUTERix", iBSVariable.GLDLLVar.ELO_RunAs)
 
             ' LockC.NO means checkout takes no lock, so nothing has to be released if the method
             ' returns before checkin.
             Dim editInfo = ixConn.Ix.checkoutSord(ue_ObjectId, EloixClient.IndexServer.EditInfoC.mbSord, EloixClient.IndexServer.LockC.NO)
             Dim editSord As EloixClient.IndexServer.Sord = editInfo.sord
             ' Documents of another mask are left unchanged and still count as success.
-            If editSord.mask <> telleRioVariable.GLDLLVar.ELO_Tortatix_EINRNG_Mask_Id Then Return True
+            If editSord.mask <> iBSVariable.GLDLLVar.ELO_Tortatix_EINRNG_Mask_Id Then Return True
             ' If the status already has the target value, checkin is skipped. For 60,
             ' ErzeugeStempelBezahlt is still called on every such call.
-            If editSord.objKeys(39).data.Length > 0 AndAlso telleRioStr(editSord.objKeys(39).data(0)) = ue_Value Then
-                If telleRioInt(ue_Value) = 60 Then ErzeugeStempelBezahlt(ue_ObjectId, Nothing)
+            If editSord.objKeys(39).data.Length > 0 AndAlso iBSStr(editSord.objKeys(39).data(0)) = ue_Value Then
+                If iBSInt(ue_Value) = 60 Then ErzeugeStempelBezahlt(ue_ObjectId, Nothing)
                 Return True
             End If
             ' The condition only applies when field 39 has a value. An empty field is overwritten
             ' even when ue_NurAendernWennValue is set.
-            If ue_NurAendernWennValue <> "" AndAlso editSord.objKeys(39).data.Length > 0 AndAlso telleRioStr(editSord.objKeys(39).data(0)) <> ue_NurAendernWennValue Then Return True
+            If ue_NurAendernWennValue <> "" AndAlso editSord.objKeys(39).data.Length > 0 AndAlso iBSStr(editSord.objKeys(39).data(0)) <> ue_NurAendernWennValue Then Return True
 
             Dim aCheckIn_Suchwortindexeintrag As String = ue_Value
             editSord.objKeys(39).data = New String() {aCheckIn_Suchwortindexeintrag}
             ixConn.Ix.checkinSord(editSord, EloixClient.IndexServer.SordC.mbAll, EloixClient.IndexServer.LockC.NO)
-            If telleRioInt(ue_Value) = 60 Then ErzeugeStempelBezahlt(ue_ObjectId, Nothing)
+            If iBSInt(ue_Value) = 60 Then ErzeugeStempelBezahlt(ue_ObjectId, Nothing)
 
             Return True
         Catch ex As Exception
@@ -76,9 +76,9 @@ Partial Public Module DMSELO
         Dim dtTELLERIO As New DataTable
 
         Try
-            If telleRioVariable.GLDLLVar.KundenKuerzel <> "TORTATIX" Then Return True
+            If iBSVariable.GLDLLVar.KundenKuerzel <> "TORTATIX" Then Return True
 
-            cnnTELLERIO = New Odbc.OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            cnnTELLERIO = New Odbc.OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
 
             cmdTELLERIO = New Odbc.OdbcCommand
             cmdTELLERIO.Connection = cnnTELLERIO
@@ -88,7 +88,7 @@ Partial Public Module DMSELO
                                  " AND BENUTZER = ?  " &
                                  " AND KZ_SPERRE <> '*'"
             cmdTELLERIO.CommandType = CommandType.Text
-            cmdTELLERIO.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = telleRioVariable.GLDLLVar.Firma
+            cmdTELLERIO.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = iBSVariable.GLDLLVar.Firma
             cmdTELLERIO.Parameters.Add("BENUTZER", Odbc.OdbcType.Char).Value = ue_ID_ZAHLVORSCHLAG
 
             odaTELLERIO = New Odbc.OdbcDataAdapter(cmdTELLERIO)
@@ -97,24 +97,24 @@ Partial Public Module DMSELO
             ' The loop runs backwards because RemoveAt shifts the rows after the removed index.
             For index = dtTELLERIO.Rows.Count - 1 To 0 Step -1
                 Dim drTELLERIO = dtTELLERIO.Rows(index)
-                If telleRioStr(drTELLERIO("IDENT_ARCHIV")).StartsWith("DMS-") Then
+                If iBSStr(drTELLERIO("IDENT_ARCHIV")).StartsWith("DMS-") Then
                     ' Mid is 1-based, so position 5 drops the "DMS-" prefix. "DMS-12345  " becomes
                     ' "12345".
-                    drTELLERIO("ObjectId") = Mid(telleRioStr(drTELLERIO("IDENT_ARCHIV")), 5).TrimEnd
+                    drTELLERIO("ObjectId") = Mid(iBSStr(drTELLERIO("IDENT_ARCHIV")), 5).TrimEnd
                 Else
                     dtTELLERIO.Rows.RemoveAt(index)
                 End If
             Next
 
             'Eloix.dll
-            If telleRioVariable.GLDLLVar.ELO_IndexserverURL = "" Then Return True
+            If iBSVariable.GLDLLVar.ELO_IndexserverURL = "" Then Return True
 
-            ixConnF = New EloixClient.IndexServer.IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL, "ELO-Tortatix", "1.0")
-            ixConn = ixConnF.Create(telleRioVariable.GLDLLVar.ELO_Benutzer, telleRioVariable.GLDLLVar.ELO_Passwort, "REUTERix", telleRioVariable.GLDLLVar.ELO_RunAs)
+            ixConnF = New EloixClient.IndexServer.IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL, "ELO-Tortatix", "1.0")
+            ixConn = ixConnF.Create(iBSVariable.GLDLLVar.ELO_Benutzer, iBSVariable.GLDLLVar.ELO_Passwort, "REUTERix", iBSVariable.GLDLLVar.ELO_RunAs)
 
             Dim fI As New EloixClient.IndexServer.FindInfo
             fI.findByIndex = New EloixClient.IndexServer.FindByIndex
-            fI.findByIndex.maskId = telleRioVariable.GLDLLVar.ELO_Tortatix_EINRNG_Mask_Name
+            fI.findByIndex.maskId = iBSVariable.GLDLLVar.ELO_Tortatix_EINRNG_Mask_Name
             fI.findByIndex.objKeys = New EloixClient.IndexServer.ObjKey() {New EloixClient.IndexServer.ObjKey}
             fI.findByIndex.objKeys(0).id = 39
             fI.findByIndex.objKeys(0).data = New String() {"55"}
@@ -143,7 +143,7 @@ Partial Public Module DMSELO
                 ' The Boolean result is not checked. A failure is logged inside the call and the
                 ' loop continues with the next document. The Integer 55 is converted to the String
                 ' "55".
-                ELOTortatix_EinRng_SetzeRoutingStatus(telleRioStr(drTELLERIO("ObjectId")).TrimEnd, 55)
+                ELOTortatix_EinRng_SetzeRoutingStatus(iBSStr(drTELLERIO("ObjectId")).TrimEnd, 55)
             Next
             Return True
         Catch ex As Exception
@@ -183,23 +183,23 @@ Partial Public Module DMSELO
         Dim RFPostData As String = ""
 
         Try
-            If telleRioVariable.GLDLLVar.KundenKuerzel <> "RENTEZO" OrElse telleRioVariable.GLDLLVar.ELO_IndexserverURL = "" OrElse ue_FIRMA <= 0 Then Return -98
+            If iBSVariable.GLDLLVar.KundenKuerzel <> "RENTEZO" OrElse iBSVariable.GLDLLVar.ELO_IndexserverURL = "" OrElse ue_FIRMA <= 0 Then Return -98
             If ue_BELEG <= 0 Then Return -98
 
-            ixConnF = New EloixClient.IndexServer.IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL, "ELO-Rentezo", "1.0")
-            ixConn = ixConnF.Create(telleRioVariable.GLDLLVar.ELO_Benutzer, telleRioVariable.GLDLLVar.ELO_Passwort, "JUCHEMix", telleRioVariable.GLDLLVar.ELO_RunAs)
+            ixConnF = New EloixClient.IndexServer.IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL, "ELO-Rentezo", "1.0")
+            ixConn = ixConnF.Create(iBSVariable.GLDLLVar.ELO_Benutzer, iBSVariable.GLDLLVar.ELO_Passwort, "JUCHEMix", iBSVariable.GLDLLVar.ELO_RunAs)
 
             Dim fI As New EloixClient.IndexServer.FindInfo
             fI.findByIndex = New EloixClient.IndexServer.FindByIndex
-            fI.findByIndex.maskId = telleRioVariable.GLDLLVar.ELO_Rentezo_AUSRNG_Mask_Id
+            fI.findByIndex.maskId = iBSVariable.GLDLLVar.ELO_Rentezo_AUSRNG_Mask_Id
             Dim aOKey(1) As EloixClient.IndexServer.ObjKey
             aOKey(0) = New EloixClient.IndexServer.ObjKey
-            aOKey(0).name = telleRioVariable.GLDLLVar.ELO_Rentezo_AUSRNG_FeldNameFirma
+            aOKey(0).name = iBSVariable.GLDLLVar.ELO_Rentezo_AUSRNG_FeldNameFirma
             ' The company is padded to at least three digits, so 7 becomes "007" and 1234 stays
             ' "1234". The archive index must hold the same form to match.
             aOKey(0).data = New String() {ue_FIRMA.ToString("000")}
             aOKey(1) = New EloixClient.IndexServer.ObjKey
-            aOKey(1).name = telleRioVariable.GLDLLVar.ELO_Rentezo_AUSRNG_FeldNameBelegNr
+            aOKey(1).name = iBSVariable.GLDLLVar.ELO_Rentezo_AUSRNG_FeldNameBelegNr
             aOKey(1).data = New String() {ue_BELEG.ToString}
             fI.findByIndex.objKeys = aOKey
             ' mbMin is enough because only the id of the hit is read.
@@ -239,21 +239,21 @@ Partial Public Module DMSELO
         Dim RFPostData As String = ""
 
         Try
-            If telleRioVariable.GLDLLVar.KundenKuerzel <> "RENTEZO" OrElse telleRioVariable.GLDLLVar.ELO_IndexserverURL = "" OrElse ue_FIRMA <= 0 Then Return -98
+            If iBSVariable.GLDLLVar.KundenKuerzel <> "RENTEZO" OrElse iBSVariable.GLDLLVar.ELO_IndexserverURL = "" OrElse ue_FIRMA <= 0 Then Return -98
             If ue_BELEG <= 0 Then Return -98
 
-            ixConnF = New EloixClient.IndexServer.IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL, "ELO-Rentezo", "1.0")
-            ixConn = ixConnF.Create(telleRioVariable.GLDLLVar.ELO_Benutzer, telleRioVariable.GLDLLVar.ELO_Passwort, "JUCHEMix", telleRioVariable.GLDLLVar.ELO_RunAs)
+            ixConnF = New EloixClient.IndexServer.IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL, "ELO-Rentezo", "1.0")
+            ixConn = ixConnF.Create(iBSVariable.GLDLLVar.ELO_Benutzer, iBSVariable.GLDLLVar.ELO_Passwort, "JUCHEMix", iBSVariable.GLDLLVar.ELO_RunAs)
 
             Dim fI As New EloixClient.IndexServer.FindInfo
             fI.findByIndex = New EloixClient.IndexServer.FindByIndex
-            fI.findByIndex.maskId = telleRioVariable.GLDLLVar.ELO_Rentezo_EINRNG_Mask_Id
+            fI.findByIndex.maskId = iBSVariable.GLDLLVar.ELO_Rentezo_EINRNG_Mask_Id
             Dim aOKey(1) As EloixClient.IndexServer.ObjKey
             aOKey(0) = New EloixClient.IndexServer.ObjKey
-            aOKey(0).name = telleRioVariable.GLDLLVar.ELO_Rentezo_EINRNG_FeldNameFirma
+            aOKey(0).name = iBSVariable.GLDLLVar.ELO_Rentezo_EINRNG_FeldNameFirma
             aOKey(0).data = New String() {ue_FIRMA.ToString("000")}
             aOKey(1) = New EloixClient.IndexServer.ObjKey
-            aOKey(1).name = telleRioVariable.GLDLLVar.ELO_Rentezo_EINRNG_FeldNameBelegNr
+            aOKey(1).name = iBSVariable.GLDLLVar.ELO_Rentezo_EINRNG_FeldNameBelegNr
             aOKey(1).data = New String() {ue_BELEG.ToString}
             fI.findByIndex.objKeys = aOKey
             Dim SwI As EloixClient.IndexServer.SordZ = EloixClient.IndexServer.SordC.mbMin

@@ -1,5 +1,5 @@
 Imports System.Data.Odbc
-Imports telleRioVariable
+Imports GL.iBSVariable
 
 Partial Public Module DMSELO
 
@@ -123,10 +123,10 @@ Partial Public Module DMSELO
                                        & "  AND SO_NR = '#' " _
                                        & "  AND BENUTZER = '*'"
             objDBCommDBIBS.CommandType = CommandType.Text
-            objDBCommDBIBS.Parameters.Add("FIRMA", OdbcType.Int).Value = telleRioInt(objDrBuch("FIRMA"))
-            ELO_Name_Pfad_Root = telleRioStr(objDBCommDBIBS.ExecuteScalar)
+            objDBCommDBIBS.Parameters.Add("FIRMA", OdbcType.Int).Value = iBSInt(objDrBuch("FIRMA"))
+            ELO_Name_Pfad_Root = iBSStr(objDBCommDBIBS.ExecuteScalar)
 
-            ELO_ObjectId_Root = GetItemID(ELO_Name_Pfad_Root, telleRioStr(objDrBuch("BELKR"))).TrimEnd()
+            ELO_ObjectId_Root = GetItemID(ELO_Name_Pfad_Root, iBSStr(objDrBuch("BELKR"))).TrimEnd()
 
             ' An empty result means no archive folder was found for this document key, which is
             ' treated as nothing to archive rather than as an error.

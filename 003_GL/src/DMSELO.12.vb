@@ -2,7 +2,7 @@ Imports GL.Utility
 Imports EloixClient
 Imports System.DirectoryServices.AccountManagement
 Imports System.Web
-Imports telleRioVariable
+Imports GL.iBSVariable
 
 Partial Public Module DMSELO
 

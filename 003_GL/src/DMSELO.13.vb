@@ -69,7 +69,7 @@ Partial Public Module DMSELO
 
                     For i As Integer = 0 To l_kreditorenliste.Length - 1
                         If l_kreditorenliste(i) <> "" Then
-                            GLDLLVar.ELO_Server.PrepareObject(telleRioInt(l_kreditorenliste(i)), 0, 1)
+                            GLDLLVar.ELO_Server.PrepareObject(iBSInt(l_kreditorenliste(i)), 0, 1)
                             ' The account is compared as text, so "10001" and "010001" do not
                             ' match. The first child that matches wins.
                             If GLDLLVar.ELO_Server.GetObjAttrib(1) = ue_KTO.ToString Then
@@ -180,9 +180,9 @@ Partial Public Module DMSELO
                 Case "FIBUCH"
                     ' Characters from the fifth on are read as the archive object id. For example,
                     ' "ABCD1234" gives 1234.
-                    l_BelegNummer = telleRioInt(Mid(telleRioStr(ue_drFITabelle("TEXT2")), 5))
+                    l_BelegNummer = iBSInt(Mid(iBSStr(ue_drFITabelle("TEXT2")), 5))
                 Case "FIRECHBU"
-                    l_BelegNummer = telleRioInt(Mid(telleRioStr(ue_drFITabelle("IDENT_ARCHIV")), 5))
+                    l_BelegNummer = iBSInt(Mid(iBSStr(ue_drFITabelle("IDENT_ARCHIV")), 5))
                 Case Else
                     MessageBox.Show("Fehlerhafter Übergabesatz.",
                                     "EloPrivito_VerschlagwortungAendernIX",
@@ -207,11 +207,11 @@ Partial Public Module DMSELO
                                     "  AND SO_NR = '#' " &
                                     "  AND BENUTZER = '*'"
             l_OdbcCmd.CommandType = CommandType.Text
-            l_OdbcCmd.Parameters.Add("FIRMA", OdbcType.Int).Value = telleRioInt(ue_drFITabelle("FIRMA"))
+            l_OdbcCmd.Parameters.Add("FIRMA", OdbcType.Int).Value = iBSInt(ue_drFITabelle("FIRMA"))
 
-            l_BelegArt = telleRioStr(l_OdbcCmd.ExecuteScalar)
+            l_BelegArt = iBSStr(l_OdbcCmd.ExecuteScalar)
 
-            l_ItemID = GetItemID(l_BelegArt, telleRioStr(ue_drFITabelle("BELKR")).TrimEnd)
+            l_ItemID = GetItemID(l_BelegArt, iBSStr(ue_drFITabelle("BELKR")).TrimEnd)
             If l_ItemID.Trim = "" Then
                 Return False
             End If
@@ -272,7 +272,7 @@ Partial Public Module DMSELO
                         ' German settings 1234.5 becomes "1.234,50", and removing "." gives
                         ' "1234,50". The comparison below needs exactly this form, or every run
                         ' counts as a change.
-                        l_Wert = telleRioDbl(l_EloiBSFelder.AttribValue03).ToString("N2").Replace(".", "")
+                        l_Wert = iBSDbl(l_EloiBSFelder.AttribValue03).ToString("N2").Replace(".", "")
                     Case 4
                         l_Wert = l_EloiBSFelder.AttribValue04
                     Case 5
@@ -301,19 +301,19 @@ Partial Public Module DMSELO
                 ' An empty key is only filled when the new value is non-empty. A stored value is
                 ' replaced even by an empty one, which clears it.
                 If elosord.objKeys(l_Doc_Index).data.Length = 0 Then
-                    If telleRioStr(l_Wert) = "" Then
+                    If iBSStr(l_Wert) = "" Then
                         ' nothing changed
                     Else
                         l_ObjectChanged = True
-                        elosord.objKeys(l_Doc_Index).data = {telleRioStr(l_Wert)}
+                        elosord.objKeys(l_Doc_Index).data = {iBSStr(l_Wert)}
                     End If
                 Else
                     If elosord.objKeys(l_Doc_Index).data.Length >= 1 Then
-                        If telleRioStr(elosord.objKeys(l_Doc_Index).data(0)) = telleRioStr(l_Wert) Then
+                        If iBSStr(elosord.objKeys(l_Doc_Index).data(0)) = iBSStr(l_Wert) Then
                             ' nothing changed
                         Else
                             l_ObjectChanged = True
-                            elosord.objKeys(l_Doc_Index).data = {telleRioStr(l_Wert)}
+                            elosord.objKeys(l_Doc_Index).data = {iBSStr(l_Wert)}
                         End If
                     End If
                 End If
@@ -473,7 +473,7 @@ Partial Public Module DMSELO
                     Case 2
                         l_Wert = ue_EloiBSFelder.AttribValue02
                     Case 3
-                        l_Wert = telleRioDbl(ue_EloiBSFelder.AttribValue03).ToString("N2").Replace(".", "")
+                        l_Wert = iBSDbl(ue_EloiBSFelder.AttribValue03).ToString("N2").Replace(".", "")
                     Case 4
                         l_Wert = ue_EloiBSFelder.AttribValue04
                     Case 5

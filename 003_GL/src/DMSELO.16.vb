@@ -31,7 +31,7 @@ Partial Public Module DMSELO
         Try
             ' Other clients and a blank path count as success, so callers can call this
             ' unconditionally.
-            If (telleRioVariable.GLDLLVar.KundenKuerzel <> "OAT") OrElse (ue_DokumentenPfad.Trim = "") Then
+            If (iBSVariable.GLDLLVar.KundenKuerzel <> "OAT") OrElse (ue_DokumentenPfad.Trim = "") Then
                 Return True
             End If
 
@@ -49,7 +49,7 @@ Partial Public Module DMSELO
                 End If
             End If
 
-            cnnCMD = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            cnnCMD = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             cmdCMD = New OdbcCommand
 
             cmdCMD.Connection = cnnCMD
@@ -75,10 +75,10 @@ Partial Public Module DMSELO
                                 & "   AND FIBUCH.USER_NR = ?" _
                                 & "   AND FIBUCH.LFD_NR_USER = ?"
             cmdCMD.CommandType = CommandType.Text
-            cmdCMD.Parameters.Add("GLSL_UST_FIRMA", OdbcType.Int).Value = telleRioVariable.GLDLLVar.FIGRP_SL_UST_FIRMA
-            cmdCMD.Parameters.Add("GLSL_UST_GRP", OdbcType.Char).Value = telleRioVariable.GLDLLVar.FIGRP_SL_UST
-            cmdCMD.Parameters.Add("GLZB_FIRMA", OdbcType.Int).Value = telleRioVariable.GLDLLVar.FIGRP_ZB_FIRMA
-            cmdCMD.Parameters.Add("GLZB_GRP", OdbcType.Char).Value = telleRioVariable.GLDLLVar.FIGRP_ZB
+            cmdCMD.Parameters.Add("GLSL_UST_FIRMA", OdbcType.Int).Value = iBSVariable.GLDLLVar.FIGRP_SL_UST_FIRMA
+            cmdCMD.Parameters.Add("GLSL_UST_GRP", OdbcType.Char).Value = iBSVariable.GLDLLVar.FIGRP_SL_UST
+            cmdCMD.Parameters.Add("GLZB_FIRMA", OdbcType.Int).Value = iBSVariable.GLDLLVar.FIGRP_ZB_FIRMA
+            cmdCMD.Parameters.Add("GLZB_GRP", OdbcType.Char).Value = iBSVariable.GLDLLVar.FIGRP_ZB
             cmdCMD.Parameters.Add("FIRMA", OdbcType.Int).Value = ue_FIRMA
             cmdCMD.Parameters.Add("JOURNAL_NR", OdbcType.Int).Value = ue_JOURNAL_NR
             cmdCMD.Parameters.Add("BELKR", OdbcType.Int).Value = ue_BELKR
@@ -97,14 +97,14 @@ Partial Public Module DMSELO
             End If
             drwCMD = dtbCMD.Rows(0)
 
-            IXConnF = New IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL, "ELO-OAT", "1.0")
-            IXConn = IXConnF.Create(telleRioVariable.GLDLLVar.ELO_Benutzer, telleRioVariable.GLDLLVar.ELO_Passwort, "OATix", telleRioVariable.GLDLLVar.ELO_RunAs)
+            IXConnF = New IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL, "ELO-OAT", "1.0")
+            IXConn = IXConnF.Create(iBSVariable.GLDLLVar.ELO_Benutzer, iBSVariable.GLDLLVar.ELO_Passwort, "OATix", iBSVariable.GLDLLVar.ELO_RunAs)
             ' This creates the entry in memory only. Nothing is stored until checkinDocEnd.
-            Dim newEditInfo As EditInfo = IXConn.Ix.createDoc(telleRioVariable.GLDLLVar.ELO_OAT_AUSRNG_Ordner_Id, telleRioVariable.GLDLLVar.ELO_OAT_AUSRNG_Mask_Id, Nothing, EditInfoC.mbSordDocAtt)
+            Dim newEditInfo As EditInfo = IXConn.Ix.createDoc(iBSVariable.GLDLLVar.ELO_OAT_AUSRNG_Ordner_Id, iBSVariable.GLDLLVar.ELO_OAT_AUSRNG_Mask_Id, Nothing, EditInfoC.mbSordDocAtt)
             Dim newSord As Sord = newEditInfo.sord
 
             newSord.name = Path.GetFileNameWithoutExtension(ue_DokumentenPfad)
-            newSord.XDateIso = telleRioDate(drwCMD("DAT_BELEG")).ToString("yyyyMMdd")
+            newSord.XDateIso = iBSDate(drwCMD("DAT_BELEG")).ToString("yyyyMMdd")
             CreditCardImport_Zahlungsart = "Unbezahlt"
             ' Mask fields are addressed by index, so this depends on the field order of the
             ' configured mask.

@@ -35,7 +35,7 @@ Partial Public Module DMSELO
 
             ' Anything outside the OAT setup, or an empty table, is not an error. True means there
             ' was nothing to write.
-            If Not (KundenKuerzel = "OAT" AndAlso telleRioVariable.GLDLLVar.ELO_IndexserverURL <> "") OrElse Not ue_dtFIRECHBU.Rows.Count > 0 Then
+            If Not (KundenKuerzel = "OAT" AndAlso iBSVariable.GLDLLVar.ELO_IndexserverURL <> "") OrElse Not ue_dtFIRECHBU.Rows.Count > 0 Then
                 ELOOAT_EinRng_FIRECHBU2FIBUCH = True
                 Exit Function
             End If
@@ -44,14 +44,14 @@ Partial Public Module DMSELO
             ' DefaultView(0) read below takes header data from that row.
             ue_dtFIRECHBU.DefaultView.Sort = "ID_LFDNR ASC"
 
-            If Not telleRioStr(ue_dtFIRECHBU.DefaultView(0)(strColA_IDENT_ARCHIV)).StartsWith("DMS-") Then
+            If Not iBSStr(ue_dtFIRECHBU.DefaultView(0)(strColA_IDENT_ARCHIV)).StartsWith("DMS-") Then
                 ELOOAT_EinRng_FIRECHBU2FIBUCH = True
                 Exit Function
             End If
 
             ' Mid is 1-based, so starting at 5 drops the four characters "DMS-" and leaves the
             ' archive GUID.
-            strELOGUID = Mid(telleRioStr(ue_dtFIRECHBU.DefaultView(0)(strColA_IDENT_ARCHIV)), 5).TrimEnd()
+            strELOGUID = Mid(iBSStr(ue_dtFIRECHBU.DefaultView(0)(strColA_IDENT_ARCHIV)), 5).TrimEnd()
 
             ' ELO Verbindung und Sord lesen
             conn = New IXConnFactory(ELO_IndexserverURL, "ELO-OAT", "1.0")
@@ -67,64 +67,64 @@ Partial Public Module DMSELO
                 Exit Function
             End If
 
-            strDBFeldinhalt = telleRioStr(ue_dtFIRECHBU.DefaultView(0)(strColA_REF)).TrimEnd()
+            strDBFeldinhalt = iBSStr(ue_dtFIRECHBU.DefaultView(0)(strColA_REF)).TrimEnd()
             ' objKeys positions follow the field order of the incoming-invoice form; every index
             ' used here must exist in that form.
             sord.objKeys(0).data = {strDBFeldinhalt}
 
-            strDBFeldinhalt = telleRioDate(ue_dtFIRECHBU.DefaultView(0)(strColA_DAT_BELEG)).ToString("yyyyMMdd")
+            strDBFeldinhalt = iBSDate(ue_dtFIRECHBU.DefaultView(0)(strColA_DAT_BELEG)).ToString("yyyyMMdd")
             sord.objKeys(1).data = {strDBFeldinhalt}
 
             ' The company number is zero-padded to three digits, so 7 becomes "007".
-            strDBFeldinhalt = telleRioInt(ue_dtFIRECHBU.DefaultView(0)(strColA_FIRMA)).ToString("000")
+            strDBFeldinhalt = iBSInt(ue_dtFIRECHBU.DefaultView(0)(strColA_FIRMA)).ToString("000")
             sord.objKeys(2).data = {strDBFeldinhalt}
 
-            Dim dtrFIRMA_1 As DataRow = GetGLFIRMA_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(0)(strColA_FIRMA)))
+            Dim dtrFIRMA_1 As DataRow = GetGLFIRMA_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(0)(strColA_FIRMA)))
             ' If the company row is missing, field 3 keeps whatever the archive already holds.
             If Not dtrFIRMA_1 Is Nothing Then
-                strDBFeldinhalt = telleRioStr(dtrFIRMA_1(strColA_BEZ1)).TrimEnd()
+                strDBFeldinhalt = iBSStr(dtrFIRMA_1(strColA_BEZ1)).TrimEnd()
                 sord.objKeys(3).data = {strDBFeldinhalt}
             End If
 
-            strDBFeldinhalt = telleRioLng(ue_dtFIRECHBU.DefaultView(0)(strColA_KTO)).ToString()
+            strDBFeldinhalt = iBSLng(ue_dtFIRECHBU.DefaultView(0)(strColA_KTO)).ToString()
             sord.objKeys(4).data = {strDBFeldinhalt}
 
-            Dim dtrFIPERS_GLADRES_1 As DataRow = GetFIPERS_GLADRES_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(0)(strColA_FIRMA)), telleRioStr(ue_dtFIRECHBU.DefaultView(0)(strColA_KTOA)), telleRioLng(ue_dtFIRECHBU.DefaultView(0)(strColA_KTO)))
+            Dim dtrFIPERS_GLADRES_1 As DataRow = GetFIPERS_GLADRES_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(0)(strColA_FIRMA)), iBSStr(ue_dtFIRECHBU.DefaultView(0)(strColA_KTOA)), iBSLng(ue_dtFIRECHBU.DefaultView(0)(strColA_KTO)))
             If Not dtrFIPERS_GLADRES_1 Is Nothing Then
                 ' For accounts flagged "E", only the booking text is written as the name. Address,
                 ' bank and tax fields keep their archive values.
-                If telleRioStr(dtrFIPERS_GLADRES_1(strColA_KZ_KTOA)).TrimEnd = "E" Then
-                    strDBFeldinhalt = telleRioStr(ue_dtFIRECHBU.DefaultView(0)(strColA_TEXT)).TrimEnd()
+                If iBSStr(dtrFIPERS_GLADRES_1(strColA_KZ_KTOA)).TrimEnd = "E" Then
+                    strDBFeldinhalt = iBSStr(ue_dtFIRECHBU.DefaultView(0)(strColA_TEXT)).TrimEnd()
                     sord.objKeys(5).data = {strDBFeldinhalt}
                 Else
-                    strDBFeldinhalt = telleRioStr(dtrFIPERS_GLADRES_1(strColA_NAME1)).TrimEnd()
+                    strDBFeldinhalt = iBSStr(dtrFIPERS_GLADRES_1(strColA_NAME1)).TrimEnd()
                     ' NAME2 is appended, after one space, only when it is not blank.
-                    If Not telleRioStr(dtrFIPERS_GLADRES_1(strColA_NAME2)).Trim = "" Then strDBFeldinhalt = strDBFeldinhalt & " " & telleRioStr(dtrFIPERS_GLADRES_1(strColA_NAME2)).TrimEnd()
+                    If Not iBSStr(dtrFIPERS_GLADRES_1(strColA_NAME2)).Trim = "" Then strDBFeldinhalt = strDBFeldinhalt & " " & iBSStr(dtrFIPERS_GLADRES_1(strColA_NAME2)).TrimEnd()
                     sord.objKeys(5).data = {strDBFeldinhalt}
 
-                    strDBFeldinhalt = telleRioStr(dtrFIPERS_GLADRES_1(strColA_STR)).TrimEnd()
+                    strDBFeldinhalt = iBSStr(dtrFIPERS_GLADRES_1(strColA_STR)).TrimEnd()
                     sord.objKeys(6).data = {strDBFeldinhalt}
 
-                    strDBFeldinhalt = telleRioStr(dtrFIPERS_GLADRES_1(strColA_PLZ_STR)).TrimEnd()
+                    strDBFeldinhalt = iBSStr(dtrFIPERS_GLADRES_1(strColA_PLZ_STR)).TrimEnd()
                     sord.objKeys(7).data = {strDBFeldinhalt}
 
-                    strDBFeldinhalt = telleRioStr(dtrFIPERS_GLADRES_1(strColA_ORT)).TrimEnd()
+                    strDBFeldinhalt = iBSStr(dtrFIPERS_GLADRES_1(strColA_ORT)).TrimEnd()
                     sord.objKeys(8).data = {strDBFeldinhalt}
 
-                    strDBFeldinhalt = telleRioStr(dtrFIPERS_GLADRES_1(strColA_KTOA)).TrimEnd()
+                    strDBFeldinhalt = iBSStr(dtrFIPERS_GLADRES_1(strColA_KTOA)).TrimEnd()
                     sord.objKeys(19).data = {strDBFeldinhalt}
 
-                    strDBFeldinhalt = telleRioStr(dtrFIPERS_GLADRES_1(strColA_FIPERW_IBAN)).TrimEnd()
+                    strDBFeldinhalt = iBSStr(dtrFIPERS_GLADRES_1(strColA_FIPERW_IBAN)).TrimEnd()
                     sord.objKeys(36).data = {strDBFeldinhalt}
 
-                    strDBFeldinhalt = telleRioStr(dtrFIPERS_GLADRES_1(strColA_SWIFT)).TrimEnd()
+                    strDBFeldinhalt = iBSStr(dtrFIPERS_GLADRES_1(strColA_SWIFT)).TrimEnd()
                     sord.objKeys(37).data = {strDBFeldinhalt}
 
                     ' FIPERS.UST_ID_NR
                     Try
                         ' This is wrapped so that a failure reading this column or field leaves
                         ' field 62 unchanged instead of aborting the whole posting.
-                        strDBFeldinhalt = telleRioStr(dtrFIPERS_GLADRES_1(strColA_FIPERW_STEUER_NR)).TrimEnd()
+                        strDBFeldinhalt = iBSStr(dtrFIPERS_GLADRES_1(strColA_FIPERW_STEUER_NR)).TrimEnd()
                         sord.objKeys(62).data = {strDBFeldinhalt}
                     Catch ex As Exception
                     End Try
@@ -132,7 +132,7 @@ Partial Public Module DMSELO
                     ' FIPERS.UST_ID 
                     Try
                         ' The same applies to field 63.
-                        strDBFeldinhalt = telleRioStr(dtrFIPERS_GLADRES_1(strColA_UST_ID)).TrimEnd()
+                        strDBFeldinhalt = iBSStr(dtrFIPERS_GLADRES_1(strColA_UST_ID)).TrimEnd()
                         sord.objKeys(63).data = {strDBFeldinhalt}
                     Catch ex As Exception
                     End Try
@@ -156,23 +156,23 @@ Partial Public Module DMSELO
                " WHERE FIRMA = ?" &
                "   AND GRP = ?" &
                "   AND SL_UST = ?"
-            cmdDMSPool.Parameters.Add(strColA_FIRMA, OdbcType.Int).Value = telleRioVariable.GLDLLVar.FIGRP_SL_UST_FIRMA
+            cmdDMSPool.Parameters.Add(strColA_FIRMA, OdbcType.Int).Value = iBSVariable.GLDLLVar.FIGRP_SL_UST_FIRMA
             cmdDMSPool.Parameters.Add("GRP", OdbcType.Char).Value = GLDLLVar.FIGRP_SL_UST
-            cmdDMSPool.Parameters.Add("SL_UST", OdbcType.Int).Value = telleRioInt(ue_dtFIRECHBU.DefaultView(0)(strColA_SL_UST))
+            cmdDMSPool.Parameters.Add("SL_UST", OdbcType.Int).Value = iBSInt(ue_dtFIRECHBU.DefaultView(0)(strColA_SL_UST))
             cmdDMSPool.CommandType = CommandType.Text
             ' Tax kinds 3 and 4 take the gross amount as net; any other kind subtracts the VAT.
             ' For example, 119.00 gross with 19.00 VAT gives 100.00.
-            Select Case telleRioInt(cmdDMSPool.ExecuteScalar)
+            Select Case iBSInt(cmdDMSPool.ExecuteScalar)
                 Case 3, 4
-                    dblBetragEU = kRound(telleRioDbl(ue_dtFIRECHBU.DefaultView(0)(strColA_BETRAG_EU)), 2)
+                    dblBetragEU = kRound(iBSDbl(ue_dtFIRECHBU.DefaultView(0)(strColA_BETRAG_EU)), 2)
                 Case Else
-                    dblBetragEU = kRound(telleRioDbl(ue_dtFIRECHBU.DefaultView(0)(strColA_BETRAG_EU)) - telleRioDbl(ue_dtFIRECHBU.DefaultView(0)(strColA_UST_BETRAG_EU)), 2)
+                    dblBetragEU = kRound(iBSDbl(ue_dtFIRECHBU.DefaultView(0)(strColA_BETRAG_EU)) - iBSDbl(ue_dtFIRECHBU.DefaultView(0)(strColA_UST_BETRAG_EU)), 2)
             End Select
 
             ' Lines whose tax key has RNG 2 are then deducted from that net amount, each rounded
             ' to two decimals first.
             For intLaufZeit = 0 To ue_dtFIRECHBU.Rows.Count - 1     ' Umsatzsteuer-Zeile
-                If telleRioInt(ue_dtFIRECHBU.Rows(intLaufZeit)(strColA_ID_LFDNR)) > 0 AndAlso telleRioInt(ue_dtFIRECHBU.Rows(intLaufZeit)(strColA_SL_UST)) > 0 Then
+                If iBSInt(ue_dtFIRECHBU.Rows(intLaufZeit)(strColA_ID_LFDNR)) > 0 AndAlso iBSInt(ue_dtFIRECHBU.Rows(intLaufZeit)(strColA_SL_UST)) > 0 Then
                     ' übergabe Steuersatz um Art des Steuersatzes zu ermitteln
                     cmdDMSPool.Dispose()
                     ' A new command is built for each line because Parameters.Add appends. Reusing
@@ -186,12 +186,12 @@ Partial Public Module DMSELO
                        " WHERE FIRMA = ?" &
                        "   AND GRP = ?" &
                        "   AND SL_UST = ?"
-                    cmdDMSPool.Parameters.Add(strColA_FIRMA, OdbcType.Int).Value = telleRioVariable.GLDLLVar.FIGRP_SL_UST_FIRMA
+                    cmdDMSPool.Parameters.Add(strColA_FIRMA, OdbcType.Int).Value = iBSVariable.GLDLLVar.FIGRP_SL_UST_FIRMA
                     cmdDMSPool.Parameters.Add("GRP", OdbcType.Char).Value = GLDLLVar.FIGRP_SL_UST
-                    cmdDMSPool.Parameters.Add("SL_UST", OdbcType.Int).Value = telleRioInt(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_SL_UST))
+                    cmdDMSPool.Parameters.Add("SL_UST", OdbcType.Int).Value = iBSInt(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_SL_UST))
                     cmdDMSPool.CommandType = CommandType.Text
-                    If telleRioInt(cmdDMSPool.ExecuteScalar) = 2 Then
-                        dblBetragEU = dblBetragEU - kRound(telleRioDbl(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_BETRAG_EU)), 2)
+                    If iBSInt(cmdDMSPool.ExecuteScalar) = 2 Then
+                        dblBetragEU = dblBetragEU - kRound(iBSDbl(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_BETRAG_EU)), 2)
                     End If
                 End If
             Next intLaufZeit
@@ -201,26 +201,26 @@ Partial Public Module DMSELO
             strDBFeldinhalt = dblBetragEU.ToString("N2").Replace(".", "")
             sord.objKeys(9).data = {strDBFeldinhalt}
 
-            dblBetragEU = telleRioDbl(ue_dtFIRECHBU.DefaultView(0)(strColA_UST_BETRAG_EU))
+            dblBetragEU = iBSDbl(ue_dtFIRECHBU.DefaultView(0)(strColA_UST_BETRAG_EU))
             strDBFeldinhalt = dblBetragEU.ToString("N2")
             sord.objKeys(10).data = {strDBFeldinhalt}
 
-            strDBFeldinhalt = telleRioDbl(ue_dtFIRECHBU.DefaultView(0)(strColA_BETRAG_EU)).ToString("N2").Replace(".", "")
+            strDBFeldinhalt = iBSDbl(ue_dtFIRECHBU.DefaultView(0)(strColA_BETRAG_EU)).ToString("N2").Replace(".", "")
             sord.objKeys(11).data = {strDBFeldinhalt}
 
-            strDBFeldinhalt = telleRioInt(ue_dtFIRECHBU.DefaultView(0)(strColA_BELKR)).ToString()
+            strDBFeldinhalt = iBSInt(ue_dtFIRECHBU.DefaultView(0)(strColA_BELKR)).ToString()
             sord.objKeys(25).data = {strDBFeldinhalt}
 
-            strDBFeldinhalt = telleRioInt(ue_dtFIRECHBU.DefaultView(0)(strColA_BELA)).ToString()
+            strDBFeldinhalt = iBSInt(ue_dtFIRECHBU.DefaultView(0)(strColA_BELA)).ToString()
             sord.objKeys(26).data = {strDBFeldinhalt}
 
-            strDBFeldinhalt = telleRioInt(ue_dtFIRECHBU.DefaultView(0)(strColA_ZB)).ToString()
+            strDBFeldinhalt = iBSInt(ue_dtFIRECHBU.DefaultView(0)(strColA_ZB)).ToString()
             sord.objKeys(27).data = {strDBFeldinhalt}
 
-            strDBFeldinhalt = telleRioInt(ue_dtFIRECHBU.DefaultView(0)(strColA_SL_UST)).ToString()
+            strDBFeldinhalt = iBSInt(ue_dtFIRECHBU.DefaultView(0)(strColA_SL_UST)).ToString()
             sord.objKeys(28).data = {strDBFeldinhalt}
 
-            strDBFeldinhalt = telleRioStr(ue_dtFIRECHBU.DefaultView(0)(strColA_BUMO))
+            strDBFeldinhalt = iBSStr(ue_dtFIRECHBU.DefaultView(0)(strColA_BUMO))
             sord.objKeys(29).data = {strDBFeldinhalt}
 
             ' ELO                               TELLERIO
@@ -228,9 +228,9 @@ Partial Public Module DMSELO
             ' OBJKEY48 GKonto2  (KONTO_OUT2)    GKTO, wenn KTOA_GKTO=S
             ' OBJKEY49 GKonto3  (KONTO_OUT3)    GKTO, wenn KTOA_GKTO=S
 
-            If telleRioStr(ue_dtFIRECHBU.DefaultView(0)(strColA_KTOA_GKTO)).TrimEnd = "S" AndAlso
-                telleRioLng(ue_dtFIRECHBU.DefaultView(0)(strColA_GKTO)) > 0 Then
-                strDBFeldinhalt = telleRioLng(ue_dtFIRECHBU.DefaultView(0)(strColA_GKTO)).ToString()
+            If iBSStr(ue_dtFIRECHBU.DefaultView(0)(strColA_KTOA_GKTO)).TrimEnd = "S" AndAlso
+                iBSLng(ue_dtFIRECHBU.DefaultView(0)(strColA_GKTO)) > 0 Then
+                strDBFeldinhalt = iBSLng(ue_dtFIRECHBU.DefaultView(0)(strColA_GKTO)).ToString()
                 sord.objKeys(46).data = {strDBFeldinhalt}
             Else
                 Dim strAllGKONTO As String = ""
@@ -238,10 +238,10 @@ Partial Public Module DMSELO
                 ' Each counter account is added with a trailing "¿". The InStr test skips a value
                 ' whose text plus separator already occurs in the list.
                 For intLaufZeit = 1 To ue_dtFIRECHBU.DefaultView.Count - 1
-                    If telleRioStr(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_KTOA_GKTO)).TrimEnd = "S" AndAlso
-                        telleRioLng(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_GKTO)) > 0 Then
-                        If InStr(strAllGKONTO, telleRioStr(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_GKTO)) & "¿") = 0 Then
-                            strAllGKONTO = strAllGKONTO & telleRioStr(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_GKTO)) & "¿"
+                    If iBSStr(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_KTOA_GKTO)).TrimEnd = "S" AndAlso
+                        iBSLng(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_GKTO)) > 0 Then
+                        If InStr(strAllGKONTO, iBSStr(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_GKTO)) & "¿") = 0 Then
+                            strAllGKONTO = strAllGKONTO & iBSStr(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_GKTO)) & "¿"
                         End If
                     End If
                 Next
@@ -264,7 +264,7 @@ Partial Public Module DMSELO
 
             End If
 
-            strDBFeldinhalt = telleRioInt(ue_dtFIRECHBU.DefaultView(0)(strColA_ABT)).ToString()
+            strDBFeldinhalt = iBSInt(ue_dtFIRECHBU.DefaultView(0)(strColA_ABT)).ToString()
             sord.objKeys(48).data = {strDBFeldinhalt}
 
             ' Each qualifying row becomes one entry of ten ";"-separated fields. In order: cost
@@ -279,24 +279,24 @@ Partial Public Module DMSELO
 
                 ' Only the header row (ID_LFDNR = 0) or rows booked against an "S" counter account
                 ' qualify, and only when the counter account is above zero.
-                If (telleRioInt(ue_dtFIRECHBU.DefaultView(n)(strColA_ID_LFDNR)) = 0 OrElse telleRioStr(ue_dtFIRECHBU.DefaultView(n)(strColA_KTOA_GKTO)).TrimEnd = "S") AndAlso telleRioLng(ue_dtFIRECHBU.DefaultView(n)(strColA_GKTO)) > 0 Then
-                    strKST_KTO = strKST_KTO & telleRioLng(ue_dtFIRECHBU.DefaultView(n)(strColA_KOSTENSTELLE)).ToString()
-                    Dim dtrBBKSTK_1 As DataRow = GetBBKSTK_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(n)(strColA_FIRMA)), telleRioLng(ue_dtFIRECHBU.DefaultView(n)(strColA_KOSTENSTELLE)))
+                If (iBSInt(ue_dtFIRECHBU.DefaultView(n)(strColA_ID_LFDNR)) = 0 OrElse iBSStr(ue_dtFIRECHBU.DefaultView(n)(strColA_KTOA_GKTO)).TrimEnd = "S") AndAlso iBSLng(ue_dtFIRECHBU.DefaultView(n)(strColA_GKTO)) > 0 Then
+                    strKST_KTO = strKST_KTO & iBSLng(ue_dtFIRECHBU.DefaultView(n)(strColA_KOSTENSTELLE)).ToString()
+                    Dim dtrBBKSTK_1 As DataRow = GetBBKSTK_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(n)(strColA_FIRMA)), iBSLng(ue_dtFIRECHBU.DefaultView(n)(strColA_KOSTENSTELLE)))
                     If Not dtrBBKSTK_1 Is Nothing Then
-                        strKST_KTO = strKST_KTO & " " & telleRioStr(dtrBBKSTK_1(strColA_TEXT3)).TrimEnd()
+                        strKST_KTO = strKST_KTO & " " & iBSStr(dtrBBKSTK_1(strColA_TEXT3)).TrimEnd()
                     End If
                     strKST_KTO = strKST_KTO & ";"
 
-                    strKST_KTO = strKST_KTO & telleRioLng(ue_dtFIRECHBU.DefaultView(n)(strColA_GKTO)).ToString()
-                    Dim dtrFISACH_1 As DataRow = GetFISACH_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(n)(strColA_FIRMA)), telleRioLng(ue_dtFIRECHBU.DefaultView(n)(strColA_GKTO)))
+                    strKST_KTO = strKST_KTO & iBSLng(ue_dtFIRECHBU.DefaultView(n)(strColA_GKTO)).ToString()
+                    Dim dtrFISACH_1 As DataRow = GetFISACH_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(n)(strColA_FIRMA)), iBSLng(ue_dtFIRECHBU.DefaultView(n)(strColA_GKTO)))
                     If Not dtrFISACH_1 Is Nothing Then
-                        strKST_KTO = strKST_KTO & " " & telleRioStr(dtrFISACH_1(strColA_BEZ)).TrimEnd()
+                        strKST_KTO = strKST_KTO & " " & iBSStr(dtrFISACH_1(strColA_BEZ)).TrimEnd()
                     End If
                     strKST_KTO = strKST_KTO & ";"
 
-                    dblBetragEU = telleRioDbl(ue_dtFIRECHBU.DefaultView(n)(strColA_BETRAG_EU))
+                    dblBetragEU = iBSDbl(ue_dtFIRECHBU.DefaultView(n)(strColA_BETRAG_EU))
                     ' The header row carries the gross amount, so its VAT is taken off.
-                    If telleRioInt(ue_dtFIRECHBU.DefaultView(n)(strColA_ID_LFDNR)) = 0 Then dblBetragEU = dblBetragEU - telleRioDbl(ue_dtFIRECHBU.DefaultView(n)(strColA_UST_BETRAG_EU))   ' ID_LFDNR = 0 -> GKTO
+                    If iBSInt(ue_dtFIRECHBU.DefaultView(n)(strColA_ID_LFDNR)) = 0 Then dblBetragEU = dblBetragEU - iBSDbl(ue_dtFIRECHBU.DefaultView(n)(strColA_UST_BETRAG_EU))   ' ID_LFDNR = 0 -> GKTO
                     ' This uses the same figure as above, but the comma is also turned into a
                     ' point, so 1234.5 is written as "1234.50" inside the entry.
                     strKST_KTO = strKST_KTO & dblBetragEU.ToString("N2").Replace(".", "").Replace(",", ".")
@@ -306,34 +306,34 @@ Partial Public Module DMSELO
 
                     ' For the header row of a non-"S" account, the voucher type comes from
                     ' GLBELA's counter entry. Every other entry uses its own BELA.
-                    If telleRioInt(ue_dtFIRECHBU.DefaultView(n)(strColA_ID_LFDNR)) = 0 AndAlso
-                        telleRioStr(ue_dtFIRECHBU.DefaultView(n)(strColA_KTOA)).TrimEnd <> "S" Then
+                    If iBSInt(ue_dtFIRECHBU.DefaultView(n)(strColA_ID_LFDNR)) = 0 AndAlso
+                        iBSStr(ue_dtFIRECHBU.DefaultView(n)(strColA_KTOA)).TrimEnd <> "S" Then
                         ' BELA-Tabelle lesen und im Array darstellen
-                        Dim dtrGLBELA_1 As DataRow = GetGLBELA_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(n)(strColA_FIRMA)), telleRioInt(ue_dtFIRECHBU.DefaultView(n)(strColA_BELA)))
+                        Dim dtrGLBELA_1 As DataRow = GetGLBELA_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(n)(strColA_FIRMA)), iBSInt(ue_dtFIRECHBU.DefaultView(n)(strColA_BELA)))
                         If Not dtrGLBELA_1 Is Nothing Then
-                            strKST_KTO = strKST_KTO & " " & telleRioInt(dtrGLBELA_1(strColA_BELA_GEGEN)).ToString()
+                            strKST_KTO = strKST_KTO & " " & iBSInt(dtrGLBELA_1(strColA_BELA_GEGEN)).ToString()
                         End If
                     Else
-                        strKST_KTO = strKST_KTO & telleRioInt(ue_dtFIRECHBU.DefaultView(n)(strColA_BELA)).ToString()
+                        strKST_KTO = strKST_KTO & iBSInt(ue_dtFIRECHBU.DefaultView(n)(strColA_BELA)).ToString()
                     End If
                     strKST_KTO = strKST_KTO & ";"
 
-                    strKST_KTO = strKST_KTO & telleRioInt(ue_dtFIRECHBU.DefaultView(n)(strColA_SL_UST)).ToString
+                    strKST_KTO = strKST_KTO & iBSInt(ue_dtFIRECHBU.DefaultView(n)(strColA_SL_UST)).ToString
                     strKST_KTO = strKST_KTO & ";"
 
                     strKST_KTO = strKST_KTO & "none;none;"   '  EXTKTO;AKTIVIERUNGSKTO
 
                     ' FIPOSX.KZ_SPERRE -> STEUERGRUPPE:
-                    If telleRioStr(ue_dtFIRECHBU.DefaultView(n)(strColA_KZ_SPERRE)).Trim <> "" AndAlso
-                        telleRioStr(ue_dtFIRECHBU.DefaultView(n)(strColA_KZ_SPERRE)).Trim <> "N" Then
-                        strKST_KTO = strKST_KTO & telleRioStr(ue_dtFIRECHBU.DefaultView(n)(strColA_KZ_SPERRE)).TrimEnd() & ";"
+                    If iBSStr(ue_dtFIRECHBU.DefaultView(n)(strColA_KZ_SPERRE)).Trim <> "" AndAlso
+                        iBSStr(ue_dtFIRECHBU.DefaultView(n)(strColA_KZ_SPERRE)).Trim <> "N" Then
+                        strKST_KTO = strKST_KTO & iBSStr(ue_dtFIRECHBU.DefaultView(n)(strColA_KZ_SPERRE)).TrimEnd() & ";"
                     Else
                         strKST_KTO = strKST_KTO & "none;"
                     End If
 
                     ' FIPOSX.TEXT_GB -> STAMMTEXT_EXT.
-                    If telleRioStr(ue_dtFIRECHBU.DefaultView(n)(strColA_TEXT_GB)).Trim <> "" Then
-                        strKST_KTO = strKST_KTO & telleRioStr(ue_dtFIRECHBU.DefaultView(n)(strColA_TEXT_GB)).TrimEnd()
+                    If iBSStr(ue_dtFIRECHBU.DefaultView(n)(strColA_TEXT_GB)).Trim <> "" Then
+                        strKST_KTO = strKST_KTO & iBSStr(ue_dtFIRECHBU.DefaultView(n)(strColA_TEXT_GB)).TrimEnd()
                     Else
                         strKST_KTO = strKST_KTO & "none"
                     End If
@@ -365,7 +365,7 @@ Partial Public Module DMSELO
             ' goes through.
             Try
                 ' Beleg:
-                strDBFeldinhalt = telleRioLng(ue_dtFIRECHBU.DefaultView(0)(strColA_BELEG)).ToString()
+                strDBFeldinhalt = iBSLng(ue_dtFIRECHBU.DefaultView(0)(strColA_BELEG)).ToString()
                 sord.objKeys(66).data = {strDBFeldinhalt}
             Catch ex As Exception
 
@@ -423,7 +423,7 @@ Partial Public Module DMSELO
         Try
             ' Only outgoing (D) and incoming (K) invoices with a "DMS-" reference are marked.
             ' Anything else, including "S", returns True before any ELO connection is made.
-            If Not (KundenKuerzel = "OAT" AndAlso telleRioVariable.GLDLLVar.ELO_IndexserverURL <> "" AndAlso (ue_KTOA.StartsWith("D") OrElse ue_KTOA.StartsWith("K"))) OrElse
+            If Not (KundenKuerzel = "OAT" AndAlso iBSVariable.GLDLLVar.ELO_IndexserverURL <> "" AndAlso (ue_KTOA.StartsWith("D") OrElse ue_KTOA.StartsWith("K"))) OrElse
                Not ue_IDENT_ARCHIV.StartsWith("DMS-") Then
                 ELOOAT_SetzeStorno = True
                 Exit Function

@@ -36,7 +36,7 @@ Partial Public Module DMSELO
             ' Every case outside the configured OAT setup returns True, so callers treat it as
             ' done with nothing written. This covers a non-OAT customer, an empty index server
             ' URL, an account not starting with D or K, and an ident without the "DMS-" prefix.
-            If Not (telleRioVariable.GLDLLVar.KundenKuerzel = "OAT" AndAlso telleRioVariable.GLDLLVar.ELO_IndexserverURL <> "" AndAlso (ue_KTOA.StartsWith("D") OrElse ue_KTOA.StartsWith("K"))) OrElse Not ue_IDENT_ARCHIV.StartsWith("DMS-") Then
+            If Not (iBSVariable.GLDLLVar.KundenKuerzel = "OAT" AndAlso iBSVariable.GLDLLVar.ELO_IndexserverURL <> "" AndAlso (ue_KTOA.StartsWith("D") OrElse ue_KTOA.StartsWith("K"))) OrElse Not ue_IDENT_ARCHIV.StartsWith("DMS-") Then
                 Return True
             End If
 
@@ -44,24 +44,24 @@ Partial Public Module DMSELO
             ' "DMS-12345 " becomes "12345".
             strObjID = Mid(ue_IDENT_ARCHIV, 5).TrimEnd
 
-            objIXConnFactory = New IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL,
+            objIXConnFactory = New IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL,
                                                  "ELO-OAT",
                                                  "1.0")
-            objIXConnection = objIXConnFactory.create(telleRioVariable.GLDLLVar.ELO_Benutzer,
-                                                      telleRioVariable.GLDLLVar.ELO_Passwort,
+            objIXConnection = objIXConnFactory.create(iBSVariable.GLDLLVar.ELO_Benutzer,
+                                                      iBSVariable.GLDLLVar.ELO_Passwort,
                                                       "OATix",
-                                                      telleRioVariable.GLDLLVar.ELO_RunAs)
+                                                      iBSVariable.GLDLLVar.ELO_RunAs)
 
             objEditInfo = objIXConnection.ix.checkoutSord(strObjID, EditInfoC.mbSord, LockC.NO)
             objSordtoEdit = objEditInfo.sord
             ' D and K select different masks and key positions. K uses status key 35 and date key
             ' 64. D uses key 0 and has no date key (-1).
             If ue_KTOA.StartsWith("D") Then
-                intMasken_Id = CInt(telleRioVariable.GLDLLVar.ELO_OAT_AUSRNG_Mask_Id)
+                intMasken_Id = CInt(iBSVariable.GLDLLVar.ELO_OAT_AUSRNG_Mask_Id)
                 intKeyNo = 0
                 intKeyNoDat = -1
             ElseIf ue_KTOA.StartsWith("K") Then
-                intMasken_Id = CInt(telleRioVariable.GLDLLVar.ELO_OAT_EINRNG_Mask_Id)
+                intMasken_Id = CInt(iBSVariable.GLDLLVar.ELO_OAT_EINRNG_Mask_Id)
                 intKeyNo = 35
                 intKeyNoDat = 64
             End If
@@ -73,7 +73,7 @@ Partial Public Module DMSELO
             End If
             ' A document already marked "Bezahlt" is never overwritten, so a later call with a
             ' lower state cannot downgrade it. The call still returns True.
-            If Not objSordtoEdit.objKeys(intKeyNo).data Is Nothing AndAlso objSordtoEdit.objKeys(intKeyNo).data.Length > 0 AndAlso telleRioStr(objSordtoEdit.objKeys(intKeyNo).data(0)) = "Bezahlt" Then
+            If Not objSordtoEdit.objKeys(intKeyNo).data Is Nothing AndAlso objSordtoEdit.objKeys(intKeyNo).data.Length > 0 AndAlso iBSStr(objSordtoEdit.objKeys(intKeyNo).data(0)) = "Bezahlt" Then
                 Return True
             End If
 
@@ -98,7 +98,7 @@ Partial Public Module DMSELO
                 Try
                     ' An existing non-empty date is kept and only a blank one is filled. Errors
                     ' here are swallowed, so the status set above is still checked in.
-                    If Not objSordtoEdit.objKeys(intKeyNoDat).data Is Nothing AndAlso objSordtoEdit.objKeys(intKeyNoDat).data.Length > 0 AndAlso telleRioStr(objSordtoEdit.objKeys(intKeyNoDat).data(0)) <> "" Then
+                    If Not objSordtoEdit.objKeys(intKeyNoDat).data Is Nothing AndAlso objSordtoEdit.objKeys(intKeyNoDat).data.Length > 0 AndAlso iBSStr(objSordtoEdit.objKeys(intKeyNoDat).data(0)) <> "" Then
                     Else
                         ' The format gives eight digits, year first, with no separators.
                         strDatNeu = ue_DAT_BELEG.ToString("yyyyMMdd")
@@ -151,7 +151,7 @@ Partial Public Module DMSELO
 
         Try
 
-            If Not (telleRioVariable.GLDLLVar.KundenKuerzel = "VELRENIX" AndAlso telleRioVariable.GLDLLVar.ELO_HTTPrequest <> "" AndAlso ue_KTOA.StartsWith("K") AndAlso ue_IDENT_ARCHIV.StartsWith("DMS-")) OrElse Not LizenzOK("ELO", "FIBU-ZAHLSTATUS", False) Then
+            If Not (iBSVariable.GLDLLVar.KundenKuerzel = "VELRENIX" AndAlso iBSVariable.GLDLLVar.ELO_HTTPrequest <> "" AndAlso ue_KTOA.StartsWith("K") AndAlso ue_IDENT_ARCHIV.StartsWith("DMS-")) OrElse Not LizenzOK("ELO", "FIBU-ZAHLSTATUS", False) Then
                 Return True
             End If
 
@@ -165,7 +165,7 @@ Partial Public Module DMSELO
             End If
 
 
-            strUrl = telleRioVariable.GLDLLVar.ELO_HTTPrequest & "/api/files/" & strObjID & "/keywording"
+            strUrl = iBSVariable.GLDLLVar.ELO_HTTPrequest & "/api/files/" & strObjID & "/keywording"
             httpRequest = WebRequest.Create(strUrl)
             ' The ticket goes in as a cookie and must be added again to the PATCH request below.
             httpRequest.Headers.Add("Cookie", "ticket=" & strZahlStatus)
@@ -182,7 +182,7 @@ Partial Public Module DMSELO
             Dim DEJS As VelreNix_Rechnung_INV_IBSSTATUS = JsonConvert.DeserializeObject(Of VelreNix_Rechnung_INV_IBSSTATUS)(strErg)
 
             ' Unlike the OAT variant, a mask mismatch here returns False and shows no message.
-            If DEJS.maskId <> telleRioInt(telleRioVariable.GLDLLVar.ELO_VelreNix_EINRNG_Mask_Id) Then
+            If DEJS.maskId <> iBSInt(iBSVariable.GLDLLVar.ELO_VelreNix_EINRNG_Mask_Id) Then
                 Return False
             End If
 
@@ -231,15 +231,15 @@ Partial Public Module DMSELO
 
         Try
             ' ue_Sord is set only on success. On False it keeps whatever the caller passed in.
-            If telleRioVariable.GLDLLVar.ELO_IndexserverURL = "" OrElse ue_ObjectId = "" Then Return False
+            If iBSVariable.GLDLLVar.ELO_IndexserverURL = "" OrElse ue_ObjectId = "" Then Return False
 
-            objIXConnFactory = New IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL,
+            objIXConnFactory = New IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL,
                                                  "ELOix",
                                                  "1.0")
-            objIXConnection = objIXConnFactory.create(telleRioVariable.GLDLLVar.ELO_Benutzer,
-                                                      telleRioVariable.GLDLLVar.ELO_Passwort,
+            objIXConnection = objIXConnFactory.create(iBSVariable.GLDLLVar.ELO_Benutzer,
+                                                      iBSVariable.GLDLLVar.ELO_Passwort,
                                                       "ELOix",
-                                                      telleRioVariable.GLDLLVar.ELO_RunAs)
+                                                      iBSVariable.GLDLLVar.ELO_RunAs)
 
 
             objEditInfo = objIXConnection.ix.checkoutSord(ue_ObjectId, EditInfoC.mbSord, LockC.NO)
@@ -271,15 +271,15 @@ Partial Public Module DMSELO
         Dim EI_Zz As EditInfoZ
 
         Try
-            If telleRioVariable.GLDLLVar.ELO_IndexserverURL = "" OrElse ue_MaskId = "" Then Return ""
+            If iBSVariable.GLDLLVar.ELO_IndexserverURL = "" OrElse ue_MaskId = "" Then Return ""
 
-            objIXConnFactory = New IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL,
+            objIXConnFactory = New IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL,
                                                  "ELOix",
                                                  "1.0")
-            objIXConnection = objIXConnFactory.create(telleRioVariable.GLDLLVar.ELO_Benutzer,
-                                                      telleRioVariable.GLDLLVar.ELO_Passwort,
+            objIXConnection = objIXConnFactory.create(iBSVariable.GLDLLVar.ELO_Benutzer,
+                                                      iBSVariable.GLDLLVar.ELO_Passwort,
                                                       "ELOix",
-                                                      telleRioVariable.GLDLLVar.ELO_RunAs)
+                                                      iBSVariable.GLDLLVar.ELO_RunAs)
 
 
             EI_Zz = New EditInfoZ(1, New SordZ)
@@ -320,20 +320,20 @@ Partial Public Module DMSELO
             ' An empty stamp name counts as success, and no connection is opened.
             If ue_StempelName.Trim = "" Then Return True
 
-            objIXConnFactory = New IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL,
+            objIXConnFactory = New IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL,
                                                  "ELO-Stempel",
                                                  "1.0")
-            objIXConnection = objIXConnFactory.create(telleRioVariable.GLDLLVar.ELO_Benutzer,
-                                                      telleRioVariable.GLDLLVar.ELO_Passwort,
+            objIXConnection = objIXConnFactory.create(iBSVariable.GLDLLVar.ELO_Benutzer,
+                                                      iBSVariable.GLDLLVar.ELO_Passwort,
                                                       "STEMPELix",
-                                                      telleRioVariable.GLDLLVar.ELO_RunAs)
+                                                      iBSVariable.GLDLLVar.ELO_RunAs)
 
             neueNotiz = objIXConnection.ix.createNote2(ue_ObjectId, 17, ue_StempelName)
             Dim neueNotizText As NoteText = neueNotiz.noteText
             With neueNotizText
                 .text = .text.Replace("#datum#", ZeitMarke().ToString("dd.MM.yyyy"))
-                .text = .text.Replace("#userkurz#", telleRioVariable.GLDLLVar.Benutzer)
-                .text = .text.Replace("#userlang#", telleRioVariable.GLDLLVar.Benutzername)
+                .text = .text.Replace("#userkurz#", iBSVariable.GLDLLVar.Benutzer)
+                .text = .text.Replace("#userlang#", iBSVariable.GLDLLVar.Benutzername)
                 ' This tests for a date later than DateTime.MinValue. When no date is given,
                 ' "#beldat#" stays in the stamp text.
                 If ue_DAT_BELEG > Nothing Then
@@ -367,23 +367,23 @@ Partial Public Module DMSELO
 
         Try
             ' Customers without a case get no stamp and return True.
-            Select Case telleRioVariable.GLDLLVar.KundenKuerzel
+            Select Case iBSVariable.GLDLLVar.KundenKuerzel
                 Case "EDV-PRIVITO"
-                    If telleRioStr(telleRioVariable.GLDLLVar.ELO_Privito_StempelBezahlt).Trim <> "" Then
+                    If iBSStr(iBSVariable.GLDLLVar.ELO_Privito_StempelBezahlt).Trim <> "" Then
                         ' Only this branch passes the document date to the stamp. The result of
                         ' ErzeugeStempel is not checked here, so this function returns True even
                         ' when stamping failed.
-                        ErzeugeStempel(telleRioVariable.GLDLLVar.ELO_Privito_StempelBezahlt, ue_ObjectId, telleRioVariable.GLDLLVar.ELO_Privito_StempelBezahlt_X, telleRioVariable.GLDLLVar.ELO_Privito_StempelBezahlt_Y, ue_DAT_BELEG)
+                        ErzeugeStempel(iBSVariable.GLDLLVar.ELO_Privito_StempelBezahlt, ue_ObjectId, iBSVariable.GLDLLVar.ELO_Privito_StempelBezahlt_X, iBSVariable.GLDLLVar.ELO_Privito_StempelBezahlt_Y, ue_DAT_BELEG)
                     End If
 
                 Case "TORTATIX"
-                    If telleRioStr(telleRioVariable.GLDLLVar.ELO_Tortatix_StempelBezahlt).Trim <> "" Then
-                        ErzeugeStempel(telleRioVariable.GLDLLVar.ELO_Tortatix_StempelBezahlt, ue_ObjectId, telleRioVariable.GLDLLVar.ELO_Tortatix_StempelBezahlt_X, telleRioVariable.GLDLLVar.ELO_Tortatix_StempelBezahlt_Y)
+                    If iBSStr(iBSVariable.GLDLLVar.ELO_Tortatix_StempelBezahlt).Trim <> "" Then
+                        ErzeugeStempel(iBSVariable.GLDLLVar.ELO_Tortatix_StempelBezahlt, ue_ObjectId, iBSVariable.GLDLLVar.ELO_Tortatix_StempelBezahlt_X, iBSVariable.GLDLLVar.ELO_Tortatix_StempelBezahlt_Y)
                     End If
 
                 Case "SOLDEVEL"
-                    If telleRioStr(telleRioVariable.GLDLLVar.ELO_Soldevel_StempelBezahlt).Trim <> "" Then
-                        ErzeugeStempel(telleRioVariable.GLDLLVar.ELO_Soldevel_StempelBezahlt, ue_ObjectId, telleRioVariable.GLDLLVar.ELO_Soldevel_StempelBezahlt_X, telleRioVariable.GLDLLVar.ELO_Soldevel_StempelBezahlt_Y)
+                    If iBSStr(iBSVariable.GLDLLVar.ELO_Soldevel_StempelBezahlt).Trim <> "" Then
+                        ErzeugeStempel(iBSVariable.GLDLLVar.ELO_Soldevel_StempelBezahlt, ue_ObjectId, iBSVariable.GLDLLVar.ELO_Soldevel_StempelBezahlt_X, iBSVariable.GLDLLVar.ELO_Soldevel_StempelBezahlt_Y)
                     End If
 
                 Case Else
@@ -402,10 +402,10 @@ Partial Public Module DMSELO
     Public Function ErzeugeStempelRebuFibu(ue_ObjectId As String) As Boolean
 
         Try
-            Select Case telleRioVariable.GLDLLVar.KundenKuerzel
+            Select Case iBSVariable.GLDLLVar.KundenKuerzel
                 Case "SOLDEVEL"
-                    If telleRioStr(telleRioVariable.GLDLLVar.ELO_Soldevel_StempelRebuFibu).Trim <> "" Then
-                        ErzeugeStempel(telleRioVariable.GLDLLVar.ELO_Soldevel_StempelRebuFibu, ue_ObjectId, telleRioVariable.GLDLLVar.ELO_Soldevel_StempelRebuFibu_X, telleRioVariable.GLDLLVar.ELO_Soldevel_StempelRebuFibu_Y)
+                    If iBSStr(iBSVariable.GLDLLVar.ELO_Soldevel_StempelRebuFibu).Trim <> "" Then
+                        ErzeugeStempel(iBSVariable.GLDLLVar.ELO_Soldevel_StempelRebuFibu, ue_ObjectId, iBSVariable.GLDLLVar.ELO_Soldevel_StempelRebuFibu_X, iBSVariable.GLDLLVar.ELO_Soldevel_StempelRebuFibu_Y)
                     End If
 
                 Case Else
@@ -432,11 +432,11 @@ Partial Public Module DMSELO
 
             ' The server connection is opened only when none exists yet. If it still fails, the
             ' function returns False.
-            If telleRioVariable.GLDLLVar.ELO_Server Is Nothing Then EloOpen(False)
-            If telleRioVariable.GLDLLVar.ELO_Server Is Nothing Then Return False
+            If iBSVariable.GLDLLVar.ELO_Server Is Nothing Then EloOpen(False)
+            If iBSVariable.GLDLLVar.ELO_Server Is Nothing Then Return False
 
-            LogId = telleRioVariable.GLDLLVar.ELO_Server.PrepareObjectEX(0, 0, ue_MASKID)
-            LogId = telleRioVariable.GLDLLVar.ELO_Server.DoInvisibleSearch
+            LogId = iBSVariable.GLDLLVar.ELO_Server.PrepareObjectEX(0, 0, ue_MASKID)
+            LogId = iBSVariable.GLDLLVar.ELO_Server.DoInvisibleSearch
 
             ' A search with no hits shows a message but still returns True.
             If LogId < 1 Then
@@ -444,21 +444,21 @@ Partial Public Module DMSELO
             Else
                 ' At most 10001 entries are read. An id below 2 ends the list early.
                 For i As Integer = 0 To 10000
-                    intKeyNo = telleRioVariable.GLDLLVar.ELO_Server.GetEntryId(268435456 + i)
+                    intKeyNo = iBSVariable.GLDLLVar.ELO_Server.GetEntryId(268435456 + i)
                     If intKeyNo < 2 Then
                         Exit For
                     End If
-                    telleRioVariable.GLDLLVar.ELO_Server.PrepareObject(intKeyNo, 0, 0)
+                    iBSVariable.GLDLLVar.ELO_Server.PrepareObject(intKeyNo, 0, 0)
                     ' A row is added only when the attribute date is set and differs from
                     ' objXDate. Entries with an empty attribute date are skipped.
-                    If telleRioDate(telleRioVariable.GLDLLVar.ELO_Server.objXDate) = telleRioDate(telleRioVariable.GLDLLVar.ELO_Server.GetObjAttrib(ue_DatumAttribNo)) OrElse telleRioDate(telleRioVariable.GLDLLVar.ELO_Server.GetObjAttrib(ue_DatumAttribNo)) = Nothing Then
+                    If iBSDate(iBSVariable.GLDLLVar.ELO_Server.objXDate) = iBSDate(iBSVariable.GLDLLVar.ELO_Server.GetObjAttrib(ue_DatumAttribNo)) OrElse iBSDate(iBSVariable.GLDLLVar.ELO_Server.GetObjAttrib(ue_DatumAttribNo)) = Nothing Then
                     Else
                         ' The caller must pass a table that already has the columns ObjectId,
                         ' objXDate and Datum. Rows are appended and existing rows stay.
                         zeile = ue_dtTreffer.NewRow
                         zeile.Item("ObjectId") = intKeyNo
-                        zeile.Item("objXDate") = telleRioDate(telleRioVariable.GLDLLVar.ELO_Server.objXDate)
-                        zeile.Item("Datum") = telleRioDate(telleRioVariable.GLDLLVar.ELO_Server.GetObjAttrib(ue_DatumAttribNo))
+                        zeile.Item("objXDate") = iBSDate(iBSVariable.GLDLLVar.ELO_Server.objXDate)
+                        zeile.Item("Datum") = iBSDate(iBSVariable.GLDLLVar.ELO_Server.GetObjAttrib(ue_DatumAttribNo))
                         ue_dtTreffer.Rows.Add(zeile)
                     End If
                 Next

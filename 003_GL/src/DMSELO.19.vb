@@ -299,9 +299,9 @@ Partial Public Module DMSELO
             ' Deleting clears IBS_FRSTATUS to an empty string; every other function value sets it
             ' to "ZAVO".
             If ue_ELOAPI_BUCHUNG_IN_ZAVO.Funktion = enumELOAPI_BUCHUNG_IN_ZAVO_Funktion.loeschen Then
-                objMetadaBUCHUNG_IN_ZAVO.indexfields.IBS_FRSTATUS = ""
+                objMetadaBUCHUNG_IN_ZAVO.indexfields.TELLERIO_FRSTATUS = ""
             Else
-                objMetadaBUCHUNG_IN_ZAVO.indexfields.IBS_FRSTATUS = "ZAVO"
+                objMetadaBUCHUNG_IN_ZAVO.indexfields.TELLERIO_FRSTATUS = "ZAVO"
             End If
 
             loSendData = JsonConvert.SerializeObject(objMetadaBUCHUNG_IN_ZAVO, Formatting.Indented)

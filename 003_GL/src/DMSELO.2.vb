@@ -43,7 +43,7 @@ Partial Public Module DMSELO
             ' //-------------------------
             ' // DB-Verbindung erzeugen
             ' //-------------------------
-            cnnView = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            cnnView = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             cmdView = New OdbcCommand()
             cmdView.Connection = cnnView
 
@@ -71,11 +71,11 @@ Partial Public Module DMSELO
                 "IDENT = (SELECT IDENT_ADRESSE FROM FIPERS WHERE FIRMA = ? AND KTOA = ? AND KTO = ?)"
             cmdView.CommandType = CommandType.Text
             cmdView.Parameters.Add("FIPERS_FIRMA", OdbcType.Int).Value() =
-                telleRioInt(ue_drFITabelle("FIRMA"))
+                iBSInt(ue_drFITabelle("FIRMA"))
             cmdView.Parameters.Add("FIPERS_KTOA", OdbcType.Char).Value() =
-                telleRioStr(ue_drFITabelle(strKtoA))
+                iBSStr(ue_drFITabelle(strKtoA))
             cmdView.Parameters.Add("FIPERS_KTO", OdbcType.Int).Value() =
-                telleRioLng(ue_drFITabelle("KTO"))
+                iBSLng(ue_drFITabelle("KTO"))
 
             adpAdresse = New OdbcDataAdapter(cmdView)
             adpAdresse.Fill(dtAdresse)
@@ -86,16 +86,16 @@ Partial Public Module DMSELO
                 Return False
             End If
 
-            ue_EloiBSFElder.KTOA = telleRioStr(ue_drFITabelle(strKtoA)).TrimEnd()
-            ue_EloiBSFElder.KTO = telleRioLng(ue_drFITabelle("KTO"))
-            ue_EloiBSFElder.NAME1 = telleRioStr(dtAdresse.Rows.Item(0).Item("NAME1")).TrimEnd()
-            ue_EloiBSFElder.MaskId = telleRioInt(dtView.Rows.Item(0).Item("ELO_MASKID"))
+            ue_EloiBSFElder.KTOA = iBSStr(ue_drFITabelle(strKtoA)).TrimEnd()
+            ue_EloiBSFElder.KTO = iBSLng(ue_drFITabelle("KTO"))
+            ue_EloiBSFElder.NAME1 = iBSStr(dtAdresse.Rows.Item(0).Item("NAME1")).TrimEnd()
+            ue_EloiBSFElder.MaskId = iBSInt(dtView.Rows.Item(0).Item("ELO_MASKID"))
             ' #12:00:00 AM# is the default Date, so only a set document date is taken. Otherwise
             ' the date stays at the default.
-            If telleRioDate(ue_drFITabelle("DAT_BELEG")) > #12:00:00 AM# Then
+            If iBSDate(ue_drFITabelle("DAT_BELEG")) > #12:00:00 AM# Then
                 ' The date goes through "dd.MM.yyyy" text to drop the time part. CDate parses with
                 ' the current culture, so this step relies on that culture reading day.month.year.
-                ue_EloiBSFElder.ObjXDate = CDate(telleRioDate(ue_drFITabelle("DAT_BELEG")).ToString("dd.MM.yyyy"))
+                ue_EloiBSFElder.ObjXDate = CDate(iBSDate(ue_drFITabelle("DAT_BELEG")).ToString("dd.MM.yyyy"))
             Else
                 ue_EloiBSFElder.ObjXDate = #12:00:00 AM#
             End If
@@ -106,7 +106,7 @@ Partial Public Module DMSELO
                 strEloFeld = "FELD" & i.ToString("00")
                 strAttribValue = ""
 
-                Select Case telleRioStr(dtView.Rows.Item(0).Item(strEloFeld)).TrimEnd()
+                Select Case iBSStr(dtView.Rows.Item(0).Item(strEloFeld)).TrimEnd()
                     Case ""
                         ' // Nix
                         strAttribValue = ""
@@ -114,30 +114,30 @@ Partial Public Module DMSELO
                     Case "NAME1", "NAME2", "ORT"
                         ' // Adressdaten
                         strAttribValue =
-                            telleRioStr(dtAdresse.Rows.Item(0).Item(telleRioStr(dtView.Rows.Item(0).Item(strEloFeld)).TrimEnd())).TrimEnd()
+                            iBSStr(dtAdresse.Rows.Item(0).Item(iBSStr(dtView.Rows.Item(0).Item(strEloFeld)).TrimEnd())).TrimEnd()
 
                     Case "BETRAG_EU"
                         ' // Betrag in EURO
-                        strAttribValue = telleRioDbl(ue_drFITabelle("BETRAG_EU")).ToString("N2")
+                        strAttribValue = iBSDbl(ue_drFITabelle("BETRAG_EU")).ToString("N2")
 
                     Case "DAT_BELEG"
                         ' // Datum
-                        If telleRioDate(ue_drFITabelle("DAT_BELEG")) > #12:00:00 AM# Then
-                            strAttribValue = telleRioDate(ue_drFITabelle("DAT_BELEG")).ToString("dd.MM.yyyy")
+                        If iBSDate(ue_drFITabelle("DAT_BELEG")) > #12:00:00 AM# Then
+                            strAttribValue = iBSDate(ue_drFITabelle("DAT_BELEG")).ToString("dd.MM.yyyy")
                         End If
 
                     ' SA reads the account type column chosen above, so for FIRECHBU it returns
                     ' the KTOA value.
                     Case "SA"
                         ' // Sachkonto
-                        strAttribValue = telleRioStr(ue_drFITabelle(strKtoA)).TrimEnd()
+                        strAttribValue = iBSStr(ue_drFITabelle(strKtoA)).TrimEnd()
 
                     Case Else
                         ' Any other entry is used as a column name of the booking row. A name the
                         ' row lacks makes the DataRow indexer throw, which ends in the Catch and
                         ' returns False.
                         strAttribValue =
-                            telleRioStr(ue_drFITabelle(telleRioStr(dtView.Rows.Item(0).Item(strEloFeld)).TrimEnd())).TrimEnd()
+                            iBSStr(ue_drFITabelle(iBSStr(dtView.Rows.Item(0).Item(strEloFeld)).TrimEnd())).TrimEnd()
                 End Select
 
                 Select Case i
@@ -180,13 +180,13 @@ Partial Public Module DMSELO
             If ue_EloiBSFElder.MitPN Then
                 ' A logged-in user name takes precedence, and the creating user of the booking is
                 ' only the fallback.
-                If telleRioVariable.GLDLLVar.Benutzername <> "" Then
-                    ue_EloiBSFElder.PN_BenutzerName = telleRioVariable.GLDLLVar.Benutzername
+                If iBSVariable.GLDLLVar.Benutzername <> "" Then
+                    ue_EloiBSFElder.PN_BenutzerName = iBSVariable.GLDLLVar.Benutzername
                 Else
-                    ue_EloiBSFElder.PN_BenutzerName = telleRioStr(ue_drFITabelle("USER_ANL")).TrimEnd()
+                    ue_EloiBSFElder.PN_BenutzerName = iBSStr(ue_drFITabelle("USER_ANL")).TrimEnd()
                 End If
                 ' .Date keeps the day and drops the time of creation.
-                ue_EloiBSFElder.PN_Datum = telleRioDate(ue_drFITabelle("DAT_ANL")).Date
+                ue_EloiBSFElder.PN_Datum = iBSDate(ue_drFITabelle("DAT_ANL")).Date
             End If
 
             Return True
@@ -258,9 +258,9 @@ Partial Public Module DMSELO
             ' //---------------------------------
             ' // DMS-Verbindung initialisieren
             ' //---------------------------------
-            objConnFactory = New EloixClient.IndexServer.IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL, _
+            objConnFactory = New EloixClient.IndexServer.IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL, _
             "ELO-Privito", "1.0")
-            objConnection = objConnFactory.Create(telleRioVariable.GLDLLVar.ELO_Benutzer, telleRioVariable.GLDLLVar.ELO_Passwort, "HOEHNEix", telleRioVariable.GLDLLVar.ELO_RunAs)
+            objConnection = objConnFactory.Create(iBSVariable.GLDLLVar.ELO_Benutzer, iBSVariable.GLDLLVar.ELO_Passwort, "HOEHNEix", iBSVariable.GLDLLVar.ELO_RunAs)
 
             ' Only the first returned keyword is used. The result lists its direct children.
             Dim objRet As Keyword = _
@@ -305,8 +305,8 @@ Partial Public Module DMSELO
         Try
             ue_Inhalt = ""
 
-            objConnFactory = New EloixClient.IndexServer.IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL, "ELO-telleRio", "1.0")
-            objConnection = objConnFactory.Create(telleRioVariable.GLDLLVar.ELO_Benutzer, telleRioVariable.GLDLLVar.ELO_Passwort, "iBSix", telleRioVariable.GLDLLVar.ELO_RunAs)
+            objConnFactory = New EloixClient.IndexServer.IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL, "ELO-telleRio", "1.0")
+            objConnection = objConnFactory.Create(iBSVariable.GLDLLVar.ELO_Benutzer, iBSVariable.GLDLLVar.ELO_Passwort, "iBSix", iBSVariable.GLDLLVar.ELO_RunAs)
 
             Dim objRetEditInfo As EloixClient.IndexServer.EditInfo = objConnection.Ix.checkoutSord(ue_ObejctId,
             EloixClient.IndexServer.EditInfoC.mbSord, EloixClient.IndexServer.LockC.NO)
@@ -314,7 +314,7 @@ Partial Public Module DMSELO
 
             If objRetSord.objKeys.Length > ue_FeldNr Then
                 If objRetSord.objKeys(ue_FeldNr).data.Length > 0 Then
-                    ue_Inhalt = telleRioStr(objRetSord.objKeys(ue_FeldNr).data(0))
+                    ue_Inhalt = iBSStr(objRetSord.objKeys(ue_FeldNr).data(0))
                 End If
             End If
 
@@ -343,9 +343,9 @@ Partial Public Module DMSELO
             ' -1 is what the caller sees whenever False is returned.
             ue_MaskId = -1
 
-            objConnFactory = New EloixClient.IndexServer.IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL, _
+            objConnFactory = New EloixClient.IndexServer.IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL, _
             "ELO-telleRio", "1.0")
-            objConnection = objConnFactory.Create(telleRioVariable.GLDLLVar.ELO_Benutzer, telleRioVariable.GLDLLVar.ELO_Passwort, "iBSix", telleRioVariable.GLDLLVar.ELO_RunAs)
+            objConnection = objConnFactory.Create(iBSVariable.GLDLLVar.ELO_Benutzer, iBSVariable.GLDLLVar.ELO_Passwort, "iBSix", iBSVariable.GLDLLVar.ELO_RunAs)
 
             Dim objRetEditInfo As EloixClient.IndexServer.EditInfo = objConnection.Ix.checkoutSord(ue_ObejctId, _
             EloixClient.IndexServer.EditInfoC.mbSord, EloixClient.IndexServer.LockC.NO)
@@ -384,19 +384,19 @@ Partial Public Module DMSELO
             If objDMSELOix.EloiXListeMasken(ue_MaskenListe) Then Return True
 
             ' // ELO "aufmachen"?
-            If telleRioVariable.GLDLLVar.ELO_Server Is Nothing Then
+            If iBSVariable.GLDLLVar.ELO_Server Is Nothing Then
                 EloOpen(False)
             End If
-            If telleRioVariable.GLDLLVar.ELO_Server Is Nothing Then Return False
+            If iBSVariable.GLDLLVar.ELO_Server Is Nothing Then Return False
 
             intMasken = 0
             ' Mask numbers 0 to 100 inclusive are probed, 101 reads. Entries look like "0=A¿3=B",
             ' and blank names are skipped.
             Do While intMasken <= 100
-                varRet = CInt(telleRioVariable.GLDLLVar.ELO_Server.ReadObjMask(intMasken))
+                varRet = CInt(iBSVariable.GLDLLVar.ELO_Server.ReadObjMask(intMasken))
 
                 If varRet = 1 Then
-                    strMaskenname = CStr(telleRioVariable.GLDLLVar.ELO_Server.ObjMName)
+                    strMaskenname = CStr(iBSVariable.GLDLLVar.ELO_Server.ObjMName)
                     If strMaskenname.Trim() <> "" Then
                         If ue_MaskenListe <> "" Then ue_MaskenListe = ue_MaskenListe & "¿"
                         ue_MaskenListe = ue_MaskenListe & intMasken.ToString() & "=" & strMaskenname
@@ -431,13 +431,13 @@ Partial Public Module DMSELO
             If objDMSELOix.EloiXListeMaskenFelder(ue_MaskId, strMaskenfelder) Then Return strMaskenfelder
 
             ' // ELO "aufmachen"?
-            If telleRioVariable.GLDLLVar.ELO_Server Is Nothing Then
+            If iBSVariable.GLDLLVar.ELO_Server Is Nothing Then
                 EloOpen(False)
             End If
             ' Without a server object the caller gets the text "False", not an empty string.
-            If telleRioVariable.GLDLLVar.ELO_Server Is Nothing Then Return CStr(False)
+            If iBSVariable.GLDLLVar.ELO_Server Is Nothing Then Return CStr(False)
 
-            If telleRioVariable.GLDLLVar.ELO_Server.ReadObjMask(ue_MaskId) = 1 Then
+            If iBSVariable.GLDLLVar.ELO_Server.ReadObjMask(ue_MaskId) = 1 Then
                 ' // Maskenfelder abchecken
                 intFelder = 0
                 ' Field names 0 to 49 are read. A separator is only added once text exists, so
@@ -445,7 +445,7 @@ Partial Public Module DMSELO
                 ' is "".
                 Do While intFelder <= 49
                     If strMaskenfelder <> "" Then strMaskenfelder = strMaskenfelder & "¿"
-                    strMaskenfelder = CStr(strMaskenfelder & telleRioVariable.GLDLLVar.ELO_Server.GetObjAttribName(intFelder))
+                    strMaskenfelder = CStr(strMaskenfelder & iBSVariable.GLDLLVar.ELO_Server.GetObjAttribName(intFelder))
 
                     intFelder = intFelder + 1
                 Loop

@@ -316,7 +316,7 @@ Partial Public Module DMSELO
 
             ' An object id of zero or less needs no lookup. The method returns True and leaves
             ' ue_TELLERIO_STATUS unchanged.
-            If TELLERIOInt(ue_ObjectId) <= 0 Then Return True
+            If iBSInt(ue_ObjectId) <= 0 Then Return True
 
             ' As elsewhere, a new ticket from this login is written back ByRef for reuse.
             If ue_ELOAPITicket = "" Then
@@ -717,13 +717,13 @@ Partial Public Module DMSELO
 
             ' Only archive idents with the case-sensitive "DMS-" prefix belong to this server. Any
             ' other ident counts as nothing to do and returns True.
-            If telleRioStr(ue_dtFIRECHBU.DefaultView(0)("IDENT_ARCHIV")).StartsWith("DMS-") = False Then
+            If iBSStr(ue_dtFIRECHBU.DefaultView(0)("IDENT_ARCHIV")).StartsWith("DMS-") = False Then
                 Return True
             End If
 
             ' Mid is 1-based, so starting at 5 skips the four characters of "DMS-". For example,
             ' "DMS-22001  " becomes "22001".
-            TELLERIO_DMS_ObjId = Mid(telleRioStr(ue_dtFIRECHBU.DefaultView(0)("IDENT_ARCHIV")), 5).TrimEnd()
+            TELLERIO_DMS_ObjId = Mid(iBSStr(ue_dtFIRECHBU.DefaultView(0)("IDENT_ARCHIV")), 5).TrimEnd()
 
             ' This method logs in and out with its own ticket and never touches a caller's
             ' session.
@@ -742,7 +742,7 @@ Partial Public Module DMSELO
             jsonSetBooked.accoutingJournalNo = ue_JOURNAL_NR_BUCH.ToString("0000")
             ' The amount comes from the first sorted row only. "N2" follows the current culture,
             ' so 1234.5 gives "1.234,50 €" under German settings and "1,234.50 €" under en-US.
-            jsonSetBooked.BookingAmount = telleRioDbl(ue_dtFIRECHBU.DefaultView(0)("BETRAG_EU")).ToString("N2") & " €"
+            jsonSetBooked.BookingAmount = iBSDbl(ue_dtFIRECHBU.DefaultView(0)("BETRAG_EU")).ToString("N2") & " €"
             ' The time part of ZeitMarke is dropped, so only the day is sent, for example
             ' "05.03.2024".
             jsonSetBooked.BookingDate = (ZeitMarke().Date).ToString("dd.MM.yyyy")

@@ -351,44 +351,44 @@ Partial Public Module DMSELO
 
             CurrentRESTcall = iBSVariable.GLDLLVar.ELO_HTTPrequest & "/api/misc/functions/RF_gallatia_ibs_function_SetMetada"
 
-            Dim setMetada As New jsonsetMetada_Update_IBS_INVOICE
-            Dim setMetada_Indexfields As New jsonsetMetada_Update_IBS_INVOICE_Indexfield
+            Dim setMetada As New jsonsetMetada_Update_TELLERIO_INVOICE
+            Dim setMetada_Indexfields As New jsonsetMetada_Update_TELLERIO_INVOICE_Indexfield
 
             setMetada.objId = RestInfo_nodeId
             setMetada.indexfields = setMetada_Indexfields
 
-            setMetada.indexfields.IBS_BELEGART = GLModule.iBSInt(FibuchTable.Rows(0)("BELA")).ToString("000")
-            setMetada.indexfields.IBS_BELEGKR = GLModule.iBSInt(FibuchTable.Rows(0)("BELKR")).ToString("00")
-            setMetada.indexfields.IBS_BUMO = GLModule.iBSStr(FibuchTable.Rows(0)("BUMO"))
-            setMetada.indexfields.IBS_RECHNO = GLModule.iBSStr(FibuchTable.Rows(0)("REF")).TrimEnd()
+            setMetada.indexfields.TELLERIO_BELEGART = GLModule.iBSInt(FibuchTable.Rows(0)("BELA")).ToString("000")
+            setMetada.indexfields.TELLERIO_BELEGKR = GLModule.iBSInt(FibuchTable.Rows(0)("BELKR")).ToString("00")
+            setMetada.indexfields.TELLERIO_BUMO = GLModule.iBSStr(FibuchTable.Rows(0)("BUMO"))
+            setMetada.indexfields.TELLERIO_RECHNO = GLModule.iBSStr(FibuchTable.Rows(0)("REF")).TrimEnd()
             ' Each date field has its own format. The invoice date and due date use dd.MM.yyyy,
             ' while the maturity date uses yyyyMMdd.
-            setMetada.indexfields.IBS_RECHDAT = GLModule.iBSDate(FibuchTable.Rows(0)("DAT_BELEG")).ToString("dd.MM.yyyy")
-            setMetada.indexfields.IBS_STMO = GLModule.iBSStr(FibuchTable.Rows(0)("BUMO_UST"))
+            setMetada.indexfields.TELLERIO_RECHDAT = GLModule.iBSDate(FibuchTable.Rows(0)("DAT_BELEG")).ToString("dd.MM.yyyy")
+            setMetada.indexfields.TELLERIO_STMO = GLModule.iBSStr(FibuchTable.Rows(0)("BUMO_UST"))
 
             ' With no FAELLIG_TERMIN, IBS_MATURITYDATE keeps the object's default value.
             ' IBS_DUEDATE, by contrast, is set to "" explicitly.
             If GLModule.iBSStr(FibuchTable.Rows(0)("FAELLIG_TERMIN")) <> "" Then
-                setMetada.indexfields.IBS_MATURITYDATE = GLModule.iBSDate(FibuchTable.Rows(0)("FAELLIG_TERMIN")).ToString("yyyyMMdd")
+                setMetada.indexfields.TELLERIO_MATURITYDATE = GLModule.iBSDate(FibuchTable.Rows(0)("FAELLIG_TERMIN")).ToString("yyyyMMdd")
             End If
 
             ' "N2" uses the current culture. 1234.5 becomes "1,234.50" under en-US and "1.234,50"
             ' under de-DE.
-            setMetada.indexfields.IBS_MONEYBRUT = GLModule.iBSDbl(FibuchTable.Rows(0)("BETRAG_EU")).ToString("N2")
-            setMetada.indexfields.IBS_TAX = GLModule.iBSDbl(FibuchTable.Rows(0)("UST_BETRAG_EU")).ToString("N2")
+            setMetada.indexfields.TELLERIO_MONEYBRUT = GLModule.iBSDbl(FibuchTable.Rows(0)("BETRAG_EU")).ToString("N2")
+            setMetada.indexfields.TELLERIO_TAX = GLModule.iBSDbl(FibuchTable.Rows(0)("UST_BETRAG_EU")).ToString("N2")
 
             ' When KZ_UST is 0 the gross amount is sent as the net amount. Otherwise net is gross
             ' minus tax, so 119.00 - 19.00 gives 100.00.
             If GLModule.iBSInt(FibuchTable.Rows(0)("KZ_UST")) = 0 Then
-                setMetada.indexfields.IBS_MONEYNET = GLModule.iBSDbl(FibuchTable.Rows(0)("BETRAG_EU")).ToString("N2")
+                setMetada.indexfields.TELLERIO_MONEYNET = GLModule.iBSDbl(FibuchTable.Rows(0)("BETRAG_EU")).ToString("N2")
             Else
-                setMetada.indexfields.IBS_MONEYNET = (GLModule.iBSDbl(FibuchTable.Rows(0)("BETRAG_EU")) - GLModule.iBSDbl(FibuchTable.Rows(0)("UST_BETRAG_EU"))).ToString("N2")
+                setMetada.indexfields.TELLERIO_MONEYNET = (GLModule.iBSDbl(FibuchTable.Rows(0)("BETRAG_EU")) - GLModule.iBSDbl(FibuchTable.Rows(0)("UST_BETRAG_EU"))).ToString("N2")
             End If
 
             If GLModule.iBSStr(FibuchTable.Rows(0)("DAT_VALUTA")) <> "" Then
-                setMetada.indexfields.IBS_DUEDATE = GLModule.iBSDate(FibuchTable.Rows(0)("DAT_VALUTA")).ToString("dd.MM.yyyy")
+                setMetada.indexfields.TELLERIO_DUEDATE = GLModule.iBSDate(FibuchTable.Rows(0)("DAT_VALUTA")).ToString("dd.MM.yyyy")
             Else
-                setMetada.indexfields.IBS_DUEDATE = ""
+                setMetada.indexfields.TELLERIO_DUEDATE = ""
             End If
 
             PostData = Newtonsoft.Json.JsonConvert.SerializeObject(setMetada, Newtonsoft.Json.Formatting.Indented)
@@ -422,10 +422,10 @@ Partial Public Module DMSELO
                 ' A fresh object for each line keeps the header indexfields from being sent again.
                 ' It also stops optional fields such as KST or MENGE from a previous line carrying
                 ' over when this line leaves them unset.
-                setMetada = New jsonsetMetada_Update_IBS_INVOICE
+                setMetada = New jsonsetMetada_Update_TELLERIO_INVOICE
                 setMetada.objId = RestInfo_nodeId
 
-                Dim setMetada_Mapfields As New jsonsetMetada_Update_IBS_INVOICE_Mapfield
+                Dim setMetada_Mapfields As New jsonsetMetada_Update_TELLERIO_INVOICE_Mapfield
 
                 setMetada.mapfields = setMetada_Mapfields
 
@@ -457,7 +457,7 @@ Partial Public Module DMSELO
                 End If
 
                 setMetada.mapfields.STSCH_XYNRYX = GLModule.iBSInt(FibuchTable.Rows(i)("SL_UST")).ToString
-                setMetada.mapfields.IBS_TAXPERCENT_XYNRYX = GLModule.iBSInt(FibuchTable.Rows(i)("GLSL_UST_SATZ")).ToString
+                setMetada.mapfields.TELLERIO_TAXPERCENT_XYNRYX = GLModule.iBSInt(FibuchTable.Rows(i)("GLSL_UST_SATZ")).ToString
 
                 setMetada.mapfields.TEXT_XYNRYX = GLModule.iBSStr(FibuchTable.Rows(i)("TEXT")).TrimEnd()
 

@@ -18,7 +18,7 @@ Partial Public Module DMSELO
         Try
             ' Only the SOLDEVEL customer with a non-blank path does any work. Otherwise execution
             ' falls through to the final Return True.
-            If telleRioVariable.GLDLLVar.KundenKuerzel = "SOLDEVEL" _
+            If iBSVariable.GLDLLVar.KundenKuerzel = "SOLDEVEL" _
            AndAlso ue_DokumentenPfad.Trim <> "" Then
 
                 If My.Computer.FileSystem.FileExists(ue_DokumentenPfad) = False Then
@@ -27,8 +27,8 @@ Partial Public Module DMSELO
                     Return False
                 End If
 
-                cFact = New IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL, "ELO-Soldevel", "1.0")
-                conn = cFact.Create(telleRioVariable.GLDLLVar.ELO_Benutzer, telleRioVariable.GLDLLVar.ELO_Passwort, "SOLDEVELix", telleRioVariable.GLDLLVar.ELO_RunAs)
+                cFact = New IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL, "ELO-Soldevel", "1.0")
+                conn = cFact.Create(iBSVariable.GLDLLVar.ELO_Benutzer, iBSVariable.GLDLLVar.ELO_Passwort, "SOLDEVELix", iBSVariable.GLDLLVar.ELO_RunAs)
 
                 Dim outInfo As EditInfo = conn.Ix.createDoc(ue_OrdnerObjectId, 0, Nothing, EditInfoC.mbSordDocAtt)
                 Dim sord As Sord = outInfo.sord
@@ -100,7 +100,7 @@ Partial Public Module DMSELO
         Dim sValue As String = ""
 
         Try
-            If telleRioVariable.GLDLLVar.KundenKuerzel = "SOLDEVEL" _
+            If iBSVariable.GLDLLVar.KundenKuerzel = "SOLDEVEL" _
            AndAlso ue_DokumentenPfad.Trim <> "" Then
 
                 If My.Computer.FileSystem.FileExists(ue_DokumentenPfad) = False Then
@@ -116,7 +116,7 @@ Partial Public Module DMSELO
                     End If
                 End If
                 'ODBC-Connection aufbauen
-                cnODBC = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+                cnODBC = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
 
                 cmdODBC = New OdbcCommand()
                 cmdODBC.Connection = cnODBC
@@ -158,10 +158,10 @@ Partial Public Module DMSELO
                 cmdODBC.CommandType = CommandType.Text
 
                 '-------------------------------
-                cmdODBC.Parameters.Add("GLSL_UST_FIRMA", OdbcType.Int).Value = telleRioVariable.GLDLLVar.FIGRP_SL_UST_FIRMA
-                cmdODBC.Parameters.Add("GLSL_UST_GRP", OdbcType.Char).Value = telleRioVariable.GLDLLVar.FIGRP_SL_UST
-                cmdODBC.Parameters.Add("GLZB_FIRMA", OdbcType.Int).Value = telleRioVariable.GLDLLVar.FIGRP_ZB_FIRMA
-                cmdODBC.Parameters.Add("GLZB_GRP", OdbcType.Char).Value = telleRioVariable.GLDLLVar.FIGRP_ZB
+                cmdODBC.Parameters.Add("GLSL_UST_FIRMA", OdbcType.Int).Value = iBSVariable.GLDLLVar.FIGRP_SL_UST_FIRMA
+                cmdODBC.Parameters.Add("GLSL_UST_GRP", OdbcType.Char).Value = iBSVariable.GLDLLVar.FIGRP_SL_UST
+                cmdODBC.Parameters.Add("GLZB_FIRMA", OdbcType.Int).Value = iBSVariable.GLDLLVar.FIGRP_ZB_FIRMA
+                cmdODBC.Parameters.Add("GLZB_GRP", OdbcType.Char).Value = iBSVariable.GLDLLVar.FIGRP_ZB
                 cmdODBC.Parameters.Add("FIRMA", OdbcType.Int).Value = ue_FIRMA
                 cmdODBC.Parameters.Add("JOURNAL_NR", OdbcType.Int).Value = ue_JOURNAL_NR
                 cmdODBC.Parameters.Add("BELKR", OdbcType.Int).Value = ue_BELKR
@@ -185,40 +185,40 @@ Partial Public Module DMSELO
                 End If
                 '-------------------------------
 
-                cFact = New IXConnFactory(telleRioVariable.GLDLLVar.ELO_IndexserverURL, "ELO-Soldevel", "1.0")
-                conn = cFact.Create(telleRioVariable.GLDLLVar.ELO_Benutzer, telleRioVariable.GLDLLVar.ELO_Passwort, "SOLDEVELix", telleRioVariable.GLDLLVar.ELO_RunAs)
-                Dim outInfo As EditInfo = conn.Ix.createDoc(telleRioVariable.GLDLLVar.ELO_Soldevel_AUSRNG_Ordner_Id, _
-                                                             telleRioVariable.GLDLLVar.ELO_Soldevel_AUSRNG_Mask_Id, _
+                cFact = New IXConnFactory(iBSVariable.GLDLLVar.ELO_IndexserverURL, "ELO-Soldevel", "1.0")
+                conn = cFact.Create(iBSVariable.GLDLLVar.ELO_Benutzer, iBSVariable.GLDLLVar.ELO_Passwort, "SOLDEVELix", iBSVariable.GLDLLVar.ELO_RunAs)
+                Dim outInfo As EditInfo = conn.Ix.createDoc(iBSVariable.GLDLLVar.ELO_Soldevel_AUSRNG_Ordner_Id, _
+                                                             iBSVariable.GLDLLVar.ELO_Soldevel_AUSRNG_Mask_Id, _
                                                              Nothing, EditInfoC.mbSordDocAtt)
                 Dim sord As Sord = outInfo.sord
                 sord.name = Path.GetFileNameWithoutExtension(ue_DokumentenPfad)
 
-                sord.XDateIso = telleRioDate(drwODBC.Item("DAT_BELEG")).ToString("yyyyMMdd")
+                sord.XDateIso = iBSDate(drwODBC.Item("DAT_BELEG")).ToString("yyyyMMdd")
                 '------------------------
-                sValue = telleRioLng(drwODBC.Item("BELEG")).ToString
+                sValue = iBSLng(drwODBC.Item("BELEG")).ToString
                 ' objKeys positions refer to the key lines of the mask passed to createDoc. Index
                 ' 7 is filled only from PROJEKT_BEZ in the TXT file.
                 sord.objKeys(0).data = {sValue}
                 '------------------------
-                sValue = telleRioLng(drwODBC.Item("KTO")).ToString
+                sValue = iBSLng(drwODBC.Item("KTO")).ToString
                 sord.objKeys(1).data = {sValue}
                 '------------------------
-                sValue = telleRioStr(drwODBC.Item("GLADRES_NAME1")) 'Name1
+                sValue = iBSStr(drwODBC.Item("GLADRES_NAME1")) 'Name1
                 sord.objKeys(2).data = {sValue}
                 '------------------------
-                sValue = telleRioStr(drwODBC.Item("GLADRES_STR")) 'Straße
+                sValue = iBSStr(drwODBC.Item("GLADRES_STR")) 'Straße
                 sord.objKeys(3).data = {sValue}
                 '------------------------
-                sValue = telleRioStr(drwODBC.Item("GLADRES_PLZ_STR")) & " " & telleRioStr(drwODBC.Item("GLADRES_ORT")) 'Ort
+                sValue = iBSStr(drwODBC.Item("GLADRES_PLZ_STR")) & " " & iBSStr(drwODBC.Item("GLADRES_ORT")) 'Ort
                 sord.objKeys(4).data = {sValue}
                 '------------------------
-                sValue = telleRioDate(drwODBC.Item("DAT_BELEG")).ToString("yyyyMMdd") 'Belegdatum
+                sValue = iBSDate(drwODBC.Item("DAT_BELEG")).ToString("yyyyMMdd") 'Belegdatum
                 sord.objKeys(5).data = {sValue}
                 '------------------------
                 'keine yyyyMMdd-Konversion notwendig (yyyyMMdd-Konversion wird in Multiselect legacy-mäßig durchgeführt)
-                If telleRioLng(drwODBC.Item("KOSTENSTELLE")) > 0 Then
+                If iBSLng(drwODBC.Item("KOSTENSTELLE")) > 0 Then
                     '------------------------
-                    sValue = telleRioLng(drwODBC.Item("KOSTENSTELLE")).ToString
+                    sValue = iBSLng(drwODBC.Item("KOSTENSTELLE")).ToString
                     sord.objKeys(6).data = {sValue}
                 Else
                     ' No cost centre on this line. Collect the distinct positive cost centres from
@@ -242,12 +242,12 @@ Partial Public Module DMSELO
                     cmdODBC.CommandType = CommandType.Text
 
                     '-------------------------------
-                    cmdODBC.Parameters.Add("FIRMA", OdbcType.Int).Value = telleRioInt(drwODBC.Item("FIRMA"))
-                    cmdODBC.Parameters.Add("JOURNAL_NR", OdbcType.Int).Value = telleRioInt(drwODBC.Item("JOURNAL_NR"))
-                    cmdODBC.Parameters.Add("BELKR", OdbcType.Int).Value = telleRioInt(drwODBC.Item("BELKR"))
-                    cmdODBC.Parameters.Add("USER_NR", OdbcType.Int).Value = telleRioInt(drwODBC.Item("USER_NR"))
-                    cmdODBC.Parameters.Add("LFD_NR_USER", OdbcType.Int).Value = telleRioInt(drwODBC.Item("LFD_NR_USER"))
-                    cmdODBC.Parameters.Add("LFD_NR_USER_PR", OdbcType.Int).Value = telleRioInt(drwODBC.Item("LFD_NR_USER"))
+                    cmdODBC.Parameters.Add("FIRMA", OdbcType.Int).Value = iBSInt(drwODBC.Item("FIRMA"))
+                    cmdODBC.Parameters.Add("JOURNAL_NR", OdbcType.Int).Value = iBSInt(drwODBC.Item("JOURNAL_NR"))
+                    cmdODBC.Parameters.Add("BELKR", OdbcType.Int).Value = iBSInt(drwODBC.Item("BELKR"))
+                    cmdODBC.Parameters.Add("USER_NR", OdbcType.Int).Value = iBSInt(drwODBC.Item("USER_NR"))
+                    cmdODBC.Parameters.Add("LFD_NR_USER", OdbcType.Int).Value = iBSInt(drwODBC.Item("LFD_NR_USER"))
+                    cmdODBC.Parameters.Add("LFD_NR_USER_PR", OdbcType.Int).Value = iBSInt(drwODBC.Item("LFD_NR_USER"))
                     '-------------------------------
 
                     adpODBC = New OdbcDataAdapter(cmdODBC)
@@ -255,7 +255,7 @@ Partial Public Module DMSELO
                     '-------------------------------
                     If dtbLFDNRUSER.Rows.Count = 1 Then
                         '------------------------
-                        sValue = telleRioLng(dtbLFDNRUSER.Rows(0).Item("KOSTENSTELLE")).ToString
+                        sValue = iBSLng(dtbLFDNRUSER.Rows(0).Item("KOSTENSTELLE")).ToString
                         sord.objKeys(6).data = {sValue}
                     ElseIf dtbLFDNRUSER.Rows.Count > 1 Then
                         ' (Count + 1) - 1 is Count elements. For example, 3 cost centres fill
@@ -263,35 +263,35 @@ Partial Public Module DMSELO
                         sord.objKeys(6).data = New String((dtbLFDNRUSER.Rows.Count + 1) - 1) {}
                         For i As Integer = 0 To (dtbLFDNRUSER.Rows.Count - 1)
                             '------------------------
-                            sord.objKeys(6).data(i) = telleRioLng(dtbLFDNRUSER.Rows(i).Item("KOSTENSTELLE")).ToString
+                            sord.objKeys(6).data(i) = iBSLng(dtbLFDNRUSER.Rows(i).Item("KOSTENSTELLE")).ToString
                         Next
                     End If
                 End If
                 '------------------------
-                If telleRioInt(drwODBC.Item("KZ_UST")) = 0 OrElse telleRioStr(drwODBC.Item("UST_BETRAG_EU")) = "" Then
+                If iBSInt(drwODBC.Item("KZ_UST")) = 0 OrElse iBSStr(drwODBC.Item("UST_BETRAG_EU")) = "" Then
                     ' With no tax flag or no tax amount, the gross amount is taken as the net
                     ' amount. Otherwise net = gross - tax, for example 119.00 - 19.00 = 100.00. N2
                     ' uses the current culture, and every "." is then removed. With a comma
                     ' decimal separator, 1234.5 becomes "1.234,50" and then "1234,50".
-                    sValue = telleRioDbl(drwODBC.Item("BETRAG_EU")).ToString("N2").Replace(".", "") 'Nettobetrag - dot raus!
+                    sValue = iBSDbl(drwODBC.Item("BETRAG_EU")).ToString("N2").Replace(".", "") 'Nettobetrag - dot raus!
                 Else
-                    sValue = (telleRioDbl(drwODBC.Item("BETRAG_EU")) - telleRioDbl(drwODBC.Item("UST_BETRAG_EU"))).ToString("N2").Replace(".", "") 'Nettobetrag - dot raus!
+                    sValue = (iBSDbl(drwODBC.Item("BETRAG_EU")) - iBSDbl(drwODBC.Item("UST_BETRAG_EU"))).ToString("N2").Replace(".", "") 'Nettobetrag - dot raus!
                 End If
                 sord.objKeys(8).data = {sValue}
                 '------------------------
-                sValue = telleRioDbl(drwODBC.Item("BETRAG_EU")).ToString("N2").Replace(".", "") 'Betrag - dot raus!
+                sValue = iBSDbl(drwODBC.Item("BETRAG_EU")).ToString("N2").Replace(".", "") 'Betrag - dot raus!
                 sord.objKeys(9).data = {sValue}
                 '------------------------
-                sValue = telleRioDbl(drwODBC.Item("GLSL_UST_SATZ")).ToString 'MWST-Satz
+                sValue = iBSDbl(drwODBC.Item("GLSL_UST_SATZ")).ToString 'MWST-Satz
                 sord.objKeys(10).data = {sValue}
                 '------------------------
-                sValue = telleRioStr(drwODBC.Item("GLZB_BEZ")) 'Eilt
+                sValue = iBSStr(drwODBC.Item("GLZB_BEZ")) 'Eilt
                 sord.objKeys(11).data = {sValue}
                 '------------------------
-                sValue = telleRioInt(drwODBC.Item("FIRMA")).ToString("000") 'Firmen-Nr
+                sValue = iBSInt(drwODBC.Item("FIRMA")).ToString("000") 'Firmen-Nr
                 sord.objKeys(12).data = {sValue}
                 '------------------------
-                sValue = telleRioStr(drwODBC.Item("GLFIRMA_BEZ1")) 'Name Firma
+                sValue = iBSStr(drwODBC.Item("GLFIRMA_BEZ1")) 'Name Firma
                 sord.objKeys(13).data = {sValue}
                 '------------------------
                 sDokPfadTXT = Path.GetDirectoryName(ue_DokumentenPfad) & "\" & Path.GetFileNameWithoutExtension(ue_DokumentenPfad) & ".TXT"

@@ -11,7 +11,7 @@ Imports System.DirectoryServices
 Imports telleRioWindowsControls2
 Imports telleRioWindowsControls2.Controls
 Imports telleRioWindowsControls2.Classes
-Imports telleRioVariable
+Imports GL.iBSVariable
 
 Partial Public Module DMSELO
     Public Function ELOSoldevel_LagerAbgang(ByVal ue_FIRMA As Integer, ByVal ue_JOURNAL_NR As Integer, ByVal ue_BELKR As Integer, ByVal ue_USER_NR As Integer, ByVal ue_LFD_NR_USER As Integer, ByVal ue_DokumentenPfad As String) As Boolean
@@ -137,7 +137,7 @@ Partial Public Module DMSELO
             sord.name = Path.GetFileNameWithoutExtension(ue_DokumentenPfad)
             '
             'XDATE = Beleg-Datum
-            sord.XDateIso = GLModule.telleRioDate(oRow("DAT_BELEG")).ToString("yyyyMMdd")
+            sord.XDateIso = GLModule.iBSDate(oRow("DAT_BELEG")).ToString("yyyyMMdd")
             '
             '<DocMask lang="*">
             '	<ObjKey id="LAGER_ARTNR" name="Art.-Nr." type="TEXT" length="50" data="12-HP" />
@@ -159,24 +159,24 @@ Partial Public Module DMSELO
             sord.objKeys(0).data = {lWert}
             lWert = lLager_Bez
             sord.objKeys(1).data = {lWert}
-            lWert = GLModule.telleRioLng(oRow("KTO")).ToString
+            lWert = GLModule.iBSLng(oRow("KTO")).ToString
             sord.objKeys(2).data = {lWert}
             ' For example, month 3 and year 2023 give "03.2023", the Periode format of the mask.
-            lWert = GLModule.telleRioInt(oRow("BUMO_MM")).ToString("00") & "." & GLModule.telleRioInt(oRow("BUMO_JJJJ")).ToString("0000")
+            lWert = GLModule.iBSInt(oRow("BUMO_MM")).ToString("00") & "." & GLModule.iBSInt(oRow("BUMO_JJJJ")).ToString("0000")
             sord.objKeys(3).data = {lWert}
             lWert = lLager_LsNum
             sord.objKeys(4).data = {lWert}
             ' For a culture with "." grouping and "," decimals, 1234.5 becomes "1.234,50" and then
             ' "1234,50". This matches the mask format "10,00".
-            lWert = GLModule.telleRioDbl(lLager_Menge).ToString("N2").Replace(".", "")
+            lWert = GLModule.iBSDbl(lLager_Menge).ToString("N2").Replace(".", "")
             sord.objKeys(5).data = {lWert}
-            lWert = GLModule.telleRioDbl(lLager_EP).ToString("N2").Replace(".", "")
+            lWert = GLModule.iBSDbl(lLager_EP).ToString("N2").Replace(".", "")
             sord.objKeys(6).data = {lWert}
             lWert = lLager_Einheit
             sord.objKeys(7).data = {lWert}
 
-            If GLModule.telleRioLng(oRow("KOSTENSTELLE")) > 0 Then
-                lWert = GLModule.telleRioLng(oRow("KOSTENSTELLE")).ToString
+            If GLModule.iBSLng(oRow("KOSTENSTELLE")) > 0 Then
+                lWert = GLModule.iBSLng(oRow("KOSTENSTELLE")).ToString
                 sord.objKeys(8).data = {lWert}
             Else
                 ' The first command and adapter are disposed before the variables are reused.
@@ -201,32 +201,32 @@ Partial Public Module DMSELO
                     "   AND KOSTENSTELLE > 0" &
                     " ORDER BY KOSTENSTELLE ASC"
                 cmd.CommandType = CommandType.Text
-                cmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = GLModule.telleRioInt(oRow("FIRMA"))
-                cmd.Parameters.Add("JOURNAL_NR", Odbc.OdbcType.Int).Value = GLModule.telleRioInt(oRow("JOURNAL_NR"))
-                cmd.Parameters.Add("BELKR", Odbc.OdbcType.Int).Value = GLModule.telleRioInt(oRow("BELKR"))
-                cmd.Parameters.Add("USER_NR", Odbc.OdbcType.Int).Value = GLModule.telleRioInt(oRow("USER_NR"))
-                cmd.Parameters.Add("LFD_NR_USER", Odbc.OdbcType.Int).Value = GLModule.telleRioInt(oRow("LFD_NR_USER"))
-                cmd.Parameters.Add("LFD_NR_USER_PR", Odbc.OdbcType.Int).Value = GLModule.telleRioInt(oRow("LFD_NR_USER"))
+                cmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = GLModule.iBSInt(oRow("FIRMA"))
+                cmd.Parameters.Add("JOURNAL_NR", Odbc.OdbcType.Int).Value = GLModule.iBSInt(oRow("JOURNAL_NR"))
+                cmd.Parameters.Add("BELKR", Odbc.OdbcType.Int).Value = GLModule.iBSInt(oRow("BELKR"))
+                cmd.Parameters.Add("USER_NR", Odbc.OdbcType.Int).Value = GLModule.iBSInt(oRow("USER_NR"))
+                cmd.Parameters.Add("LFD_NR_USER", Odbc.OdbcType.Int).Value = GLModule.iBSInt(oRow("LFD_NR_USER"))
+                cmd.Parameters.Add("LFD_NR_USER_PR", Odbc.OdbcType.Int).Value = GLModule.iBSInt(oRow("LFD_NR_USER"))
                 oDA = New Odbc.OdbcDataAdapter(cmd)
                 oDA.Fill(dtKostenst)
 
                 If dtKostenst.Rows.Count = 1 Then
-                    lWert = GLModule.telleRioLng(dtKostenst.Rows(0)("KOSTENSTELLE")).ToString
+                    lWert = GLModule.iBSLng(dtKostenst.Rows(0)("KOSTENSTELLE")).ToString
                     sord.objKeys(8).data = {lWert}
                 ElseIf dtKostenst.Rows.Count > 1 Then
                     ' The mask field is multi-valued and gets one entry per cost centre. If no row
                     ' is found, the field is left unset.
                     sord.objKeys(8).data = New String(dtKostenst.Rows.Count - 1) {}
                     For n = 0 To dtKostenst.Rows.Count - 1
-                        sord.objKeys(8).data(n) = GLModule.telleRioLng(dtKostenst.Rows(n)("KOSTENSTELLE")).ToString
+                        sord.objKeys(8).data(n) = GLModule.iBSLng(dtKostenst.Rows(n)("KOSTENSTELLE")).ToString
                     Next
                 End If
             End If
 
-            lWert = GLModule.telleRioDbl(lLager_GP).ToString("N2").Replace(".", "")
+            lWert = GLModule.iBSDbl(lLager_GP).ToString("N2").Replace(".", "")
             sord.objKeys(9).data = {lWert}
             ' The company number is padded to three digits, so 5 becomes "005".
-            lWert = GLModule.telleRioInt(oRow("FIRMA")).ToString("000")
+            lWert = GLModule.iBSInt(oRow("FIRMA")).ToString("000")
             sord.objKeys(10).data = {lWert}
 
             Dim aNewId As New Document

@@ -99,7 +99,7 @@ Partial Public Module DMSELO
 
             ' The archive object id is TEXT2 from its fifth character on, with trailing blanks
             ' removed.
-            objId = Mid(telleRioStr(ds_Buchung("TEXT2")), 5).TrimEnd
+            objId = Mid(iBSStr(ds_Buchung("TEXT2")), 5).TrimEnd
 
             connFactory = New IXConnFactory(GLDLLVar.ELO_IndexserverURL, "ELO-Soldevel", "1.0")
             conn = connFactory.Create(GLDLLVar.ELO_Benutzer, GLDLLVar.ELO_Passwort, "SOLDEVELix", GLDLLVar.ELO_RunAs)
@@ -116,84 +116,84 @@ Partial Public Module DMSELO
             End If
 
 
-            sord.XDateIso = telleRioDate(ds_Buchung("DAT_BELEG")).ToString("yyyyMMdd")
+            sord.XDateIso = iBSDate(ds_Buchung("DAT_BELEG")).ToString("yyyyMMdd")
 
-            sWert = telleRioStr(ds_Buchung("REF"))
+            sWert = iBSStr(ds_Buchung("REF"))
             sord.objKeys(0).data = {sWert}
 
-            sWert = telleRioDate(ds_Buchung("DAT_BELEG")).ToString("yyyyMMdd")
+            sWert = iBSDate(ds_Buchung("DAT_BELEG")).ToString("yyyyMMdd")
             sord.objKeys(1).data = {sWert}
 
-            sWert = telleRioInt(ds_Buchung("FIRMA")).ToString("000")
+            sWert = iBSInt(ds_Buchung("FIRMA")).ToString("000")
             sord.objKeys(2).data = {sWert}
 
-            sWert = telleRioStr(ds_Buchung("GLFIRMA_BEZ1"))
+            sWert = iBSStr(ds_Buchung("GLFIRMA_BEZ1"))
             sord.objKeys(3).data = {sWert}
 
-            sWert = telleRioLng(ds_Buchung("KTO")).ToString
+            sWert = iBSLng(ds_Buchung("KTO")).ToString
             sord.objKeys(4).data = {sWert}
 
-            sWert = telleRioStr(ds_Buchung("GLADRES_NAME1"))
-            If telleRioStr(ds_Buchung("GLADRES_NAME2")) <> "" Then sWert &= " " & telleRioStr(ds_Buchung("GLADRES_NAME2"))
+            sWert = iBSStr(ds_Buchung("GLADRES_NAME1"))
+            If iBSStr(ds_Buchung("GLADRES_NAME2")) <> "" Then sWert &= " " & iBSStr(ds_Buchung("GLADRES_NAME2"))
             sord.objKeys(5).data = {sWert}
 
-            sWert = telleRioStr(ds_Buchung("GLADRES_STR"))
+            sWert = iBSStr(ds_Buchung("GLADRES_STR"))
             sord.objKeys(6).data = {sWert}
 
-            sWert = telleRioStr(ds_Buchung("GLADRES_PLZ_STR"))
+            sWert = iBSStr(ds_Buchung("GLADRES_PLZ_STR"))
             sord.objKeys(7).data = {sWert}
 
-            sWert = telleRioStr(ds_Buchung("GLADRES_ORT"))
+            sWert = iBSStr(ds_Buchung("GLADRES_ORT"))
             sord.objKeys(8).data = {sWert}
 
             ' Net amount is gross minus tax. "N2" follows the current culture; under German
             ' formatting 1234.5 becomes "1.234,50", and removing "." leaves "1234,50".
-            sWert = (telleRioDbl(ds_Buchung("BETRAG_EU")) - telleRioDbl(ds_Buchung("UST_BETRAG_EU"))).ToString("N2").Replace(".", "")
+            sWert = (iBSDbl(ds_Buchung("BETRAG_EU")) - iBSDbl(ds_Buchung("UST_BETRAG_EU"))).ToString("N2").Replace(".", "")
             sord.objKeys(9).data = {sWert}
 
             ' Keys are addressed by fixed index, so writing 11 before 10 has no effect on the
             ' result.
-            sWert = telleRioDbl(ds_Buchung("BETRAG_EU")).ToString("N2").Replace(".", "")
+            sWert = iBSDbl(ds_Buchung("BETRAG_EU")).ToString("N2").Replace(".", "")
             sord.objKeys(11).data = {sWert}
 
-            sWert = telleRioDbl(ds_Buchung("GLSL_UST_SATZ")).ToString
+            sWert = iBSDbl(ds_Buchung("GLSL_UST_SATZ")).ToString
             sord.objKeys(10).data = {sWert}
 
             ' The tier count comes from the highest TAGE column above zero. TAGE3 > 0 gives three
             ' tiers even if TAGE2 is zero. With no tiers, keys 12 and 13 keep their archived
             ' values.
             Dim iZBZeilen As Integer = 0
-            If telleRioInt(ds_Buchung("GLZB_TAGE3")) > 0 Then
+            If iBSInt(ds_Buchung("GLZB_TAGE3")) > 0 Then
                 iZBZeilen = 3
-            ElseIf telleRioInt(ds_Buchung("GLZB_TAGE2")) > 0 Then
+            ElseIf iBSInt(ds_Buchung("GLZB_TAGE2")) > 0 Then
                 iZBZeilen = 2
-            ElseIf telleRioInt(ds_Buchung("GLZB_TAGE1")) > 0 Then
+            ElseIf iBSInt(ds_Buchung("GLZB_TAGE1")) > 0 Then
                 iZBZeilen = 1
             End If
             If iZBZeilen = 1 Then
-                sWert = telleRioDbl(ds_Buchung("GLZB_PROZ1")).ToString("N2").Replace(".", "")
+                sWert = iBSDbl(ds_Buchung("GLZB_PROZ1")).ToString("N2").Replace(".", "")
                 sord.objKeys(12).data = {sWert}
-                sWert = telleRioInt(ds_Buchung("GLZB_TAGE1"))
+                sWert = iBSInt(ds_Buchung("GLZB_TAGE1"))
                 sord.objKeys(13).data = {sWert}
             ElseIf iZBZeilen > 1 Then
                 ' Keys 12 and 13 become parallel arrays: entry i of the percentages belongs to
                 ' entry i of the days.
                 ReDim sord.objKeys(12).data(iZBZeilen - 1)
-                sord.objKeys(12).data(0) = telleRioDbl(ds_Buchung("GLZB_PROZ1")).ToString("N2").Replace(".", "")
-                If iZBZeilen >= 2 Then sord.objKeys(12).data(1) = telleRioDbl(ds_Buchung("GLZB_PROZ2")).ToString("N2").Replace(".", "")
-                If iZBZeilen = 3 Then sord.objKeys(12).data(2) = telleRioDbl(ds_Buchung("GLZB_PROZ3")).ToString("N2").Replace(".", "")
+                sord.objKeys(12).data(0) = iBSDbl(ds_Buchung("GLZB_PROZ1")).ToString("N2").Replace(".", "")
+                If iZBZeilen >= 2 Then sord.objKeys(12).data(1) = iBSDbl(ds_Buchung("GLZB_PROZ2")).ToString("N2").Replace(".", "")
+                If iZBZeilen = 3 Then sord.objKeys(12).data(2) = iBSDbl(ds_Buchung("GLZB_PROZ3")).ToString("N2").Replace(".", "")
                 ReDim sord.objKeys(13).data(iZBZeilen - 1)
-                sord.objKeys(13).data(0) = telleRioInt(ds_Buchung("GLZB_TAGE1"))
-                If iZBZeilen >= 2 Then sord.objKeys(13).data(1) = telleRioInt(ds_Buchung("GLZB_TAGE2"))
-                If iZBZeilen = 3 Then sord.objKeys(13).data(2) = telleRioInt(ds_Buchung("GLZB_TAGE3"))
+                sord.objKeys(13).data(0) = iBSInt(ds_Buchung("GLZB_TAGE1"))
+                If iZBZeilen >= 2 Then sord.objKeys(13).data(1) = iBSInt(ds_Buchung("GLZB_TAGE2"))
+                If iZBZeilen = 3 Then sord.objKeys(13).data(2) = iBSInt(ds_Buchung("GLZB_TAGE3"))
             End If
 
 
             ' A cost centre on the posting itself wins. Otherwise every distinct positive cost
             ' centre of this posting and of rows whose LFD_NR_USER_PR points to it is collected.
             ' If none are found, key 15 is left unchanged.
-            If telleRioLng(ds_Buchung("KOSTENSTELLE")) > 0 Then
-                sWert = telleRioLng(ds_Buchung("KOSTENSTELLE")).ToString
+            If iBSLng(ds_Buchung("KOSTENSTELLE")) > 0 Then
+                sWert = iBSLng(ds_Buchung("KOSTENSTELLE")).ToString
                 sord.objKeys(15).data = {sWert}
             Else
 
@@ -212,24 +212,24 @@ Partial Public Module DMSELO
                                    "  AND KOSTENSTELLE > 0 " & _
                                    "ORDER BY KOSTENSTELLE ASC"
                 cmdSrc.CommandType = CommandType.Text
-                cmdSrc.Parameters.Add("FIRMA", OdbcType.Int).Value = telleRioInt(ds_Buchung("FIRMA"))
-                cmdSrc.Parameters.Add("JOURNAL_NR", OdbcType.Int).Value = telleRioInt(ds_Buchung("JOURNAL_NR"))
-                cmdSrc.Parameters.Add("BELKR", OdbcType.Int).Value = telleRioInt(ds_Buchung("BELKR"))
-                cmdSrc.Parameters.Add("USER_NR", OdbcType.Int).Value = telleRioInt(ds_Buchung("USER_NR"))
+                cmdSrc.Parameters.Add("FIRMA", OdbcType.Int).Value = iBSInt(ds_Buchung("FIRMA"))
+                cmdSrc.Parameters.Add("JOURNAL_NR", OdbcType.Int).Value = iBSInt(ds_Buchung("JOURNAL_NR"))
+                cmdSrc.Parameters.Add("BELKR", OdbcType.Int).Value = iBSInt(ds_Buchung("BELKR"))
+                cmdSrc.Parameters.Add("USER_NR", OdbcType.Int).Value = iBSInt(ds_Buchung("USER_NR"))
                 ' Both placeholders get the same running number, matching the OR condition.
-                cmdSrc.Parameters.Add("LFD_NR_USER", OdbcType.Int).Value = telleRioInt(ds_Buchung("LFD_NR_USER"))
-                cmdSrc.Parameters.Add("LFD_NR_USER_PR", OdbcType.Int).Value = telleRioInt(ds_Buchung("LFD_NR_USER"))
+                cmdSrc.Parameters.Add("LFD_NR_USER", OdbcType.Int).Value = iBSInt(ds_Buchung("LFD_NR_USER"))
+                cmdSrc.Parameters.Add("LFD_NR_USER_PR", OdbcType.Int).Value = iBSInt(ds_Buchung("LFD_NR_USER"))
                 adp = New OdbcDataAdapter(cmdSrc)
                 adp.Fill(dt_KoSt)
 
                 If dt_KoSt.Rows.Count = 1 Then
-                    sWert = telleRioLng(dt_KoSt.Rows(0)("KOSTENSTELLE")).ToString
+                    sWert = iBSLng(dt_KoSt.Rows(0)("KOSTENSTELLE")).ToString
                     sord.objKeys(15).data = {sWert}
                 ElseIf dt_KoSt.Rows.Count > 1 Then
                     ReDim sord.objKeys(15).data(dt_KoSt.Rows.Count - 1)
 
                     For i As Integer = 0 To dt_KoSt.Rows.Count - 1
-                        sord.objKeys(15).data(i) = telleRioLng(dt_KoSt.Rows(i)("KOSTENSTELLE")).ToString
+                        sord.objKeys(15).data(i) = iBSLng(dt_KoSt.Rows(i)("KOSTENSTELLE")).ToString
                     Next
                 End If
 
@@ -243,44 +243,44 @@ Partial Public Module DMSELO
             ' date. One date present is taken to be FAELLIG_TERMIN; two are taken as
             ' SKONTO_TERMIN1 and FAELLIG_TERMIN.
             iZBZeilen = 0
-            If telleRioStr(ds_Buchung("SKONTO_TERMIN1")) <> "" Then iZBZeilen += 1
-            If telleRioStr(ds_Buchung("SKONTO_TERMIN2")) <> "" Then iZBZeilen += 1
-            If telleRioStr(ds_Buchung("FAELLIG_TERMIN")) <> "" Then iZBZeilen += 1
+            If iBSStr(ds_Buchung("SKONTO_TERMIN1")) <> "" Then iZBZeilen += 1
+            If iBSStr(ds_Buchung("SKONTO_TERMIN2")) <> "" Then iZBZeilen += 1
+            If iBSStr(ds_Buchung("FAELLIG_TERMIN")) <> "" Then iZBZeilen += 1
 
             If iZBZeilen = 1 Then
-                sWert = telleRioDate(ds_Buchung("FAELLIG_TERMIN")).ToString("dd.MM.yyyy")
+                sWert = iBSDate(ds_Buchung("FAELLIG_TERMIN")).ToString("dd.MM.yyyy")
                 sord.objKeys(18).data = {sWert}
             ElseIf iZBZeilen > 1 Then
                 ReDim sord.objKeys(18).data(iZBZeilen - 1)
-                sord.objKeys(18).data(0) = telleRioDate(ds_Buchung("SKONTO_TERMIN1")).ToString("dd.MM.yyyy")
+                sord.objKeys(18).data(0) = iBSDate(ds_Buchung("SKONTO_TERMIN1")).ToString("dd.MM.yyyy")
                 If iZBZeilen = 2 Then
-                    sord.objKeys(18).data(1) = telleRioDate(ds_Buchung("FAELLIG_TERMIN")).ToString("dd.MM.yyyy")
+                    sord.objKeys(18).data(1) = iBSDate(ds_Buchung("FAELLIG_TERMIN")).ToString("dd.MM.yyyy")
                 Else
-                    sord.objKeys(18).data(1) = telleRioDate(ds_Buchung("SKONTO_TERMIN2")).ToString("dd.MM.yyyy")
-                    sord.objKeys(18).data(2) = telleRioDate(ds_Buchung("FAELLIG_TERMIN")).ToString("dd.MM.yyyy")
+                    sord.objKeys(18).data(1) = iBSDate(ds_Buchung("SKONTO_TERMIN2")).ToString("dd.MM.yyyy")
+                    sord.objKeys(18).data(2) = iBSDate(ds_Buchung("FAELLIG_TERMIN")).ToString("dd.MM.yyyy")
                 End If
             End If
-            sWert = telleRioStr(ds_Buchung("SA"))
+            sWert = iBSStr(ds_Buchung("SA"))
             sord.objKeys(19).data = {sWert}
 
             sWert = "gebucht"
             sord.objKeys(24).data = {sWert}
 
-            sWert = telleRioStr(ds_Buchung("BELKR"))
+            sWert = iBSStr(ds_Buchung("BELKR"))
             sord.objKeys(25).data = {sWert}
 
-            sWert = telleRioStr(ds_Buchung("BELA"))
+            sWert = iBSStr(ds_Buchung("BELA"))
             sord.objKeys(26).data = {sWert}
 
-            sWert = telleRioStr(ds_Buchung("ZB"))
+            sWert = iBSStr(ds_Buchung("ZB"))
             sord.objKeys(27).data = {sWert}
 
-            sWert = telleRioStr(ds_Buchung("SL_UST"))
+            sWert = iBSStr(ds_Buchung("SL_UST"))
             sord.objKeys(28).data = {sWert}
 
             ' Booking period as "MM.yyyy", e.g. month 3 gives "03." followed by the four-digit
             ' year.
-            sWert = telleRioInt(ds_Buchung("BUMO_MM")).ToString("00") & "." & telleRioInt(ds_Buchung("BUMO_JJJJ")).ToString("0000")
+            sWert = iBSInt(ds_Buchung("BUMO_MM")).ToString("00") & "." & iBSInt(ds_Buchung("BUMO_JJJJ")).ToString("0000")
             sord.objKeys(29).data = {sWert}
 
             sWert = "IBSOK"

@@ -13,7 +13,7 @@ Imports EloixClient
 Imports EloixClient.IndexServer
 Imports System.Web.Services.Protocols
 Imports Newtonsoft.Json
-Imports telleRioVariable
+Imports GL.iBSVariable
 
 Partial Module DMSELO
 
@@ -46,7 +46,7 @@ Partial Module DMSELO
             ' The view is sorted ascending, so row 0 has the lowest ID_LFDNR. Everything below
             ' treats view row 0 as the head row and loops from index 1 for the others.
             ue_dtFIRECHBU.DefaultView.Sort = "ID_LFDNR ASC"
-            strElektrArchivID = telleRioStr(ue_dtFIRECHBU.DefaultView(0)("IDENT_ARCHIV"))
+            strElektrArchivID = iBSStr(ue_dtFIRECHBU.DefaultView(0)("IDENT_ARCHIV"))
 
 
             ' Only archive ids carrying the "DMS-" prefix point to an archived document. Any other
@@ -77,7 +77,7 @@ Partial Module DMSELO
                 Dim rootObject As Tortatix_Rechnung_INV = JsonConvert.DeserializeObject(Of Tortatix_Rechnung_INV)(strJsonResponseFromRequest)
                 ' A document with another mask is refused with False here. The index server path
                 ' returns True for the same case.
-                If rootObject.maskId <> telleRioInt(ELO_Tortatix_EINRNG_Mask_Id) Then Return False
+                If rootObject.maskId <> iBSInt(ELO_Tortatix_EINRNG_Mask_Id) Then Return False
 
                 cnSQL = New OdbcConnection(cnnStrgDBIBS)
                 cnSQL.Open()
@@ -85,7 +85,7 @@ Partial Module DMSELO
                 cmdSQL.Connection = cnSQL
                 cmdSQL.CommandText = "INSERT INTO GLELOFUNKTION (OBJECTID, FUNKTION, USER_ANL, DAT_ANL) VALUES (?, ?, ?, ?)"
                 cmdSQL.CommandType = CommandType.Text
-                cmdSQL.Parameters.Add("OBJECTID", OdbcType.Numeric).Value = telleRioLng(strHaupt_ID_Ident)
+                cmdSQL.Parameters.Add("OBJECTID", OdbcType.Numeric).Value = iBSLng(strHaupt_ID_Ident)
                 cmdSQL.Parameters.Add("FUNKTION", OdbcType.VarChar).Value = "REFERENZ"
                 cmdSQL.Parameters.Add("USER_ANL", OdbcType.VarChar).Value = Benutzer
                 cmdSQL.Parameters.Add("DAT_ANL", OdbcType.DateTime).Value = ZeitMarke()
@@ -100,11 +100,11 @@ Partial Module DMSELO
 
                 ' A cost centre on the head row wins and gives a single entry "<cost centre>|
                 ' <TEXT3>". The text is appended only when the lookup finds a row.
-                If telleRioLng(ue_dtFIRECHBU.DefaultView(0)("KOSTENSTELLE")) > 0 Then
-                    rootObject.fields.BUKOLIST = telleRioLng(ue_dtFIRECHBU.DefaultView(0)("KOSTENSTELLE")).ToString + "|"
-                    Dim rowBBKSTK As DataRow = GetBBKSTK_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(0)("FIRMA")), telleRioLng(ue_dtFIRECHBU.DefaultView(0)("KOSTENSTELLE")))
+                If iBSLng(ue_dtFIRECHBU.DefaultView(0)("KOSTENSTELLE")) > 0 Then
+                    rootObject.fields.BUKOLIST = iBSLng(ue_dtFIRECHBU.DefaultView(0)("KOSTENSTELLE")).ToString + "|"
+                    Dim rowBBKSTK As DataRow = GetBBKSTK_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(0)("FIRMA")), iBSLng(ue_dtFIRECHBU.DefaultView(0)("KOSTENSTELLE")))
                     If rowBBKSTK IsNot Nothing Then
-                        rootObject.fields.BUKOLIST += " " + telleRioStr(rowBBKSTK("TEXT3")).TrimEnd
+                        rootObject.fields.BUKOLIST += " " + iBSStr(rowBBKSTK("TEXT3")).TrimEnd
                     End If
                 Else
                     rootObject.fields.BUKOLIST = ""
@@ -116,10 +116,10 @@ Partial Module DMSELO
                             ' separator.
                             rootObject.fields.BUKOLIST += Chr(182)
                         End If
-                        rootObject.fields.BUKOLIST += telleRioLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")).ToString + "|"
-                        Dim rowBBKSTK As DataRow = GetBBKSTK_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), telleRioLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")))
+                        rootObject.fields.BUKOLIST += iBSLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")).ToString + "|"
+                        Dim rowBBKSTK As DataRow = GetBBKSTK_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), iBSLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")))
                         If rowBBKSTK IsNot Nothing Then
-                            rootObject.fields.BUKOLIST += " " + telleRioStr(rowBBKSTK("TEXT3")).TrimEnd
+                            rootObject.fields.BUKOLIST += " " + iBSStr(rowBBKSTK("TEXT3")).TrimEnd
                         End If
                     Next i
                 End If
@@ -127,11 +127,11 @@ Partial Module DMSELO
                 ' The head row's counter account is used only when its account type KTOA_GKTO is
                 ' "S" and the account is above zero. Otherwise the list is built from the
                 ' remaining rows.
-                If telleRioStr(ue_dtFIRECHBU.DefaultView(0)("KTOA_GKTO")).TrimEnd = "S" AndAlso telleRioLng(ue_dtFIRECHBU.DefaultView(0)("GKTO")) > 0 Then
-                    rootObject.fields.RESACHKONTEN = telleRioLng(ue_dtFIRECHBU.DefaultView(0)("GKTO")).ToString + "|"
-                    Dim rowFISACH As DataRow = GetFISACH_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(0)("FIRMA")), telleRioLng(ue_dtFIRECHBU.DefaultView(0)("GKTO")))
+                If iBSStr(ue_dtFIRECHBU.DefaultView(0)("KTOA_GKTO")).TrimEnd = "S" AndAlso iBSLng(ue_dtFIRECHBU.DefaultView(0)("GKTO")) > 0 Then
+                    rootObject.fields.RESACHKONTEN = iBSLng(ue_dtFIRECHBU.DefaultView(0)("GKTO")).ToString + "|"
+                    Dim rowFISACH As DataRow = GetFISACH_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(0)("FIRMA")), iBSLng(ue_dtFIRECHBU.DefaultView(0)("GKTO")))
                     If rowFISACH IsNot Nothing Then
-                        rootObject.fields.RESACHKONTEN += " " + telleRioStr(rowFISACH("BEZ")).TrimEnd
+                        rootObject.fields.RESACHKONTEN += " " + iBSStr(rowFISACH("BEZ")).TrimEnd
                     End If
                 Else
                     rootObject.fields.RESACHKONTEN = ""
@@ -139,10 +139,10 @@ Partial Module DMSELO
                         If i > 1 Then
                             rootObject.fields.RESACHKONTEN += Chr(182)
                         End If
-                        rootObject.fields.RESACHKONTEN += telleRioLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")).ToString + "|"
-                        Dim rowFISACH As DataRow = GetFISACH_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), telleRioLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")))
+                        rootObject.fields.RESACHKONTEN += iBSLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")).ToString + "|"
+                        Dim rowFISACH As DataRow = GetFISACH_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), iBSLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")))
                         If rowFISACH IsNot Nothing Then
-                            rootObject.fields.RESACHKONTEN += " " + telleRioStr(rowFISACH("BEZ")).TrimEnd
+                            rootObject.fields.RESACHKONTEN += " " + iBSStr(rowFISACH("BEZ")).TrimEnd
                         End If
                     Next i
                 End If
@@ -198,26 +198,26 @@ Partial Module DMSELO
                     If strResaKconten <> "" Then strResaKconten += "|"
                     ' The row with ID_LFDNR 0 always passes this test. Other rows count only with
                     ' account type "S". Every row also needs an account above zero.
-                    If telleRioInt(ue_dtFIRECHBU.DefaultView(i)("ID_LFDNR")) <> 0 AndAlso telleRioStr(ue_dtFIRECHBU.DefaultView(i)("KTOA_GKTO")).TrimEnd <> "S" Then Continue For
-                    If telleRioLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")) <= 0 Then Continue For
-                    strResaKconten += telleRioLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")).ToString
-                    Dim rowBBKSTK As DataRow = GetBBKSTK_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), telleRioLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")))
+                    If iBSInt(ue_dtFIRECHBU.DefaultView(i)("ID_LFDNR")) <> 0 AndAlso iBSStr(ue_dtFIRECHBU.DefaultView(i)("KTOA_GKTO")).TrimEnd <> "S" Then Continue For
+                    If iBSLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")) <= 0 Then Continue For
+                    strResaKconten += iBSLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")).ToString
+                    Dim rowBBKSTK As DataRow = GetBBKSTK_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), iBSLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")))
                     If rowBBKSTK IsNot Nothing Then
-                        strResaKconten += " " + telleRioStr(rowBBKSTK("TEXT3")).TrimEnd
+                        strResaKconten += " " + iBSStr(rowBBKSTK("TEXT3")).TrimEnd
                     End If
                     strResaKconten += ";"
-                    strResaKconten += telleRioLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")).ToString
-                    Dim rowFISACH As DataRow = GetFISACH_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), telleRioLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")))
+                    strResaKconten += iBSLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")).ToString
+                    Dim rowFISACH As DataRow = GetFISACH_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), iBSLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")))
                     If rowFISACH IsNot Nothing Then
-                        strResaKconten += " " + telleRioStr(rowFISACH("BEZ")).TrimEnd
+                        strResaKconten += " " + iBSStr(rowFISACH("BEZ")).TrimEnd
                     End If
                     strResaKconten += ";"
 
                     ' For the row with ID_LFDNR 0 the tax is subtracted to get the net amount,
                     ' e.g. 119.00 - 19.00 = 100.00. Other rows are taken as booked.
-                    Dim dblOBetrag As Double = telleRioDbl(ue_dtFIRECHBU.DefaultView(i)("BETRAG_EU"))
-                    If telleRioInt(ue_dtFIRECHBU.DefaultView(i)("ID_LFDNR")) = 0 Then
-                        dblOBetrag -= telleRioDbl(ue_dtFIRECHBU.DefaultView(i)("UST_BETRAG_EU"))
+                    Dim dblOBetrag As Double = iBSDbl(ue_dtFIRECHBU.DefaultView(i)("BETRAG_EU"))
+                    If iBSInt(ue_dtFIRECHBU.DefaultView(i)("ID_LFDNR")) = 0 Then
+                        dblOBetrag -= iBSDbl(ue_dtFIRECHBU.DefaultView(i)("UST_BETRAG_EU"))
                     End If
                     ' This depends on a culture with "." for thousands and "," for decimals. For
                     ' example 1234.5 gives "1.234,50", then "1234,50", then "1234.50".
@@ -228,24 +228,24 @@ Partial Module DMSELO
                     ' For the row with ID_LFDNR 0 and an account type other than "S", the document
                     ' type is BELA_GEGEN from the GLBELA lookup, prefixed with a space. If no
                     ' GLBELA row is found the field stays empty.
-                    If telleRioInt(ue_dtFIRECHBU.DefaultView(i)("ID_LFDNR")) = 0 AndAlso telleRioStr(ue_dtFIRECHBU.DefaultView(i)("KTOA")).TrimEnd <> "S" Then
-                        Dim rowGLBELA As DataRow = GetGLBELA_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), telleRioInt(ue_dtFIRECHBU.DefaultView(i)("BELA")))
+                    If iBSInt(ue_dtFIRECHBU.DefaultView(i)("ID_LFDNR")) = 0 AndAlso iBSStr(ue_dtFIRECHBU.DefaultView(i)("KTOA")).TrimEnd <> "S" Then
+                        Dim rowGLBELA As DataRow = GetGLBELA_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), iBSInt(ue_dtFIRECHBU.DefaultView(i)("BELA")))
                         If rowGLBELA IsNot Nothing Then
-                            strResaKconten += " " + telleRioInt(rowGLBELA("BELA_GEGEN")).ToString
+                            strResaKconten += " " + iBSInt(rowGLBELA("BELA_GEGEN")).ToString
                         End If
                     Else
-                        strResaKconten += telleRioInt(ue_dtFIRECHBU.DefaultView(i)("BELA")).ToString
+                        strResaKconten += iBSInt(ue_dtFIRECHBU.DefaultView(i)("BELA")).ToString
                     End If
                     strResaKconten += ";"
-                    strResaKconten += telleRioInt(ue_dtFIRECHBU.DefaultView(i)("SL_UST")).ToString
+                    strResaKconten += iBSInt(ue_dtFIRECHBU.DefaultView(i)("SL_UST")).ToString
                     strResaKconten += ";"
                     ' A zero quantity writes "none" for both quantity and unit. A quantity without
                     ' a unit writes "none" only for the unit.
-                    If telleRioDbl(ue_dtFIRECHBU.DefaultView(i)("MENGE")) <> 0 Then
-                        strResaKconten += telleRioDbl(ue_dtFIRECHBU.DefaultView(i)("MENGE")).ToString("N2").Replace(".", "").Replace(",", ".")
+                    If iBSDbl(ue_dtFIRECHBU.DefaultView(i)("MENGE")) <> 0 Then
+                        strResaKconten += iBSDbl(ue_dtFIRECHBU.DefaultView(i)("MENGE")).ToString("N2").Replace(".", "").Replace(",", ".")
                         strResaKconten += ";"
-                        If telleRioStr(ue_dtFIRECHBU.DefaultView(i)("ME")).Trim <> "" Then
-                            strResaKconten += telleRioStr(ue_dtFIRECHBU.DefaultView(i)("ME")).TrimEnd
+                        If iBSStr(ue_dtFIRECHBU.DefaultView(i)("ME")).Trim <> "" Then
+                            strResaKconten += iBSStr(ue_dtFIRECHBU.DefaultView(i)("ME")).TrimEnd
                             strResaKconten += ";"
                         Else
                             strResaKconten += "none;"
@@ -254,8 +254,8 @@ Partial Module DMSELO
                         strResaKconten += "none;none;"
                     End If
                     ' A blank block flag or "N" is written as "none"; any other flag is copied.
-                    If telleRioStr(ue_dtFIRECHBU.DefaultView(i)("KZ_SPERRE")).Trim <> "" AndAlso telleRioStr(ue_dtFIRECHBU.DefaultView(i)("KZ_SPERRE")).Trim <> "N" Then
-                        strResaKconten += telleRioStr(ue_dtFIRECHBU.DefaultView(i)("KZ_SPERRE")).TrimEnd
+                    If iBSStr(ue_dtFIRECHBU.DefaultView(i)("KZ_SPERRE")).Trim <> "" AndAlso iBSStr(ue_dtFIRECHBU.DefaultView(i)("KZ_SPERRE")).Trim <> "N" Then
+                        strResaKconten += iBSStr(ue_dtFIRECHBU.DefaultView(i)("KZ_SPERRE")).TrimEnd
                     Else
                         strResaKconten += "none"
                     End If
@@ -304,7 +304,7 @@ Partial Module DMSELO
                 cmdSQL.Connection = cnSQL
                 cmdSQL.CommandText = "INSERT INTO GLELOFUNKTION (OBJECTID, FUNKTION, USER_ANL, DAT_ANL) VALUES (?, ?, ?, ?)"
                 cmdSQL.CommandType = CommandType.Text
-                cmdSQL.Parameters.Add("OBJECTID", OdbcType.Numeric).Value = telleRioLng(strHaupt_ID_Ident)
+                cmdSQL.Parameters.Add("OBJECTID", OdbcType.Numeric).Value = iBSLng(strHaupt_ID_Ident)
                 cmdSQL.Parameters.Add("FUNKTION", OdbcType.VarChar).Value = "REFERENZ"
                 cmdSQL.Parameters.Add("USER_ANL", OdbcType.VarChar).Value = Benutzer
                 cmdSQL.Parameters.Add("DAT_ANL", OdbcType.DateTime).Value = ZeitMarke()
@@ -314,8 +314,8 @@ Partial Module DMSELO
                     SchreibeADLOGBUCH("ELO-Tortatix", "ELOTortatix_EinRng_FIRECHBU2FIBUCH", "ObjectiD=" & strHaupt_ID_Ident & "-FUNKTION=REFERENZ: bereits vorhanden", "")
                 End Try
 
-                If telleRioLng(ue_dtFIRECHBU.DefaultView(0)("KOSTENSTELLE")) > 0 Then
-                    strKostenst = telleRioLng(ue_dtFIRECHBU.DefaultView(0)("KOSTENSTELLE")).ToString
+                If iBSLng(ue_dtFIRECHBU.DefaultView(0)("KOSTENSTELLE")) > 0 Then
+                    strKostenst = iBSLng(ue_dtFIRECHBU.DefaultView(0)("KOSTENSTELLE")).ToString
                     ' Index field 15 receives cost centres and field 35 receives counter accounts.
                     ' Both positions come from this mask's layout.
                     sordZ.objKeys(15).data = {strKostenst}
@@ -324,10 +324,10 @@ Partial Module DMSELO
                     ' Rows from index 1 with a cost centre above zero are collected. A value is
                     ' added only if it is not already found followed by "¿".
                     For i As Integer = 1 To ue_dtFIRECHBU.DefaultView.Count - 1
-                        If telleRioLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")) <= 0 Then Continue For
+                        If iBSLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")) <= 0 Then Continue For
 
-                        If InStr(CopyBuKoListe, telleRioStr(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")) + "¿") = 0 Then
-                            CopyBuKoListe += telleRioStr(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")) + "¿"
+                        If InStr(CopyBuKoListe, iBSStr(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")) + "¿") = 0 Then
+                            CopyBuKoListe += iBSStr(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")) + "¿"
                         End If
                     Next i
 
@@ -351,17 +351,17 @@ Partial Module DMSELO
 
                 ' This mirrors the cost centre logic, but rows only count with account type "S"
                 ' and an account above zero.
-                If telleRioStr(ue_dtFIRECHBU.DefaultView(0)("KTOA_GKTO")).TrimEnd = "S" AndAlso telleRioLng(ue_dtFIRECHBU.DefaultView(0)("GKTO")) > 0 Then
-                    strKostenst = telleRioLng(ue_dtFIRECHBU.DefaultView(0)("GKTO")).ToString
+                If iBSStr(ue_dtFIRECHBU.DefaultView(0)("KTOA_GKTO")).TrimEnd = "S" AndAlso iBSLng(ue_dtFIRECHBU.DefaultView(0)("GKTO")) > 0 Then
+                    strKostenst = iBSLng(ue_dtFIRECHBU.DefaultView(0)("GKTO")).ToString
                     sordZ.objKeys(35).data = {strKostenst}
                 Else
                     CopyBuKoListe = ""
                     For i As Integer = 1 To ue_dtFIRECHBU.DefaultView.Count - 1
-                        If telleRioStr(ue_dtFIRECHBU.DefaultView(i)("KTOA_GKTO")).TrimEnd <> "S" Then Continue For
-                        If telleRioLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")) <= 0 Then Continue For
+                        If iBSStr(ue_dtFIRECHBU.DefaultView(i)("KTOA_GKTO")).TrimEnd <> "S" Then Continue For
+                        If iBSLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")) <= 0 Then Continue For
 
-                        If InStr(CopyBuKoListe, telleRioStr(ue_dtFIRECHBU.DefaultView(i)("GKTO")) + "¿") = 0 Then
-                            CopyBuKoListe += telleRioStr(ue_dtFIRECHBU.DefaultView(i)("GKTO")) + "¿"
+                        If InStr(CopyBuKoListe, iBSStr(ue_dtFIRECHBU.DefaultView(i)("GKTO")) + "¿") = 0 Then
+                            CopyBuKoListe += iBSStr(ue_dtFIRECHBU.DefaultView(i)("GKTO")) + "¿"
                         End If
                     Next i
 
@@ -382,45 +382,45 @@ Partial Module DMSELO
                 ' Same description format and row rules as in the REST path; keep both in sync.
                 For i As Integer = 0 To ue_dtFIRECHBU.DefaultView.Count - 1
                     If strResaKconten <> "" Then strResaKconten += "|"
-                    If telleRioInt(ue_dtFIRECHBU.DefaultView(i)("ID_LFDNR")) <> 0 AndAlso telleRioStr(ue_dtFIRECHBU.DefaultView(i)("KTOA_GKTO")).TrimEnd <> "S" Then Continue For
-                    If telleRioLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")) <= 0 Then Continue For
-                    strResaKconten += telleRioLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")).ToString
-                    Dim rowBBKSTK As DataRow = GetBBKSTK_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), telleRioLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")))
+                    If iBSInt(ue_dtFIRECHBU.DefaultView(i)("ID_LFDNR")) <> 0 AndAlso iBSStr(ue_dtFIRECHBU.DefaultView(i)("KTOA_GKTO")).TrimEnd <> "S" Then Continue For
+                    If iBSLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")) <= 0 Then Continue For
+                    strResaKconten += iBSLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")).ToString
+                    Dim rowBBKSTK As DataRow = GetBBKSTK_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), iBSLng(ue_dtFIRECHBU.DefaultView(i)("KOSTENSTELLE")))
                     If rowBBKSTK IsNot Nothing Then
-                        strResaKconten += " " + telleRioStr(rowBBKSTK("TEXT3")).TrimEnd
+                        strResaKconten += " " + iBSStr(rowBBKSTK("TEXT3")).TrimEnd
                     End If
                     strResaKconten += ";"
-                    strResaKconten += telleRioLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")).ToString
-                    Dim rowFISACH As DataRow = GetFISACH_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), telleRioLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")))
+                    strResaKconten += iBSLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")).ToString
+                    Dim rowFISACH As DataRow = GetFISACH_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), iBSLng(ue_dtFIRECHBU.DefaultView(i)("GKTO")))
                     If rowFISACH IsNot Nothing Then
-                        strResaKconten += " " + telleRioStr(rowFISACH("BEZ")).TrimEnd
+                        strResaKconten += " " + iBSStr(rowFISACH("BEZ")).TrimEnd
                     End If
                     strResaKconten += ";"
 
-                    Dim dblOBetrag As Double = telleRioDbl(ue_dtFIRECHBU.DefaultView(i)("BETRAG_EU"))
-                    If telleRioInt(ue_dtFIRECHBU.DefaultView(i)("ID_LFDNR")) = 0 Then
-                        dblOBetrag -= telleRioDbl(ue_dtFIRECHBU.DefaultView(i)("UST_BETRAG_EU"))
+                    Dim dblOBetrag As Double = iBSDbl(ue_dtFIRECHBU.DefaultView(i)("BETRAG_EU"))
+                    If iBSInt(ue_dtFIRECHBU.DefaultView(i)("ID_LFDNR")) = 0 Then
+                        dblOBetrag -= iBSDbl(ue_dtFIRECHBU.DefaultView(i)("UST_BETRAG_EU"))
                     End If
                     strResaKconten += dblOBetrag.ToString("N2").Replace(".", "").Replace(",", ".")
                     strResaKconten += ";"
                     strResaKconten += "19;"
 
-                    If telleRioInt(ue_dtFIRECHBU.DefaultView(i)("ID_LFDNR")) = 0 AndAlso telleRioStr(ue_dtFIRECHBU.DefaultView(i)("KTOA")).TrimEnd <> "S" Then
-                        Dim rowGLBELA As DataRow = GetGLBELA_1ROW(telleRioInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), telleRioInt(ue_dtFIRECHBU.DefaultView(i)("BELA")))
+                    If iBSInt(ue_dtFIRECHBU.DefaultView(i)("ID_LFDNR")) = 0 AndAlso iBSStr(ue_dtFIRECHBU.DefaultView(i)("KTOA")).TrimEnd <> "S" Then
+                        Dim rowGLBELA As DataRow = GetGLBELA_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(i)("FIRMA")), iBSInt(ue_dtFIRECHBU.DefaultView(i)("BELA")))
                         If rowGLBELA IsNot Nothing Then
-                            strResaKconten += " " + telleRioInt(rowGLBELA("BELA_GEGEN")).ToString
+                            strResaKconten += " " + iBSInt(rowGLBELA("BELA_GEGEN")).ToString
                         End If
                     Else
-                        strResaKconten += telleRioInt(ue_dtFIRECHBU.DefaultView(i)("BELA")).ToString
+                        strResaKconten += iBSInt(ue_dtFIRECHBU.DefaultView(i)("BELA")).ToString
                     End If
                     strResaKconten += ";"
-                    strResaKconten += telleRioInt(ue_dtFIRECHBU.DefaultView(i)("SL_UST")).ToString
+                    strResaKconten += iBSInt(ue_dtFIRECHBU.DefaultView(i)("SL_UST")).ToString
                     strResaKconten += ";"
-                    If telleRioDbl(ue_dtFIRECHBU.DefaultView(i)("MENGE")) <> 0 Then
-                        strResaKconten += telleRioDbl(ue_dtFIRECHBU.DefaultView(i)("MENGE")).ToString("N2").Replace(".", "").Replace(",", ".")
+                    If iBSDbl(ue_dtFIRECHBU.DefaultView(i)("MENGE")) <> 0 Then
+                        strResaKconten += iBSDbl(ue_dtFIRECHBU.DefaultView(i)("MENGE")).ToString("N2").Replace(".", "").Replace(",", ".")
                         strResaKconten += ";"
-                        If telleRioStr(ue_dtFIRECHBU.DefaultView(i)("ME")).Trim <> "" Then
-                            strResaKconten += telleRioStr(ue_dtFIRECHBU.DefaultView(i)("ME")).TrimEnd
+                        If iBSStr(ue_dtFIRECHBU.DefaultView(i)("ME")).Trim <> "" Then
+                            strResaKconten += iBSStr(ue_dtFIRECHBU.DefaultView(i)("ME")).TrimEnd
                             strResaKconten += ";"
                         Else
                             strResaKconten += "none;"
@@ -428,8 +428,8 @@ Partial Module DMSELO
                     Else
                         strResaKconten += "none;none;"
                     End If
-                    If telleRioStr(ue_dtFIRECHBU.DefaultView(i)("KZ_SPERRE")).Trim <> "" AndAlso telleRioStr(ue_dtFIRECHBU.DefaultView(i)("KZ_SPERRE")).Trim <> "N" Then
-                        strResaKconten += telleRioStr(ue_dtFIRECHBU.DefaultView(i)("KZ_SPERRE")).TrimEnd
+                    If iBSStr(ue_dtFIRECHBU.DefaultView(i)("KZ_SPERRE")).Trim <> "" AndAlso iBSStr(ue_dtFIRECHBU.DefaultView(i)("KZ_SPERRE")).Trim <> "N" Then
+                        strResaKconten += iBSStr(ue_dtFIRECHBU.DefaultView(i)("KZ_SPERRE")).TrimEnd
                     Else
                         strResaKconten += "none"
                     End If

@@ -1,4 +1,4 @@
-Imports telleRioVariable
+Imports GL.iBSVariable
 
 Partial Public Module DMSELO
 
@@ -156,7 +156,7 @@ Partial Public Module DMSELO
                     GLDLLVar.ELO_Server.showArchiveView()
                     ' Mid is 1-based, so this drops the four-character "DMS-" prefix. For example,
                     ' "DMS-1234" becomes 1234.
-                    GLDLLVar.ELO_Server.gotoObjectId(telleRioInt(Mid(ue_ObjektID, 5)))
+                    GLDLLVar.ELO_Server.gotoObjectId(iBSInt(Mid(ue_ObjektID, 5)))
                 Case enumELOClient.Windows
                     ' falls die SearchView nicht vorhanden ist, neu laden
                     Try
@@ -168,7 +168,7 @@ Partial Public Module DMSELO
                     End Try
                     If GLDLLVar.ELO_Server Is Nothing Then Return False
 
-                    GLDLLVar.ELO_Server.GoToId(telleRioInt(Mid(ue_ObjektID, 5)))
+                    GLDLLVar.ELO_Server.GoToId(iBSInt(Mid(ue_ObjektID, 5)))
                     GLDLLVar.ELO_Server.BringToFront()
             End Select
 
@@ -221,7 +221,7 @@ Partial Public Module DMSELO
             Select Case GLDLLVar.ELO_Client
                 Case enumELOClient.Java
                     GLDLLVar.ELO_Server.showArchiveView()
-                    GLDLLVar.ELO_Server.gotoObjectId(telleRioInt(ue_OrdnerID))
+                    GLDLLVar.ELO_Server.gotoObjectId(iBSInt(ue_OrdnerID))
                 Case enumELOClient.Windows
                     ' falls die SearchView nicht vorhanden ist, neu laden
                     Try
@@ -277,9 +277,9 @@ Partial Public Module DMSELO
                         ' The row index doubles as the attribute index, so row i always fills
                         ' field i even when earlier rows are skipped. For example, if row 1 is
                         ' blank, row 2 still sets field 2.
-                        If telleRioStr(ue_dtSuche.Rows(fs_iRow).Item(ue_SuchFeldName)).TrimEnd = "" Then Continue For
+                        If iBSStr(ue_dtSuche.Rows(fs_iRow).Item(ue_SuchFeldName)).TrimEnd = "" Then Continue For
 
-                        GLDLLVar.ELO_Server.SetObjAttrib(fs_iRow, telleRioStr(ue_dtSuche.Rows(fs_iRow).Item(ue_SuchFeldName)).TrimEnd)
+                        GLDLLVar.ELO_Server.SetObjAttrib(fs_iRow, iBSStr(ue_dtSuche.Rows(fs_iRow).Item(ue_SuchFeldName)).TrimEnd)
                     Next
 
                     fs_iResult = GLDLLVar.ELO_Server.DoSearch()

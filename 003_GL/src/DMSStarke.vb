@@ -1,4 +1,4 @@
-Imports telleRioVariable
+Imports GL.iBSVariable
 
 Public Module DMSStarke
     ''' <summary>
@@ -147,11 +147,11 @@ Public Module DMSStarke
                 drFi = LeseFIRECHBU(ue_FIRMA, ue_FIRECHBU_ID)
                 ' Only FIRECHBU head rows with BELKR 10 or 20 are opened. ue_BELKR is replaced by
                 ' the row's value.
-                If drFi Is Nothing OrElse ((telleRioInt(drFi.Item("BELKR")) <> 10) AndAlso (telleRioInt(drFi.Item("BELKR")) <> 20)) Then
+                If drFi Is Nothing OrElse ((iBSInt(drFi.Item("BELKR")) <> 10) AndAlso (iBSInt(drFi.Item("BELKR")) <> 20)) Then
                     Return ""
                 Else
-                    ue_BELKR = telleRioInt(drFi.Item("BELKR"))
-                    Beleg = telleRioLng(drFi.Item("BELEG"))
+                    ue_BELKR = iBSInt(drFi.Item("BELKR"))
+                    Beleg = iBSLng(drFi.Item("BELEG"))
                 End If
                 '---------------------------------------------------------------------------------------------------
             Else
@@ -172,19 +172,19 @@ Public Module DMSStarke
 
                 ' A TEXT2 starting with "DMS-" on the row itself wins. In that case the primary
                 ' row is not read.
-                If telleRioStr(dr.Item("TEXT2")).ToUpper.StartsWith("DMS-") Then
+                If iBSStr(dr.Item("TEXT2")).ToUpper.StartsWith("DMS-") Then
                     '------------------------------------------------------------------------------------------
-                ElseIf telleRioStr(dr.Item("LFD_NR_USER_PR")) <> "" Then
-                    dr = LeseFIBUCH(ue_FIRMA, ue_JOURNAL_NR, ue_BELKR, ue_USER_NR, telleRioInt(dr.Item("LFD_NR_USER_PR")))
+                ElseIf iBSStr(dr.Item("LFD_NR_USER_PR")) <> "" Then
+                    dr = LeseFIBUCH(ue_FIRMA, ue_JOURNAL_NR, ue_BELKR, ue_USER_NR, iBSInt(dr.Item("LFD_NR_USER_PR")))
                     If dr Is Nothing Then Return ""
                 End If
 
-                If telleRioStr(dr.Item("TEXT2")).ToUpper.StartsWith("DMS-") Then
+                If iBSStr(dr.Item("TEXT2")).ToUpper.StartsWith("DMS-") Then
                     ' Mid is 1-based, so 5 skips the four-character prefix. For example,
                     ' "DMS-12345" gives 12345.
-                    Beleg = telleRioLng(Mid(telleRioStr(dr.Item("TEXT2")), 5))
+                    Beleg = iBSLng(Mid(iBSStr(dr.Item("TEXT2")), 5))
                 Else
-                    Beleg = telleRioLng(dr.Item("BELEG"))
+                    Beleg = iBSLng(dr.Item("BELEG"))
                 End If
             End If
 
@@ -312,7 +312,7 @@ Public Module DMSStarke
                 BelegJahr = 2099
                 Dim drGLPARAM As DataRow = DBZugriff.GetGLPARAM_1ROW(ue_FIRMA, "ROHDEDMS", "*")
                 If Not drGLPARAM Is Nothing Then
-                    RoheDMSWeiterverarbeitungsMaske = telleRioStr(drGLPARAM.Item("DATEN")).TrimEnd
+                    RoheDMSWeiterverarbeitungsMaske = iBSStr(drGLPARAM.Item("DATEN")).TrimEnd
                 End If
                 ZAHLUNG_BANK_KTO = ue_ZAHLUNG_BANK_KTO
                 ZAHLUNG_NR_AUSZUG = ue_ZAHLUNG_NR_AUSZUG
@@ -324,8 +324,8 @@ Public Module DMSStarke
                 If drFi Is Nothing Then
                     Return ""
                 Else
-                    Beleg = telleRioLng(drFi.Item("BELEG"))
-                    BelegJahr = telleRioInt(drFi.Item("BUMO_JJJJ"))
+                    Beleg = iBSLng(drFi.Item("BELEG"))
+                    BelegJahr = iBSInt(drFi.Item("BUMO_JJJJ"))
                 End If
                 '---------------------------------------------------------------------------------------------------
             ElseIf ue_JOURNAL_NR > 0 Then
@@ -334,34 +334,34 @@ Public Module DMSStarke
                 '---------------------------------------------------------------------------------------------------
                 dr = LeseFIBUCH(ue_FIRMA, ue_JOURNAL_NR, ue_BELKR, ue_USER_NR, ue_LFD_NR_USER)
                 If dr Is Nothing Then Return ""
-                BELA = telleRioInt(dr.Item("BELA"))
-                Beleg = telleRioLng(dr.Item("BELEG"))
-                BelegJahr = telleRioInt(dr.Item("BUMO_JJJJ"))
+                BELA = iBSInt(dr.Item("BELA"))
+                Beleg = iBSLng(dr.Item("BELEG"))
+                BelegJahr = iBSInt(dr.Item("BUMO_JJJJ"))
                 NummernKreis = dr.Item("BUCHART").ToString.TrimEnd
-                Datum = telleRioDate(dr.Item("DAT_BELEG"))
-                RoheDMSWeiterverarbeitungsMaske = telleRioStr(dr.Item("ROHDEDMS_DATEN")).TrimEnd
-                ZAHLUNG_BANK_KTO = telleRioLng(dr.Item("ZAHLUNG_BANK_KTO"))
-                ZAHLUNG_NR_AUSZUG = telleRioLng(dr.Item("ZAHLUNG_NR_AUSZUG"))
+                Datum = iBSDate(dr.Item("DAT_BELEG"))
+                RoheDMSWeiterverarbeitungsMaske = iBSStr(dr.Item("ROHDEDMS_DATEN")).TrimEnd
+                ZAHLUNG_BANK_KTO = iBSLng(dr.Item("ZAHLUNG_BANK_KTO"))
+                ZAHLUNG_NR_AUSZUG = iBSLng(dr.Item("ZAHLUNG_NR_AUSZUG"))
 
                 ' Follows the link to the primary booking row. If that row cannot be read, nothing
                 ' is opened.
                 If dr.Item("LFD_NR_USER_PR").ToString <> "" Then
                     '------------------------------------------------------------------------------------------
                     'wenn vorhanden, Daten aus Primärsatz ermitteln
-                    dr = LeseFIBUCH(ue_FIRMA, ue_JOURNAL_NR, ue_BELKR, ue_USER_NR, telleRioInt(dr.Item("LFD_NR_USER_PR")))
+                    dr = LeseFIBUCH(ue_FIRMA, ue_JOURNAL_NR, ue_BELKR, ue_USER_NR, iBSInt(dr.Item("LFD_NR_USER_PR")))
                     If dr Is Nothing Then Return ""
                     NummernKreis = dr.Item("BUCHART").ToString.TrimEnd
                     ' A BELEG of eleven or more characters keeps BUMO_JJJJ as the year. Shorter
                     ' ones take the year of the primary row's DAT_BELEG. Beleg itself always comes
                     ' from the first row; only number range, year, ROHDEDMS data and bank fields
                     ' come from the primary row.
-                    If telleRioStr(dr.Item("BELEG")).Trim.Length >= 11 Then
-                    ElseIf BelegJahr <> telleRioInt(CDate(dr.Item("DAT_BELEG")).Year) Then
-                        BelegJahr = telleRioInt(CDate(dr.Item("DAT_BELEG")).Year)
+                    If iBSStr(dr.Item("BELEG")).Trim.Length >= 11 Then
+                    ElseIf BelegJahr <> iBSInt(CDate(dr.Item("DAT_BELEG")).Year) Then
+                        BelegJahr = iBSInt(CDate(dr.Item("DAT_BELEG")).Year)
                     End If
-                    RoheDMSWeiterverarbeitungsMaske = telleRioStr(dr.Item("ROHDEDMS_DATEN")).TrimEnd
-                    ZAHLUNG_BANK_KTO = telleRioLng(dr.Item("ZAHLUNG_BANK_KTO"))
-                    ZAHLUNG_NR_AUSZUG = telleRioLng(dr.Item("ZAHLUNG_NR_AUSZUG"))
+                    RoheDMSWeiterverarbeitungsMaske = iBSStr(dr.Item("ROHDEDMS_DATEN")).TrimEnd
+                    ZAHLUNG_BANK_KTO = iBSLng(dr.Item("ZAHLUNG_BANK_KTO"))
+                    ZAHLUNG_NR_AUSZUG = iBSLng(dr.Item("ZAHLUNG_NR_AUSZUG"))
                 End If
             ElseIf ue_BELEG > 0 Then
                 Beleg = ue_BELEG
@@ -425,31 +425,31 @@ Public Module DMSStarke
                             Aufrufparameter = "p=dms m=0001 w=" & BelegJahr.ToString & "0"
                     End Select
 
-                    If NummernKreis = "AF" AndAlso (telleRioInt(Beleg) >= 1000 AndAlso telleRioInt(Beleg) <= 89999) Then        '2012-07-17
+                    If NummernKreis = "AF" AndAlso (iBSInt(Beleg) >= 1000 AndAlso iBSInt(Beleg) <= 89999) Then        '2012-07-17
                         ' Splits the five-digit form after two digits. For example, 12345 becomes
                         ' 12-345 and 1000 becomes 01-000.
                         Aufrufparameter = Aufrufparameter & " 10006=" & Strings.Mid(Beleg.ToString("00000"), 1, 2) & "-" & Strings.Mid(Beleg.ToString("00000"), 3, 3)
-                    ElseIf NummernKreis = "AF" AndAlso (telleRioInt(Beleg) >= 90000 AndAlso telleRioInt(Beleg) <= 99999) Then        '2020-07-08
+                    ElseIf NummernKreis = "AF" AndAlso (iBSInt(Beleg) >= 90000 AndAlso iBSInt(Beleg) <= 99999) Then        '2020-07-08
                         Aufrufparameter = Aufrufparameter & " 10006=" & Beleg.ToString("00000")
                     ElseIf BelegJahr >= 2010 AndAlso ue_BELKR = 55 Then
                         Aufrufparameter = Aufrufparameter & " 10098=" & Beleg
-                    ElseIf telleRioInt(Beleg) >= 30000 AndAlso telleRioInt(Beleg) <= 39999 Then
+                    ElseIf iBSInt(Beleg) >= 30000 AndAlso iBSInt(Beleg) <= 39999 Then
                         Aufrufparameter = Aufrufparameter & " 10006=" & Beleg
-                    ElseIf (BELA = 10 OrElse BELA = 15) AndAlso telleRioInt(Beleg) <= 9999 Then
+                    ElseIf (BELA = 10 OrElse BELA = 15) AndAlso iBSInt(Beleg) <= 9999 Then
                         Aufrufparameter = Aufrufparameter & " 10006=" & Beleg.ToString("00000")
-                    ElseIf telleRioInt(Beleg) >= 200000 AndAlso telleRioInt(Beleg) <= 299999 Then
+                    ElseIf iBSInt(Beleg) >= 200000 AndAlso iBSInt(Beleg) <= 299999 Then
                         ' Builds a ten-digit key. For firm 5 and Beleg 200123: 1000000000 +
                         ' 5000000 + 200123 = 1005200123. The sum is computed as Integer, which
                         ' holds it only for firm numbers up to 1147.
-                        Aufrufparameter = Aufrufparameter & " 70=" & (1000000000 + ue_FIRMA * 1000000 + telleRioInt(Beleg)).ToString
-                    ElseIf BelegJahr >= 2010 AndAlso telleRioInt(Beleg) >= 500000 Then
-                        If telleRioInt(Beleg) >= 720000 AndAlso telleRioInt(Beleg) <= 729999 Then
+                        Aufrufparameter = Aufrufparameter & " 70=" & (1000000000 + ue_FIRMA * 1000000 + iBSInt(Beleg)).ToString
+                    ElseIf BelegJahr >= 2010 AndAlso iBSInt(Beleg) >= 500000 Then
+                        If iBSInt(Beleg) >= 720000 AndAlso iBSInt(Beleg) <= 729999 Then
                             ' Prefixes the year's last two digits and the firm's last two digits.
                             ' For year 2011, firm 5 and Beleg 720123 this gives 10098=1105720123.
                             Aufrufparameter = Aufrufparameter & " 10098=" & Strings.Mid(BelegJahr.ToString("0000"), 3, 2) & Strings.Mid(ue_FIRMA.ToString("000"), 2, 2) & Beleg
-                        ElseIf telleRioInt(Beleg) >= 760000 AndAlso telleRioInt(Beleg) <= 769999 Then
+                        ElseIf iBSInt(Beleg) >= 760000 AndAlso iBSInt(Beleg) <= 769999 Then
                             Aufrufparameter = Aufrufparameter & " 10098=" & Strings.Mid(BelegJahr.ToString("0000"), 3, 2) & Strings.Mid(ue_FIRMA.ToString("000"), 2, 2) & Beleg
-                        ElseIf telleRioInt(Beleg) >= 6620000 AndAlso telleRioInt(Beleg) <= 6629999 Then
+                        ElseIf iBSInt(Beleg) >= 6620000 AndAlso iBSInt(Beleg) <= 6629999 Then
                             ' Strips the leading 6 million before the year/firm prefix. For
                             ' example, 6621234 becomes 621234.
                             Beleg = Beleg - 6000000
@@ -510,7 +510,7 @@ Public Module DMSStarke
             ' IBAN. Because these markers are not empty, they still pass the RoheDMSIBAN <> ""
             ' test in the caller and end up as the 10277 value.
             If dt.Rows.Count = 1 Then
-                ue_IBAN = telleRioStr(dt.Rows(0).Item("IBAN")).TrimEnd
+                ue_IBAN = iBSStr(dt.Rows(0).Item("IBAN")).TrimEnd
             ElseIf dt.Rows.Count < 1 Then
                 ue_IBAN = "?=0"
             ElseIf dt.Rows.Count > 1 Then

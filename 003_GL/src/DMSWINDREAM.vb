@@ -39,7 +39,7 @@ Public Module DMSWINDREAM
                 mStr_cmdLine = Mid(ue_IDENT_ARCHIV.TrimEnd, 5)
                 ' The program and the id are passed separately, so the id reaches
                 ' WINDREAM_AUFRUFEXE as its argument.
-                Process.Start(telleRioVariable.GLDLLVar.WINDREAM_AUFRUFEXE, mStr_cmdLine)
+                Process.Start(iBSVariable.GLDLLVar.WINDREAM_AUFRUFEXE, mStr_cmdLine)
                 Call SchreibeADLOGBUCH("", "DMS-WINDREAM", "Aufrufparameter", mStr_cmdLine)
             End If
         Catch ex As Exception
@@ -49,7 +49,7 @@ Public Module DMSWINDREAM
 
             Call SchreibeADLOGBUCH("", "DMS-WINDREAM", "Aufrufparameter", mStr_cmdLine)
             MessageBox.Show("Fehler beim Aufruf des DMS-Systems. [" & exFehler.Message & "]", "DMSWINDREAM", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            MessageBox.Show("Aufruf: " & telleRioVariable.GLDLLVar.WINDREAM_AUFRUFEXE & " " & mStr_cmdLine, "DMSWINDREAM", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Aufruf: " & iBSVariable.GLDLLVar.WINDREAM_AUFRUFEXE & " " & mStr_cmdLine, "DMSWINDREAM", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function

@@ -1464,7 +1464,7 @@ Public Class DRA00001
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
         If keyData = Keys.F1 Then
             '*** Hilfe
-            Dim myGlobal As New iBSGlobal
+            Dim myGlobal As New telleRioGlobal
             myGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F5 Then

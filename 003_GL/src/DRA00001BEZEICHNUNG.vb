@@ -21,7 +21,7 @@ Public Class DRA00001BEZEICHNUNG
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.F1 Then
             'HilfeSystem aufrufen
-            Dim cGlobal As New iBSGlobal
+            Dim cGlobal As New telleRioGlobal
             cGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then

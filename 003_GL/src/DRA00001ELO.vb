@@ -23,7 +23,7 @@ Public Class DRA00001ELO
 
         Select Case keyData
             Case Windows.Forms.Keys.F1
-                Dim Helf As New iBSGlobal
+                Dim Helf As New telleRioGlobal
                 Helf.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
                 Return True
             ' Escape cancels the same way as F7.

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class DRA00001LOESCHEN
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -35,16 +35,16 @@ Partial Class DRA00001LOESCHEN
         Me.UltraTabPageControl2 = New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
         Me.fbd = New System.Windows.Forms.FolderBrowserDialog()
         Me.tipFTaste = New System.Windows.Forms.ToolTip(Me.components)
-        Me.TELLERIOLabel1 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.uneSPNRVon = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.uneSPNRBis = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.TELLERIOLabel2 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.ugBenutzer = New CYLARIA.ENTW.telleRio.iBSuGrid()
-        Me.TELLERIOLabel3 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel4 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.uneSPNRMin = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.uneSPNRMax = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.ugProgramme = New CYLARIA.ENTW.telleRio.iBSuGrid()
+        Me.TELLERIOLabel1 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.uneSPNRVon = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.uneSPNRBis = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.TELLERIOLabel2 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.ugBenutzer = New CYLARIA.ENTW.iBS.iBSuGrid()
+        Me.TELLERIOLabel3 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.TELLERIOLabel4 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.uneSPNRMin = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.uneSPNRMax = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.ugProgramme = New CYLARIA.ENTW.iBS.iBSuGrid()
         CType(Me.uneSPNRVon, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.uneSPNRBis, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ugBenutzer, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -117,8 +117,8 @@ Partial Class DRA00001LOESCHEN
         'TELLERIOLabel1
         '
         Me.TELLERIOLabel1.AutoSize = True
-        Me.TELLERIOLabel1.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel1.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel1.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel1.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel1.Location = New System.Drawing.Point(12, 25)
         Me.TELLERIOLabel1.Name = "TELLERIOLabel1"
         Me.TELLERIOLabel1.Size = New System.Drawing.Size(93, 13)
@@ -129,11 +129,11 @@ Partial Class DRA00001LOESCHEN
         '
         Appearance1.TextHAlignAsString = "Left"
         Me.uneSPNRVon.Appearance = Appearance1
-        Me.uneSPNRVon.telleRioAutoSelect = True
+        Me.uneSPNRVon.iBSAutoSelect = True
         Me.uneSPNRVon.iBSFNr = 0
-        Me.uneSPNRVon.telleRioMerkmal01 = Nothing
-        Me.uneSPNRVon.telleRioMerkmal02 = Nothing
-        Me.uneSPNRVon.telleRioPruefStatus = Nothing
+        Me.uneSPNRVon.iBSMerkmal01 = Nothing
+        Me.uneSPNRVon.iBSMerkmal02 = Nothing
+        Me.uneSPNRVon.iBSPruefStatus = Nothing
         Me.uneSPNRVon.iBSSMOD_ok = False
         Me.uneSPNRVon.Location = New System.Drawing.Point(111, 21)
         Me.uneSPNRVon.MaskInput = "nnnn"
@@ -148,11 +148,11 @@ Partial Class DRA00001LOESCHEN
         '
         Appearance2.TextHAlignAsString = "Left"
         Me.uneSPNRBis.Appearance = Appearance2
-        Me.uneSPNRBis.telleRioAutoSelect = True
+        Me.uneSPNRBis.iBSAutoSelect = True
         Me.uneSPNRBis.iBSFNr = 0
-        Me.uneSPNRBis.telleRioMerkmal01 = Nothing
-        Me.uneSPNRBis.telleRioMerkmal02 = Nothing
-        Me.uneSPNRBis.telleRioPruefStatus = Nothing
+        Me.uneSPNRBis.iBSMerkmal01 = Nothing
+        Me.uneSPNRBis.iBSMerkmal02 = Nothing
+        Me.uneSPNRBis.iBSPruefStatus = Nothing
         Me.uneSPNRBis.iBSSMOD_ok = False
         Me.uneSPNRBis.Location = New System.Drawing.Point(282, 21)
         Me.uneSPNRBis.MaskInput = "nnnn"
@@ -166,8 +166,8 @@ Partial Class DRA00001LOESCHEN
         'TELLERIOLabel2
         '
         Me.TELLERIOLabel2.AutoSize = True
-        Me.TELLERIOLabel2.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel2.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel2.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel2.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel2.Location = New System.Drawing.Point(208, 25)
         Me.TELLERIOLabel2.Name = "TELLERIOLabel2"
         Me.TELLERIOLabel2.Size = New System.Drawing.Size(50, 13)
@@ -178,9 +178,9 @@ Partial Class DRA00001LOESCHEN
         '
         Me.ugBenutzer.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.ugBenutzer.telleRioHilfe_Einsprung = Nothing
-        Me.ugBenutzer.telleRioMerkmal01 = Nothing
-        Me.ugBenutzer.telleRioMerkmal02 = Nothing
+        Me.ugBenutzer.iBSHilfe_Einsprung = Nothing
+        Me.ugBenutzer.iBSMerkmal01 = Nothing
+        Me.ugBenutzer.iBSMerkmal02 = Nothing
         Me.ugBenutzer.Location = New System.Drawing.Point(15, 88)
         Me.ugBenutzer.Name = "ugBenutzer"
         Me.ugBenutzer.Size = New System.Drawing.Size(416, 323)
@@ -190,8 +190,8 @@ Partial Class DRA00001LOESCHEN
         'TELLERIOLabel3
         '
         Me.TELLERIOLabel3.AutoSize = True
-        Me.TELLERIOLabel3.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel3.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel3.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel3.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel3.Location = New System.Drawing.Point(12, 52)
         Me.TELLERIOLabel3.Name = "TELLERIOLabel3"
         Me.TELLERIOLabel3.Size = New System.Drawing.Size(73, 13)
@@ -201,8 +201,8 @@ Partial Class DRA00001LOESCHEN
         'TELLERIOLabel4
         '
         Me.TELLERIOLabel4.AutoSize = True
-        Me.TELLERIOLabel4.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel4.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel4.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel4.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel4.Location = New System.Drawing.Point(208, 52)
         Me.TELLERIOLabel4.Name = "TELLERIOLabel4"
         Me.TELLERIOLabel4.Size = New System.Drawing.Size(67, 13)
@@ -213,11 +213,11 @@ Partial Class DRA00001LOESCHEN
         '
         Appearance3.TextHAlignAsString = "Left"
         Me.uneSPNRMin.Appearance = Appearance3
-        Me.uneSPNRMin.telleRioAutoSelect = False
+        Me.uneSPNRMin.iBSAutoSelect = False
         Me.uneSPNRMin.iBSFNr = 0
-        Me.uneSPNRMin.telleRioMerkmal01 = Nothing
-        Me.uneSPNRMin.telleRioMerkmal02 = Nothing
-        Me.uneSPNRMin.telleRioPruefStatus = Nothing
+        Me.uneSPNRMin.iBSMerkmal01 = Nothing
+        Me.uneSPNRMin.iBSMerkmal02 = Nothing
+        Me.uneSPNRMin.iBSPruefStatus = Nothing
         Me.uneSPNRMin.iBSSMOD_ok = False
         Me.uneSPNRMin.Location = New System.Drawing.Point(111, 48)
         Me.uneSPNRMin.MaskInput = "nnnn"
@@ -235,11 +235,11 @@ Partial Class DRA00001LOESCHEN
         '
         Appearance4.TextHAlignAsString = "Left"
         Me.uneSPNRMax.Appearance = Appearance4
-        Me.uneSPNRMax.telleRioAutoSelect = False
+        Me.uneSPNRMax.iBSAutoSelect = False
         Me.uneSPNRMax.iBSFNr = 0
-        Me.uneSPNRMax.telleRioMerkmal01 = Nothing
-        Me.uneSPNRMax.telleRioMerkmal02 = Nothing
-        Me.uneSPNRMax.telleRioPruefStatus = Nothing
+        Me.uneSPNRMax.iBSMerkmal01 = Nothing
+        Me.uneSPNRMax.iBSMerkmal02 = Nothing
+        Me.uneSPNRMax.iBSPruefStatus = Nothing
         Me.uneSPNRMax.iBSSMOD_ok = False
         Me.uneSPNRMax.Location = New System.Drawing.Point(282, 48)
         Me.uneSPNRMax.MaskInput = "nnnn"
@@ -258,9 +258,9 @@ Partial Class DRA00001LOESCHEN
         Me.ugProgramme.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.ugProgramme.telleRioHilfe_Einsprung = Nothing
-        Me.ugProgramme.telleRioMerkmal01 = Nothing
-        Me.ugProgramme.telleRioMerkmal02 = Nothing
+        Me.ugProgramme.iBSHilfe_Einsprung = Nothing
+        Me.ugProgramme.iBSMerkmal01 = Nothing
+        Me.ugProgramme.iBSMerkmal02 = Nothing
         Me.ugProgramme.Location = New System.Drawing.Point(447, 88)
         Me.ugProgramme.Name = "ugProgramme"
         Me.ugProgramme.Size = New System.Drawing.Size(416, 323)
@@ -320,14 +320,14 @@ Partial Class DRA00001LOESCHEN
     Friend WithEvents UltraTabPageControl6 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
     Friend WithEvents UltraTabPageControl7 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
     Friend WithEvents btnOK As System.Windows.Forms.Button
-    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents uneSPNRVon As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents uneSPNRBis As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents ugBenutzer As CYLARIA.ENTW.telleRio.iBSuGrid
-    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel4 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents uneSPNRMin As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents uneSPNRMax As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents ugProgramme As CYLARIA.ENTW.telleRio.iBSuGrid
+    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uneSPNRVon As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents uneSPNRBis As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ugBenutzer As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uneSPNRMin As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents uneSPNRMax As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents ugProgramme As CYLARIA.ENTW.iBS.iBSuGrid
 End Class

@@ -9,7 +9,7 @@ Imports Infragistics.Win.UltraWinGrid
 ''' each matching DRKOPF record it deletes the files from the print folder, then the record.
 ''' </summary>
 Public Class DRA00001LOESCHEN
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private WithEvents ugBenutzer_CheckBoxOnHeader_CreationFilter As New clsCheckBoxOnHeader_CreationFilter
     Private WithEvents ugProgramme_CheckBoxOnHeader_CreationFilter As New clsCheckBoxOnHeader_CreationFilter
@@ -28,7 +28,7 @@ Public Class DRA00001LOESCHEN
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.F1 Then
             Dim clsGLB As New telleRioGlobal
-            clsGLB.HilfeAufrufen(telleRioVariable.GLDLLVar.Verfahren_HOME, Me.Name)
+            clsGLB.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then
             btnEnde.PerformClick()
@@ -78,7 +78,7 @@ Public Class DRA00001LOESCHEN
             cmdDB.Parameters.Add("VERFAHREN", OdbcType.Char).Value = EinVerfahren
             ' Minimum and maximum are shown read-only as a guide for the range fields. They are
             ' not used by the range check.
-            uneSPNRMin.Value = telleRioInt(cmdDB.ExecuteScalar)
+            uneSPNRMin.Value = iBSInt(cmdDB.ExecuteScalar)
             cmdDB.Dispose()
 
             cmdDB = New OdbcCommand
@@ -89,7 +89,7 @@ Public Class DRA00001LOESCHEN
             cmdDB.CommandType = CommandType.Text
             cmdDB.Parameters.Add("FIRMA", OdbcType.Int).Value = EinFirma
             cmdDB.Parameters.Add("VERFAHREN", OdbcType.Char).Value = EinVerfahren
-            uneSPNRMax.Value = telleRioInt(cmdDB.ExecuteScalar)
+            uneSPNRMax.Value = iBSInt(cmdDB.ExecuteScalar)
             cmdDB.Dispose()
 
             cmdDB = New OdbcCommand
@@ -103,14 +103,14 @@ Public Class DRA00001LOESCHEN
             ' This condition adds the ? marker here and the matching parameter below. Both must
             ' stay under the same condition, or the marker count and the parameter count no longer
             ' agree.
-            If telleRioVariable.GLDLLVar.DruckVerwNurEigeneDateien = True Then
+            If iBSVariable.GLDLLVar.DruckVerwNurEigeneDateien = True Then
                 cmdDB.CommandText &= " AND DRKOPF.BENUTZER = ?"
             End If
             cmdDB.CommandType = CommandType.Text
             cmdDB.Parameters.Add("FIRMA", OdbcType.Int).Value = EinFirma
             cmdDB.Parameters.Add("VERFAHREN", OdbcType.Char).Value = EinVerfahren
-            If telleRioVariable.GLDLLVar.DruckVerwNurEigeneDateien = True Then
-                cmdDB.Parameters.Add("BENUTZER", OdbcType.Char).Value = telleRioVariable.GLDLLVar.Benutzer
+            If iBSVariable.GLDLLVar.DruckVerwNurEigeneDateien = True Then
+                cmdDB.Parameters.Add("BENUTZER", OdbcType.Char).Value = iBSVariable.GLDLLVar.Benutzer
             End If
             daDB = New OdbcDataAdapter(cmdDB)
             daDB.Fill(dtBenutzer)
@@ -118,7 +118,7 @@ Public Class DRA00001LOESCHEN
             ' logged-in user starts checked, and that row is activated. Every other user starts
             ' unchecked.
             For intX As Integer = 0 To ugBenutzer.Rows.Count - 1
-                If telleRioStr(ugBenutzer.Rows(intX).Cells("BENUTZER").Value).TrimEnd = telleRioVariable.GLDLLVar.Benutzer Then
+                If iBSStr(ugBenutzer.Rows(intX).Cells("BENUTZER").Value).TrimEnd = iBSVariable.GLDLLVar.Benutzer Then
                     ugBenutzer.Rows(intX).Activated = True
                     ugBenutzer.Rows(intX).Cells("XAW").Value = True
                 Else
@@ -137,14 +137,14 @@ Public Class DRA00001LOESCHEN
                 & " LEFT JOIN ADPG ON ADPG.PROGRAMM = DRKOPF.BEZNR" _
                 & " WHERE DRKOPF.FIRMA = ? " _
                 & "  AND DRKOPF.VERFAHREN = ?"
-            If telleRioVariable.GLDLLVar.DruckVerwNurEigeneDateien = True Then
+            If iBSVariable.GLDLLVar.DruckVerwNurEigeneDateien = True Then
                 cmdDB.CommandText &= " AND DRKOPF.BENUTZER = ?"
             End If
             cmdDB.CommandType = CommandType.Text
             cmdDB.Parameters.Add("FIRMA", OdbcType.Int).Value = EinFirma
             cmdDB.Parameters.Add("VERFAHREN", OdbcType.Char).Value = EinVerfahren
-            If telleRioVariable.GLDLLVar.DruckVerwNurEigeneDateien = True Then
-                cmdDB.Parameters.Add("BENUTZER", OdbcType.Char).Value = telleRioVariable.GLDLLVar.Benutzer
+            If iBSVariable.GLDLLVar.DruckVerwNurEigeneDateien = True Then
+                cmdDB.Parameters.Add("BENUTZER", OdbcType.Char).Value = iBSVariable.GLDLLVar.Benutzer
             End If
             daDB = New OdbcDataAdapter(cmdDB)
             daDB.Fill(dtProgramme)
@@ -200,21 +200,21 @@ Public Class DRA00001LOESCHEN
     ''' </summary>
     Private Function Pruefen() As Boolean
         Try
-            If telleRioInt(uneSPNRVon.Value) < 1 Then
+            If iBSInt(uneSPNRVon.Value) < 1 Then
                 MessageBox.Show("Bitte von SpNr. eingeben", Me.Text, MessageBoxButtons.OK,
                                 MessageBoxIcon.Error)
                 uneSPNRVon.Focus()
                 Return False
             End If
 
-            If telleRioInt(uneSPNRBis.Value) < 1 Then
+            If iBSInt(uneSPNRBis.Value) < 1 Then
                 MessageBox.Show("Bitte bis SpNr. eingeben", Me.Text, MessageBoxButtons.OK,
                                 MessageBoxIcon.Error)
                 uneSPNRBis.Focus()
                 Return False
             End If
 
-            If telleRioInt(uneSPNRBis.Value) < telleRioInt(uneSPNRVon.Value) Then
+            If iBSInt(uneSPNRBis.Value) < iBSInt(uneSPNRVon.Value) Then
                 MessageBox.Show("Bis SpNr. ist kleiner als von SpNr.", Me.Text, MessageBoxButtons.OK,
                                 MessageBoxIcon.Error)
                 uneSPNRBis.Focus()
@@ -225,7 +225,7 @@ Public Class DRA00001LOESCHEN
             ' it builds the IN lists.
             Dim blnTreffer As Boolean = False
             For Each ugR As UltraGridRow In ugBenutzer.Rows
-                If telleRioBool(ugR.Cells("XAW").Value) Then
+                If iBSBool(ugR.Cells("XAW").Value) Then
                     blnTreffer = True
                     Exit For
                 End If
@@ -239,7 +239,7 @@ Public Class DRA00001LOESCHEN
 
             blnTreffer = False
             For Each ugR As UltraGridRow In ugProgramme.Rows
-                If telleRioBool(ugR.Cells("XAW").Value) Then
+                If iBSBool(ugR.Cells("XAW").Value) Then
                     blnTreffer = True
                     Exit For
                 End If
@@ -263,7 +263,7 @@ Public Class DRA00001LOESCHEN
     Private Sub EINSTGEEIN_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Me.Modal Then
         Else
-            If telleRioVariable.GLDLLVar.MitMenueProgramm Then
+            If iBSVariable.GLDLLVar.MitMenueProgramm Then
                 Me.SetDesktopLocation(StartPosX, StartPosY)
             End If
         End If
@@ -271,7 +271,7 @@ Public Class DRA00001LOESCHEN
         tipFTaste.SetToolTip(btnEnde, "F7")
         tipFTaste.SetToolTip(btnOK, "F8")
 
-        cnnPGM.ConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+        cnnPGM.ConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
         cnnPGM.Open()
 
         ' KeineEvents is cleared only after a successful initialisation.
@@ -313,9 +313,9 @@ Public Class DRA00001LOESCHEN
             'ausgewählte Benutzer sammeln
             strBenutzer = "("
             For Each ugR As UltraGridRow In ugBenutzer.Rows
-                If telleRioBool(ugR.Cells("XAW").Value) Then
+                If iBSBool(ugR.Cells("XAW").Value) Then
                     strBenutzer &= "?,"
-                    lstBenutzer.Add(telleRioStr(ugR.Cells("BENUTZER").Value).TrimEnd)
+                    lstBenutzer.Add(iBSStr(ugR.Cells("BENUTZER").Value).TrimEnd)
                 End If
             Next
             strBenutzer = Mid(strBenutzer, 1, strBenutzer.Length - 1) & ")"
@@ -323,9 +323,9 @@ Public Class DRA00001LOESCHEN
             'ausgewählte Programme sammeln
             strProgramm = "("
             For Each ugR As UltraGridRow In ugProgramme.Rows
-                If telleRioBool(ugR.Cells("XAW").Value) Then
+                If iBSBool(ugR.Cells("XAW").Value) Then
                     strProgramm &= "?,"
-                    lstProgramm.Add(telleRioStr(ugR.Cells("PROGRAMM").Value).TrimEnd)
+                    lstProgramm.Add(iBSStr(ugR.Cells("PROGRAMM").Value).TrimEnd)
                 End If
             Next
             strProgramm = Mid(strProgramm, 1, strProgramm.Length - 1) & ")"
@@ -349,8 +349,8 @@ Public Class DRA00001LOESCHEN
             ' all programs.
             cmdDB.Parameters.Add("FIRMA", OdbcType.Int).Value = EinFirma
             cmdDB.Parameters.Add("VERFAHREN", OdbcType.Char).Value = EinVerfahren
-            cmdDB.Parameters.Add("SPNR_VON", OdbcType.Int).Value = telleRioInt(uneSPNRVon.Value)
-            cmdDB.Parameters.Add("SPNR_BIS", OdbcType.Int).Value = telleRioInt(uneSPNRBis.Value)
+            cmdDB.Parameters.Add("SPNR_VON", OdbcType.Int).Value = iBSInt(uneSPNRVon.Value)
+            cmdDB.Parameters.Add("SPNR_BIS", OdbcType.Int).Value = iBSInt(uneSPNRBis.Value)
             For intX As Integer = 0 To lstBenutzer.Count - 1
                 cmdDB.Parameters.Add("BENUTZER" & intX, OdbcType.Char).Value = lstBenutzer(intX)
             Next
@@ -373,14 +373,14 @@ Public Class DRA00001LOESCHEN
             Application.DoEvents()
 
             ' Example: company 7 gives the folder <PfadDruckDir>\FA007.
-            strOrdner = telleRioVariable.GLDLLVar.PfadDruckDir & "\FA" & EinFirma.ToString("000")
+            strOrdner = iBSVariable.GLDLLVar.PfadDruckDir & "\FA" & EinFirma.ToString("000")
             For intY As Integer = dtDB.Rows.Count - 1 To 0 Step -1
-                telleRio_SetStatusText("Löschen SpNr. " & telleRioInt(dtDB.Rows(intY).Item("SPNR")).ToString("0000"))
+                iBS_SetStatusText("Löschen SpNr. " & iBSInt(dtDB.Rows(intY).Item("SPNR")).ToString("0000"))
                 Application.DoEvents()
                 ' The file name is the procedure followed by the spool number padded to four
                 ' digits. For example, procedure "XY" with spool number 42 gives "XY0042", and
                 ' every file "XY0042.*" in the top folder is deleted.
-                strDatei = EinVerfahren & telleRioInt(dtDB.Rows(intY).Item("SPNR")).ToString("0000")
+                strDatei = EinVerfahren & iBSInt(dtDB.Rows(intY).Item("SPNR")).ToString("0000")
                 Try
                     For Each strFiledeleted As String In My.Computer.FileSystem.GetFiles(strOrdner, FileIO.SearchOption.SearchTopLevelOnly, strDatei & ".*")
                         My.Computer.FileSystem.DeleteFile(strFiledeleted)
@@ -406,7 +406,7 @@ Public Class DRA00001LOESCHEN
             Dim neuerFehler As New Fehlermeldung(New StackTrace, ex)
         Finally
             Me.Cursor = Cursors.Default
-            telleRio_SetStatusText("")
+            iBS_SetStatusText("")
             If Not daDB Is Nothing Then daDB.Dispose()
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
         End Try
@@ -419,7 +419,7 @@ Public Class DRA00001LOESCHEN
     Private Sub ugBenutzer_InitializeLayout(sender As Object, e As InitializeLayoutEventArgs) Handles ugBenutzer.InitializeLayout
         Try
             ' the currently initialized grid
-            Dim iBSug As CYLARIA.ENTW.telleRio.iBSuGrid = CType(sender, CYLARIA.ENTW.telleRio.iBSuGrid)
+            Dim iBSug As CYLARIA.ENTW.iBS.iBSuGrid = CType(sender, CYLARIA.ENTW.iBS.iBSuGrid)
 
             'Parameter für CheckboxOnHeader übergeben
             Dim arrZuaenderndeFelder As New ArrayList
@@ -506,7 +506,7 @@ Public Class DRA00001LOESCHEN
     Private Sub ugProgramme_InitializeLayout(sender As Object, e As InitializeLayoutEventArgs) Handles ugProgramme.InitializeLayout
         Try
             ' the currently initialized grid
-            Dim iBSug As CYLARIA.ENTW.telleRio.iBSuGrid = CType(sender, CYLARIA.ENTW.telleRio.iBSuGrid)
+            Dim iBSug As CYLARIA.ENTW.iBS.iBSuGrid = CType(sender, CYLARIA.ENTW.iBS.iBSuGrid)
 
             'Parameter für CheckboxOnHeader übergeben
             Dim arrZuaenderndeFelder As New ArrayList

@@ -12,7 +12,7 @@ Public Class DRA00001SONDER
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.F1 Then
             ' Code to open the Help page for this window.
-            Dim glo As New iBSGlobal
+            Dim glo As New telleRioGlobal
             glo.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then

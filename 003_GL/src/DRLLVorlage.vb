@@ -946,12 +946,12 @@ nurWeiter:
                     RueckLLPfad = dtAnzeige.Rows.Item(0).Item("PFAD").ToString
                     ' A copy count outside 1 to 9 falls back to 1. The first-label value below
                     ' follows the same rule with 1 to 99.
-                    If telleRioInt(uneAnzahl.Value) >= 1 AndAlso telleRioInt(uneAnzahl.Value) <= 9 Then
+                    If iBSInt(uneAnzahl.Value) >= 1 AndAlso iBSInt(uneAnzahl.Value) <= 9 Then
                         RueckAnzahl = CInt(uneAnzahl.Value)
                     Else
                         RueckAnzahl = 1
                     End If
-                    If telleRioInt(uneErsterAufkleber.Value) >= 1 AndAlso telleRioInt(uneErsterAufkleber.Value) <= 99 Then
+                    If iBSInt(uneErsterAufkleber.Value) >= 1 AndAlso iBSInt(uneErsterAufkleber.Value) <= 99 Then
                         RueckErsterAufkleber = CInt(uneErsterAufkleber.Value)
                     Else
                         RueckErsterAufkleber = 1
@@ -969,7 +969,7 @@ nurWeiter:
                     ' default if UVERZ and NAME match, ignoring case.
                     ugLL.Rows(0).Activated = True
                     For Each drr As UltraWinGrid.UltraGridRow In ugLL.Rows
-                        If telleRioStr(drr.Cells("UVERZ").Value).ToUpper = GLPGM_DRLLVorlage.UVERZ.ToUpper AndAlso telleRioStr(drr.Cells("NAME").Value).ToUpper = GLPGM_DRLLVorlage.NAME.ToUpper Then
+                        If iBSStr(drr.Cells("UVERZ").Value).ToUpper = GLPGM_DRLLVorlage.UVERZ.ToUpper AndAlso iBSStr(drr.Cells("NAME").Value).ToUpper = GLPGM_DRLLVorlage.NAME.ToUpper Then
                             drr.Activated = True
                             Exit For
                         End If
@@ -1088,11 +1088,11 @@ nurWeiter:
                             If EinMitMehrfachAuswahl = True Then
                                 ' im Grid alle mit Kennzeichen abholen
                                 For Each drr As UltraWinGrid.UltraGridRow In ugLL.Rows
-                                    If telleRioBool(drr.Cells("XAW").Value) = True Then
+                                    If iBSBool(drr.Cells("XAW").Value) = True Then
                                         ' Each checked path is followed by "¿". For example, two
                                         ' checked rows give "A.LST¿B.LST¿". The value is appended
                                         ' to whatever RueckLLPfad already holds.
-                                        RueckLLPfad &= telleRioStr(drr.Cells("PFAD").Value) & "¿"
+                                        RueckLLPfad &= iBSStr(drr.Cells("PFAD").Value) & "¿"
                                         intLP += 1
                                     End If
                                 Next
@@ -1108,18 +1108,18 @@ nurWeiter:
                                 End If
 
                             Else
-                                RueckLLPfad = telleRioStr(ugLL.ActiveRow.Cells("PFAD").Value)
+                                RueckLLPfad = iBSStr(ugLL.ActiveRow.Cells("PFAD").Value)
                             End If
                         End If
                         ' -------------------------------------------------------------------- Entweder Mehrfachauswahl oder Einzelauswahl --------------------------------------------
 
                         ' -------------------------------------------------------- Restliche Rückgabewerte festlegen --------------------------------------------
-                        If telleRioInt(uneAnzahl.Value) >= 1 AndAlso telleRioInt(uneAnzahl.Value) <= 9 Then
+                        If iBSInt(uneAnzahl.Value) >= 1 AndAlso iBSInt(uneAnzahl.Value) <= 9 Then
                             RueckAnzahl = CInt(uneAnzahl.Value)
                         Else
                             RueckAnzahl = 1
                         End If
-                        If telleRioInt(uneErsterAufkleber.Value) >= 1 AndAlso telleRioInt(uneErsterAufkleber.Value) <= 99 Then
+                        If iBSInt(uneErsterAufkleber.Value) >= 1 AndAlso iBSInt(uneErsterAufkleber.Value) <= 99 Then
                             RueckErsterAufkleber = CInt(uneErsterAufkleber.Value)
                         Else
                             RueckErsterAufkleber = 1
@@ -1323,7 +1323,7 @@ nurWeiter:
         intColPos = intColPos + 1
 
         'Uebersetzung Laborieren 
-        telleRioTranslate.telleRioTranslateGrid(ugLL)
+        iBSTranslate.iBSTranslateGrid(ugLL)
 
     End Sub
 
@@ -1426,8 +1426,8 @@ nurWeiter:
     Private Sub cmnuDefault_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles cmnuDefault.Opening
         Try
             If ugLL.ActiveRow IsNot Nothing AndAlso
-                (telleRioStr(ugLL.ActiveRow.Cells("UVERZ").Value).ToUpper = "STANDARD" OrElse
-                telleRioStr(ugLL.ActiveRow.Cells("UVERZ").Value).ToUpper = "FA000") Then
+                (iBSStr(ugLL.ActiveRow.Cells("UVERZ").Value).ToUpper = "STANDARD" OrElse
+                iBSStr(ugLL.ActiveRow.Cells("UVERZ").Value).ToUpper = "FA000") Then
                 tsmiDefaultVorlage.Enabled = True
             Else
                 tsmiDefaultVorlage.Enabled = False
@@ -1448,8 +1448,8 @@ nurWeiter:
                 Exit Sub
             End If
 
-            GLPGM_DRLLVorlage.UVERZ = telleRioStr(ugLL.ActiveRow.Cells("UVERZ").Value)
-            GLPGM_DRLLVorlage.NAME = telleRioStr(ugLL.ActiveRow.Cells("NAME").Value)
+            GLPGM_DRLLVorlage.UVERZ = iBSStr(ugLL.ActiveRow.Cells("UVERZ").Value)
+            GLPGM_DRLLVorlage.NAME = iBSStr(ugLL.ActiveRow.Cells("NAME").Value)
 
             GLPGM_DRLLVorlage.Speichern()
 
@@ -1469,7 +1469,7 @@ nurWeiter:
         Dim cmd As OdbcCommand = Nothing
 
         Try
-            cnn = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            cnn = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             cnn.Open()
             cmd = New OdbcCommand
             cmd.Connection = cnn
@@ -1486,7 +1486,7 @@ nurWeiter:
             cmd.Parameters.Add("FIRMA", OdbcType.Char).Value = 0
             cmd.Parameters.Add("IDENT", OdbcType.VarChar).Value = "LLVORLAGE"
             cmd.Parameters.Add("PROGRAMM", OdbcType.VarChar).Value = EinVorlagenName.ToUpper
-            cmd.Parameters.Add("BENUTZER", OdbcType.VarChar).Value = telleRioVariable.GLDLLVar.Benutzer
+            cmd.Parameters.Add("BENUTZER", OdbcType.VarChar).Value = iBSVariable.GLDLLVar.Benutzer
 
             cmd.ExecuteNonQuery()
 

@@ -23,7 +23,7 @@ Public Class DRPREVIEWCONTROL
 
   Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
     If keyData = Keys.F1 Then
-      Dim HW As New iBSGlobal
+      Dim HW As New telleRioGlobal
       HW.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Name)
       Return True
     ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then

@@ -371,8 +371,8 @@ Public Class DRXLSVorlage
                         ugXLS.Rows(0).Activated = True
                         For Each objRow As UltraGridRow In ugXLS.Rows
                             ' The saved default is matched on subfolder and name, ignoring case.
-                            If telleRioStr(objRow.Cells("UVERZ").Value).ToUpper = GLPGM_DRXLSVorlage.UVERZ.ToUpper AndAlso
-                            telleRioStr(objRow.Cells("NAME").Value).ToUpper = GLPGM_DRXLSVorlage.NAME.ToUpper Then
+                            If iBSStr(objRow.Cells("UVERZ").Value).ToUpper = GLPGM_DRXLSVorlage.UVERZ.ToUpper AndAlso
+                            iBSStr(objRow.Cells("NAME").Value).ToUpper = GLPGM_DRXLSVorlage.NAME.ToUpper Then
                                 objRow.Activated = True
                                 Exit For
                             End If
@@ -389,7 +389,7 @@ Public Class DRXLSVorlage
             End Select
 
             ' Runs after setup, so controls changed above are included in the translation.
-            telleRioTranslate.telleRioTranslateControl(Me)
+            iBSTranslate.iBSTranslateControl(Me)
 
         Catch ex As Exception
             Dim objFehler As Fehlermeldung
@@ -528,7 +528,7 @@ Public Class DRXLSVorlage
         e.Layout.Bands.Item(0).Columns.Item("EXTENSION").Header.VisiblePosition = Spalte : Spalte += 1
         e.Layout.Bands.Item(0).Columns.Item("KOMMENTAR").Header.VisiblePosition = Spalte : Spalte += 1
 
-        telleRioTranslate.telleRioTranslateGrid(ugXLS)
+        iBSTranslate.iBSTranslateGrid(ugXLS)
 
     End Sub
 
@@ -536,7 +536,7 @@ Public Class DRXLSVorlage
         Try
             ' Only standard and FA000 templates can be made the default. Removing the default is
             ' always offered.
-            If Not ugXLS.ActiveRow Is Nothing AndAlso (telleRioStr(ugXLS.ActiveRow.Cells("UVERZ").Value).ToUpper = "STANDARD" OrElse telleRioStr(ugXLS.ActiveRow.Cells("UVERZ").Value).ToUpper = "FA000") Then
+            If Not ugXLS.ActiveRow Is Nothing AndAlso (iBSStr(ugXLS.ActiveRow.Cells("UVERZ").Value).ToUpper = "STANDARD" OrElse iBSStr(ugXLS.ActiveRow.Cells("UVERZ").Value).ToUpper = "FA000") Then
                 tsmiDefaultVorlage.Enabled = True
             Else
                 tsmiDefaultVorlage.Enabled = False
@@ -551,8 +551,8 @@ Public Class DRXLSVorlage
             If ugXLS.ActiveRow Is Nothing Then Exit Sub
 
             ' Stores subfolder and name. Load matches both the next time the dialog opens.
-            GLPGM_DRXLSVorlage.UVERZ = telleRioStr(ugXLS.ActiveRow.Cells("UVERZ").Value)
-            GLPGM_DRXLSVorlage.NAME = telleRioStr(ugXLS.ActiveRow.Cells("NAME").Value)
+            GLPGM_DRXLSVorlage.UVERZ = iBSStr(ugXLS.ActiveRow.Cells("UVERZ").Value)
+            GLPGM_DRXLSVorlage.NAME = iBSStr(ugXLS.ActiveRow.Cells("NAME").Value)
             GLPGM_DRXLSVorlage.Speichern()
 
         Catch ex As Exception
@@ -564,7 +564,7 @@ Public Class DRXLSVorlage
         Dim objGLDB As OdbcConnection = Nothing
         Dim objGLDT As OdbcCommand = Nothing
         Try
-            objGLDB = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            objGLDB = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             objGLDB.Open()
 
             objGLDT = New OdbcCommand
@@ -581,7 +581,7 @@ Public Class DRXLSVorlage
             objGLDT.Parameters.Add("FIRMA", OdbcType.Char).Value = 0
             objGLDT.Parameters.Add("IDENT", OdbcType.VarChar).Value = "XLSVORLAGE"
             objGLDT.Parameters.Add("PROGRAMM", OdbcType.VarChar).Value = EinVorlagenName.ToUpper
-            objGLDT.Parameters.Add("BENUTZER", OdbcType.VarChar).Value = telleRioVariable.GLDLLVar.Benutzer
+            objGLDT.Parameters.Add("BENUTZER", OdbcType.VarChar).Value = iBSVariable.GLDLLVar.Benutzer
             objGLDT.ExecuteNonQuery()
 
         Catch ex As Exception

@@ -307,7 +307,7 @@ Public Class EINST_ADRESSEN
     ElseIf e.KeyCode = Keys.F8 Then
       btnSpeichern.PerformClick()
     ElseIf e.KeyCode = Keys.F1 Then
-      Dim go As New iBSGlobal '###F1-Taste an das iBS WINDOWS gesteuerte Programm Help Mate übergeben
+      Dim go As New telleRioGlobal '###F1-Taste an das iBS WINDOWS gesteuerte Programm Help Mate übergeben
       Call go.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
     End If
 

@@ -20,13 +20,13 @@ Partial Class FIAWSACHKTO
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FIAWSACHKTO))
-        Me.lblSuche = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.txtSuchtext = New CYLARIA.ENTW.telleRio.telleRioTextBox()
-        Me.btnOk = New CYLARIA.ENTW.telleRio.telleRioButton()
-        Me.btnAbbruch = New CYLARIA.ENTW.telleRio.telleRioButton()
+        Me.lblSuche = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.txtSuchtext = New CYLARIA.ENTW.iBS.iBSTextBox()
+        Me.btnOk = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.btnAbbruch = New CYLARIA.ENTW.iBS.iBSButton()
         Me.statusstripBottom = New System.Windows.Forms.StatusStrip()
         Me.tsslHinweis = New System.Windows.Forms.ToolStripStatusLabel()
-        Me.udgFISACH = New CYLARIA.ENTW.telleRio.iBSuGrid()
+        Me.udgFISACH = New CYLARIA.ENTW.iBS.iBSuGrid()
         Me.statusstripBottom.SuspendLayout()
         CType(Me.udgFISACH, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -35,8 +35,8 @@ Partial Class FIAWSACHKTO
         '
         Me.lblSuche.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.lblSuche.AutoSize = True
-        Me.lblSuche.telleRioMerkmal01 = Nothing
-        Me.lblSuche.telleRioMerkmal02 = Nothing
+        Me.lblSuche.iBSMerkmal01 = Nothing
+        Me.lblSuche.iBSMerkmal02 = Nothing
         Me.lblSuche.Location = New System.Drawing.Point(12, 386)
         Me.lblSuche.Name = "lblSuche"
         Me.lblSuche.Size = New System.Drawing.Size(55, 13)
@@ -46,13 +46,13 @@ Partial Class FIAWSACHKTO
         'txtSuchtext
         '
         Me.txtSuchtext.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.txtSuchtext.telleRioAutoSelect = False
-        Me.txtSuchtext.telleRioDisplayFormat = Nothing
-        Me.txtSuchtext.telleRioFeldTyp = CYLARIA.ENTW.telleRio.telleRioTextBox.telleRioEnumFeldTyp.Text
+        Me.txtSuchtext.iBSAutoSelect = False
+        Me.txtSuchtext.iBSDisplayFormat = Nothing
+        Me.txtSuchtext.iBSFeldTyp = CYLARIA.ENTW.iBS.iBSTextBox.iBSEnumFeldTyp.Text
         Me.txtSuchtext.iBSFNr = 0
-        Me.txtSuchtext.telleRioMerkmal01 = Nothing
-        Me.txtSuchtext.telleRioMerkmal02 = Nothing
-        Me.txtSuchtext.telleRioPruefStatus = Nothing
+        Me.txtSuchtext.iBSMerkmal01 = Nothing
+        Me.txtSuchtext.iBSMerkmal02 = Nothing
+        Me.txtSuchtext.iBSPruefStatus = Nothing
         Me.txtSuchtext.iBSSMOD_ok = False
         Me.txtSuchtext.Location = New System.Drawing.Point(73, 383)
         Me.txtSuchtext.Name = "txtSuchtext"
@@ -105,9 +105,9 @@ Partial Class FIAWSACHKTO
         Me.udgFISACH.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.udgFISACH.telleRioHilfe_Einsprung = Nothing
-        Me.udgFISACH.telleRioMerkmal01 = Nothing
-        Me.udgFISACH.telleRioMerkmal02 = Nothing
+        Me.udgFISACH.iBSHilfe_Einsprung = Nothing
+        Me.udgFISACH.iBSMerkmal01 = Nothing
+        Me.udgFISACH.iBSMerkmal02 = Nothing
         Me.udgFISACH.Location = New System.Drawing.Point(0, -1)
         Me.udgFISACH.Name = "udgFISACH"
         Me.udgFISACH.Size = New System.Drawing.Size(751, 367)
@@ -137,11 +137,11 @@ Partial Class FIAWSACHKTO
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents lblSuche As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents txtSuchtext As CYLARIA.ENTW.telleRio.telleRioTextBox
-    Friend WithEvents btnOk As CYLARIA.ENTW.telleRio.telleRioButton
-    Friend WithEvents btnAbbruch As CYLARIA.ENTW.telleRio.telleRioButton
+    Friend WithEvents lblSuche As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents txtSuchtext As CYLARIA.ENTW.iBS.iBSTextBox
+    Friend WithEvents btnOk As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents btnAbbruch As CYLARIA.ENTW.iBS.iBSButton
     Friend WithEvents statusstripBottom As StatusStrip
     Friend WithEvents tsslHinweis As ToolStripStatusLabel
-    Friend WithEvents udgFISACH As CYLARIA.ENTW.telleRio.iBSuGrid
+    Friend WithEvents udgFISACH As CYLARIA.ENTW.iBS.iBSuGrid
 End Class

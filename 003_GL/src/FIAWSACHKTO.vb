@@ -10,7 +10,7 @@ Imports Infragistics.Win
 Imports Infragistics
 Imports Infragistics.Win.UltraWinToolbars
 Imports Infragistics.Win.UltraWinTabControl
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports telleRioWindowsControls2.GridHelper
 Imports System.Diagnostics
 Imports System.Windows.Forms
@@ -163,12 +163,12 @@ Public Class FIAWSACHKTO
             Dim odbc_cmd_conc1 As New Odbc.OdbcCommand
             Dim xsl As String
 
-            udgFISACH.telleRioFirma = GLDLLVar.Firma
-            udgFISACH.telleRioProgramm = Me.Name
-            udgFISACH.telleRioBenutzer = GLDLLVar.Benutzer
-            udgFISACH.telleRioLayoutName = "STANDARD"
-            udgFISACH.telleRioConnectionString = GLDLLVar.cnnStrgDBIBS
-            udgFISACH.telleRioLayoutVerwalten = True
+            udgFISACH.iBSFirma = GLDLLVar.Firma
+            udgFISACH.iBSProgramm = Me.Name
+            udgFISACH.iBSBenutzer = GLDLLVar.Benutzer
+            udgFISACH.iBSLayoutName = "STANDARD"
+            udgFISACH.iBSConnectionString = GLDLLVar.cnnStrgDBIBS
+            udgFISACH.iBSLayoutVerwalten = True
 
             ' ###########################################################################################
             ' read Programm
@@ -432,8 +432,8 @@ Public Class FIAWSACHKTO
 
             ' The saved layout is loaded after the defaults above, so a user's stored layout
             ' overrides them.
-            If udgFISACH.telleRioLayoutVerwalten = True Then
-                udgFISACH.telleRioLayoutLaden()
+            If udgFISACH.iBSLayoutVerwalten = True Then
+                udgFISACH.iBSLayoutLaden()
             End If
 
         Catch ex As Exception
@@ -638,7 +638,7 @@ Public Class FIAWSACHKTO
     ''' </summary>
     Private Sub udgFISACH_InitializeRow(sender As Object, e As InitializeRowEventArgs) Handles udgFISACH.InitializeRow
         Try
-            If telleRioStr(e.Row.Cells("DATUM1").Value) = "" Then
+            If iBSStr(e.Row.Cells("DATUM1").Value) = "" Then
                 e.Row.Cells("XSPERRE").Style = ColumnStyle.Edit
             End If
 

@@ -13,7 +13,7 @@ Partial Public Class FIBANKEN
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.F1 Then 'Hilfe
 
-            Dim GlScope As New iBSGlobal
+            Dim GlScope As New telleRioGlobal
             GlScope.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         Else

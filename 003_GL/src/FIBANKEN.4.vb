@@ -8,7 +8,7 @@ Imports telleRioWindowsControls2.Controls
 #End Region ' Imports
 
 Partial Public Class FIBANKEN
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Init"
 
@@ -24,13 +24,13 @@ Partial Public Class FIBANKEN
       Me.utcPGM.Appearance.ThemedElementAlpha = Alpha.Transparent
       Me.utcPGM.ClientAreaAppearance.ThemedElementAlpha = Alpha.UseAlphaLevel
 
-      Me.ugAnzeige.telleRioFirma = telleRioVariable.GLDLLVar.Firma
-      Me.ugAnzeige.telleRioBenutzer = telleRioVariable.GLDLLVar.Benutzer
-      Me.ugAnzeige.telleRioProgramm = Me.Name.ToUpper
-      Me.ugAnzeige.telleRioConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+      Me.ugAnzeige.iBSFirma = iBSVariable.GLDLLVar.Firma
+      Me.ugAnzeige.iBSBenutzer = iBSVariable.GLDLLVar.Benutzer
+      Me.ugAnzeige.iBSProgramm = Me.Name.ToUpper
+      Me.ugAnzeige.iBSConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
 
       ' The document-management section is shown only for this customer code.
-      If telleRioVariable.GLDLLVar.KundenKuerzel = "BELLEFEN" Then
+      If iBSVariable.GLDLLVar.KundenKuerzel = "BELLEFEN" Then
         grpROHDEDMS.Visible = True
       End If
 
@@ -59,9 +59,9 @@ Partial Public Class FIBANKEN
                           " AND SO_NR = '#'  " & _
                           " AND BENUTZER = '*'"
       cmdDB.CommandType = CommandType.Text
-      cmdDB.Parameters.Add("FIRMA", OdbcType.Int).Value = telleRioVariable.GLDLLVar.Firma
+      cmdDB.Parameters.Add("FIRMA", OdbcType.Int).Value = iBSVariable.GLDLLVar.Firma
 
-      Dim strDaten As String = telleRioStr(cmdDB.ExecuteScalar)
+      Dim strDaten As String = iBSStr(cmdDB.ExecuteScalar)
 
       Dim XID As String = ""
       Dim XBEZ As String = ""
@@ -105,13 +105,13 @@ Partial Public Class FIBANKEN
                           " AND IDENT = 'NDL'  " & _
                           " AND BENUTZER = '*'"
       cmdDB.CommandType = CommandType.Text
-      cmdDB.Parameters.Add("FIRMA", OdbcType.Int).Value = telleRioVariable.GLDLLVar.Firma
+      cmdDB.Parameters.Add("FIRMA", OdbcType.Int).Value = iBSVariable.GLDLLVar.Firma
 
       drDB = cmdDB.ExecuteReader
       While drDB.Read
         ' SO_NR goes into the Integer ID column, with the same conversion rule as XID.
-        dtNDL.Rows.Add(telleRioStr(drDB.Item("SO_NR")).TrimEnd, _
-                       telleRioStr(drDB.Item("DATEN")).TrimEnd)
+        dtNDL.Rows.Add(iBSStr(drDB.Item("SO_NR")).TrimEnd, _
+                       iBSStr(drDB.Item("DATEN")).TrimEnd)
       End While
       ' A null-ID row is added last, as for the document-number ranges.
       dtNDL.Rows.Add(DBNull.Value, "keine Voreinstellung")
@@ -230,14 +230,14 @@ Partial Public Class FIBANKEN
 
     Try
       dtFW_CODE.Rows.Clear()
-      dtFW_CODE.Rows.Add(telleRioVariable.GLDLLVar.Firma, DBNull.Value, " ohne")
+      dtFW_CODE.Rows.Add(iBSVariable.GLDLLVar.Firma, DBNull.Value, " ohne")
 
       cmdDB = New OdbcCommand
       cmdDB.Connection = cnnPGM
       cmdDB.CommandText = "SELECT FIRMA, FW_CODE, BEZ AS T_FW_CODE " & _
                           "FROM GLFW_CODE WHERE (FIRMA = 0 OR FIRMA = ?)"
       cmdDB.CommandType = CommandType.Text
-      cmdDB.Parameters.Add("FIRMA", OdbcType.Int).Value = telleRioVariable.GLDLLVar.Firma
+      cmdDB.Parameters.Add("FIRMA", OdbcType.Int).Value = iBSVariable.GLDLLVar.Firma
 
       daDB = New OdbcDataAdapter(cmdDB)
       daDB.Fill(dtFW_CODE)
@@ -284,7 +284,7 @@ Partial Public Class FIBANKEN
       cmdDB.Connection = cnnPGM
       cmdDB.CommandText = "SELECT * FROM FIBANK WHERE FIRMA = ?"
       cmdDB.CommandType = CommandType.Text
-      cmdDB.Parameters.Add("FIRMA", OdbcType.Int).Value = telleRioVariable.GLDLLVar.Firma
+      cmdDB.Parameters.Add("FIRMA", OdbcType.Int).Value = iBSVariable.GLDLLVar.Firma
 
       ' Replaces the schema-only select with the firm filter. The insert, update and delete
       ' commands were already taken in InitPGM.

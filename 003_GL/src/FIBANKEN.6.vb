@@ -53,7 +53,7 @@ Partial Public Class FIBANKEN
             .Bands(0).SortedColumns.Add("BANKNR", False)
         End With
 
-        Call Aus_iBS_Fibu.Fibu_iBSuGrid_InitializeFarben(ugGrid)
+        Call Aus_telleRio_Fibu.Fibu_iBSuGrid_InitializeFarben(ugGrid)
         Call UltraGridModule.iBSuGrid_InitializeFilterRow(ugGrid)
 
         ' Both the char flags "T"/"F" and the Booleans True/False map to "ja"/"nein", so the two

@@ -6,7 +6,7 @@ Imports telleRio.DAO.AccessDAO.Dao
 Imports VS.Core
 
 Partial Public Class FISTEUERSCHLUESSEL
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Dim cnnPGM As New OdbcConnection
     Public dsPGM As New DataSet
@@ -18,7 +18,7 @@ Partial Public Class FISTEUERSCHLUESSEL
     ''' <summary>
     ''' Copied once at form creation, so later changes to the global Firma value are not seen.
     ''' </summary>
-    Private FIGRP_SL_UST_FIRMA As Integer = telleRioVariable.GLDLLVar.Firma
+    Private FIGRP_SL_UST_FIRMA As Integer = iBSVariable.GLDLLVar.Firma
     Private FIGRP_SL_UST As String = "GLOBAL"
 
     Private PassW_L1 As String = "PASSWORD_PLACEHOLDER"

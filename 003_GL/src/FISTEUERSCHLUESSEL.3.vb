@@ -11,7 +11,7 @@ Partial Public Class FISTEUERSCHLUESSEL
         If keyData = Keys.F1 Then
             ' The help topic is chosen by the form name, so renaming the form changes which help
             ' page opens.
-            Dim [Global] As New iBSGlobal
+            Dim [Global] As New telleRioGlobal
             [Global].HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
 
             Return True

@@ -1,10 +1,10 @@
 Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win.UltraWinGrid.ExcelExport
 Imports Infragistics.Win
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 
 Partial Public Class FISTEUERSCHLUESSEL
-  Inherits telleRioForm
+  Inherits iBSForm
 
 #Region "Private Methods"
 
@@ -28,8 +28,8 @@ Partial Public Class FISTEUERSCHLUESSEL
 
       ' Cleared here so the values of a previous key do not carry over. They are set from NUM6 and
       ' NUM3 only when a row is loaded.
-      uosNUM6.telleRioMerkmal01 = ""
-      uosNUM3.telleRioMerkmal01 = ""
+      uosNUM6.iBSMerkmal01 = ""
+      uosNUM3.iBSMerkmal01 = ""
 
       cmd = New Odbc.OdbcCommand
       cmd.Connection = cnnPGM
@@ -63,9 +63,9 @@ Partial Public Class FISTEUERSCHLUESSEL
 
       If drGLSL_UST Is Nothing = False Then
 
-        uneSL_UST.Value = telleRioInt(drGLSL_UST.Item("SL_UST"))
+        uneSL_UST.Value = iBSInt(drGLSL_UST.Item("SL_UST"))
 
-        uteBEZ.Text = telleRioStr(drGLSL_UST.Item("BEZ")).TrimEnd()
+        uteBEZ.Text = iBSStr(drGLSL_UST.Item("BEZ")).TrimEnd()
 
         DB2UNELong(drGLSL_UST, "KTO_STEUER", uneKTO_STEUER)
         DB2UNEInteger(drGLSL_UST, "BELA_STEUER", uneBELA_STEUER)
@@ -87,14 +87,14 @@ Partial Public Class FISTEUERSCHLUESSEL
         DB2UNEDouble(drGLSL_UST, "PROZ_AB", unePROZ_AB)
         DB2UNEDouble(drGLSL_UST, "SATZ", uneSATZ)
 
-        ucboART.Value = telleRioInt(drGLSL_UST.Item("ART"))
-        ucboRNG.Value = telleRioInt(drGLSL_UST.Item("RNG"))
+        ucboART.Value = iBSInt(drGLSL_UST.Item("ART"))
+        ucboRNG.Value = iBSInt(drGLSL_UST.Item("RNG"))
 
-        uosNUM2.Value = telleRioInt(drGLSL_UST.Item("NUM2"))
-        uosKZ_SPERRE.Value = telleRioStr(drGLSL_UST.Item("KZ_SPERRE")).TrimEnd()
+        uosNUM2.Value = iBSInt(drGLSL_UST.Item("NUM2"))
+        uosKZ_SPERRE.Value = iBSStr(drGLSL_UST.Item("KZ_SPERRE")).TrimEnd()
 
-        uosNUM6.Value = telleRioInt(drGLSL_UST.Item("NUM6"))
-        uosNUM3.Value = telleRioInt(drGLSL_UST.Item("NUM3"))
+        uosNUM6.Value = iBSInt(drGLSL_UST.Item("NUM6"))
+        uosNUM3.Value = iBSInt(drGLSL_UST.Item("NUM3"))
 
         DB2UNEInteger(drGLSL_UST, "KZ_VOR_BG", uneKZ_VOR_BG)
         DB2UNEInteger(drGLSL_UST, "KZ_VOR_BG_PAR17", uneKZ_VOR_BG_PAR17)
@@ -104,13 +104,13 @@ Partial Public Class FISTEUERSCHLUESSEL
 
         ' KZ_VOR_ST is stored as the number 1, while the flags below are compared, untrimmed, with
         ' "J". Any other value leaves the box unchecked.
-        If telleRioInt(drGLSL_UST.Item("KZ_VOR_ST")) = 1 Then
+        If iBSInt(drGLSL_UST.Item("KZ_VOR_ST")) = 1 Then
           uchkKZ_VOR_ST.Checked = True
         Else
           uchkKZ_VOR_ST.Checked = False
         End If
 
-        If telleRioStr(drGLSL_UST.Item("KZ_VOR_NUR_GRUNDLAGE")) = "J" Then
+        If iBSStr(drGLSL_UST.Item("KZ_VOR_NUR_GRUNDLAGE")) = "J" Then
           uchkKZ_VOR_NUR_GRUNDLAGE.Checked = True
         Else
           uchkKZ_VOR_NUR_GRUNDLAGE.Checked = False
@@ -120,15 +120,15 @@ Partial Public Class FISTEUERSCHLUESSEL
         DB2UNEInteger(drGLSL_UST, "KZ_ERKL_MWST", uneKZ_ERKL_MWST)
         DB2UNEInteger(drGLSL_UST, "KZ_ERKL_VST", uneKZ_ERKL_VST)
 
-        If telleRioInt(drGLSL_UST.Item("KZ_ERKL_ST")) = 1 Then
+        If iBSInt(drGLSL_UST.Item("KZ_ERKL_ST")) = 1 Then
           uchkKZ_ERKL_ST.Checked = True
         Else
           uchkKZ_ERKL_ST.Checked = False
         End If
 
-        ucboZM_UMSATZART.Value = telleRioStr(drGLSL_UST.Item("ZM_UMSATZART"))
+        ucboZM_UMSATZART.Value = iBSStr(drGLSL_UST.Item("ZM_UMSATZART"))
 
-        If telleRioStr(drGLSL_UST.Item("FUER_KASSENBUCH")) = "J" Then
+        If iBSStr(drGLSL_UST.Item("FUER_KASSENBUCH")) = "J" Then
           uchkFUER_KASSENBUCH.Checked = True
         Else
           uchkFUER_KASSENBUCH.Checked = False
@@ -139,9 +139,9 @@ Partial Public Class FISTEUERSCHLUESSEL
         uneSATZ.ReadOnly = True
 
         'JC-VRG-1284
-        uosNUM6.telleRioMerkmal01 = telleRioStr(uosNUM6.Value)
+        uosNUM6.iBSMerkmal01 = iBSStr(uosNUM6.Value)
         'JC-VRG-1292
-        uosNUM3.telleRioMerkmal01 = telleRioStr(uosNUM3.Value)
+        uosNUM3.iBSMerkmal01 = iBSStr(uosNUM3.Value)
       Else
 
         uneSL_UST.Value = Nothing
@@ -200,28 +200,28 @@ Partial Public Class FISTEUERSCHLUESSEL
 
       ' Names come from the field values, so this serves both loaded and cleared keys. A value of
       ' zero or less gives an empty name without a query.
-      uteKTO_STEUER_BEZ.Value = SACH_KTO_BEZ(telleRioLng(uneKTO_STEUER.Value))
-      uteBELA_STEUER_BEZ.Value = BELA_BEZ(telleRioInt(uneBELA_STEUER.Value))
+      uteKTO_STEUER_BEZ.Value = SACH_KTO_BEZ(iBSLng(uneKTO_STEUER.Value))
+      uteBELA_STEUER_BEZ.Value = BELA_BEZ(iBSInt(uneBELA_STEUER.Value))
 
       ' NUM1 and NUM5 are looked up as document types, and NUM4 as a ledger account.
-      uteNUM1_BEZ.Value = BELA_BEZ(telleRioInt(uneNUM1.Value))
+      uteNUM1_BEZ.Value = BELA_BEZ(iBSInt(uneNUM1.Value))
 
-      uteKTO_ANZ_BEZ.Value = SACH_KTO_BEZ(telleRioLng(uneKTO_ANZ.Value))
-      uteBELA_ANZ_BEZ.Value = BELA_BEZ(telleRioInt(uneBELA_ANZ.Value))
+      uteKTO_ANZ_BEZ.Value = SACH_KTO_BEZ(iBSLng(uneKTO_ANZ.Value))
+      uteBELA_ANZ_BEZ.Value = BELA_BEZ(iBSInt(uneBELA_ANZ.Value))
 
-      uteKTO_ANF_BEZ.Value = SACH_KTO_BEZ(telleRioLng(uneKTO_ANF.Value))
-      uteBELA_ANF_BEZ.Value = BELA_BEZ(telleRioInt(uneBELA_ANF.Value))
+      uteKTO_ANF_BEZ.Value = SACH_KTO_BEZ(iBSLng(uneKTO_ANF.Value))
+      uteBELA_ANF_BEZ.Value = BELA_BEZ(iBSInt(uneBELA_ANF.Value))
 
-      uteKTO_WERW_EUST_BEZ.Value = SACH_KTO_BEZ(telleRioLng(uneKTO_WERW_EUST.Value))
-      uteBELA_WERW_EUST_BEZ.Value = BELA_BEZ(telleRioInt(uneBELA_WERW_EUST.Value))
+      uteKTO_WERW_EUST_BEZ.Value = SACH_KTO_BEZ(iBSLng(uneKTO_WERW_EUST.Value))
+      uteBELA_WERW_EUST_BEZ.Value = BELA_BEZ(iBSInt(uneBELA_WERW_EUST.Value))
 
-      uteNUM4_BEZ.Value = SACH_KTO_BEZ(telleRioLng(uneNUM4.Value))
-      uteNUM5_BEZ.Value = BELA_BEZ(telleRioInt(uneNUM5.Value))
+      uteNUM4_BEZ.Value = SACH_KTO_BEZ(iBSLng(uneNUM4.Value))
+      uteNUM5_BEZ.Value = BELA_BEZ(iBSInt(uneNUM5.Value))
 
-      uteKTO_SKONTO_BEZ.Value = SACH_KTO_BEZ(telleRioLng(uneKTO_SKONTO.Value))
-      uteBELA_SKONTO_BEZ.Value = BELA_BEZ(telleRioInt(uneBELA_SKONTO.Value))
-      uteKTO_AB_BEZ.Value = SACH_KTO_BEZ(telleRioLng(uneKTO_AB.Value))
-      uteBELA_AB_BEZ.Value = BELA_BEZ(telleRioInt(uneBELA_AB.Value))
+      uteKTO_SKONTO_BEZ.Value = SACH_KTO_BEZ(iBSLng(uneKTO_SKONTO.Value))
+      uteBELA_SKONTO_BEZ.Value = BELA_BEZ(iBSInt(uneBELA_SKONTO.Value))
+      uteKTO_AB_BEZ.Value = SACH_KTO_BEZ(iBSLng(uneKTO_AB.Value))
+      uteBELA_AB_BEZ.Value = BELA_BEZ(iBSInt(uneBELA_AB.Value))
 
       KeineEvents = False
 
@@ -296,25 +296,25 @@ Partial Public Class FISTEUERSCHLUESSEL
 
     Try
 
-      If telleRioLng(uneSL_UST.Value) <= 0 Then
+      If iBSLng(uneSL_UST.Value) <= 0 Then
         MessageBox.Show("Bitte einen Steuerschlüssel eingeben", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         uneSL_UST.Focus()
         Return False
       End If
 
-      If telleRioStr(uteBEZ.Text).Trim = "" Then
+      If iBSStr(uteBEZ.Text).Trim = "" Then
         MessageBox.Show("Bitte eine Bezeichnung eingeben", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         uteBEZ.Focus()
         Return False
       End If
 
-      If telleRioLng(uneKTO_STEUER.Value) <= 0 Then
+      If iBSLng(uneKTO_STEUER.Value) <= 0 Then
         MessageBox.Show("Bitte ein Steuerkonto eingeben", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         uneKTO_STEUER.Focus()
         Return False
       End If
 
-      If telleRioInt(uneBELA_STEUER.Value) <= 0 Then
+      If iBSInt(uneBELA_STEUER.Value) <= 0 Then
         MessageBox.Show("Bitte die Belegart für dir Steuer eingeben", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         uneBELA_STEUER.Focus()
         Return False
@@ -362,10 +362,10 @@ Partial Public Class FISTEUERSCHLUESSEL
 
         cmd.CommandType = CommandType.Text
 
-        cmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = telleRioVariable.GLDLLVar.Firma
+        cmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = iBSVariable.GLDLLVar.Firma
         cmd.Parameters.Add("KTO", Odbc.OdbcType.Numeric).Value = ue_KTO
 
-        Return telleRioStr(cmd.ExecuteScalar()).TrimEnd()
+        Return iBSStr(cmd.ExecuteScalar()).TrimEnd()
 
       End If
 

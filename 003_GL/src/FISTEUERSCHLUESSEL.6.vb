@@ -1,8 +1,8 @@
 Imports System.Data.Odbc
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 
 Partial Public Class FISTEUERSCHLUESSEL
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 #Region "Prozeduren"
 #Region "Schreiben"
     ''' <summary>
@@ -15,7 +15,7 @@ Partial Public Class FISTEUERSCHLUESSEL
 
         Try
             ' Schreibmodus: Einfügen, wenn telleRioVariante=2
-            If telleRioVariante = 2 Then ' Insert
+            If iBSVariante = 2 Then ' Insert
                 ' Den Datenadapter einer Transaktion zuweisen 
                 daGLSL_UST.InsertCommand.Transaction = transPGM
 
@@ -25,7 +25,7 @@ Partial Public Class FISTEUERSCHLUESSEL
                 drGLSL_UST("GRP") = FIGRP_SL_UST
                 drGLSL_UST("SL_UST") = ue_SL_UST
                 dtGLSL_UST.Rows.Add(drGLSL_UST)
-            ElseIf telleRioVariante = 3 Then ' Update
+            ElseIf iBSVariante = 3 Then ' Update
                 ' Den Datenadapter einer Transaktion zuweisen 
                 daGLSL_UST.UpdateCommand.Transaction = transPGM
             Else
@@ -62,10 +62,10 @@ Partial Public Class FISTEUERSCHLUESSEL
             UCBO2DBInteger(drGLSL_UST, "ART", ucboART, True, 0)
             UCBO2DBInteger(drGLSL_UST, "RNG", ucboRNG, True, 0)
 
-            drGLSL_UST("NUM2") = telleRioInt(uosNUM2.Value)
-            drGLSL_UST("KZ_SPERRE") = telleRioStr(uosKZ_SPERRE.Value)
-            drGLSL_UST("NUM6") = telleRioInt(uosNUM6.Value)
-            drGLSL_UST("NUM3") = telleRioInt(uosNUM3.Value)
+            drGLSL_UST("NUM2") = iBSInt(uosNUM2.Value)
+            drGLSL_UST("KZ_SPERRE") = iBSStr(uosKZ_SPERRE.Value)
+            drGLSL_UST("NUM6") = iBSInt(uosNUM6.Value)
+            drGLSL_UST("NUM3") = iBSInt(uosNUM3.Value)
 
             UNE2DBInteger(drGLSL_UST, "KZ_VOR_BG", uneKZ_VOR_BG, True, 0)
             UNE2DBInteger(drGLSL_UST, "KZ_VOR_BG_PAR17", uneKZ_VOR_BG_PAR17, True, 0)
@@ -80,11 +80,11 @@ Partial Public Class FISTEUERSCHLUESSEL
             UNE2DBInteger(drGLSL_UST, "KZ_ERKL_MWST", uneKZ_ERKL_MWST, True, 0)
             UNE2DBInteger(drGLSL_UST, "KZ_ERKL_VST", uneKZ_ERKL_VST, True, 0)
             If uchkKZ_ERKL_ST.Checked Then drGLSL_UST("KZ_ERKL_ST") = 1 Else drGLSL_UST("KZ_ERKL_ST") = 0           'Integer
-            drGLSL_UST("ZM_UMSATZART") = telleRioStr(ucboZM_UMSATZART.Value)
+            drGLSL_UST("ZM_UMSATZART") = iBSStr(ucboZM_UMSATZART.Value)
             If uchkFUER_KASSENBUCH.Checked Then drGLSL_UST("FUER_KASSENBUCH") = "J" Else drGLSL_UST("FUER_KASSENBUCH") = System.DBNull.Value 'Char
 
             ' Art -> KZ_UST
-            Select Case telleRioInt(ucboART.Value)
+            Select Case iBSInt(ucboART.Value)
                 ' ART 1 derives KZ_UST "M"; ART 2 to 4 derive "V"; any other or empty ART stores
                 ' NULL.
                 Case 1
@@ -102,12 +102,12 @@ Partial Public Class FISTEUERSCHLUESSEL
             drGLSL_UST("SA_WERW_EUST") = "S"    'Immer Soll
             drGLSL_UST("SA_SKONTO") = "S"       'Immer  Soll
 
-            If telleRioVariante = 2 Then ' Insert
+            If iBSVariante = 2 Then ' Insert
                 drGLSL_UST("DAT_ANL") = JETZT               'Datum Anlage
                 drGLSL_UST("USER_ANL") = GLDLLVar.Benutzer  'Benutzer Anlage
                 drGLSL_UST("DAT_AEND") = JETZT              'Datum letzte Änderung
                 drGLSL_UST("USER_AEND") = GLDLLVar.Benutzer 'Benutzer letzte Änderung
-            ElseIf telleRioVariante = 3 Then ' Update
+            ElseIf iBSVariante = 3 Then ' Update
                 '   Datum und Benutzer anpassen
                 drGLSL_UST("DAT_AEND") = JETZT              'Datum letzte Änderung
                 drGLSL_UST("USER_AEND") = GLDLLVar.Benutzer 'Benutzer letzte Änderung
@@ -175,13 +175,13 @@ Partial Public Class FISTEUERSCHLUESSEL
                 For Each drFILTER As DataRow In dtPGM.Rows
                     ' A company counts only if its DATEN holds GLOBAL=T, SL_UST=G and the same
                     ' SL_UST_GRP as this group.
-                    If GetItemID(telleRioStr(drFILTER("DATEN")), "GLOBAL") = "T" Then                                                        'GLOBAL=Ja
-                        If GetItemID(telleRioStr(drFILTER("DATEN")), "SL_UST") = "G" Then                                                    'Gruppe=Ja
-                            If GetItemID(telleRioStr(drFILTER("DATEN")), "SL_UST_GRP") = FIGRP_SL_UST Then                                   'gleiche Konteneigenschaft
+                    If GetItemID(iBSStr(drFILTER("DATEN")), "GLOBAL") = "T" Then                                                        'GLOBAL=Ja
+                        If GetItemID(iBSStr(drFILTER("DATEN")), "SL_UST") = "G" Then                                                    'Gruppe=Ja
+                            If GetItemID(iBSStr(drFILTER("DATEN")), "SL_UST_GRP") = FIGRP_SL_UST Then                                   'gleiche Konteneigenschaft
                                 If strFirmen <> "" Then strFirmen &= ","
                                 ' Company numbers pass through telleRioInt before being joined into
                                 ' the IN list, e.g. companies 1, 5 and 12 give "(1,5,12)".
-                                strFirmen &= telleRioInt(drFILTER("FIRMA")).ToString
+                                strFirmen &= iBSInt(drFILTER("FIRMA")).ToString
                             End If
                         End If
                     End If
@@ -215,10 +215,10 @@ Partial Public Class FISTEUERSCHLUESSEL
             cmdPGM.CommandType = CommandType.Text
             ' ODBC binds "?" placeholders by position, so the parameter name here is not matched
             ' against the SQL.
-            cmdPGM.Parameters.Add("SL_UST", OdbcType.Int).Value = telleRioInt(uneSL_UST.Value)
+            cmdPGM.Parameters.Add("SL_UST", OdbcType.Int).Value = iBSInt(uneSL_UST.Value)
 
             ' Any booking of this key in one of the listed companies blocks deletion.
-            If telleRioInt(cmdPGM.ExecuteScalar) > 0 Then
+            If iBSInt(cmdPGM.ExecuteScalar) > 0 Then
                 MessageBox.Show("Der Steuerschlüssel wird bereits verwendet und kann deshalb nicht gelöscht werden.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return True
             End If
@@ -247,7 +247,7 @@ Partial Public Class FISTEUERSCHLUESSEL
         Try
             ' DBNull converts to empty text, so NULL clears the combo.
             If Not ue_dr(ue_FeldName).ToString = "" Then
-                ue_UCBO.Value = telleRioInt(ue_dr(ue_FeldName))
+                ue_UCBO.Value = iBSInt(ue_dr(ue_FeldName))
             Else
                 ue_UCBO.Value = Nothing
             End If
@@ -275,8 +275,8 @@ Partial Public Class FISTEUERSCHLUESSEL
     Private Sub DB2UNEInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As iBSuNumericEditor)
         Try
             ' A stored 0 is shown as a blank field, matching the writers that store 0 as NULL.
-            If ue_dr(ue_FeldName).ToString <> "" AndAlso telleRioInt(ue_dr(ue_FeldName)) <> 0 Then
-                ue_UNE.Value = telleRioInt(ue_dr(ue_FeldName))
+            If ue_dr(ue_FeldName).ToString <> "" AndAlso iBSInt(ue_dr(ue_FeldName)) <> 0 Then
+                ue_UNE.Value = iBSInt(ue_dr(ue_FeldName))
             Else
                 ue_UNE.Value = Nothing
             End If
@@ -288,8 +288,8 @@ Partial Public Class FISTEUERSCHLUESSEL
 
     Private Sub DB2UNELong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As iBSuNumericEditor)
         Try
-            If ue_dr(ue_FeldName).ToString <> "" AndAlso telleRioLng(ue_dr(ue_FeldName)) <> 0 Then
-                ue_UNE.Value = telleRioLng(ue_dr(ue_FeldName))
+            If ue_dr(ue_FeldName).ToString <> "" AndAlso iBSLng(ue_dr(ue_FeldName)) <> 0 Then
+                ue_UNE.Value = iBSLng(ue_dr(ue_FeldName))
             Else
                 ue_UNE.Value = Nothing
             End If
@@ -306,7 +306,7 @@ Partial Public Class FISTEUERSCHLUESSEL
             ' The combo stores any selected value, including 0; only an empty selection falls back
             ' to NULL or ue_Wert.
             If Not ue_UCBO.Value Is Nothing Then
-                ue_dr(ue_FeldName) = telleRioInt(ue_UCBO.Value)
+                ue_dr(ue_FeldName) = iBSInt(ue_UCBO.Value)
             Else
                 If ue_DBNull = True Then
                     ue_dr(ue_FeldName) = System.DBNull.Value
@@ -342,7 +342,7 @@ Partial Public Class FISTEUERSCHLUESSEL
     Private Sub UNE2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
         Try
             If Not ue_UNE.Value Is Nothing AndAlso ue_UNE.Value.ToString <> "" AndAlso CDbl(ue_UNE.Value) <> 0 Then
-                ue_dr(ue_FeldName) = telleRioInt(ue_UNE.Value)
+                ue_dr(ue_FeldName) = iBSInt(ue_UNE.Value)
             Else
                 If ue_DBNull = True Then
                     ue_dr(ue_FeldName) = System.DBNull.Value
@@ -358,8 +358,8 @@ Partial Public Class FISTEUERSCHLUESSEL
 
     Private Sub UNE2DBLong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Long)
         Try
-            If Not ue_UNE.Value Is Nothing AndAlso ue_UNE.Value.ToString <> "" AndAlso telleRioLng(ue_UNE.Value) <> 0 Then
-                ue_dr(ue_FeldName) = telleRioLng(ue_UNE.Value)
+            If Not ue_UNE.Value Is Nothing AndAlso ue_UNE.Value.ToString <> "" AndAlso iBSLng(ue_UNE.Value) <> 0 Then
+                ue_dr(ue_FeldName) = iBSLng(ue_UNE.Value)
             Else
                 If ue_DBNull = True Then
                     ue_dr(ue_FeldName) = System.DBNull.Value

@@ -53,7 +53,7 @@ Partial Public Class FISTEUERSCHLUESSEL
         e.Layout.Bands(0).SortedColumns.Add("SL_UST", False)
 
         ' Füllt ugAnzeige Farben
-        Aus_iBS_Fibu.Fibu_iBSuGrid_InitializeFarben(ugGrid)
+        Aus_telleRio_Fibu.Fibu_iBSuGrid_InitializeFarben(ugGrid)
         ' Filter row settings are applied after the colours.
         UltraGridModule.iBSuGrid_InitializeFilterRow(ugGrid)
 

@@ -8,8 +8,8 @@ Public Class FISteuerschluesselKopieren
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
         If keyData = Keys.F1 Then
-            Dim Hilfe As iBSGlobal
-            Hilfe = New iBSGlobal
+            Dim Hilfe As telleRioGlobal
+            Hilfe = New telleRioGlobal
             Call Hilfe.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then
@@ -309,7 +309,7 @@ Public Class FISteuerschluesselKopieren
         e.Layout.Override.SelectTypeRow = Infragistics.Win.UltraWinGrid.SelectType.Single
         e.Layout.Override.HeaderStyle = Infragistics.Win.HeaderStyle.Standard
 
-        Aus_iBS_Fibu.Fibu_iBSuGrid_InitializeFarben(ugSL_UST)
+        Aus_telleRio_Fibu.Fibu_iBSuGrid_InitializeFarben(ugSL_UST)
 #End Region
 
 
@@ -376,7 +376,7 @@ Public Class FISteuerschluesselKopieren
         e.Layout.Override.SelectTypeRow = Infragistics.Win.UltraWinGrid.SelectType.Single
         e.Layout.Override.HeaderStyle = Infragistics.Win.HeaderStyle.Standard
 
-        Aus_iBS_Fibu.Fibu_iBSuGrid_InitializeFarben(ugZiel)
+        Aus_telleRio_Fibu.Fibu_iBSuGrid_InitializeFarben(ugZiel)
 #End Region
 
         ' ART ascending puts all "FIRMA" rows before "GRUPPE" rows, then orders by number, then by

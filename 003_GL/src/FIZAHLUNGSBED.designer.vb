@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FIZAHLUNGSBED
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -23,28 +23,28 @@ Partial Class FIZAHLUNGSBED
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FIZAHLUNGSBED))
         Me.btnNeu = New System.Windows.Forms.Button()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.TELLERIOLabel5 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.uteZUTEXT = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.uneTAG_MONAT2 = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.uneTAG_MONAT3 = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.TELLERIOLabel3 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.uneTAG_MONAT1 = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.TELLERIOLabel2 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel1 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.unePROZ2 = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.unePROZ3 = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.unePROZ1 = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.uneTAGE2 = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.uneTAGE3 = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.uneTAGE1 = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.ucboFAELLIG2 = New CYLARIA.ENTW.telleRio.iBSuCombo()
-        Me.ucboFAELLIG3 = New CYLARIA.ENTW.telleRio.iBSuCombo()
-        Me.ucboFAELLIG1 = New CYLARIA.ENTW.telleRio.iBSuCombo()
-        Me.TELLERIOLabel13 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.uteBEZ = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.TELLERIOLabel4 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.uneZB = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.ugAnzeige = New CYLARIA.ENTW.telleRio.iBSuGrid()
+        Me.TELLERIOLabel5 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.uteZUTEXT = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.uneTAG_MONAT2 = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.uneTAG_MONAT3 = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.TELLERIOLabel3 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.uneTAG_MONAT1 = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.TELLERIOLabel2 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.TELLERIOLabel1 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.unePROZ2 = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.unePROZ3 = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.unePROZ1 = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.uneTAGE2 = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.uneTAGE3 = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.uneTAGE1 = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.ucboFAELLIG2 = New CYLARIA.ENTW.iBS.iBSuCombo()
+        Me.ucboFAELLIG3 = New CYLARIA.ENTW.iBS.iBSuCombo()
+        Me.ucboFAELLIG1 = New CYLARIA.ENTW.iBS.iBSuCombo()
+        Me.TELLERIOLabel13 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.uteBEZ = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.TELLERIOLabel4 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.uneZB = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.ugAnzeige = New CYLARIA.ENTW.iBS.iBSuGrid()
         Me.cmnAusgabeExcel = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.tsmiAusgabeExcel = New System.Windows.Forms.ToolStripMenuItem()
         Me.btnEnde = New System.Windows.Forms.Button()
@@ -140,8 +140,8 @@ Partial Class FIZAHLUNGSBED
         'TELLERIOLabel5
         '
         Me.TELLERIOLabel5.AutoSize = True
-        Me.TELLERIOLabel5.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel5.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel5.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel5.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel5.Location = New System.Drawing.Point(37, 147)
         Me.TELLERIOLabel5.Name = "TELLERIOLabel5"
         Me.TELLERIOLabel5.Size = New System.Drawing.Size(56, 13)
@@ -150,11 +150,11 @@ Partial Class FIZAHLUNGSBED
         '
         'uteZUTEXT
         '
-        Me.uteZUTEXT.telleRioAutoSelect = True
+        Me.uteZUTEXT.iBSAutoSelect = True
         Me.uteZUTEXT.iBSFNr = 0
-        Me.uteZUTEXT.telleRioMerkmal01 = Nothing
-        Me.uteZUTEXT.telleRioMerkmal02 = Nothing
-        Me.uteZUTEXT.telleRioPruefStatus = Nothing
+        Me.uteZUTEXT.iBSMerkmal01 = Nothing
+        Me.uteZUTEXT.iBSMerkmal02 = Nothing
+        Me.uteZUTEXT.iBSPruefStatus = Nothing
         Me.uteZUTEXT.iBSSMOD_ok = False
         Me.uteZUTEXT.Location = New System.Drawing.Point(223, 147)
         Me.uteZUTEXT.MaxLength = 200
@@ -167,11 +167,11 @@ Partial Class FIZAHLUNGSBED
         'uneTAG_MONAT2
         '
         Me.uneTAG_MONAT2.FormatString = "0"
-        Me.uneTAG_MONAT2.telleRioAutoSelect = True
+        Me.uneTAG_MONAT2.iBSAutoSelect = True
         Me.uneTAG_MONAT2.iBSFNr = 0
-        Me.uneTAG_MONAT2.telleRioMerkmal01 = Nothing
-        Me.uneTAG_MONAT2.telleRioMerkmal02 = Nothing
-        Me.uneTAG_MONAT2.telleRioPruefStatus = Nothing
+        Me.uneTAG_MONAT2.iBSMerkmal01 = Nothing
+        Me.uneTAG_MONAT2.iBSMerkmal02 = Nothing
+        Me.uneTAG_MONAT2.iBSPruefStatus = Nothing
         Me.uneTAG_MONAT2.iBSSMOD_ok = False
         Me.uneTAG_MONAT2.Location = New System.Drawing.Point(519, 81)
         Me.uneTAG_MONAT2.MaskInput = "nn"
@@ -185,11 +185,11 @@ Partial Class FIZAHLUNGSBED
         'uneTAG_MONAT3
         '
         Me.uneTAG_MONAT3.FormatString = "0"
-        Me.uneTAG_MONAT3.telleRioAutoSelect = True
+        Me.uneTAG_MONAT3.iBSAutoSelect = True
         Me.uneTAG_MONAT3.iBSFNr = 0
-        Me.uneTAG_MONAT3.telleRioMerkmal01 = Nothing
-        Me.uneTAG_MONAT3.telleRioMerkmal02 = Nothing
-        Me.uneTAG_MONAT3.telleRioPruefStatus = Nothing
+        Me.uneTAG_MONAT3.iBSMerkmal01 = Nothing
+        Me.uneTAG_MONAT3.iBSMerkmal02 = Nothing
+        Me.uneTAG_MONAT3.iBSPruefStatus = Nothing
         Me.uneTAG_MONAT3.iBSSMOD_ok = False
         Me.uneTAG_MONAT3.Location = New System.Drawing.Point(519, 109)
         Me.uneTAG_MONAT3.MaskInput = "nn"
@@ -203,8 +203,8 @@ Partial Class FIZAHLUNGSBED
         'TELLERIOLabel3
         '
         Me.TELLERIOLabel3.AutoSize = True
-        Me.TELLERIOLabel3.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel3.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel3.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel3.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel3.Location = New System.Drawing.Point(502, 25)
         Me.TELLERIOLabel3.Name = "TELLERIOLabel3"
         Me.TELLERIOLabel3.Size = New System.Drawing.Size(84, 13)
@@ -214,11 +214,11 @@ Partial Class FIZAHLUNGSBED
         'uneTAG_MONAT1
         '
         Me.uneTAG_MONAT1.FormatString = "0"
-        Me.uneTAG_MONAT1.telleRioAutoSelect = True
+        Me.uneTAG_MONAT1.iBSAutoSelect = True
         Me.uneTAG_MONAT1.iBSFNr = 0
-        Me.uneTAG_MONAT1.telleRioMerkmal01 = Nothing
-        Me.uneTAG_MONAT1.telleRioMerkmal02 = Nothing
-        Me.uneTAG_MONAT1.telleRioPruefStatus = Nothing
+        Me.uneTAG_MONAT1.iBSMerkmal01 = Nothing
+        Me.uneTAG_MONAT1.iBSMerkmal02 = Nothing
+        Me.uneTAG_MONAT1.iBSPruefStatus = Nothing
         Me.uneTAG_MONAT1.iBSSMOD_ok = False
         Me.uneTAG_MONAT1.Location = New System.Drawing.Point(519, 53)
         Me.uneTAG_MONAT1.MaskInput = "nn"
@@ -232,8 +232,8 @@ Partial Class FIZAHLUNGSBED
         'TELLERIOLabel2
         '
         Me.TELLERIOLabel2.AutoSize = True
-        Me.TELLERIOLabel2.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel2.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel2.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel2.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel2.Location = New System.Drawing.Point(146, 25)
         Me.TELLERIOLabel2.Name = "TELLERIOLabel2"
         Me.TELLERIOLabel2.Size = New System.Drawing.Size(43, 13)
@@ -244,8 +244,8 @@ Partial Class FIZAHLUNGSBED
         'TELLERIOLabel1
         '
         Me.TELLERIOLabel1.AutoSize = True
-        Me.TELLERIOLabel1.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel1.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel1.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel1.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel1.Location = New System.Drawing.Point(37, 25)
         Me.TELLERIOLabel1.Name = "TELLERIOLabel1"
         Me.TELLERIOLabel1.Size = New System.Drawing.Size(32, 13)
@@ -255,11 +255,11 @@ Partial Class FIZAHLUNGSBED
         'unePROZ2
         '
         Me.unePROZ2.FormatString = "N2"
-        Me.unePROZ2.telleRioAutoSelect = True
+        Me.unePROZ2.iBSAutoSelect = True
         Me.unePROZ2.iBSFNr = 0
-        Me.unePROZ2.telleRioMerkmal01 = Nothing
-        Me.unePROZ2.telleRioMerkmal02 = Nothing
-        Me.unePROZ2.telleRioPruefStatus = Nothing
+        Me.unePROZ2.iBSMerkmal01 = Nothing
+        Me.unePROZ2.iBSMerkmal02 = Nothing
+        Me.unePROZ2.iBSPruefStatus = Nothing
         Me.unePROZ2.iBSSMOD_ok = False
         Me.unePROZ2.Location = New System.Drawing.Point(115, 81)
         Me.unePROZ2.MaskInput = "nn.nn"
@@ -275,11 +275,11 @@ Partial Class FIZAHLUNGSBED
         'unePROZ3
         '
         Me.unePROZ3.FormatString = "N2"
-        Me.unePROZ3.telleRioAutoSelect = True
+        Me.unePROZ3.iBSAutoSelect = True
         Me.unePROZ3.iBSFNr = 0
-        Me.unePROZ3.telleRioMerkmal01 = Nothing
-        Me.unePROZ3.telleRioMerkmal02 = Nothing
-        Me.unePROZ3.telleRioPruefStatus = Nothing
+        Me.unePROZ3.iBSMerkmal01 = Nothing
+        Me.unePROZ3.iBSMerkmal02 = Nothing
+        Me.unePROZ3.iBSPruefStatus = Nothing
         Me.unePROZ3.iBSSMOD_ok = False
         Me.unePROZ3.Location = New System.Drawing.Point(115, 109)
         Me.unePROZ3.MaskInput = "nn.nn"
@@ -295,11 +295,11 @@ Partial Class FIZAHLUNGSBED
         'unePROZ1
         '
         Me.unePROZ1.FormatString = "N2"
-        Me.unePROZ1.telleRioAutoSelect = True
+        Me.unePROZ1.iBSAutoSelect = True
         Me.unePROZ1.iBSFNr = 0
-        Me.unePROZ1.telleRioMerkmal01 = Nothing
-        Me.unePROZ1.telleRioMerkmal02 = Nothing
-        Me.unePROZ1.telleRioPruefStatus = Nothing
+        Me.unePROZ1.iBSMerkmal01 = Nothing
+        Me.unePROZ1.iBSMerkmal02 = Nothing
+        Me.unePROZ1.iBSPruefStatus = Nothing
         Me.unePROZ1.iBSSMOD_ok = False
         Me.unePROZ1.Location = New System.Drawing.Point(115, 53)
         Me.unePROZ1.MaskInput = "nn.nn"
@@ -315,11 +315,11 @@ Partial Class FIZAHLUNGSBED
         'uneTAGE2
         '
         Me.uneTAGE2.FormatString = "0"
-        Me.uneTAGE2.telleRioAutoSelect = True
+        Me.uneTAGE2.iBSAutoSelect = True
         Me.uneTAGE2.iBSFNr = 0
-        Me.uneTAGE2.telleRioMerkmal01 = Nothing
-        Me.uneTAGE2.telleRioMerkmal02 = Nothing
-        Me.uneTAGE2.telleRioPruefStatus = Nothing
+        Me.uneTAGE2.iBSMerkmal01 = Nothing
+        Me.uneTAGE2.iBSMerkmal02 = Nothing
+        Me.uneTAGE2.iBSPruefStatus = Nothing
         Me.uneTAGE2.iBSSMOD_ok = False
         Me.uneTAGE2.Location = New System.Drawing.Point(40, 81)
         Me.uneTAGE2.MaskInput = "nnn"
@@ -334,11 +334,11 @@ Partial Class FIZAHLUNGSBED
         'uneTAGE3
         '
         Me.uneTAGE3.FormatString = "0"
-        Me.uneTAGE3.telleRioAutoSelect = True
+        Me.uneTAGE3.iBSAutoSelect = True
         Me.uneTAGE3.iBSFNr = 0
-        Me.uneTAGE3.telleRioMerkmal01 = Nothing
-        Me.uneTAGE3.telleRioMerkmal02 = Nothing
-        Me.uneTAGE3.telleRioPruefStatus = Nothing
+        Me.uneTAGE3.iBSMerkmal01 = Nothing
+        Me.uneTAGE3.iBSMerkmal02 = Nothing
+        Me.uneTAGE3.iBSPruefStatus = Nothing
         Me.uneTAGE3.iBSSMOD_ok = False
         Me.uneTAGE3.Location = New System.Drawing.Point(40, 109)
         Me.uneTAGE3.MaskInput = "nnn"
@@ -353,11 +353,11 @@ Partial Class FIZAHLUNGSBED
         'uneTAGE1
         '
         Me.uneTAGE1.FormatString = "0"
-        Me.uneTAGE1.telleRioAutoSelect = True
+        Me.uneTAGE1.iBSAutoSelect = True
         Me.uneTAGE1.iBSFNr = 0
-        Me.uneTAGE1.telleRioMerkmal01 = Nothing
-        Me.uneTAGE1.telleRioMerkmal02 = Nothing
-        Me.uneTAGE1.telleRioPruefStatus = Nothing
+        Me.uneTAGE1.iBSMerkmal01 = Nothing
+        Me.uneTAGE1.iBSMerkmal02 = Nothing
+        Me.uneTAGE1.iBSPruefStatus = Nothing
         Me.uneTAGE1.iBSSMOD_ok = False
         Me.uneTAGE1.Location = New System.Drawing.Point(40, 53)
         Me.uneTAGE1.MaskInput = "nnn"
@@ -372,8 +372,8 @@ Partial Class FIZAHLUNGSBED
         'ucboFAELLIG2
         '
         Me.ucboFAELLIG2.DropDownStyle = Infragistics.Win.UltraWinGrid.UltraComboStyle.DropDownList
-        Me.ucboFAELLIG2.telleRioMerkmal01 = Nothing
-        Me.ucboFAELLIG2.telleRioMerkmal02 = Nothing
+        Me.ucboFAELLIG2.iBSMerkmal01 = Nothing
+        Me.ucboFAELLIG2.iBSMerkmal02 = Nothing
         Me.ucboFAELLIG2.Location = New System.Drawing.Point(223, 80)
         Me.ucboFAELLIG2.Name = "ucboFAELLIG2"
         Me.ucboFAELLIG2.Size = New System.Drawing.Size(250, 22)
@@ -382,8 +382,8 @@ Partial Class FIZAHLUNGSBED
         'ucboFAELLIG3
         '
         Me.ucboFAELLIG3.DropDownStyle = Infragistics.Win.UltraWinGrid.UltraComboStyle.DropDownList
-        Me.ucboFAELLIG3.telleRioMerkmal01 = Nothing
-        Me.ucboFAELLIG3.telleRioMerkmal02 = Nothing
+        Me.ucboFAELLIG3.iBSMerkmal01 = Nothing
+        Me.ucboFAELLIG3.iBSMerkmal02 = Nothing
         Me.ucboFAELLIG3.Location = New System.Drawing.Point(223, 108)
         Me.ucboFAELLIG3.Name = "ucboFAELLIG3"
         Me.ucboFAELLIG3.Size = New System.Drawing.Size(250, 22)
@@ -392,8 +392,8 @@ Partial Class FIZAHLUNGSBED
         'ucboFAELLIG1
         '
         Me.ucboFAELLIG1.DropDownStyle = Infragistics.Win.UltraWinGrid.UltraComboStyle.DropDownList
-        Me.ucboFAELLIG1.telleRioMerkmal01 = Nothing
-        Me.ucboFAELLIG1.telleRioMerkmal02 = Nothing
+        Me.ucboFAELLIG1.iBSMerkmal01 = Nothing
+        Me.ucboFAELLIG1.iBSMerkmal02 = Nothing
         Me.ucboFAELLIG1.Location = New System.Drawing.Point(223, 52)
         Me.ucboFAELLIG1.Name = "ucboFAELLIG1"
         Me.ucboFAELLIG1.Size = New System.Drawing.Size(250, 22)
@@ -402,8 +402,8 @@ Partial Class FIZAHLUNGSBED
         'TELLERIOLabel13
         '
         Me.TELLERIOLabel13.AutoSize = True
-        Me.TELLERIOLabel13.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel13.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel13.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel13.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel13.Location = New System.Drawing.Point(220, 25)
         Me.TELLERIOLabel13.Name = "TELLERIOLabel13"
         Me.TELLERIOLabel13.Size = New System.Drawing.Size(124, 13)
@@ -412,13 +412,13 @@ Partial Class FIZAHLUNGSBED
         '
         'uteBEZ
         '
-        Me.uteBEZ.telleRioAutoSelect = True
+        Me.uteBEZ.iBSAutoSelect = True
         Me.uteBEZ.iBSFNr = 0
-        Me.uteBEZ.telleRioMerkmal01 = Nothing
-        Me.uteBEZ.telleRioMerkmal02 = Nothing
-        Me.uteBEZ.telleRioPruefStatus = Nothing
+        Me.uteBEZ.iBSMerkmal01 = Nothing
+        Me.uteBEZ.iBSMerkmal02 = Nothing
+        Me.uteBEZ.iBSPruefStatus = Nothing
         Me.uteBEZ.iBSSMOD_ok = False
-        Me.uteBEZ.telleRioSuchFeld = True
+        Me.uteBEZ.iBSSuchFeld = True
         Me.uteBEZ.Location = New System.Drawing.Point(223, 19)
         Me.uteBEZ.MaxLength = 50
         Me.uteBEZ.Name = "uteBEZ"
@@ -429,8 +429,8 @@ Partial Class FIZAHLUNGSBED
         'TELLERIOLabel4
         '
         Me.TELLERIOLabel4.AutoSize = True
-        Me.TELLERIOLabel4.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel4.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel4.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel4.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel4.Location = New System.Drawing.Point(8, 23)
         Me.TELLERIOLabel4.Name = "TELLERIOLabel4"
         Me.TELLERIOLabel4.Size = New System.Drawing.Size(101, 13)
@@ -440,13 +440,13 @@ Partial Class FIZAHLUNGSBED
         'uneZB
         '
         Me.uneZB.FormatString = "0"
-        Me.uneZB.telleRioAutoSelect = True
+        Me.uneZB.iBSAutoSelect = True
         Me.uneZB.iBSFNr = 0
-        Me.uneZB.telleRioMerkmal01 = Nothing
-        Me.uneZB.telleRioMerkmal02 = Nothing
-        Me.uneZB.telleRioPruefStatus = Nothing
+        Me.uneZB.iBSMerkmal01 = Nothing
+        Me.uneZB.iBSMerkmal02 = Nothing
+        Me.uneZB.iBSPruefStatus = Nothing
         Me.uneZB.iBSSMOD_ok = False
-        Me.uneZB.telleRioSuchFeld = True
+        Me.uneZB.iBSSuchFeld = True
         Me.uneZB.Location = New System.Drawing.Point(115, 19)
         Me.uneZB.MaskInput = "nnn"
         Me.uneZB.MaxValue = 999
@@ -462,10 +462,10 @@ Partial Class FIZAHLUNGSBED
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ugAnzeige.ContextMenuStrip = Me.cmnAusgabeExcel
-        Me.ugAnzeige.telleRioHilfe_Einsprung = Nothing
-        Me.ugAnzeige.telleRioLayoutVerwalten = True
-        Me.ugAnzeige.telleRioMerkmal01 = Nothing
-        Me.ugAnzeige.telleRioMerkmal02 = Nothing
+        Me.ugAnzeige.iBSHilfe_Einsprung = Nothing
+        Me.ugAnzeige.iBSLayoutVerwalten = True
+        Me.ugAnzeige.iBSMerkmal01 = Nothing
+        Me.ugAnzeige.iBSMerkmal02 = Nothing
         Me.ugAnzeige.Location = New System.Drawing.Point(4, 52)
         Me.ugAnzeige.Name = "ugAnzeige"
         Me.ugAnzeige.Size = New System.Drawing.Size(647, 160)
@@ -712,7 +712,7 @@ Partial Class FIZAHLUNGSBED
         Me.Controls.Add(Me.btnEnde)
         Me.Controls.Add(Me.ugAnzeige)
         Me.Controls.Add(Me.btnSpeichern)
-        Me.telleRioRelease = "01.00"
+        Me.iBSRelease = "01.00"
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MainMenuStrip = Me.mnuPGM
         Me.Name = "FIZAHLUNGSBED"
@@ -762,15 +762,15 @@ Partial Class FIZAHLUNGSBED
     Friend WithEvents tsmiHilfeHilfe As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
     Friend WithEvents UltraTabPageControl3 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
-    Friend WithEvents ugAnzeige As CYLARIA.ENTW.telleRio.iBSuGrid
+    Friend WithEvents ugAnzeige As CYLARIA.ENTW.iBS.iBSuGrid
     Friend WithEvents btnEnde As System.Windows.Forms.Button
     Friend WithEvents btnSpeichern As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents TELLERIOLabel4 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents uneZB As CYLARIA.ENTW.telleRio.iBSuNumericEditor
+    Friend WithEvents TELLERIOLabel4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uneZB As CYLARIA.ENTW.iBS.iBSuNumericEditor
     Friend WithEvents btnNeu As System.Windows.Forms.Button
     Friend WithEvents grpZB As System.Windows.Forms.GroupBox
-    Friend WithEvents uteBEZ As CYLARIA.ENTW.telleRio.iBSuTextEditor
+    Friend WithEvents uteBEZ As CYLARIA.ENTW.iBS.iBSuTextEditor
     Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
     Friend WithEvents tsbNeu As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbSpeichern As System.Windows.Forms.ToolStripButton
@@ -787,25 +787,25 @@ Partial Class FIZAHLUNGSBED
     Friend WithEvents tsmiMaskeLoeschen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiMaskeBeenden As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ucboFAELLIG1 As CYLARIA.ENTW.telleRio.iBSuCombo
-    Friend WithEvents TELLERIOLabel13 As CYLARIA.ENTW.telleRio.telleRioLabel
+    Friend WithEvents ucboFAELLIG1 As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents TELLERIOLabel13 As CYLARIA.ENTW.iBS.iBSLabel
     Friend WithEvents panHauptBereich As System.Windows.Forms.Panel
-    Friend WithEvents ucboFAELLIG2 As CYLARIA.ENTW.telleRio.iBSuCombo
-    Friend WithEvents ucboFAELLIG3 As CYLARIA.ENTW.telleRio.iBSuCombo
-    Friend WithEvents uneTAGE2 As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents uneTAGE3 As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents uneTAGE1 As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents unePROZ1 As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents unePROZ2 As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents unePROZ3 As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents uneTAG_MONAT2 As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents uneTAG_MONAT3 As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents uneTAG_MONAT1 As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel5 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents uteZUTEXT As CYLARIA.ENTW.telleRio.iBSuTextEditor
+    Friend WithEvents ucboFAELLIG2 As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents ucboFAELLIG3 As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents uneTAGE2 As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents uneTAGE3 As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents uneTAGE1 As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents unePROZ1 As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents unePROZ2 As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents unePROZ3 As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents uneTAG_MONAT2 As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents uneTAG_MONAT3 As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uneTAG_MONAT1 As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel5 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteZUTEXT As CYLARIA.ENTW.iBS.iBSuTextEditor
     Friend WithEvents cmnAusgabeExcel As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents tsmiAusgabeExcel As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents xlsAusgabe As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter

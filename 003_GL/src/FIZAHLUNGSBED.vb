@@ -1,5 +1,5 @@
-Imports telleRioProgVAR = telleRioVariable.GLDLLVar
-Imports telleRioProgVARColor = telleRioVariable.GLDLLFarben
+Imports telleRioProgVAR = GL.iBSVariable.GLDLLVar
+Imports telleRioProgVARColor = GL.iBSVariable.GLDLLFarben
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -7,7 +7,7 @@ Imports System.Windows.Forms
 ''' detail fields below, and levels 1, 2 and 99 decide which actions are open.
 ''' </summary>
 Public Class FIZAHLUNGSBED
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 #Region "Variablen-Deklaration"
     Private cnnPGM As New Odbc.OdbcConnection
     Public dsPGM As New DataSet
@@ -21,7 +21,7 @@ Public Class FIZAHLUNGSBED
     ''' <summary>
     ''' Defaults for company-only mode; InitPGM may switch to group mode.
     ''' </summary>
-    Dim FIGRP_ZB_FIRMA As Integer = telleRioProgVAR.Firma
+    Dim FIGRP_ZB_FIRMA As Integer = GLDLLVar.Firma
     Dim FIGRP_ZB As String = "GLOBAL"
 
     ''' <summary>
@@ -36,7 +36,7 @@ Public Class FIZAHLUNGSBED
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.F1 Then
             Dim clsg As New telleRioGlobal
-            clsg.HilfeAufrufen(telleRioProgVAR.Verfahren_HOME, Me.Name)
+            clsg.HilfeAufrufen(GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then
             'ESC Beenden
@@ -45,7 +45,7 @@ Public Class FIZAHLUNGSBED
             Return True
         ElseIf keyData = Keys.F8 Then
             'Speichern
-            Select Case telleRioEbene
+            Select Case iBSEbene
                 ' At level 1 F8 falls through to the base class.
                 Case 1 '× Nichts OK dann hier auch raus
                 Case 2, 99
@@ -89,9 +89,9 @@ Public Class FIZAHLUNGSBED
     ''' </summary>
     Private Sub Ebene()
         Try
-            Select Case telleRioEbene
+            Select Case iBSEbene
                 Case 1
-                    telleRioVariante = telleRioEnumVariante.keine
+                    iBSVariante = iBSEnumVariante.keine
                     ugAnzeige.Enabled = True
                     btnNeu.Enabled = True
                     tsmiMaskeNeuerSatz.Enabled = True
@@ -112,7 +112,7 @@ Public Class FIZAHLUNGSBED
                 Case 2
                     ' Entering level 2 from view means editing; btnNeu sets neu beforehand, and
                     ' this keeps it.
-                    If telleRioVariante = telleRioEnumVariante.keine Then telleRioVariante = telleRioEnumVariante.Edit
+                    If iBSVariante = iBSEnumVariante.keine Then iBSVariante = iBSEnumVariante.Edit
                     btnNeu.Enabled = False
                     tsmiMaskeNeuerSatz.Enabled = False
                     tsbNeu.Enabled = False
@@ -125,7 +125,7 @@ Public Class FIZAHLUNGSBED
                     btnEnde.Text = "Abbruch"
                     btnSpeichern.Text = "OK"
 
-                    If telleRioVariante = telleRioEnumVariante.neu Then
+                    If iBSVariante = iBSEnumVariante.neu Then
                         tsbLoeschen.Enabled = False
                         tsmiMaskeLoeschen.Enabled = False
                         uneZB.ReadOnly = False
@@ -137,7 +137,7 @@ Public Class FIZAHLUNGSBED
                     End If
 
                 Case 99
-                    telleRioVariante = telleRioEnumVariante.suchen
+                    iBSVariante = iBSEnumVariante.suchen
                     btnNeu.Enabled = False
                     tsbNeu.Enabled = False
                     tsmiMaskeNeuerSatz.Enabled = False
@@ -166,10 +166,10 @@ Public Class FIZAHLUNGSBED
     Private Function InitPGM() As Boolean
         Dim cmdPGM As Odbc.OdbcCommand = Nothing
         Try
-            ugAnzeige.telleRioFirma = telleRioProgVAR.Firma
-            ugAnzeige.telleRioBenutzer = telleRioProgVAR.Benutzer
-            ugAnzeige.telleRioProgramm = Me.Name.ToUpper
-            ugAnzeige.telleRioConnectionString = telleRioProgVAR.cnnStrgDBIBS
+            ugAnzeige.iBSFirma = GLDLLVar.Firma
+            ugAnzeige.iBSBenutzer = GLDLLVar.Benutzer
+            ugAnzeige.iBSProgramm = Me.Name.ToUpper
+            ugAnzeige.iBSConnectionString = GLDLLVar.cnnStrgDBIBS
 
             'Für "Verwaltung Zahlungsbedingungen"
             cmdPGM = New Odbc.OdbcCommand
@@ -180,8 +180,8 @@ Public Class FIZAHLUNGSBED
                                  "  AND SO_NR = 'FIGLOBAL' " & _
                                  "  AND BENUTZER = '*'"
             cmdPGM.CommandType = CommandType.Text
-            cmdPGM.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = telleRioProgVAR.Firma
-            Dim DatenStr As String = telleRioStr(cmdPGM.ExecuteScalar)
+            cmdPGM.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = GLDLLVar.Firma
+            Dim DatenStr As String = iBSStr(cmdPGM.ExecuteScalar)
             ' Group mode applies only when the company parameter string gives GLOBAL = T and ZB =
             ' G; ZB_GRP then names the group.
             If GetItemID(DatenStr, "GLOBAL") = "T" AndAlso _
@@ -192,11 +192,11 @@ Public Class FIZAHLUNGSBED
             ' Terms are keyed by FIRMA, GRP and ZB. Company 12 on its own uses FIRMA 12 with GRP
             ' "GLOBAL"; a group uses FIRMA 0 with the group name.
             If FIGRP_ZB = "GLOBAL" Then
-                FIGRP_ZB_FIRMA = telleRioProgVAR.Firma
+                FIGRP_ZB_FIRMA = GLDLLVar.Firma
             Else
                 FIGRP_ZB_FIRMA = 0
             End If
-            If FIGRP_ZB_FIRMA = telleRioProgVAR.Firma AndAlso _
+            If FIGRP_ZB_FIRMA = GLDLLVar.Firma AndAlso _
                 FIGRP_ZB = "GLOBAL" Then
                 grpZB.Text = "gültig für diese Firma"
             Else
@@ -266,7 +266,7 @@ Public Class FIZAHLUNGSBED
         Try
             Dim backcolor As Color
             If ue_Funktion = "SUCHEN" Then
-                backcolor = Color.FromName(telleRioProgVARColor.txtSuchFeld)
+                backcolor = Color.FromName(GLDLLFarben.txtSuchFeld)
             Else
                 ' Nothing for the Color structure is Color.Empty, which Farbe_ModAllg receives
                 ' when leaving search mode.
@@ -299,12 +299,12 @@ Public Class FIZAHLUNGSBED
 
             ' Criteria are optional: a ZB of 0 or empty and a blank text add no filter, so an
             ' empty search lists every term of this company or group.
-            If telleRioInt(uneZB.Value) > 0 Then
+            If iBSInt(uneZB.Value) > 0 Then
                 strWhere += " and ZB = ?"
                 cmdPGM.Parameters.Add("ZB", Odbc.OdbcType.Int).Value = _
-                    telleRioInt(uneZB.Value)
+                    iBSInt(uneZB.Value)
             End If
-            If telleRioStr(uteBEZ.Value).Trim <> "" Then
+            If iBSStr(uteBEZ.Value).Trim <> "" Then
                 ' The text search ignores case because both sides are upper-cased.
                 strWhere += " and UPPER(BEZ) LIKE ?"
                 cmdPGM.Parameters.Add("BEZ", Odbc.OdbcType.Char).Value = _
@@ -354,23 +354,23 @@ Public Class FIZAHLUNGSBED
             End If
 
             If drGLZB IsNot Nothing Then
-                uneZB.Value = telleRioInt(drGLZB.Item("ZB"))
-                uteBEZ.Text = telleRioStr(drGLZB.Item("BEZ")).TrimEnd
+                uneZB.Value = iBSInt(drGLZB.Item("ZB"))
+                uteBEZ.Text = iBSStr(drGLZB.Item("BEZ")).TrimEnd
 
                 DB2UNEInteger(drGLZB, "TAGE1", uneTAGE1)
                 ' Percentages show 0 when empty or zero, while the integer fields show empty.
                 DB2UNEDouble(drGLZB, "PROZ1", unePROZ1)
-                ucboFAELLIG1.Value = telleRioInt(drGLZB.Item("FAELLIG1"))
+                ucboFAELLIG1.Value = iBSInt(drGLZB.Item("FAELLIG1"))
                 DB2UNEInteger(drGLZB, "TAG_MONAT1", uneTAG_MONAT1)
                 DB2UNEInteger(drGLZB, "TAGE2", uneTAGE2)
                 DB2UNEDouble(drGLZB, "PROZ2", unePROZ2)
-                ucboFAELLIG2.Value = telleRioInt(drGLZB.Item("FAELLIG2"))
+                ucboFAELLIG2.Value = iBSInt(drGLZB.Item("FAELLIG2"))
                 DB2UNEInteger(drGLZB, "TAG_MONAT2", uneTAG_MONAT2)
                 DB2UNEInteger(drGLZB, "TAGE3", uneTAGE3)
                 DB2UNEDouble(drGLZB, "PROZ3", unePROZ3)
-                ucboFAELLIG3.Value = telleRioInt(drGLZB.Item("FAELLIG3"))
+                ucboFAELLIG3.Value = iBSInt(drGLZB.Item("FAELLIG3"))
                 DB2UNEInteger(drGLZB, "TAG_MONAT3", uneTAG_MONAT3)
-                uteZUTEXT.Text = telleRioStr(drGLZB.Item("ZUTEXT")).TrimEnd
+                uteZUTEXT.Text = iBSStr(drGLZB.Item("ZUTEXT")).TrimEnd
             Else
                 uneZB.Value = Nothing
                 uteBEZ.Value = Nothing
@@ -416,12 +416,12 @@ Public Class FIZAHLUNGSBED
     Private Function Pruefungen() As Boolean
         Try
             ' ZB must be 1 or more; the editor allows 0 to 999.
-            If telleRioLng(uneZB.Value) <= 0 Then
+            If iBSLng(uneZB.Value) <= 0 Then
                 MessageBox.Show("Bitte eine Zahlungsbedingung eingeben", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 uneZB.Focus()
                 Return False
             End If
-            If telleRioStr(uteBEZ.Text).Trim = "" Then
+            If iBSStr(uteBEZ.Text).Trim = "" Then
                 MessageBox.Show("Bitte eine Bezeichnung eingeben", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 uteBEZ.Focus()
                 Return False
@@ -442,22 +442,22 @@ Public Class FIZAHLUNGSBED
 
             ' Rules 3 and 4 round to a given day of the month or of the following month, so they
             ' need a day of 1 to 31. Rules 0 to 2 do not use it.
-            If telleRioInt(ucboFAELLIG1.Value) >= 3 Then
-                If telleRioInt(uneTAG_MONAT1.Value) < 1 Then
+            If iBSInt(ucboFAELLIG1.Value) >= 3 Then
+                If iBSInt(uneTAG_MONAT1.Value) < 1 Then
                     MessageBox.Show("Bitte 'Tag des Monats 1' eingeben", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     uneTAG_MONAT1.Focus()
                     Return False
                 End If
             End If
-            If telleRioInt(ucboFAELLIG2.Value) >= 3 Then
-                If telleRioInt(uneTAG_MONAT2.Value) < 1 Then
+            If iBSInt(ucboFAELLIG2.Value) >= 3 Then
+                If iBSInt(uneTAG_MONAT2.Value) < 1 Then
                     MessageBox.Show("Bitte 'Tag des Monats 2' eingeben", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     uneTAG_MONAT2.Focus()
                     Return False
                 End If
             End If
-            If telleRioInt(ucboFAELLIG3.Value) >= 3 Then
-                If telleRioInt(uneTAG_MONAT3.Value) < 1 Then
+            If iBSInt(ucboFAELLIG3.Value) >= 3 Then
+                If iBSInt(uneTAG_MONAT3.Value) < 1 Then
                     MessageBox.Show("Bitte 'Tag des Monats 3' eingeben", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     uneTAG_MONAT3.Focus()
                     Return False
@@ -482,7 +482,7 @@ Public Class FIZAHLUNGSBED
 
         Try
             'Insert oder Update?
-            If telleRioVariante = telleRioEnumVariante.neu Then
+            If iBSVariante = iBSEnumVariante.neu Then
                 ' A command must carry the open transaction of cnnPGM, or ADO.NET refuses to run
                 ' it on that connection.
                 daGLZB.InsertCommand.Transaction = transPGM
@@ -493,7 +493,7 @@ Public Class FIZAHLUNGSBED
                 drGLZB("GRP") = FIGRP_ZB
                 drGLZB("ZB") = ue_ZB
                 dtGLZB.Rows.Add(drGLZB)
-            ElseIf telleRioVariante = telleRioEnumVariante.Edit Then
+            ElseIf iBSVariante = iBSEnumVariante.Edit Then
                 daGLZB.UpdateCommand.Transaction = transPGM
             Else
                 ' Any other mode writes nothing and still returns True, so the caller commits an
@@ -507,27 +507,27 @@ Public Class FIZAHLUNGSBED
             ' right-trimmed.
             UNE2DBInteger(drGLZB, "TAGE1", uneTAGE1, False, 0)
             UNE2DBDouble(drGLZB, "PROZ1", unePROZ1, False, 0)
-            drGLZB.Item("FAELLIG1") = telleRioInt(ucboFAELLIG1.Value)
+            drGLZB.Item("FAELLIG1") = iBSInt(ucboFAELLIG1.Value)
             UNE2DBInteger(drGLZB, "TAG_MONAT1", uneTAG_MONAT1, True, 0)
             UNE2DBInteger(drGLZB, "TAGE2", uneTAGE2, True, 0)
             UNE2DBDouble(drGLZB, "PROZ2", unePROZ2, False, 0)
-            drGLZB.Item("FAELLIG2") = telleRioInt(ucboFAELLIG2.Value)
+            drGLZB.Item("FAELLIG2") = iBSInt(ucboFAELLIG2.Value)
             UNE2DBInteger(drGLZB, "TAG_MONAT2", uneTAG_MONAT2, True, 0)
             UNE2DBInteger(drGLZB, "TAGE3", uneTAGE3, True, 0)
             UNE2DBDouble(drGLZB, "PROZ3", unePROZ3, False, 0)
-            drGLZB.Item("FAELLIG3") = telleRioInt(ucboFAELLIG3.Value)
+            drGLZB.Item("FAELLIG3") = iBSInt(ucboFAELLIG3.Value)
             UNE2DBInteger(drGLZB, "TAG_MONAT3", uneTAG_MONAT3, True, 0)
             UTE2DBString(drGLZB, "ZUTEXT", uteZUTEXT)
 
             'Tabellen-Verwaltung
-            If telleRioVariante = telleRioEnumVariante.neu Then
+            If iBSVariante = iBSEnumVariante.neu Then
                 drGLZB.Item("DAT_ANL") = ZeitMarke
-                drGLZB.Item("USER_ANL") = telleRioProgVAR.Benutzer
+                drGLZB.Item("USER_ANL") = GLDLLVar.Benutzer
                 drGLZB.Item("DAT_AEND") = ZeitMarke
-                drGLZB.Item("USER_AEND") = telleRioProgVAR.Benutzer
-            ElseIf telleRioVariante = telleRioEnumVariante.Edit Then
+                drGLZB.Item("USER_AEND") = GLDLLVar.Benutzer
+            ElseIf iBSVariante = iBSEnumVariante.Edit Then
                 drGLZB.Item("DAT_AEND") = ZeitMarke
-                drGLZB.Item("USER_AEND") = telleRioProgVAR.Benutzer
+                drGLZB.Item("USER_AEND") = GLDLLVar.Benutzer
             End If
         Catch ex As Exception
             Dim NeuError As New Fehlermeldung(New StackTrace, ex)
@@ -538,7 +538,7 @@ Public Class FIZAHLUNGSBED
             ' The change log gets dtGLZB while its row changes are still pending, so it must run
             ' before Update, which accepts the changes and resets the row states. Both calls use
             ' transPGM, so a rollback also removes the log entry.
-            SchreibeGLTABCHANGE(FIGRP_ZB_FIRMA, telleRioProgVAR.Benutzer, Me.Name, "GLZB", dtGLZB, transPGM)
+            SchreibeGLTABCHANGE(FIGRP_ZB_FIRMA, GLDLLVar.Benutzer, Me.Name, "GLZB", dtGLZB, transPGM)
             daGLZB.Update(dtGLZB)
             Return True
         Catch exOdbc As Odbc.OdbcException
@@ -558,7 +558,7 @@ Public Class FIZAHLUNGSBED
 #End Region
 
 #Region "Daten"
-    Private Sub DB2UCBOInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.telleRio.iBSuCombo)
+    Private Sub DB2UCBOInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.iBS.iBSuCombo)
         Try
             If ue_dr(ue_FeldName).ToString <> "" Then
                 ue_UCBO.Value = CInt(ue_dr(ue_FeldName))
@@ -572,7 +572,7 @@ Public Class FIZAHLUNGSBED
 
 
     End Sub
-    Private Sub DB2UNEDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNEDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
         Try
             If ue_dr(ue_FeldName).ToString <> "" AndAlso CDbl(ue_dr(ue_FeldName)) <> 0 Then
                 ue_UNE.Value = CDbl(ue_dr(ue_FeldName))
@@ -584,7 +584,7 @@ Public Class FIZAHLUNGSBED
             Dim NeuError As New Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
-    Private Sub DB2UNEInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNEInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
         Try
             If ue_dr(ue_FeldName).ToString <> "" AndAlso CInt(ue_dr(ue_FeldName)) <> 0 Then
                 ue_UNE.Value = CInt(ue_dr(ue_FeldName))
@@ -596,10 +596,10 @@ Public Class FIZAHLUNGSBED
             Dim NeuError As New Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
-    Private Sub DB2UNELong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNELong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
         Try
-            If ue_dr(ue_FeldName).ToString <> "" AndAlso telleRioLng(ue_dr(ue_FeldName)) <> 0 Then
-                ue_UNE.Value = telleRioLng(ue_dr(ue_FeldName))
+            If ue_dr(ue_FeldName).ToString <> "" AndAlso iBSLng(ue_dr(ue_FeldName)) <> 0 Then
+                ue_UNE.Value = iBSLng(ue_dr(ue_FeldName))
             Else
                 ue_UNE.Value = Nothing
             End If
@@ -612,7 +612,7 @@ Public Class FIZAHLUNGSBED
     ''' Any non-empty combo value is stored, 0 included; only an empty combo uses NULL or the
     ''' default.
     ''' </summary>
-    Private Sub UCBO2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.telleRio.iBSuCombo, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
+    Private Sub UCBO2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.iBS.iBSuCombo, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
         Try
             If ue_UCBO.Value IsNot Nothing Then
                 ue_dr(ue_FeldName) = CInt(ue_UCBO.Value)
@@ -626,7 +626,7 @@ Public Class FIZAHLUNGSBED
             Dim NeuError As New Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
-    Private Sub UNE2DBDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Double)
+    Private Sub UNE2DBDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Double)
         Try
             If ue_UNE.Value IsNot Nothing AndAlso _
                 ue_UNE.Value.ToString <> "" AndAlso CDbl(ue_UNE.Value) <> 0 Then
@@ -644,7 +644,7 @@ Public Class FIZAHLUNGSBED
     ''' <summary>
     ''' Zero counts as empty here, so a 0 is stored as NULL or as ue_Wert.
     ''' </summary>
-    Private Sub UNE2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
+    Private Sub UNE2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
         Try
             If ue_UNE.Value IsNot Nothing AndAlso _
                 ue_UNE.Value.ToString <> "" AndAlso CDbl(ue_UNE.Value) <> 0 Then
@@ -659,11 +659,11 @@ Public Class FIZAHLUNGSBED
             Dim NeuError As New Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
-    Private Sub UNE2DBLong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Long)
+    Private Sub UNE2DBLong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Long)
         Try
             If ue_UNE.Value IsNot Nothing AndAlso _
-                ue_UNE.Value.ToString <> "" AndAlso telleRioLng(ue_UNE.Value) <> 0 Then
-                ue_dr(ue_FeldName) = telleRioLng(ue_UNE.Value)
+                ue_UNE.Value.ToString <> "" AndAlso iBSLng(ue_UNE.Value) <> 0 Then
+                ue_dr(ue_FeldName) = iBSLng(ue_UNE.Value)
             ElseIf ue_DBNull Then
                 ue_dr(ue_FeldName) = DBNull.Value
             Else
@@ -674,10 +674,10 @@ Public Class FIZAHLUNGSBED
             Dim NeuError As New Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
-    Private Sub UOS2DBString(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UOS As CYLARIA.ENTW.telleRio.iBSuOptionSet)
+    Private Sub UOS2DBString(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UOS As CYLARIA.ENTW.iBS.iBSuOptionSet)
         Try
-            If telleRioStr(ue_UOS.Value).Trim <> "" Then
-                ue_dr(ue_FeldName) = telleRioStr(ue_UOS.Value).TrimEnd
+            If iBSStr(ue_UOS.Value).Trim <> "" Then
+                ue_dr(ue_FeldName) = iBSStr(ue_UOS.Value).TrimEnd
             Else
                 ue_dr(ue_FeldName) = DBNull.Value
             End If
@@ -686,10 +686,10 @@ Public Class FIZAHLUNGSBED
             Dim NeuError As New Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
-    Private Sub UTE2DBString(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UTE As CYLARIA.ENTW.telleRio.iBSuTextEditor)
+    Private Sub UTE2DBString(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UTE As CYLARIA.ENTW.iBS.iBSuTextEditor)
         Try
-            If telleRioStr(ue_UTE.Text).Trim <> "" Then
-                ue_dr(ue_FeldName) = telleRioStr(ue_UTE.Text).TrimEnd
+            If iBSStr(ue_UTE.Text).Trim <> "" Then
+                ue_dr(ue_FeldName) = iBSStr(ue_UTE.Text).TrimEnd
             Else
                 ue_dr(ue_FeldName) = DBNull.Value
             End If
@@ -707,17 +707,17 @@ Public Class FIZAHLUNGSBED
     'Event Handles
     Private Sub FIZAHLUNGSBED_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         'Bugfix Shift-Alt-F7 in MDI -Child
-        If telleRioProgVAR.MitMenueProgramm = True Then
+        If GLDLLVar.MitMenueProgramm = True Then
             Me.SetDesktopLocation(Me.StartPosX, Me.StartPosY)
         End If
 
         ' Company 7 gives a title like "Firma 007 : Verwaltung Zahlungsbedingungen".
-        Me.Text = "Firma " & Format(telleRioProgVAR.Firma, "000") & " : " & Me.Text
+        Me.Text = "Firma " & Format(GLDLLVar.Firma, "000") & " : " & Me.Text
 
         tipFTaste.SetToolTip(btnEnde, "F7")
         tipFTaste.SetToolTip(btnSpeichern, "F8")
 
-        cnnPGM.ConnectionString = telleRioProgVAR.cnnStrgDBIBS
+        cnnPGM.ConnectionString = GLDLLVar.cnnStrgDBIBS
         ' InitPGM queries at once, so the connection is opened first; it stays open until
         ' FormClosing.
         cnnPGM.Open()
@@ -728,11 +728,11 @@ Public Class FIZAHLUNGSBED
             Return
         End If
 
-        telleRioTranslateControl(Me)
+        iBSTranslateControl(Me)
 
         ' Starting at search level and clicking the save button runs a search with empty criteria,
         ' so the form opens with the full list and the first term shown.
-        telleRioEbene = 99
+        iBSEbene = 99
         btnSpeichern.PerformClick()
 
         KeineEvents = False
@@ -788,12 +788,12 @@ Public Class FIZAHLUNGSBED
     Private Sub ugAnzeige_AfterRowActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles ugAnzeige.AfterRowActivate
         ' While editing or searching (level above 1), a row change must not reload the fields; the
         ' filter row carries no record.
-        If telleRioEbene > 1 OrElse ugAnzeige.ActiveRow.IsFilterRow Then
+        If iBSEbene > 1 OrElse ugAnzeige.ActiveRow.IsFilterRow Then
             Return
         End If
         Try
-            LeseGLZB(telleRioInt(ugAnzeige.ActiveRow.Cells("ZB").Value))
-            telleRioEbene = 1
+            LeseGLZB(iBSInt(ugAnzeige.ActiveRow.Cells("ZB").Value))
+            iBSEbene = 1
             Ebene()
         Catch ex As Exception
             Dim NeuError As New Fehlermeldung(New StackTrace, ex)
@@ -809,7 +809,7 @@ Public Class FIZAHLUNGSBED
         End Try
     End Sub
     Private Sub ugAnzeige_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles ugAnzeige.InitializeLayout
-        Dim ugAnz As CYLARIA.ENTW.telleRio.iBSuGrid = CType(sender, CYLARIA.ENTW.telleRio.iBSuGrid)
+        Dim ugAnz As CYLARIA.ENTW.iBS.iBSuGrid = CType(sender, CYLARIA.ENTW.iBS.iBSuGrid)
         e.Layout.EmptyRowSettings.ShowEmptyRows = True
         e.Layout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
         e.Layout.UseFixedHeaders = True
@@ -840,7 +840,7 @@ Public Class FIZAHLUNGSBED
         ' Reads each cell's Text, so the grid shows the same labels as the combo instead of bare
         ' numbers.
         For Each row As Infragistics.Win.UltraWinGrid.UltraGridRow In ucboFAELLIG1.Rows
-            vlstFAELLIG.ValueListItems.Add(telleRioInt(row.Cells("FAELLIG").Value), telleRioStr(row.Cells("FAELLIG").Text))
+            vlstFAELLIG.ValueListItems.Add(iBSInt(row.Cells("FAELLIG").Value), iBSStr(row.Cells("FAELLIG").Text))
         Next
         Dim LastBand As Integer = 0
         For Each layoutColumn As Infragistics.Win.UltraWinGrid.UltraGridColumn In e.Layout.Bands(0).Columns
@@ -897,33 +897,33 @@ Public Class FIZAHLUNGSBED
         Next
 
         ' A saved user layout is applied after the defaults above and can override them.
-        If ugAnzeige.telleRioLayoutVerwalten Then
-            ugAnzeige.telleRioLayoutLaden()
+        If ugAnzeige.iBSLayoutVerwalten Then
+            ugAnzeige.iBSLayoutLaden()
         End If
-        telleRioTranslateGrid(ugAnz)
+        iBSTranslateGrid(ugAnz)
     End Sub
     Private Sub btnEnde_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnde.Click
         Dim ZB As Integer = 0
         Try
-            Select Case telleRioEbene
+            Select Case iBSEbene
                 Case 1
                     Me.Close()
                 ' Cancel rereads the active record, discarding unsaved input; with no active row,
                 ' ZB 0 clears the fields.
                 Case 2
                     If ugAnzeige.ActiveRow IsNot Nothing Then
-                        ZB = telleRioInt(ugAnzeige.ActiveRow.Cells("ZB").Value)
+                        ZB = iBSInt(ugAnzeige.ActiveRow.Cells("ZB").Value)
                     End If
                     LeseGLZB(ZB)
 
-                    telleRioEbene = 1
+                    iBSEbene = 1
                     Ebene()
                 Case 99
                     Init_Suchen("ABBRUCH")
-                    telleRioEbene = 1
+                    iBSEbene = 1
                     Ebene()
                     If ugAnzeige.ActiveRow IsNot Nothing Then
-                        ZB = telleRioInt(ugAnzeige.ActiveRow.Cells("ZB").Value)
+                        ZB = iBSInt(ugAnzeige.ActiveRow.Cells("ZB").Value)
                     End If
                     LeseGLZB(ZB)
             End Select
@@ -936,7 +936,7 @@ Public Class FIZAHLUNGSBED
         Try
             ' Variante is set before Ebene so level 2 treats this as a new record: key editable,
             ' delete disabled.
-            telleRioVariante = telleRioEnumVariante.neu
+            iBSVariante = iBSEnumVariante.neu
             ugAnzeige.ActiveRow = Nothing
             ugAnzeige.Selected.Rows.Clear()
 
@@ -957,7 +957,7 @@ Public Class FIZAHLUNGSBED
             uneTAG_MONAT3.Value = Nothing
             uteZUTEXT.Value = Nothing
 
-            telleRioEbene = 2
+            iBSEbene = 2
             Ebene()
 
             uneZB.Focus()
@@ -986,17 +986,17 @@ Public Class FIZAHLUNGSBED
         If KeineEvents Then
             Return
         End If
-        Dim ActiveEdit As CYLARIA.ENTW.telleRio.iBSuNumericEditor = Nothing
+        Dim ActiveEdit As CYLARIA.ENTW.iBS.iBSuNumericEditor = Nothing
         Try
             ' Only view level 1 reacts; in edit and search the user types freely.
-            If telleRioEbene >= 2 Then Return
+            If iBSEbene >= 2 Then Return
 
             ' Changing any field of a shown record switches to edit level 2.
-            If telleRioInt(uneZB.Value) > 0 Then
-                telleRioEbene = 2
+            If iBSInt(uneZB.Value) > 0 Then
+                iBSEbene = 2
                 Ebene()
-                If TypeOf sender Is CYLARIA.ENTW.telleRio.iBSuNumericEditor Then
-                    ActiveEdit = CType(sender, CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+                If TypeOf sender Is CYLARIA.ENTW.iBS.iBSuNumericEditor Then
+                    ActiveEdit = CType(sender, CYLARIA.ENTW.iBS.iBSuNumericEditor)
                 End If
 
                 Return
@@ -1004,20 +1004,20 @@ Public Class FIZAHLUNGSBED
             End If
 
             ' With no record shown at view level, the change is undone by clearing the control.
-            If TypeOf sender Is CYLARIA.ENTW.telleRio.iBSuNumericEditor Then
-                ActiveEdit = CType(sender, CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+            If TypeOf sender Is CYLARIA.ENTW.iBS.iBSuNumericEditor Then
+                ActiveEdit = CType(sender, CYLARIA.ENTW.iBS.iBSuNumericEditor)
                 ActiveEdit.Text = Nothing
-            ElseIf TypeOf sender Is CYLARIA.ENTW.telleRio.iBSuTextEditor Then
-                Dim ActiveText As CYLARIA.ENTW.telleRio.iBSuTextEditor = CType(sender, CYLARIA.ENTW.telleRio.iBSuTextEditor)
+            ElseIf TypeOf sender Is CYLARIA.ENTW.iBS.iBSuTextEditor Then
+                Dim ActiveText As CYLARIA.ENTW.iBS.iBSuTextEditor = CType(sender, CYLARIA.ENTW.iBS.iBSuTextEditor)
                 ActiveText.Text = ""
-            ElseIf TypeOf sender Is CYLARIA.ENTW.telleRio.iBSuDateTimeEditor Then
-                Dim tdt As CYLARIA.ENTW.telleRio.iBSuDateTimeEditor = CType(sender, CYLARIA.ENTW.telleRio.iBSuDateTimeEditor)
+            ElseIf TypeOf sender Is CYLARIA.ENTW.iBS.iBSuDateTimeEditor Then
+                Dim tdt As CYLARIA.ENTW.iBS.iBSuDateTimeEditor = CType(sender, CYLARIA.ENTW.iBS.iBSuDateTimeEditor)
                 tdt.Value = Nothing
-            ElseIf TypeOf sender Is CYLARIA.ENTW.telleRio.iBSuOptionSet Then
-                Dim Ops As CYLARIA.ENTW.telleRio.iBSuOptionSet = CType(sender, CYLARIA.ENTW.telleRio.iBSuOptionSet)
+            ElseIf TypeOf sender Is CYLARIA.ENTW.iBS.iBSuOptionSet Then
+                Dim Ops As CYLARIA.ENTW.iBS.iBSuOptionSet = CType(sender, CYLARIA.ENTW.iBS.iBSuOptionSet)
                 Ops.Value = Nothing
-            ElseIf TypeOf sender Is CYLARIA.ENTW.telleRio.iBSuCombo Then
-                Dim ucbo As CYLARIA.ENTW.telleRio.iBSuCombo = CType(sender, CYLARIA.ENTW.telleRio.iBSuCombo)
+            ElseIf TypeOf sender Is CYLARIA.ENTW.iBS.iBSuCombo Then
+                Dim ucbo As CYLARIA.ENTW.iBS.iBSuCombo = CType(sender, CYLARIA.ENTW.iBS.iBSuCombo)
                 ucbo.Value = Nothing
             End If
 
@@ -1032,17 +1032,17 @@ Public Class FIZAHLUNGSBED
         Dim ZB As Integer = 0
         Try
             Me.Cursor = Cursors.WaitCursor
-            If telleRioEbene = 2 Then
+            If iBSEbene = 2 Then
                 'Neuanlage, Änderung
-                If telleRioVariante = telleRioEnumVariante.neu OrElse _
-                    telleRioVariante = telleRioEnumVariante.Edit Then
+                If iBSVariante = iBSEnumVariante.neu OrElse _
+                    iBSVariante = iBSEnumVariante.Edit Then
                     ' Validation failures return before any transaction is opened.
                     If Pruefungen() = False Then Return
 
                     ' Save and change log share one transaction. On failure it is rolled back and
                     ' the form stays at level 2 with the input intact.
                     transPGM = cnnPGM.BeginTransaction()
-                    If SchreibeGLZB(telleRioInt(uneZB.Value)) = False Then
+                    If SchreibeGLZB(iBSInt(uneZB.Value)) = False Then
                         transPGM.Rollback()
                         uneZB.Focus()
                         Return
@@ -1050,18 +1050,18 @@ Public Class FIZAHLUNGSBED
                     transPGM.Commit()
 
                     If bolError Then
-                        If telleRioVariante = telleRioEnumVariante.neu Then
+                        If iBSVariante = iBSEnumVariante.neu Then
                             'DataRow anlegen
                             dr = dtHIZB.NewRow
-                            dr("ZB") = telleRioInt(drGLZB("ZB"))
+                            dr("ZB") = iBSInt(drGLZB("ZB"))
 
                             dtHIZB.Rows.Add(dr)
                             'Sortierung
                             ugAnzeige.DisplayLayout.Bands(0).SortedColumns.RefreshSort(False)
-                        ElseIf telleRioVariante = telleRioEnumVariante.Edit Then
+                        ElseIf iBSVariante = iBSEnumVariante.Edit Then
                             'DataRow suchen
                             For r As Integer = 0 To dtHIZB.Rows.Count - 1 Step 1
-                                If telleRioInt(dtHIZB.Rows(r).Item("ZB")) = telleRioInt(uneZB.Value) Then
+                                If iBSInt(dtHIZB.Rows(r).Item("ZB")) = iBSInt(uneZB.Value) Then
                                     dr = dtHIZB.Rows(r)
                                     Exit For
                                 End If
@@ -1087,29 +1087,29 @@ Public Class FIZAHLUNGSBED
                 ' Reselects the saved record by ZB. AfterRowActivate ignores this activation
                 ' because the level is still 2.
                 For r As Integer = 0 To ugAnzeige.Rows.Count - 1 Step 1
-                    If telleRioInt(ugAnzeige.Rows(r).Cells("ZB").Value) = telleRioInt(uneZB.Value) Then
+                    If iBSInt(ugAnzeige.Rows(r).Cells("ZB").Value) = iBSInt(uneZB.Value) Then
                         ugAnzeige.Rows(r).Activated = True
                         ugAnzeige.ActiveRow.Selected = True
                         Exit For
                     End If
                 Next
 
-                If telleRioVariante = telleRioEnumVariante.Edit OrElse _
-                    telleRioVariante = telleRioEnumVariante.neu Then
+                If iBSVariante = iBSEnumVariante.Edit OrElse _
+                    iBSVariante = iBSEnumVariante.neu Then
                     ' Rereads the saved row so drGLZB and the fields hold the stored values, e.g.
                     ' 0 written for an empty percentage.
-                    LeseGLZB(telleRioInt(uneZB.Value))
+                    LeseGLZB(iBSInt(uneZB.Value))
                 End If
-                telleRioEbene = 1
+                iBSEbene = 1
                 Ebene()
                 uneZB.Focus()
 
-            ElseIf telleRioEbene = 99 Then
+            ElseIf iBSEbene = 99 Then
                 ' The search loads the list, restores field colours and sets level 1. Activating
                 ' the first row then loads that record through AfterRowActivate.
                 LadeHIZB()
                 Init_Suchen("ABBRUCH")
-                telleRioEbene = 1
+                iBSEbene = 1
                 Ebene()
 
                 If ugAnzeige.Rows.Count > 0 Then
@@ -1167,7 +1167,7 @@ Public Class FIZAHLUNGSBED
 #Region "Suche"
     Private Sub tsmiMaskeSuchen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiMaskeSuchen.Click
         Try
-            telleRioEbene = 99
+            iBSEbene = 99
             uneZB.Value = Nothing
 
             Init_Suchen("SUCHEN")
@@ -1212,7 +1212,7 @@ Public Class FIZAHLUNGSBED
         Dim Active As Integer = 0
         If ugAnzeige.ActiveRow IsNot Nothing Then Active = ugAnzeige.ActiveRow.Index
 
-        If telleRioInt(uneZB.Value) > 0 Then
+        If iBSInt(uneZB.Value) > 0 Then
             If MessageBox.Show("Soll der angezeigte Satz wirklich gelöscht werden ?", Me.Text, _
                 MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) _
                 = Windows.Forms.DialogResult.Yes Then
@@ -1226,13 +1226,13 @@ Public Class FIZAHLUNGSBED
                 Try
                     ' The change log is written before Update for the same reason as in
                     ' SchreibeGLZB.
-                    SchreibeGLTABCHANGE(telleRioProgVAR.Firma, telleRioProgVAR.Benutzer, Me.Name, "GLZB", dtGLZB, transPGM)
+                    SchreibeGLTABCHANGE(GLDLLVar.Firma, GLDLLVar.Benutzer, Me.Name, "GLZB", dtGLZB, transPGM)
                     daGLZB.Update(dtGLZB)
                     'Bereinigen
                     transPGM.Commit()
 
                     For r As Integer = 0 To dtHIZB.Rows.Count - 1 Step 1
-                        If telleRioInt(dtHIZB.Rows(r)("ZB")) = telleRioInt(uneZB.Value) Then
+                        If iBSInt(dtHIZB.Rows(r)("ZB")) = iBSInt(uneZB.Value) Then
                             ' A deleted row leaves the grid's view, so the grid row count drops by
                             ' one.
                             dtHIZB.Rows(r).Delete()
@@ -1249,7 +1249,7 @@ Public Class FIZAHLUNGSBED
 
             End If
             ' Level 1 is set before reselecting, so the activation below loads the record.
-            telleRioEbene = 1
+            iBSEbene = 1
             Ebene()
 
             ' Reselects a neighbour. With 5 rows, deleting index 4 leaves 4 rows and activates

@@ -12,13 +12,13 @@ Public Module FibuModule
     Public Function telleRioIstGutschrift(ByRef _drFIBUCH As DataRow, ByRef _dtGLBELA As DataTable) As Boolean
 
         Try
-            Dim ldeBetrag As Decimal = telleRioDec(_drFIBUCH("BETRAG_EU"))
+            Dim ldeBetrag As Decimal = iBSDec(_drFIBUCH("BETRAG_EU"))
             ' Credit-side (H) amounts are negated. For example, BETRAG_EU 100 with KZ_S_H "H"
             ' becomes -100.
-            If telleRioStr(_drFIBUCH("KZ_S_H")).Trim = "H" Then ldeBetrag = ldeBetrag * -1
+            If iBSStr(_drFIBUCH("KZ_S_H")).Trim = "H" Then ldeBetrag = ldeBetrag * -1
             Dim lsKennzeichnung As String
 
-            Select Case telleRioStr(_drFIBUCH("SA")).Trim
+            Select Case iBSStr(_drFIBUCH("SA")).Trim
                 Case "D"
                     ' For a debtor, a credit-side amount means a credit note, so 100 on "H"
                     ' returns True.

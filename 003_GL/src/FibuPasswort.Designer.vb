@@ -26,12 +26,12 @@ Partial Class FibuPasswort
         Dim QuelleStatusPanel2 As Infragistics.Win.UltraWinStatusBar.UltraStatusPanel = New Infragistics.Win.UltraWinStatusBar.UltraStatusPanel
         Dim Appearance1 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FibuPasswort))
-        Me.btnAbbruch = New CYLARIA.ENTW.telleRio.iBSuButton
-        Me.btnOK = New CYLARIA.ENTW.telleRio.iBSuButton
+        Me.btnAbbruch = New CYLARIA.ENTW.iBS.iBSuButton
+        Me.btnOK = New CYLARIA.ENTW.iBS.iBSuButton
         Me.fbd = New System.Windows.Forms.FolderBrowserDialog
-        Me.uteLevel = New CYLARIA.ENTW.telleRio.iBSuTextEditor
-        Me.utePasswort = New CYLARIA.ENTW.telleRio.iBSuTextEditor
-        Me.ugrpPasswort = New CYLARIA.ENTW.telleRio.iBSuGroupBox
+        Me.uteLevel = New CYLARIA.ENTW.iBS.iBSuTextEditor
+        Me.utePasswort = New CYLARIA.ENTW.iBS.iBSuTextEditor
+        Me.ugrpPasswort = New CYLARIA.ENTW.iBS.iBSuGroupBox
         Me.usbPGM = New Infragistics.Win.UltraWinStatusBar.UltraStatusBar
         CType(Me.uteLevel, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.utePasswort, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -43,9 +43,9 @@ Partial Class FibuPasswort
         'btnAbbruch
         '
         Me.btnAbbruch.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.btnAbbruch.telleRioHilfe_Einsprung = Nothing
-        Me.btnAbbruch.telleRioMerkmal01 = Nothing
-        Me.btnAbbruch.telleRioMerkmal02 = Nothing
+        Me.btnAbbruch.iBSHilfe_Einsprung = Nothing
+        Me.btnAbbruch.iBSMerkmal01 = Nothing
+        Me.btnAbbruch.iBSMerkmal02 = Nothing
         Me.btnAbbruch.Location = New System.Drawing.Point(6, 68)
         Me.btnAbbruch.Name = "btnAbbruch"
         Me.btnAbbruch.Size = New System.Drawing.Size(74, 23)
@@ -55,9 +55,9 @@ Partial Class FibuPasswort
         'btnOK
         '
         Me.btnOK.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnOK.telleRioHilfe_Einsprung = Nothing
-        Me.btnOK.telleRioMerkmal01 = Nothing
-        Me.btnOK.telleRioMerkmal02 = Nothing
+        Me.btnOK.iBSHilfe_Einsprung = Nothing
+        Me.btnOK.iBSMerkmal01 = Nothing
+        Me.btnOK.iBSMerkmal02 = Nothing
         Me.btnOK.Location = New System.Drawing.Point(207, 68)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(76, 23)
@@ -68,11 +68,11 @@ Partial Class FibuPasswort
         '
         Me.uteLevel.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.uteLevel.telleRioAutoSelect = False
+        Me.uteLevel.iBSAutoSelect = False
         Me.uteLevel.iBSFNr = 0
-        Me.uteLevel.telleRioMerkmal01 = Nothing
-        Me.uteLevel.telleRioMerkmal02 = Nothing
-        Me.uteLevel.telleRioPruefStatus = Nothing
+        Me.uteLevel.iBSMerkmal01 = Nothing
+        Me.uteLevel.iBSMerkmal02 = Nothing
+        Me.uteLevel.iBSPruefStatus = Nothing
         Me.uteLevel.iBSSMOD_ok = False
         Me.uteLevel.Location = New System.Drawing.Point(6, 9)
         Me.uteLevel.Name = "uteLevel"
@@ -86,11 +86,11 @@ Partial Class FibuPasswort
         '
         Me.utePasswort.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.utePasswort.telleRioAutoSelect = True
+        Me.utePasswort.iBSAutoSelect = True
         Me.utePasswort.iBSFNr = 0
-        Me.utePasswort.telleRioMerkmal01 = Nothing
-        Me.utePasswort.telleRioMerkmal02 = Nothing
-        Me.utePasswort.telleRioPruefStatus = Nothing
+        Me.utePasswort.iBSMerkmal01 = Nothing
+        Me.utePasswort.iBSMerkmal02 = Nothing
+        Me.utePasswort.iBSPruefStatus = Nothing
         Me.utePasswort.iBSSMOD_ok = False
         Me.utePasswort.Location = New System.Drawing.Point(6, 36)
         Me.utePasswort.Name = "utePasswort"
@@ -108,9 +108,9 @@ Partial Class FibuPasswort
         Me.ugrpPasswort.Controls.Add(Me.utePasswort)
         Me.ugrpPasswort.Controls.Add(Me.btnOK)
         Me.ugrpPasswort.Controls.Add(Me.btnAbbruch)
-        Me.ugrpPasswort.telleRioHilfe_Einsprung = Nothing
-        Me.ugrpPasswort.telleRioMerkmal01 = Nothing
-        Me.ugrpPasswort.telleRioMerkmal02 = Nothing
+        Me.ugrpPasswort.iBSHilfe_Einsprung = Nothing
+        Me.ugrpPasswort.iBSMerkmal01 = Nothing
+        Me.ugrpPasswort.iBSMerkmal02 = Nothing
         Me.ugrpPasswort.Location = New System.Drawing.Point(0, 3)
         Me.ugrpPasswort.Name = "ugrpPasswort"
         Me.ugrpPasswort.Size = New System.Drawing.Size(292, 102)
@@ -156,11 +156,11 @@ Partial Class FibuPasswort
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents btnAbbruch As CYLARIA.ENTW.telleRio.iBSuButton
-    Friend WithEvents btnOK As CYLARIA.ENTW.telleRio.iBSuButton
+    Friend WithEvents btnAbbruch As CYLARIA.ENTW.iBS.iBSuButton
+    Friend WithEvents btnOK As CYLARIA.ENTW.iBS.iBSuButton
     Friend WithEvents fbd As System.Windows.Forms.FolderBrowserDialog
-    Friend WithEvents utePasswort As CYLARIA.ENTW.telleRio.iBSuTextEditor
-    Friend WithEvents ugrpPasswort As CYLARIA.ENTW.telleRio.iBSuGroupBox
+    Friend WithEvents utePasswort As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents ugrpPasswort As CYLARIA.ENTW.iBS.iBSuGroupBox
     Friend WithEvents usbPGM As Infragistics.Win.UltraWinStatusBar.UltraStatusBar
-    Public WithEvents uteLevel As CYLARIA.ENTW.telleRio.iBSuTextEditor
+    Public WithEvents uteLevel As CYLARIA.ENTW.iBS.iBSuTextEditor
 End Class

@@ -14,13 +14,13 @@ Public Class FibuPasswort
     Public u_PW As String = ""
 
     Private PruefPasswort As String = ""
-    Private PW_LevelBENUTZER As String = telleRioVariable.GLDLLVar.Benutzer
+    Private PW_LevelBENUTZER As String = iBSVariable.GLDLLVar.Benutzer
     Private PW_Level1 As String = "berg"
     Private PW_Level2 As String = "was"
     Private PW_Level3 As String = "web"
     Private PW_Level4 As String = "bew"
     Private PW_LevelIntern As String = (-99).ToString
-    Private CLS_TELLERIOCrypt As New telleRioCrypt
+    Private CLS_TELLERIOCrypt As New iBSCrypt
 
     Private Function ErzeugePW(ByVal ue_PWLEVEL As String, ByVal ue_DefaultPW As String) As String
 
@@ -28,9 +28,9 @@ Public Class FibuPasswort
 
             Dim pwREC As DataRow = DBZugriff.GetGLPARAM_1ROW(0, "PW", ue_PWLEVEL)
 
-            If pwREC Is Nothing OrElse telleRioStr(pwREC("DATEN")).Trim = "" Then Return ue_DefaultPW
+            If pwREC Is Nothing OrElse iBSStr(pwREC("DATEN")).Trim = "" Then Return ue_DefaultPW
 
-            CLS_TELLERIOCrypt.Entschluesseln(True, telleRioStr(pwREC("DATEN")), "PW")
+            CLS_TELLERIOCrypt.Entschluesseln(True, iBSStr(pwREC("DATEN")), "PW")
 
             Return CLS_TELLERIOCrypt.DecryptedString
 
@@ -100,7 +100,7 @@ Public Class FibuPasswort
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
             If u_Level = enumLevel.LevelIntern _
-                AndAlso telleRioStr(utePasswort.Value) = Now.Minute.ToString & Now.Hour.ToString Then
+                AndAlso iBSStr(utePasswort.Value) = Now.Minute.ToString & Now.Hour.ToString Then
 
                 VerwalteADLOGBUCH.SchreibeADLOGBUCH("FibuPasswort", "LevelIntern", "Korrekte Eingabe", "")
 
@@ -124,7 +124,7 @@ Public Class FibuPasswort
                     utePasswort.SelectAll()
                     Exit Sub
                 End If
-            ElseIf telleRioStr(utePasswort.Value) = PruefPasswort Then
+            ElseIf iBSStr(utePasswort.Value) = PruefPasswort Then
                 Dim levelangabe As String = ""
                 Select Case u_Level
                     Case enumLevel.KeineAngabe : levelangabe = "KeineAngabe"

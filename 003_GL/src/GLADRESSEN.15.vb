@@ -3,7 +3,7 @@ Imports System.Drawing
 Imports System.Data
 
 Partial Public Class GLADRESSEN
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private Sub ugBANKVERB_BeforeExitEditMode(sender As Object, e As Infragistics.Win.UltraWinGrid.BeforeExitEditModeEventArgs) Handles ugBANKVERB.BeforeExitEditMode
         Dim frmSuchen As GLBLZSuchen = Nothing
@@ -41,22 +41,22 @@ Partial Public Class GLADRESSEN
             ElseIf ugBANKVERB.ActiveCell.Column.Key.ToUpper = "BIC" Then
                 ' The bank name is looked up only while BEZ is empty, so a name the user has typed
                 ' is never overwritten from the BIC.
-                If Not telleRioStr(ugBANKVERB.ActiveCell.Text).Trim = "" AndAlso telleRioStr(ugBANKVERB.ActiveRow.Cells("BEZ").Value).Trim = "" Then
-                    BLZItem = New sevSoft.DTA.BlzItem(telleRioStr(ugBANKVERB.ActiveCell.Text.ToString))
+                If Not iBSStr(ugBANKVERB.ActiveCell.Text).Trim = "" AndAlso iBSStr(ugBANKVERB.ActiveRow.Cells("BEZ").Value).Trim = "" Then
+                    BLZItem = New sevSoft.DTA.BlzItem(iBSStr(ugBANKVERB.ActiveCell.Text.ToString))
                     If BLZItem.IsValid Then
                         ' BEZ allows at most 50 characters (see InitializeLayout), so the bank
                         ' name is cut to that length.
                         ugBANKVERB.ActiveRow.Cells("BEZ").Value = Mid(BLZItem.Institut, 1, 50)
-                        telleRioEbene = 2
+                        iBSEbene = 2
                         Ebene()
                     Else
                         MessageBox.Show("BIC nicht gefunden (" & BLZItem.ErrCode.ToString & ")", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
                 End If
             ElseIf ugBANKVERB.ActiveCell.Column.Key.ToUpper = "IBAN" Then
-                If Not telleRioStr(ugBANKVERB.ActiveCell.Text).Trim = "" AndAlso telleRioStr(ugBANKVERB.ActiveRow.Cells("BEZ").Value).Trim = "" Then
-                    Dim stIBAN As String = telleRioStr(ugBANKVERB.ActiveRow.Cells("IBAN").Text).Trim.ToUpper
-                    Dim stBIC As String = telleRioStr(ugBANKVERB.ActiveRow.Cells("BIC").Value).Trim.ToUpper
+                If Not iBSStr(ugBANKVERB.ActiveCell.Text).Trim = "" AndAlso iBSStr(ugBANKVERB.ActiveRow.Cells("BEZ").Value).Trim = "" Then
+                    Dim stIBAN As String = iBSStr(ugBANKVERB.ActiveRow.Cells("IBAN").Text).Trim.ToUpper
+                    Dim stBIC As String = iBSStr(ugBANKVERB.ActiveRow.Cells("BIC").Value).Trim.ToUpper
                     ' A German IBAN has exactly 22 characters: DE, two check digits, the 8-digit
                     ' BLZ and a 10-digit account number. Any other IBAN is left unchecked and BEZ
                     ' and BIC stay unchanged.
@@ -75,10 +75,10 @@ Partial Public Class GLADRESSEN
                         ugBANKVERB.ActiveRow.Cells("BEZ").Value = Mid(BLZItem.Institut, 1, 50)
                         ' A BIC already in the row is kept even when it differs from the derived
                         ' one. Only an empty BIC cell is filled.
-                        If telleRioStr(ugBANKVERB.ActiveRow.Cells("BIC").Value).Trim = "" AndAlso telleRioStr(stBIC) <> "" Then
+                        If iBSStr(ugBANKVERB.ActiveRow.Cells("BIC").Value).Trim = "" AndAlso iBSStr(stBIC) <> "" Then
                             ugBANKVERB.ActiveRow.Cells("BIC").Value = stBIC
                         End If
-                        telleRioEbene = 2
+                        iBSEbene = 2
                         Ebene()
                     End If
 
@@ -128,12 +128,12 @@ Partial Public Class GLADRESSEN
             If KeineEvents = True OrElse dtGLADRES.Rows.Count = 0 Then Exit Sub
             If NurAnzeigen = True Then Exit Sub
             'Ebene setzen
-            If telleRioEbene < 2 Then
+            If iBSEbene < 2 Then
                 'Ebene auf 2 vorsetzen
                 If CLng(uneIDENT.Value) > 0 Then
                     ' The level is raised only for an address that already has an IDENT greater
                     ' than 0.
-                    telleRioEbene = 2
+                    iBSEbene = 2
                     Ebene()
                 End If
             End If
@@ -168,25 +168,25 @@ Partial Public Class GLADRESSEN
                 End If
             ElseIf e.Cell.Column.Key.ToUpper = "X2BICIBAN" Then
                 'IBAN berechnen
-                If telleRioLng(e.Cell.Row.Cells("BLZ").Value) < 10000000 Then
+                If iBSLng(e.Cell.Row.Cells("BLZ").Value) < 10000000 Then
                     ' Any value below 10000000 has fewer than 8 digits. For example, 1234567 is
                     ' rejected and 12345678 passes.
                     MessageBox.Show("Bankleitzahl zu kurz (8 Stellen)", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
-                BLZItem = New sevSoft.DTA.BlzItem(telleRioStr(e.Cell.Row.Cells("BLZ").Value))
+                BLZItem = New sevSoft.DTA.BlzItem(iBSStr(e.Cell.Row.Cells("BLZ").Value))
                 If BLZItem.IsValid Then
                     ' Unlike the lookup on leaving the BIC cell, this always overwrites the BIC
                     ' with the one from the bank table.
                     e.Cell.Row.Cells("BIC").Value = BLZItem.BIC 'nur BIC aus BankenTabelle
-                    telleRioEbene = 2
+                    iBSEbene = 2
                     Ebene()
                     ' Only the digits of the account number are kept. For example, "123-456 78"
                     ' becomes "12345678" before the IBAN is computed.
                     stKonto = ""
-                    For index = 1 To telleRioStr(e.Cell.Row.Cells("KONTO").Value).Length
-                        If Mid(telleRioStr(e.Cell.Row.Cells("KONTO").Value), index, 1) >= "0" AndAlso Mid(telleRioStr(e.Cell.Row.Cells("KONTO").Value), index, 1) <= "9" Then
-                            stKonto = stKonto & Mid(telleRioStr(e.Cell.Row.Cells("KONTO").Value), index, 1)
+                    For index = 1 To iBSStr(e.Cell.Row.Cells("KONTO").Value).Length
+                        If Mid(iBSStr(e.Cell.Row.Cells("KONTO").Value), index, 1) >= "0" AndAlso Mid(iBSStr(e.Cell.Row.Cells("KONTO").Value), index, 1) <= "9" Then
+                            stKonto = stKonto & Mid(iBSStr(e.Cell.Row.Cells("KONTO").Value), index, 1)
                         End If
                     Next
                     If BLZItem.CalcIBAN(stKonto) Then
@@ -395,7 +395,7 @@ Partial Public Class GLADRESSEN
         e.Layout.Bands(0).Columns("IBAN").Header.VisiblePosition = intColPos : intColPos += 1
 
         'Translation
-        telleRioTranslate.telleRioTranslateGrid(Me.ugBANKVERB)
+        iBSTranslate.iBSTranslateGrid(Me.ugBANKVERB)
 
     End Sub
 

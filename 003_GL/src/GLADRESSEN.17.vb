@@ -1,7 +1,7 @@
 Imports Infragistics
 
 Partial Public Class GLADRESSEN
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 
 #Region " PAN_BANK "
@@ -28,8 +28,8 @@ Partial Public Class GLADRESSEN
                 Case "CHECK"
                     ' Only outer whitespace is trimmed. An IBAN typed with grouping spaces fails
                     ' the 22-character check.
-                    strIBAN = telleRioStr(Me.ugBANKVERB.ActiveRow.Cells("IBAN").Text).Trim.ToUpper
-                    strBIC = telleRioStr(Me.ugBANKVERB.ActiveRow.Cells("BIC").Value).Trim.ToUpper
+                    strIBAN = iBSStr(Me.ugBANKVERB.ActiveRow.Cells("IBAN").Text).Trim.ToUpper
+                    strBIC = iBSStr(Me.ugBANKVERB.ActiveRow.Cells("BIC").Value).Trim.ToUpper
 
                     ' A German IBAN has exactly 22 characters: DE, two check digits, the 8-digit
                     ' bank code and the 10-digit account.
@@ -71,7 +71,7 @@ Partial Public Class GLADRESSEN
                             Me.ugBANKVERB.ActiveRow.Cells("BIC").Value = strBIC
 
                             ' This only runs after the four bank cells have been written.
-                            telleRioEbene = 2
+                            iBSEbene = 2
                             Ebene()
                         End If
                     Else
@@ -98,7 +98,7 @@ Partial Public Class GLADRESSEN
             ' filtered-out rows are skipped.
             For Each row As Infragistics.Win.UltraWinGrid.UltraGridRow In DirectCast(ugAnzeige.Rows, Infragistics.Win.UltraWinGrid.RowsCollection)
                 If row.IsDataRow = True AndAlso row.IsFilteredOut = False Then
-                    dt.Rows.Add(telleRioLng(row.Cells("IDENT").Value), telleRioStr(row.Cells("NAME1").Value))
+                    dt.Rows.Add(iBSLng(row.Cells("IDENT").Value), iBSStr(row.Cells("NAME1").Value))
                 End If
             Next
 
@@ -148,7 +148,7 @@ Partial Public Class GLADRESSEN
     Private Sub cmnSuchfeld_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmnFUS.Opening
         Try
             ' Kundenspezifisch: Adresse ändern, auch wenn Personenkontenbezeichnung befüllt ist
-            If Not (telleRioVariable.GLDLLVar.KundenKuerzel = "TELVOMEX+DALMEVIA" AndAlso Me.telleRioVariante <> telleRioEnumVariante.Neu) OrElse Me.telleRioEbene = 99 Then '99=Hauptadress-Hintergrundmaske beim Einfügen
+            If Not (iBSVariable.GLDLLVar.KundenKuerzel = "TELVOMEX+DALMEVIA" AndAlso Me.iBSVariante <> iBSEnumVariante.Neu) OrElse Me.iBSEbene = 99 Then '99=Hauptadress-Hintergrundmaske beim Einfügen
                 e.Cancel = True
                 Exit Sub
             End If
@@ -156,7 +156,7 @@ Partial Public Class GLADRESSEN
             ' Hidden on every opening, so the item only shows while NAME1 is still read-only. A
             ' new record is already editable.
             Me.tsmiFUSaendern.Visible = False
-            If telleRioVariable.GLDLLVar.KundenKuerzel = "TELVOMEX+DALMEVIA" AndAlso Me.uteNAME1.ReadOnly = True Then
+            If iBSVariable.GLDLLVar.KundenKuerzel = "TELVOMEX+DALMEVIA" AndAlso Me.uteNAME1.ReadOnly = True Then
                 ' Bei Neuanlage ReadOnly = False
                 Me.tsmiFUSaendern.Visible = True
             End If
@@ -175,10 +175,10 @@ Partial Public Class GLADRESSEN
             ' unlock without asking.
             cmd.CommandText = "SELECT COUNT(*) FROM FIPERS WHERE IDENT_ADRESSE = ?"
             cmd.CommandType = CommandType.Text
-            cmd.Parameters.Add("IDENT_ADRESSE", Odbc.OdbcType.Numeric).Value = telleRioLng(Me.uneIDENT.Value)
+            cmd.Parameters.Add("IDENT_ADRESSE", Odbc.OdbcType.Numeric).Value = iBSLng(Me.uneIDENT.Value)
             ' OrElse short-circuits, so the confirmation only appears when personal accounts use
             ' this address. Its default button is No, so pressing Enter keeps the fields locked.
-            If telleRioInt(cmd.ExecuteScalar) = 0 OrElse _
+            If iBSInt(cmd.ExecuteScalar) = 0 OrElse _
                 MessageBox.Show("Achtung: Durch die Änderung der Adresse wird auch die Personenkontenbezeichnung geändert. Wollen Sie das?", Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
 
                 Me.uteNAME1.ReadOnly = False ' Ja: Name 1
@@ -280,7 +280,7 @@ Partial Public Class GLADRESSEN
             .Bands(0).Columns("BEZ").Header.VisiblePosition = intVP : intVP += 1
             .Bands(0).Columns("WERT").Header.VisiblePosition = intVP : intVP += 1
 
-            telleRioTranslate.telleRioTranslateGrid(ugBranche)
+            iBSTranslate.iBSTranslateGrid(ugBranche)
         End With
     End Sub
 
@@ -290,9 +290,9 @@ Partial Public Class GLADRESSEN
             ' nothing.
             Select Case Me.ugAnzeige.ActiveRow.Band.Index()
                 Case 0
-                    Clipboard.SetText(telleRioStr(Me.ugAnzeige.ActiveRow.Cells("E_MAIL1").Value).TrimEnd())
+                    Clipboard.SetText(iBSStr(Me.ugAnzeige.ActiveRow.Cells("E_MAIL1").Value).TrimEnd())
                 Case 1
-                    Clipboard.SetText(telleRioStr(Me.ugAnzeige.ActiveRow.Cells("EMAIL1").Value).TrimEnd())
+                    Clipboard.SetText(iBSStr(Me.ugAnzeige.ActiveRow.Cells("EMAIL1").Value).TrimEnd())
             End Select
         Catch ex As Exception
             Call New Fehlermeldung(New StackTrace, ex)
@@ -303,9 +303,9 @@ Partial Public Class GLADRESSEN
         Try
             Select Case Me.ugAnzeige.ActiveRow.Band.Index()
                 Case 0
-                    Clipboard.SetText(telleRioStr(Me.ugAnzeige.ActiveRow.Cells("INTERN_EMAIL").Value).TrimEnd())
+                    Clipboard.SetText(iBSStr(Me.ugAnzeige.ActiveRow.Cells("INTERN_EMAIL").Value).TrimEnd())
                 Case 1
-                    Clipboard.SetText(telleRioStr(Me.ugAnzeige.ActiveRow.Cells("EMAIL2").Value).TrimEnd())
+                    Clipboard.SetText(iBSStr(Me.ugAnzeige.ActiveRow.Cells("EMAIL2").Value).TrimEnd())
             End Select
         Catch ex As Exception
             Call New Fehlermeldung(New StackTrace, ex)

@@ -7,7 +7,7 @@ Imports System.Web
 
 
 Partial Public Class GLADRESSEN
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Wird vom Windows Form-Designer benötigt.
 

@@ -2,7 +2,7 @@ Imports System.Data.Odbc
 Imports System.IO
 
 Partial Public Class GLADRESSEN
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Taste/Funktionstaste definieren
@@ -12,13 +12,13 @@ Partial Public Class GLADRESSEN
         ' Ctrl+F only starts a search in browse mode (1). In any other mode the key goes to the
         ' base handler.
         If keyData = (Keys.Control Or Keys.F) Then
-            If telleRioEbene = 1 Then
+            If iBSEbene = 1 Then
                 tsbSuchen.PerformClick()
                 Return True
             End If
         ElseIf keyData = Keys.F1 Then
             Dim iBD As New telleRioGlobal
-            iBD.HilfeAufrufen(telleRioVariable.GLDLLVar.Verfahren_HOME, Me.Name)
+            iBD.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F2 Then
             ' There is no Return here, so F2 is also passed to the base handler after TasteF2.
@@ -27,13 +27,13 @@ Partial Public Class GLADRESSEN
             btnEnde.PerformClick()
             Return True
         ElseIf keyData = Keys.F8 Then
-            If telleRioEbene = 2 Then
+            If iBSEbene = 2 Then
                 ' Moving focus first makes the control being edited get its leave and validation
                 ' events before the save runs. In search mode (99) the button is clicked directly.
                 btnSpeichern.Focus()
                 btnSpeichern.PerformClick()
                 Return True
-            ElseIf telleRioEbene = 99 Then
+            ElseIf iBSEbene = 99 Then
                 btnSpeichern.PerformClick()
                 Return True
             End If
@@ -70,7 +70,7 @@ Partial Public Class GLADRESSEN
         Try
             Dim ls_Datenbank As String
 
-            ls_Datenbank = telleRioVariable.GLDLLVar.DBIBS_DBTYP
+            ls_Datenbank = iBSVariable.GLDLLVar.DBIBS_DBTYP
 
             ' Only "MSS" uses VARCHAR. Every other database type gets VARCHAR2.
             Select Case ls_Datenbank
@@ -114,9 +114,9 @@ Partial Public Class GLADRESSEN
     ''' </summary>
     Private Sub Ebene()
         Try
-            If telleRioEbene = 1 Then
+            If iBSEbene = 1 Then
                 'Anzeige
-                telleRioVariante = telleRioEnumVariante.telleRioUnbestimmt
+                iBSVariante = iBSEnumVariante.telleRioUnbestimmt
                 With ugAnzeige
                     .Enabled = True
                 End With
@@ -149,7 +149,7 @@ Partial Public Class GLADRESSEN
                 ' For this customer code, the name and address fields are locked while browsing.
                 ' They are unlocked only for insert and search. When changing an existing record
                 ' they stay locked, as browse left them.
-                If telleRioVariable.GLDLLVar.KundenKuerzel = "TELVOMEX+DALMEVIA" Then
+                If iBSVariable.GLDLLVar.KundenKuerzel = "TELVOMEX+DALMEVIA" Then
                     uteNAME1.ReadOnly = True
                     uteNAME2.ReadOnly = True
                     uteNAME3.ReadOnly = True
@@ -160,11 +160,11 @@ Partial Public Class GLADRESSEN
                     utePLZ_STR.ReadOnly = True
                     uteORT.ReadOnly = True
                 End If
-            ElseIf telleRioEbene = 2 Then
+            ElseIf iBSEbene = 2 Then
                 ' An insert that has already been chosen is kept. Only an undetermined variant
                 ' becomes a change.
-                If telleRioVariante = telleRioEnumVariante.telleRioUnbestimmt Then
-                    telleRioVariante = telleRioEnumVariante.telleRioAendern
+                If iBSVariante = iBSEnumVariante.telleRioUnbestimmt Then
+                    iBSVariante = iBSEnumVariante.telleRioAendern
                 End If
                 btnNeu.Enabled = False
                 tsbNeu.Enabled = False
@@ -180,11 +180,11 @@ Partial Public Class GLADRESSEN
                 btnEnde.Text = "Abbruch"
                 btnSpeichern.Text = "OK"
 
-                If telleRioVariante = telleRioEnumVariante.telleRioEinfuegen Then
+                If iBSVariante = iBSEnumVariante.telleRioEinfuegen Then
                     tsbLoeschen.Enabled = False
                     tsmiMaskeLoeschen.Enabled = False
 
-                    If telleRioVariable.GLDLLVar.KundenKuerzel = "TELVOMEX+DALMEVIA" Then
+                    If iBSVariable.GLDLLVar.KundenKuerzel = "TELVOMEX+DALMEVIA" Then
                         uteNAME1.ReadOnly = False
                         uteNAME2.ReadOnly = False
                         uteNAME3.ReadOnly = False
@@ -211,10 +211,10 @@ Partial Public Class GLADRESSEN
                 utcPGM.Tabs("POST").Enabled = True
                 utcPGM.Tabs("GRUPPEN").Enabled = True
 
-            ElseIf telleRioEbene = 99 Then
+            ElseIf iBSEbene = 99 Then
                 'Suchen
 
-                telleRioVariante = telleRioEnumVariante.telleRioSuchen
+                iBSVariante = iBSEnumVariante.telleRioSuchen
 
                 ugAnzeige.Enabled = False
 
@@ -257,7 +257,7 @@ Partial Public Class GLADRESSEN
                     utcPGM.ActiveTab.Selected = True
                 End If
 
-                If telleRioVariable.GLDLLVar.KundenKuerzel = "TELVOMEX+DALMEVIA" Then
+                If iBSVariable.GLDLLVar.KundenKuerzel = "TELVOMEX+DALMEVIA" Then
                     uteNAME1.ReadOnly = False
                     uteNAME2.ReadOnly = False
                     uteNAME3.ReadOnly = False
@@ -305,14 +305,14 @@ Partial Public Class GLADRESSEN
 
             Call InitSuchen("ABBRUCH")
 
-            telleRioEbene = 1
+            iBSEbene = 1
             Call Ebene()
 
             For Each ugrrow As Infragistics.Win.UltraWinGrid.UltraGridRow In ugAnzeige.Rows
                 With ugrrow
                     ' Rows whose XANZ_GLADAP count is 0 lose the expansion indicator, so no empty
                     ' child band can be opened.
-                    If GLModule.telleRioInt(ugrrow.Cells("XANZ_GLADAP").Value) = 0 Then
+                    If GLModule.iBSInt(ugrrow.Cells("XANZ_GLADAP").Value) = 0 Then
                         ugrrow.ExpansionIndicator = Infragistics.Win.UltraWinGrid.ShowExpansionIndicator.Never
                     End If
                 End With
@@ -384,29 +384,29 @@ Partial Public Class GLADRESSEN
 
                 Do While odbRD.Read
                     'GLKEY adr2telekom, ADRESSNUMMER adr2telekom, NAME1 adr2telekom, NAME2 adr2telekom, ORT adr2telekom, ANSPRECHPARTNER adr2telekom, TELEFON adr2telekom, FAX adr2telekom, MOBIL adr2telekom, PRIVAT
-                    fmtVisualContacts.WriteLine(telleRioStr(odbRD("HERKUNFT")).Trim() & ";" & _
-                                                telleRioStr(odbRD("GLKEY")).Trim() & ";" & _
-                                                telleRioStr(odbRD("ADRESSNUMMER")).Trim() & ";" & _
-                                                telleRioStr(odbRD("AP_LFDNR")).Trim() & ";" & _
-                                                telleRioStr(odbRD("NAME1")).Trim() & ";" & _
-                                                telleRioStr(odbRD("NAME2")).Trim() & ";" & _
-                                                telleRioStr(odbRD("ORT")).Trim() & ";" & _
-                                                telleRioStr(odbRD("ANSPRECHPARTNER")).Trim() & ";" & _
-                                                telleRioStr(odbRD("TELEFON")).Trim() & ";" & _
-                                                telleRioStr(odbRD("FAX")).Trim() & ";" & _
-                                                telleRioStr(odbRD("MOBIL")).Trim() & ";" & _
-                                                telleRioStr(odbRD("PRIVAT")).Trim() _
+                    fmtVisualContacts.WriteLine(iBSStr(odbRD("HERKUNFT")).Trim() & ";" & _
+                                                iBSStr(odbRD("GLKEY")).Trim() & ";" & _
+                                                iBSStr(odbRD("ADRESSNUMMER")).Trim() & ";" & _
+                                                iBSStr(odbRD("AP_LFDNR")).Trim() & ";" & _
+                                                iBSStr(odbRD("NAME1")).Trim() & ";" & _
+                                                iBSStr(odbRD("NAME2")).Trim() & ";" & _
+                                                iBSStr(odbRD("ORT")).Trim() & ";" & _
+                                                iBSStr(odbRD("ANSPRECHPARTNER")).Trim() & ";" & _
+                                                iBSStr(odbRD("TELEFON")).Trim() & ";" & _
+                                                iBSStr(odbRD("FAX")).Trim() & ";" & _
+                                                iBSStr(odbRD("MOBIL")).Trim() & ";" & _
+                                                iBSStr(odbRD("PRIVAT")).Trim() _
                                                 )
 
-                    Select Case telleRioStr(odbRD("HERKUNFT")).Trim()
+                    Select Case iBSStr(odbRD("HERKUNFT")).Trim()
                         Case "AD"
-                            If telleRioStr(odbRD("TELEFON")).Trim() <> "" Then
+                            If iBSStr(odbRD("TELEFON")).Trim() <> "" Then
                                 ' NetPhone rows are fully quoted in the form
                                 ' "Name";"Number";"";"Anzeigen". An AD row gives at most one
                                 ' entry, and only when TELEFON is not blank.
-                                strName = """" & telleRioStr(odbRD("NAME1")).Trim() & """" & _
+                                strName = """" & iBSStr(odbRD("NAME1")).Trim() & """" & _
                                             ";" & _
-                                            """" & telleRioStr(odbRD("TELEFON")).Trim() & """" & _
+                                            """" & iBSStr(odbRD("TELEFON")).Trim() & """" & _
                                             ";" & _
                                             """" & "" & """" & _
                                             ";" & _
@@ -419,10 +419,10 @@ Partial Public Class GLADRESSEN
                         ' Y(HANDY)";"123";"";"Anzeigen", with no space before the bracket. Rows
                         ' with any other HERKUNFT appear only in VisualContacts.CSV.
                         Case "AP"
-                            If telleRioStr(odbRD("TELEFON")).Trim() <> "" Then
-                                strName = """" & telleRioStr(odbRD("NAME1")).Trim() & " - " & telleRioStr(odbRD("ANSPRECHPARTNER")).Trim() & """" & _
+                            If iBSStr(odbRD("TELEFON")).Trim() <> "" Then
+                                strName = """" & iBSStr(odbRD("NAME1")).Trim() & " - " & iBSStr(odbRD("ANSPRECHPARTNER")).Trim() & """" & _
                                ";" & _
-                                          """" & telleRioStr(odbRD("TELEFON")).Trim() & """" & _
+                                          """" & iBSStr(odbRD("TELEFON")).Trim() & """" & _
                                           ";" & _
                                           """" & "" & """" & _
                                           ";" & _
@@ -430,10 +430,10 @@ Partial Public Class GLADRESSEN
                                 fmtNetPhone.WriteLine(strName)
                             End If
 
-                            If telleRioStr(odbRD("MOBIL")).Trim() <> "" Then
-                                strName = """" & telleRioStr(odbRD("NAME1")).Trim() & " - " & telleRioStr(odbRD("ANSPRECHPARTNER")).Trim() & "(HANDY)" & """" & _
+                            If iBSStr(odbRD("MOBIL")).Trim() <> "" Then
+                                strName = """" & iBSStr(odbRD("NAME1")).Trim() & " - " & iBSStr(odbRD("ANSPRECHPARTNER")).Trim() & "(HANDY)" & """" & _
                                ";" & _
-                                          """" & telleRioStr(odbRD("MOBIL")).Trim() & """" & _
+                                          """" & iBSStr(odbRD("MOBIL")).Trim() & """" & _
                                           ";" & _
                                           """" & "" & """" & _
                                           ";" & _
@@ -441,10 +441,10 @@ Partial Public Class GLADRESSEN
                                 fmtNetPhone.WriteLine(strName)
                             End If
 
-                            If telleRioStr(odbRD("PRIVAT")).Trim() <> "" Then
-                                strName = """" & telleRioStr(odbRD("NAME1")).Trim() & " - " & telleRioStr(odbRD("ANSPRECHPARTNER")).Trim() & "(PRIVAT)" & """" & _
+                            If iBSStr(odbRD("PRIVAT")).Trim() <> "" Then
+                                strName = """" & iBSStr(odbRD("NAME1")).Trim() & " - " & iBSStr(odbRD("ANSPRECHPARTNER")).Trim() & "(PRIVAT)" & """" & _
                                ";" & _
-                                          """" & telleRioStr(odbRD("PRIVAT")).Trim() & """" & _
+                                          """" & iBSStr(odbRD("PRIVAT")).Trim() & """" & _
                                           ";" & _
                                           """" & "" & """" & _
                                           ";" & _

@@ -218,7 +218,7 @@ Partial Public Class GLADRESSEN
                     ' The scan below reads at most these 31 characters.
                     sSDSAdresse = New String(" "c, 31)
                     iSDSHandle = iBSVariable.GLDLLVar.SDSHandle
-                    IBS_SDSGetAdressConnection(iSDSHandle, iBSStr(Me.uneIDENT.Value), sSDSAdresse)
+                    SDSModule.TELLERIO_SDSGetAdressConnection(iSDSHandle, iBSStr(Me.uneIDENT.Value), sSDSAdresse)
 
                     iLaenge = sSDSAdresse.Length
 

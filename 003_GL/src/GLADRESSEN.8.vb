@@ -24,7 +24,7 @@ Partial Public Class GLADRESSEN
 
             If iBSVariante = CYLARIA.ENTW.iBS.iBSForm.iBSEnumVariante.einfuegen Then
 
-                lNewIDENT = iBSAdressen.NextIDENT
+                lNewIDENT = telleRioAdressen.NextIDENT
                 ' A NextIDENT of 0 is treated as failure, and the method stops before any row is
                 ' created.
                 If lNewIDENT = 0 Then

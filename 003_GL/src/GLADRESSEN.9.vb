@@ -355,7 +355,7 @@ ENDE:
 
         End If
 
-        iBSDruck = New iBSDruck(GLDLLVar.cnnStrgDBIBS,
+        iBSDruck = New telleRioDruck(GLDLLVar.cnnStrgDBIBS,
                                 GLDLLVar.PfadDruckDir,
                                 GLDLLVar.Firma,
                                 GLDLLVar.VERFAHREN,
@@ -363,7 +363,7 @@ ENDE:
 
         ' If the print file cannot be created, printing stops before any data is prepared.
         If MitDruVerw Then
-            If Not iBSDruck.DruckDateiNeu(SPNR, iBSDruck.enumDruckTyp.List, Me.Name, "", "") Then
+            If Not iBSDruck.DruckDateiNeu(SPNR, telleRioDruck.enumDruckTyp.List, Me.Name, "", "") Then
                 MessageBox.Show("Druckdatei kann nicht abgestellt werden.",
                      Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub

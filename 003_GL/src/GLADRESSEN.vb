@@ -121,7 +121,7 @@ Partial Public Class GLADRESSEN
 
 #Region " iBSDruck "
 
-    Private iBSDruck As iBSDruck
+    Private iBSDruck As telleRioDruck
 
 #End Region
 

@@ -80,7 +80,7 @@ Public Class GLADRESSENBRIEF
                 Next
             End If
         ElseIf keyData = Windows.Forms.Keys.F1 Then
-            Dim dllGlobal As New iBSGlobal()
+            Dim dllGlobal As New telleRioGlobal()
             dllGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Windows.Forms.Keys.F7 OrElse keyData = Windows.Forms.Keys.Escape Then

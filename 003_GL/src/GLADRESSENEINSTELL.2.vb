@@ -13,7 +13,7 @@ Partial Public Class GLADRESSENEINSTELL
 #Region "Formulareinstellungen"
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.F1 Then
-            Dim iBSgl As New iBSGlobal
+            Dim iBSgl As New telleRioGlobal
             iBSgl.HilfeAufrufen(GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf (keyData = Keys.F7) OrElse (keyData = Keys.Escape) Then

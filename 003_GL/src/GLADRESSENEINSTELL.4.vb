@@ -4,7 +4,7 @@ Imports telleRioWindowsControls2
 Imports Infragistics.Win
 
 Partial Public Class GLADRESSENEINSTELL
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     '* ADRESSPROGRAMM
 
@@ -26,7 +26,7 @@ Partial Public Class GLADRESSENEINSTELL
             Dim rwRow As UltraGridRow
             Do While rwEnum.MoveNext
                 rwRow = rwEnum.Current
-                If telleRioStr(rwRow.Cells("BRIEFANREDE").Value).Trim = "" Then
+                If iBSStr(rwRow.Cells("BRIEFANREDE").Value).Trim = "" Then
                     MessageBox.Show("Bitte geben Sie eine Briefanrede ein.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     rwRow.Activated = True
                     rwRow.Selected = True
@@ -38,7 +38,7 @@ Partial Public Class GLADRESSENEINSTELL
                 Dim drANREDE As DataRow = dtAnrede.Rows(i)
 
                 ' Rows without a salutation text are neither created nor updated.
-                If telleRioStr(drANREDE("ANREDE")).Trim = "" Then Continue For
+                If iBSStr(drANREDE("ANREDE")).Trim = "" Then Continue For
 
                 ' DATAROW holds the parameter row a salutation was loaded from. DBNull means the
                 ' salutation is new and gets its own record, with the salutation text as SO_NR.
@@ -46,7 +46,7 @@ Partial Public Class GLADRESSENEINSTELL
                     drGLPARAM = dtGLPARAM.NewRow
                     drGLPARAM.Item("FIRMA") = 0
                     drGLPARAM.Item("IDENT") = "ANREDE"
-                    drGLPARAM.Item("SO_NR") = telleRioStr(drANREDE("ANREDE"))
+                    drGLPARAM.Item("SO_NR") = iBSStr(drANREDE("ANREDE"))
                     drGLPARAM.Item("U_VERSION") = "!"
                     drGLPARAM.Item("USER_ANL") = GLDLLVar.Benutzer
                     drGLPARAM.Item("DAT_ANL") = datZeitMarke
@@ -58,8 +58,8 @@ Partial Public Class GLADRESSENEINSTELL
                 ' DATEN is rebuilt from empty for each salutation, so only ANREDE and BRIEF remain
                 ' in it.
                 strDATEN = ""
-                PutItemID(strDATEN, "ANREDE", telleRioStr(drANREDE("ANREDE")))
-                PutItemID(strDATEN, "BRIEF", telleRioStr(drANREDE("BRIEFANREDE")))
+                PutItemID(strDATEN, "ANREDE", iBSStr(drANREDE("ANREDE")))
+                PutItemID(strDATEN, "BRIEF", iBSStr(drANREDE("BRIEFANREDE")))
                 drGLPARAM.Item("DATEN") = strDATEN
                 drGLPARAM.Item("DAT_AEND") = datZeitMarke
                 drGLPARAM.Item("USER_AEND") = GLDLLVar.Benutzer
@@ -107,7 +107,7 @@ Partial Public Class GLADRESSENEINSTELL
                 End If
                 ' The key is the number as text, so an empty or non-numeric BRANCHE_NR is stored
                 ' under whatever telleRioInt returns for it.
-                PutItemID(strDATEN, telleRioInt(drBRANCHE("BRANCHE_NR")).ToString, telleRioStr(drBRANCHE("BRANCHE_BEZ")).TrimEnd)
+                PutItemID(strDATEN, iBSInt(drBRANCHE("BRANCHE_NR")).ToString, iBSStr(drBRANCHE("BRANCHE_BEZ")).TrimEnd)
             Next
             drGLPARAM.Item("DATEN") = strDATEN
             drGLPARAM.Item("DAT_AEND") = datZeitMarke
@@ -140,10 +140,10 @@ Partial Public Class GLADRESSENEINSTELL
                 If drLAND.RowState = DataRowState.Deleted Then
                     Continue For
                 End If
-                PutItemID(l_DATEN, telleRioStr(drLAND("LKZ")).TrimEnd, telleRioStr(drLAND("BEZ")).TrimEnd)
-                PutItemID(l_DATENLKZ, telleRioStr(drLAND("LKZ")).TrimEnd, telleRioInt(drLAND("KZ_LAND")).ToString)
-                PutItemID(l_DATENSPR, telleRioStr(drLAND("LKZ")).TrimEnd, telleRioStr(drLAND("SPR")).TrimEnd)
-                PutItemID(l_DATENFW, telleRioStr(drLAND("LKZ")).TrimEnd, telleRioInt(drLAND("FW_CODE")).ToString)
+                PutItemID(l_DATEN, iBSStr(drLAND("LKZ")).TrimEnd, iBSStr(drLAND("BEZ")).TrimEnd)
+                PutItemID(l_DATENLKZ, iBSStr(drLAND("LKZ")).TrimEnd, iBSInt(drLAND("KZ_LAND")).ToString)
+                PutItemID(l_DATENSPR, iBSStr(drLAND("LKZ")).TrimEnd, iBSStr(drLAND("SPR")).TrimEnd)
+                PutItemID(l_DATENFW, iBSStr(drLAND("LKZ")).TrimEnd, iBSInt(drLAND("FW_CODE")).ToString)
             Next
 
             ' SO_NR "#", "#1", "#2" and "#3" pick the record for each list. The rows are only
@@ -176,9 +176,9 @@ Partial Public Class GLADRESSENEINSTELL
             ' drGLPARAM is the loop variable, so after Exit For it still points at the matching
             ' record.
             For Each drGLPARAM In dtGLPARAM.Rows
-                If telleRioInt(drGLPARAM("FIRMA")) = 0 AndAlso
-                   telleRioStr(drGLPARAM("IDENT")).TrimEnd = "LAND" AndAlso
-                   telleRioStr(drGLPARAM("SO_NR")).TrimEnd = ue_SO_NR Then
+                If iBSInt(drGLPARAM("FIRMA")) = 0 AndAlso
+                   iBSStr(drGLPARAM("IDENT")).TrimEnd = "LAND" AndAlso
+                   iBSStr(drGLPARAM("SO_NR")).TrimEnd = ue_SO_NR Then
 
                     l_Vorhanden = True
                     Exit For
@@ -218,8 +218,8 @@ Partial Public Class GLADRESSENEINSTELL
         Try
 
             ' An empty option set is saved as "N".
-            If telleRioStr(uosSO_MC_DUPLIKAT.Value) <> "" Then
-                m_EinstAdressenSonstiges.MC_DUPLIKAT = telleRioStr(uosSO_MC_DUPLIKAT.Value)
+            If iBSStr(uosSO_MC_DUPLIKAT.Value) <> "" Then
+                m_EinstAdressenSonstiges.MC_DUPLIKAT = iBSStr(uosSO_MC_DUPLIKAT.Value)
             Else
                 m_EinstAdressenSonstiges.MC_DUPLIKAT = "N"
             End If
@@ -265,7 +265,7 @@ Partial Public Class GLADRESSENEINSTELL
                 If drSPRACHE.RowState = DataRowState.Deleted Then
                     Continue For
                 End If
-                PutItemID(strDATEN, telleRioStr(drSPRACHE("SPRACHE")).TrimEnd, telleRioStr(drSPRACHE("BEZEICHNUNG")).TrimEnd)
+                PutItemID(strDATEN, iBSStr(drSPRACHE("SPRACHE")).TrimEnd, iBSStr(drSPRACHE("BEZEICHNUNG")).TrimEnd)
             Next
             drGLPARAM.Item("DATEN") = strDATEN
             drGLPARAM.Item("DAT_AEND") = datZeitMarke
@@ -308,7 +308,7 @@ Partial Public Class GLADRESSENEINSTELL
                 If drTaetig.RowState = DataRowState.Deleted Then
                     Continue For
                 End If
-                PutItemID(strDATEN, telleRioInt(drTaetig("TAETIG_NR")).ToString, telleRioStr(drTaetig("TAETIG_BEZ")).TrimEnd)
+                PutItemID(strDATEN, iBSInt(drTaetig("TAETIG_NR")).ToString, iBSStr(drTaetig("TAETIG_BEZ")).TrimEnd)
             Next
             drGLPARAM.Item("DATEN") = strDATEN
             drGLPARAM.Item("DAT_AEND") = datZeitMarke
@@ -351,7 +351,7 @@ Partial Public Class GLADRESSENEINSTELL
                 If drXI.RowState = DataRowState.Deleted Then
                     Continue For
                 End If
-                PutItemID(strDATEN, telleRioInt(drXI("XI_NR")).ToString, telleRioStr(drXI("XI_BEZ")).TrimEnd)
+                PutItemID(strDATEN, iBSInt(drXI("XI_NR")).ToString, iBSStr(drXI("XI_BEZ")).TrimEnd)
             Next
             drGLPARAM.Item("DATEN") = strDATEN
             drGLPARAM.Item("DAT_AEND") = datZeitMarke
@@ -422,7 +422,7 @@ Partial Public Class GLADRESSENEINSTELL
         ' From here on, tab changes load their lists. While KeineEvents is True, ActiveTabChanging
         ' does nothing.
         KeineEvents = False
-        telleRioEbene = 1
+        iBSEbene = 1
         Ebene()
 
     End Sub
@@ -454,7 +454,7 @@ Partial Public Class GLADRESSENEINSTELL
             Case "ADR_VL" : AnzeigenADR_VL()
             Case "XI" : AnzeigenXI()
         End Select
-        telleRioEbene = 1
+        iBSEbene = 1
         Ebene()
 
     End Sub
@@ -462,9 +462,9 @@ Partial Public Class GLADRESSENEINSTELL
 
         ' At level 1, Ende closes the form. At level 2, it reloads the active tab's list and goes
         ' back to level 1 instead of closing.
-        If telleRioEbene = 1 Then
+        If iBSEbene = 1 Then
             Me.Close()
-        ElseIf telleRioEbene = 2 Then
+        ElseIf iBSEbene = 2 Then
             Select Case utcPGM.ActiveTab.Key.ToUpper
                 Case "ADR_STATUS" : AnzeigenADR_STATUS()
                 Case "LAND" : AnzeigenLAND()
@@ -476,7 +476,7 @@ Partial Public Class GLADRESSENEINSTELL
                 Case "ADR_VL" : AnzeigenADR_VL()
                 Case "XI" : AnzeigenXI()
             End Select
-            telleRioEbene = 1
+            iBSEbene = 1
             Ebene()
         End If
 

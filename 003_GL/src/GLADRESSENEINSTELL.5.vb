@@ -18,7 +18,7 @@ Imports telleRioWindowsControls2
 Imports Newtonsoft.Json
 
 Partial Public Class GLADRESSENEINSTELL
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Variable"
 
@@ -106,7 +106,7 @@ Partial Public Class GLADRESSENEINSTELL
         ' Edits raise telleRioEbene to 2, and a valid save returns it to 1. Ebene() is called after
         ' every change of the level.
         If bIsValid Then
-            telleRioEbene = 1
+            iBSEbene = 1
             Ebene()
         End If
     End Sub
@@ -129,13 +129,13 @@ Partial Public Class GLADRESSENEINSTELL
     Private Sub ugGruppen_CellChange(sender As Object, e As Infragistics.Win.UltraWinGrid.CellEventArgs) Handles ugGruppen.CellChange
         HilfADR_GRUPPEN = "GRUPPE"
 
-        telleRioEbene = 2
+        iBSEbene = 2
         Ebene()
     End Sub
     Private Sub ugUntergruppen_CellChange(sender As Object, e As Infragistics.Win.UltraWinGrid.CellEventArgs) Handles ugUntergruppen.CellChange
         HilfADR_GRUPPEN = "UNTERGRUPPE"
 
-        telleRioEbene = 2
+        iBSEbene = 2
         Ebene()
     End Sub
 
@@ -353,7 +353,7 @@ Partial Public Class GLADRESSENEINSTELL
     ''' own handler, which also sets HilfADR_GRUPPEN.
     ''' </summary>
     Private Sub ugFelder_CellChange(sender As Object, e As Infragistics.Win.UltraWinGrid.CellEventArgs) Handles ugAnrede.CellChange, ugBranche.CellChange, ugLand.CellChange, ugSprache.CellChange, ugTAETIG.CellChange, ugXI.CellChange, ugASInaktiv.CellChange, ugASAktiv.CellChange, ugGruppen.CellChange
-        telleRioEbene = 2
+        iBSEbene = 2
         Ebene()
     End Sub
 
@@ -362,7 +362,7 @@ Partial Public Class GLADRESSENEINSTELL
     ''' Changing this option set marks the screen as changed, like a grid edit.
     ''' </summary>
     Private Sub uosSO_MC_DUPLIKAT_ValueChanged(sender As Object, e As EventArgs) Handles uosSO_MC_DUPLIKAT.ValueChanged
-        telleRioEbene = 2
+        iBSEbene = 2
         Ebene()
     End Sub
 #End Region
@@ -456,7 +456,7 @@ Partial Public Class GLADRESSENEINSTELL
                     '//Button XLÖSCHEN EINE Gruppe
                     If Not e.Cell.Row.IsAddRow AndAlso ugUntergruppen.Rows.Count > 0 Then
                         MessageBox.Show("Bitte zuerst alle zugehörigen Untergruppen löschen!", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                    ElseIf Not e.Cell.Row.IsAddRow AndAlso telleRioStr(e.Cell.Row.Cells("XLOE").Value) = "" AndAlso ugUntergruppen.Rows.Count = 0 Then
+                    ElseIf Not e.Cell.Row.IsAddRow AndAlso iBSStr(e.Cell.Row.Cells("XLOE").Value) = "" AndAlso ugUntergruppen.Rows.Count = 0 Then
                         If MessageBox.Show("Soll die Gruppe wirklich gelöscht werden?", Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                             '/// Zeile aus der Maske verschwinden lassen
                             e.Cell.Row.Cells("XLOE").Value = "X"
@@ -467,11 +467,11 @@ Partial Public Class GLADRESSENEINSTELL
                             ' Set here as well, since the save branch depends on it and this
                             ' change comes from code rather than from typing in a cell.
                             HilfADR_GRUPPEN = "GRUPPE"
-                            telleRioEbene = 2
+                            iBSEbene = 2
                             Ebene()
 
                         End If
-                    ElseIf Not e.Cell.Row.IsAddRow AndAlso telleRioStr(e.Cell.Row.Cells("XLOE").Value) = "X" Then
+                    ElseIf Not e.Cell.Row.IsAddRow AndAlso iBSStr(e.Cell.Row.Cells("XLOE").Value) = "X" Then
                         '//Button ZUrücknehmen EINE Gruppe
                         If MessageBox.Show("Soll die Gruppe reaktiviert werden?", Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                             ' DBNull brings XLOE back to the empty state that the marking branch

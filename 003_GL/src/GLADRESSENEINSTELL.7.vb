@@ -1,5 +1,5 @@
 Partial Public Class GLADRESSENEINSTELL
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private Sub ugLand_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles ugLand.InitializeLayout
         Try
@@ -67,9 +67,9 @@ Partial Public Class GLADRESSENEINSTELL
             ' The currencies are loaded for the current company. Values are stored as integers via
             ' telleRioInt, so FW_CODE cells must hold the matching integer to display the
             ' description. TrimEnd removes trailing blanks from the description.
-            Dim dt As DataTable = DBZugriff.GetGLFW_CODE(telleRioVariable.GLDLLVar.Firma)
+            Dim dt As DataTable = DBZugriff.GetGLFW_CODE(iBSVariable.GLDLLVar.Firma)
             For Each dr As DataRow In dt.Rows
-                vlCurr.ValueListItems.Add(GLModule.telleRioInt(dr("FW_CODE")), GLModule.telleRioStr(dr("BEZ")).TrimEnd)
+                vlCurr.ValueListItems.Add(GLModule.iBSInt(dr("FW_CODE")), GLModule.iBSStr(dr("BEZ")).TrimEnd)
             Next
 
             ' Every column starts disabled and out of the tab order. Only the keys listed below

@@ -16,7 +16,7 @@ Public Class GLADRESSENFUSSL
     ''' </summary>
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = System.Windows.Forms.Keys.F1 Then
-            Dim objGlobal As New iBSGlobal
+            Dim objGlobal As New telleRioGlobal
             objGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, MyBase.Name)
             Return True
         ElseIf keyData = System.Windows.Forms.Keys.F7 Or keyData = System.Windows.Forms.Keys.Escape Then

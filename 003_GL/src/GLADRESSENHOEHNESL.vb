@@ -41,7 +41,7 @@ Public Class GLADRESSENHOEHNESL
         If keyData = System.Windows.Forms.Keys.F1 Then
             ' __________________________________________
             '          Hilfe - Taste 
-            Dim objGlobal As iBSGlobal = New iBSGlobal()
+            Dim objGlobal As telleRioGlobal = New telleRioGlobal()
             objGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
 

@@ -22,7 +22,7 @@ Public Class GLADRESSENINTERNATIONAL
 
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Windows.Forms.Keys.F1 Then
-            Dim iBS As New iBSGlobal
+            Dim iBS As New telleRioGlobal
             iBS.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then

@@ -27,7 +27,7 @@ Public Class GLADRESSENKONTEN
     ''' </summary>
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
         If keyData = Keys.F1 Then
-            Dim ch As New iBSGlobal
+            Dim ch As New telleRioGlobal
             ch.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 Then

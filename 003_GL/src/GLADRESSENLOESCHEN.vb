@@ -47,7 +47,7 @@ Public Class GLADRESSENLOESCHEN
 
         ' ist es die taste F1 ?
         If (keyData = Keys.F1) Then
-            Dim iG As New iBSGlobal
+            Dim iG As New telleRioGlobal
 
             ' Hilfe aufrufen
             iG.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, MyBase.Name)

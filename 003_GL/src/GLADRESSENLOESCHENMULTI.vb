@@ -8,7 +8,7 @@ Public Class GLADRESSENLOESCHENMULTI
     Protected Overrides Function ProcessDialogKey(keyData As System.Windows.Forms.Keys) As Boolean
 
         If keyData = Keys.F1 Then
-            Dim ibsGlobal As New iBSGlobal
+            Dim ibsGlobal As New telleRioGlobal
             ibsGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then

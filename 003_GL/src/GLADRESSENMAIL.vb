@@ -32,7 +32,7 @@ Public Class GLADRESSENMAIL
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
         If keyData = Keys.F1 Then ' Handbuch öffnen
-            Dim iBS As New iBSGlobal
+            Dim iBS As New telleRioGlobal
             iBS.HilfeAufrufen(GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         End If

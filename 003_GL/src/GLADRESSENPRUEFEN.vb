@@ -13,7 +13,7 @@ Public Class GLADRESSENPRUEFEN
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
         '--------------------------
         If keyData = Keys.F1 Then
-            Dim [global] As New iBSGlobal
+            Dim [global] As New telleRioGlobal
             [global].HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then
@@ -491,7 +491,7 @@ Public Class GLADRESSENPRUEFEN
                     ' Kennzeichen is passed as a buffer presized to 31 spaces.
                     Dim Kennzeichen As String = New String(" "c, 31)
                     ' A return value of 0 counts as an existing link. Any other value is reported.
-                    If IBS_SDSGetAdressConnection(iBSVariable.GLDLLVar.SDSHandle, iBSStr(dbrow("IDENT")), Kennzeichen) = 0 Then
+                    If SDSModule.TELLERIO_SDSGetAdressConnection(iBSVariable.GLDLLVar.SDSHandle, iBSStr(dbrow("IDENT")), Kennzeichen) = 0 Then
 
                     Else
                         xFehlerAnzahl += 1

@@ -22,7 +22,7 @@ Public Class GLADRESSENSUCHE
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         ' F1 opens help for this form's name.
         If keyData = Keys.F1 Then
-            Dim HI As New iBSGlobal
+            Dim HI As New telleRioGlobal
             HI.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then

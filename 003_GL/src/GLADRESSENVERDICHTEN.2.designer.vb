@@ -1,5 +1,5 @@
 Partial Class GLADRESSENVERDICHTEN
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
     'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
@@ -17,21 +17,21 @@ Partial Class GLADRESSENVERDICHTEN
         Dim UltraTab4 As Infragistics.Win.UltraWinTabControl.UltraTab = New Infragistics.Win.UltraWinTabControl.UltraTab()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(GLADRESSENVERDICHTEN))
         Me.UltraTabPageControl1 = New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
-        Me.uchkMitGLBESCHEINIGUNG = New CYLARIA.ENTW.telleRio.iBSuCheckEditor()
-        Me.uchkMitGLFREISTELLUNG = New CYLARIA.ENTW.telleRio.iBSuCheckEditor()
-        Me.uchkMitGLADAP = New CYLARIA.ENTW.telleRio.iBSuCheckEditor()
+        Me.uchkMitGLBESCHEINIGUNG = New CYLARIA.ENTW.iBS.iBSuCheckEditor()
+        Me.uchkMitGLFREISTELLUNG = New CYLARIA.ENTW.iBS.iBSuCheckEditor()
+        Me.uchkMitGLADAP = New CYLARIA.ENTW.iBS.iBSuCheckEditor()
         Me.splitPGM = New System.Windows.Forms.SplitContainer()
-        Me.ugAdressen = New CYLARIA.ENTW.telleRio.iBSuGrid()
+        Me.ugAdressen = New CYLARIA.ENTW.iBS.iBSuGrid()
         Me.cmnSonderFunktionen = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.tsmiSFKT_FibuKonten = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ugVerdichten = New CYLARIA.ENTW.telleRio.iBSuGrid()
+        Me.ugVerdichten = New CYLARIA.ENTW.iBS.iBSuGrid()
         Me.btnOK = New System.Windows.Forms.Button()
         Me.btnEnde = New System.Windows.Forms.Button()
         Me.UltraTabPageControl2 = New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
-        Me.ulblHinweisKA = New CYLARIA.ENTW.telleRio.iBSuLabel()
-        Me.ulblHinweisGE = New CYLARIA.ENTW.telleRio.iBSuLabel()
-        Me.ulblHinweisBV = New CYLARIA.ENTW.telleRio.iBSuLabel()
-        Me.ugVerfahren = New CYLARIA.ENTW.telleRio.iBSuGrid()
+        Me.ulblHinweisKA = New CYLARIA.ENTW.iBS.iBSuLabel()
+        Me.ulblHinweisGE = New CYLARIA.ENTW.iBS.iBSuLabel()
+        Me.ulblHinweisBV = New CYLARIA.ENTW.iBS.iBSuLabel()
+        Me.ugVerfahren = New CYLARIA.ENTW.iBS.iBSuGrid()
         Me.UltraTabPageControl3 = New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
         Me.fbd = New System.Windows.Forms.FolderBrowserDialog()
         Me.cmnuGSJ = New System.Windows.Forms.ContextMenu()
@@ -78,8 +78,8 @@ Partial Class GLADRESSENVERDICHTEN
         'uchkMitGLBESCHEINIGUNG
         '
         Me.uchkMitGLBESCHEINIGUNG.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.uchkMitGLBESCHEINIGUNG.telleRioMerkmal01 = Nothing
-        Me.uchkMitGLBESCHEINIGUNG.telleRioMerkmal02 = Nothing
+        Me.uchkMitGLBESCHEINIGUNG.iBSMerkmal01 = Nothing
+        Me.uchkMitGLBESCHEINIGUNG.iBSMerkmal02 = Nothing
         Me.uchkMitGLBESCHEINIGUNG.Location = New System.Drawing.Point(546, 647)
         Me.uchkMitGLBESCHEINIGUNG.Name = "uchkMitGLBESCHEINIGUNG"
         Me.uchkMitGLBESCHEINIGUNG.Size = New System.Drawing.Size(263, 20)
@@ -90,8 +90,8 @@ Partial Class GLADRESSENVERDICHTEN
         'uchkMitGLFREISTELLUNG
         '
         Me.uchkMitGLFREISTELLUNG.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.uchkMitGLFREISTELLUNG.telleRioMerkmal01 = Nothing
-        Me.uchkMitGLFREISTELLUNG.telleRioMerkmal02 = Nothing
+        Me.uchkMitGLFREISTELLUNG.iBSMerkmal01 = Nothing
+        Me.uchkMitGLFREISTELLUNG.iBSMerkmal02 = Nothing
         Me.uchkMitGLFREISTELLUNG.Location = New System.Drawing.Point(277, 647)
         Me.uchkMitGLFREISTELLUNG.Name = "uchkMitGLFREISTELLUNG"
         Me.uchkMitGLFREISTELLUNG.Size = New System.Drawing.Size(263, 20)
@@ -102,8 +102,8 @@ Partial Class GLADRESSENVERDICHTEN
         'uchkMitGLADAP
         '
         Me.uchkMitGLADAP.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.uchkMitGLADAP.telleRioMerkmal01 = Nothing
-        Me.uchkMitGLADAP.telleRioMerkmal02 = Nothing
+        Me.uchkMitGLADAP.iBSMerkmal01 = Nothing
+        Me.uchkMitGLADAP.iBSMerkmal02 = Nothing
         Me.uchkMitGLADAP.Location = New System.Drawing.Point(8, 647)
         Me.uchkMitGLADAP.Name = "uchkMitGLADAP"
         Me.uchkMitGLADAP.Size = New System.Drawing.Size(263, 20)
@@ -140,9 +140,9 @@ Partial Class GLADRESSENVERDICHTEN
         Me.ugAdressen.ContextMenuStrip = Me.cmnSonderFunktionen
         Appearance1.TextHAlignAsString = "Left"
         Me.ugAdressen.DisplayLayout.CaptionAppearance = Appearance1
-        Me.ugAdressen.telleRioHilfe_Einsprung = Nothing
-        Me.ugAdressen.telleRioMerkmal01 = Nothing
-        Me.ugAdressen.telleRioMerkmal02 = Nothing
+        Me.ugAdressen.iBSHilfe_Einsprung = Nothing
+        Me.ugAdressen.iBSMerkmal01 = Nothing
+        Me.ugAdressen.iBSMerkmal02 = Nothing
         Me.ugAdressen.Location = New System.Drawing.Point(3, 3)
         Me.ugAdressen.Name = "ugAdressen"
         Me.ugAdressen.Size = New System.Drawing.Size(1148, 337)
@@ -168,9 +168,9 @@ Partial Class GLADRESSENVERDICHTEN
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Appearance2.TextHAlignAsString = "Left"
         Me.ugVerdichten.DisplayLayout.CaptionAppearance = Appearance2
-        Me.ugVerdichten.telleRioHilfe_Einsprung = Nothing
-        Me.ugVerdichten.telleRioMerkmal01 = Nothing
-        Me.ugVerdichten.telleRioMerkmal02 = Nothing
+        Me.ugVerdichten.iBSHilfe_Einsprung = Nothing
+        Me.ugVerdichten.iBSMerkmal01 = Nothing
+        Me.ugVerdichten.iBSMerkmal02 = Nothing
         Me.ugVerdichten.Location = New System.Drawing.Point(3, 3)
         Me.ugVerdichten.Name = "ugVerdichten"
         Me.ugVerdichten.Size = New System.Drawing.Size(1148, 273)
@@ -246,9 +246,9 @@ Partial Class GLADRESSENVERDICHTEN
         Me.ugVerfahren.ContextMenuStrip = Me.cmnSonderFunktionen
         Appearance6.TextHAlignAsString = "Left"
         Me.ugVerfahren.DisplayLayout.CaptionAppearance = Appearance6
-        Me.ugVerfahren.telleRioHilfe_Einsprung = Nothing
-        Me.ugVerfahren.telleRioMerkmal01 = Nothing
-        Me.ugVerfahren.telleRioMerkmal02 = Nothing
+        Me.ugVerfahren.iBSHilfe_Einsprung = Nothing
+        Me.ugVerfahren.iBSMerkmal01 = Nothing
+        Me.ugVerfahren.iBSMerkmal02 = Nothing
         Me.ugVerfahren.Location = New System.Drawing.Point(597, 3)
         Me.ugVerfahren.Name = "ugVerfahren"
         Me.ugVerfahren.Size = New System.Drawing.Size(564, 634)
@@ -337,7 +337,7 @@ Partial Class GLADRESSENVERDICHTEN
         Me.ClientSize = New System.Drawing.Size(1170, 754)
         Me.Controls.Add(Me.utcPGM)
         Me.Controls.Add(Me.mnuPGM)
-        Me.telleRioRelease = "01.00"
+        Me.iBSRelease = "01.00"
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MainMenuStrip = Me.mnuPGM
         Me.Name = "GLADRESSENVERDICHTEN"

@@ -16,7 +16,7 @@ Partial Public Class GLADRESSENVERDICHTEN
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         Select Case keyData
             Case Keys.F1
-                Dim oGlobal As New iBSGlobal
+                Dim oGlobal As New telleRioGlobal
                 oGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
                 Return True
             Case Keys.Escape, Keys.F7

@@ -1,7 +1,7 @@
 Imports System.Data.Odbc
 
 Partial Public Class GLADRESSENVERDICHTEN
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Rewrites guarantee references (BV_AVAL.IDBUERGG and BV_BUERG.ID_ADRESSE) from ue_IDENT to
@@ -173,21 +173,21 @@ Partial Public Class GLADRESSENVERDICHTEN
                 ' A row can reference the old address in several of these columns at once, so each
                 ' column is checked and replaced on its own. Columns that hold another ident keep
                 ' their value.
-                If telleRioLng(DR_KABPRO("BAUHERR1")) = ue_IDENT Then
+                If iBSLng(DR_KABPRO("BAUHERR1")) = ue_IDENT Then
 
                     MacheGLADRESSENVERD(ue_IDENT, "KABPRO", "BAUHERR1", DR_KABPRO)
                     DR_KABPRO("BAUHERR1") = IDENT_HAUPTADRESSE
 
                 End If
 
-                If telleRioLng(DR_KABPRO("BAUHERR2")) = ue_IDENT Then
+                If iBSLng(DR_KABPRO("BAUHERR2")) = ue_IDENT Then
 
                     MacheGLADRESSENVERD(ue_IDENT, "KABPRO", "BAUHERR2", DR_KABPRO)
                     DR_KABPRO("BAUHERR2") = IDENT_HAUPTADRESSE
 
                 End If
 
-                If telleRioLng(DR_KABPRO("BIETER")) = ue_IDENT Then
+                If iBSLng(DR_KABPRO("BIETER")) = ue_IDENT Then
 
                     MacheGLADRESSENVERD(ue_IDENT, "KABPRO", "BIETER", DR_KABPRO)
                     DR_KABPRO("BIETER") = IDENT_HAUPTADRESSE
@@ -499,7 +499,7 @@ Partial Public Class GLADRESSENVERDICHTEN
                 ' match the five columns in the WHERE clause above.
                 For i As Integer = 1 To 5
 
-                    If telleRioLng(DR_KASGEW("SUB" & i.ToString("00"))) = ue_IDENT Then
+                    If iBSLng(DR_KASGEW("SUB" & i.ToString("00"))) = ue_IDENT Then
 
                         MacheGLADRESSENVERD(ue_IDENT, "KASGEW", "SUB" & i.ToString("00"), DR_KASGEW)
                         DR_KASGEW("SUB" & i.ToString("00")) = IDENT_HAUPTADRESSE

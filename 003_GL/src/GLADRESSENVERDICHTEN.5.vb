@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Infragistics.Win.UltraWinGrid
 
 Partial Public Class GLADRESSENVERDICHTEN
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region " Verdichtung "
 
@@ -41,171 +41,171 @@ Partial Public Class GLADRESSENVERDICHTEN
                 Case "BV_AVAL"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "NR_AVAL", _
-                                                                  telleRioStr(ue_DataRow("NR_AVAL")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("NR_AVAL")).TrimEnd)
                 Case "BV_BUERG"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "ID", _
-                                                                  telleRioLng(ue_DataRow("KTO")).ToString)
+                                                                  iBSLng(ue_DataRow("KTO")).ToString)
                 Case "FIPERS"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "KTOA", _
-                                                                  telleRioStr(ue_DataRow("KTOA")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("KTOA")).TrimEnd)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "KTO", _
-                                                                  telleRioLng(ue_DataRow("KTO")).ToString)
+                                                                  iBSLng(ue_DataRow("KTO")).ToString)
                 Case "GETDGDAT"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "GNR", _
-                                                                  telleRioLng(ue_DataRow("KTOA")).ToString)
+                                                                  iBSLng(ue_DataRow("KTOA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "DATEN_GRUPPE", _
-                                                                  telleRioInt(ue_DataRow("DATEN_GRUPPE")).ToString)
+                                                                  iBSInt(ue_DataRow("DATEN_GRUPPE")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "DATEN_NR", _
-                                                                  telleRioInt(ue_DataRow("DATEN_NR")).ToString)
+                                                                  iBSInt(ue_DataRow("DATEN_NR")).ToString)
                 Case "KABPRO"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "NUMMER", _
-                                                                  telleRioStr(ue_DataRow("NUMMER")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("NUMMER")).TrimEnd)
                 Case "KABRKO"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "TYP", _
-                                                                  telleRioStr(ue_DataRow("TYP")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("TYP")).TrimEnd)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "JAHR", _
-                                                                  telleRioInt(ue_DataRow("JAHR")).ToString)
+                                                                  iBSInt(ue_DataRow("JAHR")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "BKR", _
-                                                                  telleRioInt(ue_DataRow("BKR")).ToString)
+                                                                  iBSInt(ue_DataRow("BKR")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "NUMMER", _
-                                                                  telleRioStr(ue_DataRow("NUMMER")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("NUMMER")).TrimEnd)
                 Case "KABBIE"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "PROJEKT", _
-                                                                  telleRioStr(ue_DataRow("PROJEKT")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("PROJEKT")).TrimEnd)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "NUMMER", _
-                                                                  telleRioStr(ue_DataRow("NUMMER")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("NUMMER")).TrimEnd)
                 Case "KABGOZ"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "PROJEKT", _
-                                                                  telleRioStr(ue_DataRow("PROJEKT")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("PROJEKT")).TrimEnd)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "GEWERK", _
-                                                                  telleRioStr(ue_DataRow("GEWERK")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("GEWERK")).TrimEnd)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "OZ", _
-                                                                  telleRioStr(ue_DataRow("OZ")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("OZ")).TrimEnd)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "SUB", _
-                                                                  telleRioLng(ue_DataRow("SUB")).ToString)
+                                                                  iBSLng(ue_DataRow("SUB")).ToString)
                 Case "KABKOS"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "PROJEKT", _
-                                                                  telleRioStr(ue_DataRow("PROJEKT")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("PROJEKT")).TrimEnd)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "IDENT", _
-                                                                  telleRioLng(ue_DataRow("IDENT")).ToString)
+                                                                  iBSLng(ue_DataRow("IDENT")).ToString)
                 Case "KABKTR"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "PROJEKT", _
-                                                                  telleRioStr(ue_DataRow("PROJEKT")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("PROJEKT")).TrimEnd)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "NUMMER", _
-                                                                  telleRioStr(ue_DataRow("NUMMER")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("NUMMER")).TrimEnd)
                 Case "KABLIE"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "PROJEKT", _
-                                                                  telleRioStr(ue_DataRow("PROJEKT")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("PROJEKT")).TrimEnd)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "LIEFERANT", _
-                                                                  telleRioLng(ue_DataRow("LIEFERANT")).ToString)
+                                                                  iBSLng(ue_DataRow("LIEFERANT")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "LSCHEIN", _
-                                                                  telleRioStr(ue_DataRow("LSCHEIN")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("LSCHEIN")).TrimEnd)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "ARTIKEL", _
-                                                                  telleRioStr(ue_DataRow("ARTIKEL")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("ARTIKEL")).TrimEnd)
                 Case "KABPRI"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "PROJEKT", _
-                                                                  telleRioStr(ue_DataRow("PROJEKT")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("PROJEKT")).TrimEnd)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "NUMMER", _
-                                                                  telleRioLng(ue_DataRow("NUMMER")).ToString)
+                                                                  iBSLng(ue_DataRow("NUMMER")).ToString)
                 Case "KABPRN"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "PROJEKT", _
-                                                                  telleRioStr(ue_DataRow("PROJEKT")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("PROJEKT")).TrimEnd)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "NUMMER", _
-                                                                  telleRioStr(ue_DataRow("NUMMER")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("NUMMER")).TrimEnd)
                 Case "KABRAB"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "JAHR", _
-                                                                  telleRioInt(ue_DataRow("JAHR")).ToString)
+                                                                  iBSInt(ue_DataRow("JAHR")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "BKR", _
-                                                                  telleRioInt(ue_DataRow("BKR")).ToString)
+                                                                  iBSInt(ue_DataRow("BKR")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "NUMMER", _
-                                                                  telleRioLng(ue_DataRow("NUMMER")).ToString)
+                                                                  iBSLng(ue_DataRow("NUMMER")).ToString)
                 Case "KASGEW"
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "FIRMA", _
-                                                                  telleRioInt(ue_DataRow("FIRMA")).ToString)
+                                                                  iBSInt(ue_DataRow("FIRMA")).ToString)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "TYP", _
-                                                                  telleRioStr(ue_DataRow("TYP")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("TYP")).TrimEnd)
                     mySCHLUESSEL = MacheGLADRESSENVERD_SCHLUESSEL(mySCHLUESSEL, _
                                                                   "NUMMER", _
-                                                                  telleRioStr(ue_DataRow("NUMMER")).TrimEnd)
+                                                                  iBSStr(ue_DataRow("NUMMER")).TrimEnd)
             End Select
             ' Example for FIPERS with FIRMA 3, KTOA "AB " and KTO 1234:
             ' FIRMA=3<Tab>KTOA=AB<Tab>KTO=1234.
             drNEU("SCHLUESSEL") = mySCHLUESSEL
             drNEU("DAT_ANL") = AktZeitMarke
-            drNEU("USER_ANL") = telleRioVariable.GLDLLVar.Benutzer
+            drNEU("USER_ANL") = iBSVariable.GLDLLVar.Benutzer
             dtGLADRESSENVERD.Rows.Add(drNEU)
             MacheGLADRESSENVERD = True
         Catch ex As Exception
@@ -260,13 +260,13 @@ Partial Public Class GLADRESSENVERDICHTEN
             Dim lugVerdichtenEnumerator As RowEnumerator = ugVerdichten.Rows.GetEnumerator
             Do While lugVerdichtenEnumerator.MoveNext
                 With lugVerdichtenEnumerator.Current
-                    If telleRioBool(.Cells("XMAIN").Value) = True Then
+                    If iBSBool(.Cells("XMAIN").Value) = True Then
                         myANZ_MAIN += 1
                         ' With several marked rows this keeps the last one, but that case is
                         ' rejected further down.
-                        IDENT_HAUPTADRESSE = telleRioLng(.Cells("IDENT").Value)
+                        IDENT_HAUPTADRESSE = iBSLng(.Cells("IDENT").Value)
                     End If
-                    If telleRioBool(.Cells("XVERDI").Value) = True Then
+                    If iBSBool(.Cells("XVERDI").Value) = True Then
                         myANZ_VERDI += 1
                     End If
                 End With
@@ -316,25 +316,25 @@ Partial Public Class GLADRESSENVERDICHTEN
             daGLADRES.UpdateCommand.Transaction = transPGM
             ' The change log is written before Update while the table still has its pending row
             ' states. Update accepts the changes of each row it writes.
-            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, telleRioVariable.GLDLLVar.Benutzer, Me.Name, "GLADRES", dtGLADRES, transPGM)
+            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, iBSVariable.GLDLLVar.Benutzer, Me.Name, "GLADRES", dtGLADRES, transPGM)
             daGLADRES.Update(dtGLADRES)
             daGLADAP.InsertCommand.Transaction = transPGM
-            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, telleRioVariable.GLDLLVar.Benutzer, Me.Name, "GLADAP", dtGLADAP, transPGM)
+            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, iBSVariable.GLDLLVar.Benutzer, Me.Name, "GLADAP", dtGLADAP, transPGM)
             daGLADAP.Update(dtGLADAP)
             daGLBANKVERB.InsertCommand.Transaction = transPGM
-            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, telleRioVariable.GLDLLVar.Benutzer, Me.Name, "GLBANKVERB", dtGLBANKVERB, transPGM)
+            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, iBSVariable.GLDLLVar.Benutzer, Me.Name, "GLBANKVERB", dtGLBANKVERB, transPGM)
             daGLBANKVERB.Update(dtGLBANKVERB)
             daGLFREISTELLUNG.InsertCommand.Transaction = transPGM
-            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, telleRioVariable.GLDLLVar.Benutzer, Me.Name, "GLFREISTELLUNG", dtGLFREISTELLUNG, transPGM)
+            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, iBSVariable.GLDLLVar.Benutzer, Me.Name, "GLFREISTELLUNG", dtGLFREISTELLUNG, transPGM)
             daGLFREISTELLUNG.Update(dtGLFREISTELLUNG)
             daGLBESCHEINIGUNG.InsertCommand.Transaction = transPGM
-            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, telleRioVariable.GLDLLVar.Benutzer, Me.Name, "GLBESCHEINIGUNG", dtGLBESCHEINIGUNG, transPGM)
+            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, iBSVariable.GLDLLVar.Benutzer, Me.Name, "GLBESCHEINIGUNG", dtGLBESCHEINIGUNG, transPGM)
             daGLBESCHEINIGUNG.Update(dtGLBESCHEINIGUNG)
             daFIPERS.UpdateCommand.Transaction = transPGM
             ' The call runs once for each FIPERS row. Each call gets the whole table, and only the
             ' FIRMA passed differs. An empty table writes no change log entry.
             For Each lrowFIPERS As DataRow In dtFIPERS.Rows
-                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(telleRioInt(lrowFIPERS.Item("FIRMA")), telleRioVariable.GLDLLVar.Benutzer, Me.Name, "FIPERS", dtFIPERS, transPGM)
+                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(iBSInt(lrowFIPERS.Item("FIRMA")), iBSVariable.GLDLLVar.Benutzer, Me.Name, "FIPERS", dtFIPERS, transPGM)
             Next
             daFIPERS.Update(dtFIPERS)
             ' Tables of a module are written only when its flag is set.
@@ -415,20 +415,20 @@ Partial Public Class GLADRESSENVERDICHTEN
             MessageBox.Show("Die Lizenz für dieses Programm fehlt.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
         Else
-            If telleRioVariable.GLDLLVar.MitMenueProgramm = True Then
+            If iBSVariable.GLDLLVar.MitMenueProgramm = True Then
                 Me.SetDesktopLocation(Me.StartPosX, Me.StartPosY)
             End If
             ' Firma is padded to three digits, so 7 gives "Firma 007 : " in front of the title.
-            Me.Text = "Firma " & Format(telleRioVariable.GLDLLVar.Firma, "000") & " : " & Me.Text
+            Me.Text = "Firma " & Format(iBSVariable.GLDLLVar.Firma, "000") & " : " & Me.Text
             tipFTaste.SetToolTip(btnEnde, "F7")
             tipFTaste.SetToolTip(btnOK, "F8")
-            cnnPGM.ConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+            cnnPGM.ConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
             ' The connection is opened before InitPGM.
             cnnPGM.Open()
             If Not InitPGM() Then
                 Me.Close()
             Else
-                telleRioTranslate.telleRioTranslateControl(Me)
+                iBSTranslate.iBSTranslateControl(Me)
                 ' Cleared only after InitPGM succeeded and the controls were translated.
                 KeineEvents = False
             End If

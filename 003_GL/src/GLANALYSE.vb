@@ -28,7 +28,7 @@ Public Class GLANALYSE
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
         ' F1 is consumed here and never reaches the base handling.
         If keyData = Keys.F1 Then
-            Dim objHilfe As New iBSGlobal
+            Dim objHilfe As New telleRioGlobal
             Return True
         ElseIf keyData = Keys.F7 Or keyData = Keys.Escape Then
             btnEnde.PerformClick()

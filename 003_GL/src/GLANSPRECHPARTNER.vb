@@ -54,7 +54,7 @@ Public Class GLANSPRECHPARTNER
                 Return True
             End If
         ElseIf keyData = Keys.F1 Then
-            Dim clsGlobal As New iBSGlobal
+            Dim clsGlobal As New telleRioGlobal
 
             clsGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True

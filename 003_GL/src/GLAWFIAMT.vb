@@ -86,7 +86,7 @@ Public Class GLAWFIAMT
     Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
         Try
             If keyData = Keys.F1 Then
-                Dim glob As New iBSGlobal
+                Dim glob As New telleRioGlobal
                 glob.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Name)
                 Return True
             ElseIf keyData = Keys.F8 And btnOk.Enabled Then

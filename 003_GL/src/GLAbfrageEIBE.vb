@@ -73,7 +73,7 @@ Public Class GLAbfrageEIBE
 
 
         If keyData = Keys.F1 Then
-            Dim ibsGlobal As New iBSGlobal
+            Dim ibsGlobal As New telleRioGlobal
             ibsGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
 

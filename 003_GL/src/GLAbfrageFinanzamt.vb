@@ -70,7 +70,7 @@ Public Class GLABFRAGEFINANZAMT
         '-----------------------------------------------------------------------------------------------------------------------------------
         Select Case keyData
             Case Keys.F1
-                Dim objGlobal As New iBSGlobal
+                Dim objGlobal As New telleRioGlobal
                 objGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
                 Return True
             ' F7 and Escape go through btnEnde, so every user close takes one path and returns

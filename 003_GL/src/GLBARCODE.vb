@@ -1,7 +1,7 @@
 Imports System.Data.Odbc
 Imports combit.Reporting
 Imports Infragistics.Win
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 
 ''' <summary>
 ''' Prints the barcodes Präfix + number + Suffix for a consecutive range and counts each print per
@@ -9,7 +9,7 @@ Imports CYLARIA.ENTW.telleRio
 ''' </summary>
 Public Class GLBARCODE
 
-    Inherits telleRioForm
+    Inherits iBSForm
 
 #Region "Definitionen"
     '*************************************************************************************************
@@ -229,7 +229,7 @@ Public Class GLBARCODE
                 dtGLBARCODE.Rows.Add(rowGLBARCODE)
             ElseIf dtGLBARCODE.DefaultView.Count = 1 Then
                 '1. Zeile in GLBARCODE.Anzahl + 1
-                dtGLBARCODE.DefaultView(0).Item("ANZAHL") = GLModule.telleRioInt(dtGLBARCODE.DefaultView(0).Item("ANZAHL")) + 1
+                dtGLBARCODE.DefaultView(0).Item("ANZAHL") = GLModule.iBSInt(dtGLBARCODE.DefaultView(0).Item("ANZAHL")) + 1
             End If
         Next
         ' Counts are written before the template runs. They rise for designer calls and for prints

@@ -37,7 +37,7 @@ Partial Public Class GLBENUTZER
     Private MitELO As Boolean = False
     Private MitSMTP As Boolean = False
 
-    Private clsPasswort As New iBSPassWort
+    Private clsPasswort As New telleRioPassWort
     Private CLS_IBSCrypt As New iBSCrypt
 
     Private ELO_IndexserverURL As String = ""

@@ -18,7 +18,7 @@ Partial Public Class GLBENUTZER
 
         ElseIf keyData = Keys.F1 Then                               ' F1
             ' Hilfe anzeigen
-            Dim giGlobal As New iBSGlobal
+            Dim giGlobal As New telleRioGlobal
             giGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Name)
             Return True
 

@@ -1,7 +1,7 @@
 Imports combit.Reporting
 
 Partial Public Class GLBENUTZER
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region " MDI (State) "
 
@@ -20,17 +20,17 @@ Partial Public Class GLBENUTZER
         Dim lvb_Variable As Boolean
 
         Try
-            Select Case Me.telleRioVariante
+            Select Case Me.iBSVariante
                 ' A new user starts from an emptied table, so Update sends only this one inserted
                 ' row. U_VERSION "!" is set only on insert.
-                Case CYLARIA.ENTW.telleRio.telleRioForm.telleRioEnumVariante.Neuanlage
+                Case CYLARIA.ENTW.iBS.iBSForm.iBSEnumVariante.Neuanlage
                     daADUSER.InsertCommand.Transaction = Me.transPGM
                     dtADUSER.Rows.Clear()
                     ldd_ADUSER = dtADUSER.NewRow
                     ldd_ADUSER("BENUTZER") = ue_BENUTZER
                     ldd_ADUSER("U_VERSION") = "!"
                     dtADUSER.Rows.Add(ldd_ADUSER)
-                Case CYLARIA.ENTW.telleRio.telleRioForm.telleRioEnumVariante.Aenderung
+                Case CYLARIA.ENTW.iBS.iBSForm.iBSEnumVariante.Aenderung
                     daADUSER.UpdateCommand.Transaction = Me.transPGM
                     ' This branch expects the user's existing row to be already loaded at index 0.
                     ldd_ADUSER = dtADUSER.Rows(0)
@@ -68,7 +68,7 @@ Partial Public Class GLBENUTZER
             End If
 
             ' A default menu is set only when none is stored, so an existing menu is kept.
-            If telleRioStr(ldd_ADUSER("MENUE")).Trim = "" Then
+            If iBSStr(ldd_ADUSER("MENUE")).Trim = "" Then
                 ldd_ADUSER("MENUE") = "GLM00003"
             End If
 
@@ -99,8 +99,8 @@ Partial Public Class GLBENUTZER
                 ldd_ADUSER("SMTP_BENUTZER") = Me.uteSMTP_Benutzer.Text
                 ' Verschluesseln leaves its result in StringVerschluesselt, which the next line
                 ' reads. The two calls must stay together and in this order.
-                CLS_TELLERIOCrypt.Verschluesseln(True, Me.uteSMTP_Passwort.Text, "SMTP")
-                ldd_ADUSER("SMTP_PASSWORT") = CLS_TELLERIOCrypt.StringVerschluesselt
+                CLS_IBSCrypt.Verschluesseln(True, Me.uteSMTP_Passwort.Text, "SMTP")
+                ldd_ADUSER("SMTP_PASSWORT") = CLS_IBSCrypt.StringVerschluesselt
             End If
 
             If Me.uchkKeineAdressenVerwalten.Checked Then
@@ -121,19 +121,19 @@ Partial Public Class GLBENUTZER
         Try
             ' The change log gets the row with its new values before Update sends it. Both use
             ' transPGM, so they commit or roll back together with the caller's transaction.
-            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, telleRioVariable.GLDLLVar.Benutzer, Me.Name, _
+            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, iBSVariable.GLDLLVar.Benutzer, Me.Name, _
                                             "ADUSER", ldd_ADUSER, Me.transPGM)
             daADUSER.Update(dtADUSER)
 
             ' The SDS password is pushed only from the build threshold onward. It is sent only
             ' when SDS address or archive is active and the password text differs from the value
             ' kept in telleRioMerkmal01, so an unchanged password is not resent.
-            If telleRioVariable.GLDLLVar.SDSBuild >= 20121024 Then
-                If (telleRioVariable.GLDLLVar.SDSAdresse = "JA" OrElse telleRioVariable.GLDLLVar.SDSArchiv = "JA") AndAlso utePASSWORT.telleRioMerkmal01 <> utePASSWORT.Text Then
+            If iBSVariable.GLDLLVar.SDSBuild >= 20121024 Then
+                If (iBSVariable.GLDLLVar.SDSAdresse = "JA" OrElse iBSVariable.GLDLLVar.SDSArchiv = "JA") AndAlso utePASSWORT.iBSMerkmal01 <> utePASSWORT.Text Then
                     ' This runs after the row update. If it throws, the outer catch reports an
                     ' error and returns False even though the update has already run inside the
                     ' transaction.
-                    TELLERIO_SDSSetNewPassword(telleRioVariable.GLDLLVar.SDSHandle, uteBENUTZER.Text, utePASSWORT.Text)
+                    SDSModule.TELLERIO_SDSSetNewPassword(iBSVariable.GLDLLVar.SDSHandle, uteBENUTZER.Text, utePASSWORT.Text)
                 End If
             End If
 
@@ -178,18 +178,18 @@ EndeSub:
             For Each ldd_VerfListe As DataRow In dtZuVERF.Rows
                 ' AD and AV are stored once per user with FIRMA 0, no matter which companies are
                 ' selected.
-                If telleRioStr(ldd_VerfListe("VERFAHREN")) = "AD" _
-                        OrElse telleRioStr(ldd_VerfListe("VERFAHREN")) = "AV" Then
+                If iBSStr(ldd_VerfListe("VERFAHREN")) = "AD" _
+                        OrElse iBSStr(ldd_VerfListe("VERFAHREN")) = "AV" Then
                     ' die Daten müssen nur einmal gespeichert werden
-                    If telleRioBool(ldd_VerfListe("XZU")) _
+                    If iBSBool(ldd_VerfListe("XZU")) _
                             AndAlso ldd_VerfListe("DATAROW") Is DBNull.Value Then
                         ldd_ADFAUSER = dtADFAUSER.NewRow
-                        ldd_ADFAUSER("VERFAHREN") = telleRioStr(ldd_VerfListe("VERFAHREN"))
+                        ldd_ADFAUSER("VERFAHREN") = iBSStr(ldd_VerfListe("VERFAHREN"))
                         ldd_ADFAUSER("BENUTZER") = ue_BENUTZER
                         ldd_ADFAUSER("FIRMA") = 0
                         ldd_ADFAUSER("U_VERSION") = "!"
                         dtADFAUSER.Rows.Add(ldd_ADFAUSER)
-                    ElseIf Not telleRioBool(ldd_VerfListe("XZU")) _
+                    ElseIf Not iBSBool(ldd_VerfListe("XZU")) _
                             AndAlso Not ldd_VerfListe("DATAROW") Is DBNull.Value Then
                         ldd_ADFAUSER = ldd_VerfListe("DATAROW")
                         ldd_ADFAUSER.Delete()
@@ -198,24 +198,24 @@ EndeSub:
                     ' Somit gehe in die Firmenliste des jeweiligen Verfahren
                     For Each ldd_VerfListeFirma As DataRow In dtZuFIRMA.Rows
 
-                        If telleRioBool(ldd_VerfListeFirma("XZU")) _
+                        If iBSBool(ldd_VerfListeFirma("XZU")) _
                                 AndAlso ldd_VerfListeFirma("DATAROW") Is DBNull.Value Then
                             ldd_ADFAUSER = dtADFAUSER.NewRow
-                            ldd_ADFAUSER("VERFAHREN") = telleRioStr(ldd_VerfListeFirma("VERFAHREN"))
+                            ldd_ADFAUSER("VERFAHREN") = iBSStr(ldd_VerfListeFirma("VERFAHREN"))
                             ldd_ADFAUSER("BENUTZER") = ue_BENUTZER
-                            ldd_ADFAUSER("FIRMA") = telleRioInt(ldd_VerfListeFirma("FIRMA"))
+                            ldd_ADFAUSER("FIRMA") = iBSInt(ldd_VerfListeFirma("FIRMA"))
                             ldd_ADFAUSER("U_VERSION") = "!"
-                            ldd_ADFAUSER("USERLEVEL") = telleRioStr(ldd_VerfListeFirma("USERLEVEL"))
-                            ldd_ADFAUSER("MENNAME") = telleRioStr(ldd_VerfListeFirma("MENNAME"))
-                            ldd_ADFAUSER("MENNAME_DOTNET") = telleRioStr(ldd_VerfListeFirma("MENNAME_DOTNET"))
+                            ldd_ADFAUSER("USERLEVEL") = iBSStr(ldd_VerfListeFirma("USERLEVEL"))
+                            ldd_ADFAUSER("MENNAME") = iBSStr(ldd_VerfListeFirma("MENNAME"))
+                            ldd_ADFAUSER("MENNAME_DOTNET") = iBSStr(ldd_VerfListeFirma("MENNAME_DOTNET"))
                             dtADFAUSER.Rows.Add(ldd_ADFAUSER)
-                        ElseIf telleRioBool(ldd_VerfListeFirma("XZU")) _
+                        ElseIf iBSBool(ldd_VerfListeFirma("XZU")) _
                                     AndAlso Not ldd_VerfListeFirma("DATAROW") Is DBNull.Value Then
                             ldd_ADFAUSER = ldd_VerfListeFirma("DATAROW")
-                            ldd_ADFAUSER("USERLEVEL") = telleRioStr(ldd_VerfListeFirma("USERLEVEL"))
-                            ldd_ADFAUSER("MENNAME") = telleRioStr(ldd_VerfListeFirma("MENNAME"))
-                            ldd_ADFAUSER("MENNAME_DOTNET") = telleRioStr(ldd_VerfListeFirma("MENNAME_DOTNET"))
-                        ElseIf Not telleRioBool(ldd_VerfListeFirma("XZU")) _
+                            ldd_ADFAUSER("USERLEVEL") = iBSStr(ldd_VerfListeFirma("USERLEVEL"))
+                            ldd_ADFAUSER("MENNAME") = iBSStr(ldd_VerfListeFirma("MENNAME"))
+                            ldd_ADFAUSER("MENNAME_DOTNET") = iBSStr(ldd_VerfListeFirma("MENNAME_DOTNET"))
+                        ElseIf Not iBSBool(ldd_VerfListeFirma("XZU")) _
                                     AndAlso Not ldd_VerfListeFirma("DATAROW") Is DBNull.Value Then
                             ldd_ADFAUSER = ldd_VerfListeFirma("DATAROW")
                             ldd_ADFAUSER.Delete()
@@ -267,7 +267,7 @@ EndeSub:
     ''' A DBNull field gives "" from ToString and clears the combo. Unlike the numeric editors, 0 is
     ''' shown as 0.
     ''' </summary>
-    Private Sub DB2UCBOInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.telleRio.iBSuCombo)
+    Private Sub DB2UCBOInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.iBS.iBSuCombo)
         If ue_dr(ue_FeldName).ToString <> "" Then
             ue_UCBO.Value = CType(ue_dr(ue_FeldName), Integer)
         Else
@@ -275,7 +275,7 @@ EndeSub:
         End If
     End Sub
 
-    Private Sub DB2UDTPDate(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UDTP As CYLARIA.ENTW.telleRio.iBSuDateTimeEditor)
+    Private Sub DB2UDTPDate(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UDTP As CYLARIA.ENTW.iBS.iBSuDateTimeEditor)
         If ue_dr(ue_FeldName).ToString <> "" Then
             ue_UDTP.Value = CType(ue_dr(ue_FeldName), Date)
         Else
@@ -288,7 +288,7 @@ EndeSub:
     ''' Zero in the database is shown as an empty editor, so reading back and saving turns 0 into
     ''' DBNull or the given default.
     ''' </summary>
-    Private Sub DB2UNEDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNEDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
         If ue_dr(ue_FeldName).ToString <> "" Then
             If CType(ue_dr(ue_FeldName), Double) <> 0 Then
                 ue_UNE.Value = CType(ue_dr(ue_FeldName), Double)
@@ -300,7 +300,7 @@ EndeSub:
         End If
     End Sub
 
-    Private Sub DB2UNEInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNEInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
         If ue_dr(ue_FeldName).ToString <> "" Then
             If CType(ue_dr(ue_FeldName), Integer) <> 0 Then
                 ue_UNE.Value = CType(ue_dr(ue_FeldName), Integer)
@@ -312,7 +312,7 @@ EndeSub:
         End If
     End Sub
 
-    Private Sub DB2UNELong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNELong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
         If ue_dr(ue_FeldName).ToString <> "" Then
             If CType(ue_dr(ue_FeldName), Long) <> 0 Then
                 ue_UNE.Value = CType(ue_dr(ue_FeldName), Long)
@@ -327,7 +327,7 @@ EndeSub:
 #End Region
 #Region " UltraControls to Database Routinen "
 
-    Private Sub UCBO2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.telleRio.iBSuCombo, _
+    Private Sub UCBO2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.iBS.iBSuCombo, _
                              ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
 
         If Not ue_UCBO.Value Is Nothing Then
@@ -341,7 +341,7 @@ EndeSub:
         End If
     End Sub
 
-    Private Sub UDTE2DBDate(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UDTE As CYLARIA.ENTW.telleRio.iBSuDateTimeEditor, _
+    Private Sub UDTE2DBDate(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UDTE As CYLARIA.ENTW.iBS.iBSuDateTimeEditor, _
                             ByVal ue_DBNull As Boolean, ByVal ue_Wert As Date)
         ' The editor's text is checked as well as its Value, so an empty editor is not read
         ' through DateTime.
@@ -358,7 +358,7 @@ EndeSub:
         End If
     End Sub
 
-    Private Sub UNE2DBDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, _
+    Private Sub UNE2DBDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, _
                                ByVal ue_DBNull As Boolean, ByVal ue_Wert As Double)
 
         ' Empty and zero are treated alike. For example, with value 0, ue_DBNull False and ue_Wert
@@ -377,7 +377,7 @@ EndeSub:
         End If
     End Sub
 
-    Private Sub UNE2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, _
+    Private Sub UNE2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, _
                                ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
 
         ' The zero test uses Double, but the stored value is rounded to Integer. A value of 0.4
@@ -396,7 +396,7 @@ EndeSub:
         End If
     End Sub
 
-    Private Sub UNE2DBLong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, _
+    Private Sub UNE2DBLong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, _
                                ByVal ue_DBNull As Boolean, ByVal ue_Wert As Long)
 
         If Not ue_UNE.Value Is Nothing _
@@ -428,7 +428,7 @@ EndeSub:
         ' building print data, and the dialog is disposed on both paths.
         If LLDesignerAufrufen = False Then
             Dim neueDruckform As New DRLLVorlage
-            neueDruckform.VorlagenAuswahl(telleRioVariable.GLDLLVar.LL_LicensingInfo, telleRioVariable.GLDLLVar.PfadLLVorlagen, telleRioVariable.GLDLLVar.VERFAHREN, telleRioVariable.GLDLLVar.Firma, 0, "GLBENUTZERLISTE", LlProject.List, DRLLVorlage.PGMAusgabeFormat.Vorschau)
+            neueDruckform.VorlagenAuswahl(iBSVariable.GLDLLVar.LL_LicensingInfo, iBSVariable.GLDLLVar.PfadLLVorlagen, iBSVariable.GLDLLVar.VERFAHREN, iBSVariable.GLDLLVar.Firma, 0, "GLBENUTZERLISTE", LlProject.List, DRLLVorlage.PGMAusgabeFormat.Vorschau)
 
             If neueDruckform.ShowDialog = Windows.Forms.DialogResult.OK Then
                 PfadLLVorlage = neueDruckform.RueckLLPfad
@@ -468,14 +468,14 @@ EndeSub:
             datarowKOPF("Verbindung") = 1
             datarowKOPF("Bezeichnung") = "Adressen"
             datarowKOPF("DatumZeit") = AktDatumZeit
-            datarowKOPF("Firma") = telleRioVariable.GLDLLVar.Firma
-            datarowKOPF("Firma_Bezeichnung") = telleRioVariable.GLDLLVar.Firmenname
+            datarowKOPF("Firma") = iBSVariable.GLDLLVar.Firma
+            datarowKOPF("Firma_Bezeichnung") = iBSVariable.GLDLLVar.Firmenname
             ' Date and time come from the same moment. For 14:05 on 3 March 2024 they become
             ' "03.03.2024" and "14:05" (24-hour clock).
             datarowKOPF("Datum") = AktDatumZeit.ToString("dd.MM.yyyy")
             datarowKOPF("Uhrzeit") = AktDatumZeit.ToString("HH:mm")
-            datarowKOPF("Benutzer_kurz") = telleRioVariable.GLDLLVar.Benutzer
-            datarowKOPF("Benutzer") = telleRioVariable.GLDLLVar.Benutzername
+            datarowKOPF("Benutzer_kurz") = iBSVariable.GLDLLVar.Benutzer
+            datarowKOPF("Benutzer") = iBSVariable.GLDLLVar.Benutzername
             datarowKOPF("Anwendungs_Name") = My.Application.Info.ProductName
             datarowKOPF("Anwendungs_Release") = My.Application.Info.Version.ToString()
             datarowKOPF("Anwendungs_Copyright") = My.Application.Info.Copyright

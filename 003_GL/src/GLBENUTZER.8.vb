@@ -2,7 +2,7 @@ Imports System.Data.Odbc
 Imports Vo = GL.VerwalteGLTABCHANGE
 
 Partial Public Class GLBENUTZER
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Deklarationen"
 
@@ -18,9 +18,9 @@ Partial Public Class GLBENUTZER
                 e.Cancel = True
                 Exit Sub
             End If
-            If telleRioEbene < 2 Then
+            If iBSEbene < 2 Then
                 If uteBENUTZER.Text.TrimEnd <> "" Then
-                    telleRioEbene = 2
+                    iBSEbene = 2
                     Ebene()
                 Else
                     e.Cancel = True
@@ -35,12 +35,12 @@ Partial Public Class GLBENUTZER
 
     Private Sub uteF2Felder_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
         ' At level 99 the F2 key is not switched on.
-        If telleRioEbene = 99 Then Exit Sub
-        telleRio_F2TasteEin("F2")
+        If iBSEbene = 99 Then Exit Sub
+        iBS_F2TasteEin("F2")
     End Sub
 
     Private Sub uteF2Felder_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
-        telleRio_F2TasteAus()
+        iBS_F2TasteAus()
     End Sub
 
 #End Region
@@ -91,7 +91,7 @@ Partial Public Class GLBENUTZER
                         ' fixed-length values carry trailing blanks, and only the first match is
                         ' removed.
                         For x As Integer = 0 To dvHIUSER.Count - 1
-                            If telleRioStr((dvHIUSER.Item(x)("BENUTZER"))).TrimEnd() = uteBENUTZER.Text.TrimEnd() Then
+                            If iBSStr((dvHIUSER.Item(x)("BENUTZER"))).TrimEnd() = uteBENUTZER.Text.TrimEnd() Then
                                 dvHIUSER.Item(x).Delete()
                                 Exit For
                             End If
@@ -106,7 +106,7 @@ Partial Public Class GLBENUTZER
                 End If
 
                 ' Maske neu belegen
-                telleRioEbene = 1
+                iBSEbene = 1
                 ' The level is set to 1 first because AfterRowActivate loads a user only when the
                 ' level is 1 or lower. Otherwise the activation below would not reload the form.
                 Ebene()
@@ -117,13 +117,13 @@ Partial Public Class GLBENUTZER
                 ' again.
                 If (i > 0 And ugAnzeige.Rows.Count = i) Then
                     ugAnzeige.Rows(i - 1).Activated = True
-                    sBENUTZER = telleRioStr(ugAnzeige.ActiveRow.Cells("BENUTZER").Value).TrimEnd
+                    sBENUTZER = iBSStr(ugAnzeige.ActiveRow.Cells("BENUTZER").Value).TrimEnd
                 ElseIf i > 0 Then
                     ugAnzeige.Rows(i).Activated = True
-                    sBENUTZER = telleRioStr(ugAnzeige.ActiveRow.Cells("BENUTZER").Value).TrimEnd
+                    sBENUTZER = iBSStr(ugAnzeige.ActiveRow.Cells("BENUTZER").Value).TrimEnd
                 ElseIf i = 0 And dvHIUSER.Count > 0 Then
                     ugAnzeige.Rows(i).Activated = True
-                    sBENUTZER = telleRioStr(ugAnzeige.ActiveRow.Cells("BENUTZER").Value).TrimEnd
+                    sBENUTZER = iBSStr(ugAnzeige.ActiveRow.Cells("BENUTZER").Value).TrimEnd
                 Else
                     LeseADUSER(Nothing)
                 End If
@@ -163,11 +163,11 @@ Partial Public Class GLBENUTZER
     Private Sub ugAnzeige_AfterRowActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles ugAnzeige.AfterRowActivate
         ' Once level 2 is set by an assignment change, activating another row does not load over
         ' that change. The filter row has no user value to load.
-        If telleRioEbene > 1 Then Exit Sub
+        If iBSEbene > 1 Then Exit Sub
         If ugAnzeige.ActiveRow.IsFilterRow Then Exit Sub
         Try
-            LeseADUSER(telleRioStr(ugAnzeige.ActiveRow.Cells("BENUTZER").Value))
-            telleRioEbene = 1
+            LeseADUSER(iBSStr(ugAnzeige.ActiveRow.Cells("BENUTZER").Value))
+            iBSEbene = 1
             Ebene()
         Catch ex As Exception
             Dim stacktrace As New StackTrace()
@@ -276,11 +276,11 @@ Partial Public Class GLBENUTZER
         e.Layout.Bands(0).Columns("GUELTIG_BIS").Header.VisiblePosition = i : i += 1
 
         ' A saved layout is applied after the fixed positions, so it overrides them.
-        If ugAnzeige.telleRioLayoutVerwalten Then
-            ugAnzeige.telleRioLayoutLaden()
+        If ugAnzeige.iBSLayoutVerwalten Then
+            ugAnzeige.iBSLayoutLaden()
         End If
 
-        telleRioTranslateGrid(ugAnzeige)
+        iBSTranslateGrid(ugAnzeige)
 
     End Sub
 
@@ -317,9 +317,9 @@ Partial Public Class GLBENUTZER
             If KeineEvents OrElse dtADUSER.Rows.Count = 0 Then
                 Exit Sub
             End If
-            If telleRioEbene < 2 Then
+            If iBSEbene < 2 Then
                 If uteBENUTZER.Text.TrimEnd <> "" Then
-                    telleRioEbene = 2
+                    iBSEbene = 2
                     Ebene()
                 Else
                     Exit Sub

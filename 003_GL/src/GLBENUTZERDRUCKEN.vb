@@ -31,7 +31,7 @@ Public Class GLBENUTZERDRUCKEN
 
     '------------------------
     ' Passwort setzen
-    Dim clsPasswort As New iBSPassWort()
+    Dim clsPasswort As New telleRioPassWort()
 
     '------------------------
     ' Keine Events
@@ -58,7 +58,7 @@ Public Class GLBENUTZERDRUCKEN
         'F1
         If keyData = Keys.F1 Then
             ' Help is looked up by the form name.
-            Dim clsGlobal As iBSGlobal = New iBSGlobal
+            Dim clsGlobal As telleRioGlobal = New telleRioGlobal
             Call clsGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, MyBase.Name)
             Return True
         End If

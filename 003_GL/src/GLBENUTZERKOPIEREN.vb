@@ -36,13 +36,13 @@ Public Class GLBENUTZERKOPIEREN
     ''' check.
     ''' </summary>
     Private dtBenutzer As New DataTable
-    Private clsPasswort As New iBSPassWort
+    Private clsPasswort As New telleRioPassWort
     Private KeineEvents As Boolean = True
 
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
         If (keyData = Keys.F1) Then
-            Dim iBSGlobal As New iBSGlobal()
+            Dim iBSGlobal As New telleRioGlobal()
             iBSGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
 
             Return True

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class GLBENUTZERZUORDNEN
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -33,18 +33,18 @@ Partial Class GLBENUTZERZUORDNEN
         Me.UltraTabPageControl2 = New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
         Me.fbd = New System.Windows.Forms.FolderBrowserDialog()
         Me.tipFTaste = New System.Windows.Forms.ToolTip(Me.components)
-        Me.ugZuordnung = New CYLARIA.ENTW.telleRio.iBSuGrid()
-        Me.TELLERIOLabel1 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.ucboFirmaBenutzer = New CYLARIA.ENTW.telleRio.iBSuCombo()
-        Me.ucboVERFAHREN = New CYLARIA.ENTW.telleRio.iBSuCombo()
-        Me.TELLERIOLabel2 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.ucboMenName = New CYLARIA.ENTW.telleRio.iBSuCombo()
-        Me.TELLERIOLabel3 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.btnAnzeigen = New CYLARIA.ENTW.telleRio.telleRioButton()
-        Me.TELLERIOLabel4 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.uteUSERLEVEL = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-        Me.uosWas = New CYLARIA.ENTW.telleRio.iBSuOptionSet()
-        Me.uteFirmaBenutzer = New CYLARIA.ENTW.telleRio.telleRioLabel()
+        Me.ugZuordnung = New CYLARIA.ENTW.iBS.iBSuGrid()
+        Me.TELLERIOLabel1 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.ucboFirmaBenutzer = New CYLARIA.ENTW.iBS.iBSuCombo()
+        Me.ucboVERFAHREN = New CYLARIA.ENTW.iBS.iBSuCombo()
+        Me.TELLERIOLabel2 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.ucboMenName = New CYLARIA.ENTW.iBS.iBSuCombo()
+        Me.TELLERIOLabel3 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.btnAnzeigen = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.TELLERIOLabel4 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.uteUSERLEVEL = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.uosWas = New CYLARIA.ENTW.iBS.iBSuOptionSet()
+        Me.uteFirmaBenutzer = New CYLARIA.ENTW.iBS.iBSLabel()
         CType(Me.ugZuordnung, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ucboFirmaBenutzer, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ucboVERFAHREN, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -121,9 +121,9 @@ Partial Class GLBENUTZERZUORDNEN
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ugZuordnung.Enabled = False
-        Me.ugZuordnung.telleRioHilfe_Einsprung = Nothing
-        Me.ugZuordnung.telleRioMerkmal01 = Nothing
-        Me.ugZuordnung.telleRioMerkmal02 = Nothing
+        Me.ugZuordnung.iBSHilfe_Einsprung = Nothing
+        Me.ugZuordnung.iBSMerkmal01 = Nothing
+        Me.ugZuordnung.iBSMerkmal02 = Nothing
         Me.ugZuordnung.Location = New System.Drawing.Point(12, 152)
         Me.ugZuordnung.Name = "ugZuordnung"
         Me.ugZuordnung.Size = New System.Drawing.Size(828, 595)
@@ -132,8 +132,8 @@ Partial Class GLBENUTZERZUORDNEN
         'TELLERIOLabel1
         '
         Me.TELLERIOLabel1.AutoSize = True
-        Me.TELLERIOLabel1.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel1.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel1.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel1.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel1.Location = New System.Drawing.Point(12, 71)
         Me.TELLERIOLabel1.Name = "TELLERIOLabel1"
         Me.TELLERIOLabel1.Size = New System.Drawing.Size(32, 13)
@@ -143,9 +143,9 @@ Partial Class GLBENUTZERZUORDNEN
         'ucboFirmaBenutzer
         '
         Me.ucboFirmaBenutzer.DropDownStyle = Infragistics.Win.UltraWinGrid.UltraComboStyle.DropDownList
-        Me.ucboFirmaBenutzer.telleRioMerkmal01 = Nothing
-        Me.ucboFirmaBenutzer.telleRioMerkmal02 = Nothing
-        Me.ucboFirmaBenutzer.telleRioSuchFeld = True
+        Me.ucboFirmaBenutzer.iBSMerkmal01 = Nothing
+        Me.ucboFirmaBenutzer.iBSMerkmal02 = Nothing
+        Me.ucboFirmaBenutzer.iBSSuchFeld = True
         Me.ucboFirmaBenutzer.Location = New System.Drawing.Point(87, 39)
         Me.ucboFirmaBenutzer.Name = "ucboFirmaBenutzer"
         Me.ucboFirmaBenutzer.Size = New System.Drawing.Size(323, 22)
@@ -154,9 +154,9 @@ Partial Class GLBENUTZERZUORDNEN
         'ucboVERFAHREN
         '
         Me.ucboVERFAHREN.DropDownStyle = Infragistics.Win.UltraWinGrid.UltraComboStyle.DropDownList
-        Me.ucboVERFAHREN.telleRioMerkmal01 = Nothing
-        Me.ucboVERFAHREN.telleRioMerkmal02 = Nothing
-        Me.ucboVERFAHREN.telleRioSuchFeld = True
+        Me.ucboVERFAHREN.iBSMerkmal01 = Nothing
+        Me.ucboVERFAHREN.iBSMerkmal02 = Nothing
+        Me.ucboVERFAHREN.iBSSuchFeld = True
         Me.ucboVERFAHREN.Location = New System.Drawing.Point(87, 67)
         Me.ucboVERFAHREN.Name = "ucboVERFAHREN"
         Me.ucboVERFAHREN.Size = New System.Drawing.Size(323, 22)
@@ -165,8 +165,8 @@ Partial Class GLBENUTZERZUORDNEN
         'TELLERIOLabel2
         '
         Me.TELLERIOLabel2.AutoSize = True
-        Me.TELLERIOLabel2.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel2.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel2.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel2.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel2.Location = New System.Drawing.Point(12, 72)
         Me.TELLERIOLabel2.Name = "TELLERIOLabel2"
         Me.TELLERIOLabel2.Size = New System.Drawing.Size(53, 13)
@@ -176,9 +176,9 @@ Partial Class GLBENUTZERZUORDNEN
         'ucboMenName
         '
         Me.ucboMenName.DropDownStyle = Infragistics.Win.UltraWinGrid.UltraComboStyle.DropDownList
-        Me.ucboMenName.telleRioMerkmal01 = Nothing
-        Me.ucboMenName.telleRioMerkmal02 = Nothing
-        Me.ucboMenName.telleRioSuchFeld = True
+        Me.ucboMenName.iBSMerkmal01 = Nothing
+        Me.ucboMenName.iBSMerkmal02 = Nothing
+        Me.ucboMenName.iBSSuchFeld = True
         Me.ucboMenName.Location = New System.Drawing.Point(281, 124)
         Me.ucboMenName.Name = "ucboMenName"
         Me.ucboMenName.Size = New System.Drawing.Size(129, 22)
@@ -187,8 +187,8 @@ Partial Class GLBENUTZERZUORDNEN
         'TELLERIOLabel3
         '
         Me.TELLERIOLabel3.AutoSize = True
-        Me.TELLERIOLabel3.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel3.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel3.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel3.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel3.Location = New System.Drawing.Point(200, 129)
         Me.TELLERIOLabel3.Name = "TELLERIOLabel3"
         Me.TELLERIOLabel3.Size = New System.Drawing.Size(75, 13)
@@ -208,8 +208,8 @@ Partial Class GLBENUTZERZUORDNEN
         'TELLERIOLabel4
         '
         Me.TELLERIOLabel4.AutoSize = True
-        Me.TELLERIOLabel4.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel4.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel4.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel4.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel4.Location = New System.Drawing.Point(84, 129)
         Me.TELLERIOLabel4.Name = "TELLERIOLabel4"
         Me.TELLERIOLabel4.Size = New System.Drawing.Size(51, 13)
@@ -219,11 +219,11 @@ Partial Class GLBENUTZERZUORDNEN
         'uteUSERLEVEL
         '
         Me.uteUSERLEVEL.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.uteUSERLEVEL.telleRioAutoSelect = False
+        Me.uteUSERLEVEL.iBSAutoSelect = False
         Me.uteUSERLEVEL.iBSFNr = 0
-        Me.uteUSERLEVEL.telleRioMerkmal01 = Nothing
-        Me.uteUSERLEVEL.telleRioMerkmal02 = Nothing
-        Me.uteUSERLEVEL.telleRioPruefStatus = Nothing
+        Me.uteUSERLEVEL.iBSMerkmal01 = Nothing
+        Me.uteUSERLEVEL.iBSMerkmal02 = Nothing
+        Me.uteUSERLEVEL.iBSPruefStatus = Nothing
         Me.uteUSERLEVEL.iBSSMOD_ok = False
         Me.uteUSERLEVEL.Location = New System.Drawing.Point(143, 125)
         Me.uteUSERLEVEL.MaxLength = 1
@@ -234,9 +234,9 @@ Partial Class GLBENUTZERZUORDNEN
         'uosWas
         '
         Me.uosWas.BorderStyle = Infragistics.Win.UIElementBorderStyle.None
-        Me.uosWas.telleRioHilfe_Einsprung = Nothing
-        Me.uosWas.telleRioMerkmal01 = Nothing
-        Me.uosWas.telleRioMerkmal02 = Nothing
+        Me.uosWas.iBSHilfe_Einsprung = Nothing
+        Me.uosWas.iBSMerkmal01 = Nothing
+        Me.uosWas.iBSMerkmal02 = Nothing
         ValueListItem1.DataValue = "FIRMA"
         ValueListItem1.DisplayText = "Firma"
         ValueListItem2.DataValue = "BENUTZER"
@@ -252,8 +252,8 @@ Partial Class GLBENUTZERZUORDNEN
         'uteFirmaBenutzer
         '
         Me.uteFirmaBenutzer.AutoSize = True
-        Me.uteFirmaBenutzer.telleRioMerkmal01 = Nothing
-        Me.uteFirmaBenutzer.telleRioMerkmal02 = Nothing
+        Me.uteFirmaBenutzer.iBSMerkmal01 = Nothing
+        Me.uteFirmaBenutzer.iBSMerkmal02 = Nothing
         Me.uteFirmaBenutzer.Location = New System.Drawing.Point(12, 44)
         Me.uteFirmaBenutzer.Name = "uteFirmaBenutzer"
         Me.uteFirmaBenutzer.Size = New System.Drawing.Size(0, 13)
@@ -316,17 +316,17 @@ Partial Class GLBENUTZERZUORDNEN
     Friend WithEvents UltraTabPageControl6 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
     Friend WithEvents UltraTabPageControl7 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
     Friend WithEvents btnOK As System.Windows.Forms.Button
-    Friend WithEvents ugZuordnung As CYLARIA.ENTW.telleRio.iBSuGrid
-    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents ucboFirmaBenutzer As CYLARIA.ENTW.telleRio.iBSuCombo
-    Friend WithEvents ucboVERFAHREN As CYLARIA.ENTW.telleRio.iBSuCombo
-    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents ucboMenName As CYLARIA.ENTW.telleRio.iBSuCombo
-    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents btnAnzeigen As CYLARIA.ENTW.telleRio.telleRioButton
-    Friend WithEvents TELLERIOLabel4 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents uteUSERLEVEL As CYLARIA.ENTW.telleRio.iBSuTextEditor
-    Friend WithEvents uosWas As CYLARIA.ENTW.telleRio.iBSuOptionSet
-    Friend WithEvents uteFirmaBenutzer As CYLARIA.ENTW.telleRio.telleRioLabel
+    Friend WithEvents ugZuordnung As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ucboFirmaBenutzer As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents ucboVERFAHREN As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ucboMenName As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents btnAnzeigen As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents TELLERIOLabel4 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteUSERLEVEL As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents uosWas As CYLARIA.ENTW.iBS.iBSuOptionSet
+    Friend WithEvents uteFirmaBenutzer As CYLARIA.ENTW.iBS.iBSLabel
 
 End Class

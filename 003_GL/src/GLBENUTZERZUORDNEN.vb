@@ -9,12 +9,12 @@ Imports Infragistics.Win.UltraWinGrid
 ''' with FIRMA one company is chosen and the grid lists users; with BENUTZER one user is chosen and
 ''' the grid lists companies.
 ''' </summary>
-Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
+Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "subs"
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
         If keyData = Keys.F1 Then
-            Call New telleRioGlobal().HilfeAufrufen(telleRioVariable.GLDLLVar.Verfahren_HOME, Me.Name)
+            Call New telleRioGlobal().HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = (Keys.F7) OrElse (keyData = Keys.Escape) Then
             ' F7 and Escape act like the Ende button. Setting DialogResult there closes the form
@@ -71,19 +71,19 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
             ' binds "?" by position, so the FIRMA/BENUTZER parameter must be added before
             ' VERFAHREN.
             cmd.CommandText = "SELECT * FROM ADFAUSER " & _
-                              "WHERE " & telleRioStr(uosWas.Value) & " = ? " & _
+                              "WHERE " & iBSStr(uosWas.Value) & " = ? " & _
                               "  AND VERFAHREN = ?"
 
             cmd.CommandType = CommandType.Text
 
-            Select Case telleRioStr(uosWas.Value)
+            Select Case iBSStr(uosWas.Value)
                 Case Is = "FIRMA"
-                    cmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = telleRioInt(ucboFirmaBenutzer.Value)
+                    cmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = iBSInt(ucboFirmaBenutzer.Value)
                 Case Is = "BENUTZER"
-                    cmd.Parameters.Add("BENUTZER", Odbc.OdbcType.Char).Value = telleRioStr(ucboFirmaBenutzer.Value)
+                    cmd.Parameters.Add("BENUTZER", Odbc.OdbcType.Char).Value = iBSStr(ucboFirmaBenutzer.Value)
             End Select
 
-            cmd.Parameters.Add("VERFAHREN", Odbc.OdbcType.Char).Value = telleRioStr(ucboVERFAHREN.Value)
+            cmd.Parameters.Add("VERFAHREN", Odbc.OdbcType.Char).Value = iBSStr(ucboVERFAHREN.Value)
 
             daADFAUSER.SelectCommand = cmd
             daADFAUSER.Fill(dtADFAUSER)
@@ -94,17 +94,17 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
             ' is still shown and can be unticked.
             For Each drADFAUSER As DataRow In dtADFAUSER.Rows
 
-                Dim strWas As String = telleRioStr(uosWas.Value)
+                Dim strWas As String = iBSStr(uosWas.Value)
 
                 Select Case strWas
                     Case Is = "FIRMA"
 
-                        dtZuordnung.DefaultView.RowFilter = "BENUTZER='" & telleRioStr(drADFAUSER.Item("BENUTZER")) & "'"
+                        dtZuordnung.DefaultView.RowFilter = "BENUTZER='" & iBSStr(drADFAUSER.Item("BENUTZER")) & "'"
 
                         If dtZuordnung.DefaultView.Count = 0 Then
                             drZuordnung = dtZuordnung.NewRow
                             drZuordnung.Item("XFEHLT") = True
-                            drZuordnung.Item("BENUTZER") = telleRioStr(drADFAUSER.Item("BENUTZER"))
+                            drZuordnung.Item("BENUTZER") = iBSStr(drADFAUSER.Item("BENUTZER"))
                             drZuordnung.Item("NAME") = "*** Benutzer fehlt"
                             dtZuordnung.Rows.Add(drZuordnung)
                         Else
@@ -113,11 +113,11 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
 
                     Case Is = "BENUTZER"
 
-                        dtZuordnung.DefaultView.RowFilter = "FIRMA=" & telleRioInt(drADFAUSER.Item("FIRMA"))
+                        dtZuordnung.DefaultView.RowFilter = "FIRMA=" & iBSInt(drADFAUSER.Item("FIRMA"))
                         If dtZuordnung.DefaultView.Count = 0 Then
                             drZuordnung = dtZuordnung.NewRow
                             drZuordnung.Item("XFEHLT") = True
-                            drZuordnung.Item("FIRMA") = telleRioInt(drADFAUSER.Item("FIRMA"))
+                            drZuordnung.Item("FIRMA") = iBSInt(drADFAUSER.Item("FIRMA"))
                             drZuordnung.Item("BEZ1") = "*** Firma fehlt"
                             dtZuordnung.Rows.Add(drZuordnung)
                         Else
@@ -128,8 +128,8 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
                 End Select
 
                 drZuordnung.Item("XZU") = True
-                drZuordnung.Item("USERLEVEL") = telleRioStr(drADFAUSER.Item("USERLEVEL"))
-                drZuordnung.Item("MENNAME_DOTNET") = telleRioStr(drADFAUSER.Item("MENNAME_DOTNET"))
+                drZuordnung.Item("USERLEVEL") = iBSStr(drADFAUSER.Item("USERLEVEL"))
+                drZuordnung.Item("MENNAME_DOTNET") = iBSStr(drADFAUSER.Item("MENNAME_DOTNET"))
                 ' The ADFAUSER row itself is stored in the grid row. btnOK_Click uses it to choose
                 ' between delete, update and insert.
                 drZuordnung.Item("DATAROW_ADFAUSER") = drADFAUSER
@@ -169,7 +169,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
             ' and only reset.
             For intcount As Integer = dtZuordnung.Rows.Count - 1 To 0 Step -1
 
-                If telleRioBool(dtZuordnung.Rows(intcount).Item("XFEHLT")) Then
+                If iBSBool(dtZuordnung.Rows(intcount).Item("XFEHLT")) Then
                     dtZuordnung.Rows.RemoveAt(intcount)
                 Else
                     dtZuordnung.Rows(intcount).Item("XZU") = False
@@ -304,7 +304,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
             Else
                 ' A modal dialog keeps its own position; a modeless one is placed at the start
                 ' position only when run from the menu program.
-                If telleRioVariable.GLDLLVar.MitMenueProgramm = True Then
+                If iBSVariable.GLDLLVar.MitMenueProgramm = True Then
                     Me.SetDesktopLocation(Me.StartPosX, Me.StartPosY)
                 End If
             End If
@@ -318,7 +318,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
 
             ' Setzen des Connection Strings
 
-            cnnPGM.ConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+            cnnPGM.ConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
             ' The connection stays open for the life of the form and is closed in FormClosing.
             cnnPGM.Open()
 
@@ -359,60 +359,60 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
             For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In ugZuordnung.Rows
                 ' Rows without an assignment carry DBNull here, because ClearDaten resets the
                 ' column.
-                If telleRioStr(r.Cells("DATAROW_ADFAUSER").Value) <> "" Then
+                If iBSStr(r.Cells("DATAROW_ADFAUSER").Value) <> "" Then
                     drADFAUSER = DirectCast(r.Cells("DATAROW_ADFAUSER").Value, DataRow)
                 Else
                     drADFAUSER = Nothing
                 End If
 
-                If Not telleRioBool(r.Cells("XZU").Value) AndAlso _
+                If Not iBSBool(r.Cells("XZU").Value) AndAlso _
                     drADFAUSER Is Nothing Then
                     ' nichts zu tun
-                ElseIf Not telleRioBool(r.Cells("XZU").Value) AndAlso _
+                ElseIf Not iBSBool(r.Cells("XZU").Value) AndAlso _
                     drADFAUSER IsNot Nothing Then
                     ' Datensatz löschen
 
                     drADFAUSER.Delete()
 
-                ElseIf telleRioBool(r.Cells("XZU").Value) AndAlso _
+                ElseIf iBSBool(r.Cells("XZU").Value) AndAlso _
                     drADFAUSER Is Nothing Then
 
                     ' The new row takes VERFAHREN and the fixed side (company or user) from the
                     ' selection at the top, and the other side from the grid row.
                     drADFAUSER = dtADFAUSER.NewRow
 
-                    drADFAUSER.Item("VERFAHREN") = telleRioStr(ucboVERFAHREN.Value).TrimEnd
+                    drADFAUSER.Item("VERFAHREN") = iBSStr(ucboVERFAHREN.Value).TrimEnd
 
-                    Select Case telleRioStr(uosWas.Value)
+                    Select Case iBSStr(uosWas.Value)
                         Case Is = "FIRMA"
-                            drADFAUSER.Item("BENUTZER") = telleRioStr(r.Cells("BENUTZER").Value).TrimEnd
-                            drADFAUSER.Item("FIRMA") = telleRioStr(ucboFirmaBenutzer.Value)
+                            drADFAUSER.Item("BENUTZER") = iBSStr(r.Cells("BENUTZER").Value).TrimEnd
+                            drADFAUSER.Item("FIRMA") = iBSStr(ucboFirmaBenutzer.Value)
 
                         Case Is = "BENUTZER"
-                            drADFAUSER.Item("BENUTZER") = telleRioStr(ucboFirmaBenutzer.Value).TrimEnd
-                            drADFAUSER.Item("FIRMA") = telleRioInt(r.Cells("FIRMA").Value)
+                            drADFAUSER.Item("BENUTZER") = iBSStr(ucboFirmaBenutzer.Value).TrimEnd
+                            drADFAUSER.Item("FIRMA") = iBSInt(r.Cells("FIRMA").Value)
 
                     End Select
 
                     ' An empty level or menu leaves the column unset. On update this keeps the
                     ' previous database value, so clearing a cell does not clear it in ADFAUSER.
-                    If telleRioStr(r.Cells("USERLEVEL").Value) <> "" Then
-                        drADFAUSER.Item("USERLEVEL") = telleRioStr(r.Cells("USERLEVEL").Value)
+                    If iBSStr(r.Cells("USERLEVEL").Value) <> "" Then
+                        drADFAUSER.Item("USERLEVEL") = iBSStr(r.Cells("USERLEVEL").Value)
                     End If
-                    If telleRioStr(r.Cells("MENNAME_DOTNET").Value) <> "" Then
-                        drADFAUSER.Item("MENNAME_DOTNET") = telleRioStr(r.Cells("MENNAME_DOTNET").Value).TrimEnd
+                    If iBSStr(r.Cells("MENNAME_DOTNET").Value) <> "" Then
+                        drADFAUSER.Item("MENNAME_DOTNET") = iBSStr(r.Cells("MENNAME_DOTNET").Value).TrimEnd
                     End If
 
                     dtADFAUSER.Rows.Add(drADFAUSER)
 
-                ElseIf telleRioBool(r.Cells("XZU").Value) AndAlso _
+                ElseIf iBSBool(r.Cells("XZU").Value) AndAlso _
                     drADFAUSER IsNot Nothing Then
                     ' Datensatz updaten
-                    If telleRioStr(r.Cells("USERLEVEL").Value) <> "" Then
-                        drADFAUSER.Item("USERLEVEL") = telleRioStr(r.Cells("USERLEVEL").Value)
+                    If iBSStr(r.Cells("USERLEVEL").Value) <> "" Then
+                        drADFAUSER.Item("USERLEVEL") = iBSStr(r.Cells("USERLEVEL").Value)
                     End If
-                    If telleRioStr(r.Cells("MENNAME_DOTNET").Value) <> "" Then
-                        drADFAUSER.Item("MENNAME_DOTNET") = telleRioStr(r.Cells("MENNAME_DOTNET").Value).TrimEnd
+                    If iBSStr(r.Cells("MENNAME_DOTNET").Value) <> "" Then
+                        drADFAUSER.Item("MENNAME_DOTNET") = iBSStr(r.Cells("MENNAME_DOTNET").Value).TrimEnd
                     End If
                 End If
             Next
@@ -442,7 +442,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
                         ' even when the level field is empty.
                         e.Cell.Row.Cells("USERLEVEL").Value = uteUSERLEVEL.Text
                         If ucboMenName.Value IsNot Nothing Then
-                            e.Cell.Row.Cells("MENNAME_DOTNET").Value = telleRioStr(ucboMenName.Value)
+                            e.Cell.Row.Cells("MENNAME_DOTNET").Value = iBSStr(ucboMenName.Value)
                         Else
                             e.Cell.Row.Cells("MENNAME_DOTNET").Value = Nothing
                         End If
@@ -462,7 +462,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
 
     Private Sub ugZuordnung_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles ugZuordnung.InitializeLayout
         Try
-            Dim ugZuordnung As CYLARIA.ENTW.telleRio.iBSuGrid = DirectCast(sender, CYLARIA.ENTW.telleRio.iBSuGrid)
+            Dim ugZuordnung As CYLARIA.ENTW.iBS.iBSuGrid = DirectCast(sender, CYLARIA.ENTW.iBS.iBSuGrid)
 
             e.Layout.EmptyRowSettings.ShowEmptyRows = True
 
@@ -501,7 +501,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
             iBSuGrid_InitializeFilterRow(ugZuordnung)
 
             ' Code to specify sort columns 
-            Select Case telleRioStr(uosWas.Value)
+            Select Case iBSStr(uosWas.Value)
                 ' Sort order and hidden columns depend on uosWas at the time the layout is built.
                 ' uosWas_ValueChanged rebinds the grid so this runs again.
                 Case Is = "FIRMA"
@@ -526,7 +526,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
 
                 Select Case c.Key.ToLower
                     Case Is = "benutzer"
-                        If telleRioStr(uosWas.Value) = "BENUTZER" Then c.Hidden = True
+                        If iBSStr(uosWas.Value) = "BENUTZER" Then c.Hidden = True
                         c.Header.Caption = "Benutzer"
                         c.Width = 100
 
@@ -534,7 +534,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
                         c.Header.Appearance.TextHAlign = Infragistics.Win.HAlign.Left
 
                     Case Is = "name"
-                        If telleRioStr(uosWas.Value) = "BENUTZER" Then c.Hidden = True
+                        If iBSStr(uosWas.Value) = "BENUTZER" Then c.Hidden = True
                         c.Header.Caption = "Name"
                         c.Width = 200
 
@@ -542,7 +542,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
                         c.Header.Appearance.TextHAlign = Infragistics.Win.HAlign.Left
 
                     Case Is = "firma"
-                        If telleRioStr(uosWas.Value) = "FIRMA" Then c.Hidden = True
+                        If iBSStr(uosWas.Value) = "FIRMA" Then c.Hidden = True
                         c.Header.Caption = "Firma"
                         c.Width = 60
                         c.Format = "000"
@@ -550,7 +550,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
                         c.Header.Appearance.TextHAlign = Infragistics.Win.HAlign.Center
 
                     Case Is = "bez1"
-                        If telleRioStr(uosWas.Value) = "FIRMA" Then c.Hidden = True
+                        If iBSStr(uosWas.Value) = "FIRMA" Then c.Hidden = True
                         c.Header.Caption = "Firmenbezeichnung"
                         c.Width = 200
                         c.CellAppearance.TextHAlign = Infragistics.Win.HAlign.Left
@@ -629,7 +629,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
             e.Layout.Bands(0).Columns.Item("MENNAME_DOTNET").Header.VisiblePosition = intPos : intPos += 1
 
             ' telleRio-Übersetzung
-            telleRioTranslateGrid(ugZuordnung)
+            iBSTranslateGrid(ugZuordnung)
 
         Catch ex As Exception
             Dim objFehler As New Fehlermeldung(New StackTrace, ex, False, "")
@@ -685,13 +685,13 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
             Call ClearDaten()
 
             ' ucboMenName is bound to dtMenName, so its list follows this filter as well.
-            dtMenName.DefaultView.RowFilter = "VERFAHREN='" & telleRioStr(ucboVERFAHREN.Value) & "'"
+            dtMenName.DefaultView.RowFilter = "VERFAHREN='" & iBSStr(ucboVERFAHREN.Value) & "'"
 
             ' The grid's menu dropdown is rebuilt to hold only the menus of this Verfahren.
             VL_MenName.ValueListItems.Clear()
 
             For i As Integer = 0 To dtMenName.DefaultView.Count - 1
-                VL_MenName.ValueListItems.Add(telleRioStr(dtMenName.DefaultView.Item(i).Item("NAME")), telleRioStr(dtMenName.DefaultView.Item(i).Item("NAME")))
+                VL_MenName.ValueListItems.Add(iBSStr(dtMenName.DefaultView.Item(i).Item("NAME")), iBSStr(dtMenName.DefaultView.Item(i).Item("NAME")))
             Next
         Catch ex As Exception
             Dim objFehler As New Fehlermeldung(New StackTrace, ex, False, "")
@@ -705,7 +705,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
     Private Sub ucboFirmaBenutzer_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles ucboFirmaBenutzer.InitializeLayout
         Try
 
-            Select Case telleRioStr(uosWas.Value)
+            Select Case iBSStr(uosWas.Value)
                 Case Is = "FIRMA"
 
                     e.Layout.Bands(0).SortedColumns.Add("FIRMA", False)
@@ -851,7 +851,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
     Private Sub uosWas_ValueChanged(sender As Object, e As EventArgs) Handles uosWas.ValueChanged
         Dim drNeu As DataRow = Nothing
         Try
-            uteFirmaBenutzer.Text = telleRioStr(uosWas.Text)
+            uteFirmaBenutzer.Text = iBSStr(uosWas.Text)
             btnAnzeigen.Enabled = True
             ' Unbinding first and binding again at the end makes the grid rebuild its layout for
             ' the new direction.
@@ -863,7 +863,7 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
 
             Call ClearDaten()
 
-            Select Case telleRioStr(uosWas.Value)
+            Select Case iBSStr(uosWas.Value)
                 Case Is = "FIRMA"
                     ' Setting the DataSource after uosWas has changed makes
                     ' ucboFirmaBenutzer_InitializeLayout lay out company columns.
@@ -873,8 +873,8 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
 
                     For Each drADUSER As DataRow In dtADUSER.Rows
                         drNeu = dtZuordnung.NewRow
-                        drNeu.Item("BENUTZER") = telleRioStr(drADUSER.Item("BENUTZER"))
-                        drNeu.Item("NAME") = telleRioStr(drADUSER.Item("NAME"))
+                        drNeu.Item("BENUTZER") = iBSStr(drADUSER.Item("BENUTZER"))
+                        drNeu.Item("NAME") = iBSStr(drADUSER.Item("NAME"))
                         dtZuordnung.Rows.Add(drNeu)
                     Next
 
@@ -886,8 +886,8 @@ Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.telleRio.telleRioForm
                     For Each drFIRMA As DataRow In dtGLFIRMA.Rows
                         drNeu = dtZuordnung.NewRow
                         ' The string is converted by the DataTable into the Integer column FIRMA.
-                        drNeu.Item("FIRMA") = telleRioStr(drFIRMA.Item("FIRMA"))
-                        drNeu.Item("BEZ1") = telleRioStr(drFIRMA.Item("BEZ1"))
+                        drNeu.Item("FIRMA") = iBSStr(drFIRMA.Item("FIRMA"))
+                        drNeu.Item("BEZ1") = iBSStr(drFIRMA.Item("BEZ1"))
                         dtZuordnung.Rows.Add(drNeu)
                     Next
 

@@ -12,7 +12,7 @@ Imports Infragistics.Win.UltraWinEditors
 
 
 Public Class GLBGWAKTI
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
     ''' <summary>
     ''' Stays True until Load has bound the grid, then is cleared.
     ''' </summary>

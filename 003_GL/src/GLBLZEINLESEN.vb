@@ -29,7 +29,7 @@ Public Class GLBLZEINLESEN
 
         If keyData = Keys.F1 Then
 
-            Dim j As New iBSGlobal
+            Dim j As New telleRioGlobal
             j.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return (True)
 

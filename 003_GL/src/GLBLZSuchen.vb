@@ -17,7 +17,7 @@ Public Class GLBLZSuchen
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
         If keyData = Keys.F1 Then
             Dim tellerioGlobal As New telleRioGlobal
-            tellerioGlobal.HilfeAufrufen(telleRioVariable.GLDLLVar.Verfahren_HOME, Me.Name)
+            tellerioGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then
             btnEnde.PerformClick()
@@ -104,7 +104,7 @@ Public Class GLBLZSuchen
 
             ' InitPGM reads through cnnPGM, so the connection must be open before it runs;
             ' FormClosing closes it again.
-            cnnPGM.ConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+            cnnPGM.ConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
             cnnPGM.Open()
 
             ' False means there is nothing to choose from, so the form closes before it is shown.

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class GLDOKUMENTVORLAGE
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -21,12 +21,12 @@ Partial Class GLDOKUMENTVORLAGE
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(GLDOKUMENTVORLAGE))
-        Me.btnEnde = New CYLARIA.ENTW.telleRio.telleRioButton
-        Me.btnNeu = New CYLARIA.ENTW.telleRio.telleRioButton
+        Me.btnEnde = New CYLARIA.ENTW.iBS.iBSButton
+        Me.btnNeu = New CYLARIA.ENTW.iBS.iBSButton
         Me.ugTexte = New Infragistics.Win.UltraWinGrid.UltraGrid
         Me.LLRTFCTexte = New combit.Reporting.ListLabelRTFControl(Me.components)
         Me.LL_RtfTexte = New combit.Reporting.ListLabel(Me.components)
-        Me.btnTextSpeichern = New CYLARIA.ENTW.telleRio.telleRioButton
+        Me.btnTextSpeichern = New CYLARIA.ENTW.iBS.iBSButton
         Me.statusstripBottom = New System.Windows.Forms.StatusStrip
         Me.tsslHinweis = New System.Windows.Forms.ToolStripStatusLabel
         Me.mnuPGM = New System.Windows.Forms.MenuStrip
@@ -308,10 +308,10 @@ Partial Class GLDOKUMENTVORLAGE
     Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
     Friend WithEvents LLRTFCTexte As combit.Reporting.ListLabelRTFControl
     Friend WithEvents LL_RtfTexte As combit.Reporting.ListLabel
-    Friend WithEvents btnTextSpeichern As CYLARIA.ENTW.telleRio.telleRioButton
+    Friend WithEvents btnTextSpeichern As CYLARIA.ENTW.iBS.iBSButton
     Friend WithEvents ugTexte As Infragistics.Win.UltraWinGrid.UltraGrid
-    Friend WithEvents btnEnde As CYLARIA.ENTW.telleRio.telleRioButton
-    Friend WithEvents btnNeu As CYLARIA.ENTW.telleRio.telleRioButton
+    Friend WithEvents btnEnde As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents btnNeu As CYLARIA.ENTW.iBS.iBSButton
     Friend WithEvents tsmiMaskeNeuerSatz As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
     Friend WithEvents tsbNeu As System.Windows.Forms.ToolStripButton

@@ -61,7 +61,7 @@ Public Class GLDOKUMENTVORLAGE
         'Ruft die Hilfe auf
         If keyData = Keys.F1 Then
             Dim VHB As New telleRioGlobal
-            VHB.HilfeAufrufen(telleRioVariable.GLDLLVar.Verfahren_HOME, Me.Name)
+            VHB.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         End If
 
@@ -177,7 +177,7 @@ Public Class GLDOKUMENTVORLAGE
                 ' Dialog
             Else
 
-                If telleRioVariable.GLDLLVar.MitMenueProgramm Then
+                If iBSVariable.GLDLLVar.MitMenueProgramm Then
                     Me.SetDesktopLocation(Me.StartPosX, Me.StartPosY)
                 Else
                     ' Position wählt  das Betriebssystem
@@ -190,7 +190,7 @@ Public Class GLDOKUMENTVORLAGE
 
 
             'alle 'connection öffnen
-            cnnPGMDBIBS.ConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+            cnnPGMDBIBS.ConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
             cnnPGMDBIBS.Open()
             '...........................................................................
 
@@ -315,7 +315,7 @@ Public Class GLDOKUMENTVORLAGE
 
             If LFDNR > 0 Then
                 For Each Zeile As UltraGridRow In ugTexte.Rows
-                    If telleRioDec(Zeile.Cells("LFDNR").Value) = LFDNR Then
+                    If iBSDec(Zeile.Cells("LFDNR").Value) = LFDNR Then
                         Zeile.Activate()
                         Exit For
                     End If
@@ -351,7 +351,7 @@ Public Class GLDOKUMENTVORLAGE
 
             ' The new or changed name is taken from the grid cell. An empty name puts that cell
             ' back into edit mode.
-            If (telleRioStr(LStZeile.Cells("BEZ").Text) = "") Then
+            If (iBSStr(LStZeile.Cells("BEZ").Text) = "") Then
                 MessageBox.Show("Bitte Bezeichnung eingeben !", "Achtung !", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 LStZeile.Cells("BEZ").Activated = True
                 ugTexte.PerformAction(UltraGridAction.EnterEditMode)
@@ -370,14 +370,14 @@ Public Class GLDOKUMENTVORLAGE
                 drGLRTFTEXT.Item("PROGRAMM") = EinProgramm
                 ' The key comes from the database maximum, not from the grid.
                 drGLRTFTEXT.Item("LFDNR") = NextGLRTFTEXT_LFDNR()
-                MerkeLFDNR = telleRioInt(drGLRTFTEXT.Item("LFDNR"))
+                MerkeLFDNR = iBSInt(drGLRTFTEXT.Item("LFDNR"))
                 drGLRTFTEXT.Item("BEZ") = LStZeile.Cells("BEZ").Text
                 drGLRTFTEXT.Item("RTFTEXT") = LLRTFCTexte.Content
                 ' Audit
                 drGLRTFTEXT.Item("DAT_ANL") = ZeitMarke()
-                drGLRTFTEXT.Item("USER_ANL") = telleRioVariable.GLDLLVar.Benutzer
+                drGLRTFTEXT.Item("USER_ANL") = iBSVariable.GLDLLVar.Benutzer
                 drGLRTFTEXT.Item("DAT_AEND") = ZeitMarke()
-                drGLRTFTEXT.Item("USER_AEND") = telleRioVariable.GLDLLVar.Benutzer
+                drGLRTFTEXT.Item("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
 
                 ' Update writes every pending change in the shared table, here the one added row.
                 dtGLRTFTEXT.Rows.Add(drGLRTFTEXT)
@@ -387,12 +387,12 @@ Public Class GLDOKUMENTVORLAGE
                 ' Rows(0) is the single record that LeseGLRTFTEXT loaded for the active grid row,
                 ' so the update always targets that record and not the grid list.
                 drGLRTFTEXT = dtGLRTFTEXT.Rows(0)
-                MerkeLFDNR = telleRioDec(LStZeile.Cells("LFDNR").Value)
+                MerkeLFDNR = iBSDec(LStZeile.Cells("LFDNR").Value)
                 drGLRTFTEXT.Item("BEZ") = LStZeile.Cells("BEZ").Text
                 drGLRTFTEXT.Item("RTFTEXT") = LLRTFCTexte.Content
                 ' Audit Update
                 drGLRTFTEXT.Item("DAT_AEND") = ZeitMarke()
-                drGLRTFTEXT.Item("USER_AEND") = telleRioVariable.GLDLLVar.Benutzer
+                drGLRTFTEXT.Item("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
                 daGLRTFTEXT.Update(dtGLRTFTEXT)
             End If
 
@@ -421,7 +421,7 @@ Public Class GLDOKUMENTVORLAGE
             cmmPGMDBIBS.CommandType = CommandType.Text
             cmmPGMDBIBS.Parameters.Clear()
             cmmPGMDBIBS.Parameters.Add("PROGRAMM", OdbcType.VarChar).Value = EinProgramm
-            Return telleRioInt(cmmPGMDBIBS.ExecuteScalar) + 1
+            Return iBSInt(cmmPGMDBIBS.ExecuteScalar) + 1
         Catch ex As Exception
             Dim neuError As New Fehlermeldung(New StackTrace, ex, False, "")  'Kapseln in Funktion : als Fehlermeldung  
             Return 1
@@ -441,7 +441,7 @@ Public Class GLDOKUMENTVORLAGE
             cmmPGMDBIBS.CommandText = "SELECT * FROM GLRTFTEXT WHERE PROGRAMM = ?   AND LFDNR = ?"
             cmmPGMDBIBS.CommandType = CommandType.Text
             cmmPGMDBIBS.Parameters.Add("PROGRAMM", OdbcType.VarChar).Value = EinProgramm
-            cmmPGMDBIBS.Parameters.Add("LFDNR", OdbcType.Int).Value = telleRioInt(ugTexte.ActiveRow.Cells("LFDNR").Value)
+            cmmPGMDBIBS.Parameters.Add("LFDNR", OdbcType.Int).Value = iBSInt(ugTexte.ActiveRow.Cells("LFDNR").Value)
             daGLRTFTEXT.SelectCommand = cmmPGMDBIBS
             ' Replaces the shared table with one holding only the active row's record. The grid
             ' stays bound to the earlier list table, while save and delete act on this one through
@@ -449,12 +449,12 @@ Public Class GLDOKUMENTVORLAGE
             dtGLRTFTEXT = New DataTable
             'GLRTFTEXT
             Dim SatzAnzahl As Integer
-            SatzAnzahl = telleRioInt(daGLRTFTEXT.Fill(dtGLRTFTEXT))
+            SatzAnzahl = iBSInt(daGLRTFTEXT.Fill(dtGLRTFTEXT))
 
             ' No record, as for the add row, leaves the editor empty and returns False.
             If SatzAnzahl > 0 Then
                 'Texte einlesen
-                LLRTFCTexte.Content = telleRioStr(dtGLRTFTEXT.Rows(0)("RTFTEXT"))
+                LLRTFCTexte.Content = iBSStr(dtGLRTFTEXT.Rows(0)("RTFTEXT"))
                 Return True
             Else
                 LLRTFCTexte.Content = ""
@@ -674,7 +674,7 @@ Public Class GLDOKUMENTVORLAGE
                     ' Reselects the grid row above the deleted one. For the top row the index is
                     ' -1, the lookup throws and is swallowed, and 0 reloads the list without
                     ' selecting a row.
-                    MerkeLFDNR = telleRioDec(ugTexte.Rows(ZeileGridActiveRow.Index - 1).Cells("LFDNR").Value)
+                    MerkeLFDNR = iBSDec(ugTexte.Rows(ZeileGridActiveRow.Index - 1).Cells("LFDNR").Value)
                 Catch
                 End Try
                 Lade_ugTexte(MerkeLFDNR)

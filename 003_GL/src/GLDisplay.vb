@@ -25,7 +25,7 @@ Public Class GLDisplay
         End If
         Me.SetDesktopLocation(StartPosX, StartPosY)
 
-        If telleRioVariable.GLDLLVar.HideGLDisplay = True Then
+        If iBSVariable.GLDLLVar.HideGLDisplay = True Then
             Me.Hide()
         End If
     End Sub
@@ -45,13 +45,13 @@ Public Class GLDisplay
 
     Private Sub GLDisplay_Shown(sender As System.Object, e As System.EventArgs) Handles Me.Shown
         ' Show makes the form visible after Load, undoing the hide there, so hide again.
-        If telleRioVariable.GLDLLVar.HideGLDisplay = True Then
+        If iBSVariable.GLDLLVar.HideGLDisplay = True Then
             Me.Hide()
         End If
     End Sub
 
     Private Sub GLDisplay_Resize(sender As System.Object, e As System.EventArgs) Handles Me.Resize
-        If telleRioVariable.GLDLLVar.HideGLDisplay = True Then
+        If iBSVariable.GLDLLVar.HideGLDisplay = True Then
             Me.Hide()
         End If
     End Sub

@@ -37,7 +37,7 @@ Public Class GLEIGENEAUSWSTAMM
     '''
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
         If keyData = Keys.F1 Then
-            Dim IBSglobal As New iBS_Net_Schnittstelle.iBSGlobal
+            Dim IBSglobal As New telleRioGlobal
             Call IBSglobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
 

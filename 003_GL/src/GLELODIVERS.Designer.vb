@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class GLELODIVERS
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -23,7 +23,7 @@ Partial Class GLELODIVERS
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(GLELODIVERS))
         Dim Tab1 As Infragistics.Win.UltraWinTabControl.UltraTab = New Infragistics.Win.UltraWinTabControl.UltraTab()
         Me.UltraTabPageControl1 = New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
-        Me.ugVM = New CYLARIA.ENTW.telleRio.iBSuGrid()
+        Me.ugVM = New CYLARIA.ENTW.iBS.iBSuGrid()
         Me.cmnAusgabeExcel = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.tsmiAusgabeExcel = New System.Windows.Forms.ToolStripMenuItem()
         Me.btnOK = New System.Windows.Forms.Button()
@@ -79,9 +79,9 @@ Partial Class GLELODIVERS
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ugVM.ContextMenuStrip = Me.cmnAusgabeExcel
-        Me.ugVM.telleRioHilfe_Einsprung = Nothing
-        Me.ugVM.telleRioMerkmal01 = Nothing
-        Me.ugVM.telleRioMerkmal02 = Nothing
+        Me.ugVM.iBSHilfe_Einsprung = Nothing
+        Me.ugVM.iBSMerkmal01 = Nothing
+        Me.ugVM.iBSMerkmal02 = Nothing
         Me.ugVM.Location = New System.Drawing.Point(3, 3)
         Me.ugVM.Name = "ugVM"
         Me.ugVM.Size = New System.Drawing.Size(554, 442)
@@ -335,7 +335,7 @@ Partial Class GLELODIVERS
         Me.Controls.Add(Me.utcPGM)
         Me.Controls.Add(Me.toolstripPGM)
         Me.Controls.Add(Me.mnuPGM)
-        Me.telleRioRelease = "01.00"
+        Me.iBSRelease = "01.00"
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MainMenuStrip = Me.mnuPGM
         Me.Name = "GLELODIVERS"
@@ -368,7 +368,7 @@ Partial Class GLELODIVERS
 
     Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
     Friend WithEvents UltraTabPageControl3 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
-    Friend WithEvents ugVM As CYLARIA.ENTW.telleRio.iBSuGrid
+    Friend WithEvents ugVM As CYLARIA.ENTW.iBS.iBSuGrid
     Friend WithEvents btnEnde As System.Windows.Forms.Button
     Friend WithEvents btnOK As System.Windows.Forms.Button
     Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip

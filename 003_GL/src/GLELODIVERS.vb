@@ -81,7 +81,7 @@ Public Class GLELODIVERS
             Dim sb_i_iMaske As String() = ElomaskListe.Split(New Char() {"¿"c})
             For iMaske As Integer = 0 To sb_i_iMaske.Length - 1
                 Dim sb_i_iMaskeDetail As String() = sb_i_iMaske(iMaske).Split(New Char() {"="c})
-                dtVM.Rows.Add(telleRioInt(sb_i_iMaskeDetail(0)), sb_i_iMaskeDetail(1))
+                dtVM.Rows.Add(iBSInt(sb_i_iMaskeDetail(0)), sb_i_iMaskeDetail(1))
             Next
 
             If dtVM.Rows.Count = 0 Then
@@ -157,7 +157,7 @@ Public Class GLELODIVERS
                 Return
             End If
 
-            telleRioTranslateControl(Me)
+            iBSTranslateControl(Me)
         Catch EX As Exception
             Dim FehlerObj As New Fehlermeldung(New System.Diagnostics.StackTrace, EX)
         Finally
@@ -296,7 +296,7 @@ Public Class GLELODIVERS
             e.Layout.Bands(0).Columns("ELO_MASKID").Header.VisiblePosition = Position : Position += 1
             e.Layout.Bands(0).Columns("MASKENNAME").Header.VisiblePosition = Position : Position += 1
 
-            telleRioTranslateGrid(ugSender)
+            iBSTranslateGrid(ugSender)
         Catch EX As Exception
             Dim FehlerObj As New Fehlermeldung(New System.Diagnostics.StackTrace, EX)
         End Try

@@ -19,7 +19,7 @@ Public Class GLELOMASKEN
 	Protected Overloads Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
 		If keyData = Keys.F1 Then
-			Dim clsGlobal As New iBSGlobal
+			Dim clsGlobal As New telleRioGlobal
 			clsGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
 			Return True
 
@@ -680,7 +680,7 @@ Public Class GLELOMASKEN
 
 		e.Layout.Bands(0).SortedColumns.Add("ID", False)
 
-		Aus_iBS_Fibu.Fibu_iBSuGrid_InitializeFarben(igAnzeige)
+		Aus_telleRio_Fibu.Fibu_iBSuGrid_InitializeFarben(igAnzeige)
 		UltraGridModule.iBSuGrid_InitializeFilterRow(igAnzeige)
 
 		For Each spcGRID As Infragistics.Win.UltraWinGrid.UltraGridColumn In e.Layout.Bands(0).Columns

@@ -29,7 +29,7 @@ Public Class GLELOSUCHE
     ''' </summary>
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.F1 Then
-            Dim myGLGlobals As New iBSGlobal
+            Dim myGLGlobals As New telleRioGlobal
             myGLGlobals.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then
@@ -266,7 +266,7 @@ Public Class GLELOSUCHE
         e.Layout.Override.SelectTypeRow = SelectType.Single
         e.Layout.Override.HeaderStyle = HeaderStyle.Standard
 
-        Call Aus_iBS_Fibu.Fibu_iBSuGrid_InitializeFarben(myGrid)
+        Call Aus_telleRio_Fibu.Fibu_iBSuGrid_InitializeFarben(myGrid)
 
         ' All columns start read-only and skipped by Tab. Only SuchWert is opened again below, so
         ' Tab and the Enter-to-Tab mapping move between search values only.

@@ -18,7 +18,7 @@ Public Class GLELOTEST
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
         If keyData = Keys.F1 Then
             'Der Key F1 ist dem Aufruf der Hilfe vorbehalten.
-            Dim myGlobal As New iBSGlobal
+            Dim myGlobal As New telleRioGlobal
             myGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then 'ENDE

@@ -51,7 +51,7 @@ Public Class GLEinBellefenDMS
     End Function
 
     Private cnnPGMDBIBS As New OdbcConnection
-    Private _PassWort As New iBSPassWort
+    Private _PassWort As New telleRioPassWort
     Private daGLPARAM As New OdbcDataAdapter
     Private dtGLPARAM As New DataTable
     Dim CLS_IBSCrypt As New iBSCrypt

@@ -9,7 +9,7 @@ Partial Public Class GLEinstellungen
     Private NurAnzeigen As Boolean = False
 
     Private cnnPGMDBIBS As New OdbcConnection
-    Private _PassWort As New iBSPassWort
+    Private _PassWort As New telleRioPassWort
     Private daGLPARAM As New OdbcDataAdapter
     Private dtGLPARAM As New DataTable
 

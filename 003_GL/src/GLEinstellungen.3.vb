@@ -8,12 +8,12 @@ Imports System.Security.Cryptography
 Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win.UltraWinTabControl
 Imports WinSCP
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 
 
 
 Partial Public Class GLEinstellungen
-    Inherits telleRioForm
+    Inherits iBSForm
     ''' <summary>
     ''' F1 is swallowed: it returns True with nothing done, so the base class never sees it.
     ''' </summary>
@@ -138,7 +138,7 @@ Partial Public Class GLEinstellungen
         Me.uchkELO_NWBC.Checked = False
         ' This option is shown only for one customer code, but its value is still reset and loaded
         ' for every customer.
-        If telleRioVariable.GLDLLVar.KundenKuerzel = "TORTATIX" Then
+        If iBSVariable.GLDLLVar.KundenKuerzel = "TORTATIX" Then
             Me.uchkELO_NWBC.Visible = True
         Else
             Me.uchkELO_NWBC.Visible = False
@@ -165,32 +165,32 @@ Partial Public Class GLEinstellungen
                     Me.uosELO.Value = "OFFICE"
                 End If
                 ' Only the value "NEU" checks this box.
-                If GetItemID(telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_NWBC") = "NEU" Then
+                If GetItemID(iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_NWBC") = "NEU" Then
                     Me.uchkELO_NWBC.Checked = True
                 End If
-                Me.uosELO_JavaClient.Value = telleRioStr(GetItemID(telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_JAVACLIENT"))
+                Me.uosELO_JavaClient.Value = iBSStr(GetItemID(iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_JAVACLIENT"))
                 ' An empty stored value puts the default client back, so the option set never ends
                 ' up with no value.
-                If telleRioStr(Me.uosELO_JavaClient.Value) = Nothing Then
+                If iBSStr(Me.uosELO_JavaClient.Value) = Nothing Then
                     Me.uosELO_JavaClient.Value = "jniwrapper.elocomserver"
                 End If
-                Me.uteELO_IndexserverURL.Text = GetItemID(telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_INDEXSERVERURL")
-                Me.uteELO_Benutzer.Text = GetItemID(telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_BENUTZER")
-                Me.uteELO_Passwort.Text = GetItemID(telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_PASSWORT")
-                If GetItemID(telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_RUNAS") = "JA" Then
+                Me.uteELO_IndexserverURL.Text = GetItemID(iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_INDEXSERVERURL")
+                Me.uteELO_Benutzer.Text = GetItemID(iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_BENUTZER")
+                Me.uteELO_Passwort.Text = GetItemID(iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_PASSWORT")
+                If GetItemID(iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_RUNAS") = "JA" Then
                     Me.uchkELO_IndexserverRunAs.Checked = True
                 End If
-                Me.uteELO_HTTPrequest.Text = GetItemID(telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_HTTPREQUEST")
-                Me.uteELO_RESTlang.Text = GetItemID(telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_RESTLANG")
+                Me.uteELO_HTTPrequest.Text = GetItemID(iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_HTTPREQUEST")
+                Me.uteELO_RESTlang.Text = GetItemID(iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_RESTLANG")
                 ' Without a settings row, the timeout keeps the 0 set above.
-                Me.uneELO_RESTtimeout.Value = telleRioInt(GetItemID(telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_RESTTIMEOUT"))
+                Me.uneELO_RESTtimeout.Value = iBSInt(GetItemID(iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_RESTTIMEOUT"))
 
-                If GetItemID(telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_PROTOKOLLERWEITERT") = "JA" Then
+                If GetItemID(iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_PROTOKOLLERWEITERT") = "JA" Then
                     Me.uchkELO_ProtokollErweitert.Checked = True
                 End If
-                Me.uteELO_DokumentenVerzeichnis.Text = GetItemID(telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_DOKUMENTENVERZEICHNIS")
-                Me.uteElo_Regu_Ordner_Id.Text = GetItemID(telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "REGU_ORDNER_ID")
-                Me.uteElo_Regu_Mask_Id.Text = GetItemID(telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "REGU_MASK_ID")
+                Me.uteELO_DokumentenVerzeichnis.Text = GetItemID(iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "ELO_DOKUMENTENVERZEICHNIS")
+                Me.uteElo_Regu_Ordner_Id.Text = GetItemID(iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "REGU_ORDNER_ID")
+                Me.uteElo_Regu_Mask_Id.Text = GetItemID(iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "REGU_MASK_ID")
             End If
         End If
 

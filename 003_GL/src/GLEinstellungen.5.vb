@@ -4,7 +4,7 @@ Imports Infragistics.Win.UltraWinGrid
 Imports CUWV
 
 Partial Public Class GLEinstellungen
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Ebene 2 Formularvariable: /// --- Bereich ab Register--- ///"
 #Region "AnzeigenPW = Passwörter"
@@ -20,26 +20,26 @@ Partial Public Class GLEinstellungen
 
             ' Rows with blank DATEN are skipped, so their field keeps the empty text set above.
             For Each dRow As DataRow In dtGLPARAM.Rows
-                If GLModule.telleRioStr(dRow.Item("DATEN")).Trim = "" Then
+                If GLModule.iBSStr(dRow.Item("DATEN")).Trim = "" Then
                     Continue For
                 End If
                 'Passwört entschlüsseln
-                CLS_TELLERIOCrypt.Entschluesseln(True, GLModule.telleRioStr(dRow.Item("DATEN")), "PW")
+                CLS_IBSCrypt.Entschluesseln(True, GLModule.iBSStr(dRow.Item("DATEN")), "PW")
 
                 ' Each case reads DecryptedString, which holds the result of the Entschluesseln
                 ' call just above for this row; keep that call directly before this Select. SO_NR
                 ' is trimmed only at the end, and an unknown SO_NR is ignored.
-                Select Case GLModule.telleRioStr(dRow.Item("SO_NR")).TrimEnd
+                Select Case GLModule.iBSStr(dRow.Item("SO_NR")).TrimEnd
                     Case "BANKVERB"
-                        utePW_BANKVERB.Text = CLS_TELLERIOCrypt.DecryptedString
+                        utePW_BANKVERB.Text = CLS_IBSCrypt.DecryptedString
                     Case "FIBUL1"
-                        utePW_FIBUL1.Text = CLS_TELLERIOCrypt.DecryptedString
+                        utePW_FIBUL1.Text = CLS_IBSCrypt.DecryptedString
                     Case "FIBUL2"
-                        utePW_FIBUL2.Text = CLS_TELLERIOCrypt.DecryptedString
+                        utePW_FIBUL2.Text = CLS_IBSCrypt.DecryptedString
                     Case "FIBUL3"
-                        utePW_FIBUL3.Text = CLS_TELLERIOCrypt.DecryptedString
+                        utePW_FIBUL3.Text = CLS_IBSCrypt.DecryptedString
                     Case "FIBUL4"
-                        utePW_FIBUL4.Text = CLS_TELLERIOCrypt.DecryptedString
+                        utePW_FIBUL4.Text = CLS_IBSCrypt.DecryptedString
                 End Select
 
             Next
@@ -287,7 +287,7 @@ Partial Public Class GLEinstellungen
                 uosPROXY_ANMELDUNG.Value = UFModule.GetItemID(dtGLPARAM.Rows(0).Item("DATEN").ToString, "PROXY_ANMELDUNG")
                 ' User and password are read only for the FEST sign-in mode; any other stored mode
                 ' leaves them blank.
-                If GLModule.telleRioStr((uosPROXY_ANMELDUNG.Value)) = "FEST" Then
+                If GLModule.iBSStr((uosPROXY_ANMELDUNG.Value)) = "FEST" Then
                     utePROXY_USER.Text = UFModule.GetItemID(dtGLPARAM.Rows(0).Item("DATEN").ToString, "PROXY_USER")
                     utePROXY_PWD.Text = UFModule.GetItemID(dtGLPARAM.Rows(0).Item("DATEN").ToString, "PROXY_PWD")
                 End If
@@ -366,7 +366,7 @@ Partial Public Class GLEinstellungen
 
         Call LeseGLPARAM(0, "TELLERIO_SDS", "#", True)
 
-        uosTELLERIO_SDS.Value = "F"
+        uosIBS_SDS.Value = "F"
         uchkSDS_ARCHIV.Checked = False
         uteSDS_PFAD_INI.Text = ""
         uosSDS_KleinGross.Value = "GROSS"
@@ -376,11 +376,11 @@ Partial Public Class GLEinstellungen
                 ' Only "T" and "A" are kept; any other or missing value falls back to "F".
                 Select Case UFModule.GetItemID(dtGLPARAM.Rows(0).Item("DATEN").ToString, "TELLERIO_SDS")
                     Case "T"
-                        uosTELLERIO_SDS.Value = "T"
+                        uosIBS_SDS.Value = "T"
                     Case "A"
-                        uosTELLERIO_SDS.Value = "A"
+                        uosIBS_SDS.Value = "A"
                     Case Else
-                        uosTELLERIO_SDS.Value = "F"
+                        uosIBS_SDS.Value = "F"
                 End Select
                 ' These flags are set by "J", unlike the "JA" used in the other sections.
                 If UFModule.GetItemID(dtGLPARAM.Rows(0).Item("DATEN").ToString, "SDS_JEDEADRESSE") = "J" Then
@@ -413,12 +413,12 @@ Partial Public Class GLEinstellungen
 
                 ' Entschluesseln fills the shared DecryptedString, which is read on the next line;
                 ' nothing may run in between.
-                Call CLS_TELLERIOCrypt.Entschluesseln(True, UFModule.GetItemID(GLModule.telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "SDS_PASSWORT"), "SDS")
-                uteSDS_Passwort.Text = CLS_TELLERIOCrypt.DecryptedString
-                uteSDS_Praefix.Text = UFModule.GetItemID(GLModule.telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "SDS_PRAEFIX")
+                Call CLS_IBSCrypt.Entschluesseln(True, UFModule.GetItemID(GLModule.iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "SDS_PASSWORT"), "SDS")
+                uteSDS_Passwort.Text = CLS_IBSCrypt.DecryptedString
+                uteSDS_Praefix.Text = UFModule.GetItemID(GLModule.iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "SDS_PRAEFIX")
                 ' Replaces the GROSS default with the stored value as read, without checking it
                 ' against the options.
-                uosSDS_KleinGross.Value = UFModule.GetItemID(GLModule.telleRioStr(dtGLPARAM.Rows(0).Item("DATEN")), "SDS_KLEINGROSS")
+                uosSDS_KleinGross.Value = UFModule.GetItemID(GLModule.iBSStr(dtGLPARAM.Rows(0).Item("DATEN")), "SDS_KLEINGROSS")
 
             End If
         End If

@@ -1,5 +1,5 @@
 Partial Class GLEinstellungen
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponentPart8()
@@ -229,9 +229,9 @@ Partial Class GLEinstellungen
         '
         Me.UltraTabPageControl12.Controls.Add(Me.uchkSONST_GLFIRMA_KBEZ)
         Me.UltraTabPageControl12.Controls.Add(Me.uchkSONST_DruckVerwNurEigeneDateien)
-        Me.UltraTabPageControl12.Controls.Add(Me.TELLERIOLabel10)
+        Me.UltraTabPageControl12.Controls.Add(Me.IBSLabel10)
         Me.UltraTabPageControl12.Controls.Add(Me.uchkSONST_MitMitteilungen)
-        Me.UltraTabPageControl12.Controls.Add(Me.TELLERIOLabel7)
+        Me.UltraTabPageControl12.Controls.Add(Me.IBSLabel7)
         Me.UltraTabPageControl12.Controls.Add(Me.uteSONST_LOGO)
         Me.UltraTabPageControl12.Location = New System.Drawing.Point(-10000, -10000)
         Me.UltraTabPageControl12.Name = "UltraTabPageControl12"
@@ -255,15 +255,15 @@ Partial Class GLEinstellungen
         '
         'TELLERIOLabel10
         '
-        Me.TELLERIOLabel10.AutoSize = True
-        Me.TELLERIOLabel10.ForeColor = System.Drawing.Color.DodgerBlue
-        Me.TELLERIOLabel10.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel10.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel10.Location = New System.Drawing.Point(36, 125)
-        Me.TELLERIOLabel10.Name = "TELLERIOLabel10"
-        Me.TELLERIOLabel10.Size = New System.Drawing.Size(510, 13)
-        Me.TELLERIOLabel10.TabIndex = 7
-        Me.TELLERIOLabel10.Text = "(Die Mitteilungsverwaltung ist verfügbar in telleRio-Fibu.NET, telleRio-Bebu.NET und telleRio-Ge" & _
+        Me.IBSLabel10.AutoSize = True
+        Me.IBSLabel10.ForeColor = System.Drawing.Color.DodgerBlue
+        Me.IBSLabel10.iBSMerkmal01 = Nothing
+        Me.IBSLabel10.iBSMerkmal02 = Nothing
+        Me.IBSLabel10.Location = New System.Drawing.Point(36, 125)
+        Me.IBSLabel10.Name = "TELLERIOLabel10"
+        Me.IBSLabel10.Size = New System.Drawing.Size(510, 13)
+        Me.IBSLabel10.TabIndex = 7
+        Me.IBSLabel10.Text = "(Die Mitteilungsverwaltung ist verfügbar in telleRio-Fibu.NET, telleRio-Bebu.NET und telleRio-Ge" & _
             "la.NET ab 07.03.2012)"
         '
         'uchkSONST_MitMitteilungen
@@ -276,14 +276,14 @@ Partial Class GLEinstellungen
         '
         'TELLERIOLabel7
         '
-        Me.TELLERIOLabel7.AutoSize = True
-        Me.TELLERIOLabel7.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel7.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel7.Location = New System.Drawing.Point(11, 21)
-        Me.TELLERIOLabel7.Name = "TELLERIOLabel7"
-        Me.TELLERIOLabel7.Size = New System.Drawing.Size(195, 13)
-        Me.TELLERIOLabel7.TabIndex = 6
-        Me.TELLERIOLabel7.Text = "Pfadname für Bild rechts unten im Menü"
+        Me.IBSLabel7.AutoSize = True
+        Me.IBSLabel7.iBSMerkmal01 = Nothing
+        Me.IBSLabel7.iBSMerkmal02 = Nothing
+        Me.IBSLabel7.Location = New System.Drawing.Point(11, 21)
+        Me.IBSLabel7.Name = "TELLERIOLabel7"
+        Me.IBSLabel7.Size = New System.Drawing.Size(195, 13)
+        Me.IBSLabel7.TabIndex = 6
+        Me.IBSLabel7.Text = "Pfadname für Bild rechts unten im Menü"
         '
         'uteSONST_LOGO
         '
@@ -295,11 +295,11 @@ Partial Class GLEinstellungen
         EditorButton6.Appearance = Appearance120
         EditorButton6.Key = "PFAD"
         Me.uteSONST_LOGO.ButtonsRight.Add(EditorButton6)
-        Me.uteSONST_LOGO.telleRioAutoSelect = False
+        Me.uteSONST_LOGO.iBSAutoSelect = False
         Me.uteSONST_LOGO.iBSFNr = 0
-        Me.uteSONST_LOGO.telleRioMerkmal01 = Nothing
-        Me.uteSONST_LOGO.telleRioMerkmal02 = Nothing
-        Me.uteSONST_LOGO.telleRioPruefStatus = Nothing
+        Me.uteSONST_LOGO.iBSMerkmal01 = Nothing
+        Me.uteSONST_LOGO.iBSMerkmal02 = Nothing
+        Me.uteSONST_LOGO.iBSPruefStatus = Nothing
         Me.uteSONST_LOGO.iBSSMOD_ok = False
         Me.uteSONST_LOGO.Location = New System.Drawing.Point(14, 41)
         Me.uteSONST_LOGO.Name = "uteSONST_LOGO"
@@ -325,9 +325,9 @@ Partial Class GLEinstellungen
         'UltraTabPageControl20
         '
         Me.UltraTabPageControl20.Controls.Add(Me.GroupBox23)
-        Me.UltraTabPageControl20.Controls.Add(Me.TELLERIOLabel61)
+        Me.UltraTabPageControl20.Controls.Add(Me.IBSLabel61)
         Me.UltraTabPageControl20.Controls.Add(Me.utePW_BANKVERB)
-        Me.UltraTabPageControl20.Controls.Add(Me.TELLERIOLabel60)
+        Me.UltraTabPageControl20.Controls.Add(Me.IBSLabel60)
         Me.UltraTabPageControl20.Location = New System.Drawing.Point(-10000, -10000)
         Me.UltraTabPageControl20.Name = "UltraTabPageControl20"
         Me.UltraTabPageControl20.Size = New System.Drawing.Size(897, 757)
@@ -337,13 +337,13 @@ Partial Class GLEinstellungen
         Me.GroupBox23.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.GroupBox23.Controls.Add(Me.utePW_FIBUL4)
-        Me.GroupBox23.Controls.Add(Me.TELLERIOLabel132)
+        Me.GroupBox23.Controls.Add(Me.IBSLabel132)
         Me.GroupBox23.Controls.Add(Me.utePW_FIBUL2)
-        Me.GroupBox23.Controls.Add(Me.TELLERIOLabel131)
+        Me.GroupBox23.Controls.Add(Me.IBSLabel131)
         Me.GroupBox23.Controls.Add(Me.utePW_FIBUL1)
-        Me.GroupBox23.Controls.Add(Me.TELLERIOLabel130)
+        Me.GroupBox23.Controls.Add(Me.IBSLabel130)
         Me.GroupBox23.Controls.Add(Me.utePW_FIBUL3)
-        Me.GroupBox23.Controls.Add(Me.TELLERIOLabel129)
+        Me.GroupBox23.Controls.Add(Me.IBSLabel129)
         Me.GroupBox23.Location = New System.Drawing.Point(3, 60)
         Me.GroupBox23.Name = "GroupBox23"
         Me.GroupBox23.Size = New System.Drawing.Size(891, 275)
@@ -354,11 +354,11 @@ Partial Class GLEinstellungen
         '
         'utePW_FIBUL4
         '
-        Me.utePW_FIBUL4.telleRioAutoSelect = False
+        Me.utePW_FIBUL4.iBSAutoSelect = False
         Me.utePW_FIBUL4.iBSFNr = 0
-        Me.utePW_FIBUL4.telleRioMerkmal01 = Nothing
-        Me.utePW_FIBUL4.telleRioMerkmal02 = Nothing
-        Me.utePW_FIBUL4.telleRioPruefStatus = Nothing
+        Me.utePW_FIBUL4.iBSMerkmal01 = Nothing
+        Me.utePW_FIBUL4.iBSMerkmal02 = Nothing
+        Me.utePW_FIBUL4.iBSPruefStatus = Nothing
         Me.utePW_FIBUL4.iBSSMOD_ok = False
         Me.utePW_FIBUL4.Location = New System.Drawing.Point(112, 112)
         Me.utePW_FIBUL4.MaxLength = 20
@@ -369,22 +369,22 @@ Partial Class GLEinstellungen
         '
         'TELLERIOLabel132
         '
-        Me.TELLERIOLabel132.AutoSize = True
-        Me.TELLERIOLabel132.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel132.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel132.Location = New System.Drawing.Point(8, 116)
-        Me.TELLERIOLabel132.Name = "TELLERIOLabel132"
-        Me.TELLERIOLabel132.Size = New System.Drawing.Size(42, 13)
-        Me.TELLERIOLabel132.TabIndex = 23
-        Me.TELLERIOLabel132.Text = "Level 4"
+        Me.IBSLabel132.AutoSize = True
+        Me.IBSLabel132.iBSMerkmal01 = Nothing
+        Me.IBSLabel132.iBSMerkmal02 = Nothing
+        Me.IBSLabel132.Location = New System.Drawing.Point(8, 116)
+        Me.IBSLabel132.Name = "TELLERIOLabel132"
+        Me.IBSLabel132.Size = New System.Drawing.Size(42, 13)
+        Me.IBSLabel132.TabIndex = 23
+        Me.IBSLabel132.Text = "Level 4"
         '
         'utePW_FIBUL2
         '
-        Me.utePW_FIBUL2.telleRioAutoSelect = False
+        Me.utePW_FIBUL2.iBSAutoSelect = False
         Me.utePW_FIBUL2.iBSFNr = 0
-        Me.utePW_FIBUL2.telleRioMerkmal01 = Nothing
-        Me.utePW_FIBUL2.telleRioMerkmal02 = Nothing
-        Me.utePW_FIBUL2.telleRioPruefStatus = Nothing
+        Me.utePW_FIBUL2.iBSMerkmal01 = Nothing
+        Me.utePW_FIBUL2.iBSMerkmal02 = Nothing
+        Me.utePW_FIBUL2.iBSPruefStatus = Nothing
         Me.utePW_FIBUL2.iBSSMOD_ok = False
         Me.utePW_FIBUL2.Location = New System.Drawing.Point(112, 58)
         Me.utePW_FIBUL2.MaxLength = 20
@@ -395,22 +395,22 @@ Partial Class GLEinstellungen
         '
         'TELLERIOLabel131
         '
-        Me.TELLERIOLabel131.AutoSize = True
-        Me.TELLERIOLabel131.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel131.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel131.Location = New System.Drawing.Point(8, 62)
-        Me.TELLERIOLabel131.Name = "TELLERIOLabel131"
-        Me.TELLERIOLabel131.Size = New System.Drawing.Size(42, 13)
-        Me.TELLERIOLabel131.TabIndex = 21
-        Me.TELLERIOLabel131.Text = "Level 2"
+        Me.IBSLabel131.AutoSize = True
+        Me.IBSLabel131.iBSMerkmal01 = Nothing
+        Me.IBSLabel131.iBSMerkmal02 = Nothing
+        Me.IBSLabel131.Location = New System.Drawing.Point(8, 62)
+        Me.IBSLabel131.Name = "TELLERIOLabel131"
+        Me.IBSLabel131.Size = New System.Drawing.Size(42, 13)
+        Me.IBSLabel131.TabIndex = 21
+        Me.IBSLabel131.Text = "Level 2"
         '
         'utePW_FIBUL1
         '
-        Me.utePW_FIBUL1.telleRioAutoSelect = False
+        Me.utePW_FIBUL1.iBSAutoSelect = False
         Me.utePW_FIBUL1.iBSFNr = 0
-        Me.utePW_FIBUL1.telleRioMerkmal01 = Nothing
-        Me.utePW_FIBUL1.telleRioMerkmal02 = Nothing
-        Me.utePW_FIBUL1.telleRioPruefStatus = Nothing
+        Me.utePW_FIBUL1.iBSMerkmal01 = Nothing
+        Me.utePW_FIBUL1.iBSMerkmal02 = Nothing
+        Me.utePW_FIBUL1.iBSPruefStatus = Nothing
         Me.utePW_FIBUL1.iBSSMOD_ok = False
         Me.utePW_FIBUL1.Location = New System.Drawing.Point(112, 31)
         Me.utePW_FIBUL1.MaxLength = 20
@@ -421,22 +421,22 @@ Partial Class GLEinstellungen
         '
         'TELLERIOLabel130
         '
-        Me.TELLERIOLabel130.AutoSize = True
-        Me.TELLERIOLabel130.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel130.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel130.Location = New System.Drawing.Point(8, 35)
-        Me.TELLERIOLabel130.Name = "TELLERIOLabel130"
-        Me.TELLERIOLabel130.Size = New System.Drawing.Size(42, 13)
-        Me.TELLERIOLabel130.TabIndex = 19
-        Me.TELLERIOLabel130.Text = "Level 1"
+        Me.IBSLabel130.AutoSize = True
+        Me.IBSLabel130.iBSMerkmal01 = Nothing
+        Me.IBSLabel130.iBSMerkmal02 = Nothing
+        Me.IBSLabel130.Location = New System.Drawing.Point(8, 35)
+        Me.IBSLabel130.Name = "TELLERIOLabel130"
+        Me.IBSLabel130.Size = New System.Drawing.Size(42, 13)
+        Me.IBSLabel130.TabIndex = 19
+        Me.IBSLabel130.Text = "Level 1"
         '
         'utePW_FIBUL3
         '
-        Me.utePW_FIBUL3.telleRioAutoSelect = False
+        Me.utePW_FIBUL3.iBSAutoSelect = False
         Me.utePW_FIBUL3.iBSFNr = 0
-        Me.utePW_FIBUL3.telleRioMerkmal01 = Nothing
-        Me.utePW_FIBUL3.telleRioMerkmal02 = Nothing
-        Me.utePW_FIBUL3.telleRioPruefStatus = Nothing
+        Me.utePW_FIBUL3.iBSMerkmal01 = Nothing
+        Me.utePW_FIBUL3.iBSMerkmal02 = Nothing
+        Me.utePW_FIBUL3.iBSPruefStatus = Nothing
         Me.utePW_FIBUL3.iBSSMOD_ok = False
         Me.utePW_FIBUL3.Location = New System.Drawing.Point(112, 85)
         Me.utePW_FIBUL3.MaxLength = 20
@@ -447,34 +447,34 @@ Partial Class GLEinstellungen
         '
         'TELLERIOLabel129
         '
-        Me.TELLERIOLabel129.AutoSize = True
-        Me.TELLERIOLabel129.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel129.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel129.Location = New System.Drawing.Point(8, 89)
-        Me.TELLERIOLabel129.Name = "TELLERIOLabel129"
-        Me.TELLERIOLabel129.Size = New System.Drawing.Size(42, 13)
-        Me.TELLERIOLabel129.TabIndex = 17
-        Me.TELLERIOLabel129.Text = "Level 3"
+        Me.IBSLabel129.AutoSize = True
+        Me.IBSLabel129.iBSMerkmal01 = Nothing
+        Me.IBSLabel129.iBSMerkmal02 = Nothing
+        Me.IBSLabel129.Location = New System.Drawing.Point(8, 89)
+        Me.IBSLabel129.Name = "TELLERIOLabel129"
+        Me.IBSLabel129.Size = New System.Drawing.Size(42, 13)
+        Me.IBSLabel129.TabIndex = 17
+        Me.IBSLabel129.Text = "Level 3"
         '
         'TELLERIOLabel61
         '
-        Me.TELLERIOLabel61.AutoSize = True
-        Me.TELLERIOLabel61.ForeColor = System.Drawing.Color.DodgerBlue
-        Me.TELLERIOLabel61.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel61.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel61.Location = New System.Drawing.Point(584, 15)
-        Me.TELLERIOLabel61.Name = "TELLERIOLabel61"
-        Me.TELLERIOLabel61.Size = New System.Drawing.Size(270, 13)
-        Me.TELLERIOLabel61.TabIndex = 17
-        Me.TELLERIOLabel61.Text = "Funktion wird durch Eintragen eines Passworts aktiviert!"
+        Me.IBSLabel61.AutoSize = True
+        Me.IBSLabel61.ForeColor = System.Drawing.Color.DodgerBlue
+        Me.IBSLabel61.iBSMerkmal01 = Nothing
+        Me.IBSLabel61.iBSMerkmal02 = Nothing
+        Me.IBSLabel61.Location = New System.Drawing.Point(584, 15)
+        Me.IBSLabel61.Name = "TELLERIOLabel61"
+        Me.IBSLabel61.Size = New System.Drawing.Size(270, 13)
+        Me.IBSLabel61.TabIndex = 17
+        Me.IBSLabel61.Text = "Funktion wird durch Eintragen eines Passworts aktiviert!"
         '
         'utePW_BANKVERB
         '
-        Me.utePW_BANKVERB.telleRioAutoSelect = False
+        Me.utePW_BANKVERB.iBSAutoSelect = False
         Me.utePW_BANKVERB.iBSFNr = 0
-        Me.utePW_BANKVERB.telleRioMerkmal01 = Nothing
-        Me.utePW_BANKVERB.telleRioMerkmal02 = Nothing
-        Me.utePW_BANKVERB.telleRioPruefStatus = Nothing
+        Me.utePW_BANKVERB.iBSMerkmal01 = Nothing
+        Me.utePW_BANKVERB.iBSMerkmal02 = Nothing
+        Me.utePW_BANKVERB.iBSPruefStatus = Nothing
         Me.utePW_BANKVERB.iBSSMOD_ok = False
         Me.utePW_BANKVERB.Location = New System.Drawing.Point(355, 11)
         Me.utePW_BANKVERB.MaxLength = 20
@@ -485,14 +485,14 @@ Partial Class GLEinstellungen
         '
         'TELLERIOLabel60
         '
-        Me.TELLERIOLabel60.AutoSize = True
-        Me.TELLERIOLabel60.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel60.telleRioMerkmal02 = Nothing
-        Me.TELLERIOLabel60.Location = New System.Drawing.Point(11, 15)
-        Me.TELLERIOLabel60.Name = "TELLERIOLabel60"
-        Me.TELLERIOLabel60.Size = New System.Drawing.Size(317, 13)
-        Me.TELLERIOLabel60.TabIndex = 15
-        Me.TELLERIOLabel60.Text = "Erfassen/Ändern von Bankverbindungen in der Adressverwaltung"
+        Me.IBSLabel60.AutoSize = True
+        Me.IBSLabel60.iBSMerkmal01 = Nothing
+        Me.IBSLabel60.iBSMerkmal02 = Nothing
+        Me.IBSLabel60.Location = New System.Drawing.Point(11, 15)
+        Me.IBSLabel60.Name = "TELLERIOLabel60"
+        Me.IBSLabel60.Size = New System.Drawing.Size(317, 13)
+        Me.IBSLabel60.TabIndex = 15
+        Me.IBSLabel60.Text = "Erfassen/Ändern von Bankverbindungen in der Adressverwaltung"
         '
         'UltraTabPageControl4
         '
@@ -742,7 +742,7 @@ Partial Class GLEinstellungen
         CType(Me.uchkSDS_JedeAdresse, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.uteSDS_NACHRICHT_KENNWORT, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.uteSDS_RG_KENNWORT, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.uosTELLERIO_SDS, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.uosIBS_SDS, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.uchkSDS_ARCHIV, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.uteSDS_PFAD_INI, System.ComponentModel.ISupportInitialize).EndInit()
         Me.UltraTabPageControl13.ResumeLayout(False)

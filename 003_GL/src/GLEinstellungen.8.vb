@@ -2,7 +2,7 @@ Imports Infragistics.Win
 Imports telleRio
 
 Partial Public Class GLEinstellungen
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Methoden"
 
@@ -147,8 +147,8 @@ Partial Public Class GLEinstellungen
 
             ueDatensatz = ueDatensatz & "PROXY_IP=" & utePROXY_IP.Text & Chr(27)
             ueDatensatz = ueDatensatz & "PROXY_PORT=" & utePROXY_PORT.Text & Chr(27)
-            ueDatensatz = ueDatensatz & "PROXY_ANMELDUNG=" & GLModule.telleRioStr(uosPROXY_ANMELDUNG.Value) & Chr(27)
-            If GLModule.telleRioStr(uosPROXY_ANMELDUNG.Value) = "FEST" Then
+            ueDatensatz = ueDatensatz & "PROXY_ANMELDUNG=" & GLModule.iBSStr(uosPROXY_ANMELDUNG.Value) & Chr(27)
+            If GLModule.iBSStr(uosPROXY_ANMELDUNG.Value) = "FEST" Then
                 ueDatensatz = ueDatensatz & "PROXY_USER=" & utePROXY_USER.Text & Chr(27)
                 ueDatensatz = ueDatensatz & "PROXY_PWD=" & utePROXY_PWD.Text & Chr(27)
             End If
@@ -204,8 +204,8 @@ Partial Public Class GLEinstellungen
 
             '-- Verschlüsseln
             If ue_PW.Trim <> "" Then
-                Call CLS_TELLERIOCrypt.Verschluesseln(True, ue_PW, "PW")
-                drData("DATEN") = CLS_TELLERIOCrypt.StringVerschluesselt
+                Call CLS_IBSCrypt.Verschluesseln(True, ue_PW, "PW")
+                drData("DATEN") = CLS_IBSCrypt.StringVerschluesselt
             Else
                 drData("DATEN") = ""
             End If
@@ -275,7 +275,7 @@ Partial Public Class GLEinstellungen
             End If
 
             Dim ueDatensatz As String = ""
-            ueDatensatz = ueDatensatz & "TELLERIO_SDS=" & uosTELLERIO_SDS.Value.ToString & Chr(27)
+            ueDatensatz = ueDatensatz & "TELLERIO_SDS=" & uosIBS_SDS.Value.ToString & Chr(27)
             If uchkSDS_JedeAdresse.Checked Then
                 ueDatensatz = ueDatensatz & "SDS_JEDEADRESSE=J" & Chr(27)
             Else
@@ -303,15 +303,15 @@ Partial Public Class GLEinstellungen
             ueDatensatz = ueDatensatz & "SDS_NACHRICHT_KENNWORT=" & uteSDS_NACHRICHT_KENNWORT.Text.Trim & Chr(27)
             ueDatensatz = ueDatensatz & "SDS_BV_KENNWORT=" & uteSDS_BV_KENNWORT.Text.Trim & Chr(27)
 
-            ueDatensatz = ueDatensatz & "SDS_ZB_FIRMA=" & GLModule.telleRioStr(uneSDS_ZB_FIRMA.Value) & Chr(27)
-            ueDatensatz = ueDatensatz & "SDS_ZB_DEB=" & GLModule.telleRioStr(uneSDS_ZB_DEB.Value) & Chr(27)
-            ueDatensatz = ueDatensatz & "SDS_ZB_KRED=" & GLModule.telleRioStr(uneSDS_ZB_KRED.Value) & Chr(27)
+            ueDatensatz = ueDatensatz & "SDS_ZB_FIRMA=" & GLModule.iBSStr(uneSDS_ZB_FIRMA.Value) & Chr(27)
+            ueDatensatz = ueDatensatz & "SDS_ZB_DEB=" & GLModule.iBSStr(uneSDS_ZB_DEB.Value) & Chr(27)
+            ueDatensatz = ueDatensatz & "SDS_ZB_KRED=" & GLModule.iBSStr(uneSDS_ZB_KRED.Value) & Chr(27)
 
             ueDatensatz = ueDatensatz & "SDS_PRAEFIX=" & uteSDS_Praefix.Text.TrimEnd & Chr(27)
-            ueDatensatz = ueDatensatz & "SDS_KLEINGROSS=" & GLModule.telleRioStr(uosSDS_KleinGross.Value) & Chr(27)
+            ueDatensatz = ueDatensatz & "SDS_KLEINGROSS=" & GLModule.iBSStr(uosSDS_KleinGross.Value) & Chr(27)
 
-            CLS_TELLERIOCrypt.Verschluesseln(True, uteSDS_Passwort.Text, "SDS")
-            ueDatensatz = ueDatensatz & "SDS_PASSWORT=" & CLS_TELLERIOCrypt.StringVerschluesselt
+            CLS_IBSCrypt.Verschluesseln(True, uteSDS_Passwort.Text, "SDS")
+            ueDatensatz = ueDatensatz & "SDS_PASSWORT=" & CLS_IBSCrypt.StringVerschluesselt
 
             drData("DATEN") = ueDatensatz
 

@@ -13,7 +13,7 @@ Imports System.ComponentModel
 Imports Newtonsoft.Json
 
 Partial Public Class GLEinstellungen
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Dim ELOAPITicket$
 
@@ -57,7 +57,7 @@ Partial Public Class GLEinstellungen
             ' The RunAs check runs only after the plain check has gone through, because an
             ' exception from the first call skips the second. It uses the saved global RunAs
             ' value, while URL, user and password come from the text boxes.
-            If Me.uchkELO_IndexserverRunAs.Checked Then DMSELO.EloCheckIndexServer(Me.uteELO_IndexserverURL.Text, Me.uteELO_Benutzer.Text, Me.uteELO_Passwort.Text, telleRioVariable.GLDLLVar.ELO_RunAs)
+            If Me.uchkELO_IndexserverRunAs.Checked Then DMSELO.EloCheckIndexServer(Me.uteELO_IndexserverURL.Text, Me.uteELO_Benutzer.Text, Me.uteELO_Passwort.Text, iBSVariable.GLDLLVar.ELO_RunAs)
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim f As New Fehlermeldung(st, ex, False, "")
@@ -134,12 +134,12 @@ Partial Public Class GLEinstellungen
     ''' </summary>
     Private Sub cmnuELO_Opening(sender As Object, e As CancelEventArgs) Handles cmnuELO.Opening
         Try
-            If telleRioVariable.GLDLLVar.ELO_IndexserverURL = "" Then
+            If iBSVariable.GLDLLVar.ELO_IndexserverURL = "" Then
                 tsmiOrdnernameIndexserver.Visible = False
             Else
                 tsmiOrdnernameIndexserver.Visible = True
             End If
-            If telleRioVariable.GLDLLVar.ELO_HTTPrequest = "" Then
+            If iBSVariable.GLDLLVar.ELO_HTTPrequest = "" Then
                 tsmiOrdnernameRestAPI.Visible = False
             Else
                 tsmiOrdnernameRestAPI.Visible = True

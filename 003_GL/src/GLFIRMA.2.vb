@@ -11,18 +11,18 @@ Imports VB = Microsoft.VisualBasic
 
 
 Partial Public Class GLFIRMA
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
-    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel8 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel10 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel9 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel12 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel11 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel619 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel13 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel14 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel15 As CYLARIA.ENTW.telleRio.telleRioLabel
+    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel8 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel10 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel9 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel12 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel11 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel619 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel13 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel14 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel15 As CYLARIA.ENTW.iBS.iBSLabel
 
 #Region " Events "
 
@@ -31,13 +31,13 @@ Partial Public Class GLFIRMA
         If keyData = (Keys.F Or Keys.Control) Then
             ' Ctrl+F starts a search only on level 1. On other levels the key goes to the base
             ' handling.
-            If Me.telleRioEbene = 1 Then
+            If Me.iBSEbene = 1 Then
                 tsbSuchen.PerformClick()
                 Return True
             End If
         ElseIf keyData = Keys.F1 Then
             Dim m_Global As New telleRioGlobal
-            m_Global.HilfeAufrufen(telleRioVariable.GLDLLVar.Verfahren_HOME, Me.Name)
+            m_Global.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F2 Then
             ' No Return here, so F2 is also passed on to the base handling.
@@ -46,13 +46,13 @@ Partial Public Class GLFIRMA
             btnEnde.PerformClick()
             Return True
         ElseIf keyData = Keys.F8 Then
-            If Me.telleRioEbene = 2 Then
+            If Me.iBSEbene = 2 Then
                 ' Moving focus to the button first takes focus away from the active editor before
                 ' the save runs.
                 btnSpeichern.Focus()
                 btnSpeichern.PerformClick()
                 Return True
-            ElseIf Me.telleRioEbene = 99 Then
+            ElseIf Me.iBSEbene = 99 Then
                 btnSpeichern.PerformClick()
                 Return True
             End If
@@ -76,9 +76,9 @@ Partial Public Class GLFIRMA
 
     Private Sub Ebene()
         Try
-            If telleRioEbene = 1 Then
+            If iBSEbene = 1 Then
                 ' Such- bzw. Anzeigemodus
-                telleRioVariante = telleRioEnumVariante.keine
+                iBSVariante = iBSEnumVariante.keine
                 ugAnzeige.Enabled = True
                 btnNeu.Enabled = True
                 tsbNeu.Enabled = True
@@ -92,10 +92,10 @@ Partial Public Class GLFIRMA
                 btnEnde.Text = "Ende"
                 btnSpeichern.Text = "OK"
 
-            ElseIf telleRioEbene = 2 Then
+            ElseIf iBSEbene = 2 Then
                 ' Eingabe- bzw. Änderungsmodus
-                If telleRioVariante = telleRioEnumVariante.keine Then _
-                   telleRioVariante = telleRioEnumVariante.Änderung
+                If iBSVariante = iBSEnumVariante.keine Then _
+                   iBSVariante = iBSEnumVariante.Änderung
                 btnNeu.Enabled = False
                 tsbNeu.Enabled = False
                 tsmiMaskeNeuerSatz.Enabled = False
@@ -105,7 +105,7 @@ Partial Public Class GLFIRMA
                 tsmiMaskeSpeichern.Enabled = True
                 btnEnde.Text = "Abbruch"
                 btnSpeichern.Text = "OK"
-                If telleRioVariante = telleRioEnumVariante.Neuanlage Then
+                If iBSVariante = iBSEnumVariante.Neuanlage Then
                     tsbLoeschen.Enabled = False
                     tsmiMaskeLoeschen.Enabled = False
                     uneFIRMA.ReadOnly = False
@@ -116,8 +116,8 @@ Partial Public Class GLFIRMA
                     uneFIRMA.ReadOnly = True
                 End If
 
-            ElseIf telleRioEbene = 99 Then
-                telleRioVariante = telleRioEnumVariante.Anzeige
+            ElseIf iBSEbene = 99 Then
+                iBSVariante = iBSEnumVariante.Anzeige
                 ugAnzeige.Enabled = False
                 btnNeu.Enabled = False
                 tsbNeu.Enabled = False
@@ -153,7 +153,7 @@ Partial Public Class GLFIRMA
 
             ' The yellow search colouring is removed before switching to level 1.
             InitSuchen("ABBRUCH")
-            telleRioEbene = 1     'Ab in die Such- bzw. Anzeigeebene
+            iBSEbene = 1     'Ab in die Such- bzw. Anzeigeebene
 
             Ebene()
 

@@ -1,12 +1,12 @@
 Imports combit.Reporting
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports Infragistics.Win.UltraWinGrid
 
 
 Partial Public Class GLFIRMA
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
-    Private Sub DB2UNEDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNEDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
         ' AndAlso keeps DBNull, whose ToString is "", away from CDbl. A stored 0 is shown as an
         ' empty editor, just like NULL.
         If Not ue_dr(ue_FeldName).ToString() = "" AndAlso Not CDbl(ue_dr(ue_FeldName)) = 0 Then
@@ -16,7 +16,7 @@ Partial Public Class GLFIRMA
         End If
     End Sub
 
-    Private Sub DB2UNEInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNEInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
         If Not ue_dr(ue_FeldName).ToString() = "" AndAlso Not CInt(ue_dr(ue_FeldName)) = 0 Then
             ue_UNE.Value = CInt(ue_dr(ue_FeldName))
         Else
@@ -24,7 +24,7 @@ Partial Public Class GLFIRMA
         End If
     End Sub
 
-    Private Sub DB2UNELong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor)
+    Private Sub DB2UNELong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor)
         If Not ue_dr(ue_FeldName).ToString() = "" AndAlso Not CLng(ue_dr(ue_FeldName)) = 0 Then
             ue_UNE.Value = CLng(ue_dr(ue_FeldName))
         Else
@@ -32,7 +32,7 @@ Partial Public Class GLFIRMA
         End If
     End Sub
 
-    Private Sub UCBO2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.telleRio.iBSuCombo, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
+    Private Sub UCBO2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UCBO As CYLARIA.ENTW.iBS.iBSuCombo, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
         ' With no combo selection, ue_DBNull decides between NULL and the default value ue_Wert.
         If Not ue_UCBO.Value Is Nothing Then
             ue_dr(ue_FeldName) = CInt(ue_UCBO.Value)
@@ -45,7 +45,7 @@ Partial Public Class GLFIRMA
         End If
     End Sub
 
-    Private Sub UDTE2DBDate(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UDTE As CYLARIA.ENTW.telleRio.iBSuDateTimeEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Date)
+    Private Sub UDTE2DBDate(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UDTE As CYLARIA.ENTW.iBS.iBSuDateTimeEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Date)
         ' The value is written from DateTime and not from Value. An empty editor text counts as no
         ' date.
         If Not ue_UDTE.Value Is Nothing AndAlso Not ue_UDTE.Value.ToString() = "" Then
@@ -59,7 +59,7 @@ Partial Public Class GLFIRMA
         End If
     End Sub
 
-    Private Sub UNE2DBDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Double)
+    Private Sub UNE2DBDouble(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Double)
         ' Zero counts as empty. When this is paired with DB2UNEDouble, a stored 0 comes back as
         ' DBNull or ue_Wert after a save.
         If Not ue_UNE.Value Is Nothing AndAlso Not ue_UNE.Value.ToString() = "" AndAlso Not CDbl(ue_UNE.Value) = 0 Then
@@ -73,7 +73,7 @@ Partial Public Class GLFIRMA
         End If
     End Sub
 
-    Private Sub UNE2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
+    Private Sub UNE2DBInteger(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Integer)
         ' Zero counts as empty, just as it does in UNE2DBDouble.
         If Not ue_UNE.Value Is Nothing AndAlso Not ue_UNE.Value.ToString() = "" AndAlso Not CDbl(ue_UNE.Value) = 0 Then
             ue_dr(ue_FeldName) = CInt(ue_UNE.Value)
@@ -86,7 +86,7 @@ Partial Public Class GLFIRMA
         End If
     End Sub
 
-    Private Sub UNE2DBLong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.telleRio.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Long)
+    Private Sub UNE2DBLong(ByVal ue_dr As DataRow, ByVal ue_FeldName As String, ByRef ue_UNE As CYLARIA.ENTW.iBS.iBSuNumericEditor, ByVal ue_DBNull As Boolean, ByVal ue_Wert As Long)
         ' Zero counts as empty, just as it does in UNE2DBDouble.
         If Not ue_UNE.Value Is Nothing AndAlso Not ue_UNE.Value.ToString() = "" AndAlso Not CLng(ue_UNE.Value) = 0 Then
             ue_dr(ue_FeldName) = CLng(ue_UNE.Value)
@@ -106,7 +106,7 @@ Partial Public Class GLFIRMA
         If Not LLDesignerAufrufen Then
 
             Dim formulare As DRLLVorlage = New DRLLVorlage()
-            formulare.VorlagenAuswahl(telleRioVariable.GLDLLVar.LL_LicensingInfo, telleRioVariable.GLDLLVar.PfadLLVorlagen, telleRioVariable.GLDLLVar.VERFAHREN, telleRioVariable.GLDLLVar.Firma, 0, "GLFIRMALISTE", LlProject.List, DRLLVorlage.PGMAusgabeFormat.Vorschau)
+            formulare.VorlagenAuswahl(iBSVariable.GLDLLVar.LL_LicensingInfo, iBSVariable.GLDLLVar.PfadLLVorlagen, iBSVariable.GLDLLVar.VERFAHREN, iBSVariable.GLDLLVar.Firma, 0, "GLFIRMALISTE", LlProject.List, DRLLVorlage.PGMAusgabeFormat.Vorschau)
             If formulare.ShowDialog() = DialogResult.OK Then
                 PfadLLVorlage = formulare.RueckLLPfad
                 LL_LSTName = System.IO.Path.GetFileName(PfadLLVorlage)
@@ -145,14 +145,14 @@ Partial Public Class GLFIRMA
             dr("Bezeichnung") = "Firmen"
             dr("DatumZeit") = AktDatumZeit
 
-            dr("Firma") = telleRioVariable.GLDLLVar.Firma
-            dr("Firma_Bezeichnung") = telleRioVariable.GLDLLVar.Firmenname
+            dr("Firma") = iBSVariable.GLDLLVar.Firma
+            dr("Firma_Bezeichnung") = iBSVariable.GLDLLVar.Firmenname
 
             dr("Datum") = AktDatumZeit.ToString("dd.MM.yyyy")
             dr("Uhrzeit") = AktDatumZeit.ToString("HH:mm")
 
-            dr("Benutzer_kurz") = telleRioVariable.GLDLLVar.Benutzer
-            dr("Benutzer") = telleRioVariable.GLDLLVar.Benutzername
+            dr("Benutzer_kurz") = iBSVariable.GLDLLVar.Benutzer
+            dr("Benutzer") = iBSVariable.GLDLLVar.Benutzername
 
             dr("Anwendungs_Name") = My.Application.Info.ProductName
             dr("Anwendungs_Release") = My.Application.Info.Version.ToString()
@@ -242,7 +242,7 @@ Partial Public Class GLFIRMA
 
             If LLDesignerAufrufen Then
                 Dim designerformular As DRLLVorlage = New DRLLVorlage()
-                designerformular.DesignerAufrufen(telleRioVariable.GLDLLVar.LL_LicensingInfo, telleRioVariable.GLDLLVar.PfadLLVorlagen, telleRioVariable.GLDLLVar.VERFAHREN, telleRioVariable.GLDLLVar.Firma, 0, "GLFIRMALISTE", LLdsDRUCK, "KOPF", combit.Reporting.LlProject.List, combit.Reporting.LlAutoMasterMode.AsVariables)
+                designerformular.DesignerAufrufen(iBSVariable.GLDLLVar.LL_LicensingInfo, iBSVariable.GLDLLVar.PfadLLVorlagen, iBSVariable.GLDLLVar.VERFAHREN, iBSVariable.GLDLLVar.Firma, 0, "GLFIRMALISTE", LLdsDRUCK, "KOPF", combit.Reporting.LlProject.List, combit.Reporting.LlAutoMasterMode.AsVariables)
                 designerformular.ShowDialog()
                 designerformular.Dispose()
             Else
@@ -254,7 +254,7 @@ Partial Public Class GLFIRMA
                     llAusgabeFormat = LLAufruf.CLSAusgabeFormat.Vorschau
                 End If
 
-                aufruf.Starten(telleRioVariable.GLDLLVar.LL_LicensingInfo, telleRioVariable.GLDLLVar.Benutzer, PfadLLVorlage, LLdsDRUCK, "KOPF", combit.Reporting.LlProject.List, combit.Reporting.LlAutoMasterMode.AsVariables, llAusgabeFormat, "")
+                aufruf.Starten(iBSVariable.GLDLLVar.LL_LicensingInfo, iBSVariable.GLDLLVar.Benutzer, PfadLLVorlage, LLdsDRUCK, "KOPF", combit.Reporting.LlProject.List, combit.Reporting.LlAutoMasterMode.AsVariables, llAusgabeFormat, "")
             End If
 
         Catch ex As Exception
@@ -376,13 +376,13 @@ Partial Public Class GLFIRMA
     Private Sub GLFIRMA_ControlAdded(ByVal sender As Object, ByVal e As ControlEventArgs) Handles Me.ControlAdded
         ' ControlAdded fires only for controls added directly to the form. Grids inside containers
         ' are not configured here.
-        If TypeOf e.Control Is CYLARIA.ENTW.telleRio.iBSuGrid Then
-            Dim grid As CYLARIA.ENTW.telleRio.iBSuGrid = DirectCast(e.Control, CYLARIA.ENTW.telleRio.iBSuGrid)
-            If grid.telleRioLayoutVerwalten Then grid.telleRioLayoutVerwalten = True
-            grid.telleRioFirma = 0
-            grid.telleRioBenutzer = telleRioVariable.GLDLLVar.Benutzer
-            grid.telleRioProgramm = "GLFIRMA"
-            grid.telleRioConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+        If TypeOf e.Control Is CYLARIA.ENTW.iBS.iBSuGrid Then
+            Dim grid As CYLARIA.ENTW.iBS.iBSuGrid = DirectCast(e.Control, CYLARIA.ENTW.iBS.iBSuGrid)
+            If grid.iBSLayoutVerwalten Then grid.iBSLayoutVerwalten = True
+            grid.iBSFirma = 0
+            grid.iBSBenutzer = iBSVariable.GLDLLVar.Benutzer
+            grid.iBSProgramm = "GLFIRMA"
+            grid.iBSConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
         End If
     End Sub
 
@@ -413,7 +413,7 @@ Partial Public Class GLFIRMA
     Private Sub GLFIRMA_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Try
             Try
-                If GL.telleRioVariable.GLDLLVar.MitMenueProgramm = True Then
+                If GL.iBSVariable.GLDLLVar.MitMenueProgramm = True Then
                     Me.SetDesktopLocation(StartPosX, StartPosY)
                 End If
 
@@ -422,7 +422,7 @@ Partial Public Class GLFIRMA
                 tipFTaste.SetToolTip(btnSpeichern, "F8")
 
                 'DB öffnen
-                cnnPGMDBIBS.ConnectionString = GL.telleRioVariable.GLDLLVar.cnnStrgDBIBS
+                cnnPGMDBIBS.ConnectionString = GL.iBSVariable.GLDLLVar.cnnStrgDBIBS
                 cnnPGMDBIBS.Open()
 
                 If Not InitPGM() Then
@@ -433,7 +433,7 @@ Partial Public Class GLFIRMA
 
                 ' Level 99 is the search level. Ebene shows the controls for the current level, so
                 ' the level has to be set before Ebene is called.
-                Me.telleRioEbene = 99
+                Me.iBSEbene = 99
 
                 InitSuchen("SUCHEN")
 
@@ -442,7 +442,7 @@ Partial Public Class GLFIRMA
 
                 uteKBEZ.Select()
 
-                telleRioTranslate.telleRioTranslateControl(Me)
+                iBSTranslate.iBSTranslateControl(Me)
 
                 ' This click runs while KeineEvents still has its value from before the load. It
                 ' is cleared only in the Finally block.
@@ -482,10 +482,10 @@ Partial Public Class GLFIRMA
 
         ' Level 1 closes the form. Level 2 goes back to the list. Level 99 first cancels the
         ' search and then goes back to the list.
-        If Me.telleRioEbene = 1 Then
+        If Me.iBSEbene = 1 Then
             Me.Close()
-        ElseIf Me.telleRioEbene = 2 Then
-            Me.telleRioEbene = 1
+        ElseIf Me.iBSEbene = 2 Then
+            Me.iBSEbene = 1
             Ebene()
 
             If Not Me.ugAnzeige.ActiveRow Is Nothing Then
@@ -498,9 +498,9 @@ Partial Public Class GLFIRMA
             LeseGLFIRMA(pos)
             MacheStatistik()
             uteKBEZ.Focus()
-        ElseIf Me.telleRioEbene = 99 Then
+        ElseIf Me.iBSEbene = 99 Then
             InitSuchen("ABBRUCH")
-            Me.telleRioEbene = 1
+            Me.iBSEbene = 1
             Ebene()
 
             If Not Me.ugAnzeige.ActiveRow Is Nothing Then
@@ -556,7 +556,7 @@ Partial Public Class GLFIRMA
             KeineEvents = True
 
             ' The insert mode is set before the fields are cleared and the level changes to 2.
-            Me.telleRioVariante = telleRioForm.telleRioEnumVariante.Einfuegen
+            Me.iBSVariante = iBSForm.iBSEnumVariante.Einfuegen
             uneFIRMA.Value = Nothing
 
             uteKBEZ.Text = ""
@@ -588,7 +588,7 @@ Partial Public Class GLFIRMA
             uteDMS_BEZEICHNUNG.Text = ""
             uteARCHIV_NAME.Text = ""
 
-            Me.telleRioEbene = 2
+            Me.iBSEbene = 2
             Ebene()
             uneFIRMA.Focus()
 
@@ -601,7 +601,7 @@ Partial Public Class GLFIRMA
 
     Private Sub tsbSuchen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbSuchen.Click
         Try
-            Me.telleRioEbene = 99
+            Me.iBSEbene = 99
 
             ' The company number is cleared before InitSuchen runs, so the new search does not
             ' start from the last record.

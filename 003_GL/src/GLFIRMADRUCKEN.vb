@@ -17,7 +17,7 @@ Public Class GLFIRMADRUCKEN
 #Region "Dimensionierungen"
     Dim cnnPGM As New OdbcConnection
     Dim dtFirma As New DataTable
-    Dim clsPasswort As New iBSPassWort
+    Dim clsPasswort As New telleRioPassWort
 
     ''' <summary>
     ''' Stays True until Load has finished.
@@ -54,7 +54,7 @@ Public Class GLFIRMADRUCKEN
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
         If keyData = Keys.F1 Then
             '+++ Hilfe 
-            Dim clsGlobal As New iBSGlobal
+            Dim clsGlobal As New telleRioGlobal
             clsGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
 
             ' Returning True keeps the base class from handling the key as well.

@@ -30,7 +30,7 @@ Public Class GLFensterVerwalten
     Protected Overrides Function ProcessDialogKey(keyData As System.Windows.Forms.Keys) As Boolean
         Select Case keyData
             Case Keys.F1
-                Dim iBSGlobal As New iBSGlobal
+                Dim iBSGlobal As New telleRioGlobal
                 Return True
             ' F7 and Escape close without saving. F8 runs OK only while it is enabled.
             Case Keys.F7, Keys.Escape

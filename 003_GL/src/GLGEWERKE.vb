@@ -20,7 +20,7 @@ Public Class GLGEWERKE
         If keyData = Keys.F1 Then
 
             'Hilfe aufrufen
-            Dim myHilfe As New iBSGlobal
+            Dim myHilfe As New telleRioGlobal
             myHilfe.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, MyBase.Name)
 
             'Die Taste wurde verarbeitet

@@ -27,7 +27,7 @@ Public Class GLHOEHNEELO
     ''' </summary>
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.F1 Then
-            Dim myGlobal As New iBSGlobal
+            Dim myGlobal As New telleRioGlobal
             myGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then

@@ -49,7 +49,7 @@ Public Class GLKONVADRESSEN
     ''' </summary>
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
         If (keyData = Keys.F1) Then
-            Dim showHELP As New iBSGlobal
+            Dim showHELP As New telleRioGlobal
             Return True
         End If
         If (keyData = Keys.F7) OrElse (keyData = Keys.Escape) Then

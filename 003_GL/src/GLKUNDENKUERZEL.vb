@@ -71,11 +71,11 @@ Public Class GLKUNDENKUERZEL
       daGLEINSTELL.Fill(dtGLEINSTELL)
       For Each drEinstell As DataRow In dtGLEINSTELL.Rows
         ' Trailing blanks are trimmed from IDENT so that padded values still match.
-        Select Case telleRioStr(drEinstell("IDENT")).TrimEnd
+        Select Case iBSStr(drEinstell("IDENT")).TrimEnd
           Case "KUNDENKUERZEL"
-            uteKundenKuerzel.Text = telleRioStr(drEinstell("DATEN")).Trim
+            uteKundenKuerzel.Text = iBSStr(drEinstell("DATEN")).Trim
           Case "VERFLIZKUERZEL"
-            uteVERFLIZKuerzel.Text = telleRioStr(drEinstell("DATEN")).Trim
+            uteVERFLIZKuerzel.Text = iBSStr(drEinstell("DATEN")).Trim
         End Select
       Next
 
@@ -176,8 +176,8 @@ Public Class GLKUNDENKUERZEL
 
       ' The session values change only after a successful commit; on failure they keep their old
       ' values.
-      GLDLLVar.KundenKuerzel = telleRioStr(drKundenKuerzel("DATEN"))
-      GLDLLVar.VERFLIZKuerzel = telleRioStr(drVERFLIZKuerzel("DATEN"))
+      GLDLLVar.KundenKuerzel = iBSStr(drKundenKuerzel("DATEN"))
+      GLDLLVar.VERFLIZKuerzel = iBSStr(drVERFLIZKuerzel("DATEN"))
 
     Catch ex As Exception
       Dim objFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")

@@ -116,7 +116,7 @@ Public Class GLLIZENZ
         tipFTaste.SetToolTip(btnOK, "F8")
 
         'Datenbank öffnen
-        cnnPGMDBIBS.ConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+        cnnPGMDBIBS.ConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
         ' The connection stays open for the whole life of the form and is closed in FormClosing.
         cnnPGMDBIBS.Open()
 
@@ -221,7 +221,7 @@ Public Class GLLIZENZ
             e.Cell.Row.Activated = True
             ' Only unlimited licences, dated 31.12.2099 like the editor's default and maximum, may
             ' be deleted; any earlier date blocks deletion.
-            If GL.GLModule.telleRioDate(e.Cell.Row.Cells("GUELTIGBIS").Value) < CDate("31.12.2099") Then
+            If GL.GLModule.iBSDate(e.Cell.Row.Cells("GUELTIGBIS").Value) < CDate("31.12.2099") Then
                 MessageBox.Show("Eine begrenzte Lizenz kann nicht gelöscht werden.", Me.Text, _
                                 MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
@@ -381,7 +381,7 @@ Public Class GLLIZENZ
                     If drLizenz("LIZENZNR").ToString.Trim <> GL.GLModule.LizenzBerechnen(uteKundenKuerzel.Text.Trim, _
                                                                                       drLizenz("PROGRAMM").ToString.Trim, _
                                                                                       drLizenz("FUNKTION").ToString.Trim, _
-                                                                                      GL.GLModule.telleRioDate(drLizenz("GUELTIGBIS")).Date) Then
+                                                                                      GL.GLModule.iBSDate(drLizenz("GUELTIGBIS")).Date) Then
                         MessageBox.Show("Lizenz-Nr. ist ungültig", Me.Text, _
                                         MessageBoxButtons.OK, MessageBoxIcon.Error)
                         dtGLLIZENZ.RejectChanges()
@@ -396,7 +396,7 @@ Public Class GLLIZENZ
                     Else
                         drGLLIZENZ = dvGLLIZENZ(0).Row
                     End If
-                    drGLLIZENZ("GUELTIGBIS") = GL.GLModule.telleRioDate(drLizenz("GUELTIGBIS"))
+                    drGLLIZENZ("GUELTIGBIS") = GL.GLModule.iBSDate(drLizenz("GUELTIGBIS"))
                     drGLLIZENZ("LIZENZNR") = drLizenz("LIZENZNR")
                 Next
                 daGLLIZENZ.Update(dtGLLIZENZ)

@@ -30,7 +30,7 @@ Partial Public Class GLME
             End If
 
         ElseIf keyData = Keys.F1 Then                   ' Hilfe
-            Dim oGLBase As New iBSGlobal
+            Dim oGLBase As New telleRioGlobal
             oGLBase.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Name)
             Return True
 

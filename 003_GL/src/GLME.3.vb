@@ -1,8 +1,8 @@
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports telleRioWinControls2
 
 Partial Public Class GLME
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 
     Private Function LeseGLME(ByVal ue_ME As String) As Boolean
@@ -34,36 +34,36 @@ Partial Public Class GLME
             If dtGLME.Rows.Count > 0 Then
                 dr = dtGLME.Rows(0)
                 ' Trailing blanks are trimmed for display.
-                uteME.Value = telleRioStr(dr.Item("ME")).TrimEnd
-                If telleRioInt(dr.Item("KZ_ME")) > 0 Then
-                    uneKZ_ME.Value = telleRioInt(dr.Item("KZ_ME"))
+                uteME.Value = iBSStr(dr.Item("ME")).TrimEnd
+                If iBSInt(dr.Item("KZ_ME")) > 0 Then
+                    uneKZ_ME.Value = iBSInt(dr.Item("KZ_ME"))
                 Else
                     uneKZ_ME.Value = DBNull.Value
                 End If
-                uteTEXT.Value = telleRioStr(dr.Item("TEXT")).TrimEnd
-                uosArt.Value = telleRioStr(dr.Item("ART")).TrimEnd
-                uteGRUND_ME.Value = telleRioStr(dr.Item("GRUND_ME")).TrimEnd
-                ucboGRUND_ME_Text.Value = telleRioStr(dr.Item("GRUND_ME"))
+                uteTEXT.Value = iBSStr(dr.Item("TEXT")).TrimEnd
+                uosArt.Value = iBSStr(dr.Item("ART")).TrimEnd
+                uteGRUND_ME.Value = iBSStr(dr.Item("GRUND_ME")).TrimEnd
+                ucboGRUND_ME_Text.Value = iBSStr(dr.Item("GRUND_ME"))
 
-                ucboKATEGORIE.Value = telleRioStr(dr.Item("KATEGORIE")).TrimEnd
+                ucboKATEGORIE.Value = iBSStr(dr.Item("KATEGORIE")).TrimEnd
 
                 ' ART must be set before this call. It then clears the fields that do not apply to
                 ' the type, so for "G" the base unit just loaded on the lines above is blanked
                 ' again, and for "S" the category is.
                 Einstellen_ART()
 
-                If telleRioBool(dr.Item("KALK_ME")) Then
+                If iBSBool(dr.Item("KALK_ME")) Then
                     uchkKALK_ME.Checked = True
                 Else
                     uchkKALK_ME.Checked = False
                 End If
-                If telleRioInt(dr.Item("KALK_NK")) > 0 Then
-                    uneKALK_NK.Value = telleRioInt(dr.Item("KALK_NK"))
+                If iBSInt(dr.Item("KALK_NK")) > 0 Then
+                    uneKALK_NK.Value = iBSInt(dr.Item("KALK_NK"))
                 Else
                     uneKALK_NK.Value = DBNull.Value
                 End If
-                If telleRioInt(dr.Item("KALK_AE")) > 0 Then
-                    uneKALK_AE.Value = telleRioInt(dr.Item("KALK_AE"))
+                If iBSInt(dr.Item("KALK_AE")) > 0 Then
+                    uneKALK_AE.Value = iBSInt(dr.Item("KALK_AE"))
                 Else
                     uneKALK_AE.Value = DBNull.Value
                 End If
@@ -71,9 +71,9 @@ Partial Public Class GLME
                 ' remain for a synonym or other type.
                 udgSynonym.DataSource = Nothing
                 udgMEZO.DataSource = Nothing
-                If telleRioStr(uosArt.Value) = "G" Then
-                    fuelle_udgSYNONYME(telleRioStr(dr.Item("ME")))
-                    fuelle_udgMEZO(telleRioStr(dr.Item("ME")))
+                If iBSStr(uosArt.Value) = "G" Then
+                    fuelle_udgSYNONYME(iBSStr(dr.Item("ME")))
+                    fuelle_udgMEZO(iBSStr(dr.Item("ME")))
                     ubtnZuordnen.Enabled = True
                 Else
                     udgMEZO.DataSource = Nothing
@@ -99,14 +99,14 @@ Partial Public Class GLME
             ' category.
             uosArt.Enabled = True
             If udgMEZO.Rows.Count > 0 Then
-                If telleRioStr(uosArt.Value) = "G" Then
+                If iBSStr(uosArt.Value) = "G" Then
                     uosArt.Enabled = False
                 End If
             End If
 
             ucboKATEGORIE.Enabled = True
             If udgMEZO.Rows.Count > 0 Then
-                If telleRioStr(uosArt.Value) = "G" Then
+                If iBSStr(uosArt.Value) = "G" Then
                     ucboKATEGORIE.Enabled = False
                 End If
             End If
@@ -159,7 +159,7 @@ Partial Public Class GLME
         Try
             ' "G" allows only a category, "S" only a base unit, and "L" or an empty value allows
             ' neither. Any other value leaves the controls unchanged.
-            Select Case telleRioStr(uosArt.Value)
+            Select Case iBSStr(uosArt.Value)
                 Case "G"
                     ucboKATEGORIE.Enabled = True
                     uteGRUND_ME.Enabled = False
@@ -216,7 +216,7 @@ Partial Public Class GLME
             cmdDB.CommandText = "SELECT COUNT(*) FROM GLME"
             cmdDB.CommandType = CommandType.Text
 
-            Dim Wert As Integer = telleRioInt(cmdDB.ExecuteScalar())
+            Dim Wert As Integer = iBSInt(cmdDB.ExecuteScalar())
             Dim einWort As String = ""
             If Wert = 1 Then
                 einWort = "Satz"
@@ -230,7 +230,7 @@ Partial Public Class GLME
                 einSWort = "Sätze"
             End If
 
-            telleRio_SetStatusText(udgAnzeige.Rows.Count.ToString & " " & einSWort & " von " & Wert & " " & einWort & " angezeigt ")
+            iBS_SetStatusText(udgAnzeige.Rows.Count.ToString & " " & einSWort & " von " & Wert & " " & einWort & " angezeigt ")
 
         Catch ex As Exception
             Dim neuerFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
@@ -255,14 +255,14 @@ Partial Public Class GLME
                 uteTEXT.Focus()
                 Return False
             End If
-            If telleRioStr(uosArt.Value) = "" Then
+            If iBSStr(uosArt.Value) = "" Then
                 MessageBox.Show("Bitte Art / Zuordnung eingeben.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 uosArt.Focus()
                 Return False
             End If
             ' A category is required only for base units, and a base unit only for synonyms,
             ' matching the fields Einstellen_ART enables.
-            If telleRioStr(uosArt.Value) = "G" Then
+            If iBSStr(uosArt.Value) = "G" Then
                 If ucboKATEGORIE.Value Is Nothing Then
                     MessageBox.Show("Bitte Kategorie auswählen.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     ucboKATEGORIE.Focus()
@@ -271,8 +271,8 @@ Partial Public Class GLME
 
             End If
 
-            If telleRioStr(uosArt.Value) = "S" Then
-                If telleRioStr(ucboGRUND_ME_Text.Value) = "" Then
+            If iBSStr(uosArt.Value) = "S" Then
+                If iBSStr(ucboGRUND_ME_Text.Value) = "" Then
                     MessageBox.Show("Bitte Grund - ME (Synonym für ...) auswählen.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     ucboGRUND_ME_Text.Focus()
                     Return False
@@ -290,7 +290,7 @@ Partial Public Class GLME
         Try
             Dim dr As DataRow = Nothing
 
-            If telleRioVariante = telleRioForm.telleRioEnumVariante.Neu Then
+            If iBSVariante = iBSForm.iBSEnumVariante.Neu Then
                 daGLME.InsertCommand.Transaction = transPGM
 
                 ' A new record replaces whatever row is in the table, so only this one row is
@@ -307,7 +307,7 @@ Partial Public Class GLME
                 dr.Item("DAT_AEND") = ZeitMarke()
                 dr.Item("USER_AEND") = GLDLLVar.Benutzer
                 dtGLME.Rows.Add(dr)
-            ElseIf telleRioVariante = telleRioForm.telleRioEnumVariante.Edit Then
+            ElseIf iBSVariante = iBSForm.iBSEnumVariante.Edit Then
                 daGLME.UpdateCommand.Transaction = transPGM
 
                 ' Edit relies on LeseGLME having loaded the record into row 0. Saving without a
@@ -321,17 +321,17 @@ Partial Public Class GLME
 
             ' Zero or negative values are stored as NULL, matching LeseGLME, which shows NULL and
             ' values of zero or less as empty.
-            If telleRioInt(uneKZ_ME.Value) > 0 Then
-                dr.Item("KZ_ME") = telleRioInt(uneKZ_ME.Value)
+            If iBSInt(uneKZ_ME.Value) > 0 Then
+                dr.Item("KZ_ME") = iBSInt(uneKZ_ME.Value)
             Else
                 dr.Item("KZ_ME") = DBNull.Value
             End If
-            dr.Item("TEXT") = telleRioStr(uteTEXT.Value).TrimEnd
+            dr.Item("TEXT") = iBSStr(uteTEXT.Value).TrimEnd
 
-            dr.Item("ART") = telleRioStr(uosArt.Value).TrimEnd
-            dr.Item("GRUND_ME") = telleRioStr(uteGRUND_ME.Value).TrimEnd
-            If telleRioInt(ucboKATEGORIE.Value) > 0 Then
-                dr.Item("KATEGORIE") = telleRioInt(ucboKATEGORIE.Value)
+            dr.Item("ART") = iBSStr(uosArt.Value).TrimEnd
+            dr.Item("GRUND_ME") = iBSStr(uteGRUND_ME.Value).TrimEnd
+            If iBSInt(ucboKATEGORIE.Value) > 0 Then
+                dr.Item("KATEGORIE") = iBSInt(ucboKATEGORIE.Value)
             Else
                 dr.Item("KATEGORIE") = DBNull.Value
             End If
@@ -341,13 +341,13 @@ Partial Public Class GLME
             Else
                 dr.Item("KALK_ME") = iBSDBBool(False)
             End If
-            If telleRioInt(uneKALK_NK.Value) > 0 Then
-                dr.Item("KALK_NK") = telleRioInt(uneKALK_NK.Value)
+            If iBSInt(uneKALK_NK.Value) > 0 Then
+                dr.Item("KALK_NK") = iBSInt(uneKALK_NK.Value)
             Else
                 dr.Item("KALK_NK") = DBNull.Value
             End If
-            If telleRioInt(uneKALK_AE.Value) > 0 Then
-                dr.Item("KALK_AE") = telleRioInt(uneKALK_AE.Value)
+            If iBSInt(uneKALK_AE.Value) > 0 Then
+                dr.Item("KALK_AE") = iBSInt(uneKALK_AE.Value)
             Else
                 dr.Item("KALK_AE") = DBNull.Value
             End If

@@ -4,10 +4,10 @@ Imports Infragistics.Win.UltraWinTabControl
 Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win.UltraWinStatusBar
 Imports Infragistics.Win.Misc
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 
 Partial Public Class GLME
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 
 #Region " Windows Form Designer Beispiel generierter Code "
@@ -32,9 +32,9 @@ Partial Public Class GLME
             Dim dlgmld As DialogResult
             ' Button2 (No) is the default, so pressing Enter never confirms. Three Yes answers are
             ' needed before anything is deleted.
-            dlgmld = MessageBox.Show("Sind Sie ganz sicher, dass auf die Mengeneinheit < " + GLModule.telleRioStr(uteME.Value) + " > nicht in einer Anwendung (FIBU, BEBU ,Bauauftragssrechnung, Nebenbetriebe, .... ) verwiesen wird ? ", "Achtung !", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+            dlgmld = MessageBox.Show("Sind Sie ganz sicher, dass auf die Mengeneinheit < " + GLModule.iBSStr(uteME.Value) + " > nicht in einer Anwendung (FIBU, BEBU ,Bauauftragssrechnung, Nebenbetriebe, .... ) verwiesen wird ? ", "Achtung !", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
             If dlgmld = DialogResult.Yes Then
-                dlgmld = MessageBox.Show("Sie sind wirklich ganz sicher, dass die Mengeneinheit < " + GLModule.telleRioStr(uteME.Value) + " > nicht verwendet wird ? ", "Achtung !", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+                dlgmld = MessageBox.Show("Sie sind wirklich ganz sicher, dass die Mengeneinheit < " + GLModule.iBSStr(uteME.Value) + " > nicht verwendet wird ? ", "Achtung !", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                 If dlgmld = DialogResult.Yes Then
                     ' weiter
                 Else
@@ -53,14 +53,14 @@ Partial Public Class GLME
             ' aktiver Zeilenindex in der Listanzeige ermitteln
             Dim icounter As Integer = udgAnzeige.ActiveRow.Index
 
-            dlgmld = MessageBox.Show("Soll die Mengeneinheit < " + GLModule.telleRioStr(uteME.Value) + " > wirklich gelöscht werden ?", "Achtung !", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+            dlgmld = MessageBox.Show("Soll die Mengeneinheit < " + GLModule.iBSStr(uteME.Value) + " > wirklich gelöscht werden ?", "Achtung !", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
             If dlgmld = DialogResult.Yes Then
                 ' The index is taken before the row leaves the list. After the delete it points at
                 ' the following row, or one past the end.
                 icounter = row.Index
 
                 Dim dtGLMEZO As New DataTable
-                lese_GLMEZO_Loeschen(dtGLMEZO, GLModule.telleRioStr(uteME.Value))
+                lese_GLMEZO_Loeschen(dtGLMEZO, GLModule.iBSStr(uteME.Value))
                 ' Alle Datenzeilen in DataTable als gelöscht markieren
                 For Each zeile As DataRow In dtGLMEZO.Rows
                     ' Delete only marks each row as Deleted. Update then sends one DeleteCommand
@@ -100,7 +100,7 @@ Partial Public Class GLME
                     ' HIME löschen
                     For i As Integer = 0 To dvHIME.Count - 1
                         ' Vergleichen
-                        If GLModule.telleRioStr(dvHIME.Item(i).Item("ME")) = GLModule.telleRioStr(row.Cells("ME").Value) Then
+                        If GLModule.iBSStr(dvHIME.Item(i).Item("ME")) = GLModule.iBSStr(row.Cells("ME").Value) Then
                             ' Wenn gleich dann löschen
                             dvHIME.Item(i).Delete()
                             ' Only the first matching view row is removed, and the loop stops
@@ -122,7 +122,7 @@ Partial Public Class GLME
                 icounter = udgAnzeige.ActiveRow.Index + 1
             End If
             ' Ebene 1
-            telleRioEbene = 1
+            iBSEbene = 1
 
             ' Level 1 must be set before a row is activated below. AfterRowActivate ignores
             ' activation above level 1 and would not load the unit.
@@ -208,13 +208,13 @@ Partial Public Class GLME
     Private Sub ugAnzeige_AfterRowActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles udgAnzeige.AfterRowActivate
         Try
             ' Above level 1 the activated row does not replace the detail currently shown.
-            If telleRioEbene > 1 Then Exit Sub
+            If iBSEbene > 1 Then Exit Sub
             ' The filter row carries no unit, so there is nothing to load.
             If udgAnzeige.ActiveRow.IsFilterRow Then Exit Sub
 
-            LeseGLME(GLModule.telleRioStr(udgAnzeige.ActiveRow.Cells("ME").Value).TrimEnd)
+            LeseGLME(GLModule.iBSStr(udgAnzeige.ActiveRow.Cells("ME").Value).TrimEnd)
 
-            telleRioEbene = 1
+            iBSEbene = 1
             Ebene()
         Catch ex As Exception
             Dim st As New StackTrace
@@ -240,7 +240,7 @@ Partial Public Class GLME
 
     Private Sub udgAnzeige_AfterSortChange(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.BandEventArgs) Handles udgAnzeige.AfterSortChange
         ' Only the first sort column is kept. HeaderClickAction SortSingle allows just one.
-        udgAnzSortColum_Str = GLModule.telleRioStr(e.Band.SortedColumns(0).Key)
+        udgAnzSortColum_Str = GLModule.iBSStr(e.Band.SortedColumns(0).Key)
     End Sub
 
 #Region "Initialisierung des Grids"
@@ -251,7 +251,7 @@ Partial Public Class GLME
     ''' </summary>
     Private Sub ugAnzeige_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles udgAnzeige.InitializeLayout, udgSynonym.InitializeLayout
         Try
-            Dim UltraGrid As CYLARIA.ENTW.telleRio.iBSuGrid = CType(sender, CYLARIA.ENTW.telleRio.iBSuGrid)
+            Dim UltraGrid As CYLARIA.ENTW.iBS.iBSuGrid = CType(sender, CYLARIA.ENTW.iBS.iBSuGrid)
             Dim ub_udgAnzeige As Boolean = True
             If UltraGrid.Name.ToUpper() <> "udgAnzeige".ToUpper Then
                 ub_udgAnzeige = False
@@ -487,7 +487,7 @@ Partial Public Class GLME
                 ' later appear only after the layout is initialized again.
                 For i = 0 To (ucboKATEGORIE.Rows.Count - 1)
                     rowkat = ucboKATEGORIE.Rows(i)
-                    vlKategorie.ValueListItems.Add(GLModule.telleRioStr(rowkat.Cells("KATEGORIE").Value), GLModule.telleRioStr(rowkat.Cells("BEZ").Value))
+                    vlKategorie.ValueListItems.Add(GLModule.iBSStr(rowkat.Cells("KATEGORIE").Value), GLModule.iBSStr(rowkat.Cells("BEZ").Value))
 
                 Next
                 band.Columns("KATEGORIE").ValueList = vlKategorie
@@ -503,12 +503,12 @@ Partial Public Class GLME
 
                 ' A stored layout is loaded after the defaults above, so the defaults do not
                 ' overwrite it.
-                If UltraGrid.telleRioLayoutVerwalten Then
-                    UltraGrid.telleRioLayoutLaden()
+                If UltraGrid.iBSLayoutVerwalten Then
+                    UltraGrid.iBSLayoutLaden()
                 End If
 
                 ' Grid überstetzen 
-                telleRioTranslateGrid(UltraGrid)
+                iBSTranslateGrid(UltraGrid)
 
             End If
 

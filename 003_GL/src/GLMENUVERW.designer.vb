@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class GLMENUVERW
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -40,7 +40,7 @@ Partial Class GLMENUVERW
         Me.tsbSuchen = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.tsbHardCopy = New System.Windows.Forms.ToolStripButton()
-        Me.ugProgramme = New CYLARIA.ENTW.telleRio.iBSuGrid()
+        Me.ugProgramme = New CYLARIA.ENTW.iBS.iBSuGrid()
         Me.uTreeMenu = New Infragistics.Win.UltraWinTree.UltraTree()
         Me.cmnuuTreeMenu = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.tsmiMenuVor = New System.Windows.Forms.ToolStripMenuItem()
@@ -193,9 +193,9 @@ Partial Class GLMENUVERW
         Me.ugProgramme.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
-        Me.ugProgramme.telleRioHilfe_Einsprung = Nothing
-        Me.ugProgramme.telleRioMerkmal01 = Nothing
-        Me.ugProgramme.telleRioMerkmal02 = Nothing
+        Me.ugProgramme.iBSHilfe_Einsprung = Nothing
+        Me.ugProgramme.iBSMerkmal01 = Nothing
+        Me.ugProgramme.iBSMerkmal02 = Nothing
         Me.ugProgramme.Location = New System.Drawing.Point(13, 42)
         Me.ugProgramme.Name = "ugProgramme"
         Me.ugProgramme.Size = New System.Drawing.Size(507, 485)
@@ -444,7 +444,7 @@ Partial Class GLMENUVERW
     Friend WithEvents tsmiPGMFinden As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ucboNAME As Infragistics.Win.UltraWinGrid.UltraCombo
     Friend WithEvents uTreeMenu As Infragistics.Win.UltraWinTree.UltraTree
-    Friend WithEvents ugProgramme As CYLARIA.ENTW.telleRio.iBSuGrid
+    Friend WithEvents ugProgramme As CYLARIA.ENTW.iBS.iBSuGrid
     Friend WithEvents splitPGM As System.Windows.Forms.SplitContainer
     Friend WithEvents tsmiFunktionen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiGLMenuVerwExport As System.Windows.Forms.ToolStripMenuItem

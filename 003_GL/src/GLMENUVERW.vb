@@ -105,7 +105,7 @@ Public Class GLMENUVERW
     ''' </summary>
     Private Sub Ebene()
 
-        Select Case telleRioEbene
+        Select Case iBSEbene
             Case 1
                 ucboNAME.Enabled = True
                 tsbNeu.Enabled = True
@@ -294,7 +294,7 @@ Public Class GLMENUVERW
             dr = cmd.ExecuteReader()
             Do While dr.Read()
                 rowNAME = dtNAME.NewRow
-                rowNAME.Item("NAME") = telleRioStr(dr.Item("NAME")).TrimEnd
+                rowNAME.Item("NAME") = iBSStr(dr.Item("NAME")).TrimEnd
                 dtNAME.Rows.Add(rowNAME)
             Loop
 
@@ -376,7 +376,7 @@ Public Class GLMENUVERW
             If dtADPG.DefaultView.Count = 1 Then
                 NodeText = dtADPG.DefaultView.Item(0).Item("BEZ").ToString.TrimEnd
                 'Zur Prüfung, ob Programm doppelt im Menü vorkommt
-                dtADPG.DefaultView.Item(0).Item("XINADMEN") = telleRioInt(dtADPG.DefaultView.Item(0).Item("XINADMEN")) + 1
+                dtADPG.DefaultView.Item(0).Item("XINADMEN") = iBSInt(dtADPG.DefaultView.Item(0).Item("XINADMEN")) + 1
             Else
                 NodeText = ""
             End If
@@ -403,7 +403,7 @@ Public Class GLMENUVERW
         Dim uNode As Infragistics.Win.UltraWinTree.UltraTreeNode = Nothing
 
         Try
-            telleRio_SetStatusText("")
+            iBS_SetStatusText("")
             Dim nodeEnum As Infragistics.Win.UltraWinTree.NodeEnumerator
             nodeEnum = uTreeMenu.Nodes.GetEnumerator()
             'Loop through all Nodes to check all
@@ -459,7 +459,7 @@ Public Class GLMENUVERW
                 Exit Sub
             End If
 
-            AktNAME = telleRioStr(ucboNAME.ActiveRow.Cells.Item("NAME").Value)
+            AktNAME = iBSStr(ucboNAME.ActiveRow.Cells.Item("NAME").Value)
 
             ' Fill appends rows, so the table is emptied first. After this, dtADMEN holds only the
             ' rows of this one menu, which is exactly what save and delete act on.
@@ -504,13 +504,13 @@ Public Class GLMENUVERW
                     parent.Text = strText
                     ' The menu tag carries its own UMEN_STUFE as three digits, for example
                     ' "M_010". uNode2DataRow reads it back from a child's parent.
-                    parent.Tag = "M_" & telleRioInt(rowADMEN("UMEN_STUFE")).ToString("000")
+                    parent.Tag = "M_" & iBSInt(rowADMEN("UMEN_STUFE")).ToString("000")
                     parent.Override.LabelEdit = DefaultableBoolean.True
                     parent.Override.NodeAppearance.Image = My.Resources.Menu
-                    If telleRioInt(rowADMEN("MEN_STUFE")) = 1 Then
+                    If iBSInt(rowADMEN("MEN_STUFE")) = 1 Then
                         uTreeMenu.Nodes.Add(parent)
                     Else
-                        If Not nodes(telleRioInt(rowADMEN("MEN_STUFE")) - 1) Is Nothing Then
+                        If Not nodes(iBSInt(rowADMEN("MEN_STUFE")) - 1) Is Nothing Then
                             nodes(CInt(rowADMEN("MEN_STUFE")) - 1).Nodes.Add(parent)
                         End If
                     End If
@@ -521,7 +521,7 @@ Public Class GLMENUVERW
                 ElseIf rowADMEN.Item("ART").ToString.Trim = "P" Then
                     parent = Mache_uNodeProgramm(rowADMEN.Item("PROGRAMM").ToString)
                     If Not parent Is Nothing Then
-                        If telleRioInt(rowADMEN("MEN_STUFE")) = 1 Then
+                        If iBSInt(rowADMEN("MEN_STUFE")) = 1 Then
                             uTreeMenu.Nodes.Add(parent)
                         Else
                             If Not nodes(CInt(rowADMEN("MEN_STUFE")) - 1) Is Nothing Then
@@ -540,9 +540,9 @@ Public Class GLMENUVERW
                     parent.Text = strText
                     ' The number in a text tag is never read back. Only the "T" prefix matters
                     ' when saving.
-                    parent.Tag = "T_" & telleRioInt(rowADMEN("LFD_NR")).ToString("000")
+                    parent.Tag = "T_" & iBSInt(rowADMEN("LFD_NR")).ToString("000")
                     parent.Override.LabelEdit = DefaultableBoolean.True
-                    If telleRioInt(rowADMEN("MEN_STUFE")) = 1 Then
+                    If iBSInt(rowADMEN("MEN_STUFE")) = 1 Then
                         uTreeMenu.Nodes.Add(parent)
                     Else
                         If Not nodes(CInt(rowADMEN("MEN_STUFE")) - 1) Is Nothing Then
@@ -554,7 +554,7 @@ Public Class GLMENUVERW
 
 
             If ue_LesenADMEN = True Then
-                telleRioEbene = 1
+                iBSEbene = 1
                 Call Ebene()
             End If
 
@@ -593,7 +593,7 @@ Public Class GLMENUVERW
                 Else
                     ' Mid from position 3 drops the two-character prefix, so the tag "M_020" gives
                     ' 20.
-                    rowADMEN.Item("MEN_STUFE") = telleRioInt(Mid(ue_uNode.Parent.Tag.ToString, 3))
+                    rowADMEN.Item("MEN_STUFE") = iBSInt(Mid(ue_uNode.Parent.Tag.ToString, 3))
                 End If
                 ' LFD_NR is one running number across the whole menu. MenuLaden later uses it to
                 ' restore sibling order.
@@ -623,7 +623,7 @@ Public Class GLMENUVERW
                 If ue_uNode.Parent Is Nothing Then
                     rowADMEN.Item("MEN_STUFE") = 1
                 Else
-                    rowADMEN.Item("MEN_STUFE") = telleRioInt(Mid(ue_uNode.Parent.Tag.ToString, 3))
+                    rowADMEN.Item("MEN_STUFE") = iBSInt(Mid(ue_uNode.Parent.Tag.ToString, 3))
                 End If
                 ue_LFD_NR += 1
                 rowADMEN.Item("LFD_NR") = ue_LFD_NR
@@ -640,7 +640,7 @@ Public Class GLMENUVERW
                 If ue_uNode.Parent Is Nothing Then
                     rowADMEN.Item("MEN_STUFE") = 1
                 Else
-                    rowADMEN.Item("MEN_STUFE") = telleRioInt(Mid(ue_uNode.Parent.Tag.ToString, 3))
+                    rowADMEN.Item("MEN_STUFE") = iBSInt(Mid(ue_uNode.Parent.Tag.ToString, 3))
                 End If
                 ue_LFD_NR += 1
                 rowADMEN.Item("LFD_NR") = ue_LFD_NR
@@ -682,7 +682,7 @@ Public Class GLMENUVERW
         cnnDBIBS.Open()
 
         Call InitPGM()
-        telleRioEbene = 1
+        iBSEbene = 1
         Call Ebene()
 
         KeineEvents = False
@@ -693,12 +693,12 @@ Public Class GLMENUVERW
     ''' Closing is only allowed at level 1. At level 2 the user has to save or discard first.
     ''' </summary>
     Private Sub GLMENUVERW_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        If telleRioEbene = 1 Then
+        If iBSEbene = 1 Then
             If Not myPGMEnde Is Nothing Then
                 myPGMEnde.Invoke(Me.Name)
             End If
             cnnDBIBS.Close()
-        ElseIf telleRioEbene = 2 Then
+        ElseIf iBSEbene = 2 Then
             MessageBox.Show("Bitte beenden Sie die Verarbeitung mit 'Änderungen verwerfen' oder 'Menü speichern'.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
             e.Cancel = True
         End If
@@ -765,15 +765,15 @@ Public Class GLMENUVERW
     ''' At level 2 the changes are discarded by reloading the stored menu from the database.
     ''' </summary>
     Private Sub btnEnde_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnde.Click
-        If telleRioEbene = 1 Then
+        If iBSEbene = 1 Then
             Me.Close()
-        ElseIf telleRioEbene = 2 Then
+        ElseIf iBSEbene = 2 Then
             If MessageBox.Show("Sollen alle Änderungen wirklich verworfen werden ?", Me.Text, _
                                         MessageBoxButtons.YesNo, _
                                         MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.No Then Exit Sub
 
             Call MenuLaden(True, 0, 0)
-            telleRioEbene = 1
+            iBSEbene = 1
             Call Ebene()
         End If
 
@@ -826,7 +826,7 @@ Public Class GLMENUVERW
             ' Reloading after the commit replaces the tree with the stored rows, so the tags carry
             ' the numbers that were just saved.
             Call MenuLaden(True, 0, 0)
-            telleRioEbene = 1
+            iBSEbene = 1
             Call Ebene()
 
         Catch ex As Exception
@@ -934,7 +934,7 @@ Public Class GLMENUVERW
 
             Try
                 daADMEN.Update(dsPGM, "ADMEN")
-                telleRioEbene = 1
+                iBSEbene = 1
                 Call Ebene()
                 ' Laden_ucboNAME loads the first menu itself, so ValueChanged must not load it a
                 ' second time.
@@ -962,7 +962,7 @@ Public Class GLMENUVERW
     Private Sub ucboNAME_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ucboNAME.ValueChanged
         Try
             If KeineEvents = True Then Exit Sub
-            If telleRioEbene = 2 Then
+            If iBSEbene = 2 Then
                 MessageBox.Show("Bitte die Änderung komplett durchführen.", Me.Text, _
                                             MessageBoxButtons.OK, _
                                             MessageBoxIcon.Information)
@@ -1189,7 +1189,7 @@ Public Class GLMENUVERW
             Me.Cursor = Cursors.Default
             ' Any change to the tree moves the form to level 2, which locks the menu choice and
             ' enables saving.
-            telleRioEbene = 2
+            iBSEbene = 2
             Call Ebene()
 
         Catch ex As Exception
@@ -1258,15 +1258,15 @@ Public Class GLMENUVERW
                         If scrPoint.Y <= DropLocation.Bounds.Top + 4 Then
                             Me.Cursor = Cursors.PanNorth
                             WohinDrop = enumWohinDrop.VorEintrag
-                            telleRio_SetStatusText("Programm vor diesem Menü eintragen")
+                            iBS_SetStatusText("Programm vor diesem Menü eintragen")
                         ElseIf scrPoint.Y >= DropLocation.Bounds.Top + 12 Then
                             Me.Cursor = Cursors.PanSouth
                             WohinDrop = enumWohinDrop.NachEintrag
-                            telleRio_SetStatusText("Programm nach diesem Menü eintragen")
+                            iBS_SetStatusText("Programm nach diesem Menü eintragen")
                         Else
                             Me.Cursor = Cursors.PanEast
                             WohinDrop = enumWohinDrop.InMenu
-                            telleRio_SetStatusText("Programm in dieses Menü eintragen")
+                            iBS_SetStatusText("Programm in dieses Menü eintragen")
                         End If
                     Else
                         ' Programs and texts only have before and after, split at half the row
@@ -1274,11 +1274,11 @@ Public Class GLMENUVERW
                         If scrPoint.Y <= DropLocation.Bounds.Top + (DropLocation.Bounds.Height / 2) Then
                             Me.Cursor = Cursors.PanNorth
                             WohinDrop = enumWohinDrop.VorEintrag
-                            telleRio_SetStatusText("Programm vor diesem Programm eintragen")
+                            iBS_SetStatusText("Programm vor diesem Programm eintragen")
                         Else
                             Me.Cursor = Cursors.PanSouth
                             WohinDrop = enumWohinDrop.NachEintrag
-                            telleRio_SetStatusText("Programm nach diesem Programm eintragen")
+                            iBS_SetStatusText("Programm nach diesem Programm eintragen")
                         End If
                     End If
                 End If
@@ -1314,7 +1314,7 @@ Public Class GLMENUVERW
     Private Sub tsmiLoeschen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiLoeschen.Click
         Try
             uTreeMenu.ActiveNode.Remove()
-            telleRioEbene = 2
+            iBSEbene = 2
             Call Ebene()
         Catch ex As Exception
             Dim objFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
@@ -1436,7 +1436,7 @@ Public Class GLMENUVERW
             Else
                 uTreeMenu.ActiveNode.Parent.Nodes.Insert(uTreeMenu.ActiveNode.Index, uNodeNew)
             End If
-            telleRioEbene = 2
+            iBSEbene = 2
             Call Ebene()
             uNodeNew.BeginEdit()
         Catch ex As Exception
@@ -1464,7 +1464,7 @@ Public Class GLMENUVERW
                     uTreeMenu.ActiveNode.Parent.Nodes.Add(uNodeNew)
                 End If
             End If
-            telleRioEbene = 2
+            iBSEbene = 2
             Call Ebene()
             uNodeNew.BeginEdit()
 
@@ -1489,7 +1489,7 @@ Public Class GLMENUVERW
                 End If
             End If
 
-            telleRioEbene = 2
+            iBSEbene = 2
             Call Ebene()
             uNodeNew.BeginEdit()
 
@@ -1526,7 +1526,7 @@ Public Class GLMENUVERW
                 e.StayInEditMode = True
                 e.Cancel = True
             End If
-            telleRioEbene = 2
+            iBSEbene = 2
             Call Ebene()
         Catch ex As Exception
             Dim objFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
@@ -1558,7 +1558,7 @@ Public Class GLMENUVERW
             Else
                 uTreeMenu.ActiveNode.Parent.Nodes.Insert(uTreeMenu.ActiveNode.Index, uNodeNew)
             End If
-            telleRioEbene = 2
+            iBSEbene = 2
             Call Ebene()
             uNodeNew.BeginEdit()
         Catch ex As Exception
@@ -1583,7 +1583,7 @@ Public Class GLMENUVERW
                     uTreeMenu.ActiveNode.Parent.Nodes.Add(uNodeNew)
                 End If
             End If
-            telleRioEbene = 2
+            iBSEbene = 2
             Call Ebene()
             uNodeNew.BeginEdit()
         Catch ex As Exception

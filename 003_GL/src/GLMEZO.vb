@@ -112,7 +112,7 @@ Public Class GLMEZO
     Protected Overrides Function ProcessDialogKey(keyData As System.Windows.Forms.Keys) As Boolean
         Try
             If keyData = Keys.F1 Then
-                Dim HilfeControl_Global As New iBSGlobal
+                Dim HilfeControl_Global As New telleRioGlobal
                 HilfeControl_Global.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
                 Return True
             ElseIf keyData = Keys.F2 Then

@@ -16,7 +16,7 @@ Public Class GLMITTEILUNGENUHRZEIT
   ''' <returns>Boolean</returns>
   Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
     If keyData = Keys.F1 Then
-      Dim iBSGlob As New iBSGlobal
+      Dim iBSGlob As New telleRioGlobal
       Return True
     End If
     ' F7 and Escape both cancel through btnEnde.

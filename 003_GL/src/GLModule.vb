@@ -443,7 +443,7 @@ Public Module GLModule
         Return False
       End If
 
-      Dim cryPWD As New iBSPassWort
+      Dim cryPWD As New telleRioPassWort
       Dim lokPasswort As String = cryPWD.CodeKlar(iBSStr(drADUSER("PASSWORT")).TrimEnd)
 
       ue_Benutzer = iBSStr(drADUSER("BENUTZER")).TrimEnd
@@ -640,14 +640,14 @@ Public Module GLModule
 
           Dim drADUSER As DataRow = DBZugriff.GetADUSER_1ROW(GLDLLVar.Benutzer)
           If drADUSER IsNot Nothing Then
-            Dim cryPWD As New iBSPassWort
+            Dim cryPWD As New telleRioPassWort
             lokPasswort = cryPWD.CodeKlar(drADUSER("PASSWORT").ToString.TrimEnd)
           End If
 
           UFModule.GetItemID(DBIBS_DataRow("DATEN").ToString, "SDS_PFAD_INI", lokPfadINI)
 
           If Not GLDLLVar.SDS_TestSDSohneSDS Then
-            ue_SDSHandle = SDSModule.IBS_SDSLogin(ue_SDSHandle, lokPfadINI, Mid(GLDLLVar.Benutzer, 1, 8), lokPasswort, "I"c, Nothing)
+            ue_SDSHandle = SDSModule.TELLERIO_SDSLogin(ue_SDSHandle, lokPfadINI, Mid(GLDLLVar.Benutzer, 1, 8), lokPasswort, "I"c, Nothing)
           End If
 
           If GLDLLVar.SDS_TestSDSohneSDS OrElse ue_SDSHandle > 0 Then
@@ -659,13 +659,13 @@ Public Module GLModule
             ue_SDSPfadINI = lokPfadINI
 
             Try
-              GLDLLVar.SDSBuild = SDSModule.IBS_SDSGetBuild(ue_SDSHandle)
+              GLDLLVar.SDSBuild = SDSModule.TELLERIO_SDSGetBuild(ue_SDSHandle)
             Catch ex As Exception
               GLDLLVar.SDSBuild = 0
             End Try
 
             Try
-              GLDLLVar.SDSVersion = SDSModule.IBS_SDSGetVersion(ue_SDSHandle)
+              GLDLLVar.SDSVersion = SDSModule.TELLERIO_SDSGetVersion(ue_SDSHandle)
             Catch ex As Exception
               GLDLLVar.SDSVersion = 0
             End Try
@@ -2082,7 +2082,7 @@ Public Module GLModule
 
 #Region " Datenset "
 
-    Dim cryPWD As New iBSPassWort
+    Dim cryPWD As New telleRioPassWort
 
 #End Region 'Datenset
 
@@ -2168,7 +2168,7 @@ Public Module GLModule
     Dim DBIBS_connection As OdbcConnection = Nothing
     '//////////////////////////////////////////////////////////////////////////////////////////////////////////
 
-    Dim cryPWD As New iBSPassWort
+    Dim cryPWD As New telleRioPassWort
 
     Dim lokConnectionString As String = "uid=" & ue_USER & ";dsn=" & ue_DSN & ";pwd=" & ue_PWD
     If ue_MSS_DATABASE <> "" Then lokConnectionString += ";Database=" & ue_MSS_DATABASE

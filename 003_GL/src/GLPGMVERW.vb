@@ -407,7 +407,7 @@ Public Class GLPGMVERW
 
             ' BATCH is the stored column and XBATCH is only the grid's checkbox, so the checkbox
             ' value is copied back before the adapter writes the row.
-            rowAktuell.Cells("BATCH").Value = DBMacheTF(telleRioBool(rowAktuell.Cells("XBATCH").Value))
+            rowAktuell.Cells("BATCH").Value = DBMacheTF(iBSBool(rowAktuell.Cells("XBATCH").Value))
         Catch ex As Exception
             Dim st As StackTrace = New StackTrace
             Dim fm As Fehlermeldung = New Fehlermeldung(st, ex, False, "")

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class GLPLZSuchen
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Form überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -21,13 +21,13 @@ Partial Class GLPLZSuchen
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim Appearance1 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
-        Me.btnOK = New CYLARIA.ENTW.telleRio.telleRioButton()
-        Me.btnEnde = New CYLARIA.ENTW.telleRio.telleRioButton()
+        Me.btnOK = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.btnEnde = New CYLARIA.ENTW.iBS.iBSButton()
         Me.tipFTaste = New System.Windows.Forms.ToolTip(Me.components)
         Me.mnuPGM = New System.Windows.Forms.MenuStrip()
         Me.ugGLPLZ = New Infragistics.Win.UltraWinGrid.UltraGrid()
         Me.UltraLabel1 = New Infragistics.Win.Misc.UltraLabel()
-        Me.txtSuchen = New CYLARIA.ENTW.telleRio.telleRioTextBox()
+        Me.txtSuchen = New CYLARIA.ENTW.iBS.iBSTextBox()
         CType(Me.ugGLPLZ, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -90,13 +90,13 @@ Partial Class GLPLZSuchen
         'txtSuchen
         '
         Me.txtSuchen.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.txtSuchen.telleRioAutoSelect = False
-        Me.txtSuchen.telleRioDisplayFormat = Nothing
-        Me.txtSuchen.telleRioFeldTyp = CYLARIA.ENTW.telleRio.telleRioTextBox.telleRioEnumFeldTyp.Allgemein
+        Me.txtSuchen.iBSAutoSelect = False
+        Me.txtSuchen.iBSDisplayFormat = Nothing
+        Me.txtSuchen.iBSFeldTyp = CYLARIA.ENTW.iBS.iBSTextBox.iBSEnumFeldTyp.Allgemein
         Me.txtSuchen.iBSFNr = 0
-        Me.txtSuchen.telleRioMerkmal01 = Nothing
-        Me.txtSuchen.telleRioMerkmal02 = Nothing
-        Me.txtSuchen.telleRioPruefStatus = Nothing
+        Me.txtSuchen.iBSMerkmal01 = Nothing
+        Me.txtSuchen.iBSMerkmal02 = Nothing
+        Me.txtSuchen.iBSPruefStatus = Nothing
         Me.txtSuchen.iBSSMOD_ok = False
         Me.txtSuchen.Location = New System.Drawing.Point(90, 296)
         Me.txtSuchen.Name = "txtSuchen"
@@ -113,7 +113,7 @@ Partial Class GLPLZSuchen
         Me.Controls.Add(Me.btnOK)
         Me.Controls.Add(Me.ugGLPLZ)
         Me.Controls.Add(Me.mnuPGM)
-        Me.telleRioRelease = "01.01"
+        Me.iBSRelease = "01.01"
         Me.MainMenuStrip = Me.mnuPGM
         Me.Name = "GLPLZSuchen"
         Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Hide
@@ -129,11 +129,11 @@ Partial Class GLPLZSuchen
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents btnOK As CYLARIA.ENTW.telleRio.telleRioButton
-    Friend WithEvents btnEnde As CYLARIA.ENTW.telleRio.telleRioButton
+    Friend WithEvents btnOK As CYLARIA.ENTW.iBS.iBSButton
+    Friend WithEvents btnEnde As CYLARIA.ENTW.iBS.iBSButton
     Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
     Friend WithEvents mnuPGM As System.Windows.Forms.MenuStrip
     Friend WithEvents ugGLPLZ As Infragistics.Win.UltraWinGrid.UltraGrid
     Friend WithEvents UltraLabel1 As Infragistics.Win.Misc.UltraLabel
-    Friend WithEvents txtSuchen As CYLARIA.ENTW.telleRio.telleRioTextBox
+    Friend WithEvents txtSuchen As CYLARIA.ENTW.iBS.iBSTextBox
 End Class

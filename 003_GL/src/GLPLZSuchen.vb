@@ -1,5 +1,5 @@
 #Region "Imports"
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports System.Data.Odbc
 #End Region
 
@@ -40,7 +40,7 @@ Public Class GLPLZSuchen
         If (keyData = Keys.F1) Then
             ' Hilfetext aufrufen
             Dim oGlobal As New telleRioGlobal
-            oGlobal.HilfeAufrufen(telleRioVariable.GLDLLVar.Verfahren_HOME, Me.Name)
+            oGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
         ElseIf (keyData = Keys.F7) Or (keyData = Keys.Escape) Then
             btnEnde.PerformClick()
         ElseIf (keyData = Keys.F8) Then
@@ -148,7 +148,7 @@ Public Class GLPLZSuchen
             tipFTaste.SetToolTip(btnEnde, "F7")
             tipFTaste.SetToolTip(btnOK, "F8")
 
-            cnnPGM.ConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+            cnnPGM.ConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
             cnnPGM.Open()
 
             ' DialogResult is OK here even after a failed load. The caller has to test

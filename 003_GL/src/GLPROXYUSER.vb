@@ -8,7 +8,7 @@ Public Class GLPROXYUSER
     ''' </summary>
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.F1 Then
-            Dim iBSGlobal As New iBSGlobal
+            Dim iBSGlobal As New telleRioGlobal
             Return True 'Hilfe-Taste abfangen
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then
             Me.btnEnde.PerformClick()

@@ -150,7 +150,7 @@ Public Class GLPWDVERW
   End Function
 
   Private Function PWDAendern() As Boolean
-    Dim PWD As New iBSPassWort
+    Dim PWD As New telleRioPassWort
     ' Holds the stored encoded password, read before the row is overwritten, so the old value can
     ' go to the history table.
     Dim neupwd As String = dtADUSER.Rows(0).Item("PASSWORT").ToString.TrimEnd(Nothing)
@@ -191,7 +191,7 @@ Public Class GLPWDVERW
       MessageBox.Show("Passwort wurde erfolgreich geändert.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
       If GLDLLVar.SDSBuild >= 20121024 AndAlso (GLDLLVar.SDSAdresse = "JA" OrElse GLDLLVar.SDSArchiv = "JA") Then
-        IBS_SDSSetNewPassword(GLDLLVar.SDSHandle, GLDLLVar.Benutzer, uteNeu.Text)
+        SDSModule.TELLERIO_SDSSetNewPassword(GLDLLVar.SDSHandle, GLDLLVar.Benutzer, uteNeu.Text)
       End If
 
       Return True

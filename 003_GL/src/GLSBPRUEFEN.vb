@@ -58,7 +58,7 @@ Public Class GLSBPRUEFEN
 
     'F1...ProgrammHilfe
     If keyData = Keys.F1 Then
-      Dim clsGlobal As New iBSGlobal
+      Dim clsGlobal As New telleRioGlobal
       clsGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
       Return True
 

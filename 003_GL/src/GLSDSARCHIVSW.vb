@@ -69,22 +69,22 @@ Public Class GLSDSARCHIVSW
             ugAnzeige.DataSource = dtAnzeige
             ' Only LFDNR and BEZ are given; both number columns and DATAROW start as DBNull. LFDNR
             ' is the key matched against GLARCHIVSW.LFDNR.
-            dtAnzeige.Rows.Add(enumIBS_SW.IBS_VERFAHREN, "iBS-Verfahren")
-            dtAnzeige.Rows.Add(enumIBS_SW.JOURNAL_NR, "Journal-Nr.")
-            dtAnzeige.Rows.Add(enumIBS_SW.KST, "Kostenstelle")
-            dtAnzeige.Rows.Add(enumIBS_SW.KST_TEXT3, "Kostenstellen-Bezeichnung")
-            dtAnzeige.Rows.Add(enumIBS_SW.KST_BAUF, "Kostenstellen-Bauleiter")
-            dtAnzeige.Rows.Add(enumIBS_SW.BELEG_NR, "Beleg-Nr.")
-            dtAnzeige.Rows.Add(enumIBS_SW.BELEG_DATUM, "Belegdatum")
-            dtAnzeige.Rows.Add(enumIBS_SW.KONTO_ART, "Kontenart")
-            dtAnzeige.Rows.Add(enumIBS_SW.KONTO, "Konto")
-            dtAnzeige.Rows.Add(enumIBS_SW.KONTO_IDENT, "Adress-Nr.")
-            dtAnzeige.Rows.Add(enumIBS_SW.KONTO_NAME1, "Konto-Name/-Bezeichnung")
-            dtAnzeige.Rows.Add(enumIBS_SW.KONTO_PLZ, "Konto-Postleitzahl")
-            dtAnzeige.Rows.Add(enumIBS_SW.KONTO_ORT, "Konto-Ort")
-            dtAnzeige.Rows.Add(enumIBS_SW.TEXT, "Buchungstext")
-            dtAnzeige.Rows.Add(enumIBS_SW.REF, "Externe Beleg-Nr. (Referenz)")
-            dtAnzeige.Rows.Add(enumIBS_SW.BETRAG_BRUTTO, "Betrag (Brutto)")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.TELLERIO_VERFAHREN, "iBS-Verfahren")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.JOURNAL_NR, "Journal-Nr.")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.KST, "Kostenstelle")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.KST_TEXT3, "Kostenstellen-Bezeichnung")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.KST_BAUF, "Kostenstellen-Bauleiter")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.BELEG_NR, "Beleg-Nr.")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.BELEG_DATUM, "Belegdatum")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.KONTO_ART, "Kontenart")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.KONTO, "Konto")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.KONTO_IDENT, "Adress-Nr.")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.KONTO_NAME1, "Konto-Name/-Bezeichnung")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.KONTO_PLZ, "Konto-Postleitzahl")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.KONTO_ORT, "Konto-Ort")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.TEXT, "Buchungstext")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.REF, "Externe Beleg-Nr. (Referenz)")
+            dtAnzeige.Rows.Add(SDSModule.enumTELLERIO_SW.BETRAG_BRUTTO, "Betrag (Brutto)")
 
             cmdODBC = New OdbcCommand
             cmdODBC.Connection = cnnPGMDBIBS

@@ -515,7 +515,7 @@ Public Class GLSDSDIVERS
             ' A handle of 0 means no viewer was opened from this form, so there is nothing to
             ' close.
             If SDSViewer_Handle > 0 Then
-                Call SDSModule.IBS_CloseViewer(EinSDSHandle, SDSViewer_Handle)
+                Call SDSModule.TELLERIO_CloseViewer(EinSDSHandle, SDSViewer_Handle)
             End If
         Catch ex As Exception
             Dim objFehler As New Fehlermeldung(New StackTrace, ex)
@@ -683,12 +683,12 @@ Public Class GLSDSDIVERS
                 SDSIdent_Archiv = GLModule.iBSStr(e.Cell.Row.Cells("SDS_IDENT_OHNE_I").Value).TrimEnd
                 ' The current handle is passed in, and the returned handle replaces it.
                 ' FormClosing closes the handle stored last.
-                SDSViewer_Handle = SDSModule.IBS_OpenViewer(EinSDSHandle, SDSViewer_Handle, SDSIdent_Archiv, 0, 1, 1, 0)
+                SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(EinSDSHandle, SDSViewer_Handle, SDSIdent_Archiv, 0, 1, 1, 0)
                 '                                                                                           Nachnavigation: aus (0)
                 '                                                                                           Blättern:       ein (1)
                 '                                                                                           Drucken:        ein (1)
                 '                                                                                           Solo-Modus:     aus (0)
-                SDSModule.IBS_SetViewerTitle(
+                SDSModule.TELLERIO_SetViewerTitle(
                     EinSDSHandle,
                     SDSViewer_Handle,
                     Me.Text & " (" & SDSIdent_Archiv & ")")
@@ -987,12 +987,12 @@ Public Class GLSDSDIVERS
             ' found document's link.
             If e.Cell.Column.Key.ToUpper = "XANZ_ARCHIV" Then
                 SDSIdent_Archiv = GLModule.iBSStr(e.Cell.Row.Cells("ORNOGR_API_SDS_IDENT_OHNE_I").Value).TrimEnd
-                SDSViewer_Handle = SDSModule.IBS_OpenViewer(EinSDSHandle, SDSViewer_Handle, SDSIdent_Archiv, 0, 1, 1, 0)
+                SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(EinSDSHandle, SDSViewer_Handle, SDSIdent_Archiv, 0, 1, 1, 0)
                 '                                                                                           Nachnavigation: aus (0)
                 '                                                                                           Blättern:       ein (1)
                 '                                                                                           Drucken:        ein (1)
                 '                                                                                           Solo-Modus:     aus (0)
-                SDSModule.IBS_SetViewerTitle(
+                SDSModule.TELLERIO_SetViewerTitle(
                     EinSDSHandle,
                     SDSViewer_Handle,
                     Me.Text & " (" & SDSIdent_Archiv & ")")

@@ -6,7 +6,7 @@ Imports Infragistics.Win.UltraWinTree
 Imports telleRioWindowsControls2.Office2003
 
 Partial Public Class GLSUBVERW
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ' XLS File
 
@@ -43,10 +43,10 @@ Partial Public Class GLSUBVERW
             ' contain "¿" or a line break.
             ls_SATZ = "BEGINN"
             ' gemeinsame Felder
-            ls_SATZ = ls_SATZ & "" & "¿" & "Firma=" & telleRioVariable.GLDLLVar.Firma.ToString("000") & ""
-            ls_SATZ = ls_SATZ & "" & "¿" & "Firmenbezeichnung=" & telleRioVariable.GLDLLVar.Firmenname & ""
-            ls_SATZ = ls_SATZ & "" & "¿" & "Benutzer=" & telleRioVariable.GLDLLVar.Benutzer & ""
-            ls_SATZ = ls_SATZ & "" & "¿" & "Benutzername=" & telleRioVariable.GLDLLVar.Benutzername & ""
+            ls_SATZ = ls_SATZ & "" & "¿" & "Firma=" & iBSVariable.GLDLLVar.Firma.ToString("000") & ""
+            ls_SATZ = ls_SATZ & "" & "¿" & "Firmenbezeichnung=" & iBSVariable.GLDLLVar.Firmenname & ""
+            ls_SATZ = ls_SATZ & "" & "¿" & "Benutzer=" & iBSVariable.GLDLLVar.Benutzer & ""
+            ls_SATZ = ls_SATZ & "" & "¿" & "Benutzername=" & iBSVariable.GLDLLVar.Benutzername & ""
             sw.WriteLine(ls_SATZ)
 
             ' LLdsDRUCK must already hold a table named "Freistellung". With zero rows, the file
@@ -54,21 +54,21 @@ Partial Public Class GLSUBVERW
             For iZeile As Integer = 0 To (Me.LLdsDRUCK.Tables("Freistellung").Rows.Count - 1)
                 LLDr = Me.LLdsDRUCK.Tables("Freistellung").Rows(iZeile)
                 ls_SATZ = "FREISTELLUNG"
-                ls_SATZ = ls_SATZ & "" & "¿" & "Kontenart_kurz=" & GLModule.telleRioStr(LLDr.Item("Kontenart")) & ""
-                ls_SATZ = ls_SATZ & "" & "¿" & "Konto=" & GLModule.telleRioStr(LLDr.Item("Konto")) & ""
-                ls_SATZ = ls_SATZ & "" & "¿" & "AdresseNummer=" & GLModule.telleRioStr(LLDr.Item("AdresseNummer")) & ""
-                ls_SATZ = ls_SATZ & "" & "¿" & "AdresseName1=" & GLModule.telleRioStr(LLDr.Item("AdresseName1")) & ""
-                ls_SATZ = ls_SATZ & "" & "¿" & "AdresseName2=" & GLModule.telleRioStr(LLDr.Item("AdresseName2")) & ""
-                ls_SATZ = ls_SATZ & "" & "¿" & "AdresseStrasse=" & GLModule.telleRioStr(LLDr.Item("AdresseStrasse")) & ""
-                ls_SATZ = ls_SATZ & "" & "¿" & "AdressePLZ=" & GLModule.telleRioStr(LLDr.Item("AdressePLZ")) & ""
-                ls_SATZ = ls_SATZ & "" & "¿" & "AdresseOrt=" & GLModule.telleRioStr(LLDr.Item("AdresseOrt")) & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "Kontenart_kurz=" & GLModule.iBSStr(LLDr.Item("Kontenart")) & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "Konto=" & GLModule.iBSStr(LLDr.Item("Konto")) & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "AdresseNummer=" & GLModule.iBSStr(LLDr.Item("AdresseNummer")) & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "AdresseName1=" & GLModule.iBSStr(LLDr.Item("AdresseName1")) & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "AdresseName2=" & GLModule.iBSStr(LLDr.Item("AdresseName2")) & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "AdresseStrasse=" & GLModule.iBSStr(LLDr.Item("AdresseStrasse")) & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "AdressePLZ=" & GLModule.iBSStr(LLDr.Item("AdressePLZ")) & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "AdresseOrt=" & GLModule.iBSStr(LLDr.Item("AdresseOrt")) & ""
                 ' Dates are written day first with four-digit years, for example 05.03.2024.
-                ls_SATZ = ls_SATZ & "" & "¿" & "gültig_von=" & GLModule.telleRioDate(LLDr.Item("gültig_von")).ToString("dd.MM.yyyy") & ""
-                ls_SATZ = ls_SATZ & "" & "¿" & "gültig_bis=" & GLModule.telleRioDate(LLDr.Item("gültig_bis")).ToString("dd.MM.yyyy") & ""
-                ls_SATZ = ls_SATZ & "" & "¿" & "FinanzamtNummer=" & GLModule.telleRioStr(LLDr.Item("FinanzamtNummer")) & ""
-                ls_SATZ = ls_SATZ & "" & "¿" & "FinanzamtName=" & GLModule.telleRioStr(LLDr.Item("FinanzamtName")) & ""
-                ls_SATZ = ls_SATZ & "" & "¿" & "SteuerNummer=" & GLModule.telleRioStr(LLDr.Item("SteuerNummer")) & ""
-                ls_SATZ = ls_SATZ & "" & "¿" & "SicherheitsNummer=" & GLModule.telleRioStr(LLDr.Item("SicherheitsNummer")) & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "gültig_von=" & GLModule.iBSDate(LLDr.Item("gültig_von")).ToString("dd.MM.yyyy") & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "gültig_bis=" & GLModule.iBSDate(LLDr.Item("gültig_bis")).ToString("dd.MM.yyyy") & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "FinanzamtNummer=" & GLModule.iBSStr(LLDr.Item("FinanzamtNummer")) & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "FinanzamtName=" & GLModule.iBSStr(LLDr.Item("FinanzamtName")) & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "SteuerNummer=" & GLModule.iBSStr(LLDr.Item("SteuerNummer")) & ""
+                ls_SATZ = ls_SATZ & "" & "¿" & "SicherheitsNummer=" & GLModule.iBSStr(LLDr.Item("SicherheitsNummer")) & ""
                 sw.WriteLine(ls_SATZ)
             Next
 
@@ -122,7 +122,7 @@ Partial Public Class GLSUBVERW
 
             ' The archive-ID fields on the FS and SB tabs are shown for one customer short code
             ' only.
-            If telleRioVariable.GLDLLVar.KundenKuerzel = "MUSTERFIRMA_NORD" Then
+            If iBSVariable.GLDLLVar.KundenKuerzel = "MUSTERFIRMA_NORD" Then
                 Me.lblFS_IDENT_ARCHIV.Visible = True
                 Me.uteFS_IDENT_ARCHIV.Visible = True
                 Me.lblSB_IDENT_ARCHIV.Visible = True
@@ -136,7 +136,7 @@ Partial Public Class GLSUBVERW
 
             ' Only a non-modal form started from the menu program is moved to StartPosX/StartPosY.
             If Not Me.Modal Then
-                If telleRioVariable.GLDLLVar.MitMenueProgramm Then
+                If iBSVariable.GLDLLVar.MitMenueProgramm Then
                     Me.SetDesktopLocation(StartPosX, StartPosY)
                 End If
             End If
@@ -146,7 +146,7 @@ Partial Public Class GLSUBVERW
 
             ' This form uses its own connection. It is open before InitPGM runs and stays open
             ' until FormClosing closes it.
-            cnnPGMDBIBS.ConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+            cnnPGMDBIBS.ConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
             cnnPGMDBIBS.Open()
 
             ' On a failed initialisation the form is closed and disposed, but the Finally block
@@ -157,7 +157,7 @@ Partial Public Class GLSUBVERW
                 Exit Sub
             End If
 
-            telleRioTranslateControl(Me)
+            iBSTranslateControl(Me)
 
         Catch ex As Exception
             Dim st As StackTrace = New StackTrace()
@@ -179,8 +179,8 @@ Partial Public Class GLSUBVERW
             ' connection close.
             If Me.KeineEvents Then Exit Sub
             ' SDS TELLERIO_CloseViewer
-            If telleRioVariable.GLDLLVar.SDSArchiv = "JA" Then
-                TELLERIO_CloseViewer(telleRioVariable.GLDLLVar.SDSHandle, Me.SDSViewer_Handle)
+            If iBSVariable.GLDLLVar.SDSArchiv = "JA" Then
+                SDSModule.TELLERIO_CloseViewer(iBSVariable.GLDLLVar.SDSHandle, Me.SDSViewer_Handle)
             End If
             ' The menu program is told about the end only for a non-modal form with a myPGMEnde
             ' handler assigned.
@@ -247,7 +247,7 @@ Partial Public Class GLSUBVERW
             ' The dialog gets the IDENT, NAME1 and MC of the active address. The Finally block
             ' closes and disposes it even after an error.
             frmADRESSENKONTEN = New GLADRESSENKONTEN
-            frmADRESSENKONTEN.EinIDENT = telleRioLng(Me.ugAdressen.ActiveRow.Cells("IDENT").Value)
+            frmADRESSENKONTEN.EinIDENT = iBSLng(Me.ugAdressen.ActiveRow.Cells("IDENT").Value)
             frmADRESSENKONTEN.EinNAME1 = Me.ugAdressen.ActiveRow.Cells("NAME1").Value.ToString
             frmADRESSENKONTEN.EinMC = Me.ugAdressen.ActiveRow.Cells("MC").Value.ToString
             frmADRESSENKONTEN.ShowDialog()
@@ -297,7 +297,7 @@ Partial Public Class GLSUBVERW
         Try
             ' Level 1 is browsing and level 2 is editing. At level 2, End leaves editing instead
             ' of closing the form.
-            Select Case Me.telleRioEbene
+            Select Case Me.iBSEbene
                 Case 1
                     ' A non-modal form closes only from the ADRESSEN tab. On any other tab, End
                     ' first returns to ADRESSEN.
@@ -316,7 +316,7 @@ Partial Public Class GLSUBVERW
                 Case 2
                     ' Ebene is called after the level has been set back to 1, and the list of the
                     ' active tab is reloaded after that.
-                    Me.telleRioEbene = 1
+                    Me.iBSEbene = 1
                     Ebene()
                     Select Case Me.utcPGM.ActiveTab.Key.ToUpper
                         Case "FS"
@@ -324,14 +324,14 @@ Partial Public Class GLSUBVERW
                             ' entry. Without an active row, 0 is passed.
                             Dim lAktiveFS_LFDNR As Integer = 0
                             If Not Me.ugFS.ActiveRow Is Nothing Then
-                                lAktiveFS_LFDNR = telleRioInt(Me.ugFS.ActiveRow.Cells("LFDNR").Value)
+                                lAktiveFS_LFDNR = iBSInt(Me.ugFS.ActiveRow.Cells("LFDNR").Value)
                             End If
                             Me.LeseGLFREISTELLUNG(lAktiveFS_LFDNR)
                             Me.uosFS_ART.Focus()
                         Case "UST1TG"
                             Dim lAktiveUST1TG_LFDNR As Integer = 0
                             If Not Me.ugUST1TG.ActiveRow Is Nothing Then
-                                lAktiveUST1TG_LFDNR = telleRioInt(Me.ugUST1TG.ActiveRow.Cells("LFDNR").Value)
+                                lAktiveUST1TG_LFDNR = iBSInt(Me.ugUST1TG.ActiveRow.Cells("LFDNR").Value)
                             End If
                             Me.LeseUST1TG(lAktiveUST1TG_LFDNR)
                             Me.udteUST1TG_GUELTIG_VON.Focus()
@@ -340,7 +340,7 @@ Partial Public Class GLSUBVERW
                             ' Only a row of band 1 supplies an LFDNR. An active band 0 row counts
                             ' as no selection and passes 0.
                             If Not Me.ugSB.ActiveRow Is Nothing AndAlso Me.ugSB.ActiveRow.Band.Index = 1 Then
-                                lAktiveSB_LFDNR = telleRioInt(Me.ugSB.ActiveRow.Cells("LFDNR").Value)
+                                lAktiveSB_LFDNR = iBSInt(Me.ugSB.ActiveRow.Cells("LFDNR").Value)
                             End If
                             Me.LeseGLBESCHEINIGUNG(lAktiveSB_LFDNR)
                             Me.ucboSB_ART.Focus()
@@ -442,7 +442,7 @@ Partial Public Class GLSUBVERW
             ' For a non-data row, AktIDENT becomes 0, which means no address is selected, and the
             ' selection and address fields are cleared.
             If Me.ugAdressen.ActiveRow.IsDataRow Then
-                Me.AktIDENT = telleRioLng(Me.ugAdressen.ActiveRow.Cells("IDENT").Value)
+                Me.AktIDENT = iBSLng(Me.ugAdressen.ActiveRow.Cells("IDENT").Value)
                 Me.ugAdressen.ActiveRow.Selected = True
                 Me.uneIDENT.Value = Me.AktIDENT
                 ' Trailing spaces are removed from the grid values before display.

@@ -187,9 +187,9 @@ Partial Public Class GLSUBVERW
             ' The comparison is exact and case-sensitive, so only "JA" opens the viewer.
             If iBSVariable.GLDLLVar.SDSArchiv = "JA" Then
                 'SDS Kontext anmelden wenn AKV
-                SDSViewer_Handle = IBS_OpenViewer(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 0, 0, 0)
+                SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 0, 0, 0)
                 'Titel setzen (öffnet dann SDSServer)
-                Call IBS_SetViewerTitle(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, "")
+                Call SDSModule.TELLERIO_SetViewerTitle(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, "")
             End If
 
             ' Tab keys are matched in upper case, so a key's case in the designer does not matter.

@@ -19,16 +19,16 @@ Partial Public Class GLSUBVERW : Inherits CYLARIA.ENTW.iBS.iBSForm
                 ' A result of 0 counts as a connected archive document. XIDENT_ARCHIV then marks
                 ' the row "ja". Otherwise it is reset to DBNull and the viewer is opened with an
                 ' empty id.
-                If IBS_GetViewerConnection(GLDLLVar.SDSHandle, ugFS.ActiveRow.Cells("IDENT_ARCHIV").Value.ToString.Trim) = 0 Then
+                If SDSModule.TELLERIO_GetViewerConnection(GLDLLVar.SDSHandle, ugFS.ActiveRow.Cells("IDENT_ARCHIV").Value.ToString.Trim) = 0 Then
                     ugFS.ActiveRow.Cells("XIDENT_ARCHIV").Value = "ja"
                     ' The current handle is passed in and the returned one kept, so the next call
                     ' from any grid or btnNeu works on the same viewer.
-                    SDSViewer_Handle = IBS_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, ugFS.ActiveRow.Cells("IDENT_ARCHIV").Value.ToString.Trim, 0, 0, 1, 0)
-                    IBS_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Freistellungs-Bescheinigung anzeigen")
+                    SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, ugFS.ActiveRow.Cells("IDENT_ARCHIV").Value.ToString.Trim, 0, 0, 1, 0)
+                    SDSModule.TELLERIO_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Freistellungs-Bescheinigung anzeigen")
                 Else
                     ugFS.ActiveRow.Cells("XIDENT_ARCHIV").Value = DBNull.Value
-                    SDSViewer_Handle = IBS_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 0, 0, 0)
-                    IBS_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Keine Freistellungs-Bescheinigung verbunden")
+                    SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 0, 0, 0)
+                    SDSModule.TELLERIO_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Keine Freistellungs-Bescheinigung verbunden")
                 End If
                 ' Commits the XIDENT_ARCHIV change from the grid row to its data source.
                 ugFS.ActiveRow.Update()
@@ -51,14 +51,14 @@ Partial Public Class GLSUBVERW : Inherits CYLARIA.ENTW.iBS.iBSForm
             ' Unlike the FS and SB grids, this grid opens the viewer only when SDSArchiv is "JA".
             ' The ELO setting is not checked here.
             If GLDLLVar.SDSArchiv = "JA" Then
-                If IBS_GetViewerConnection(GLDLLVar.SDSHandle, ugUST1TG.ActiveRow.Cells("IDENT_ARCHIV").Value.ToString.Trim) = 0 Then
+                If SDSModule.TELLERIO_GetViewerConnection(GLDLLVar.SDSHandle, ugUST1TG.ActiveRow.Cells("IDENT_ARCHIV").Value.ToString.Trim) = 0 Then
                     ugUST1TG.ActiveRow.Cells("XIDENT_ARCHIV").Value = "ja"
-                    SDSViewer_Handle = IBS_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, ugUST1TG.ActiveRow.Cells("IDENT_ARCHIV").Value.ToString.Trim, 0, 0, 1, 0)
-                    IBS_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Freistellungs-Bescheinigung anzeigen")
+                    SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, ugUST1TG.ActiveRow.Cells("IDENT_ARCHIV").Value.ToString.Trim, 0, 0, 1, 0)
+                    SDSModule.TELLERIO_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Freistellungs-Bescheinigung anzeigen")
                 Else
                     ugUST1TG.ActiveRow.Cells("XIDENT_ARCHIV").Value = DBNull.Value
-                    SDSViewer_Handle = IBS_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 0, 0, 0)
-                    IBS_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Keine Freistellungs-Bescheinigung verbunden")
+                    SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 0, 0, 0)
+                    SDSModule.TELLERIO_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Keine Freistellungs-Bescheinigung verbunden")
                 End If
                 ugUST1TG.ActiveRow.Update()
             End If
@@ -94,14 +94,14 @@ Partial Public Class GLSUBVERW : Inherits CYLARIA.ENTW.iBS.iBSForm
                 MyBase.iBSEbene = 1
                 Ebene()                 ' neu bei Datenbankanwendung
                 If (GLDLLVar.SDSArchiv = "JA") OrElse (GLDLLVar.Archivsystem = enumArchivsystem.ELO AndAlso GLDLLVar.ELO_mitSDS) Then
-                    If IBS_GetViewerConnection(GLDLLVar.SDSHandle, ugSB.ActiveRow.Cells("IDENT_ARCHIV").Value.ToString.Trim) = 0 Then
+                    If SDSModule.TELLERIO_GetViewerConnection(GLDLLVar.SDSHandle, ugSB.ActiveRow.Cells("IDENT_ARCHIV").Value.ToString.Trim) = 0 Then
                         ugSB.ActiveRow.Cells("XIDENT_ARCHIV").Value = "ja"
-                        SDSViewer_Handle = IBS_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, ugSB.ActiveRow.Cells("IDENT_ARCHIV").Value.ToString.Trim, 0, 0, 1, 0)
-                        IBS_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Sonstige Bescheinigung anzeigen")
+                        SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, ugSB.ActiveRow.Cells("IDENT_ARCHIV").Value.ToString.Trim, 0, 0, 1, 0)
+                        SDSModule.TELLERIO_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Sonstige Bescheinigung anzeigen")
                     Else
                         ugSB.ActiveRow.Cells("XIDENT_ARCHIV").Value = DBNull.Value
-                        SDSViewer_Handle = IBS_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 0, 0, 0)
-                        IBS_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Keine Sonstige Bescheinigung verbunden")
+                        SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 0, 0, 0)
+                        SDSModule.TELLERIO_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Keine Sonstige Bescheinigung verbunden")
                     End If
                     ugSB.ActiveRow.Update()
                 End If
@@ -121,8 +121,8 @@ Partial Public Class GLSUBVERW : Inherits CYLARIA.ENTW.iBS.iBSForm
             ' Blanks the viewer so no document from the previously activated row stays visible
             ' next to the new entry.
             If GLDLLVar.SDSArchiv = "JA" Then
-                SDSViewer_Handle = IBS_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 0, 0, 0)
-                IBS_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "")
+                SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 0, 0, 0)
+                SDSModule.TELLERIO_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "")
             End If
             ' --- '
             dtGLFREISTELLUNG.Rows.Clear()

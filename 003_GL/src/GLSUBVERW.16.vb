@@ -45,11 +45,11 @@ Partial Public Class GLSUBVERW
             ' Only the first matching branch applies, and the SDS flag is tested before the
             ' archive system. A viewer connection result of 0 is taken to mean the document
             ' exists.
-            If GLDLLVar.SDSArchiv = "JA" AndAlso SDSModule.IBS_GetViewerConnection(GLDLLVar.SDSHandle, e.Row.Cells("IDENT_ARCHIV").Value.ToString) = 0 Then
+            If GLDLLVar.SDSArchiv = "JA" AndAlso SDSModule.TELLERIO_GetViewerConnection(GLDLLVar.SDSHandle, e.Row.Cells("IDENT_ARCHIV").Value.ToString) = 0 Then
                 e.Row.Cells("XIDENT_ARCHIV").Value = "ja"
 
             ElseIf GLDLLVar.Archivsystem = enumArchivsystem.ELO AndAlso GLDLLVar.ELO_mitSDS AndAlso Not iBSStr(e.Row.Cells("IDENT_ARCHIV").Value).StartsWith("DMS-") AndAlso
-                SDSModule.IBS_GetViewerConnection(GLDLLVar.SDSHandle, e.Row.Cells("IDENT_ARCHIV").Value.ToString) = 0 Then
+                SDSModule.TELLERIO_GetViewerConnection(GLDLLVar.SDSHandle, e.Row.Cells("IDENT_ARCHIV").Value.ToString) = 0 Then
                 ' With ELO running alongside SDS, DMS- keys are skipped here so that they fall
                 ' through to the DMS lookup in the next branch.
                 e.Row.Cells("XIDENT_ARCHIV").Value = "ja"
@@ -97,7 +97,7 @@ Partial Public Class GLSUBVERW
 
         Try
 
-            If GLDLLVar.SDSArchiv = "JA" AndAlso SDSModule.IBS_GetViewerConnection(GLDLLVar.SDSHandle, e.Row.Cells("IDENT_ARCHIV").Value.ToString) = 0 Then
+            If GLDLLVar.SDSArchiv = "JA" AndAlso SDSModule.TELLERIO_GetViewerConnection(GLDLLVar.SDSHandle, e.Row.Cells("IDENT_ARCHIV").Value.ToString) = 0 Then
                 e.Row.Cells("XIDENT_ARCHIV").Value = "ja"
 
             ElseIf GLDLLVar.Archivsystem = enumArchivsystem.ELO AndAlso DMSDOCUWARE.DocuWareDokumentDa(iBSStr(e.Row.Cells("IDENT_ARCHIV").Value)) Then
@@ -168,11 +168,11 @@ Partial Public Class GLSUBVERW
         Try
 
             ' The filter result is handed straight to IBS_OpenViewer as one of its arguments.
-            Dim iReturn As Integer = SDSModule.IBS_SetViewerFilter(GLDLLVar.SDSHandle, Nothing, Nothing, Nothing, GLDLLVar.SDS_FSB_KENNWORT, Nothing, Nothing, "IBS-FSB%")
+            Dim iReturn As Integer = SDSModule.TELLERIO_SetViewerFilter(GLDLLVar.SDSHandle, Nothing, Nothing, Nothing, GLDLLVar.SDS_FSB_KENNWORT, Nothing, Nothing, "IBS-FSB%")
             ' The previous viewer handle is passed in and replaced by the returned one. The title
             ' below is set on that returned handle.
-            SDSViewer_Handle = SDSModule.IBS_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, dtGLFREISTELLUNG.Rows(0).Item("IDENT_ARCHIV").ToString, iReturn, 0, 1, 1)
-            SDSModule.IBS_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Neue Zuordnung (" + dtGLFREISTELLUNG.Rows(0).Item("IDENT_ARCHIV").ToString + ")")
+            SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(GLDLLVar.SDSHandle, SDSViewer_Handle, dtGLFREISTELLUNG.Rows(0).Item("IDENT_ARCHIV").ToString, iReturn, 0, 1, 1)
+            SDSModule.TELLERIO_SetViewerTitle(GLDLLVar.SDSHandle, SDSViewer_Handle, "Neue Zuordnung (" + dtGLFREISTELLUNG.Rows(0).Item("IDENT_ARCHIV").ToString + ")")
 
         Catch ex As Exception
             Dim objFehler As New Fehlermeldung(New StackTrace(), ex, False)

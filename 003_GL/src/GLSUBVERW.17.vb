@@ -162,9 +162,9 @@ Partial Public Class GLSUBVERW
             If e.Row.Band.Index = 1 Then
                 ' The branches are tried in this order and only the first match changes the row.
                 ' An archive lookup result of 0 counts as a found document.
-                If iBSVariable.GLDLLVar.SDSArchiv = "JA" AndAlso SDSModule.IBS_GetViewerConnection(iBSVariable.GLDLLVar.SDSHandle, e.Row.Cells("IDENT_ARCHIV").Value.ToString) = 0 Then
+                If iBSVariable.GLDLLVar.SDSArchiv = "JA" AndAlso SDSModule.TELLERIO_GetViewerConnection(iBSVariable.GLDLLVar.SDSHandle, e.Row.Cells("IDENT_ARCHIV").Value.ToString) = 0 Then
                     e.Row.Cells("XIDENT_ARCHIV").Value = "ja"
-                ElseIf iBSVariable.GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.ELO AndAlso iBSVariable.GLDLLVar.ELO_mitSDS = True AndAlso Not iBSStr(e.Row.Cells("IDENT_ARCHIV").Value).StartsWith("DMS-") AndAlso SDSModule.IBS_GetViewerConnection(iBSVariable.GLDLLVar.SDSHandle, e.Row.Cells("IDENT_ARCHIV").Value.ToString) = 0 Then
+                ElseIf iBSVariable.GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.ELO AndAlso iBSVariable.GLDLLVar.ELO_mitSDS = True AndAlso Not iBSStr(e.Row.Cells("IDENT_ARCHIV").Value).StartsWith("DMS-") AndAlso SDSModule.TELLERIO_GetViewerConnection(iBSVariable.GLDLLVar.SDSHandle, e.Row.Cells("IDENT_ARCHIV").Value.ToString) = 0 Then
                     e.Row.Cells("XIDENT_ARCHIV").Value = "ja"
                 ElseIf iBSVariable.GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.ELO AndAlso DMSDokumentDa(iBSStr(e.Row.Cells("IDENT_ARCHIV").Value)) Then
                     e.Row.Cells("XIDENT_ARCHIV").Value = "ja"
@@ -350,12 +350,12 @@ Partial Public Class GLSUBVERW
                 End If
             End If
             ' A new print object is built on each click from the current GLDLLVar settings.
-            iBSDruck = New iBSDruck(iBSVariable.GLDLLVar.cnnStrgDBIBS, iBSVariable.GLDLLVar.PfadDruckDir, iBSVariable.GLDLLVar.Firma, iBSVariable.GLDLLVar.VERFAHREN, iBSVariable.GLDLLVar.Benutzer)
+            iBSDruck = New telleRioDruck(iBSVariable.GLDLLVar.cnnStrgDBIBS, iBSVariable.GLDLLVar.PfadDruckDir, iBSVariable.GLDLLVar.Firma, iBSVariable.GLDLLVar.VERFAHREN, iBSVariable.GLDLLVar.Benutzer)
             '' alles OK, data einsetzen und drucken
             Mache_LLdsDRUCK()
             ' If the archive entry cannot be created, nothing is printed.
             If MitDruckVerw = True Then
-                If iBSDruck.DruckDateiNeu(SPNR, iBSDruck.enumDruckTyp.Sachbearbeiter, "GLSUBVERW_FS", "", "") = False Then
+                If iBSDruck.DruckDateiNeu(SPNR, telleRioDruck.enumDruckTyp.Sachbearbeiter, "GLSUBVERW_FS", "", "") = False Then
                     System.Windows.Forms.MessageBox.Show("Druckdatei kann nicht abgestellt werden.", Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
                     Exit Sub
                 End If

@@ -65,13 +65,13 @@ Partial Public Class GLSUBVERW
                 End If
             End If
 
-            iBSDruck = New iBSDruck(iBSVariable.GLDLLVar.cnnStrgDBIBS, iBSVariable.GLDLLVar.PfadDruckDir, iBSVariable.GLDLLVar.Firma, iBSVariable.GLDLLVar.VERFAHREN, iBSVariable.GLDLLVar.Benutzer)
+            iBSDruck = New telleRioDruck(iBSVariable.GLDLLVar.cnnStrgDBIBS, iBSVariable.GLDLLVar.PfadDruckDir, iBSVariable.GLDLLVar.Firma, iBSVariable.GLDLLVar.VERFAHREN, iBSVariable.GLDLLVar.Benutzer)
 
             Mache_LLdsDRUCK()
 
 
             If Me.MitDruckVerw Then
-                If Not iBSDruck.DruckDateiNeu(SPNR, iBSDruck.enumDruckTyp.Index, "GLSUBVERW_SB", "", "") Then
+                If Not iBSDruck.DruckDateiNeu(SPNR, telleRioDruck.enumDruckTyp.Index, "GLSUBVERW_SB", "", "") Then
                     MessageBox.Show("Druckdatei kann nicht abgestellt werden.", Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
@@ -161,14 +161,14 @@ Partial Public Class GLSUBVERW
         Try
             ' The "IBS-SB%" pattern, together with the keyword, limits the viewer to certificate
             ' documents.
-            Filter = SDSModule.IBS_SetViewerFilter(iBSVariable.GLDLLVar.SDSHandle, Nothing, Nothing, Nothing, iBSVariable.GLDLLVar.SDS_SB_KENNWORT, Nothing, Nothing, "IBS-SB%")
+            Filter = SDSModule.TELLERIO_SetViewerFilter(iBSVariable.GLDLLVar.SDSHandle, Nothing, Nothing, Nothing, iBSVariable.GLDLLVar.SDS_SB_KENNWORT, Nothing, Nothing, "IBS-SB%")
 
             ' This reads row 0 of dtGLBESCHEINIGUNG. With no rows the call throws and the error is
             ' only logged.
-            SDSViewer_Handle = SDSModule.IBS_OpenViewer(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, iBSStr(dtGLBESCHEINIGUNG.Rows(0)("IDENT_ARCHIV")), Filter, 0, 1, 1)
+            SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, iBSStr(dtGLBESCHEINIGUNG.Rows(0)("IDENT_ARCHIV")), Filter, 0, 1, 1)
 
             strDummy = "Neue Zuordnung (" & iBSStr(dtGLBESCHEINIGUNG.Rows(0)("IDENT_ARCHIV")) & ")"
-            SDSModule.IBS_SetViewerTitle(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, strDummy)
+            SDSModule.TELLERIO_SetViewerTitle(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, strDummy)
 
         Catch ex As Exception
             Dim neuFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
@@ -321,14 +321,14 @@ Partial Public Class GLSUBVERW
 
                         ' The note text has the form "dd.MM.yyyy-dd.MM.yyyy: Steuer-Nr. x,
                         ' Sicherheits-Nr. y".
-                        Ergebni = SDSModule.IBS_SDSPutAdressZusatz(iBSVariable.GLDLLVar.SDSHandle, strGLFRESTELLUNG_IDENT.ToString(), PAR_SDS_ID_ZUSATZ, strText)
+                        Ergebni = SDSModule.TELLERIO_SDSPutAdressZusatz(iBSVariable.GLDLLVar.SDSHandle, strGLFRESTELLUNG_IDENT.ToString(), PAR_SDS_ID_ZUSATZ, strText)
 
                         ' A result of 0 is committed and any other is rolled back. Each address is
                         ' its own unit, so one failed note does not undo the others.
                         If Ergebni = 0 Then
-                            SDSModule.IBS_SDSCommit(iBSVariable.GLDLLVar.SDSHandle)
+                            SDSModule.TELLERIO_SDSCommit(iBSVariable.GLDLLVar.SDSHandle)
                         Else
-                            SDSModule.IBS_SDSRollback(iBSVariable.GLDLLVar.SDSHandle)
+                            SDSModule.TELLERIO_SDSRollback(iBSVariable.GLDLLVar.SDSHandle)
                         End If
 
                     End If
@@ -362,12 +362,12 @@ Partial Public Class GLSUBVERW
 
                     strText = strText & iBSStr(odbcDtr("KTEXT")) & ", erhalten am: " & iBSDate(odbcDtr("ERHALTEN_AM")).ToString("dd.MM.yyyy")
 
-                    Ergebni = SDSModule.IBS_SDSPutAdressZusatz(iBSVariable.GLDLLVar.SDSHandle, strGLFRESTELLUNG_IDENT.ToString(), iBSInt(odbcDtr("GLBESCHART_SDS_ID_ZUSATZ")), strText)
+                    Ergebni = SDSModule.TELLERIO_SDSPutAdressZusatz(iBSVariable.GLDLLVar.SDSHandle, strGLFRESTELLUNG_IDENT.ToString(), iBSInt(odbcDtr("GLBESCHART_SDS_ID_ZUSATZ")), strText)
 
                     If Ergebni = 0 Then
-                        SDSModule.IBS_SDSCommit(iBSVariable.GLDLLVar.SDSHandle)
+                        SDSModule.TELLERIO_SDSCommit(iBSVariable.GLDLLVar.SDSHandle)
                     Else
-                        SDSModule.IBS_SDSRollback(iBSVariable.GLDLLVar.SDSHandle)
+                        SDSModule.TELLERIO_SDSRollback(iBSVariable.GLDLLVar.SDSHandle)
                     End If
 
                 End If

@@ -5,7 +5,7 @@ Imports telleRio.clsGL
 Imports combit.ListLabel27
 
 Partial Public Class GLSUBVERW
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Wird vom Windows Form-Designer benötigt.
 

@@ -11,17 +11,17 @@ Imports System.Security.AccessControl
 Imports WinSCP
 Imports System.Xml.XPath
 Imports System.Web
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 
 Partial Public Class GLSUBVERW
 
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Formularservices"
     Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean ' Hilfefunktion etc.
         If keyData = Keys.F1 Then
             Dim ibg As New telleRioGlobal
-            ibg.HilfeAufrufen(telleRioVariable.GLDLLVar.Verfahren_HOME, MyBase.Name)
+            ibg.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, MyBase.Name)
             Return True
         ElseIf keyData = Keys.F2 Then
             ' F2 is not reported as handled, so after TasteF2 the key still reaches the base
@@ -45,7 +45,7 @@ Partial Public Class GLSUBVERW
     ' ENTER-taste
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.Enter Then
-            Dim Taste As Integer = telleRioInt(msg.LParam)
+            Dim Taste As Integer = iBSInt(msg.LParam)
             Select Case Taste
                 ' Only Enter with exactly this LParam value becomes a Tab to the next field; every
                 ' other Enter goes on to the base handler unchanged.
@@ -104,15 +104,15 @@ Partial Public Class GLSUBVERW
             cm.CommandText = "SELECT IDENT, (SELECT COUNT(*) FROM GLFREISTELLUNG WHERE GLFREISTELLUNG.IDENT = GLADRES.IDENT AND GLFREISTELLUNG.ART IN ('J', 'N')) AS XANZ_GLFREISTELLUNG, " & _
                 " (SELECT COUNT(*) FROM GLFREISTELLUNG WHERE GLFREISTELLUNG.IDENT = GLADRES.IDENT AND GLFREISTELLUNG.ART = 'U') AS XANZ_UST1TG, " & _
                 " (SELECT COUNT(*) FROM GLBESCHEINIGUNG WHERE GLBESCHEINIGUNG.IDENT = GLADRES.IDENT) AS XANZ_GLBESCHEINIGUNG FROM GLADRES WHERE IDENT = ?"
-            cm.Parameters.Add("IDENT", OdbcType.Numeric).Value = telleRioLng(ue_UDR.Cells("IDENT").Value)
+            cm.Parameters.Add("IDENT", OdbcType.Numeric).Value = iBSLng(ue_UDR.Cells("IDENT").Value)
             cm.CommandType = CommandType.Text
             da = New OdbcDataAdapter(cm)
             da.Fill(dt)
             ' With no matching address the grid cells keep their old counts.
             If dt.Rows.Count = 1 Then
-                ue_UDR.Cells("XANZ_GLFREISTELLUNG").Value = telleRioInt(dt.Rows(0)("XANZ_GLFREISTELLUNG"))
-                ue_UDR.Cells("XANZ_UST1TG").Value = telleRioInt(dt.Rows(0)("XANZ_UST1TG"))
-                ue_UDR.Cells("XANZ_GLBESCHEINIGUNG").Value = telleRioInt(dt.Rows(0)("XANZ_GLBESCHEINIGUNG"))
+                ue_UDR.Cells("XANZ_GLFREISTELLUNG").Value = iBSInt(dt.Rows(0)("XANZ_GLFREISTELLUNG"))
+                ue_UDR.Cells("XANZ_UST1TG").Value = iBSInt(dt.Rows(0)("XANZ_UST1TG"))
+                ue_UDR.Cells("XANZ_GLBESCHEINIGUNG").Value = iBSInt(dt.Rows(0)("XANZ_GLBESCHEINIGUNG"))
                 ' Writes the new cell values back to the grid's data source.
                 ue_UDR.Update()
             End If

@@ -1,5 +1,5 @@
 Imports System
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports System.Data
 Imports System.Data.Odbc
 Imports System.Windows.Forms
@@ -12,7 +12,7 @@ Imports Infragistics.Win.UltraWinEditors
 Imports Infragistics.Win.UltraWinStatusBar
 Imports System.DirectoryServices.AccountManagement
 Partial Public Class GLSUBVERW
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "Hilfsfunktionen Teil1"
 
@@ -49,25 +49,25 @@ Partial Public Class GLSUBVERW
             If rdrSDSLESEN.Read = True Then
                 ' SDS_IDENT starts at -1 and SDS_ART at vbTab, so the first row read always counts
                 ' as a new key.
-                If SDS_IDENT <> telleRioLng(rdrSDSLESEN("IDENT")) OrElse SDS_ART <> telleRioStr(rdrSDSLESEN("ART")) Then
+                If SDS_IDENT <> iBSLng(rdrSDSLESEN("IDENT")) OrElse SDS_ART <> iBSStr(rdrSDSLESEN("ART")) Then
                     ' 2. Neuer Schlüssel
 
-                    SDS_IDENT = telleRioLng(rdrSDSLESEN("IDENT"))
-                    SDS_ART = telleRioStr(rdrSDSLESEN("ART"))
+                    SDS_IDENT = iBSLng(rdrSDSLESEN("IDENT"))
+                    SDS_ART = iBSStr(rdrSDSLESEN("ART"))
                     ' The text reads "dd.MM.yyyy-dd.MM.yyyy: KTEXT, erhalten am: dd.MM.yyyy", with
                     ' valid from, valid to and date received.
-                    SDS_ID_ZUSATZ = telleRioDate(rdrSDSLESEN("GUELTIG_VON")).ToString("dd.MM.yyyy") & "-" & telleRioDate(rdrSDSLESEN("GUELTIG_BIS")).ToString("dd.MM.yyyy") & ": "
-                    SDS_ID_ZUSATZ = SDS_ID_ZUSATZ & telleRioStr(rdrSDSLESEN("KTEXT")) & ", erhalten am: " & telleRioDate(rdrSDSLESEN("ERHALTEN_AM")).ToString("dd.MM.yyyy")
+                    SDS_ID_ZUSATZ = iBSDate(rdrSDSLESEN("GUELTIG_VON")).ToString("dd.MM.yyyy") & "-" & iBSDate(rdrSDSLESEN("GUELTIG_BIS")).ToString("dd.MM.yyyy") & ": "
+                    SDS_ID_ZUSATZ = SDS_ID_ZUSATZ & iBSStr(rdrSDSLESEN("KTEXT")) & ", erhalten am: " & iBSDate(rdrSDSLESEN("ERHALTEN_AM")).ToString("dd.MM.yyyy")
 
-                    Dim i_rc As Integer = TELLERIO_SDSPutAdressZusatz(GLDLLVar.SDSHandle, SDS_IDENT.ToString, telleRioInt(rdrSDSLESEN("GLBESCHART_SDS_ID_ZUSATZ")), SDS_ID_ZUSATZ)
+                    Dim i_rc As Integer = SDSModule.TELLERIO_SDSPutAdressZusatz(GLDLLVar.SDSHandle, SDS_IDENT.ToString, iBSInt(rdrSDSLESEN("GLBESCHART_SDS_ID_ZUSATZ")), SDS_ID_ZUSATZ)
                     ' Any result other than 0 is rolled back without a message, so an entry that
                     ' could not be stored goes unnoticed by the user.
                     If i_rc = 0 Then
                         ' SDS_ID_ZUSATZ eingefügt
-                        GL.TELLERIO_SDSCommit(GLDLLVar.SDSHandle)
+                        GL.SDSModule.TELLERIO_SDSCommit(GLDLLVar.SDSHandle)
                     Else
                         ' Eintrag bereits vorhanden oder fehlerhaft? -> keine Meldung
-                        GL.TELLERIO_SDSRollback(GLDLLVar.SDSHandle)
+                        GL.SDSModule.TELLERIO_SDSRollback(GLDLLVar.SDSHandle)
                     End If
                 End If
             End If
@@ -93,10 +93,10 @@ Partial Public Class GLSUBVERW
         Try
             Me.Cursor = Cursors.WaitCursor
 
-            If telleRioEbene = 2 Then
+            If iBSEbene = 2 Then
                 ' -> Speichermodus
 
-                If telleRioVariante = telleRioEnumVariante.NEU OrElse telleRioVariante = telleRioEnumVariante.AENDERUNG Then
+                If iBSVariante = iBSEnumVariante.NEU OrElse iBSVariante = iBSEnumVariante.AENDERUNG Then
                     ' Soweit alles OK
 
                     If PruefungenFS() = False Then
@@ -107,13 +107,13 @@ Partial Public Class GLSUBVERW
                     ' return before it would leave the transaction open.
                     transPGM = cnnPGMDBIBS.BeginTransaction
 
-                    blnErfolg = SchreibeGLFREISTELLUNG(telleRioInt(uneFS_LFDNR.Value))
+                    blnErfolg = SchreibeGLFREISTELLUNG(iBSInt(uneFS_LFDNR.Value))
 
                     If blnErfolg = True Then
                         transPGM.Commit()
                         ' FS2KTO is called only after the commit, so it never runs for a
                         ' certificate that was rolled back.
-                        If PAR_FS2KTO = True AndAlso telleRioStr(uosFS_ART.Value) = "J" Then
+                        If PAR_FS2KTO = True AndAlso iBSStr(uosFS_ART.Value) = "J" Then
                             myRufeFunktion("FS2KTO=" & AktIDENT.ToString)
                         End If
                     Else
@@ -126,20 +126,20 @@ Partial Public Class GLSUBVERW
 
                     If blnErfolg = True Then
 
-                        If telleRioVariante = telleRioEnumVariante.NEU Then
+                        If iBSVariante = iBSEnumVariante.NEU Then
                             drNEU = dtHIFREISTELLUNG.NewRow
                             drNEU("IDENT") = AktIDENT
                             ' dtGLFREISTELLUNG must hold at least one row here. The column copy
                             ' below overwrites IDENT and LFDNR again whenever dtGLFREISTELLUNG has
                             ' those columns.
-                            drNEU("LFDNR") = telleRioInt(dtGLFREISTELLUNG.Rows(0)("IDENT"))
+                            drNEU("LFDNR") = iBSInt(dtGLFREISTELLUNG.Rows(0)("IDENT"))
                             dtHIFREISTELLUNG.Rows.Add(drNEU)
-                        ElseIf telleRioVariante = telleRioEnumVariante.AENDERUNG Then
+                        ElseIf iBSVariante = iBSEnumVariante.AENDERUNG Then
                             For lauf As Integer = 0 To dtHIFREISTELLUNG.Rows.Count - 1
                                 ' In change mode the grid table must hold a row with this LFDNR.
                                 ' Otherwise drNEU stays Nothing, the copy below throws, and the
                                 ' method returns False although the commit is already done.
-                                If telleRioInt(dtHIFREISTELLUNG.Rows(lauf)("LFDNR")) = telleRioInt(uneFS_LFDNR.Value) Then
+                                If iBSInt(dtHIFREISTELLUNG.Rows(lauf)("LFDNR")) = iBSInt(uneFS_LFDNR.Value) Then
                                     drNEU = dtHIFREISTELLUNG.Rows(lauf)
                                     Exit For
                                 End If
@@ -158,13 +158,13 @@ Partial Public Class GLSUBVERW
                             End If
                         Next
 
-                        If telleRioVariante = telleRioEnumVariante.NEU Then
+                        If iBSVariante = iBSEnumVariante.NEU Then
                             For NavRow = 0 To ugFS.Rows.Count - 1
-                                If telleRioInt(ugFS.Rows(NavRow).Cells("LFDNR").Value) = telleRioInt(uneFS_LFDNR.Value) Then
+                                If iBSInt(ugFS.Rows(NavRow).Cells("LFDNR").Value) = iBSInt(uneFS_LFDNR.Value) Then
                                     Exit For
                                 End If
                             Next NavRow
-                        ElseIf telleRioVariante = telleRioEnumVariante.AENDERUNG Then
+                        ElseIf iBSVariante = iBSEnumVariante.AENDERUNG Then
                             ' In change mode ugFS must have an active row. Otherwise this line
                             ' throws.
                             NavRow = ugFS.ActiveRow.Index
@@ -174,7 +174,7 @@ Partial Public Class GLSUBVERW
 
                             ' This runs after the commit and catches its own errors, so a failing
                             ' screening entry does not undo or fail the save.
-                            SpeichernFS_ID_ZUSATZ(telleRioLng(uneIDENT.Value))
+                            SpeichernFS_ID_ZUSATZ(iBSLng(uneIDENT.Value))
 
                         End If
 
@@ -191,12 +191,12 @@ Partial Public Class GLSUBVERW
                     ugFS.Selected.Rows(intI).Selected = False
                 Next intI
 
-                If telleRioVariante = telleRioEnumVariante.AENDERUNG OrElse telleRioVariante = telleRioEnumVariante.NEU Then
-                    LeseGLFREISTELLUNG(telleRioInt(uneFS_LFDNR.Value))
+                If iBSVariante = iBSEnumVariante.AENDERUNG OrElse iBSVariante = iBSEnumVariante.NEU Then
+                    LeseGLFREISTELLUNG(iBSInt(uneFS_LFDNR.Value))
                 End If
                 ' The form also returns to level 1 after the "Ungültige Funktion" message, and
                 ' True is returned.
-                telleRioEbene = 1
+                iBSEbene = 1
                 Ebene()
                 uosFS_ART.Select()
             End If
@@ -240,23 +240,23 @@ Partial Public Class GLSUBVERW
 
                 rdrSDSLESEN = cmdSDSLESEN.ExecuteReader
                 If rdrSDSLESEN.Read = True Then
-                    If SDS_IDENT <> telleRioLng(rdrSDSLESEN("IDENT")) Then
+                    If SDS_IDENT <> iBSLng(rdrSDSLESEN("IDENT")) Then
                         ' 2. Neuer Schlüssel
 
-                        SDS_IDENT = telleRioLng(rdrSDSLESEN("IDENT"))
+                        SDS_IDENT = iBSLng(rdrSDSLESEN("IDENT"))
                         ' The text reads "dd.MM.yyyy-dd.MM.yyyy: Steuer-Nr. X, Sicherheits-Nr. Y"
                         ' for the certificate that runs longest with ART 'J'.
-                        SDS_ID_ZUSATZ = telleRioDate(rdrSDSLESEN("GUELTIG_VON")).ToString("dd.MM.yyyy") & "-" & telleRioDate(rdrSDSLESEN("GUELTIG_BIS")).ToString("dd.MM.yyyy") & ": " &
-                            "Steuer-Nr. " & telleRioStr(rdrSDSLESEN("STEUER_NR")) & ", Sicherheits-Nr. " & telleRioStr(rdrSDSLESEN("SICHERHEITS_NR"))
+                        SDS_ID_ZUSATZ = iBSDate(rdrSDSLESEN("GUELTIG_VON")).ToString("dd.MM.yyyy") & "-" & iBSDate(rdrSDSLESEN("GUELTIG_BIS")).ToString("dd.MM.yyyy") & ": " &
+                            "Steuer-Nr. " & iBSStr(rdrSDSLESEN("STEUER_NR")) & ", Sicherheits-Nr. " & iBSStr(rdrSDSLESEN("SICHERHEITS_NR"))
 
-                        Dim i_rc As Integer = TELLERIO_SDSPutAdressZusatz(GLDLLVar.SDSHandle, SDS_IDENT.ToString, PAR_SDS_ID_ZUSATZ, SDS_ID_ZUSATZ)
+                        Dim i_rc As Integer = SDSModule.TELLERIO_SDSPutAdressZusatz(GLDLLVar.SDSHandle, SDS_IDENT.ToString, PAR_SDS_ID_ZUSATZ, SDS_ID_ZUSATZ)
                         If i_rc = 0 Then
                             ' SDS_ID_ZUSATZ eingefügt
-                            GL.TELLERIO_SDSCommit(GLDLLVar.SDSHandle)
+                            GL.SDSModule.TELLERIO_SDSCommit(GLDLLVar.SDSHandle)
                         Else
                             ' Eintrag bereits vorhanden oder fehlerhaft
 
-                            GL.TELLERIO_SDSRollback(GLDLLVar.SDSHandle)
+                            GL.SDSModule.TELLERIO_SDSRollback(GLDLLVar.SDSHandle)
                         End If
                     End If
                 End If
@@ -282,10 +282,10 @@ Partial Public Class GLSUBVERW
         Try
             Me.Cursor = Cursors.WaitCursor
 
-            If telleRioEbene = 2 Then
+            If iBSEbene = 2 Then
                 ' -> Speichermodus
 
-                If telleRioVariante = telleRioEnumVariante.NEU OrElse telleRioVariante = telleRioEnumVariante.AENDERUNG Then
+                If iBSVariante = iBSEnumVariante.NEU OrElse iBSVariante = iBSEnumVariante.AENDERUNG Then
                     ' Soweit alles OK
 
                     If PruefungenUST1TG() = False Then
@@ -295,7 +295,7 @@ Partial Public Class GLSUBVERW
                     ' This mirrors SpeichernFS, without FS2KTO and without the screening entry.
                     transPGM = cnnPGMDBIBS.BeginTransaction
 
-                    blnErfolg = SchreibeGLFREISTELLUNG_UST1TG(telleRioInt(uneUST1TG_LFDNR.Value))
+                    blnErfolg = SchreibeGLFREISTELLUNG_UST1TG(iBSInt(uneUST1TG_LFDNR.Value))
 
                     If blnErfolg = True Then
                         transPGM.Commit()
@@ -307,14 +307,14 @@ Partial Public Class GLSUBVERW
 
                     If blnErfolg = True Then
 
-                        If telleRioVariante = telleRioEnumVariante.NEU Then
+                        If iBSVariante = iBSEnumVariante.NEU Then
                             drNEU = dtHIFREISTELLUNG.NewRow
                             drNEU("IDENT") = AktIDENT
-                            drNEU("LFDNR") = telleRioInt(dtGLFREISTELLUNG.Rows(0)("IDENT"))
+                            drNEU("LFDNR") = iBSInt(dtGLFREISTELLUNG.Rows(0)("IDENT"))
                             dtHIFREISTELLUNG.Rows.Add(drNEU)
-                        ElseIf telleRioVariante = telleRioEnumVariante.AENDERUNG Then
+                        ElseIf iBSVariante = iBSEnumVariante.AENDERUNG Then
                             For lauf As Integer = 0 To dtHIFREISTELLUNG.Rows.Count - 1
-                                If telleRioInt(dtHIFREISTELLUNG.Rows(lauf)("LFDNR")) = telleRioInt(uneUST1TG_LFDNR.Value) Then
+                                If iBSInt(dtHIFREISTELLUNG.Rows(lauf)("LFDNR")) = iBSInt(uneUST1TG_LFDNR.Value) Then
                                     drNEU = dtHIFREISTELLUNG.Rows(lauf)
                                     Exit For
                                 End If
@@ -331,13 +331,13 @@ Partial Public Class GLSUBVERW
                             End If
                         Next
 
-                        If telleRioVariante = telleRioEnumVariante.NEU Then
+                        If iBSVariante = iBSEnumVariante.NEU Then
                             For NavRow = 0 To ugUST1TG.Rows.Count - 1
-                                If telleRioInt(ugUST1TG.Rows(NavRow).Cells("LFDNR").Value) = telleRioInt(uneUST1TG_LFDNR.Value) Then
+                                If iBSInt(ugUST1TG.Rows(NavRow).Cells("LFDNR").Value) = iBSInt(uneUST1TG_LFDNR.Value) Then
                                     Exit For
                                 End If
                             Next NavRow
-                        ElseIf telleRioVariante = telleRioEnumVariante.AENDERUNG Then
+                        ElseIf iBSVariante = iBSEnumVariante.AENDERUNG Then
                             ' In change mode ugUST1TG must have an active row.
                             NavRow = ugUST1TG.ActiveRow.Index
                         End If
@@ -355,10 +355,10 @@ Partial Public Class GLSUBVERW
                     ugUST1TG.Selected.Rows(intI).Selected = False
                 Next intI
 
-                If telleRioVariante = telleRioEnumVariante.AENDERUNG OrElse telleRioVariante = telleRioEnumVariante.NEU Then
-                    LeseUST1TG(telleRioInt(uneUST1TG_LFDNR.Value))
+                If iBSVariante = iBSEnumVariante.AENDERUNG OrElse iBSVariante = iBSEnumVariante.NEU Then
+                    LeseUST1TG(iBSInt(uneUST1TG_LFDNR.Value))
                 End If
-                telleRioEbene = 1
+                iBSEbene = 1
                 Ebene()
                 udteUST1TG_GUELTIG_VON.Select()
             End If
@@ -429,7 +429,7 @@ Partial Public Class GLSUBVERW
                     ' The federal state is matched by its name, ignoring case. If no name matches,
                     ' the combo keeps its old value.
                     If r.Cells("T_BUNDESLAND").Value.ToString.ToLower = FinanzamtListe.u_Bundesland.ToLower Then
-                        ucboFS_BUNDESLAND.Value = telleRioInt(r.Cells("BUNDESLAND").Value)
+                        ucboFS_BUNDESLAND.Value = iBSInt(r.Cells("BUNDESLAND").Value)
                         Exit For
                     End If
                 Next

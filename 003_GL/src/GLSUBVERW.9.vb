@@ -14,7 +14,7 @@ Imports Infragistics.Win.UltraWinGrid
 Partial Public Class GLSUBVERW
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
-    Private iBSDruck As iBSDruck
+    Private iBSDruck As telleRioDruck
 
 
     '''#########################################################################################################################################

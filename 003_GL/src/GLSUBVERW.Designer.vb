@@ -25,13 +25,13 @@ Partial Class GLSUBVERW
         Me.UltraTabPageControl6 = New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
         Me.uneSB_BETRAG1 = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
         Me.uteUSER_AEND = New CYLARIA.ENTW.iBS.iBSuTextEditor()
-        Me.IBSLabel26 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.TELLERIOLabel26 = New CYLARIA.ENTW.iBS.iBSLabel()
         Me.udteDAT_AEND = New CYLARIA.ENTW.iBS.iBSuDateTimeEditor()
-        Me.IBSLabel27 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.TELLERIOLabel27 = New CYLARIA.ENTW.iBS.iBSLabel()
         Me.uteUSER_ANL = New CYLARIA.ENTW.iBS.iBSuTextEditor()
-        Me.IBSLabel25 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.TELLERIOLabel25 = New CYLARIA.ENTW.iBS.iBSLabel()
         Me.udteDAT_ANL = New CYLARIA.ENTW.iBS.iBSuDateTimeEditor()
-        Me.IBSLabel24 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.TELLERIOLabel24 = New CYLARIA.ENTW.iBS.iBSLabel()
         Me.IBSLabel23 = New CYLARIA.ENTW.iBS.iBSLabel()
         Me.udteSB_ERHALTEN_AM = New CYLARIA.ENTW.iBS.iBSuDateTimeEditor()
         Me.IBSLabel19 = New CYLARIA.ENTW.iBS.iBSLabel()
@@ -135,9 +135,9 @@ Partial Class GLSUBVERW
         Me.uneSB_LFDNR = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
         Me.UltraTabPageControl5 = New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
         Me.udteSBdruckenRZbis = New CYLARIA.ENTW.iBS.iBSuDateTimeEditor()
-        Me.IBSLabel29 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.TELLERIOLabel29 = New CYLARIA.ENTW.iBS.iBSLabel()
         Me.udteSBdruckenRZvon = New CYLARIA.ENTW.iBS.iBSuDateTimeEditor()
-        Me.IBSLabel28 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.TELLERIOLabel28 = New CYLARIA.ENTW.iBS.iBSLabel()
         Me.uosSBdruckenWie = New CYLARIA.ENTW.iBS.iBSuOptionSet()
         Me.btnSBdrucken = New CYLARIA.ENTW.iBS.iBSButton()
         Me.ugSBdruckenSB_ART = New CYLARIA.ENTW.iBS.iBSuGrid()
@@ -280,13 +280,13 @@ Partial Class GLSUBVERW
         '
         Me.UltraTabPageControl6.Controls.Add(Me.uneSB_BETRAG1)
         Me.UltraTabPageControl6.Controls.Add(Me.uteUSER_AEND)
-        Me.UltraTabPageControl6.Controls.Add(Me.IBSLabel26)
+        Me.UltraTabPageControl6.Controls.Add(Me.TELLERIOLabel26)
         Me.UltraTabPageControl6.Controls.Add(Me.udteDAT_AEND)
-        Me.UltraTabPageControl6.Controls.Add(Me.IBSLabel27)
+        Me.UltraTabPageControl6.Controls.Add(Me.TELLERIOLabel27)
         Me.UltraTabPageControl6.Controls.Add(Me.uteUSER_ANL)
-        Me.UltraTabPageControl6.Controls.Add(Me.IBSLabel25)
+        Me.UltraTabPageControl6.Controls.Add(Me.TELLERIOLabel25)
         Me.UltraTabPageControl6.Controls.Add(Me.udteDAT_ANL)
-        Me.UltraTabPageControl6.Controls.Add(Me.IBSLabel24)
+        Me.UltraTabPageControl6.Controls.Add(Me.TELLERIOLabel24)
         Me.UltraTabPageControl6.Controls.Add(Me.IBSLabel23)
         Me.UltraTabPageControl6.Controls.Add(Me.udteSB_ERHALTEN_AM)
         Me.UltraTabPageControl6.Controls.Add(Me.IBSLabel19)
@@ -338,14 +338,14 @@ Partial Class GLSUBVERW
         '
         'IBSLabel26
         '
-        Me.IBSLabel26.AutoSize = True
-        Me.IBSLabel26.iBSMerkmal01 = Nothing
-        Me.IBSLabel26.iBSMerkmal02 = Nothing
-        Me.IBSLabel26.Location = New System.Drawing.Point(626, 130)
-        Me.IBSLabel26.Name = "IBSLabel26"
-        Me.IBSLabel26.Size = New System.Drawing.Size(25, 13)
-        Me.IBSLabel26.TabIndex = 33
-        Me.IBSLabel26.Text = "von"
+        Me.TELLERIOLabel26.AutoSize = True
+        Me.TELLERIOLabel26.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel26.iBSMerkmal02 = Nothing
+        Me.TELLERIOLabel26.Location = New System.Drawing.Point(626, 130)
+        Me.TELLERIOLabel26.Name = "IBSLabel26"
+        Me.TELLERIOLabel26.Size = New System.Drawing.Size(25, 13)
+        Me.TELLERIOLabel26.TabIndex = 33
+        Me.TELLERIOLabel26.Text = "von"
         '
         'udteDAT_AEND
         '
@@ -367,14 +367,14 @@ Partial Class GLSUBVERW
         '
         'IBSLabel27
         '
-        Me.IBSLabel27.AutoSize = True
-        Me.IBSLabel27.iBSMerkmal01 = Nothing
-        Me.IBSLabel27.iBSMerkmal02 = Nothing
-        Me.IBSLabel27.Location = New System.Drawing.Point(407, 130)
-        Me.IBSLabel27.Name = "IBSLabel27"
-        Me.IBSLabel27.Size = New System.Drawing.Size(66, 13)
-        Me.IBSLabel27.TabIndex = 31
-        Me.IBSLabel27.Text = "geändert am"
+        Me.TELLERIOLabel27.AutoSize = True
+        Me.TELLERIOLabel27.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel27.iBSMerkmal02 = Nothing
+        Me.TELLERIOLabel27.Location = New System.Drawing.Point(407, 130)
+        Me.TELLERIOLabel27.Name = "IBSLabel27"
+        Me.TELLERIOLabel27.Size = New System.Drawing.Size(66, 13)
+        Me.TELLERIOLabel27.TabIndex = 31
+        Me.TELLERIOLabel27.Text = "geändert am"
         '
         'uteUSER_ANL
         '
@@ -394,14 +394,14 @@ Partial Class GLSUBVERW
         '
         'IBSLabel25
         '
-        Me.IBSLabel25.AutoSize = True
-        Me.IBSLabel25.iBSMerkmal01 = Nothing
-        Me.IBSLabel25.iBSMerkmal02 = Nothing
-        Me.IBSLabel25.Location = New System.Drawing.Point(235, 130)
-        Me.IBSLabel25.Name = "IBSLabel25"
-        Me.IBSLabel25.Size = New System.Drawing.Size(25, 13)
-        Me.IBSLabel25.TabIndex = 29
-        Me.IBSLabel25.Text = "von"
+        Me.TELLERIOLabel25.AutoSize = True
+        Me.TELLERIOLabel25.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel25.iBSMerkmal02 = Nothing
+        Me.TELLERIOLabel25.Location = New System.Drawing.Point(235, 130)
+        Me.TELLERIOLabel25.Name = "IBSLabel25"
+        Me.TELLERIOLabel25.Size = New System.Drawing.Size(25, 13)
+        Me.TELLERIOLabel25.TabIndex = 29
+        Me.TELLERIOLabel25.Text = "von"
         '
         'udteDAT_ANL
         '
@@ -423,14 +423,14 @@ Partial Class GLSUBVERW
         '
         'IBSLabel24
         '
-        Me.IBSLabel24.AutoSize = True
-        Me.IBSLabel24.iBSMerkmal01 = Nothing
-        Me.IBSLabel24.iBSMerkmal02 = Nothing
-        Me.IBSLabel24.Location = New System.Drawing.Point(16, 130)
-        Me.IBSLabel24.Name = "IBSLabel24"
-        Me.IBSLabel24.Size = New System.Drawing.Size(65, 13)
-        Me.IBSLabel24.TabIndex = 27
-        Me.IBSLabel24.Text = "angelegt am"
+        Me.TELLERIOLabel24.AutoSize = True
+        Me.TELLERIOLabel24.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel24.iBSMerkmal02 = Nothing
+        Me.TELLERIOLabel24.Location = New System.Drawing.Point(16, 130)
+        Me.TELLERIOLabel24.Name = "IBSLabel24"
+        Me.TELLERIOLabel24.Size = New System.Drawing.Size(65, 13)
+        Me.TELLERIOLabel24.TabIndex = 27
+        Me.TELLERIOLabel24.Text = "angelegt am"
         '
         'IBSLabel23
         '
@@ -1814,9 +1814,9 @@ Partial Class GLSUBVERW
         'UltraTabPageControl5
         '
         Me.UltraTabPageControl5.Controls.Add(Me.udteSBdruckenRZbis)
-        Me.UltraTabPageControl5.Controls.Add(Me.IBSLabel29)
+        Me.UltraTabPageControl5.Controls.Add(Me.TELLERIOLabel29)
         Me.UltraTabPageControl5.Controls.Add(Me.udteSBdruckenRZvon)
-        Me.UltraTabPageControl5.Controls.Add(Me.IBSLabel28)
+        Me.UltraTabPageControl5.Controls.Add(Me.TELLERIOLabel28)
         Me.UltraTabPageControl5.Controls.Add(Me.uosSBdruckenWie)
         Me.UltraTabPageControl5.Controls.Add(Me.btnSBdrucken)
         Me.UltraTabPageControl5.Controls.Add(Me.ugSBdruckenSB_ART)
@@ -1844,14 +1844,14 @@ Partial Class GLSUBVERW
         '
         'IBSLabel29
         '
-        Me.IBSLabel29.AutoSize = True
-        Me.IBSLabel29.iBSMerkmal01 = Nothing
-        Me.IBSLabel29.iBSMerkmal02 = Nothing
-        Me.IBSLabel29.Location = New System.Drawing.Point(582, 125)
-        Me.IBSLabel29.Name = "IBSLabel29"
-        Me.IBSLabel29.Size = New System.Drawing.Size(20, 13)
-        Me.IBSLabel29.TabIndex = 14
-        Me.IBSLabel29.Text = "bis"
+        Me.TELLERIOLabel29.AutoSize = True
+        Me.TELLERIOLabel29.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel29.iBSMerkmal02 = Nothing
+        Me.TELLERIOLabel29.Location = New System.Drawing.Point(582, 125)
+        Me.TELLERIOLabel29.Name = "IBSLabel29"
+        Me.TELLERIOLabel29.Size = New System.Drawing.Size(20, 13)
+        Me.TELLERIOLabel29.TabIndex = 14
+        Me.TELLERIOLabel29.Text = "bis"
         '
         'udteSBdruckenRZvon
         '
@@ -1873,14 +1873,14 @@ Partial Class GLSUBVERW
         '
         'IBSLabel28
         '
-        Me.IBSLabel28.AutoSize = True
-        Me.IBSLabel28.iBSMerkmal01 = Nothing
-        Me.IBSLabel28.iBSMerkmal02 = Nothing
-        Me.IBSLabel28.Location = New System.Drawing.Point(396, 125)
-        Me.IBSLabel28.Name = "IBSLabel28"
-        Me.IBSLabel28.Size = New System.Drawing.Size(69, 13)
-        Me.IBSLabel28.TabIndex = 12
-        Me.IBSLabel28.Text = "Zeitraum von"
+        Me.TELLERIOLabel28.AutoSize = True
+        Me.TELLERIOLabel28.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel28.iBSMerkmal02 = Nothing
+        Me.TELLERIOLabel28.Location = New System.Drawing.Point(396, 125)
+        Me.TELLERIOLabel28.Name = "IBSLabel28"
+        Me.TELLERIOLabel28.Size = New System.Drawing.Size(69, 13)
+        Me.TELLERIOLabel28.TabIndex = 12
+        Me.TELLERIOLabel28.Text = "Zeitraum von"
         '
         'uosSBdruckenWie
         '

@@ -33,7 +33,7 @@ Public Class GLSUBVERW_SB2KTO
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
         If keyData = Keys.F1 Then
-            Dim ihilfe As New iBSGlobal
+            Dim ihilfe As New telleRioGlobal
             ihilfe.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
 
             Return True

@@ -23,7 +23,7 @@ Public Class GLSWIFTSuchen
         'Hilfe
         If keyData = Keys.F1 Then
             ' Hilfe aufrufen
-            Dim clsiBSGlb As New iBSGlobal
+            Dim clsiBSGlb As New telleRioGlobal
             clsiBSGlb.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class GLSonderBeleg
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -25,12 +25,12 @@ Partial Class GLSonderBeleg
         Me.btnEnde = New System.Windows.Forms.Button()
         Me.fbd = New System.Windows.Forms.FolderBrowserDialog()
         Me.tipFTaste = New System.Windows.Forms.ToolTip(Me.components)
-        Me.ucboKTEXT = New CYLARIA.ENTW.telleRio.iBSuCombo()
-        Me.uneJahr = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-        Me.TELLERIOLabel1 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.TELLERIOLabel2 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.lblBELKR = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.ucboBELKR = New CYLARIA.ENTW.telleRio.iBSuCombo()
+        Me.ucboKTEXT = New CYLARIA.ENTW.iBS.iBSuCombo()
+        Me.uneJahr = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+        Me.TELLERIOLabel1 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.TELLERIOLabel2 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.lblBELKR = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.ucboBELKR = New CYLARIA.ENTW.iBS.iBSuCombo()
         CType(Me.ucboKTEXT, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.uneJahr, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ucboBELKR, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -66,8 +66,8 @@ Partial Class GLSonderBeleg
         Me.ucboKTEXT.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ucboKTEXT.AutoCompleteMode = Infragistics.Win.AutoCompleteMode.Append
-        Me.ucboKTEXT.telleRioMerkmal01 = Nothing
-        Me.ucboKTEXT.telleRioMerkmal02 = Nothing
+        Me.ucboKTEXT.iBSMerkmal01 = Nothing
+        Me.ucboKTEXT.iBSMerkmal02 = Nothing
         Me.ucboKTEXT.LimitToList = True
         Me.ucboKTEXT.Location = New System.Drawing.Point(75, 75)
         Me.ucboKTEXT.MaxDropDownItems = 20
@@ -78,11 +78,11 @@ Partial Class GLSonderBeleg
         'uneJahr
         '
         Me.uneJahr.FormatString = "0000"
-        Me.uneJahr.telleRioAutoSelect = True
+        Me.uneJahr.iBSAutoSelect = True
         Me.uneJahr.iBSFNr = 0
-        Me.uneJahr.telleRioMerkmal01 = Nothing
-        Me.uneJahr.telleRioMerkmal02 = Nothing
-        Me.uneJahr.telleRioPruefStatus = Nothing
+        Me.uneJahr.iBSMerkmal01 = Nothing
+        Me.uneJahr.iBSMerkmal02 = Nothing
+        Me.uneJahr.iBSPruefStatus = Nothing
         Me.uneJahr.iBSSMOD_ok = False
         Me.uneJahr.Location = New System.Drawing.Point(143, 12)
         Me.uneJahr.Name = "uneJahr"
@@ -95,8 +95,8 @@ Partial Class GLSonderBeleg
         'TELLERIOLabel1
         '
         Me.TELLERIOLabel1.AutoSize = True
-        Me.TELLERIOLabel1.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel1.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel1.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel1.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel1.Location = New System.Drawing.Point(12, 16)
         Me.TELLERIOLabel1.Name = "TELLERIOLabel1"
         Me.TELLERIOLabel1.Size = New System.Drawing.Size(125, 13)
@@ -106,8 +106,8 @@ Partial Class GLSonderBeleg
         'TELLERIOLabel2
         '
         Me.TELLERIOLabel2.AutoSize = True
-        Me.TELLERIOLabel2.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel2.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel2.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel2.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel2.Location = New System.Drawing.Point(12, 80)
         Me.TELLERIOLabel2.Name = "TELLERIOLabel2"
         Me.TELLERIOLabel2.Size = New System.Drawing.Size(45, 13)
@@ -117,8 +117,8 @@ Partial Class GLSonderBeleg
         'lblBELKR
         '
         Me.lblBELKR.AutoSize = True
-        Me.lblBELKR.telleRioMerkmal01 = Nothing
-        Me.lblBELKR.telleRioMerkmal02 = Nothing
+        Me.lblBELKR.iBSMerkmal01 = Nothing
+        Me.lblBELKR.iBSMerkmal02 = Nothing
         Me.lblBELKR.Location = New System.Drawing.Point(12, 48)
         Me.lblBELKR.Name = "lblBELKR"
         Me.lblBELKR.Size = New System.Drawing.Size(56, 13)
@@ -130,8 +130,8 @@ Partial Class GLSonderBeleg
         Me.ucboBELKR.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ucboBELKR.DropDownStyle = Infragistics.Win.UltraWinGrid.UltraComboStyle.DropDownList
-        Me.ucboBELKR.telleRioMerkmal01 = Nothing
-        Me.ucboBELKR.telleRioMerkmal02 = Nothing
+        Me.ucboBELKR.iBSMerkmal01 = Nothing
+        Me.ucboBELKR.iBSMerkmal02 = Nothing
         Me.ucboBELKR.Location = New System.Drawing.Point(75, 43)
         Me.ucboBELKR.MaxDropDownItems = 20
         Me.ucboBELKR.Name = "ucboBELKR"
@@ -178,10 +178,10 @@ Partial Class GLSonderBeleg
     Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
     Friend WithEvents btnEnde As System.Windows.Forms.Button
     Friend WithEvents btnSpeichern As System.Windows.Forms.Button
-    Friend WithEvents ucboKTEXT As CYLARIA.ENTW.telleRio.iBSuCombo
-    Friend WithEvents uneJahr As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents lblBELKR As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents ucboBELKR As CYLARIA.ENTW.telleRio.iBSuCombo
+    Friend WithEvents ucboKTEXT As CYLARIA.ENTW.iBS.iBSuCombo
+    Friend WithEvents uneJahr As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents lblBELKR As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ucboBELKR As CYLARIA.ENTW.iBS.iBSuCombo
 End Class

@@ -27,7 +27,7 @@ Imports com.braderio.Eloix.ClientCS
 ''' caller's transaction.
 ''' </summary>
 Public Class GLSonderBeleg
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Only the year is used. Manual mode overwrites this value in InitPGM.
@@ -160,10 +160,10 @@ Public Class GLSonderBeleg
 
                         If dt.Rows.Count = 1 Then
 
-                            ManuellJahrMin = telleRioDate(dt.Rows(0).Item("VVOR_BEG")).Year
+                            ManuellJahrMin = iBSDate(dt.Rows(0).Item("VVOR_BEG")).Year
                             ' One year beyond the last booking year is allowed. Example: VVOR_BEG
                             ' in 2019 and LFDJ_END in 2023 allow 2019 to 2024.
-                            ManuellJahrMax = telleRioDate(dt.Rows(0).Item("LFDJ_END")).Year + 1
+                            ManuellJahrMax = iBSDate(dt.Rows(0).Item("LFDJ_END")).Year + 1
 
                         Else
                             MessageBox.Show("Kein Firmenstammsatz vorhanden!", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Stop)
@@ -188,8 +188,8 @@ Public Class GLSonderBeleg
 
                         If dt.Rows.Count = 1 Then
 
-                            ManuellJahrMin = telleRioDate(dt.Rows(0).Item("BEG_VVJAHR")).Year
-                            ManuellJahrMax = telleRioDate(dt.Rows(0).Item("END_JAHR")).Year + 1
+                            ManuellJahrMin = iBSDate(dt.Rows(0).Item("BEG_VVJAHR")).Year
+                            ManuellJahrMax = iBSDate(dt.Rows(0).Item("END_JAHR")).Year + 1
 
                         Else
                             MessageBox.Show("Kein Firmenstammsatz vorhanden!", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Stop)
@@ -234,7 +234,7 @@ Public Class GLSonderBeleg
 
                     CMD.CommandType = CommandType.Text
                     CMD.Parameters.Add("FIRMA", OdbcType.Int).Value = GLDLLVar.Firma
-                    Dim VWERTE As String = telleRioStr(CMD.ExecuteScalar)
+                    Dim VWERTE As String = iBSStr(CMD.ExecuteScalar)
 
                     CMD.Dispose()
 
@@ -248,7 +248,7 @@ Public Class GLSonderBeleg
 
                     CMD.CommandType = CommandType.Text
                     CMD.Parameters.Add("FIRMA", OdbcType.Int).Value = GLDLLVar.Firma
-                    Dim BELKR As String = telleRioStr(CMD.ExecuteScalar)
+                    Dim BELKR As String = iBSStr(CMD.ExecuteScalar)
 
                     Dim tblEE As New DataTable
                     sr = New StringReader(VWERTE)
@@ -256,10 +256,10 @@ Public Class GLSonderBeleg
 
                     'Belegkreis-Bezeichnung einfuegen
                     For Each row As DataRow In tblEE.Rows
-                        If telleRioBool(row("SONDERBELEG")) Then
+                        If iBSBool(row("SONDERBELEG")) Then
                             ' Label example: BELKR 3 shows as "03 - " followed by the name that
                             ' GetItemID returns from the BELKR settings.
-                            row("BEZ_BELKR") = telleRioInt(row("BELKR")).ToString("00") & " - " & GetItemID(BELKR, telleRioStr(row("BELKR")))
+                            row("BEZ_BELKR") = iBSInt(row("BELKR")).ToString("00") & " - " & GetItemID(BELKR, iBSStr(row("BELKR")))
                         End If
                     Next
 
@@ -325,7 +325,7 @@ Public Class GLSonderBeleg
             If dtGLSONDERBELEG.DefaultView.Count > 0 Then
                 ' The KTEXT field of the DEFAULT row holds a number. It is compared with LFDNR,
                 ' which is filled from the BELEG field of the KTEXT rows.
-                KTextDEFAULT = telleRioInt(dtGLSONDERBELEG.DefaultView(0)("KTEXT"))
+                KTextDEFAULT = iBSInt(dtGLSONDERBELEG.DefaultView(0)("KTEXT"))
             End If
 
             'Filter löschen
@@ -336,11 +336,11 @@ Public Class GLSonderBeleg
             dtDaten.Columns.Add("LFDNR", GetType(Integer))
 
             For Each row As DataRow In dtGLSONDERBELEG.Rows
-                If telleRioStr(row("ART")).Trim = "KTEXT" Then
-                    If telleRioStr(row("KTEXT")).Trim <> "" Then
+                If iBSStr(row("ART")).Trim = "KTEXT" Then
+                    If iBSStr(row("KTEXT")).Trim <> "" Then
                         ' Blank texts are skipped, and trailing blanks are removed before the text
                         ' is shown and saved.
-                        dtDaten.Rows.Add(telleRioStr(row("KTEXT")).TrimEnd, telleRioInt(row("BELEG")))
+                        dtDaten.Rows.Add(iBSStr(row("KTEXT")).TrimEnd, iBSInt(row("BELEG")))
                     End If
                 End If
             Next
@@ -353,7 +353,7 @@ Public Class GLSonderBeleg
             'Text DEFAULT auswählen
             If KTextDEFAULT > 0 Then
                 For Each row As UltraGridRow In ucboKTEXT.Rows
-                    If telleRioInt(row.Cells("LFDNR").Value) = KTextDEFAULT Then
+                    If iBSInt(row.Cells("LFDNR").Value) = KTextDEFAULT Then
                         row.Activated = True
                         Exit For
                     End If
@@ -403,7 +403,7 @@ Public Class GLSonderBeleg
                     ' BB has no voucher range, so the year alone sets the block. Example: year
                     ' 2024 gives (24 * 1000) + 1 = 24001 as the first number and 24999 as the
                     ' last.
-                    LoBEGINN = (telleRioLng(uneJahr.value) - 2000) * 1000 + 1
+                    LoBEGINN = (iBSLng(uneJahr.value) - 2000) * 1000 + 1
                     ' Each block holds 999 numbers, ending in 001 to 999. A counter ending in 000
                     ' is never assigned.
                     LoENDE = LoBEGINN + 998
@@ -411,7 +411,7 @@ Public Class GLSonderBeleg
                     ' FI numbers put the year, then the voucher range, then a three-digit counter
                     ' into one value. Example: year 2024, range 3 gives ((24 * 100) + 3) * 1000 +
                     ' 1 = 2403001, and the range ends at 2403999.
-                    LoBEGINN = ((telleRioLng(uneJahr.value) - 2000) * 100 + telleRioInt(ucboBELKR.value)) * 1000 + 1
+                    LoBEGINN = ((iBSLng(uneJahr.value) - 2000) * 100 + iBSInt(ucboBELKR.value)) * 1000 + 1
                     LoENDE = LoBEGINN + 998
             End Select
 
@@ -429,13 +429,13 @@ Public Class GLSonderBeleg
             CMD.CommandType = CommandType.Text
             CMD.Parameters.Add("FIRMA", OdbcType.Int).Value = GLDLLVar.Firma
             CMD.Parameters.Add("VERFAHREN", OdbcType.VarChar).Value = GLDLLVar.VERFAHREN
-            CMD.Parameters.Add("BELKR", OdbcType.Int).Value = telleRioInt(ucboBELKR.Value)
+            CMD.Parameters.Add("BELKR", OdbcType.Int).Value = iBSInt(ucboBELKR.Value)
             CMD.Parameters.Add("BELEG", OdbcType.Numeric).Value = LoENDE
             ' The lookup runs inside the caller's transaction, so it sees numbers that the same
             ' transaction has already assigned but not yet committed.
             CMD.Transaction = EinTransaction
 
-            RausBELEG = telleRioLng(CMD.ExecuteScalar) + 1
+            RausBELEG = iBSLng(CMD.ExecuteScalar) + 1
 
             ' If the next number falls below the block, for example because the maximum came from
             ' an earlier year, numbering starts at the first number of this year's block.
@@ -452,9 +452,9 @@ Public Class GLSonderBeleg
             R_GLSONDERBELEG("FIRMA") = GLDLLVar.Firma
             R_GLSONDERBELEG("VERFAHREN") = GLDLLVar.VERFAHREN
             R_GLSONDERBELEG("ART") = "*"
-            R_GLSONDERBELEG("BELKR") = telleRioInt(ucboBELKR.Value)
+            R_GLSONDERBELEG("BELKR") = iBSInt(ucboBELKR.Value)
             R_GLSONDERBELEG("BELEG") = RausBELEG
-            R_GLSONDERBELEG("KTEXT") = telleRioStr(ucboKTEXT.Value)
+            R_GLSONDERBELEG("KTEXT") = iBSStr(ucboKTEXT.Value)
             R_GLSONDERBELEG("USER_ANL") = GLDLLVar.Benutzer
             ' Creation and change use the same timestamp, taken once when the method starts.
             R_GLSONDERBELEG("DAT_ANL") = dtTimeStamp
@@ -627,7 +627,7 @@ Public Class GLSonderBeleg
             '01.07.2020, Prüfung ManualJAHR Von/BIS
             If EinManuell = True Then
                 ' Both bounds are inclusive, matching the range read from the company master.
-                If telleRioInt(uneJahr.Value) < ManuellJahrMin OrElse telleRioInt(uneJahr.Value) > ManuellJahrMax Then
+                If iBSInt(uneJahr.Value) < ManuellJahrMin OrElse iBSInt(uneJahr.Value) > ManuellJahrMax Then
                     MessageBox.Show("Bitte ein Jahr zwischen " & ManuellJahrMin & " und " & ManuellJahrMax & " eingeben.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     uneJahr.Focus()
                     Exit Sub

@@ -1,7 +1,7 @@
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class GLTABCHANGE
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -43,12 +43,12 @@ Partial Class GLTABCHANGE
         Me.TELLERIOLabel1 = New System.Windows.Forms.Label()
         Me.uchkMitInfo = New Infragistics.Win.UltraWinEditors.UltraCheckEditor()
         Me.uchkNurGeaenderte = New Infragistics.Win.UltraWinEditors.UltraCheckEditor()
-        Me.TELLERIOLabel2 = New CYLARIA.ENTW.telleRio.telleRioLabel()
+        Me.TELLERIOLabel2 = New CYLARIA.ENTW.iBS.iBSLabel()
         Me.ucboTabellenFeld = New Infragistics.Win.UltraWinGrid.UltraCombo()
-        Me.TELLERIOLabel3 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-        Me.uteSuchInhalt = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
+        Me.TELLERIOLabel3 = New CYLARIA.ENTW.iBS.iBSLabel()
+        Me.uteSuchInhalt = New CYLARIA.ENTW.iBS.iBSuTextEditor()
         Me.btnSuchen = New System.Windows.Forms.Button()
-        Me.uchkSuchenGenau = New CYLARIA.ENTW.telleRio.iBSuCheckEditor()
+        Me.uchkSuchenGenau = New CYLARIA.ENTW.iBS.iBSuCheckEditor()
         Me.cmnAusgabeExcel = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.tsmiAusgabeExcel = New System.Windows.Forms.ToolStripMenuItem()
         Me.xlsAusgabe = New Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter(Me.components)
@@ -267,8 +267,8 @@ Partial Class GLTABCHANGE
         '
         Me.TELLERIOLabel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.TELLERIOLabel2.AutoSize = True
-        Me.TELLERIOLabel2.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel2.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel2.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel2.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel2.Location = New System.Drawing.Point(6, 601)
         Me.TELLERIOLabel2.Name = "TELLERIOLabel2"
         Me.TELLERIOLabel2.Size = New System.Drawing.Size(110, 13)
@@ -290,8 +290,8 @@ Partial Class GLTABCHANGE
         '
         Me.TELLERIOLabel3.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.TELLERIOLabel3.AutoSize = True
-        Me.TELLERIOLabel3.telleRioMerkmal01 = Nothing
-        Me.TELLERIOLabel3.telleRioMerkmal02 = Nothing
+        Me.TELLERIOLabel3.iBSMerkmal01 = Nothing
+        Me.TELLERIOLabel3.iBSMerkmal02 = Nothing
         Me.TELLERIOLabel3.Location = New System.Drawing.Point(284, 601)
         Me.TELLERIOLabel3.Name = "TELLERIOLabel3"
         Me.TELLERIOLabel3.Size = New System.Drawing.Size(54, 13)
@@ -301,11 +301,11 @@ Partial Class GLTABCHANGE
         'uteSuchInhalt
         '
         Me.uteSuchInhalt.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.uteSuchInhalt.telleRioAutoSelect = False
+        Me.uteSuchInhalt.iBSAutoSelect = False
         Me.uteSuchInhalt.iBSFNr = 0
-        Me.uteSuchInhalt.telleRioMerkmal01 = Nothing
-        Me.uteSuchInhalt.telleRioMerkmal02 = Nothing
-        Me.uteSuchInhalt.telleRioPruefStatus = Nothing
+        Me.uteSuchInhalt.iBSMerkmal01 = Nothing
+        Me.uteSuchInhalt.iBSMerkmal02 = Nothing
+        Me.uteSuchInhalt.iBSPruefStatus = Nothing
         Me.uteSuchInhalt.iBSSMOD_ok = False
         Me.uteSuchInhalt.Location = New System.Drawing.Point(344, 597)
         Me.uteSuchInhalt.Name = "uteSuchInhalt"
@@ -325,8 +325,8 @@ Partial Class GLTABCHANGE
         'uchkSuchenGenau
         '
         Me.uchkSuchenGenau.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.uchkSuchenGenau.telleRioMerkmal01 = Nothing
-        Me.uchkSuchenGenau.telleRioMerkmal02 = Nothing
+        Me.uchkSuchenGenau.iBSMerkmal01 = Nothing
+        Me.uchkSuchenGenau.iBSMerkmal02 = Nothing
         Me.uchkSuchenGenau.Location = New System.Drawing.Point(495, 598)
         Me.uchkSuchenGenau.Name = "uchkSuchenGenau"
         Me.uchkSuchenGenau.Size = New System.Drawing.Size(66, 20)
@@ -412,12 +412,12 @@ Partial Class GLTABCHANGE
     Friend WithEvents TELLERIOLabel1 As System.Windows.Forms.Label
     Friend WithEvents uchkNurGeaenderte As Infragistics.Win.UltraWinEditors.UltraCheckEditor
     Friend WithEvents uchkMitInfo As Infragistics.Win.UltraWinEditors.UltraCheckEditor
-    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.telleRio.telleRioLabel
+    Friend WithEvents TELLERIOLabel2 As CYLARIA.ENTW.iBS.iBSLabel
     Friend WithEvents ucboTabellenFeld As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents uteSuchInhalt As CYLARIA.ENTW.telleRio.iBSuTextEditor
+    Friend WithEvents TELLERIOLabel3 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents uteSuchInhalt As CYLARIA.ENTW.iBS.iBSuTextEditor
     Friend WithEvents btnSuchen As System.Windows.Forms.Button
-    Friend WithEvents uchkSuchenGenau As CYLARIA.ENTW.telleRio.iBSuCheckEditor
+    Friend WithEvents uchkSuchenGenau As CYLARIA.ENTW.iBS.iBSuCheckEditor
     Friend WithEvents cmnAusgabeExcel As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents tsmiAusgabeExcel As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents xlsAusgabe As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter

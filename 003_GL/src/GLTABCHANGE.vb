@@ -1,10 +1,10 @@
 Imports CYLARIA.ENTW
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
 
 Public Class GLTABCHANGE
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private KeineEvents As Boolean = True
 
@@ -49,7 +49,7 @@ Public Class GLTABCHANGE
         If keyData = Keys.Enter Then
             ' Only an Enter key with this exact LParam is turned into a TAB. Every other Enter
             ' goes to the base class.
-            If GL.GLModule.telleRioInt(msg.LParam) = 18612225 Then
+            If GL.GLModule.iBSInt(msg.LParam) = 18612225 Then
                 SendKeys.Send("{TAB}")
                 Return True
             End If
@@ -73,7 +73,7 @@ Public Class GLTABCHANGE
             pr_DS.ReadXml(pr_SR)
 
             For Each RowX As DataRow In pr_DS.Tables("GLTABCHANGE").Rows
-                Me.dtTabellenFelder.Rows.Add(New Object() {GLModule.telleRioStr(RowX("FELD"))})
+                Me.dtTabellenFelder.Rows.Add(New Object() {GLModule.iBSStr(RowX("FELD"))})
             Next
 
         Catch ex As Exception
@@ -91,7 +91,7 @@ Public Class GLTABCHANGE
         Dim mysaveCursor As Cursor = Me.Cursor
 
         Try
-            Me.telleRio_SetStatusText("Lese Tabellen und Firmen ...")
+            Me.iBS_SetStatusText("Lese Tabellen und Firmen ...")
             Me.Show()
             Me.Cursor = Cursors.WaitCursor
             System.Windows.Forms.Application.DoEvents()
@@ -165,7 +165,7 @@ Public Class GLTABCHANGE
             pr_Datatable.Columns.Add("DISPLAY", GetType(String))
             For Each RowX As DataRow In pr_Datatable.Rows
                 ' Example: table FIPERS with firm 7 gives "FIPERS - 007".
-                RowX("DISPLAY") = RowX("TABELLE").ToString & " - " & GLModule.telleRioInt(RowX("FIRMA")).ToString("000")
+                RowX("DISPLAY") = RowX("TABELLE").ToString & " - " & GLModule.iBSInt(RowX("FIRMA")).ToString("000")
             Next
 
             Me.ucboAuswahl.DataSource = pr_Datatable
@@ -191,7 +191,7 @@ Public Class GLTABCHANGE
             InitPGM = False
         Finally
             Me.Cursor = mysaveCursor
-            Me.telleRio_SetStatusText("")
+            Me.iBS_SetStatusText("")
             pr_Adapter.Dispose()
             pr_Command.Dispose()
         End Try
@@ -281,7 +281,7 @@ Public Class GLTABCHANGE
             ' counter counts up from 1 while i counts down.
             For i As Integer = dtGLTABCHANGE.Rows.Count - 1 To 0 Step -1
                 myDSCount += 1
-                telleRio_SetStatusText("Durchsuche Satz " & myDSCount.ToString & " von " & myAnzahlSaetze.ToString)
+                iBS_SetStatusText("Durchsuche Satz " & myDSCount.ToString & " von " & myAnzahlSaetze.ToString)
                 System.Windows.Forms.Application.DoEvents()
                 If SucheFIPERS_Konto_Inhalt(Me.dtGLTABCHANGE.Rows(i)) Then
                     myKontoCount += 1
@@ -295,7 +295,7 @@ Public Class GLTABCHANGE
             Dim myF As New Fehlermeldung(myST, ex)
             SucheFIPERS_Konto = 0
         Finally
-            telleRio_SetStatusText("")
+            iBS_SetStatusText("")
         End Try
     End Function
 
@@ -309,7 +309,7 @@ Public Class GLTABCHANGE
         Dim mySR As IO.StringReader = Nothing
         Try
             myDS = New DataSet
-            mySR = New IO.StringReader(GLModule.telleRioStr(ue_DataRow("DATEN")))
+            mySR = New IO.StringReader(GLModule.iBSStr(ue_DataRow("DATEN")))
             myDS.ReadXml(mySR)
 
             myDS.Tables("GLTABCHANGE").DefaultView.RowFilter = "FELD='KTOA'"
@@ -318,9 +318,9 @@ Public Class GLTABCHANGE
             ' row passed this test.
             If myDS.Tables("GLTABCHANGE").DefaultView.Count = 1 Then
                 If (myDS.Tables("GLTABCHANGE").Columns.Contains("NEU") AndAlso _
-                    GLModule.telleRioStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("NEU"))).ToUpper = Me.EinFIPERS_KTOA.ToUpper) OrElse _
+                    GLModule.iBSStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("NEU"))).ToUpper = Me.EinFIPERS_KTOA.ToUpper) OrElse _
                     (myDS.Tables("GLTABCHANGE").Columns.Contains("ALT") AndAlso _
-                    GLModule.telleRioStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("ALT"))).ToUpper = Me.EinFIPERS_KTOA.ToUpper) Then
+                    GLModule.iBSStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("ALT"))).ToUpper = Me.EinFIPERS_KTOA.ToUpper) Then
                 Else
                     Return False
                 End If
@@ -331,9 +331,9 @@ Public Class GLTABCHANGE
             myDS.Tables("GLTABCHANGE").DefaultView.RowFilter = "FELD='KTO'"
             If myDS.Tables("GLTABCHANGE").DefaultView.Count = 1 Then
                 If (myDS.Tables("GLTABCHANGE").Columns.Contains("NEU") AndAlso _
-                    GLModule.telleRioStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("NEU"))) = GLModule.telleRioStr(Me.EinFIPERS_KTO)) OrElse _
+                    GLModule.iBSStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("NEU"))) = GLModule.iBSStr(Me.EinFIPERS_KTO)) OrElse _
                     (myDS.Tables("GLTABCHANGE").Columns.Contains("ALT") AndAlso _
-                    GLModule.telleRioStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("ALT"))) = GLModule.telleRioStr(Me.EinFIPERS_KTO)) Then
+                    GLModule.iBSStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("ALT"))) = GLModule.iBSStr(Me.EinFIPERS_KTO)) Then
                     Return True
                 End If
             End If
@@ -358,10 +358,10 @@ Public Class GLTABCHANGE
         Dim mySR As IO.StringReader = Nothing
         Try
             myDS = New DataSet
-            mySR = New IO.StringReader(GLModule.telleRioStr(ue_UDR.Cells("DATEN").Value))
+            mySR = New IO.StringReader(GLModule.iBSStr(ue_UDR.Cells("DATEN").Value))
             myDS.ReadXml(mySR)
 
-            myDS.Tables("GLTABCHANGE").DefaultView.RowFilter = "FELD='" & GLModule.telleRioStr(Me.ucboTabellenFeld.Value) & "'"
+            myDS.Tables("GLTABCHANGE").DefaultView.RowFilter = "FELD='" & GLModule.iBSStr(Me.ucboTabellenFeld.Value) & "'"
             ' Rows whose XML holds the chosen field not exactly once never match.
             If myDS.Tables("GLTABCHANGE").DefaultView.Count = 1 Then
                 ' Without "genau" a value matches if it contains the search text, ignoring case.
@@ -369,17 +369,17 @@ Public Class GLTABCHANGE
                 ' non-exact row that has the field, but only empty values in exact mode.
                 If Not Me.uchkSuchenGenau.Checked AndAlso _
                     ((myDS.Tables("GLTABCHANGE").Columns.Contains("NEU") AndAlso _
-                    GLModule.telleRioStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("NEU"))).ToUpper.Contains(Me.uteSuchInhalt.Text.ToUpper)) OrElse _
+                    GLModule.iBSStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("NEU"))).ToUpper.Contains(Me.uteSuchInhalt.Text.ToUpper)) OrElse _
                     (myDS.Tables("GLTABCHANGE").Columns.Contains("ALT") AndAlso _
-                    GLModule.telleRioStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("ALT"))).ToUpper.Contains(Me.uteSuchInhalt.Text.ToUpper))) Then
+                    GLModule.iBSStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("ALT"))).ToUpper.Contains(Me.uteSuchInhalt.Text.ToUpper))) Then
                     Return True
                 End If
 
                 If Me.uchkSuchenGenau.Checked AndAlso _
                     ((myDS.Tables("GLTABCHANGE").Columns.Contains("NEU") AndAlso _
-                    GLModule.telleRioStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("NEU"))).ToUpper = Me.uteSuchInhalt.Text.ToUpper) OrElse _
+                    GLModule.iBSStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("NEU"))).ToUpper = Me.uteSuchInhalt.Text.ToUpper) OrElse _
                     (myDS.Tables("GLTABCHANGE").Columns.Contains("ALT") AndAlso _
-                    GLModule.telleRioStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("ALT"))).ToUpper = Me.uteSuchInhalt.Text.ToUpper)) Then
+                    GLModule.iBSStr((myDS.Tables("GLTABCHANGE").DefaultView(0)("ALT"))).ToUpper = Me.uteSuchInhalt.Text.ToUpper)) Then
                     Return True
                 End If
             End If
@@ -406,7 +406,7 @@ Public Class GLTABCHANGE
 
             Me.tipFTaste.SetToolTip(Me.btnEnde, "F7")
 
-            Me.cnnPGMDBIBS.ConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+            Me.cnnPGMDBIBS.ConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
             ' This one connection serves all commands of the form and is closed in FormClosing.
             cnnPGMDBIBS.Open()
 
@@ -667,7 +667,7 @@ Public Class GLTABCHANGE
 
             pr_Command.Parameters.Clear()
             pr_Command.Parameters.Add("TABELLE", Odbc.OdbcType.VarChar).Value = Me.ucboAuswahl.ActiveRow.Cells("TABELLE").Value.ToString
-            pr_Command.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = GLModule.telleRioInt(Me.ucboAuswahl.ActiveRow.Cells("FIRMA").Value)
+            pr_Command.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = GLModule.iBSInt(Me.ucboAuswahl.ActiveRow.Cells("FIRMA").Value)
 
             Me.daGLTABCHANGE.SelectCommand = pr_Command
             Me.daGLTABCHANGE.Fill(Me.dtGLTABCHANGE)

@@ -32,7 +32,7 @@ Partial Public Class GLTRANSLATE
 
             Select Case keyData
                 Case Keys.F1
-                    Dim HILFE As New iBSGlobal
+                    Dim HILFE As New telleRioGlobal
                     HILFE.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
                     Return True
                 Case Keys.F2

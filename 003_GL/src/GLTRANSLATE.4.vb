@@ -1,5 +1,5 @@
 Imports System.Data.Odbc
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 Imports System.Data
 Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
@@ -7,7 +7,7 @@ Imports Infragistics.Win.UltraWinEditors
 Imports CYLARIA.ENTW
 
 Partial Public Class GLTRANSLATE
-    Inherits telleRioForm
+    Inherits iBSForm
 
 #Region "Funktionen zum Datenbank Handling"
     ''' <summary>
@@ -91,7 +91,7 @@ Partial Public Class GLTRANSLATE
         Try
             Dim dvrNew As DataRowView
 
-            If telleRioVariante = telleRioEnumVariante.Aendern_speichern Then
+            If iBSVariante = iBSEnumVariante.Aendern_speichern Then
                 ' The connection has an open transaction, so the adapter command must be enlisted
                 ' in transPGM or ADO.NET refuses to run it.
                 daGLTRANSLATE.InsertCommand.Transaction = transPGM
@@ -106,7 +106,7 @@ Partial Public Class GLTRANSLATE
                 dvrNew.Item("ID") = ue_ID.ToLower
                 dvrNew.Item("SPRACHE") = ue_SPRACHE
                 dvrNew.Item("EBENE") = ue_EBENE
-            ElseIf telleRioVariante = telleRioEnumVariante.Ändern Then
+            ElseIf iBSVariante = iBSEnumVariante.Ändern Then
                 ' The update path runs in the same transaction as the insert path, so the caller's
                 ' commit or rollback covers it.
                 daGLTRANSLATE.UpdateCommand.Transaction = transPGM
@@ -123,14 +123,14 @@ Partial Public Class GLTRANSLATE
 
             dvrNew.Item("WERT") = uteWert.Value.ToString
 
-            If telleRioVariante = telleRioEnumVariante.Aendern_speichern Then
-                dvrNew.Item("USER_ANL") = telleRioVariable.GLDLLVar.Benutzer
-                dvrNew.Item("USER_AEND") = telleRioVariable.GLDLLVar.Benutzer
+            If iBSVariante = iBSEnumVariante.Aendern_speichern Then
+                dvrNew.Item("USER_ANL") = iBSVariable.GLDLLVar.Benutzer
+                dvrNew.Item("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
 
                 dvrNew.Item("DAT_ANL") = ZeitMarke()
                 dvrNew.Item("DAT_AEND") = ZeitMarke()
-            ElseIf telleRioVariante = telleRioEnumVariante.Ändern Then
-                dvrNew.Item("USER_AEND") = telleRioVariable.GLDLLVar.Benutzer
+            ElseIf iBSVariante = iBSEnumVariante.Ändern Then
+                dvrNew.Item("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
 
 
                 dvrNew.Item("DAT_AEND") = ZeitMarke()
@@ -176,13 +176,13 @@ Partial Public Class GLTRANSLATE
             tipFTaste.SetToolTip(btnSpeichern, "F8")       'zu vordefinierter Taste
             tipFTaste.SetToolTip(btnSpeichernNext, "F9")   'zu vordefinierter Taste
 
-            cnnPGMDBIBS.ConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+            cnnPGMDBIBS.ConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
             cnnPGMDBIBS.Open()
 
             INIT()
 
             ' Bildaufbau Ebene 99
-            telleRioEbene = 99
+            iBSEbene = 99
             ' Level 99 makes the save handler run its search branch, so at startup the list is
             ' loaded and the screen ends at level 1.
             btnSpeichern_Click(Me, e)
@@ -244,11 +244,11 @@ Partial Public Class GLTRANSLATE
 
             ' Level 1 closes the form. Level 2 drops the input and rereads the active list row.
             ' Level 99 ends the search and returns to the list.
-            If telleRioEbene = 1 Then
+            If iBSEbene = 1 Then
                 Me.Close()
-            ElseIf telleRioEbene = 2 Then 'ESC von EINGABE
+            ElseIf iBSEbene = 2 Then 'ESC von EINGABE
 
-                telleRioEbene = 1
+                iBSEbene = 1
                 Ebene()
                 If udgAnzeige.ActiveRow IsNot Nothing Then
                     udrAktRow = udgAnzeige.ActiveRow
@@ -264,11 +264,11 @@ Partial Public Class GLTRANSLATE
                 Lese_GLTRANSLATE(uteAktArt, uteAktProgramm, uteAktID, uteAktSprache, uteAktEbene, z)
                 mache_Statistik()
                 ucboProgramm.Focus()
-            ElseIf telleRioEbene = 99 Then 'ESC von SUCHEN
+            ElseIf iBSEbene = 99 Then 'ESC von SUCHEN
                 Init_Suchen("ABBRUCH")
 
                 'Zurück zur letzten sichtbaren Ebene
-                telleRioEbene = 1
+                iBSEbene = 1
                 Ebene()
 
                 If udgAnzeige.ActiveRow IsNot Nothing Then
@@ -331,8 +331,8 @@ Partial Public Class GLTRANSLATE
         Try
             ' Aendern_speichern is the insert path in Schreibe_GLTRANSLATE, and Ändern is the
             ' update path.
-            telleRioVariante = telleRioEnumVariante.Aendern_speichern
-            telleRioEbene = 2
+            iBSVariante = iBSEnumVariante.Aendern_speichern
+            iBSEbene = 2
             Ebene()
 
         Catch ex As Exception
@@ -343,7 +343,7 @@ Partial Public Class GLTRANSLATE
     Private Sub tsbSuchen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles tsbSuchen.Click
         Try
-            telleRioEbene = 99
+            iBSEbene = 99
             Ebene()
             Init_Suchen("SUCHEN")
         Catch ex As Exception
@@ -370,9 +370,9 @@ Partial Public Class GLTRANSLATE
             Dim zCounter As Integer = 0
             Dim z As Integer
 
-            If telleRioEbene = 2 Then 'Eingabeebene
-                If telleRioVariante = telleRioEnumVariante.Aendern_speichern Or _
-                   telleRioVariante = telleRioEnumVariante.Ändern Then
+            If iBSEbene = 2 Then 'Eingabeebene
+                If iBSVariante = iBSEnumVariante.Aendern_speichern Or _
+                   iBSVariante = iBSEnumVariante.Ändern Then
 
                     xResult = -1
 
@@ -383,7 +383,7 @@ Partial Public Class GLTRANSLATE
                     AktSprache = ucboSprache.Value.ToString
                     AktEbene = ucboEbene.Value.ToString
 
-                    If telleRioVariante = telleRioEnumVariante.Aendern_speichern Then
+                    If iBSVariante = iBSEnumVariante.Aendern_speichern Then
                         Dim CmdTest As New OdbcCommand
                         CmdTest.Connection = cnnPGMDBIBS
 
@@ -436,7 +436,7 @@ Partial Public Class GLTRANSLATE
                     End If
 
                     If xResult = 0 Then
-                        If telleRioVariante = telleRioEnumVariante.Aendern_speichern Then
+                        If iBSVariante = iBSEnumVariante.Aendern_speichern Then
                             ' A new entry is added to the search list in memory from the row just
                             ' saved instead of reloading the whole list.
                             dvrSuch = dvHIGLTRANSLATE.AddNew
@@ -446,7 +446,7 @@ Partial Public Class GLTRANSLATE
                             dvrSuch.Item("SPRACHE") = dvGLTRANSLATE.Item(0).Item("SPRACHE")
                             dvrSuch.Item("EBENE") = dvGLTRANSLATE.Item(0).Item("EBENE")
 
-                        ElseIf telleRioVariante = telleRioEnumVariante.Ändern Then
+                        ElseIf iBSVariante = iBSEnumVariante.Ändern Then
                             ' A changed entry is matched in the list by all five key parts, so the
                             ' edited entry must be in the list.
                             For z = 0 To dvHIGLTRANSLATE.Count - 1
@@ -479,7 +479,7 @@ Partial Public Class GLTRANSLATE
 
                         dvrSuch.EndEdit()
 
-                        If telleRioVariante = telleRioEnumVariante.Aendern_speichern Then
+                        If iBSVariante = iBSEnumVariante.Aendern_speichern Then
                             ' The loop runs over the list count but indexes grid rows, so the grid
                             ' must show one row per list entry in the same order.
                             For zCounter = 0 To dvHIGLTRANSLATE.Count - 1
@@ -491,7 +491,7 @@ Partial Public Class GLTRANSLATE
                                     Exit For
                                 End If
                             Next
-                        ElseIf telleRioVariante = telleRioEnumVariante.Ändern Then
+                        ElseIf iBSVariante = iBSEnumVariante.Ändern Then
                             zCounter = udgAnzeige.ActiveRow.Index
                         End If
                     Else
@@ -514,24 +514,24 @@ Partial Public Class GLTRANSLATE
                 Next z
                 udgAnzeige.Rows(zCounter).Activated = True
 
-                If telleRioVariante = telleRioEnumVariante.Ändern OrElse telleRioVariante = telleRioEnumVariante.Aendern_speichern Then
+                If iBSVariante = iBSEnumVariante.Ändern OrElse iBSVariante = iBSEnumVariante.Aendern_speichern Then
                     ' Rereads the saved entry from the database so the fields show the stored
                     ' values, e.g. the lowercased ID.
                     Lese_GLTRANSLATE(AktArt, AktProgramm, AktID, AktSprache, AktEbene, 0)
                 End If
 
-                telleRioEbene = 1
+                iBSEbene = 1
                 Ebene()
 
                 mache_Statistik()
 
-            ElseIf telleRioEbene = 99 Then 'Suchebene
+            ElseIf iBSEbene = 99 Then 'Suchebene
 
                 Lade_HIGLTRANSLATE()
                 Init_Suchen("ABBRUCH")
 
                 'Zurück zur letzten sichtbaren Ebene
-                telleRioEbene = 1
+                iBSEbene = 1
                 Ebene()
 
                 mache_Statistik()
@@ -580,8 +580,8 @@ Partial Public Class GLTRANSLATE
                 Exit Sub
             End If
             ' Only levels below 2 switch to input. The search level 99 is never changed by typing.
-            If telleRioEbene < 2 Then
-                telleRioEbene = 2
+            If iBSEbene < 2 Then
+                iBSEbene = 2
                 Ebene()
             End If
         Catch ex As Exception

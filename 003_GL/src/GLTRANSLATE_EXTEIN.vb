@@ -148,7 +148,7 @@ Public Class GLTRANSLATE_EXTEIN
     Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
         Try
             If keyData = Keys.F1 Then
-                Dim objHelp As New iBSGlobal
+                Dim objHelp As New telleRioGlobal
                 objHelp.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
                 Return True
             End If

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class GLVERFAHRENHISTORIE
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Form überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -119,7 +119,7 @@ Partial Class GLVERFAHRENHISTORIE
         Me.Controls.Add(Me.ugAnzeige)
         Me.Controls.Add(Me.mnuPGM)
         Me.Controls.Add(Me.btnEnde)
-        Me.telleRioRelease = "01.00"
+        Me.iBSRelease = "01.00"
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MainMenuStrip = Me.mnuPGM
         Me.Name = "GLVERFAHRENHISTORIE"

@@ -60,7 +60,7 @@ Public Class GLVERFAHRENHISTORIE
                                   "FROM GLVERFHIST LEFT JOIN ADUSER ON RTRIM(ADUSER.BENUTZER) = GLVERFHIST.USER_ANL " &
                                   "WHERE GLVERFHIST.VERFAHREN = ?"
             oSelect.CommandType = CommandType.Text
-            oSelect.Parameters.Add("VERFAHREN", OdbcType.VarChar).Value = telleRioVariable.GLDLLVar.VERFAHREN
+            oSelect.Parameters.Add("VERFAHREN", OdbcType.VarChar).Value = iBSVariable.GLDLLVar.VERFAHREN
 
             oAdapter = New OdbcDataAdapter(oSelect)
             ' Fill adds rows to the existing table, so calling this a second time without clearing
@@ -88,14 +88,14 @@ Public Class GLVERFAHRENHISTORIE
 
     Private Sub GLVERFAHRENHISTORIE_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         If Not Me.Modal Then
-            If telleRioVariable.GLDLLVar.MitMenueProgramm Then
+            If iBSVariable.GLDLLVar.MitMenueProgramm Then
                 Me.SetDesktopLocation(Me.StartPosX, Me.StartPosY)
             End If
         End If
         Me.Text = Me.Text
         tipFTaste.SetToolTip(btnEnde, "F7")
 
-        Me.cnnPGM.ConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+        Me.cnnPGM.ConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
         ' InitPGM needs an open connection, so this must run first.
         Me.cnnPGM.Open()
         Me.InitPGM()

@@ -1,4 +1,4 @@
-Imports telleRioVariable
+Imports GL.iBSVariable
 
 Public Class GLVERFFIRMEN
 

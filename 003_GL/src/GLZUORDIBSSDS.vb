@@ -55,7 +55,7 @@ Public Class GLZUORDIBSSDS
 
         If keyData = System.Windows.Forms.Keys.F1 Then
 
-            Dim myGlobal As New iBSGlobal
+            Dim myGlobal As New telleRioGlobal
             myGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
 
             Return True

@@ -41,18 +41,18 @@ Public Class clsGLPGM_DRLLVorlage
             ' Without a connection string this returns True with no lookup, so UVERZ, NAME and the
             ' held row keep whatever an earlier call left, and Speichern refuses to save if
             ' nothing was ever loaded.
-            If telleRioStr(telleRioVariable.GLDLLVar.cnnStrgDBIBS) = "" Then Return True
+            If iBSStr(iBSVariable.GLDLLVar.cnnStrgDBIBS) = "" Then Return True
 
             ' Cleared before the lookup so a template with no entry ends up empty instead of
             ' showing the previous template's values.
             UVERZ = ""
             NAME = ""
 
-            drGLEINSTELL = DBZugriff.GetGLEINSTELL_1ROW(0, "LLVORLAGE", ue_Vorlage.ToUpper, telleRioVariable.GLDLLVar.Benutzer)
+            drGLEINSTELL = DBZugriff.GetGLEINSTELL_1ROW(0, "LLVORLAGE", ue_Vorlage.ToUpper, iBSVariable.GLDLLVar.Benutzer)
             If drGLEINSTELL Is Nothing = False Then
                 ' Reads the pairs written by Speichern back out of DATEN; a missing key gives "".
-                UVERZ = LX_Wert(telleRioStr(drGLEINSTELL.Item("DATEN")), "UVERZ", "").TrimEnd
-                NAME = LX_Wert(telleRioStr(drGLEINSTELL.Item("DATEN")), "NAME", "").TrimEnd
+                UVERZ = LX_Wert(iBSStr(drGLEINSTELL.Item("DATEN")), "UVERZ", "").TrimEnd
+                NAME = LX_Wert(iBSStr(drGLEINSTELL.Item("DATEN")), "NAME", "").TrimEnd
             Else
                 dtGLEINSTELL = DBZugriff.GET_GLEINSTELL_TabellenSchema
                 ' The new row is added to the schema table and kept, so Speichern can later write
@@ -63,7 +63,7 @@ Public Class clsGLPGM_DRLLVorlage
                 ' Upper-cased the same way as the lookup key, so the saved entry is found again
                 ' regardless of the caller's casing.
                 drGLEINSTELL.Item("PROGRAMM") = ue_Vorlage.ToUpper
-                drGLEINSTELL.Item("BENUTZER") = telleRioVariable.GLDLLVar.Benutzer
+                drGLEINSTELL.Item("BENUTZER") = iBSVariable.GLDLLVar.Benutzer
                 dtGLEINSTELL.Rows.Add(drGLEINSTELL)
             End If '   If drGLEINSTELL Is Nothing = False Then 
 
@@ -142,17 +142,17 @@ Public Class clsGLPGM_DRXLSVorlage
             UVERZ = ""
             NAME = ""
 
-            drGLEINSTELL = DBZugriff.GetGLEINSTELL_1ROW(0, "XLSVORLAGE", ue_Vorlage.ToUpper, telleRioVariable.GLDLLVar.Benutzer)
+            drGLEINSTELL = DBZugriff.GetGLEINSTELL_1ROW(0, "XLSVORLAGE", ue_Vorlage.ToUpper, iBSVariable.GLDLLVar.Benutzer)
             If drGLEINSTELL Is Nothing = False Then
-                UVERZ = LX_Wert(telleRioStr(drGLEINSTELL.Item("DATEN")), "UVERZ", "").TrimEnd
-                NAME = LX_Wert(telleRioStr(drGLEINSTELL.Item("DATEN")), "NAME", "").TrimEnd
+                UVERZ = LX_Wert(iBSStr(drGLEINSTELL.Item("DATEN")), "UVERZ", "").TrimEnd
+                NAME = LX_Wert(iBSStr(drGLEINSTELL.Item("DATEN")), "NAME", "").TrimEnd
             Else
                 dtGLEINSTELL = DBZugriff.GET_GLEINSTELL_TabellenSchema
                 drGLEINSTELL = dtGLEINSTELL.NewRow
                 drGLEINSTELL.Item("FIRMA") = 0
                 drGLEINSTELL.Item("IDENT") = "XLSVORLAGE"
                 drGLEINSTELL.Item("PROGRAMM") = ue_Vorlage.ToUpper
-                drGLEINSTELL.Item("BENUTZER") = telleRioVariable.GLDLLVar.Benutzer
+                drGLEINSTELL.Item("BENUTZER") = iBSVariable.GLDLLVar.Benutzer
                 dtGLEINSTELL.Rows.Add(drGLEINSTELL)
             End If '   If drGLEINSTELL Is Nothing = False Then 
 

@@ -77,9 +77,9 @@ Public Class HTTP_Request
         ' This setting is process-wide and also applies to later requests made by other code.
         System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
         request = CType(System.Net.WebRequest.Create(cnntxt), System.Net.HttpWebRequest)
-        telleRioVariable.ErmittleProxy()
-        If telleRioVariable.GLDLLVar.Proxy IsNot Nothing Then
-            request.Proxy = telleRioVariable.GLDLLVar.Proxy
+        iBSVariable.ErmittleProxy()
+        If iBSVariable.GLDLLVar.Proxy IsNot Nothing Then
+            request.Proxy = iBSVariable.GLDLLVar.Proxy
         End If
         response = CType(request.GetResponse, System.Net.HttpWebResponse)
         reader = New StreamReader(response.GetResponseStream)
@@ -154,9 +154,9 @@ Public Class HTTP_Request
             ' No protocol is set here, so the request uses whatever ServicePointManager holds at
             ' that moment.
             request = CType(System.Net.WebRequest.Create(strUrl), System.Net.HttpWebRequest)
-            telleRioVariable.ErmittleProxy()
-            If telleRioVariable.GLDLLVar.Proxy IsNot Nothing Then
-                request.Proxy = telleRioVariable.GLDLLVar.Proxy
+            iBSVariable.ErmittleProxy()
+            If iBSVariable.GLDLLVar.Proxy IsNot Nothing Then
+                request.Proxy = iBSVariable.GLDLLVar.Proxy
             End If
             response = CType(request.GetResponse, System.Net.HttpWebResponse)
             reader = New StreamReader(response.GetResponseStream)

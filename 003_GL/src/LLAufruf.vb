@@ -377,10 +377,10 @@ Public Class LLAufruf
           llLIST.ExportOptions.Add("Export.Mail.To", EmailVersand.EmailEmpfaenger)
           ' CC and BCC are added only when telleRioStr of the value is not empty. To and Subject
           ' are always added, even when empty.
-          If GLModule.telleRioStr(EmailVersand.EmailCC) <> "" Then
+          If GLModule.iBSStr(EmailVersand.EmailCC) <> "" Then
             llLIST.ExportOptions.Add("Export.Mail.CC", EmailVersand.EmailCC)
           End If
-          If GLModule.telleRioStr(EmailVersand.EmailBCC) <> "" Then
+          If GLModule.iBSStr(EmailVersand.EmailBCC) <> "" Then
             llLIST.ExportOptions.Add("Export.Mail.BCC", EmailVersand.EmailBCC)
           End If
           llLIST.ExportOptions.Add("Export.Mail.Subject", EmailVersand.EmailBetreff)
@@ -577,11 +577,11 @@ Public Class LLAufruf
         llLIST.Core.LlSetOption(combit.Reporting.LlOption.PRV_MODE, combit.Reporting.Metadata.LlPreview.CreateSimple) ' Export options are available
       End If
 
-      If telleRioVariable.GLDLLVar.LL_MitDebug = True Then
+      If iBSVariable.GLDLLVar.LL_MitDebug = True Then
         llLIST.Debug = combit.Reporting.LlDebug.Enabled
       End If
-      If telleRioVariable.GLDLLVar.LL_Printerless = True Then ' geht nur auf Einstellungseben
-        llLIST.Printerless = telleRioVariable.GLDLLVar.LL_Printerless
+      If iBSVariable.GLDLLVar.LL_Printerless = True Then ' geht nur auf Einstellungseben
+        llLIST.Printerless = iBSVariable.GLDLLVar.LL_Printerless
       End If
       ' First print run, for the format chosen above. The data source and export options stay on
       ' llLIST for the extra runs below.
@@ -629,8 +629,8 @@ Public Class LLAufruf
         llLIST.ExportOptions.Add("Export.Quiet", "1")
         llLIST.ExportOptions.Add("Export.ShowResult", "0")
         ' path
-        llLIST.ExportOptions.Add("Export.Path", telleRioVariable.GLDLLVar.STARKE_AUTOARCHIVVERZ)
-        llLIST.ExportOptions.Add("Export.File", telleRioVariable.GLDLLVar.Benutzer & "_" & GLModule.ZeitMarke().ToString("yyyyMMdd_HHmmss") & ".PDF")
+        llLIST.ExportOptions.Add("Export.Path", iBSVariable.GLDLLVar.STARKE_AUTOARCHIVVERZ)
+        llLIST.ExportOptions.Add("Export.File", iBSVariable.GLDLLVar.Benutzer & "_" & GLModule.ZeitMarke().ToString("yyyyMMdd_HHmmss") & ".PDF")
         llLIST.Print(EinProjektArt, EinPfadLLVorlage, False,
                     destin,
                     combit.Reporting.LlBoxType.EmptyWait, "Erzeuge zusätzliche PDF-Datei für die Autoarchivierung. Bitte warten ...", False, dirTemp)

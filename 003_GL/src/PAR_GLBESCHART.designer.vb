@@ -2,7 +2,7 @@ Imports GL.GLModule
 Imports VB = Microsoft.VisualBasic
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class PAR_GLBESCHART
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -24,9 +24,9 @@ Partial Class PAR_GLBESCHART
     Me.components = New System.ComponentModel.Container()
     Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(PAR_GLBESCHART))
     Me.btnNeu = New System.Windows.Forms.Button()
-    Me.uteBEZ = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
-    Me.TELLERIOLabel4 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-    Me.ugAnzeige = New CYLARIA.ENTW.telleRio.iBSuGrid()
+    Me.uteBEZ = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+    Me.TELLERIOLabel4 = New CYLARIA.ENTW.iBS.iBSLabel()
+    Me.ugAnzeige = New CYLARIA.ENTW.iBS.iBSuGrid()
     Me.cmnAusgabeExcel = New System.Windows.Forms.ContextMenuStrip(Me.components)
     Me.tsmiAusgabeExcel = New System.Windows.Forms.ToolStripMenuItem()
     Me.btnEnde = New System.Windows.Forms.Button()
@@ -47,10 +47,10 @@ Partial Class PAR_GLBESCHART
     Me.tsmiHilfeInfo = New System.Windows.Forms.ToolStripMenuItem()
     Me.tipFTaste = New System.Windows.Forms.ToolTip(Me.components)
     Me.grpZB = New System.Windows.Forms.GroupBox()
-    Me.uneSDS_ID_ZUSATZ = New CYLARIA.ENTW.telleRio.iBSuNumericEditor()
-    Me.lblSDS_ID_ZUSATZ = New CYLARIA.ENTW.telleRio.telleRioLabel()
-    Me.TELLERIOLabel1 = New CYLARIA.ENTW.telleRio.telleRioLabel()
-    Me.uteART = New CYLARIA.ENTW.telleRio.iBSuTextEditor()
+    Me.uneSDS_ID_ZUSATZ = New CYLARIA.ENTW.iBS.iBSuNumericEditor()
+    Me.lblSDS_ID_ZUSATZ = New CYLARIA.ENTW.iBS.iBSLabel()
+    Me.TELLERIOLabel1 = New CYLARIA.ENTW.iBS.iBSLabel()
+    Me.uteART = New CYLARIA.ENTW.iBS.iBSuTextEditor()
     Me.toolstripPGM = New System.Windows.Forms.ToolStrip()
     Me.tsbNeu = New System.Windows.Forms.ToolStripButton()
     Me.tsbSpeichern = New System.Windows.Forms.ToolStripButton()
@@ -61,7 +61,7 @@ Partial Class PAR_GLBESCHART
     Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
     Me.tsbHardCopy = New System.Windows.Forms.ToolStripButton()
     Me.panHauptBereich = New System.Windows.Forms.Panel()
-    Me.ugFIRMA = New CYLARIA.ENTW.telleRio.iBSuGrid()
+    Me.ugFIRMA = New CYLARIA.ENTW.iBS.iBSuGrid()
     Me.xlsAusgabe = New Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter(Me.components)
     CType(Me.uteBEZ, System.ComponentModel.ISupportInitialize).BeginInit()
     CType(Me.ugAnzeige, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -86,13 +86,13 @@ Partial Class PAR_GLBESCHART
     '
     'uteBEZ
     '
-    Me.uteBEZ.telleRioAutoSelect = True
+    Me.uteBEZ.iBSAutoSelect = True
     Me.uteBEZ.iBSFNr = 0
-    Me.uteBEZ.telleRioMerkmal01 = Nothing
-    Me.uteBEZ.telleRioMerkmal02 = Nothing
-    Me.uteBEZ.telleRioPruefStatus = Nothing
+    Me.uteBEZ.iBSMerkmal01 = Nothing
+    Me.uteBEZ.iBSMerkmal02 = Nothing
+    Me.uteBEZ.iBSPruefStatus = Nothing
     Me.uteBEZ.iBSSMOD_ok = False
-    Me.uteBEZ.telleRioSuchFeld = True
+    Me.uteBEZ.iBSSuchFeld = True
     Me.uteBEZ.Location = New System.Drawing.Point(117, 46)
     Me.uteBEZ.MaxLength = 35
     Me.uteBEZ.Name = "uteBEZ"
@@ -103,8 +103,8 @@ Partial Class PAR_GLBESCHART
     'TELLERIOLabel4
     '
     Me.TELLERIOLabel4.AutoSize = True
-    Me.TELLERIOLabel4.telleRioMerkmal01 = Nothing
-    Me.TELLERIOLabel4.telleRioMerkmal02 = Nothing
+    Me.TELLERIOLabel4.iBSMerkmal01 = Nothing
+    Me.TELLERIOLabel4.iBSMerkmal02 = Nothing
     Me.TELLERIOLabel4.Location = New System.Drawing.Point(8, 23)
     Me.TELLERIOLabel4.Name = "TELLERIOLabel4"
     Me.TELLERIOLabel4.Size = New System.Drawing.Size(94, 13)
@@ -117,9 +117,9 @@ Partial Class PAR_GLBESCHART
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
     Me.ugAnzeige.ContextMenuStrip = Me.cmnAusgabeExcel
-    Me.ugAnzeige.telleRioHilfe_Einsprung = Nothing
-    Me.ugAnzeige.telleRioMerkmal01 = Nothing
-    Me.ugAnzeige.telleRioMerkmal02 = Nothing
+    Me.ugAnzeige.iBSHilfe_Einsprung = Nothing
+    Me.ugAnzeige.iBSMerkmal01 = Nothing
+    Me.ugAnzeige.iBSMerkmal02 = Nothing
     Me.ugAnzeige.Location = New System.Drawing.Point(4, 52)
     Me.ugAnzeige.Name = "ugAnzeige"
     Me.ugAnzeige.Size = New System.Drawing.Size(463, 197)
@@ -273,11 +273,11 @@ Partial Class PAR_GLBESCHART
     'uneSDS_ID_ZUSATZ
     '
     Me.uneSDS_ID_ZUSATZ.FormatString = "0"
-    Me.uneSDS_ID_ZUSATZ.telleRioAutoSelect = True
+    Me.uneSDS_ID_ZUSATZ.iBSAutoSelect = True
     Me.uneSDS_ID_ZUSATZ.iBSFNr = 0
-    Me.uneSDS_ID_ZUSATZ.telleRioMerkmal01 = Nothing
-    Me.uneSDS_ID_ZUSATZ.telleRioMerkmal02 = Nothing
-    Me.uneSDS_ID_ZUSATZ.telleRioPruefStatus = Nothing
+    Me.uneSDS_ID_ZUSATZ.iBSMerkmal01 = Nothing
+    Me.uneSDS_ID_ZUSATZ.iBSMerkmal02 = Nothing
+    Me.uneSDS_ID_ZUSATZ.iBSPruefStatus = Nothing
     Me.uneSDS_ID_ZUSATZ.iBSSMOD_ok = False
     Me.uneSDS_ID_ZUSATZ.Location = New System.Drawing.Point(117, 73)
     Me.uneSDS_ID_ZUSATZ.MaskInput = "nnn"
@@ -292,8 +292,8 @@ Partial Class PAR_GLBESCHART
     'lblSDS_ID_ZUSATZ
     '
     Me.lblSDS_ID_ZUSATZ.AutoSize = True
-    Me.lblSDS_ID_ZUSATZ.telleRioMerkmal01 = Nothing
-    Me.lblSDS_ID_ZUSATZ.telleRioMerkmal02 = Nothing
+    Me.lblSDS_ID_ZUSATZ.iBSMerkmal01 = Nothing
+    Me.lblSDS_ID_ZUSATZ.iBSMerkmal02 = Nothing
     Me.lblSDS_ID_ZUSATZ.Location = New System.Drawing.Point(8, 77)
     Me.lblSDS_ID_ZUSATZ.Name = "lblSDS_ID_ZUSATZ"
     Me.lblSDS_ID_ZUSATZ.Size = New System.Drawing.Size(93, 13)
@@ -304,8 +304,8 @@ Partial Class PAR_GLBESCHART
     'TELLERIOLabel1
     '
     Me.TELLERIOLabel1.AutoSize = True
-    Me.TELLERIOLabel1.telleRioMerkmal01 = Nothing
-    Me.TELLERIOLabel1.telleRioMerkmal02 = Nothing
+    Me.TELLERIOLabel1.iBSMerkmal01 = Nothing
+    Me.TELLERIOLabel1.iBSMerkmal02 = Nothing
     Me.TELLERIOLabel1.Location = New System.Drawing.Point(8, 50)
     Me.TELLERIOLabel1.Name = "TELLERIOLabel1"
     Me.TELLERIOLabel1.Size = New System.Drawing.Size(69, 13)
@@ -315,11 +315,11 @@ Partial Class PAR_GLBESCHART
     'uteART
     '
     Me.uteART.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-    Me.uteART.telleRioAutoSelect = True
+    Me.uteART.iBSAutoSelect = True
     Me.uteART.iBSFNr = 0
-    Me.uteART.telleRioMerkmal01 = Nothing
-    Me.uteART.telleRioMerkmal02 = Nothing
-    Me.uteART.telleRioPruefStatus = Nothing
+    Me.uteART.iBSMerkmal01 = Nothing
+    Me.uteART.iBSMerkmal02 = Nothing
+    Me.uteART.iBSPruefStatus = Nothing
     Me.uteART.iBSSMOD_ok = False
     Me.uteART.Location = New System.Drawing.Point(117, 19)
     Me.uteART.MaxLength = 10
@@ -421,9 +421,9 @@ Partial Class PAR_GLBESCHART
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
     Me.ugFIRMA.ContextMenuStrip = Me.cmnAusgabeExcel
-    Me.ugFIRMA.telleRioHilfe_Einsprung = Nothing
-    Me.ugFIRMA.telleRioMerkmal01 = Nothing
-    Me.ugFIRMA.telleRioMerkmal02 = Nothing
+    Me.ugFIRMA.iBSHilfe_Einsprung = Nothing
+    Me.ugFIRMA.iBSMerkmal01 = Nothing
+    Me.ugFIRMA.iBSMerkmal02 = Nothing
     Me.ugFIRMA.Location = New System.Drawing.Point(8, 121)
     Me.ugFIRMA.Name = "ugFIRMA"
     Me.ugFIRMA.Size = New System.Drawing.Size(447, 241)
@@ -441,7 +441,7 @@ Partial Class PAR_GLBESCHART
     Me.Controls.Add(Me.btnEnde)
     Me.Controls.Add(Me.ugAnzeige)
     Me.Controls.Add(Me.btnSpeichern)
-    Me.telleRioRelease = "01.00"
+    Me.iBSRelease = "01.00"
     Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
     Me.MainMenuStrip = Me.mnuPGM
     Me.Name = "PAR_GLBESCHART"
@@ -478,13 +478,13 @@ End Sub
     Friend WithEvents tsmiHilfeHilfe As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tipFTaste As System.Windows.Forms.ToolTip
     Friend WithEvents UltraTabPageControl3 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
-    Friend WithEvents ugAnzeige As CYLARIA.ENTW.telleRio.iBSuGrid
+    Friend WithEvents ugAnzeige As CYLARIA.ENTW.iBS.iBSuGrid
     Friend WithEvents btnEnde As System.Windows.Forms.Button
     Friend WithEvents btnSpeichern As System.Windows.Forms.Button
-    Friend WithEvents TELLERIOLabel4 As CYLARIA.ENTW.telleRio.telleRioLabel
+    Friend WithEvents TELLERIOLabel4 As CYLARIA.ENTW.iBS.iBSLabel
     Friend WithEvents btnNeu As System.Windows.Forms.Button
     Friend WithEvents grpZB As System.Windows.Forms.GroupBox
-    Friend WithEvents uteBEZ As CYLARIA.ENTW.telleRio.iBSuTextEditor
+    Friend WithEvents uteBEZ As CYLARIA.ENTW.iBS.iBSuTextEditor
     Friend WithEvents toolstripPGM As System.Windows.Forms.ToolStrip
     Friend WithEvents tsbNeu As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbSpeichern As System.Windows.Forms.ToolStripButton
@@ -507,10 +507,10 @@ End Sub
     Friend WithEvents xlsAusgabe As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
     Friend WithEvents tsmiMaskeMaskeNeueSuche As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents uteART As CYLARIA.ENTW.telleRio.iBSuTextEditor
-    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.telleRio.telleRioLabel
-    Friend WithEvents ugFIRMA As CYLARIA.ENTW.telleRio.iBSuGrid
-    Friend WithEvents uneSDS_ID_ZUSATZ As CYLARIA.ENTW.telleRio.iBSuNumericEditor
-    Friend WithEvents lblSDS_ID_ZUSATZ As CYLARIA.ENTW.telleRio.telleRioLabel
+    Friend WithEvents uteART As CYLARIA.ENTW.iBS.iBSuTextEditor
+    Friend WithEvents TELLERIOLabel1 As CYLARIA.ENTW.iBS.iBSLabel
+    Friend WithEvents ugFIRMA As CYLARIA.ENTW.iBS.iBSuGrid
+    Friend WithEvents uneSDS_ID_ZUSATZ As CYLARIA.ENTW.iBS.iBSuNumericEditor
+    Friend WithEvents lblSDS_ID_ZUSATZ As CYLARIA.ENTW.iBS.iBSLabel
 
 End Class

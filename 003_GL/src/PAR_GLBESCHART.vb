@@ -2,10 +2,10 @@ Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinEditors
 Imports Infragistics.Win.UltraWinGrid
 Imports System.Windows.Forms
-Imports CYLARIA.ENTW.telleRio
+Imports CYLARIA.ENTW.iBS
 
 Partial Public Class PAR_GLBESCHART
-    Inherits telleRioForm
+    Inherits iBSForm
 
     Private cnnPGM As New Odbc.OdbcConnection
     Public dsPGM As New DataSet
@@ -30,7 +30,7 @@ Partial Public Class PAR_GLBESCHART
             ' HELP
             Dim io_telleRio_Global As telleRioGlobal = New telleRioGlobal
             ' F1 opens help for this form; the form name is passed as the help topic.
-            io_telleRio_Global.HilfeAufrufen(telleRioVariable.GLDLLVar.Verfahren_HOME, Me.Name)
+            io_telleRio_Global.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then
             ' F7 = ENDE
@@ -41,7 +41,7 @@ Partial Public Class PAR_GLBESCHART
             Return True
         ElseIf keyData = Keys.F8 Then
             ' F8 = OK
-            Select Case Me.telleRioEbene
+            Select Case Me.iBSEbene
                 ' In level 1 F8 is not handled here and goes on to the base class.
                 Case 1
                     ' FORMULARINHALT
@@ -89,9 +89,9 @@ Partial Public Class PAR_GLBESCHART
         Try
             ' Level 1 is browsing the list, level 2 is editing one record. Any other level, such
             ' as 99 from search, leaves every control as it is.
-            Select Case Me.telleRioEbene
+            Select Case Me.iBSEbene
                 Case 1
-                    Me.telleRioVariante = telleRioForm_Variante_Starten
+                    Me.iBSVariante = telleRioForm_Variante_Starten
                     ' Anzeige
                     ugAnzeige.Enabled = True
                     ' Menü
@@ -111,7 +111,7 @@ Partial Public Class PAR_GLBESCHART
                 Case 2
                     ' A change from browsing becomes the change variant. The create variant, set
                     ' by btnNeu_Click before the level switch, is kept.
-                    If Me.telleRioVariante = telleRioForm_Variante_Starten Then Me.telleRioVariante = telleRioForm_Variante_Aendern
+                    If Me.iBSVariante = telleRioForm_Variante_Starten Then Me.iBSVariante = telleRioForm_Variante_Aendern
                     btnNeu.Enabled = False
                     tsmiMaskeNeuerSatz.Enabled = False
                     tsbNeu.Enabled = False
@@ -121,7 +121,7 @@ Partial Public Class PAR_GLBESCHART
                     tsbSpeichern.Enabled = True
                     btnEnde.Text = "Abbruch"
                     btnSpeichern.Text = "OK"
-                    If Me.telleRioVariante = telleRioForm_Variante_Anlegen Then
+                    If Me.iBSVariante = telleRioForm_Variante_Anlegen Then
                         tsbLoeschen.Enabled = False
                         tsmiMaskeLoeschen.Enabled = False
                         ' ART is the key for both tables and is only editable when creating a
@@ -241,7 +241,7 @@ Partial Public Class PAR_GLBESCHART
             ' Maskenfelder als Suchfelder
             Dim Color_SuchQuery As System.Drawing.Color
             If ue_Funktion = "SUCHEN" Then
-                Color_SuchQuery = Drawing.Color.FromName(telleRioVariable.GLDLLFarben.txtSuchFeld)
+                Color_SuchQuery = Drawing.Color.FromName(iBSVariable.GLDLLFarben.txtSuchFeld)
             Else
                 Color_SuchQuery = New System.Drawing.Color
             End If
@@ -336,17 +336,17 @@ Partial Public Class PAR_GLBESCHART
             End If
 
             If drGLBESCHART Is Nothing = False Then
-                uteART.Text = telleRioStr(drGLBESCHART("ART"))
-                uteBEZ.Text = telleRioStr(drGLBESCHART("BEZ"))
+                uteART.Text = iBSStr(drGLBESCHART("ART"))
+                uteBEZ.Text = iBSStr(drGLBESCHART("BEZ"))
                 DB2UNEInteger(drGLBESCHART, "SDS_ID_ZUSATZ", uneSDS_ID_ZUSATZ)
                 For Each dr As DataRow In dtGLBESCHARTFA.Rows
                     ' Assignments for a company missing from FIFIRMA do not match, so they are
                     ' neither shown nor touched by a save.
-                    dtHIFIRMA.DefaultView.RowFilter = "FIRMA=" & telleRioInt(dr.Item("FIRMA"))
+                    dtHIFIRMA.DefaultView.RowFilter = "FIRMA=" & iBSInt(dr.Item("FIRMA"))
                     If dtHIFIRMA.DefaultView.Count = 1 Then
                         dtHIFIRMA.DefaultView.Item(0).Item("XZUORD") = True
                         ' Only "J" counts as set; NULL or any other value shows as unticked.
-                        If telleRioStr(dr.Item("PRUEFEN_IM_ZV")) = "J" Then
+                        If iBSStr(dr.Item("PRUEFEN_IM_ZV")) = "J" Then
                             dtHIFIRMA.DefaultView.Item(0).Item("PRUEFEN_IM_ZV") = True
                         Else
                             dtHIFIRMA.DefaultView.Item(0).Item("PRUEFEN_IM_ZV") = False
@@ -444,14 +444,14 @@ Partial Public Class PAR_GLBESCHART
         Dim jetzt As Date = ZeitMarke()
         Try
             ' **** Neuen Datensatz anlegen falls es ein neuer Datensatz ist
-            If telleRioVariante = telleRioForm_Variante_Anlegen Then
+            If iBSVariante = telleRioForm_Variante_Anlegen Then
                 ' OdbcCommand refuses to run on a connection with a pending local transaction
                 ' unless its Transaction is set. Each command Update may use gets it here.
                 daGLBESCHART.InsertCommand.Transaction = transPGM
                 drGLBESCHART = dtGLBESCHART.NewRow
                 drGLBESCHART("ART") = ue_ART
                 dtGLBESCHART.Rows.Add(drGLBESCHART)
-            ElseIf telleRioVariante = telleRioForm_Variante_Aendern Then
+            ElseIf iBSVariante = telleRioForm_Variante_Aendern Then
                 daGLBESCHART.UpdateCommand.Transaction = transPGM
             Else
                 Return True
@@ -465,14 +465,14 @@ Partial Public Class PAR_GLBESCHART
             UNE2DBInteger(drGLBESCHART, "SDS_ID_ZUSATZ", uneSDS_ID_ZUSATZ, True, 0)
 
             ' **** Die Änderungnsdaten übertragen
-            If telleRioVariante = telleRioForm_Variante_Anlegen Then
+            If iBSVariante = telleRioForm_Variante_Anlegen Then
                 drGLBESCHART("DAT_ANL") = jetzt
-                drGLBESCHART("USER_ANL") = telleRioVariable.GLDLLVar.Benutzer
+                drGLBESCHART("USER_ANL") = iBSVariable.GLDLLVar.Benutzer
                 drGLBESCHART("DAT_AEND") = jetzt
-                drGLBESCHART("USER_AEND") = telleRioVariable.GLDLLVar.Benutzer
-            ElseIf telleRioVariante = telleRioForm_Variante_Aendern Then
+                drGLBESCHART("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
+            ElseIf iBSVariante = telleRioForm_Variante_Aendern Then
                 drGLBESCHART("DAT_AEND") = jetzt
-                drGLBESCHART("USER_AEND") = telleRioVariable.GLDLLVar.Benutzer
+                drGLBESCHART("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
             End If
             'Kommando der Adapter mit Transaktion füllen
             daGLBESCHARTFA.DeleteCommand.Transaction = transPGM
@@ -483,30 +483,30 @@ Partial Public Class PAR_GLBESCHART
                 ' Four cases per company. Ticked with no DATAROW inserts a row. Ticked with a
                 ' DATAROW updates the check flag if it changed. Unticked with a DATAROW deletes
                 ' that row. Unticked with no DATAROW does nothing.
-                If telleRioBool(drHI("XZUORD")) = True AndAlso drHI("DATAROW") Is DBNull.Value Then
+                If iBSBool(drHI("XZUORD")) = True AndAlso drHI("DATAROW") Is DBNull.Value Then
                     'hinzufügen Neue Zuordnung, noch keine vorhanden
                     dr = dtGLBESCHARTFA.NewRow
-                    dr("FIRMA") = telleRioInt(drHI("FIRMA"))
+                    dr("FIRMA") = iBSInt(drHI("FIRMA"))
                     dr("ART") = ue_ART
                     ' When the check flag is not ticked, the column stays unassigned.
                     ' LeseGLBESCHART reads anything other than "J" as False.
-                    If telleRioBool(drHI("PRUEFEN_IM_ZV")) = True Then
+                    If iBSBool(drHI("PRUEFEN_IM_ZV")) = True Then
                         dr("PRUEFEN_IM_ZV") = "J"
                     End If
                     dr("DAT_ANL") = jetzt
-                    dr("USER_ANL") = telleRioVariable.GLDLLVar.Benutzer
+                    dr("USER_ANL") = iBSVariable.GLDLLVar.Benutzer
                     dr("DAT_AEND") = jetzt
-                    dr("USER_AEND") = telleRioVariable.GLDLLVar.Benutzer
+                    dr("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
                     dtGLBESCHARTFA.Rows.Add(dr)
 
 
-                ElseIf telleRioBool(drHI("XZUORD")) = True AndAlso drHI("DATAROW") Is DBNull.Value = False Then
+                ElseIf iBSBool(drHI("XZUORD")) = True AndAlso drHI("DATAROW") Is DBNull.Value = False Then
                     'schon vorhanden, Datensatz vorhanden
                     dr = CType(drHI.Item("DATAROW"), DataRow)
                     'ändern Prüfung der Varianten möglich nur wenn Änderung vorliegt 
-                    If telleRioBool(drHI("PRUEFEN_IM_ZV")) = True AndAlso telleRioStr(dr("PRUEFEN_IM_ZV")) <> "J" Then
+                    If iBSBool(drHI("PRUEFEN_IM_ZV")) = True AndAlso iBSStr(dr("PRUEFEN_IM_ZV")) <> "J" Then
                         dr("PRUEFEN_IM_ZV") = "J"
-                    ElseIf telleRioBool(drHI("PRUEFEN_IM_ZV")) = False AndAlso telleRioStr(dr("PRUEFEN_IM_ZV")) = "J" Then
+                    ElseIf iBSBool(drHI("PRUEFEN_IM_ZV")) = False AndAlso iBSStr(dr("PRUEFEN_IM_ZV")) = "J" Then
                         dr("PRUEFEN_IM_ZV") = DBNull.Value
                     Else
                         ' When the check flag is unchanged, the audit fields are not touched
@@ -514,9 +514,9 @@ Partial Public Class PAR_GLBESCHART
                         Continue For
                     End If
                     dr("DAT_AEND") = jetzt
-                    dr("USER_AEND") = telleRioVariable.GLDLLVar.Benutzer
+                    dr("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
 
-                ElseIf telleRioBool(drHI("XZUORD")) = False AndAlso drHI("DATAROW") Is DBNull.Value = False Then
+                ElseIf iBSBool(drHI("XZUORD")) = False AndAlso drHI("DATAROW") Is DBNull.Value = False Then
                     'amDropDown Firmen wurde eine Zuordnung entfernt Datensatz vorhanden
                     dr = CType(drHI.Item("DATAROW"), DataRow)
                     dr.Delete()
@@ -533,10 +533,10 @@ Partial Public Class PAR_GLBESCHART
             ' The change log is written before each Update because DataAdapter.Update accepts the
             ' changes and resets every row to Unchanged. The parent table is written before its
             ' assignment rows; the delete path runs in the opposite order.
-            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, telleRioVariable.GLDLLVar.Benutzer, Me.Name, "GLBESCHART", dtGLBESCHART, transPGM)
+            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, iBSVariable.GLDLLVar.Benutzer, Me.Name, "GLBESCHART", dtGLBESCHART, transPGM)
             daGLBESCHART.Update(dtGLBESCHART)
 
-            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, telleRioVariable.GLDLLVar.Benutzer, Me.Name, "GLBESCHARTFA", dtGLBESCHARTFA, transPGM)
+            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, iBSVariable.GLDLLVar.Benutzer, Me.Name, "GLBESCHARTFA", dtGLBESCHARTFA, transPGM)
             daGLBESCHARTFA.Update(dtGLBESCHARTFA)
             Return True
         Catch E As Odbc.OdbcException
@@ -614,8 +614,8 @@ Partial Public Class PAR_GLBESCHART
         ' * im NumericEditor kein Wert zugewiesen.
         ' *****************************************************************************
         Try
-            If ue_dr(ue_FeldName).ToString <> "" AndAlso telleRioLng(ue_dr(ue_FeldName)) <> 0 Then
-                ue_UNE.Value = telleRioLng(ue_dr(ue_FeldName))
+            If ue_dr(ue_FeldName).ToString <> "" AndAlso iBSLng(ue_dr(ue_FeldName)) <> 0 Then
+                ue_UNE.Value = iBSLng(ue_dr(ue_FeldName))
             Else
                 ue_UNE.Value = Nothing
             End If
@@ -720,8 +720,8 @@ Partial Public Class PAR_GLBESCHART
         ' * übergeben Sie in ue_DBNULL = True.
         ' *****************************************************************************
         Try
-            If ue_UNE.Value Is Nothing = False AndAlso ue_UNE.Value.ToString <> "" AndAlso telleRioLng(ue_UNE.Value) <> 0 Then
-                ue_dr(ue_FeldName) = telleRioLng(ue_UNE.Value)
+            If ue_UNE.Value Is Nothing = False AndAlso ue_UNE.Value.ToString <> "" AndAlso iBSLng(ue_UNE.Value) <> 0 Then
+                ue_dr(ue_FeldName) = iBSLng(ue_UNE.Value)
             ElseIf ue_DBNull = True Then
                 ue_dr(ue_FeldName) = DBNull.Value
             Else
@@ -738,8 +738,8 @@ Partial Public Class PAR_GLBESCHART
         ' * im DataRow.
         ' *****************************************************************************
         Try
-            If telleRioStr(ue_UOS.Value).Trim <> "" Then
-                ue_dr(ue_FeldName) = telleRioStr(ue_UOS.Value).TrimEnd
+            If iBSStr(ue_UOS.Value).Trim <> "" Then
+                ue_dr(ue_FeldName) = iBSStr(ue_UOS.Value).TrimEnd
             Else
                 ue_dr(ue_FeldName) = DBNull.Value
             End If
@@ -756,8 +756,8 @@ Partial Public Class PAR_GLBESCHART
         Try
             ' Blank text is stored as NULL. Only trailing spaces are removed, so "  AB  " is
             ' stored as "  AB".
-            If telleRioStr(ue_UTE.Text).Trim <> "" Then
-                ue_dr(ue_FeldName) = telleRioStr(ue_UTE.Text).TrimEnd
+            If iBSStr(ue_UTE.Text).Trim <> "" Then
+                ue_dr(ue_FeldName) = iBSStr(ue_UTE.Text).TrimEnd
             Else
                 ue_dr(ue_FeldName) = DBNull.Value
             End If
@@ -780,7 +780,7 @@ Partial Public Class PAR_GLBESCHART
 
             ' The connection stays open for the whole life of the form and is closed in
             ' FormClosing.
-            cnnPGM.ConnectionString = telleRioVariable.GLDLLVar.cnnStrgDBIBS
+            cnnPGM.ConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
             cnnPGM.Open()
 
             ' * Programm initialisieren
@@ -790,12 +790,12 @@ Partial Public Class PAR_GLBESCHART
             End If
 
             ' Lokalisieren (Sprache)
-            telleRioTranslate.telleRioTranslateControl(Me)
+            iBSTranslate.iBSTranslateControl(Me)
 
             ' Datensatz laden in die Hilfstabelle
             LadeHIBESCHART()
 
-            Me.telleRioEbene = 1
+            Me.iBSEbene = 1
             Ebene()
         Catch ex As Exception
             Dim myST As StackTrace = New StackTrace
@@ -866,10 +866,10 @@ Partial Public Class PAR_GLBESCHART
     Private Sub ugAnzeige_AfterRowActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles ugAnzeige.AfterRowActivate
         ' Row activation is ignored while editing, so a pending entry is not overwritten, and on
         ' the filter row, which has no record.
-        If Me.telleRioEbene > 1 OrElse ugAnzeige.ActiveRow.IsFilterRow = True Then Exit Sub
+        If Me.iBSEbene > 1 OrElse ugAnzeige.ActiveRow.IsFilterRow = True Then Exit Sub
         Try
-            LeseGLBESCHART(telleRioStr(ugAnzeige.ActiveRow.Cells("ART").Value))
-            Me.telleRioEbene = 1
+            LeseGLBESCHART(iBSStr(ugAnzeige.ActiveRow.Cells("ART").Value))
+            Me.iBSEbene = 1
             Ebene()
         Catch ex As Exception
             Dim myST As StackTrace = New StackTrace
@@ -945,10 +945,10 @@ Partial Public Class PAR_GLBESCHART
             e.Layout.Bands(0).Columns("BEZ").Header.VisiblePosition = i : i += 1
 
             ' ****** Laden der letzen Einstellungen bzw. Konfigurieren der Spaltenbreite etc.
-            If ugAnzeige.telleRioLayoutVerwalten = True Then
-                ugAnzeige.telleRioLayoutLaden()
+            If ugAnzeige.iBSLayoutVerwalten = True Then
+                ugAnzeige.iBSLayoutLaden()
             End If
-            telleRioTranslate.telleRioTranslateGrid(ugSender)
+            iBSTranslate.iBSTranslateGrid(ugSender)
         Catch ex As Exception
             Dim myST As StackTrace = New StackTrace
             Dim myFM As Fehlermeldung = New Fehlermeldung(myST, ex, False, "")
@@ -958,7 +958,7 @@ Partial Public Class PAR_GLBESCHART
         ' **** Ende ****
         Dim ue_Art As String = ""
         Try
-            Select Case Me.telleRioEbene
+            Select Case Me.iBSEbene
                 Case 1
                     ' ********* Programm verlassen
                     Me.Close()
@@ -966,9 +966,9 @@ Partial Public Class PAR_GLBESCHART
                 Case 2
                     ' Cancel reloads the active record from the database and discards the edits.
                     ' With no active row, "" finds nothing and the fields are cleared.
-                    If Not ugAnzeige.ActiveRow Is Nothing Then ue_Art = telleRioStr(ugAnzeige.ActiveRow.Cells("ART").Value)
+                    If Not ugAnzeige.ActiveRow Is Nothing Then ue_Art = iBSStr(ugAnzeige.ActiveRow.Cells("ART").Value)
                     LeseGLBESCHART(ue_Art)
-                    Me.telleRioEbene = 1
+                    Me.iBSEbene = 1
                     Ebene()
             End Select
         Catch ex As Exception
@@ -983,7 +983,7 @@ Partial Public Class PAR_GLBESCHART
         Try
             ' The variant must be set before the level switch, so that Ebene takes the create
             ' branch and unlocks ART.
-            Me.telleRioVariante = telleRioForm_Variante_Anlegen
+            Me.iBSVariante = telleRioForm_Variante_Anlegen
 
             ugAnzeige.ActiveRow = Nothing
             ugAnzeige.Selected.Rows.Clear()
@@ -1000,7 +1000,7 @@ Partial Public Class PAR_GLBESCHART
                 drHI.Item("DATAROW") = DBNull.Value
             Next
 
-            Me.telleRioEbene = 2
+            Me.iBSEbene = 2
             Ebene()
 
             ' *** ZIELFELD
@@ -1019,10 +1019,10 @@ Partial Public Class PAR_GLBESCHART
 
         Try
             If KeineEvents Then Exit Sub
-            If Me.telleRioEbene < 2 Then
+            If Me.iBSEbene < 2 Then
                 ' ** Wenn Daten eingegeben werden
-                If telleRioStr(uteART.Text).Trim <> "" Then
-                    Me.telleRioEbene = 2
+                If iBSStr(uteART.Text).Trim <> "" Then
+                    Me.iBSEbene = 2
                     Ebene()
                     If TypeOf (sender) Is iBSuNumericEditor Then
                         une = CType(sender, iBSuNumericEditor)
@@ -1065,9 +1065,9 @@ Partial Public Class PAR_GLBESCHART
             ' DoEvents lets the wait cursor appear before the save starts.
             Application.DoEvents()
 
-            If Me.telleRioEbene = 2 Then
-                If Me.telleRioVariante = telleRioForm_Variante_Anlegen OrElse _
-                    Me.telleRioVariante = telleRioForm_Variante_Aendern Then
+            If Me.iBSEbene = 2 Then
+                If Me.iBSVariante = telleRioForm_Variante_Anlegen OrElse _
+                    Me.iBSVariante = telleRioForm_Variante_Aendern Then
                     ' **************** NEUEN SATZ / GEÄNDERTEN SATZ SPEICHERN
                     ' Prüfungen vor dem speichern
                     If Pruefungen() = False Then Exit Sub
@@ -1088,14 +1088,14 @@ Partial Public Class PAR_GLBESCHART
                     End If
 
                     If SelektieSpalteA = True Then
-                        If Me.telleRioVariante = telleRioForm_Variante_Anlegen Then
+                        If Me.iBSVariante = telleRioForm_Variante_Anlegen Then
                             dr = dtHIBESCHART.NewRow
-                            dr("ART") = telleRioStr(drGLBESCHART("ART"))
+                            dr("ART") = iBSStr(drGLBESCHART("ART"))
                             dtHIBESCHART.Rows.Add(dr)
                             ugAnzeige.DisplayLayout.Bands(0).SortedColumns.RefreshSort(False)
-                        ElseIf Me.telleRioVariante = telleRioForm_Variante_Aendern Then
+                        ElseIf Me.iBSVariante = telleRioForm_Variante_Aendern Then
                             For i1 As Integer = 0 To dtHIBESCHART.Rows.Count - 1
-                                If telleRioStr(dtHIBESCHART.Rows(i1)("ART")) = uteART.Text.TrimEnd Then
+                                If iBSStr(dtHIBESCHART.Rows(i1)("ART")) = uteART.Text.TrimEnd Then
                                     dr = dtHIBESCHART.Rows(i1)
                                     Exit For
                                 End If
@@ -1124,18 +1124,18 @@ Partial Public Class PAR_GLBESCHART
                 ugAnzeige.ActiveRow = Nothing
                 ugAnzeige.Selected.Rows.Clear()
                 For i1 As Integer = 0 To ugAnzeige.Rows.Count - 1
-                    If telleRioStr(ugAnzeige.Rows(i1).Cells("ART").Value) = uteART.Text.TrimEnd Then
+                    If iBSStr(ugAnzeige.Rows(i1).Cells("ART").Value) = uteART.Text.TrimEnd Then
                         ugAnzeige.Rows(i1).Activated = True
                         ugAnzeige.ActiveRow.Selected = True
                         Exit For
                     End If
                 Next
-                If Me.telleRioVariante = telleRioForm_Variante_Aendern OrElse Me.telleRioVariante = telleRioForm_Variante_Anlegen Then
+                If Me.iBSVariante = telleRioForm_Variante_Aendern OrElse Me.iBSVariante = telleRioForm_Variante_Anlegen Then
                     'Bei Neuanlage und Änderung werden zusätzliche Datensätze in GLBESCHARTFA angelegt
                     'Dazu müssen die Datensätze neu eingelesen werden
                     LeseGLBESCHART(uteART.Text.TrimEnd)
                 End If
-                Me.telleRioEbene = 1
+                Me.iBSEbene = 1
                 Ebene()
                 uteART.Focus()
             End If
@@ -1150,7 +1150,7 @@ Partial Public Class PAR_GLBESCHART
         ' **** MENÜ -> SUCHEN ****
         Try
             ' Level 99 has no branch in Ebene, so the buttons keep their current state.
-            Me.telleRioEbene = 99
+            Me.iBSEbene = 99
             uteART.Value = Nothing
             Init_Suchen("SUCHEN")
             Ebene()
@@ -1200,7 +1200,7 @@ Partial Public Class PAR_GLBESCHART
                 cmd.CommandText = "SELECT COUNT(*) FROM GLBESCHEINIGUNG WHERE ART = ?"
                 cmd.CommandType = CommandType.Text
                 cmd.Parameters.Add("ART", Data.Odbc.OdbcType.VarChar).Value = uteART.Text.TrimEnd
-                If telleRioInt(cmd.ExecuteScalar) > 0 Then
+                If iBSInt(cmd.ExecuteScalar) > 0 Then
                     MessageBox.Show("Es gibt noch Bescheinigungen für diese Art. Löschen nicht möglich!", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Else
                     ' No is the default button, so Enter does not delete.
@@ -1222,15 +1222,15 @@ Partial Public Class PAR_GLBESCHART
 
                         Try
                             ' Assignment rows are written before the parent row is deleted.
-                            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, telleRioVariable.GLDLLVar.Benutzer, Me.Name, "GLBESCHARTFA", dtGLBESCHARTFA, transPGM)
+                            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, iBSVariable.GLDLLVar.Benutzer, Me.Name, "GLBESCHARTFA", dtGLBESCHARTFA, transPGM)
                             daGLBESCHARTFA.Update(dtGLBESCHARTFA)
 
-                            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, telleRioVariable.GLDLLVar.Benutzer, Me.Name, "GLBESCHART", dtGLBESCHART, transPGM)
+                            VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, iBSVariable.GLDLLVar.Benutzer, Me.Name, "GLBESCHART", dtGLBESCHART, transPGM)
                             daGLBESCHART.Update(dtGLBESCHART)
                             transPGM.Commit()
                             ' * Automatisch Aktualisieren dtHIBESCHART im Grid
                             For i1 = 0 To dtHIBESCHART.Rows.Count - 1
-                                If GLModule.telleRioStr(dtHIBESCHART.Rows(i1)("ART")) = uteART.Text Then
+                                If GLModule.iBSStr(dtHIBESCHART.Rows(i1)("ART")) = uteART.Text Then
                                     ' The list row is only marked Deleted; the grid no longer
                                     ' shows it.
                                     dtHIBESCHART.Rows(i1).Delete()
@@ -1252,7 +1252,7 @@ Partial Public Class PAR_GLBESCHART
                 ' index 4 leaves 4 rows, so index 3 is activated. Deleting index 2 activates index
                 ' 2, the row that moved up. With no rows left the form is cleared. If the delete
                 ' was refused, the same index is activated again.
-                Me.telleRioEbene = 1
+                Me.iBSEbene = 1
                 Ebene()
                 ' *** Den nächsten Datensatz anzeigen
                 If SpeicherIndex > 0 AndAlso ugAnzeige.Rows.Count = SpeicherIndex Then
@@ -1298,7 +1298,7 @@ Partial Public Class PAR_GLBESCHART
                     ' click. Negating it stores the state the user just ticked.
                     e.Cell.Value = Not CBool(e.Cell.Value)
                     ' Any tick change switches to edit level.
-                    Me.telleRioEbene = 2
+                    Me.iBSEbene = 2
                     Ebene()
                 End If
             Catch ex As Exception
@@ -1400,10 +1400,10 @@ Partial Public Class PAR_GLBESCHART
             e.Layout.Bands(0).Columns("PRUEFEN_IM_ZV").Header.VisiblePosition = i : i += 1
 
             ' ****** Laden der letzen Einstellungen bzw. Konfigurieren der Spaltenbreite etc.
-            If ugAnzeige.telleRioLayoutVerwalten = True Then
-                ugAnzeige.telleRioLayoutLaden()
+            If ugAnzeige.iBSLayoutVerwalten = True Then
+                ugAnzeige.iBSLayoutLaden()
             End If
-            telleRioTranslate.telleRioTranslateGrid(ugSender)
+            iBSTranslate.iBSTranslateGrid(ugSender)
         Catch ex As Exception
             Dim myST As StackTrace = New StackTrace
             Dim myFM As Fehlermeldung = New Fehlermeldung(myST, ex, False, "")

@@ -22,7 +22,7 @@ Public Class PAR_GLSUBVERW
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
         If keyData = Keys.F1 Then
-            Dim iBSGlobal As New iBSGlobal
+            Dim iBSGlobal As New telleRioGlobal
             iBSGlobal.HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = Keys.F7 OrElse keyData = Keys.Escape Then

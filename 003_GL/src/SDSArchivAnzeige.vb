@@ -7,10 +7,10 @@ Public Class SDSArchivAnzeige
 
     Public Sub New(ByVal ue_ViewerImmerSichtbar As Boolean, ByVal ue_Caption As String)
         Try
-            If telleRioVariable.GLDLLVar.Archivsystem = telleRioVariable.enumArchivsystem.ELO AndAlso telleRioVariable.GLDLLVar.ELO_mitSDS = True Then
+            If iBSVariable.GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.ELO AndAlso iBSVariable.GLDLLVar.ELO_mitSDS = True Then
                 'alles OK
             Else
-                If telleRioVariable.GLDLLVar.SDSArchiv <> "JA" Then Exit Sub
+                If iBSVariable.GLDLLVar.SDSArchiv <> "JA" Then Exit Sub
             End If
 
             SDSViewer_Caption = ue_Caption
@@ -28,11 +28,11 @@ Public Class SDSArchivAnzeige
     ''' </summary>
     Public Sub Dispose()
         Try
-            If telleRioVariable.GLDLLVar.SDSArchiv = "JA" AndAlso SDSViewer_Handle > 0 Then
-                Dim aErg As Int32 = SDSModule.TELLERIO_CloseViewer(telleRioVariable.GLDLLVar.SDSHandle, SDSViewer_Handle)
+            If iBSVariable.GLDLLVar.SDSArchiv = "JA" AndAlso SDSViewer_Handle > 0 Then
+                Dim aErg As Int32 = SDSModule.TELLERIO_CloseViewer(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle)
 
-            ElseIf telleRioVariable.GLDLLVar.Archivsystem = telleRioVariable.enumArchivsystem.ELO AndAlso telleRioVariable.GLDLLVar.ELO_mitSDS = True AndAlso SDSViewer_Handle > 0 Then
-                Dim aErg As Int32 = SDSModule.TELLERIO_CloseViewer(telleRioVariable.GLDLLVar.SDSHandle, SDSViewer_Handle)
+            ElseIf iBSVariable.GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.ELO AndAlso iBSVariable.GLDLLVar.ELO_mitSDS = True AndAlso SDSViewer_Handle > 0 Then
+                Dim aErg As Int32 = SDSModule.TELLERIO_CloseViewer(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle)
             Else
                 ' keine SDS Version da > also ohne
             End If
@@ -44,13 +44,13 @@ Public Class SDSArchivAnzeige
 
     Public Sub DokumentAnzeigen(ByVal ue_FIRMA As Integer, ByVal ue_JOURNAL_NR As Integer, ByVal ue_BELKR As Integer, ByVal ue_USER_NR As Integer, ByVal ue_LFD_NR_USER As Integer, ByVal ue_ABR_NR As String)
         Try
-            If telleRioVariable.GLDLLVar.Archivsystem = telleRioVariable.enumArchivsystem.ELO AndAlso telleRioVariable.GLDLLVar.ELO_mitSDS = True Then
+            If iBSVariable.GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.ELO AndAlso iBSVariable.GLDLLVar.ELO_mitSDS = True Then
                 'alles OK
             Else
-                If telleRioVariable.GLDLLVar.SDSArchiv <> "JA" Then Exit Sub
+                If iBSVariable.GLDLLVar.SDSArchiv <> "JA" Then Exit Sub
             End If
 
-            If telleRioVariable.GLDLLVar.SDS_TestSDSohneSDS Then
+            If iBSVariable.GLDLLVar.SDS_TestSDSohneSDS Then
             End If
 
             DokumentAnzeigen(DMSAllgemein.SuchenIDENT_ARCHIV(ue_FIRMA, ue_JOURNAL_NR, ue_BELKR, ue_USER_NR, ue_LFD_NR_USER, ue_ABR_NR, ""))
@@ -62,33 +62,33 @@ Public Class SDSArchivAnzeige
 
     Public Sub DokumentAnzeigen(ByVal ue_IDENT_ARCHIV As String)
         Try
-            If telleRioVariable.GLDLLVar.Archivsystem = telleRioVariable.enumArchivsystem.ELO AndAlso telleRioVariable.GLDLLVar.ELO_mitSDS = True Then
+            If iBSVariable.GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.ELO AndAlso iBSVariable.GLDLLVar.ELO_mitSDS = True Then
                 'alles OK
             Else
-                If telleRioVariable.GLDLLVar.SDSArchiv <> "JA" Then Exit Sub
+                If iBSVariable.GLDLLVar.SDSArchiv <> "JA" Then Exit Sub
                 If ue_IDENT_ARCHIV.Trim = "" Then
                     SDSViewerLeer(SDSViewer_Caption)
                     Exit Sub
                 End If
             End If
 
-            If telleRioVariable.GLDLLVar.SDS_TestSDSohneSDS Then
+            If iBSVariable.GLDLLVar.SDS_TestSDSohneSDS Then
             End If
 
-            If telleRioVariable.GLDLLVar.KundenKuerzel = "MAG" Then
+            If iBSVariable.GLDLLVar.KundenKuerzel = "MAG" Then
                 If ue_IDENT_ARCHIV.StartsWith("DMS-") Then
                     DMSAllgemein.DMSDokumentAnzeigenIMKEviaSDS(ue_IDENT_ARCHIV, 0, 0, 0, 0, 0, "")
                     Exit Sub
                 End If
             End If
 
-            If SDSModule.TELLERIO_GetViewerConnection(telleRioVariable.GLDLLVar.SDSHandle, ue_IDENT_ARCHIV) = 0 Then
-                SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(telleRioVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, ue_IDENT_ARCHIV, 0, 1, 1, 0)
+            If SDSModule.TELLERIO_GetViewerConnection(iBSVariable.GLDLLVar.SDSHandle, ue_IDENT_ARCHIV) = 0 Then
+                SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, ue_IDENT_ARCHIV, 0, 1, 1, 0)
             Else
-                SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(telleRioVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 1, 0, 0)
+                SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 1, 0, 0)
             End If
 
-            SDSModule.TELLERIO_SetViewerTitle(telleRioVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, SDSViewer_Caption)
+            SDSModule.TELLERIO_SetViewerTitle(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, SDSViewer_Caption)
         Catch ex As Exception
             Dim stackTrace1 As New StackTrace
             Dim aFehler1 As New Fehlermeldung(stackTrace1, ex, False, "")
@@ -97,17 +97,17 @@ Public Class SDSArchivAnzeige
 
     Public Function DokumentVorhanden(ByVal ue_IDENT_ARCHIV As String) As Boolean
         Try
-            If telleRioVariable.GLDLLVar.Archivsystem = telleRioVariable.enumArchivsystem.ELO AndAlso telleRioVariable.GLDLLVar.ELO_mitSDS = True Then
+            If iBSVariable.GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.ELO AndAlso iBSVariable.GLDLLVar.ELO_mitSDS = True Then
                 'alles OK
             Else
-                If telleRioVariable.GLDLLVar.SDSArchiv <> "JA" OrElse ue_IDENT_ARCHIV.Trim = "" Then Return False
+                If iBSVariable.GLDLLVar.SDSArchiv <> "JA" OrElse ue_IDENT_ARCHIV.Trim = "" Then Return False
             End If
 
-            If telleRioVariable.GLDLLVar.SDS_TestSDSohneSDS Then
+            If iBSVariable.GLDLLVar.SDS_TestSDSohneSDS Then
             End If
 
 
-            If SDSModule.TELLERIO_GetViewerConnection(telleRioVariable.GLDLLVar.SDSHandle, ue_IDENT_ARCHIV) = 0 Then
+            If SDSModule.TELLERIO_GetViewerConnection(iBSVariable.GLDLLVar.SDSHandle, ue_IDENT_ARCHIV) = 0 Then
                 Return True
             Else
                 Return False
@@ -121,15 +121,15 @@ Public Class SDSArchivAnzeige
 
     Public Function DokumentVorhanden(ByVal ue_FIRMA As Integer, ByVal ue_JOURNAL_NR As Integer, ByVal ue_BELKR As Integer, ByVal ue_USER_NR As Integer, ByVal ue_LFD_NR_USER As Integer, ByVal ue_ABR_NR As String) As String
         Try
-            If telleRioVariable.GLDLLVar.Archivsystem = telleRioVariable.enumArchivsystem.ELO AndAlso telleRioVariable.GLDLLVar.ELO_mitSDS = True Then
+            If iBSVariable.GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.ELO AndAlso iBSVariable.GLDLLVar.ELO_mitSDS = True Then
                 'alles OK
             Else
-                If telleRioVariable.GLDLLVar.SDSArchiv <> "JA" Then
+                If iBSVariable.GLDLLVar.SDSArchiv <> "JA" Then
                     Return ""
                 End If
             End If
 
-            If telleRioVariable.GLDLLVar.SDS_TestSDSohneSDS Then
+            If iBSVariable.GLDLLVar.SDS_TestSDSohneSDS Then
             End If
             Return DMSAllgemein.SuchenIDENT_ARCHIV(ue_FIRMA, ue_JOURNAL_NR, ue_BELKR, ue_USER_NR, ue_LFD_NR_USER, ue_ABR_NR, "")
         Catch ex As Exception
@@ -144,10 +144,10 @@ Public Class SDSArchivAnzeige
     ''' </summary>
     Public Sub ViewerLeeren()
         Try
-            If telleRioVariable.GLDLLVar.Archivsystem = telleRioVariable.enumArchivsystem.ELO AndAlso telleRioVariable.GLDLLVar.ELO_mitSDS = True Then
+            If iBSVariable.GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.ELO AndAlso iBSVariable.GLDLLVar.ELO_mitSDS = True Then
                 'alles OK
             Else
-                If telleRioVariable.GLDLLVar.SDSArchiv <> "JA" Then Exit Sub
+                If iBSVariable.GLDLLVar.SDSArchiv <> "JA" Then Exit Sub
             End If
 
             SDSViewerLeer(SDSViewer_Caption)
@@ -160,11 +160,11 @@ Public Class SDSArchivAnzeige
         Try
             If SDsViewerImmerSichtbar = True Then
                 'damit das Fenster sichtbar bleibt
-                SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(telleRioVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 1, 0, 0)
-                SDSModule.TELLERIO_SetViewerTitle(telleRioVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, ue_Caption)
+                SDSViewer_Handle = SDSModule.TELLERIO_OpenViewer(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, "", 0, 1, 0, 0)
+                SDSModule.TELLERIO_SetViewerTitle(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle, ue_Caption)
             Else
                 If SDSViewer_Handle > 0 Then
-                    Dim aErg As Int32 = SDSModule.TELLERIO_CloseViewer(telleRioVariable.GLDLLVar.SDSHandle, SDSViewer_Handle)
+                    Dim aErg As Int32 = SDSModule.TELLERIO_CloseViewer(iBSVariable.GLDLLVar.SDSHandle, SDSViewer_Handle)
                     SDSViewer_Handle = 0
                 End If
             End If

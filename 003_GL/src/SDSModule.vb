@@ -1021,7 +1021,7 @@ ByVal HWND_SDS As Integer) As Integer
                                 Dim drwFIPERS_GLADRES As DataRow = GetFIPERS_GLADRES_1ROW(ue_FIRMA, dtTable_FIBUCH.Rows(0)("SA").ToString, CLng(dtTable_FIBUCH.Rows(0)("KTO")))
                                 If drwFIPERS_GLADRES IsNot Nothing Then
                                     'Konto muss verschlagwortet werden (privates MAND und Konto)
-                                    If telleRioLng(drwFIPERS_GLADRES.Item("IDENT_ADRESSE")) > 0 Then
+                                    If iBSLng(drwFIPERS_GLADRES.Item("IDENT_ADRESSE")) > 0 Then
                                         ' A positive address ident is written twice: as a
                                         ' KONTO_IDENT keyword and as the archive address row
                                         ' ADRESSEIDENT.
@@ -1033,12 +1033,12 @@ ByVal HWND_SDS As Integer) As Integer
                                     dtArchiv_Tabelle.Rows.Add(enumSDS_ARCHIV.ZUSATZ, enumTELLERIO_SW.KONTO_ORT, drwFIPERS_GLADRES.Item("ORT").ToString.TrimEnd)
                                 End If
                             End If
-                            If telleRioInt(dtTable_FIBUCH.Rows(0)("BELEG")) > 0 Then
+                            If iBSInt(dtTable_FIBUCH.Rows(0)("BELEG")) > 0 Then
                                 dtArchiv_Tabelle.Rows.Add(enumSDS_ARCHIV.ZUSATZ, enumTELLERIO_SW.BELEG_NR, dtTable_FIBUCH.Rows(0)("BELEG").ToString)
                             End If
                             ' Nothing here is the default Date, so only a set voucher date is
                             ' written.
-                            If telleRioDate(dtTable_FIBUCH.Rows(0)("DAT_BELEG")) > Nothing Then
+                            If iBSDate(dtTable_FIBUCH.Rows(0)("DAT_BELEG")) > Nothing Then
                                 dtArchiv_Tabelle.Rows.Add(enumSDS_ARCHIV.ZUSATZ, enumTELLERIO_SW.BELEG_DATUM, dtTable_FIBUCH.Rows(0)("DAT_BELEG").ToString)
                             End If
                             ' Collects the distinct positive cost centres of all matched rows.
@@ -1047,9 +1047,9 @@ ByVal HWND_SDS As Integer) As Integer
                             ' trim that to "100;200".
                             Dim strKST As String = ";"
                             For i As Integer = 0 To dtTable_FIBUCH.Rows.Count - 1
-                                If telleRioLng(dtTable_FIBUCH.Rows(i)("KOSTENSTELLE")) > 0 Then
-                                    If InStr(strKST, ";" & telleRioStr(dtTable_FIBUCH.Rows(i)("KOSTENSTELLE")) & ";") = 0 Then
-                                        strKST = strKST & telleRioStr(dtTable_FIBUCH.Rows(i)("KOSTENSTELLE")) & ";"
+                                If iBSLng(dtTable_FIBUCH.Rows(i)("KOSTENSTELLE")) > 0 Then
+                                    If InStr(strKST, ";" & iBSStr(dtTable_FIBUCH.Rows(i)("KOSTENSTELLE")) & ";") = 0 Then
+                                        strKST = strKST & iBSStr(dtTable_FIBUCH.Rows(i)("KOSTENSTELLE")) & ";"
                                     End If
                                 End If
                             Next
@@ -1071,7 +1071,7 @@ ByVal HWND_SDS As Integer) As Integer
                             dtArchiv_Tabelle.Rows.Add(enumSDS_ARCHIV.ZUSATZ, enumTELLERIO_SW.REF, dtTable_FIBUCH.Rows(0)("REF").ToString.TrimEnd)
                             ' Double.ToString uses the current culture, so the decimal separator
                             ' follows the workstation setting.
-                            dtArchiv_Tabelle.Rows.Add(enumSDS_ARCHIV.ZUSATZ, enumTELLERIO_SW.BETRAG_BRUTTO, telleRioDbl(dtTable_FIBUCH.Rows(0)("BETRAG_EU")).ToString)
+                            dtArchiv_Tabelle.Rows.Add(enumSDS_ARCHIV.ZUSATZ, enumTELLERIO_SW.BETRAG_BRUTTO, iBSDbl(dtTable_FIBUCH.Rows(0)("BETRAG_EU")).ToString)
 
                             SDS_Verschlagwortung(GLDLLVar.SDSHandle, dtTable_FIBUCH.Rows(0)("TEXT2").ToString, dtArchiv_Tabelle, False)
 
@@ -1150,7 +1150,7 @@ ByVal HWND_SDS As Integer) As Integer
                                 Dim drwFIPERS_GLADRES As DataRow = GetFIPERS_GLADRES_1ROW(ue_FIRMA, dtTable_FIBUCH.Rows(0)("SA").ToString, CLng(dtTable_FIBUCH.Rows(0)("KTO")))
                                 If drwFIPERS_GLADRES IsNot Nothing Then
                                     'Konto muss verschlagwortet werden (privates MAND und Konto)
-                                    If telleRioLng(drwFIPERS_GLADRES.Item("IDENT_ADRESSE")) > 0 Then
+                                    If iBSLng(drwFIPERS_GLADRES.Item("IDENT_ADRESSE")) > 0 Then
                                         ' The address row is added only when SDSAdresse is "JA".
                                         ' Otherwise the archive gets only the keyword and mode
                                         ' rows added by SDS_Verschlagwortung.

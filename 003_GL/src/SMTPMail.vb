@@ -41,7 +41,7 @@ Module SMTPMail
             If ue_Benutzer <> "" Then
                 row_ADUSER = DBZugriff.GetADUSER_1ROW(ue_Benutzer)
             Else
-                row_ADUSER = DBZugriff.GetADUSER_1ROW(telleRioVariable.GLDLLVar.Benutzer)
+                row_ADUSER = DBZugriff.GetADUSER_1ROW(iBSVariable.GLDLLVar.Benutzer)
             End If
 
             row_GLPARAM = DBZugriff.GetGLPARAM_1ROW(0, "SMTP", "*")
@@ -67,11 +67,11 @@ Module SMTPMail
                 ' applies.
                 If UFModule.GetItemID(row_GLPARAM("DATEN").ToString, "SMTP_AUTHENTIFIZIERUNGAUSADUSER") = "JA" _
                         AndAlso Not row_ADUSER Is Nothing _
-                        AndAlso telleRioStr(row_ADUSER("SMTP_BENUTZER")) <> "" Then
-                    Dim lo_TELLERIOCrypt As New telleRioCrypt
-                    lo_TELLERIOCrypt.Entschluesseln(True, telleRioStr(row_ADUSER("SMTP_PASSWORT")), "SMTP")
+                        AndAlso iBSStr(row_ADUSER("SMTP_BENUTZER")) <> "" Then
+                    Dim lo_TELLERIOCrypt As New iBSCrypt
+                    lo_TELLERIOCrypt.Entschluesseln(True, iBSStr(row_ADUSER("SMTP_PASSWORT")), "SMTP")
 
-                    ue_SMTPParameter.Benutzer = telleRioStr(row_ADUSER("SMTP_BENUTZER"))
+                    ue_SMTPParameter.Benutzer = iBSStr(row_ADUSER("SMTP_BENUTZER"))
                     ue_SMTPParameter.Passwort = lo_TELLERIOCrypt.DecryptedString
                 Else
                     ue_SMTPParameter.Benutzer = UFModule.GetItemID(row_GLPARAM("DATEN").ToString, "SMTP_BENUTZER")
@@ -84,10 +84,10 @@ Module SMTPMail
             ' The user's name and address replace the shared sender only when both are non-blank,
             ' so a half-filled account never mixes with shared values.
             If Not row_ADUSER Is Nothing _
-                            AndAlso telleRioStr(row_ADUSER("NAME")).Trim <> "" _
-                            AndAlso telleRioStr(row_ADUSER("BEARBEITER_EMAIL")).Trim <> "" Then
-                ue_SMTPParameter.EName = telleRioStr(row_ADUSER("NAME")).Trim
-                ue_SMTPParameter.EAdresse = telleRioStr(row_ADUSER("BEARBEITER_EMAIL")).Trim
+                            AndAlso iBSStr(row_ADUSER("NAME")).Trim <> "" _
+                            AndAlso iBSStr(row_ADUSER("BEARBEITER_EMAIL")).Trim <> "" Then
+                ue_SMTPParameter.EName = iBSStr(row_ADUSER("NAME")).Trim
+                ue_SMTPParameter.EAdresse = iBSStr(row_ADUSER("BEARBEITER_EMAIL")).Trim
             End If
 
             Return True
@@ -147,7 +147,7 @@ fehler:
             If ue_Benutzer <> "" Then
                 row_Benutzer = DBZugriff.GetADUSER_1ROW(ue_Benutzer)
             Else
-                row_Benutzer = DBZugriff.GetADUSER_1ROW(telleRioVariable.GLDLLVar.Benutzer)
+                row_Benutzer = DBZugriff.GetADUSER_1ROW(iBSVariable.GLDLLVar.Benutzer)
             End If
 
             row_GLPARAM = DBZugriff.GetGLPARAM_1ROW(0, "SMTP", "*")
@@ -166,11 +166,11 @@ fehler:
                 SMTPSicherheit = True
                 If UFModule.GetItemID(row_GLPARAM("DATEN").ToString, "SMTP_AUTHENTIFIZIERUNGAUSADUSER") = "JA" _
                         AndAlso Not row_Benutzer Is Nothing _
-                        AndAlso telleRioStr(row_Benutzer("SMTP_BENUTZER")) <> "" Then
-                    Dim lo_TELLERIOCrypt As New telleRioCrypt
-                    lo_TELLERIOCrypt.Entschluesseln(True, telleRioStr(row_Benutzer("SMTP_PASSWORT")), "SMTP")
+                        AndAlso iBSStr(row_Benutzer("SMTP_BENUTZER")) <> "" Then
+                    Dim lo_TELLERIOCrypt As New iBSCrypt
+                    lo_TELLERIOCrypt.Entschluesseln(True, iBSStr(row_Benutzer("SMTP_PASSWORT")), "SMTP")
 
-                    SMTPBenutzer = telleRioStr(row_Benutzer("SMTP_BENUTZER"))
+                    SMTPBenutzer = iBSStr(row_Benutzer("SMTP_BENUTZER"))
                     SMTPPasswort = lo_TELLERIOCrypt.DecryptedString
                 Else
                     SMTPBenutzer = UFModule.GetItemID(row_GLPARAM("DATEN").ToString, "SMTP_BENUTZER")
@@ -181,7 +181,7 @@ fehler:
             End If
 
 
-            mailClient = New SmtpClient(SMTPServer, telleRioInt(SMTPPort))
+            mailClient = New SmtpClient(SMTPServer, iBSInt(SMTPPort))
 
             If UFModule.GetItemID(row_GLPARAM("DATEN").ToString, "SMTP_ENABLESSL") = "JA" Then
                 mailClient.EnableSsl = True
@@ -205,15 +205,15 @@ fehler:
             If ue_AbsenderEmail <> "" Then
                 MAbsender = New MailAddress(ue_AbsenderEmail, ue_AbsenderName)
             ElseIf Not row_Benutzer Is Nothing _
-                            AndAlso (telleRioStr(row_Benutzer("BEARBEITER")).Trim <> "" OrElse telleRioStr(row_Benutzer("NAME")).Trim <> "") _
-                            AndAlso telleRioStr(row_Benutzer("BEARBEITER_EMAIL")).Trim <> "" Then
-                If telleRioStr(row_Benutzer("BEARBEITER")).Trim <> "" Then
-                    MAbsender = New MailAddress(telleRioStr(row_Benutzer("BEARBEITER_EMAIL")).Trim,
-                                                telleRioStr(row_Benutzer("BEARBEITER")).Trim
+                            AndAlso (iBSStr(row_Benutzer("BEARBEITER")).Trim <> "" OrElse iBSStr(row_Benutzer("NAME")).Trim <> "") _
+                            AndAlso iBSStr(row_Benutzer("BEARBEITER_EMAIL")).Trim <> "" Then
+                If iBSStr(row_Benutzer("BEARBEITER")).Trim <> "" Then
+                    MAbsender = New MailAddress(iBSStr(row_Benutzer("BEARBEITER_EMAIL")).Trim,
+                                                iBSStr(row_Benutzer("BEARBEITER")).Trim
                                                 )
                 Else
-                    MAbsender = New MailAddress(telleRioStr(row_Benutzer("BEARBEITER_EMAIL")).Trim,
-                                                telleRioStr(row_Benutzer("NAME")).Trim
+                    MAbsender = New MailAddress(iBSStr(row_Benutzer("BEARBEITER_EMAIL")).Trim,
+                                                iBSStr(row_Benutzer("NAME")).Trim
                                                 )
                 End If
 

@@ -56,7 +56,7 @@ Module UFModule
 
       If _strList Is Nothing Then _strList = ""
 
-      If telleRioStr(_strIDPart).Trim = "" Then
+      If iBSStr(_strIDPart).Trim = "" Then
         Return False
       End If
 

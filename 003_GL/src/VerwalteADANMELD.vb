@@ -21,7 +21,7 @@ Public Module VerwalteADANMELD
         Dim H_Datum_Zeit As Date = ZeitMarke()
 
         Try
-            Connection = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Connection = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Connection.Open()
             Command = New OdbcCommand
             Command.Connection = Connection
@@ -71,7 +71,7 @@ Public Module VerwalteADANMELD
         Dim H_Datum_Zeit As Date = ZeitMarke()
 
         Try
-            Connection = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Connection = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Connection.Open()
             Command = New OdbcCommand
             Command.Connection = Connection
@@ -112,7 +112,7 @@ Public Module VerwalteADANMELD
 
         Try
             'Vergabe der laufenden Nummer ------------------------------------------------
-            Connection = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Connection = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Connection.Open()
             Command = New OdbcCommand
             Command.Connection = Connection
@@ -120,7 +120,7 @@ Public Module VerwalteADANMELD
             Command.CommandType = CommandType.Text
             ' The next number is the current maximum plus one; for example, a maximum of 41
             ' gives 42.
-            H_LFDNR = telleRioLng(Command.ExecuteScalar()) + 1
+            H_LFDNR = iBSLng(Command.ExecuteScalar()) + 1
             ' A result of 0 means telleRioLng yielded -1. In that case nothing is inserted and
             ' no log entry is written.
             If H_LFDNR = 0 Then
@@ -133,7 +133,7 @@ Public Module VerwalteADANMELD
             Command.Connection = Connection
             ' Only BB and FI also fill AKTIV_DATUM_ZEIT at sign-in. The parameter added at the
             ' end must follow the same condition, or the placeholder count no longer matches.
-            If telleRioVariable.GLDLLVar.VERFAHREN = "BB" OrElse telleRioVariable.GLDLLVar.VERFAHREN = "FI" Then
+            If iBSVariable.GLDLLVar.VERFAHREN = "BB" OrElse iBSVariable.GLDLLVar.VERFAHREN = "FI" Then
                 'mit LFDNR zuvor vom SELECT MAX(LFDNR) FROM ADANMELD ermittelt
                 Command.CommandText =
                               "INSERT INTO ADANMELD" &
@@ -170,9 +170,9 @@ Public Module VerwalteADANMELD
             ' U_VERSION is the literal '!' in the SQL, so the first parameter fills LFDNR and
             ' the next fills VERFAHREN.
             Command.Parameters.Add("LFDNR", OdbcType.Numeric).Value = H_LFDNR
-            Command.Parameters.Add("VERFAHREN", OdbcType.VarChar).Value = telleRioVariable.GLDLLVar.VERFAHREN
-            Command.Parameters.Add("BENUTZER", OdbcType.VarChar).Value = telleRioVariable.GLDLLVar.Benutzer
-            Command.Parameters.Add("FIRMA", OdbcType.VarChar).Value = telleRioVariable.GLDLLVar.Firma
+            Command.Parameters.Add("VERFAHREN", OdbcType.VarChar).Value = iBSVariable.GLDLLVar.VERFAHREN
+            Command.Parameters.Add("BENUTZER", OdbcType.VarChar).Value = iBSVariable.GLDLLVar.Benutzer
+            Command.Parameters.Add("FIRMA", OdbcType.VarChar).Value = iBSVariable.GLDLLVar.Firma
             ' A failure reading the machine information stores "fehlt" and does not stop the
             ' sign-in.
             Try
@@ -194,20 +194,20 @@ Public Module VerwalteADANMELD
             End Try
             Command.Parameters.Add("BEG_DATUM", OdbcType.DateTime).Value = CDate(H_Datum_Zeit.Date)
             Command.Parameters.Add("BEG_ZEIT", OdbcType.DateTime).Value = CDate(H_Datum_Zeit)
-            If telleRioVariable.GLDLLVar.VERFAHREN = "BB" OrElse telleRioVariable.GLDLLVar.VERFAHREN = "FI" Then
+            If iBSVariable.GLDLLVar.VERFAHREN = "BB" OrElse iBSVariable.GLDLLVar.VERFAHREN = "FI" Then
                 Command.Parameters.Add("AKTIV_DATUM_ZEIT", OdbcType.DateTime).Value = CDate(H_Datum_Zeit)
             End If
             Command.ExecuteNonQuery()
             ' Set before the log write so that the VF-START entry carries this number in
             ' ANMELD_LFDNR.
-            telleRioVariable.GLDLLVar.ADANMELD_LFDNR = H_LFDNR
+            iBSVariable.GLDLLVar.ADANMELD_LFDNR = H_LFDNR
             Dim H_KTEXT As String = "Verfahrenstart"
             ' For example, a version "2.1" gives "Verfahrenstart [2.1]".
-            If telleRioVariable.GLDLLVar.VerfahrenVersion <> "" Then
-                H_KTEXT = H_KTEXT & " [" & telleRioVariable.GLDLLVar.VerfahrenVersion & "]"
+            If iBSVariable.GLDLLVar.VerfahrenVersion <> "" Then
+                H_KTEXT = H_KTEXT & " [" & iBSVariable.GLDLLVar.VerfahrenVersion & "]"
             End If
             VerwalteADLOGBUCH.SchreibeADLOGBUCH("", "VF-START", H_KTEXT, "")
-            telleRioAnmeldung = telleRioVariable.GLDLLVar.ADANMELD_LFDNR
+            telleRioAnmeldung = iBSVariable.GLDLLVar.ADANMELD_LFDNR
         Catch x As Exception
             Dim objTrace As New System.Diagnostics.StackTrace
             Dim objEX As New Fehlermeldung(objTrace, x, False, "")

@@ -26,7 +26,7 @@ Public Module VerwalteGLTABCHANGE
             ' Returns False when VERFAHREN is not "FI" or no target table is passed. The caller's
             ' table must already have the columns GUID, FIRMA, BENUTZER, PROGRAMM, TABELLE,
             ' DAT_AEND and DATEN. Nothing is written to the database here.
-            If telleRioVariable.GLDLLVar.VERFAHREN <> "FI" OrElse ue_dtGLTABCHANGE Is Nothing Then Return False
+            If iBSVariable.GLDLLVar.VERFAHREN <> "FI" OrElse ue_dtGLTABCHANGE Is Nothing Then Return False
             ' Detached and unchanged rows count as success but add no entry.
             If ue_DataRow.RowState = DataRowState.Detached OrElse
                 ue_DataRow.RowState = DataRowState.Unchanged Then
@@ -62,9 +62,9 @@ Public Module VerwalteGLTABCHANGE
                         ' Example: "A=1" & Chr(27) & "B=2" gives row ">A" with NEU "1" and row
                         ' ">B" with NEU "2". The ">" prefix keeps them apart from real column
                         ' names.
-                        NewValue = CType(GLModule.telleRioStr(newDtGLTABCHANGESTammRow("NEU")), String).Split(Chr(27))
+                        NewValue = CType(GLModule.iBSStr(newDtGLTABCHANGESTammRow("NEU")), String).Split(Chr(27))
                         Dim OldValue() As String
-                        OldValue = CType(GLModule.telleRioStr(newDtGLTABCHANGESTammRow("ALT")), String).Split(Chr(27))
+                        OldValue = CType(GLModule.iBSStr(newDtGLTABCHANGESTammRow("ALT")), String).Split(Chr(27))
 
                         For i As Integer = 0 To NewValue.Length - 1
                             ' Only the part after the first "=" is kept, so "K=a=b" stores "a". An
@@ -168,9 +168,9 @@ Public Module VerwalteGLTABCHANGE
                     ue_TABELLE = "GLPARAM" Then
                     If col.ColumnName.ToUpper = "DATEN" Then
                         Dim NewValue() As String
-                        NewValue = CType(GLModule.telleRioStr(newDtGLTABCHANGESTammRow("NEU")), String).Split(Chr(27))
+                        NewValue = CType(GLModule.iBSStr(newDtGLTABCHANGESTammRow("NEU")), String).Split(Chr(27))
                         Dim OldValue() As String
-                        OldValue = CType(GLModule.telleRioStr(newDtGLTABCHANGESTammRow("ALT")), String).Split(Chr(27))
+                        OldValue = CType(GLModule.iBSStr(newDtGLTABCHANGESTammRow("ALT")), String).Split(Chr(27))
 
                         For i As Integer = 0 To NewValue.Length - 1
                             Dim inhalt() As String = NewValue(i).Split("="c)
@@ -209,16 +209,16 @@ Public Module VerwalteGLTABCHANGE
                 myOdbc_CMD.Connection = ue_Transaction.Connection
                 myOdbc_CMD.Transaction = ue_Transaction
             Else
-                myOdbc_CNN = New Odbc.OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+                myOdbc_CNN = New Odbc.OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
                 myOdbc_CNN.Open()
                 myOdbc_CMD.Connection = myOdbc_CNN
             End If
             ' On MSS the table name stays unqualified; other database types prefix it with
             ' DBIBS_USER.
-            If telleRioVariable.GLDLLVar.DBIBS_DBTYP = "MSS" Then
+            If iBSVariable.GLDLLVar.DBIBS_DBTYP = "MSS" Then
                 myOdbc_CMD.CommandText = "INSERT INTO GLTABCHANGE (GUID, FIRMA, BENUTZER, PROGRAMM, TABELLE, DAT_AEND, DATEN) VALUES (?, ?, ?, ?, ?, ?, ?)"
             Else
-                myOdbc_CMD.CommandText = "INSERT INTO " & telleRioVariable.GLDLLVar.DBIBS_USER & ".GLTABCHANGE (GUID, FIRMA, BENUTZER, PROGRAMM, TABELLE, DAT_AEND, DATEN) VALUES (?, ?, ?, ?, ?, ?, ?)"
+                myOdbc_CMD.CommandText = "INSERT INTO " & iBSVariable.GLDLLVar.DBIBS_USER & ".GLTABCHANGE (GUID, FIRMA, BENUTZER, PROGRAMM, TABELLE, DAT_AEND, DATEN) VALUES (?, ?, ?, ?, ?, ?, ?)"
             End If
             myOdbc_CMD.CommandType = CommandType.Text
             ' ODBC binds "?" placeholders by position, not by name, so the order of the Add calls
@@ -300,7 +300,7 @@ Public Class Fehlermeldung
             ue_Fehlertext = SubName(Stack) & ex.ToString
         Else
             ' No dialog when AufrufAusDienst is set; the error then exists only in the log.
-            If Not telleRioVariable.GLDLLVar.AufrufAusDienst Then
+            If Not iBSVariable.GLDLLVar.AufrufAusDienst Then
                 MessageBox.Show(ex.ToString, "Achtung !", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         End If
@@ -315,7 +315,7 @@ Public Class Fehlermeldung
     Public Sub New(ByVal Stack As System.Diagnostics.StackTrace, ByVal ex As Exception, ByVal ue_Zusatztext As String)
         ' The extra text is placed before the exception text, both in the log and in the dialog.
         VerwalteADLOGBUCH.SchreibeADLOGBUCH("", "FEHLER", "Fehlermeldung", ue_Zusatztext & vbCrLf & ex.ToString)
-        If Not telleRioVariable.GLDLLVar.AufrufAusDienst Then
+        If Not iBSVariable.GLDLLVar.AufrufAusDienst Then
             MessageBox.Show(ue_Zusatztext & vbCrLf & ex.ToString, "Achtung !", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
     End Sub

@@ -22,7 +22,7 @@ Public Module VerwalteADLOGBUCH
 
         Try
             'Vergabe der laufenden Nummer ------------------------------------------------
-            Connection = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Connection = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Connection.Open()
             Command = New OdbcCommand
             Command.Connection = Connection
@@ -30,7 +30,7 @@ Public Module VerwalteADLOGBUCH
             Command.CommandType = CommandType.Text
             ' The number is MAX(LFDNR) plus one, read on the same connection just before the
             ' insert.
-            H_LFDNR = telleRioLng(Command.ExecuteScalar()) + 1
+            H_LFDNR = iBSLng(Command.ExecuteScalar()) + 1
             ' When the number is not positive, nothing is written, but the function still
             ' returns True.
             If H_LFDNR > 0 Then
@@ -53,13 +53,13 @@ Public Module VerwalteADLOGBUCH
                 Command.Parameters.Clear()
                 Command.Parameters.Add("LFDNR", OdbcType.Numeric).Value = H_LFDNR
                 ' FIRMA is bound as Int here, while ADANMELD binds it as VarChar.
-                Command.Parameters.Add("FIRMA", OdbcType.Int).Value = telleRioVariable.GLDLLVar.Firma
-                If telleRioStr(telleRioVariable.GLDLLVar.VERFAHREN) <> "" Then
-                    Command.Parameters.Add("VERFAHREN", OdbcType.VarChar).Value = telleRioVariable.GLDLLVar.VERFAHREN
+                Command.Parameters.Add("FIRMA", OdbcType.Int).Value = iBSVariable.GLDLLVar.Firma
+                If iBSStr(iBSVariable.GLDLLVar.VERFAHREN) <> "" Then
+                    Command.Parameters.Add("VERFAHREN", OdbcType.VarChar).Value = iBSVariable.GLDLLVar.VERFAHREN
                 Else
                     Command.Parameters.Add("VERFAHREN", OdbcType.VarChar).Value = DBNull.Value
                 End If
-                Command.Parameters.Add("BENUTZER", OdbcType.VarChar).Value = telleRioVariable.GLDLLVar.Benutzer
+                Command.Parameters.Add("BENUTZER", OdbcType.VarChar).Value = iBSVariable.GLDLLVar.Benutzer
                 ' The Trim is used only for the test, and the stored value keeps its spaces.
                 ' Empty or blank text is stored as NULL. A Nothing argument throws here, which
                 ' makes the function return False.
@@ -69,7 +69,7 @@ Public Module VerwalteADLOGBUCH
                     Command.Parameters.Add("PROGRAMM", OdbcType.VarChar).Value = DBNull.Value
                 End If
                 Command.Parameters.Add("DATUM_ZEIT", OdbcType.DateTime).Value = CDate(ZeitMarke)
-                Command.Parameters.Add("ANMELD_LFDNR", OdbcType.Numeric).Value = telleRioVariable.GLDLLVar.ADANMELD_LFDNR
+                Command.Parameters.Add("ANMELD_LFDNR", OdbcType.Numeric).Value = iBSVariable.GLDLLVar.ADANMELD_LFDNR
                 If ue_Spezial_Funktion.Trim <> "" Then
                     ' Cut to the first 35 characters. KTEXT is cut to 80, and LTEXT is passed
                     ' through without any cut.

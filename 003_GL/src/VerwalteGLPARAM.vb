@@ -28,7 +28,7 @@ Public Module VerwalteGLPARAM
 
         Try
 
-            Connection = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            Connection = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Command.Connection = Connection
             Command.CommandText = "SELECT * FROM GLPARAM WHERE FIRMA = 0 " &
                "   AND IDENT= ? " &

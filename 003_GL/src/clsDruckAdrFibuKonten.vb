@@ -4,7 +4,7 @@ Imports System.Data.Odbc
 Imports iBS.DLLZuweisung
 Imports iBSWindowsControls2
 Imports Infragistics.Win.Misc
-Imports IBSDRUCK32.iBSDRUCK
+Imports telleRioDruck
 ''' <summary>
 ''' Fills a two-table dataset from the visible rows of an address grid and hands it to List &amp;
 ''' Label for preview, PDF or the designer.
@@ -13,7 +13,7 @@ Friend Class clsDruckAdrFibuKonten
 
   Private cnnCLS As OdbcConnection = Nothing
 
-  Private iBSDruck As iBSDRUCK32.iBSDRUCK
+  Private iBSDruck As telleRioDruck
 
   Private LL_LSTName As String = "DruckAdrFibuKonten"
   Private PfadLLVorlage As String

@@ -55,7 +55,7 @@ Public Class clsParameterDRA00001
 
             Dim rowGLEinstell As DataRow
             ' Settings are stored per user under the entry "DRA00001".
-            rowGLEinstell = DBZugriff.GetGLEINSTELL_1ROW(0, "GLPGMEINST", "DRA00001", telleRioVariable.GLDLLVar.Benutzer)
+            rowGLEinstell = DBZugriff.GetGLEINSTELL_1ROW(0, "GLPGMEINST", "DRA00001", iBSVariable.GLDLLVar.Benutzer)
             ' With no stored record for this user, the defaults stay and reading still counts
             ' as success.
             If Not rowGLEinstell Is Nothing Then

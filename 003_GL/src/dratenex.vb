@@ -52,7 +52,7 @@ Public Module dratenex
         Try
             ue_FText = ""
 
-            Dim address As String = telleRioVariable.GLDLLVar.dratenex_Interface & "/account/login.json"
+            Dim address As String = iBSVariable.GLDLLVar.dratenex_Interface & "/account/login.json"
             ' ServicePointManager.SecurityProtocol is process-wide. After any login, every later
             ' HttpWebRequest in the process uses TLS 1.2 only, including the data calls in this
             ' module that never set it themselves.
@@ -66,8 +66,8 @@ Public Module dratenex
             request.ContentType = "application/json"
 
             Dim z_cls_dratenexInterface_login As New dratenexInterface_login
-            z_cls_dratenexInterface_login.username = telleRioVariable.GLDLLVar.dratenex_User
-            z_cls_dratenexInterface_login.password = telleRioVariable.GLDLLVar.dratenex_Password
+            z_cls_dratenexInterface_login.username = iBSVariable.GLDLLVar.dratenex_User
+            z_cls_dratenexInterface_login.password = iBSVariable.GLDLLVar.dratenex_Password
             Dim z_JSON_Decode As String = Newtonsoft.Json.JsonConvert.SerializeObject(z_cls_dratenexInterface_login, Newtonsoft.Json.Formatting.None)
             Dim byteArray As Byte() = Encoding.UTF8.GetBytes(z_JSON_Decode)
             Dim str As IO.Stream = request.GetRequestStream()
@@ -127,7 +127,7 @@ Public Module dratenex
         Try
             ue_FText = ""
 
-            Dim address As String = telleRioVariable.GLDLLVar.dratenex_kontrool & "/rest/login"
+            Dim address As String = iBSVariable.GLDLLVar.dratenex_kontrool & "/rest/login"
             System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
 
             ' Create the web request  
@@ -138,8 +138,8 @@ Public Module dratenex
             request.ContentType = "application/json"
 
             Dim z_cls_dratenexInterface_login As New dratenexInterface_login
-            z_cls_dratenexInterface_login.username = telleRioVariable.GLDLLVar.dratenex_User
-            z_cls_dratenexInterface_login.password = telleRioVariable.GLDLLVar.dratenex_Password
+            z_cls_dratenexInterface_login.username = iBSVariable.GLDLLVar.dratenex_User
+            z_cls_dratenexInterface_login.password = iBSVariable.GLDLLVar.dratenex_Password
             Dim z_JSON_Decode As String = Newtonsoft.Json.JsonConvert.SerializeObject(z_cls_dratenexInterface_login, Newtonsoft.Json.Formatting.None)
             Dim byteArray As Byte() = Encoding.UTF8.GetBytes(z_JSON_Decode)
             Dim str As IO.Stream = request.GetRequestStream()
@@ -209,7 +209,7 @@ Public Module dratenex
         Try
             ' A point in the incoming text is turned into a comma before conversion; for example,
             ' "12.5" becomes "12,5". Any failure gives 0.
-            Return GLModule.telleRioDbl(ue_dratenex.Replace(".", ","))
+            Return GLModule.iBSDbl(ue_dratenex.Replace(".", ","))
         Catch ex As Exception
             Return 0
         End Try
@@ -242,7 +242,7 @@ Public Module dratenex
                 Return Nothing
             End If
 
-            Dim address As String = telleRioVariable.GLDLLVar.dratenex_Interface & "/interfaces/projects/integrityCostcenters.json"
+            Dim address As String = iBSVariable.GLDLLVar.dratenex_Interface & "/interfaces/projects/integrityCostcenters.json"
             request = DirectCast(WebRequest.Create(address), HttpWebRequest)
             ' Calls to the dratenex_Interface service carry the token in X-Authorization. The
             ' kontrool calls below put it in Authorization.
@@ -269,7 +269,7 @@ Public Module dratenex
                 For i As Integer = 0 To objListe.result.Length - 1
                     ' The id arrives as a string and is converted with telleRioLng into the Long
                     ' column DRATENEX_ID.
-                    dt.Rows.Add(GLModule.telleRioLng(objListe.result(i).id), GLModule.telleRioStr(objListe.result(i).costcentre), GLModule.telleRioStr(objListe.result(i).structure))
+                    dt.Rows.Add(GLModule.iBSLng(objListe.result(i).id), GLModule.iBSStr(objListe.result(i).costcentre), GLModule.iBSStr(objListe.result(i).structure))
                 Next
             End If
             Return dt
@@ -313,11 +313,11 @@ Public Module dratenex
 
             ' With no dratenex_Interface configured, there is nothing to send, and the function
             ' reports success.
-            If telleRioVariable.GLDLLVar.dratenex_Interface = "" Then
+            If iBSVariable.GLDLLVar.dratenex_Interface = "" Then
                 Return True
             End If
 
-            cnn = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgGEIBS)
+            cnn = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgGEIBS)
             cmd = New OdbcCommand
             cmd.Connection = cnn
             cmd.CommandText = "SELECT * FROM GEBST WHERE FIRMA = ?   AND DEB = ?   AND BST = ?"
@@ -335,14 +335,14 @@ Public Module dratenex
 
             ' No row, more than one row, or DRATENEX_NEIN = "J" all count as nothing to send. The
             ' function then returns True without logging in.
-            If dt.Rows.Count <> 1 OrElse GLModule.telleRioStr(dt.Rows(0)("DRATENEX_NEIN")) = "J" Then
+            If dt.Rows.Count <> 1 OrElse GLModule.iBSStr(dt.Rows(0)("DRATENEX_NEIN")) = "J" Then
                 Return True
             End If
 
             Dim rowKST As DataRow = DBZugriff.GetBBKSTK_1ROW(ue_FIRMA, ue_BST)
             ' If the cost centre row of the same number is blocked (KZ_BUCSP), the site is skipped
             ' as well, and this also counts as success.
-            If rowKST IsNot Nothing AndAlso GLModule.telleRioBool(rowKST("KZ_BUCSP")) Then
+            If rowKST IsNot Nothing AndAlso GLModule.iBSBool(rowKST("KZ_BUCSP")) Then
                 Return True
             End If
 
@@ -360,14 +360,14 @@ Public Module dratenex
                 Return False
             End If
 
-            If GLModule.telleRioStr(dt.Rows(0)("DRATENEX_OK")) = "" Then
+            If GLModule.iBSStr(dt.Rows(0)("DRATENEX_OK")) = "" Then
                 neu = True
             Else
                 neu = False
             End If
 
             method = "POST"
-            address = telleRioVariable.GLDLLVar.dratenex_Interface & "/interfaces/projects/upsert.json"
+            address = iBSVariable.GLDLLVar.dratenex_Interface & "/interfaces/projects/upsert.json"
             request = DirectCast(WebRequest.Create(address), HttpWebRequest)
             request.Headers.Add("X-Authorization", "Bearer " & token)
             request.Method = method
@@ -375,21 +375,21 @@ Public Module dratenex
             request.Accept = "application/json"
 
             Dim objKostenstelle As New dratenexInterface_Kostenstelle
-            objKostenstelle.costcentre = GLModule.telleRioStr(dt.Rows(0)("BST"))
-            objKostenstelle.structure = GLModule.telleRioStr(dt.Rows(0)("TEXT1")).TrimEnd()
-            If telleRioVariable.GLDLLVar.KundenKuerzel = "DRALENOR_HAMM" Then
+            objKostenstelle.costcentre = GLModule.iBSStr(dt.Rows(0)("BST"))
+            objKostenstelle.structure = GLModule.iBSStr(dt.Rows(0)("TEXT1")).TrimEnd()
+            If iBSVariable.GLDLLVar.KundenKuerzel = "DRALENOR_HAMM" Then
                 ' The text is read from GETEXTE group "XM" with SKRIT as the number. A missing
                 ' entry or a read error gives "", and "" differs from Nothing, so bauleiter is
                 ' then sent as an empty string.
-                bauleiter = dratenexInterfaceBaustelleUpdate_LeseGETEXTE(ue_FIRMA, "XM", GLModule.telleRioStr(dt.Rows(0)("SKRIT")), z_FText)
+                bauleiter = dratenexInterfaceBaustelleUpdate_LeseGETEXTE(ue_FIRMA, "XM", GLModule.iBSStr(dt.Rows(0)("SKRIT")), z_FText)
                 objKostenstelle.bauleiter = bauleiter
             End If
-            If telleRioVariable.GLDLLVar.KundenKuerzel = "DRALENOR_HAMM" Then
+            If iBSVariable.GLDLLVar.KundenKuerzel = "DRALENOR_HAMM" Then
                 ' "#IGNORE#" equals the declared default of finished, so for this customer key the
                 ' field is left out of the request rather than sent as a date or as "".
                 objKostenstelle.finished = "#IGNORE#"
-            ElseIf GLModule.telleRioStr(dt.Rows(0)("BAUENDE")) <> "" Then
-                objKostenstelle.finished = GLModule.telleRioDate(dt.Rows(0)("BAUENDE")).ToString("yyyy-MM-dd")
+            ElseIf GLModule.iBSStr(dt.Rows(0)("BAUENDE")) <> "" Then
+                objKostenstelle.finished = GLModule.iBSDate(dt.Rows(0)("BAUENDE")).ToString("yyyy-MM-dd")
             Else
                 ' An empty string differs from the "#IGNORE#" default and is serialized as
                 ' "finished":"", unlike the customer branch above, where the field is omitted.
@@ -397,9 +397,9 @@ Public Module dratenex
             End If
             ' The postal code is stored as an Integer. A code with a leading zero loses it
             ' ("01234" becomes 1234), and 0 equals the declared default, so it is not sent.
-            objKostenstelle.city_postalcode = GLModule.telleRioInt(dt.Rows(0)("PLZ"))
-            objKostenstelle.city_name = GLModule.telleRioStr(dt.Rows(0)("ORT")).TrimEnd()
-            objKostenstelle.street = GLModule.telleRioStr(dt.Rows(0)("STRASSE")).TrimEnd()
+            objKostenstelle.city_postalcode = GLModule.iBSInt(dt.Rows(0)("PLZ"))
+            objKostenstelle.city_name = GLModule.iBSStr(dt.Rows(0)("ORT")).TrimEnd()
+            objKostenstelle.street = GLModule.iBSStr(dt.Rows(0)("STRASSE")).TrimEnd()
             ' Both values equal their declared default, so housenumber and address_additional are
             ' never part of this request. lat and lng stay 0.0 and are omitted for the same
             ' reason, and so is polier, which stays Nothing.
@@ -433,17 +433,17 @@ Public Module dratenex
             If objResult.status = "OK" Then
                 dt.Rows(0)("DRATENEX_ID") = objResult.result.id
                 dt.Rows(0)("DRATENEX_OK") = "J"
-                dt.Rows(0)("DRATENEX_OK_USER") = telleRioVariable.GLDLLVar.Benutzer
+                dt.Rows(0)("DRATENEX_OK_USER") = iBSVariable.GLDLLVar.Benutzer
                 dt.Rows(0)("DRATENEX_OK_DAT") = GLModule.ZeitMarke()
                 ' This runs while the row still holds its pending changes. da.Update on the next
                 ' line accepts them, after which the row is Unchanged and its original values are
                 ' gone.
-                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(ue_FIRMA, telleRioVariable.GLDLLVar.Benutzer, "dratenexUpdateBaustelle", "GEBST", dt, Nothing)
+                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(ue_FIRMA, iBSVariable.GLDLLVar.Benutzer, "dratenexUpdateBaustelle", "GEBST", dt, Nothing)
                 da.Update(dt)
 
-                If telleRioVariable.GLDLLVar.KundenKuerzel = "???" Then
+                If iBSVariable.GLDLLVar.KundenKuerzel = "???" Then
                     method = "POST"
-                    address = telleRioVariable.GLDLLVar.dratenex_Interface & "/interfaces/projects/setLabel/" & GLModule.telleRioStr(dt.Rows(0)("BST")) & ".json"
+                    address = iBSVariable.GLDLLVar.dratenex_Interface & "/interfaces/projects/setLabel/" & GLModule.iBSStr(dt.Rows(0)("BST")) & ".json"
                     request = DirectCast(WebRequest.Create(address), HttpWebRequest)
                     request.Headers.Add("X-Authorization", "Bearer " & token)
                     request.Method = method
@@ -519,13 +519,13 @@ Public Module dratenex
         Try
             ue_FText = ""
 
-            If telleRioVariable.GLDLLVar.dratenex_Interface = "" Then
+            If iBSVariable.GLDLLVar.dratenex_Interface = "" Then
                 Return True
             End If
 
             ' BBKSTK is read through cnnStrgDBIBS, while GEBST, GETEXTE and the staging tables use
             ' cnnStrgGEIBS.
-            cnn = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            cnn = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             cmd = New OdbcCommand
             cmd.Connection = cnn
             cmd.CommandText = "SELECT * FROM BBKSTK WHERE FIRMA = ?   AND KST = ?"
@@ -542,7 +542,7 @@ Public Module dratenex
             End If
 
             ' Cost centres flagged KZ_BUCSP or KZ_VERDI are not sent, and True is returned.
-            If GLModule.telleRioBool(dt.Rows(0)("KZ_BUCSP")) OrElse GLModule.telleRioBool(dt.Rows(0)("KZ_VERDI")) Then
+            If GLModule.iBSBool(dt.Rows(0)("KZ_BUCSP")) OrElse GLModule.iBSBool(dt.Rows(0)("KZ_VERDI")) Then
                 Return True
             End If
 
@@ -557,14 +557,14 @@ Public Module dratenex
                 Return False
             End If
 
-            If GLModule.telleRioStr(dt.Rows(0)("DRATENEX_OK")) = "" Then
+            If GLModule.iBSStr(dt.Rows(0)("DRATENEX_OK")) = "" Then
                 neu = True
             Else
                 neu = False
             End If
 
             method = "POST"
-            address = telleRioVariable.GLDLLVar.dratenex_Interface & "/interfaces/projects/upsert.json"
+            address = iBSVariable.GLDLLVar.dratenex_Interface & "/interfaces/projects/upsert.json"
             request = DirectCast(WebRequest.Create(address), HttpWebRequest)
             request.Headers.Add("X-Authorization", "Bearer " & token)
             request.Method = method
@@ -572,14 +572,14 @@ Public Module dratenex
             request.Accept = "application/json"
 
             Dim objKostenstelle As New dratenexInterface_Kostenstelle
-            objKostenstelle.costcentre = GLModule.telleRioStr(dt.Rows(0)("KST"))
+            objKostenstelle.costcentre = GLModule.iBSStr(dt.Rows(0)("KST"))
             ' Only costcentre, structure and finished are set here. city_name, street, housenumber
             ' and address_additional stay Nothing, which differs from their "#IGNORE#" default, so
             ' they go out as null. city_postalcode stays 0 and is omitted. polier and bauleiter
             ' stay Nothing, which is their type default, so they are omitted too.
-            objKostenstelle.structure = GLModule.telleRioStr(dt.Rows(0)("TEXT3")).TrimEnd()
-            If GLModule.telleRioStr(dt.Rows(0)("BAUENDE")) <> "" Then
-                objKostenstelle.finished = GLModule.telleRioDate(dt.Rows(0)("BAUENDE")).ToString("yyyy-MM-dd")
+            objKostenstelle.structure = GLModule.iBSStr(dt.Rows(0)("TEXT3")).TrimEnd()
+            If GLModule.iBSStr(dt.Rows(0)("BAUENDE")) <> "" Then
+                objKostenstelle.finished = GLModule.iBSDate(dt.Rows(0)("BAUENDE")).ToString("yyyy-MM-dd")
             Else
                 objKostenstelle.finished = ""
             End If
@@ -606,16 +606,16 @@ Public Module dratenex
             If objResult.status = "OK" Then
                 dt.Rows(0)("DRATENEX_ID") = objResult.result.id
                 dt.Rows(0)("DRATENEX_OK") = "J"
-                dt.Rows(0)("DRATENEX_OK_USER") = telleRioVariable.GLDLLVar.Benutzer
+                dt.Rows(0)("DRATENEX_OK_USER") = iBSVariable.GLDLLVar.Benutzer
                 dt.Rows(0)("DRATENEX_OK_DAT") = GLModule.ZeitMarke()
-                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(ue_FIRMA, telleRioVariable.GLDLLVar.Benutzer, "dratenexUpdateBaustelleBEBU", "BBKSTK", dt, Nothing)
+                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(ue_FIRMA, iBSVariable.GLDLLVar.Benutzer, "dratenexUpdateBaustelleBEBU", "BBKSTK", dt, Nothing)
                 da.Update(dt)
 
                 ' By this point the BBKSTK row has already been saved. An exception from the label
                 ' call below makes the function return False, even though DRATENEX_OK is already "J".
-                If telleRioVariable.GLDLLVar.KundenKuerzel = "RENDAVIO" Then
+                If iBSVariable.GLDLLVar.KundenKuerzel = "RENDAVIO" Then
                     method = "POST"
-                    address = telleRioVariable.GLDLLVar.dratenex_Interface & "/interfaces/projects/setLabel/" & GLModule.telleRioStr(dt.Rows(0)("KST")) & ".json"
+                    address = iBSVariable.GLDLLVar.dratenex_Interface & "/interfaces/projects/setLabel/" & GLModule.iBSStr(dt.Rows(0)("KST")) & ".json"
                     request = DirectCast(WebRequest.Create(address), HttpWebRequest)
                     request.Headers.Add("X-Authorization", "Bearer " & token)
                     request.Method = method
@@ -677,7 +677,7 @@ Public Module dratenex
         Try
             ue_FText = ""
 
-            cnn = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgGEIBS)
+            cnn = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgGEIBS)
             cnn.Open()
             cmd = New OdbcCommand
             cmd.Connection = cnn
@@ -688,7 +688,7 @@ Public Module dratenex
             cmd.Parameters.Add("NR", OdbcType.Char).Value = ue_NR
             ' ExecuteScalar yields Nothing when no row matches, and telleRioStr turns that into the
             ' returned string.
-            Return GLModule.telleRioStr(cmd.ExecuteScalar())
+            Return GLModule.iBSStr(cmd.ExecuteScalar())
 
         Catch ex As Exception
             ue_FText = ex.Message
@@ -733,7 +733,7 @@ Public Module dratenex
 
             ' Unlike the dratenex_Interface functions, an unconfigured dratenex_kontrool makes every
             ' kontrool function return False.
-            If telleRioVariable.GLDLLVar.dratenex_kontrool = "" Then
+            If iBSVariable.GLDLLVar.dratenex_kontrool = "" Then
                 Return False
             End If
 
@@ -753,7 +753,7 @@ Public Module dratenex
             ' ue_Startpunkt is the id of the last movement read. Each call fetches the next single
             ' movement after it, sets ue_Startpunkt to that movement's id, and sets it to "" when
             ' nothing comes back, so the caller loops until it is empty.
-            address = telleRioVariable.GLDLLVar.dratenex_kontrool & "/rest/aktivitaeten/" & ue_Startpunkt
+            address = iBSVariable.GLDLLVar.dratenex_kontrool & "/rest/aktivitaeten/" & ue_Startpunkt
             ' The full URL is passed back so the caller can log which request failed.
             ue_Url = address
             request = DirectCast(WebRequest.Create(address), HttpWebRequest)
@@ -780,7 +780,7 @@ Public Module dratenex
                 ' movement.
                 ue_Startpunkt = objBewegung.id
 
-                cnn = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgGEIBS)
+                cnn = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgGEIBS)
                 cmd = New OdbcCommand
                 cmd.Connection = cnn
                 cmd.CommandText = "SELECT * FROM GETABYABEWEGUNG WHERE DRATENEX_ID = ?"
@@ -800,25 +800,25 @@ Public Module dratenex
 
                 Dim row As DataRow = dtBewegung.NewRow
                 row("FIRMA") = ue_FIRMA
-                row("DRATENEX_ID") = GLModule.telleRioStr(objBewegung.id)
-                row("DRATENEX_SOURCE") = GLModule.telleRioLng(objBewegung.source)
-                row("DRATENEX_TARGET") = GLModule.telleRioLng(objBewegung.target)
-                row("DRATENEX_DATE") = GLModule.telleRioStr(objBewegung.date)
-                row("DRATENEX_ARTICLEID") = GLModule.telleRioStr(objBewegung.articleId)
-                row("DRATENEX_EXTERNALID") = GLModule.telleRioLng(objBewegung.externalId)
-                row("DRATENEX_INVENTORYNUMBER") = GLModule.telleRioStr(objBewegung.inventorynumber)
+                row("DRATENEX_ID") = GLModule.iBSStr(objBewegung.id)
+                row("DRATENEX_SOURCE") = GLModule.iBSLng(objBewegung.source)
+                row("DRATENEX_TARGET") = GLModule.iBSLng(objBewegung.target)
+                row("DRATENEX_DATE") = GLModule.iBSStr(objBewegung.date)
+                row("DRATENEX_ARTICLEID") = GLModule.iBSStr(objBewegung.articleId)
+                row("DRATENEX_EXTERNALID") = GLModule.iBSLng(objBewegung.externalId)
+                row("DRATENEX_INVENTORYNUMBER") = GLModule.iBSStr(objBewegung.inventorynumber)
                 ' Only inventory numbers whose telleRioLng value lies in 1 to 9999999998 pass. Any
                 ' other value, including 0 and 9999999999, still gets its row, but with
                 ' VERARBEITET = "!".
-                If GLModule.telleRioLng(row("DRATENEX_INVENTORYNUMBER")) <= 0 OrElse GLModule.telleRioLng(row("DRATENEX_INVENTORYNUMBER")) >= 9999999999L Then
+                If GLModule.iBSLng(row("DRATENEX_INVENTORYNUMBER")) <= 0 OrElse GLModule.iBSLng(row("DRATENEX_INVENTORYNUMBER")) >= 9999999999L Then
                     row("VERARBEITET") = "!"
                 End If
-                row("DRATENEX_QUANTITY") = GLModule.telleRioDbl(objBewegung.quantity)
-                row("DRATENEX_UNOCCUPATION") = GLModule.telleRioStr(objBewegung.unoccupation)
+                row("DRATENEX_QUANTITY") = GLModule.iBSDbl(objBewegung.quantity)
+                row("DRATENEX_UNOCCUPATION") = GLModule.iBSStr(objBewegung.unoccupation)
                 ' additional is dereferenced without a check. A movement without an additional
                 ' object ends in the Catch, after the cursor has already moved on.
-                row("DRATENEX_BELEGART") = GLModule.telleRioInt(objBewegung.additional.belegart)
-                row("DRATENEX_EINSATZART") = GLModule.telleRioInt(objBewegung.additional.einsatzart)
+                row("DRATENEX_BELEGART") = GLModule.iBSInt(objBewegung.additional.belegart)
+                row("DRATENEX_EINSATZART") = GLModule.iBSInt(objBewegung.additional.einsatzart)
                 ' A response of up to 4000 characters is stored as is. A longer one becomes
                 ' ">4000: " (7 characters) plus its first 3990 characters, which is 3997
                 ' characters in all.
@@ -831,9 +831,9 @@ Public Module dratenex
                 ' DAT_AEND for a new row.
                 Dim zeit As DateTime = GLModule.ZeitMarke()
                 row("DAT_ANL") = zeit
-                row("USER_ANL") = telleRioVariable.GLDLLVar.Benutzer
+                row("USER_ANL") = iBSVariable.GLDLLVar.Benutzer
                 row("DAT_AEND") = zeit
-                row("USER_AEND") = telleRioVariable.GLDLLVar.Benutzer
+                row("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
                 dtBewegung.Rows.Add(row)
                 daBewegung.Update(dtBewegung)
             Else
@@ -887,7 +887,7 @@ Public Module dratenex
         Try
             ue_FText = ""
 
-            If telleRioVariable.GLDLLVar.dratenex_kontrool = "" Then
+            If iBSVariable.GLDLLVar.dratenex_kontrool = "" Then
                 Return False
             End If
 
@@ -906,7 +906,7 @@ Public Module dratenex
 
             ' The GraphQL requests go to the dratenex_kontrool base address itself, with no path
             ' appended.
-            address = telleRioVariable.GLDLLVar.dratenex_kontrool
+            address = iBSVariable.GLDLLVar.dratenex_kontrool
             ue_Url = address
             request = DirectCast(WebRequest.Create(address), HttpWebRequest)
             request.Headers.Add("Authorization", "Bearer " & token)
@@ -947,7 +947,7 @@ Public Module dratenex
             If objQuery IsNot Nothing AndAlso objQuery.data IsNot Nothing AndAlso objQuery.data.postingRecords IsNot Nothing AndAlso objQuery.data.postingRecords.Length > 0 Then
                 ue_Startpunkt = objQuery.data.postingRecords(0).id
 
-                cnn = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgGEIBS)
+                cnn = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgGEIBS)
                 cmd = New OdbcCommand
                 cmd.Connection = cnn
                 cmd.CommandText = "SELECT * FROM GETABYABEWMG WHERE DRATENEX_ID = ?"
@@ -967,30 +967,30 @@ Public Module dratenex
 
                 Dim row As DataRow = dtBewegung.NewRow
                 row("FIRMA") = ue_FIRMA
-                row("DRATENEX_ID") = GLModule.telleRioStr(objQuery.data.postingRecords(0).id)
+                row("DRATENEX_ID") = GLModule.iBSStr(objQuery.data.postingRecords(0).id)
                 ' state is dereferenced without a check, and so is articleEntity at 862. A record
                 ' lacking either ends in the Catch after the cursor has advanced.
-                row("DRATENEX_STATE") = GLModule.telleRioStr(objQuery.data.postingRecords(0).state.identifier)
+                row("DRATENEX_STATE") = GLModule.iBSStr(objQuery.data.postingRecords(0).state.identifier)
                 ' The source cost centre comes from the originating record's topology and, failing
                 ' that, from the following record's topology. If neither has a topology,
                 ' DRATENEX_SOURCE is left null.
                 If objQuery.data.postingRecords(0).originatingPostingRecord IsNot Nothing AndAlso objQuery.data.postingRecords(0).originatingPostingRecord.topology IsNot Nothing Then
-                    row("DRATENEX_SOURCE") = GLModule.telleRioLng(objQuery.data.postingRecords(0).originatingPostingRecord.topology.costcenter)
+                    row("DRATENEX_SOURCE") = GLModule.iBSLng(objQuery.data.postingRecords(0).originatingPostingRecord.topology.costcenter)
                 ElseIf objQuery.data.postingRecords(0).followingPostingRecord IsNot Nothing AndAlso objQuery.data.postingRecords(0).followingPostingRecord.topology IsNot Nothing Then
-                    row("DRATENEX_SOURCE") = GLModule.telleRioLng(objQuery.data.postingRecords(0).followingPostingRecord.topology.costcenter)
+                    row("DRATENEX_SOURCE") = GLModule.iBSLng(objQuery.data.postingRecords(0).followingPostingRecord.topology.costcenter)
                 End If
                 If objQuery.data.postingRecords(0).topology IsNot Nothing Then
-                    row("DRATENEX_TARGET") = GLModule.telleRioLng(objQuery.data.postingRecords(0).topology.costcenter)
+                    row("DRATENEX_TARGET") = GLModule.iBSLng(objQuery.data.postingRecords(0).topology.costcenter)
                 End If
-                row("DRATENEX_DATE") = GLModule.telleRioStr(objQuery.data.postingRecords(0).createdAt)
+                row("DRATENEX_DATE") = GLModule.iBSStr(objQuery.data.postingRecords(0).createdAt)
                 ' The article number is stored only when its telleRioLng value lies in 1 to
                 ' 9999999999. Otherwise the column stays null; for example, "0" or an 11-digit
                 ' number is not stored.
-                If GLModule.telleRioLng(objQuery.data.postingRecords(0).articleEntity.articlenumber) >= 1 AndAlso GLModule.telleRioLng(objQuery.data.postingRecords(0).articleEntity.articlenumber) <= 9999999999L Then
-                    row("DRATENEX_ARTICLENUMBER") = GLModule.telleRioLng(objQuery.data.postingRecords(0).articleEntity.articlenumber)
+                If GLModule.iBSLng(objQuery.data.postingRecords(0).articleEntity.articlenumber) >= 1 AndAlso GLModule.iBSLng(objQuery.data.postingRecords(0).articleEntity.articlenumber) <= 9999999999L Then
+                    row("DRATENEX_ARTICLENUMBER") = GLModule.iBSLng(objQuery.data.postingRecords(0).articleEntity.articlenumber)
                 End If
-                row("DRATENEX_ARTICLEID") = GLModule.telleRioStr(objQuery.data.postingRecords(0).articleEntityId)
-                row("DRATENEX_QUANTITY") = GLModule.telleRioDbl(objQuery.data.postingRecords(0).quantity)
+                row("DRATENEX_ARTICLEID") = GLModule.iBSStr(objQuery.data.postingRecords(0).articleEntityId)
+                row("DRATENEX_QUANTITY") = GLModule.iBSDbl(objQuery.data.postingRecords(0).quantity)
                 ' Heap-logic movements carry no unoccupation value of their own, so the literal
                 ' string "false" is stored.
                 row("DRATENEX_UNOCCUPATION") = "false"
@@ -1001,9 +1001,9 @@ Public Module dratenex
                 End If
                 Dim zeit As DateTime = GLModule.ZeitMarke()
                 row("DAT_ANL") = zeit
-                row("USER_ANL") = telleRioVariable.GLDLLVar.Benutzer
+                row("USER_ANL") = iBSVariable.GLDLLVar.Benutzer
                 row("DAT_AEND") = zeit
-                row("USER_AEND") = telleRioVariable.GLDLLVar.Benutzer
+                row("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
                 dtBewegung.Rows.Add(row)
                 daBewegung.Update(dtBewegung)
             Else
@@ -1074,7 +1074,7 @@ Public Module dratenex
                 Return Nothing
             End If
 
-            address = telleRioVariable.GLDLLVar.dratenex_kontrool & "/rest/geraete"
+            address = iBSVariable.GLDLLVar.dratenex_kontrool & "/rest/geraete"
             request = DirectCast(WebRequest.Create(address), HttpWebRequest)
             request.Headers.Add("Authorization", "Bearer " & token)
             request.Method = "GET"
@@ -1096,7 +1096,7 @@ Public Module dratenex
             dt.Columns.Add("DRATENEX_INVENTORYNUMBER", GetType(String))
             dt.Columns.Add("DRATENEX_EXTERNALID", GetType(String))
             For i As Integer = 0 To objListe.Length - 1
-                dt.Rows.Add(GLModule.telleRioStr(objListe(i).id), GLModule.telleRioStr(objListe(i).inventorynumber), GLModule.telleRioStr(objListe(i).externalId))
+                dt.Rows.Add(GLModule.iBSStr(objListe(i).id), GLModule.iBSStr(objListe(i).inventorynumber), GLModule.iBSStr(objListe(i).externalId))
             Next
             Return dt
 
@@ -1139,7 +1139,7 @@ Public Module dratenex
         Try
             ue_FText = ""
 
-            If telleRioVariable.GLDLLVar.dratenex_kontrool = "" Then
+            If iBSVariable.GLDLLVar.dratenex_kontrool = "" Then
                 Return False
             End If
 
@@ -1156,7 +1156,7 @@ Public Module dratenex
                 Return False
             End If
 
-            address = telleRioVariable.GLDLLVar.dratenex_kontrool & "/rest/geraet/" & ue_Startpunkt
+            address = iBSVariable.GLDLLVar.dratenex_kontrool & "/rest/geraet/" & ue_Startpunkt
             ' The cursor here is the pair (updatedAt, id). For example,
             ' ".../rest/geraet/<updatedAt>/<id>" asks for the device after that pair; on the first
             ' call both are empty.
@@ -1182,20 +1182,20 @@ Public Module dratenex
                 ' Both cursor parts are replaced by the device just read. A null response resets
                 ' both to "".
                 ue_Startpunkt = objArticle.updatedAt
-                ue_dratenexId = GLModule.telleRioStr(objArticle.id)
-                ue_inventorynumber = GLModule.telleRioStr(objArticle.inventorynumber)
+                ue_dratenexId = GLModule.iBSStr(objArticle.id)
+                ue_inventorynumber = GLModule.iBSStr(objArticle.inventorynumber)
                 ' articleEntity is dereferenced without a check. A device without one ends in the
                 ' Catch, with the cursor values above already set.
-                ue_articlenumber = GLModule.telleRioStr(objArticle.articleEntity.articlenumber)
+                ue_articlenumber = GLModule.iBSStr(objArticle.articleEntity.articlenumber)
 
                 ' Devices with heapLogic "true" are not staged here; they arrive through
                 ' tabyakontroolLeseMengengeraete with SCHNITTSTELLE "M". The cursor values above
                 ' have already been returned, so the caller still moves past such a device.
-                If GLModule.telleRioStr(objArticle.articleEntity.heapLogic).ToLower = "true" Then
+                If GLModule.iBSStr(objArticle.articleEntity.heapLogic).ToLower = "true" Then
                     Return True
                 End If
 
-                cnn = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgGEIBS)
+                cnn = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgGEIBS)
                 cmd = New OdbcCommand
                 cmd.Connection = cnn
                 ' The duplicate check uses both updatedAt and id, so every new updatedAt of the
@@ -1217,21 +1217,21 @@ Public Module dratenex
 
                 Dim row As DataRow = dtGerDratenex.NewRow
                 row("FIRMA") = ue_FIRMA
-                row("DRATENEX_UPDATEDAT") = GLModule.telleRioStr(objArticle.updatedAt)
-                row("DRATENEX_ID") = GLModule.telleRioStr(objArticle.id)
-                row("DRATENEX_NAME") = GLModule.telleRioStr(objArticle.name)
-                row("DRATENEX_INVENTORYNUMBER") = GLModule.telleRioStr(objArticle.inventorynumber)
-                row("DRATENEX_SERIALNUMBER") = GLModule.telleRioStr(objArticle.serialnumber)
-                row("DRATENEX_AENTITY_NAME") = GLModule.telleRioStr(objArticle.articleEntity.name)
-                If GLModule.telleRioStr(objArticle.articleEntity.heapLogic).ToLower = "true" Then row("DRATENEX_AENTITY_HEAPLOGIC") = "J"
-                row("DRATENEX_AENTITY_ARTICLENUMBER") = GLModule.telleRioStr(objArticle.articleEntity.articlenumber)
-                row("DRATENEX_QUANTITY") = GLModule.telleRioInt(objArticle.quantity)
-                row("DRATENEX_ENDOFLIFE") = GLModule.telleRioStr(objArticle.endOfLife)
-                row("DRATENEX_GROUP") = GLModule.telleRioStr(objArticle.group)
-                row("DRATENEX_SUBGROUP") = GLModule.telleRioStr(objArticle.subgroup)
-                row("DRATENEX_PRICEPERDAY") = GLModule.telleRioDbl(objArticle.pricePerDay)
-                row("DRATENEX_EXTERNALID") = GLModule.telleRioLng(objArticle.externalId)
-                row("DRATENEX_COSTCENTER") = GLModule.telleRioLng(objArticle.costcenter)
+                row("DRATENEX_UPDATEDAT") = GLModule.iBSStr(objArticle.updatedAt)
+                row("DRATENEX_ID") = GLModule.iBSStr(objArticle.id)
+                row("DRATENEX_NAME") = GLModule.iBSStr(objArticle.name)
+                row("DRATENEX_INVENTORYNUMBER") = GLModule.iBSStr(objArticle.inventorynumber)
+                row("DRATENEX_SERIALNUMBER") = GLModule.iBSStr(objArticle.serialnumber)
+                row("DRATENEX_AENTITY_NAME") = GLModule.iBSStr(objArticle.articleEntity.name)
+                If GLModule.iBSStr(objArticle.articleEntity.heapLogic).ToLower = "true" Then row("DRATENEX_AENTITY_HEAPLOGIC") = "J"
+                row("DRATENEX_AENTITY_ARTICLENUMBER") = GLModule.iBSStr(objArticle.articleEntity.articlenumber)
+                row("DRATENEX_QUANTITY") = GLModule.iBSInt(objArticle.quantity)
+                row("DRATENEX_ENDOFLIFE") = GLModule.iBSStr(objArticle.endOfLife)
+                row("DRATENEX_GROUP") = GLModule.iBSStr(objArticle.group)
+                row("DRATENEX_SUBGROUP") = GLModule.iBSStr(objArticle.subgroup)
+                row("DRATENEX_PRICEPERDAY") = GLModule.iBSDbl(objArticle.pricePerDay)
+                row("DRATENEX_EXTERNALID") = GLModule.iBSLng(objArticle.externalId)
+                row("DRATENEX_COSTCENTER") = GLModule.iBSLng(objArticle.costcenter)
                 ' Unlike the movement tables, the full response is stored here without the
                 ' 4000-character cut.
                 row("DRATENEX_JSON") = responseData
@@ -1240,9 +1240,9 @@ Public Module dratenex
                 row("SCHNITTSTELLE") = "E"
                 Dim zeit As DateTime = GLModule.ZeitMarke()
                 row("DAT_ANL") = zeit
-                row("USER_ANL") = telleRioVariable.GLDLLVar.Benutzer
+                row("USER_ANL") = iBSVariable.GLDLLVar.Benutzer
                 row("DAT_AEND") = zeit
-                row("USER_AEND") = telleRioVariable.GLDLLVar.Benutzer
+                row("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
                 dtGerDratenex.Rows.Add(row)
                 daGerDratenex.Update(dtGerDratenex)
             Else
@@ -1305,7 +1305,7 @@ Public Module dratenex
             ' FehlerNr still 0.
             ue_Fehler.Init()
 
-            If telleRioVariable.GLDLLVar.dratenex_kontrool = "" Then
+            If iBSVariable.GLDLLVar.dratenex_kontrool = "" Then
                 Return False
             End If
 
@@ -1319,7 +1319,7 @@ Public Module dratenex
                 Return False
             End If
 
-            address = telleRioVariable.GLDLLVar.dratenex_kontrool & "/rest/geraetdirekt/" & ue_dratenexId
+            address = iBSVariable.GLDLLVar.dratenex_kontrool & "/rest/geraetdirekt/" & ue_dratenexId
             ue_Url = address
             request = DirectCast(WebRequest.Create(address), HttpWebRequest)
             request.Headers.Add("Authorization", "Bearer " & token)
@@ -1339,9 +1339,9 @@ Public Module dratenex
             responseData = reader.ReadToEnd()
             Dim objArticle As tabyakontrool_Article = Newtonsoft.Json.JsonConvert.DeserializeObject(Of tabyakontrool_Article)(responseData)
             If objArticle IsNot Nothing Then
-                ue_dratenexId = GLModule.telleRioStr(objArticle.id)
-                ue_inventorynumber = GLModule.telleRioStr(objArticle.inventorynumber)
-                ue_articlenumber = GLModule.telleRioStr(objArticle.articleEntity.articlenumber)
+                ue_dratenexId = GLModule.iBSStr(objArticle.id)
+                ue_inventorynumber = GLModule.iBSStr(objArticle.inventorynumber)
+                ue_articlenumber = GLModule.iBSStr(objArticle.articleEntity.articlenumber)
             Else
                 ue_dratenexId = ""
             End If
@@ -1399,7 +1399,7 @@ Public Module dratenex
         Try
             ue_FText = ""
 
-            If telleRioVariable.GLDLLVar.dratenex_kontrool = "" Then
+            If iBSVariable.GLDLLVar.dratenex_kontrool = "" Then
                 Return False
             End If
 
@@ -1409,7 +1409,7 @@ Public Module dratenex
                 Return False
             End If
 
-            address = telleRioVariable.GLDLLVar.dratenex_kontrool & "/rest/geraet/" & ue_Startpunkt
+            address = iBSVariable.GLDLLVar.dratenex_kontrool & "/rest/geraet/" & ue_Startpunkt
             If ue_dratenexId <> "" Then address = address & "/" & ue_dratenexId
             ue_Url = address
             request = DirectCast(WebRequest.Create(address), HttpWebRequest)
@@ -1429,9 +1429,9 @@ Public Module dratenex
             Dim objArticle As tabyakontrool_Article = Newtonsoft.Json.JsonConvert.DeserializeObject(Of tabyakontrool_Article)(responseData)
             If objArticle IsNot Nothing Then
                 ue_Startpunkt = objArticle.updatedAt
-                ue_dratenexId = GLModule.telleRioStr(objArticle.id)
-                ue_inventorynumber = GLModule.telleRioStr(objArticle.inventorynumber)
-                ue_articlenumber = GLModule.telleRioStr(objArticle.articleEntity.articlenumber)
+                ue_dratenexId = GLModule.iBSStr(objArticle.id)
+                ue_inventorynumber = GLModule.iBSStr(objArticle.inventorynumber)
+                ue_articlenumber = GLModule.iBSStr(objArticle.articleEntity.articlenumber)
             Else
                 ue_Startpunkt = ""
                 ue_dratenexId = ""
@@ -1474,11 +1474,11 @@ Public Module dratenex
         Try
             ue_FText = ""
 
-            If telleRioVariable.GLDLLVar.dratenex_kontrool = "" Then
+            If iBSVariable.GLDLLVar.dratenex_kontrool = "" Then
                 Return False
             End If
 
-            cnn = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgGEIBS)
+            cnn = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgGEIBS)
             cmd = New OdbcCommand
             cmd.Connection = cnn
             cmd.CommandText = "SELECT * FROM GEGER WHERE FIRMA = ?   AND GNR = ?"
@@ -1492,7 +1492,7 @@ Public Module dratenex
 
             ' With no unique GEGER row, or with a device not yet linked through DRATENEX_ID, there is
             ' nothing to update, and True is returned.
-            If dt.Rows.Count <> 1 OrElse GLModule.telleRioStr(dt.Rows(0)("DRATENEX_ID")) = "" Then
+            If dt.Rows.Count <> 1 OrElse GLModule.iBSStr(dt.Rows(0)("DRATENEX_ID")) = "" Then
                 Return True
             End If
 
@@ -1523,7 +1523,7 @@ Public Module dratenex
                 Return False
             End If
 
-            address = telleRioVariable.GLDLLVar.dratenex_kontrool & "/rest/geraet/" & GLModule.telleRioStr(dt.Rows(0)("DRATENEX_ID"))
+            address = iBSVariable.GLDLLVar.dratenex_kontrool & "/rest/geraet/" & GLModule.iBSStr(dt.Rows(0)("DRATENEX_ID"))
             request = DirectCast(WebRequest.Create(address), HttpWebRequest)
             request.Headers.Add("X-Authorization", "Bearer " & token)
             request.Method = "PUT"
@@ -1533,13 +1533,13 @@ Public Module dratenex
             Dim objUpdate As New tabyakontrool_ArticleUpdateGNR_PREIS
             ' The device number is sent as text; for example, GNR 4711 becomes "4711".
             objUpdate.externalId = CStr(ue_GNR)
-            If telleRioVariable.GLDLLVar.KundenKuerzel = "???" Then
+            If iBSVariable.GLDLLVar.KundenKuerzel = "???" Then
                 If dtPreis.Rows.Count > 0 Then
                     ' The daily price is PREIS1O / 30, rounded to 2 places. For example, 450 / 30
                     ' = 15 gives "15", and 100 / 30 = 3.333… gives 3.33. ToString follows the
                     ' current culture, so a decimal comma ("3,33") is turned into a point ("3.33")
                     ' for the JSON.
-                    objUpdate.pricePerDay = GLModule.kRound(GLModule.telleRioDbl(dtPreis.Rows(0)("PREIS1O")) / 30, 2).ToString().Replace(",", ".")
+                    objUpdate.pricePerDay = GLModule.kRound(GLModule.iBSDbl(dtPreis.Rows(0)("PREIS1O")) / 30, 2).ToString().Replace(",", ".")
                 End If
             End If
 
@@ -1564,20 +1564,20 @@ Public Module dratenex
             Dim zeit As DateTime = GLModule.ZeitMarke()
             ' DRATENEX_OK, DRATENEX_OK_USER and DRATENEX_OK_DAT are written only on the first successful
             ' push. Later pushes leave the first user and date in place.
-            If GLModule.telleRioStr(dt.Rows(0)("DRATENEX_OK")) = "" Then
+            If GLModule.iBSStr(dt.Rows(0)("DRATENEX_OK")) = "" Then
                 dt.Rows(0)("DRATENEX_OK") = "J"
-                dt.Rows(0)("DRATENEX_OK_USER") = telleRioVariable.GLDLLVar.Benutzer
+                dt.Rows(0)("DRATENEX_OK_USER") = iBSVariable.GLDLLVar.Benutzer
                 dt.Rows(0)("DRATENEX_OK_DAT") = zeit
-                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(ue_FIRMA, telleRioVariable.GLDLLVar.Benutzer, "tabyakontroolUpdateGeraet", "GEGER", dt, Nothing)
+                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(ue_FIRMA, iBSVariable.GLDLLVar.Benutzer, "tabyakontroolUpdateGeraet", "GEGER", dt, Nothing)
                 da.Update(dt)
             End If
             ' A price row is marked only if one was found and it is not marked yet. With no
             ' GEPREIS row, only the GEGER row is touched.
-            If dtPreis.Rows.Count > 0 AndAlso GLModule.telleRioStr(dtPreis.Rows(0)("DRATENEX_OK")) = "" Then
+            If dtPreis.Rows.Count > 0 AndAlso GLModule.iBSStr(dtPreis.Rows(0)("DRATENEX_OK")) = "" Then
                 dtPreis.Rows(0)("DRATENEX_OK") = "J"
-                dtPreis.Rows(0)("DRATENEX_OK_USER") = telleRioVariable.GLDLLVar.Benutzer
+                dtPreis.Rows(0)("DRATENEX_OK_USER") = iBSVariable.GLDLLVar.Benutzer
                 dtPreis.Rows(0)("DRATENEX_OK_DAT") = zeit
-                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(ue_FIRMA, telleRioVariable.GLDLLVar.Benutzer, "tabyakontroolUpdateGeraet", "GEPREIS", dtPreis, Nothing)
+                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(ue_FIRMA, iBSVariable.GLDLLVar.Benutzer, "tabyakontroolUpdateGeraet", "GEPREIS", dtPreis, Nothing)
                 daPreis.Update(dtPreis)
             End If
 
@@ -1587,13 +1587,13 @@ Public Module dratenex
             ' GetResponse reports a 404 as a WebException. For this customer key only, a 404
             ' unlinks the device: the five DRATENEX columns are nulled, logged and written back, and
             ' True is returned. Any other WebException returns False with ue_FText left as it was.
-            If ex.Response IsNot Nothing AndAlso DirectCast(ex.Response, HttpWebResponse).StatusCode = HttpStatusCode.NotFound AndAlso telleRioVariable.GLDLLVar.KundenKuerzel = "DRALENOR_HAMM" Then
+            If ex.Response IsNot Nothing AndAlso DirectCast(ex.Response, HttpWebResponse).StatusCode = HttpStatusCode.NotFound AndAlso iBSVariable.GLDLLVar.KundenKuerzel = "DRALENOR_HAMM" Then
                 dt.Rows(0)("DRATENEX_ID") = DBNull.Value
                 dt.Rows(0)("DRATENEX_NEU") = DBNull.Value
                 dt.Rows(0)("DRATENEX_OK") = DBNull.Value
                 dt.Rows(0)("DRATENEX_OK_USER") = DBNull.Value
                 dt.Rows(0)("DRATENEX_OK_DAT") = DBNull.Value
-                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(ue_FIRMA, telleRioVariable.GLDLLVar.Benutzer, "tabyakontroolUpdateGeraet", "GEGER", dt, Nothing)
+                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(ue_FIRMA, iBSVariable.GLDLLVar.Benutzer, "tabyakontroolUpdateGeraet", "GEGER", dt, Nothing)
                 da.Update(dt)
                 Return True
             End If
@@ -1630,7 +1630,7 @@ Public Module dratenex
         Try
             ue_FText = ""
 
-            If telleRioVariable.GLDLLVar.dratenex_kontrool = "" Then
+            If iBSVariable.GLDLLVar.dratenex_kontrool = "" Then
                 Return False
             End If
 
@@ -1647,7 +1647,7 @@ Public Module dratenex
                 Return False
             End If
 
-            address = telleRioVariable.GLDLLVar.dratenex_kontrool & "/rest/geraet/upsert/" & CStr(ue_GNR) & "/TELLERIO"
+            address = iBSVariable.GLDLLVar.dratenex_kontrool & "/rest/geraet/upsert/" & CStr(ue_GNR) & "/TELLERIO"
             ue_Url = address
             request = DirectCast(WebRequest.Create(address), HttpWebRequest)
             request.Headers.Add("Authorization", "Bearer " & token)
@@ -1735,7 +1735,7 @@ Public Module dratenex
         Try
             ue_FText = ""
 
-            If telleRioVariable.GLDLLVar.dratenex_kontrool = "" Then
+            If iBSVariable.GLDLLVar.dratenex_kontrool = "" Then
                 Return False
             End If
 
@@ -1752,7 +1752,7 @@ Public Module dratenex
                 Return False
             End If
 
-            address = telleRioVariable.GLDLLVar.dratenex_kontrool
+            address = iBSVariable.GLDLLVar.dratenex_kontrool
             request = DirectCast(WebRequest.Create(address), HttpWebRequest)
             request.Headers.Add("Authorization", "Bearer " & token)
             request.Method = "POST"
@@ -1777,7 +1777,7 @@ Public Module dratenex
             responseData = reader.ReadToEnd()
             Dim objQuery As tabyakontrool_QUERY_Mengengeraete = Newtonsoft.Json.JsonConvert.DeserializeObject(Of tabyakontrool_QUERY_Mengengeraete)(responseData)
 
-            cnn = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgGEIBS)
+            cnn = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgGEIBS)
             ' A response without data or articleEntities throws here, and the function returns
             ' False. All entities share one connection, which each adapter opens and closes as
             ' needed.
@@ -1808,19 +1808,19 @@ Public Module dratenex
 
                 Dim row As DataRow = dt.NewRow
                 row("FIRMA") = ue_FIRMA
-                row("DRATENEX_UPDATEDAT") = GLModule.telleRioStr(objQuery.data.articleEntities(i).updatedAt)
-                row("DRATENEX_ID") = GLModule.telleRioStr(objQuery.data.articleEntities(i).id)
-                row("DRATENEX_AENTITY_NAME") = GLModule.telleRioStr(objQuery.data.articleEntities(i).name)
+                row("DRATENEX_UPDATEDAT") = GLModule.iBSStr(objQuery.data.articleEntities(i).updatedAt)
+                row("DRATENEX_ID") = GLModule.iBSStr(objQuery.data.articleEntities(i).id)
+                row("DRATENEX_AENTITY_NAME") = GLModule.iBSStr(objQuery.data.articleEntities(i).name)
                 row("DRATENEX_AENTITY_HEAPLOGIC") = "J"
                 ' The article number is stored only in the range 1 to 9999999999. Otherwise the
                 ' column stays null.
-                If GLModule.telleRioLng(objQuery.data.articleEntities(i).articlenumber) >= 1 AndAlso GLModule.telleRioLng(objQuery.data.articleEntities(i).articlenumber) <= 9999999999L Then
-                    row("DRATENEX_AENTITY_ARTICLENUMBER") = GLModule.telleRioLng(objQuery.data.articleEntities(i).articlenumber)
+                If GLModule.iBSLng(objQuery.data.articleEntities(i).articlenumber) >= 1 AndAlso GLModule.iBSLng(objQuery.data.articleEntities(i).articlenumber) <= 9999999999L Then
+                    row("DRATENEX_AENTITY_ARTICLENUMBER") = GLModule.iBSLng(objQuery.data.articleEntities(i).articlenumber)
                 End If
-                row("DRATENEX_COSTCENTER") = GLModule.telleRioLng(objQuery.data.articleEntities(i).mainCostcenter)
+                row("DRATENEX_COSTCENTER") = GLModule.iBSLng(objQuery.data.articleEntities(i).mainCostcenter)
                 ' An entity whose additional.TELLERIO_NEIN is "true", in any letter case, is staged
                 ' with VERARBEITET = "X".
-                If objQuery.data.articleEntities(i).additional IsNot Nothing AndAlso objQuery.data.articleEntities(i).additional.TELLERIO_NEIN IsNot Nothing AndAlso GLModule.telleRioStr(objQuery.data.articleEntities(i).additional.TELLERIO_NEIN).ToLower = "true" Then
+                If objQuery.data.articleEntities(i).additional IsNot Nothing AndAlso objQuery.data.articleEntities(i).additional.TELLERIO_NEIN IsNot Nothing AndAlso GLModule.iBSStr(objQuery.data.articleEntities(i).additional.TELLERIO_NEIN).ToLower = "true" Then
                     row("VERARBEITET") = "X"
                 End If
                 ' The raw response holds every entity, so only this entity, serialized again, is
@@ -1829,9 +1829,9 @@ Public Module dratenex
                 row("SCHNITTSTELLE") = "M"
                 Dim zeit As DateTime = GLModule.ZeitMarke()
                 row("DAT_ANL") = zeit
-                row("USER_ANL") = telleRioVariable.GLDLLVar.Benutzer
+                row("USER_ANL") = iBSVariable.GLDLLVar.Benutzer
                 row("DAT_AEND") = zeit
-                row("USER_AEND") = telleRioVariable.GLDLLVar.Benutzer
+                row("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
                 dt.Rows.Add(row)
                 da.Update(dt)
             Next

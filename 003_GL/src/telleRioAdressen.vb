@@ -10,28 +10,28 @@ Public Module telleRioAdressen
         Dim cmd As OdbcCommand = Nothing
         Dim newIDENT As Long
         Try
-            cn = New OdbcConnection(telleRioVariable.GLDLLVar.cnnStrgDBIBS)
+            cn = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             cn.Open()
             cmd = New OdbcCommand
             cmd.Connection = cn
 
-            If Not telleRioVariable.GLDLLVar.AdressLueckeErmittelt Then ErmittleLuecke()
-            If telleRioVariable.GLDLLVar.AdressLueckeVon > 0 AndAlso telleRioVariable.GLDLLVar.AdressLueckeBis > 0 Then
+            If Not iBSVariable.GLDLLVar.AdressLueckeErmittelt Then ErmittleLuecke()
+            If iBSVariable.GLDLLVar.AdressLueckeVon > 0 AndAlso iBSVariable.GLDLLVar.AdressLueckeBis > 0 Then
                 cmd.CommandText = "SELECT MAX(IDENT) FROM GLADRES WHERE IDENT >= ?   AND IDENT <= ?"
                 cmd.CommandType = CommandType.Text
                 ' The range starts at Von-1, and a maximum of Von-1 fails the check below, so the
                 ' gap is only continued once it holds an ID of at least Von.
-                cmd.Parameters.Add("IDENT_VON", OdbcType.Numeric).Value = telleRioVariable.GLDLLVar.AdressLueckeVon - 1
-                cmd.Parameters.Add("IDENT_BIS", OdbcType.Numeric).Value = telleRioVariable.GLDLLVar.AdressLueckeBis
-                newIDENT = GLModule.telleRioLng(cmd.ExecuteScalar)
+                cmd.Parameters.Add("IDENT_VON", OdbcType.Numeric).Value = iBSVariable.GLDLLVar.AdressLueckeVon - 1
+                cmd.Parameters.Add("IDENT_BIS", OdbcType.Numeric).Value = iBSVariable.GLDLLVar.AdressLueckeBis
+                newIDENT = GLModule.iBSLng(cmd.ExecuteScalar)
                 ' With gap 200-1000000, a maximum of 350 gives 351. A maximum of 1000000 means the
                 ' gap is full, and the overall maximum is used.
-                If newIDENT >= telleRioVariable.GLDLLVar.AdressLueckeVon AndAlso newIDENT < telleRioVariable.GLDLLVar.AdressLueckeBis Then Return newIDENT + 1
+                If newIDENT >= iBSVariable.GLDLLVar.AdressLueckeVon AndAlso newIDENT < iBSVariable.GLDLLVar.AdressLueckeBis Then Return newIDENT + 1
             End If
 
             cmd.CommandText = "SELECT MAX(IDENT) FROM GLADRES"
             cmd.CommandType = CommandType.Text
-            newIDENT = GLModule.telleRioLng(cmd.ExecuteScalar)
+            newIDENT = GLModule.iBSLng(cmd.ExecuteScalar)
             Return newIDENT + 1
         Catch ex As Exception
             Dim st As New StackTrace()
@@ -56,11 +56,11 @@ Public Module telleRioAdressen
         Dim wrkSplitte() As String
 
         Try
-            If telleRioVariable.GLDLLVar.AdressLueckeErmittelt Then Exit Sub
-            telleRioVariable.GLDLLVar.AdressLueckeErmittelt = True
+            If iBSVariable.GLDLLVar.AdressLueckeErmittelt Then Exit Sub
+            iBSVariable.GLDLLVar.AdressLueckeErmittelt = True
 
-            telleRioVariable.GLDLLVar.AdressLueckeVon = 0
-            telleRioVariable.GLDLLVar.AdressLueckeBis = 0
+            iBSVariable.GLDLLVar.AdressLueckeVon = 0
+            iBSVariable.GLDLLVar.AdressLueckeBis = 0
 
             ' Parameter GLADRES_LUECKE, LUECKE_FUELLEN
             ' 200 - 1.000.000
@@ -72,9 +72,9 @@ Public Module telleRioAdressen
             wrkSplitte = wrkDatZeile.Item("DATEN").ToString.Split("-"c)
             If wrkSplitte.Length <> 2 Then Exit Sub
 
-            If GLModule.telleRioLng(wrkSplitte(0)) > 0 AndAlso GLModule.telleRioLng(wrkSplitte(1)) > 0 Then
-                telleRioVariable.GLDLLVar.AdressLueckeVon = GLModule.telleRioLng(wrkSplitte(0))
-                telleRioVariable.GLDLLVar.AdressLueckeBis = GLModule.telleRioLng(wrkSplitte(1))
+            If GLModule.iBSLng(wrkSplitte(0)) > 0 AndAlso GLModule.iBSLng(wrkSplitte(1)) > 0 Then
+                iBSVariable.GLDLLVar.AdressLueckeVon = GLModule.iBSLng(wrkSplitte(0))
+                iBSVariable.GLDLLVar.AdressLueckeBis = GLModule.iBSLng(wrkSplitte(1))
             End If
         Catch ex As Exception
             Dim st As New StackTrace()

@@ -309,7 +309,7 @@ Public Class telleRioDruck
             cmdDBIBS.Parameters.Add("FIRMA", OdbcType.Int).Value = ue_FIRMA
             cmdDBIBS.Parameters.Add("VERFAHREN", OdbcType.Char).Value = ue_VERFAHREN
 
-            HoechsteSPNR = telleRioInt(cmdDBIBS.ExecuteScalar())
+            HoechsteSPNR = iBSInt(cmdDBIBS.ExecuteScalar())
         Catch ex As Exception
             Dim StackTrace = New Diagnostics.StackTrace()
             Dim FM_DB As Fehlermeldung = New Fehlermeldung(ExtStackTrace:=StackTrace,

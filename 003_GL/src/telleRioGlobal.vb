@@ -41,7 +41,7 @@ Public Class telleRioGlobal
                 Else
                     myOdbc_CMD.CommandText = "select sys_context('USERENV','SERVER_HOST') from dual"
                 End If
-                telleRioVariable.GLDLLVar.DBIBS_MachineName = GLModule.telleRioStr(myOdbc_CMD.ExecuteScalar)
+                iBSVariable.GLDLLVar.DBIBS_MachineName = GLModule.iBSStr(myOdbc_CMD.ExecuteScalar)
             Catch
             Finally
                 If Not myOdbc_CMD Is Nothing Then
@@ -68,7 +68,7 @@ Public Class telleRioGlobal
                 myOdbc_CMD.CommandText = "INSERT INTO " & myTMP_TABLENAME & " FELD VALUES (1.1)"
                 myOdbc_CMD.ExecuteNonQuery()
                 myOdbc_CMD.CommandText = "SELECT FELD FROM " & myTMP_TABLENAME
-                Dim nlsTMP As String = GLModule.telleRioStr(myOdbc_CMD.ExecuteScalar)
+                Dim nlsTMP As String = GLModule.iBSStr(myOdbc_CMD.ExecuteScalar)
                 ' The value 1.1 is read back as text, and the check passes only if its second
                 ' character is a comma, as in "1,1".
                 If nlsTMP.Substring(1, 1) <> "," Then

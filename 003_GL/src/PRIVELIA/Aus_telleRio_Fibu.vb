@@ -3,7 +3,7 @@ Namespace Global.PRIVELIA
 Public Module Aus_telleRio_Fibu
 
 
-    Public Sub Fibu_iBSuGrid_InitializeFarben(ByRef puGrid As CYLARIA.ENTW.telleRio.iBSuGrid)
+    Public Sub Fibu_iBSuGrid_InitializeFarben(ByRef puGrid As CYLARIA.ENTW.iBS.iBSuGrid)
         Try
             With puGrid
                 .DisplayLayout.Override.BorderStyleCell = Infragistics.Win.UIElementBorderStyle.Solid
@@ -13,7 +13,7 @@ Public Module Aus_telleRio_Fibu
                 .DisplayLayout.Override.CellAppearance.TextVAlign = Infragistics.Win.VAlign.Middle
                 ' Row colours are set only in the "FI" mode; in any other mode the band colours
                 ' are left as they are.
-                If telleRioVariable.GLDLLVar.VERFAHREN = "FI" Then
+                If iBSVariable.GLDLLVar.VERFAHREN = "FI" Then
                     Dim iBand As Infragistics.Win.UltraWinGrid.UltraGridBand
                     Dim iBandEnum As Infragistics.Win.UltraWinGrid.BandEnumerator
                     iBandEnum = .DisplayLayout.Bands.GetEnumerator
@@ -25,25 +25,25 @@ Public Module Aus_telleRio_Fibu
                         ' unset so the grid's inherited appearance applies. A name FromName does
                         ' not recognise does not throw; it gives a colour with all ARGB components
                         ' zero.
-                        If telleRioVariable.GLDLLFarben.dgvZL1HG = "_nothing_" Then
+                        If iBSVariable.GLDLLFarben.dgvZL1HG = "_nothing_" Then
                             iOverR.RowAppearance.BackColor = System.Drawing.Color.Empty
                         Else
-                            iOverR.RowAppearance.BackColor = System.Drawing.Color.FromName(telleRioVariable.GLDLLFarben.dgvZL1HG)
+                            iOverR.RowAppearance.BackColor = System.Drawing.Color.FromName(iBSVariable.GLDLLFarben.dgvZL1HG)
                         End If
-                        If telleRioVariable.GLDLLFarben.dgvZL1VG = "_nothing_" Then
+                        If iBSVariable.GLDLLFarben.dgvZL1VG = "_nothing_" Then
                             iOverR.RowAppearance.ForeColor = System.Drawing.Color.Empty
                         Else
-                            iOverR.RowAppearance.ForeColor = System.Drawing.Color.FromName(telleRioVariable.GLDLLFarben.dgvZL1VG)
+                            iOverR.RowAppearance.ForeColor = System.Drawing.Color.FromName(iBSVariable.GLDLLFarben.dgvZL1VG)
                         End If
-                        If telleRioVariable.GLDLLFarben.dgvZL2HG = "_nothing_" Then
+                        If iBSVariable.GLDLLFarben.dgvZL2HG = "_nothing_" Then
                             iOverR.RowAlternateAppearance.BackColor = System.Drawing.Color.Empty
                         Else
-                            iOverR.RowAlternateAppearance.BackColor = System.Drawing.Color.FromName(telleRioVariable.GLDLLFarben.dgvZL2HG)
+                            iOverR.RowAlternateAppearance.BackColor = System.Drawing.Color.FromName(iBSVariable.GLDLLFarben.dgvZL2HG)
                         End If
-                        If telleRioVariable.GLDLLFarben.dgvZL2VG = "_nothing_" Then
+                        If iBSVariable.GLDLLFarben.dgvZL2VG = "_nothing_" Then
                             iOverR.RowAlternateAppearance.ForeColor = System.Drawing.Color.Empty
                         Else
-                            iOverR.RowAlternateAppearance.ForeColor = System.Drawing.Color.FromName(telleRioVariable.GLDLLFarben.dgvZL2VG)
+                            iOverR.RowAlternateAppearance.ForeColor = System.Drawing.Color.FromName(iBSVariable.GLDLLFarben.dgvZL2VG)
                         End If
 
                     End While

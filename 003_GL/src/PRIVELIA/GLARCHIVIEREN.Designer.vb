@@ -2,7 +2,7 @@ Imports GL
 Namespace Global.PRIVELIA
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class GLARCHIVIEREN
-    Inherits CYLARIA.ENTW.telleRio.telleRioForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -431,7 +431,7 @@ Partial Class GLARCHIVIEREN
         Me.Controls.Add(Me.utcPGM)
         Me.Controls.Add(Me.toolstripPGM)
         Me.Controls.Add(Me.mnuPGM)
-        Me.telleRioRelease = "01.01"
+        Me.iBSRelease = "01.01"
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "GLARCHIVIEREN"
         Me.Text = "Dokumente archivieren"

@@ -2,7 +2,7 @@ Imports GL
 Imports System.Data.Odbc
 Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win
-Imports telleRioVariable
+Imports GL.iBSVariable
 
 Namespace Global.PRIVELIA
 Public Class GLARCHIVIEREN
@@ -526,7 +526,7 @@ Public Class GLARCHIVIEREN
         '-> SDS öffnen, wenn über Verlinkte Tabellen
         If GLDLLVar.DBIBS_DBTYP = "MSS" Then
             '-> SDS-User-Passwort entschlüsseln
-            Dim objEnt As New telleRioCrypt
+            Dim objEnt As New iBSCrypt
             objEnt.Entschluesseln(True, GLDLLVar.SDS_Passwort, "SDS")
 
             Dim cnnStrg As String = "uid=sds;dsn=" & GLDLLVar.DBIBS_DSN & ";pwd=" & objEnt.DecryptedString
