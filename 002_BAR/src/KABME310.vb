@@ -109,7 +109,7 @@ Partial Friend Class KABME310
     'f11
 
     'Formularendruck
-    Private iBSDruck As telleRioDruck
+    Private iBSDruck As GL.telleRioDruck
 
     'AddyBlattändern
 

@@ -5,7 +5,7 @@ Imports GL.UFModule
 Imports Infragistics.Win
 
 Partial Public Class KABTA315
-    Inherits iBSForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     '2020-04-01 Aufmaßblatt-Auswahl
     '-------------------------------------------------------------------------

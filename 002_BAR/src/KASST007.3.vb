@@ -7,7 +7,7 @@ Imports Infragistics.Shared
 Imports Infragistics.Win.UltraWinGrid.ExcelExport
 
 Partial Friend Class KASST007
-    Inherits iBSForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
     Private Sub L_PRO_PR()
         Dim dbCommand As OdbcCommand = New OdbcCommand
         dbCommand.Parameters.Clear()
