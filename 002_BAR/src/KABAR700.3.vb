@@ -1,5 +1,5 @@
 Imports CYLARIA.ENTW.iBS
-Imports CYLARIA.ENTW.iBS.GL
+Imports GL
 Imports System.Data.Odbc
 Imports System.Threading.Thread
 Imports Infragistics.Win

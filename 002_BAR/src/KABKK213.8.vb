@@ -1,7 +1,7 @@
 Imports System.Math
 Imports CYLARIA.ENTW.iBS
 Imports CYLARIA.ENTW.iBS.CI_Funktionen
-Imports CYLARIA.ENTW.iBS.GL.ModuleFunktionen
+Imports GL.ModuleFunktionen
 Imports CI
 Imports CI.Statements
 Imports Infragistics.Documents.Excel
@@ -10,7 +10,7 @@ Imports Infragistics.Win.UltraWinGrid
 
 Imports EDatenTypen
 Imports System.Xml.XPath
-Imports CYLARIA.ENTW.iBS.GL
+Imports GL
 
 Partial Public Class KABKK213
     Inherits CYLARIA.ENTW.iBS.iBSForm

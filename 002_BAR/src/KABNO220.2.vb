@@ -1,5 +1,5 @@
 Imports CYLARIA.ENTW.iBS
-Imports CYLARIA.ENTW.iBS.GL
+Imports GL
 Imports CT = CYLARIA.ENTW.iBS.CT
 Imports iBS = GL.GLModule
 Imports System.Data.Odbc

@@ -2,7 +2,7 @@ Imports VS
 Imports CYLARIA.ENTW
 Imports CYLARIA.ENTW.WINXX
 Imports CYLARIA.ENTW.iBS
-Imports CYLARIA.ENTW.iBS.GL
+Imports GL
 Imports GL.GLModule
 
 Partial Friend Class KABOZ111

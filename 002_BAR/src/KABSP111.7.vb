@@ -1,4 +1,4 @@
-Imports CYLARIA.ENTW.iBS.GL
+Imports GL
 Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
 Imports System.Data.Odbc

@@ -2,7 +2,7 @@ Imports CYLARIA.ENTW.iBS
 Imports iTALWindowsControls
 Imports System.Data.SqlClient
 Imports System.Data.OleDb
-Imports CYLARIA.ENTW.iBS.GL
+Imports GL
 Imports EntityLayer
 Imports Microsoft.Office.Interop
 Imports Infragistics.Win.UltraWinGrid
