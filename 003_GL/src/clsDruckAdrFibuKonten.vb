@@ -4,7 +4,7 @@ Imports System.Data.Odbc
 Imports iBS.DLLZuweisung
 Imports iBSWindowsControls2
 Imports Infragistics.Win.Misc
-Imports telleRioDruck
+Imports GL.telleRioDruck
 ''' <summary>
 ''' Fills a two-table dataset from the visible rows of an address grid and hands it to List &amp;
 ''' Label for preview, PDF or the designer.
