@@ -2,8 +2,8 @@ Imports VS
 Imports CYLARIA.ENTW
 Imports CYLARIA.ENTW.WINXX
 Imports CYLARIA.ENTW.iBS
-Imports CYLARIA.ENTW.iBS.GL
-Imports CYLARIA.ENTW.iBS.GL.GLModule
+Imports GL
+Imports GL.GLModule
 
 Partial Friend Class KABOZ111
     Inherits CYLARIA.ENTW.iBS.iBSForm

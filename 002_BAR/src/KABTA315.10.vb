@@ -1,11 +1,11 @@
 Imports Infragistics.Win.UltraWinMaskedEdit
 Imports Infragistics.Win.UltraWinGrid
-Imports CYLARIA.ENTW.iBS.GL.GLModule
-Imports CYLARIA.ENTW.iBS.GL.UFModule
+Imports GL.GLModule
+Imports GL.UFModule
 Imports Infragistics.Win
 
 Partial Public Class KABTA315
-    Inherits iBSForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
     '2020-04-01 Aufmaßblatt-Auswahl
     '-------------------------------------------------------------------------
