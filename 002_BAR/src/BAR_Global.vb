@@ -5,7 +5,7 @@ Imports Infragistics.Win.UltraWinGrid
 ''' Shared state for the whole process: every screen reads and writes these same fields, and a value
 ''' set by one screen is still there when the next one opens.
 ''' </summary>
-Module BAR_Global
+Partial Module BAR_Global
 
     ''' <summary>
     ''' Both dates are Date.MinValue until they are set.

@@ -593,7 +593,7 @@ Module BAR_Subs
 
     End If
 
-    ' RTF_CPI keeps its default of 9 unless the entry is greater than zero. The user settings may
+    ' RTF_CPI keeps its default of 11 unless the entry is greater than zero. The user settings may
     ' override it later.
     If iBSInt(GetItemID(DRVOR, "RTF_CPI")) > 0 Then
      BAR.RTF_CPI = iBSInt(GetItemID(DRVOR, "RTF_CPI")) 'in der Benutzereinstellung überschreibbar

@@ -1,5 +1,4 @@
 Imports VB = Microsoft.VisualBasic
-Imports GL = iBSGLModule.GlobalRoutines
 Imports WIN_Application = System.Windows.Forms.Application
 Imports WIN_Cursor = System.Windows.Forms.Cursor
 Imports WIN_Cursors = System.Windows.Forms.Cursors

@@ -1,7 +1,6 @@
 Imports CYLARIA.ENTW.iBS
 
 Imports CYLARIA.ENTW.GL
-Imports GL = CYLARIA.ENTW.GL
 Imports iBSF = CYLARIA.ENTW.iBS
 Imports System
 Imports System.Drawing

@@ -1,4 +1,3 @@
-Imports GL = iBS
 Imports AppVar = iBS.Values.GeneralValues
 
 Partial Friend Class KABEN220

@@ -4,7 +4,6 @@ Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinEditors
 Imports Infragistics.Win.UltraWinGrid
 Imports VS = Visual_Styles_Public
-Imports GL = GeneralTools
 
 Imports Infragistics.Win.UltraWinGrid.ExcelExport
 

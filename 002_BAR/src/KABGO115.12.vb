@@ -19,9 +19,6 @@ Imports GL
 Partial Public Class KABGO115
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
-    Private daKASGEW As OdbcDataAdapter : Private dtKASGEW As DataTable
-    Private daKABPOS As OdbcDataAdapter : Private dtKABPOS As DataTable
-    Private daKABGOZ As OdbcDataAdapter : Private dtKABGOZ As DataTable
     Private Sub L_LESE_OZ(ByRef _oz_ As String, _
                           ByRef _doz As String, _
                           ByRef _lvm As String, _

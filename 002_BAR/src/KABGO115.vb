@@ -45,7 +45,6 @@ Partial Public Class KABGO115
     ' Variablendeklarationen
 
 
-    Private y_pos As Integer
 
 
 

@@ -11,18 +11,8 @@ Imports combit
 Partial Friend Class KABME310
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
-    Friend WithEvents UPB As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
-    Friend WithEvents LANG As CYLARIA.ENTW.iBS.iBSuTextEditor
-    Friend WithEvents LV_MENGE As Infragistics.Win.UltraWinEditors.UltraTextEditor
-    Friend WithEvents EP_FAK As Infragistics.Win.UltraWinEditors.UltraTextEditor
-    Friend WithEvents OZANZ As CYLARIA.ENTW.iBS.iBSuGrid
-    Friend WithEvents FIANZ As CYLARIA.ENTW.iBS.iBSuGrid
 
-    Dim dtKABPOS As DataTable
-    Dim dtPOS As DataTable
-    Dim drPOS As DataRow
     Dim dvPOS As DataView
-    Dim LEPO As String
 
     ''' <summary>
     ''' Builds the outline tree for OZANZ and the flat list for FIANZ from dtKABPOS, which must

@@ -71,10 +71,6 @@ Partial Friend Class KABME310
     Private cbKABME4 As OdbcCommandBuilder
 
 
-    ''' <summary>
-    ''' The same index rule applies here: a position in dvPOS is not a position in dtPOS.
-    ''' </summary>
-    Private dvPOS As DataView
 
     Private REF_OZST5 As Integer
     Private REF_OZST4 As Integer

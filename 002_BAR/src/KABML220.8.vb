@@ -10,7 +10,7 @@ Imports GL.GLModule
 Imports GL.UFModule
 Imports GL
 
-Partial Public Class KABML220
+Partial Friend Class KABML220
     Inherits CYLARIA.ENTW.iBS.iBSForm
     'Modulübergreifende Variablen deklarieren
     Dim Me_Text As String = "Mittellohnermittlung [03.03.2024]", AppVar As New AppVariable, AppFarbe As New AppFarben

@@ -82,7 +82,6 @@ Partial Friend Class KABPF220
 
 #Region "Variable"
 
-    Dim nicht_da_no As Boolean
     ''' <summary>
     ''' These totals are Decimal, so summing prices keeps exact decimal cents and avoids binary
     ''' floating-point rounding.

@@ -35,9 +35,7 @@ Partial Class KABSP111
     Private drAnzeige As DataRow
 
 
-    Private P_TRE As Boolean
 
-    Private Y_POS As Integer
 
     ''' <summary>
     ''' x0 and y0 are Single, so arithmetic mixing them with the Integer constants below yields

@@ -6,10 +6,6 @@ Partial Public Class KABTK215
 #Region "Members Eigenschaften Funktionen "
 
 
-    ''' <summary>
-    ''' Inside the tree procedures these fields are hidden by parameters of the same names.
-    ''' </summary>
-    Private mast1%, mast2%, mast3%
 
 #End Region 'Members Eigenschaften Funktionen 
 

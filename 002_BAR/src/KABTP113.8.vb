@@ -1,6 +1,5 @@
 #Region "Imports"
 
-Imports GL = iBSGLModule.iBSGL.BASIS
 Imports GLM = iBSGLModule.iBSGL.MATHE
 Imports GLKO = iBSGLModule.iBSGL.KOMMUNIKATION
 Imports GLT = iBSGLModule.iBSGL.TEXT

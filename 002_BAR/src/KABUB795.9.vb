@@ -7,8 +7,6 @@ Imports System.Data.Odbc
 Partial Friend Class KABUB795
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
-    Private daKAVOR As OdbcDataAdapter : Private dtKAVOR As DataTable
-    Private daKABKOAX As OdbcDataAdapter : Private dtKABKOAX As DataTable
 
 #Region "Menüpunkt INFO"
     ''' <summary>

@@ -3,7 +3,6 @@ Imports GL.iBSTranslate
 Partial Class KABVA220
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
-    Dim Me_Text As String
 
     Sub L_START()
 

@@ -1,10 +1,9 @@
 Imports System.Data.Odbc
 Imports GLOBALMODULE
-Imports GL = GLOBALMODULE
 Partial Friend Class KABVA220
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
-    Dim Me_Text = "VA Mengenbearbeitung [10.02.2023]"
+    Dim Me_Text As String = "VA Mengenbearbeitung [10.02.2023]"
     Dim AppVar As New AppVariable
     Dim AppFarbe As New AppFarben
     Dim cnnPGMDBIBS As New System.Data.Odbc.OdbcConnection
@@ -20,9 +19,9 @@ Partial Friend Class KABVA220
     Dim cbKABPOS As New System.Data.Odbc.OdbcCommandBuilder
     Dim dtPOS As New DataTable
     Private drPOS As DataRow = dtPOS.NewRow
-    Private AKPR = ""
-    Private LEPO = ""
-    Private MEMA = ""
+    Private AKPR As String = ""
+    Private LEPO As String = ""
+    Private MEMA As String = ""
     Private letztesFeld As Boolean = False
     Private P_TRE As Boolean = True
     Private StartMerker As Boolean = True

@@ -42,10 +42,6 @@ Partial Friend Class KABVA220
     Friend WithEvents ToolStripSeparator17 As Windows.Forms.ToolStripSeparator
 
 #Region "Declarations"
-   ''' <summary>
-   ''' Dim at class level declares Private fields, the same access as HITS.
-   ''' </summary>
-   Dim Me_Text As String
    '--------------
    ''' <summary>
    ''' An OdbcTransaction belongs to one connection only, so work done through cnnPGMDBIBS and
@@ -55,10 +51,6 @@ Partial Friend Class KABVA220
    Dim transPGM As OdbcTransaction            'OdbcTransaktion die für das Programm gillt
 
    Dim dvPOS As DataView
-   ''' <summary>
-   ''' All three are declared As String and start as Nothing.
-   ''' </summary>
-   Dim AKPR, LEPO, MEMA As String
 
 
    ' Rechner und NotePad

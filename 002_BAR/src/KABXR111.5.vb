@@ -5,7 +5,7 @@ Partial Friend Class KABXR111
 
     Dim Me_Text As String = "XRechnung | ZUGFeRD [10.06.2024]"
     Dim AppVar As New AppVariable
-    Dim AppFarbe = New AppFarben
+    Dim AppFarbe As New AppFarben
 
     Dim cnnPGMDBIBS As New Odbc.OdbcConnection
     Dim cnnPGMKAIBS As New Odbc.OdbcConnection

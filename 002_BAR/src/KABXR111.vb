@@ -35,7 +35,6 @@ Partial Friend Class KABXR111
     '============>Formularübergabevariable
 
 #Region "Appfarben und -variable"
-    Private AppFarbe As AppFarben
 #End Region
 
     '============>Datenbankverbindung

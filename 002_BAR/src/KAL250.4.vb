@@ -14,8 +14,6 @@ Partial Public Class KAL250
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
 
-    Dim bi_name1, bh_name1, bi_name2, bh_name2, bi_ort__, bh_ort__, bi_strase, bi_tel__, bh_tel__, pl_tel__, bi_fax__, _
-        bh_fax__, pl_fax__, bi_mail_, bh_mail_, pl_mail_, bh_anrede, bh_vname, bh_str, bh_plz, bh_lkz, bh_name3, bh_name4, Pfadname_Briefbogen As String
 
     ''' <summary>
     ''' Builds one ANSCHREIBEN row for the cover letter from the form fields, the first dtKABPRO row

@@ -29,7 +29,6 @@ Partial Friend Class KAL265
     Friend WithEvents GB_2017 As CYLARIA.ENTW.iBS.iBSuGroupBox
     Friend WithEvents A2017 As CYLARIA.ENTW.iBS.iBSuGrid
 
-    Dim y_pos As Integer
 
     ''' <summary>
     ''' Only daKABPRZ has a command builder, so it alone gets generated insert, update and delete

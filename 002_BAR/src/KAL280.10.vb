@@ -3,7 +3,6 @@ Imports System.Data.Odbc
 
 Imports Infragistics.Win.UltraWinGrid
 
-Imports GL = CYLARIA.ENTW.iBS.GL
 
 Partial Public Class KAL280
     Inherits CYLARIA.ENTW.iBS.iBSForm

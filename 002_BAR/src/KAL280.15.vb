@@ -1,6 +1,5 @@
 Imports System.Data.Odbc
 Imports VS = iBS
-Imports GL = GLSPLANZ
 Imports LL = ListLabel
 Imports PDF = Infragistics.Documents.Report.Document
 Imports INFRA = Infragistics.Win

@@ -8,7 +8,6 @@ Imports combit.ListLabel27
 Imports combit.ListLabel27.DataProviders
 
 
-Imports GL = VB_Libs.GLib
 Imports AppVar = VB_Libs.ApplicationVariables
 Imports BAR_Global = VB_Libs.Global_variables
 Imports BAR_Subs = VB_Libs.Sub_and_functions

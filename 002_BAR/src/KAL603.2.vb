@@ -9,7 +9,6 @@ Imports ET = ENTW.TOOLS
 Imports ETW = ENTW.TOOLS_WINFORMS
 Imports IND = iBSIND.Main
 Imports GLM = GL.GLModule
-Imports GL = GL.GLSub
 Imports BdK = BAR.KLASSEN
 
 Partial Public Class KAL603

@@ -3,7 +3,6 @@ Imports System.Data.Odbc
 Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win.UltraWinEditors
-Imports GL = iBSGLModule
 
 Partial Friend Class KASGE022
     Inherits iBSForm '(3)VS.ENTW.iBS.iBSForm (3)System.Windows.Forms.Form

@@ -2,7 +2,6 @@ Option Explicit On
 
 Imports WinApi = CYLARIA.ENTW.WinApi
 
-Imports GL = iBSGLModule
 Imports CYLARIA.ENTW.iBS.RPR
 Imports CYLARIA.ENTW.iBS
 

@@ -26,9 +26,7 @@ Partial Public Class KAX285
     Private components As System.ComponentModel.IContainer
 
     'Variablen
-    Dim AppVar As AppVariable
 
-    Private y_pos As Integer
 
     '= Variablen für Datenadapter
     '****************************
@@ -41,19 +39,8 @@ Partial Public Class KAX285
     'Detailpositionen
 
     'Kurzliste
-    Private EP_Eigen As String
 
-    ''' <summary>
-    ''' Five separate fields, one per bidder slot, so this form holds at most five bidders; a sixth
-    ''' would need another field.
-    ''' </summary>
-    Private Bieter_01 As String
-    Private Bieter_02 As String
-    Private Bieter_03 As String
-    Private Bieter_04 As String
-    Private Bieter_05 As String
 
     'Übergabewert
-    Private EPOrg As Decimal
 
 End Class

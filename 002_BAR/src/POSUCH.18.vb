@@ -1,5 +1,4 @@
 Imports iBS = CYLARIA.ENTW.iBS
-Imports GL = iBSGLModule
 
 Partial Public Class POSUCH
     Inherits CYLARIA.ENTW.iBS.iBSForm

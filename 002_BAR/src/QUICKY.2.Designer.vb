@@ -38,7 +38,7 @@ Partial Class QUICKY
     Friend WithEvents tsm_Miberen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsm_Fenrivia As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator84 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents tsm_Galdavel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_Beck As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator85 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tsm_BAR_EXE As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsm_IBSBAR_EXE As System.Windows.Forms.ToolStripMenuItem

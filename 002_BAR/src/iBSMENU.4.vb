@@ -13,7 +13,7 @@ Imports Infragistics.Win.UltraWinTabControl
 Imports System.IO.IsolatedStorage
 
 Partial Public Class iBSMENU
-    Inherits iBS.iBSForm
+    Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region " Windows Form Designer generated code "
 

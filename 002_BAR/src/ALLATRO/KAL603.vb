@@ -1,29 +1,8 @@
 Imports BAR
 Imports System.Data.Odbc
 
-Namespace Global.ALLATRO
 Partial Public Class KAL603
     Inherits CYLARIA.ENTW.iBS.iBSForm
-
-    Friend WithEvents F8 As CYLARIA.ENTW.iBS.iBSButton
-    Friend WithEvents tsm_OPTIONEN As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CB_EXL As CYLARIA.ENTW.iBS.iBSCheckBox
-    Friend WithEvents CB_VOR As CYLARIA.ENTW.iBS.iBSCheckBox
-    Friend WithEvents CB_DRD As CYLARIA.ENTW.iBS.iBSCheckBox
-    Friend WithEvents CB_PDF As CYLARIA.ENTW.iBS.iBSCheckBox
-    Friend WithEvents CB_BA As CYLARIA.ENTW.iBS.iBSCheckBox
-    Friend WithEvents CB_DRW As CYLARIA.ENTW.iBS.iBSCheckBox
-    Friend WithEvents F7 As CYLARIA.ENTW.iBS.iBSButton
-    Friend WithEvents F5 As CYLARIA.ENTW.iBS.iBSButton
-    Friend WithEvents tsm_NORM As System.Windows.Forms.ToolStripMenuItem
-
-    Dim cnnPGMKAIBS As OdbcConnection
-    Dim x_pos As Integer
-    Dim y_pos As Integer
-    Dim daKAVOR As OdbcDataAdapter
-    Dim dtKAVOR As DataTable
-    Dim StartMerker As Boolean
-    Dim LLDesignerAufrufen As Boolean  'Indikator dass der List&Label Designer aufgerufen wurde
 
     ''' <summary>
     ''' Right click sets LLDesignerAufrufen and runs F5 instead of F8. Left click clears the flag
@@ -272,4 +251,3 @@ Partial Public Class KAL603
     End Sub
 
 End Class
-End Namespace
