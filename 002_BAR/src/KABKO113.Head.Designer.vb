@@ -1,0 +1,302 @@
+' Head of the designer code: creates the controls the parts and the code use.
+' The designer layout of this form is not in the tree: the controls get their names, stand in
+' their strips and are placed in rows; the screen's code does the rest.
+Partial Class KABKO113
+
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.ZIANZ = New CYLARIA.ENTW.iBS.iBSuGrid()
+        Me.QUANZ = New CYLARIA.ENTW.iBS.iBSuGrid()
+        Me.F11 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.SCHRITTWEITE = New System.Windows.Forms.NumericUpDown()
+        Me.tsm_AUF = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_PRO = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsm_Q = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_Z = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_EXCEL = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsb_EXCEL = New System.Windows.Forms.ToolStripButton()
+        Me.UTOOLTIP = New Infragistics.Win.UltraWinToolTip.UltraToolTipManager(Me.components)
+        Me.tsm_OPTIONEN = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_TT = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UPB = New Infragistics.Win.UltraWinProgressBar.UltraProgressBar()
+        Me.tsm_HILFE = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_INFO = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UltraGridDocumentExporter = New Infragistics.Win.UltraWinGrid.DocumentExport.UltraGridDocumentExporter(Me.components)
+        Me.tsm_EXART = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_EXART_EXCEL = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_EXART_PDF = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_SW = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_GRAD = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_08 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_09 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_10 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_11 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_12 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsm_QUER = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OZANZ = New CYLARIA.ENTW.iBS.iBSuGrid()
+        Me.SPLITTER_HLI = New System.Windows.Forms.SplitContainer()
+        Me.tsm_KOOPT = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_KAL = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_MAS = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_AUS = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsm_IND = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsm_FAVI = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator10 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator11 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator12 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator13 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsm_EP = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_OZ = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator14 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator15 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsb_KOAB_PR = New System.Windows.Forms.ToolStripButton()
+        Me.tsb_KOAB_ST = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator17 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsm_AUST = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LL_RTFTexte = New combit.Reporting.ListLabel(Me.components)
+        Me.RTF_LANG = New combit.Reporting.ListLabelRTFControl()
+        Me.ToolStripSeparator18 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator19 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator20 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator21 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsm_SCHRIST = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator22 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator23 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsm_SOFORT = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsb_ZIEL = New System.Windows.Forms.ToolStripButton()
+        Me.tsb_NORM = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator24 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator25 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsb_MARK = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator26 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsm_ENDE = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator16 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator27 = New System.Windows.Forms.ToolStripSeparator()
+        Me.B_ALLE = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.tstb_NN = New System.Windows.Forms.ToolStripTextBox()
+        Me.tstb_NNE = New System.Windows.Forms.ToolStripTextBox()
+        Me.toolstripPGM = New ToolStrip()
+        Me.ToolStripSeparator1 = New ToolStripSeparator()
+        Me.tsbHardCopy = New ToolStripButton()
+        Me.mnuPGM = New MenuStrip()
+        Me.cmnAnzeige = New ContextMenuStrip(Me.components)
+        Me.tsmiLoeschen = New ToolStripMenuItem()
+        Me.EP = New ErrorProvider(Me.components)
+        Me.tipFTaste = New ToolTip(Me.components)
+        Me.START_GE = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.cnm218 = New ContextMenuStrip(Me.components)
+        Me.cnm218_Rechner = New ToolStripMenuItem()
+        Me.cnm218_Editor = New ToolStripMenuItem()
+        Me.ToolStripSeparator6 = New ToolStripSeparator()
+        Me.cnm_CUT = New ToolStripMenuItem()
+        Me.cnm_COPY = New ToolStripMenuItem()
+        Me.cnm_PASTE = New ToolStripMenuItem()
+        Me.ToolStripSeparator9 = New ToolStripSeparator()
+        Me.tsmFernwartung = New ToolStripMenuItem()
+        Me.tsm_FUNKTIONEN = New ToolStripMenuItem()
+        Me.ToolStripSeparator4 = New ToolStripSeparator()
+        Me.F8 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.F7 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.tsm_NORM = New ToolStripMenuItem()
+        Me.tsb_CALC = New ToolStripButton()
+        Me.UltraGridExcelExporter = New Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter(Me.components)
+        Me.F5 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.F6 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.F2 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.F3 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.F12 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.SPLITTER_VLI = New SplitContainer()
+        Me.Panel1 = New Panel()
+        Me.PRANZ = New CYLARIA.ENTW.iBS.iBSuGrid()
+        Me.SPLITTER_HRE = New SplitContainer()
+        Me.SPLITTER_VR1 = New SplitContainer()
+        Me.GB_Q = New CYLARIA.ENTW.iBS.iBSuGroupBox()
+        Me.GB_Z = New CYLARIA.ENTW.iBS.iBSuGroupBox()
+        Me.SPLITTER_VR2 = New SplitContainer()
+        Me.LANG_Q = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.LANG_Z = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.ANZ_Q = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.Q_PROJEKT = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.Z_PROJEKT = New CYLARIA.ENTW.iBS.iBSuTextEditor()
+        Me.GB_PROJEKT = New CYLARIA.ENTW.iBS.iBSuGroupBox()
+        Me.B_SUCH = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.SUEIN = New CYLARIA.ENTW.iBS.iBSuComboEditor()
+        Me.F4 = New CYLARIA.ENTW.iBS.iBSButton()
+        Me.SuspendLayout()
+        Me.ZIANZ.Name = "ZIANZ"
+        Me.QUANZ.Name = "QUANZ"
+        Me.F11.Name = "F11"
+        Me.SCHRITTWEITE.Name = "SCHRITTWEITE"
+        Me.tsm_AUF.Name = "tsm_AUF"
+        Me.tsm_PRO.Name = "tsm_PRO"
+        Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
+        Me.tsm_Q.Name = "tsm_Q"
+        Me.tsm_Z.Name = "tsm_Z"
+        Me.tsm_EXCEL.Name = "tsm_EXCEL"
+        Me.tsb_EXCEL.Name = "tsb_EXCEL"
+        Me.tsm_OPTIONEN.Name = "tsm_OPTIONEN"
+        Me.tsm_TT.Name = "tsm_TT"
+        Me.UPB.Name = "UPB"
+        Me.tsm_HILFE.Name = "tsm_HILFE"
+        Me.tsm_INFO.Name = "tsm_INFO"
+        Me.tsm_EXART.Name = "tsm_EXART"
+        Me.tsm_EXART_EXCEL.Name = "tsm_EXART_EXCEL"
+        Me.tsm_EXART_PDF.Name = "tsm_EXART_PDF"
+        Me.tsm_SW.Name = "tsm_SW"
+        Me.tsm_GRAD.Name = "tsm_GRAD"
+        Me.tsm_08.Name = "tsm_08"
+        Me.tsm_09.Name = "tsm_09"
+        Me.tsm_10.Name = "tsm_10"
+        Me.tsm_11.Name = "tsm_11"
+        Me.tsm_12.Name = "tsm_12"
+        Me.ToolStripSeparator5.Name = "ToolStripSeparator5"
+        Me.tsm_QUER.Name = "tsm_QUER"
+        Me.OZANZ.Name = "OZANZ"
+        Me.SPLITTER_HLI.Name = "SPLITTER_HLI"
+        Me.tsm_KOOPT.Name = "tsm_KOOPT"
+        Me.tsm_KAL.Name = "tsm_KAL"
+        Me.tsm_MAS.Name = "tsm_MAS"
+        Me.tsm_AUS.Name = "tsm_AUS"
+        Me.ToolStripSeparator7.Name = "ToolStripSeparator7"
+        Me.tsm_IND.Name = "tsm_IND"
+        Me.ToolStripSeparator8.Name = "ToolStripSeparator8"
+        Me.tsm_FAVI.Name = "tsm_FAVI"
+        Me.ToolStripSeparator10.Name = "ToolStripSeparator10"
+        Me.ToolStripSeparator11.Name = "ToolStripSeparator11"
+        Me.ToolStripSeparator12.Name = "ToolStripSeparator12"
+        Me.ToolStripSeparator13.Name = "ToolStripSeparator13"
+        Me.tsm_EP.Name = "tsm_EP"
+        Me.tsm_OZ.Name = "tsm_OZ"
+        Me.ToolStripSeparator14.Name = "ToolStripSeparator14"
+        Me.ToolStripSeparator15.Name = "ToolStripSeparator15"
+        Me.tsb_KOAB_PR.Name = "tsb_KOAB_PR"
+        Me.tsb_KOAB_ST.Name = "tsb_KOAB_ST"
+        Me.ToolStripSeparator17.Name = "ToolStripSeparator17"
+        Me.tsm_AUST.Name = "tsm_AUST"
+        Me.RTF_LANG.Name = "RTF_LANG"
+        Me.ToolStripSeparator18.Name = "ToolStripSeparator18"
+        Me.ToolStripSeparator19.Name = "ToolStripSeparator19"
+        Me.ToolStripSeparator20.Name = "ToolStripSeparator20"
+        Me.ToolStripSeparator21.Name = "ToolStripSeparator21"
+        Me.tsm_SCHRIST.Name = "tsm_SCHRIST"
+        Me.ToolStripSeparator22.Name = "ToolStripSeparator22"
+        Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
+        Me.ToolStripSeparator23.Name = "ToolStripSeparator23"
+        Me.tsm_SOFORT.Name = "tsm_SOFORT"
+        Me.tsb_ZIEL.Name = "tsb_ZIEL"
+        Me.tsb_NORM.Name = "tsb_NORM"
+        Me.ToolStripSeparator24.Name = "ToolStripSeparator24"
+        Me.ToolStripSeparator25.Name = "ToolStripSeparator25"
+        Me.tsb_MARK.Name = "tsb_MARK"
+        Me.ToolStripSeparator26.Name = "ToolStripSeparator26"
+        Me.tsm_ENDE.Name = "tsm_ENDE"
+        Me.ToolStripSeparator16.Name = "ToolStripSeparator16"
+        Me.ToolStripSeparator27.Name = "ToolStripSeparator27"
+        Me.B_ALLE.Name = "B_ALLE"
+        Me.tstb_NN.Name = "tstb_NN"
+        Me.tstb_NNE.Name = "tstb_NNE"
+        Me.toolstripPGM.Name = "toolstripPGM"
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.tsbHardCopy.Name = "tsbHardCopy"
+        Me.mnuPGM.Name = "mnuPGM"
+        Me.cmnAnzeige.Name = "cmnAnzeige"
+        Me.tsmiLoeschen.Name = "tsmiLoeschen"
+        Me.START_GE.Name = "START_GE"
+        Me.cnm218.Name = "cnm218"
+        Me.cnm218_Rechner.Name = "cnm218_Rechner"
+        Me.cnm218_Editor.Name = "cnm218_Editor"
+        Me.ToolStripSeparator6.Name = "ToolStripSeparator6"
+        Me.cnm_CUT.Name = "cnm_CUT"
+        Me.cnm_COPY.Name = "cnm_COPY"
+        Me.cnm_PASTE.Name = "cnm_PASTE"
+        Me.ToolStripSeparator9.Name = "ToolStripSeparator9"
+        Me.tsmFernwartung.Name = "tsmFernwartung"
+        Me.tsm_FUNKTIONEN.Name = "tsm_FUNKTIONEN"
+        Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
+        Me.F8.Name = "F8"
+        Me.F7.Name = "F7"
+        Me.tsm_NORM.Name = "tsm_NORM"
+        Me.tsb_CALC.Name = "tsb_CALC"
+        Me.F5.Name = "F5"
+        Me.F6.Name = "F6"
+        Me.F2.Name = "F2"
+        Me.F3.Name = "F3"
+        Me.F12.Name = "F12"
+        Me.SPLITTER_VLI.Name = "SPLITTER_VLI"
+        Me.Panel1.Name = "Panel1"
+        Me.PRANZ.Name = "PRANZ"
+        Me.SPLITTER_HRE.Name = "SPLITTER_HRE"
+        Me.SPLITTER_VR1.Name = "SPLITTER_VR1"
+        Me.GB_Q.Name = "GB_Q"
+        Me.GB_Z.Name = "GB_Z"
+        Me.SPLITTER_VR2.Name = "SPLITTER_VR2"
+        Me.LANG_Q.Name = "LANG_Q"
+        Me.LANG_Z.Name = "LANG_Z"
+        Me.ANZ_Q.Name = "ANZ_Q"
+        Me.Q_PROJEKT.Name = "Q_PROJEKT"
+        Me.Z_PROJEKT.Name = "Z_PROJEKT"
+        Me.GB_PROJEKT.Name = "GB_PROJEKT"
+        Me.B_SUCH.Name = "B_SUCH"
+        Me.SUEIN.Name = "SUEIN"
+        Me.F4.Name = "F4"
+        Me.mnuPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_AUF, Me.tsm_PRO, Me.tsm_Q, Me.tsm_Z, Me.tsm_EXCEL, Me.tsm_OPTIONEN, Me.tsm_TT, Me.tsm_HILFE, Me.tsm_INFO, Me.tsm_EXART, Me.tsm_EXART_EXCEL, Me.tsm_EXART_PDF, Me.tsm_SW, Me.tsm_GRAD, Me.tsm_08, Me.tsm_09, Me.tsm_10, Me.tsm_11, Me.tsm_12, Me.tsm_QUER, Me.tsm_KOOPT, Me.tsm_KAL, Me.tsm_MAS, Me.tsm_AUS, Me.tsm_IND, Me.tsm_FAVI, Me.tsm_EP, Me.tsm_OZ, Me.tsm_AUST, Me.tsm_SCHRIST, Me.tsm_SOFORT, Me.tsm_ENDE, Me.tsmFernwartung, Me.tsm_FUNKTIONEN, Me.tsm_NORM})
+        Me.toolstripPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsb_EXCEL, Me.tsb_KOAB_PR, Me.tsb_KOAB_ST, Me.tsb_ZIEL, Me.tsb_NORM, Me.tsb_MARK, Me.tstb_NN, Me.tstb_NNE, Me.tsbHardCopy, Me.tsb_CALC})
+        Me.cmnAnzeige.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiLoeschen})
+        Me.cnm218.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cnm218_Rechner, Me.cnm218_Editor, Me.cnm_CUT, Me.cnm_COPY, Me.cnm_PASTE})
+        Me.Controls.Add(Me.ZIANZ)
+        Me.Controls.Add(Me.QUANZ)
+        Me.Controls.Add(Me.F11)
+        Me.Controls.Add(Me.SCHRITTWEITE)
+        Me.Controls.Add(Me.UPB)
+        Me.Controls.Add(Me.OZANZ)
+        Me.Controls.Add(Me.SPLITTER_HLI)
+        Me.Controls.Add(Me.RTF_LANG)
+        Me.Controls.Add(Me.B_ALLE)
+        Me.Controls.Add(Me.START_GE)
+        Me.Controls.Add(Me.F8)
+        Me.Controls.Add(Me.F7)
+        Me.Controls.Add(Me.F5)
+        Me.Controls.Add(Me.F6)
+        Me.Controls.Add(Me.F2)
+        Me.Controls.Add(Me.F3)
+        Me.Controls.Add(Me.F12)
+        Me.Controls.Add(Me.SPLITTER_VLI)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.PRANZ)
+        Me.Controls.Add(Me.SPLITTER_HRE)
+        Me.Controls.Add(Me.SPLITTER_VR1)
+        Me.Controls.Add(Me.GB_Q)
+        Me.Controls.Add(Me.GB_Z)
+        Me.Controls.Add(Me.SPLITTER_VR2)
+        Me.Controls.Add(Me.LANG_Q)
+        Me.Controls.Add(Me.LANG_Z)
+        Me.Controls.Add(Me.ANZ_Q)
+        Me.Controls.Add(Me.Q_PROJEKT)
+        Me.Controls.Add(Me.Z_PROJEKT)
+        Me.Controls.Add(Me.GB_PROJEKT)
+        Me.Controls.Add(Me.B_SUCH)
+        Me.Controls.Add(Me.SUEIN)
+        Me.Controls.Add(Me.F4)
+        Me.Controls.Add(Me.mnuPGM)
+        Me.Controls.Add(Me.toolstripPGM)
+        Me.MainMenuStrip = Me.mnuPGM
+        Dim x As Integer = 8, y As Integer = 64, h As Integer = 0
+        For Each ctl As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me.ZIANZ, Me.QUANZ, Me.F11, Me.SCHRITTWEITE, Me.UPB, Me.OZANZ, Me.SPLITTER_HLI, Me.RTF_LANG, Me.B_ALLE, Me.START_GE, Me.F8, Me.F7, Me.F5, Me.F6, Me.F2, Me.F3, Me.F12, Me.SPLITTER_VLI, Me.Panel1, Me.PRANZ, Me.SPLITTER_HRE, Me.SPLITTER_VR1, Me.GB_Q, Me.GB_Z, Me.SPLITTER_VR2, Me.LANG_Q, Me.LANG_Z, Me.ANZ_Q, Me.Q_PROJEKT, Me.Z_PROJEKT, Me.GB_PROJEKT, Me.B_SUCH, Me.SUEIN, Me.F4}
+            If x + ctl.Width > 1200 Then x = 8 : y += h + 8 : h = 0
+            ctl.Location = New System.Drawing.Point(x, y)
+            x += ctl.Width + 8 : h = Math.Max(h, ctl.Height)
+        Next
+        Me.AutoScroll = True
+        Me.ClientSize = New System.Drawing.Size(1216, 720)
+        Me.Name = "KABKO113"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
+
+End Class
