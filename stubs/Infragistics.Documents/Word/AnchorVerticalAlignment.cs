@@ -1,0 +1,16 @@
+// Stand-in for Infragistics.Documents.Word.AnchorVerticalAlignment (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+
+namespace Infragistics.Documents.Word
+{
+    /// <summary>The vertical alignment of an anchored object.</summary>
+    public enum AnchorVerticalAlignment
+    {
+        None,
+        Top,
+        Middle,
+        Bottom,
+        Inside,
+        Outside
+    }
+}

@@ -1,0 +1,15 @@
+// Stand-in for Infragistics.Documents.Word.AnchoredPicture (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using System.Drawing;
+
+namespace Infragistics.Documents.Word
+{
+    /// <summary>A picture anchored to a paragraph.</summary>
+    public class AnchoredPicture : Anchor
+    {
+        internal AnchoredPicture(IUnitOfMeasurementProvider provider, Image image) : base(provider) { Image = image; }
+        public Image Image { get; set; }
+        public Hyperlink Hyperlink { get; } = new Hyperlink();
+    }
+}

@@ -1,0 +1,11 @@
+// Stand-in for Infragistics.Documents.Word.IUnitOfMeasurementProvider (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+
+namespace Infragistics.Documents.Word
+{
+    /// <summary>Something that gives the unit its sizes are measured in.</summary>
+    public interface IUnitOfMeasurementProvider
+    {
+        UnitOfMeasurement Unit { get; }
+    }
+}

@@ -1,0 +1,15 @@
+// Stand-in for Infragistics.Documents.Word.PageNumberField (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using System.Drawing;
+
+namespace Infragistics.Documents.Word
+{
+    /// <summary>The page number, in a header or footer.</summary>
+    public class PageNumberField : ParagraphContent
+    {
+        internal PageNumberField(IUnitOfMeasurementProvider provider, PageNumberFieldFormat format) : base(provider) { Format = format; }
+        public PageNumberFieldFormat Format { get; set; }
+        public Font Font { get; set; }
+    }
+}

@@ -1,0 +1,15 @@
+// Stand-in for Infragistics.Documents.Word.PageOrientation (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using System.Drawing;
+using System.Runtime.CompilerServices;
+
+namespace Infragistics.Documents.Word
+{
+    /// <summary>The orientation of a section's pages.</summary>
+    public enum PageOrientation
+    {
+        Portrait,
+        Landscape
+    }
+}

@@ -1,0 +1,13 @@
+// Stand-in for Infragistics.Documents.Word.TableCellVerticalAlignment (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+
+namespace Infragistics.Documents.Word
+{
+    /// <summary>The vertical alignment of a table cell's content.</summary>
+    public enum TableCellVerticalAlignment
+    {
+        Top,
+        Center,
+        Bottom
+    }
+}

@@ -1,0 +1,16 @@
+// Stand-in for Infragistics.Documents.Word.UnitOfMeasurement (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+
+namespace Infragistics.Documents.Word
+{
+    /// <summary>The units that sizes are given in.</summary>
+    public enum UnitOfMeasurement
+    {
+        Centimeter,
+        Inch,
+        Millimeter,
+        Point,
+        Twip,
+        Pixel
+    }
+}

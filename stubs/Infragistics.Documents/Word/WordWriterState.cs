@@ -1,0 +1,17 @@
+// Stand-in for Infragistics.Documents.Word.WordWriterState (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+
+namespace Infragistics.Documents.Word
+{
+    /// <summary>What the writer has open.</summary>
+    [Flags]
+    public enum WordWriterState
+    {
+        Closed = 0,
+        Open = 1,
+        OpenParagraph = 2,
+        OpenTable = 4,
+        OpenTableRow = 8,
+        OpenTableCell = 16
+    }
+}
