@@ -1,6 +1,8 @@
-' Tests of the Infragistics.Documents stand-in: a report published as PDF and an Excel workbook
-' saved and loaded, along the paths the VB code takes.
+' Tests of the Infragistics.Documents stand-in: a report published as PDF, a Word document written
+' the way the grid's Word writer writes it, and an Excel workbook saved and loaded.
+Imports System.Collections.Generic
 Imports System.IO
+Imports System.Linq
 Imports System.Text
 Imports Infragistics.Documents.Reports.Report
 Imports Infragistics.Documents.Reports.Report.Section
@@ -52,6 +54,41 @@ Public Class InfragisticsDocumentsTests
             Assert.Contains("Position", last)
         End Using
         File.Delete(pdf)
+    End Sub
+
+    <Fact>
+    Public Sub WordWriterWritesParagraphsAndTableToDocx()
+        Dim docx As String = Path.Combine(Path.GetTempPath(), "ibs_word_" & Guid.NewGuid().ToString("N") & ".docx")
+        Dim writer As Infragistics.Documents.Word.WordDocumentWriter = Infragistics.Documents.Word.WordDocumentWriter.Create(docx)
+        writer.StartDocument()
+        Dim font As Infragistics.Documents.Word.Font = writer.CreateFont()
+        font.Bold = True
+        writer.StartParagraph()
+        writer.AddTextRun("Leistungsverzeichnis", font)
+        writer.EndParagraph()
+        writer.StartTable(New List(Of Single) From {100.0F, 200.0F}, writer.CreateTableProperties())
+        writer.StartTableRow()
+        For Each text As String In {"Pos. 1", "Mauerwerk"}
+            writer.StartTableCell(writer.CreateTableCellProperties())
+            writer.StartParagraph()
+            writer.AddTextRun(text)
+            writer.EndParagraph()
+            writer.EndTableCell()
+        Next
+        writer.EndTableRow()
+        writer.EndTable()
+        writer.EndDocument()
+        writer.Close()
+
+        Using doc As DocumentFormat.OpenXml.Packaging.WordprocessingDocument = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(docx, False)
+            Dim body As DocumentFormat.OpenXml.Wordprocessing.Body = doc.MainDocumentPart.Document.Body
+            Dim first As DocumentFormat.OpenXml.Wordprocessing.Paragraph = body.Elements(Of DocumentFormat.OpenXml.Wordprocessing.Paragraph)().First()
+            Assert.Equal("Leistungsverzeichnis", first.InnerText)
+            Assert.NotNull(first.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.Bold)().FirstOrDefault())
+            Dim cells = body.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.TableCell)().Select(Function(c) c.InnerText).ToList()
+            Assert.Equal(New List(Of String) From {"Pos. 1", "Mauerwerk"}, cells)
+        End Using
+        File.Delete(docx)
     End Sub
 
     <Fact>

@@ -7,7 +7,7 @@ using Infragistics.Documents.Reports.Report.Section;
 
 namespace Infragistics.Documents.Reports.Report
 {
-    /// <summary>Alignment on one axis.</summary>
+    /// <summary>Alignment on one axis; Near, Start and Default place at the start, Far and End at the end.</summary>
     public enum Alignment
     {
         Left,
@@ -18,6 +18,10 @@ namespace Infragistics.Documents.Reports.Report
         Middle,
         Near,
         Far,
-        Justify
+        Justify,
+        Stretch,
+        Default,
+        Start,
+        End
     }
 }

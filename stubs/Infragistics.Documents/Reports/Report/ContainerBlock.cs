@@ -45,11 +45,18 @@ namespace Infragistics.Documents.Reports.Report
             }
         }
 
+        /// <summary>The pieces of the items, moved in by this container's margins and paddings.</summary>
         internal override IEnumerable<Block> Pieces(PdfRenderer r)
         {
             if (Background != null || Borders != null || Height is FixedHeight) { yield return this; yield break; }
+            float left = (Margins == null ? 0 : Margins.Left) + (Paddings == null ? 0 : Paddings.Left);
+            float right = (Margins == null ? 0 : Margins.Right) + (Paddings == null ? 0 : Paddings.Right);
+            float top = (Margins == null ? 0 : Margins.Top) + (Paddings == null ? 0 : Paddings.Top);
+            float bottom = (Margins == null ? 0 : Margins.Bottom) + (Paddings == null ? 0 : Paddings.Bottom);
+            if (top > 0) yield return new Inset(null, 0, 0, top);
             foreach (Block b in Items)
-                foreach (Block p in b.Pieces(r)) yield return p;
+                foreach (Block p in b.Pieces(r)) yield return left > 0 || right > 0 ? new Inset(p, left, right, 0) : p;
+            if (bottom > 0) yield return new Inset(null, 0, 0, bottom);
         }
     }
 }

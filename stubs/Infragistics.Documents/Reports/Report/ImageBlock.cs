@@ -36,7 +36,7 @@ namespace Infragistics.Documents.Reports.Report
             float w = Math.Min(NaturalWidth, width);
             float h = Math.Min(MeasureContent(r, width), height);
             if (Alignment != null && Alignment.Horizontal == RA.Center) x += (width - w) / 2;
-            else if (Alignment != null && (Alignment.Horizontal == RA.Right || Alignment.Horizontal == RA.Far)) x += width - w;
+            else if (Alignment != null && (Alignment.Horizontal == RA.Right || Alignment.Horizontal == RA.Far || Alignment.Horizontal == RA.End)) x += width - w;
             r.DrawImage(_image, x, y, w, h);
         }
     }

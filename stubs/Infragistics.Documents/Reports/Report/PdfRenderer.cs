@@ -104,7 +104,7 @@ namespace Infragistics.Documents.Reports.Report
                 {
                     float lh = LineHeight(n.Style.Font);
                     RA v = n.Alignment.Vertical;
-                    float y = v == RA.Top || v == RA.Near ? Math.Max(m.Top - lh, 0) : v == RA.Middle || v == RA.Center ? (ph - lh) / 2 : Math.Min(ph - m.Bottom, ph - lh);
+                    float y = v == RA.Top || v == RA.Near || v == RA.Start || v == RA.Default || v == RA.Stretch ? Math.Max(m.Top - lh, 0) : v == RA.Middle || v == RA.Center ? (ph - lh) / 2 : Math.Min(ph - m.Bottom, ph - lh);
                     Text(text, n.Style, n.Alignment.Horizontal, m.Left + n.OffsetX, y + n.OffsetY, pw - m.Left - m.Right);
                 }
                 _gfx = null;
@@ -167,7 +167,7 @@ namespace Infragistics.Documents.Reports.Report
             XBrush brush = ToX(style.Brush) ?? XBrushes.Black;
             float w = TextWidth(line, style.Font);
             if (horizontal == RA.Center || horizontal == RA.Middle) x += (width - w) / 2;
-            else if (horizontal == RA.Right || horizontal == RA.Far) x += width - w;
+            else if (horizontal == RA.Right || horizontal == RA.Far || horizontal == RA.End) x += width - w;
             _gfx.DrawString(line, font, brush, new XRect(x, y, Math.Max(w, 1), font.GetHeight()), XStringFormats.TopLeft);
         }
 

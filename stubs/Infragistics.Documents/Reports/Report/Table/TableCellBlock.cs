@@ -19,7 +19,7 @@ namespace Infragistics.Documents.Reports.Report.Table
         {
             float h = MeasureContent(r, width);
             if (Alignment != null && (Alignment.Vertical == RA.Middle || Alignment.Vertical == RA.Center)) y += Math.Max(0, (height - h) / 2);
-            else if (Alignment != null && (Alignment.Vertical == RA.Bottom || Alignment.Vertical == RA.Far)) y += Math.Max(0, height - h);
+            else if (Alignment != null && (Alignment.Vertical == RA.Bottom || Alignment.Vertical == RA.Far || Alignment.Vertical == RA.End)) y += Math.Max(0, height - h);
             base.DrawContent(r, x, y, width, height);
         }
     }

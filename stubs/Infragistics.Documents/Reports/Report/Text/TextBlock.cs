@@ -76,7 +76,7 @@ namespace Infragistics.Documents.Reports.Report.Text
             float total = lines.Count * lh;
             RA v = Alignment == null ? RA.Top : Alignment.Vertical;
             if (v == RA.Middle || v == RA.Center) y += Math.Max(0, (height - total) / 2);
-            else if (v == RA.Bottom || v == RA.Far) y += Math.Max(0, height - total);
+            else if (v == RA.Bottom || v == RA.Far || v == RA.End) y += Math.Max(0, height - total);
             foreach (string line in lines)
             {
                 r.Text(line, Style, Alignment == null ? RA.Left : Alignment.Horizontal, x, y, width);

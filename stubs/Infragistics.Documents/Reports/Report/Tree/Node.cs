@@ -28,7 +28,7 @@ namespace Infragistics.Documents.Reports.Report.Tree
 
         internal IEnumerable<Block> Pieces(PdfRenderer r, float indent)
         {
-            foreach (Block p in _caption.Pieces(r)) yield return new Indented(p, indent);
+            foreach (Block p in _caption.Pieces(r)) yield return indent > 0 ? new Inset(p, indent, 0, 0) : p;
             foreach (Node child in Children)
                 foreach (Block p in child.Pieces(r, indent + Indent)) yield return p;
         }
