@@ -3,6 +3,7 @@ using System;
 using System.Collections.Generic;
 using Infragistics.Documents.Reports.Graphics;
 using Infragistics.Documents.Reports.Report.Grid;
+using Infragistics.Documents.Reports.Report.Projection;
 using Infragistics.Documents.Reports.Report.Table;
 using Infragistics.Documents.Reports.Report.Text;
 using Infragistics.Documents.Reports.Report.Tree;
@@ -25,6 +26,22 @@ namespace Infragistics.Documents.Reports.Report
 
         /// <summary>Drawn at the top of a new page before this piece, when a page breaks before it.</summary>
         internal Block Repeat;
+
+        /// <summary>The report the element belongs to.</summary>
+        internal virtual Report Owner { get; set; }
+
+        /// <summary>
+        /// Places the piece below what the page region holds and draws it; false, with nothing
+        /// placed, where it does not fit and the page is not fresh.
+        /// </summary>
+        internal virtual bool Place(PdfRenderer r, Composition page, bool fresh)
+        {
+            float h = Measure(r, page.Scene.Width);
+            if (!fresh && h > page.ResidualHeight) return false;
+            Draw(r, page.Scene.Left, page.Scene.Top + page.ActiveHeight, page.Scene.Width, h);
+            page.ActiveHeight += h;
+            return true;
+        }
 
         /// <summary>The height the content itself needs at this inner width.</summary>
         internal abstract float MeasureContent(PdfRenderer r, float width);

@@ -3,6 +3,7 @@ using System;
 using System.Collections.Generic;
 using Infragistics.Documents.Reports.Graphics;
 using Infragistics.Documents.Reports.Report.Grid;
+using Infragistics.Documents.Reports.Report.Projection;
 using Infragistics.Documents.Reports.Report.Table;
 using Infragistics.Documents.Reports.Report.Text;
 using Infragistics.Documents.Reports.Report.Tree;
@@ -15,10 +16,10 @@ namespace Infragistics.Documents.Reports.Report
     {
         internal readonly List<Block> Items = new List<Block>();
 
-        internal T Add<T>(T block) where T : Block { Items.Add(block); return block; }
+        internal T Add<T>(T block) where T : Block { block.Owner = Owner; Items.Add(block); return block; }
 
         public IText AddText() { return Add(new TextBlock()); }
-        public ITable AddTable() { return Add(new TableBlock()); }
+        public ITable AddTable() { return Add(new Table.Table()); }
         public IGrid AddGrid() { return Add(new GridBlock()); }
         public IImage AddImage(Image image) { return Add(new ImageBlock(image)); }
         public ICanvas AddCanvas() { return Add(new CanvasBlock()); }

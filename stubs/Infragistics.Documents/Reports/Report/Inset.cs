@@ -3,6 +3,7 @@ using System;
 using System.Collections.Generic;
 using Infragistics.Documents.Reports.Graphics;
 using Infragistics.Documents.Reports.Report.Grid;
+using Infragistics.Documents.Reports.Report.Projection;
 using Infragistics.Documents.Reports.Report.Table;
 using Infragistics.Documents.Reports.Report.Text;
 using Infragistics.Documents.Reports.Report.Tree;
@@ -23,6 +24,17 @@ namespace Infragistics.Documents.Reports.Report
         }
 
         private float Inner(float width) { return Math.Max(width - _left - _right, 1f); }
+
+        internal override bool Place(PdfRenderer r, Composition page, bool fresh)
+        {
+            if (_inner == null) return base.Place(r, page, fresh);
+            page.SaveScene();
+            page.Scene.Left += _left;
+            page.Scene.Width = Inner(page.Scene.Width);
+            bool placed = _inner.Place(r, page, fresh);
+            page.RestoreScene();
+            return placed;
+        }
 
         internal override float MeasureContent(PdfRenderer r, float width) { return _inner == null ? _height : _inner.Measure(r, Inner(width)); }
 

@@ -3,6 +3,7 @@ using System;
 using System.Collections.Generic;
 using System.IO;
 using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Projection;
 using PdfSharp.Drawing;
 using PdfSharp.Fonts;
 using PdfSharp.Pdf;
@@ -54,26 +55,21 @@ namespace Infragistics.Documents.Reports.Report
                 Margins m = section.PageMargins;
                 float width = pw - m.Left - m.Right, top = m.Top, bottom = ph - m.Bottom;
                 List<PdfPage> pages = new List<PdfPage>();
-                NewPage(document, pages, pw, ph);
-                float y = top;
+                Composition page = NewPage(document, pages, pw, ph, m.Left, top, width, bottom - top);
+                bool fresh = true;
                 foreach (Block item in section.Items)
                 {
                     foreach (Block piece in item.Pieces(this))
                     {
-                        float h = piece.Measure(this, width);
-                        if (y + h > bottom && y > top)
+                        // A piece that does not fit starts a new page, after the header that repeats
+                        // there; on a fresh page every piece is placed.
+                        for (int attempt = 0; !piece.Place(this, page, fresh || attempt > 1); attempt++)
                         {
-                            NewPage(document, pages, pw, ph);
-                            y = top;
-                            if (piece.Repeat != null)
-                            {
-                                float rh = piece.Repeat.Measure(this, width);
-                                piece.Repeat.Draw(this, m.Left, y, width, rh);
-                                y += rh;
-                            }
+                            page = NewPage(document, pages, pw, ph, m.Left, top, width, bottom - top);
+                            fresh = true;
+                            if (piece.Repeat != null) piece.Repeat.Place(this, page, true);
                         }
-                        piece.Draw(this, m.Left, y, width, h);
-                        y += h;
+                        fresh = false;
                     }
                 }
                 Dispose();
@@ -82,7 +78,8 @@ namespace Infragistics.Documents.Reports.Report
             document.Save(stream, false);
         }
 
-        private void NewPage(PdfDocument document, List<PdfPage> pages, float pw, float ph)
+        /// <summary>Starts a page; the region its content is placed in is the box inside the margins.</summary>
+        private Composition NewPage(PdfDocument document, List<PdfPage> pages, float pw, float ph, float left, float top, float width, float height)
         {
             Dispose();
             PdfPage page = document.AddPage();
@@ -90,6 +87,19 @@ namespace Infragistics.Documents.Reports.Report
             page.Height = XUnit.FromPoint(ph);
             pages.Add(page);
             _gfx = XGraphics.FromPdfPage(page);
+            Composition region = new Composition { Left = left, Top = top, Width = width, Height = height };
+            region.ResetScene();
+            return region;
+        }
+
+        /// <summary>Draws an area moved by an offset.</summary>
+        internal void Shifted(Area area, float dx, float dy)
+        {
+            if (dx == 0 && dy == 0) { area.Draw(this); return; }
+            XGraphicsState state = _gfx.Save();
+            _gfx.TranslateTransform(dx, dy);
+            area.Draw(this);
+            _gfx.Restore(state);
         }
 
         private void Number(Section.Section section, List<PdfPage> pages, float pw, float ph)

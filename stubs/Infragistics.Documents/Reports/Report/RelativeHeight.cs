@@ -12,6 +12,7 @@ namespace Infragistics.Documents.Reports.Report
     {
         public RelativeHeight(float value) { Value = value; }
         public float Value { get; set; }
+        public Constraint Constraint { get; set; }
         public override HeightType Type { get { return HeightType.Relative; } }
     }
 }

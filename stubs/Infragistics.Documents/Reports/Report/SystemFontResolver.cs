@@ -3,6 +3,7 @@ using System;
 using System.Collections.Generic;
 using System.IO;
 using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Projection;
 using PdfSharp.Drawing;
 using PdfSharp.Fonts;
 using PdfSharp.Pdf;

@@ -11,6 +11,12 @@ namespace Infragistics.Documents.Reports.Report.Band
         private readonly BandPart _header = new BandPart();
         private readonly BandPart _footer = new BandPart();
         public IBandHeader Header { get { return _header; } }
+
+        internal override Report Owner
+        {
+            get { return base.Owner; }
+            set { base.Owner = value; _header.Owner = value; _footer.Owner = value; }
+        }
         public IBandFooter Footer { get { return _footer; } }
 
         internal override float MeasureContent(PdfRenderer r, float width)

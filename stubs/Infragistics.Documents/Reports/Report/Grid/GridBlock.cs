@@ -13,7 +13,7 @@ namespace Infragistics.Documents.Reports.Report.Grid
         private readonly List<GridRow> _rows = new List<GridRow>();
 
         public IGridColumn AddColumn() { GridColumn c = new GridColumn(); _columns.Add(c); return c; }
-        public IGridRow AddRow() { GridRow r = new GridRow(); _rows.Add(r); return r; }
+        public IGridRow AddRow() { GridRow r = new GridRow { Owner = Owner }; _rows.Add(r); return r; }
 
         private float[] ColumnWidths(float width)
         {

@@ -9,10 +9,11 @@ namespace Infragistics.Documents.Reports.Report.Grid
     internal class GridRow : IGridRow
     {
         internal readonly List<GridCell> Cells = new List<GridCell>();
+        internal Report Owner;
         public Height Height { get; set; }
         public IGridCell AddCell()
         {
-            GridCell cell = new GridCell(this);
+            GridCell cell = new GridCell(this) { Owner = Owner };
             Cells.Add(cell);
             return cell;
         }

@@ -10,7 +10,7 @@ namespace Infragistics.Documents.Reports.Report.Section
 {
     internal class Section : ContainerBlock, ISection
     {
-        internal Section(Report parent) { Parent = parent; }
+        internal Section(Report parent) { Parent = parent; Owner = parent; }
         public Report Parent { get; }
         public PageSize PageSize { get; set; } = PageSizes.A4;
         public PageOrientation PageOrientation { get; set; } = PageOrientation.Portrait;

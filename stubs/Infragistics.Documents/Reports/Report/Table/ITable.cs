@@ -1,7 +1,12 @@
 // Stand-in for Infragistics.Documents.Reports.Report.Table.ITable (Infragistics is not served by any registry), written from its callers in this tree.
 using System;
 using System.Collections.Generic;
+using Infragistics.Documents.Reports.Graphics;
 using Infragistics.Documents.Reports.Report;
+using Infragistics.Documents.Reports.Report.Grid;
+using Infragistics.Documents.Reports.Report.Projection;
+using Infragistics.Documents.Reports.Report.Text;
+using Infragistics.Documents.Reports.Report.Tree;
 using RA = Infragistics.Documents.Reports.Report.Alignment;
 
 namespace Infragistics.Documents.Reports.Report.Table
@@ -16,6 +21,7 @@ namespace Infragistics.Documents.Reports.Report.Table
         Background Background { get; set; }
         Borders Borders { get; set; }
         bool KeepSolid { get; set; }
+        TablePattern Pattern { get; set; }
         ITableHeader Header { get; }
         ITableRow AddRow();
     }

@@ -19,9 +19,11 @@ namespace Infragistics.Documents.Reports.Report.Tree
         public Lines Lines { get; set; }
         public object Parent { get; }
 
+        internal Report Owner { get { return _caption.Owner; } set { _caption.Owner = value; } }
+
         public INode AddNode()
         {
-            Node node = new Node(this);
+            Node node = new Node(this) { Owner = Owner };
             Children.Add(node);
             return node;
         }

@@ -11,6 +11,12 @@ namespace Infragistics.Documents.Reports.Report.Tree
         internal TreeBlock() { _root = new Node(this); _root.Indent = 0; }
         public INode Root { get { return _root; } }
 
+        internal override Report Owner
+        {
+            get { return base.Owner; }
+            set { base.Owner = value; _root.Owner = value; }
+        }
+
         internal override IEnumerable<Block> Pieces(PdfRenderer r) { return _root.Pieces(r, 0); }
 
         internal override float MeasureContent(PdfRenderer r, float width)

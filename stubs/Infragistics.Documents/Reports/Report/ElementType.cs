@@ -1,0 +1,15 @@
+// Stand-in for Infragistics.Documents.Reports.Report.ElementType (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Projection;
+
+namespace Infragistics.Documents.Reports.Report
+{
+    /// <summary>The kinds of measured elements.</summary>
+    internal enum ElementType
+    {
+        TableRow,
+        TableCell
+    }
+}

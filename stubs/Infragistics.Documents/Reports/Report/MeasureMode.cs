@@ -1,0 +1,16 @@
+// Stand-in for Infragistics.Documents.Reports.Report.MeasureMode (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Projection;
+
+namespace Infragistics.Documents.Reports.Report
+{
+    /// <summary>How an element is measured: Normal may break, the flush modes place whatever is left.</summary>
+    internal enum MeasureMode
+    {
+        Normal,
+        Flush,
+        MasterFlush
+    }
+}

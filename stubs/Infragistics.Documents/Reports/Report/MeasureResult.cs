@@ -1,0 +1,16 @@
+// Stand-in for Infragistics.Documents.Reports.Report.MeasureResult (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report.Projection;
+
+namespace Infragistics.Documents.Reports.Report
+{
+    /// <summary>The outcome of measuring: placed, to go to the next region whole, or placed in part.</summary>
+    internal enum MeasureResult
+    {
+        Ok,
+        BreakBefore,
+        ContentBreak
+    }
+}

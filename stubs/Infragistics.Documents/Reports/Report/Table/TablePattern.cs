@@ -1,0 +1,19 @@
+// Stand-in for Infragistics.Documents.Reports.Report.Table.TablePattern (Infragistics is not served by any registry), written from its callers in this tree.
+using System;
+using System.Collections.Generic;
+using Infragistics.Documents.Reports.Graphics;
+using Infragistics.Documents.Reports.Report;
+using Infragistics.Documents.Reports.Report.Grid;
+using Infragistics.Documents.Reports.Report.Projection;
+using Infragistics.Documents.Reports.Report.Text;
+using Infragistics.Documents.Reports.Report.Tree;
+using RA = Infragistics.Documents.Reports.Report.Alignment;
+
+namespace Infragistics.Documents.Reports.Report.Table
+{
+    /// <summary>Settings given to each new cell of a table.</summary>
+    public class TablePattern
+    {
+        public TableRowPattern Row { get; } = new TableRowPattern();
+    }
+}
