@@ -93,40 +93,27 @@ namespace Infragistics.Documents.Excel
             return x;
         }
 
-        /// <summary>Reads the sheets, rows and cell values of a workbook file.</summary>
+        /// <summary>Reads the sheets, rows and cell values of a workbook file (.xlsx or .xls, through ExcelDataReader).</summary>
         public static Workbook Load(string fileName)
         {
             Workbook book = new Workbook();
-            using (SpreadsheetDocument doc = SpreadsheetDocument.Open(fileName, false))
+            using (FileStream stream = File.Open(fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            using (ExcelDataReader.IExcelDataReader reader = ExcelDataReader.ExcelReaderFactory.CreateReader(stream))
             {
-                WorkbookPart wbPart = doc.WorkbookPart;
-                List<string> shared = wbPart.SharedStringTablePart == null ? new List<string>()
-                    : wbPart.SharedStringTablePart.SharedStringTable.Elements<X.SharedStringItem>().Select(s => s.InnerText).ToList();
-                foreach (X.Sheet xSheet in wbPart.Workbook.Sheets.Elements<X.Sheet>())
+                do
                 {
-                    Worksheet sheet = book.Worksheets.Add(xSheet.Name);
-                    WorksheetPart part = (WorksheetPart)wbPart.GetPartById(xSheet.Id);
-                    foreach (X.Cell xCell in part.Worksheet.Descendants<X.Cell>())
+                    Worksheet sheet = book.Worksheets.Add(reader.Name);
+                    for (int row = 0; reader.Read(); row++)
                     {
-                        int row, col;
-                        WorksheetCell.Parse(xCell.CellReference, out row, out col);
-                        sheet.Rows[row].Cells[col].Value = FromXml(xCell, shared);
+                        for (int col = 0; col < reader.FieldCount; col++)
+                        {
+                            object value = reader.GetValue(col);
+                            if (value != null) sheet.Rows[row].Cells[col].Value = value;
+                        }
                     }
-                }
+                } while (reader.NextResult());
             }
             return book;
-        }
-
-        private static object FromXml(X.Cell cell, List<string> shared)
-        {
-            string text = cell.CellValue == null ? null : cell.CellValue.Text;
-            if (cell.DataType == null) return text == null ? null : (object)double.Parse(text, CultureInfo.InvariantCulture);
-            X.CellValues type = cell.DataType.Value;
-            if (type == X.CellValues.SharedString) return shared[int.Parse(text, CultureInfo.InvariantCulture)];
-            if (type == X.CellValues.InlineString) return cell.InlineString.InnerText;
-            if (type == X.CellValues.Boolean) return text == "1";
-            if (type == X.CellValues.Number) return double.Parse(text, CultureInfo.InvariantCulture);
-            return text;
         }
     }
 }

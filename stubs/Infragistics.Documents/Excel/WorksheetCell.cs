@@ -26,13 +26,5 @@ namespace Infragistics.Documents.Excel
             return letters + (row + 1).ToString(CultureInfo.InvariantCulture);
         }
 
-        internal static void Parse(string reference, out int row, out int column)
-        {
-            int i = 0;
-            column = 0;
-            while (i < reference.Length && char.IsLetter(reference[i])) column = column * 26 + (char.ToUpperInvariant(reference[i++]) - 'A' + 1);
-            column--;
-            row = int.Parse(reference.Substring(i), CultureInfo.InvariantCulture) - 1;
-        }
     }
 }

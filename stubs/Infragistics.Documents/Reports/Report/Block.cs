@@ -25,7 +25,7 @@ namespace Infragistics.Documents.Reports.Report
         public Borders Borders { get; set; }
 
         /// <summary>Drawn at the top of a new page before this piece, when a page breaks before it.</summary>
-        internal Block Repeat;
+        internal Block RepeatAfterBreak;
 
         /// <summary>The report the element belongs to.</summary>
         internal virtual Report Owner { get; set; }

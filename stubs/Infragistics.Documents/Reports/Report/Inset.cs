@@ -20,7 +20,7 @@ namespace Infragistics.Documents.Reports.Report
         internal Inset(Block inner, float left, float right, float height)
         {
             _inner = inner; _left = left; _right = right; _height = height;
-            if (inner != null && inner.Repeat != null) Repeat = new Inset(inner.Repeat, left, right, 0);
+            if (inner != null && inner.RepeatAfterBreak != null) RepeatAfterBreak = new Inset(inner.RepeatAfterBreak, left, right, 0);
         }
 
         private float Inner(float width) { return Math.Max(width - _left - _right, 1f); }

@@ -67,7 +67,7 @@ namespace Infragistics.Documents.Reports.Report
                         {
                             page = NewPage(document, pages, pw, ph, m.Left, top, width, bottom - top);
                             fresh = true;
-                            if (piece.Repeat != null) piece.Repeat.Place(this, page, true);
+                            if (piece.RepeatAfterBreak != null) piece.RepeatAfterBreak.Place(this, page, true);
                         }
                         fresh = false;
                     }

@@ -43,8 +43,8 @@ namespace Infragistics.Documents.Reports.Report.Band
                 {
                     if (_header.Repeat && _header.Items.Count > 0)
                     {
-                        if (p.Repeat == null) p.Repeat = _header;
-                        else if (p.Repeat != _header) { ContainerBlock both = new ContainerBlock(); both.Items.Add(_header); both.Items.Add(p.Repeat); p.Repeat = both; }
+                        if (p.RepeatAfterBreak == null) p.RepeatAfterBreak = _header;
+                        else if (p.RepeatAfterBreak != _header) p.RepeatAfterBreak = new Both(_header, p.RepeatAfterBreak);
                     }
                     yield return p;
                 }

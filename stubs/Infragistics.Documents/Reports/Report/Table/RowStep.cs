@@ -18,7 +18,7 @@ namespace Infragistics.Documents.Reports.Report.Table
         private readonly Table _table;
         internal bool ResetFirst;
 
-        internal RowStep(TableRow row, Table table, RowStep repeat) { _row = row; _table = table; Repeat = repeat; }
+        internal RowStep(TableRow row, Table table, RowStep repeat) { _row = row; _table = table; RepeatAfterBreak = repeat; }
 
         internal override float MeasureContent(PdfRenderer r, float width) { return 0; }
         internal override void DrawContent(PdfRenderer r, float x, float y, float width, float height) { }
