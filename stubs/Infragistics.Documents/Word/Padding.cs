@@ -1,4 +1,4 @@
-// Stand-in for Infragistics.Documents.Word.Padding (Infragistics is not served by any registry), written from its callers in this tree.
+// Infragistics.Documents stand-in (the library is not served by any registry): Infragistics.Documents.Word.Padding, written from its callers in this tree.
 using System;
 
 namespace Infragistics.Documents.Word

@@ -1,4 +1,4 @@
-// Stand-in for Infragistics.Documents.Reports.Report.Grid.IGridColumn (Infragistics is not served by any registry), written from its callers in this tree.
+// Infragistics.Documents stand-in (the library is not served by any registry): Infragistics.Documents.Reports.Report.Grid.IGridColumn, written from its callers in this tree.
 using System;
 using System.Collections.Generic;
 using Infragistics.Documents.Reports.Report;
