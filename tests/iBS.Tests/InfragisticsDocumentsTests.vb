@@ -57,6 +57,47 @@ Public Class InfragisticsDocumentsTests
     End Sub
 
     <Fact>
+    Public Sub GridCellsSkipSlotsTakenByRowAndColumnSpans()
+        Dim pdf As String = Path.Combine(Path.GetTempPath(), "ibs_grid_" & Guid.NewGuid().ToString("N") & ".pdf")
+        Dim report As New Report()
+        Dim grid As Infragistics.Documents.Reports.Report.Grid.IGrid = report.AddSection().AddGrid()
+        For Each w As Single In {100.0F, 100.0F, 100.0F}
+            grid.AddColumn().Width = New FixedWidth(w)
+        Next
+        Dim row1 = grid.AddRow()
+        Dim a = row1.AddCell()
+        a.RowSpan = 2
+        a.AddText().AddContent("A")
+        Dim b = row1.AddCell()
+        b.ColSpan = 2
+        b.AddText().AddContent("B")
+        Dim row2 = grid.AddRow()
+        row2.AddCell().AddText().AddContent("C")
+        row2.AddCell().AddText().AddContent("D")
+        report.Publish(pdf, FileFormat.PDF)
+
+        ' Td moves relative to the start of the line before it, from 0 at each BT.
+        Dim x As New Dictionary(Of String, Double)
+        Using doc As PdfDocument = PdfReader.Open(pdf, PdfDocumentOpenMode.Import)
+            Dim lineX As Double = 0
+            For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(PageText(doc.Pages(0)), "(BT)|([-\d.]+) [-\d.]+ Td|\((\w)\) Tj")
+                If m.Groups(1).Success Then
+                    lineX = 0
+                ElseIf m.Groups(2).Success Then
+                    lineX += Double.Parse(m.Groups(2).Value, Globalization.CultureInfo.InvariantCulture)
+                Else
+                    x(m.Groups(3).Value) = lineX
+                End If
+            Next
+        End Using
+        Assert.Equal(36.0, x("A"))
+        Assert.Equal(136.0, x("B"))
+        Assert.Equal(136.0, x("C"))
+        Assert.Equal(236.0, x("D"))
+        File.Delete(pdf)
+    End Sub
+
+    <Fact>
     Public Sub WordWriterWritesParagraphsAndTableToDocx()
         Dim docx As String = Path.Combine(Path.GetTempPath(), "ibs_word_" & Guid.NewGuid().ToString("N") & ".docx")
         Dim writer As Infragistics.Documents.Word.WordDocumentWriter = Infragistics.Documents.Word.WordDocumentWriter.Create(docx)
