@@ -57,6 +57,32 @@ Public Class InfragisticsDocumentsTests
     End Sub
 
     <Fact>
+    Public Sub BandHeaderRepeatsAboveTreeTableRowsOnEachPage()
+        ' The grid document export builds a band whose header repeats, with a tree whose node
+        ' captions hold the row tables.
+        Dim pdf As String = Path.Combine(Path.GetTempPath(), "ibs_band_" & Guid.NewGuid().ToString("N") & ".pdf")
+        Dim report As New Report()
+        Dim band As Infragistics.Documents.Reports.Report.Band.IBand = report.AddSection().AddBand()
+        band.Header.Repeat = True
+        band.Header.AddText().AddContent("Kopfzeile")
+        Dim node As Infragistics.Documents.Reports.Report.Tree.INode = band.AddTree().Root.AddNode()
+        Dim table As ITable = node.Caption.AddTable()
+        For i As Integer = 1 To 150
+            table.AddRow().AddCell().AddText().AddContent("Satz " & i)
+        Next
+        report.Publish(pdf, FileFormat.PDF)
+
+        Using doc As PdfDocument = PdfReader.Open(pdf, PdfDocumentOpenMode.Import)
+            Assert.True(doc.PageCount >= 3)
+            For i As Integer = 0 To doc.PageCount - 1
+                Assert.Contains("Kopfzeile", PageText(doc.Pages(i)))
+            Next
+            Assert.Contains("Satz 150", PageText(doc.Pages(doc.PageCount - 1)))
+        End Using
+        File.Delete(pdf)
+    End Sub
+
+    <Fact>
     Public Sub GridCellsSkipSlotsTakenByRowAndColumnSpans()
         Dim pdf As String = Path.Combine(Path.GetTempPath(), "ibs_grid_" & Guid.NewGuid().ToString("N") & ".pdf")
         Dim report As New Report()

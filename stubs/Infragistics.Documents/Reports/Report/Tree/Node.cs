@@ -28,6 +28,14 @@ namespace Infragistics.Documents.Reports.Report.Tree
             return node;
         }
 
+        /// <summary>The captions of this node and all below it, each with its indent.</summary>
+        internal IEnumerable<Block> Captions(float indent)
+        {
+            yield return indent > 0 ? new Inset(_caption, indent, 0, 0) : (Block)_caption;
+            foreach (Node child in Children)
+                foreach (Block c in child.Captions(indent + Indent)) yield return c;
+        }
+
         internal IEnumerable<Block> Pieces(PdfRenderer r, float indent)
         {
             foreach (Block p in _caption.Pieces(r)) yield return indent > 0 ? new Inset(p, indent, 0, 0) : p;

@@ -22,16 +22,16 @@ namespace Infragistics.Documents.Reports.Report.Tree
         internal override float MeasureContent(PdfRenderer r, float width)
         {
             float h = 0;
-            foreach (Block p in Pieces(r)) h += p.Measure(r, width);
+            foreach (Block c in _root.Captions(0)) h += c.Measure(r, width);
             return h;
         }
 
         internal override void DrawContent(PdfRenderer r, float x, float y, float width, float height)
         {
-            foreach (Block p in Pieces(r))
+            foreach (Block c in _root.Captions(0))
             {
-                float h = p.Measure(r, width);
-                p.Draw(r, x, y, width, h);
+                float h = c.Measure(r, width);
+                c.Draw(r, x, y, width, h);
                 y += h;
             }
         }
