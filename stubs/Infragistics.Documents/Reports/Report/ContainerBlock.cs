@@ -1,8 +1,9 @@
-// Stand-in for Infragistics.Documents.Reports.Report.ContainerBlock (Infragistics is not served by any registry), written from its callers in this tree.
+// Infragistics.Documents stand-in (the library is not served by any registry): Infragistics.Documents.Reports.Report.ContainerBlock, written from its callers in this tree.
 using System;
 using System.Collections.Generic;
 using Infragistics.Documents.Reports.Graphics;
 using Infragistics.Documents.Reports.Report.Grid;
+using Infragistics.Documents.Reports.Report.Projection;
 using Infragistics.Documents.Reports.Report.Table;
 using Infragistics.Documents.Reports.Report.Text;
 using Infragistics.Documents.Reports.Report.Tree;
@@ -15,10 +16,10 @@ namespace Infragistics.Documents.Reports.Report
     {
         internal readonly List<Block> Items = new List<Block>();
 
-        internal T Add<T>(T block) where T : Block { Items.Add(block); return block; }
+        internal T Add<T>(T block) where T : Block { block.Owner = Owner; Items.Add(block); return block; }
 
         public IText AddText() { return Add(new TextBlock()); }
-        public ITable AddTable() { return Add(new TableBlock()); }
+        public ITable AddTable() { return Add(new Table.Table()); }
         public IGrid AddGrid() { return Add(new GridBlock()); }
         public IImage AddImage(Image image) { return Add(new ImageBlock(image)); }
         public ICanvas AddCanvas() { return Add(new CanvasBlock()); }
@@ -45,11 +46,18 @@ namespace Infragistics.Documents.Reports.Report
             }
         }
 
+        /// <summary>The pieces of the items, moved in by this container's margins and paddings.</summary>
         internal override IEnumerable<Block> Pieces(PdfRenderer r)
         {
             if (Background != null || Borders != null || Height is FixedHeight) { yield return this; yield break; }
+            float left = (Margins == null ? 0 : Margins.Left) + (Paddings == null ? 0 : Paddings.Left);
+            float right = (Margins == null ? 0 : Margins.Right) + (Paddings == null ? 0 : Paddings.Right);
+            float top = (Margins == null ? 0 : Margins.Top) + (Paddings == null ? 0 : Paddings.Top);
+            float bottom = (Margins == null ? 0 : Margins.Bottom) + (Paddings == null ? 0 : Paddings.Bottom);
+            if (top > 0) yield return new Inset(null, 0, 0, top);
             foreach (Block b in Items)
-                foreach (Block p in b.Pieces(r)) yield return p;
+                foreach (Block p in b.Pieces(r)) yield return left > 0 || right > 0 ? new Inset(p, left, right, 0) : p;
+            if (bottom > 0) yield return new Inset(null, 0, 0, bottom);
         }
     }
 }
