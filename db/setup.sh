@@ -1,13 +1,16 @@
 #!/usr/bin/env bash
 # Starts the database that stands in for the Oracle server: MariaDB in ORACLE mode with its own
-# data directory, the databases DBIBS, KAIBS and GEIBS, the user of the login XML, the ODBC DSNs
-# DBIBS and KAIBS ("MariaDB Unicode" driver), the schema (db/schema/*.sql, in name order) and the
-# sample login XML (db/out/LOGIN.XML, KA_HOME = db/ka_home of this checkout).
-# Safe to run again: a running server is reused, the schema is loaded anew.
+# data directory, the databases DBIBS, KAIBS and GEIBS, their users (the code names schemas by
+# user: DBIBS.GLADRES), the SQL front (stubs/SqlFront) that rewrites the Oracle forms MariaDB
+# rejects, the ODBC DSNs DBIBS, KAIBS and GEIBS ("MariaDB Unicode" driver, through the front), the
+# schema (db/schema/*.sql, in name order) and the sample login XML (db/out/LOGIN.XML, KA_HOME =
+# db/ka_home of this checkout).
+# Safe to run again: a running server is reused, the front restarted, the schema loaded anew.
 set -euo pipefail
 here=$(cd "$(dirname "$0")" && pwd)
 data=${IBS_DB_DATA:-/var/lib/ibs-db}
 port=${IBS_DB_PORT:-3306}
+front=${IBS_FRONT_PORT:-3307}
 sock=$data/mysqld.sock
 user=IBS
 pwd=ibs
@@ -25,21 +28,31 @@ if ! mariadb --socket="$sock" -uroot -e 'select 1' >/dev/null 2>&1; then
   done
 fi
 sql() { mariadb --socket="$sock" -uroot "$@"; }
-sql -e "CREATE DATABASE IF NOT EXISTS DBIBS; CREATE DATABASE IF NOT EXISTS KAIBS; CREATE DATABASE IF NOT EXISTS GEIBS;
-  CREATE USER IF NOT EXISTS '$user'@'%' IDENTIFIED BY '$pwd'; CREATE USER IF NOT EXISTS '$user'@'localhost' IDENTIFIED BY '$pwd';
-  GRANT ALL ON *.* TO '$user'@'%'; GRANT ALL ON *.* TO '$user'@'localhost'; FLUSH PRIVILEGES;"
+sql -e "CREATE DATABASE IF NOT EXISTS DBIBS; CREATE DATABASE IF NOT EXISTS KAIBS; CREATE DATABASE IF NOT EXISTS GEIBS;"
+for u in $user DBIBS KAIBS GEIBS; do
+  sql -e "CREATE USER IF NOT EXISTS '$u'@'%' IDENTIFIED BY '$pwd'; CREATE USER IF NOT EXISTS '$u'@'localhost' IDENTIFIED BY '$pwd';
+    GRANT ALL ON *.* TO '$u'@'%'; GRANT ALL ON *.* TO '$u'@'localhost';"
+done
+sql -e "FLUSH PRIVILEGES;"
 for f in "$here"/schema/*.sql; do
   [ -e "$f" ] || continue
   sql < "$f"
 done
 
-# ODBC: one DSN per DSN of the login XML.
+# The SQL front, restarted so that it runs the checkout's code.
+if [ -f "$data/front.pid" ]; then kill "$(cat "$data/front.pid")" 2>/dev/null || true; sleep 0.5; fi
+nohup setsid python3 "$here/../stubs/SqlFront/sqlfront.py" "$front" "$port" >"$data/front.log" 2>&1 &
+echo $! > "$data/front.pid"
+for _ in $(seq 20); do (exec 3<>"/dev/tcp/127.0.0.1/$front") 2>/dev/null && break; sleep 0.5; done
+
+# ODBC: one DSN per DSN of the login XML, through the front.
+touch /etc/odbc.ini
+awk '/^\[/{skip = ($0 ~ /^\[(DBIBS|KAIBS|GEIBS)\]/)} !skip' /etc/odbc.ini > /etc/odbc.ini.new
 for dsn in DBIBS KAIBS GEIBS; do
-  if ! grep -q "^\[$dsn\]" /etc/odbc.ini 2>/dev/null; then
-    printf '[%s]\nDriver=MariaDB Unicode\nSERVER=127.0.0.1\nPORT=%s\nDATABASE=%s\nUSER=%s\nPASSWORD=%s\n\n' \
-      "$dsn" "$port" "$dsn" "$user" "$pwd" >> /etc/odbc.ini
-  fi
+  printf '[%s]\nDriver=MariaDB Unicode\nSERVER=127.0.0.1\nPORT=%s\nDATABASE=%s\nUSER=%s\nPASSWORD=%s\n\n' \
+    "$dsn" "$front" "$dsn" "$user" "$pwd" >> /etc/odbc.ini.new
 done
+mv /etc/odbc.ini.new /etc/odbc.ini
 
 # The sample login XML, pointing at this checkout.
 mkdir -p "$here/ka_home/TMP" "$here/out"
