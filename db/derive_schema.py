@@ -151,11 +151,12 @@ def analyse(sql, tables, coldefs):
             tables[t]['num'].add(c)
         for c in re.findall(r'\b([A-Z_][A-Z0-9_]*)\s*[<>=]+\s*(?:TO_DATE|SYSDATE|TRUNC\s*\(\s*SYSDATE)|TRUNC\s*\(\s*([A-Z_][A-Z0-9_]*)\s*\)', body):
             tables[t]['date'].update(x for x in c if x)
-        if re.match(r'\s*(UPDATE|DELETE)\b', s) or re.search(r'SELECT\s+\*\s+FROM', s):
+        kind = 'keys' if re.match(r'\s*(UPDATE|DELETE)\b', s) else 'skeys' if re.search(r'SELECT\s+\*\s+FROM', s) else None
+        if kind:
             where = body.split('WHERE', 1)[1] if 'WHERE' in body else ''
             for c in re.findall(r'\b([A-Z_][A-Z0-9_]*)\s*=\s*(?:\?|\'S\'|-?\d)', where):
                 if c not in KEYWORDS:
-                    tables[t]['keys'][c] += 1
+                    tables[t][kind][c] += 1
     return tset
 
 
@@ -180,7 +181,7 @@ def split_top(text):
 
 
 def main():
-    tables = defaultdict(lambda: {'uses': 0, 'cols': defaultdict(int), 'keys': defaultdict(int), 'num': set(),
+    tables = defaultdict(lambda: {'uses': 0, 'cols': defaultdict(int), 'keys': defaultdict(int), 'skeys': defaultdict(int), 'num': set(),
                                   'str': set(), 'date': set(), 'rowkeys': defaultdict(int), 'files': set()})
     coldefs = defaultdict(dict)
     for d in SRC:
@@ -219,7 +220,7 @@ def main():
     out = {}
     for t, v in sorted(tables.items()):
         out[t] = {'uses': v['uses'], 'files': sorted(v['files']), 'cols': dict(v['cols']), 'rowkeys': dict(v['rowkeys']),
-                  'keys': dict(v['keys']), 'num': sorted(v['num']), 'str': sorted(v['str']), 'date': sorted(v['date']),
+                  'keys': dict(v['keys']), 'skeys': dict(v['skeys']), 'num': sorted(v['num']), 'str': sorted(v['str']), 'date': sorted(v['date']),
                   'defs': coldefs.get(t, {}), 'pk': v.get('pk', [])}
     json.dump(out, sys.stdout, indent=1)
 
@@ -238,9 +239,7 @@ NUM_RE = re.compile(r'^(FIRMA|.*_FIRMA|LFDNR|.*_LFDNR|IDENT|ID|JAHR|MONAT|.*MENG
                     r'SACH_KTO|LFD_NR|NR_.*|AP_LFDNR|SPNR|BEZNR|SO_NR|GRP|SEITE|ZEILE|SPALTE|POSITION)$')
 CLOB_RE = re.compile(r'^(DATEN|TEXT|.*RTF.*|.*LANGTEXT.*|.*LANG|NOTIZ|BEMERKUNG.*|.*_XML|XML|KOMMENTAR_LANG)$')
 BLOB_RE = re.compile(r'^(BILD|LOGO|DOKUMENT|BLOB|.*_BILD|BILD_.*|FOTO|UNTERSCHRIFT)$')
-KEY_RE = re.compile(r'^(FIRMA|PROJEKT|BENUTZER|PROGRAMM|NUMMER|NR|LFDNR|LFD_NR|IDENT|ID|OZ|KST|GUID|OBJECTID|BLATT|KTR|'
-                    r'GRUPPE|VERFAHREN|KONTO|SO_NR|ADRNR|ADR_NR|SACH_KTO|MONAT|JAHR|PRI|GRP|BEZ|TABELLE|GRIDNAME|KENNUNG|'
-                    r'.*_NR|.*NR|.*_ID|.*ID)$')
+NOKEY_RE = re.compile(r'^(KZ_.*|DAT.*|STATUS|LOESCH.*|.*_DAT|AKTIV|SL_UST)$')
 
 
 def coltype(c, v):
@@ -250,7 +249,7 @@ def coltype(c, v):
         return 'BLOB'
     if CLOB_RE.match(c):
         return 'CLOB'
-    if c in v['str']:
+    if c in v['str'] or c.startswith('NAME'):
         return None
     if c in v['num'] or NUM_RE.match(c):
         return 'NUMBER'
@@ -272,7 +271,9 @@ def schema(d):
         names.update(dict.fromkeys(c for c in sorted(v['rowkeys']) if plausible(c)))
         if not names:
             continue
-        pk = v['pk'] or [c for c, _ in sorted(v['keys'].items(), key=lambda x: -x[1]) if KEY_RE.match(c)][:6]
+        keys = dict(v['skeys'], **v['keys'])
+        pk = v['pk'] or [c for c in sorted(keys, key=lambda c: -keys[c])
+                         if not NOKEY_RE.match(c) and c in names][:6]
         types = {c: v['defs'].get(c) or coltype(c, v) for c in names}
         fixed = sum(int(n) for x in types.values() if x for n in re.findall(r'CHAR2?\s*\((\d+)', x))
         width = min(255, (15000 - fixed) // max(1, sum(1 for x in types.values() if x is None)))
@@ -282,7 +283,7 @@ def schema(d):
             ty = re.sub(r'\bNUMERIC\b', 'NUMBER', re.sub(r'\bDATETIME\b', 'DATE', ty))
             if ty == 'CHAR':
                 ty = 'CHAR(1)'
-            lines.append('  %s %s%s' % (c, ty, ' NOT NULL' if c in pk else ''))
+            lines.append('  %s %s%s' % (c, ty, ' NOT NULL' if c in pk and 'NOT NULL' not in ty else ''))
         if pk:
             lines.append('  PRIMARY KEY (%s)' % ', '.join(pk))
         files[home].append('CREATE OR REPLACE TABLE %s (\n%s\n);\n' % (t, ',\n'.join(lines)))
