@@ -94,7 +94,7 @@ def analyse(sql, tables, coldefs):
     s = s.replace('"', '')
     refs = {}  # alias or name -> table
     found = []
-    for m in re.finditer(r'\b(FROM|JOIN|INTO|UPDATE|DELETE|TABLE)\s+((?:[A-Z0-9_$#]+\.)?[A-Z0-9_$#]+(?:\s+[A-Z_][A-Z0-9_]*)?'
+    for m in re.finditer(r'\b(FROM|JOIN|INTO|UPDATE|DELETE\s+FROM|DELETE|TABLE)\s+((?:[A-Z0-9_$#]+\.)?[A-Z0-9_$#]+(?:\s+[A-Z_][A-Z0-9_]*)?'
                          r'(?:\s*,\s*(?:[A-Z0-9_$#]+\.)?[A-Z0-9_$#]+(?:\s+[A-Z_][A-Z0-9_]*)?)*)', s):
         for item in m.group(2).split(','):
             words = item.split()
@@ -231,6 +231,8 @@ if __name__ == '__main__' and sys.argv[1:] != ['--sql']:
 
 # ---- schema: python3 db/derive_schema.py --sql writes db/schema/10_DBIBS.sql and 20_KAIBS.sql ----
 RESERVED = set('ALL ANALYZE BOTH CHANGE CHECK COLLATE CONDITION CURRENT_DATE CURSOR DATABASE DECLARE DELAYED DESCRIBE DIV DOUBLE EACH ELSEIF EXIT EXPLAIN FLOAT FORCE FOREIGN FUNCTION GENERAL GRANT IF IGNORE INFILE INOUT INTERVAL ITERATE KEYS KILL LEADING LEAVE LINES LOAD LOCK LONG LOOP MATCH OPTION OUT OUTFILE PROCEDURE PURGE RANGE READ REAL REFERENCES REGEXP RELEASE REPEAT REQUIRE RESIGNAL RESTRICT RETURN REVOKE RLIKE SCHEMA SELECT SEPARATOR SHOW SIGNAL SPATIAL SQL STRAIGHT_JOIN TRAILING TRIGGER UNDO UNLOCK UNSIGNED USAGE USE VARYING WHILE WRITE XOR ZEROFILL KEY TABLE ORDER GROUP LIMIT'.split())
+# GLREL's key: DB_Zugriff.GET_DT_Adapter reads TableName & "S1".currval after an insert.
+SEQUENCES = {'DBIBS': '\nCREATE SEQUENCE IF NOT EXISTS GLRELS1;\n'}
 OTHERS = {'KABPRO', 'KABPOS', 'KABPOT', 'KABPON', 'KABPOA', 'KABGOZ', 'KABEKT', 'KABTL', 'KAVOR', 'OKABPOS'}
 DATE_RE = re.compile(r'^(DAT|DAT_.*|.*_DAT|.*_DAT_.*|.*DATUM.*|DATZEIT|.*ZEITPUNKT|LOGON_TIME|GUELTIG_(VON|BIS)|BEGINN|ENDE)$')
 NUM_RE = re.compile(r'^(FIRMA|.*_FIRMA|LFDNR|.*_LFDNR|IDENT|ID|JAHR|MONAT|.*MENGE.*|.*BETRAG.*|.*SUMME.*|SUM_.*|.*PREIS|'
@@ -290,7 +292,7 @@ def schema(d):
     for db, stmts in files.items():
         with open('db/schema/%s_%s.sql' % ('10' if db == 'DBIBS' else '20', db), 'w') as f:
             f.write('-- Tables of the %s database (written by db/derive_schema.py --sql from the code\'s SQL and row uses).\n'
-                    'USE %s;\n\n' % (db, db) + '\n'.join(stmts))
+                    'USE %s;\n\n' % (db, db) + '\n'.join(stmts) + SEQUENCES.get(db, ''))
 
 
 if __name__ == '__main__' and sys.argv[1:] == ['--sql']:
