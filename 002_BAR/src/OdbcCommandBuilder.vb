@@ -3,10 +3,11 @@
 ' ("Value cannot be null. Parameter name: xmlStream": Mono's System.Data lacks the ODBC metadata
 ' resource that naming parameters after columns reads). Every caller, with or without the
 ' namespace written out, binds to this class. It builds the commands with the framework's own
-' builder; ODBC binds the "?" markers by position, so the parameter names do not matter.
+' builder; ODBC binds the "?" markers by position, so the parameter names do not matter. Public,
+' as screens hold their builders in public fields (GL's copy stays Friend, unseen here).
 Namespace Global.System.Data.Odbc
 
-    Friend NotInheritable Class OdbcCommandBuilder
+    Public NotInheritable Class OdbcCommandBuilder
         Private ReadOnly m_Builder As Common.DbCommandBuilder = OdbcFactory.Instance.CreateCommandBuilder()
 
         Public Sub New()
