@@ -13,6 +13,7 @@ import sys
 from collections import defaultdict
 
 SRC = ['002_BAR/src', '003_GL/src', '016_zalravo/src']
+AMBIG = []  # (tables, unqualified names) of statements over several tables
 KEYWORDS = set('''SELECT FROM WHERE AND OR NOT IN IS NULL LIKE BETWEEN ORDER BY GROUP HAVING AS ON JOIN LEFT RIGHT
 INNER OUTER FULL CROSS UNION ALL DISTINCT INSERT INTO VALUES UPDATE SET DELETE CREATE TABLE ALTER ADD MODIFY DROP
 PRIMARY KEY CONSTRAINT ASC DESC CASE WHEN THEN ELSE END EXISTS ANY SOME NVL DECODE SUM COUNT MAX MIN AVG TO_CHAR
@@ -23,7 +24,7 @@ LISTAGG WITHIN SYSTIMESTAMP ADD_MONTHS LAST_DAY MONTHS_BETWEEN GREATEST LEAST SI
 EXTRACT YEAR MONTH DAY INDEX UNIQUE DEFAULT CHR ASCII INITCAP TRANSLATE REGEXP_LIKE REGEXP_REPLACE NOCOPY
 TOP LIMIT OFFSET ROWID LEVEL CONNECT PRIOR START IFNULL ISNULL GETDATE CONVERT DATEADD DATEDIFF FETCH FIRST
 ROWS ONLY NEXT BYTE NOCACHE NOMAXVALUE INCREMENT SEQUENCE VIEW COMMENT COLUMN RENAME TO TABLESPACE USING
-TRUE FALSE NULLS LAST IIF DBMS_LOB EMPTY_CLOB EMPTY_BLOB UTL_RAW CAST_TO_RAW TEXT'''.split())
+TRUE FALSE NULLS LAST IIF DBMS_LOB EMPTY_CLOB EMPTY_BLOB UTL_RAW CAST_TO_RAW'''.split())
 TABLE = re.compile(r'^(?!ORDER$)(KA|GL|GE|FI|AD|DR|OKA|BB|CT|BV_|XI|OR[A-Z]|AL[A-Z])[A-Z0-9_$#]*$')
 SQLSTART = re.compile(r'^\s*\(?\s*(SELECT|INSERT|UPDATE|DELETE|CREATE\s+TABLE|ALTER\s+TABLE|WITH)\b', re.I)
 LIT = re.compile(r'"((?:[^"]|"")*)"')
@@ -69,10 +70,11 @@ def literal_sql(line):
 def statements(text):
     """Yields (method index, sql) for each SQL statement of a file."""
     cur, method = None, 0
+    text = re.sub(r'<!\[CDATA\[(.*?)\]\]>', lambda m: '"' + m.group(1).replace('"', '""') + '"', text, flags=re.S)
     for line in logical_lines(text):
         if METHOD.match(line):
             method += 1
-        if not LIT.search(line):
+        if not LIT.search(line) or line.strip().startswith('#'):
             continue
         sql = literal_sql(line)
         appends = re.search(r'&=|\.Append(Line)?\(|^\s*(\w+)\s*=\s*\1\s*&', line.strip(), re.I)
@@ -91,7 +93,7 @@ def statements(text):
 
 def analyse(sql, tables, coldefs):
     s = re.sub(r"'(?:[^']|'')*'", " 'S' ", sql.upper())
-    s = s.replace('"', '')
+    s = re.sub(r'\b(FROM|JOIN|INTO|UPDATE|TABLE)\s+\?\s*\.?\s*(?=[A-Z])', r'\1 ', s.replace('"', ''))
     refs = {}  # alias or name -> table
     found = []
     for m in re.finditer(r'\b(FROM|JOIN|INTO|UPDATE|DELETE\s+FROM|DELETE|TABLE)\s+((?:[A-Z0-9_$#]+\.)?[A-Z0-9_$#]+(?:\s+[A-Z_][A-Z0-9_]*)?'
@@ -133,11 +135,21 @@ def analyse(sql, tables, coldefs):
         for c in re.findall(r'[A-Z_][A-Z0-9_]*', m.group(2)):
             tables[m.group(1)]['cols'][c] += 1
     body = re.sub(r'\bAS\s+[A-Z_][A-Z0-9_]*', ' ', s)
-    body = re.sub(r'(\)|[A-Z0-9_])\s+(?!FROM\b|AND\b|OR\b)([A-Z_][A-Z0-9_]*)\s*(?=,|\bFROM\b)', r'\1 ', body)
+    body = re.sub(r'(\S+)\s+(?!FROM\b|AND\b|OR\b)([A-Z_][A-Z0-9_]*)\s*(?=,|\bFROM\b)',
+                  lambda m: m.group(0) if m.group(1) in ('SELECT', 'DISTINCT', ',') or m.group(1).endswith(',')
+                  else m.group(1) + ' ', body)
     for q, c in re.findall(r'\b([A-Z_][A-Z0-9_$#]*)\.([A-Z_][A-Z0-9_]*)\b', body):
         if q in refs and c not in KEYWORDS:
             tables[refs[q]]['cols'][c] += 1
     body = re.sub(r'\b[A-Z_][A-Z0-9_$#]*\.[A-Z_][A-Z0-9_]*\b', ' ', body)
+    for lst, t in re.findall(r'SELECT\s+(?:DISTINCT\s+)?((?:(?!SELECT\b)[^()]|\([^()]*\))*?)\s+FROM\s+(?:\w+\.)?(\w+)'
+                             r'(?:\s+(?!WHERE\b|ORDER\b|GROUP\b)\w+)?\s*(?:WHERE\b|ORDER\b|GROUP\b|\)|$)', body):
+        if t in tables and len(tset) > 1:
+            for c in re.findall(r'(?<![\w.:@])([A-Z_][A-Z0-9_]*)\b(?!\s*\()', lst):
+                if c not in KEYWORDS and c not in refs:
+                    tables[t]['cols'][c] += 1
+    if len(tset) > 1:
+        AMBIG.append((tset, sorted(set(re.findall(r'(?<![\w.:@])([A-Z_][A-Z0-9_]*)\b(?!\s*\()', body)) - KEYWORDS - set(refs))))
     if len(tset) == 1:
         t = tset[0]
         for c in re.findall(r'(?<![\w.:@])([A-Z_][A-Z0-9_]*)\b(?!\s*\()', body):
@@ -211,6 +223,10 @@ def main():
                     t = owner(recv, names) or rowvars.get(re.match(r'\w*', recv).group(0).upper())
                     if t:
                         tables[t]['rowkeys'][m.group(1)] += 1
+                        conv = re.search(r'\b(CDate|CInt|CLng|CDbl|CDec|iBSInt|iBSDbl|iBSDec|telleRioInt|telleRioDbl)\(\s*[\w.()"]*$',
+                                         code[:m.start()])
+                        if conv:
+                            tables[t]['date' if conv.group(1) == 'CDate' else 'num'].add(m.group(1))
                     else:
                         keys[method].add(m.group(1))
             for method, ks in keys.items():
@@ -222,6 +238,7 @@ def main():
         out[t] = {'uses': v['uses'], 'files': sorted(v['files']), 'cols': dict(v['cols']), 'rowkeys': dict(v['rowkeys']),
                   'keys': dict(v['keys']), 'skeys': dict(v['skeys']), 'num': sorted(v['num']), 'str': sorted(v['str']), 'date': sorted(v['date']),
                   'defs': coldefs.get(t, {}), 'pk': v.get('pk', [])}
+    out['-ambiguous'] = AMBIG
     json.dump(out, sys.stdout, indent=1)
 
 
@@ -263,11 +280,18 @@ def plausible(c):
 
 
 def schema(d):
-    files = {'DBIBS': [], 'KAIBS': []}
+    files = {'DBIBS': [], 'KAIBS': [], 'SDS': []}
+    for tset, names in d.pop('-ambiguous'):
+        for c in names:  # an unqualified name is a column of one table only: drop row-use guesses
+            holders = [t for t in tset if t in d and (c in d[t]['cols'] or c in d[t]['rowkeys'] or c in d[t]['defs'])]
+            if len(holders) > 1:
+                for t in holders:
+                    if c not in d[t]['cols'] and c not in d[t]['defs']:
+                        d[t]['rowkeys'].pop(c, None)
     for t, v in sorted(d.items()):
         if t in OTHERS or t.startswith('V$'):
             continue
-        home = 'KAIBS' if re.match(r'^(KA|GE|OKA)', t) else 'DBIBS'
+        home = 'KAIBS' if re.match(r'^(KA|GE|OKA)', t) else 'SDS' if re.match(r'^(AL|OR)[A-Z]', t) else 'DBIBS'
         names = dict.fromkeys(v['defs'])
         names.update(dict.fromkeys(c for c in v['cols'] if plausible(c)))
         names.update(dict.fromkeys(c for c in sorted(v['rowkeys']) if plausible(c)))
@@ -290,7 +314,7 @@ def schema(d):
             lines.append('  PRIMARY KEY (%s)' % ', '.join(pk))
         files[home].append('CREATE OR REPLACE TABLE %s (\n%s\n);\n' % (t, ',\n'.join(lines)))
     for db, stmts in files.items():
-        with open('db/schema/%s_%s.sql' % ('10' if db == 'DBIBS' else '20', db), 'w') as f:
+        with open('db/schema/%s_%s.sql' % ({'DBIBS': '10', 'KAIBS': '20', 'SDS': '40'}[db], db), 'w') as f:
             f.write('-- Tables of the %s database (written by db/derive_schema.py --sql from the code\'s SQL and row uses).\n'
                     'USE %s;\n\n' % (db, db) + '\n'.join(stmts) + SEQUENCES.get(db, ''))
 

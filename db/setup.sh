@@ -1,10 +1,10 @@
 #!/usr/bin/env bash
 # Starts the database that stands in for the Oracle server: MariaDB in ORACLE mode with its own
-# data directory, the databases DBIBS, KAIBS and GEIBS, their users (the code names schemas by
-# user: DBIBS.GLADRES), the SQL front (stubs/SqlFront) that rewrites the Oracle forms MariaDB
-# rejects, the ODBC DSNs DBIBS, KAIBS and GEIBS ("MariaDB Unicode" driver, through the front), the
-# schema (db/schema/*.sql, in name order) and the sample login XML (db/out/LOGIN.XML, KA_HOME =
-# db/ka_home of this checkout).
+# data directory, the databases DBIBS, KAIBS, GEIBS and SDS (the document archive's schema),
+# their users (the code names schemas by user: DBIBS.GLADRES), the SQL front (stubs/SqlFront)
+# that rewrites the Oracle forms MariaDB rejects, the ODBC DSNs DBIBS, KAIBS and GEIBS ("MariaDB
+# Unicode" driver, through the front), the schema (db/schema/*.sql, in name order) and the sample
+# login XML (db/out/LOGIN.XML, KA_HOME = db/ka_home of this checkout).
 # Safe to run again: a running server is reused, the front restarted, the schema loaded anew.
 set -euo pipefail
 here=$(cd "$(dirname "$0")" && pwd)
@@ -28,7 +28,7 @@ if ! mariadb --socket="$sock" -uroot -e 'select 1' >/dev/null 2>&1; then
   done
 fi
 sql() { mariadb --socket="$sock" -uroot "$@"; }
-sql -e "CREATE DATABASE IF NOT EXISTS DBIBS; CREATE DATABASE IF NOT EXISTS KAIBS; CREATE DATABASE IF NOT EXISTS GEIBS;"
+sql -e "CREATE DATABASE IF NOT EXISTS DBIBS; CREATE DATABASE IF NOT EXISTS KAIBS; CREATE DATABASE IF NOT EXISTS GEIBS; CREATE DATABASE IF NOT EXISTS SDS;"
 for u in $user DBIBS KAIBS GEIBS; do
   sql -e "CREATE USER IF NOT EXISTS '$u'@'%' IDENTIFIED BY '$pwd'; CREATE USER IF NOT EXISTS '$u'@'localhost' IDENTIFIED BY '$pwd';
     GRANT ALL ON *.* TO '$u'@'%'; GRANT ALL ON *.* TO '$u'@'localhost';"
