@@ -1,11 +1,14 @@
 #!/usr/bin/env python3
-"""Derives the tables and columns the code uses from its own SQL and row uses (a helper for
-writing db/schema/*.sql; run from the checkout's root: python3 db/derive_schema.py > /tmp/s.json).
+"""Derives the tables and columns the code uses from its own SQL and row uses, and writes
+db/schema/10_DBIBS.sql, 20_KAIBS.sql and 40_SDS.sql from them. Run from the checkout's root:
+  python3 db/derive_schema.py > /tmp/tables.json && python3 db/derive_schema.py --sql /tmp/tables.json
 
 Statements are the string literals of a logical VB line (joined by continuations), and of the
 lines that append to it (&=, x = x & ..., .Append). Columns: INSERT lists, CREATE/ALTER TABLE
-definitions, identifiers of single-table statements, alias-qualified names, and row("X") keys of
-a method (or file) that selects * from one table."""
+definitions, identifiers of single-table statements and of single-table subqueries,
+alias-qualified names, and row("X") keys whose receiver names the table (dtKASFIT, a row taken
+from it) or sits in a method that selects * from one table. Types come from the code's own DDL,
+then from names and uses (SUM, comparisons with numbers, CDate/CInt of a row value ...)."""
 import glob
 import json
 import re
@@ -166,9 +169,10 @@ def analyse(sql, tables, coldefs):
         kind = 'keys' if re.match(r'\s*(UPDATE|DELETE)\b', s) else 'skeys' if re.search(r'SELECT\s+\*\s+FROM', s) else None
         if kind:
             where = body.split('WHERE', 1)[1] if 'WHERE' in body else ''
-            for c in re.findall(r'\b([A-Z_][A-Z0-9_]*)\s*=\s*(?:\?|\'S\'|-?\d)', where):
-                if c not in KEYWORDS:
-                    tables[t][kind][c] += 1
+            found = sorted({c for c in re.findall(r'\b([A-Z_][A-Z0-9_]*)\s*=\s*(?:\?|\'S\'|-?\d)', where)
+                            if c not in KEYWORDS and not NOKEY_RE.match(c)})
+            if found:
+                tables[t]['ksets'].append(found)
     return tset
 
 
@@ -193,7 +197,7 @@ def split_top(text):
 
 
 def main():
-    tables = defaultdict(lambda: {'uses': 0, 'cols': defaultdict(int), 'keys': defaultdict(int), 'skeys': defaultdict(int), 'num': set(),
+    tables = defaultdict(lambda: {'uses': 0, 'cols': defaultdict(int), 'ksets': [], 'num': set(),
                                   'str': set(), 'date': set(), 'rowkeys': defaultdict(int), 'files': set()})
     coldefs = defaultdict(dict)
     for d in SRC:
@@ -236,14 +240,10 @@ def main():
     out = {}
     for t, v in sorted(tables.items()):
         out[t] = {'uses': v['uses'], 'files': sorted(v['files']), 'cols': dict(v['cols']), 'rowkeys': dict(v['rowkeys']),
-                  'keys': dict(v['keys']), 'skeys': dict(v['skeys']), 'num': sorted(v['num']), 'str': sorted(v['str']), 'date': sorted(v['date']),
+                  'ksets': v['ksets'], 'num': sorted(v['num']), 'str': sorted(v['str']), 'date': sorted(v['date']),
                   'defs': coldefs.get(t, {}), 'pk': v.get('pk', [])}
     out['-ambiguous'] = AMBIG
     json.dump(out, sys.stdout, indent=1)
-
-
-if __name__ == '__main__' and sys.argv[1:] != ['--sql']:
-    main()
 
 
 # ---- schema: python3 db/derive_schema.py --sql writes db/schema/10_DBIBS.sql and 20_KAIBS.sql ----
@@ -258,7 +258,7 @@ NUM_RE = re.compile(r'^(FIRMA|.*_FIRMA|LFDNR|.*_LFDNR|IDENT|ID|JAHR|MONAT|.*MENG
                     r'SACH_KTO|LFD_NR|NR_.*|AP_LFDNR|SPNR|BEZNR|SO_NR|GRP|SEITE|ZEILE|SPALTE|POSITION)$')
 CLOB_RE = re.compile(r'^(DATEN|TEXT|.*RTF.*|.*LANGTEXT.*|.*LANG|NOTIZ|BEMERKUNG.*|.*_XML|XML|KOMMENTAR_LANG)$')
 BLOB_RE = re.compile(r'^(BILD|LOGO|DOKUMENT|BLOB|.*_BILD|BILD_.*|FOTO|UNTERSCHRIFT)$')
-NOKEY_RE = re.compile(r'^(KZ_.*|DAT.*|STATUS|LOESCH.*|.*_DAT|AKTIV|SL_UST)$')
+NOKEY_RE = re.compile(r'^(KZ_.*|.*_KZ|DAT.*|STATUS|LOESCH.*|.*_DAT|AKTIV|SL_UST|.*MENGE.*)$')
 
 
 def coltype(c, v):
@@ -273,6 +273,21 @@ def coltype(c, v):
     if c in v['num'] or NUM_RE.match(c):
         return 'NUMBER'
     return None
+
+
+def key(sets, names):
+    """The columns that pick one row: those of the WHERE clause the code uses most often to find
+    or change rows, with those of the clauses that narrow it further (not other lookups)."""
+    if not sets:
+        return []
+    sets = [tuple(x) for x in sets]
+    base = set(max(set(sets), key=lambda x: (sets.count(x), -len(x))))
+    count = defaultdict(int)
+    for x in sets:
+        if base <= set(x):
+            for c in x:
+                count[c] += 1
+    return [c for c in sorted(count, key=lambda c: -count[c]) if c in names and (c in base or count[c] > 1)][:6]
 
 
 def plausible(c):
@@ -297,9 +312,7 @@ def schema(d):
         names.update(dict.fromkeys(c for c in sorted(v['rowkeys']) if plausible(c)))
         if not names:
             continue
-        keys = dict(v['skeys'], **v['keys'])
-        pk = v['pk'] or [c for c in sorted(keys, key=lambda c: -keys[c])
-                         if not NOKEY_RE.match(c) and c in names][:6]
+        pk = v['pk'] or key(v['ksets'], names)
         types = {c: v['defs'].get(c) or coltype(c, v) for c in names}
         fixed = sum(int(n) for x in types.values() if x for n in re.findall(r'CHAR2?\s*\((\d+)', x))
         width = min(255, (15000 - fixed) // max(1, sum(1 for x in types.values() if x is None)))
@@ -319,5 +332,8 @@ def schema(d):
                     'USE %s;\n\n' % (db, db) + '\n'.join(stmts) + SEQUENCES.get(db, ''))
 
 
-if __name__ == '__main__' and sys.argv[1:] == ['--sql']:
-    schema(json.load(open('/tmp/dbwork/s.json')))
+if __name__ == '__main__':
+    if sys.argv[1:2] == ['--sql']:
+        schema(json.load(open(sys.argv[2])))
+    else:
+        main()
