@@ -42,7 +42,7 @@ done
 # The SQL front, restarted so that it runs the checkout's code.
 pid=$(cat "$data/front.pid" 2>/dev/null || true)
 if [ -n "$pid" ] && grep -q sqlfront "/proc/$pid/cmdline" 2>/dev/null; then kill "$pid"; sleep 0.5; fi
-nohup setsid python3 "$here/../stubs/SqlFront/sqlfront.py" "$front" "$port" >"$data/front.log" 2>&1 &
+nohup setsid python3 "$here/../stubs/SqlFront/sqlfront.py" "$front" "$port" </dev/null >"$data/front.log" 2>&1 &
 echo $! > "$data/front.pid"
 for _ in $(seq 20); do (exec 3<>"/dev/tcp/127.0.0.1/$front") 2>/dev/null && break; sleep 0.5; done
 
