@@ -22,6 +22,7 @@ namespace Infragistics.Win.UltraWinTabControl
         public UltraTabControl()
         {
             tabs = new UltraTabsCollection(this);
+            sharedControls.Changed += (s, e) => ShowSelected();
             Controls.Add(strip);
             Size = new Size(200, 100);
         }
@@ -131,7 +132,9 @@ namespace Infragistics.Win.UltraWinTabControl
                 foreach (var control in sharedControls)
                     if (!selectedTab.ExcludedSharedControls.Contains(control))
                         control.Parent = page;
-            foreach (Control control in Controls)
+            var children = new Control[Controls.Count];
+            Controls.CopyTo(children, 0);
+            foreach (var control in children)
                 if (control is UltraTabPageControl)
                     control.Visible = control == page;
             PerformLayout();
