@@ -9,7 +9,7 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinTabControl
 {
-    public class UltraTabControl : UltraControlBase
+    public class UltraTabControl : UltraTabControlBase
     {
         private readonly FlowLayoutPanel strip = new FlowLayoutPanel { Dock = DockStyle.Top, AutoSize = true, WrapContents = true, Padding = new Padding(0) };
         private readonly List<CheckBox> buttons = new List<CheckBox>();

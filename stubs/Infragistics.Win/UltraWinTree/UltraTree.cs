@@ -15,7 +15,6 @@ namespace Infragistics.Win.UltraWinTree
         public UltraTree()
         {
             HideSelection = false;
-            ImageList = new ImageList { ColorDepth = ColorDepth.Depth32Bit };
         }
 
         public new event EventHandler<NodeEventArgs> AfterCheck;
@@ -66,6 +65,8 @@ namespace Infragistics.Win.UltraWinTree
 
         internal int ImageIndexOf(Image image)
         {
+            if (ImageList == null)
+                ImageList = new ImageList { ColorDepth = ColorDepth.Depth32Bit };
             int index = ImageList.Images.IndexOfKey(image.GetHashCode().ToString());
             if (index >= 0) return index;
             ImageList.Images.Add(image.GetHashCode().ToString(), image);
