@@ -41,7 +41,13 @@ namespace Infragistics.Win.UltraWinEditors
         public event EventHandler AfterCloseUp;
 
         public bool Nullable { get; set; }
-        public bool ReadOnly { get; set; }
+        /// <summary>A read-only date can be seen but not changed.</summary>
+        public bool ReadOnly
+        {
+            get { return !picker.Enabled; }
+            set { picker.Enabled = !value; }
+        }
+
         public AutoFillDate AutoFillDate { get; set; }
         public ButtonDisplayStyle DropDownButtonDisplayStyle { get; set; }
         public ButtonDisplayStyle SpinButtonDisplayStyle { get; set; }
@@ -101,12 +107,6 @@ namespace Infragistics.Win.UltraWinEditors
         public void SelectAll()
         {
             picker.Select();
-        }
-
-        protected override void OnKeyPress(KeyPressEventArgs e)
-        {
-            base.OnKeyPress(e);
-            if (ReadOnly) e.Handled = true;
         }
 
         /// <summary>Shows the date in the format given (an input mask such as "{LOC}dd.mm.yyyy" gives dd.MM.yyyy), or blank when empty.</summary>
