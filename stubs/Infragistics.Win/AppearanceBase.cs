@@ -106,10 +106,12 @@ namespace Infragistics.Win
         }
 
         /// <summary>Shows the colours, font and alignment on a Windows Forms control.</summary>
-        internal void ApplyTo(Control control, Color defaultBackColor, Color defaultForeColor, Font defaultFont)
+        internal void ApplyTo(Control control, Font defaultFont)
         {
-            control.BackColor = backColor.IsEmpty ? defaultBackColor : backColor;
-            control.ForeColor = foreColor.IsEmpty ? defaultForeColor : foreColor;
+            if (backColor.IsEmpty) control.ResetBackColor();
+            else control.BackColor = backColor;
+            if (foreColor.IsEmpty) control.ResetForeColor();
+            else control.ForeColor = foreColor;
             if (cursor != null)
                 control.Cursor = cursor;
             if (defaultFont != null)

@@ -4,9 +4,6 @@ namespace Infragistics.Win
     public enum AutoCompleteMode
     {
         Default,
-        None,
         Append,
-        Suggest,
-        SuggestAppend,
     }
 }

@@ -6,6 +6,5 @@ namespace Infragistics.Win
         Always,
         Never,
         OnMouseEnter,
-        OnMouseEnterOrFocus,
     }
 }

@@ -5,8 +5,5 @@ namespace Infragistics.Win
     {
         Default,
         Element,
-        Container,
-        Client,
-        Form,
     }
 }

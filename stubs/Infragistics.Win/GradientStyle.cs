@@ -9,7 +9,6 @@ namespace Infragistics.Win
         Vertical,
         Elliptical,
         ForwardDiagonal,
-        BackwardDiagonal,
         VerticalBump,
         GlassTop50,
     }

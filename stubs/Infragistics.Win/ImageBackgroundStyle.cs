@@ -4,8 +4,6 @@ namespace Infragistics.Win
     public enum ImageBackgroundStyle
     {
         Default,
-        Centered,
-        Tiled,
         Stretched,
     }
 }

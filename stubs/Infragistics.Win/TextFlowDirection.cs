@@ -4,6 +4,5 @@ namespace Infragistics.Win
     public enum TextFlowDirection
     {
         Horizontal,
-        Vertical,
     }
 }

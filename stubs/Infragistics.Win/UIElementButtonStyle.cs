@@ -4,7 +4,6 @@ namespace Infragistics.Win
     public enum UIElementButtonStyle
     {
         Default,
-        Button,
         ButtonSoft,
         Flat,
         FlatBorderless,

@@ -12,7 +12,6 @@ namespace Infragistics.Win
     {
         private Appearance appearance;
         private Control inner;
-        private Color innerBackColor, innerForeColor;
 
         public UltraControlBase()
         {
@@ -28,8 +27,6 @@ namespace Infragistics.Win
         protected void Host(Control control)
         {
             inner = control;
-            innerBackColor = control.BackColor;
-            innerForeColor = control.ForeColor;
             control.Dock = DockStyle.Fill;
             Controls.Add(control);
             SetStyle(ControlStyles.Selectable, false);
@@ -88,7 +85,7 @@ namespace Infragistics.Win
                 return;
             }
             if (inner != null)
-                appearance.ApplyTo(inner, innerBackColor, innerForeColor, Font);
+                appearance.ApplyTo(inner, Font);
             else
             {
                 if (!appearance.BackColor.IsEmpty) BackColor = appearance.BackColor;

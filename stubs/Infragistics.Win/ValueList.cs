@@ -12,22 +12,9 @@ namespace Infragistics.Win
         {
         }
 
-        public ValueList(int key)
-        {
-            Key = key.ToString();
-        }
-
         public string Key { get; set; }
-        public object Tag { get; set; }
-        public ValueListDisplayStyle DisplayStyle { get; set; }
-        public int SelectedIndex { get; set; } = -1;
 
         public ValueListItemsCollection ValueListItems { get { return items; } }
-
-        public ValueListItem SelectedItem
-        {
-            get { return SelectedIndex >= 0 && SelectedIndex < items.Count ? items[SelectedIndex] : null; }
-        }
 
         public ValueListItem FindByDataValue(object dataValue)
         {

@@ -22,7 +22,6 @@ namespace Infragistics.Win
         }
 
         public object DataValue { get; set; }
-        public object Tag { get; set; }
         public System.Windows.Forms.CheckState CheckState { get; set; }
 
         public string DisplayText

@@ -4,8 +4,5 @@ namespace Infragistics.Win.UltraWinMaskedEdit
     public enum MaskMode
     {
         Raw,
-        IncludeLiterals,
-        IncludePromptChars,
-        IncludeBoth,
     }
 }

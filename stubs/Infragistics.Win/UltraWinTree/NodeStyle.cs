@@ -4,9 +4,7 @@ namespace Infragistics.Win.UltraWinTree
     public enum NodeStyle
     {
         Default,
-        Standard,
         CheckBox,
         CheckBoxTriState,
-        OptionButton,
     }
 }

@@ -6,6 +6,5 @@ namespace Infragistics.Win.UltraWinTree
         Default,
         None,
         Ascending,
-        Descending,
     }
 }
