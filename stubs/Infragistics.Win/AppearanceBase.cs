@@ -9,8 +9,8 @@ namespace Infragistics.Win
 {
     public abstract class AppearanceBase : INotifyPropertyChanged
     {
-        private Color backColor = Color.Empty, backColor2 = Color.Empty, backColorDisabled = Color.Empty, backColorDisabled2 = Color.Empty;
-        private Color borderColor2 = Color.Empty, foreColor = Color.Empty, foreColorDisabled = Color.Empty, borderColor = Color.Empty, borderColor3DBase = Color.Empty;
+        private Color backColor = Color.Empty, backColor2 = Color.Empty, backColorDisabled = Color.Empty;
+        private Color borderColor2 = Color.Empty, foreColor = Color.Empty, borderColor = Color.Empty, borderColor3DBase = Color.Empty;
         private GradientStyle backGradientStyle;
         private GradientAlignment backGradientAlignment;
         private HAlign textHAlign, imageHAlign;
@@ -19,8 +19,7 @@ namespace Infragistics.Win
         private object image;
         private Image imageBackground;
         private ImageBackgroundStyle imageBackgroundStyle;
-        private Alpha backColorAlpha, borderAlpha, imageAlpha, themedElementAlpha;
-        private int alphaLevel;
+        private Alpha borderAlpha, themedElementAlpha;
         private FontData fontData;
         private System.Windows.Forms.Cursor cursor;
 
@@ -40,9 +39,7 @@ namespace Infragistics.Win
         public Color BackColor { get { return backColor; } set { Set(ref backColor, value); } }
         public Color BackColor2 { get { return backColor2; } set { Set(ref backColor2, value); } }
         public Color BackColorDisabled { get { return backColorDisabled; } set { Set(ref backColorDisabled, value); } }
-        public Color BackColorDisabled2 { get { return backColorDisabled2; } set { Set(ref backColorDisabled2, value); } }
         public Color ForeColor { get { return foreColor; } set { Set(ref foreColor, value); } }
-        public Color ForeColorDisabled { get { return foreColorDisabled; } set { Set(ref foreColorDisabled, value); } }
         public Color BorderColor { get { return borderColor; } set { Set(ref borderColor, value); } }
         public Color BorderColor2 { get { return borderColor2; } set { Set(ref borderColor2, value); } }
         public Color BorderColor3DBase { get { return borderColor3DBase; } set { Set(ref borderColor3DBase, value); } }
@@ -59,12 +56,9 @@ namespace Infragistics.Win
         public object Image { get { return image; } set { Set(ref image, value); } }
         public Image ImageBackground { get { return imageBackground; } set { Set(ref imageBackground, value); } }
         public ImageBackgroundStyle ImageBackgroundStyle { get { return imageBackgroundStyle; } set { Set(ref imageBackgroundStyle, value); } }
-        public Alpha BackColorAlpha { get { return backColorAlpha; } set { Set(ref backColorAlpha, value); } }
         public Alpha BorderAlpha { get { return borderAlpha; } set { Set(ref borderAlpha, value); } }
-        public Alpha ImageAlpha { get { return imageAlpha; } set { Set(ref imageAlpha, value); } }
         public Alpha ThemedElementAlpha { get { return themedElementAlpha; } set { Set(ref themedElementAlpha, value); } }
         public System.Windows.Forms.Cursor Cursor { get { return cursor; } set { Set(ref cursor, value); } }
-        public int AlphaLevel { get { return alphaLevel; } set { Set(ref alphaLevel, value); } }
 
         public FontData FontData
         {
@@ -82,8 +76,8 @@ namespace Infragistics.Win
         /// <summary>Puts every setting back to its default.</summary>
         public void Reset()
         {
-            backColor = backColor2 = backColorDisabled = backColorDisabled2 = Color.Empty;
-            foreColor = foreColorDisabled = borderColor = borderColor2 = borderColor3DBase = Color.Empty;
+            backColor = backColor2 = backColorDisabled = Color.Empty;
+            foreColor = borderColor = borderColor2 = borderColor3DBase = Color.Empty;
             backGradientStyle = default(GradientStyle);
             backGradientAlignment = default(GradientAlignment);
             textHAlign = imageHAlign = HAlign.Default;
@@ -92,8 +86,7 @@ namespace Infragistics.Win
             image = null;
             imageBackground = null;
             imageBackgroundStyle = ImageBackgroundStyle.Default;
-            backColorAlpha = borderAlpha = imageAlpha = themedElementAlpha = Alpha.Default;
-            alphaLevel = 0;
+            borderAlpha = themedElementAlpha = Alpha.Default;
             cursor = null;
             fontData = null;
             OnPropertyChanged(null);

@@ -13,11 +13,6 @@ namespace Infragistics.Win
         private Appearance appearance;
         private Control inner;
 
-        public UltraControlBase()
-        {
-            UseAppStyling = true;
-        }
-
         /// <summary>The Windows Forms control shown inside, or null.</summary>
         protected Control Inner
         {
@@ -65,9 +60,7 @@ namespace Infragistics.Win
             }
         }
 
-        public bool UseAppStyling { get; set; }
         public DefaultableBoolean UseOsThemes { get; set; }
-        public bool UseFlatMode { get; set; }
 
         private void AppearanceChanged(object sender, PropertyChangedEventArgs e)
         {

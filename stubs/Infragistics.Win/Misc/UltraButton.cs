@@ -16,8 +16,6 @@ namespace Infragistics.Win.Misc
         }
 
         public UIElementButtonStyle ButtonStyle { get; set; }
-        public bool ShowFocusRect { get; set; } = true;
-        public bool ShowOutline { get; set; } = true;
 
         public DialogResult DialogResult
         {

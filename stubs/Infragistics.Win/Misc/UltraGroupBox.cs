@@ -17,7 +17,6 @@ namespace Infragistics.Win.Misc
         public GroupBoxBorderStyle BorderStyle { get; set; }
         public UIElementBorderStyle HeaderBorderStyle { get; set; }
         public Appearance HeaderAppearance { get; set; }
-        public Appearance ContentAreaAppearance { get; set; }
 
         public override Rectangle DisplayRectangle
         {

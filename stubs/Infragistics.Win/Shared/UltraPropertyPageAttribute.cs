@@ -12,16 +12,12 @@ namespace Infragistics.Shared
         public UltraPropertyPageAttribute(string tabCaption, Type ultraPropControlType)
         {
             this.tabCaption = tabCaption;
-            ControlTypeName = ultraPropControlType == null ? null : ultraPropControlType.AssemblyQualifiedName;
         }
 
         public UltraPropertyPageAttribute(string tabCaption, string ultraPropControlType)
         {
             this.tabCaption = tabCaption;
-            ControlTypeName = ultraPropControlType;
         }
-
-        public string ControlTypeName { get; private set; }
 
         public virtual string TabCaption
         {

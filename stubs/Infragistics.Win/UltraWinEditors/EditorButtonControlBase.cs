@@ -63,7 +63,7 @@ namespace Infragistics.Win.UltraWinEditors
                 var image = button.Appearance.Image as Image;
                 if (image != null) shown.Image = image;
                 else shown.Text = (button as EditorButton)?.Text ?? "...";
-                shown.Click += (s, e) => OnEditorButtonClick(new EditorButtonEventArgs(editorButton, this));
+                shown.Click += (s, e) => OnEditorButtonClick(new EditorButtonEventArgs(editorButton));
                 Controls.Add(shown);
                 shown.SendToBack();
                 shownButtons.Add(shown);

@@ -5,13 +5,11 @@ namespace Infragistics.Win.UltraWinEditors
 {
     public class EditorButtonEventArgs : EventArgs
     {
-        public EditorButtonEventArgs(EditorButtonBase button, object context)
+        public EditorButtonEventArgs(EditorButtonBase button)
         {
             Button = button;
-            Context = context;
         }
 
         public EditorButtonBase Button { get; private set; }
-        public object Context { get; private set; }
     }
 }

@@ -59,7 +59,6 @@ namespace Infragistics.Win.UltraWinEditors
         public ShowInkButton ShowInkButton { get; set; }
         public int TextLength { get { return textBox.TextLength; } }
         public int SelectionStart { get { return textBox.SelectionStart; } set { textBox.SelectionStart = value; } }
-        public int SelectionLength { get { return textBox.SelectionLength; } set { textBox.SelectionLength = value; } }
         public string SelectedText { get { return textBox.SelectedText; } set { textBox.SelectedText = value; } }
 
         public void SelectAll()

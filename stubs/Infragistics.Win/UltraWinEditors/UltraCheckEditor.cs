@@ -1,44 +1,49 @@
 // Stand-in for Infragistics.Win.UltraWinEditors.UltraCheckEditor (Infragistics.Win assembly, not served):
-// a check box; Checked, CheckState and the change events follow the user's clicks.
+// a check box. Every change of its state, by click or by code, first raises BeforeCheckStateChanged (its
+// Cancel keeps the old state), then CheckedChanged.
 using System;
+using System.ComponentModel;
 using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinEditors
 {
     public class UltraCheckEditor : UltraControlBase
     {
-        private readonly CheckBox checkBox = new CheckBox();
+        private readonly CheckBox checkBox = new CheckBox { AutoCheck = false };
 
         public UltraCheckEditor()
         {
             Host(checkBox);
             Size = new System.Drawing.Size(120, 20);
             checkBox.CheckedChanged += (s, e) => CheckedChanged?.Invoke(this, e);
-            checkBox.CheckStateChanged += (s, e) =>
-            {
-                CheckedValueChanged?.Invoke(this, e);
-                ValueChanged?.Invoke(this, e);
-            };
+            checkBox.Click += (s, e) => ChangeState(checkBox.Checked ? CheckState.Unchecked : CheckState.Checked);
         }
 
+        public event CancelEventHandler BeforeCheckStateChanged;
         public event EventHandler CheckedChanged;
-        public event EventHandler CheckedValueChanged;
-        public event EventHandler ValueChanged;
 
         public System.Drawing.Color BackColorInternal { get { return checkBox.BackColor; } set { checkBox.BackColor = value; } }
-        public bool Checked { get { return checkBox.Checked; } set { checkBox.Checked = value; } }
-        public CheckState CheckState { get { return checkBox.CheckState; } set { checkBox.CheckState = value; } }
-        public bool ThreeState { get { return checkBox.ThreeState; } set { checkBox.ThreeState = value; } }
         public System.Drawing.ContentAlignment CheckAlign { get { return checkBox.CheckAlign; } set { checkBox.CheckAlign = value; } }
 
-        public object Value
+        public bool Checked
         {
-            get { return checkBox.CheckState == CheckState.Indeterminate ? null : (object)checkBox.Checked; }
-            set
-            {
-                if (value == null || value is DBNull) checkBox.CheckState = ThreeState ? CheckState.Indeterminate : CheckState.Unchecked;
-                else checkBox.Checked = Convert.ToBoolean(value);
-            }
+            get { return checkBox.Checked; }
+            set { ChangeState(value ? CheckState.Checked : CheckState.Unchecked); }
+        }
+
+        public CheckState CheckState
+        {
+            get { return checkBox.CheckState; }
+            set { ChangeState(value); }
+        }
+
+        private void ChangeState(CheckState state)
+        {
+            if (state == checkBox.CheckState) return;
+            var before = new CancelEventArgs();
+            BeforeCheckStateChanged?.Invoke(this, before);
+            if (!before.Cancel)
+                checkBox.CheckState = state;
         }
     }
 }

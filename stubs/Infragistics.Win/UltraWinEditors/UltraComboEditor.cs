@@ -100,7 +100,6 @@ namespace Infragistics.Win.UltraWinEditors
 
         public int TextLength { get { return comboBox.Text.Length; } }
         public int SelectionStart { get { return comboBox.SelectionStart; } set { comboBox.SelectionStart = value; } }
-        public int SelectionLength { get { return comboBox.SelectionLength; } set { comboBox.SelectionLength = value; } }
 
         public int SelectedIndex
         {

@@ -65,7 +65,6 @@ namespace Infragistics.Win.UltraWinEditors
             set { maskInput = value; ShowFormat(); }
         }
 
-        public DateTime MinDate { get { return picker.MinDate; } set { picker.MinDate = value; } }
         public DateTime MaxDate { get { return picker.MaxDate; } set { picker.MaxDate = value; } }
 
         public DateTime DateTime

@@ -5,13 +5,11 @@ namespace Infragistics.Win.UltraWinTabControl
 {
     public class ActiveTabChangedEventArgs : EventArgs
     {
-        public ActiveTabChangedEventArgs(UltraTab tab, UltraTab previousActiveTab)
+        public ActiveTabChangedEventArgs(UltraTab tab)
         {
             Tab = tab;
-            PreviousActiveTab = previousActiveTab;
         }
 
         public UltraTab Tab { get; private set; }
-        public UltraTab PreviousActiveTab { get; private set; }
     }
 }

@@ -5,13 +5,11 @@ namespace Infragistics.Win.UltraWinTabControl
 {
     public class SelectedTabChangedEventArgs : EventArgs
     {
-        public SelectedTabChangedEventArgs(UltraTab tab, UltraTab previousSelectedTab)
+        public SelectedTabChangedEventArgs(UltraTab tab)
         {
             Tab = tab;
-            PreviousSelectedTab = previousSelectedTab;
         }
 
         public UltraTab Tab { get; private set; }
-        public UltraTab PreviousSelectedTab { get; private set; }
     }
 }

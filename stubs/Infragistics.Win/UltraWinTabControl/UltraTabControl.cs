@@ -51,9 +51,8 @@ namespace Infragistics.Win.UltraWinTabControl
                 var changing = new ActiveTabChangingEventArgs(value);
                 ActiveTabChanging?.Invoke(this, changing);
                 if (changing.Cancel) return;
-                var previous = activeTab;
                 activeTab = value;
-                ActiveTabChanged?.Invoke(this, new ActiveTabChangedEventArgs(value, previous));
+                ActiveTabChanged?.Invoke(this, new ActiveTabChangedEventArgs(value));
             }
         }
 
@@ -63,10 +62,9 @@ namespace Infragistics.Win.UltraWinTabControl
             set
             {
                 if (value == selectedTab) return;
-                var previous = selectedTab;
                 selectedTab = value;
                 ShowSelected();
-                SelectedTabChanged?.Invoke(this, new SelectedTabChangedEventArgs(value, previous));
+                SelectedTabChanged?.Invoke(this, new SelectedTabChangedEventArgs(value));
             }
         }
 
