@@ -9,7 +9,7 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinTabControl
 {
-    public class UltraTabControl : UltraControlBase
+    public class UltraTabControl : UltraTabControlBase
     {
         private readonly FlowLayoutPanel strip = new FlowLayoutPanel { Dock = DockStyle.Top, AutoSize = true, WrapContents = true, Padding = new Padding(0) };
         private readonly List<CheckBox> buttons = new List<CheckBox>();
@@ -22,6 +22,7 @@ namespace Infragistics.Win.UltraWinTabControl
         public UltraTabControl()
         {
             tabs = new UltraTabsCollection(this);
+            sharedControls.Changed += (s, e) => ShowSelected();
             Controls.Add(strip);
             Size = new Size(200, 100);
         }
@@ -50,9 +51,8 @@ namespace Infragistics.Win.UltraWinTabControl
                 var changing = new ActiveTabChangingEventArgs(value);
                 ActiveTabChanging?.Invoke(this, changing);
                 if (changing.Cancel) return;
-                var previous = activeTab;
                 activeTab = value;
-                ActiveTabChanged?.Invoke(this, new ActiveTabChangedEventArgs(value, previous));
+                ActiveTabChanged?.Invoke(this, new ActiveTabChangedEventArgs(value));
             }
         }
 
@@ -62,10 +62,9 @@ namespace Infragistics.Win.UltraWinTabControl
             set
             {
                 if (value == selectedTab) return;
-                var previous = selectedTab;
                 selectedTab = value;
                 ShowSelected();
-                SelectedTabChanged?.Invoke(this, new SelectedTabChangedEventArgs(value, previous));
+                SelectedTabChanged?.Invoke(this, new SelectedTabChangedEventArgs(value));
             }
         }
 
@@ -131,7 +130,9 @@ namespace Infragistics.Win.UltraWinTabControl
                 foreach (var control in sharedControls)
                     if (!selectedTab.ExcludedSharedControls.Contains(control))
                         control.Parent = page;
-            foreach (Control control in Controls)
+            var children = new Control[Controls.Count];
+            Controls.CopyTo(children, 0);
+            foreach (var control in children)
                 if (control is UltraTabPageControl)
                     control.Visible = control == page;
             PerformLayout();
