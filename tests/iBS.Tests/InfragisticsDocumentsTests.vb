@@ -1,6 +1,8 @@
-' Tests of the Infragistics.Documents stand-in: a report published as PDF and an Excel workbook
-' saved and loaded, along the paths the VB code takes.
+' Tests of the Infragistics.Documents stand-in: a report published as PDF, a Word document written
+' the way the grid's Word writer writes it, and an Excel workbook saved and loaded.
+Imports System.Collections.Generic
 Imports System.IO
+Imports System.Linq
 Imports System.Text
 Imports Infragistics.Documents.Reports.Report
 Imports Infragistics.Documents.Reports.Report.Section
@@ -52,6 +54,108 @@ Public Class InfragisticsDocumentsTests
             Assert.Contains("Position", last)
         End Using
         File.Delete(pdf)
+    End Sub
+
+    <Fact>
+    Public Sub BandHeaderRepeatsAboveTreeTableRowsOnEachPage()
+        ' The grid document export builds a band whose header repeats, with a tree whose node
+        ' captions hold the row tables.
+        Dim pdf As String = Path.Combine(Path.GetTempPath(), "ibs_band_" & Guid.NewGuid().ToString("N") & ".pdf")
+        Dim report As New Report()
+        Dim band As Infragistics.Documents.Reports.Report.Band.IBand = report.AddSection().AddBand()
+        band.Header.Repeat = True
+        band.Header.AddText().AddContent("Kopfzeile")
+        Dim node As Infragistics.Documents.Reports.Report.Tree.INode = band.AddTree().Root.AddNode()
+        Dim table As ITable = node.Caption.AddTable()
+        For i As Integer = 1 To 150
+            table.AddRow().AddCell().AddText().AddContent("Satz " & i)
+        Next
+        report.Publish(pdf, FileFormat.PDF)
+
+        Using doc As PdfDocument = PdfReader.Open(pdf, PdfDocumentOpenMode.Import)
+            Assert.True(doc.PageCount >= 3)
+            For i As Integer = 0 To doc.PageCount - 1
+                Assert.Contains("Kopfzeile", PageText(doc.Pages(i)))
+            Next
+            Assert.Contains("Satz 150", PageText(doc.Pages(doc.PageCount - 1)))
+        End Using
+        File.Delete(pdf)
+    End Sub
+
+    <Fact>
+    Public Sub GridCellsSkipSlotsTakenByRowAndColumnSpans()
+        Dim pdf As String = Path.Combine(Path.GetTempPath(), "ibs_grid_" & Guid.NewGuid().ToString("N") & ".pdf")
+        Dim report As New Report()
+        Dim grid As Infragistics.Documents.Reports.Report.Grid.IGrid = report.AddSection().AddGrid()
+        For Each w As Single In {100.0F, 100.0F, 100.0F}
+            grid.AddColumn().Width = New FixedWidth(w)
+        Next
+        Dim row1 = grid.AddRow()
+        Dim a = row1.AddCell()
+        a.RowSpan = 2
+        a.AddText().AddContent("A")
+        Dim b = row1.AddCell()
+        b.ColSpan = 2
+        b.AddText().AddContent("B")
+        Dim row2 = grid.AddRow()
+        row2.AddCell().AddText().AddContent("C")
+        row2.AddCell().AddText().AddContent("D")
+        report.Publish(pdf, FileFormat.PDF)
+
+        ' Td moves relative to the start of the line before it, from 0 at each BT.
+        Dim x As New Dictionary(Of String, Double)
+        Using doc As PdfDocument = PdfReader.Open(pdf, PdfDocumentOpenMode.Import)
+            Dim lineX As Double = 0
+            For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(PageText(doc.Pages(0)), "(BT)|([-\d.]+) [-\d.]+ Td|\((\w)\) Tj")
+                If m.Groups(1).Success Then
+                    lineX = 0
+                ElseIf m.Groups(2).Success Then
+                    lineX += Double.Parse(m.Groups(2).Value, Globalization.CultureInfo.InvariantCulture)
+                Else
+                    x(m.Groups(3).Value) = lineX
+                End If
+            Next
+        End Using
+        Assert.Equal(36.0, x("A"))
+        Assert.Equal(136.0, x("B"))
+        Assert.Equal(136.0, x("C"))
+        Assert.Equal(236.0, x("D"))
+        File.Delete(pdf)
+    End Sub
+
+    <Fact>
+    Public Sub WordWriterWritesParagraphsAndTableToDocx()
+        Dim docx As String = Path.Combine(Path.GetTempPath(), "ibs_word_" & Guid.NewGuid().ToString("N") & ".docx")
+        Dim writer As Infragistics.Documents.Word.WordDocumentWriter = Infragistics.Documents.Word.WordDocumentWriter.Create(docx)
+        writer.StartDocument()
+        Dim font As Infragistics.Documents.Word.Font = writer.CreateFont()
+        font.Bold = True
+        writer.StartParagraph()
+        writer.AddTextRun("Leistungsverzeichnis", font)
+        writer.EndParagraph()
+        writer.StartTable(New List(Of Single) From {100.0F, 200.0F}, writer.CreateTableProperties())
+        writer.StartTableRow()
+        For Each text As String In {"Pos. 1", "Mauerwerk"}
+            writer.StartTableCell(writer.CreateTableCellProperties())
+            writer.StartParagraph()
+            writer.AddTextRun(text)
+            writer.EndParagraph()
+            writer.EndTableCell()
+        Next
+        writer.EndTableRow()
+        writer.EndTable()
+        writer.EndDocument()
+        writer.Close()
+
+        Using doc As DocumentFormat.OpenXml.Packaging.WordprocessingDocument = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(docx, False)
+            Dim body As DocumentFormat.OpenXml.Wordprocessing.Body = doc.MainDocumentPart.Document.Body
+            Dim first As DocumentFormat.OpenXml.Wordprocessing.Paragraph = body.Elements(Of DocumentFormat.OpenXml.Wordprocessing.Paragraph)().First()
+            Assert.Equal("Leistungsverzeichnis", first.InnerText)
+            Assert.NotNull(first.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.Bold)().FirstOrDefault())
+            Dim cells = body.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.TableCell)().Select(Function(c) c.InnerText).ToList()
+            Assert.Equal(New List(Of String) From {"Pos. 1", "Mauerwerk"}, cells)
+        End Using
+        File.Delete(docx)
     End Sub
 
     <Fact>

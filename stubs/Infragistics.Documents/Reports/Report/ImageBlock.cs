@@ -1,8 +1,9 @@
-// Stand-in for Infragistics.Documents.Reports.Report.ImageBlock (Infragistics is not served by any registry), written from its callers in this tree.
+// Infragistics.Documents stand-in (the library is not served by any registry): Infragistics.Documents.Reports.Report.ImageBlock, written from its callers in this tree.
 using System;
 using System.Collections.Generic;
 using Infragistics.Documents.Reports.Graphics;
 using Infragistics.Documents.Reports.Report.Grid;
+using Infragistics.Documents.Reports.Report.Projection;
 using Infragistics.Documents.Reports.Report.Table;
 using Infragistics.Documents.Reports.Report.Text;
 using Infragistics.Documents.Reports.Report.Tree;
@@ -36,7 +37,7 @@ namespace Infragistics.Documents.Reports.Report
             float w = Math.Min(NaturalWidth, width);
             float h = Math.Min(MeasureContent(r, width), height);
             if (Alignment != null && Alignment.Horizontal == RA.Center) x += (width - w) / 2;
-            else if (Alignment != null && (Alignment.Horizontal == RA.Right || Alignment.Horizontal == RA.Far)) x += width - w;
+            else if (Alignment != null && (Alignment.Horizontal == RA.Right || Alignment.Horizontal == RA.Far || Alignment.Horizontal == RA.End)) x += width - w;
             r.DrawImage(_image, x, y, w, h);
         }
     }

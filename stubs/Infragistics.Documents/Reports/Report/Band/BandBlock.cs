@@ -1,4 +1,4 @@
-// Stand-in for Infragistics.Documents.Reports.Report.Band.BandBlock (Infragistics is not served by any registry), written from its callers in this tree.
+// Infragistics.Documents stand-in (the library is not served by any registry): Infragistics.Documents.Reports.Report.Band.BandBlock, written from its callers in this tree.
 using System;
 using System.Collections.Generic;
 using Infragistics.Documents.Reports.Report;
@@ -11,6 +11,12 @@ namespace Infragistics.Documents.Reports.Report.Band
         private readonly BandPart _header = new BandPart();
         private readonly BandPart _footer = new BandPart();
         public IBandHeader Header { get { return _header; } }
+
+        internal override Report Owner
+        {
+            get { return base.Owner; }
+            set { base.Owner = value; _header.Owner = value; _footer.Owner = value; }
+        }
         public IBandFooter Footer { get { return _footer; } }
 
         internal override float MeasureContent(PdfRenderer r, float width)
@@ -37,8 +43,8 @@ namespace Infragistics.Documents.Reports.Report.Band
                 {
                     if (_header.Repeat && _header.Items.Count > 0)
                     {
-                        if (p.Repeat == null) p.Repeat = _header;
-                        else if (p.Repeat != _header) { ContainerBlock both = new ContainerBlock(); both.Items.Add(_header); both.Items.Add(p.Repeat); p.Repeat = both; }
+                        if (p.RepeatAfterBreak == null) p.RepeatAfterBreak = _header;
+                        else if (p.RepeatAfterBreak != _header) p.RepeatAfterBreak = new Both(_header, p.RepeatAfterBreak);
                     }
                     yield return p;
                 }
