@@ -2,6 +2,7 @@ Imports System.Data.Odbc
 Imports GL
 Partial Friend Class KABEN220
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    Private AOGrid As Infragistics.Win.UltraWinGrid.UltraGrid
 #Region "Methoden"
 
     ''' <summary>

@@ -1318,8 +1318,8 @@ Partial Friend Class KABLL215
 
             For Each _band As UltraWinGrid.UltraGridBand In LOANZ.DisplayLayout.Bands
                 With _band.Override
-                    .ActiveRowAppearance.ForeColor = rgb2color(rgbAKT_ZEILE_V)
-                    .ActiveRowAppearance.BackColor = rgb2color(rgbAKT_ZEILE_H)
+                    .ActiveRowAppearance.ForeColor = AKT_ZEILE_V
+                    .ActiveRowAppearance.BackColor = AKT_ZEILE_H
                 End With
             Next
         Catch ex As Exception

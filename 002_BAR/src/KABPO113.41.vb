@@ -55,19 +55,19 @@ Partial Friend Class KABPO113
         If dtKABPOS.Rows.Count = 0 Then
 
             ASKText = ""
-            LF.PutItemID(ASKText, "T0", "Keine Positionen im Projekt vorhanden!")
-            LF.PutItemID(ASKText, "T1", "")
-            LF.PutItemID(ASKText, "T2", "")
-            LF.PutItemID(ASKText, "T3", "")
-            LF.PutItemID(ASKText, "T4", "")
-            LF.PutItemID(ASKText, "T5", "")
-            LF.PutItemID(ASKText, "B0", "OK")
-            LF.PutItemID(ASKText, "B1", "")
-            LF.PutItemID(ASKText, "B2", "")
-            LF.PutItemID(ASKText, "B3", "")
-            LF.PutItemID(ASKText, "B4", "")
-            LF.PutItemID(ASKText, "B5", "")
-            LF.PutItemID(ASKText, "BI", "I")
+            UFModule.PutItemID(ASKText, "T0", "Keine Positionen im Projekt vorhanden!")
+            UFModule.PutItemID(ASKText, "T1", "")
+            UFModule.PutItemID(ASKText, "T2", "")
+            UFModule.PutItemID(ASKText, "T3", "")
+            UFModule.PutItemID(ASKText, "T4", "")
+            UFModule.PutItemID(ASKText, "T5", "")
+            UFModule.PutItemID(ASKText, "B0", "OK")
+            UFModule.PutItemID(ASKText, "B1", "")
+            UFModule.PutItemID(ASKText, "B2", "")
+            UFModule.PutItemID(ASKText, "B3", "")
+            UFModule.PutItemID(ASKText, "B4", "")
+            UFModule.PutItemID(ASKText, "B5", "")
+            UFModule.PutItemID(ASKText, "BI", "I")
             DollarStatus = 0
             ASK()
 
@@ -609,23 +609,23 @@ Partial Friend Class KABPO113
         If nrPROTO = 0 Then
 
             ASKText = ""
-            LF.PutItemID(ASKText, "T0", "Es wurden '" & dtKABPOS.Rows.Count - 1 & "' Positionen normiert.")
-            LF.PutItemID(ASKText, "T1", "")
+            UFModule.PutItemID(ASKText, "T0", "Es wurden '" & dtKABPOS.Rows.Count - 1 & "' Positionen normiert.")
+            UFModule.PutItemID(ASKText, "T1", "")
             If _art = "A" Then
-                LF.PutItemID(ASKText, "T2", "Hinweis: Die Normierung erfolgte auf 'Arial'.")
+                UFModule.PutItemID(ASKText, "T2", "Hinweis: Die Normierung erfolgte auf 'Arial'.")
             Else
-                LF.PutItemID(ASKText, "T2", "Hinweis: Die Normierung erfolgte auf 'Courier New'.")
+                UFModule.PutItemID(ASKText, "T2", "Hinweis: Die Normierung erfolgte auf 'Courier New'.")
             End If
-            LF.PutItemID(ASKText, "T3", "")
-            LF.PutItemID(ASKText, "T4", "")
-            LF.PutItemID(ASKText, "T5", "")
-            LF.PutItemID(ASKText, "B0", "OK")
-            LF.PutItemID(ASKText, "B1", "")
-            LF.PutItemID(ASKText, "B2", "")
-            LF.PutItemID(ASKText, "B3", "")
-            LF.PutItemID(ASKText, "B4", "")
-            LF.PutItemID(ASKText, "B5", "")
-            LF.PutItemID(ASKText, "BI", "I")
+            UFModule.PutItemID(ASKText, "T3", "")
+            UFModule.PutItemID(ASKText, "T4", "")
+            UFModule.PutItemID(ASKText, "T5", "")
+            UFModule.PutItemID(ASKText, "B0", "OK")
+            UFModule.PutItemID(ASKText, "B1", "")
+            UFModule.PutItemID(ASKText, "B2", "")
+            UFModule.PutItemID(ASKText, "B3", "")
+            UFModule.PutItemID(ASKText, "B4", "")
+            UFModule.PutItemID(ASKText, "B5", "")
+            UFModule.PutItemID(ASKText, "BI", "I")
             DollarStatus = 0
             ASK()
 
@@ -634,19 +634,19 @@ Partial Friend Class KABPO113
             ' On errors the user sees only the count here. The details follow in the log file
             ' opened after this dialog.
             ASKText = ""
-            LF.PutItemID(ASKText, "T0", "Es wurden '" & nrPROTO & "' Fehler festgestellt!")
-            LF.PutItemID(ASKText, "T1", "")
-            LF.PutItemID(ASKText, "T2", "")
-            LF.PutItemID(ASKText, "T3", "")
-            LF.PutItemID(ASKText, "T4", "")
-            LF.PutItemID(ASKText, "T5", "")
-            LF.PutItemID(ASKText, "B0", "OK")
-            LF.PutItemID(ASKText, "B1", "")
-            LF.PutItemID(ASKText, "B2", "")
-            LF.PutItemID(ASKText, "B3", "")
-            LF.PutItemID(ASKText, "B4", "")
-            LF.PutItemID(ASKText, "B5", "")
-            LF.PutItemID(ASKText, "BI", "F")
+            UFModule.PutItemID(ASKText, "T0", "Es wurden '" & nrPROTO & "' Fehler festgestellt!")
+            UFModule.PutItemID(ASKText, "T1", "")
+            UFModule.PutItemID(ASKText, "T2", "")
+            UFModule.PutItemID(ASKText, "T3", "")
+            UFModule.PutItemID(ASKText, "T4", "")
+            UFModule.PutItemID(ASKText, "T5", "")
+            UFModule.PutItemID(ASKText, "B0", "OK")
+            UFModule.PutItemID(ASKText, "B1", "")
+            UFModule.PutItemID(ASKText, "B2", "")
+            UFModule.PutItemID(ASKText, "B3", "")
+            UFModule.PutItemID(ASKText, "B4", "")
+            UFModule.PutItemID(ASKText, "B5", "")
+            UFModule.PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
 

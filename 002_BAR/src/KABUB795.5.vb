@@ -6,6 +6,19 @@ Imports GL
 
 Partial Friend Class KABUB795
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    ''' <summary>
+    ''' The call stack of the caller, for Fehler.
+    ''' </summary>
+    Private Function GetStackTrace() As System.Diagnostics.StackTrace
+        Return New System.Diagnostics.StackTrace(1, True)
+    End Function
+
+    ''' <summary>
+    ''' Shows and logs the error through GL's Fehlermeldung.
+    ''' </summary>
+    Private Sub Fehler(ByVal stack As System.Diagnostics.StackTrace, ByVal ex As Exception)
+        Dim objError As New Fehlermeldung(stack, ex)
+    End Sub
 
     ''' <summary>
     ''' Posts each planned-cost row of the project that has one of the selected cost kinds and STAMM

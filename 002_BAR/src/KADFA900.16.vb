@@ -7,6 +7,12 @@ Imports GL
 
 Partial Public Class KADFA900
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    ''' <summary>
+    ''' The answer text of ASK without leading and trailing blanks.
+    ''' </summary>
+    Private Function CutBlank(ByVal text As String) As String
+        Return Trim(text)
+    End Function
 
     ''' <summary>
     ''' The new-user button runs the same code as F8.

@@ -70,7 +70,7 @@ Partial Public Class KADGL920
             daKAVOR.UpdateCommand = cbKAVOR.GetUpdateCommand(True)
             daKAVOR.DeleteCommand = cbKAVOR.GetDeleteCommand(True)
 
-            DRVOR = Nz(dtKAVOR.Rows(0)("DRVOR"))
+            DRVOR = iBSStr(dtKAVOR.Rows(0)("DRVOR"))
 
             ' Only a trimmed "T" checks a box; "F", an empty value or a missing key all leave it
             ' unchecked.
@@ -150,7 +150,7 @@ Partial Public Class KADGL920
             daKAVOR.UpdateCommand = cbKAVOR.GetUpdateCommand(True)
             daKAVOR.DeleteCommand = cbKAVOR.GetDeleteCommand(True)
 
-            DRVOR = Nz(dtKAVOR.Rows(0)("DRVOR"))
+            DRVOR = iBSStr(dtKAVOR.Rows(0)("DRVOR"))
             Dim newKAVORrow As DataRow = dtKAVOR.Rows(0)
 
             If CB_KAL.Checked Then
@@ -283,7 +283,7 @@ Partial Public Class KADGL920
                 dtKAVOR.Rows.Add(newKAVORrow)
                 daKAVOR.Update(dtKAVOR)
             Else
-                DRVOR = Nz(dtKAVOR.Rows(0)("DRVOR"))
+                DRVOR = iBSStr(dtKAVOR.Rows(0)("DRVOR"))
             End If
 
             x_pos = iBSInt(GetItemID(DRVOR, "X_POS"))
@@ -295,8 +295,8 @@ Partial Public Class KADGL920
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Die 'x' oder 'y' Position ist zu groß und wird auf '0' gesetzt.")
                 PutItemID(ASKText, "T1", "")
-                PutItemID(ASKText, "T2", "x=" & Nz(x_pos))
-                PutItemID(ASKText, "T3", "y=" & Nz(y_pos))
+                PutItemID(ASKText, "T2", "x=" & iBSStr(x_pos))
+                PutItemID(ASKText, "T3", "y=" & iBSStr(y_pos))
                 PutItemID(ASKText, "T4", "")
                 PutItemID(ASKText, "T5", "")
                 PutItemID(ASKText, "B0", "OK")

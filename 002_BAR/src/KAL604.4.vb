@@ -2,6 +2,7 @@ Imports GL
 
 Partial Public Class KAL604
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    Private baName As String
 
 #Region " Drucken "
     ''' <summary>

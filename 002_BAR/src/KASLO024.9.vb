@@ -2,6 +2,8 @@ Imports System.Data.Odbc
 Imports GL
 Partial Friend Class KASLO024
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    Private rgbLightBlue As Color = Color.LightBlue
+    Private rgbBlueAlpha As Color = Color.FromArgb(64, 0, 0, 255)
 
     Private Sub LOANZ_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles LOANZ.InitializeLayout
 
