@@ -340,7 +340,7 @@ Partial Class KABAZ111
 
         Catch ex As Exception
             Dim st As New StackTrace(True)
-            Call New Fehlermeldung(st, ex)
+            Dim objFehlermeldung As New Fehlermeldung(st, ex)
         Finally
         End Try
     End Sub
@@ -384,7 +384,7 @@ Partial Class KABAZ111
 
         Catch ex As Exception
             Dim st As New StackTrace(True)
-            Call New Fehlermeldung(st, ex)
+            Dim objFehlermeldung As New Fehlermeldung(st, ex)
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
@@ -424,7 +424,7 @@ Partial Class KABAZ111
 
         Catch ex As Exception
             Dim st As New StackTrace(True)
-            Call New Fehlermeldung(st, ex)
+            Dim objFehlermeldung As New Fehlermeldung(st, ex)
         Finally
         End Try
 
@@ -532,7 +532,7 @@ Partial Class KABAZ111
             s += 1 : e.Layout.Bands(0).Columns("BEZ").Header.VisiblePosition = s
         Catch ex As Exception
             Dim st As New StackTrace(True)
-            Call New Fehlermeldung(st, ex)
+            Dim objFehlermeldung As New Fehlermeldung(st, ex)
         Finally
         End Try
     End Sub

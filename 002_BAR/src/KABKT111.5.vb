@@ -461,7 +461,7 @@ Partial Friend Class KABKT111
             If dtKABKTR.Rows.Count = 0 Then Exit Sub
 
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex)
+            Dim objFehlermeldung As New Fehlermeldung(New StackTrace, ex)
         Finally
             If Not objCommand Is Nothing Then objCommand.Dispose()
             objCommand = Nothing

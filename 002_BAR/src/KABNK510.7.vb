@@ -81,7 +81,7 @@ Partial Friend Class KABNK510
 
         Catch ex As Exception
 
-            Call New Fehlermeldung(New StackTrace, ex, False, "")
+            Dim objFehlermeldung As New Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub
 
         Finally

@@ -54,7 +54,7 @@ Partial Class KABOZ111
             daKABPRO.Update(dtKABPRO)
         Catch ex As Exception
             Dim st As New System.Diagnostics.StackTrace()
-            Call New GL.Fehlermeldung(st, ex, False, "")
+            Dim objFehlermeldung As New GL.Fehlermeldung(st, ex, False, "")
             ' On failure the dialog stays open and L_SETZE_VG is skipped.
             Exit Sub
         Finally

@@ -179,7 +179,7 @@ Partial Class KABPR111
             ' On any layout error the problem is reported and the sub returns, which also skips
             ' the grid translation.
             Dim SF As New StackTrace
-            Call New Fehlermeldung(SF, ex, False, "")
+            Dim objFehlermeldung As New Fehlermeldung(SF, ex, False, "")
             Exit Sub
         End Try
 

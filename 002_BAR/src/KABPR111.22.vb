@@ -108,7 +108,7 @@ Partial Friend Class KABPR111
                 SAANZ.DataSource = dtg_24
             Catch ex As Exception
                 Dim st As New StackTrace()
-                Call New GL.Fehlermeldung(st, ex, False)
+                Dim objFehlermeldung As New GL.Fehlermeldung(st, ex, False)
                 Exit Sub
             Finally
             End Try

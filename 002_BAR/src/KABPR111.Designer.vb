@@ -2,6 +2,7 @@ Imports CYLARIA.ENTW.iBS
 
 Partial Class KABPR111
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    Private components As System.ComponentModel.IContainer
 
     'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
     'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  

@@ -383,7 +383,7 @@ Partial Public Class KABTK215
             ' On any error the message is shown and the handler ends, skipping the active cell
             ' colour, the saved layout and the translation below.
             Dim st As New StackTrace()
-            Call New GL.Fehlermeldung(st, ex, False, "")
+            Dim objFehlermeldung As New GL.Fehlermeldung(st, ex, False, "")
             Exit Sub
         End Try
 

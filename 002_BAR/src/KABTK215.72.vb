@@ -164,7 +164,7 @@ Partial Public Class KABTK215
         Catch ex As System.Exception
             ' Exit Sub here also skips the row colours and the translation at the end of the
             ' method.
-            Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
             Exit Sub
         End Try
 
@@ -183,7 +183,7 @@ Partial Public Class KABTK215
             Next band
 
         Catch ex As System.Exception
-            Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
             Exit Sub
         End Try
 
@@ -259,7 +259,7 @@ Partial Public Class KABTK215
                 ' here explicitly.
                 KABKR215_Dialog.Dispose()
             Catch ex As Exception
-                Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+                Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
                 Return
             Finally
                 Me.Enabled = True
@@ -285,7 +285,7 @@ Partial Public Class KABTK215
             KABZG220_Dialog.ShowDialog()
             KABZG220_Dialog.Dispose()
         Catch ex As Exception
-            Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
             Return
         Finally
             Me.Enabled = True
@@ -320,7 +320,7 @@ Partial Public Class KABTK215
             KABKA111_Dialog.ShowDialog()
             KABKA111_Dialog.Dispose()
         Catch ex As Exception
-            Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
             Return
         Finally
             Me.Enabled = True
@@ -342,7 +342,7 @@ Partial Public Class KABTK215
             KABML220_Dialog.ShowDialog()
             KABML220_Dialog.Dispose()
         Catch ex As Exception
-            Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
             Return
         Finally
             Me.Enabled = True
@@ -363,7 +363,7 @@ Partial Public Class KABTK215
             KABUB220_Dialog.ShowDialog()
             KABUB220_Dialog.Dispose()
         Catch ex As Exception
-            Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
             Return
         Finally
             Me.Enabled = True
@@ -383,7 +383,7 @@ Partial Public Class KABTK215
             KABUM218_Dialog.ShowDialog()
             KABUM218_Dialog.Dispose()
         Catch ex As Exception
-            Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
             Return
         Finally
             Me.Enabled = True
@@ -409,7 +409,7 @@ Partial Public Class KABTK215
             KAL250_Dialog.Dispose()
         Catch ex As Exception
             ' No Return is needed here, because nothing follows the dialog in this handler.
-            Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
         Finally
             Me.Enabled = True
         End Try
@@ -453,7 +453,7 @@ Partial Public Class KABTK215
             KABUR255_Dialog.ShowDialog()
             KABUR255_Dialog.Dispose()
         Catch ex As Exception
-            Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
         Finally
             Me.Enabled = True
         End Try
@@ -469,7 +469,7 @@ Partial Public Class KABTK215
             KAL265_Dialog.ShowDialog()
             KAL265_Dialog.Dispose()
         Catch ex As Exception
-            Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
             Exit Sub
         Finally
             Me.Enabled = True
@@ -487,7 +487,7 @@ Partial Public Class KABTK215
             KAL266_Dialog.ShowDialog()
             KAL266_Dialog.Dispose()
         Catch ex As Exception
-            Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
             Exit Sub
         Finally
             Me.Enabled = True
@@ -504,7 +504,7 @@ Partial Public Class KABTK215
             KAL268_Dialog.ShowDialog()
             KAL268_Dialog.Dispose()
         Catch ex As Exception
-            Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
             Exit Sub
         Finally
             Me.Enabled = True
@@ -522,7 +522,7 @@ Partial Public Class KABTK215
             KABPA218_Dialog.ShowDialog()
             KABPA218_Dialog.Dispose()
         Catch ex As Exception
-            Call New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Dim objFehlermeldung As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
             Return
         Finally
             Me.Enabled = True

@@ -144,7 +144,7 @@ Partial Friend Class KABUB795
                         std = 0
                     End If
                 Catch ex As Exception
-                    Fehler(GetStackTrace, ex)
+                    Me.Fehler(GetStackTrace, ex)
                     Exit For
                 Finally
                     If Not IsNothing(odbcCMD1) Then

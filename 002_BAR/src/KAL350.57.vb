@@ -292,7 +292,7 @@ Partial Public Class KAL350
                 End With
             Catch ex As Exception
                 '
-                Call New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                Dim objFehlermeldung As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
                 ' A database error is reported through Fehlermeldung and ends the method here.
                 ' XRechnung_OK is left unchanged, unlike on the missing-data paths.
                 Exit Sub
@@ -561,7 +561,7 @@ Partial Public Class KAL350
                 End With
             Catch ex As Exception
                 '
-                Call New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                Dim objFehlermeldung As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
                 Exit Sub
                 '
             Finally
@@ -732,7 +732,7 @@ Partial Public Class KAL350
                 '
             Catch ex As Exception
                 '
-                Call New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                Dim objFehlermeldung As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
                 Exit Sub
                 '
             Finally
