@@ -1,0 +1,10 @@
+// Stand-in for the ELO DocMask: a mask and its index lines.
+namespace EloixClient.IndexServer
+{
+    public class DocMask
+    {
+        public string id = "";
+        public string name = "";
+        public DocMaskLine[] lines = new DocMaskLine[0];
+    }
+}

@@ -1,0 +1,28 @@
+// Stand-in for List & Label's RTF editor control, built on the Windows Forms RichTextBox.
+// Content is the RTF text; plain text handed to it is taken as text.
+using System;
+using System.ComponentModel;
+using System.Windows.Forms;
+
+namespace combit.Reporting
+{
+    public class ListLabelRTFControl : RichTextBox
+    {
+        public ListLabelRTFControl() { }
+
+        public ListLabelRTFControl(IContainer container) { container?.Add(this); }
+
+        public ListLabel ParentComponent { get; set; }
+
+        [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public string Content
+        {
+            get { return Rtf; }
+            set
+            {
+                if (value != null && value.TrimStart().StartsWith("{\\rtf", StringComparison.Ordinal)) Rtf = value;
+                else Text = value ?? "";
+            }
+        }
+    }
+}
