@@ -1,0 +1,9 @@
+// Stand-in for an Excel document property: a name and a value.
+namespace Excel
+{
+    public class DocumentProperty
+    {
+        public string Name { get; set; } = "";
+        public object Value { get; set; }
+    }
+}
