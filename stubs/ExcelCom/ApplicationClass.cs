@@ -3,7 +3,7 @@
 // runs no macros (Run does nothing).
 using System.Runtime.InteropServices;
 
-namespace Excel
+namespace ExcelCom
 {
     [ProgId("Excel.Application")]
     public class ApplicationClass

@@ -1,5 +1,5 @@
 // Stand-in for an Excel document property: a name and a value.
-namespace Excel
+namespace ExcelCom
 {
     public class DocumentProperty
     {

@@ -1,7 +1,7 @@
 // Stand-in for an Excel cell range (one cell): its value and its text.
 using System;
 
-namespace Excel
+namespace ExcelCom
 {
     public class Range
     {

@@ -5,7 +5,7 @@ using System.Collections.Generic;
 using System.IO;
 using ExcelDataReader;
 
-namespace Excel
+namespace ExcelCom
 {
     public class Workbook
     {

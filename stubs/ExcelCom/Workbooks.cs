@@ -1,5 +1,5 @@
 // Stand-in for Excel's workbook list: Open reads a workbook file (.xls, .xlsx, .xlsm).
-namespace Excel
+namespace ExcelCom
 {
     public class Workbooks
     {

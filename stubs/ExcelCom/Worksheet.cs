@@ -2,7 +2,7 @@
 using System;
 using System.Collections.Generic;
 
-namespace Excel
+namespace ExcelCom
 {
     public class Worksheet
     {
