@@ -3,7 +3,7 @@ namespace EloixClient.IndexServer
 {
     public class DocMask
     {
-        public string id = "";
+        public int id;
         public string name = "";
         public DocMaskLine[] lines = new DocMaskLine[0];
     }

@@ -1,7 +1,8 @@
 // Stand-in for the ELO index server's service interface. Every entry (Sord: folder or document)
 // is one XML file in the store folder's "sords" subfolder, named by its id; document versions
-// are files in "docs"; keyword lists and notes are XML files beside them. Ids count up from 2
-// (1 is the repository root).
+// are files in "docs"; keyword lists are XML files beside them, notes stay with their entry.
+// Ids count up from 2 (1 is the repository root). Masks are named by number or by name; the
+// file masks.txt keeps one "id;name" line for each mask the store has met.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -38,6 +39,37 @@ namespace EloixClient.IndexServer
             using (var s = File.Create(file)) new XmlSerializer(typeof(T)).Serialize(s, value);
         }
 
+        // The number of a mask given by number or name; a new name gets the next number.
+        private int MaskId(string maskIdOrName)
+        {
+            string key = (maskIdOrName ?? "").Trim();
+            var masks = Masks();
+            int id;
+            if (int.TryParse(key, out id))
+            {
+                if (!masks.ContainsKey(id)) File.AppendAllText(Path.Combine(root, "masks.txt"), id + ";" + key + Environment.NewLine);
+                return id;
+            }
+            foreach (var m in masks) if (string.Equals(m.Value, key, StringComparison.OrdinalIgnoreCase)) return m.Key;
+            id = Math.Max(100, masks.Keys.DefaultIfEmpty(0).Max() + 1);
+            File.AppendAllText(Path.Combine(root, "masks.txt"), id + ";" + key + Environment.NewLine);
+            return id;
+        }
+
+        private Dictionary<int, string> Masks()
+        {
+            var masks = new Dictionary<int, string>();
+            string file = Path.Combine(root, "masks.txt");
+            if (File.Exists(file))
+                foreach (string line in File.ReadAllLines(file))
+                {
+                    string[] parts = line.Split(new[] { ';' }, 2);
+                    int id;
+                    if (parts.Length == 2 && int.TryParse(parts[0], out id)) masks[id] = parts[1];
+                }
+            return masks;
+        }
+
         private IEnumerable<Sord> All() =>
             Directory.GetFiles(Path.Combine(root, "sords"), "*.xml").Select(Load<Sord>).Where(s => s != null).OrderBy(s => s.id);
 
@@ -59,7 +91,7 @@ namespace EloixClient.IndexServer
 
         private Sord NewSord(string parentId, string maskId)
         {
-            var sord = new Sord { parentId = parentId ?? "1", mask = maskId ?? "", guid = Guid.NewGuid().ToString("B").ToUpperInvariant(), ownerName = user };
+            var sord = new Sord { parentId = parentId ?? "1", mask = MaskId(maskId), guid = Guid.NewGuid().ToString("B").ToUpperInvariant(), ownerName = user };
             sord.objKeys = Enumerable.Range(0, MaskLines).Select(i => new ObjKey { id = i, data = new string[0] }).ToArray();
             sord.IDateIso = DateTime.Now.ToString("yyyyMMddHHmmss");
             return sord;
@@ -74,8 +106,7 @@ namespace EloixClient.IndexServer
         public EditInfo checkoutSord(string objId, EditInfoZ editInfoZ, LockZ lockZ)
         {
             if ((objId ?? "").Trim() != "1") return new EditInfo { sord = Find(objId) };
-            var masks = All().Select(s => s.mask).Where(m => m != "").Distinct()
-                             .Select(m => { int i; return new MaskName { id = int.TryParse(m, out i) ? i : 0, name = m }; });
+            var masks = Masks().Select(m => new MaskName { id = m.Key, name = m.Value });
             return new EditInfo { sord = new Sord { id = 1, name = "Archiv" }, maskNames = masks.ToArray() };
         }
 
@@ -127,7 +158,11 @@ namespace EloixClient.IndexServer
             FindByIndex byIndex = findInfo.findByIndex;
             if (byIndex != null)
             {
-                if (!string.IsNullOrEmpty(byIndex.maskId)) hits = hits.Where(s => s.mask == byIndex.maskId);
+                if (!string.IsNullOrEmpty(byIndex.maskId))
+                {
+                    int mask = MaskId(byIndex.maskId);
+                    hits = hits.Where(s => s.mask == mask);
+                }
                 if (!string.IsNullOrEmpty(byIndex.name)) hits = hits.Where(s => Like(s.name, byIndex.name));
                 foreach (ObjKey key in byIndex.objKeys ?? new ObjKey[0])
                 {
@@ -194,7 +229,10 @@ namespace EloixClient.IndexServer
             return 1;
         }
 
-        public DocMask checkoutDocMask(string maskId, DocMaskZ docMaskZ, LockZ lockZ) =>
-            new DocMask { id = maskId, name = maskId, lines = Enumerable.Range(0, MaskLines).Select(i => new DocMaskLine { id = i, name = "" }).ToArray() };
+        public DocMask checkoutDocMask(string maskId, DocMaskZ docMaskZ, LockZ lockZ)
+        {
+            int id = MaskId(maskId);
+            return new DocMask { id = id, name = Masks()[id], lines = Enumerable.Range(0, MaskLines).Select(i => new DocMaskLine { id = i, name = "" }).ToArray() };
+        }
     }
 }

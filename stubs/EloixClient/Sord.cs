@@ -8,7 +8,7 @@ namespace EloixClient.IndexServer
         public string guid = "";
         public string name = "";
         public string parentId = "";
-        public string mask = "";
+        public int mask;
         public int path;
         public int lockId = -1;
         public string ownerName = "";
