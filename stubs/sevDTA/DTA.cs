@@ -21,7 +21,8 @@ namespace sevSoft
         // The BIC of the IBAN's bank, found by the last IBANIsValid; empty when unknown.
         public string ExpectedBIC { get; private set; } = "";
 
-        // True when the IBAN is valid and the BIC is its bank's (an empty BIC is not checked).
+        // True when the IBAN is valid and the BIC is its bank's (an empty BIC, or a bank the file
+        // does not know, leaves the BIC unchecked).
         public bool IBANIsValid(string iban, string bic)
         {
             ExpectedBIC = "";
@@ -33,7 +34,7 @@ namespace sevSoft
                 if (bank != null) ExpectedBIC = bank[1];
             }
             bic = (bic ?? "").Trim().ToUpperInvariant();
-            return bic == "" || SameBic(bic, ExpectedBIC);
+            return bic == "" || ExpectedBIC == "" || SameBic(bic, ExpectedBIC);
         }
 
         internal static bool SameBic(string a, string b) =>
