@@ -279,7 +279,7 @@ Public Class AppVariable
             AppV_LOGIN_XML = value
         End Set
     End Property
-    Property Sprache() As String
+    Shared Property Sprache() As String
         Get
             Return AppV_Sprache
         End Get
@@ -359,7 +359,7 @@ Public Class AppVariable
         End Get
     End Property
     ' -------------------------------------------------------------------------------------------
-    Property FIRMA() As Integer
+    Shared Property FIRMA() As Integer
         Get
             Return AppV_FIRMA
         End Get
@@ -370,7 +370,7 @@ Public Class AppVariable
             GL.iBSVariable.GLDLLVar.Firma = value
         End Set
     End Property
-    Property BEZ_FIRMA() As String
+    Shared Property BEZ_FIRMA() As String
         Get
             Return AppV_BEZ_FIRMA
         End Get
@@ -395,7 +395,7 @@ Public Class AppVariable
             AppV_FA_BEBU = value
         End Set
     End Property
-    Property BENUTZER() As String
+    Shared Property BENUTZER() As String
         Get
             Return AppV_BENUTZER
         End Get
@@ -404,7 +404,7 @@ Public Class AppVariable
             GL.iBSVariable.GLDLLVar.Benutzer = value
         End Set
     End Property
-    Property BENUTZERNAME() As String
+    Shared Property BENUTZERNAME() As String
         Get
             Return AppV_BENUTZERNAME
         End Get
@@ -413,7 +413,7 @@ Public Class AppVariable
             GL.iBSVariable.GLDLLVar.Benutzername = value
         End Set
     End Property
-    Property ADMINISTRATOR() As Boolean
+    Shared Property ADMINISTRATOR() As Boolean
         Get
             Return AppV_ADMINISTRATOR
         End Get
@@ -421,7 +421,7 @@ Public Class AppVariable
             AppV_ADMINISTRATOR = value
         End Set
     End Property
-    Property LayoutVerwalten() As Boolean
+    Shared Property LayoutVerwalten() As Boolean
         Get
             Return AppV_LayoutVerwalten
         End Get
@@ -439,7 +439,7 @@ Public Class AppVariable
             GL.iBSVariable.GLDLLVar.MENNAME = value
         End Set
     End Property
-    Property cnnStrgDBIBS() As String
+    Shared Property cnnStrgDBIBS() As String
         Get
             Return AppV_cnnStrgDBIBS
         End Get
@@ -449,7 +449,7 @@ Public Class AppVariable
         End Set
     End Property
     '
-    Property cnnStrgKAIBS() As String
+    Shared Property cnnStrgKAIBS() As String
         Get
             Return AppV_cnnStrgKAIBS
         End Get
