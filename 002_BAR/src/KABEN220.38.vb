@@ -9,6 +9,7 @@ Imports CYLARIA.ENTW.iBS
 
 Partial Friend Class KABEN220
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    Private Const leer As String = ""
 
 #Region "Grid-Verwaltung"
 

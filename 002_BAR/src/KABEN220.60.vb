@@ -26,11 +26,11 @@ Partial Friend Class KABEN220
 
                 Me.KAANZ.Hide()
             Case "SNR"
-                stamm_snr_alt = iBS_Str(EKEIN.ActiveRow.Cells("SNR").Value).Trim
+                stamm_snr_alt = iBSStr(EKEIN.ActiveRow.Cells("SNR").Value).Trim
 
                 ' The type lookup needs an ART value. With an empty ART, the panels stay as they
                 ' are.
-                If Not iBS_Str(EKEIN.ActiveRow.Cells("ART").Value).Trim = "" Then
+                If Not iBSStr(EKEIN.ActiveRow.Cells("ART").Value).Trim = "" Then
                     ODBCcmd = New OdbcCommand
                     ODBCcmd.Parameters.Clear()
                     ' Any error from the query or fill is swallowed, and the panels keep their
@@ -44,7 +44,7 @@ Partial Friend Class KABEN220
 
                         ODBCcmd.Parameters.Add("FIRMA", OdbcType.Int).Value = SD_FIRMA
 
-                        ODBCcmd.Parameters.Add("NUMMER", OdbcType.Char).Value = iBS_Str(EKEIN.ActiveRow.Cells("ART").Value).Trim
+                        ODBCcmd.Parameters.Add("NUMMER", OdbcType.Char).Value = iBSStr(EKEIN.ActiveRow.Cells("ART").Value).Trim
                         ODBCcmd.CommandType = CommandType.Text
                         daKASSDA.SelectCommand = ODBCcmd
                         ' Cleared first so that Rows(0) below always comes from this lookup and
@@ -57,7 +57,7 @@ Partial Friend Class KABEN220
                         If dtKASSDA.Rows.Count > 0 Then
                             ' Switches only when the matching panel is not already shown. A
                             ' TABELLE value other than M, G or L changes nothing.
-                            If iBS_Str(dtKASSDA.Rows(0).Item("TABELLE")).Trim = "M" And CB_MA.Checked = False Then
+                            If iBSStr(dtKASSDA.Rows(0).Item("TABELLE")).Trim = "M" And CB_MA.Checked = False Then
                                 CB_TL.Checked = False
                                 CB_MA.Checked = True
                                 CB_GE.Checked = False
@@ -68,7 +68,7 @@ Partial Friend Class KABEN220
                                 LOANZ.Hide()
                                 SUANZ.Hide()
                                 PVANZ.Hide()
-                            ElseIf iBS_Str(dtKASSDA.Rows(0).Item("TABELLE")).Trim = "G" And CB_GE.Checked = False Then ' Geraetedatei geoeffnet
+                            ElseIf iBSStr(dtKASSDA.Rows(0).Item("TABELLE")).Trim = "G" And CB_GE.Checked = False Then ' Geraetedatei geoeffnet
                                 CB_TL.Checked = False
                                 CB_MA.Checked = False
                                 CB_GE.Checked = True
@@ -79,7 +79,7 @@ Partial Friend Class KABEN220
                                 LOANZ.Hide()
                                 SUANZ.Hide()
                                 PVANZ.Hide()
-                            ElseIf iBS_Str(dtKASSDA.Rows(0).Item("TABELLE")).Trim = "L" And CB_LO.Checked = False Then ' Lohndatei geoeffnet
+                            ElseIf iBSStr(dtKASSDA.Rows(0).Item("TABELLE")).Trim = "L" And CB_LO.Checked = False Then ' Lohndatei geoeffnet
                                 CB_TL.Checked = False
                                 CB_MA.Checked = False
                                 CB_GE.Checked = False
@@ -123,7 +123,7 @@ Partial Friend Class KABEN220
                     ' The gross rate is ML * BFAK, rounded to 2 places away from zero. Example: ML
                     ' 10.005 with BFAK 1 shows 10.01, where banker's rounding would give 10.00. ML
                     ' 40.00 with BFAK 1.25 shows 50.00.
-                    iBS_SetStatusText("Stundenansatz [Nettomittellohn = " & iBS_Dec(dtKABKOA.Rows(0).Item("ML")).ToString("##0.00") & " € · Bruttomittellohn=" & Math.Round(iBS_Dec(dtKABKOA.Rows(0).Item("ML")) * iBS_Dec(dtKABKOA.Rows(0).Item("BFAK")), 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00") & " € & ][Bild Runter/Rauf=Nächste/Vorige Zeile]")
+                    iBS_SetStatusText("Stundenansatz [Nettomittellohn = " & iBSDec(dtKABKOA.Rows(0).Item("ML")).ToString("##0.00") & " € · Bruttomittellohn=" & Math.Round(iBSDec(dtKABKOA.Rows(0).Item("ML")) * iBSDec(dtKABKOA.Rows(0).Item("BFAK")), 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00") & " € & ][Bild Runter/Rauf=Nächste/Vorige Zeile]")
                 Catch ex As Exception
                     iBS_SetStatusText("Stundenansatz [Bild Runter/Rauf=Nächste/Vorige Zeile]")
                 End Try
@@ -133,7 +133,7 @@ Partial Friend Class KABEN220
                 Try
                     Call L_PRUEF_KA(CStr(EKEIN.ActiveRow.Cells("KA_").Value))  '05.04.2020
                     ' BFAK is shown with six decimals, so 1.25 appears as 1.250000.
-                    iBS_SetStatusText("Kostenansatz [Gesamtzuschlag = " & iBS_Dec(dtKABKOA.Rows(0).Item("BFAK")).ToString("#0.000000") & "][Bild Runter/Rauf=Nächste/Vorige Zeile]")
+                    iBS_SetStatusText("Kostenansatz [Gesamtzuschlag = " & iBSDec(dtKABKOA.Rows(0).Item("BFAK")).ToString("#0.000000") & "][Bild Runter/Rauf=Nächste/Vorige Zeile]")
                 Catch ex As Exception
                     iBS_SetStatusText("Kostenansatz [Bild Runter/Rauf=Nächste/Vorige Zeile]")
                 End Try
@@ -147,7 +147,7 @@ Partial Friend Class KABEN220
                 iBS_SetStatusText("Rechenansatz für den Faktor [Bild Runter/Rauf=Nächste/Vorige Zeile und Faktor][Die Taste 'Ende' dupliziert den letzten Faktor].")
                 Call L_ANZ_POV()
 
-                Dim f1 As String = iBS_Str(EKEIN.ActiveCell.Value).Trim
+                Dim f1 As String = iBSStr(EKEIN.ActiveCell.Value).Trim
 
                 If f1 = "" Then
                     ' Exit Sub leaves the whole handler, so for an empty RAF cell the tsm_STATL
@@ -197,7 +197,7 @@ Partial Friend Class KABEN220
 
                 Call L_ANZ_POV()
 
-                Dim f1 As String = iBS_Str(EKEIN.ActiveCell.Value).Trim
+                Dim f1 As String = iBSStr(EKEIN.ActiveCell.Value).Trim
 
                 If f1 = "" Then
                     Exit Sub
@@ -434,7 +434,7 @@ Partial Friend Class KABEN220
 
                         Try
                             Call L_PRUEF_KA(CStr(EKEIN.ActiveRow.Cells("KA_").Value))  '05.04.2020
-                            iBS_SetStatusText("Stundenansatz [Nettomittellohn = " & iBS_Dec(dtKABKOA.Rows(0).Item("ML")).ToString("##0.00") & " € · Bruttomittellohn=" & Math.Round(iBS_Dec(dtKABKOA.Rows(0).Item("ML")) * iBS_Dec(dtKABKOA.Rows(0).Item("BFAK")), 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00") & " € & ][Bild Runter/Rauf=Nächste/Vorige Zeile]")
+                            iBS_SetStatusText("Stundenansatz [Nettomittellohn = " & iBSDec(dtKABKOA.Rows(0).Item("ML")).ToString("##0.00") & " € · Bruttomittellohn=" & Math.Round(iBSDec(dtKABKOA.Rows(0).Item("ML")) * iBSDec(dtKABKOA.Rows(0).Item("BFAK")), 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00") & " € & ][Bild Runter/Rauf=Nächste/Vorige Zeile]")
                         Catch ex As Exception
                             iBS_SetStatusText("Stundenansatz [Bild Runter/Rauf=Nächste/Vorige Zeile]")
                         End Try
@@ -444,7 +444,7 @@ Partial Friend Class KABEN220
                             ' If the check fails, or no usable cost-type row is available, the
                             ' Catch shows the hint without the surcharge.
                             Call L_PRUEF_KA(CStr(EKEIN.ActiveRow.Cells("KA_").Value))  '05.04.2020
-                            iBS_SetStatusText("Kostenansatz [Gesamtzuschlag = " & iBS_Dec(dtKABKOA.Rows(0).Item("BFAK")).ToString("#0.000000") & "][Bild Runter/Rauf=Nächste/Vorige Zeile]")
+                            iBS_SetStatusText("Kostenansatz [Gesamtzuschlag = " & iBSDec(dtKABKOA.Rows(0).Item("BFAK")).ToString("#0.000000") & "][Bild Runter/Rauf=Nächste/Vorige Zeile]")
                         Catch ex As Exception
                             iBS_SetStatusText("Kostenansatz [Bild Runter/Rauf=Nächste/Vorige Zeile]")
                         End Try
@@ -460,7 +460,7 @@ Partial Friend Class KABEN220
                         ' m" becomes "2*3 m".
                         Call L_ANZ_POV()
 
-                        Dim f1 As String = iBS_Str(EKEIN.ActiveCell.Value).Trim
+                        Dim f1 As String = iBSStr(EKEIN.ActiveCell.Value).Trim
 
                         If f1 = "" Then
                             ' Here, too, Exit Sub ends the handler for an empty cell.
@@ -495,7 +495,7 @@ Partial Friend Class KABEN220
                         iBS_SetStatusText("Rechenansatz für die Leistung [=Divisor] [Bild Runter/Rauf=Nächste/Vorige Zeile und Leistung][Die Taste 'Ende' dupliziert den letzten Leistungsansatz].")
                         Call L_ANZ_POV()
 
-                        Dim f1 As String = iBS_Str(EKEIN.ActiveCell.Value).Trim
+                        Dim f1 As String = iBSStr(EKEIN.ActiveCell.Value).Trim
 
                         If f1 = "" Then
                             Exit Sub

@@ -3,7 +3,7 @@ Imports CYLARIA.ENTW.iBS
 Partial Class KABPR111
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
-    Friend WithEvents tsm_I_Galdavel As ToolStripMenuItem
+    Friend WithEvents tsm_I_Beck As ToolStripMenuItem
     Friend WithEvents ToolStripSeparator85 As ToolStripSeparator
     Friend WithEvents tsb_POSUCH As ToolStripButton
     Friend WithEvents ToolStripSeparator86 As ToolStripSeparator

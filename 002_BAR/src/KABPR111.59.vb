@@ -277,7 +277,7 @@ Partial Class KABPR111
     End Sub
 
 
-    Private Sub tsm_I_Galdavel_Click(sender As Object, e As EventArgs) Handles tsm_I_Galdavel.Click
+    Private Sub tsm_I_Galdavel_Click(sender As Object, e As EventArgs) Handles tsm_I_Beck.Click
         System.Diagnostics.Process.Start("http://www.softwarehaus.example/")
     End Sub
 

@@ -670,7 +670,7 @@ Partial Class KABPR111
         tsm_I_Miberen = New ToolStripMenuItem()
         tsm_I_Fenrivia = New ToolStripMenuItem()
         ToolStripSeparator84 = New ToolStripSeparator()
-        tsm_I_Galdavel = New ToolStripMenuItem()
+        tsm_I_Beck = New ToolStripMenuItem()
         ToolStripSeparator85 = New ToolStripSeparator()
         tsm_IBSBAR_EXE = New ToolStripMenuItem()
         ToolStripSeparator50 = New ToolStripSeparator()

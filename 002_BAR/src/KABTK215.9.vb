@@ -105,7 +105,7 @@ Partial Public Class KABTK215
                     BFAK = iBSDec(dtKABKOA_ALLE.Rows(iZeileKABKOA).Item("BFAK"))
                     ' Uses ML before it may be forced to 1 below. Example: ML 1.5 and BFAK 40 give
                     ' FAKLEI 60.00.
-                    FAKLEI = ROUND(ML * BFAK, 2)
+                    FAKLEI = Math.Round(ML * BFAK, 2)
                     STD = iBSDec(dtKABEKT.Rows(zeile).Item("STD"))
                     KOS = iBSDec(dtKABEKT.Rows(zeile).Item("KOS"))
                     ' The LEI just read from the line is replaced by the partial service's LEI on
@@ -127,8 +127,8 @@ Partial Public Class KABTK215
                         ' BEW_Soll must use the unscaled STD, so it has to come before STD is
                         ' overwritten on the next line. Example: STD 2, FAK 1.5, ZFAK 1, ML 1, LEI
                         ' 1, FAKLEI 40 gives a unit price of 120.00 and 3.0000 hours.
-                        BEW_Soll = ROUND(STD * FAKLEI * FAK * ZFAK / (ML * LEI), 2)
-                        STD = ROUND(STD * FAK * ZFAK / (ML * LEI), 4)
+                        BEW_Soll = Math.Round(STD * FAKLEI * FAK * ZFAK / (ML * LEI), 2)
+                        STD = Math.Round(STD * FAK * ZFAK / (ML * LEI), 4)
                         Me.EKTTL.Rows(zeile).Cells("STD").Value = STD
                         Me.EKTTL.Rows(zeile).Cells("EP_").Value = BEW_Soll
                         Me.EKTTL.Rows(zeile).Cells("BFA").Value = FAKLEI.ToString("##0.00") & " €"
@@ -136,7 +136,7 @@ Partial Public Class KABTK215
                         Me.EKTTL.Rows(zeile).Cells("EIN").Value = KOS.ToString("###,###,##0.00")
                         ' For other cost types the amount is KOS times BFAK, scaled the same way.
                         ' Example: KOS 10, BFAK 1.1 and all other factors 1 give 11.00.
-                        BEW_Soll = ROUND(KOS * BFAK * FAK * ZFAK / (ML * LEI), 2)
+                        BEW_Soll = Math.Round(KOS * BFAK * FAK * ZFAK / (ML * LEI), 2)
                         Me.EKTTL.Rows(zeile).Cells("STD").Value = 0
                         Me.EKTTL.Rows(zeile).Cells("EP_").Value = BEW_Soll
                         Me.EKTTL.Rows(zeile).Cells("BFA").Value = BFAK.ToString("#0.000000")

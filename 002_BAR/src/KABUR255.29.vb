@@ -372,7 +372,7 @@ Partial Public Class KABUR255
         Process.Start("http://www.support-portal.example/")
     End Sub
 
-    Private Sub tsm_I_Beck_Click(sender As Object, e As EventArgs) Handles tsm_I_Beck.Click
+    Private Sub tsm_I_Beck_Click(sender As Object, e As EventArgs) Handles tsm_I_Galdavel.Click
         Process.Start("http://www.support-portal.example/")
     End Sub
 

@@ -25,7 +25,7 @@ Partial Public Class KABUR255
     Friend WithEvents tsm_I_Miberen As ToolStripMenuItem
     Friend WithEvents tsm_I_Fenrivia As ToolStripMenuItem
     Friend WithEvents ToolStripSeparator41 As ToolStripSeparator
-    Friend WithEvents tsm_I_Beck As ToolStripMenuItem
+    Friend WithEvents tsm_I_Galdavel As ToolStripMenuItem
     Friend WithEvents tsm_INFO_I As ToolStripMenuItem
     Friend WithEvents ToolStripSeparator44 As ToolStripSeparator
     Friend WithEvents ToolStripSeparator43 As ToolStripSeparator

@@ -498,7 +498,7 @@ Partial Public Class KAL285
     Private Sub tsm_I_Fenrivia_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsm_I_Fenrivia.Click
         Process.Start("http://www.softwarepartner.example/")
     End Sub
-    Private Sub tsm_I_Beck_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsm_I_Beck.Click
+    Private Sub tsm_I_Beck_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsm_I_Galdavel.Click
         Process.Start("http://www.softwarepartner.example/")
     End Sub
 End Class

@@ -11,6 +11,7 @@ Imports System.Drawing.Printing
 
 Partial Public Class KAL285
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    Private Const AnfuehrungsZ As String = """"
 
 #Region "Subs"
     Private Sub L_DRUCKEN()

@@ -12,7 +12,7 @@ Partial Class KAL285
     Friend WithEvents tsm_I_Miberen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsm_I_Fenrivia As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator80 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents tsm_I_Beck As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsm_I_Galdavel As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator81 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents CB_NEP As CYLARIA.ENTW.iBS.iBSCheckBox
 
