@@ -55,7 +55,7 @@ Partial Public Class KABRK300
 
         ' Only for one customer abbreviation, matched case-insensitively anywhere in the string,
         ' the FS list is reloaded after every change of kind.
-        If KundenKuerzel.ToUpper.IndexOf("TELVOMEX") >= 0 Then
+        If GLDLLVar.KundenKuerzel.ToUpper.IndexOf("TELVOMEX") >= 0 Then
             L_HOLE_FS()
         End If
         ' Kind "R" needs a partial-payment number of at least 1, so zero is raised to 1. Any

@@ -27,7 +27,7 @@ Partial Public Class KABRK300
         Dim placeholder() As String
 
         '*** Notbremse 09.06.2015 ***
-        If KundenKuerzel.ToUpper.IndexOf("TELVOMEX") >= 0 Then
+        If GLDLLVar.KundenKuerzel.ToUpper.IndexOf("TELVOMEX") >= 0 Then
             If iBSInt(GEWERK_NR.Value) = 0 Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Die Gewerkenummer darf nicht '0' sein!")
@@ -320,7 +320,7 @@ Partial Public Class KABRK300
 
             ' The posting-lock checks in this branch only warn (icon "!") and never stop the save.
             ' They filter on AppVar.FIRMA, while the invoice header itself is read with ALF_FNR.
-            If KundenKuerzel.ToUpper.IndexOf("TELVOMEX") >= 0 Then
+            If GLDLLVar.KundenKuerzel.ToUpper.IndexOf("TELVOMEX") >= 0 Then
                 '*** Prüfen ob der Kunde schon eine Buchungssperre hat - 01.07.2015 ***
                 If iBSInt(KD.Value) > 0 Then
                     Dim comFIPERS As OdbcCommand = New OdbcCommand

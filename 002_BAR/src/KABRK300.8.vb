@@ -65,7 +65,7 @@ Partial Public Class KABRK300
                         row.Cells("ERG").Value = ""
                         'Attache
                     ElseIf iBSStr(row.Cells("KZ_").Value).Trim = "#" Then
-                        If KundenKuerzel.ToUpper.IndexOf("TELVOMEX") >= 0 And iBSStr(DD_ART.Value).Trim = "S" Then
+                        If GLDLLVar.KundenKuerzel.ToUpper.IndexOf("TELVOMEX") >= 0 And iBSStr(DD_ART.Value).Trim = "S" Then
                             row.Cells("ERG").Value = 0
                         End If
                         If iBSStr(DD_ART.Value).Trim = "A" Then

@@ -89,7 +89,7 @@ Partial Public Class KAL350
 
         ' L_GR999 runs only when KundenKuerzel, in lower case, does not contain the checked
         ' substring.
-        If Not (KundenKuerzel.ToLower.IndexOf("valmetra") < 0) Then
+        If Not (GLDLLVar.KundenKuerzel.ToLower.IndexOf("valmetra") < 0) Then
         Else
 			L_GR999()
 		End If

@@ -1,0 +1,28 @@
+Partial Friend Class KABPR111
+
+    ''' <summary>
+    ''' Start of the project screen, run from Load: opens the two connections (a failure leaves
+    ''' DollarStatus -999 and the reads below report their own errors), sets the title and font,
+    ''' binds the grids and reads the settings (L_HOLE_VG), records the program start in KAVOR
+    ''' (L_ANMELDEN), lists the projects and shows today's follow-ups (L_HOLE_WV).
+    ''' </summary>
+    Private Sub L_START()
+        StartMerker = True
+        Try
+            cnnPGMDBIBS.ConnectionString = AppVar.cnnStrgDBIBS
+            cnnPGMDBIBS.Open()
+            cnnPGMKAIBS.ConnectionString = AppVar.cnnStrgKAIBS
+            cnnPGMKAIBS.Open()
+        Catch ex As Exception
+            DollarStatus = -999 ' Verbindung zur Datenbank nicht möglich
+        End Try
+        Me.Text = Me_Text
+        L_SCHRIST()
+        L_HOLE_VG()
+        L_ANMELDEN()
+        L_PR_LIST()
+        L_HOLE_WV()
+        StartMerker = False
+    End Sub
+
+End Class
