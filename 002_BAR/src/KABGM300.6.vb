@@ -42,6 +42,7 @@ Partial Public Class KABGM300
     Dim daKABPOS As New OdbcDataAdapter
     Dim dtKABPOS As New DataTable
 
+    Dim dbCommandKABPOS1 As New OdbcCommand
     Dim daKABPOS1 As New OdbcDataAdapter
     Dim dtKABPOS1 As New DataTable
 

@@ -118,6 +118,7 @@ Partial Public Class KAL350
     Private dtKABKTM As DataTable
     Private daKABPOS As OdbcDataAdapter
     Private dtKABPOS As DataTable
+    Private drKABPOS As DataRow
     ''' <summary>
     ''' Update writes only rows whose RowState is Added, Modified or Deleted. Calling AcceptChanges
     ''' before Update marks every row Unchanged, so nothing reaches the database.
