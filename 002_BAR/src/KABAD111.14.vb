@@ -87,7 +87,7 @@ Partial Friend Class KABAD111
         ' Runs only after the dialog has closed without an exception. The Exit Sub in the Catch
         ' block skips this step and the focus change.
         L_HOLE_MW()
-        MWST.Focus()
+        USTNR.Focus()
     End Sub
 
     ''' <summary>

@@ -220,6 +220,15 @@ Partial Friend Class KABAT111
         ' Translation runs last so it applies to the captions set above.
         GL.iBSTranslate.iBSTranslateGrid(TXANZ)
     End Sub
+    ''' <summary>
+    ''' Empties the text fields of the form and its containers before the texts are loaded.
+    ''' </summary>
+    Private Sub iBSClearControl(ByVal ctl As Control)
+        For Each c As Control In ctl.Controls
+            If TypeOf c Is TextBoxBase Then c.Text = "" Else iBSClearControl(c)
+        Next
+    End Sub
+
     Private Sub L_START()
         START_INI()
         L_SCHRIST()

@@ -69,6 +69,8 @@ Partial Friend Class KABAZ111
     Dim P_SORT As String = ""
     Dim loe_projekt As String = ""
     Dim nichts_machen As Boolean = False
+    Dim iBS_GridButtonClick As Boolean = False
+    Const DollarWahl As Integer = 0 ' normale Meldung in ASK
     Dim HITS As Integer = 0
     Dim hits_ba As Integer = 0
     Dim ADNR As Integer = 0

@@ -389,7 +389,7 @@ Partial Class KABAZ111
     ''' 0..V_MAX with step 1. Inside this method the parameter ART hides the form's ART editor
     ''' field.
     ''' </summary>
-    Private Sub L_PB_ANZ(ByVal ART As String, ByVal V_MAX As Integer)
+    Private Sub L_PB_ANZ(ByVal ART As String, Optional ByVal V_MAX As Integer = 0)
         If ART = "AUS" Then
             UPB.Hide()
         Else

@@ -613,7 +613,7 @@ Partial Friend Class KABAZ111
 
     End Sub
 
-    Private Sub RVOM_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RVOM_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles RVOM.Enter
 
         If ebene = 1 Then
             ebene = 2

@@ -35,7 +35,7 @@ Partial Friend Class KABPA111
                 e.Layout.GroupByBox.Hidden = True
                 e.Layout.AutoFitStyle = AutoFitStyle.ResizeAllColumns
                 e.Layout.EmptyRowSettings.ShowEmptyRows = True '04.03.2024
-                .Columns("NEPA").Style = ColumnStyle.CheckBox
+                .Columns("NEPA").Style = Infragistics.Win.UltraWinGrid.ColumnStyle.CheckBox
                 .Columns("NEPA").Group = .Groups("T1")
                 .Columns("NEPA").Level = 0
                 e.Layout.Override.RowSelectors = DefaultableBoolean.True

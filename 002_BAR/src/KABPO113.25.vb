@@ -116,8 +116,6 @@ Partial Friend Class KABPO113
 
     Dim X_POS As Integer = 100
     Dim Y_POS As Integer = 100
-    Dim ASKText As String
-    Dim DollarStatus As Integer
 
     Dim tmerker As Boolean = False
 

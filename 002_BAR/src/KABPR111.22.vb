@@ -33,7 +33,7 @@ Partial Friend Class KABPR111
     End Sub
 #End Region
 #Region "Prozedur zur Progreszbaranzeige"
-    Private Sub L_PB_ANZ(ByVal ART As String, ByVal V_MAX As Integer)
+    Private Sub L_PB_ANZ(ByVal ART As String, Optional ByVal V_MAX As Integer = 0)
         ' Only "AUS" hides the bar and brings F3 back; any other ART resets the bar and shows it.
         If ART = "AUS" Then
             UPB.Hide()

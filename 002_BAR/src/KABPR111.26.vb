@@ -126,8 +126,7 @@ Partial Friend Class KABPR111
 
         Try
             cmd.Parameters.Clear()
-            ' This uses the connection from BAR_Global, not the form's own cnnPGMDBIBS field.
-            cmd.Connection = BAR_Global.cnnPGMDBIBS
+            cmd.Connection = cnnPGMDBIBS
             ' LOWER on the column together with the lowercased parameter makes the match ignore
             ' case.
             cmd.CommandText = "SELECT * FROM GLADRES" _

@@ -81,27 +81,24 @@ Partial Class KABPR111
                 .Parameters.Add("BENUTZER", Odbc.OdbcType.Char).Value = AppVar.BENUTZER
                 .CommandType = CommandType.Text
             End With
-            With BAR_Global
-                .daKAUSER.SelectCommand = cmdKat
+                BAR_Global.daKAUSER.SelectCommand = cmdKat
                 ' Only Rows(0) is changed below. If the user has no KAUSER row, the outer Catch
                 ' reports it and nothing is saved.
-                .daKAUSER.Fill(.dtKAUSER)
+                BAR_Global.daKAUSER.Fill(BAR_Global.dtKAUSER)
                 ' The builder derives insert, update and delete commands from the SELECT. If that
                 ' fails, the Catch below reports it and nothing is saved.
-                Dim bKAUSER As New Odbc.OdbcCommandBuilder(.daKAUSER)
-                .daKAUSER.InsertCommand = bKAUSER.GetInsertCommand(True)
-                .daKAUSER.UpdateCommand = bKAUSER.GetUpdateCommand(True)
-                .daKAUSER.DeleteCommand = bKAUSER.GetDeleteCommand(True)
-            End With
+                Dim bKAUSER As New Odbc.OdbcCommandBuilder(BAR_Global.daKAUSER)
+                BAR_Global.daKAUSER.InsertCommand = bKAUSER.GetInsertCommand(True)
+                BAR_Global.daKAUSER.UpdateCommand = bKAUSER.GetUpdateCommand(True)
+                BAR_Global.daKAUSER.DeleteCommand = bKAUSER.GetDeleteCommand(True)
         Catch ex As Exception
             Dim _fm As New Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub
         End Try
 
         Try
-            With BAR_Global
-                .dtKAUSER.Rows(0).Item("FIRMA") = AppVar.FIRMA
-                .dtKAUSER.Rows(0).Item("PROJEKT") = iBSStr(H_NUMMER.Value).Trim
+                BAR_Global.dtKAUSER.Rows(0).Item("FIRMA") = AppVar.FIRMA
+                BAR_Global.dtKAUSER.Rows(0).Item("PROJEKT") = iBSStr(H_NUMMER.Value).Trim
                 L_ANI("NUMMER", H_NUMMER.Value)
 
                 Try
@@ -118,8 +115,8 @@ Partial Class KABPR111
                     ' PROJEKT_NR is set only after the write succeeds. If the write fails, the
                     ' global keeps the previous project and the method exits before the title and
                     ' lists change.
-                    .daKAUSER.Update(.dtKAUSER)
-                    .PROJEKT_NR = iBSStr(H_NUMMER.Value).Trim
+                    BAR_Global.daKAUSER.Update(BAR_Global.dtKAUSER)
+                    BAR_Global.PROJEKT_NR = iBSStr(H_NUMMER.Value).Trim
 
                     Dim _SX1 As String = ""
                     Dim _SX2 As String = ""
@@ -182,7 +179,6 @@ Partial Class KABPR111
                     BAR_Subs.ASK()
                     Exit Sub
                 End Try
-            End With
         Catch ex As Exception
             Dim _fm As New Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub

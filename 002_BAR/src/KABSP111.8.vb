@@ -177,14 +177,14 @@ Partial Friend Class KABSP111
         Try
             ' PDF takes precedence over preview, and preview over the default printer, so the
             ' initial printer-selection value is always replaced.
-            Dim ausfo As GL.LLAufruf.CLSAusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.DruckerAuswahl
+            Dim ausfo As GL.LLAufruf.CLSAusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.DruckerAuswahlDialog
             If CB_PDF.Checked Then
-                ausfo = GL.LLAufruf.CLSAusgabeFormat.PDFDirektdruck
+                ausfo = GL.LLAufruf.CLSAusgabeFormat.PDF
             Else
                 If CB_VOR.Checked Then
-                    ausfo = GL.LLAufruf.CLSAusgabeFormat.VorschauFenster
+                    ausfo = GL.LLAufruf.CLSAusgabeFormat.Vorschau
                 Else
-                    ausfo = GL.LLAufruf.CLSAusgabeFormat.DruckerStandard
+                    ausfo = GL.LLAufruf.CLSAusgabeFormat.StandardDrucker
                 End If
             End If
             GL.iBSVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN

@@ -493,7 +493,7 @@ Partial Class KABZG111
     ''' <summary>
     ''' "AUS" only hides the bar. Any other value shows it from 0 up to V_MAX in steps of 1.
     ''' </summary>
-    Private Sub L_PB_ANZ(ByVal ART As String, ByVal V_MAX As Integer)
+    Private Sub L_PB_ANZ(ByVal ART As String, Optional ByVal V_MAX As Integer = 0)
         If ART = "AUS" Then ' nicht benötigt 
             UPB.Hide()
             Exit Sub

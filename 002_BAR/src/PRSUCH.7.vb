@@ -149,6 +149,11 @@ Partial Public Class PRSUCH
 
     End Sub
 
+    Private Sub SetzeGridColor(ByVal uCombo As EUG.UltraCombo)
+        uCombo.DisplayLayout.Override.HotTrackCellAppearance.ForeColor = Color.DarkBlue
+        uCombo.DisplayLayout.Override.HotTrackCellAppearance.BackColor = Color.LightBlue
+    End Sub
+
     Private Sub L_HOLE_VG()
         Dim str_merk As String
 
