@@ -323,7 +323,7 @@ Partial Friend Class KABSP111
         Dim STD_DRUCKER As String = ""
 
         ' STD_DRUCKER takes the first name the installed-printer list returns.
-        For Each INSTALLIERTE_DRUCKER As String In Printing.PrinterSettings.InstalledPrinters
+        For Each INSTALLIERTE_DRUCKER As String In PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(INSTALLIERTE_DRUCKER)
             If STD_DRUCKER = "" Then STD_DRUCKER = INSTALLIERTE_DRUCKER
         Next
