@@ -4,7 +4,7 @@ Partial Friend Class KABPR111
     ''' Start of the project screen, run from Load: opens the two connections (a failure leaves
     ''' DollarStatus -999 and the reads below report their own errors), sets the title and font,
     ''' binds the grids and reads the settings (L_HOLE_VG), records the program start in KAVOR
-    ''' (L_ANMELDEN), lists the projects and shows today's follow-ups (L_HOLE_WV).
+    ''' (L_ANMELDEN), reads the project filter (L_HOLE_PR), lists the projects and shows today's follow-ups (L_HOLE_WV).
     ''' </summary>
     Private Sub L_START()
         StartMerker = True
@@ -20,6 +20,7 @@ Partial Friend Class KABPR111
         L_SCHRIST()
         L_HOLE_VG()
         L_ANMELDEN()
+        L_HOLE_PR()
         L_PR_LIST()
         L_HOLE_WV()
         StartMerker = False
