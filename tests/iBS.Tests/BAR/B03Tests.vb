@@ -1,0 +1,156 @@
+Imports System.Data.Odbc
+Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
+Imports Xunit
+
+''' <summary>
+''' BAR chunk B03: the project window KABPR111 (the program's main window), its program menu and
+''' the search dialogs, run as the program runs them: KABPR111 started like iBSStartSettings.Main
+''' after the login, on the sample database (company 1, project ZTEST1).
+''' </summary>
+Public Class B03Tests
+
+    ''' <summary>Was iBSStartSettings.Main nach der Anmeldung setzt, bevor es KABPR111 startet.</summary>
+    Friend Shared Sub Anmelden()
+        Dim App As New BAR.AppVariable("INIT")
+        App.dsiBS = New DataSet
+        App.PROGRAMM = "LOGIN"
+        App.DBIBS_DBTYP = "ORACLE"
+        App.FIRMA = 1
+        App.BENUTZER = "IBS"
+        App.cnnStrgDBIBS = "uid=DBIBS;dsn=DBIBS;pwd=ibs"
+        App.cnnStrgKAIBS = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
+        ' Fehlermeldung schreibt dann nur ins ADLOGBUCH, statt eine MessageBox zu zeigen.
+        GL.iBSVariable.GLDLLVar.AufrufAusDienst = True
+        For Each n In {"PR", "SD", "MA", "KT", "FA", "US", "EH", "ZB", "PA", "KA", "LO", "GE", "TL", "GW", "ST", "UV"}
+            Glob(n & "_FIRMA") = 1
+        Next
+        Dim rc As Integer
+        Dim dbz As New BAR.DB_Zugriff
+        dbz.GET_ADGLDaten(rc)
+        Dim farben As New BAR.AppFarben("STARTSETTINGS")
+    End Sub
+
+    ''' <summary>Felder des Moduls BAR_Global (Friend).</summary>
+    Friend Shared Property Glob(name As String) As Object
+        Get
+            Return Type.GetType("BAR.BAR_Global, BAR").GetField(name).GetValue(Nothing)
+        End Get
+        Set(value As Object)
+            Type.GetType("BAR.BAR_Global, BAR").GetField(name).SetValue(Nothing, value)
+        End Set
+    End Property
+
+    ''' <summary>Ein Steuerelement oder Feld einer Maske (die Designer-Felder sind Friend).</summary>
+    Friend Shared Function Teil(obj As Object, name As String) As Object
+        Const F As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance
+        Dim p = obj.GetType().GetProperty(name, F)
+        If p IsNot Nothing Then Return p.GetValue(obj)
+        Return obj.GetType().GetField(name, F).GetValue(obj)
+    End Function
+
+    Friend Shared Function Abfrage(cnn As String, sql As String, ParamArray werte() As Object) As DataTable
+        Dim dt As New DataTable
+        Using da As New OdbcDataAdapter(sql, cnn)
+            For Each w In werte
+                da.SelectCommand.Parameters.AddWithValue("P", w)
+            Next
+            da.Fill(dt)
+        End Using
+        Return dt
+    End Function
+
+    ''' <summary>
+    ''' Startet eine Maske wie das Programm (Application.Run) und führt die Schritte nacheinander
+    ''' aus, jeden erst, wenn keine Meldung (ASKMESS) offen ist. Meldungen werden mit der Taste
+    ''' Antwort beantwortet und ihre Texte gesammelt; Fehler landen im ADLOGBUCH.
+    ''' </summary>
+    Friend Class Lauf
+        Public ReadOnly Meldungen As New List(Of String)
+        Public Antwort As String = "F1"
+        Public Haupt As Form
+        Private ReadOnly schritte As New Queue(Of Action)
+        Private ReadOnly seit As Integer
+
+        Public Sub New()
+            seit = CInt(Abfrage(CnnDBIBS, "SELECT NVL(MAX(LFDNR),0) FROM ADLOGBUCH").Rows(0)(0))
+        End Sub
+
+        Public Function Dann(a As Action) As Lauf
+            schritte.Enqueue(a)
+            Return Me
+        End Function
+
+        Public Function Offen(name As String) As Form
+            Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = name)
+        End Function
+
+        Public ReadOnly Property Fehler As List(Of String)
+            Get
+                Return Abfrage(CnnDBIBS, "SELECT LTEXT FROM ADLOGBUCH WHERE SPEZIAL_FUNKTION = 'FEHLER' AND BENUTZER = 'IBS' AND LFDNR > ?", seit).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Split({vbLf}, StringSplitOptions.None)(0)).ToList
+            End Get
+        End Property
+
+        Public Sub Starte(programm As String)
+            Anmelden()
+            Dim anstoss As New Control
+            anstoss.CreateControl()
+            Dim t As New Timer With {.Interval = 700}
+            AddHandler t.Tick, Sub()
+                                   Dim ask As Form = Offen("ASKMESS")
+                                   If ask IsNot Nothing Then
+                                       Meldungen.Add(CStr(Glob("ASKText")))
+                                       CType(Teil(ask, Antwort), Control).GetType().GetMethod("PerformClick").Invoke(Teil(ask, Antwort), Nothing)
+                                   ElseIf schritte.Count > 0 Then
+                                       anstoss.BeginInvoke(schritte.Dequeue())
+                                   Else
+                                       t.Stop()
+                                       Haupt.Close()
+                                   End If
+                               End Sub
+            Haupt = CType(Activator.CreateInstance(Type.GetType("BAR." & programm & ", BAR")), Form)
+            t.Start()
+            Application.Run(Haupt)
+            t.Dispose()
+        End Sub
+    End Class
+
+    Friend Const CnnDBIBS As String = "uid=DBIBS;dsn=DBIBS;pwd=ibs"
+    Friend Const CnnKAIBS As String = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
+
+    ' KABPR111 start: the project filter of the user (KAVOR PROANZ, written on the first start)
+    ' is read before the list, so an empty filter lists every project of the company.
+    <Fact>
+    Public Sub KABPR111_Start_ListetDieProjekteDerFirma()
+        Dim l As New Lauf
+        Dim nummern As New List(Of String)
+        l.Dann(Sub()
+                   For Each r As UltraGridRow In CType(Teil(l.Haupt, "PRANZ"), UltraGrid).Rows
+                       nummern.Add(CStr(r.Cells("NUMMER").Value).Trim)
+                   Next
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Contains("ZTEST1", nummern)
+        Assert.Empty(l.Meldungen)
+        Assert.Equal("PROANZ", CStr(Abfrage(CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = ? AND PROGRAMM = ?", "IBS", "PROANZ").Rows(0)(0)).Trim)
+    End Sub
+
+    ' The program menu (Daten) opens the screen for the project typed into H_NUMMER and hands it
+    ' the project through PROJEKT_AKT; the screen's title names it.
+    <Fact>
+    Public Sub KABPR111_Programmmenue_OeffnetDieMaskeZumProjekt()
+        Dim l As New Lauf
+        Dim titel As String = ""
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "ZTEST1")
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsm_KABKA111"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   titel = l.Offen("KABKA111").Text
+                   l.Offen("KABKA111").Close()
+               End Sub)
+        l.Antwort = "F2"
+        l.Starte("KABPR111")
+        Assert.Equal("ZTEST1", CStr(Glob("PROJEKT_AKT")))
+        Assert.Contains("ZTEST1", titel)
+    End Sub
+
+End Class
