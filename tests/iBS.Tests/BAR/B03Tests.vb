@@ -113,7 +113,20 @@ Public Class B03Tests
             Application.Run(Haupt)
             t.Dispose()
         End Sub
-    End Class
+        ' F4 makes the project in H_NUMMER the user's current one: KAUSER.PROJEKT is written, the
+    ' global PROJEKT_NR follows, and the confirmation names the project.
+    <Fact>
+    Public Sub KABPR111_F4_SetztDasAktuelleProjektDesBenutzers()
+        Dim l As New Lauf
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "ZTEST1")
+        l.Dann(Sub() CType(Teil(l.Haupt, "F4"), Control).GetType().GetMethod("PerformClick").Invoke(Teil(l.Haupt, "F4"), Nothing))
+        l.Starte("KABPR111")
+        Assert.Equal("ZTEST1", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS").Rows(0)(0)).Trim)
+        Assert.Equal("ZTEST1", CStr(Glob("PROJEKT_NR")))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("ZTEST1"))
+    End Sub
+
+End Class
 
     Friend Const CnnDBIBS As String = "uid=DBIBS;dsn=DBIBS;pwd=ibs"
     Friend Const CnnKAIBS As String = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
@@ -151,6 +164,19 @@ Public Class B03Tests
         l.Starte("KABPR111")
         Assert.Equal("ZTEST1", CStr(Glob("PROJEKT_AKT")))
         Assert.Contains("ZTEST1", titel)
+    End Sub
+
+    ' F4 makes the project in H_NUMMER the user's current one: KAUSER.PROJEKT is written, the
+    ' global PROJEKT_NR follows, and the confirmation names the project.
+    <Fact>
+    Public Sub KABPR111_F4_SetztDasAktuelleProjektDesBenutzers()
+        Dim l As New Lauf
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "ZTEST1")
+        l.Dann(Sub() CType(Teil(l.Haupt, "F4"), Control).GetType().GetMethod("PerformClick").Invoke(Teil(l.Haupt, "F4"), Nothing))
+        l.Starte("KABPR111")
+        Assert.Equal("ZTEST1", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS").Rows(0)(0)).Trim)
+        Assert.Equal("ZTEST1", CStr(Glob("PROJEKT_NR")))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("ZTEST1"))
     End Sub
 
 End Class
