@@ -64,6 +64,7 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.BelowRow:
 				case UltraGridAction.NextRowByTab:
 				case UltraGridAction.NextRowByVisiblePosition:
+				case UltraGridAction.NextRowInGrid:
 					return GoRow(r + 1, false);
 				case UltraGridAction.PrevRow:
 				case UltraGridAction.AboveRow:
@@ -77,12 +78,16 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.CellRight:
 				case UltraGridAction.NextColumn:
 				case UltraGridAction.NextColByPos:
+				case UltraGridAction.NextColVisibleCell:
+				case UltraGridAction.NextCellByTabAcrossRows:
 					return Step(1);
 				case UltraGridAction.PrevCell:
 				case UltraGridAction.PrevCellByTab:
 				case UltraGridAction.CellLeft:
 				case UltraGridAction.PrevColumn:
 				case UltraGridAction.PrevColByPos:
+				case UltraGridAction.PrevColVisibleCell:
+				case UltraGridAction.PrevCellByTabAcrossRows:
 					return Step(-1);
 				case UltraGridAction.FirstRowInGrid:
 				case UltraGridAction.FirstRowInBand:
@@ -96,14 +101,23 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.FirstColInBand:
 				case UltraGridAction.FirstColInGrid:
 				case UltraGridAction.FirstColumnInGrid:
+				case UltraGridAction.FirstCell:
+				case UltraGridAction.FirstCol:
+				case UltraGridAction.FirstColumn:
+				case UltraGridAction.FirstColActiveCell:
 					return GoCell(System.Math.Max(r, 0), 0);
 				case UltraGridAction.LastCellInRow:
 				case UltraGridAction.LastColInBand:
 				case UltraGridAction.LastColInGrid:
+				case UltraGridAction.LastCell:
+				case UltraGridAction.LastCol:
+				case UltraGridAction.LastColumn:
+				case UltraGridAction.LastColActiveCell:
 					return GoCell(System.Math.Max(r, 0), ColCount - 1);
 				case UltraGridAction.FirstCellInBand:
 				case UltraGridAction.FirstCellInGrid:
 				case UltraGridAction.FirstRowFirstColumn:
+				case UltraGridAction.FirstRowFirstCell:
 					return GoCell(0, 0);
 				case UltraGridAction.LastCellInBand:
 				case UltraGridAction.LastCellInGrid:
@@ -113,11 +127,13 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.PageDownRow:
 				case UltraGridAction.PageDown:
 				case UltraGridAction.NextRowPage:
+				case UltraGridAction.NextPage:
 					return GoRow(System.Math.Min(r + PageRows, grid.ViewRowCount - 1), action == UltraGridAction.PageDownCell);
 				case UltraGridAction.PageUpCell:
 				case UltraGridAction.PageUpRow:
 				case UltraGridAction.PageUp:
 				case UltraGridAction.PrevRowPage:
+				case UltraGridAction.PrevPage:
 					return GoRow(System.Math.Max(r - PageRows, 0), action == UltraGridAction.PageUpCell);
 				case UltraGridAction.ActivateCell:
 					return grid.ActiveRow != null && GoCell(r, c);
@@ -135,6 +151,7 @@ namespace Infragistics.Win.UltraWinGrid
 					return grid.ExitEditMode(true);
 				case UltraGridAction.CommitRow:
 				case UltraGridAction.SaveRow:
+				case UltraGridAction.Update:
 					grid.ExitEditMode(false);
 					return grid.ActiveRow != null && grid.ActiveRow.Update();
 				case UltraGridAction.ExpandRow:
@@ -145,11 +162,14 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.CollapseRow:
 				case UltraGridAction.CollapseActiveRow:
 				case UltraGridAction.Collapse:
+				case UltraGridAction.ToggleCollapse:
 					if (grid.ActiveRow == null) return false;
 					grid.ActiveRow.Expanded = false;
 					return true;
 				case UltraGridAction.ToggleRowExpansion:
 				case UltraGridAction.ToggleExpandRow:
+				case UltraGridAction.ToggleExpand:
+				case UltraGridAction.ToggleExpansion:
 					if (grid.ActiveRow == null) return false;
 					grid.ActiveRow.Expanded = !grid.ActiveRow.Expanded;
 					return true;
@@ -157,6 +177,22 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.AllRowsCollapsed:
 					grid.Rows.CollapseAll(true);
 					return true;
+				case UltraGridAction.ExpandAllRows:
+					grid.Rows.ExpandAll(true);
+					return true;
+				case UltraGridAction.BelowCellEditEnter:
+				case UltraGridAction.AboveCellEditEnter:
+					if (!GoCell(action == UltraGridAction.BelowCellEditEnter ? r + 1 : r - 1, c)) return false;
+					return Perform(UltraGridAction.EnterEditMode);
+				case UltraGridAction.NextRowFirstCell:
+					return GoCell(r + 1, 0);
+				case UltraGridAction.ParentRow:
+					if (grid.ActiveRow == null || grid.ActiveRow.ParentRow == null) return false;
+					grid.ActiveRow = grid.ActiveRow.ParentRow;
+					return true;
+				case UltraGridAction.AddRow:
+				case UltraGridAction.AppendRow:
+					return grid.DisplayLayout.Bands.Count > 0 && grid.DisplayLayout.Bands[0].AddNew() != null;
 				case UltraGridAction.ToggleRowSel:
 					if (grid.ActiveRow == null) return false;
 					grid.ActiveRow.Selected = !grid.ActiveRow.Selected;
@@ -176,7 +212,6 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.ToggleDropdown:
 				case UltraGridAction.NextActivation:
 				case UltraGridAction.ExitGroupByRow:
-				case UltraGridAction.AppendRow:
 				default:
 					return false;
 			}

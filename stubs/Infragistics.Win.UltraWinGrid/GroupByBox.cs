@@ -2,13 +2,10 @@
 // group-by area above the rows (the stand-in shows none).
 namespace Infragistics.Win.UltraWinGrid
 {
-	public class GroupByBox
+	public class GroupByBox : SpecialBoxBase
 	{
-		private AppearanceBase appearance, bandLabelAppearance, promptAppearance;
+		private AppearanceBase bandLabelAppearance, promptAppearance;
 
-		public bool Hidden { get; set; }
-		public UIElementBorderStyle BorderStyle { get; set; }
-		public AppearanceBase Appearance { get { return appearance ?? (appearance = new Appearance()); } set { appearance = value; } }
 		public AppearanceBase BandLabelAppearance { get { return bandLabelAppearance ?? (bandLabelAppearance = new Appearance()); } set { bandLabelAppearance = value; } }
 		public AppearanceBase PromptAppearance { get { return promptAppearance ?? (promptAppearance = new Appearance()); } set { promptAppearance = value; } }
 	}

@@ -65,6 +65,16 @@ namespace Infragistics.Win.UltraWinGrid
 
 		public int IndexOf(UltraGridRow row) { return SortedRows.IndexOf(row); }
 
+		/// <summary>Moves the row to another place in the order shown.</summary>
+		public void Move(UltraGridRow row, int newIndex)
+		{
+			List<UltraGridRow> order = SortedRows;
+			if (!order.Remove(row)) return;
+			order.Insert(Math.Max(0, Math.Min(newIndex, order.Count)), row);
+			UltraGridBase grid = band == null ? null : band.Grid;
+			if (grid != null && parentRow == null) grid.RefreshView();
+		}
+
 		public void ExpandAll(bool recursive) { foreach (UltraGridRow r in SortedRows) r.ExpandAll(recursive, true); }
 		public void CollapseAll(bool recursive) { foreach (UltraGridRow r in SortedRows) r.ExpandAll(recursive, false); }
 

@@ -24,6 +24,7 @@ namespace Infragistics.Win.UltraWinGrid
 		public UltraGridColumn SourceColumn { get; private set; }
 		public string DisplayFormat { get; set; }
 		public SummaryPosition SummaryPosition { get; set; }
+		public UltraGridColumn SummaryPositionColumn { get; set; }
 		public object Tag { get; set; }
 
 		public AppearanceBase Appearance
@@ -32,7 +33,7 @@ namespace Infragistics.Win.UltraWinGrid
 			set { appearance = value; }
 		}
 
-		/// <summary>The sum of the source column over the rows of the grid's band that are not filtered out.</summary>
+		/// <summary>The sum (or count) of the source column over the rows of the grid's band that are not filtered out.</summary>
 		public object Value
 		{
 			get
@@ -44,7 +45,8 @@ namespace Infragistics.Win.UltraWinGrid
 				{
 					if (r.Band != band || r.IsFilteredOut) continue;
 					object v = r.Cells[SourceColumn].Value;
-					if (v != null && !(v is DBNull)) sum += Convert.ToDecimal(v, CultureInfo.CurrentCulture);
+					if (v == null || v is DBNull) continue;
+					sum += SummaryType == SummaryType.Count ? 1 : Convert.ToDecimal(v, CultureInfo.CurrentCulture);
 				}
 				return sum;
 			}

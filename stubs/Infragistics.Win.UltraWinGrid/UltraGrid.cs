@@ -53,6 +53,8 @@ namespace Infragistics.Win.UltraWinGrid
 
 		public RowUpdateCancelAction RowUpdateCancelAction { get; set; }
 
+		public RowScrollRegion ActiveRowScrollRegion { get { return new RowScrollRegion(this); } }
+
 		/// <summary>OnCellChangeOrLostFocus writes each cell change to the data source at once.</summary>
 		public UpdateMode UpdateMode { get; set; }
 

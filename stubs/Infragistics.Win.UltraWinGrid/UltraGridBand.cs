@@ -10,6 +10,7 @@ namespace Infragistics.Win.UltraWinGrid
 	{
 		internal const string FilterErrors = "(Errors)";
 		internal const string FilterNonErrors = "(NonErrors)";
+		internal const string FilterNonBlanks = "(NonBlanks)";
 
 		private UltraGridLayout layout;
 		private int index;
@@ -94,6 +95,7 @@ namespace Infragistics.Win.UltraWinGrid
 		}
 
 		public bool HeaderVisible { get; set; }
+		public int GroupHeaderLines { get; set; }
 		public bool GroupHeadersVisible { get; set; }
 		public int ColHeaderLines { get; set; }
 		public int LevelCount { get; set; }
@@ -117,6 +119,12 @@ namespace Infragistics.Win.UltraWinGrid
 			UltraGridRow row = rows.AddNewRow();
 			if (row != null) grid.ActiveRow = row;
 			return row;
+		}
+
+		/// <summary>Drops the group-by sorting of the band (the stand-in sorts group-by columns like the others).</summary>
+		public void ClearGroupByColumns()
+		{
+			SortedColumns.Clear();
 		}
 
 		public void PerformAutoResizeColumns(bool sizeHiddenColumns, PerformAutoSizeType type)

@@ -30,6 +30,16 @@ namespace Infragistics.Win.UltraWinGrid
 		public string ToolTipText { get; set; }
 		public bool TabStop { get; set; }
 		public ValueList ValueList { get; set; }
+		public System.ComponentModel.Component EditorComponent { get; set; }
+		public bool Hidden { get; set; }
+
+		/// <summary>Selects the text of the cell being edited.</summary>
+		public void SelectAll()
+		{
+			UltraGrid g = row.Grid as UltraGrid;
+			var box = g == null || g.ActiveCell != this ? null : g.View.EditingControl as System.Windows.Forms.TextBoxBase;
+			if (box != null) box.SelectAll();
+		}
 
 		public AppearanceBase ButtonAppearance
 		{
@@ -116,6 +126,7 @@ namespace Infragistics.Win.UltraWinGrid
 		internal Color ResolveBackColor()
 		{
 			if (appearance != null && !appearance.BackColor.IsEmpty) return appearance.BackColor;
+			if (row.HasCellAppearance && !row.CellAppearance.BackColor.IsEmpty) return row.CellAppearance.BackColor;
 			if (row.HasAppearance && !row.Appearance.BackColor.IsEmpty) return row.Appearance.BackColor;
 			if (column.HasCellAppearance && !column.CellAppearance.BackColor.IsEmpty) return column.CellAppearance.BackColor;
 			return Color.Empty;
@@ -124,6 +135,7 @@ namespace Infragistics.Win.UltraWinGrid
 		internal Color ResolveForeColor()
 		{
 			if (appearance != null && !appearance.ForeColor.IsEmpty) return appearance.ForeColor;
+			if (row.HasCellAppearance && !row.CellAppearance.ForeColor.IsEmpty) return row.CellAppearance.ForeColor;
 			if (row.HasAppearance && !row.Appearance.ForeColor.IsEmpty) return row.Appearance.ForeColor;
 			if (column.HasCellAppearance && !column.CellAppearance.ForeColor.IsEmpty) return column.CellAppearance.ForeColor;
 			return Color.Empty;

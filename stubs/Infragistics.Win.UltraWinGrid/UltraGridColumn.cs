@@ -128,6 +128,11 @@ namespace Infragistics.Win.UltraWinGrid
 		}
 
 		public int MaxLength { get; set; }
+		public UltraGridLayout Layout { get { return band == null ? null : band.Layout; } }
+		public DefaultableBoolean CellMultiLine { get; set; }
+		public DefaultableBoolean AutoSizeEdit { get; set; }
+		public bool VertScrollBar { get; set; }
+		public CellDisplayStyle CellDisplayStyle { get; set; }
 		public int MinWidth { get; set; }
 		public int MaxWidth { get; set; }
 		public object MinValue { get; set; }

@@ -76,6 +76,7 @@ namespace Infragistics.Win.UltraWinGrid
 		public int SelectionOverlayBorderThickness { get; set; }
 		public bool UseFixedHeaders { get; set; }
 		public TabNavigation TabNavigation { get; set; }
+		public RowConnectorStyle RowConnectorStyle { get; set; }
 		public bool ColumnChooserEnabled { get; set; }
 
 		internal void ApplyAppearance()

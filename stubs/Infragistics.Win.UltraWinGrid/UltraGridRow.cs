@@ -16,7 +16,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private readonly object listObject;
 		private CellsCollection cells;
 		private ChildBandsCollection childBands;
-		private AppearanceBase appearance;
+		private AppearanceBase appearance, cellAppearance, rowSelectorAppearance;
 		private bool hidden;
 		private bool expanded;
 		private bool edited;
@@ -94,6 +94,21 @@ namespace Infragistics.Win.UltraWinGrid
 		}
 
 		internal bool HasAppearance { get { return appearance != null; } }
+
+		/// <summary>The look of every cell of the row.</summary>
+		public AppearanceBase CellAppearance
+		{
+			get { return cellAppearance ?? (cellAppearance = new Appearance()); }
+			set { cellAppearance = value; Invalidate(); }
+		}
+
+		internal bool HasCellAppearance { get { return cellAppearance != null; } }
+
+		public AppearanceBase RowSelectorAppearance
+		{
+			get { return rowSelectorAppearance ?? (rowSelectorAppearance = new Appearance()); }
+			set { rowSelectorAppearance = value; }
+		}
 
 		public Activation Activation
 		{

@@ -7,5 +7,6 @@ namespace Infragistics.Win.UltraWinGrid
 		ActivateOnly,
 		NoEdit,
 		Disabled,
+		ActivateNoEdit,
 	}
 }

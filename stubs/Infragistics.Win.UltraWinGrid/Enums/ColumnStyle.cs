@@ -15,5 +15,6 @@ namespace Infragistics.Win.UltraWinGrid
 		LongText,
 		WrapText,
 		EmailLink,
+		DropDown,
 	}
 }

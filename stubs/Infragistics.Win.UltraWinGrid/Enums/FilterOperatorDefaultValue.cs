@@ -7,5 +7,6 @@ namespace Infragistics.Win.UltraWinGrid
 		Contains,
 		Equals,
 		StartsWith,
+		Match,
 	}
 }

@@ -6,5 +6,6 @@ namespace Infragistics.Win.UltraWinGrid
 		FixedOnTop,
 		OncePerGroupedRowIsland,
 		RepeatOnBreak,
+		OncePerRowIsland,
 	}
 }

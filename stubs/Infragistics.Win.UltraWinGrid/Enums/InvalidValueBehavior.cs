@@ -6,5 +6,8 @@ namespace Infragistics.Win.UltraWinGrid
 		RestoreOriginalValue,
 		RevertValue,
 		RevertValueAndRetainFocus,
+		RevertValueAndRetainSelection,
+		RetainValueAndFocus,
+		RetainInEditAndRestoreOnCancel,
 	}
 }

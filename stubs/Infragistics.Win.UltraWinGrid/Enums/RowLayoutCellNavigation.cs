@@ -17,5 +17,14 @@ namespace Infragistics.Win.UltraWinGrid
 		SpatiallyWithinGroup,
 		ToVisuallyAdjacentCell,
 		Visible,
+		StayInBand,
+		Row,
+		OnlyInColumns,
+		GoToFirst,
+		NextVisibleCellInScrollDirection,
+		NextRowCell,
+		ExitEditMode,
+		BeginArea,
+		Band,
 	}
 }

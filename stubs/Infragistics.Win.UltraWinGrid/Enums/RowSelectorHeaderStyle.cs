@@ -13,5 +13,7 @@ namespace Infragistics.Win.UltraWinGrid
 		SeparateElement,
 		Standard,
 		ColumnChooserButtonAndExtender,
+		WithColumnChooserAndRowSelectorImage,
+		ImageAndText,
 	}
 }

@@ -6,5 +6,6 @@ namespace Infragistics.Win.UltraWinGrid
 		CheckOnDisplay,
 		CheckOnExpand,
 		Never,
+		Always,
 	}
 }

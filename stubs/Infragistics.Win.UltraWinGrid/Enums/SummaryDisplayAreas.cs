@@ -6,5 +6,6 @@ namespace Infragistics.Win.UltraWinGrid
 		Bottom,
 		BottomFixed,
 		TopFixed,
+		GroupByRowsFooter,
 	}
 }

@@ -4,5 +4,6 @@ namespace Infragistics.Win.UltraWinGrid
 	public enum SummaryType
 	{
 		Sum,
+		Count,
 	}
 }
