@@ -57,6 +57,7 @@ namespace Infragistics.Win.UltraWinGrid
 
 		internal bool Perform(UltraGridAction action)
 		{
+			grid.EnsureView();
 			int r = RowPos, c = System.Math.Max(ColPos, 0);
 			switch (action)
 			{

@@ -25,6 +25,8 @@ namespace Infragistics.Win.UltraWinGrid
 		private Selected selected;
 		private int initializing;
 		private bool syncing;
+		private bool viewDirty;
+		private bool refreshQueued;
 		private readonly System.Collections.Generic.List<UltraGridColumn> viewColumns = new System.Collections.Generic.List<UltraGridColumn>();
 		private readonly System.Collections.Generic.List<UltraGridRow> viewRows = new System.Collections.Generic.List<UltraGridRow>();
 
@@ -58,6 +60,11 @@ namespace Infragistics.Win.UltraWinGrid
 			View.KeyUp += (s, e) => OnKeyUp(e);
 			View.Enter += (s, e) => OnEnter(e);
 			View.Leave += (s, e) => { UpdateData(); };
+			View.ColumnWidthChanged += (s, e) =>
+			{
+				UltraGridColumn col = syncing ? null : ViewColumn(e.Column.Index);
+				if (col != null) col.SetWidthFromView(e.Column.Width);
+			};
 		}
 
 		#region Binding
@@ -128,6 +135,7 @@ namespace Infragistics.Win.UltraWinGrid
 			OnInitializeLayout(new InitializeLayoutEventArgs(layout));
 			rows.EnsureRows();
 			RefreshView();
+			EnsureView();
 		}
 
 		private void ListChanged(object sender, ListChangedEventArgs e)
@@ -192,6 +200,12 @@ namespace Infragistics.Win.UltraWinGrid
 
 		internal void SetActive(UltraGridRow row, UltraGridCell cell)
 		{
+			EnsureView();
+			SetActiveCore(row, cell);
+		}
+
+		private void SetActiveCore(UltraGridRow row, UltraGridCell cell)
+		{
 			if (cell != activeCell && activeCell != null && !OnBeforeCellDeactivate()) return;
 			if (row != activeRow)
 			{
@@ -217,7 +231,7 @@ namespace Infragistics.Win.UltraWinGrid
 			if (vc == null) return;
 			UltraGridRow row = vc.RowIndex >= 0 && vc.RowIndex < viewRows.Count ? viewRows[vc.RowIndex] : null;
 			UltraGridCell cell = row != null && vc.ColumnIndex < viewColumns.Count ? row.Cells[viewColumns[vc.ColumnIndex]] : null;
-			if (row != activeRow || cell != activeCell) SetActive(row, cell);
+			if (row != activeRow || cell != activeCell) SetActiveCore(row, cell);
 		}
 
 		private void SyncViewToActive()
@@ -251,10 +265,33 @@ namespace Infragistics.Win.UltraWinGrid
 
 		#region View
 
-		/// <summary>Shows the current columns and rows of the first band in the DataGridView.</summary>
+		/// <summary>
+		/// Marks the DataGridView to be made again from the current columns and rows; many changes in a row (as in
+		/// InitializeLayout) are shown at once, when the grid next needs the view or the messages are next handled.
+		/// </summary>
 		internal void RefreshView()
 		{
-			if (syncing) return;
+			viewDirty = true;
+			if (!IsHandleCreated || refreshQueued) return;
+			refreshQueued = true;
+			BeginInvoke((Action)(() => { refreshQueued = false; EnsureView(); }));
+		}
+
+		protected override void OnHandleCreated(EventArgs e)
+		{
+			base.OnHandleCreated(e);
+			EnsureView();
+		}
+
+		internal void EnsureView()
+		{
+			if (viewDirty && !syncing) RebuildView();
+		}
+
+		/// <summary>Shows the current columns and rows of the first band in the DataGridView.</summary>
+		private void RebuildView()
+		{
+			viewDirty = false;
 			syncing = true;
 			try
 			{
@@ -265,6 +302,10 @@ namespace Infragistics.Win.UltraWinGrid
 				UltraGridBand band = layout.Bands.Count > 0 ? layout.Bands[0] : null;
 				if (band == null) return;
 				View.ColumnHeadersVisible = band.ColHeadersVisible;
+				View.RowHeadersVisible = band.OverrideResolved(o => o.RowSelectors, DefaultableBoolean.Default) != DefaultableBoolean.False;
+				View.SelectionMode = band.OverrideResolved(o => o.CellClickAction, CellClickAction.Default) == CellClickAction.RowSelect
+					? DataGridViewSelectionMode.FullRowSelect : DataGridViewSelectionMode.RowHeaderSelect;
+				View.MultiSelect = band.OverrideResolved(o => o.SelectTypeRow, SelectType.Default) != SelectType.Single;
 				foreach (UltraGridColumn col in band.Columns.InVisibleOrder())
 				{
 					DataGridViewColumn vc = col.CreateViewColumn();
@@ -291,11 +332,11 @@ namespace Infragistics.Win.UltraWinGrid
 			if (i >= 0 && i < View.RowCount) View.InvalidateRow(i);
 		}
 
-		internal int ViewIndexOf(UltraGridRow row) { return viewRows.IndexOf(row); }
+		internal int ViewIndexOf(UltraGridRow row) { EnsureView(); return viewRows.IndexOf(row); }
 
 		internal UltraGridRow ViewRow(int index) { return index >= 0 && index < viewRows.Count ? viewRows[index] : null; }
 
-		internal int ViewRowCount { get { return viewRows.Count; } }
+		internal int ViewRowCount { get { EnsureView(); return viewRows.Count; } }
 
 		internal UltraGridColumn ViewColumn(int index) { return index >= 0 && index < viewColumns.Count ? viewColumns[index] : null; }
 

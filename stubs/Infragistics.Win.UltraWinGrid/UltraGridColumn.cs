@@ -58,6 +58,9 @@ namespace Infragistics.Win.UltraWinGrid
 			set { width = value; Changed(); }
 		}
 
+		/// <summary>The user dragged the column wider or narrower in the DataGridView.</summary>
+		internal void SetWidthFromView(int newWidth) { width = newWidth; }
+
 		public bool Hidden
 		{
 			get { return hidden; }
