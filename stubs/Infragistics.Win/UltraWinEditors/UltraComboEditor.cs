@@ -73,7 +73,6 @@ namespace Infragistics.Win.UltraWinEditors
             }
         }
 
-        public EmbeddableElementDisplayStyle DisplayStyle { get; set; }
         public bool LimitToList { get; set; }
         public AutoCompleteMode AutoCompleteMode { get; set; }
         public CharacterCasing CharacterCasing { get; set; }
@@ -98,6 +97,9 @@ namespace Infragistics.Win.UltraWinEditors
             get { return valueMember; }
             set { valueMember = value; FillFromDataSource(); }
         }
+
+        public int TextLength { get { return comboBox.Text.Length; } }
+        public int SelectionStart { get { return comboBox.SelectionStart; } set { comboBox.SelectionStart = value; } }
 
         public int SelectedIndex
         {

@@ -1,4 +1,4 @@
-// Stand-in for Infragistics.Documents.Reports.Report.Section.Section (Infragistics is not served by any registry), written from its callers in this tree.
+// Infragistics.Documents stand-in (the library is not served by any registry): Infragistics.Documents.Reports.Report.Section.Section, written from its callers in this tree.
 using System;
 using System.Collections.Generic;
 using Infragistics.Documents.Reports.Report;
@@ -10,7 +10,7 @@ namespace Infragistics.Documents.Reports.Report.Section
 {
     internal class Section : ContainerBlock, ISection
     {
-        internal Section(Report parent) { Parent = parent; }
+        internal Section(Report parent) { Parent = parent; Owner = parent; }
         public Report Parent { get; }
         public PageSize PageSize { get; set; } = PageSizes.A4;
         public PageOrientation PageOrientation { get; set; } = PageOrientation.Portrait;
