@@ -10,6 +10,17 @@ namespace Infragistics.Win.UltraWinGrid
 		public override UltraGridBand Band { get { return column.Band; } }
 		public override UltraGridColumn Column { get { return column; } }
 		internal override string DefaultCaption { get { return column.Key; } }
+
+		/// <summary>The place of the column among all columns of its band; setting it moves the column there.</summary>
+		public override int VisiblePosition
+		{
+			get { return column.Band == null ? base.VisiblePosition : column.Band.Columns.PositionOf(column); }
+			set
+			{
+				if (column.Band == null) base.VisiblePosition = value;
+				else { column.Band.Columns.MoveTo(column, value); column.Changed(); }
+			}
+		}
 		internal override void Changed() { column.Changed(); }
 	}
 }

@@ -11,6 +11,7 @@ namespace Infragistics.Win.UltraWinGrid
 	{
 		private readonly UltraGridBand band;
 		private readonly List<UltraGridColumn> columns = new List<UltraGridColumn>();
+		private readonly List<UltraGridColumn> order = new List<UltraGridColumn>();
 
 		internal ColumnsCollection(UltraGridBand band) { this.band = band; }
 
@@ -50,7 +51,6 @@ namespace Infragistics.Win.UltraWinGrid
 			var c = new UltraGridColumn(key);
 			c.Attach(band, null);
 			c.Header.Caption = caption;
-			c.Header.VisiblePosition = columns.Count;
 			columns.Add(c);
 			band.Refresh();
 			return c;
@@ -80,10 +80,37 @@ namespace Infragistics.Win.UltraWinGrid
 		/// <summary>The columns in their header order (hidden ones left out).</summary>
 		internal List<UltraGridColumn> InVisibleOrder()
 		{
-			var list = columns.FindAll(c => !c.Hidden && !c.IsChaptered);
-			list.Sort((a, b) => a.Header.VisiblePosition != b.Header.VisiblePosition
-				? a.Header.VisiblePosition.CompareTo(b.Header.VisiblePosition) : columns.IndexOf(a).CompareTo(columns.IndexOf(b)));
-			return list;
+			SyncOrder();
+			return order.FindAll(c => !c.Hidden && !c.IsChaptered);
+		}
+
+		internal int PositionOf(UltraGridColumn column)
+		{
+			SyncOrder();
+			return order.IndexOf(column);
+		}
+
+		/// <summary>Moves the column to the position; the columns after it move one place on.</summary>
+		internal void MoveTo(UltraGridColumn column, int position)
+		{
+			SyncOrder();
+			order.Remove(column);
+			order.Insert(Math.Max(0, Math.Min(position, order.Count)), column);
+		}
+
+		/// <summary>The user dragged a column to the place of another shown column.</summary>
+		internal void MoveInView(UltraGridColumn column, int displayIndex)
+		{
+			List<UltraGridColumn> shown = InVisibleOrder();
+			if (displayIndex < 0 || displayIndex >= shown.Count || shown[displayIndex] == column) return;
+			MoveTo(column, order.IndexOf(shown[displayIndex]));
+		}
+
+		/// <summary>New columns go to the end of the order, columns gone leave it.</summary>
+		private void SyncOrder()
+		{
+			order.RemoveAll(c => !columns.Contains(c));
+			foreach (UltraGridColumn c in columns) if (!order.Contains(c)) order.Add(c);
 		}
 
 		/// <summary>One bound column per property; columns whose property is gone are dropped, unbound ones stay.</summary>
@@ -98,7 +125,6 @@ namespace Infragistics.Win.UltraWinGrid
 				if (isNew)
 				{
 					c = new UltraGridColumn(p.Name);
-					c.Header.VisiblePosition = columns.Count;
 					if (hideNewColumns) c.Hidden = true;
 				}
 				else old.Remove(c);

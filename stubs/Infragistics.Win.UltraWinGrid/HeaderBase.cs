@@ -17,7 +17,7 @@ namespace Infragistics.Win.UltraWinGrid
 
 		internal virtual string DefaultCaption { get { return ""; } }
 
-		public int VisiblePosition
+		public virtual int VisiblePosition
 		{
 			get { return visiblePosition; }
 			set { visiblePosition = value; Changed(); }
@@ -44,8 +44,6 @@ namespace Infragistics.Win.UltraWinGrid
 		public FixedHeaderIndicator FixedHeaderIndicator { get; set; }
 		public TextOrientationInfo TextOrientation { get; set; }
 
-		/// <summary>The user dragged the column to another place in the DataGridView.</summary>
-		internal void SetVisiblePositionFromView(int position) { visiblePosition = position; }
 
 		internal virtual void Changed() { }
 	}

@@ -5,7 +5,7 @@ using System.Globalization;
 
 namespace Infragistics.Win.UltraWinGrid
 {
-	public class SummarySettings
+	public class SummarySettings : Infragistics.Shared.SubObjectBase
 	{
 		private readonly UltraGridBand band;
 		private AppearanceBase appearance;
@@ -25,7 +25,6 @@ namespace Infragistics.Win.UltraWinGrid
 		public string DisplayFormat { get; set; }
 		public SummaryPosition SummaryPosition { get; set; }
 		public UltraGridColumn SummaryPositionColumn { get; set; }
-		public object Tag { get; set; }
 
 		public AppearanceBase Appearance
 		{

@@ -18,6 +18,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private UltraComboStyle dropDownStyle;
 		private AppearanceBase appearance;
 		private bool filling;
+		private AutoCompleteMode autoCompleteMode;
 
 		public event EventHandler ValueChanged;
 
@@ -32,7 +33,10 @@ namespace Infragistics.Win.UltraWinGrid
 			box.Validated += (s, e) =>
 			{
 				if (filling || dropDownStyle == UltraComboStyle.DropDownList || box.SelectedIndex >= 0) return;
-				SetValue(box.Text.Length == 0 ? null : box.Text, null);
+				UltraGridRow typed = FindRow(displayMember.Length > 0 ? displayMember : valueMember, box.Text);
+				if (typed != null) SelectRow(typed, true);
+				else if (LimitToList && box.Text.Length > 0) SetValue(value, selectedRow, true);
+				else SetValue(box.Text.Length == 0 ? null : box.Text, null);
 			};
 			box.KeyDown += (s, e) => OnKeyDown(e);
 			box.KeyPress += (s, e) => OnKeyPress(e);
@@ -83,6 +87,20 @@ namespace Infragistics.Win.UltraWinGrid
 
 		public int MaxLength { get { return box.MaxLength; } set { box.MaxLength = value; } }
 		public EmbeddableElementDisplayStyle DisplayStyle { get; set; }
+
+		/// <summary>Only the rows' display texts may be typed; other text goes back to the selected row's.</summary>
+		public bool LimitToList { get; set; }
+
+		public AutoCompleteMode AutoCompleteMode
+		{
+			get { return autoCompleteMode; }
+			set
+			{
+				autoCompleteMode = value;
+				box.AutoCompleteSource = AutoCompleteSource.ListItems;
+				box.AutoCompleteMode = value == AutoCompleteMode.Append ? System.Windows.Forms.AutoCompleteMode.Append : System.Windows.Forms.AutoCompleteMode.None;
+			}
+		}
 		public Infragistics.Win.UltraWinEditors.EditorButtonsCollection ButtonsLeft { get; } = new Infragistics.Win.UltraWinEditors.EditorButtonsCollection();
 		public Infragistics.Win.UltraWinEditors.EditorButtonsCollection ButtonsRight { get; } = new Infragistics.Win.UltraWinEditors.EditorButtonsCollection();
 		public CharacterCasing CharacterCasing { get; set; }
@@ -128,6 +146,12 @@ namespace Infragistics.Win.UltraWinGrid
 
 		private void SetValue(object newValue, UltraGridRow row)
 		{
+			SetValue(newValue, row, false);
+		}
+
+		/// <summary>Sets value and row; showAgain puts the selected row's text back in the box.</summary>
+		private void SetValue(object newValue, UltraGridRow row, bool showAgain)
+		{
 			bool changed = !Equals(newValue, value) || row != selectedRow;
 			value = newValue;
 			selectedRow = row;
@@ -135,7 +159,7 @@ namespace Infragistics.Win.UltraWinGrid
 			try
 			{
 				int i = row == null ? -1 : ViewIndexOf(row);
-				if (box.SelectedIndex != i) box.SelectedIndex = i;
+				if (box.SelectedIndex != i || showAgain) box.SelectedIndex = i;
 				if (i < 0 && dropDownStyle != UltraComboStyle.DropDownList) box.Text = newValue == null || newValue is DBNull ? "" : Convert.ToString(newValue);
 			}
 			finally { filling = false; }

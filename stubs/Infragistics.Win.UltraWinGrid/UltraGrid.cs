@@ -124,7 +124,7 @@ namespace Infragistics.Win.UltraWinGrid
 			{
 				UltraGridColumn col = ViewColumn(e.Column.Index);
 				if (col == null || Syncing) return;
-				col.Header.SetVisiblePositionFromView(e.Column.DisplayIndex);
+				col.Band.Columns.MoveInView(col, e.Column.DisplayIndex);
 				if (AfterColPosChanged != null) AfterColPosChanged(this, new AfterColPosChangedEventArgs(new[] { col.Header }));
 			};
 			View.Scroll += (s, e) =>

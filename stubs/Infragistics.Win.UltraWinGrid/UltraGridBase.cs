@@ -212,6 +212,8 @@ namespace Infragistics.Win.UltraWinGrid
 				if (row != null && !OnBeforeRowActivate(row)) return;
 				UltraGridRow old = activeRow;
 				activeRow = row;
+				if (old != null) InvalidateRow(old);
+				if (row != null) InvalidateRow(row);
 				if (old != null) old.Update();
 				activeCell = cell;
 				SyncViewToActive();
@@ -306,6 +308,10 @@ namespace Infragistics.Win.UltraWinGrid
 				View.SelectionMode = band.OverrideResolved(o => o.CellClickAction, CellClickAction.Default) == CellClickAction.RowSelect
 					? DataGridViewSelectionMode.FullRowSelect : DataGridViewSelectionMode.RowHeaderSelect;
 				View.MultiSelect = band.OverrideResolved(o => o.SelectTypeRow, SelectType.Default) != SelectType.Single;
+				View.DefaultCellStyle.Font = FontOf(band.OverrideResolved(o => o.HasCellAppearance ? o.CellAppearance : null, null));
+				View.ColumnHeadersDefaultCellStyle.Font = FontOf(band.OverrideResolved(o => o.HasHeaderAppearance ? o.HeaderAppearance : null, null));
+				int rowHeight = band.OverrideResolved(o => o.DefaultRowHeight, 0);
+				View.RowTemplate.Height = rowHeight > 0 ? rowHeight : View.RowTemplate.Height;
 				foreach (UltraGridColumn col in band.Columns.InVisibleOrder())
 				{
 					DataGridViewColumn vc = col.CreateViewColumn();
@@ -321,6 +327,16 @@ namespace Infragistics.Win.UltraWinGrid
 			SyncViewToActive();
 			if (selected != null) selected.WriteToView();
 			OnRowsRefreshed();
+		}
+
+		/// <summary>The grid's font in the size and weight an appearance gives (null: the grid's font).</summary>
+		private Font FontOf(AppearanceBase appearance)
+		{
+			if (appearance == null) return null;
+			FontData fd = appearance.FontData;
+			float size = fd.SizeInPoints > 0 ? fd.SizeInPoints : Font.SizeInPoints;
+			FontStyle style = fd.Bold == DefaultableBoolean.True ? FontStyle.Bold : FontStyle.Regular;
+			return size == Font.SizeInPoints && style == Font.Style ? null : new Font(Font.FontFamily, size, style);
 		}
 
 		/// <summary>The rows shown were made again (UltraCombo lists them).</summary>
@@ -356,9 +372,9 @@ namespace Infragistics.Win.UltraWinGrid
 				e.Value = cell.Text;
 				e.FormattingApplied = true;
 			}
-			Color back = cell.ResolveBackColor();
+			Color back = cell.ResolveColor(a => a.BackColor, e.RowIndex);
 			if (!back.IsEmpty) e.CellStyle.BackColor = back;
-			Color fore = cell.ResolveForeColor();
+			Color fore = cell.ResolveColor(a => a.ForeColor, e.RowIndex);
 			if (!fore.IsEmpty) e.CellStyle.ForeColor = fore;
 		}
 

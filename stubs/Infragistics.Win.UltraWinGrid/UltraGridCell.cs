@@ -122,23 +122,24 @@ namespace Infragistics.Win.UltraWinGrid
 			set { appearance = value; row.Invalidate(); }
 		}
 
-		/// <summary>Colour to paint: the cell's, else the row's, else the column's, else the Override's cell appearance.</summary>
-		internal Color ResolveBackColor()
+		/// <summary>
+		/// Colour to paint: the cell's, else the row's, else the column's, else the Override's active-row, add-row,
+		/// alternate-row, row and cell appearance (viewIndex: the row's place in the grid, for alternate rows).
+		/// </summary>
+		internal Color ResolveColor(Func<AppearanceBase, Color> color, int viewIndex)
 		{
-			if (appearance != null && !appearance.BackColor.IsEmpty) return appearance.BackColor;
-			if (row.HasCellAppearance && !row.CellAppearance.BackColor.IsEmpty) return row.CellAppearance.BackColor;
-			if (row.HasAppearance && !row.Appearance.BackColor.IsEmpty) return row.Appearance.BackColor;
-			if (column.HasCellAppearance && !column.CellAppearance.BackColor.IsEmpty) return column.CellAppearance.BackColor;
-			return Color.Empty;
-		}
-
-		internal Color ResolveForeColor()
-		{
-			if (appearance != null && !appearance.ForeColor.IsEmpty) return appearance.ForeColor;
-			if (row.HasCellAppearance && !row.CellAppearance.ForeColor.IsEmpty) return row.CellAppearance.ForeColor;
-			if (row.HasAppearance && !row.Appearance.ForeColor.IsEmpty) return row.Appearance.ForeColor;
-			if (column.HasCellAppearance && !column.CellAppearance.ForeColor.IsEmpty) return column.CellAppearance.ForeColor;
-			return Color.Empty;
+			Color c;
+			if (appearance != null && !(c = color(appearance)).IsEmpty) return c;
+			if (row.HasCellAppearance && !(c = color(row.CellAppearance)).IsEmpty) return c;
+			if (row.HasAppearance && !(c = color(row.Appearance)).IsEmpty) return c;
+			if (column.HasCellAppearance && !(c = color(column.CellAppearance)).IsEmpty) return c;
+			UltraGridBand band = row.Band;
+			if (band == null) return Color.Empty;
+			if (row.Activated && !(c = band.OverrideResolved(o => o.HasActiveRowAppearance ? color(o.ActiveRowAppearance) : Color.Empty, Color.Empty)).IsEmpty) return c;
+			if (row.IsAddRow && !(c = band.OverrideResolved(o => o.HasAddRowAppearance ? color(o.AddRowAppearance) : Color.Empty, Color.Empty)).IsEmpty) return c;
+			if (viewIndex % 2 == 1 && !(c = band.OverrideResolved(o => o.HasRowAlternateAppearance ? color(o.RowAlternateAppearance) : Color.Empty, Color.Empty)).IsEmpty) return c;
+			if (!(c = band.OverrideResolved(o => o.HasRowAppearance ? color(o.RowAppearance) : Color.Empty, Color.Empty)).IsEmpty) return c;
+			return band.OverrideResolved(o => o.HasCellAppearance ? color(o.CellAppearance) : Color.Empty, Color.Empty);
 		}
 
 		public Activation Activation

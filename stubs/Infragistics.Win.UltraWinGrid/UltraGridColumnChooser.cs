@@ -40,7 +40,7 @@ namespace Infragistics.Win.UltraWinGrid
 			if (currentBand == null) return;
 			var all = new List<UltraGridColumn>();
 			foreach (UltraGridColumn c in currentBand.Columns) if (!c.IsChaptered) all.Add(c);
-			all.Sort((a, b) => a.Header.VisiblePosition.CompareTo(b.Header.VisiblePosition));
+			all.Sort((a, b) => currentBand.Columns.PositionOf(a).CompareTo(currentBand.Columns.PositionOf(b)));
 			foreach (UltraGridColumn c in all)
 			{
 				columns.Add(c);
