@@ -238,13 +238,13 @@ namespace Infragistics.Win.UltraWinGrid
 
 		private void SyncViewToActive()
 		{
-			if (syncing) return;
+			if (syncing || View.Parent == null) return;
 			syncing = true;
 			try
 			{
 				int r = activeRow == null ? -1 : viewRows.IndexOf(activeRow);
 				int c = activeCell == null ? -1 : viewColumns.IndexOf(activeCell.Column);
-				if (r < 0) { View.CurrentCell = null; return; }
+				if (r < 0 || r >= View.RowCount) { View.CurrentCell = null; return; }
 				if (c < 0) c = View.CurrentCell != null ? View.CurrentCell.ColumnIndex : FirstVisibleViewColumn();
 				if (c >= 0 && c < View.ColumnCount) View.CurrentCell = View.Rows[r].Cells[c];
 			}
