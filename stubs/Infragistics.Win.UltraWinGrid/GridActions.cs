@@ -12,17 +12,9 @@ namespace Infragistics.Win.UltraWinGrid
 
 		private int RowPos { get { return grid.ActiveRow == null ? -1 : grid.ViewIndexOf(grid.ActiveRow); } }
 
-		private int ColPos
-		{
-			get
-			{
-				if (grid.ActiveCell == null) return -1;
-				for (int i = 0; grid.ViewColumn(i) != null; i++) if (grid.ViewColumn(i) == grid.ActiveCell.Column) return i;
-				return -1;
-			}
-		}
+		private int ColPos { get { return grid.ViewColumnIndexOf(grid.ActiveCell); } }
 
-		private int ColCount { get { int n = 0; while (grid.ViewColumn(n) != null) n++; return n; } }
+		private int ColCount { get { return grid.ViewColumnCountOf(grid.ActiveRow ?? grid.ViewRow(0)); } }
 
 		private int PageRows { get { return System.Math.Max(1, grid.View.DisplayedRowCount(false)); } }
 
@@ -38,7 +30,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private bool GoCell(int row, int col)
 		{
 			UltraGridRow r = grid.ViewRow(row);
-			UltraGridColumn c = grid.ViewColumn(col);
+			UltraGridColumn c = grid.ViewColumnOf(r, System.Math.Min(col, grid.ViewColumnCountOf(r) - 1));
 			if (r == null || c == null) return false;
 			grid.SetActive(r, r.Cells[c]);
 			return true;

@@ -24,6 +24,16 @@ namespace Infragistics.Win.UltraWinGrid
 			this.band = band;
 			this.parentRow = parentRow;
 			this.list = list;
+			var bindingList = list as IBindingList;
+			if (parentRow != null && bindingList != null) bindingList.ListChanged += ChildListChanged;
+		}
+
+		/// <summary>The child rows of a row changed in the data: they are matched again and shown.</summary>
+		private void ChildListChanged(object sender, ListChangedEventArgs e)
+		{
+			if (!loaded) return;
+			Reload(e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < list.Count ? list[e.NewIndex] : null);
+			if (band.Grid != null) band.Grid.RefreshView();
 		}
 
 		public UltraGridBand Band { get { return band; } }
@@ -186,7 +196,7 @@ namespace Infragistics.Win.UltraWinGrid
 					if (c.DefaultCellValue != null) row.Cells[c].Value = c.DefaultCellValue;
 				if (grid != null) grid.FireAfterRowInsert(row);
 			}
-			if (parentRow == null && band.Grid != null) band.Grid.RefreshView();
+			if (band.Grid != null) band.Grid.RefreshView();
 			return row;
 		}
 

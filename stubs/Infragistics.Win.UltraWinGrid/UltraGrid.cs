@@ -138,7 +138,37 @@ namespace Infragistics.Win.UltraWinGrid
 				if (row != null && !Syncing && AfterRowResize != null) AfterRowResize(this, new RowEventArgs(row));
 			};
 			View.SelectionChanged += (s, e) => { if (!Syncing) SelectionFromView(); };
+			View.CellMouseClick += (s, e) =>
+			{
+				if (e.RowIndex == -1 && e.ColumnIndex == -1 && e.Button == MouseButtons.Left && HasColumnChooserButton) ShowColumnChooser();
+			};
 			View.DataError += (s, e) => { if (Error != null) Error(this, new ErrorEventArgs(e.Exception == null ? "" : e.Exception.Message)); };
+		}
+
+		/// <summary>The row selector header shows the column chooser button (Override.RowSelectorHeaderStyle).</summary>
+		internal bool HasColumnChooserButton
+		{
+			get
+			{
+				if (DisplayLayout.Bands.Count == 0) return false;
+				RowSelectorHeaderStyle style = DisplayLayout.Bands[0].OverrideResolved(o => o.RowSelectorHeaderStyle, RowSelectorHeaderStyle.Default);
+				return style == RowSelectorHeaderStyle.ColumnChooserButton || style == RowSelectorHeaderStyle.ColumnChooserButtonFixedSize
+					|| style == RowSelectorHeaderStyle.ColumnChooserButtonWithPrompt || style == RowSelectorHeaderStyle.ColumnChooserButtonAndExtender;
+			}
+		}
+
+		/// <summary>The column chooser button was clicked: BeforeColumnChooserDisplayed, then the chooser of band 0.</summary>
+		private void ShowColumnChooser()
+		{
+			var e = new BeforeColumnChooserDisplayedEventArgs();
+			if (BeforeColumnChooserDisplayed != null) BeforeColumnChooserDisplayed(this, e);
+			if (e.Cancel) return;
+			using (var dialog = new ColumnChooserDialog(1))
+			{
+				dialog.ColumnChooserControl.SourceGrid = this;
+				dialog.ColumnChooserControl.CurrentBand = DisplayLayout.Bands[0];
+				dialog.ShowDialog(FindForm());
+			}
 		}
 
 		/// <summary>A click on a check box that the CreationFilter put into a header turns it.</summary>

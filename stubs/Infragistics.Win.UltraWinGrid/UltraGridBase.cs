@@ -29,6 +29,8 @@ namespace Infragistics.Win.UltraWinGrid
 		private bool refreshQueued;
 		private readonly System.Collections.Generic.List<UltraGridColumn> viewColumns = new System.Collections.Generic.List<UltraGridColumn>();
 		private readonly System.Collections.Generic.List<UltraGridRow> viewRows = new System.Collections.Generic.List<UltraGridRow>();
+		private readonly System.Collections.Generic.Dictionary<UltraGridBand, System.Collections.Generic.List<UltraGridColumn>> bandColumns
+			= new System.Collections.Generic.Dictionary<UltraGridBand, System.Collections.Generic.List<UltraGridColumn>>();
 
 		public event EventHandler<InitializeLayoutEventArgs> InitializeLayout;
 		public event EventHandler<InitializeRowEventArgs> InitializeRow;
@@ -45,6 +47,26 @@ namespace Infragistics.Win.UltraWinGrid
 			};
 			Controls.Add(View);
 			View.CellValueNeeded += (s, e) => { var c = ViewCell(e.RowIndex, e.ColumnIndex); e.Value = c == null ? null : c.Value; };
+			View.CellParsing += (s, e) =>
+			{
+				var c = ViewCell(e.RowIndex, e.ColumnIndex);
+				if (c != null && c.Row.ParentRow != null) e.ParsingApplied = true;
+			};
+			View.RowPostPaint += (s, e) =>
+			{
+				UltraGridRow row = ViewRow(e.RowIndex);
+				if (row == null || !View.RowHeadersVisible || !row.HasChild()) return;
+				var box = new Rectangle(e.RowBounds.Left + 4 + 8 * Level(row), e.RowBounds.Top + (e.RowBounds.Height - 9) / 2, 9, 9);
+				e.Graphics.FillRectangle(SystemBrushes.Window, box);
+				e.Graphics.DrawRectangle(SystemPens.ControlDarkDark, box);
+				e.Graphics.DrawLine(SystemPens.ControlText, box.Left + 2, box.Top + 4, box.Right - 2, box.Top + 4);
+				if (!row.Expanded) e.Graphics.DrawLine(SystemPens.ControlText, box.Left + 4, box.Top + 2, box.Left + 4, box.Bottom - 2);
+			};
+			View.RowHeaderMouseClick += (s, e) =>
+			{
+				UltraGridRow row = ViewRow(e.RowIndex);
+				if (row != null && e.Button == MouseButtons.Left && e.X < 16 + 8 * Level(row) && row.HasChild()) row.Expanded = !row.Expanded;
+			};
 			View.CellValuePushed += (s, e) => { var c = ViewCell(e.RowIndex, e.ColumnIndex); if (c != null) c.SetValueFromUser(e.Value); };
 			View.CellFormatting += ViewCellFormatting;
 			View.CurrentCellChanged += (s, e) => { if (!syncing) ActivateFromView(); };
@@ -200,6 +222,7 @@ namespace Infragistics.Win.UltraWinGrid
 
 		internal void SetActive(UltraGridRow row, UltraGridCell cell)
 		{
+			for (UltraGridRow p = row == null ? null : row.ParentRow; p != null; p = p.ParentRow) p.Expanded = true;
 			EnsureView();
 			SetActiveCore(row, cell);
 		}
@@ -232,7 +255,7 @@ namespace Infragistics.Win.UltraWinGrid
 			DataGridViewCell vc = View.CurrentCell;
 			if (vc == null) return;
 			UltraGridRow row = vc.RowIndex >= 0 && vc.RowIndex < viewRows.Count ? viewRows[vc.RowIndex] : null;
-			UltraGridCell cell = row != null && vc.ColumnIndex < viewColumns.Count ? row.Cells[viewColumns[vc.ColumnIndex]] : null;
+			UltraGridCell cell = ViewCell(vc.RowIndex, vc.ColumnIndex);
 			if (row != activeRow || cell != activeCell) SetActiveCore(row, cell);
 		}
 
@@ -243,7 +266,7 @@ namespace Infragistics.Win.UltraWinGrid
 			try
 			{
 				int r = activeRow == null ? -1 : viewRows.IndexOf(activeRow);
-				int c = activeCell == null ? -1 : viewColumns.IndexOf(activeCell.Column);
+				int c = ViewColumnIndexOf(activeCell);
 				if (r < 0 || r >= View.RowCount) { View.CurrentCell = null; return; }
 				if (c < 0) c = View.CurrentCell != null ? View.CurrentCell.ColumnIndex : FirstVisibleViewColumn();
 				if (c >= 0 && c < View.ColumnCount) View.CurrentCell = View.Rows[r].Cells[c];
@@ -308,6 +331,8 @@ namespace Infragistics.Win.UltraWinGrid
 				View.SelectionMode = band.OverrideResolved(o => o.CellClickAction, CellClickAction.Default) == CellClickAction.RowSelect
 					? DataGridViewSelectionMode.FullRowSelect : DataGridViewSelectionMode.RowHeaderSelect;
 				View.MultiSelect = band.OverrideResolved(o => o.SelectTypeRow, SelectType.Default) != SelectType.Single;
+				if (this is UltraGrid && ((UltraGrid)this).HasColumnChooserButton)
+					View.TopLeftHeaderCell.ToolTipText = Infragistics.Shared.SR.GetString("ColumnChooserButtonToolTip");
 				View.DefaultCellStyle.Font = FontOf(band.OverrideResolved(o => o.HasCellAppearance ? o.CellAppearance : null, null));
 				View.ColumnHeadersDefaultCellStyle.Font = FontOf(band.OverrideResolved(o => o.HasHeaderAppearance ? o.HeaderAppearance : null, null));
 				int rowHeight = band.OverrideResolved(o => o.DefaultRowHeight, 0);
@@ -318,8 +343,13 @@ namespace Infragistics.Win.UltraWinGrid
 					viewColumns.Add(col);
 					View.Columns.Add(vc);
 				}
-				foreach (UltraGridRow row in Rows.SortedRows)
-					if (!row.HiddenResolved) viewRows.Add(row);
+				bandColumns.Clear();
+				bandColumns[band] = viewColumns;
+				AddViewRows(Rows);
+				int wanted = 0;
+				foreach (var cols in bandColumns.Values) wanted = Math.Max(wanted, cols.Count);
+				for (int i = View.ColumnCount; i < wanted; i++)
+					View.Columns.Add(new DataGridViewTextBoxColumn { HeaderText = "", SortMode = DataGridViewColumnSortMode.NotSortable });
 				View.RowCount = viewRows.Count;
 				View.ReadOnly = !band.AllowsUpdate;
 			}
@@ -327,6 +357,13 @@ namespace Infragistics.Win.UltraWinGrid
 			SyncViewToActive();
 			if (selected != null) selected.WriteToView();
 			OnRowsRefreshed();
+		}
+
+		private static int Level(UltraGridRow row)
+		{
+			int n = 0;
+			for (UltraGridRow p = row.ParentRow; p != null; p = p.ParentRow) n++;
+			return n;
 		}
 
 		/// <summary>The grid's font in the size and weight an appearance gives (null: the grid's font).</summary>
@@ -356,10 +393,49 @@ namespace Infragistics.Win.UltraWinGrid
 
 		internal UltraGridColumn ViewColumn(int index) { return index >= 0 && index < viewColumns.Count ? viewColumns[index] : null; }
 
+		/// <summary>The shown rows of a collection, each followed by the rows of its child bands while it is expanded.</summary>
+		private void AddViewRows(RowsCollection rows)
+		{
+			foreach (UltraGridRow row in rows.SortedRows)
+			{
+				if (row.HiddenResolved) continue;
+				viewRows.Add(row);
+				if (!row.Expanded) continue;
+				foreach (UltraGridChildBand child in row.ChildBands)
+				{
+					if (child.Band.Hidden) continue;
+					if (!bandColumns.ContainsKey(child.Band)) bandColumns[child.Band] = child.Band.Columns.InVisibleOrder();
+					AddViewRows(child.Rows);
+				}
+			}
+		}
+
+		/// <summary>The column of a row's band shown in a DataGridView column (a child row's columns fill them in their own order).</summary>
+		internal UltraGridColumn ViewColumnOf(UltraGridRow row, int index)
+		{
+			System.Collections.Generic.List<UltraGridColumn> cols;
+			if (row == null || row.Band == null || !bandColumns.TryGetValue(row.Band, out cols)) return null;
+			return index >= 0 && index < cols.Count && index < View.ColumnCount ? cols[index] : null;
+		}
+
+		internal int ViewColumnIndexOf(UltraGridCell cell)
+		{
+			System.Collections.Generic.List<UltraGridColumn> cols;
+			if (cell == null || cell.Row.Band == null || !bandColumns.TryGetValue(cell.Row.Band, out cols)) return -1;
+			return cols.IndexOf(cell.Column);
+		}
+
+		internal int ViewColumnCountOf(UltraGridRow row)
+		{
+			System.Collections.Generic.List<UltraGridColumn> cols;
+			if (row == null || row.Band == null || !bandColumns.TryGetValue(row.Band, out cols)) return 0;
+			return Math.Min(cols.Count, View.ColumnCount);
+		}
+
 		internal UltraGridCell ViewCell(int rowIndex, int columnIndex)
 		{
 			UltraGridRow row = ViewRow(rowIndex);
-			UltraGridColumn col = ViewColumn(columnIndex);
+			UltraGridColumn col = ViewColumnOf(row, columnIndex);
 			return row == null || col == null ? null : row.Cells[col];
 		}
 
@@ -367,7 +443,15 @@ namespace Infragistics.Win.UltraWinGrid
 		{
 			UltraGridCell cell = ViewCell(e.RowIndex, e.ColumnIndex);
 			if (cell == null) return;
-			if (cell.Column.ValueList != null && !(e.Value is bool))
+			bool childRow = cell.Row.ParentRow != null;
+			if (childRow)
+			{
+				e.CellStyle.BackColor = SystemColors.Control;
+				if (View.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn) e.Value = cell.Value is bool && (bool)cell.Value;
+				else e.Value = cell.Text;
+				e.FormattingApplied = true;
+			}
+			else if (cell.Column.ValueList != null && !(e.Value is bool))
 			{
 				e.Value = cell.Text;
 				e.FormattingApplied = true;

@@ -136,6 +136,7 @@ namespace Infragistics.Win.UltraWinGrid
 				UltraGrid grid = Grid as UltraGrid;
 				if (grid != null && !grid.FireBeforeRowExpandedOrCollapsed(this, value)) return;
 				expanded = value;
+				if (Grid != null) Grid.RefreshView();
 				if (grid != null) grid.FireAfterRowExpandedOrCollapsed(this, value);
 			}
 		}
@@ -269,7 +270,7 @@ namespace Infragistics.Win.UltraWinGrid
 		internal void Invalidate()
 		{
 			UltraGridBase g = Grid;
-			if (g != null && parentRow == null) g.InvalidateRow(this);
+			if (g != null) g.InvalidateRow(this);
 		}
 
 		public override string ToString()
