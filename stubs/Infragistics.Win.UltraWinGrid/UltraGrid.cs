@@ -50,6 +50,7 @@ namespace Infragistics.Win.UltraWinGrid
 		public event EventHandler<ErrorEventArgs> Error;
 
 		private bool inEditMode;
+		private Rectangle dragBox = Rectangle.Empty;
 
 		public RowUpdateCancelAction RowUpdateCancelAction { get; set; }
 
@@ -138,6 +139,20 @@ namespace Infragistics.Win.UltraWinGrid
 				if (row != null && !Syncing && AfterRowResize != null) AfterRowResize(this, new RowEventArgs(row));
 			};
 			View.SelectionChanged += (s, e) => { if (!Syncing) SelectionFromView(); };
+			View.CellMouseDown += (s, e) =>
+			{
+				UltraGridRow row = e.Button == MouseButtons.Left ? ViewRow(e.RowIndex) : null;
+				Size d = SystemInformation.DragSize;
+				dragBox = row == null ? Rectangle.Empty : new Rectangle(View.PointToClient(Cursor.Position) - new Size(d.Width / 2, d.Height / 2), d);
+			};
+			View.MouseUp += (s, e) => dragBox = Rectangle.Empty;
+			View.MouseMove += (s, e) =>
+			{
+				if (dragBox.IsEmpty || (e.Button & MouseButtons.Left) == 0 || dragBox.Contains(e.Location)) return;
+				dragBox = Rectangle.Empty;
+				if (Selected.Rows.Count == 0 || SelectionDrag == null) return;
+				SelectionDrag(this, new CancelEventArgs());
+			};
 			View.CellMouseClick += (s, e) =>
 			{
 				if (e.RowIndex == -1 && e.ColumnIndex == -1 && e.Button == MouseButtons.Left && HasColumnChooserButton) ShowColumnChooser();

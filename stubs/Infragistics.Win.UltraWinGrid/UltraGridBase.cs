@@ -81,12 +81,24 @@ namespace Infragistics.Win.UltraWinGrid
 			View.KeyPress += (s, e) => OnKeyPress(e);
 			View.KeyUp += (s, e) => OnKeyUp(e);
 			View.Enter += (s, e) => OnEnter(e);
+			View.DragEnter += (s, e) => OnDragEnter(e);
+			View.DragOver += (s, e) => OnDragOver(e);
+			View.DragDrop += (s, e) => OnDragDrop(e);
+			View.DragLeave += (s, e) => OnDragLeave(e);
+			View.GiveFeedback += (s, e) => OnGiveFeedback(e);
 			View.Leave += (s, e) => { UpdateData(); };
 			View.ColumnWidthChanged += (s, e) =>
 			{
 				UltraGridColumn col = syncing ? null : ViewColumn(e.Column.Index);
 				if (col != null) col.SetWidthFromView(e.Column.Width);
 			};
+		}
+
+		/// <summary>Drops go to the DataGridView that shows the rows; its drag events are the grid's.</summary>
+		public override bool AllowDrop
+		{
+			get { return base.AllowDrop; }
+			set { base.AllowDrop = value; View.AllowDrop = value; }
 		}
 
 		#region Binding
