@@ -74,7 +74,7 @@ namespace Infragistics.Win.UltraWinGrid
 			band.Refresh();
 		}
 
-		public ColumnEnumerator GetEnumerator() { return new ColumnEnumerator(columns); }
+		public ColumnEnumerator GetEnumerator() { return new UltraGridBand.ColumnEnumerator(columns); }
 		IEnumerator IEnumerable.GetEnumerator() { return GetEnumerator(); }
 
 		/// <summary>The columns in their header order (hidden ones left out).</summary>

@@ -32,6 +32,13 @@ namespace Infragistics.Win.UltraWinGrid
 			return g;
 		}
 
+		public UltraGridGroup Add(string key, string caption)
+		{
+			UltraGridGroup g = Add(key);
+			g.Header.Caption = caption;
+			return g;
+		}
+
 		public void Clear()
 		{
 			items.Clear();

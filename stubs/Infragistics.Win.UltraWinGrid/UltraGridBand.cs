@@ -35,6 +35,12 @@ namespace Infragistics.Win.UltraWinGrid
 
 		internal UltraGridBand(string key) : this(key, -1) { }
 
+		/// <summary>The enumerator of a band's columns, as some screens name it.</summary>
+		public class ColumnEnumerator : Infragistics.Win.UltraWinGrid.ColumnEnumerator
+		{
+			internal ColumnEnumerator(System.Collections.Generic.List<UltraGridColumn> items) : base(items) { }
+		}
+
 		internal void Attach(UltraGridLayout layout, int index, UltraGridBand parent, string key, PropertyDescriptor relation)
 		{
 			this.layout = layout;

@@ -33,7 +33,13 @@ namespace Infragistics.Win.UltraWinGrid.ExcelExport
 		/// <summary>Exports the grid into the first worksheet of the workbook (made when it has none).</summary>
 		public Workbook Export(UltraGrid grid, Workbook workbook)
 		{
-			Worksheet sheet = workbook.Worksheets.Count > 0 ? workbook.Worksheets[0] : workbook.Worksheets.Add("Sheet1");
+			return Export(grid, workbook.Worksheets.Count > 0 ? workbook.Worksheets[0] : workbook.Worksheets.Add("Sheet1"));
+		}
+
+		/// <summary>Exports the grid into the worksheet, from its first row on.</summary>
+		public Workbook Export(UltraGrid grid, Worksheet sheet)
+		{
+			Workbook workbook = sheet.Workbook;
 			grid.UpdateData();
 			if (ExportStarted != null) ExportStarted(this, new ExportStartedEventArgs(grid.DisplayLayout, workbook, sheet));
 			var formats = new Dictionary<UltraGridColumn, string>();
