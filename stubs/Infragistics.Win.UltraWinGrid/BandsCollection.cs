@@ -46,12 +46,15 @@ namespace Infragistics.Win.UltraWinGrid
 			bands.Add(band);
 		}
 
-		/// <summary>Rebuilds the bands for a newly bound list; bands and columns that keep their keys keep their settings.</summary>
+		/// <summary>
+		/// Rebuilds the bands for a newly bound list; bands and columns that keep their keys keep their settings.
+		/// Without a list (DataSource Nothing) the bands stay as they are.
+		/// </summary>
 		internal void Build(IList list, bool hideNewColumns)
 		{
+			if (list == null) return;
 			var old = new List<UltraGridBand>(bands);
 			bands.Clear();
-			if (list == null) return;
 			string key = list is ITypedList ? ((ITypedList)list).GetListName(null) : "";
 			if (string.IsNullOrEmpty(key)) key = "Band 0";
 			AddBand(old.Count > 0 ? old[0] : null, key, null, ListBindingHelper.GetListItemProperties(list), list, null, old, hideNewColumns);

@@ -17,6 +17,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private readonly Dictionary<object, UltraGridRow> byItem = new Dictionary<object, UltraGridRow>();
 		private List<UltraGridRow> sorted;
 		private bool loaded;
+		private readonly List<object> changedItems = new List<object>();
 		private UltraGridRow templateAddRow;
 
 		internal RowsCollection(UltraGridBand band, UltraGridRow parentRow, IList list)
@@ -31,9 +32,19 @@ namespace Infragistics.Win.UltraWinGrid
 		/// <summary>The child rows of a row changed in the data: they are matched again and shown.</summary>
 		private void ChildListChanged(object sender, ListChangedEventArgs e)
 		{
-			if (!loaded) return;
-			Reload(e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < list.Count ? list[e.NewIndex] : null);
-			if (band.Grid != null) band.Grid.RefreshView();
+			if (loaded) ListChanged(e);
+		}
+
+		/// <summary>
+		/// The bound list changed: the rows are matched to it again when next needed (so that filling a table
+		/// row by row costs one pass), and shown again.
+		/// </summary>
+		internal void ListChanged(ListChangedEventArgs e)
+		{
+			if (e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < list.Count) changedItems.Add(list[e.NewIndex]);
+			loaded = false;
+			sorted = null;
+			if (band != null && band.Grid != null) band.Grid.RefreshView();
 		}
 
 		public UltraGridBand Band { get { return band; } }
@@ -136,11 +147,13 @@ namespace Infragistics.Win.UltraWinGrid
 		{
 			if (loaded) return;
 			loaded = true;
-			Reload(null);
+			object[] changed = changedItems.ToArray();
+			changedItems.Clear();
+			Reload(changed);
 		}
 
 		/// <summary>Matches the rows to the list again: new items get a row (InitializeRow), items gone lose theirs.</summary>
-		internal void Reload(object changedItem)
+		internal void Reload(params object[] changedItems)
 		{
 			loaded = true;
 			var fresh = new List<UltraGridRow>();
@@ -173,9 +186,12 @@ namespace Infragistics.Win.UltraWinGrid
 			if (grid.ActiveRow != null && grid.ActiveRow.Band == band && grid.ActiveRow.ParentCollection == this && !rows.Contains(grid.ActiveRow))
 				grid.SetActive(null, null);
 			foreach (UltraGridRow r in added) grid.FireInitializeRow(r, false);
-			UltraGridRow changed;
-			if (changedItem != null && byItem.TryGetValue(changedItem, out changed) && !added.Contains(changed))
-				grid.FireInitializeRow(changed, true);
+			foreach (object changedItem in changedItems)
+			{
+				UltraGridRow changed;
+				if (changedItem != null && byItem.TryGetValue(changedItem, out changed) && !added.Contains(changed))
+					grid.FireInitializeRow(changed, true);
+			}
 		}
 
 		/// <summary>Adds a new item to the bound list (through its IBindingList AddNew) and returns its row.</summary>
@@ -186,7 +202,8 @@ namespace Infragistics.Win.UltraWinGrid
 			UltraGrid grid = band.Grid as UltraGrid;
 			if (grid != null && !grid.FireBeforeRowInsert(band, parentRow)) return null;
 			object item = bl.AddNew();
-			Reload(null);
+			loaded = false;
+			EnsureRows();
 			UltraGridRow row;
 			byItem.TryGetValue(item, out row);
 			if (row != null)

@@ -166,7 +166,7 @@ namespace Infragistics.Win.UltraWinGrid
 			hookedList = boundList as IBindingList;
 			if (hookedList != null) hookedList.ListChanged += ListChanged;
 			rows = new RowsCollection(layout.Bands.Count > 0 ? layout.Bands[0] : null, null, boundList);
-			OnInitializeLayout(new InitializeLayoutEventArgs(layout));
+			if (boundList != null) OnInitializeLayout(new InitializeLayoutEventArgs(layout));
 			rows.EnsureRows();
 			RefreshView();
 			EnsureView();
@@ -180,8 +180,7 @@ namespace Infragistics.Win.UltraWinGrid
 				Bind(false);
 				return;
 			}
-			rows.Reload(e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < boundList.Count ? boundList[e.NewIndex] : null);
-			RefreshView();
+			rows.ListChanged(e);
 		}
 
 		internal void FireInitializeRow(UltraGridRow row, bool reInitialize)

@@ -77,6 +77,7 @@ namespace Infragistics.Win.UltraWinGrid
 		public bool UseFixedHeaders { get; set; }
 		public TabNavigation TabNavigation { get; set; }
 		public RowConnectorStyle RowConnectorStyle { get; set; }
+		public Infragistics.Win.UltraWinScrollBar.ScrollBarLook ScrollBarLook { get; } = new Infragistics.Win.UltraWinScrollBar.ScrollBarLook();
 		public bool ColumnChooserEnabled { get; set; }
 
 		internal void ApplyAppearance()
