@@ -81,4 +81,28 @@ Public Class UltraWinGridTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ColumnFiltersAndSortDecideTheRowsShown()
+        Dim dt As DataTable = Positionen()
+        dt.Rows.Add(DBNull.Value, 9D)
+        Using form As New Form()
+            Dim grid As UltraGrid = ShownGrid(dt, form)
+            Dim band As UltraGridBand = grid.DisplayLayout.Bands(0)
+            Dim view As DataGridView = grid.Controls.OfType(Of DataGridView)().Single()
+            band.ColumnFilters("POSNR").FilterConditions.Add(FilterComparisionOperator.StartsWith, "00")
+            band.ColumnFilters("POSNR").FilterConditions.Add(FilterComparisionOperator.Contains, "2")
+            Assert.Equal(1, grid.Rows.FilteredInRowCount)
+            Assert.Equal(4, grid.Rows.Count)
+            band.ColumnFilters.ClearAllFilters()
+            band.ColumnFilters("POSNR").FilterConditions.Add(FilterComparisionOperator.Equals, DBNull.Value)
+            Assert.Equal(9D, grid.Rows.Cast(Of UltraGridRow)().Single(Function(r) Not r.IsFilteredOut).Cells("MENGE").Value)
+            band.ColumnFilters.ClearAllFilters()
+            band.SortedColumns.Add("MENGE", True)
+            grid.PerformAction(UltraGridAction.FirstRowInGrid)
+            Assert.Equal(4, view.RowCount)
+            Assert.Equal({9D, 4D, 2.5D, 1D}, grid.Rows.Cast(Of UltraGridRow)().Select(Function(r) CDec(r.Cells("MENGE").Value)).ToArray())
+            Assert.Equal(9D, view(1, 0).Value)
+        End Using
+    End Sub
+
 End Class
