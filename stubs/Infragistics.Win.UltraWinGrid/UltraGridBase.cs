@@ -25,8 +25,12 @@ namespace Infragistics.Win.UltraWinGrid
 		private Selected selected;
 		private int initializing;
 		private bool syncing;
+		private bool viewDirty;
+		private bool refreshQueued;
 		private readonly System.Collections.Generic.List<UltraGridColumn> viewColumns = new System.Collections.Generic.List<UltraGridColumn>();
 		private readonly System.Collections.Generic.List<UltraGridRow> viewRows = new System.Collections.Generic.List<UltraGridRow>();
+		private readonly System.Collections.Generic.Dictionary<UltraGridBand, System.Collections.Generic.List<UltraGridColumn>> bandColumns
+			= new System.Collections.Generic.Dictionary<UltraGridBand, System.Collections.Generic.List<UltraGridColumn>>();
 
 		public event EventHandler<InitializeLayoutEventArgs> InitializeLayout;
 		public event EventHandler<InitializeRowEventArgs> InitializeRow;
@@ -43,6 +47,26 @@ namespace Infragistics.Win.UltraWinGrid
 			};
 			Controls.Add(View);
 			View.CellValueNeeded += (s, e) => { var c = ViewCell(e.RowIndex, e.ColumnIndex); e.Value = c == null ? null : c.Value; };
+			View.CellParsing += (s, e) =>
+			{
+				var c = ViewCell(e.RowIndex, e.ColumnIndex);
+				if (c != null && c.Row.ParentRow != null) e.ParsingApplied = true;
+			};
+			View.RowPostPaint += (s, e) =>
+			{
+				UltraGridRow row = ViewRow(e.RowIndex);
+				if (row == null || !View.RowHeadersVisible || !row.HasChild()) return;
+				var box = new Rectangle(e.RowBounds.Left + 4 + 8 * Level(row), e.RowBounds.Top + (e.RowBounds.Height - 9) / 2, 9, 9);
+				e.Graphics.FillRectangle(SystemBrushes.Window, box);
+				e.Graphics.DrawRectangle(SystemPens.ControlDarkDark, box);
+				e.Graphics.DrawLine(SystemPens.ControlText, box.Left + 2, box.Top + 4, box.Right - 2, box.Top + 4);
+				if (!row.Expanded) e.Graphics.DrawLine(SystemPens.ControlText, box.Left + 4, box.Top + 2, box.Left + 4, box.Bottom - 2);
+			};
+			View.RowHeaderMouseClick += (s, e) =>
+			{
+				UltraGridRow row = ViewRow(e.RowIndex);
+				if (row != null && e.Button == MouseButtons.Left && e.X < 16 + 8 * Level(row) && row.HasChild()) row.Expanded = !row.Expanded;
+			};
 			View.CellValuePushed += (s, e) => { var c = ViewCell(e.RowIndex, e.ColumnIndex); if (c != null) c.SetValueFromUser(e.Value); };
 			View.CellFormatting += ViewCellFormatting;
 			View.CurrentCellChanged += (s, e) => { if (!syncing) ActivateFromView(); };
@@ -57,7 +81,24 @@ namespace Infragistics.Win.UltraWinGrid
 			View.KeyPress += (s, e) => OnKeyPress(e);
 			View.KeyUp += (s, e) => OnKeyUp(e);
 			View.Enter += (s, e) => OnEnter(e);
+			View.DragEnter += (s, e) => OnDragEnter(e);
+			View.DragOver += (s, e) => OnDragOver(e);
+			View.DragDrop += (s, e) => OnDragDrop(e);
+			View.DragLeave += (s, e) => OnDragLeave(e);
+			View.GiveFeedback += (s, e) => OnGiveFeedback(e);
 			View.Leave += (s, e) => { UpdateData(); };
+			View.ColumnWidthChanged += (s, e) =>
+			{
+				UltraGridColumn col = syncing ? null : ViewColumn(e.Column.Index);
+				if (col != null) col.SetWidthFromView(e.Column.Width);
+			};
+		}
+
+		/// <summary>Drops go to the DataGridView that shows the rows; its drag events are the grid's.</summary>
+		public override bool AllowDrop
+		{
+			get { return base.AllowDrop; }
+			set { base.AllowDrop = value; View.AllowDrop = value; }
 		}
 
 		#region Binding
@@ -125,9 +166,10 @@ namespace Infragistics.Win.UltraWinGrid
 			hookedList = boundList as IBindingList;
 			if (hookedList != null) hookedList.ListChanged += ListChanged;
 			rows = new RowsCollection(layout.Bands.Count > 0 ? layout.Bands[0] : null, null, boundList);
-			OnInitializeLayout(new InitializeLayoutEventArgs(layout));
+			if (boundList != null) OnInitializeLayout(new InitializeLayoutEventArgs(layout));
 			rows.EnsureRows();
 			RefreshView();
+			EnsureView();
 		}
 
 		private void ListChanged(object sender, ListChangedEventArgs e)
@@ -138,8 +180,7 @@ namespace Infragistics.Win.UltraWinGrid
 				Bind(false);
 				return;
 			}
-			rows.Reload(e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < boundList.Count ? boundList[e.NewIndex] : null);
-			RefreshView();
+			rows.ListChanged(e);
 		}
 
 		internal void FireInitializeRow(UltraGridRow row, bool reInitialize)
@@ -192,12 +233,21 @@ namespace Infragistics.Win.UltraWinGrid
 
 		internal void SetActive(UltraGridRow row, UltraGridCell cell)
 		{
+			for (UltraGridRow p = row == null ? null : row.ParentRow; p != null; p = p.ParentRow) p.Expanded = true;
+			EnsureView();
+			SetActiveCore(row, cell);
+		}
+
+		private void SetActiveCore(UltraGridRow row, UltraGridCell cell)
+		{
 			if (cell != activeCell && activeCell != null && !OnBeforeCellDeactivate()) return;
 			if (row != activeRow)
 			{
 				if (row != null && !OnBeforeRowActivate(row)) return;
 				UltraGridRow old = activeRow;
 				activeRow = row;
+				if (old != null) InvalidateRow(old);
+				if (row != null) InvalidateRow(row);
 				if (old != null) old.Update();
 				activeCell = cell;
 				SyncViewToActive();
@@ -216,19 +266,19 @@ namespace Infragistics.Win.UltraWinGrid
 			DataGridViewCell vc = View.CurrentCell;
 			if (vc == null) return;
 			UltraGridRow row = vc.RowIndex >= 0 && vc.RowIndex < viewRows.Count ? viewRows[vc.RowIndex] : null;
-			UltraGridCell cell = row != null && vc.ColumnIndex < viewColumns.Count ? row.Cells[viewColumns[vc.ColumnIndex]] : null;
-			if (row != activeRow || cell != activeCell) SetActive(row, cell);
+			UltraGridCell cell = ViewCell(vc.RowIndex, vc.ColumnIndex);
+			if (row != activeRow || cell != activeCell) SetActiveCore(row, cell);
 		}
 
 		private void SyncViewToActive()
 		{
-			if (syncing) return;
+			if (syncing || View.Parent == null) return;
 			syncing = true;
 			try
 			{
 				int r = activeRow == null ? -1 : viewRows.IndexOf(activeRow);
-				int c = activeCell == null ? -1 : viewColumns.IndexOf(activeCell.Column);
-				if (r < 0) { View.CurrentCell = null; return; }
+				int c = ViewColumnIndexOf(activeCell);
+				if (r < 0 || r >= View.RowCount) { View.CurrentCell = null; return; }
 				if (c < 0) c = View.CurrentCell != null ? View.CurrentCell.ColumnIndex : FirstVisibleViewColumn();
 				if (c >= 0 && c < View.ColumnCount) View.CurrentCell = View.Rows[r].Cells[c];
 			}
@@ -251,10 +301,33 @@ namespace Infragistics.Win.UltraWinGrid
 
 		#region View
 
-		/// <summary>Shows the current columns and rows of the first band in the DataGridView.</summary>
+		/// <summary>
+		/// Marks the DataGridView to be made again from the current columns and rows; many changes in a row (as in
+		/// InitializeLayout) are shown at once, when the grid next needs the view or the messages are next handled.
+		/// </summary>
 		internal void RefreshView()
 		{
-			if (syncing) return;
+			viewDirty = true;
+			if (!IsHandleCreated || refreshQueued) return;
+			refreshQueued = true;
+			BeginInvoke((Action)(() => { refreshQueued = false; EnsureView(); }));
+		}
+
+		protected override void OnHandleCreated(EventArgs e)
+		{
+			base.OnHandleCreated(e);
+			EnsureView();
+		}
+
+		internal void EnsureView()
+		{
+			if (viewDirty && !syncing) RebuildView();
+		}
+
+		/// <summary>Shows the current columns and rows of the first band in the DataGridView.</summary>
+		private void RebuildView()
+		{
+			viewDirty = false;
 			syncing = true;
 			try
 			{
@@ -265,14 +338,29 @@ namespace Infragistics.Win.UltraWinGrid
 				UltraGridBand band = layout.Bands.Count > 0 ? layout.Bands[0] : null;
 				if (band == null) return;
 				View.ColumnHeadersVisible = band.ColHeadersVisible;
+				View.RowHeadersVisible = band.OverrideResolved(o => o.RowSelectors, DefaultableBoolean.Default) != DefaultableBoolean.False;
+				View.SelectionMode = band.OverrideResolved(o => o.CellClickAction, CellClickAction.Default) == CellClickAction.RowSelect
+					? DataGridViewSelectionMode.FullRowSelect : DataGridViewSelectionMode.RowHeaderSelect;
+				View.MultiSelect = band.OverrideResolved(o => o.SelectTypeRow, SelectType.Default) != SelectType.Single;
+				if (this is UltraGrid && ((UltraGrid)this).HasColumnChooserButton)
+					View.TopLeftHeaderCell.ToolTipText = Infragistics.Shared.SR.GetString("ColumnChooserButtonToolTip");
+				View.DefaultCellStyle.Font = FontOf(band.OverrideResolved(o => o.HasCellAppearance ? o.CellAppearance : null, null));
+				View.ColumnHeadersDefaultCellStyle.Font = FontOf(band.OverrideResolved(o => o.HasHeaderAppearance ? o.HeaderAppearance : null, null));
+				int rowHeight = band.OverrideResolved(o => o.DefaultRowHeight, 0);
+				View.RowTemplate.Height = rowHeight > 0 ? rowHeight : View.RowTemplate.Height;
 				foreach (UltraGridColumn col in band.Columns.InVisibleOrder())
 				{
 					DataGridViewColumn vc = col.CreateViewColumn();
 					viewColumns.Add(col);
 					View.Columns.Add(vc);
 				}
-				foreach (UltraGridRow row in Rows.SortedRows)
-					if (!row.HiddenResolved) viewRows.Add(row);
+				bandColumns.Clear();
+				bandColumns[band] = viewColumns;
+				AddViewRows(Rows);
+				int wanted = 0;
+				foreach (var cols in bandColumns.Values) wanted = Math.Max(wanted, cols.Count);
+				for (int i = View.ColumnCount; i < wanted; i++)
+					View.Columns.Add(new DataGridViewTextBoxColumn { HeaderText = "", SortMode = DataGridViewColumnSortMode.NotSortable });
 				View.RowCount = viewRows.Count;
 				View.ReadOnly = !band.AllowsUpdate;
 			}
@@ -280,6 +368,23 @@ namespace Infragistics.Win.UltraWinGrid
 			SyncViewToActive();
 			if (selected != null) selected.WriteToView();
 			OnRowsRefreshed();
+		}
+
+		private static int Level(UltraGridRow row)
+		{
+			int n = 0;
+			for (UltraGridRow p = row.ParentRow; p != null; p = p.ParentRow) n++;
+			return n;
+		}
+
+		/// <summary>The grid's font in the size and weight an appearance gives (null: the grid's font).</summary>
+		private Font FontOf(AppearanceBase appearance)
+		{
+			if (appearance == null) return null;
+			FontData fd = appearance.FontData;
+			float size = fd.SizeInPoints > 0 ? fd.SizeInPoints : Font.SizeInPoints;
+			FontStyle style = fd.Bold == DefaultableBoolean.True ? FontStyle.Bold : FontStyle.Regular;
+			return size == Font.SizeInPoints && style == Font.Style ? null : new Font(Font.FontFamily, size, style);
 		}
 
 		/// <summary>The rows shown were made again (UltraCombo lists them).</summary>
@@ -291,18 +396,57 @@ namespace Infragistics.Win.UltraWinGrid
 			if (i >= 0 && i < View.RowCount) View.InvalidateRow(i);
 		}
 
-		internal int ViewIndexOf(UltraGridRow row) { return viewRows.IndexOf(row); }
+		internal int ViewIndexOf(UltraGridRow row) { EnsureView(); return viewRows.IndexOf(row); }
 
 		internal UltraGridRow ViewRow(int index) { return index >= 0 && index < viewRows.Count ? viewRows[index] : null; }
 
-		internal int ViewRowCount { get { return viewRows.Count; } }
+		internal int ViewRowCount { get { EnsureView(); return viewRows.Count; } }
 
 		internal UltraGridColumn ViewColumn(int index) { return index >= 0 && index < viewColumns.Count ? viewColumns[index] : null; }
+
+		/// <summary>The shown rows of a collection, each followed by the rows of its child bands while it is expanded.</summary>
+		private void AddViewRows(RowsCollection rows)
+		{
+			foreach (UltraGridRow row in rows.SortedRows)
+			{
+				if (row.HiddenResolved) continue;
+				viewRows.Add(row);
+				if (!row.Expanded) continue;
+				foreach (UltraGridChildBand child in row.ChildBands)
+				{
+					if (child.Band.Hidden) continue;
+					if (!bandColumns.ContainsKey(child.Band)) bandColumns[child.Band] = child.Band.Columns.InVisibleOrder();
+					AddViewRows(child.Rows);
+				}
+			}
+		}
+
+		/// <summary>The column of a row's band shown in a DataGridView column (a child row's columns fill them in their own order).</summary>
+		internal UltraGridColumn ViewColumnOf(UltraGridRow row, int index)
+		{
+			System.Collections.Generic.List<UltraGridColumn> cols;
+			if (row == null || row.Band == null || !bandColumns.TryGetValue(row.Band, out cols)) return null;
+			return index >= 0 && index < cols.Count && index < View.ColumnCount ? cols[index] : null;
+		}
+
+		internal int ViewColumnIndexOf(UltraGridCell cell)
+		{
+			System.Collections.Generic.List<UltraGridColumn> cols;
+			if (cell == null || cell.Row.Band == null || !bandColumns.TryGetValue(cell.Row.Band, out cols)) return -1;
+			return cols.IndexOf(cell.Column);
+		}
+
+		internal int ViewColumnCountOf(UltraGridRow row)
+		{
+			System.Collections.Generic.List<UltraGridColumn> cols;
+			if (row == null || row.Band == null || !bandColumns.TryGetValue(row.Band, out cols)) return 0;
+			return Math.Min(cols.Count, View.ColumnCount);
+		}
 
 		internal UltraGridCell ViewCell(int rowIndex, int columnIndex)
 		{
 			UltraGridRow row = ViewRow(rowIndex);
-			UltraGridColumn col = ViewColumn(columnIndex);
+			UltraGridColumn col = ViewColumnOf(row, columnIndex);
 			return row == null || col == null ? null : row.Cells[col];
 		}
 
@@ -310,14 +454,22 @@ namespace Infragistics.Win.UltraWinGrid
 		{
 			UltraGridCell cell = ViewCell(e.RowIndex, e.ColumnIndex);
 			if (cell == null) return;
-			if (cell.Column.ValueList != null && !(e.Value is bool))
+			bool childRow = cell.Row.ParentRow != null;
+			if (childRow)
+			{
+				e.CellStyle.BackColor = SystemColors.Control;
+				if (View.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn) e.Value = cell.Value is bool && (bool)cell.Value;
+				else e.Value = cell.Text;
+				e.FormattingApplied = true;
+			}
+			else if (cell.Column.ValueList != null && !(e.Value is bool))
 			{
 				e.Value = cell.Text;
 				e.FormattingApplied = true;
 			}
-			Color back = cell.ResolveBackColor();
+			Color back = cell.ResolveColor(a => a.BackColor, e.RowIndex);
 			if (!back.IsEmpty) e.CellStyle.BackColor = back;
-			Color fore = cell.ResolveForeColor();
+			Color fore = cell.ResolveColor(a => a.ForeColor, e.RowIndex);
 			if (!fore.IsEmpty) e.CellStyle.ForeColor = fore;
 		}
 

@@ -58,6 +58,9 @@ namespace Infragistics.Win.UltraWinGrid
 			set { width = value; Changed(); }
 		}
 
+		/// <summary>The user dragged the column wider or narrower in the DataGridView.</summary>
+		internal void SetWidthFromView(int newWidth) { width = newWidth; }
+
 		public bool Hidden
 		{
 			get { return hidden; }
@@ -128,6 +131,11 @@ namespace Infragistics.Win.UltraWinGrid
 		}
 
 		public int MaxLength { get; set; }
+		public UltraGridLayout Layout { get { return band == null ? null : band.Layout; } }
+		public DefaultableBoolean CellMultiLine { get; set; }
+		public DefaultableBoolean AutoSizeEdit { get; set; }
+		public bool VertScrollBar { get; set; }
+		public CellDisplayStyle CellDisplayStyle { get; set; }
 		public int MinWidth { get; set; }
 		public int MaxWidth { get; set; }
 		public object MinValue { get; set; }
