@@ -10,7 +10,7 @@ Imports GL.GLSetupTools.sevDTA
 Imports telleRioWindowsControls2
 Imports Infragistics.Win.UltraWinToolTip
 
-Module Bebu
+Public Module Bebu
 
 
     ''' <summary>

@@ -23,17 +23,17 @@ Public Module DMSDokuBit
             If ue_KTOA.StartsWith("D") Then
                 ' Mid is 1-based, so position 5 skips the four-character "DMS-" prefix; "DMS-4711
                 ' " becomes "4711" after TrimEnd.
-                Parameter = DOKUBIT_ParameterAR.Replace("##DokuBitID##", Mid(ue_IDENT_ARCHIV.TrimEnd, 5))
+                Parameter = GLDLLVar.DOKUBIT_ParameterAR.Replace("##DokuBitID##", Mid(ue_IDENT_ARCHIV.TrimEnd, 5))
             ElseIf ue_KTOA.StartsWith("K") Then
-                Parameter = DOKUBIT_ParameterER.Replace("##DokuBitID##", Mid(ue_IDENT_ARCHIV.TrimEnd, 5))
+                Parameter = GLDLLVar.DOKUBIT_ParameterER.Replace("##DokuBitID##", Mid(ue_IDENT_ARCHIV.TrimEnd, 5))
             Else
                 ' Account types other than "D" or "K" start no process; this is logged and returns
                 ' False.
                 SchreibeADLOGBUCH("", "DMS-DokuBit", "Fehler Aufrufart", "Aufrufart kann nicht ermittelt werden")
                 Return False
             End If
-            Process.Start(DOKUBIT_AUFRUF, Parameter)
-            SchreibeADLOGBUCH("", "DMS-DokuBit", "Aufruf", DOKUBIT_AUFRUF & " " & Parameter)
+            Process.Start(GLDLLVar.DOKUBIT_AUFRUF, Parameter)
+            SchreibeADLOGBUCH("", "DMS-DokuBit", "Aufruf", GLDLLVar.DOKUBIT_AUFRUF & " " & Parameter)
             Return True
         Catch ex As Exception
             ' Parameter is still empty if the failure happened before it was built.

@@ -22,15 +22,15 @@ Partial Public Module DMSELO
         Dim intOID As Integer = 0
         Try
 
-            Select Case ELO_Client
+            Select Case GLDLLVar.ELO_Client
                 Case enumELOClient.Ohne, enumELOClient.Java
                     ' Only the trailing spaces are trimmed, so "d" or " D" is rejected as a wrong
                     ' account type.
                     Select Case ue_KTOA.TrimEnd
                         Case "D"
-                            intOID = ELO_Privito_DEB_Ordner_Id
+                            intOID = GLDLLVar.ELO_Privito_DEB_Ordner_Id
                         Case "K"
-                            intOID = ELO_Privito_KRED_Ordner_Id
+                            intOID = GLDLLVar.ELO_Privito_KRED_Ordner_Id
                         Case Else
                             ' The type is checked before any connection is opened, so a rejected
                             ' call leaves nothing on the server.
@@ -39,8 +39,8 @@ Partial Public Module DMSELO
                             Exit Function
                     End Select
 
-                    eloConnFactory = New EloixClient.IndexServer.IXConnFactory(ELO_IndexserverURL, "ELO-Privito", "1.0")
-                    eloConn = eloConnFactory.Create(ELO_Benutzer, ELO_Passwort, "HOEHNEix", ELO_RunAs)
+                    eloConnFactory = New EloixClient.IndexServer.IXConnFactory(GLDLLVar.ELO_IndexserverURL, "ELO-Privito", "1.0")
+                    eloConn = eloConnFactory.Create(GLDLLVar.ELO_Benutzer, GLDLLVar.ELO_Passwort, "HOEHNEix", GLDLLVar.ELO_RunAs)
 
                     Dim editInfo As EloixClient.IndexServer.EditInfo
                     Dim sord As EloixClient.IndexServer.Sord
@@ -134,9 +134,9 @@ Partial Public Module DMSELO
 
                     ' The desktop client connection is opened only when needed. If it is still
                     ' missing, the function returns False without a message from here.
-                    If ELO_Server Is Nothing Then Call EloOpen(False)
+                    If GLDLLVar.ELO_Server Is Nothing Then Call EloOpen(False)
 
-                    If ELO_Server Is Nothing Then
+                    If GLDLLVar.ELO_Server Is Nothing Then
                         EloPrivito_OrdnerAnlegen = False
                         Exit Function
                     End If
@@ -154,13 +154,13 @@ Partial Public Module DMSELO
                             Exit Function
                     End Select
 
-                    ELO_Server.PrepareObject(0, 2, 1)
-                    ELO_Server.ObjShort = ue_NAME1
-                    ELO_Server.ObjIndex = strKO
+                    GLDLLVar.ELO_Server.PrepareObject(0, 2, 1)
+                    GLDLLVar.ELO_Server.ObjShort = ue_NAME1
+                    GLDLLVar.ELO_Server.ObjIndex = strKO
                     ' Only the account folder gets the account number as attribute 1. Subfolders
                     ' get a name only.
-                    ELO_Server.SetObjAttrib(1, ue_KTO.ToString)
-                    objRetcode = ELO_Server.UpdateObject()
+                    GLDLLVar.ELO_Server.SetObjAttrib(1, ue_KTO.ToString)
+                    objRetcode = GLDLLVar.ELO_Server.UpdateObject()
 
                     ' A negative return code means failure. Each failure below exits at once, and
                     ' folders created before it remain.
@@ -176,10 +176,10 @@ Partial Public Module DMSELO
 
                     ' Main-Ordner anlegen
                     'Angebote
-                    ELO_Server.PrepareObject(0, 2, 1)
-                    ELO_Server.ObjShort = "Angebote"
-                    ELO_Server.ObjIndex = strKO
-                    objRetcode = ELO_Server.UpdateObject()
+                    GLDLLVar.ELO_Server.PrepareObject(0, 2, 1)
+                    GLDLLVar.ELO_Server.ObjShort = "Angebote"
+                    GLDLLVar.ELO_Server.ObjIndex = strKO
+                    objRetcode = GLDLLVar.ELO_Server.UpdateObject()
                     If objRetcode < 0 Then
                         MessageBox.Show("Fehler beim Anlegen des Ordner (Returncode=" & objRetcode.ToString & ")")
                         EloPrivito_OrdnerAnlegen = False
@@ -187,20 +187,20 @@ Partial Public Module DMSELO
                     End If
 
                     'Aufträge
-                    ELO_Server.PrepareObject(0, 2, 1)
-                    ELO_Server.ObjShort = "Aufträge"
-                    ELO_Server.ObjIndex = strKO
-                    objRetcode = ELO_Server.UpdateObject()
+                    GLDLLVar.ELO_Server.PrepareObject(0, 2, 1)
+                    GLDLLVar.ELO_Server.ObjShort = "Aufträge"
+                    GLDLLVar.ELO_Server.ObjIndex = strKO
+                    objRetcode = GLDLLVar.ELO_Server.UpdateObject()
                     If objRetcode < 0 Then
                         MessageBox.Show("Fehler beim Anlegen des Ordner (Returncode=" & objRetcode.ToString & ")")
                         EloPrivito_OrdnerAnlegen = False
                         Exit Function
                     End If
                     'Rechnungen
-                    ELO_Server.PrepareObject(0, 2, 1)
-                    ELO_Server.ObjShort = "Rechnungen"
-                    ELO_Server.ObjIndex = strKO
-                    objRetcode = ELO_Server.UpdateObject()
+                    GLDLLVar.ELO_Server.PrepareObject(0, 2, 1)
+                    GLDLLVar.ELO_Server.ObjShort = "Rechnungen"
+                    GLDLLVar.ELO_Server.ObjIndex = strKO
+                    objRetcode = GLDLLVar.ELO_Server.UpdateObject()
                     If objRetcode < 0 Then
                         MessageBox.Show("Fehler beim Anlegen des Ordner (Returncode=" & objRetcode.ToString & ")")
                         EloPrivito_OrdnerAnlegen = False
@@ -208,10 +208,10 @@ Partial Public Module DMSELO
                     End If
 
                     'Verträge
-                    ELO_Server.PrepareObject(0, 2, 1)
-                    ELO_Server.ObjShort = "Verträge"
-                    ELO_Server.ObjIndex = strKO
-                    objRetcode = ELO_Server.UpdateObject()
+                    GLDLLVar.ELO_Server.PrepareObject(0, 2, 1)
+                    GLDLLVar.ELO_Server.ObjShort = "Verträge"
+                    GLDLLVar.ELO_Server.ObjIndex = strKO
+                    objRetcode = GLDLLVar.ELO_Server.UpdateObject()
                     If objRetcode < 0 Then
                         MessageBox.Show("Fehler beim Anlegen des Ordner (Returncode=" & objRetcode.ToString & ")")
                         EloPrivito_OrdnerAnlegen = False
@@ -220,10 +220,10 @@ Partial Public Module DMSELO
 
                     Select Case ue_KTOA.TrimEnd
                         Case "D"
-                            ELO_Server.PrepareObject(0, 2, 1)
-                            ELO_Server.ObjShort = "Leistungsscheine"
-                            ELO_Server.ObjIndex = strKO
-                            objRetcode = ELO_Server.UpdateObject()
+                            GLDLLVar.ELO_Server.PrepareObject(0, 2, 1)
+                            GLDLLVar.ELO_Server.ObjShort = "Leistungsscheine"
+                            GLDLLVar.ELO_Server.ObjIndex = strKO
+                            objRetcode = GLDLLVar.ELO_Server.UpdateObject()
                             If objRetcode < 0 Then
                                 MessageBox.Show("Fehler beim Anlegen des Ordner (Returncode=" & objRetcode.ToString & ")")
                                 EloPrivito_OrdnerAnlegen = False
@@ -231,20 +231,20 @@ Partial Public Module DMSELO
                             End If
 
                             'Regieberichte
-                            ELO_Server.PrepareObject(0, 2, 1)
-                            ELO_Server.ObjShort = "Regieberichte"
-                            ELO_Server.ObjIndex = strKO
-                            objRetcode = ELO_Server.UpdateObject()
+                            GLDLLVar.ELO_Server.PrepareObject(0, 2, 1)
+                            GLDLLVar.ELO_Server.ObjShort = "Regieberichte"
+                            GLDLLVar.ELO_Server.ObjIndex = strKO
+                            objRetcode = GLDLLVar.ELO_Server.UpdateObject()
                             If objRetcode < 0 Then
                                 MessageBox.Show("Fehler beim Anlegen des Ordner (Returncode=" & objRetcode.ToString & ")")
                                 EloPrivito_OrdnerAnlegen = False
                                 Exit Function
                             End If
                             'Installationsprotokolle
-                            ELO_Server.PrepareObject(0, 2, 1)
-                            ELO_Server.ObjShort = "Installationsprotokolle"
-                            ELO_Server.ObjIndex = strKO
-                            objRetcode = ELO_Server.UpdateObject()
+                            GLDLLVar.ELO_Server.PrepareObject(0, 2, 1)
+                            GLDLLVar.ELO_Server.ObjShort = "Installationsprotokolle"
+                            GLDLLVar.ELO_Server.ObjIndex = strKO
+                            objRetcode = GLDLLVar.ELO_Server.UpdateObject()
                             If objRetcode < 0 Then
                                 MessageBox.Show("Fehler beim Anlegen des Ordner (Returncode=" & objRetcode.ToString & ")")
                                 EloPrivito_OrdnerAnlegen = False
@@ -253,10 +253,10 @@ Partial Public Module DMSELO
 
                         Case "K"
                             'Lieferscheine
-                            ELO_Server.PrepareObject(0, 2, 1)
-                            ELO_Server.ObjShort = "Lieferscheine"
-                            ELO_Server.ObjIndex = strKO
-                            objRetcode = ELO_Server.UpdateObject()
+                            GLDLLVar.ELO_Server.PrepareObject(0, 2, 1)
+                            GLDLLVar.ELO_Server.ObjShort = "Lieferscheine"
+                            GLDLLVar.ELO_Server.ObjIndex = strKO
+                            objRetcode = GLDLLVar.ELO_Server.UpdateObject()
                             If objRetcode < 0 Then
                                 MessageBox.Show("Fehler beim Anlegen des Ordner (Returncode=" & objRetcode.ToString & ")")
                                 EloPrivito_OrdnerAnlegen = False
@@ -265,10 +265,10 @@ Partial Public Module DMSELO
                     End Select
 
                     'Schriftwchsel
-                    ELO_Server.PrepareObject(0, 2, 1)
-                    ELO_Server.ObjShort = "Schriftwechsel"
-                    ELO_Server.ObjIndex = strKO
-                    objRetcode = ELO_Server.UpdateObject()
+                    GLDLLVar.ELO_Server.PrepareObject(0, 2, 1)
+                    GLDLLVar.ELO_Server.ObjShort = "Schriftwechsel"
+                    GLDLLVar.ELO_Server.ObjIndex = strKO
+                    objRetcode = GLDLLVar.ELO_Server.UpdateObject()
                     If objRetcode < 0 Then
                         MessageBox.Show("Fehler beim Anlegen des Ordner (Returncode=" & objRetcode.ToString & ")")
                         EloPrivito_OrdnerAnlegen = False
@@ -276,7 +276,7 @@ Partial Public Module DMSELO
                     End If
 
                     ' The result of adding the keyword is not checked.
-                    ELO_Server.AddSw("NUMMER", ".", ue_NAME1)
+                    GLDLLVar.ELO_Server.AddSw("NUMMER", ".", ue_NAME1)
 
             End Select
             ' Also reached when ELO_Client matches none of the cases. In that case nothing is

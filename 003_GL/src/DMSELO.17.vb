@@ -35,7 +35,7 @@ Partial Public Module DMSELO
 
             ' Anything outside the OAT setup, or an empty table, is not an error. True means there
             ' was nothing to write.
-            If Not (KundenKuerzel = "OAT" AndAlso iBSVariable.GLDLLVar.ELO_IndexserverURL <> "") OrElse Not ue_dtFIRECHBU.Rows.Count > 0 Then
+            If Not (GLDLLVar.KundenKuerzel = "OAT" AndAlso iBSVariable.GLDLLVar.ELO_IndexserverURL <> "") OrElse Not ue_dtFIRECHBU.Rows.Count > 0 Then
                 ELOOAT_EinRng_FIRECHBU2FIBUCH = True
                 Exit Function
             End If
@@ -54,15 +54,15 @@ Partial Public Module DMSELO
             strELOGUID = Mid(iBSStr(ue_dtFIRECHBU.DefaultView(0)(strColA_IDENT_ARCHIV)), 5).TrimEnd()
 
             ' ELO Verbindung und Sord lesen
-            conn = New IXConnFactory(ELO_IndexserverURL, "ELO-OAT", "1.0")
-            ixConn = conn.Create(ELO_Benutzer, ELO_Passwort, "OATix", ELO_RunAs)
+            conn = New IXConnFactory(GLDLLVar.ELO_IndexserverURL, "ELO-OAT", "1.0")
+            ixConn = conn.Create(GLDLLVar.ELO_Benutzer, GLDLLVar.ELO_Passwort, "OATix", GLDLLVar.ELO_RunAs)
             ' checkoutSord with LockC.NO takes no lock, so the checkin at the end overwrites
             ' whatever the document holds at that time.
             Dim ei As EditInfo = ixConn.Ix.checkoutSord(strELOGUID, EditInfoC.mbSord, LockC.NO)
             Dim sord As Sord = ei.sord
 
             ' A document in another form is left untouched and still counts as success.
-            If Not sord.mask = CDbl(ELO_OAT_EINRNG_Mask_Id) Then
+            If Not sord.mask = CDbl(GLDLLVar.ELO_OAT_EINRNG_Mask_Id) Then
                 ELOOAT_EinRng_FIRECHBU2FIBUCH = True
                 Exit Function
             End If
@@ -143,7 +143,7 @@ Partial Public Module DMSELO
 
             ' DB öffnen/schließen bei jedem Durchlauf, da sonst u.U. immer wieder die selbe DB geöffnet ist.
             '           (Vermutung: mehrere parallele ODBC-Verbindungen zur gleichen DB können nicht geöffnet werden)
-            cnnDMSPool = New OdbcConnection(cnnStrgDBIBS)
+            cnnDMSPool = New OdbcConnection(GLDLLVar.cnnStrgDBIBS)
             ' The connection is closed and disposed in Finally on every path.
             cnnDMSPool.Open()
             cmdDMSPool = New OdbcCommand
@@ -423,7 +423,7 @@ Partial Public Module DMSELO
         Try
             ' Only outgoing (D) and incoming (K) invoices with a "DMS-" reference are marked.
             ' Anything else, including "S", returns True before any ELO connection is made.
-            If Not (KundenKuerzel = "OAT" AndAlso iBSVariable.GLDLLVar.ELO_IndexserverURL <> "" AndAlso (ue_KTOA.StartsWith("D") OrElse ue_KTOA.StartsWith("K"))) OrElse
+            If Not (GLDLLVar.KundenKuerzel = "OAT" AndAlso iBSVariable.GLDLLVar.ELO_IndexserverURL <> "" AndAlso (ue_KTOA.StartsWith("D") OrElse ue_KTOA.StartsWith("K"))) OrElse
                Not ue_IDENT_ARCHIV.StartsWith("DMS-") Then
                 ELOOAT_SetzeStorno = True
                 Exit Function
@@ -432,18 +432,18 @@ Partial Public Module DMSELO
             strELOGUID = Mid(ue_IDENT_ARCHIV, 5).TrimEnd()
 
             ' ELO Verbindung und Sord lesen
-            conn = New IXConnFactory(ELO_IndexserverURL, "ELO-OAT", "1.0")
-            ixConn = conn.Create(ELO_Benutzer, ELO_Passwort, "OATix", ELO_RunAs)
+            conn = New IXConnFactory(GLDLLVar.ELO_IndexserverURL, "ELO-OAT", "1.0")
+            ixConn = conn.Create(GLDLLVar.ELO_Benutzer, GLDLLVar.ELO_Passwort, "OATix", GLDLLVar.ELO_RunAs)
             Dim ei As EditInfo = ixConn.Ix.checkoutSord(strELOGUID, EditInfoC.mbSord, LockC.NO)
             Dim sord As Sord = ei.sord
 
             ' Outgoing invoices use the AUSRNG form with the cancel flag in field 5; incoming ones
             ' use the EINRNG form with field 60.
             If ue_KTOA.StartsWith("D") Then
-                intMaskId = CInt(ELO_OAT_AUSRNG_Mask_Id)
+                intMaskId = CInt(GLDLLVar.ELO_OAT_AUSRNG_Mask_Id)
                 intIndexPosition = 5
             ElseIf ue_KTOA.StartsWith("K") Then
-                intMaskId = CInt(ELO_OAT_EINRNG_Mask_Id)
+                intMaskId = CInt(GLDLLVar.ELO_OAT_EINRNG_Mask_Id)
                 intIndexPosition = 60
             End If
 

@@ -39,7 +39,7 @@ Partial Module DMSELO
         Try
             ' Only the TORTATIX customer uses this export; for every other customer the call counts
             ' as a success and nothing is touched.
-            If KundenKuerzel <> "TORTATIX" Then Return True
+            If GLDLLVar.KundenKuerzel <> "TORTATIX" Then Return True
 
             ' An empty booking table is not an error; there is simply nothing to copy.
             If ue_dtFIRECHBU.Rows.Count <= 0 Then Return True
@@ -57,7 +57,7 @@ Partial Module DMSELO
             ' database insert.
             strHaupt_ID_Ident = Mid(strElektrArchivID, 5).TrimEnd
             ' Prüfen ob Dokument einem EIngang entspricht
-            If ELO_NWBC = True AndAlso ELO_HTTPrequest <> "" Then
+            If GLDLLVar.ELO_NWBC = True AndAlso GLDLLVar.ELO_HTTPrequest <> "" Then
                 Dim strTicket As String = ELOAPI_LOGIN(True)
                 ' Without a ticket no request can be authorised, so this path reports failure.
                 If strTicket.Trim = "" Then
@@ -65,7 +65,7 @@ Partial Module DMSELO
                 End If
 
                 ' This keywording URL is reused unchanged for the PATCH further down.
-                strPostUrl = ELO_HTTPrequest + "/api/files/" + strHaupt_ID_Ident + "/keywording"
+                strPostUrl = GLDLLVar.ELO_HTTPrequest + "/api/files/" + strHaupt_ID_Ident + "/keywording"
                 objRequest = DirectCast(System.Net.WebRequest.Create(strPostUrl), System.Net.HttpWebRequest)
                 objRequest.Headers.Add("Cookie", "ticket=" & strTicket)
                 objRequest.Method = "GET"
@@ -77,9 +77,9 @@ Partial Module DMSELO
                 Dim rootObject As Tortatix_Rechnung_INV = JsonConvert.DeserializeObject(Of Tortatix_Rechnung_INV)(strJsonResponseFromRequest)
                 ' A document with another mask is refused with False here. The index server path
                 ' returns True for the same case.
-                If rootObject.maskId <> iBSInt(ELO_Tortatix_EINRNG_Mask_Id) Then Return False
+                If rootObject.maskId <> iBSInt(GLDLLVar.ELO_Tortatix_EINRNG_Mask_Id) Then Return False
 
-                cnSQL = New OdbcConnection(cnnStrgDBIBS)
+                cnSQL = New OdbcConnection(GLDLLVar.cnnStrgDBIBS)
                 cnSQL.Open()
                 cmdSQL = New OdbcCommand
                 cmdSQL.Connection = cnSQL
@@ -87,7 +87,7 @@ Partial Module DMSELO
                 cmdSQL.CommandType = CommandType.Text
                 cmdSQL.Parameters.Add("OBJECTID", OdbcType.Numeric).Value = iBSLng(strHaupt_ID_Ident)
                 cmdSQL.Parameters.Add("FUNKTION", OdbcType.VarChar).Value = "REFERENZ"
-                cmdSQL.Parameters.Add("USER_ANL", OdbcType.VarChar).Value = Benutzer
+                cmdSQL.Parameters.Add("USER_ANL", OdbcType.VarChar).Value = GLDLLVar.Benutzer
                 cmdSQL.Parameters.Add("DAT_ANL", OdbcType.DateTime).Value = ZeitMarke()
                 ' Any insert error is logged as "already present" and processing continues. The
                 ' reference record therefore never stops the index update, and calling this again
@@ -163,7 +163,7 @@ Partial Module DMSELO
 
                 ' The body of this POST is the bare object id written as text, not a serialized
                 ' object.
-                strPostUrl = ELO_HTTPrequest + "/api/misc/functions/RF_UpdateMapfields"
+                strPostUrl = GLDLLVar.ELO_HTTPrequest + "/api/misc/functions/RF_UpdateMapfields"
                 objRequest = DirectCast(System.Net.WebRequest.Create(strPostUrl), System.Net.HttpWebRequest)
                 objRequest.Headers.Add("Cookie", "ticket=" & strTicket)
                 objRequest.Method = "POST"
@@ -176,7 +176,7 @@ Partial Module DMSELO
 
                 ' From here on the URL is the info endpoint, and the PATCH below goes to this same
                 ' address.
-                strPostUrl = ELO_HTTPrequest + "/api/files/" + strHaupt_ID_Ident + "/info"
+                strPostUrl = GLDLLVar.ELO_HTTPrequest + "/api/files/" + strHaupt_ID_Ident + "/info"
 
                 objRequest = DirectCast(System.Net.WebRequest.Create(strPostUrl), System.Net.HttpWebRequest)
                 objRequest.Headers.Add("Cookie", "ticket=" & strTicket)
@@ -282,11 +282,11 @@ Partial Module DMSELO
             Else
                 ' Without an index server URL there is no target, and this is not treated as an
                 ' error.
-                If ELO_IndexserverURL = "" Then Return True
+                If GLDLLVar.ELO_IndexserverURL = "" Then Return True
                 ' Verbindung zum Server aufbauen
-                myIXConnFactory = New IXConnFactory(ELO_IndexserverURL, "ELO-Tortatix", "1.0")
+                myIXConnFactory = New IXConnFactory(GLDLLVar.ELO_IndexserverURL, "ELO-Tortatix", "1.0")
                 ' The connection is logged out in the Finally block on every exit from here on.
-                myIXConnection = myIXConnFactory.Create(ELO_Benutzer, ELO_Passwort, "REUTERix", ELO_RunAs)
+                myIXConnection = myIXConnFactory.Create(GLDLLVar.ELO_Benutzer, GLDLLVar.ELO_Passwort, "REUTERix", GLDLLVar.ELO_RunAs)
 
                 ' Dokumentdaten auslesen
                 Dim sordEditInfo As EditInfo = CType(myIXConnection.Ix, IXServicePortIFAuth).checkoutSord(strHaupt_ID_Ident, EditInfoC.mbSord, LockC.NO)
@@ -296,9 +296,9 @@ Partial Module DMSELO
 
                 ' The mask id is compared as a Double. Documents with another mask are left alone
                 ' and reported as success.
-                If sordZ.mask <> CDbl(ELO_Tortatix_EINRNG_Mask_Id) Then Return True
+                If sordZ.mask <> CDbl(GLDLLVar.ELO_Tortatix_EINRNG_Mask_Id) Then Return True
 
-                cnSQL = New OdbcConnection(cnnStrgDBIBS)
+                cnSQL = New OdbcConnection(GLDLLVar.cnnStrgDBIBS)
                 cnSQL.Open()
                 cmdSQL = New OdbcCommand
                 cmdSQL.Connection = cnSQL
@@ -306,7 +306,7 @@ Partial Module DMSELO
                 cmdSQL.CommandType = CommandType.Text
                 cmdSQL.Parameters.Add("OBJECTID", OdbcType.Numeric).Value = iBSLng(strHaupt_ID_Ident)
                 cmdSQL.Parameters.Add("FUNKTION", OdbcType.VarChar).Value = "REFERENZ"
-                cmdSQL.Parameters.Add("USER_ANL", OdbcType.VarChar).Value = Benutzer
+                cmdSQL.Parameters.Add("USER_ANL", OdbcType.VarChar).Value = GLDLLVar.Benutzer
                 cmdSQL.Parameters.Add("DAT_ANL", OdbcType.DateTime).Value = ZeitMarke()
                 Try
                     cmdSQL.ExecuteNonQuery()

@@ -24,6 +24,12 @@ Public Class DRLLVorlage
         NadelDrucker       ' Verfahren wird übergeben, z.B. FIBL04.TTY_NormalText
         TIFF = 7
     End Enum
+    ''' <summary>
+    ''' Werk, für das die Vorlage gilt; Alle = 0 wie bei den Aufrufen mit Werk 0.
+    ''' </summary>
+    Public Enum RPMASTERCANRUN
+        Alle = 0
+    End Enum
     Public Enum PGMFunktion
         VorlagenAuswahl
         DesignerAufrufen

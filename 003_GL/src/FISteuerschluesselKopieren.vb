@@ -185,7 +185,7 @@ Public Class FISteuerschluesselKopieren
             btnOk.Enabled = True
 
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False)
         Finally
             ' ugZiel is bound to dtZiel's DefaultView. A filter left set here would hide all other
             ' rows in the grid.
@@ -247,7 +247,7 @@ Public Class FISteuerschluesselKopieren
             ugZiel.DataSource = dtZiel
 
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False)
         Finally
             If cmdDBIBS IsNot Nothing Then
                 Call cmdDBIBS.Dispose()
@@ -266,7 +266,7 @@ Public Class FISteuerschluesselKopieren
 
             Call InitPGM()
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False)
             Exit Sub
         Finally
             Me.Cursor = Cursors.Default
@@ -281,7 +281,7 @@ Public Class FISteuerschluesselKopieren
             Close()
             Dispose()
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False)
         End Try
     End Sub
 
@@ -437,7 +437,7 @@ Public Class FISteuerschluesselKopieren
             End If
 
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False)
         End Try
     End Sub
 
@@ -595,7 +595,7 @@ Public Class FISteuerschluesselKopieren
                             Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False)
         Finally
             If cmdDBIBS IsNot Nothing Then
                 cmdDBIBS.Dispose()

@@ -80,7 +80,7 @@ Partial Public Class GLADRESSEN
                 Case Else
             End Select
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
 
@@ -109,7 +109,7 @@ Partial Public Class GLADRESSEN
                 LadeHIADRES_ueber_IDENT(frm.EindtAdressen)
             End If
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex)
         Finally
             ' frm stays Nothing if construction failed. Otherwise it is closed and disposed even
             ' after an exception.
@@ -124,7 +124,7 @@ Partial Public Class GLADRESSEN
         Try
             Call Me.StarteDruckAbrechnung(False)
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
 
@@ -137,7 +137,7 @@ Partial Public Class GLADRESSEN
                 Call Me.StarteDruckAbrechnung(True)
             End If
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
 
@@ -161,7 +161,7 @@ Partial Public Class GLADRESSEN
                 Me.tsmiFUSaendern.Visible = True
             End If
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
 
@@ -192,7 +192,7 @@ Partial Public Class GLADRESSEN
                 Me.uteORT.ReadOnly = False ' Ort
             End If
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex)
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
         End Try
@@ -295,7 +295,7 @@ Partial Public Class GLADRESSEN
                     Clipboard.SetText(iBSStr(Me.ugAnzeige.ActiveRow.Cells("EMAIL1").Value).TrimEnd())
             End Select
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
 
@@ -308,7 +308,7 @@ Partial Public Class GLADRESSEN
                     Clipboard.SetText(iBSStr(Me.ugAnzeige.ActiveRow.Cells("EMAIL2").Value).TrimEnd())
             End Select
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
 
@@ -319,7 +319,7 @@ Partial Public Class GLADRESSEN
             frm = New GLADRESSENFUSSL
             frm.ShowDialog()
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex)
         Finally
             If Not frm Is Nothing Then
                 frm.Close()
@@ -335,7 +335,7 @@ Partial Public Class GLADRESSEN
             frm = New GLADRESSENHOEHNESL
             frm.ShowDialog()
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex)
         Finally
             If Not frm Is Nothing Then
                 frm.Close()
@@ -351,7 +351,7 @@ Partial Public Class GLADRESSEN
             frm = New GLADRESSENMAIL
             frm.ShowDialog()
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex)
         Finally
             If Not frm Is Nothing Then
                 frm.Close()
@@ -364,7 +364,7 @@ Partial Public Class GLADRESSEN
         Try
             Call GLAdressenNetPhone()
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
 

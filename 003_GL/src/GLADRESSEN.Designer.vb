@@ -40,7 +40,7 @@ Partial Class GLADRESSEN
         Me.udteDAT_AEND = New CYLARIA.ENTW.iBS.iBSuDateTimeEditor
         Me.IBSLabel31 = New CYLARIA.ENTW.iBS.iBSLabel
         Me.uteUSER_AEND = New CYLARIA.ENTW.iBS.iBSuTextEditor
-        Me.cmnMELLALIX = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.cmnFUS = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.tsmiFUSaendern = New System.Windows.Forms.ToolStripMenuItem
         Me.IBSLabel32 = New CYLARIA.ENTW.iBS.iBSLabel
         Me.udteDAT_ANL = New CYLARIA.ENTW.iBS.iBSuDateTimeEditor
@@ -152,8 +152,8 @@ Partial Class GLADRESSEN
         Me.tsmiInternational = New System.Windows.Forms.ToolStripMenuItem
         Me.tssFibuKontenDrucken = New System.Windows.Forms.ToolStripSeparator
         Me.tsmiFibuKontenDrucken = New System.Windows.Forms.ToolStripMenuItem
-        Me.tssMellaLix = New System.Windows.Forms.ToolStripSeparator
-        Me.tsmiMellaLixHoehneSL = New System.Windows.Forms.ToolStripMenuItem
+        Me.tssFuS = New System.Windows.Forms.ToolStripSeparator
+        Me.tsmiFuSHoehneSL = New System.Windows.Forms.ToolStripMenuItem
         Me.tsmiFuSSL = New System.Windows.Forms.ToolStripMenuItem
         Me.tsmiFZ = New System.Windows.Forms.ToolStripMenuItem
         Me.tsmiFZHilfe = New System.Windows.Forms.ToolStripMenuItem
@@ -215,7 +215,7 @@ Partial Class GLADRESSEN
         Me.GroupBox1.SuspendLayout()
         CType(Me.udteDAT_AEND, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.uteUSER_AEND, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.cmnMELLALIX.SuspendLayout()
+        Me.cmnFUS.SuspendLayout()
         CType(Me.udteDAT_ANL, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.uteUSER_ANL, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.uteINTERNET, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -392,7 +392,7 @@ Partial Class GLADRESSEN
         '
         'uteUSER_AEND
         '
-        Me.uteUSER_AEND.ContextMenuStrip = Me.cmnMELLALIX
+        Me.uteUSER_AEND.ContextMenuStrip = Me.cmnFUS
         Me.uteUSER_AEND.iBSAutoSelect = True
         Me.uteUSER_AEND.iBSFNr = 0
         Me.uteUSER_AEND.iBSMerkmal01 = Nothing
@@ -407,11 +407,11 @@ Partial Class GLADRESSEN
         Me.uteUSER_AEND.TabIndex = 43
         Me.uteUSER_AEND.TabStop = False
         '
-        'cmnMELLALIX
+        'cmnFUS
         '
-        Me.cmnMELLALIX.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiFUSaendern})
-        Me.cmnMELLALIX.Name = "cmnSuchfeld"
-        Me.cmnMELLALIX.Size = New System.Drawing.Size(163, 26)
+        Me.cmnFUS.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiFUSaendern})
+        Me.cmnFUS.Name = "cmnSuchfeld"
+        Me.cmnFUS.Size = New System.Drawing.Size(163, 26)
         '
         'tsmiFUSaendern
         '
@@ -461,7 +461,7 @@ Partial Class GLADRESSEN
         '
         'uteUSER_ANL
         '
-        Me.uteUSER_ANL.ContextMenuStrip = Me.cmnMELLALIX
+        Me.uteUSER_ANL.ContextMenuStrip = Me.cmnFUS
         Me.uteUSER_ANL.iBSAutoSelect = True
         Me.uteUSER_ANL.iBSFNr = 0
         Me.uteUSER_ANL.iBSMerkmal01 = Nothing
@@ -1417,7 +1417,7 @@ Partial Class GLADRESSEN
         '
         'tsmiProgramme
         '
-        Me.tsmiProgramme.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiGLAdressenEinstell, Me.ToolStripSeparator4, Me.tsmiGLAdressenBriefe, Me.tsmiGLAdressenMail, Me.tsmiGLAdressenNetPhone, Me.ToolStripSeparator5, Me.tsmiGLAdressenPruefen, Me.tssSDS1, Me.tsmiSDSAdressenInitialisieren, Me.tsmiGLLKZEinlesen, Me.tsmiGLBLZEinlesen, Me.ToolStripSeparator11, Me.tsmiAdressenLoeschenMulti, Me.ToolStripSeparator12, Me.tsmiInternational, Me.tssFibuKontenDrucken, Me.tsmiFibuKontenDrucken, Me.tssMellaLix, Me.tsmiMellaLixHoehneSL, Me.tsmiFuSSL})
+        Me.tsmiProgramme.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiGLAdressenEinstell, Me.ToolStripSeparator4, Me.tsmiGLAdressenBriefe, Me.tsmiGLAdressenMail, Me.tsmiGLAdressenNetPhone, Me.ToolStripSeparator5, Me.tsmiGLAdressenPruefen, Me.tssSDS1, Me.tsmiSDSAdressenInitialisieren, Me.tsmiGLLKZEinlesen, Me.tsmiGLBLZEinlesen, Me.ToolStripSeparator11, Me.tsmiAdressenLoeschenMulti, Me.ToolStripSeparator12, Me.tsmiInternational, Me.tssFibuKontenDrucken, Me.tsmiFibuKontenDrucken, Me.tssFuS, Me.tsmiFuSHoehneSL, Me.tsmiFuSSL})
         Me.tsmiProgramme.Name = "tsmiProgramme"
         Me.tsmiProgramme.Size = New System.Drawing.Size(82, 20)
         Me.tsmiProgramme.Text = "Programme"
@@ -1524,18 +1524,18 @@ Partial Class GLADRESSEN
         Me.tsmiFibuKontenDrucken.Text = "Fibukonten zu angezeigten Adressen drucken"
         Me.tsmiFibuKontenDrucken.Visible = False
         '
-        'tssMellaLix
+        'tssFuS
         '
-        Me.tssMellaLix.Name = "tssMellaLix"
-        Me.tssMellaLix.Size = New System.Drawing.Size(481, 6)
-        Me.tssMellaLix.Visible = False
+        Me.tssFuS.Name = "tssFuS"
+        Me.tssFuS.Size = New System.Drawing.Size(481, 6)
+        Me.tssFuS.Visible = False
         '
-        'tsmiMellaLixHoehneSL
+        'tsmiFuSHoehneSL
         '
-        Me.tsmiMellaLixHoehneSL.Name = "tsmiMellaLixHoehneSL"
-        Me.tsmiMellaLixHoehneSL.Size = New System.Drawing.Size(484, 22)
-        Me.tsmiMellaLixHoehneSL.Text = "Sonderliste Valnolio"
-        Me.tsmiMellaLixHoehneSL.Visible = False
+        Me.tsmiFuSHoehneSL.Name = "tsmiFuSHoehneSL"
+        Me.tsmiFuSHoehneSL.Size = New System.Drawing.Size(484, 22)
+        Me.tsmiFuSHoehneSL.Text = "Sonderliste Valnolio"
+        Me.tsmiFuSHoehneSL.Visible = False
         '
         'tsmiFuSSL
         '
@@ -1682,7 +1682,7 @@ Partial Class GLADRESSEN
         '
         'uteNAME4
         '
-        Me.uteNAME4.ContextMenuStrip = Me.cmnMELLALIX
+        Me.uteNAME4.ContextMenuStrip = Me.cmnFUS
         Me.uteNAME4.iBSAutoSelect = True
         Me.uteNAME4.iBSFNr = 0
         Me.uteNAME4.iBSMerkmal01 = Nothing
@@ -1710,7 +1710,7 @@ Partial Class GLADRESSEN
         '
         'uteNAME3
         '
-        Me.uteNAME3.ContextMenuStrip = Me.cmnMELLALIX
+        Me.uteNAME3.ContextMenuStrip = Me.cmnFUS
         Me.uteNAME3.iBSAutoSelect = True
         Me.uteNAME3.iBSFNr = 0
         Me.uteNAME3.iBSMerkmal01 = Nothing
@@ -1885,7 +1885,7 @@ Partial Class GLADRESSEN
         '
         'utePLZ_STR
         '
-        Me.utePLZ_STR.ContextMenuStrip = Me.cmnMELLALIX
+        Me.utePLZ_STR.ContextMenuStrip = Me.cmnFUS
         Me.utePLZ_STR.iBSAutoSelect = True
         Me.utePLZ_STR.iBSFNr = 0
         Me.utePLZ_STR.iBSMerkmal01 = Nothing
@@ -1902,7 +1902,7 @@ Partial Class GLADRESSEN
         '
         'uteORT
         '
-        Me.uteORT.ContextMenuStrip = Me.cmnMELLALIX
+        Me.uteORT.ContextMenuStrip = Me.cmnFUS
         Me.uteORT.iBSAutoSelect = True
         Me.uteORT.iBSFNr = 0
         Me.uteORT.iBSMerkmal01 = Nothing
@@ -1919,7 +1919,7 @@ Partial Class GLADRESSEN
         '
         'ucboLKZ
         '
-        Me.ucboLKZ.ContextMenuStrip = Me.cmnMELLALIX
+        Me.ucboLKZ.ContextMenuStrip = Me.cmnFUS
         Me.ucboLKZ.DropDownStyle = Infragistics.Win.UltraWinGrid.UltraComboStyle.DropDownList
         Me.ucboLKZ.iBSMerkmal01 = Nothing
         Me.ucboLKZ.iBSMerkmal02 = Nothing
@@ -1953,7 +1953,7 @@ Partial Class GLADRESSEN
         '
         'uteSTR
         '
-        Me.uteSTR.ContextMenuStrip = Me.cmnMELLALIX
+        Me.uteSTR.ContextMenuStrip = Me.cmnFUS
         Me.uteSTR.iBSAutoSelect = True
         Me.uteSTR.iBSFNr = 0
         Me.uteSTR.iBSMerkmal01 = Nothing
@@ -1981,7 +1981,7 @@ Partial Class GLADRESSEN
         '
         'uteNAME2
         '
-        Me.uteNAME2.ContextMenuStrip = Me.cmnMELLALIX
+        Me.uteNAME2.ContextMenuStrip = Me.cmnFUS
         Me.uteNAME2.iBSAutoSelect = True
         Me.uteNAME2.iBSFNr = 0
         Me.uteNAME2.iBSMerkmal01 = Nothing
@@ -2009,7 +2009,7 @@ Partial Class GLADRESSEN
         '
         'uteVNAME
         '
-        Me.uteVNAME.ContextMenuStrip = Me.cmnMELLALIX
+        Me.uteVNAME.ContextMenuStrip = Me.cmnFUS
         Me.uteVNAME.iBSAutoSelect = True
         Me.uteVNAME.iBSFNr = 0
         Me.uteVNAME.iBSMerkmal01 = Nothing
@@ -2047,7 +2047,7 @@ Partial Class GLADRESSEN
         '
         'uteNAME1
         '
-        Me.uteNAME1.ContextMenuStrip = Me.cmnMELLALIX
+        Me.uteNAME1.ContextMenuStrip = Me.cmnFUS
         Me.uteNAME1.iBSAutoSelect = True
         Me.uteNAME1.iBSFNr = 0
         Me.uteNAME1.iBSMerkmal01 = Nothing
@@ -2247,7 +2247,7 @@ Partial Class GLADRESSEN
         Me.GroupBox1.PerformLayout()
         CType(Me.udteDAT_AEND, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.uteUSER_AEND, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.cmnMELLALIX.ResumeLayout(False)
+        Me.cmnFUS.ResumeLayout(False)
         CType(Me.udteDAT_ANL, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.uteUSER_ANL, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.uteINTERNET, System.ComponentModel.ISupportInitialize).EndInit()

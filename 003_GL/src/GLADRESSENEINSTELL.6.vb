@@ -148,7 +148,7 @@ Partial Public Class GLADRESSENEINSTELL
                 End Select
             Catch ex As Exception
                 Dim st As New StackTrace()
-                Call New Fehlermeldung(st, ex, False, "")
+                Dim nErr As New Fehlermeldung(st, ex, False, "")
             End Try
         End With
     End Sub
@@ -276,7 +276,7 @@ Partial Public Class GLADRESSENEINSTELL
                 End If
             Catch ex As Exception
                 Dim st As New StackTrace()
-                Call New Fehlermeldung(st, ex, False, "")
+                Dim nErr As New Fehlermeldung(st, ex, False, "")
             End Try
         End With
     End Sub
@@ -413,7 +413,7 @@ Partial Public Class GLADRESSENEINSTELL
                 End If
             Catch ex As Exception
                 Dim st As StackTrace = New StackTrace()
-                Call New Fehlermeldung(st, ex, False, "")
+                Dim nErr As New Fehlermeldung(st, ex, False, "")
             End Try
         End With
     End Sub
@@ -438,7 +438,7 @@ Partial Public Class GLADRESSENEINSTELL
                 End If
             Catch ex As Exception
                 Dim st As New StackTrace()
-                Call New Fehlermeldung(st, ex, False, "")
+                Dim nErr As New Fehlermeldung(st, ex, False, "")
             End Try
         End With
     End Sub
@@ -457,7 +457,7 @@ Partial Public Class GLADRESSENEINSTELL
                 End If
             Catch ex As Exception
                 Dim st As New StackTrace()
-                Call New Fehlermeldung(st, ex, False, "")
+                Dim nErr As New Fehlermeldung(st, ex, False, "")
             End Try
         End With
     End Sub
@@ -476,7 +476,7 @@ Partial Public Class GLADRESSENEINSTELL
                 End If
             Catch ex As Exception
                 Dim st As New StackTrace()
-                Call New Fehlermeldung(st, ex, False, "")
+                Dim nErr As New Fehlermeldung(st, ex, False, "")
             End Try
         End With
     End Sub
@@ -495,7 +495,7 @@ Partial Public Class GLADRESSENEINSTELL
                 End If
             Catch ex As Exception
                 Dim st As New StackTrace()
-                Call New Fehlermeldung(st, ex, False, "")
+                Dim nErr As New Fehlermeldung(st, ex, False, "")
             End Try
         End With
     End Sub
@@ -514,7 +514,7 @@ Partial Public Class GLADRESSENEINSTELL
                 End If
             Catch ex As Exception
                 Dim st As New StackTrace()
-                Call New Fehlermeldung(st, ex, False, "")
+                Dim nErr As New Fehlermeldung(st, ex, False, "")
             End Try
         End With
     End Sub

@@ -260,7 +260,7 @@ Partial Public Class GLADRESSENVERDICHTEN
             Return True
 
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False, "")
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False, "")
             Return False
         Finally
             ' Only the last command and the module adapter are still open here; the earlier
@@ -302,7 +302,7 @@ Partial Public Class GLADRESSENVERDICHTEN
             Return True
 
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, "Tabelle " & ue_TabellenName)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, "Tabelle " & ue_TabellenName)
             Return False
         Finally
             If Odb_Cmd IsNot Nothing Then Odb_Cmd.Dispose()
@@ -332,7 +332,7 @@ Partial Public Class GLADRESSENVERDICHTEN
             Return True
 
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, "Tabelle " & ue_TabellenName)
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, "Tabelle " & ue_TabellenName)
             Return False
         Finally
             If Odb_Cmd IsNot Nothing Then Odb_Cmd.Dispose()
@@ -427,7 +427,7 @@ Partial Public Class GLADRESSENVERDICHTEN
             Return True
 
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False, "")
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False, "")
             Return False
         End Try
 
@@ -465,7 +465,7 @@ Partial Public Class GLADRESSENVERDICHTEN
             Return True
 
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False, "")
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False, "")
             Return False
         End Try
 
@@ -575,7 +575,7 @@ Partial Public Class GLADRESSENVERDICHTEN
             End If
 
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False, "")
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False, "")
             Return False
         Finally
             'Suchstring initialisieren
@@ -616,7 +616,7 @@ Partial Public Class GLADRESSENVERDICHTEN
             Return True
 
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False, "")
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False, "")
             Return False
         Finally
             If Odb_Cmd IsNot Nothing Then Odb_Cmd.Dispose()

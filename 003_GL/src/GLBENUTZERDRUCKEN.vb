@@ -4,7 +4,7 @@ Imports Infragistics.Win.UltraWinGrid
 Imports DRLLVorlage.DRLLVorlage
 Imports iBSWindowsControls2
 Imports CYLARIA.ENTW.iBS.CTRL
-Imports DRLLVorlage
+Imports GL.DRLLVorlage
 Imports combit.Reporting
 
 Public Class GLBENUTZERDRUCKEN

@@ -617,9 +617,9 @@ Partial Class GLEinstellungen
         '
         Me.GroupBox29.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.GroupBox29.Controls.Add(Me.uteEloZENVARELAusgabeVerzeichnis)
+        Me.GroupBox29.Controls.Add(Me.uteEloHLTAusgabeVerzeichnis)
         Me.GroupBox29.Controls.Add(Me.IBSLabel161)
-        Me.GroupBox29.Controls.Add(Me.uteEloZENVARELFirmen)
+        Me.GroupBox29.Controls.Add(Me.uteEloHLTFirmen)
         Me.GroupBox29.Controls.Add(Me.IBSLabel162)
         Me.GroupBox29.Controls.Add(Me.IBSLabel163)
         Me.GroupBox29.Location = New System.Drawing.Point(3, 3)
@@ -629,9 +629,9 @@ Partial Class GLEinstellungen
         Me.GroupBox29.TabStop = False
         Me.GroupBox29.Text = "Vorgaben für die Matchingdaten"
         '
-        'uteEloZENVARELAusgabeVerzeichnis
+        'uteEloHLTAusgabeVerzeichnis
         '
-        Me.uteEloZENVARELAusgabeVerzeichnis.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.uteEloHLTAusgabeVerzeichnis.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Appearance4.Image = My.Resources.Resources.srch_16
         ButtonLeft5.Appearance = Appearance4
@@ -639,20 +639,20 @@ Partial Class GLEinstellungen
         ButtonLeft6.Key = "VERSION"
         ButtonLeft6.Text = "Elster-Version"
         ButtonLeft6.Visible = False
-        Me.uteEloZENVARELAusgabeVerzeichnis.ButtonsRight.Add(ButtonLeft5)
-        Me.uteEloZENVARELAusgabeVerzeichnis.ButtonsRight.Add(ButtonLeft6)
-        Me.uteEloZENVARELAusgabeVerzeichnis.iBSAutoSelect = True
-        Me.uteEloZENVARELAusgabeVerzeichnis.iBSFNr = 0
-        Me.uteEloZENVARELAusgabeVerzeichnis.iBSMerkmal01 = Nothing
-        Me.uteEloZENVARELAusgabeVerzeichnis.iBSMerkmal02 = Nothing
-        Me.uteEloZENVARELAusgabeVerzeichnis.iBSPruefStatus = Nothing
-        Me.uteEloZENVARELAusgabeVerzeichnis.iBSSMOD_ok = False
-        Me.uteEloZENVARELAusgabeVerzeichnis.Location = New System.Drawing.Point(130, 23)
-        Me.uteEloZENVARELAusgabeVerzeichnis.MaxLength = 256
-        Me.uteEloZENVARELAusgabeVerzeichnis.Name = "uteEloZENVARELAusgabeVerzeichnis"
-        Me.uteEloZENVARELAusgabeVerzeichnis.ShowOverflowIndicator = True
-        Me.uteEloZENVARELAusgabeVerzeichnis.Size = New System.Drawing.Size(755, 21)
-        Me.uteEloZENVARELAusgabeVerzeichnis.TabIndex = 0
+        Me.uteEloHLTAusgabeVerzeichnis.ButtonsRight.Add(ButtonLeft5)
+        Me.uteEloHLTAusgabeVerzeichnis.ButtonsRight.Add(ButtonLeft6)
+        Me.uteEloHLTAusgabeVerzeichnis.iBSAutoSelect = True
+        Me.uteEloHLTAusgabeVerzeichnis.iBSFNr = 0
+        Me.uteEloHLTAusgabeVerzeichnis.iBSMerkmal01 = Nothing
+        Me.uteEloHLTAusgabeVerzeichnis.iBSMerkmal02 = Nothing
+        Me.uteEloHLTAusgabeVerzeichnis.iBSPruefStatus = Nothing
+        Me.uteEloHLTAusgabeVerzeichnis.iBSSMOD_ok = False
+        Me.uteEloHLTAusgabeVerzeichnis.Location = New System.Drawing.Point(130, 23)
+        Me.uteEloHLTAusgabeVerzeichnis.MaxLength = 256
+        Me.uteEloHLTAusgabeVerzeichnis.Name = "uteEloHLTAusgabeVerzeichnis"
+        Me.uteEloHLTAusgabeVerzeichnis.ShowOverflowIndicator = True
+        Me.uteEloHLTAusgabeVerzeichnis.Size = New System.Drawing.Size(755, 21)
+        Me.uteEloHLTAusgabeVerzeichnis.TabIndex = 0
         '
         'IBSLabel161
         '
@@ -665,20 +665,20 @@ Partial Class GLEinstellungen
         Me.IBSLabel161.TabIndex = 2
         Me.IBSLabel161.Text = "(Die Firmennummern müssen mit dem Zeichen ! getrennt werden)"
         '
-        'uteEloZENVARELFirmen
+        'uteEloHLTFirmen
         '
-        Me.uteEloZENVARELFirmen.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.uteEloHLTFirmen.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.uteEloZENVARELFirmen.iBSAutoSelect = True
-        Me.uteEloZENVARELFirmen.iBSFNr = 0
-        Me.uteEloZENVARELFirmen.iBSMerkmal01 = Nothing
-        Me.uteEloZENVARELFirmen.iBSMerkmal02 = Nothing
-        Me.uteEloZENVARELFirmen.iBSPruefStatus = Nothing
-        Me.uteEloZENVARELFirmen.iBSSMOD_ok = False
-        Me.uteEloZENVARELFirmen.Location = New System.Drawing.Point(130, 50)
-        Me.uteEloZENVARELFirmen.Name = "uteEloZENVARELFirmen"
-        Me.uteEloZENVARELFirmen.Size = New System.Drawing.Size(755, 21)
-        Me.uteEloZENVARELFirmen.TabIndex = 1
+        Me.uteEloHLTFirmen.iBSAutoSelect = True
+        Me.uteEloHLTFirmen.iBSFNr = 0
+        Me.uteEloHLTFirmen.iBSMerkmal01 = Nothing
+        Me.uteEloHLTFirmen.iBSMerkmal02 = Nothing
+        Me.uteEloHLTFirmen.iBSPruefStatus = Nothing
+        Me.uteEloHLTFirmen.iBSSMOD_ok = False
+        Me.uteEloHLTFirmen.Location = New System.Drawing.Point(130, 50)
+        Me.uteEloHLTFirmen.Name = "uteEloHLTFirmen"
+        Me.uteEloHLTFirmen.Size = New System.Drawing.Size(755, 21)
+        Me.uteEloHLTFirmen.TabIndex = 1
         '
         'IBSLabel162
         '

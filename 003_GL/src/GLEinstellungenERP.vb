@@ -15,7 +15,6 @@ Imports Newtonsoft.Json
 Partial Public Class GLEinstellungen
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
-    Dim ELOAPITicket$
 
     Private Sub btntabyaGetToken_Click(sender As Object, e As EventArgs) Handles btntabyaInterfaceGetToken.Click
         Dim strFehler$ = ""

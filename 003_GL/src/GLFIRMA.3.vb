@@ -44,7 +44,7 @@ Partial Public Class GLFIRMA
          If cmdTextWhere.Trim <> "" Then
             ' Every condition starts with " AND ", so starting at the fifth character drops that
             ' leading AND before WHERE. For example, " AND FIRMA = ?" becomes " FIRMA = ?".
-            cmdText = cmdText & " WHERE " & Mid(Expression:=cmdTextWhere, Start:=5)
+            cmdText = cmdText & " WHERE " & Mid(str:=cmdTextWhere, Start:=5)
          End If
 
          cmd.CommandText = cmdText

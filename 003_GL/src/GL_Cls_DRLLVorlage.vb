@@ -30,7 +30,7 @@ Public Class clsGLPGM_DRLLVorlage
     Public Sub New()
         Try
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False, "")
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False, "")
         End Try
     End Sub '   New
     '''<summary>
@@ -69,7 +69,7 @@ Public Class clsGLPGM_DRLLVorlage
 
             Return True
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False, "")
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False, "")
             Return False
         End Try
     End Function '   Function Lesen()
@@ -95,7 +95,7 @@ Public Class clsGLPGM_DRLLVorlage
 
             Return True
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False, "")
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False, "")
             Return False
         End Try
     End Function '   Function Speichern() As Boolean
@@ -131,7 +131,7 @@ Public Class clsGLPGM_DRXLSVorlage
     Public Sub New()
         Try
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False, "")
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False, "")
         End Try
     End Sub '   New
     '''<summary>
@@ -158,7 +158,7 @@ Public Class clsGLPGM_DRXLSVorlage
 
             Return True
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False, "")
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False, "")
             Return False
         End Try
     End Function '   Function Lesen() 
@@ -180,7 +180,7 @@ Public Class clsGLPGM_DRXLSVorlage
 
             Return True
         Catch ex As Exception
-            Call New Fehlermeldung(New StackTrace, ex, False, "")
+            Dim nErr As New Fehlermeldung(New StackTrace, ex, False, "")
             Return False
         End Try
     End Function '   Function Speichern() As Boolean

@@ -1,6 +1,6 @@
 Imports CYLARIA.ENTW.iBS
 
-Module GLiBSMenu
+Public Module GLiBSMenu
 
   ''' <summary>
   ''' Anzeigen only displays, Suchen picks a file and stores its path, and Loeschen removes the

@@ -91,7 +91,7 @@ Partial Public Class PAR_GLBESCHART
             ' as 99 from search, leaves every control as it is.
             Select Case Me.iBSEbene
                 Case 1
-                    Me.iBSVariante = telleRioForm_Variante_Starten
+                    Me.iBSVariante = iBSEnumVariante.Ohne
                     ' Anzeige
                     ugAnzeige.Enabled = True
                     ' Menü
@@ -111,7 +111,7 @@ Partial Public Class PAR_GLBESCHART
                 Case 2
                     ' A change from browsing becomes the change variant. The create variant, set
                     ' by btnNeu_Click before the level switch, is kept.
-                    If Me.iBSVariante = telleRioForm_Variante_Starten Then Me.iBSVariante = telleRioForm_Variante_Aendern
+                    If Me.iBSVariante = iBSEnumVariante.Ohne Then Me.iBSVariante = iBSEnumVariante.Aendern
                     btnNeu.Enabled = False
                     tsmiMaskeNeuerSatz.Enabled = False
                     tsbNeu.Enabled = False
@@ -121,7 +121,7 @@ Partial Public Class PAR_GLBESCHART
                     tsbSpeichern.Enabled = True
                     btnEnde.Text = "Abbruch"
                     btnSpeichern.Text = "OK"
-                    If Me.iBSVariante = telleRioForm_Variante_Anlegen Then
+                    If Me.iBSVariante = iBSEnumVariante.Erfassen Then
                         tsbLoeschen.Enabled = False
                         tsmiMaskeLoeschen.Enabled = False
                         ' ART is the key for both tables and is only editable when creating a
@@ -444,14 +444,14 @@ Partial Public Class PAR_GLBESCHART
         Dim jetzt As Date = ZeitMarke()
         Try
             ' **** Neuen Datensatz anlegen falls es ein neuer Datensatz ist
-            If iBSVariante = telleRioForm_Variante_Anlegen Then
+            If iBSVariante = iBSEnumVariante.Erfassen Then
                 ' OdbcCommand refuses to run on a connection with a pending local transaction
                 ' unless its Transaction is set. Each command Update may use gets it here.
                 daGLBESCHART.InsertCommand.Transaction = transPGM
                 drGLBESCHART = dtGLBESCHART.NewRow
                 drGLBESCHART("ART") = ue_ART
                 dtGLBESCHART.Rows.Add(drGLBESCHART)
-            ElseIf iBSVariante = telleRioForm_Variante_Aendern Then
+            ElseIf iBSVariante = iBSEnumVariante.Aendern Then
                 daGLBESCHART.UpdateCommand.Transaction = transPGM
             Else
                 Return True
@@ -465,12 +465,12 @@ Partial Public Class PAR_GLBESCHART
             UNE2DBInteger(drGLBESCHART, "SDS_ID_ZUSATZ", uneSDS_ID_ZUSATZ, True, 0)
 
             ' **** Die Änderungnsdaten übertragen
-            If iBSVariante = telleRioForm_Variante_Anlegen Then
+            If iBSVariante = iBSEnumVariante.Erfassen Then
                 drGLBESCHART("DAT_ANL") = jetzt
                 drGLBESCHART("USER_ANL") = iBSVariable.GLDLLVar.Benutzer
                 drGLBESCHART("DAT_AEND") = jetzt
                 drGLBESCHART("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
-            ElseIf iBSVariante = telleRioForm_Variante_Aendern Then
+            ElseIf iBSVariante = iBSEnumVariante.Aendern Then
                 drGLBESCHART("DAT_AEND") = jetzt
                 drGLBESCHART("USER_AEND") = iBSVariable.GLDLLVar.Benutzer
             End If
@@ -983,7 +983,7 @@ Partial Public Class PAR_GLBESCHART
         Try
             ' The variant must be set before the level switch, so that Ebene takes the create
             ' branch and unlocks ART.
-            Me.iBSVariante = telleRioForm_Variante_Anlegen
+            Me.iBSVariante = iBSEnumVariante.Erfassen
 
             ugAnzeige.ActiveRow = Nothing
             ugAnzeige.Selected.Rows.Clear()
@@ -1066,8 +1066,8 @@ Partial Public Class PAR_GLBESCHART
             Application.DoEvents()
 
             If Me.iBSEbene = 2 Then
-                If Me.iBSVariante = telleRioForm_Variante_Anlegen OrElse _
-                    Me.iBSVariante = telleRioForm_Variante_Aendern Then
+                If Me.iBSVariante = iBSEnumVariante.Erfassen OrElse _
+                    Me.iBSVariante = iBSEnumVariante.Aendern Then
                     ' **************** NEUEN SATZ / GEÄNDERTEN SATZ SPEICHERN
                     ' Prüfungen vor dem speichern
                     If Pruefungen() = False Then Exit Sub
@@ -1088,12 +1088,12 @@ Partial Public Class PAR_GLBESCHART
                     End If
 
                     If SelektieSpalteA = True Then
-                        If Me.iBSVariante = telleRioForm_Variante_Anlegen Then
+                        If Me.iBSVariante = iBSEnumVariante.Erfassen Then
                             dr = dtHIBESCHART.NewRow
                             dr("ART") = iBSStr(drGLBESCHART("ART"))
                             dtHIBESCHART.Rows.Add(dr)
                             ugAnzeige.DisplayLayout.Bands(0).SortedColumns.RefreshSort(False)
-                        ElseIf Me.iBSVariante = telleRioForm_Variante_Aendern Then
+                        ElseIf Me.iBSVariante = iBSEnumVariante.Aendern Then
                             For i1 As Integer = 0 To dtHIBESCHART.Rows.Count - 1
                                 If iBSStr(dtHIBESCHART.Rows(i1)("ART")) = uteART.Text.TrimEnd Then
                                     dr = dtHIBESCHART.Rows(i1)
@@ -1130,7 +1130,7 @@ Partial Public Class PAR_GLBESCHART
                         Exit For
                     End If
                 Next
-                If Me.iBSVariante = telleRioForm_Variante_Aendern OrElse Me.iBSVariante = telleRioForm_Variante_Anlegen Then
+                If Me.iBSVariante = iBSEnumVariante.Aendern OrElse Me.iBSVariante = iBSEnumVariante.Erfassen Then
                     'Bei Neuanlage und Änderung werden zusätzliche Datensätze in GLBESCHARTFA angelegt
                     'Dazu müssen die Datensätze neu eingelesen werden
                     LeseGLBESCHART(uteART.Text.TrimEnd)

@@ -1,4 +1,4 @@
-Module UFModule
+Public Module UFModule
   ''' =============================================================================================================
   ''' <summary>
   ''' Sucht nach Identifier-Item und gibt dies als Return zurück

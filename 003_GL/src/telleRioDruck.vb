@@ -312,10 +312,10 @@ Public Class telleRioDruck
             HoechsteSPNR = iBSInt(cmdDBIBS.ExecuteScalar())
         Catch ex As Exception
             Dim StackTrace = New Diagnostics.StackTrace()
-            Dim FM_DB As Fehlermeldung = New Fehlermeldung(ExtStackTrace:=StackTrace,
+            Dim FM_DB As Fehlermeldung = New Fehlermeldung(Stack:=StackTrace,
                                                            ex:=ex,
-                                                           ZWS:=False,
-                                                           FlNam:="")
+                                                           ue_Silent:=False,
+                                                           ue_Fehlertext:="")
             Return -999
         Finally
             If Not cmdDBIBS Is Nothing Then cmdDBIBS.Dispose()
@@ -329,6 +329,10 @@ Public Class telleRioDruck
     Enum enumDruckTyp As Integer
         ListLabel = 0
         Excel = 1
+        ' Weitere Namen der Bildschirme für den List & Label-Druck
+        List = ListLabel
+        Index = ListLabel
+        Sachbearbeiter = ListLabel
     End Enum
 
 End Class

@@ -1,5 +1,5 @@
 Imports GL
-Namespace Global.PRIVELIA
+Namespace Global.GL
 Public Module Aus_telleRio_Fibu
 
 

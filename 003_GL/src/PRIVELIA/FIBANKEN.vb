@@ -3,7 +3,7 @@ Imports System.Data.Odbc
 Imports iBS = CYLARIA.ENTW.iBS
 Imports CYLARIA.ENTW.iBS
 
-Namespace Global.PRIVELIA
+Namespace Global.GL
 Partial Public Class FIBANKEN
     Inherits CYLARIA.ENTW.iBS.iBSForm
 

@@ -8,27 +8,11 @@ Imports Infragistics.Win.UltraWinGrid.ExcelExport
 Imports System.Data.OleDb
 Imports Infragistics.Win
 
-Namespace Global.PRIVELIA
+Namespace Global.GL
 Partial Public Class GLADRESSEN
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     'Globale Variablen
-    Private NurAnzeigen As Boolean
-
-    Private cnnPGMDBIBS As OdbcConnection
-    Private m_PrgEinst As clsEinstellungenAdressen
-
-    Private dtHIADAP As DataTable
-
-    Private dvHIADRES As DataView
-    Private dtLKZ As DataTable
-    Private dtANREDE As DataTable
-    Private dtGruppen As DataTable
-    Private dtGruppenInhalt As DataTable
-
-    Friend WithEvents tsmiAnzeigeNur1ADAP As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents uchkSDS_ADRESSE As CYLARIA.ENTW.iBS.iBSuCheckEditor
-    Friend WithEvents tsmiAnzeigeADAPnichtAutomatisch As System.Windows.Forms.ToolStripMenuItem
 
     Private Sub uteF2Felder_Enter(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles utePLZ_STR.Enter, uteORT.Enter

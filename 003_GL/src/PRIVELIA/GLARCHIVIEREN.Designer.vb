@@ -1,5 +1,5 @@
 Imports GL
-Namespace Global.PRIVELIA
+Namespace Global.GL
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class GLARCHIVIEREN
     Inherits CYLARIA.ENTW.iBS.iBSForm

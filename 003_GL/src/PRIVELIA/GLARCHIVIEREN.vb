@@ -4,7 +4,7 @@ Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win
 Imports GL.iBSVariable
 
-Namespace Global.PRIVELIA
+Namespace Global.GL
 Public Class GLARCHIVIEREN
     Private cnnDBIBS As New OdbcConnection
     Private cnnSDS As New OdbcConnection

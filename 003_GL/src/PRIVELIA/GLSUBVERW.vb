@@ -11,30 +11,10 @@ Imports CYLARIA.ENTW.iBS
 Imports CYLARIA.ENTW.iBS.iBSStructure
 Imports CYLARIA.ENTW.iBS.iBSEnum
 
-Namespace Global.PRIVELIA
+Namespace Global.GL
 Partial Public Class GLSUBVERW
     Inherits iBSForm
 
-    Friend WithEvents utcPGM As Infragistics.Win.UltraWinTabControl.UltraTabControl
-    Friend WithEvents tsmiMaskeNeuerSatz As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsbNeu As System.Windows.Forms.ToolStripButton
-    Friend WithEvents tsbSpeichern As System.Windows.Forms.ToolStripButton
-    Friend WithEvents tsbLoeschen As System.Windows.Forms.ToolStripButton
-    Friend WithEvents tsmiMaskeSpeichern As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmiMaskeLoeschen As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents btnEnde As CYLARIA.ENTW.iBS.iBSButton
-    Friend WithEvents btnSpeichern As CYLARIA.ENTW.iBS.iBSButton
-    Friend WithEvents ugFS As CYLARIA.ENTW.iBS.iBSuGrid
-    Friend WithEvents uosFS_ART As CYLARIA.ENTW.iBS.iBSuOptionSet
-    Friend WithEvents btnArchivieren As CYLARIA.ENTW.iBS.iBSButton
-    Friend WithEvents btnArchivZuordnen As CYLARIA.ENTW.iBS.iBSButton
-    Friend WithEvents ugSB As CYLARIA.ENTW.iBS.iBSuGrid
-    Friend WithEvents ucboSB_ART As CYLARIA.ENTW.iBS.iBSuCombo
-    Friend WithEvents btnNeu As CYLARIA.ENTW.iBS.iBSButton
-    Friend WithEvents uneUST1TG_FIN_NR As CYLARIA.ENTW.iBS.iBSuNumericEditor
-    Friend WithEvents ugUST1TG As CYLARIA.ENTW.iBS.iBSuGrid
-    Friend WithEvents btnArchivZuordnenSB As CYLARIA.ENTW.iBS.iBSButton
-    Friend WithEvents btnArchivierenSB As CYLARIA.ENTW.iBS.iBSButton
 
     ''' <summary>
     ''' Sets buttons, menu items, grids and tabs from iBSEbene (1 = grid, 2 = mask) and the key of
