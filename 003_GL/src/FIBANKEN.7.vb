@@ -96,7 +96,7 @@ Partial Public Class FIBANKEN
 						myAnzeigeSUCHFELD = iBSStr(myUNE.Value)
 					End If
 					myFAW = New FIAWSACHKTO
-					myFAW.EingangsDaten(dgvZL1HG, dgvZL1VG, dgvZL2HG, dgvZL2VG, GLDLLVar.dsIBS, GLDLLVar.DBIBS_DBTYP, GLDLLVar.cnnStrgDBIBS, GLDLLVar.Verfahren_HOME, GLDLLVar.Firma, Nothing, myAnzeigeSUCHFELD, GLDLLVar.Firma)
+					myFAW.EingangsDaten(GLDLLFarben.dgvZL1HG, GLDLLFarben.dgvZL1VG, GLDLLFarben.dgvZL2HG, GLDLLFarben.dgvZL2VG, GLDLLVar.dsIBS, GLDLLVar.DBIBS_DBTYP, GLDLLVar.cnnStrgDBIBS, GLDLLVar.Verfahren_HOME, GLDLLVar.Firma, Nothing, myAnzeigeSUCHFELD, GLDLLVar.Firma)
 					myFAW.ShowDialog()
 					' An empty result, for example a cancelled dialog, keeps the previous account.
 					If myFAW.u_Kto <> "" Then

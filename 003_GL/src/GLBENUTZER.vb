@@ -13,7 +13,6 @@ Imports System.DirectoryServices.AccountManagement
 Imports Newtonsoft.Json 'verwiesen auf: C:\Program Files\nuget \newtonsoft.json\nnn\lib\net45\Newtonsoft.Json.dll
 Imports System.Web
 
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class GLBENUTZER
     Inherits CYLARIA.ENTW.iBS.iBSForm
 

@@ -87,6 +87,71 @@ Public Class LLAufruf
     ''' Tiff-Ausgabe
     ''' </summary>
     TIFFAusgabe = 12
+    ' Weitere Namen der Bildschirme für dieselben Ausgabeformate
+    SpoolPDF = PDF
+    PDFDirektdruck = PDF
+    clsAusgabePDF = PDF
+    iBSPDF = PDF
+    AdobePDF = PDF
+    LL_EXP_PDF = PDF
+    DruckerPDF = PDF
+    PDF_Acrobat9 = PDF
+    PDFA1 = PDF
+    ZielFormatPDF = PDF
+    PDFDirekt = PDF
+    PDFDatei = PDF
+    PRV = Vorschau
+    VorschauFenster = Vorschau
+    clsAusgabeMaximiertesVorschauFenster = Vorschau
+    Bildschirm = Vorschau
+    iBSVorschau = Vorschau
+    LL_EXP_OVR = Vorschau
+    DruckerVorgabe = Vorschau
+    RTF = Vorschau
+    PreviewOnly = Vorschau
+    ZielFormatDokument = Vorschau
+    PREVIEW = Vorschau
+    PREVIEW_MODAL = Vorschau
+    NurVorschau = Vorschau
+    Anzeige = Vorschau
+    PGMAbhaengig = Vorschau
+    Datei = PDFAusgabe
+    EXCEL = XLS
+    LL_EXP_USER = XLS
+    XMLDatei = VorschauMitExport
+    iBSPreview = VorschauMitExport
+    Word = VorschauMitExport
+    EMEX = VorschauMitExport
+    LL_DRW_DBWIN = VorschauMitExport
+    UserDefinedOutput = VorschauMitExport
+    Draftview = VorschauMitExport
+    PTR = StandardDrucker
+    PRINTER = StandardDrucker
+    DIRECT_PRINT = StandardDrucker
+    DruckerStandard = StandardDrucker
+    Drucker = StandardDrucker
+    Direkt = StandardDrucker
+    DirektDrucker = StandardDrucker
+    Direktdruck = StandardDrucker
+    SpoolDirekt = StandardDrucker
+    SpoolLL_Druck = StandardDrucker
+    clsAusgabeDrucker = StandardDrucker
+    clsAusgabeDirectDrucker = StandardDrucker
+    iBSDrucker = StandardDrucker
+    iBSPrinter = StandardDrucker
+    LL_PRV_DEFAULT = StandardDrucker
+    LL_EXP_NONE = StandardDrucker
+    HTML = StandardDrucker
+    ZielFormatDefault = StandardDrucker
+    NurDrucken = StandardDrucker
+    Standard = StandardDrucker
+    StandardAsFullPageView = StandardDrucker
+    DruckerAuswahl = DruckerAuswahlDialog
+    ADIALOG = DruckerAuswahlDialog
+    Nochfragen = DruckerAuswahlDialog
+    Druckeranzeige = DruckerAuswahlDialog
+    Designveranlassung = DruckerAuswahlDialog
+    Versandoptionen = DruckerAuswahlDialog
   End Enum
 
   ''' <summary>
