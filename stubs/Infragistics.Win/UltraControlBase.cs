@@ -12,12 +12,6 @@ namespace Infragistics.Win
     {
         private Appearance appearance;
         private Control inner;
-        private Color innerBackColor, innerForeColor;
-
-        public UltraControlBase()
-        {
-            UseAppStyling = true;
-        }
 
         /// <summary>The Windows Forms control shown inside, or null.</summary>
         protected Control Inner
@@ -28,8 +22,6 @@ namespace Infragistics.Win
         protected void Host(Control control)
         {
             inner = control;
-            innerBackColor = control.BackColor;
-            innerForeColor = control.ForeColor;
             control.Dock = DockStyle.Fill;
             Controls.Add(control);
             SetStyle(ControlStyles.Selectable, false);
@@ -68,9 +60,7 @@ namespace Infragistics.Win
             }
         }
 
-        public bool UseAppStyling { get; set; }
         public DefaultableBoolean UseOsThemes { get; set; }
-        public bool UseFlatMode { get; set; }
 
         private void AppearanceChanged(object sender, PropertyChangedEventArgs e)
         {
@@ -88,7 +78,7 @@ namespace Infragistics.Win
                 return;
             }
             if (inner != null)
-                appearance.ApplyTo(inner, innerBackColor, innerForeColor, Font);
+                appearance.ApplyTo(inner, Font);
             else
             {
                 if (!appearance.BackColor.IsEmpty) BackColor = appearance.BackColor;

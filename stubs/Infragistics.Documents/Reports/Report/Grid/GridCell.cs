@@ -1,4 +1,4 @@
-// Stand-in for Infragistics.Documents.Reports.Report.Grid.GridCell (Infragistics is not served by any registry), written from its callers in this tree.
+// Infragistics.Documents stand-in (the library is not served by any registry): Infragistics.Documents.Reports.Report.Grid.GridCell, written from its callers in this tree.
 using System;
 using System.Collections.Generic;
 using Infragistics.Documents.Reports.Report;
@@ -20,7 +20,7 @@ namespace Infragistics.Documents.Reports.Report.Grid
         {
             float h = MeasureContent(r, width);
             if (Alignment != null && (Alignment.Vertical == RA.Middle || Alignment.Vertical == RA.Center)) y += Math.Max(0, (height - h) / 2);
-            else if (Alignment != null && (Alignment.Vertical == RA.Bottom || Alignment.Vertical == RA.Far)) y += Math.Max(0, height - h);
+            else if (Alignment != null && (Alignment.Vertical == RA.Bottom || Alignment.Vertical == RA.Far || Alignment.Vertical == RA.End)) y += Math.Max(0, height - h);
             base.DrawContent(r, x, y, width, height);
         }
     }
