@@ -769,7 +769,7 @@ Public Class DRA00001
             If My.Computer.FileSystem.DirectoryExists(iBSVariable.GLDLLVar.PfadDruckDir & "\FA" & iBSVariable.GLDLLVar.Firma.ToString("000")) Then
                 For Each r As UltraGridRow In ugAnzeige.Rows
                     If r.Cells("PDF").Value.ToString = "ja" Then
-                        r.Cells("PDF").Style = ColumnStyle.Button
+                        r.Cells("PDF").Style = UltraWinGrid.ColumnStyle.Button
                         Dim ac As New IO.FileInfo(r.Cells("PFAD_OHNE_ERWEITERUNG").Value.ToString & ".PDF")
                         r.Cells("PDF").ToolTipText = "erstellt am " & Format(ac.CreationTime, "General Date")
                         ' Times are compared at one-second resolution, so the "changed" note only
@@ -961,7 +961,7 @@ Public Class DRA00001
                     Case "xloe"
                         c.Header.Caption = ""
                         c.Width = 25
-                        c.Style = ColumnStyle.Button
+                        c.Style = UltraWinGrid.ColumnStyle.Button
                         c.ButtonDisplayStyle = Infragistics.Win.UltraWinGrid.ButtonDisplayStyle.Always
                         c.CellButtonAppearance.Image = My.Resources.trash_16
                         c.AllowRowFiltering = DefaultableBoolean.False

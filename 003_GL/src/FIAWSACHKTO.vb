@@ -286,7 +286,7 @@ Public Class FIAWSACHKTO
                             ' The lock column can neither be filtered nor picked in the column
                             ' chooser.
                             InitCol.AllowRowFiltering = DefaultableBoolean.False
-                            InitCol.Style = ColumnStyle.Button
+                            InitCol.Style = UltraWinGrid.ColumnStyle.Button
                             InitCol.ButtonDisplayStyle = ButtonDisplayStyle.Always
                             InitCol.CellButtonAppearance.Image = My.Resources.stop_16
                             InitCol.CellButtonAppearance.ImageHAlign = Infragistics.Win.HAlign.Center
@@ -409,7 +409,7 @@ Public Class FIAWSACHKTO
                 vlKTOA.ValueListItems.Add("S ", "stat.")
 
                 .Columns("KTOA").ValueList = vlKTOA
-                .Columns("KTOA").Style = ColumnStyle.DropDownList
+                .Columns("KTOA").Style = UltraWinGrid.ColumnStyle.DropDownList
 
                 ' Both letter and word forms of the flag are listed, so either stored form shows
                 ' "Ja" or a blank.
@@ -420,11 +420,11 @@ Public Class FIAWSACHKTO
                 vlKZ_SV.ValueListItems.Add("False", " ")
 
                 .Columns("KZ_SV").ValueList = vlKZ_SV
-                .Columns("KZ_SV").Style = ColumnStyle.DropDownList
+                .Columns("KZ_SV").Style = UltraWinGrid.ColumnStyle.DropDownList
 
                 ' The same list is shared with KZ_KTO_BB, which stays hidden.
                 .Columns("KZ_KTO_BB").ValueList = vlKZ_SV
-                .Columns("KZ_KTO_BB").Style = ColumnStyle.DropDownList
+                .Columns("KZ_KTO_BB").Style = UltraWinGrid.ColumnStyle.DropDownList
 
             End With
 
@@ -639,7 +639,7 @@ Public Class FIAWSACHKTO
     Private Sub udgFISACH_InitializeRow(sender As Object, e As InitializeRowEventArgs) Handles udgFISACH.InitializeRow
         Try
             If iBSStr(e.Row.Cells("DATUM1").Value) = "" Then
-                e.Row.Cells("XSPERRE").Style = ColumnStyle.Edit
+                e.Row.Cells("XSPERRE").Style = UltraWinGrid.ColumnStyle.Edit
             End If
 
         Catch ex As Exception

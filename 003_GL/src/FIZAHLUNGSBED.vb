@@ -859,24 +859,24 @@ Public Class FIZAHLUNGSBED
                 ' String range test: any key sorting between the bounds falls here, and the
                 ' caption uses its last character, e.g. "tage2" gives "Tage 2".
                 Case "tage1" To "tage3"
-                    layoutColumn.Header.Caption = "Tage " & Right(layoutColumn.Key, 1)
+                    layoutColumn.Header.Caption = "Tage " & Strings.Right(layoutColumn.Key, 1)
                     layoutColumn.Width = 60
                     layoutColumn.CellAppearance.TextHAlign = Infragistics.Win.HAlign.Center
                     layoutColumn.Header.Appearance.TextHAlign = Infragistics.Win.HAlign.Center
                 Case "proz1" To "proz3"
-                    layoutColumn.Header.Caption = "Prozent " & Right(layoutColumn.Key, 1)
+                    layoutColumn.Header.Caption = "Prozent " & Strings.Right(layoutColumn.Key, 1)
                     layoutColumn.Width = 60
                     layoutColumn.Format = "N2"
                     layoutColumn.CellAppearance.TextHAlign = Infragistics.Win.HAlign.Center
                     layoutColumn.Header.Appearance.TextHAlign = Infragistics.Win.HAlign.Center
                 Case "faellig1" To "faellig3"
-                    layoutColumn.Header.Caption = "Errechnung Fälligkeit " & Right(layoutColumn.Key, 1)
+                    layoutColumn.Header.Caption = "Errechnung Fälligkeit " & Strings.Right(layoutColumn.Key, 1)
                     layoutColumn.Width = 150
                     layoutColumn.ValueList = vlstFAELLIG
                     layoutColumn.CellAppearance.TextHAlign = Infragistics.Win.HAlign.Left
                     layoutColumn.Header.Appearance.TextHAlign = Infragistics.Win.HAlign.Left
                 Case "tag_monat1" To "tag_monat3"
-                    layoutColumn.Header.Caption = "Tag des Monats " & Right(layoutColumn.Key, 1)
+                    layoutColumn.Header.Caption = "Tag des Monats " & Strings.Right(layoutColumn.Key, 1)
                     layoutColumn.Width = 60
                     layoutColumn.CellAppearance.TextHAlign = Infragistics.Win.HAlign.Center
                     layoutColumn.Header.Appearance.TextHAlign = Infragistics.Win.HAlign.Center

@@ -47,6 +47,9 @@ Public Class GLSBPRUEFEN
     OK = 1
     Fehler = 2
     Undefiniert = 99
+    ' Weitere Namen der Aufrufer für dieselben Ergebnisse
+    Abgeschlossen = OK
+    Abbruch = Fehler
   End Enum
   Enum enumAufrufWoher
     ZV = 1

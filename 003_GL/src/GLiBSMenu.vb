@@ -10,6 +10,10 @@ Public Module GLiBSMenu
     Anzeigen
     Suchen
     Loeschen
+    ' Weitere Namen des Menüs für dieselben Aktionen
+    eUrsprung = Anzeigen
+    bilAendern = Suchen
+    bilEntfernen = Loeschen
   End Enum
 
   ''' <summary>
@@ -22,6 +26,9 @@ Public Module GLiBSMenu
     NachOben
     NachUnten
     Verschieben
+    ' Weitere Namen des Menüs: der Knoten ist schon im Baum eingefügt bzw. wird gelöscht
+    Hinzufuegen = Speichern
+    Entfernen = Loeschen
   End Enum
 
   ''' <summary>
@@ -30,6 +37,10 @@ Public Module GLiBSMenu
   Enum enumStartPosition
     Normal = 1
     ObenRechts
+    ' Weitere Namen des Menüs für dieselben Startpositionen
+    oben = Normal
+    eMaximierungVorPositionen = Normal
+    eSpaltenObenRechts = ObenRechts
   End Enum
 
 
