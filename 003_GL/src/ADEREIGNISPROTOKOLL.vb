@@ -6,7 +6,7 @@ Imports Infragistics.Win.UltraWinMaskedEdit.MaskedEditOptions
 ''' Read-only list of event log entries from this computer or a named one. Rows are rebuilt on every
 ''' refresh.
 ''' </summary>
-Public Class ADEREIGNISPROTOKOLL
+Partial Public Class ADEREIGNISPROTOKOLL
 
 
 #Region "Declarations"

@@ -4,7 +4,7 @@ Imports System.Data.Odbc
 Imports System.Windows.Forms
 Imports Infragistics.Win
 
-Public Class ADLOGBUCH
+Partial Public Class ADLOGBUCH
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private cnnPGM As Odbc.OdbcConnection = New Odbc.OdbcConnection

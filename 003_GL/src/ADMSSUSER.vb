@@ -2,7 +2,7 @@ Imports Infragistics.Win.UltraWinGrid
 Imports System.Data.Odbc
 
 Imports sev.DTA
-Public Class ADMSSUSER
+Partial Public Class ADMSSUSER
 
 #Region "Variable"
     Private KeineEvents As Boolean = True

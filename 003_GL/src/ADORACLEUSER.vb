@@ -1,7 +1,7 @@
 Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
 
-Public Class ADORACLEUSER
+Partial Public Class ADORACLEUSER
     Dim cnnPGM As New System.Data.Odbc.OdbcConnection
     Dim KeineEvents As Boolean = True
     ''' <summary>

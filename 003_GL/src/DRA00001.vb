@@ -14,7 +14,7 @@ Imports Infragistics.Win
 Imports combit.Reporting
 Imports Infragistics.Win.UltraWinTabControl
 
-Public Class DRA00001
+Partial Public Class DRA00001
     Inherits iBSForm
 
 #Region "Felder"

@@ -1,6 +1,6 @@
 Imports System.Data.Odbc
 
-Public Class DRA00001BEZEICHNUNG
+Partial Public Class DRA00001BEZEICHNUNG
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private cnnPGM As New Odbc.OdbcConnection

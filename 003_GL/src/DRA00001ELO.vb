@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports System.Data.Common
 
 
-Public Class DRA00001ELO
+Partial Public Class DRA00001ELO
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>

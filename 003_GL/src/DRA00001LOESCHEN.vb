@@ -8,7 +8,7 @@ Imports Infragistics.Win.UltraWinGrid
 ''' Form that deletes print outputs for one company (EinFirma) and one procedure (EinVerfahren). For
 ''' each matching DRKOPF record it deletes the files from the print folder, then the record.
 ''' </summary>
-Public Class DRA00001LOESCHEN
+Partial Public Class DRA00001LOESCHEN
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private WithEvents ugBenutzer_CheckBoxOnHeader_CreationFilter As New clsCheckBoxOnHeader_CreationFilter

@@ -1,4 +1,4 @@
-Public Class DRA00001SONDER
+Partial Public Class DRA00001SONDER
 
     Private cnnPGM As New Odbc.OdbcConnection
     Private transPGM As Odbc.OdbcTransaction

@@ -9,7 +9,7 @@ Imports Infragistics.Win.UltraWinEditors
 ''' codes and once without, and every page is drawn character by character in Courier New so that
 ''' columns line up.
 ''' </summary>
-Public Class DRA00002
+Partial Public Class DRA00002
     Public EinPfadXMLDruck As String
     Private WithEvents pdocVS As New Infragistics.Win.Printing.UltraPrintDocument
     Dim PGM_StandardDrucker As String

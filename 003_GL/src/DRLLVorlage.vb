@@ -7,7 +7,7 @@ Imports combit.Reporting
 Imports Infragistics.Win
 Imports telleRio_Base
 
-Public Class DRLLVorlage
+Partial Public Class DRLLVorlage
 
 #Region " Enumerationen "
     ' ************************************************************************ Enumerationen **************************************************

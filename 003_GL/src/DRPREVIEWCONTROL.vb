@@ -1,4 +1,4 @@
-Public Class DRPREVIEWCONTROL
+Partial Public Class DRPREVIEWCONTROL
 
 #Region "Parameter aus anderen Formularen"
 

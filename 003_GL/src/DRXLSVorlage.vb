@@ -6,7 +6,7 @@ Imports telleRioWindowsControls2
 Imports Infragistics.Win.UltraWinGrid
 Imports EloixClientCS
 
-Public Class DRXLSVorlage
+Partial Public Class DRXLSVorlage
 
 #Region "Defines"
 

@@ -1,4 +1,4 @@
-Public Class EINST_ADRESSEN
+Partial Public Class EINST_ADRESSEN
 
 #Region "allgemeine Deklarationen im Formular"
 

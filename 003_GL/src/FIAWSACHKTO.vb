@@ -27,7 +27,7 @@ Imports sev.DTA.Helper
 ''' and reads u_Kto and u_Bez after it closes. Every handler passes exceptions to Fehlermeldung and
 ''' swallows them, so a failure never reaches the caller.
 ''' </summary>
-Public Class FIAWSACHKTO
+Partial Public Class FIAWSACHKTO
 
     Private u_dgvZL1HG As String = Nothing                          ' = ue_AppFarbe_dgvZL1HG
     Private u_dgvZL1VG As String = Nothing                          ' = ue_AppFarbe_dgvZL1VG

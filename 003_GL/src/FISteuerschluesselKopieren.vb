@@ -1,7 +1,7 @@
 Imports CYLARIA.ENTW.iBS
 Imports VS.FW.Fehlermeldungen
 
-Public Class FISteuerschluesselKopieren
+Partial Public Class FISteuerschluesselKopieren
     Dim KeineEvents As Boolean = True
 
 #Region "Funktionstasten"

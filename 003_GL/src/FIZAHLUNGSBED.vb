@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 ''' Maintains payment terms in GLZB for this company or its group. The search list sits above, the
 ''' detail fields below, and levels 1, 2 and 99 decide which actions are open.
 ''' </summary>
-Public Class FIZAHLUNGSBED
+Partial Public Class FIZAHLUNGSBED
     Inherits CYLARIA.ENTW.iBS.iBSForm
 #Region "Variablen-Deklaration"
     Private cnnPGM As New Odbc.OdbcConnection

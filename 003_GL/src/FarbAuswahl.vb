@@ -1,6 +1,6 @@
 Imports Infragistics.Win
 
-Public Class FarbAuswahl
+Partial Public Class FarbAuswahl
     ''' <summary>
     ''' Read only in Load, so it must be set before the dialog is shown.
     ''' </summary>

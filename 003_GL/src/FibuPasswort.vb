@@ -1,4 +1,4 @@
-Public Class FibuPasswort
+Partial Public Class FibuPasswort
     Public Enum enumLevel
         KeineAngabe = -1
         LevelBenutzer = 0

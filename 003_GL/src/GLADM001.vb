@@ -8,7 +8,7 @@ Imports Microsoft
 Imports System.Object
 
 
-Public Class GLADM001
+Partial Public Class GLADM001
 
     ''' <summary>
     ''' Starts as True so grid and combo events raised during loading do nothing until GLADM001_Load

@@ -1,5 +1,5 @@
 Imports Infragistics.Win.UltraWinGrid
-Public Class GLADM002
+Partial Public Class GLADM002
 
     Private KeineEvents As Boolean = True
     Public EincnnStrgDBIBS As String

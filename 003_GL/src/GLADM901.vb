@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Formular GLADM901 - Menüeinträge verschieben
 ''' </summary>
-Public Class GLADM901
+Partial Public Class GLADM901
     ' Enthält alle Einträge der Menüstruktur (wird bereits beim Aufruf festgelegt; enthält besetzte)
     Public dtHIADMEN As DataTable
 

@@ -11,7 +11,7 @@ Imports System.ComponentModel
 ''' Auswahl tab marks recipients in XAW. The Texte tab keeps letter texts in GLRTFTEXT, stored per
 ''' form name.
 ''' </summary>
-Public Class GLADRESSENBRIEF
+Partial Public Class GLADRESSENBRIEF
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Enum LLFkt

@@ -1,4 +1,4 @@
-Public Class GLADRESSENFUSSL
+Partial Public Class GLADRESSENFUSSL
 
 
     Private cnnDBIBS As New Odbc.OdbcConnection

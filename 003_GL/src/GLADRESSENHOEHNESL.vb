@@ -7,7 +7,7 @@ Imports Infragistics.Win.UltraWinGrid.ExcelExport
 ''' subgroup gets its own column "UG9" plus its number, which holds "ja" when the entry belongs to
 ''' that subgroup.
 ''' </summary>
-Public Class GLADRESSENHOEHNESL
+Partial Public Class GLADRESSENHOEHNESL
 
     Private cnnDBIBS As New Odbc.OdbcConnection
 

@@ -2,7 +2,7 @@ Option Strict On
 
 Imports Infragistics.Win.UltraWinGrid
 
-Public Class GLADRESSENINTERNATIONAL
+Partial Public Class GLADRESSENINTERNATIONAL
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
 

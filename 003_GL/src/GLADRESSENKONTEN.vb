@@ -6,7 +6,7 @@ Imports System.Data.Odbc
 Imports System.Windows.Forms
 #End Region
 
-Public Class GLADRESSENKONTEN
+Partial Public Class GLADRESSENKONTEN
 #Region "Deklarationen"
     Dim cnnPGMDBIBS As New OdbcConnection
     ''' <summary>

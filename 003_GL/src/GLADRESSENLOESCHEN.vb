@@ -2,7 +2,7 @@ Imports System.DirectoryServices.AccountManagement
 Imports sev
 Imports Newtonsoft.Json
 
-Public Class GLADRESSENLOESCHEN
+Partial Public Class GLADRESSENLOESCHEN
 
     'Variablen für Benutzer und Datenbankbenutzer
     Private DBUSER_GEIBS As String = "GEIBS"

@@ -1,4 +1,4 @@
-Public Class GLADRESSENLOESCHENMULTI
+Partial Public Class GLADRESSENLOESCHENMULTI
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private cnnPGMDBIBS As New Odbc.OdbcConnection

@@ -6,7 +6,7 @@ Imports System.Math
 Imports iBSGlobal
 Imports iBSVariable
 
-Public Class GLADRESSENMAIL
+Partial Public Class GLADRESSENMAIL
 
     Private cnnPGMDBIBS As New OdbcConnection()
 

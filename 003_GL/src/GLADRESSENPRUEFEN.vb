@@ -3,7 +3,7 @@
 ''' row per finding in dtHinweise, and returns the address numbers of the shown hints to the caller
 ''' in Rueck_dtIDENT.
 ''' </summary>
-Public Class GLADRESSENPRUEFEN
+Partial Public Class GLADRESSENPRUEFEN
     Dim cnnPGMDBIBS As New Odbc.OdbcConnection
     Public Rueck_dtIDENT As New DataTable
     Dim dtHinweise As New DataTable

@@ -7,7 +7,7 @@ Imports Infragistics.Win.UltraWinTabControl
 Imports CYLARIA.ENTW.iBS
 
 
-Public Class GLADRESSENSUCHE
+Partial Public Class GLADRESSENSUCHE
 
     Private cnnPGMDBIBS As New OdbcConnection
     Friend Rueck_dtIDENT As New DataTable

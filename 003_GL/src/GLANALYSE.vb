@@ -4,7 +4,7 @@ Imports Infragistics.Win.UltraWinGrid
 Imports System.Data.Odbc
 Imports CYLARIA.ENTW.iBS
 
-Public Class GLANALYSE
+Partial Public Class GLANALYSE
     Inherits iBSFORM
     Private cnnDBIBS As New OdbcConnection
     Private dsPGM As New DataSet

@@ -7,7 +7,7 @@ Imports CYLARIA.ENTW
 ''' Dialog for one contact person of an address. The caller sets the Ein fields before showing it.
 ''' Saving writes GLADAP and GLADGRPZUORD in one ODBC transaction.
 ''' </summary>
-Public Class GLANSPRECHPARTNER
+Partial Public Class GLANSPRECHPARTNER
 #Region "Deklarationen"
     Public Event MenuPGMEnde(ByVal ue_Progamm As String)
 

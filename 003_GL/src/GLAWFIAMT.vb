@@ -8,7 +8,7 @@ Imports Infragistics.Excel
 Imports Infragistics.Win.UltraWinTree
 Imports System.Data
 Imports Infragistics.Win.UltraWinMaskedEdit
-Public Class GLAWFIAMT
+Partial Public Class GLAWFIAMT
 
     Private u_dgvZL1HG As String = "_nothing_"
     Private u_dgvZL1VG As String = "_nothing_"

@@ -7,7 +7,7 @@ Imports System.Collections.Generic
 ''' Dialog that queries the service, logs each query in GLEIBEABFRAGE and can reopen logged
 ''' responses. Callers set the Ein fields before showing the form.
 ''' </summary>
-Public Class GLAbfrageEIBE
+Partial Public Class GLAbfrageEIBE
 
 #Region " Typendeklarationen für Programm"
     ''' <summary>

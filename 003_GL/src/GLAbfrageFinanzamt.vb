@@ -3,7 +3,7 @@ Imports CYLARIA.ENTW
 ''' <summary>
 ''' Read-only dialog that shows the details of one tax office, read from ericapi.dll for EinBUFA_NR.
 ''' </summary>
-Public Class GLABFRAGEFINANZAMT
+Partial Public Class GLABFRAGEFINANZAMT
 
     '-- Variable
     Private KeineEvents As Boolean = True

@@ -7,7 +7,7 @@ Imports CYLARIA.ENTW.iBS
 ''' Prints the barcodes Präfix + number + Suffix for a consecutive range and counts each print per
 ''' company and barcode in GLBARCODE.
 ''' </summary>
-Public Class GLBARCODE
+Partial Public Class GLBARCODE
 
     Inherits iBSForm
 

@@ -7,7 +7,7 @@ Imports CYLARIA.ENTW.iBS.CTRL
 Imports GL.DRLLVorlage
 Imports combit.Reporting
 
-Public Class GLBENUTZERDRUCKEN
+Partial Public Class GLBENUTZERDRUCKEN
 
     '======================================================================================================================================================
     'Stand: 18.02.2020

@@ -6,7 +6,7 @@ Imports CYLARIA.ENTW.iBS
 ''' This dialog copies one user's rows from ADUSER, ADFAUSER, GLCFG_GRID, GLEINSTELL, GLPARAM,
 ''' BBPARAM, CTPARAM and FISTAMM to a new user name, then inserts them in one transaction.
 ''' </summary>
-Public Class GLBENUTZERKOPIEREN
+Partial Public Class GLBENUTZERKOPIEREN
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>

@@ -5,7 +5,7 @@ Imports Infragistics
 Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
 
-Public Class GLBENUTZERRECHTE
+Partial Public Class GLBENUTZERRECHTE
 #Region "Member"
 
     ''' <summary>

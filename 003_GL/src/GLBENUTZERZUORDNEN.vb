@@ -9,7 +9,7 @@ Imports Infragistics.Win.UltraWinGrid
 ''' with FIRMA one company is chosen and the grid lists users; with BENUTZER one user is chosen and
 ''' the grid lists companies.
 ''' </summary>
-Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.iBS.iBSForm
+Partial Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region "subs"
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean

@@ -11,7 +11,7 @@ Imports System.Data.OleDb
 Imports Infragistics.Win.UltraWinEditors
 
 
-Public Class GLBGWAKTI
+Partial Public Class GLBGWAKTI
     Inherits CYLARIA.ENTW.iBS.iBSForm
     ''' <summary>
     ''' Stays True until Load has bound the grid, then is cleared.

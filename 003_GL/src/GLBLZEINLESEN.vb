@@ -1,7 +1,7 @@
 Imports System.Data.Odbc
 Imports iBSAll
 
-Public Class GLBLZEINLESEN
+Partial Public Class GLBLZEINLESEN
 
 #Region "Form-spezifische Variable"
 

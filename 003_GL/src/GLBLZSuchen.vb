@@ -1,6 +1,6 @@
 Imports Infragistics.Win
 
-Public Class GLBLZSuchen
+Partial Public Class GLBLZSuchen
 
     Dim KeineEvents As Boolean = True
 

@@ -6,7 +6,7 @@ Imports telleRioWindowsControls2
 Imports combit.Reporting
 
 
-Public Class GLDOKUMENTVORLAGE
+Partial Public Class GLDOKUMENTVORLAGE
 
 #Region "Declarations"
 

@@ -1,4 +1,4 @@
-Public Class GLDisplay
+Partial Public Class GLDisplay
 
     Public u_Form As Form
     Public u_MitAbbruch As Boolean = False

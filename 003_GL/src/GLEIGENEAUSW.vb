@@ -1,5 +1,5 @@
 Imports Infragistics.Win.UltraWinGrid
-Public Class GLEIGENEAUSW
+Partial Public Class GLEIGENEAUSW
     ''' <summary>
     ''' Stays True until Load has run to its end. Until then FormClosing does nothing.
     ''' </summary>

@@ -5,7 +5,7 @@ Imports S_Tools
 Imports System.ComponentModel
 Imports System.Data.Odbc
 
-Public Class GLEIGENEAUSWSTAMM
+Partial Public Class GLEIGENEAUSWSTAMM
 #Region "Declarations ..."
     ''' <summary>
     ''' Connection zum Programm

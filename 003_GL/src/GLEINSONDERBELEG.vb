@@ -5,7 +5,7 @@ Imports System.Math
 Imports Newtonsoft.Json
 Imports iBSVariable
 
-Public Class GLEINSONDERBELEG
+Partial Public Class GLEINSONDERBELEG
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Protected Overloads Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean

@@ -6,7 +6,7 @@ Imports Infragistics.Win.UltraWinTabControl
 ''' <summary>
 ''' Lists the ELO indexing masks by id and name in a read-only grid.
 ''' </summary>
-Public Class GLELODIVERS
+Partial Public Class GLELODIVERS
 
     Private cnnPGM As New OdbcConnection()
     Private dtVM As New DataTable

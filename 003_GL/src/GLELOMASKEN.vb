@@ -1,7 +1,7 @@
 Imports System.Data.Odbc
 Imports System.IO.Path
 
-Public Class GLELOMASKEN
+Partial Public Class GLELOMASKEN
 	Inherits CYLARIA.ENTW.iBS.iBSForm
 
 #Region " Windows-Formular-Designer generierter Code "

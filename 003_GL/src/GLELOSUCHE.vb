@@ -6,7 +6,7 @@ Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win.UltraWinEditors
 Imports Infragistics.Win.UltraWinTabControl
 Imports VS.FOM
-Public Class GLELOSUCHE
+Partial Public Class GLELOSUCHE
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
 

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Net
 Imports System.Text
 
-Public Class GLELOTEST
+Partial Public Class GLELOTEST
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>

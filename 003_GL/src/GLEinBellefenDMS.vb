@@ -6,7 +6,7 @@ Imports CYLARIA.ENTW.iBS.Dlg.VBExcel
 Imports System.Data.SqlClient
 
 
-Public Class GLEinBellefenDMS
+Partial Public Class GLEinBellefenDMS
 
     Dim NurAnzeigen As Boolean = False
 

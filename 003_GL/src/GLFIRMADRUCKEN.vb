@@ -12,7 +12,7 @@ Imports System.Windows.Forms
 ''' Lists all companies from GLFIRMA with a tick column and prints the ticked, unfiltered ones
 ''' through a List &amp; Label template, or opens the designer on a right click.
 ''' </summary>
-Public Class GLFIRMADRUCKEN
+Partial Public Class GLFIRMADRUCKEN
 
 #Region "Dimensionierungen"
     Dim cnnPGM As New OdbcConnection

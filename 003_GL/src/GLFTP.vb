@@ -7,7 +7,7 @@ Imports Infragistics.Win.Misc
 Imports Infragistics.Win
 Imports System.Net
 
-Public Class GLFTP
+Partial Public Class GLFTP
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private KeineEvents As Boolean = True

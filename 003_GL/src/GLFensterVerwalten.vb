@@ -5,7 +5,7 @@ Imports Infragistics.Win.UltraWinGrid
 ''' Lists the FENSTER entries of GLEINSTELL for the current user (FIRMA 0), merged with rows
 ''' supplied through Fensterdaten. It lets the user save or delete them.
 ''' </summary>
-Public Class GLFensterVerwalten
+Partial Public Class GLFensterVerwalten
     Private cnnPGMDBIBS As New Odbc.OdbcConnection
     ''' <summary>
     ''' When True, stored rows are shown and the delete column is added. When False, only rows

@@ -3,7 +3,7 @@ Imports System.IO
 Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win
 Imports OdbcClient = System.Data.Odbc
-Public Class GLGEWERKE
+Partial Public Class GLGEWERKE
     Private cnnDBIBS As New OdbcClient.OdbcConnection
     Private dsPGM As New DataSet
     Private daFIGEW As New OdbcClient.OdbcDataAdapter

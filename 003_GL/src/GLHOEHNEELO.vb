@@ -4,7 +4,7 @@ Imports System.Data.Odbc
 ''' A form with three tabs keyed DIVERS, OBJXDATE and XLS2ORDNER. The shared Save button runs the
 ''' action of whichever tab is active.
 ''' </summary>
-Public Class GLHOEHNEELO
+Partial Public Class GLHOEHNEELO
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private cnnPGM As New OdbcConnection

@@ -8,7 +8,7 @@ Imports Infragistics.Win.UltraWinGrid
 ''' Results sit in GLBANKVERB and GLFREISTELLUNG tables held in memory and shown in grids.
 ''' "Schreiben" inserts new rows, and the active grid can be exported to Excel.
 ''' </summary>
-Public Class GLKONVADRESSEN
+Partial Public Class GLKONVADRESSEN
     Inherits iBSForm
 
 #Region "KlassenVariablen"

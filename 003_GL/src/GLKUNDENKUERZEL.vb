@@ -1,7 +1,7 @@
 Imports System.Data.Odbc
 Imports System.Data.OleDb
 
-Public Class GLKUNDENKUERZEL
+Partial Public Class GLKUNDENKUERZEL
 
 #Region "Variablen und Konstanten"
   Private cnnPGMDBIBS As New OdbcConnection

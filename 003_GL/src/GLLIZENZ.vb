@@ -5,7 +5,7 @@ Imports Infragistics.Win.UltraWinTree
 Imports Infragistics.Win.UltraWinGrid
 Imports System.Data.Odbc
 
-Public Class GLLIZENZ
+Partial Public Class GLLIZENZ
 
     Private cnnPGMDBIBS As New OdbcConnection
     Private daGLLIZENZ As New OdbcDataAdapter

@@ -3,7 +3,7 @@ Imports System.Drawing.Printing
 Imports System.Data.Odbc
 Imports Infragistics.Win
 
-Public Class GLMENUVERW
+Partial Public Class GLMENUVERW
 
 #Region " Data-Eigenschaften "
     ''' <summary>

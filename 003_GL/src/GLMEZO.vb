@@ -4,7 +4,7 @@ Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
 Imports CYLARIA.ENTW.iBS
 
-Public Class GLMEZO
+Partial Public Class GLMEZO
     Inherits iBSForm
     Dim cnnPGMDBIBS As New Odbc.OdbcConnection
     ''' <summary>

@@ -1,7 +1,7 @@
 ''' <summary>
 '''  Formular zum Ändern des Erinnerungszeitpunkts einer Mitteilung
 ''' </summary>
-Public Class GLMITTEILUNGENUHRZEIT
+Partial Public Class GLMITTEILUNGENUHRZEIT
   ''' <summary>
   ''' Preset on entry and the chosen time on return; it is written only after OK passes both checks,
   ''' so Cancel leaves it unchanged.

@@ -1,6 +1,6 @@
 Imports System.Data.Odbc
 Imports CYLARIA.ENTW.iBS
-Public Class GLMenuVerwExport
+Partial Public Class GLMenuVerwExport
 
     ''' <summary>
     ''' Both fields must be set before the form loads, because Load opens the connection and fills

@@ -1,6 +1,6 @@
 Imports Infragistics.Win.UltraWinGrid
 
-Public Class GLMenuVerwKopieren
+Partial Public Class GLMenuVerwKopieren
 
     ' ------------------------------------------------------------------------
     ' Aufgaben der Funktion:

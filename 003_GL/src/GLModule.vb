@@ -2020,6 +2020,11 @@ Public Module GLModule
       If Not DBIBS_DataRow Is Nothing Then
         If UFModule.GetItemID(iBSStr(DBIBS_DataRow("DATEN")), "MITMITTEILUNGEN") = "JA" Then
           GLDLLVar.MitMitteilungen = True
+          ' Der Menübaum startet den Timer; jeder Tick prüft auf neue Mitteilungen.
+          If GLDLLVar.MitteilungsTimer Is Nothing Then
+            GLDLLVar.MitteilungsTimer = New Timer With {.Interval = 60000}
+            AddHandler GLDLLVar.MitteilungsTimer.Tick, AddressOf timerMitteilung_Tick
+          End If
         End If
         If UFModule.GetItemID(iBSStr(DBIBS_DataRow("DATEN")), "GLFIRMA_KBEZ") = "JA" Then
           GLDLLVar.GLFIRMA_KBEZ1 = True

@@ -7,7 +7,7 @@ Imports Infragistics.Win.UltraWinEditors
 ''' Maintenance grid for ADPG, the program list. It shows each program's menu usage count and blocks
 ''' deletion while ADMEN still references the program.
 ''' </summary>
-Public Class GLPGMVERW
+Partial Public Class GLPGMVERW
     Public EincnnStrgDBIBS As String
     Public EinVERFAHREN As String
     Dim cnnDBIBS As New OdbcConnection

@@ -1,4 +1,4 @@
-Public Class GLPIN
+Partial Public Class GLPIN
     ''' <summary>
     ''' Set only on OK; after Cancel it keeps its earlier value, which is empty on a new form.
     ''' </summary>

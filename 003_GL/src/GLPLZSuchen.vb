@@ -3,7 +3,7 @@ Imports CYLARIA.ENTW.iBS
 Imports System.Data.Odbc
 #End Region
 
-Public Class GLPLZSuchen
+Partial Public Class GLPLZSuchen
 #Region "Declarations"
 
 #Region "Globale Variablen"

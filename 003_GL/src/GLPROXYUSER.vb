@@ -1,4 +1,4 @@
-Public Class GLPROXYUSER
+Partial Public Class GLPROXYUSER
 
     Private KeineEvents As Boolean = True
 

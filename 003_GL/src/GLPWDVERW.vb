@@ -5,7 +5,7 @@ Imports System.Data.Odbc
 Imports iBSVariable
 
 
-Public Class GLPWDVERW
+Partial Public Class GLPWDVERW
   'ÜUF6_002 -> AMOS-Modifikationen sichern: ProgrammWohnort: PARAMETER, Modul: GLPWDVERW, Vorlage: IBS_31.5, Version: 002
 
   Private EinAufrufart As String = "KANN"

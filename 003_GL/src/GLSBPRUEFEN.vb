@@ -7,7 +7,7 @@ Imports Infragistics.Win.UltraWinGrid
 ''' configured for the firm is covered on the check date. The result goes back through RausResult
 ''' and DialogResult.
 ''' </summary>
-Public Class GLSBPRUEFEN
+Partial Public Class GLSBPRUEFEN
 
   'Eingabevariable
   Private KeineEvents As Boolean = True

@@ -8,7 +8,7 @@ Imports CYLARIA.ENTW.iBS.iBSBase.BaseModule
 ''' Settings window that maps each booking attribute to a comment-field number and a keyword-field
 ''' number, stored in GLARCHIVSW and edited through dtAnzeige.
 ''' </summary>
-Public Class GLSDSARCHIVSW
+Partial Public Class GLSDSARCHIVSW
 
     Private cnnPGMDBIBS As New OdbcConnection
     Private daGLARCHIVSW As New OdbcDataAdapter

@@ -1,7 +1,7 @@
 Imports telleRio.Strings
 Imports telleRio
 
-Public Class GLSDSCHECK
+Partial Public Class GLSDSCHECK
     Dim EincnnStrgDBIBS As String
     Dim EinBenutzer As String
 

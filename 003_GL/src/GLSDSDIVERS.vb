@@ -13,7 +13,7 @@ Imports CYLARIA.ENTW.iBS
 ''' "02" searches documents by file name. Eingangsdaten must be called before the form is shown,
 ''' because Load opens the connection from its string.
 ''' </summary>
-Public Class GLSDSDIVERS
+Partial Public Class GLSDSDIVERS
 
 #Region "Eingangsdaten"
     Private EincnnStrgDBIBS As String

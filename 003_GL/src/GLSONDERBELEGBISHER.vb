@@ -6,7 +6,7 @@ Imports System.Data.SqlClient
 Imports Infragistics.Win.UltraWinGrid
 Imports CYLARIA.ENTW.iBS
 
-Public Class GLSONDERBELEGBISHER
+Partial Public Class GLSONDERBELEGBISHER
 
     Private Sub EINSTGEEIN_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' hier wird die Formulardefinition geladen bzw. erstellt

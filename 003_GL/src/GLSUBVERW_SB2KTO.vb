@@ -10,7 +10,7 @@ Imports Infragistics.Win.UltraWinEditors
 ''' Dialog for one person and one certificate type, with one grid row per account. Confirming
 ''' inserts or deletes FIPERS_BESCHANBEN rows and logs each change.
 ''' </summary>
-Public Class GLSUBVERW_SB2KTO
+Partial Public Class GLSUBVERW_SB2KTO
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private KeineEvents As Boolean = True

@@ -1,4 +1,4 @@
-Public Class GLSWIFTSuchen
+Partial Public Class GLSWIFTSuchen
 
     Private KeineEvents As Boolean = True
 

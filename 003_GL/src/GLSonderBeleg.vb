@@ -26,7 +26,7 @@ Imports com.braderio.Eloix.ClientCS
 ''' voucher range. It stores the number with the chosen short text in GLSONDERBELEG inside the
 ''' caller's transaction.
 ''' </summary>
-Public Class GLSonderBeleg
+Partial Public Class GLSonderBeleg
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>

@@ -3,7 +3,7 @@ Imports CYLARIA.ENTW.iBS
 Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
 
-Public Class GLTABCHANGE
+Partial Public Class GLTABCHANGE
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Private KeineEvents As Boolean = True

@@ -1,4 +1,4 @@
-Public Class GLTEXTVERW
+Partial Public Class GLTEXTVERW
     ''' <summary>
     ''' Only OK assigns this, so after Cancel it keeps its earlier value.
     ''' </summary>

@@ -1,4 +1,4 @@
-Public Class GLTRANSLATE_EXTEIN
+Partial Public Class GLTRANSLATE_EXTEIN
     ''' <summary>
     ''' Starts as True so that any close other than Save, including the window's close box, reports
     ''' a cancel to the caller.

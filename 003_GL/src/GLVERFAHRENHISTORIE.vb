@@ -1,6 +1,6 @@
 Imports System.Data.Odbc
 
-Public Class GLVERFAHRENHISTORIE
+Partial Public Class GLVERFAHRENHISTORIE
 
 #Region "Form- und Programm-Variable/Konstante"
 

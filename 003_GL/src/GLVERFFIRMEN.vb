@@ -1,6 +1,6 @@
 Imports GL.iBSVariable
 
-Public Class GLVERFFIRMEN
+Partial Public Class GLVERFFIRMEN
 
     Private KeineEvents As Boolean = True
     ''' <summary>

@@ -14,7 +14,7 @@ Imports Infragistics.Documents.Excel
 ''' and the other lists assigned addresses and exports them to Excel. Two ODBC connections are used:
 ''' cnnPGM for iBS and cnnSDS for SDS.
 ''' </summary>
-Public Class GLZUORDIBSSDS
+Partial Public Class GLZUORDIBSSDS
 
     Inherits CYLARIA.ENTW.iBS.iBSForm
 

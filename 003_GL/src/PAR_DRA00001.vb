@@ -1,7 +1,7 @@
 Imports System.Data.Odbc
 Imports Infragistics.Win.UltraWinTabControl
 
-Public Class PAR_DRA00001
+Partial Public Class PAR_DRA00001
 
     Private NurAnzeigen As Boolean = False
     Private cnnPGMDBIBS As New OdbcConnection

@@ -3,7 +3,7 @@ Imports Infragistics.Win.UltraWinTabControl
 Imports CYLARIA.ENTW.iBS
 Imports iBSGL
 
-Public Class PAR_GLSUBVERW
+Partial Public Class PAR_GLSUBVERW
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     Dim NurAnzeigen As Boolean = False

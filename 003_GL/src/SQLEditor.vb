@@ -6,7 +6,7 @@ Imports Infragistics.Win.UltraWinGrid.ExcelExport
 Imports Infragistics.Documents.Excel
 Imports CYLARIA.ENTW.iBS
 
-Public Class SQLEditor
+Partial Public Class SQLEditor
 
     Dim ConnectionString As String = "" ' connection string to connect to the DB 
     Dim ConnectionTyp As String = "" ' connection typ to connect to the DB  SQLSERVER, SYSBASE, DB2...

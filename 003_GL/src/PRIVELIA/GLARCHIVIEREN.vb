@@ -5,7 +5,7 @@ Imports Infragistics.Win
 Imports GL.iBSVariable
 
 Namespace Global.GL
-Public Class GLARCHIVIEREN
+Partial Public Class GLARCHIVIEREN
     Private cnnDBIBS As New OdbcConnection
     Private cnnSDS As New OdbcConnection
     Private dtDokumente As New DataTable
