@@ -287,7 +287,7 @@ Partial Public Class FIAWSACHKTO
                             ' chooser.
                             InitCol.AllowRowFiltering = DefaultableBoolean.False
                             InitCol.Style = UltraWinGrid.ColumnStyle.Button
-                            InitCol.ButtonDisplayStyle = ButtonDisplayStyle.Always
+                            InitCol.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.Always
                             InitCol.CellButtonAppearance.Image = My.Resources.stop_16
                             InitCol.CellButtonAppearance.ImageHAlign = Infragistics.Win.HAlign.Center
                             InitCol.CellButtonAppearance.ImageVAlign = Infragistics.Win.VAlign.Middle

@@ -123,7 +123,7 @@ Partial Public Class GLADRESSEN
                         ' den Anfasser einbauen
                         objColumn.Header.Caption = ""
                         objColumn.Style = ColumnStyle.Button
-                        objColumn.ButtonDisplayStyle = ButtonDisplayStyle.Always
+                        objColumn.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.Always
                         objColumn.CellButtonAppearance.Image = My.Resources.user_16
                         ' Min and max width are copied from the width set just above, so this
                         ' order must stay as it is. The result is a fixed 25-pixel column that the
@@ -474,7 +474,7 @@ Partial Public Class GLADRESSEN
                         ' den Anfasser einbauen
                         objColumn.Header.Caption = ""
                         objColumn.Style = ColumnStyle.Button
-                        objColumn.ButtonDisplayStyle = ButtonDisplayStyle.Always
+                        objColumn.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.Always
                         objColumn.CellButtonAppearance.Image = My.Resources.user_16
                         ' As in band 0, the button column is locked to 25 pixels by copying its
                         ' width into min and max width.

@@ -919,7 +919,7 @@ Partial Public Class GLKONVADRESSEN
                     column.Header.Caption = ""
                     column.Width = 25
                     column.Style = ColumnStyle.Button
-                    column.ButtonDisplayStyle = ButtonDisplayStyle.Always
+                    column.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.Always
                     column.CellButtonAppearance.Image = My.Resources.stop_16
                     column.CellButtonAppearance.ImageHAlign = HAlign.Center
                     column.Header.Appearance.TextHAlign = HAlign.Center

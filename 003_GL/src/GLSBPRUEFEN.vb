@@ -495,7 +495,7 @@ Partial Public Class GLSBPRUEFEN
             ugColumnTemp.Header.Caption = ""
             ugColumnTemp.Width = 25
             ugColumnTemp.Style = ColumnStyle.Button
-            ugColumnTemp.ButtonDisplayStyle = ButtonDisplayStyle.Always
+            ugColumnTemp.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.Always
             ugColumnTemp.CellButtonAppearance.ImageHAlign = HAlign.Center
             ugColumnTemp.Header.Appearance.TextHAlign = HAlign.Left
           Case "ART"
@@ -569,7 +569,7 @@ Partial Public Class GLSBPRUEFEN
             ugColumnTemp.Header.Caption = ""
             ugColumnTemp.Width = 25
             ugColumnTemp.Style = ColumnStyle.Button
-            ugColumnTemp.ButtonDisplayStyle = ButtonDisplayStyle.Always
+            ugColumnTemp.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.Always
             ugColumnTemp.CellButtonAppearance.ImageHAlign = HAlign.Center
             ugColumnTemp.Header.Appearance.TextHAlign = HAlign.Left
           Case "XART"

@@ -768,7 +768,7 @@ Partial Public Class GLSDSDIVERS
                     c.MaxWidth = c.Width
                     c.AllowRowFiltering = DefaultableBoolean.False
                     c.Style = ColumnStyle.Button
-                    c.ButtonDisplayStyle = ButtonDisplayStyle.OnMouseEnter
+                    c.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.OnMouseEnter
                     c.CellButtonAppearance.Image = My.Resources.docs_16
                     c.CellButtonAppearance.TextHAlign = HAlign.Center
                     c.Header.Appearance.TextHAlign = HAlign.Center
@@ -780,7 +780,7 @@ Partial Public Class GLSDSDIVERS
                     c.MaxWidth = c.Width
                     c.AllowRowFiltering = DefaultableBoolean.False
                     c.Style = ColumnStyle.Button
-                    c.ButtonDisplayStyle = ButtonDisplayStyle.OnMouseEnter
+                    c.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.OnMouseEnter
                     c.CellButtonAppearance.Image = My.Resources.apps_16
                     c.CellButtonAppearance.TextHAlign = HAlign.Center
                     c.Header.Appearance.TextHAlign = HAlign.Center
@@ -1083,7 +1083,7 @@ Partial Public Class GLSDSDIVERS
                     c.MaxWidth = c.Width
                     c.AllowRowFiltering = DefaultableBoolean.False
                     c.Style = ColumnStyle.Button
-                    c.ButtonDisplayStyle = ButtonDisplayStyle.OnMouseEnter
+                    c.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.OnMouseEnter
                     c.CellButtonAppearance.Image = My.Resources.docs_16
                     c.CellButtonAppearance.TextHAlign = HAlign.Center
                     c.Header.Appearance.TextHAlign = HAlign.Center
@@ -1095,7 +1095,7 @@ Partial Public Class GLSDSDIVERS
                     c.MaxWidth = c.Width
                     c.AllowRowFiltering = DefaultableBoolean.False
                     c.Style = ColumnStyle.Button
-                    c.ButtonDisplayStyle = ButtonDisplayStyle.OnMouseEnter
+                    c.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.OnMouseEnter
                     c.CellButtonAppearance.Image = My.Resources.apps_16
                     c.CellButtonAppearance.TextHAlign = HAlign.Center
                     c.Header.Appearance.TextHAlign = HAlign.Center

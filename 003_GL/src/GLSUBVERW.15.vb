@@ -95,7 +95,7 @@ Partial Public Class GLSUBVERW
                             col.MaxWidth = col.Width
                             col.Style = ColumnStyle.Button
                             col.CellButtonAppearance.Image = My.Resources.wiz_16
-                            col.ButtonDisplayStyle = ButtonDisplayStyle.OnMouseEnter
+                            col.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.OnMouseEnter
                             col.CellButtonAppearance.ImageHAlign = HAlign.Center
                             col.Header.Appearance.TextHAlign = HAlign.Center
                             col.Header.ToolTipText = "Zuordnungen zu Konten verwalten"
@@ -195,7 +195,7 @@ Partial Public Class GLSUBVERW
                                 If GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.ELO OrElse
                             GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.Starke Then
                                     col.Style = ColumnStyle.Button
-                                    col.ButtonDisplayStyle = ButtonDisplayStyle.OnMouseEnter
+                                    col.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.OnMouseEnter
                                 Else
                                     col.Style = ColumnStyle.Edit
                                 End If

@@ -75,7 +75,7 @@ Partial Public Class GLSUBVERW
                         clmC.ValueList = ValueListXA
                         If iBSVariable.GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.ELO Then
                             clmC.Style = ColumnStyle.Button
-                            clmC.ButtonDisplayStyle = ButtonDisplayStyle.Always
+                            clmC.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.Always
                         Else
                             clmC.Style = ColumnStyle.Edit
                         End If
