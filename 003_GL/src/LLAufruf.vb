@@ -819,7 +819,7 @@ Public Class LLAufruf
                            ByVal ue_ProjektArt As combit.Reporting.LlProject,
                            ByVal ue_AutoMasterMode As combit.Reporting.LlAutoMasterMode,
                            ByVal ue_AusgabeFormat As CLSAusgabeFormat,
-                           ByRef ue_ExportPfad As String) As Boolean
+                           Optional ByRef ue_ExportPfad As String = "") As Boolean
     EinLicensingInfo = ue_LicensingInfo
     EinBenutzer = ue_Benutzer
     EinPfadLLVorlage = ue_PfadLLVorlage

@@ -60,10 +60,10 @@ Friend Class clsDruckAdrFibuKonten
         If GLDLLVar.VoreinPDF = True Then
           tmpPGMAusgabeFormat = DRLLVorlage.PGMAusgabeFormat.PDF
         End If
-        DrLLAuswahl.VorlagenAuswahl(LL_LicensingInfo:=GLDLLVar.LL_LicensingInfo, PfadLLVorlagen:=GLDLLVar.PfadLLVorlagen,
-                   VERFAHREN:=GLDLLVar.VERFAHREN, Firma:=GLDLLVar.Firma, aufrufendesPGM:=0,
-                                    LLVorlagenAuswahl:="DruckAdrFibuKonten", LLProjectType:=combit.Reporting.LlProject.List,
-                  PGMAusgabeFormat:=tmpPGMAusgabeFormat)
+        DrLLAuswahl.VorlagenAuswahl(GLDLLVar.LL_LicensingInfo, GLDLLVar.PfadLLVorlagen,
+                   GLDLLVar.VERFAHREN, GLDLLVar.Firma, 0,
+                                    "DruckAdrFibuKonten", combit.Reporting.LlProject.List,
+                  tmpPGMAusgabeFormat)
         If DrLLAuswahl.ShowDialog = Windows.Forms.DialogResult.OK Then
           PfadLLVorlage = DrLLAuswahl.RueckLLPfad
           ' Only the file name goes into the FORMULAR header field, not the full path.
@@ -251,12 +251,12 @@ Friend Class clsDruckAdrFibuKonten
       ' edited.
       If LLDesignerAufrufen = True Then
         Dim DrLLAuswahl As New DRLLVorlage
-        DrLLAuswahl.DesignerAufrufen(LL_LicensingInfo:=GLDLLVar.LL_LicensingInfo, PfadLLVorlagen:=GLDLLVar.PfadLLVorlagen,
-                   VERFAHREN:=GLDLLVar.VERFAHREN, Firma:=GLDLLVar.Firma,
-                   aufrufendesPGM:=0, LLVorlagenAuswahl:="DruckAdrFibuKonten",
-                   dsLL:=LLdsDRUCK, DataMemberLL:="KOPF",
-                   LLProjectType:=combit.Reporting.LlProject.List,
-                   LLAutoMasterMode:=combit.Reporting.LlAutoMasterMode.AsVariables)
+        DrLLAuswahl.DesignerAufrufen(GLDLLVar.LL_LicensingInfo, GLDLLVar.PfadLLVorlagen,
+                   GLDLLVar.VERFAHREN, GLDLLVar.Firma,
+                   0, "DruckAdrFibuKonten",
+                   LLdsDRUCK, "KOPF",
+                   combit.Reporting.LlProject.List,
+                   combit.Reporting.LlAutoMasterMode.AsVariables)
         DrLLAuswahl.ShowDialog()
         DrLLAuswahl.Dispose()
       Else
@@ -271,12 +271,12 @@ Friend Class clsDruckAdrFibuKonten
           MeinAusgabeFormat = LLAufruf.CLSAusgabeFormat.Vorschau
         End If
 
-        LLAuf.Starten(LL_LicensingInfo:=GLDLLVar.LL_LicensingInfo, LoginUser:=GLDLLVar.Benutzer,
-                      PfadLLVorlage:=PfadLLVorlage,
-                      dsLL:=LLdsDRUCK, DataMemberLL:="KOPF",
-                      LLProjectType:=combit.Reporting.LlProject.List,
-                      LLAutoMasterMode:=combit.Reporting.LlAutoMasterMode.AsVariables,
-                      PGMAusgabeFormat:=MeinAusgabeFormat)
+        LLAuf.Starten(GLDLLVar.LL_LicensingInfo, GLDLLVar.Benutzer,
+                      PfadLLVorlage,
+                      LLdsDRUCK, "KOPF",
+                      combit.Reporting.LlProject.List,
+                      combit.Reporting.LlAutoMasterMode.AsVariables,
+                      MeinAusgabeFormat)
       End If
 
     Catch ex As Exception
