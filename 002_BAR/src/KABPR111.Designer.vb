@@ -2,6 +2,7 @@ Imports CYLARIA.ENTW.iBS
 
 Partial Class KABPR111
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    Private components As System.ComponentModel.IContainer
 
     'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
     'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
@@ -669,7 +670,7 @@ Partial Class KABPR111
         tsm_I_Miberen = New ToolStripMenuItem()
         tsm_I_Fenrivia = New ToolStripMenuItem()
         ToolStripSeparator84 = New ToolStripSeparator()
-        tsm_I_Galdavel = New ToolStripMenuItem()
+        tsm_I_Beck = New ToolStripMenuItem()
         ToolStripSeparator85 = New ToolStripSeparator()
         tsm_IBSBAR_EXE = New ToolStripMenuItem()
         ToolStripSeparator50 = New ToolStripSeparator()
