@@ -7,7 +7,7 @@ Imports Infragistics.Win.UltraWinGrid
 ''' configured for the firm is covered on the check date. The result goes back through RausResult
 ''' and DialogResult.
 ''' </summary>
-Public Class GLSBPRUEFEN
+Partial Public Class GLSBPRUEFEN
 
   'Eingabevariable
   Private KeineEvents As Boolean = True
@@ -47,6 +47,9 @@ Public Class GLSBPRUEFEN
     OK = 1
     Fehler = 2
     Undefiniert = 99
+    ' Weitere Namen der Aufrufer für dieselben Ergebnisse
+    Abgeschlossen = OK
+    Abbruch = Fehler
   End Enum
   Enum enumAufrufWoher
     ZV = 1
@@ -492,7 +495,7 @@ Public Class GLSBPRUEFEN
             ugColumnTemp.Header.Caption = ""
             ugColumnTemp.Width = 25
             ugColumnTemp.Style = ColumnStyle.Button
-            ugColumnTemp.ButtonDisplayStyle = ButtonDisplayStyle.Always
+            ugColumnTemp.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.Always
             ugColumnTemp.CellButtonAppearance.ImageHAlign = HAlign.Center
             ugColumnTemp.Header.Appearance.TextHAlign = HAlign.Left
           Case "ART"
@@ -566,7 +569,7 @@ Public Class GLSBPRUEFEN
             ugColumnTemp.Header.Caption = ""
             ugColumnTemp.Width = 25
             ugColumnTemp.Style = ColumnStyle.Button
-            ugColumnTemp.ButtonDisplayStyle = ButtonDisplayStyle.Always
+            ugColumnTemp.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.Always
             ugColumnTemp.CellButtonAppearance.ImageHAlign = HAlign.Center
             ugColumnTemp.Header.Appearance.TextHAlign = HAlign.Left
           Case "XART"
