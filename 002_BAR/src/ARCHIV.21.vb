@@ -164,6 +164,18 @@ Partial Friend Class ARCHIV
 
 #End Region
 
+    ''' <summary>The DBIBS tables (FIBUCH, GLADRES) are read through the DBIBS connection.</summary>
+    Private Sub OpenAdapter()
+        For Each da As Odbc.OdbcDataAdapter In {daFIBUCH, daGLADRES}
+            da.SelectCommand = New Odbc.OdbcCommand With {.Connection = cnnPGMDBIBS}
+        Next
+    End Sub
+    ''' <summary>All other tables are read through the KAIBS connection.</summary>
+    Private Sub OpenAdapterKAIBS()
+        For Each da As Odbc.OdbcDataAdapter In {daKASFIT, daKABPRO, daKABPRZ, daKABPRA, daKABPRB, daKABPRI, daKABPRN, daKABPRT, daKABPOA, daKABKOA, daKABKTR, daKABULV, daKABPOS, daOKABPOS, daKABPON, daKABPOT, daKABPOV, daKABTL, daKABEKT, daKABMEK, daKABMET, daKABMED, daKABME4, daKABKTM, daKABAUS, daKABGOZ, daKABBIE}
+            da.SelectCommand = New Odbc.OdbcCommand With {.Connection = cnnPGMKAIBS}
+        Next
+    End Sub
     Public Sub New()
         InitializeComponent()
     End Sub

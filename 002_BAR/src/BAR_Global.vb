@@ -63,6 +63,8 @@ Partial Module BAR_Global
     Public REB_BILDER As String = ""
     Public GRADEINGABEN As String = "1"
     Public RTF_AKTIV As Boolean = False
+    Public AEPZONLY As Boolean = False
+    Public AEPZ_NEUE_POSITIONEN As Boolean = False
     Public RTF_CPI As Integer = 11
     Public ALF_FNR As Integer = 0
     Public ZeitStempel As Boolean = False

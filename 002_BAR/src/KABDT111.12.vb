@@ -126,15 +126,15 @@ Partial Friend Class KABDT111
 
         Call L_PB_ANZ("AUS", 0)
 
-        rc = L_HOLE_VG()
+        L_HOLE_VG()
 
-        rc = L_HOLE_PE()
+        L_HOLE_PE()
 
-        rc = L_HOLE_KA()
+        L_HOLE_KA()
 
-        rc = L_HOLE_GW()
+        L_HOLE_GW()
 
-        rc = KAS210.KAS210_HOLE_PA()
+        KAS210.KAS210_HOLE_PA()
 
         ' The parts list is bound to dtKABPOA, with KEY as the stored value.
         PART.DataSource = dtKABPOA

@@ -355,7 +355,7 @@ Partial Friend Class KABEU111
                                 daKABPOS.Fill(dtKABPOS)
                             Catch ex As Exception
                                 Dim stTrace As New StackTrace()
-                                Dim myVALRODEXFehler As New GL.Fehlermeldung(stTrace, ex, 0)
+                                Dim myVALRODEXFehler As New GL.Fehlermeldung(stTrace, ex, False)
                                 ' Exit Sub still runs the outer Finally, so Excel is quit. F7 is
                                 ' not clicked and no log is written.
                                 Exit Sub
@@ -371,7 +371,7 @@ Partial Friend Class KABEU111
                                 daKABPOS.Update(dtKABPOS)
                             Catch ex As Exception
                                 Dim stTrace As New StackTrace()
-                                Dim myVALRODEXFehler As New GL.Fehlermeldung(stTrace, ex, 0)
+                                Dim myVALRODEXFehler As New GL.Fehlermeldung(stTrace, ex, False)
                             Finally
                                 If Not cmdGO Is Nothing Then cmdGO.Dispose()
                             End Try
@@ -432,7 +432,7 @@ Partial Friend Class KABEU111
 
                                 Catch ex As Exception
                                     Dim stTrace As New StackTrace()
-                                    Dim myVALRODEXFehler As New GL.Fehlermeldung(stTrace, ex, 0)
+                                    Dim myVALRODEXFehler As New GL.Fehlermeldung(stTrace, ex, False)
                                 Finally
                                 End Try
                             End If
@@ -488,7 +488,7 @@ Partial Friend Class KABEU111
 
             Catch ex As Exception
                 Dim stTrace As New StackTrace()
-                Dim myVALRODEXFehler As New GL.Fehlermeldung(stTrace, ex, 0)
+                Dim myVALRODEXFehler As New GL.Fehlermeldung(stTrace, ex, False)
             Finally
                 If Not xlNeuApp Is Nothing Then
                     xlNeuApp.Quit()
@@ -723,7 +723,7 @@ Partial Friend Class KABEU111
 
         Catch ex As Exception
             Dim stTrace As New StackTrace()
-            Dim myVALRODEXFehler As New GL.Fehlermeldung(stTrace, ex, 0)
+            Dim myVALRODEXFehler As New GL.Fehlermeldung(stTrace, ex, False)
         Finally
             If Not xlNeuApp Is Nothing Then
                 xlNeuApp.Quit()

@@ -104,17 +104,17 @@ Partial Class KABEU111
     End Sub
 
     'TopMenü Info Handles Part of EB PGONAME
-    Private Sub tsm_I_Valnolio_Click(sender As Object, e As EventArgs) Handles tsm_I_Valnolio.Click
+    Private Sub tsm_I_Valnolio_Click(sender As Object, e As EventArgs) Handles tsm_I_Valnolio.Click, tsm_I_Höhne.Click
         Process.Start("http://www.software-vendor.example/")
     End Sub
 
     'TopMenü Info Handles Part of EB PGONAME
-    Private Sub tsm_I_Miberen_Click(sender As Object, e As EventArgs) Handles tsm_I_Miberen.Click
+    Private Sub tsm_I_Miberen_Click(sender As Object, e As EventArgs) Handles tsm_I_Miberen.Click, tsm_I_Breukel.Click
         Process.Start("http://www.software-vendor.example/")
     End Sub
 
     'TopMenü Info Handles Part of EB PGONAME
-    Private Sub tsm_I_Fenrivia_Click(sender As Object, e As EventArgs) Handles tsm_I_Fenrivia.Click
+    Private Sub tsm_I_Fenrivia_Click(sender As Object, e As EventArgs) Handles tsm_I_Fenrivia.Click, tsm_I_Bumb.Click
         Process.Start("http://www.software-vendor.example/")
     End Sub
 
@@ -523,70 +523,70 @@ Partial Class KABEU111
     End Sub
 
     'CAJOT Localisierung Baketten
-    Private Sub tsb_Cajot_Click(sender As Object, e As EventArgs) Handles tsb_Cajot.Click
+    Private Sub tsb_Cajot_Click(sender As Object, e As EventArgs) Handles tsb_Calvavel.Click
 
-        ' GB_ITM is hidden so it does not stay visible next to the Cajot panel.
+        ' GB_ITM is hidden so it does not stay visible next to the Calvavel panel.
         If GB_ITM.Visible = True Then GB_ITM.Visible = False
 
-        If GB_Cajot.Visible = True Then
+        If GB_Calvavel.Visible = True Then
             ' A docked control ignores Location, so the dock is removed first for the slide and
             ' set again afterwards.
-            GB_Cajot.Dock = DockStyle.None
+            GB_Calvavel.Dock = DockStyle.None
 
             ' Closing slides the panel down in 31 frames (0 to 300 in steps of 10). Each Refresh
             ' paints one frame.
             For i As Integer = 0 To 300 Step 10
-                GB_Cajot.Location = New Point(0, i)
+                GB_Calvavel.Location = New Point(0, i)
                 Me.Refresh()
             Next
-            GB_Cajot.Dock = DockStyle.Bottom
+            GB_Calvavel.Dock = DockStyle.Bottom
 
-            GB_Cajot.Visible = False
+            GB_Calvavel.Visible = False
             EXANZ.Visible = True
             EXANZ.Dock = DockStyle.Fill
-            tsb_Cajot.Checked = False
+            tsb_Calvavel.Checked = False
         Else
-            GB_Cajot.Dock = DockStyle.None
-            GB_Cajot.Visible = True
+            GB_Calvavel.Dock = DockStyle.None
+            GB_Calvavel.Visible = True
             GB_NEU.Visible = False
-            Dim YY As Integer = GB_Cajot.Location.Y
+            Dim YY As Integer = GB_Calvavel.Location.Y
             ' Opening slides from the current Y towards 0 in steps of 10. If Y is not a multiple
             ' of 10, the loop stops short of 0, and DockStyle.Top then sets the final place. If Y
             ' is already negative, no frame is drawn.
             For i As Integer = YY To 0 Step -10
-                GB_Cajot.Location = New Point(0, i)
+                GB_Calvavel.Location = New Point(0, i)
                 Me.Refresh()
             Next
-            GB_Cajot.Dock = DockStyle.Top
-            tsb_Cajot.Checked = True
-            Cajot_PR_EIN.Focus()
+            GB_Calvavel.Dock = DockStyle.Top
+            tsb_Calvavel.Checked = True
+            Calvavel_PR_EIN.Focus()
             ' The three sheet names are reset to "Data" on every opening, which overwrites earlier
             ' entries.
-            Cajot_PR_WS.Value = "Data"
-            Cajot_OZ_WS.Value = "Data"
-            Cajot_AD_WS.Value = "Data"
+            Calvavel_PR_WS.Value = "Data"
+            Calvavel_OZ_WS.Value = "Data"
+            Calvavel_AD_WS.Value = "Data"
             UPB.Visible = False
         End If
 
     End Sub
 
-    Private Sub B_Cajot_PR_EIN_Click(sender As Object, e As EventArgs) Handles B_Cajot_PR_EIN.Click
+    Private Sub B_Cajot_PR_EIN_Click(sender As Object, e As EventArgs) Handles B_Calvavel_PR_EIN.Click
         OFD.Filter = "Alle Dateien(*.*)|*.*"
-        OFD.FileName = Cajot_PR_EIN.Value
+        OFD.FileName = Calvavel_PR_EIN.Value
         ' On Cancel the field keeps its old value. OFD.FileName is preset so the dialog opens on
         ' the current file.
         If OFD.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
 
-        Cajot_PR_EIN.Value = OFD.FileName
+        Calvavel_PR_EIN.Value = OFD.FileName
 
     End Sub
 
-    Private Sub B_Cajot_OZ_EIN_Click(sender As Object, e As EventArgs) Handles B_Cajot_OZ_EIN.Click
+    Private Sub B_Cajot_OZ_EIN_Click(sender As Object, e As EventArgs) Handles B_Calvavel_OZ_EIN.Click
         OFD.Filter = "Alle Dateien(*.*)|*.*"
-        OFD.FileName = Cajot_OZ_EIN.Value
+        OFD.FileName = Calvavel_OZ_EIN.Value
         If OFD.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
 
-        Cajot_OZ_EIN.Value = OFD.FileName
+        Calvavel_OZ_EIN.Value = OFD.FileName
     End Sub
 
 End Class

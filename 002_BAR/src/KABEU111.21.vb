@@ -6,26 +6,26 @@ Imports System.IO
 Partial Friend Class KABEU111
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
-    Private Sub B_Cajot_AD_EIN_Click(sender As Object, e As EventArgs) Handles B_Cajot_AD_EIN.Click
+    Private Sub B_Cajot_AD_EIN_Click(sender As Object, e As EventArgs) Handles B_Calvavel_AD_EIN.Click
         OFD.Filter = "Alle Dateien(*.*)|*.*"
         ' The current field value seeds the dialog. Cancelling leaves the field unchanged.
-        OFD.FileName = Cajot_AD_EIN.Value
+        OFD.FileName = Calvavel_AD_EIN.Value
         If OFD.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Cajot_AD_EIN.Value = OFD.FileName
+            Calvavel_AD_EIN.Value = OFD.FileName
         End If
     End Sub
 
-    Private Sub B_Cajot_AB_Click(sender As Object, e As EventArgs) Handles B_Cajot_AB.Click
+    Private Sub B_Cajot_AB_Click(sender As Object, e As EventArgs) Handles B_Calvavel_AB.Click
         ' While an import runs, this only clears Import_aktiv. Otherwise it acts like a click on
-        ' tsb_Cajot.
+        ' tsb_Calvavel.
         If Import_aktiv = True Then
             Import_aktiv = False
         Else
-            tsb_Cajot.PerformClick
+            tsb_Calvavel.PerformClick
         End If
     End Sub
 
-    Private Sub B_Cajot_OK_Click(sender As Object, e As EventArgs) Handles B_Cajot_OK.Click
+    Private Sub B_Cajot_OK_Click(sender As Object, e As EventArgs) Handles B_Calvavel_OK.Click
         ' diesen Code erstmal reinnehmen, da dieser Button jetzt sichtbar ist.
         L_Cajot_Ein()
     End Sub
@@ -34,9 +34,9 @@ Partial Friend Class KABEU111
         ' The inputs are checked in a fixed order: PR exists, PR is Excel, OZ exists, OZ is Excel.
         ' The first failure shows a warning, moves focus to that field and stops, so nothing is
         ' imported. The AD field is not checked here.
-        If File.Exists(Cajot_PR_EIN.Value) = False Then
+        If File.Exists(Calvavel_PR_EIN.Value) = False Then
             ASKText = ""
-            PutItemID (ASKText, "T0", "Die Eingabedatei '" & Cajot_PR_EIN.Value & "' existiert nicht!.")
+            PutItemID (ASKText, "T0", "Die Eingabedatei '" & Calvavel_PR_EIN.Value & "' existiert nicht!.")
             PutItemID (ASKText, "T1", "")
             PutItemID (ASKText, "T2", "")
             PutItemID (ASKText, "T3", "")
@@ -54,15 +54,15 @@ Partial Friend Class KABEU111
             DollarStatus = 0
             ASK
 
-            Cajot_PR_EIN.Focus
+            Calvavel_PR_EIN.Focus
             Exit Sub
         End If
 
         ' This is a case-sensitive substring test on the text, so "xls" anywhere passes, including
         ' ".xlsx", while "XLS" fails.
-        If Cajot_PR_EIN.Text.IndexOf("xls") < 0 Then
+        If Calvavel_PR_EIN.Text.IndexOf("xls") < 0 Then
             ASKText = ""
-            PutItemID (ASKText, "T0", "Die Eingabedatei '" & Cajot_PR_EIN.Value & "'  ist keine Exceldatei!")
+            PutItemID (ASKText, "T0", "Die Eingabedatei '" & Calvavel_PR_EIN.Value & "'  ist keine Exceldatei!")
             PutItemID (ASKText, "T1", "")
             PutItemID (ASKText, "T2", "")
             PutItemID (ASKText, "T3", "")
@@ -80,13 +80,13 @@ Partial Friend Class KABEU111
             DollarStatus = 0
             ASK
 
-            Cajot_PR_EIN.Focus
+            Calvavel_PR_EIN.Focus
             Exit Sub
         End If
 
-        If File.Exists(Cajot_OZ_EIN.Value) = False Then
+        If File.Exists(Calvavel_OZ_EIN.Value) = False Then
             ASKText = ""
-            PutItemID (ASKText, "T0", "Die Eingabedatei '" & Cajot_OZ_EIN.Value & "' existiert nicht!.")
+            PutItemID (ASKText, "T0", "Die Eingabedatei '" & Calvavel_OZ_EIN.Value & "' existiert nicht!.")
             PutItemID (ASKText, "T1", "")
             PutItemID (ASKText, "T2", "")
             PutItemID (ASKText, "T3", "")
@@ -104,13 +104,13 @@ Partial Friend Class KABEU111
             DollarStatus = 0
             ASK
 
-            Cajot_OZ_EIN.Focus
+            Calvavel_OZ_EIN.Focus
             Exit Sub
         End If
 
-        If Cajot_OZ_EIN.Text.IndexOf("xls") < 0 Then
+        If Calvavel_OZ_EIN.Text.IndexOf("xls") < 0 Then
             ASKText = ""
-            PutItemID (ASKText, "T0", "Die Eingabedatei '" & Cajot_OZ_EIN.Value & "'  ist keine Exceldatei!")
+            PutItemID (ASKText, "T0", "Die Eingabedatei '" & Calvavel_OZ_EIN.Value & "'  ist keine Exceldatei!")
             PutItemID (ASKText, "T1", "")
             PutItemID (ASKText, "T2", "")
             PutItemID (ASKText, "T3", "")
@@ -128,16 +128,16 @@ Partial Friend Class KABEU111
             DollarStatus = 0
             ASK
 
-            Cajot_OZ_EIN.Focus
+            Calvavel_OZ_EIN.Focus
             Exit Sub
         End If
 
         ' Only the PR marker button is visible during the PR import, and only the OZ one during
         ' the OZ import.
-        B_Cajot_PR_EIN1.Visible = True
-        B_Cajot_OZ_EIN1.Visible = False
+        B_Calvavel_PR_EIN1.Visible = True
+        B_Calvavel_OZ_EIN1.Visible = False
 
-        B_Cajot_AD_EIN1.Visible = False
+        B_Calvavel_AD_EIN1.Visible = False
 
         L_Cajot_Ein_PR
 
@@ -145,13 +145,13 @@ Partial Friend Class KABEU111
         ' not run.
         If DollarStatus < 0 Then Exit Sub
 
-        B_Cajot_PR_EIN1.Visible = False
-        B_Cajot_OZ_EIN1.Visible = True
+        B_Calvavel_PR_EIN1.Visible = False
+        B_Calvavel_OZ_EIN1.Visible = True
 
-        B_Cajot_AD_EIN1.Visible = False
+        B_Calvavel_AD_EIN1.Visible = False
 
         Dim VU As String = DollarStatus
-        L_Cajot_Ein_OZ()
+        L_Calvavel_Ein_OZ()
 
         If DollarStatus < 0 Then Exit Sub
 

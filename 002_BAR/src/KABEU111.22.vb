@@ -18,13 +18,13 @@ Partial Class KABEU111
 
     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-    iBS_SetStatusText("Öffnen des Excelsheets '" & CType(Cajot_PR_EIN, CYLARIA.ENTW.iBS.iBSuTextEditor).Value & "' aktiv...")
+    iBS_SetStatusText("Öffnen des Excelsheets '" & CType(Calvavel_PR_EIN, CYLARIA.ENTW.iBS.iBSuTextEditor).Value & "' aktiv...")
     Me.Refresh()
 
     'Excel starten
     objExcel = CreateObject("Excel.Application")
     ' The workbook is opened read-only, as the third argument of Workbooks.Open.
-    objWorkBook = objExcel.WorkBooks.Open(CType(Cajot_PR_EIN, CYLARIA.ENTW.iBS.iBSuTextEditor).Value, , True)
+    objWorkBook = objExcel.WorkBooks.Open(CType(Calvavel_PR_EIN, CYLARIA.ENTW.iBS.iBSuTextEditor).Value, , True)
 
     'Lese Werte
     sPR = ""
@@ -44,7 +44,7 @@ Partial Class KABEU111
       ' column A ends the import even if later rows hold data. Any exception here or inside the
       ' loop that is not caught further down ends up in the outer Catch, which reports the sheet
       ' as not found.
-      While GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("A" & ZK).value).Trim <> ""
+      While GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("A" & ZK).value).Trim <> ""
         ' DoEvents lets the UI handle a cancel click, which clears Import_aktiv. The flag is
         ' checked once per row, before reading it.
         System.Windows.Forms.Application.DoEvents()
@@ -70,13 +70,13 @@ Partial Class KABEU111
           ' Cancelling leaves the rows already saved in place and skips the final count message.
           Exit Sub
         End If
-        B_Cajot_OK.Text = "OK " & "[PR=" & ZK & "]"
+        B_Calvavel_OK.Text = "OK " & "[PR=" & ZK & "]"
         iBS_SetStatusText("Einlesen Zeile '" & ZK & "' aktiv...")
         Me.Refresh()
 
         ' A leading "F-" style prefix is compacted before the length limit, e.g. "F-12345" becomes
         ' "F12345".
-        sPR = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("B" & ZK).value).Trim.Replace("F-", "F")
+        sPR = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("B" & ZK).value).Trim.Replace("F-", "F")
 
         If sPR.Length > 10 Then sPR = sPR.Substring(0, 10) 'Project_No as string [10] ,
         ' Rows with an empty project number are skipped but still advance ZK.
@@ -109,23 +109,23 @@ Partial Class KABEU111
             drKABPRO("FIRMA") = BAR_Global.PR_FIRMA
             drKABPRO("NUMMER") = sPR
 
-            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("A" & ZK).value).Trim
+            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("A" & ZK).value).Trim
             ' Columns A and C are truncated to 15 and 20 characters, matching the lengths of
             ' KUERZEL and KALKULATOR.
             If sTemp.Length > 15 Then sTemp = sTemp.Substring(0, 15)
             drKABPRO("KUERZEL") = sTemp
 
-            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("C" & ZK).value).Trim
+            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("C" & ZK).value).Trim
             If sTemp.Length > 20 Then sTemp = sTemp.Substring(0, 20)
             drKABPRO("KALKULATOR") = sTemp
 
-            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("D" & ZK).value).Trim
+            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("D" & ZK).value).Trim
             drKABPRO("KALKULIERT") = GL.GLModule.iBSDec(sTemp)
 
-            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("E" & ZK).value).Trim
+            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("E" & ZK).value).Trim
             drKABPRO("USTNR") = GL.GLModule.iBSInt(sTemp)   'UStNr
 
-            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("F" & ZK).value).Trim
+            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("F" & ZK).value).Trim
 
             'UM REA
             Try
@@ -161,36 +161,36 @@ Partial Class KABEU111
 
             'Fehlerfalle - falsches Datum
             Try
-              sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("G" & ZK).value).Trim
+              sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("G" & ZK).value).Trim
               ' An unreadable date in column G stores NULL instead of stopping the row.
               drKABPRO("DAT_ANL") = GL.GLModule.iBSDate(sTemp)
             Catch ex As Exception
               drKABPRO("DAT_ANL") = DBNull.Value
             End Try
 
-            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("I" & ZK).value).Trim
+            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("I" & ZK).value).Trim
             drKABPRO("TEXT") = sTemp
 
-            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("J" & ZK).value).Trim
+            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("J" & ZK).value).Trim
             If sTemp.Length > 50 Then sTemp = sTemp.Substring(0, 50)
             drKABPRO("AD_TEXT1") = sTemp
 
-            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("K" & ZK).value).Trim
+            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("K" & ZK).value).Trim
             If sTemp.Length > 50 Then sTemp = sTemp.Substring(0, 50)
             drKABPRO("AD_TEXT2") = sTemp
 
-            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("L" & ZK).value).Trim
+            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("L" & ZK).value).Trim
             If sTemp.Length > 50 Then sTemp = sTemp.Substring(0, 50)
             drKABPRO("AD_TEXT3") = sTemp
 
-            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("M" & ZK).value).Trim
+            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("M" & ZK).value).Trim
             If drKABPRO("TEXT") = "" Then
               drKABPRO("TEXT") = sTemp
             Else
               drKABPRO("TEXT") = drKABPRO("TEXT") & vbNewLine & vbNewLine & sTemp
             End If
 
-            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("T" & ZK).value).Trim
+            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("T" & ZK).value).Trim
             sBAUHERR1 = ""
             Try
               If sTemp.Length > 0 Then
@@ -215,11 +215,11 @@ Partial Class KABEU111
 
             ' Columns O and P go to the KABPRZ record of this project, not to KABPRO. They are
             ' read only after the project row has been saved.
-            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("O" & ZK).value).Trim
+            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("O" & ZK).value).Trim
             If sTemp.Length > 50 Then sTemp = sTemp.Substring(0, 50)
             sTEXT1 = sTemp
 
-            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("P" & ZK).value).Trim
+            sTemp = GL.GLModule.iBSStr(objWorkBook.worksheets(GL.GLModule.iBSStr(CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value).Trim).range("P" & ZK).value).Trim
             ' AD_TEXT5 is limited to 10 characters, while AD_TEXT4 is limited to 50.
             If sTemp.Length > 10 Then sTemp = sTemp.Substring(0, 10)
             sTEXT2 = sTemp
@@ -323,7 +323,7 @@ Partial Class KABEU111
     Catch
 
       BAR_Global.ASKText = ""
-      GL.UFModule.PutItemID(BAR_Global.ASKText, "T0", "Das Arbeitsblatt '" & CType(Cajot_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value & "' wurde in der Exceldatei nicht gefunden!?")
+      GL.UFModule.PutItemID(BAR_Global.ASKText, "T0", "Das Arbeitsblatt '" & CType(Calvavel_PR_WS, CYLARIA.ENTW.iBS.iBSuTextEditor).Value & "' wurde in der Exceldatei nicht gefunden!?")
       GL.UFModule.PutItemID(BAR_Global.ASKText, "T1", "")
       GL.UFModule.PutItemID(BAR_Global.ASKText, "T2", "")
       GL.UFModule.PutItemID(BAR_Global.ASKText, "T3", "")

@@ -3,10 +3,10 @@ Partial Class KABEU111
 
     Private Sub L_Cajot_Ein_AD()
 
-        B_Cajot_OZ_EIN1.Visible = False
-        B_Cajot_PR_EIN1.Visible = False
-        B_Cajot_AD_EIN1.Visible = True
-        MyBase.iBS_SetStatusText("Öffnen des Excelsheets '" & Cajot_AD_EIN.Value & "' aktiv...")
+        B_Calvavel_OZ_EIN1.Visible = False
+        B_Calvavel_PR_EIN1.Visible = False
+        B_Calvavel_AD_EIN1.Visible = True
+        MyBase.iBS_SetStatusText("Öffnen des Excelsheets '" & Calvavel_AD_EIN.Value & "' aktiv...")
         ' Repaint now, because the following sleep blocks the UI thread and would otherwise delay
         ' showing these changes.
         Me.Refresh()

@@ -17,7 +17,7 @@ Partial Class KABEU111
 
     Private Sub tsb_ITM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsb_ITM.Click
         ' Only one slide-in panel is shown at a time.
-        If GB_Cajot.Visible Then GB_Cajot.Visible = False
+        If GB_Calvavel.Visible Then GB_Calvavel.Visible = False
         If GB_ITM.Visible Then
             ' Dock must be None while animating, because a docked control has its Location reset
             ' by layout and the slide would not show.
@@ -36,7 +36,7 @@ Partial Class KABEU111
             ' The grid takes back the whole area once the panel is hidden.
             Me.EXANZ.Visible = True
             EXANZ.Dock = DockStyle.Fill
-            tsb_Cajot.Checked = False
+            tsb_Calvavel.Checked = False
         Else
             GB_ITM.Dock = DockStyle.None
             Me.GB_ITM.Visible = True

@@ -125,12 +125,12 @@ Partial Public Class KAL600
 
         L_HOLE_BA()
 
-        Dim pd As New Printing.PrintDocument
+        Dim pd As New System.Drawing.Printing.PrintDocument
         Dim StandardDrucker As String = ""
 
         ' The first installed printer is the fallback, and it need not be the system default. It
         ' is used only if DD_DRU has no text yet after L_HOLE_VG.
-        For Each _printer As String In Printing.PrinterSettings.InstalledPrinters
+        For Each _printer As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(_printer)
             If StandardDrucker = "" Then
                 StandardDrucker = _printer

@@ -637,12 +637,12 @@ Partial Public Class KAL602
       If CB_PDF.Checked = True Then
         ' PDF wins over preview when both boxes are checked. With neither checked, output goes to
         ' the printer.
-        AusgabeModus = GL.LLAufruf.CLSAusgabeFormat.AUSGABE_PDF
+        AusgabeModus = GL.LLAufruf.CLSAusgabeFormat.PDF
       ElseIf CB_VOR.Checked = True Then
-        AusgabeModus = GL.LLAufruf.CLSAusgabeFormat.AUSGABE_VORSCHAU
+        AusgabeModus = GL.LLAufruf.CLSAusgabeFormat.Vorschau
       Else
 
-        AusgabeModus = GL.LLAufruf.CLSAusgabeFormat.AUSGABE_DRUCKER
+        AusgabeModus = GL.LLAufruf.CLSAusgabeFormat.StandardDrucker
       End If
       iBSVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN
       Dim LLName01 As String

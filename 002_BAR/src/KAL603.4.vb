@@ -542,14 +542,14 @@ Partial Public Class KAL603
         Try
             ' The initial value is always replaced. PDF takes precedence over preview, and preview
             ' over the printer.
-            Dim OutType As GL.LLAufruf.CLSAusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.ADIALOG
+            Dim OutType As GL.LLAufruf.CLSAusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.DruckerAuswahlDialog
             If CB_PDF.Checked Then
                 OutType = GL.LLAufruf.CLSAusgabeFormat.PDF
             Else
                 If CB_VOR.Checked Then
-                    OutType = GL.LLAufruf.CLSAusgabeFormat.PREVIEW
+                    OutType = GL.LLAufruf.CLSAusgabeFormat.Vorschau
                 Else
-                    OutType = GL.LLAufruf.CLSAusgabeFormat.PRINTER
+                    OutType = GL.LLAufruf.CLSAusgabeFormat.StandardDrucker
                 End If
             End If
             iBSVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN

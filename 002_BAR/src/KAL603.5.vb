@@ -206,7 +206,7 @@ Partial Public Class KAL603
         End Try
     End Sub
 
-    Private Sub L_PB_ANZ(ByVal ART As String, ByVal V_MAX As Integer)
+    Private Sub L_PB_ANZ(ByVal ART As String, Optional ByVal V_MAX As Integer = 0)
 
         ' "AUS" hides the bar; any other value resets and shows it.
         If ART = "AUS" Then

@@ -518,14 +518,14 @@ Partial Public Class KAL604
         ' the printer.
         Try
             Dim mode As LLAufruf.CLSAusgabeFormat
-            mode = LLAufruf.CLSAusgabeFormat.Versandoptionen
+            mode = LLAufruf.CLSAusgabeFormat.Vorschau
 
             If CB_PDF.Checked Then
                 mode = LLAufruf.CLSAusgabeFormat.Pdf
             ElseIf CB_VOR.Checked Then
-                mode = LLAufruf.CLSAusgabeFormat.NurVorschau
+                mode = LLAufruf.CLSAusgabeFormat.Vorschau
             Else
-                mode = LLAufruf.CLSAusgabeFormat.NurDrucken
+                mode = LLAufruf.CLSAusgabeFormat.StandardDrucker
             End If
 
 

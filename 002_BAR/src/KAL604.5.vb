@@ -133,7 +133,7 @@ Private Sub L_HOLE_DV()
             drAnzeige.Item("PFAD") = iBSStr(LL_DATEI).Trim
             drAnzeige.Item("VERZ") = Path.GetDirectoryName(LL_DATEI)
 
-            LL_KOMMENTAR = _aLLK.LLK_Komm(iBSStr(LL_DATEI).Trim)
+            _aLLK.LeseKommentar(iBSStr(LL_DATEI).Trim, iBSVariable.GLDLLVar.LL_LicensingInfo, LL_KOMMENTAR, "")
 
             ' KOMM shows the bare name when the template has no comment. Otherwise it shows name,
             ' "-->" and comment, e.g. KAL604A-->Kurzliste.

@@ -6,7 +6,7 @@ Imports GL.UFModule
 
 Module KASOUT
 
-    Public Sub SOUND(ByVal _art As String, ByVal _stop As Integer)
+    Public Sub SOUND(ByVal _art As String, Optional ByVal _stop As Integer = 0)
         ' The global sound switch and the names "" or "Kein Ton" end the call before any player is
         ' created.
         If SoundOnOff = False Then Exit Sub

@@ -17,17 +17,26 @@ Namespace Global.System.Data.Odbc
             m_Builder.DataAdapter = adapter
         End Sub
 
-        Public Function GetInsertCommand(ByVal useColumnsForParameterNames As Boolean) As OdbcCommand
+        Public Function GetInsertCommand(Optional ByVal useColumnsForParameterNames As Boolean = False) As OdbcCommand
             Return CType(m_Builder.GetInsertCommand(), OdbcCommand)
         End Function
 
-        Public Function GetUpdateCommand(ByVal useColumnsForParameterNames As Boolean) As OdbcCommand
+        Public Function GetUpdateCommand(Optional ByVal useColumnsForParameterNames As Boolean = False) As OdbcCommand
             Return CType(m_Builder.GetUpdateCommand(), OdbcCommand)
         End Function
 
-        Public Function GetDeleteCommand(ByVal useColumnsForParameterNames As Boolean) As OdbcCommand
+        Public Function GetDeleteCommand(Optional ByVal useColumnsForParameterNames As Boolean = False) As OdbcCommand
             Return CType(m_Builder.GetDeleteCommand(), OdbcCommand)
         End Function
+
+        Public Property DataAdapter As OdbcDataAdapter
+            Get
+                Return CType(m_Builder.DataAdapter, OdbcDataAdapter)
+            End Get
+            Set(ByVal value As OdbcDataAdapter)
+                m_Builder.DataAdapter = value
+            End Set
+        End Property
 
         Public Sub Dispose()
             m_Builder.Dispose()

@@ -27,7 +27,7 @@ Partial Public Class iBSMENU
     ''' row and reloads the details. Only _ruhe = "N" shows the confirmation; any other value saves
     ''' silently.
     ''' </summary>
-    Private Sub L_PR_AKT(_ruhe As String)
+    Private Sub L_PR_AKT(_ruhe As String, Optional _mf As String = "")
 
         Dim i As Int32 = 0
         Dim PR_AKT As String = ""
@@ -121,7 +121,7 @@ Partial Public Class iBSMENU
             With dtKAUSER
                 ' Only the first row for the user is written. If KAUSER has no row for BENUTZER,
                 ' the outer Catch logs the error and nothing is saved.
-                dtKAUSER.Rows(0).Item("FIRMA") = AppVar.FIRMA
+                dtKAUSER.Rows(0).Item("FIRMA") = If(_mf = "", AppVar.FIRMA, GL.GLModule.iBSInt(_mf))
                 dtKAUSER.Rows(0).Item("PROJEKT") = PR_AKT
             End With
 
