@@ -47,7 +47,7 @@ Partial Public Class iBSMENU
 
         Dim PicNummer As Integer = iBSInt(Mid$(pb.Name, 7, 1))
 
-        LadenBild2IBSMENU(pb, Default_picIBS1, enumBildAktion.bilAendern)
+        LadenBild2IBSMENU(pb, Default_picIBS1, enumBildAktion.Suchen)
 
     End Sub
 
@@ -61,7 +61,7 @@ Partial Public Class iBSMENU
 
         Dim PicNummer As Integer = iBSInt(Mid$(pb.Name, 7, 1))
 
-        LadenBild2IBSMENU(pb, Default_picIBS1, enumBildAktion.bilEntfernen)
+        LadenBild2IBSMENU(pb, Default_picIBS1, enumBildAktion.Loeschen)
 
     End Sub
 
@@ -139,7 +139,7 @@ Partial Public Class iBSMENU
         tvwFAV.Nodes.Add(FAVTreeNode)
 
         ' Verwaltung der Favoriten nach der Anmeldung
-        VerwaltenFavoriten(tvwFAV, enumFavoritenAktion.Hinzufuegen)
+        VerwaltenFavoriten(tvwFAV, enumFavoritenAktion.Speichern)
 
     End Sub
 
@@ -313,7 +313,7 @@ Partial Public Class iBSMENU
 
     Private Sub tsmiPGMausFAV_Click(sender As Object, e As EventArgs) Handles tsmiPGMausFAV.Click
 
-        VerwaltenFavoriten(tvwFAV, enumFavoritenAktion.Entfernen)
+        VerwaltenFavoriten(tvwFAV, enumFavoritenAktion.Loeschen)
 
     End Sub
 
