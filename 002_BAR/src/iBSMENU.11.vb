@@ -422,9 +422,9 @@ Partial Public Class iBSMENU
                 ' than exactly OBENRECHTS, including a missing value, selects maximising.
                 Teile = Split(ue_Funktion.ToUpper(), "=")
                 If Teile.Length = 2 AndAlso Teile(1) = "OBENRECHTS" Then
-                    PGM_StartPosition = GL.GLiBSMenu.enumStartPosition.ObenRechts
+                    PGM_StartPosition = GL.GLiBSMenu.enumStartPosition.eSpaltenObenRechts
                 Else
-                    PGM_StartPosition = GL.GLiBSMenu.enumStartPosition.Normal
+                    PGM_StartPosition = GL.GLiBSMenu.enumStartPosition.eMaximierungVorPositionen
                 End If
             End If
         Catch ex As Exception
@@ -465,8 +465,8 @@ Partial Public Class iBSMENU
             Me.Cursor = Cursors.WaitCursor
             ' The designer image is kept as the default before the picture is replaced.
             Default_picIBS1 = picIBS1.Image
-            GL.GLiBSMenu.LadenBild2IBSMENU(picIBS1, Default_picIBS1, GL.GLiBSMenu.enumBildAktion.Anzeigen)
-            GL.GLiBSMenu.LadenBild2IBSMENU(picIBS4, Nothing, GL.GLiBSMenu.enumBildAktion.Anzeigen)
+            GL.GLiBSMenu.LadenBild2IBSMENU(picIBS1, Default_picIBS1, GL.GLiBSMenu.enumBildAktion.eUrsprung)
+            GL.GLiBSMenu.LadenBild2IBSMENU(picIBS4, Nothing, GL.GLiBSMenu.enumBildAktion.eUrsprung)
             Try
                 For Each Zeile In AppVar.dsiBS.Tables("FIRMA").Rows
                     I = tscbFirma.Items.Add(Format(CStr(Zeile.Item("DISPLAY")), Nothing))

@@ -47,7 +47,7 @@ Partial Public Class iBSMENU
 
         Dim PicNummer As Integer = iBSInt(Mid$(pb.Name, 7, 1))
 
-        LadenBild2IBSMENU(pb, Default_picIBS1, enumBildAktion.Suchen)
+        LadenBild2IBSMENU(pb, Default_picIBS1, enumBildAktion.bilAendern)
 
     End Sub
 
@@ -61,7 +61,7 @@ Partial Public Class iBSMENU
 
         Dim PicNummer As Integer = iBSInt(Mid$(pb.Name, 7, 1))
 
-        LadenBild2IBSMENU(pb, Default_picIBS1, enumBildAktion.Loeschen)
+        LadenBild2IBSMENU(pb, Default_picIBS1, enumBildAktion.bilEntfernen)
 
     End Sub
 
@@ -139,7 +139,7 @@ Partial Public Class iBSMENU
         tvwFAV.Nodes.Add(FAVTreeNode)
 
         ' Verwaltung der Favoriten nach der Anmeldung
-        VerwaltenFavoriten(tvwFAV, enumFavoritenAktion.Speichern)
+        VerwaltenFavoriten(tvwFAV, enumFavoritenAktion.Hinzufuegen)
 
     End Sub
 
@@ -313,7 +313,7 @@ Partial Public Class iBSMENU
 
     Private Sub tsmiPGMausFAV_Click(sender As Object, e As EventArgs) Handles tsmiPGMausFAV.Click
 
-        VerwaltenFavoriten(tvwFAV, enumFavoritenAktion.Loeschen)
+        VerwaltenFavoriten(tvwFAV, enumFavoritenAktion.Entfernen)
 
     End Sub
 

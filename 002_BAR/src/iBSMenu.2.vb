@@ -13,7 +13,7 @@ Partial Public Class iBSMENU
     Private Me_Text As String = "Bauauftragsrechnung {VS19.240701}"
     Friend AppVar As New AppVariable
     Private KeineEvents As Boolean = True
-    Private PGM_StartPosition As GL.GLiBSMenu.enumStartPosition = GL.GLiBSMenu.enumStartPosition.ObenRechts
+    Private PGM_StartPosition As GL.GLiBSMenu.enumStartPosition = GL.GLiBSMenu.enumStartPosition.oben
     Private PGMEnde_MouseEnter As Boolean = False
     ''' <summary>
     ''' This is set once, when the form instance is created, and does not advance by itself.
