@@ -333,14 +333,14 @@ Partial Public Class KAL600
         LLDRUCK.Tables("DATEN").Rows.Add(DRD)
         TMPTEXT = ""
         Try
-            ' PDF takes priority over preview. The printer is used when neither checkbox is ticked.
+            ' PDF takes priority over preview. HTML is used only when neither checkbox is ticked.
             Dim ausgabeformat As GL.LLAufruf.CLSAusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.PDF
             If CB_PDF.Checked = True Then
                 ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.PDF
             ElseIf CB_VOR.Checked = True Then
                 ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.Vorschau
             Else
-                ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.StandardDrucker
+                ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.HTML
             End If
 
             ' The template folder is set globally before the reporting engine is called, and the

@@ -1324,17 +1324,17 @@ Partial Public Class KAL601
         Try
             ' Every branch below overwrites this start value. PDF takes precedence over preview,
             ' and preview over direct print.
-            Dim ausgabeformat As GL.LLAufruf.CLSAusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.Vorschau
+            Dim ausgabeformat As GL.LLAufruf.CLSAusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.PREVIEW
             '
             If CB_PDF.Checked = True Then
                 'Durchführen des Druckes  als PDF
                 ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.PDF
             ElseIf CB_VOR.Checked = True Then
                 'Vorschau auf dem Monitor
-                ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.Vorschau
+                ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.PREVIEW_MODAL
             Else
                 'Durchführen des Druckes mit dem Drucker
-                ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.StandardDrucker
+                ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.DIRECT_PRINT
             End If
 
             'globale Module-Pfadvariable für LL Vorlagen -> nur LL-Vorlagen!

@@ -542,14 +542,14 @@ Partial Public Class KAL603
         Try
             ' The initial value is always replaced. PDF takes precedence over preview, and preview
             ' over the printer.
-            Dim OutType As GL.LLAufruf.CLSAusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.DruckerAuswahlDialog
+            Dim OutType As GL.LLAufruf.CLSAusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.ADIALOG
             If CB_PDF.Checked Then
                 OutType = GL.LLAufruf.CLSAusgabeFormat.PDF
             Else
                 If CB_VOR.Checked Then
-                    OutType = GL.LLAufruf.CLSAusgabeFormat.Vorschau
+                    OutType = GL.LLAufruf.CLSAusgabeFormat.PREVIEW
                 Else
-                    OutType = GL.LLAufruf.CLSAusgabeFormat.StandardDrucker
+                    OutType = GL.LLAufruf.CLSAusgabeFormat.PRINTER
                 End If
             End If
             iBSVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN

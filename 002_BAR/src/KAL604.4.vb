@@ -518,14 +518,14 @@ Partial Public Class KAL604
         ' the printer.
         Try
             Dim mode As LLAufruf.CLSAusgabeFormat
-            mode = LLAufruf.CLSAusgabeFormat.Vorschau
+            mode = LLAufruf.CLSAusgabeFormat.Versandoptionen
 
             If CB_PDF.Checked Then
                 mode = LLAufruf.CLSAusgabeFormat.Pdf
             ElseIf CB_VOR.Checked Then
-                mode = LLAufruf.CLSAusgabeFormat.Vorschau
+                mode = LLAufruf.CLSAusgabeFormat.NurVorschau
             Else
-                mode = LLAufruf.CLSAusgabeFormat.StandardDrucker
+                mode = LLAufruf.CLSAusgabeFormat.NurDrucken
             End If
 
 
