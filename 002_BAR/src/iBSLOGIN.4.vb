@@ -87,7 +87,7 @@ Partial Public Class iBSLOGIN
 
             ' The animation must not leave the panel at a frame size, so the designer layout is
             ' reapplied.
-            GB_LOG.Location = New Point(StartX, StartY)
+            GB_LOG.Location = New System.Drawing.Point(StartX, StartY)
             GB_LOG.Height = StartH
             GB_LOG.Width = StartW
 
@@ -95,14 +95,14 @@ Partial Public Class iBSLOGIN
 
             LB_111.Visible = True
 
-            Threading.Thread.Sleep(100)
+            System.Threading.Thread.Sleep(100)
             Me.Refresh()
             LB_HOE.Visible = True
 
-            Threading.Thread.Sleep(100)
+            System.Threading.Thread.Sleep(100)
             LB_ALF.Visible = True
 
-            Threading.Thread.Sleep(100)
+            System.Threading.Thread.Sleep(100)
             LB_PFO.Visible = True
 
             Me.Refresh()
@@ -125,11 +125,11 @@ Partial Public Class iBSLOGIN
 
             LB_111.Visible = False
 
-            Threading.Thread.Sleep(100)
+            System.Threading.Thread.Sleep(100)
             Me.Refresh()
             LB_HOE.Visible = False
 
-            Threading.Thread.Sleep(100)
+            System.Threading.Thread.Sleep(100)
             Me.Refresh()
             LB_ALF.Visible = False
 
