@@ -1412,4 +1412,13 @@ Module BAR_Subs
 
  End Sub
 
+ ''' <summary>
+ ''' Opens a connection of the program's own: "PGMKAIBS" to KAIBS, any other name to DBIBS.
+ ''' </summary>
+ Public Function BAR_Connect(ByVal ue_Verbindung As String) As Odbc.OdbcConnection
+  Dim cnn As New Odbc.OdbcConnection(If(ue_Verbindung.ToUpper = "PGMKAIBS", AppVariable.cnnStrgKAIBS, AppVariable.cnnStrgDBIBS))
+  cnn.Open()
+  Return cnn
+ End Function
+
 End Module
