@@ -100,6 +100,7 @@ Public Class LLAufruf
     ZielFormatPDF = PDF
     PDFDirekt = PDF
     PDFDatei = PDF
+    PDF_Datei = PDF
     PRV = Vorschau
     VorschauFenster = Vorschau
     clsAusgabeMaximiertesVorschauFenster = Vorschau
@@ -115,6 +116,8 @@ Public Class LLAufruf
     NurVorschau = Vorschau
     Anzeige = Vorschau
     PGMAbhaengig = Vorschau
+    Outlook_mit_Anhang = Vorschau
+    ausgeschaltet = Vorschau
     Datei = PDFAusgabe
     EXCEL = XLS
     LL_EXP_USER = XLS
@@ -125,6 +128,8 @@ Public Class LLAufruf
     LL_DRW_DBWIN = VorschauMitExport
     UserDefinedOutput = VorschauMitExport
     Draftview = VorschauMitExport
+    LL_REPORTER = VorschauMitExport
+    Druckvorschau_PDF = VorschauMitExport
     PTR = StandardDrucker
     PRINTER = StandardDrucker
     DIRECT_PRINT = StandardDrucker
@@ -146,6 +151,7 @@ Public Class LLAufruf
     NurDrucken = StandardDrucker
     Standard = StandardDrucker
     StandardAsFullPageView = StandardDrucker
+    Druckausgabe = StandardDrucker
     DruckerAuswahl = DruckerAuswahlDialog
     ADIALOG = DruckerAuswahlDialog
     Nochfragen = DruckerAuswahlDialog
