@@ -7,7 +7,7 @@ Public Class LLKommentar
     ''' The comment lives in the project's UserData. Outputs are cleared first so that every failure
     ''' path returns them empty apart from the error text.
     ''' </summary>
-    Public Function LeseKommentar(ByVal ue_VorlagenPfad As String, ByVal ue_LL_LicensingInfo As String, ByRef ue_Kommentar As String, ByRef ue_FehlerText As String) As Boolean
+    Public Function LeseKommentar(ByVal ue_VorlagenPfad As String, ByVal ue_LL_LicensingInfo As String, ByRef ue_Kommentar As String, Optional ByRef ue_FehlerText As String = "") As Boolean
         ue_Kommentar = ""
         ue_FehlerText = ""
 

@@ -203,7 +203,7 @@ Public Module UFModule
     ue_Daten = ue_Daten & ue_IdPart & "=" & ue_ValuePart
   End Sub
 
-  Sub PutItemID(ByRef ue_Daten As String, ByVal ue_IdPart As String, ByVal ue_ValuePart As String)
+  Sub PutItemID(ByRef ue_Daten As String, ByVal ue_IdPart As String, Optional ByVal ue_ValuePart As String = "")
     'Ersetzt den Wert eines vorhandenen Keys <ID> oder
     'fügt einen solchen Key am Ende des Strings an
     Dim Fields() As String
