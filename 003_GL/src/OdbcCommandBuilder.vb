@@ -28,6 +28,24 @@ Namespace Global.System.Data.Odbc
             Return CType(m_Builder.GetDeleteCommand(), OdbcCommand)
         End Function
 
+        Public Property QuotePrefix As String
+            Get
+                Return m_Builder.QuotePrefix
+            End Get
+            Set(ByVal value As String)
+                m_Builder.QuotePrefix = value
+            End Set
+        End Property
+
+        Public Property QuoteSuffix As String
+            Get
+                Return m_Builder.QuoteSuffix
+            End Get
+            Set(ByVal value As String)
+                m_Builder.QuoteSuffix = value
+            End Set
+        End Property
+
         Public Sub Dispose()
             m_Builder.Dispose()
         End Sub
