@@ -195,9 +195,7 @@ namespace Infragistics.Win.UltraWinGrid
 					grid.ActiveCell.Selected = !grid.ActiveCell.Selected;
 					return true;
 				case UltraGridAction.DeleteRows:
-					bool any = false;
-					foreach (UltraGridRow row in new System.Collections.Generic.List<UltraGridRow>(ToList(grid.Selected.Rows))) any |= row.Delete(false);
-					return any;
+					return grid.DeleteSelectedRows(true);
 				case UltraGridAction.AutoFitAllColumns:
 				case UltraGridAction.FitColumnsToGrid:
 					grid.View.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.DisplayedCells);
@@ -210,9 +208,5 @@ namespace Infragistics.Win.UltraWinGrid
 			}
 		}
 
-		private static System.Collections.Generic.IEnumerable<UltraGridRow> ToList(SelectedRowsCollection rows)
-		{
-			foreach (UltraGridRow r in rows) yield return r;
-		}
 	}
 }

@@ -78,10 +78,20 @@ namespace Infragistics.Win.UltraWinGrid
 
 		public UltraGridRow[] All { get { return SortedRows.ToArray(); } }
 
-		/// <summary>The row for a new entry; activating it adds a new row to the bound list.</summary>
+		/// <summary>
+		/// The row for a new entry (InitializeTemplateAddRow when made); activating it adds a new row to the bound
+		/// list, and the values set in its cells are the new rows' first values.
+		/// </summary>
 		public UltraGridRow TemplateAddRow
 		{
-			get { return templateAddRow ?? (templateAddRow = new UltraGridRow(band, parentRow, this, null) { IsTemplateAddRow = true }); }
+			get
+			{
+				if (templateAddRow != null) return templateAddRow;
+				templateAddRow = new UltraGridRow(band, parentRow, this, null) { IsTemplateAddRow = true };
+				UltraGrid grid = band == null ? null : band.Grid as UltraGrid;
+				if (grid != null) grid.FireInitializeTemplateAddRow(templateAddRow);
+				return templateAddRow;
+			}
 		}
 
 		public int IndexOf(UltraGridRow row) { return SortedRows.IndexOf(row); }
@@ -209,8 +219,13 @@ namespace Infragistics.Win.UltraWinGrid
 			if (row != null)
 			{
 				row.IsAddRow = true;
+				UltraGridRow template = TemplateAddRow;
 				foreach (UltraGridColumn c in band.Columns)
-					if (c.DefaultCellValue != null) row.Cells[c].Value = c.DefaultCellValue;
+				{
+					object v = template.Cells[c].Value;
+					if (v != null) row.Cells[c].Value = v;
+					else if (c.DefaultCellValue != null) row.Cells[c].Value = c.DefaultCellValue;
+				}
 				if (grid != null) grid.FireAfterRowInsert(row);
 			}
 			if (band.Grid != null) band.Grid.RefreshView();

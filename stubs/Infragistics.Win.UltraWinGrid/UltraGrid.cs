@@ -82,6 +82,13 @@ namespace Infragistics.Win.UltraWinGrid
 			{
 				UltraGridCell cell = ViewCell(e.RowIndex, e.ColumnIndex);
 				if (cell == null || !cell.CanEdit) { e.Cancel = true; return; }
+				if (cell.Row.IsTemplateAddRow)
+				{
+					UltraGridRow added = Rows.AddNewRow();
+					if (added == null) { e.Cancel = true; return; }
+					AddViewRow(added);
+					RunSynced(() => SetActiveCore(added, added.Cells[cell.Column]));
+				}
 				var c = new CancelEventArgs();
 				if (BeforeEnterEditMode != null) BeforeEnterEditMode(this, c);
 				e.Cancel = c.Cancel;
@@ -89,6 +96,8 @@ namespace Infragistics.Win.UltraWinGrid
 			};
 			View.CellEndEdit += (s, e) =>
 			{
+				UltraGridRow row = ViewRow(e.RowIndex);
+				if (row != null && row.IsAddRow && !row.DataChanged) row.CancelUpdate();
 				if (!inEditMode) return;
 				inEditMode = false;
 				if (AfterExitEditMode != null) AfterExitEditMode(this, EventArgs.Empty);
@@ -139,6 +148,12 @@ namespace Infragistics.Win.UltraWinGrid
 				if (row != null && !Syncing && AfterRowResize != null) AfterRowResize(this, new RowEventArgs(row));
 			};
 			View.SelectionChanged += (s, e) => { if (!Syncing) SelectionFromView(); };
+			View.KeyDown += (s, e) =>
+			{
+				if (e.Handled || e.KeyCode != Keys.Delete || e.Modifiers != Keys.None || View.IsCurrentCellInEditMode) return;
+				if (DisplayLayout.Bands.Count == 0 || DisplayLayout.Bands[0].OverrideResolved(o => o.AllowDelete, DefaultableBoolean.Default) == DefaultableBoolean.False) return;
+				e.Handled = DeleteSelectedRows(true);
+			};
 			View.CellMouseDown += (s, e) =>
 			{
 				UltraGridRow row = e.Button == MouseButtons.Left ? ViewRow(e.RowIndex) : null;
@@ -265,17 +280,34 @@ namespace Infragistics.Win.UltraWinGrid
 			return !e.Cancel;
 		}
 
-		internal void FireAfterRowInsert(UltraGridRow row) { if (AfterRowInsert != null) AfterRowInsert(this, new RowEventArgs(row)); }
-
-		internal bool FireBeforeRowsDeleted(UltraGridRow[] rows)
+		internal void FireInitializeTemplateAddRow(UltraGridRow row)
 		{
-			if (BeforeRowsDeleted == null) return true;
-			var e = new BeforeRowsDeletedEventArgs(rows);
-			BeforeRowsDeleted(this, e);
-			return !e.Cancel;
+			if (InitializeTemplateAddRow != null) InitializeTemplateAddRow(this, new InitializeTemplateAddRowEventArgs(row));
 		}
 
-		internal void FireAfterRowsDeleted() { if (AfterRowsDeleted != null) AfterRowsDeleted(this, EventArgs.Empty); }
+		internal void FireAfterRowInsert(UltraGridRow row) { if (AfterRowInsert != null) AfterRowInsert(this, new RowEventArgs(row)); }
+
+		/// <summary>The selected rows (else the active row) are deleted, as by the Delete key.</summary>
+		public bool DeleteSelectedRows(bool displayPrompt)
+		{
+			var rows = new System.Collections.Generic.List<UltraGridRow>();
+			foreach (UltraGridRow r in Selected.Rows) rows.Add(r);
+			if (rows.Count == 0 && ActiveRow != null) rows.Add(ActiveRow);
+			return rows.Count > 0 && DeleteRows(rows.ToArray(), displayPrompt);
+		}
+
+		/// <summary>BeforeRowsDeleted (which may cancel or drop the prompt), the prompt, the deletion, AfterRowsDeleted.</summary>
+		internal bool DeleteRows(UltraGridRow[] rows, bool displayPrompt)
+		{
+			var e = new BeforeRowsDeletedEventArgs(rows) { DisplayPromptMsg = displayPrompt };
+			if (BeforeRowsDeleted != null) BeforeRowsDeleted(this, e);
+			if (e.Cancel) return false;
+			if (e.DisplayPromptMsg && MessageBox.Show(this, string.Format(Infragistics.Shared.SR.GetString("DeleteMultipleRowsPrompt"), rows.Length),
+				Infragistics.Shared.SR.GetString("DeleteRowsMessageTitle"), MessageBoxButtons.YesNo, MessageBoxIcon.Question) != DialogResult.Yes) return false;
+			foreach (UltraGridRow r in rows) r.DeleteItem();
+			if (AfterRowsDeleted != null) AfterRowsDeleted(this, EventArgs.Empty);
+			return true;
+		}
 
 		internal bool FireBeforeRowExpandedOrCollapsed(UltraGridRow row, bool expand)
 		{

@@ -62,10 +62,15 @@ namespace Infragistics.Win.UltraWinGrid
 
 		internal UltraGridBase Grid { get { return layout == null ? null : layout.Grid; } }
 
+		/// <summary>The band's own settings; the grid shows them again after code took the Override to change it.</summary>
 		public UltraGridOverride Override
 		{
-			get { return overrideObj ?? (overrideObj = new UltraGridOverride(layout)); }
-			set { overrideObj = value; }
+			get
+			{
+				if (Grid != null) Grid.RefreshView();
+				return overrideObj ?? (overrideObj = new UltraGridOverride(layout));
+			}
+			set { overrideObj = value; if (Grid != null) Grid.RefreshView(); }
 		}
 
 		/// <summary>A setting of this band's Override, else of the layout's, else the given default.</summary>
@@ -76,7 +81,7 @@ namespace Infragistics.Win.UltraWinGrid
 				T v = get(overrideObj);
 				if (!Equals(v, unset)) return v;
 			}
-			if (layout != null) return get(layout.Override);
+			if (layout != null) return get(layout.OverrideUnchanged);
 			return unset;
 		}
 

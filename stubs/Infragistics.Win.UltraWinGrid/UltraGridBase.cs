@@ -26,6 +26,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private int initializing;
 		private bool syncing;
 		private bool viewDirty;
+		private bool templateLine;
 		private bool refreshQueued;
 		private readonly System.Collections.Generic.List<UltraGridColumn> viewColumns = new System.Collections.Generic.List<UltraGridColumn>();
 		private readonly System.Collections.Generic.List<UltraGridRow> viewRows = new System.Collections.Generic.List<UltraGridRow>();
@@ -87,6 +88,8 @@ namespace Infragistics.Win.UltraWinGrid
 			View.DragLeave += (s, e) => OnDragLeave(e);
 			View.GiveFeedback += (s, e) => OnGiveFeedback(e);
 			View.Leave += (s, e) => { UpdateData(); };
+			View.RowValidated += (s, e) => { if (viewDirty) RefreshView(); };
+			View.CellEndEdit += (s, e) => { if (viewDirty) RefreshView(); };
 			View.ColumnWidthChanged += (s, e) =>
 			{
 				UltraGridColumn col = syncing ? null : ViewColumn(e.Column.Index);
@@ -238,7 +241,7 @@ namespace Infragistics.Win.UltraWinGrid
 			SetActiveCore(row, cell);
 		}
 
-		private void SetActiveCore(UltraGridRow row, UltraGridCell cell)
+		internal void SetActiveCore(UltraGridRow row, UltraGridCell cell)
 		{
 			if (cell != activeCell && activeCell != null && !OnBeforeCellDeactivate()) return;
 			if (row != activeRow)
@@ -250,13 +253,13 @@ namespace Infragistics.Win.UltraWinGrid
 				if (row != null) InvalidateRow(row);
 				if (old != null) old.Update();
 				activeCell = cell;
-				SyncViewToActive();
+				SyncViewToActive(true);
 				if (row != null) OnAfterRowActivate();
 			}
 			else
 			{
 				activeCell = cell;
-				SyncViewToActive();
+				SyncViewToActive(true);
 			}
 			if (cell != null) OnAfterCellActivate();
 		}
@@ -267,23 +270,28 @@ namespace Infragistics.Win.UltraWinGrid
 			if (vc == null) return;
 			UltraGridRow row = vc.RowIndex >= 0 && vc.RowIndex < viewRows.Count ? viewRows[vc.RowIndex] : null;
 			UltraGridCell cell = ViewCell(vc.RowIndex, vc.ColumnIndex);
-			if (row != activeRow || cell != activeCell) SetActiveCore(row, cell);
+			if (row != activeRow || cell != activeCell) RunSynced(() => SetActiveCore(row, cell));
 		}
 
-		private void SyncViewToActive()
+		private void SyncViewToActive(bool readSelection)
 		{
 			if (syncing || View.Parent == null) return;
 			syncing = true;
 			try
 			{
-				int r = activeRow == null ? -1 : viewRows.IndexOf(activeRow);
+				int r = activeRow == null ? -1 : activeRow.IsTemplateAddRow && templateLine ? viewRows.Count : viewRows.IndexOf(activeRow);
 				int c = ViewColumnIndexOf(activeCell);
 				if (r < 0 || r >= View.RowCount) { View.CurrentCell = null; return; }
 				if (c < 0) c = View.CurrentCell != null ? View.CurrentCell.ColumnIndex : FirstVisibleViewColumn();
 				if (c >= 0 && c < View.ColumnCount) View.CurrentCell = View.Rows[r].Cells[c];
 			}
 			catch (InvalidOperationException) { }
-			finally { syncing = false; }
+			finally
+			{
+				syncing = false;
+				// Moving the current cell selects its row in the DataGridView; Selected tells the same.
+				if (readSelection && selected != null) selected.ReadFromView();
+			}
 		}
 
 		private int FirstVisibleViewColumn()
@@ -319,9 +327,10 @@ namespace Infragistics.Win.UltraWinGrid
 			EnsureView();
 		}
 
+		/// <summary>Makes the view again if it is out of date, but not while the user edits a cell or a new row.</summary>
 		internal void EnsureView()
 		{
-			if (viewDirty && !syncing) RebuildView();
+			if (viewDirty && !syncing && !View.IsCurrentCellInEditMode && !View.IsCurrentRowDirty) RebuildView();
 		}
 
 		/// <summary>Shows the current columns and rows of the first band in the DataGridView.</summary>
@@ -333,6 +342,8 @@ namespace Infragistics.Win.UltraWinGrid
 			{
 				viewColumns.Clear();
 				viewRows.Clear();
+				View.CurrentCell = null;
+				View.ClearSelection();
 				View.Rows.Clear();
 				View.Columns.Clear();
 				UltraGridBand band = layout.Bands.Count > 0 ? layout.Bands[0] : null;
@@ -361,11 +372,14 @@ namespace Infragistics.Win.UltraWinGrid
 				foreach (var cols in bandColumns.Values) wanted = Math.Max(wanted, cols.Count);
 				for (int i = View.ColumnCount; i < wanted; i++)
 					View.Columns.Add(new DataGridViewTextBoxColumn { HeaderText = "", SortMode = DataGridViewColumnSortMode.NotSortable });
-				View.RowCount = viewRows.Count;
+				IBindingList bindingList = boundList as IBindingList;
+				templateLine = this is UltraGrid && bindingList != null && bindingList.AllowNew
+					&& band.OverrideResolved(o => o.AllowAddNew, AllowAddNew.No) != AllowAddNew.No;
+				View.RowCount = viewRows.Count + (templateLine ? 1 : 0);
 				View.ReadOnly = !band.AllowsUpdate;
 			}
 			finally { syncing = false; }
-			SyncViewToActive();
+			SyncViewToActive(false);
 			if (selected != null) selected.WriteToView();
 			OnRowsRefreshed();
 		}
@@ -396,9 +410,24 @@ namespace Infragistics.Win.UltraWinGrid
 			if (i >= 0 && i < View.RowCount) View.InvalidateRow(i);
 		}
 
-		internal int ViewIndexOf(UltraGridRow row) { EnsureView(); return viewRows.IndexOf(row); }
+		internal int ViewIndexOf(UltraGridRow row)
+		{
+			EnsureView();
+			return templateLine && row != null && row.IsTemplateAddRow && row.ParentRow == null ? viewRows.Count : viewRows.IndexOf(row);
+		}
 
-		internal UltraGridRow ViewRow(int index) { return index >= 0 && index < viewRows.Count ? viewRows[index] : null; }
+		/// <summary>A row the user began in the template add row's line takes that line.</summary>
+		internal void AddViewRow(UltraGridRow row)
+		{
+			if (!viewRows.Contains(row)) viewRows.Add(row);
+		}
+
+		/// <summary>The row shown in a line; with AllowAddNew the last line is the template add row.</summary>
+		internal UltraGridRow ViewRow(int index)
+		{
+			if (index >= 0 && index < viewRows.Count) return viewRows[index];
+			return templateLine && index == viewRows.Count ? Rows.TemplateAddRow : null;
+		}
 
 		internal int ViewRowCount { get { EnsureView(); return viewRows.Count; } }
 

@@ -137,6 +137,7 @@ namespace Infragistics.Win.UltraWinGrid
 			if (band == null) return Color.Empty;
 			if (row.Activated && !(c = band.OverrideResolved(o => o.HasActiveRowAppearance ? color(o.ActiveRowAppearance) : Color.Empty, Color.Empty)).IsEmpty) return c;
 			if (row.IsAddRow && !(c = band.OverrideResolved(o => o.HasAddRowAppearance ? color(o.AddRowAppearance) : Color.Empty, Color.Empty)).IsEmpty) return c;
+			if (row.IsTemplateAddRow && !(c = band.OverrideResolved(o => o.HasTemplateAddRowAppearance ? color(o.TemplateAddRowAppearance) : Color.Empty, Color.Empty)).IsEmpty) return c;
 			if (viewIndex % 2 == 1 && !(c = band.OverrideResolved(o => o.HasRowAlternateAppearance ? color(o.RowAlternateAppearance) : Color.Empty, Color.Empty)).IsEmpty) return c;
 			if (!(c = band.OverrideResolved(o => o.HasRowAppearance ? color(o.RowAppearance) : Color.Empty, Color.Empty)).IsEmpty) return c;
 			return band.OverrideResolved(o => o.HasCellAppearance ? color(o.CellAppearance) : Color.Empty, Color.Empty);

@@ -35,11 +35,19 @@ namespace Infragistics.Win.UltraWinGrid
 		public RowsCollection Rows { get { return grid.Rows; } }
 		public UltraGridRow ActiveRow { get { return grid.ActiveRow; } set { grid.ActiveRow = value; } }
 
+		/// <summary>The grid's settings; the grid shows them again after code took the Override to change it.</summary>
 		public UltraGridOverride Override
 		{
-			get { return overrideObj ?? (overrideObj = new UltraGridOverride(this)); }
-			set { overrideObj = value; if (value != null) value.Layout = this; }
+			get
+			{
+				grid.RefreshView();
+				return OverrideUnchanged;
+			}
+			set { overrideObj = value; if (value != null) value.Layout = this; grid.RefreshView(); }
 		}
+
+		/// <summary>The Override read by the grid itself.</summary>
+		internal UltraGridOverride OverrideUnchanged { get { return overrideObj ?? (overrideObj = new UltraGridOverride(this)); } }
 
 		public Appearance Appearance
 		{

@@ -244,19 +244,22 @@ namespace Infragistics.Win.UltraWinGrid
 		public bool Delete(bool displayPrompt)
 		{
 			UltraGrid grid = Grid as UltraGrid;
-			if (grid != null && !grid.FireBeforeRowsDeleted(new[] { this })) return false;
+			if (grid != null) return grid.DeleteRows(new[] { this }, displayPrompt);
+			DeleteItem();
+			return true;
+		}
+
+		/// <summary>Removes the item from its list, without events.</summary>
+		internal void DeleteItem()
+		{
+			UltraGridBase grid = Grid;
 			if (grid != null && grid.ActiveRow == this) grid.SetActive(null, null);
 			if (grid != null) grid.Selected.Rows.Remove(this);
 			IList list = parentCollection == null ? null : parentCollection.List;
 			if (listObject is DataRowView) ((DataRowView)listObject).Delete();
 			else if (list != null && !list.IsReadOnly && !list.IsFixedSize) list.Remove(listObject);
 			if (parentCollection != null) parentCollection.Remove(this);
-			if (grid != null)
-			{
-				grid.RefreshView();
-				grid.FireAfterRowsDeleted();
-			}
-			return true;
+			if (grid != null) grid.RefreshView();
 		}
 
 		/// <summary>Runs InitializeRow again for this row (as after a change of its data).</summary>
