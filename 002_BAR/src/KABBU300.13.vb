@@ -383,7 +383,7 @@ Partial Public Class KABBU300
         Process.Start("http://www.softwarehaus.example/")
     End Sub
 
-    Private Sub tsm_I_Galdavel_Click(sender As Object, e As EventArgs) Handles tsm_I_Galdavel.Click
+    Private Sub tsm_I_Galdavel_Click(sender As Object, e As EventArgs) Handles tsm_I_Galdavel.Click, tsm_I_Beck.Click
         Process.Start("http://www.softwarehaus.example/")
     End Sub
 

@@ -88,7 +88,7 @@ Partial Public Class KABBU300
             ' hidden and kept out of the column chooser, so extra fields in the data source never
             ' appear.
             For Each Col As UltraGridColumn In Band0.Columns
-                Col.CellActivation = Activation.Disabled 'Keine Bearbeitung möglich
+                Col.CellActivation = Infragistics.Win.UltraWinGrid.Activation.Disabled 'Keine Bearbeitung möglich
                 Col.Group = Band0.Groups("T1")
                 ' Keys are lower-cased before matching, so the data source may deliver them in any
                 ' case.

@@ -223,7 +223,7 @@ Partial Public Class KABKK213
             If zahl = 1 Then
                 _datum_str = 0 & _datum_str
             End If
-            Dim _tag_str As String = Day(Date.Now)
+            Dim _tag_str As String = DateAndTime.Day(Date.Now)
             zahl = _tag_str.Length
             If zahl = 1 Then
                 _tag_str = 0 & _tag_str

@@ -289,9 +289,9 @@ Partial Friend Class KABPA218
             If Me.CB_PDF.Checked = True Then
                 ausgabeform = LLAufruf.CLSAusgabeFormat.PDF
             ElseIf Me.CB_VOR.Checked = True Then
-                ausgabeform = LLAufruf.CLSAusgabeFormat.PRV
+                ausgabeform = LLAufruf.CLSAusgabeFormat.Vorschau
             Else
-                ausgabeform = LLAufruf.CLSAusgabeFormat.PTR
+                ausgabeform = LLAufruf.CLSAusgabeFormat.StandardDrucker
             End If
 
             GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN

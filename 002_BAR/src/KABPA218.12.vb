@@ -5,6 +5,10 @@ Imports System.IO
 Partial Class KABPA218
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
+    ' The place of an error report: part and form, before the name of the method.
+    Private Const BC_AS_MOD As String = "BAR."
+    Private Const BC_AS_FORM As String = "KABPA218."
+
 	''' <summary>
 	''' Builds the template list from the KABPA220*.LST files at the top level of DRUCKVORLAGEN.
 	''' KEY_ holds the file name without extension, KOMM is the displayed text, and the first file
@@ -133,7 +137,7 @@ Partial Class KABPA218
 
         Catch ex As Exception
             Dim st As New Diagnostics.StackTrace(ex, True)
-            Dim fm As New GL.Fehlermeldung(ex, st, False, BC_AS_MOD & BC_AS_FORM & System.Reflection.MethodInfo.GetCurrentMethod.Name)
+            Dim fm As New GL.Fehlermeldung(st, ex, False, BC_AS_MOD & BC_AS_FORM & System.Reflection.MethodInfo.GetCurrentMethod.Name)
         End Try
     End Sub
     Private Sub CB_ZUS_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_ZUS.Enter

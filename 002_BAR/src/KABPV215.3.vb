@@ -221,7 +221,7 @@ Partial Friend Class KABPV215
                 PVEIN.DisplayLayout.Override.CellAppearance.FontData.SizeInPoints = 8
 
             End If
-            o_band.Columns("MAR").Style = ColumnStyle.CheckBox
+            o_band.Columns("MAR").Style = Infragistics.Win.UltraWinGrid.ColumnStyle.CheckBox
             o_band.Columns("MAR").Group = o_band.Groups("T1")
             o_band.Columns("MAR").Level = 0
 

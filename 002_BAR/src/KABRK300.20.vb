@@ -66,7 +66,7 @@ Partial Public Class KABRK300
                 e.Layout.EmptyRowSettings.ShowEmptyRows = True
 
                 ' DRUK is a button column. Its print image and editability are set in the loop.
-                .Columns.Item("DRUK").Style = ColumnStyle.Button
+                .Columns.Item("DRUK").Style = Infragistics.Win.UltraWinGrid.ColumnStyle.Button
                 .Columns.Item("DRUK").Group = .Groups(("T1"))
                 .Columns.Item("DRUK").Level = 0
 
@@ -141,7 +141,7 @@ Partial Public Class KABRK300
                 End If
 
                 ' MARK shows as a checkbox so rows can be marked for copying.
-                .Columns("MARK").Style = ColumnStyle.CheckBox
+                .Columns("MARK").Style = Infragistics.Win.UltraWinGrid.ColumnStyle.CheckBox
                 .Columns("MARK").Group = .Groups(("T1"))
                 .Columns("MARK").Level = 0
 

@@ -55,6 +55,17 @@ Partial Public Class KABRK300
 
     End Sub
 
+    Private Sub L_RKANZ_FONT()
+        ' The sizes of L_RDANZ_FONT, for the invoice grid RKANZ and its height rkanz_zh.
+        Dim grenze() As Integer = {120, 100, 80, 60, 50}
+        Dim punkte() As Integer = {14, 12, 11, 10, 9}
+        Dim groesse As Integer = 8
+        For i As Integer = 0 To grenze.Length - 1
+            If rkanz_zh > grenze(i) Then groesse = punkte(i) : Exit For
+        Next
+        RKANZ.DisplayLayout.Override.CellAppearance.FontData.SizeInPoints = groesse
+    End Sub
+
     Private Sub RDANZ_SelectionDrag(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles RDANZ.SelectionDrag
         If ebene = 1 Then
             ebene = 3

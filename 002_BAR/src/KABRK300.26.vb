@@ -102,7 +102,7 @@ Partial Public Class KABRK300
                 e.Layout.Override.HotTrackCellAppearance.ForeColor = Color.DarkBlue
                 e.Layout.Override.HotTrackCellAppearance.BackColor = Color.LightBlue
 
-                RDANZ.DisplayLayout.Override.DefaultRowHeight = BAR_Global.RDANZ_ZH
+                RDANZ.DisplayLayout.Override.DefaultRowHeight = rdanz_zh
 
 
                 ' Rows cannot be deleted in the grid itself. Per its tooltip, a row is removed by

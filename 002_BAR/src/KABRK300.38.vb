@@ -369,7 +369,7 @@ Partial Public Class KABRK300
         ' The grid takes the width to the right of the splitter.
         MWANZ.Width = SPLITTER_OVT.Width - SPLITTER_OVT.SplitterDistance
 
-        TM_UST.SetToolTip(MWANZ, iBSTranslateToolTips(TM_UST.GetToolTip(MWANZ)))
+        TM_UST.SetToolTip(MWANZ, iBSTranslateTEXT(TM_UST.GetToolTip(MWANZ)))
 
     End Sub
     '#########################################################################################

@@ -656,11 +656,11 @@ Partial Class KABRK300
             ' Row heights below 20 are raised to 20 and there is no upper limit. The same rule
             ' applies to each grid height below.
             If rkanz_zh < 20 Then rkanz_zh = 20
-            L_RDANZ_FONT()
+            L_RKANZ_FONT()
 
             rdanz_zh = iBSInt(GetItemID(DRVOR, "RDANZ_ZH"))
             If rdanz_zh < 20 Then rdanz_zh = 20
-            L_RKANZ_FONT()
+            L_RDANZ_FONT()
 
             zbanz_zh = iBSInt(GetItemID(DRVOR, "ZBANZ_ZH"))
             If zbanz_zh < 20 Then zbanz_zh = 20

@@ -275,6 +275,24 @@ Partial Public Class KABRK300
     Dim ust_fak As Decimal = 1.19
     Dim rkanz_zh As Integer = 20
     Dim rdanz_zh As Integer = 20
+    ' BBSIEB lists all projects in L_HOLE_PR; without it only those of BEARBEITER (the user).
+    Dim BBSIEB As Boolean = False
+    Dim BEARBEITER As String = AppVariable.BENUTZER
+    Dim TM_UST As New ToolTip
+
+    ''' <summary>
+    ''' Reports a failed step by its name through Fehlermeldung; the caller goes on.
+    ''' </summary>
+    Private Sub SysError(ByVal ue_Schritt As String)
+        Dim FM As New Fehlermeldung(New StackTrace, New Exception(ue_Schritt), ue_Schritt)
+    End Sub
+
+    ''' <summary>
+    ''' GDoc style: the selection of the grid is framed in dark blue.
+    ''' </summary>
+    Private Sub SelectionOverlayBoderColorGrid(ByVal ue_Grid As Infragistics.Win.UltraWinGrid.UltraGrid)
+        ue_Grid.DisplayLayout.SelectionOverlayBorderColor = Color.DarkBlue
+    End Sub
     Dim zbanz_zh As Integer = 20
     Dim maanz_zh As Integer = 20
     Dim mwanz_zh As Integer = 20

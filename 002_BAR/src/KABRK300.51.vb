@@ -63,7 +63,7 @@ Partial Public Class KABRK300
 
             ZEANZ.DisplayLayout.Override.DefaultRowHeight = 25
 
-            If SuchzeileInGrid Then
+            If AppVar.SuchzeileInGrid Then
                 ZEANZ.DisplayLayout.Override.FilterUIType = Infragistics.Win.UltraWinGrid.FilterUIType.FilterRow
                 ' Each visible column turns row filtering off below, so the filter row offers no
                 ' filter cells for them.

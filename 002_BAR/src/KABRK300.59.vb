@@ -91,7 +91,7 @@ Partial Public Class KABRK300
 
 
                 ' Suche in Grid
-                If SuchzeileInGrid = True Then
+                If AppVar.SuchzeileInGrid = True Then
                     ' The filter row is only offered when SuchzeileInGrid is set. Contains is then
                     ' used as the default operator for typed filters.
                     RBANZ.DisplayLayout.Override.FilterUIType = Infragistics.Win.UltraWinGrid.FilterUIType.FilterRow

@@ -450,12 +450,12 @@ Partial Public Class KABRK300
         F6.ForeColor = FTAbi
         F6.Font = FTAf0
     End Sub
-    Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
         F7.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
         F7.Focus()
     End Sub
-    Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
     End Sub

@@ -71,16 +71,16 @@ Partial Public Class KABRK300
         Me.tsm_INFO.PerformClick()
     End Sub
 
-    Private Sub tsm_I_Valnolio_Click(sender As Object, e As EventArgs) Handles tsm_I_Valnolio.Click
+    Private Sub tsm_I_Valnolio_Click(sender As Object, e As EventArgs) Handles tsm_I_Valnolio.Click, tsm_I_Höhne.Click
         Process.Start("http://www.edv-hoehne.example/")
     End Sub
-    Private Sub tsm_I_Miberen_Click(sender As Object, e As EventArgs) Handles tsm_I_Miberen.Click
+    Private Sub tsm_I_Miberen_Click(sender As Object, e As EventArgs) Handles tsm_I_Miberen.Click, tsm_I_Breukel.Click
         Process.Start("http://www.edv-hoehne.example/")
     End Sub
-    Private Sub tsm_I_Fenrivia_Click(sender As Object, e As EventArgs) Handles tsm_I_Fenrivia.Click
+    Private Sub tsm_I_Fenrivia_Click(sender As Object, e As EventArgs) Handles tsm_I_Fenrivia.Click, tsm_I_Bumb.Click
         Process.Start("http://www.edv-hoehne.example/")
     End Sub
-    Private Sub tsm_I_Beck_Click(sender As Object, e As EventArgs) Handles tsm_I_Beck.Click
+    Private Sub tsm_I_Beck_Click(sender As Object, e As EventArgs) Handles tsm_I_Beck.Click, tsm_I_Galdavel.Click
         Process.Start("http://www.edv-hoehne.example/")
     End Sub
 

@@ -167,7 +167,7 @@ Partial Public Class KABRK300
 
     Private Sub GWANZ_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles GWANZ.InitializeLayout
         If ZEBRA_EIN Then
-            InitZebra(GWANZ)
+            iBSuGrid_InitFarben(GWANZ, POANZ_FARBE_V1, POANZ_FARBE_H1, POANZ_FARBE_V3, POANZ_FARBE_H3)
         Else
             GWANZ.DisplayLayout.Override.BorderStyleCell = UIElementBorderStyle.Solid
             GWANZ.DisplayLayout.Override.BorderStyleRow = UIElementBorderStyle.Solid

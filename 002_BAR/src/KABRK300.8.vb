@@ -18,7 +18,7 @@ Partial Public Class KABRK300
         zsumme = 0
         AZ_Merker = False
         Call L_LESE_MW()
-        Call L_INI_MW()
+        Call L_HOLE_MW()
         Try
             Dim row As Infragistics.Win.UltraWinGrid.UltraGridRow
             Dim MENGE, FAK, PROZ, RES As Decimal

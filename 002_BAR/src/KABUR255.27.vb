@@ -1018,15 +1018,15 @@ Partial Public Class KABUR255
 
         Dim DPATH As String = ""
         Try
-            Dim Ausgabeformat As GL.LLAufruf.CLSAusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.SpoolLL_Druck
+            Dim Ausgabeformat As GL.LLAufruf.CLSAusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.StandardDrucker
             ' PDF takes precedence over preview, and anything else goes straight to the printer.
             ' The initial value is always replaced.
             If CB_PDF.Checked Then
-                Ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.SpoolPDF
+                Ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.PDF
             ElseIf CB_VOR.Checked Then
                 Ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.VORSCHAU
             Else
-                Ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.SpoolDirekt
+                Ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.StandardDrucker
             End If
 
 

@@ -548,20 +548,20 @@ Partial Friend Class KABZG220
             Dim Ausgabeart As GL.LLAufruf.CLSAusgabeFormat
 
             '*** Drucken auf Standarddrucker
-            Ausgabeart = GL.LLAufruf.CLSAusgabeFormat.clsAusgabeDirectDrucker
+            Ausgabeart = GL.LLAufruf.CLSAusgabeFormat.StandardDrucker
 
             ' PDF output takes precedence over preview. Without either, the report goes to the
             ' printer.
             If CB_PDF.Checked = True Then
                 '*** PDF Datei erzeugen
-                Ausgabeart = GL.LLAufruf.CLSAusgabeFormat.clsAusgabePDF
+                Ausgabeart = GL.LLAufruf.CLSAusgabeFormat.PDF
             Else
                 If CB_VOR.Checked = True Then
                     '*** Druckvorschau anzeigen
-                    Ausgabeart = GL.LLAufruf.CLSAusgabeFormat.clsAusgabeMaximiertesVorschauFenster
+                    Ausgabeart = GL.LLAufruf.CLSAusgabeFormat.Vorschau
                 Else
                     '*** Drucken
-                    Ausgabeart = GL.LLAufruf.CLSAusgabeFormat.clsAusgabeDrucker
+                    Ausgabeart = GL.LLAufruf.CLSAusgabeFormat.DruckerAuswahlDialog
                 End If
             End If
 

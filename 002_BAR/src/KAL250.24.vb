@@ -498,9 +498,9 @@ Partial Public Class KAL250
             ' starting at index 11 as the time. A text like "dd.MM.yyyy HH:mm:ss" yields the date
             ' and "HH:mm". Other culture formats shift these cuts.
             Dim dt As String = DateTime.Now
-            ' The history comment goes into <VDPDLL_DRUCKVORLAGEN>\<text before "-->">.LST. Any
+            ' The history comment goes into <DRUCKVORLAGEN>\<text before "-->">.LST. Any
             ' failure here is swallowed, so printing continues without the stamp.
-            LLK.SchreibeKommentar(GL.iBSVariable.VDPDLL_DRUCKVORLAGEN & "\" & tempArray(0) & ".LST",
+            LLK.SchreibeKommentar(BAR_Global.DRUCKVORLAGEN & "\" & tempArray(0) & ".LST",
                                   GL.iBSVariable.GLDLLVar.LL_LicensingInfo,
                             "[" & AppVar.BENUTZER & " · " & dt.Substring(0, 10) & " · " & dt.Substring(11, 5) & "]",
                               p2)

@@ -831,19 +831,19 @@ Partial Public Class KAL250
         strPDFDatei = ""
         Try
             Dim strFormat As LLAufruf.CLSAusgabeFormat
-            strFormat = LLAufruf.CLSAusgabeFormat.iBSPrinter
+            strFormat = LLAufruf.CLSAusgabeFormat.StandardDrucker
             ' The first checked option wins: PDF, then CB_VOR, then CB_EXL, then CB_DRW. The
-            ' initial iBSPrinter value is left in place only for Excel, whose branch ends before
+            ' initial StandardDrucker value is left in place only for Excel, whose branch ends before
             ' the report engine runs.
             If CB_PDF.Checked Then
-                strFormat = LLAufruf.CLSAusgabeFormat.iBSPDF
+                strFormat = LLAufruf.CLSAusgabeFormat.PDF
             ElseIf CB_VOR.Checked Then
-                strFormat = LLAufruf.CLSAusgabeFormat.iBSVorschau
+                strFormat = LLAufruf.CLSAusgabeFormat.Vorschau
             ElseIf CB_EXL.Checked Then
             ElseIf CB_DRW.Checked Then
-                strFormat = LLAufruf.CLSAusgabeFormat.iBSPreview
+                strFormat = LLAufruf.CLSAusgabeFormat.DruckerAuswahlDialog
             Else
-                strFormat = LLAufruf.CLSAusgabeFormat.iBSDrucker
+                strFormat = LLAufruf.CLSAusgabeFormat.StandardDrucker
             End If
 
             GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN

@@ -642,14 +642,14 @@ Partial Class KAL265
 
     End Sub
 
-    Private Sub CB_DRW_Enter(sender As Object, e As EventArgs)
+    Private Sub CB_DRW_Enter(sender As Object, e As EventArgs) Handles CB_DRW.Enter
 
         Me.iBS_SetStatusText("Aktiviert: Der Druck wird  auf einen noch zu wählenden Drucker ausgegeben.")
         CB_DRW.BackColor = BAR_Global.FARBE_AKT_H
 
     End Sub
 
-    Private Sub CB_DRW_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub CB_DRW_KeyDown(sender As Object, e As KeyEventArgs) Handles CB_DRW.KeyDown
 
         Select Case e.KeyValue
             Case Keys.Up
@@ -677,7 +677,7 @@ Partial Class KAL265
 
     End Sub
 
-    Private Sub CB_DRW_Leave(sender As Object, e As EventArgs)
+    Private Sub CB_DRW_Leave(sender As Object, e As EventArgs) Handles CB_DRW.Leave
 
         Me.iBS_SetStatusText("")
         CB_DRW.BackColor = Color.FromArgb(255, 240, 240, 240)

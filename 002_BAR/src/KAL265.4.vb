@@ -24,11 +24,11 @@ Partial Class KAL265
             If CB_PDF.Checked = True Then
                 AusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.PDF
             ElseIf CB_VOR.Checked = True Then
-                AusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.Drucker
+                AusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.StandardDrucker
             ElseIf CB_EXL.Checked = True Then
-                AusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.Excel
+                AusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.XLS
             ElseIf CB_DRW.Checked = True Then
-                AusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.Word
+                AusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.DruckerAuswahlDialog
             Else
                 AusgabeFormat = GL.LLAufruf.CLSAusgabeFormat.Vorschau
             End If

@@ -102,7 +102,7 @@ Partial Friend Class KAL265
         '### Setzen / Korrektur der Kalkulationsnummern
         '   =========================================
 
-        If Left(iBS_GetActProperty(PGM, "MODUS"), 1) = GridModusAnz Then Exit Sub
+        If iBSVariante = iBSEnumVariante.Anzeigen Then Exit Sub
 
         '### Archivierte Projekte können nicht nummeriert werden
         Try

@@ -124,7 +124,7 @@ Partial Friend Class KAL265
             '  Daten schreiben
             daKAVOR.Update(dtKAVOR)
         Catch ex As Exception
-            Dim FM As New Fehlermeldung(New StackTrace, ex, Nothing)
+            Dim FM As New Fehlermeldung(New StackTrace, ex, False)
         Finally
             If UpdCmd_DV IsNot Nothing Then UpdCmd_DV.Dispose()
         End Try
@@ -203,7 +203,7 @@ Partial Friend Class KAL265
             Try
                 daKABPRZ.Update(dtKABPRZ)
             Catch ex As Exception
-                Dim FMErr As New Fehlermeldung(New StackTrace, ex, Nothing)
+                Dim FMErr As New Fehlermeldung(New StackTrace, ex, False)
             Finally
                 If UpdCmd_PRZ IsNot Nothing Then UpdCmd_PRZ.Dispose()
             End Try
@@ -239,7 +239,7 @@ Partial Friend Class KAL265
                 Try
                     daKABPRZ.Update(dtKABPRZ)
                 Catch ex As Exception
-                    Dim FMErr As New Fehlermeldung(New StackTrace, ex, Nothing)
+                    Dim FMErr As New Fehlermeldung(New StackTrace, ex, False)
                 Finally
                     If UpdCmd_PRZ IsNot Nothing Then UpdCmd_PRZ.Dispose()
                 End Try

@@ -417,20 +417,20 @@ Partial Public Class KAL266
         Else
 
             Try
-                ' The first checked option wins, in the order PDF, preview, export, EMEX; with
-                ' none checked, Direkt is used.
-                Dim LL_Ausgabeformat As LLAufruf.CLSAusgabeFormat = LLAufruf.CLSAusgabeFormat.DirektDrucker
+                ' The first checked option wins, in the order PDF, preview, Excel, printer choice; with
+                ' none checked, StandardDrucker is used.
+                Dim LL_Ausgabeformat As LLAufruf.CLSAusgabeFormat = LLAufruf.CLSAusgabeFormat.StandardDrucker
 
                 If CB_PDF.Checked = True Then
-                    LL_Ausgabeformat = LLAufruf.CLSAusgabeFormat.AdobePDF
+                    LL_Ausgabeformat = LLAufruf.CLSAusgabeFormat.PDF
                 ElseIf CB_VOR.Checked = True Then
                     LL_Ausgabeformat = LLAufruf.CLSAusgabeFormat.Vorschau
                 ElseIf CB_EXL.Checked = True Then
-                    LL_Ausgabeformat = LLAufruf.CLSAusgabeFormat.EXCEL
+                    LL_Ausgabeformat = LLAufruf.CLSAusgabeFormat.XLS
                 ElseIf CB_DRW.Checked = True Then
-                    LL_Ausgabeformat = LLAufruf.CLSAusgabeFormat.EMEX
+                    LL_Ausgabeformat = LLAufruf.CLSAusgabeFormat.DruckerAuswahlDialog
                 Else
-                    LL_Ausgabeformat = LLAufruf.CLSAusgabeFormat.Direkt
+                    LL_Ausgabeformat = LLAufruf.CLSAusgabeFormat.StandardDrucker
                 End If
 
                 iBSVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN

@@ -300,21 +300,21 @@ Partial Public Class KAL268
         Cursor.Current = Cursors.Default
         Try
             'Aufbereiten Druck
-            Dim AWS As LLAufruf.CLSAusgabeFormat = LLAufruf.CLSAusgabeFormat.LL_EXP_NONE
+            Dim AWS As LLAufruf.CLSAusgabeFormat = LLAufruf.CLSAusgabeFormat.Vorschau
             'Druck oder Dialog???
             If CB_PDF.Checked Then
-                AWS = LLAufruf.CLSAusgabeFormat.LL_EXP_PDF
+                AWS = LLAufruf.CLSAusgabeFormat.PDF
             Else
                 If CB_VOR.Checked Then
-                    AWS = LLAufruf.CLSAusgabeFormat.LL_EXP_OVR
+                    AWS = LLAufruf.CLSAusgabeFormat.Vorschau
                 Else
                     If CB_EXL.Checked Then
-                        AWS = LLAufruf.CLSAusgabeFormat.LL_EXP_USER
+                        AWS = LLAufruf.CLSAusgabeFormat.XLS
                     Else
                         If CB_DRW.Checked Then
-                            AWS = LLAufruf.CLSAusgabeFormat.LL_DRW_DBWIN
+                            AWS = LLAufruf.CLSAusgabeFormat.DruckerAuswahlDialog
                         Else
-                            AWS = LLAufruf.CLSAusgabeFormat.LL_PRV_DEFAULT
+                            AWS = LLAufruf.CLSAusgabeFormat.Vorschau
                         End If
                     End If
                 End If

@@ -624,7 +624,7 @@ Partial Public Class KAL268
         Me.EKANZ.Show()
         Me.EKANZ.DataSource = dtAUS
 
-        Call L_PB_ANZ("AUS")
+        Call L_PB_ANZ("AUS", 0)
 
         Cursor.Current = Cursors.Default
 

@@ -99,7 +99,7 @@ Partial Public Class KAL268
 
   Private Sub EKANZ_InitializeLayout(ByVal sender As Object, ByVal e As InitializeLayoutEventArgs) Handles EKANZ.InitializeLayout
 
-    iBS_SetStatusText()
+    iBS_SetStatusText("")
     Refresh()
 
     ' With zebra colouring on, the colours come from iBSuGrid_InitFarben. Otherwise the per-column

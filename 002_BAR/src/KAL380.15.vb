@@ -95,7 +95,7 @@ Partial Public Class KAL380
         L_PB_ANZ("AUS", 0)
 
         ' F5 is available only to administrators or when the List & Label designer is allowed.
-        If ADMINISTRATOR Or LL_MitDesigner Then
+        If ADMINISTRATOR Or AppVar.LL_MitDesigner Then
         Else
             F5.Enabled = False
         End If

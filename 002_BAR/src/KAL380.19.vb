@@ -315,19 +315,19 @@ Partial Public Class KAL380
 
     End Sub
 
-    Private Sub tsm_I_Valnolio_Click(sender As Object, e As EventArgs) Handles tsm_I_Valnolio.Click
+    Private Sub tsm_I_Valnolio_Click(sender As Object, e As EventArgs) Handles tsm_I_Valnolio.Click, tsm_I_Höhne.Click
 
         System.Diagnostics.Process.Start("http://www.softwarepartner.example/")
 
     End Sub
 
-    Private Sub tsm_I_Miberen_Click(sender As Object, e As EventArgs) Handles tsm_I_Miberen.Click
+    Private Sub tsm_I_Miberen_Click(sender As Object, e As EventArgs) Handles tsm_I_Miberen.Click, tsm_I_Breukel.Click
 
         System.Diagnostics.Process.Start("http://www.softwarepartner.example/")
 
     End Sub
 
-    Private Sub tsm_I_Fenrivia_Click(sender As Object, e As EventArgs) Handles tsm_I_Fenrivia.Click
+    Private Sub tsm_I_Fenrivia_Click(sender As Object, e As EventArgs) Handles tsm_I_Fenrivia.Click, tsm_I_Bumb.Click
 
         System.Diagnostics.Process.Start("http://www.softwarepartner.example/")
 

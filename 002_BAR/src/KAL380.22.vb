@@ -223,8 +223,8 @@ Partial Public Class KAL380
 
             ' Results other than the three checked here fall through to the final Return False.
             If BSPruefenDLG.RausResult = GLSBPRUEFEN.enumResult.Fehler Then Return False
-            If BSPruefenDLG.RausResult = GLSBPRUEFEN.enumResult.Abbruch Then Return False
-            If BSPruefenDLG.RausResult = GLSBPRUEFEN.enumResult.Abgeschlossen Then Return True
+            If BSPruefenDLG.RausResult = GLSBPRUEFEN.enumResult.Undefiniert Then Return False
+            If BSPruefenDLG.RausResult = GLSBPRUEFEN.enumResult.OK Then Return True
 
         Catch ex As Exception
             Dim f As New Fehlermeldung(New StackTrace(), ex)

@@ -41,15 +41,15 @@ Partial Public Class KAL380
         Try
 
 
-            _Ausgabe = GL.LLAufruf.CLSAusgabeFormat.ZielFormatPDF
+            _Ausgabe = GL.LLAufruf.CLSAusgabeFormat.PDF
 
             'neu lt. Anfrage Dokument für Linux!
             If CB_PDF.Checked = True Then
-                _Ausgabe = GL.LLAufruf.CLSAusgabeFormat.ZielFormatPDF
+                _Ausgabe = GL.LLAufruf.CLSAusgabeFormat.PDF
             ElseIf CB_VOR.Checked = True Then
-                _Ausgabe = GL.LLAufruf.CLSAusgabeFormat.ZielFormatDokument
+                _Ausgabe = GL.LLAufruf.CLSAusgabeFormat.Vorschau
             Else
-                _Ausgabe = GL.LLAufruf.CLSAusgabeFormat.ZielFormatDefault
+                _Ausgabe = GL.LLAufruf.CLSAusgabeFormat.StandardDrucker
             End If
 
             GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN
@@ -126,8 +126,8 @@ Partial Public Class KAL380
             If LL.Starten(GLDLLVar.LL_LicensingInfo, GLDLLVar.Benutzer, _
                             LogoPath, LLDRUCK, _
                             "RKOPF", _
-                            GL.LLAufruf.CLSProjektArt.PROJECT_TABLES, _
-                            AutoMasterModeConst.LL_AUTOMASTER_ACTIVE_ROW_FIELDS_AND_VARIABLES, _
+                            combit.Reporting.LlProject.List, _
+                            combit.Reporting.LlAutoMasterMode.AsVariables, _
                             _Ausgabe, TiteltextPDF) = False Then
 
                 ASKText = ""
