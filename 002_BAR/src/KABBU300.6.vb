@@ -510,4 +510,22 @@ Partial Public Class KABBU300
         If ichbinzugange = True Then Exit Sub
     End Sub
 
+    Private Sub RKANZ_ClickCell(sender As Object, e As Infragistics.Win.UltraWinGrid.ClickCellEventArgs) Handles RKANZ.ClickCell
+        ' A click flips the print mark of the row, as Space does in RKANZ_KeyDown; marked rows
+        ' are selected.
+        If StartMerker = True Then Exit Sub
+        If Me.RKANZ.ActiveRow Is Nothing Then Exit Sub
+        Me.RKANZ.ActiveRow.Cells("DRUK").Value = Not CBool(Me.RKANZ.ActiveRow.Cells("DRUK").Value)
+        Me.RKANZ.ActiveRow.Selected = CBool(Me.RKANZ.ActiveRow.Cells("DRUK").Value)
+    End Sub
+
+    Private Sub RKANZ_BeforeSortChange(sender As Object, e As Infragistics.Win.UltraWinGrid.BeforeSortChangeEventArgs) Handles RKANZ.BeforeSortChange
+        ' A click on the DRUK header flips the print mark of every row; other headers sort.
+        If e.Band.Index > 0 OrElse e.SortedColumns.Count = 0 Then Exit Sub
+        If e.SortedColumns(0).Key.ToUpper <> "DRUK" Then Exit Sub
+        For Each Zeile As Infragistics.Win.UltraWinGrid.UltraGridRow In Me.RKANZ.Rows
+            Zeile.Cells("DRUK").Value = Not CBool(Zeile.Cells("DRUK").Value)
+        Next
+    End Sub
+
 End Class
