@@ -117,7 +117,7 @@ Partial Public Class KABRK300
 
             For Each column As UltraGridColumn In e.Layout.Bands(0).Columns
 
-                column.CellActivation = Activation.ActivateNoEdit
+                column.CellActivation = Activation.NoEdit
                 column.Group = e.Layout.Bands(0).Groups.Item("T1")
 
                 Select Case LCase(column.Key)

@@ -222,7 +222,7 @@ Partial Class KABUB220
                             sp_clm.SortIndicator = SortIndicator.Ascending
                             ' The amount can be focused but not changed. TabStop False keeps Tab
                             ' from landing on it.
-                            sp_clm.CellActivation = Activation.ActivateNoEdit
+                            sp_clm.CellActivation = Activation.NoEdit
                             sp_clm.CellAppearance.TextHAlign = HAlign.Right
                             If BAR_Global.ZEBRA_EIN = False Then
                                 sp_clm.CellAppearance.ForeColor = BAR_Global.TLANZ_FARBE_V

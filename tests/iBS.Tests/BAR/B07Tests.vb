@@ -1,0 +1,95 @@
+Imports System.Data.Odbc
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+' BAR chunk B07: the other costing screens, on the sample database.
+Public Class B07Tests
+
+    Private Const CnnKAIBS As String = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
+    Private Const Alle As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+
+    Private Shared Sub Sql(ByVal cmd As OdbcCommand, ByVal text As String, ParamArray werte() As Object)
+        cmd.CommandText = text
+        cmd.Parameters.Clear()
+        For Each wert As Object In werte
+            cmd.Parameters.AddWithValue("P" & cmd.Parameters.Count, wert)
+        Next
+        cmd.ExecuteNonQuery()
+    End Sub
+
+    ' KABNR220 (numbering and recalculation, from KAL265's L_NR) L_KABMED: a position's quantity
+    ' is the sum of ERG of its measurement lines (MKZ 3) on the project's active sheets; lines
+    ' marked H or * and lines of inactive sheets do not count.
+    <Fact>
+    Public Sub Recalculation_takes_the_quantity_from_the_active_measurement_sheets()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B07T'")
+            Sql(cmd, "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B07T'")
+            Sql(cmd, "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ) VALUES (1, 'B07T', '1', 'aktiv', 'T')")
+            Sql(cmd, "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ) VALUES (1, 'B07T', '2', 'alt', 'F')")
+            For Each z As Object() In {New Object() {"0001A1", 1, 3, "", 5D}, New Object() {"0002A1", 1, 3, "", 2.5D},
+                                      New Object() {"0003A1", 1, 3, "H", 100D}, New Object() {"0004A1", 1, 3, "*", 100D},
+                                      New Object() {"0005A1", 2, 3, "", 50D}, New Object() {"0006A1", 1, 1, "", 30D}}
+                Sql(cmd, "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, MKZ, KZ, ERG) VALUES (1, 'B07T', ?, '01.0010', ?, ?, ?, ?)", z)
+            Next
+        End Using
+        Dim bar As Assembly = GetType(BAR.KABRK300).Assembly
+        Dim glob As Type = bar.GetType("BAR.BAR_Global")
+        glob.GetField("PR_FIRMA", Alle).SetValue(Nothing, 1)
+        glob.GetField("PROJEKT_NR", Alle).SetValue(Nothing, "B07T")
+
+        Dim kabnr220 As Type = bar.GetType("BAR.KABNR220")
+        Using frm As Form = CType(Activator.CreateInstance(kabnr220), Form)
+            Dim cnn As OdbcConnection = CType(kabnr220.GetField("cnnPGMKAIBS", Alle).GetValue(frm), OdbcConnection)
+            cnn.ConnectionString = CnnKAIBS
+            cnn.Open()
+            Dim args() As Object = {"01.0010", -1D}
+            kabnr220.GetMethod("L_KABMED", Alle).Invoke(frm, args)
+            cnn.Close()
+            Assert.Equal(7.5D, CDec(args(1)))
+        End Using
+    End Sub
+
+    ' KABZG220 (surcharges) L_GLEICH, run when "gleich" is ticked: the factor goes to all cost
+    ' types of the project in KABKOA; for BGK the rows with BGK_AUS = 'T' stay at 1, and so do the
+    ' surcharge-free cost types named in the options.
+    <Fact>
+    Public Sub Surcharge_factor_goes_to_the_project_but_not_to_excluded_or_surcharge_free_types()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT IN ('B07Z', 'B07Y')")
+            For Each z As Object() In {New Object() {"B07Z", "100", "F"}, New Object() {"B07Z", "200", "T"},
+                                      New Object() {"B07Z", "900", "F"}, New Object() {"B07Y", "100", "F"}}
+                Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, KAART, BGK_AUS, BGK) VALUES (1, ?, '1', ?, 'L', ?, 1.05)", z)
+            Next
+        End Using
+        Dim bar As Assembly = GetType(BAR.KABRK300).Assembly
+        Dim glob As Type = bar.GetType("BAR.BAR_Global")
+        glob.GetField("PR_FIRMA", Alle).SetValue(Nothing, 1)
+        glob.GetField("PROJEKT_NR", Alle).SetValue(Nothing, "B07Z")
+
+        Dim kabzg220 As Type = bar.GetType("BAR.KABZG220")
+        Using frm As Form = CType(Activator.CreateInstance(kabzg220), Form)
+            CType(kabzg220.GetProperty("tst_ZFREI_01", Alle).GetValue(frm), ToolStripItem).Text = "900"
+            Dim cnn As OdbcConnection = CType(kabzg220.GetField("cnnPGMKAIBS", Alle).GetValue(frm), OdbcConnection)
+            cnn.ConnectionString = CnnKAIBS
+            cnn.Open()
+            kabzg220.GetMethod("L_GLEICH", Alle).Invoke(frm, New Object() {"BGK", 1.15D})
+            cnn.Close()
+        End Using
+
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("SELECT PROJEKT, NUMMER, BGK FROM KABKOA WHERE FIRMA = 1 AND PROJEKT IN ('B07Z', 'B07Y') ORDER BY PROJEKT DESC, NUMMER", cnn)
+            cnn.Open()
+            Dim bgk As New List(Of String)
+            Using rd As OdbcDataReader = cmd.ExecuteReader()
+                While rd.Read()
+                    bgk.Add(rd.GetString(0) & "/" & rd.GetString(1) & "=" & CDec(rd(2)).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
+                End While
+            End Using
+            Assert.Equal({"B07Z/100=1.15", "B07Z/200=1.00", "B07Z/900=1.00", "B07Y/100=1.05"}, bgk.ToArray)
+        End Using
+    End Sub
+
+End Class

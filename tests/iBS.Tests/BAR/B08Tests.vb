@@ -1,0 +1,78 @@
+Imports System.Data.Odbc
+Imports System.Reflection
+Imports Xunit
+
+' BAR chunk B08: general invoicing (KABRK300) and its lists, on the sample database.
+Public Class B08Tests
+
+    Private Const CnnDBIBS As String = "uid=DBIBS;dsn=DBIBS;pwd=ibs"
+    Private Const Alle As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+
+    Private Shared Sub Setze(ByVal typ As String, ByVal name As String, ByVal wert As Object)
+        GetType(BAR.KABRK300).Assembly.GetType(typ).GetField(name, Alle).SetValue(Nothing, wert)
+    End Sub
+
+    Private Shared Sub Sql(ByVal cmd As OdbcCommand, ByVal text As String, ParamArray werte() As Object)
+        cmd.CommandText = text
+        cmd.Parameters.Clear()
+        For Each wert As Object In werte
+            cmd.Parameters.AddWithValue("P" & cmd.Parameters.Count, wert)
+        Next
+        cmd.ExecuteNonQuery()
+    End Sub
+
+    Private Shared Sub Satz(ByVal cmd As OdbcCommand, ByVal firma As Integer, ByVal grp As String, ByVal sl As Integer, ByVal satz As Decimal, ByVal bez As String)
+        Sql(cmd, "INSERT INTO GLSL_UST (FIRMA, GRP, SL_UST, SATZ, BEZ) VALUES (?, ?, ?, ?, ?)", firma, grp, sl, satz, bez)
+    End Sub
+
+    ' The VAT rates that KABRK300 shows in MWANZ (L_HOLE_MW, also run for every invoice sum):
+    ' FISTAMM's FIGLOBAL row with GLOBAL=T and SL_UST=G switches to the group rates, kept under
+    ' firm 0 and the group SL_UST_GRP; without it the firm's own rates of group GLOBAL. Each row
+    ' shows key and text joined.
+    Private Shared Function Saetze(ByVal mitGruppe As Boolean) As DataView
+        Using cnn As New OdbcConnection(CnnDBIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM FISTAMM WHERE FIRMA = 1 AND IDENT = 'PARA' AND SO_NR = 'FIGLOBAL' AND BENUTZER = '*'")
+            Sql(cmd, "DELETE FROM GLSL_UST WHERE (FIRMA = 1 AND GRP = 'GLOBAL') OR (FIRMA = 0 AND GRP = 'B08G')")
+            Satz(cmd, 1, "GLOBAL", 1, 19D, "Normal")
+            Satz(cmd, 1, "GLOBAL", 2, 7D, "Ermaessigt")
+            Satz(cmd, 0, "B08G", 3, 0D, "Steuerfrei")
+            If mitGruppe Then
+                Sql(cmd, "INSERT INTO FISTAMM (FIRMA, IDENT, SO_NR, BENUTZER, DATEN) VALUES (1, 'PARA', 'FIGLOBAL', '*', ?)",
+                    "GLOBAL=T" & Chr(27) & "SL_UST=G" & Chr(27) & "SL_UST_GRP=B08G")
+            End If
+        End Using
+        Setze("BAR.BAR_Global", "US_FIRMA", 1)
+
+        Dim dv As DataView
+        Using frm As New BAR.KABRK300
+            frm.cnnPGMDBIBS.ConnectionString = CnnDBIBS
+            frm.cnnPGMDBIBS.Open()
+            frm.L_HOLE_MW()
+            frm.cnnPGMDBIBS.Close()
+            Dim mwanz As Object = GetType(BAR.KABRK300).GetProperty("MWANZ", Alle).GetValue(frm)
+            dv = CType(mwanz.DataSource, DataView)
+        End Using
+        Using cnn As New OdbcConnection(CnnDBIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM FISTAMM WHERE FIRMA = 1 AND IDENT = 'PARA' AND SO_NR = 'FIGLOBAL' AND BENUTZER = '*'")
+        End Using
+        Return dv
+    End Function
+
+    <Fact>
+    Public Sub Invoicing_lists_the_firms_VAT_rates_with_key_and_text()
+        Dim dv As DataView = Saetze(False)
+        Assert.Equal(2, dv.Count)
+        Assert.Equal("1Normal", dv(0)("ALL").ToString)
+        Assert.Equal("2Ermaessigt", dv(1)("ALL").ToString)
+    End Sub
+
+    <Fact>
+    Public Sub Invoicing_takes_the_group_rates_when_the_global_setting_says_so()
+        Dim dv As DataView = Saetze(True)
+        Assert.Equal(1, dv.Count)
+        Assert.Equal("3Steuerfrei", dv(0)("ALL").ToString)
+    End Sub
+
+End Class
