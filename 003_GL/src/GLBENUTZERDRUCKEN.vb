@@ -4,10 +4,10 @@ Imports Infragistics.Win.UltraWinGrid
 Imports DRLLVorlage.DRLLVorlage
 Imports iBSWindowsControls2
 Imports CYLARIA.ENTW.iBS.CTRL
-Imports DRLLVorlage
+Imports GL.DRLLVorlage
 Imports combit.Reporting
 
-Public Class GLBENUTZERDRUCKEN
+Partial Public Class GLBENUTZERDRUCKEN
 
     '======================================================================================================================================================
     'Stand: 18.02.2020

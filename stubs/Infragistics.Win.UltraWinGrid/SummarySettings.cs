@@ -5,7 +5,7 @@ using System.Globalization;
 
 namespace Infragistics.Win.UltraWinGrid
 {
-	public class SummarySettings
+	public class SummarySettings : Infragistics.Shared.SubObjectBase
 	{
 		private readonly UltraGridBand band;
 		private AppearanceBase appearance;
@@ -24,7 +24,7 @@ namespace Infragistics.Win.UltraWinGrid
 		public UltraGridColumn SourceColumn { get; private set; }
 		public string DisplayFormat { get; set; }
 		public SummaryPosition SummaryPosition { get; set; }
-		public object Tag { get; set; }
+		public UltraGridColumn SummaryPositionColumn { get; set; }
 
 		public AppearanceBase Appearance
 		{
@@ -32,7 +32,7 @@ namespace Infragistics.Win.UltraWinGrid
 			set { appearance = value; }
 		}
 
-		/// <summary>The sum of the source column over the rows of the grid's band that are not filtered out.</summary>
+		/// <summary>The sum (or count) of the source column over the rows of the grid's band that are not filtered out.</summary>
 		public object Value
 		{
 			get
@@ -44,7 +44,8 @@ namespace Infragistics.Win.UltraWinGrid
 				{
 					if (r.Band != band || r.IsFilteredOut) continue;
 					object v = r.Cells[SourceColumn].Value;
-					if (v != null && !(v is DBNull)) sum += Convert.ToDecimal(v, CultureInfo.CurrentCulture);
+					if (v == null || v is DBNull) continue;
+					sum += SummaryType == SummaryType.Count ? 1 : Convert.ToDecimal(v, CultureInfo.CurrentCulture);
 				}
 				return sum;
 			}
