@@ -24,7 +24,7 @@ Partial Public Class KABUR255
     ''' When set, F8 limits both range bounds to this one value. It overrides whatever the range
     ''' fields yield.
     ''' </summary>
-    Dim Nur1OZ As String = ""
+    Public Nur1OZ As String = ""
     '
     '****************************************************
     '*                                                  *

@@ -1137,7 +1137,7 @@ fovar0:
     ''' A fak other than 0 or 1 scales each sub-item factor and its formula. DollarStatus may end as
     ''' whatever the last ASK left.
     ''' </summary>
-    Sub KAS210_KOPIERE_TL(ByRef qpr As String, ByRef qoz As String, ByRef zpr As String, ByRef zoz As String, fak As String, _tle As Boolean, _sync As Boolean)
+    Sub KAS210_KOPIERE_TL(ByRef qpr As String, ByRef qoz As String, ByRef zpr As String, ByRef zoz As String, fak As String, _tle As Boolean, Optional _sync As Boolean = False)
         DollarStatus = 0
 
         Dim cnn As New OdbcConnection
