@@ -35,12 +35,12 @@ Public Class B07Tests
                 Sql(cmd, "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, MKZ, KZ, ERG) VALUES (1, 'B07T', ?, '01.0010', ?, ?, ?, ?)", z)
             Next
         End Using
-        Dim bar As Assembly = GetType(BAR.KABRK300).Assembly
-        Dim glob As Type = bar.GetType("BAR.BAR_Global")
+        Dim teil As Assembly = GetType(BAR.KABRK300).Assembly
+        Dim glob As Type = teil.GetType("BAR.BAR_Global")
         glob.GetField("PR_FIRMA", Alle).SetValue(Nothing, 1)
         glob.GetField("PROJEKT_NR", Alle).SetValue(Nothing, "B07T")
 
-        Dim kabnr220 As Type = bar.GetType("BAR.KABNR220")
+        Dim kabnr220 As Type = teil.GetType("BAR.KABNR220")
         Using frm As Form = CType(Activator.CreateInstance(kabnr220), Form)
             Dim cnn As OdbcConnection = CType(kabnr220.GetField("cnnPGMKAIBS", Alle).GetValue(frm), OdbcConnection)
             cnn.ConnectionString = CnnKAIBS
@@ -65,12 +65,12 @@ Public Class B07Tests
                 Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, KAART, BGK_AUS, BGK) VALUES (1, ?, '1', ?, 'L', ?, 1.05)", z)
             Next
         End Using
-        Dim bar As Assembly = GetType(BAR.KABRK300).Assembly
-        Dim glob As Type = bar.GetType("BAR.BAR_Global")
+        Dim teil As Assembly = GetType(BAR.KABRK300).Assembly
+        Dim glob As Type = teil.GetType("BAR.BAR_Global")
         glob.GetField("PR_FIRMA", Alle).SetValue(Nothing, 1)
         glob.GetField("PROJEKT_NR", Alle).SetValue(Nothing, "B07Z")
 
-        Dim kabzg220 As Type = bar.GetType("BAR.KABZG220")
+        Dim kabzg220 As Type = teil.GetType("BAR.KABZG220")
         Using frm As Form = CType(Activator.CreateInstance(kabzg220), Form)
             CType(kabzg220.GetProperty("tst_ZFREI_01", Alle).GetValue(frm), ToolStripItem).Text = "900"
             Dim cnn As OdbcConnection = CType(kabzg220.GetField("cnnPGMKAIBS", Alle).GetValue(frm), OdbcConnection)
@@ -89,6 +89,37 @@ Public Class B07Tests
                 End While
             End Using
             Assert.Equal({"B07Z/100=1.15", "B07Z/200=1.00", "B07Z/900=1.00", "B07Y/100=1.05"}, bgk.ToArray)
+        End Using
+    End Sub
+
+    ' KAS210_KOPIERE_TL (KABEX215's import and KABEN220 copy a position's sub-items with it): with
+    ' a factor other than 0 or 1 each copied sub-item's formula is scaled, "3*4=12,0000 m" by 2
+    ' becoming "2*(3*4)=24,0000 m" with FAK 24; the source stays as it was.
+    <Fact>
+    Public Sub Copying_sub_items_with_a_factor_scales_their_formula()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT IN ('B07Q', 'B07R')")
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, RAF, FAK) VALUES (1, 'B07Q', '01.0010', 1, 'Schalung', 'm', '3*4=12,0000 m', 12)")
+        End Using
+        Dim teil As Assembly = GetType(BAR.KABRK300).Assembly
+        BAR.AppVariable.cnnStrgKAIBS = CnnKAIBS
+        Dim glob As Type = teil.GetType("BAR.BAR_Global")
+        glob.GetField("PR_FIRMA", Alle).SetValue(Nothing, 1)
+        glob.GetField("PROJEKT_NR", Alle).SetValue(Nothing, "B07R")
+
+        teil.GetType("BAR.KAS210").GetMethod("KAS210_KOPIERE_TL", Alle).Invoke(Nothing, New Object() {"B07Q", "01.0010", "B07R", "02.0020", "2", True, False})
+
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("SELECT PROJEKT, OZ, RAF, FAK FROM KABTL WHERE FIRMA = 1 AND PROJEKT IN ('B07Q', 'B07R') ORDER BY PROJEKT", cnn)
+            cnn.Open()
+            Using rd As OdbcDataReader = cmd.ExecuteReader()
+                Assert.True(rd.Read())
+                Assert.Equal("3*4=12,0000 m", rd.GetString(2))
+                Assert.True(rd.Read())
+                Assert.Equal("02.0020", rd.GetString(1))
+                Assert.Equal("2*(3*4)=24.0000 m", rd.GetString(2).Replace(",", "."))
+                Assert.Equal(24D, CDec(rd(3)))
+            End Using
         End Using
     End Sub
 
