@@ -25,11 +25,8 @@ Public Class B08Tests
         Sql(cmd, "INSERT INTO GLSL_UST (FIRMA, GRP, SL_UST, SATZ, BEZ) VALUES (?, ?, ?, ?, ?)", firma, grp, sl, satz, bez)
     End Sub
 
-    ' The VAT rates that KABRK300 shows in MWANZ (L_HOLE_MW, also run for every invoice sum):
-    ' FISTAMM's FIGLOBAL row with GLOBAL=T and SL_UST=G switches to the group rates, kept under
-    ' firm 0 and the group SL_UST_GRP; without it the firm's own rates of group GLOBAL. Each row
-    ' shows key and text joined.
-    Private Shared Function Saetze(ByVal mitGruppe As Boolean) As DataView
+    ' The firm's VAT rates in GLSL_UST and, with mitGruppe, FISTAMM's switch to the group B08G.
+    Private Shared Sub Daten(ByVal mitGruppe As Boolean)
         Using cnn As New OdbcConnection(CnnDBIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
             Sql(cmd, "DELETE FROM FISTAMM WHERE FIRMA = 1 AND IDENT = 'PARA' AND SO_NR = 'FIGLOBAL' AND BENUTZER = '*'")
@@ -43,7 +40,14 @@ Public Class B08Tests
             End If
         End Using
         Setze("BAR.BAR_Global", "US_FIRMA", 1)
+    End Sub
 
+    ' The VAT rates that KABRK300 shows in MWANZ (L_HOLE_MW, also run for every invoice sum):
+    ' FISTAMM's FIGLOBAL row with GLOBAL=T and SL_UST=G switches to the group rates, kept under
+    ' firm 0 and the group SL_UST_GRP; without it the firm's own rates of group GLOBAL. Each row
+    ' shows key and text joined.
+    Private Shared Function Saetze(ByVal mitGruppe As Boolean) As DataView
+        Daten(mitGruppe)
         Dim dv As DataView
         Using frm As New BAR.KABRK300
             frm.cnnPGMDBIBS.ConnectionString = CnnDBIBS
@@ -73,6 +77,21 @@ Public Class B08Tests
         Dim dv As DataView = Saetze(True)
         Assert.Equal(1, dv.Count)
         Assert.Equal("3Steuerfrei", dv(0)("ALL").ToString)
+    End Sub
+
+    ' KABBU300 (handing invoices to the bookkeeping) L_LESE_MW: the rate of an invoice's VAT key
+    ' comes from the firm's GLSL_UST rows.
+    <Fact>
+    Public Sub Booking_reads_the_rate_of_the_invoices_VAT_key()
+        Daten(False)
+        Using frm As New BAR.KABBU300
+            Dim cnn As OdbcConnection = CType(GetType(BAR.KABBU300).GetField("cnnPGMDBIBS", Alle).GetValue(frm), OdbcConnection)
+            cnn.ConnectionString = CnnDBIBS
+            cnn.Open()
+            frm.L_LESE_MW(2)
+            cnn.Close()
+            Assert.Equal(7D, CDec(GetType(BAR.KABBU300).GetField("mwst_satz", Alle).GetValue(frm)))
+        End Using
     End Sub
 
 End Class
