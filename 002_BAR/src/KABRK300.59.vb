@@ -361,11 +361,11 @@ Partial Public Class KABRK300
         ' T1 to T5 are blank and B0 is the only button.
         ASKText = ""
         PutItemID(ASKText, "T0", "Bitte Programm beenden und neu aufrufen, damit die Änderung wirksam wird!")
-        PutItemID(ASKText, "T1", "", 80)
-        PutItemID(ASKText, "T2", "", 80)
-        PutItemID(ASKText, "T3", "", 80)
-        PutItemID(ASKText, "T4", "", 80)
-        PutItemID(ASKText, "T5", "", 80)
+        PutItemID(ASKText, "T1", "")
+        PutItemID(ASKText, "T2", "")
+        PutItemID(ASKText, "T3", "")
+        PutItemID(ASKText, "T4", "")
+        PutItemID(ASKText, "T5", "")
 
         PutItemID(ASKText, "B0", "OK")
         PutItemID(ASKText, "B1", "")
@@ -482,11 +482,11 @@ Partial Public Class KABRK300
 
                 ASKText = ""
                 PutItemID(ASKText, "T0", "In den Globalen Einstellungen fehlt das Verzeichnis der INFO Dateien!")
-                PutItemID(ASKText, "T1", "", 80)
-                PutItemID(ASKText, "T2", "", 80)
-                PutItemID(ASKText, "T3", "", 80)
-                PutItemID(ASKText, "T4", "", 80)
-                PutItemID(ASKText, "T5", "", 80)
+                PutItemID(ASKText, "T1", "")
+                PutItemID(ASKText, "T2", "")
+                PutItemID(ASKText, "T3", "")
+                PutItemID(ASKText, "T4", "")
+                PutItemID(ASKText, "T5", "")
 
                 PutItemID(ASKText, "B0", "OK")
                 PutItemID(ASKText, "B1", "")

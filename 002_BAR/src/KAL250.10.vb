@@ -363,7 +363,7 @@ Partial Public Class KAL250
                 Dim splitValue As String() = Split(CStr(DD_DV.Value), "-->")
                 ' A template whose comment cannot be read leaves DRUVOR_KOM unchanged instead of
                 ' failing.
-                LLKommentar.LeseKommentar(BAR_Global.DRUCKVORLAGEN & "\" & splitValue(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
+                LLKommentar.LeseKommentar(BAR_Global.DRUCKVORLAGEN & "\" & splitValue(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)
             Catch ex As Exception
             End Try
         End If
@@ -381,7 +381,7 @@ Partial Public Class KAL250
         Dim LLKommentar As LLKommentar = New LLKommentar()
         Try
             Dim splitValue As String() = Split(CStr(DD_DV.Value), "-->")
-            LLKommentar.LeseKommentar(BAR_Global.DRUCKVORLAGEN & "\" & splitValue(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
+            LLKommentar.LeseKommentar(BAR_Global.DRUCKVORLAGEN & "\" & splitValue(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)
         Catch ex As Exception
         End Try
         DD_DV.ToggleDropdown()

@@ -188,7 +188,7 @@ Partial Public Class KAL266
                         ' If reading the comment fails, the error is ignored and DRUVOR_KOM keeps
                         ' its current text.
                         strFelder = DD_DV.Value.split("-->")
-                        clsKommentar.LeseKommentar(DRUCKVORLAGEN & "\" & strFelder(0) & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
+                        clsKommentar.LeseKommentar(DRUCKVORLAGEN & "\" & strFelder(0) & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)
                     Catch ex As Exception
 
                     End Try

@@ -392,7 +392,7 @@ Partial Public Class KAL380
                     ' its current text.
                     vCMD = DD_DV.Value.split("-->")(0)
 
-                    ListLabel.LeseKommentar(DRUCKVORLAGEN & "\" & vCMD & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
+                    ListLabel.LeseKommentar(DRUCKVORLAGEN & "\" & vCMD & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)
                 Catch ex As Exception
 
                 End Try
@@ -467,7 +467,7 @@ Partial Public Class KAL380
             vCMD = DD_DV.Value.split("-->")(0)
 
             ' If reading fails, the comment box stays empty because it was cleared above.
-            ListLabel.LeseKommentar(DRUCKVORLAGEN & "\" & vCMD & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
+            ListLabel.LeseKommentar(DRUCKVORLAGEN & "\" & vCMD & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)
 
         Catch ex As Exception
 
