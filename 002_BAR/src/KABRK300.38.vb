@@ -117,7 +117,7 @@ Partial Public Class KABRK300
 
             For Each column As UltraGridColumn In e.Layout.Bands(0).Columns
 
-                column.CellActivation = Activation.ActivateNoEdit
+                column.CellActivation = Activation.NoEdit
                 column.Group = e.Layout.Bands(0).Groups.Item("T1")
 
                 Select Case LCase(column.Key)
@@ -369,7 +369,7 @@ Partial Public Class KABRK300
         ' The grid takes the width to the right of the splitter.
         MWANZ.Width = SPLITTER_OVT.Width - SPLITTER_OVT.SplitterDistance
 
-        TM_UST.SetToolTip(MWANZ, iBSTranslateToolTips(TM_UST.GetToolTip(MWANZ)))
+        TM_UST.SetToolTip(MWANZ, iBSTranslateTEXT(TM_UST.GetToolTip(MWANZ)))
 
     End Sub
     '#########################################################################################
