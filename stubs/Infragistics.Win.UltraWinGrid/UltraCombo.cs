@@ -21,6 +21,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private AutoCompleteMode autoCompleteMode;
 
 		public event EventHandler ValueChanged;
+		public event Infragistics.Win.UltraWinEditors.EditorButtonEventHandler EditorButtonClick;
 
 		public UltraCombo()
 		{
@@ -103,6 +104,27 @@ namespace Infragistics.Win.UltraWinGrid
 		}
 		public Infragistics.Win.UltraWinEditors.EditorButtonsCollection ButtonsLeft { get; } = new Infragistics.Win.UltraWinEditors.EditorButtonsCollection();
 		public Infragistics.Win.UltraWinEditors.EditorButtonsCollection ButtonsRight { get; } = new Infragistics.Win.UltraWinEditors.EditorButtonsCollection();
+
+		/// <summary>The editor buttons the designer added are shown beside the list; a click raises EditorButtonClick.</summary>
+		protected override void OnCreateControl()
+		{
+			base.OnCreateControl();
+			AddButtons(ButtonsLeft, DockStyle.Left);
+			AddButtons(ButtonsRight, DockStyle.Right);
+			box.BringToFront();
+		}
+
+		private void AddButtons(Infragistics.Win.UltraWinEditors.EditorButtonsCollection buttons, DockStyle dock)
+		{
+			foreach (Infragistics.Win.UltraWinEditors.EditorButtonBase button in buttons)
+			{
+				if (!button.Visible) continue;
+				var editorButton = button;
+				var shown = new Button { Dock = dock, Width = button.Width > 0 ? button.Width : 22, TabStop = false, Text = "..." };
+				shown.Click += (s, e) => EditorButtonClick?.Invoke(this, new Infragistics.Win.UltraWinEditors.EditorButtonEventArgs(editorButton));
+				Controls.Add(shown);
+			}
+		}
 		public CharacterCasing CharacterCasing { get; set; }
 		public int MaxDropDownItems { get { return box.MaxDropDownItems; } set { box.MaxDropDownItems = Math.Max(1, value); } }
 		public bool ReadOnly { get { return !box.Enabled; } set { box.Enabled = !value; } }

@@ -11,6 +11,7 @@ namespace Infragistics.Win.UltraWinGrid
 	public class UltraGrid : UltraGridBase
 	{
 		public event EventHandler<ClickCellEventArgs> ClickCell;
+		public event EventHandler<CellDataErrorEventArgs> CellDataError;
 		public event EventHandler<DoubleClickCellEventArgs> DoubleClickCell;
 		public event EventHandler<DoubleClickRowEventArgs> DoubleClickRow;
 		public event EventHandler<CellEventArgs> AfterCellUpdate;
@@ -172,7 +173,12 @@ namespace Infragistics.Win.UltraWinGrid
 			{
 				if (e.RowIndex == -1 && e.ColumnIndex == -1 && e.Button == MouseButtons.Left && HasColumnChooserButton) ShowColumnChooser();
 			};
-			View.DataError += (s, e) => { if (Error != null) Error(this, new ErrorEventArgs(e.Exception == null ? "" : e.Exception.Message)); };
+			View.DataError += (s, e) =>
+			{
+				var dataError = new CellDataErrorEventArgs();
+				CellDataError?.Invoke(this, dataError);
+				if (dataError.RaiseErrorEvent && Error != null) Error(this, new ErrorEventArgs(e.Exception == null ? "" : e.Exception.Message));
+			};
 		}
 
 		/// <summary>The row selector header shows the column chooser button (Override.RowSelectorHeaderStyle).</summary>

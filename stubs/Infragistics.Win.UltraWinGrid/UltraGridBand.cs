@@ -138,6 +138,8 @@ namespace Infragistics.Win.UltraWinGrid
 			SortedColumns.Clear();
 		}
 
+		public void PerformAutoResizeColumns(bool sizeHiddenColumns, PerformAutoSizeType type, bool includeHeader) { PerformAutoResizeColumns(sizeHiddenColumns, type); }
+
 		public void PerformAutoResizeColumns(bool sizeHiddenColumns, PerformAutoSizeType type)
 		{
 			foreach (UltraGridColumn c in columns) if (sizeHiddenColumns || !c.Hidden) c.PerformAutoResize(type);

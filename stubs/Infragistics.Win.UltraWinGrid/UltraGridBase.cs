@@ -355,8 +355,8 @@ namespace Infragistics.Win.UltraWinGrid
 				View.MultiSelect = band.OverrideResolved(o => o.SelectTypeRow, SelectType.Default) != SelectType.Single;
 				if (this is UltraGrid && ((UltraGrid)this).HasColumnChooserButton)
 					View.TopLeftHeaderCell.ToolTipText = Infragistics.Shared.SR.GetString("ColumnChooserButtonToolTip");
-				View.DefaultCellStyle.Font = FontOf(band.OverrideResolved(o => o.HasCellAppearance ? o.CellAppearance : null, null));
-				View.ColumnHeadersDefaultCellStyle.Font = FontOf(band.OverrideResolved(o => o.HasHeaderAppearance ? o.HeaderAppearance : null, null));
+				View.DefaultCellStyle.Font = FontOf(band.OverrideResolved(o => o.HasCellAppearance ? o.CellAppearance : null, null)) ?? Font;
+				View.ColumnHeadersDefaultCellStyle.Font = FontOf(band.OverrideResolved(o => o.HasHeaderAppearance ? o.HeaderAppearance : null, null)) ?? Font;
 				int rowHeight = band.OverrideResolved(o => o.DefaultRowHeight, 0);
 				View.RowTemplate.Height = rowHeight > 0 ? rowHeight : View.RowTemplate.Height;
 				foreach (UltraGridColumn col in band.Columns.InVisibleOrder())

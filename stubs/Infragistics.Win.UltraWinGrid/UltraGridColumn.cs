@@ -160,7 +160,7 @@ namespace Infragistics.Win.UltraWinGrid
 		public object DefaultCellValue { get; set; }
 		public string NullText { get; set; }
 		public string MaskInput { get; set; }
-		public bool AllowRowFiltering { get; set; }
+		public DefaultableBoolean AllowRowFiltering { get; set; }
 
 		/// <summary>The cell style, Default resolved from the data type (a Boolean column shows check boxes).</summary>
 		internal ColumnStyle StyleResolved
@@ -172,7 +172,9 @@ namespace Infragistics.Win.UltraWinGrid
 			}
 		}
 
-		internal void PerformAutoResize(PerformAutoSizeType type)
+		public void PerformAutoResize(PerformAutoSizeType type, bool includeHeader) { PerformAutoResize(type); }
+
+		public void PerformAutoResize(PerformAutoSizeType type)
 		{
 			UltraGridBase grid = band == null ? null : band.Grid;
 			if (grid == null) return;
