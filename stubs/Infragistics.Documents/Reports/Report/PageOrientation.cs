@@ -11,6 +11,7 @@ namespace Infragistics.Documents.Reports.Report
     public enum PageOrientation
     {
         Portrait,
-        Landscape
+        Landscape,
+        Default
     }
 }
