@@ -12,17 +12,9 @@ namespace Infragistics.Win.UltraWinGrid
 
 		private int RowPos { get { return grid.ActiveRow == null ? -1 : grid.ViewIndexOf(grid.ActiveRow); } }
 
-		private int ColPos
-		{
-			get
-			{
-				if (grid.ActiveCell == null) return -1;
-				for (int i = 0; grid.ViewColumn(i) != null; i++) if (grid.ViewColumn(i) == grid.ActiveCell.Column) return i;
-				return -1;
-			}
-		}
+		private int ColPos { get { return grid.ViewColumnIndexOf(grid.ActiveCell); } }
 
-		private int ColCount { get { int n = 0; while (grid.ViewColumn(n) != null) n++; return n; } }
+		private int ColCount { get { return grid.ViewColumnCountOf(grid.ActiveRow ?? grid.ViewRow(0)); } }
 
 		private int PageRows { get { return System.Math.Max(1, grid.View.DisplayedRowCount(false)); } }
 
@@ -38,7 +30,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private bool GoCell(int row, int col)
 		{
 			UltraGridRow r = grid.ViewRow(row);
-			UltraGridColumn c = grid.ViewColumn(col);
+			UltraGridColumn c = grid.ViewColumnOf(r, System.Math.Min(col, grid.ViewColumnCountOf(r) - 1));
 			if (r == null || c == null) return false;
 			grid.SetActive(r, r.Cells[c]);
 			return true;
@@ -57,6 +49,7 @@ namespace Infragistics.Win.UltraWinGrid
 
 		internal bool Perform(UltraGridAction action)
 		{
+			grid.EnsureView();
 			int r = RowPos, c = System.Math.Max(ColPos, 0);
 			switch (action)
 			{
@@ -64,6 +57,7 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.BelowRow:
 				case UltraGridAction.NextRowByTab:
 				case UltraGridAction.NextRowByVisiblePosition:
+				case UltraGridAction.NextRowInGrid:
 					return GoRow(r + 1, false);
 				case UltraGridAction.PrevRow:
 				case UltraGridAction.AboveRow:
@@ -77,12 +71,16 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.CellRight:
 				case UltraGridAction.NextColumn:
 				case UltraGridAction.NextColByPos:
+				case UltraGridAction.NextColVisibleCell:
+				case UltraGridAction.NextCellByTabAcrossRows:
 					return Step(1);
 				case UltraGridAction.PrevCell:
 				case UltraGridAction.PrevCellByTab:
 				case UltraGridAction.CellLeft:
 				case UltraGridAction.PrevColumn:
 				case UltraGridAction.PrevColByPos:
+				case UltraGridAction.PrevColVisibleCell:
+				case UltraGridAction.PrevCellByTabAcrossRows:
 					return Step(-1);
 				case UltraGridAction.FirstRowInGrid:
 				case UltraGridAction.FirstRowInBand:
@@ -96,14 +94,23 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.FirstColInBand:
 				case UltraGridAction.FirstColInGrid:
 				case UltraGridAction.FirstColumnInGrid:
+				case UltraGridAction.FirstCell:
+				case UltraGridAction.FirstCol:
+				case UltraGridAction.FirstColumn:
+				case UltraGridAction.FirstColActiveCell:
 					return GoCell(System.Math.Max(r, 0), 0);
 				case UltraGridAction.LastCellInRow:
 				case UltraGridAction.LastColInBand:
 				case UltraGridAction.LastColInGrid:
+				case UltraGridAction.LastCell:
+				case UltraGridAction.LastCol:
+				case UltraGridAction.LastColumn:
+				case UltraGridAction.LastColActiveCell:
 					return GoCell(System.Math.Max(r, 0), ColCount - 1);
 				case UltraGridAction.FirstCellInBand:
 				case UltraGridAction.FirstCellInGrid:
 				case UltraGridAction.FirstRowFirstColumn:
+				case UltraGridAction.FirstRowFirstCell:
 					return GoCell(0, 0);
 				case UltraGridAction.LastCellInBand:
 				case UltraGridAction.LastCellInGrid:
@@ -113,11 +120,13 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.PageDownRow:
 				case UltraGridAction.PageDown:
 				case UltraGridAction.NextRowPage:
+				case UltraGridAction.NextPage:
 					return GoRow(System.Math.Min(r + PageRows, grid.ViewRowCount - 1), action == UltraGridAction.PageDownCell);
 				case UltraGridAction.PageUpCell:
 				case UltraGridAction.PageUpRow:
 				case UltraGridAction.PageUp:
 				case UltraGridAction.PrevRowPage:
+				case UltraGridAction.PrevPage:
 					return GoRow(System.Math.Max(r - PageRows, 0), action == UltraGridAction.PageUpCell);
 				case UltraGridAction.ActivateCell:
 					return grid.ActiveRow != null && GoCell(r, c);
@@ -135,6 +144,7 @@ namespace Infragistics.Win.UltraWinGrid
 					return grid.ExitEditMode(true);
 				case UltraGridAction.CommitRow:
 				case UltraGridAction.SaveRow:
+				case UltraGridAction.Update:
 					grid.ExitEditMode(false);
 					return grid.ActiveRow != null && grid.ActiveRow.Update();
 				case UltraGridAction.ExpandRow:
@@ -145,11 +155,14 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.CollapseRow:
 				case UltraGridAction.CollapseActiveRow:
 				case UltraGridAction.Collapse:
+				case UltraGridAction.ToggleCollapse:
 					if (grid.ActiveRow == null) return false;
 					grid.ActiveRow.Expanded = false;
 					return true;
 				case UltraGridAction.ToggleRowExpansion:
 				case UltraGridAction.ToggleExpandRow:
+				case UltraGridAction.ToggleExpand:
+				case UltraGridAction.ToggleExpansion:
 					if (grid.ActiveRow == null) return false;
 					grid.ActiveRow.Expanded = !grid.ActiveRow.Expanded;
 					return true;
@@ -157,6 +170,22 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.AllRowsCollapsed:
 					grid.Rows.CollapseAll(true);
 					return true;
+				case UltraGridAction.ExpandAllRows:
+					grid.Rows.ExpandAll(true);
+					return true;
+				case UltraGridAction.BelowCellEditEnter:
+				case UltraGridAction.AboveCellEditEnter:
+					if (!GoCell(action == UltraGridAction.BelowCellEditEnter ? r + 1 : r - 1, c)) return false;
+					return Perform(UltraGridAction.EnterEditMode);
+				case UltraGridAction.NextRowFirstCell:
+					return GoCell(r + 1, 0);
+				case UltraGridAction.ParentRow:
+					if (grid.ActiveRow == null || grid.ActiveRow.ParentRow == null) return false;
+					grid.ActiveRow = grid.ActiveRow.ParentRow;
+					return true;
+				case UltraGridAction.AddRow:
+				case UltraGridAction.AppendRow:
+					return grid.DisplayLayout.Bands.Count > 0 && grid.DisplayLayout.Bands[0].AddNew() != null;
 				case UltraGridAction.ToggleRowSel:
 					if (grid.ActiveRow == null) return false;
 					grid.ActiveRow.Selected = !grid.ActiveRow.Selected;
@@ -166,9 +195,7 @@ namespace Infragistics.Win.UltraWinGrid
 					grid.ActiveCell.Selected = !grid.ActiveCell.Selected;
 					return true;
 				case UltraGridAction.DeleteRows:
-					bool any = false;
-					foreach (UltraGridRow row in new System.Collections.Generic.List<UltraGridRow>(ToList(grid.Selected.Rows))) any |= row.Delete(false);
-					return any;
+					return grid.DeleteSelectedRows(true);
 				case UltraGridAction.AutoFitAllColumns:
 				case UltraGridAction.FitColumnsToGrid:
 					grid.View.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.DisplayedCells);
@@ -176,15 +203,10 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.ToggleDropdown:
 				case UltraGridAction.NextActivation:
 				case UltraGridAction.ExitGroupByRow:
-				case UltraGridAction.AppendRow:
 				default:
 					return false;
 			}
 		}
 
-		private static System.Collections.Generic.IEnumerable<UltraGridRow> ToList(SelectedRowsCollection rows)
-		{
-			foreach (UltraGridRow r in rows) yield return r;
-		}
 	}
 }

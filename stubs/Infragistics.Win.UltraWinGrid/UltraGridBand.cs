@@ -10,6 +10,7 @@ namespace Infragistics.Win.UltraWinGrid
 	{
 		internal const string FilterErrors = "(Errors)";
 		internal const string FilterNonErrors = "(NonErrors)";
+		internal const string FilterNonBlanks = "(NonBlanks)";
 
 		private UltraGridLayout layout;
 		private int index;
@@ -34,6 +35,12 @@ namespace Infragistics.Win.UltraWinGrid
 
 		internal UltraGridBand(string key) : this(key, -1) { }
 
+		/// <summary>The enumerator of a band's columns, as some screens name it.</summary>
+		public class ColumnEnumerator : Infragistics.Win.UltraWinGrid.ColumnEnumerator
+		{
+			internal ColumnEnumerator(System.Collections.Generic.List<UltraGridColumn> items) : base(items) { }
+		}
+
 		internal void Attach(UltraGridLayout layout, int index, UltraGridBand parent, string key, PropertyDescriptor relation)
 		{
 			this.layout = layout;
@@ -55,10 +62,15 @@ namespace Infragistics.Win.UltraWinGrid
 
 		internal UltraGridBase Grid { get { return layout == null ? null : layout.Grid; } }
 
+		/// <summary>The band's own settings; the grid shows them again after code took the Override to change it.</summary>
 		public UltraGridOverride Override
 		{
-			get { return overrideObj ?? (overrideObj = new UltraGridOverride(layout)); }
-			set { overrideObj = value; }
+			get
+			{
+				if (Grid != null) Grid.RefreshView();
+				return overrideObj ?? (overrideObj = new UltraGridOverride(layout));
+			}
+			set { overrideObj = value; if (Grid != null) Grid.RefreshView(); }
 		}
 
 		/// <summary>A setting of this band's Override, else of the layout's, else the given default.</summary>
@@ -69,7 +81,7 @@ namespace Infragistics.Win.UltraWinGrid
 				T v = get(overrideObj);
 				if (!Equals(v, unset)) return v;
 			}
-			if (layout != null) return get(layout.Override);
+			if (layout != null) return get(layout.OverrideUnchanged);
 			return unset;
 		}
 
@@ -94,6 +106,7 @@ namespace Infragistics.Win.UltraWinGrid
 		}
 
 		public bool HeaderVisible { get; set; }
+		public int GroupHeaderLines { get; set; }
 		public bool GroupHeadersVisible { get; set; }
 		public int ColHeaderLines { get; set; }
 		public int LevelCount { get; set; }
@@ -118,6 +131,14 @@ namespace Infragistics.Win.UltraWinGrid
 			if (row != null) grid.ActiveRow = row;
 			return row;
 		}
+
+		/// <summary>Drops the group-by sorting of the band (the stand-in sorts group-by columns like the others).</summary>
+		public void ClearGroupByColumns()
+		{
+			SortedColumns.Clear();
+		}
+
+		public void PerformAutoResizeColumns(bool sizeHiddenColumns, PerformAutoSizeType type, bool includeHeader) { PerformAutoResizeColumns(sizeHiddenColumns, type); }
 
 		public void PerformAutoResizeColumns(bool sizeHiddenColumns, PerformAutoSizeType type)
 		{

@@ -58,6 +58,9 @@ namespace Infragistics.Win.UltraWinGrid
 			set { width = value; Changed(); }
 		}
 
+		/// <summary>The user dragged the column wider or narrower in the DataGridView.</summary>
+		internal void SetWidthFromView(int newWidth) { width = newWidth; }
+
 		public bool Hidden
 		{
 			get { return hidden; }
@@ -128,6 +131,11 @@ namespace Infragistics.Win.UltraWinGrid
 		}
 
 		public int MaxLength { get; set; }
+		public UltraGridLayout Layout { get { return band == null ? null : band.Layout; } }
+		public DefaultableBoolean CellMultiLine { get; set; }
+		public DefaultableBoolean AutoSizeEdit { get; set; }
+		public bool VertScrollBar { get; set; }
+		public CellDisplayStyle CellDisplayStyle { get; set; }
 		public int MinWidth { get; set; }
 		public int MaxWidth { get; set; }
 		public object MinValue { get; set; }
@@ -152,7 +160,7 @@ namespace Infragistics.Win.UltraWinGrid
 		public object DefaultCellValue { get; set; }
 		public string NullText { get; set; }
 		public string MaskInput { get; set; }
-		public bool AllowRowFiltering { get; set; }
+		public DefaultableBoolean AllowRowFiltering { get; set; }
 
 		/// <summary>The cell style, Default resolved from the data type (a Boolean column shows check boxes).</summary>
 		internal ColumnStyle StyleResolved
@@ -164,7 +172,9 @@ namespace Infragistics.Win.UltraWinGrid
 			}
 		}
 
-		internal void PerformAutoResize(PerformAutoSizeType type)
+		public void PerformAutoResize(PerformAutoSizeType type, bool includeHeader) { PerformAutoResize(type); }
+
+		public void PerformAutoResize(PerformAutoSizeType type)
 		{
 			UltraGridBase grid = band == null ? null : band.Grid;
 			if (grid == null) return;

@@ -35,11 +35,19 @@ namespace Infragistics.Win.UltraWinGrid
 		public RowsCollection Rows { get { return grid.Rows; } }
 		public UltraGridRow ActiveRow { get { return grid.ActiveRow; } set { grid.ActiveRow = value; } }
 
+		/// <summary>The grid's settings; the grid shows them again after code took the Override to change it.</summary>
 		public UltraGridOverride Override
 		{
-			get { return overrideObj ?? (overrideObj = new UltraGridOverride(this)); }
-			set { overrideObj = value; if (value != null) value.Layout = this; }
+			get
+			{
+				grid.RefreshView();
+				return OverrideUnchanged;
+			}
+			set { overrideObj = value; if (value != null) value.Layout = this; grid.RefreshView(); }
 		}
+
+		/// <summary>The Override read by the grid itself.</summary>
+		internal UltraGridOverride OverrideUnchanged { get { return overrideObj ?? (overrideObj = new UltraGridOverride(this)); } }
 
 		public Appearance Appearance
 		{
@@ -76,6 +84,8 @@ namespace Infragistics.Win.UltraWinGrid
 		public int SelectionOverlayBorderThickness { get; set; }
 		public bool UseFixedHeaders { get; set; }
 		public TabNavigation TabNavigation { get; set; }
+		public RowConnectorStyle RowConnectorStyle { get; set; }
+		public Infragistics.Win.UltraWinScrollBar.ScrollBarLook ScrollBarLook { get; } = new Infragistics.Win.UltraWinScrollBar.ScrollBarLook();
 		public bool ColumnChooserEnabled { get; set; }
 
 		internal void ApplyAppearance()

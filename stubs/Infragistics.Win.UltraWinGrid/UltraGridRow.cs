@@ -16,7 +16,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private readonly object listObject;
 		private CellsCollection cells;
 		private ChildBandsCollection childBands;
-		private AppearanceBase appearance;
+		private AppearanceBase appearance, cellAppearance, rowSelectorAppearance;
 		private bool hidden;
 		private bool expanded;
 		private bool edited;
@@ -95,6 +95,21 @@ namespace Infragistics.Win.UltraWinGrid
 
 		internal bool HasAppearance { get { return appearance != null; } }
 
+		/// <summary>The look of every cell of the row.</summary>
+		public AppearanceBase CellAppearance
+		{
+			get { return cellAppearance ?? (cellAppearance = new Appearance()); }
+			set { cellAppearance = value; Invalidate(); }
+		}
+
+		internal bool HasCellAppearance { get { return cellAppearance != null; } }
+
+		public AppearanceBase RowSelectorAppearance
+		{
+			get { return rowSelectorAppearance ?? (rowSelectorAppearance = new Appearance()); }
+			set { rowSelectorAppearance = value; }
+		}
+
 		public Activation Activation
 		{
 			get { return activation; }
@@ -121,6 +136,7 @@ namespace Infragistics.Win.UltraWinGrid
 				UltraGrid grid = Grid as UltraGrid;
 				if (grid != null && !grid.FireBeforeRowExpandedOrCollapsed(this, value)) return;
 				expanded = value;
+				if (Grid != null) Grid.RefreshView();
 				if (grid != null) grid.FireAfterRowExpandedOrCollapsed(this, value);
 			}
 		}
@@ -228,19 +244,22 @@ namespace Infragistics.Win.UltraWinGrid
 		public bool Delete(bool displayPrompt)
 		{
 			UltraGrid grid = Grid as UltraGrid;
-			if (grid != null && !grid.FireBeforeRowsDeleted(new[] { this })) return false;
+			if (grid != null) return grid.DeleteRows(new[] { this }, displayPrompt);
+			DeleteItem();
+			return true;
+		}
+
+		/// <summary>Removes the item from its list, without events.</summary>
+		internal void DeleteItem()
+		{
+			UltraGridBase grid = Grid;
 			if (grid != null && grid.ActiveRow == this) grid.SetActive(null, null);
 			if (grid != null) grid.Selected.Rows.Remove(this);
 			IList list = parentCollection == null ? null : parentCollection.List;
 			if (listObject is DataRowView) ((DataRowView)listObject).Delete();
 			else if (list != null && !list.IsReadOnly && !list.IsFixedSize) list.Remove(listObject);
 			if (parentCollection != null) parentCollection.Remove(this);
-			if (grid != null)
-			{
-				grid.RefreshView();
-				grid.FireAfterRowsDeleted();
-			}
-			return true;
+			if (grid != null) grid.RefreshView();
 		}
 
 		/// <summary>Runs InitializeRow again for this row (as after a change of its data).</summary>
@@ -254,7 +273,7 @@ namespace Infragistics.Win.UltraWinGrid
 		internal void Invalidate()
 		{
 			UltraGridBase g = Grid;
-			if (g != null && parentRow == null) g.InvalidateRow(this);
+			if (g != null) g.InvalidateRow(this);
 		}
 
 		public override string ToString()

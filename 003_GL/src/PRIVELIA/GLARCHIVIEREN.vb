@@ -4,8 +4,8 @@ Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win
 Imports GL.iBSVariable
 
-Namespace Global.PRIVELIA
-Public Class GLARCHIVIEREN
+Namespace Global.GL
+Partial Public Class GLARCHIVIEREN
     Private cnnDBIBS As New OdbcConnection
     Private cnnSDS As New OdbcConnection
     Private dtDokumente As New DataTable
