@@ -179,4 +179,24 @@ End Class
         Assert.Contains(l.Meldungen, Function(m) m.Contains("ZTEST1"))
     End Sub
 
+    ' PRSUCH (search projects), opened with the toolbar button: it lists the company's projects,
+    ' a double-click takes the row's number, and KABPR111 shows that project.
+    <Fact>
+    Public Sub PRSUCH_Doppelklick_UebernimmtDasProjektInKABPR111()
+        Dim l As New Lauf
+        Dim zeilen As Integer = -1
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsb_PRSUCH"), ToolStripItem).PerformClick())
+        l.Dann(Sub()
+                   Dim grid = CType(Teil(l.Offen("PRSUCH"), "PRANZ"), UltraGrid)
+                   zeilen = grid.Rows.Count
+                   grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "ZTEST1")
+                   GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {EventArgs.Empty})
+               End Sub)
+        l.Dann(Sub() Assert.Null(l.Offen("PRSUCH")))
+        l.Starte("KABPR111")
+        Assert.True(zeilen >= 1)
+        Assert.Equal("ZTEST1", CStr(Glob("PROJEKT_NR")))
+        Assert.Equal("ZTEST1", CStr(Teil(l.Haupt, "H_NUMMER").Value).Trim)
+    End Sub
+
 End Class
