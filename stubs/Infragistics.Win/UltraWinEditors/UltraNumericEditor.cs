@@ -32,9 +32,17 @@ namespace Infragistics.Win.UltraWinEditors
                     OnValueChanged(EventArgs.Empty);
                 }
             };
-            textBox.Leave += (s, e) => Value = Clamp(value);
+            textBox.Leave += (s, e) =>
+            {
+                var exit = new BeforeExitEditModeEventArgs(false, true);
+                BeforeExitEditMode?.Invoke(this, exit);
+                if (exit.Cancel) { textBox.Focus(); return; }
+                Value = Clamp(value);
+            };
             ShowValue();
         }
+
+        public event EventHandler<BeforeExitEditModeEventArgs> BeforeExitEditMode;
 
         public object MinValue { get; set; }
         public object MaxValue { get; set; }
