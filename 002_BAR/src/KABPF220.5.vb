@@ -12,7 +12,7 @@ Partial Class KABPF220
     Public Sub L_START()
 
         ' schreiben iBSSchriftstart in iBSVarProtokoll 
-        iBS.iBSVarProtokollWriteINI()
+        GLModule.iBSVarProtokollWriteINI()
         KASOUT.START_INI()
 
         L_SCHRIST()

@@ -3082,4 +3082,13 @@ Public Module GLModule
 
 #End Region 'Initialisierungsfunktionen für Controls
 
+  ''' <summary>
+  ''' Writes the start of a screen (iBSSchriftstart, the time) into the variable protocol, the
+  ''' section [iBSVarProtokoll] of iBSVarProtokoll.ini in the temp folder.
+  ''' </summary>
+  Public Sub iBSVarProtokollWriteINI()
+    IO.File.WriteAllText(IO.Path.Combine(IO.Path.GetTempPath(), "iBSVarProtokoll.ini"),
+                         "[iBSVarProtokoll]" & vbCrLf & "iBSSchriftstart=" & Now.ToString("s") & vbCrLf)
+  End Sub
+
 End Module
