@@ -6,6 +6,7 @@ Imports Infragistics.Win
 Partial Class KABAD310
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
+    Private PR_MODUL As String = ""
     ''' <summary>
     ''' Applies the marker typed in tstb_KZ to every address ticked in column MAR, after
     ''' confirmation, and writes a log of each row to a text file that is then opened in Notepad.

@@ -251,6 +251,47 @@ Partial Friend Class KABEX310
     Private Sub KABEX310_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
     End Sub
 
+    Private Sub KABEX310_Load(sender As Object, e As EventArgs) Handles Me.Load
+        L_START()
+        GL.iBSTranslate.iBSTranslateControl(Me)
+    End Sub
+
+    ''' <summary>
+    ''' Opens both connections, reads the settings, then lists the reference projects, the
+    ''' positions and the sheets of the project KABME310 handed over. StartMerker is cleared by
+    ''' the first paint.
+    ''' </summary>
+    Private Sub L_START()
+        KASOUT.START_INI()
+        PALAB(Me)
+        StartMerker = True
+        Try
+            cnnPGMDBIBS.ConnectionString = AppVar.cnnStrgDBIBS
+            cnnPGMDBIBS.Open()
+            cnnPGMKAIBS.ConnectionString = AppVar.cnnStrgKAIBS
+            cnnPGMKAIBS.Open()
+        Catch ex As Exception
+            DollarStatus = -999
+        End Try
+        Me.Text = Me_Text
+        L_PB_ANZ("AUS", 0)
+        L_HOLE_VG()
+        L_SCHRIST()
+        L_HOLE_REF()
+        L_ZEIGE_RLV()
+        L_RL_TREE()
+        L_HOLE_BL()
+    End Sub
+
+    Private Sub KABEX310_LostFocus(sender As Object, e As EventArgs) Handles Me.LostFocus
+    End Sub
+
+    Private Sub KABEX310_MouseLeave(sender As Object, e As EventArgs) Handles Me.MouseLeave
+    End Sub
+
+    Private Sub KABEX310_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
+    End Sub
+
     Private Sub KABEX310_Layout(ByVal sender As Object, ByVal e As System.Windows.Forms.LayoutEventArgs) Handles Me.Layout
     End Sub
 

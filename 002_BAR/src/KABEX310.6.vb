@@ -140,7 +140,7 @@ Partial Friend Class KABEX310
                 ' before the dialog or the database work blocks the UI thread.
                 F8.BackColor = F8Farbe
                 Refresh()
-                Threading.Thread.Sleep(100)
+                System.Threading.Thread.Sleep(100)
 
                 ' Positionsübertragung von KABRL70Q in KABRB70Q 02.12.2012
                 If PROJEKT_NR = PROJEKT_REF Then
@@ -314,7 +314,7 @@ Partial Friend Class KABEX310
     Private Sub F7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles F7.Click
         F7.BackColor = F7Farbe
         Refresh()
-        Threading.Thread.Sleep(100)
+        System.Threading.Thread.Sleep(100)
 
         ' Kein Kopieren durchführen -> Abbruch Call
         DollarStatus = -1

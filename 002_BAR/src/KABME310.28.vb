@@ -349,8 +349,8 @@ Partial Class KABME310
 
         ' Only a non-modal window reports its end to MENU.
         If Not Modal Then
-            If MENU IsNot Nothing Then
-                MENU.PGMEnde(Name)
+            If AppVar.MENU IsNot Nothing Then
+                AppVar.MENU.PGMEnde(Name)
             End If
         End If
 

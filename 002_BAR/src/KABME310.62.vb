@@ -184,7 +184,7 @@ Partial Friend Class KABME310
         ' Status text is shown only in manual mode. Refresh repaints it, because the export runs
         ' on without returning to the message loop.
         If tsm_EXPORT_AUTO.Checked = False Then
-            iBS_StatusBar.Text = "Exportieren Blattkopf aktiv..."
+            iBS_SetStatusText("Exportieren Blattkopf aktiv...")
             Refresh()
         End If
 
@@ -225,7 +225,7 @@ Partial Friend Class KABME310
         Next
 
         If tsm_EXPORT_AUTO.Checked = False Then
-            iBS_StatusBar.Text = "Exportieren Daten aktiv..."
+            iBS_SetStatusText("Exportieren Daten aktiv...")
             Refresh()
         End If
 
@@ -330,7 +330,7 @@ Partial Friend Class KABME310
             dtPROTO.Rows.Add(drPROTO)
         Else                                                                    'im manuellen Modus
             Cursor.Current = Cursors.Arrow
-            iBS_StatusBar.Text = "Exportende"
+            iBS_SetStatusText("Exportende")
             Refresh()
 
             ASKText = ""
@@ -574,4 +574,18 @@ Partial Friend Class KABME310
         VerbindungsOffizier = OZAktuell                             'OZ merken
         tsm_KABPO113.PerformClick()
     End Sub
+    ''' <summary>
+    ''' Empties the ASK text before a new notice is put together.
+    ''' </summary>
+    Private Sub ASKEmp()
+        ASKText = ""
+    End Sub
+
+    ''' <summary>
+    ''' "TEXT" for a value typed as text, "ZAHL" for any other value.
+    ''' </summary>
+    Private Function iBSType(ByVal _wert As Object) As String
+        If TypeOf _wert Is String Then Return "TEXT"
+        Return "ZAHL"
+    End Function
 End Class

@@ -358,7 +358,7 @@ Partial Public Class KABTA315
         Cursor.Current = Cursors.Arrow
 
         'PROGRESSBAR  (PAUSE EIN)
-        Call L_PB_ANZ("AUS")
+        Call L_PB_ANZ("AUS", 0)
 
 
     End Sub
@@ -425,7 +425,7 @@ Partial Public Class KABTA315
             End If
 
             ' 2006-09-18 ENDE
-            Call L_PB_ANZ("AUS")
+            Call L_PB_ANZ("AUS", 0)
 
             ' Expanding happens only after the tree is bound, because ExpandAll works on the rows
             ' present.

@@ -97,7 +97,7 @@ Partial Public Class KAL350
             Dim Kommentar As String = ""
             ' The first part of the dropdown value is the template name. ".LST" is appended and
             ' the file is looked up under DRUCKVORLAGEN.
-            LLK.SchreibeKommentar(DRUCKVORLAGEN & "\" + Retvalue(0) + ".LST", LL_LicensingInfo, DRUVOR_KOM.Text, Kommentar)
+            LLK.SchreibeKommentar(DRUCKVORLAGEN & "\" + Retvalue(0) + ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, Kommentar)
         End If
 
     End Sub

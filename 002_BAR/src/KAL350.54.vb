@@ -33,7 +33,7 @@ Partial Public Class KAL350
         ' Any error from the viewer call is ignored so that the invoice run goes on.
         If CB_BA.Checked = False Then
             Try
-                PDF_Anzeige("K")
+                PDF_Anzeige("K", "")
             Catch ex As Exception
             End Try
         End If
@@ -247,7 +247,7 @@ Partial Public Class KAL350
                 Try
                     If alo.MergeXMLIntoPDF(xPDF_FILE_MERGE, xPDF_FILE_1, xPDF_FILE_2, True, "", "") = True Then
                         ' Anzeigen der ZUGFeRD PDF
-                        PDF_Anzeige("K")
+                        PDF_Anzeige("K", "")
                         Threading.Thread.Sleep(500)
                         PDF_Anzeige("A", """" & xPDF_FILE_2 & """")
                         Dim x_aufruf As String = "Die 'ZUGFeRD PDF' wurde im Verzeichnis '" & TMPDIR & "' erzeugt!"

@@ -6,6 +6,8 @@ Partial Public Class KAL350
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     '2023-10-27: Variablen neu
+    Private XLUEB, XLAENG, XOBEN, XRECHTS, SO, XSCHRIFT, XNORMAL, XAFAK, XAFAZ, XORI, XRAND, LLRAND, ObenSchreiben, TRENNLINIE, ZE As Integer
+    Private SCHRIFT As String = ""
 
     Private Sub L_ANZFE()
         Dim farbig As Boolean = False

@@ -295,7 +295,7 @@ Partial Public Class KAL350
 	'----------------------------------------------------------------------------------------------------------
 	'	Texte in Projektkopf eintragen  
 	'----------------------------------------------------------------------------------------------------------
-	Private Sub L_CAJOT_ZT()
+	Private Sub L_CALVAVEL_ZT()
 
 		' Disposed in the Finally block whatever happens.
 		Dim cmd As New Odbc.OdbcCommand

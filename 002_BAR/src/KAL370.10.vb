@@ -244,7 +244,7 @@ Partial Public Class KAL370
             ' A failed comment read is ignored and leaves DRUVOR_KOM as it was.
             Try
                 Dim StrArr As String() = DD_DV.Value.split("-->")
-                Call vo.LeseKommentar(DRUCKVORLAGEN & "\" & StrArr(0) & ".LST", LL_LicensingInfo, DRUVOR_KOM.Text, "")
+                Call vo.LeseKommentar(DRUCKVORLAGEN & "\" & StrArr(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
             Catch ex As Exception
             End Try
         End If
@@ -264,7 +264,7 @@ Partial Public Class KAL370
 
         Try
             Dim StrArr As String() = DD_DV.Value.split("-->")
-            Call vo.LeseKommentar(DRUCKVORLAGEN & "\" & StrArr(0) & ".LST", LL_LicensingInfo, DRUVOR_KOM.Text, "")
+            Call vo.LeseKommentar(DRUCKVORLAGEN & "\" & StrArr(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
         Catch ex As Exception
         End Try
 

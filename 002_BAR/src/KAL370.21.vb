@@ -34,7 +34,7 @@ Partial Public Class KAL370
             PutItemID(ASKText, "B0", "OK")
             PutItemID(ASKText, "B1", "") : PutItemID(ASKText, "B2", "") : PutItemID(ASKText, "B3", "") : PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "")
             ' The form closes only when ASK returns "-1". The routine exits either way.
-            PutItemID(ASKText, "BI", "!") : DollarStatus = &H0 : ASK() : If ASKRetAusgang = "-1" Then Me.Close()
+            PutItemID(ASKText, "BI", "!") : DollarStatus = &H0 : ASK() : If DollarStatus = -1 Then Me.Close()
             Exit Sub
 
         End If

@@ -597,7 +597,7 @@ Partial Public Class KAL370
 
 
     End Sub
-    Private Sub CB_EM_Click(sender As Object, e As EventArgs)
+    Private Sub CB_EM_Click(sender As Object, e As EventArgs) Handles CB_EM.Click
         ' Ticking CB_EM forces CB_PDF on. Unticking CB_EM leaves CB_PDF as it is.
         If CB_EM.Checked = True Then
             CB_PDF.Checked = True
@@ -682,4 +682,131 @@ Partial Public Class KAL370
         Call L_HOLE_VT()
     End Sub
 
+    ''' <summary>
+    ''' The dialog opens on the last chosen file; the chosen file is opened in WordPad.
+    ''' </summary>
+    Private Sub B_EM_Click(sender As Object, e As EventArgs) Handles B_EM.Click
+        OFD.Filter = "Alle(*.*)|*.*"
+        OFD.FileName = PfadnameMail
+        OFD.RestoreDirectory = True
+        OFD.CheckFileExists = True
+        If OFD.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            PfadnameMail = OFD.FileName
+            System.Diagnostics.Process.Start("wordpad.exe", """" & PfadnameMail & """")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Shows or hides the position options; the menu item of the same name does the same.
+    ''' </summary>
+    Private Sub B_OPTIONEN_Click(sender As Object, e As EventArgs) Handles B_OPTIONEN.Click
+        GB_OPTIONEN.Visible = Not GB_OPTIONEN.Visible
+        If GB_OPTIONEN.Visible Then B_OPTIONEN.Image = My.Resources.up_16 Else B_OPTIONEN.Image = My.Resources.down_16
+    End Sub
+
+    Private Sub tsm_OZ_Click(sender As Object, e As EventArgs) Handles tsm_OZ.Click
+        B_OPTIONEN.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' One position per page excludes the single sheet print; the signature line (CB_UNZ) needs it.
+    ''' </summary>
+    Private Sub CB_1OZ_CheckedChanged(sender As Object, e As EventArgs) Handles CB_1OZ.CheckedChanged
+        If StartMerker = True Then Exit Sub
+        If CB_1OZ.Checked Then CB_EINBLA.Checked = False Else CB_UNZ.Checked = False
+    End Sub
+
+    Private Sub CB_UNZ_CheckedChanged(sender As Object, e As EventArgs) Handles CB_UNZ.CheckedChanged
+        If StartMerker = True Then Exit Sub
+        If CB_UNZ.Checked Then CB_1OZ.Checked = True
+    End Sub
+
+    ''' <summary>
+    ''' The option items keep their menu open, so several can be switched in one go.
+    ''' </summary>
+    Private Sub tsm_OPTIONEN_Items_Click(sender As Object, e As EventArgs) Handles tsm_ZUSA.Click, tsm_DRUBLA.Click, tsm_ADRINF.Click, tsm_DRUADR.Click, tsm_DRUFOR.Click, CB_ENDE.Click, tsm_OZANZ.Click, tsm_STUFE1.Click, tsm_STUFE2.Click, tsm_STUFE3.Click, tsm_STUFE4.Click
+        tsm_OPTIONEN.ShowDropDown()
+    End Sub
+
+    Private Sub tsm_HVAB_Click(sender As Object, e As EventArgs) Handles tsm_HVAB.Click
+        tsm_FUNKTIONEN.ShowDropDown()
+    End Sub
+
+    ''' <summary>
+    ''' The quantity transfer goes to one target at a time: LV, VA or SF.
+    ''' </summary>
+    Private Sub tsm_MÜ_Click(sender As Object, e As EventArgs) Handles tsm_MÜ_LV.Click, tsm_MÜ_VA.Click, tsm_MÜ_SF.Click
+        For Each tsm As ToolStripMenuItem In New ToolStripMenuItem() {tsm_MÜ_LV, tsm_MÜ_VA, tsm_MÜ_SF}
+            If tsm IsNot sender Then tsm.Checked = False
+        Next
+        tssb_MÜ.ShowDropDown()
+    End Sub
+
+    Private Sub tsm_SCHRIST_CheckedChanged(sender As Object, e As EventArgs) Handles tsm_SCHRIST.CheckedChanged
+        If StartMerker = True Then Exit Sub
+        L_SCHRIST()
+        tsm_OPTIONEN.ShowDropDown()
+    End Sub
+
+    Private Sub tsb_KAL113_Click(sender As Object, e As EventArgs) Handles tsb_KAL113.Click
+        tsm_KAL113.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Opens the position print KAL113 as a dialog, as the other programs of the menu do.
+    ''' </summary>
+    Private Sub tsm_KAL113_Click(sender As Object, e As EventArgs) Handles tsm_KAL113.Click
+        Cursor.Current = Cursors.WaitCursor
+        Dim f As New KAL113
+        f.ShowInTaskbar = False
+        Try
+            Me.Enabled = False
+            f.ShowDialog()
+            f.Dispose()
+        Catch ex As Exception
+            Dim objFM As New GL.Fehlermeldung(New StackTrace, ex)
+        Finally
+            Me.Enabled = True
+        End Try
+    End Sub
+
+    Private Sub tsm_VT_Click(sender As Object, e As EventArgs) Handles tsm_VT.Click
+        B_VT.PerformClick()
+    End Sub
+
+    Private Sub tsb_NORM_Click(sender As Object, e As EventArgs) Handles tsb_NORM.Click
+        tsm_NORM.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Puts the window at the desktop origin with a fixed size of 1360 x 857.
+    ''' </summary>
+    Private Sub tsm_NORM_Click(sender As Object, e As EventArgs) Handles tsm_NORM.Click
+        x_pos = 0
+        y_pos = 0
+        Me.Width = 1360
+        Me.Height = 857
+        Me.WindowState = FormWindowState.Normal
+        Me.SetDesktopBounds(x_pos, y_pos, Me.Width, Me.Height)
+    End Sub
+
+    Private Sub tsm_CENTER_Click(sender As Object, e As EventArgs) Handles tsm_CENTER.Click
+        If tsm_CENTER.Checked Then
+            Me.Top = (My.Computer.Screen.WorkingArea.Height - Me.Height) / 2
+            Me.Left = (My.Computer.Screen.WorkingArea.Width - Me.Width) / 2
+        End If
+    End Sub
+
+    Private Sub F_MouseEnter(sender As Object, e As EventArgs) Handles F5.MouseEnter, F7.MouseEnter, F8.MouseEnter
+        Dim F As Control = CType(sender, Control)
+        F.ForeColor = FTAbs
+        F.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F.Focus()
+    End Sub
+
+    Private Sub F_MouseLeave(sender As Object, e As EventArgs) Handles F5.MouseLeave, F7.MouseLeave, F8.MouseLeave
+        Dim F As Control = CType(sender, Control)
+        F.ForeColor = FTAbi
+        F.Font = FTAf0
+    End Sub
 End Class

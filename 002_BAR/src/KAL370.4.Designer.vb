@@ -406,7 +406,7 @@ Partial Class KAL370
         '
         'tsm_OPTIONEN
         '
-        Me.tsm_OPTIONEN.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator22, Me.tsm_ZUSA, Me.tsm_DRUBLA, Me.tsm_ADRINF, Me.ToolStripSeparator3, Me.tsm_DRUADR, Me.tsm_DRUFOR, Me.tsm_Menge_0, Me.ToolStripSeparator6, Me.CB_ENDE, Me.ToolStripSeparator8, Me.tsm_OZ, Me.ToolStripSeparator24, Me.tsm_SCHRIST, Me.tsm_OZANZ, Me.ToolStripSeparator34, Me.tsm_STUFE1, Me.tsm_STUFE2, Me.tsm_STUFE3, Me.tsm_STUFE4, Me.ToolStripSeparator9, Me.tst_SLEEP, Me.ToolStripSeparator27})
+        Me.tsm_OPTIONEN.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator22, Me.tsm_ZUSA, Me.tsm_DRUBLA, Me.tsm_ADRINF, Me.ToolStripSeparator3, Me.tsm_DRUADR, Me.tsm_DRUFOR, Me.tsm_Menge_0, Me.tsm_MITKBZ1, Me.ToolStripSeparator6, Me.CB_ENDE, Me.ToolStripSeparator8, Me.tsm_OZ, Me.ToolStripSeparator24, Me.tsm_SCHRIST, Me.tsm_OZANZ, Me.ToolStripSeparator34, Me.tsm_STUFE1, Me.tsm_STUFE2, Me.tsm_STUFE3, Me.tsm_STUFE4, Me.ToolStripSeparator9, Me.tst_SLEEP, Me.ToolStripSeparator27})
         Me.tsm_OPTIONEN.Name = "tsm_OPTIONEN"
         Me.tsm_OPTIONEN.Size = New System.Drawing.Size(83, 27)
         Me.tsm_OPTIONEN.Text = "&Optionen"
@@ -706,6 +706,13 @@ Partial Class KAL370
         Me.tsm_Menge_0.Size = New System.Drawing.Size(408, 24)
         Me.tsm_Menge_0.Text = "Auch Positionen mit Menge=0 drucken"
         Me.tsm_Menge_0.ToolTipText = "Aktiviert: Es werden auch Positionen ohne vorhandene Mengenermittlung gedruckt."
+        '
+        'tsm_MITKBZ1
+        '
+        Me.tsm_MITKBZ1.CheckOnClick = True
+        Me.tsm_MITKBZ1.Name = "tsm_MITKBZ1"
+        Me.tsm_MITKBZ1.Size = New System.Drawing.Size(408, 24)
+        Me.tsm_MITKBZ1.Text = "Projektnummer mit Kurzbezeichnung 1 drucken"
         '
         'KAL370
         '

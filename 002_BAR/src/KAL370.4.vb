@@ -193,19 +193,19 @@ Partial Public Class KAL370
 
 		Try
 			Dim Druckausgabe As CLSAusgabeFormat
-			Druckausgabe = CLSAusgabeFormat.Designveranlassung
+			Druckausgabe = CLSAusgabeFormat.Vorschau
 			' PDF wins over preview, preview over Excel, and Excel over draft view. Excel keeps
 			' the design value, but its branch returns before the report engine is called.
 			If CB_PDF.Checked = True Then
-				Druckausgabe = CLSAusgabeFormat.DruckerPDF
+				Druckausgabe = CLSAusgabeFormat.PDFAusgabe
 			ElseIf CB_VOR.Checked = True Then
-				Druckausgabe = CLSAusgabeFormat.DruckerVorgabe
+				Druckausgabe = CLSAusgabeFormat.Vorschau
 			ElseIf CB_EXL.Checked = True Then
 				'DO NOTHING!
 			ElseIf CB_DRW.Checked = True Then
-				Druckausgabe = CLSAusgabeFormat.Draftview
+				Druckausgabe = CLSAusgabeFormat.DruckerAuswahlDialog
 			Else
-				Druckausgabe = CLSAusgabeFormat.Druckeranzeige
+				Druckausgabe = CLSAusgabeFormat.StandardDrucker
 			End If
 
 			' The template path is set globally before the report engine is called.

@@ -675,4 +675,32 @@ Partial Public Class KAL370
 #End Region
 
 
+    ''' <summary>
+    ''' Looks up the first line reference in _term (up to four digits, a capital letter and one
+    ''' digit; "12A3" is address "0012A3") among the project's take-off lines. _ME gets the
+    ''' address, _Wert the line's result (ZSU, else ERG) and _pos its OZ; a missing line leaves
+    ''' _Wert and _pos empty.
+    ''' </summary>
+    Private Sub L_ME_AW(ByVal _term As String, ByRef _Wert As String, ByRef _ME As String, ByRef _pos As String)
+        _ME = System.Text.RegularExpressions.Regex.Match(_term, "\d{1,4}[A-Z]\d").Value.PadLeft(6, "0"c)
+        _Wert = "" : _pos = ""
+        Dim cmd As New System.Data.Odbc.OdbcCommand("SELECT * FROM KABMED WHERE FIRMA = ? AND PROJEKT = ? AND ADRESSE = ?", cnnPGMKAIBS)
+        Try
+            cmd.Parameters.Add("FIRMA", System.Data.Odbc.OdbcType.Int).Value = PR_FIRMA
+            cmd.Parameters.Add("PROJEKT", System.Data.Odbc.OdbcType.Char).Value = PROJEKT_NR
+            cmd.Parameters.Add("ADRESSE", System.Data.Odbc.OdbcType.Char).Value = _ME
+            Dim dt As New DataTable
+            Dim da As New System.Data.Odbc.OdbcDataAdapter(cmd)
+            da.Fill(dt)
+            If dt.Rows.Count = 0 Then Exit Sub
+            Dim er As Decimal = iBSDec(dt.Rows(0).Item("ZSU"))
+            If er = 0 Then er = iBSDec(dt.Rows(0).Item("ERG"))
+            _Wert = er.ToString("###,###,##0.000")
+            _pos = iBSStr(dt.Rows(0).Item("OZ")).Trim
+        Catch ex As Exception
+            Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
+        Finally
+            cmd.Dispose()
+        End Try
+    End Sub
 End Class

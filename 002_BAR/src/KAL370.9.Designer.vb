@@ -37,4 +37,5 @@ Partial Class KAL370
     Friend WithEvents B_DD_BL As iBSButton
     Friend WithEvents FBD As FolderBrowserDialog
     Friend WithEvents tsm_Menge_0 As ToolStripMenuItem
+    Friend WithEvents tsm_MITKBZ1 As ToolStripMenuItem
 End Class

@@ -238,6 +238,7 @@ Partial Class KAL370
       Me.F5 = New CYLARIA.ENTW.iBS.iBSButton()
       Me.FBD = New System.Windows.Forms.FolderBrowserDialog()
       Me.tsm_Menge_0 = New System.Windows.Forms.ToolStripMenuItem()
+      Me.tsm_MITKBZ1 = New System.Windows.Forms.ToolStripMenuItem()
       CType(Me.EP, System.ComponentModel.ISupportInitialize).BeginInit()
       CType(Me.H_KOM1, System.ComponentModel.ISupportInitialize).BeginInit()
       CType(Me.H_KOM2, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -474,14 +474,14 @@ Partial Class KAL374
 
         Dim PDF_Datei As String = ""
         Try
-            Dim AusgabeFormat As LLAufruf.CLSAusgabeFormat = LLAufruf.CLSAusgabeFormat.Standard
+            Dim AusgabeFormat As LLAufruf.CLSAusgabeFormat = LLAufruf.CLSAusgabeFormat.StandardDrucker
             ' PDF takes precedence over preview if both boxes are checked.
             If CB_PDF.Checked Then
-                AusgabeFormat = LLAufruf.CLSAusgabeFormat.PDFA1
+                AusgabeFormat = LLAufruf.CLSAusgabeFormat.PDFAusgabe
             ElseIf CB_VOR.Checked Then
-                AusgabeFormat = LLAufruf.CLSAusgabeFormat.PreviewOnly
+                AusgabeFormat = LLAufruf.CLSAusgabeFormat.Vorschau
             Else
-                AusgabeFormat = LLAufruf.CLSAusgabeFormat.StandardAsFullPageView
+                AusgabeFormat = LLAufruf.CLSAusgabeFormat.StandardDrucker
             End If
 
             ' The global template path is set before the call so List & Label finds the layout

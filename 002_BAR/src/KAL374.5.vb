@@ -348,7 +348,7 @@ Partial Public Class KAL374
         Dim LL As combit.Reporting.ListLabel = Nothing
         Try
             LL = New combit.Reporting.ListLabel
-            LL.LicensingInfo = BAR.BAR_Global.GLDLLVar.LL_LicensingInfo
+            LL.LicensingInfo = GL.iBSVariable.GLDLLVar.LL_LicensingInfo
         Catch ex As Exception
             Dim FFF As New Fehlermeldung(New StackTrace, ex, False)
 

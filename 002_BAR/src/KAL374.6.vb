@@ -94,7 +94,7 @@ Partial Public Class KAL374
                 ' split part rebuilds the template path.
                 Dim TT() As String = DD_DV.Value.split("-->")
                 LLK.LeseKommentar(DRUCKVORLAGEN & "\" & TT(0) & ".LST",
-                                         LL_LicensingInfo, Me.DRUVOR_KOM.Text, "")
+                                         GLDLLVar.LL_LicensingInfo, Me.DRUVOR_KOM.Text, "")
 
             Catch ex As Exception
 
@@ -113,7 +113,7 @@ Partial Public Class KAL374
         Try
             Dim TT() As String = DD_DV.Value.split("-->")
             LLK.LeseKommentar(DRUCKVORLAGEN & "\" & TT(0) & ".LST",
-                                     LL_LicensingInfo, Me.DRUVOR_KOM.Text, "")
+                                     GLDLLVar.LL_LicensingInfo, Me.DRUVOR_KOM.Text, "")
 
         Catch ex As Exception
 

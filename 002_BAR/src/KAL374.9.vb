@@ -247,4 +247,10 @@ Partial Public Class KAL374
     End Sub
 
 
+    ''' <summary>
+    ''' Paints the status text set just before at once.
+    ''' </summary>
+    Private Sub iBS_Refresh()
+        iBS_StatusStrip.Refresh()
+    End Sub
 End Class

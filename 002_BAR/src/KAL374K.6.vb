@@ -3,6 +3,9 @@ Imports GL
 Partial Public Class KAL374K
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
+    ' Status handed to ASK before its notices; ASK sets the pressed button's number itself.
+    Private Const RetOK As Integer = 0
+
     Private Sub L_OZ_LIST()
 
         '#######################################################################

@@ -365,7 +365,7 @@ Partial Friend Class KASFT001
     End Sub
 
     Private Sub tsm_FAVI_Click(sender As System.Object, e As System.EventArgs) Handles tsm_FAVI.Click
-        JALSANOR111_FASTVIEWER_CLIENT()
+        KAS111_FASTVIEWER_CLIENT()
     End Sub
 
     Private Sub tsm_EXART_EXCEL_Click(sender As System.Object, e As System.EventArgs) Handles tsm_EXART_EXCEL.Click

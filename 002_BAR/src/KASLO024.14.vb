@@ -156,7 +156,7 @@ Partial Friend Class KASLO024
     Private Sub L_DRUCKEN()
 
         Dim Drucker As String
-        Dim Druckdokument As Printing.PrintDocument
+        Dim Druckdokument As System.Drawing.Printing.PrintDocument
         Dim DruckerName As String
         Dim i As Integer
 
@@ -209,12 +209,12 @@ Partial Friend Class KASLO024
         '***LX:360
         L_HOLE_DV()
 
-        Druckdokument = New Printing.PrintDocument()
+        Druckdokument = New System.Drawing.Printing.PrintDocument()
         DruckerName = ""
 
         ' The first installed printer becomes the default, but only if the drop-down has no text
         ' yet.
-        For Each Drucker In Printing.PrinterSettings.InstalledPrinters
+        For Each Drucker In System.Drawing.Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(Drucker)
 
             If DruckerName = "" Then

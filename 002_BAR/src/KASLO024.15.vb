@@ -251,9 +251,9 @@ Partial Class KASLO024
             If CB_PDF.Checked = True Then
                 LLA = LLAufruf.CLSAusgabeFormat.PDF   'LL10
             ElseIf CB_VOR.Checked Then
-                LLA = LLAufruf.CLSAusgabeFormat.Anzeige
+                LLA = LLAufruf.CLSAusgabeFormat.Vorschau
             Else
-                LLA = LLAufruf.CLSAusgabeFormat.Drucker
+                LLA = LLAufruf.CLSAusgabeFormat.StandardDrucker
             End If
 
             Dim DruckvorlagenDatei As String   'ACHTUNG !!!

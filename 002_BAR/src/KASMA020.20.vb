@@ -347,7 +347,7 @@ Partial Friend Class KASMA020
 
   End Sub
 
-  Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
 
     F7.ForeColor = FTAbs
     F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
@@ -355,7 +355,7 @@ Partial Friend Class KASMA020
 
   End Sub
 
-  Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
     F7.ForeColor = FTAbi
     F7.Font = FTAf0
   End Sub

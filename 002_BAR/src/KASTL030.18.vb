@@ -50,7 +50,7 @@ Partial Class KASTL030
 
             TLANZ.DisplayLayout.Override.AllowRowFiltering = Infragistics.Win.DefaultableBoolean.True
 
-            If SuchzeileInGrid = True Then
+            If GLDLLVar.SuchzeileInGrid = True Then
                 TLANZ.DisplayLayout.Override.FilterUIType = Infragistics.Win.UltraWinGrid.FilterUIType.FilterRow
                 TLANZ.DisplayLayout.Override.FilterOperatorDefaultValue = Infragistics.Win.UltraWinGrid.FilterOperatorDefaultValue.Contains
             Else

@@ -1,3 +1,4 @@
+Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
 Imports System.Data.SqlClient
 

@@ -391,15 +391,15 @@ Partial Friend Class KASTL030
 
         Try
             Dim EinmalDruck As LLAufruf.CLSAusgabeFormat
-            EinmalDruck = LLAufruf.CLSAusgabeFormat.Standard
+            EinmalDruck = LLAufruf.CLSAusgabeFormat.StandardDrucker
             ' PDF takes priority over preview, and the printer is used only when neither is
             ' checked.
             If CB_PDF.Checked = True Then
-                EinmalDruck = LLAufruf.CLSAusgabeFormat.PDFDirekt
+                EinmalDruck = LLAufruf.CLSAusgabeFormat.PDF
             ElseIf CB_VOR.Checked = True Then
                 EinmalDruck = LLAufruf.CLSAusgabeFormat.Vorschau
             Else
-                EinmalDruck = LLAufruf.CLSAusgabeFormat.Drucker
+                EinmalDruck = LLAufruf.CLSAusgabeFormat.StandardDrucker
             End If
 
             Dim DruckVorlage As String
