@@ -1,6 +1,7 @@
 #Region "Imports"
 Imports GL.FNR
 Imports GL.GLModule
+Imports Infragistics.Win
 #End Region
 Partial Friend Class KABFO310
     Inherits CYLARIA.ENTW.iBS.iBSForm
