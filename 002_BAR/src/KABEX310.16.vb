@@ -41,7 +41,7 @@ Partial Class KABEX310
         End If
     End Sub
 
-    Private Sub tsm_SUEIN_Click(sender As Object, e As EventArgs)
+    Private Sub tsm_SUEIN_Click(sender As Object, e As EventArgs) Handles tsm_SUEIN.Click
         SUEIN.Focus()
     End Sub
 

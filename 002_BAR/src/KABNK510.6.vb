@@ -488,7 +488,7 @@ Partial Friend Class KABNK510
         L_NU()
     End Sub
 
-    Private Sub tstb_KA_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tstb_KA_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tstb_KA.Enter
         iBS_SetStatusText("Kostenart für Nachunternehmer.")
         Me.Refresh()
 

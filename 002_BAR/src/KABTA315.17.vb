@@ -58,7 +58,7 @@ Partial Public Class KABTA315
         Me.Close()
     End Sub
 
-    Private Sub tsm_ENDE_Click(sender As Object, e As EventArgs)
+    Private Sub tsm_ENDE_Click(sender As Object, e As EventArgs) Handles tsm_ENDE.Click
         Me.Close()
     End Sub
 

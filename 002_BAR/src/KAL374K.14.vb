@@ -323,7 +323,7 @@ Partial Public Class KAL374K
     Private Sub tsm_FAVI_Click(sender As Object, e As EventArgs) Handles tsm_FAVI.Click
         KAS111.KAS111_FASTVIEWER_CLIENT()
     End Sub
-    Private Sub tsm_INFO_Click(sender As Object, e As EventArgs)
+    Private Sub tsm_INFO_Click(sender As Object, e As EventArgs) Handles tsm_INFO.Click
 
         Dim sCommand As New System.Data.Odbc.OdbcCommand
 

@@ -354,7 +354,7 @@ Partial Friend Class KASTX009
 
         End Sub
 
-        Private Sub RTF_TEXT_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Private Sub RTF_TEXT_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RTF_TEXT.KeyDown
             Select Case e.KeyValue
                 Case Keys.Up
 
