@@ -7,7 +7,7 @@ Imports combit.Reporting
 Imports Infragistics.Win
 Imports telleRio_Base
 
-Public Class DRLLVorlage
+Partial Public Class DRLLVorlage
 
 #Region " Enumerationen "
     ' ************************************************************************ Enumerationen **************************************************
@@ -23,6 +23,12 @@ Public Class DRLLVorlage
         XPS
         NadelDrucker       ' Verfahren wird übergeben, z.B. FIBL04.TTY_NormalText
         TIFF = 7
+    End Enum
+    ''' <summary>
+    ''' Werk, für das die Vorlage gilt; Alle = 0 wie bei den Aufrufen mit Werk 0.
+    ''' </summary>
+    Public Enum RPMASTERCANRUN
+        Alle = 0
     End Enum
     Public Enum PGMFunktion
         VorlagenAuswahl

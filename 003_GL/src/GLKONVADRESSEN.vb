@@ -8,7 +8,7 @@ Imports Infragistics.Win.UltraWinGrid
 ''' Results sit in GLBANKVERB and GLFREISTELLUNG tables held in memory and shown in grids.
 ''' "Schreiben" inserts new rows, and the active grid can be exported to Excel.
 ''' </summary>
-Public Class GLKONVADRESSEN
+Partial Public Class GLKONVADRESSEN
     Inherits iBSForm
 
 #Region "KlassenVariablen"
@@ -919,7 +919,7 @@ Public Class GLKONVADRESSEN
                     column.Header.Caption = ""
                     column.Width = 25
                     column.Style = ColumnStyle.Button
-                    column.ButtonDisplayStyle = ButtonDisplayStyle.Always
+                    column.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.Always
                     column.CellButtonAppearance.Image = My.Resources.stop_16
                     column.CellButtonAppearance.ImageHAlign = HAlign.Center
                     column.Header.Appearance.TextHAlign = HAlign.Center

@@ -17,6 +17,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private readonly Dictionary<object, UltraGridRow> byItem = new Dictionary<object, UltraGridRow>();
 		private List<UltraGridRow> sorted;
 		private bool loaded;
+		private readonly List<object> changedItems = new List<object>();
 		private UltraGridRow templateAddRow;
 
 		internal RowsCollection(UltraGridBand band, UltraGridRow parentRow, IList list)
@@ -24,6 +25,26 @@ namespace Infragistics.Win.UltraWinGrid
 			this.band = band;
 			this.parentRow = parentRow;
 			this.list = list;
+			var bindingList = list as IBindingList;
+			if (parentRow != null && bindingList != null) bindingList.ListChanged += ChildListChanged;
+		}
+
+		/// <summary>The child rows of a row changed in the data: they are matched again and shown.</summary>
+		private void ChildListChanged(object sender, ListChangedEventArgs e)
+		{
+			if (loaded) ListChanged(e);
+		}
+
+		/// <summary>
+		/// The bound list changed: the rows are matched to it again when next needed (so that filling a table
+		/// row by row costs one pass), and shown again.
+		/// </summary>
+		internal void ListChanged(ListChangedEventArgs e)
+		{
+			if (e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < list.Count) changedItems.Add(list[e.NewIndex]);
+			loaded = false;
+			sorted = null;
+			if (band != null && band.Grid != null) band.Grid.RefreshView();
 		}
 
 		public UltraGridBand Band { get { return band; } }
@@ -64,6 +85,16 @@ namespace Infragistics.Win.UltraWinGrid
 		}
 
 		public int IndexOf(UltraGridRow row) { return SortedRows.IndexOf(row); }
+
+		/// <summary>Moves the row to another place in the order shown.</summary>
+		public void Move(UltraGridRow row, int newIndex)
+		{
+			List<UltraGridRow> order = SortedRows;
+			if (!order.Remove(row)) return;
+			order.Insert(Math.Max(0, Math.Min(newIndex, order.Count)), row);
+			UltraGridBase grid = band == null ? null : band.Grid;
+			if (grid != null && parentRow == null) grid.RefreshView();
+		}
 
 		public void ExpandAll(bool recursive) { foreach (UltraGridRow r in SortedRows) r.ExpandAll(recursive, true); }
 		public void CollapseAll(bool recursive) { foreach (UltraGridRow r in SortedRows) r.ExpandAll(recursive, false); }
@@ -116,11 +147,13 @@ namespace Infragistics.Win.UltraWinGrid
 		{
 			if (loaded) return;
 			loaded = true;
-			Reload(null);
+			object[] changed = changedItems.ToArray();
+			changedItems.Clear();
+			Reload(changed);
 		}
 
 		/// <summary>Matches the rows to the list again: new items get a row (InitializeRow), items gone lose theirs.</summary>
-		internal void Reload(object changedItem)
+		internal void Reload(params object[] changedItems)
 		{
 			loaded = true;
 			var fresh = new List<UltraGridRow>();
@@ -153,9 +186,12 @@ namespace Infragistics.Win.UltraWinGrid
 			if (grid.ActiveRow != null && grid.ActiveRow.Band == band && grid.ActiveRow.ParentCollection == this && !rows.Contains(grid.ActiveRow))
 				grid.SetActive(null, null);
 			foreach (UltraGridRow r in added) grid.FireInitializeRow(r, false);
-			UltraGridRow changed;
-			if (changedItem != null && byItem.TryGetValue(changedItem, out changed) && !added.Contains(changed))
-				grid.FireInitializeRow(changed, true);
+			foreach (object changedItem in changedItems)
+			{
+				UltraGridRow changed;
+				if (changedItem != null && byItem.TryGetValue(changedItem, out changed) && !added.Contains(changed))
+					grid.FireInitializeRow(changed, true);
+			}
 		}
 
 		/// <summary>Adds a new item to the bound list (through its IBindingList AddNew) and returns its row.</summary>
@@ -166,7 +202,8 @@ namespace Infragistics.Win.UltraWinGrid
 			UltraGrid grid = band.Grid as UltraGrid;
 			if (grid != null && !grid.FireBeforeRowInsert(band, parentRow)) return null;
 			object item = bl.AddNew();
-			Reload(null);
+			loaded = false;
+			EnsureRows();
 			UltraGridRow row;
 			byItem.TryGetValue(item, out row);
 			if (row != null)
@@ -176,7 +213,7 @@ namespace Infragistics.Win.UltraWinGrid
 					if (c.DefaultCellValue != null) row.Cells[c].Value = c.DefaultCellValue;
 				if (grid != null) grid.FireAfterRowInsert(row);
 			}
-			if (parentRow == null && band.Grid != null) band.Grid.RefreshView();
+			if (band.Grid != null) band.Grid.RefreshView();
 			return row;
 		}
 
