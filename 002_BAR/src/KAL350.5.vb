@@ -448,12 +448,12 @@ Partial Public Class KAL350
 
         Try
             'Ausgabeformat festlegen
-            ausgAbeFormat = LLAufruf.CLSAusgabeFormat.Vorschau
+            ausgAbeFormat = LLAufruf.CLSAusgabeFormat.ausgeschaltet
             ' Priority of the checkboxes: PDF wins over mail, mail over Excel, Excel over preview,
             ' and the printer is used only when none is set. For Excel the format stays off, since
             ' that branch returns before the print call.
             If CB_PDF.Checked = True Then
-                ausgAbeFormat = LLAufruf.CLSAusgabeFormat.PDF
+                ausgAbeFormat = LLAufruf.CLSAusgabeFormat.PDF_Datei
             Else
 
                 '-----------------------------------------------------------'
@@ -463,13 +463,13 @@ Partial Public Class KAL350
 
                 'Möglichkeit bei denen die Druckausgabe zu aktivieren
                 If CB_VOR.Checked = True Then
-                    ausgAbeFormat = LLAufruf.CLSAusgabeFormat.Vorschau
+                    ausgAbeFormat = LLAufruf.CLSAusgabeFormat.Outlook_mit_Anhang
                 ElseIf CB_EXL.Checked = True Then
                     'nix einschalten, das ist EXCEL   
                 ElseIf CB_DRW.Checked = True Then
-                    ausgAbeFormat = LLAufruf.CLSAusgabeFormat.DruckerAuswahlDialog
+                    ausgAbeFormat = LLAufruf.CLSAusgabeFormat.Druckvorschau_PDF
                 Else
-                    ausgAbeFormat = LLAufruf.CLSAusgabeFormat.StandardDrucker
+                    ausgAbeFormat = LLAufruf.CLSAusgabeFormat.Druckausgabe
                 End If
 
                 '-----------------------------------------------------------'

@@ -193,19 +193,19 @@ Partial Public Class KAL370
 
 		Try
 			Dim Druckausgabe As CLSAusgabeFormat
-			Druckausgabe = CLSAusgabeFormat.Vorschau
+			Druckausgabe = CLSAusgabeFormat.Designveranlassung
 			' PDF wins over preview, preview over Excel, and Excel over draft view. Excel keeps
 			' the design value, but its branch returns before the report engine is called.
 			If CB_PDF.Checked = True Then
-				Druckausgabe = CLSAusgabeFormat.PDFAusgabe
+				Druckausgabe = CLSAusgabeFormat.DruckerPDF
 			ElseIf CB_VOR.Checked = True Then
-				Druckausgabe = CLSAusgabeFormat.Vorschau
+				Druckausgabe = CLSAusgabeFormat.DruckerVorgabe
 			ElseIf CB_EXL.Checked = True Then
 				'DO NOTHING!
 			ElseIf CB_DRW.Checked = True Then
-				Druckausgabe = CLSAusgabeFormat.DruckerAuswahlDialog
+				Druckausgabe = CLSAusgabeFormat.Draftview
 			Else
-				Druckausgabe = CLSAusgabeFormat.StandardDrucker
+				Druckausgabe = CLSAusgabeFormat.Druckeranzeige
 			End If
 
 			' The template path is set globally before the report engine is called.

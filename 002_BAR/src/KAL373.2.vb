@@ -536,16 +536,16 @@ Partial Public Class KAL373
             ' paths return before B.Starten is called.
             sPDFAusgabeFormat = LLAufruf.CLSAusgabeFormat.PDF
             If CB_PDF.Checked = True Then
-                sPDFAusgabeFormat = LLAufruf.CLSAusgabeFormat.PDFAusgabe
+                sPDFAusgabeFormat = LLAufruf.CLSAusgabeFormat.PDF_Acrobat9
             ElseIf CB_VOR.Checked = True Then
-                sPDFAusgabeFormat = LLAufruf.CLSAusgabeFormat.Vorschau
+                sPDFAusgabeFormat = LLAufruf.CLSAusgabeFormat.RTF
 
             ElseIf CB_EXL.Checked = True Then
 
             ElseIf CB_XPS.Checked = True Then
                 sPDFAusgabeFormat = LLAufruf.CLSAusgabeFormat.XPS
             Else
-                sPDFAusgabeFormat = LLAufruf.CLSAusgabeFormat.StandardDrucker
+                sPDFAusgabeFormat = LLAufruf.CLSAusgabeFormat.HTML
             End If
 
             iBSVariable.GLDLLVar.PfadLLVorlagen = BAR_Global.DRUCKVORLAGEN

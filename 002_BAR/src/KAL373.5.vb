@@ -246,7 +246,7 @@ Partial Public Class KAL373
             Try
                 Dim Vorsp() As String
                 Vorsp = DD_DV.Value.split("-->")
-                locLLKommentar.LeseKommentar(DRUCKVORLAGEN & "\" & Vorsp(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
+                locLLKommentar.LeseKommentar(DRUCKVORLAGEN & "\" & Vorsp(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)
             Catch ex As Exception
 
             End Try
@@ -268,7 +268,7 @@ Partial Public Class KAL373
         Try
             Dim Vorsp() As String
             Vorsp = DD_DV.Value.split("-->")
-            locLLKommentar.LeseKommentar(DRUCKVORLAGEN & "\" & Vorsp(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
+            locLLKommentar.LeseKommentar(DRUCKVORLAGEN & "\" & Vorsp(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)
         Catch ex As Exception
 
         End Try

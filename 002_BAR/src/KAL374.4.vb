@@ -474,14 +474,14 @@ Partial Class KAL374
 
         Dim PDF_Datei As String = ""
         Try
-            Dim AusgabeFormat As LLAufruf.CLSAusgabeFormat = LLAufruf.CLSAusgabeFormat.StandardDrucker
+            Dim AusgabeFormat As LLAufruf.CLSAusgabeFormat = LLAufruf.CLSAusgabeFormat.Standard
             ' PDF takes precedence over preview if both boxes are checked.
             If CB_PDF.Checked Then
-                AusgabeFormat = LLAufruf.CLSAusgabeFormat.PDFAusgabe
+                AusgabeFormat = LLAufruf.CLSAusgabeFormat.PDFA1
             ElseIf CB_VOR.Checked Then
-                AusgabeFormat = LLAufruf.CLSAusgabeFormat.Vorschau
+                AusgabeFormat = LLAufruf.CLSAusgabeFormat.PreviewOnly
             Else
-                AusgabeFormat = LLAufruf.CLSAusgabeFormat.StandardDrucker
+                AusgabeFormat = LLAufruf.CLSAusgabeFormat.StandardAsFullPageView
             End If
 
             ' The global template path is set before the call so List & Label finds the layout

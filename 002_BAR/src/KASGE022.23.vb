@@ -244,11 +244,11 @@ Partial Friend Class KASGE022
             ' PDF wins when both boxes are checked. With neither checked, the output goes to a
             ' file.
             If CB_PDF.Checked Then
-                _FORMAT = LLAufruf.CLSAusgabeFormat.PDF
+                _FORMAT = LLAufruf.CLSAusgabeFormat.PDFDatei
             ElseIf CB_VOR.Checked Then
                 _FORMAT = LLAufruf.CLSAusgabeFormat.Vorschau
             Else
-                _FORMAT = LLAufruf.CLSAusgabeFormat.StandardDrucker
+                _FORMAT = LLAufruf.CLSAusgabeFormat.Datei
             End If
 
             GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN

@@ -251,9 +251,9 @@ Partial Class KASLO024
             If CB_PDF.Checked = True Then
                 LLA = LLAufruf.CLSAusgabeFormat.PDF   'LL10
             ElseIf CB_VOR.Checked Then
-                LLA = LLAufruf.CLSAusgabeFormat.Vorschau
+                LLA = LLAufruf.CLSAusgabeFormat.Anzeige
             Else
-                LLA = LLAufruf.CLSAusgabeFormat.StandardDrucker
+                LLA = LLAufruf.CLSAusgabeFormat.Drucker
             End If
 
             Dim DruckvorlagenDatei As String   'ACHTUNG !!!

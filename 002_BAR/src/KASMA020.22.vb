@@ -314,7 +314,7 @@ Partial Friend Class KASMA020
 		Try
 			Dim _Ausgabeformat As GL.LLAufruf.CLSAusgabeFormat
 
-			_Ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.StandardDrucker
+			_Ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.Direktdruck
 			' PDF takes precedence over preview. If neither is checked, the output goes straight
 			' to the printer.
 			If CB_PDF.Checked = True Then
@@ -322,7 +322,7 @@ Partial Friend Class KASMA020
 			ElseIf CB_VOR.Checked = True Then
 				_Ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.Vorschau
 			Else
-				_Ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.StandardDrucker
+				_Ausgabeformat = GL.LLAufruf.CLSAusgabeFormat.Direktdruck
 			End If
 
 			' PfadLLVorlagen setzen bevor Listlabel gestartet wird !!!!

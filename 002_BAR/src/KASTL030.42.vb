@@ -391,15 +391,15 @@ Partial Friend Class KASTL030
 
         Try
             Dim EinmalDruck As LLAufruf.CLSAusgabeFormat
-            EinmalDruck = LLAufruf.CLSAusgabeFormat.StandardDrucker
+            EinmalDruck = LLAufruf.CLSAusgabeFormat.Standard
             ' PDF takes priority over preview, and the printer is used only when neither is
             ' checked.
             If CB_PDF.Checked = True Then
-                EinmalDruck = LLAufruf.CLSAusgabeFormat.PDF
+                EinmalDruck = LLAufruf.CLSAusgabeFormat.PDFDirekt
             ElseIf CB_VOR.Checked = True Then
                 EinmalDruck = LLAufruf.CLSAusgabeFormat.Vorschau
             Else
-                EinmalDruck = LLAufruf.CLSAusgabeFormat.StandardDrucker
+                EinmalDruck = LLAufruf.CLSAusgabeFormat.Drucker
             End If
 
             Dim DruckVorlage As String
