@@ -42,6 +42,7 @@ namespace Infragistics.Win.UltraWinGrid
 		internal void AddInternal(UltraGridRow row) { rows.Add(row); }
 		internal void ClearInternal() { rows.Clear(); }
 
-		public IEnumerator GetEnumerator() { return new List<UltraGridRow>(rows).GetEnumerator(); }
+		public RowEnumerator GetEnumerator() { return new RowEnumerator(new List<UltraGridRow>(rows)); }
+		IEnumerator IEnumerable.GetEnumerator() { return GetEnumerator(); }
 	}
 }
