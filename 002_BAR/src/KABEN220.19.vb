@@ -4,6 +4,9 @@ Imports GL
 Partial Class KABEN220
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
+    ' The program this screen runs in (BAR).
+    Dim L_RUFAPPLICATION As String = My.Application.Info.AssemblyName
+
     ''' <summary>
     ''' Loads the current project's items (PR_FIRMA, PROJEKT_NR) into dtKABPOS as P_SORT selects.
     ''' Any P_SORT value not tested below, including Nothing, falls through to the unfiltered list.

@@ -231,7 +231,7 @@ Partial Friend Class KABEN220
 
         kopieren_aktiv = True
 
-        KAS210.KAS210_KOPIERE_TL(l_projektnr_q, l_oz_q, l_projektnr_z, l_oz_z, "", True)
+        KAS210.KAS210_KOPIERE_TL(l_projektnr_q, l_oz_q, l_projektnr_z, l_oz_z, "", True, False)
 
         '>> Fehlermeldung als ASK
         If BAR_Global.DollarStatus = -1 Then

@@ -407,11 +407,11 @@ Partial Friend Class KABEN220
                                 RAL_EKT = PLF
 
                                 ' '' Bei Jaltelix meistens immer L-Kosten
-                                If tsm_JALTELIX.Checked Then
+                                If tsm_VERDI.Checked Then
                                     ' Clearing KATE for elements with hours keeps them out of the
                                     ' catalogue summation below, which copies rows without
                                     ' catalogue unchanged.
-                                    If tsm_JALTELIX_KA1.Checked And iBSDec(STD) <> 0 Then
+                                    If tsm_VERDI_KA1.Checked And iBSDec(STD) <> 0 Then
                                         KATE = ""
                                     End If
                                 End If
@@ -458,7 +458,7 @@ Partial Friend Class KABEN220
                 ' Merges directly consecutive elements of the same catalogue within one
                 ' sub-service into the first row of that run. A row without a catalogue, a
                 ' different catalogue or a new sub-service starts over.
-                If tsm_JALTELIX.Checked = True Then
+                If tsm_VERDI.Checked = True Then
                     Dim dtEKV As New DataTable
                     dtEKV.TableName = "EKV"
                     dtEKV.Columns.Add("TNR", GetType(Integer))

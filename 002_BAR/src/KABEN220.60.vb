@@ -3,6 +3,16 @@ Imports Infragistics.Win
 
 Partial Friend Class KABEN220
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    ''' <summary>
+    ''' The EKT column the cursor starts on, as AufsetzenMit_EKT sets it: BEZ, KA_ or ART.
+    ''' </summary>
+    Private ReadOnly Property EKTSp As String
+        Get
+            If AufsetzenMit_EKT = "BEZ" Then Return "BEZ"
+            If AufsetzenMit_EKT = "KA" Then Return "KA_"
+            Return "ART"
+        End Get
+    End Property
 
     ''' <summary>
     ''' Runs on every cell activation in EKEIN. A first pass sets up panels, defaults and hints for

@@ -116,7 +116,7 @@ Partial Friend Class KABEN220
                         ' The caption holds the project, the date and time of this layout pass and
                         ' the user name. It does not change until InitializeLayout runs again.
                         ' Date.Now is turned into text with the current culture's format.
-                        ugc1.Header.Caption = A_PROJEKT.Value & " [" & Date.Now & "]" & "[" & iBS.Values.GeneralValues.BENUTZERNAME & "]"
+                        ugc1.Header.Caption = A_PROJEKT.Value & " [" & Date.Now & "]" & "[" & AppVariable.BENUTZERNAME & "]"
                         ugc1.Width = 80
                         ugc1.CellAppearance.TextHAlign = Infragistics.Win.HAlign.Left
                         ugc1.Header.Appearance.TextHAlign = Infragistics.Win.HAlign.Left

@@ -328,7 +328,7 @@ Partial Class KABGL113
         Catch ex As Exception
             ' The error is reported, and the method returns with _lv still 0.
             Dim StErr = New System.Diagnostics.StackTrace(0, True)
-            Dim Err1 As New BAR.GL.Fehlermeldung(StErr, ex, False, "")
+            Dim Err1 As New GL.Fehlermeldung(StErr, ex, False, "")
             Exit Sub
         Finally
             ' Finally also runs on the Exit Sub paths above, so the command is always disposed.

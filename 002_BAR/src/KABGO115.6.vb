@@ -187,8 +187,8 @@ Partial Public Class KABGO115
         Try
             CMDPV.Connection = cnnPGMKAIBS
             CMDPV.CommandText = "SELECT * FROM KABGOZ WHERE FIRMA = ? AND PROJEKT = ? AND GEWERK = ? AND SUB = ?"
-            CMDPV.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = AppVar.PR_FIRMA
-            CMDPV.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = AppVar.PROJEKT_NR
+            CMDPV.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
+            CMDPV.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
             CMDPV.Parameters.Add("GEWERK", Odbc.OdbcType.Char).Value = GEWERK
             CMDPV.Parameters.Add("SUB", Odbc.OdbcType.Int).Value = BNR
             CMDPV.CommandType = CommandType.Text
@@ -280,7 +280,7 @@ Partial Public Class KABGO115
         write.Write("Protokoll Preisübernahme: " & CStr(DateTime.Now) & " von: " & AppVar.BENUTZERNAME & vbNewLine)
         ' This requires dtKABPRO to hold the project row. An empty table throws here, after the
         ' prices are already written.
-        write.Write("Projekt: " & iBSStr(AppVar.PROJEKT_NR).Trim & " - " & iBSStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim & vbNewLine)
+        write.Write("Projekt: " & iBSStr(PROJEKT_NR).Trim & " - " & iBSStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim & vbNewLine)
         write.Write("Anzahl eingelesener Preise: " & CStr(I) & vbNewLine & vbNewLine)
 
         For Each DR As DataRow In dtUEB.Rows
@@ -310,8 +310,8 @@ Partial Public Class KABGO115
                 cmdKABTL.Connection = cnnPGMKAIBS
                 cmdKABTL.Parameters.Clear()
                 cmdKABTL.CommandText = "SELECT * FROM KABTL WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ? AND NR = ?"
-                cmdKABTL.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = AppVar.PR_FIRMA
-                cmdKABTL.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = AppVar.PROJEKT_NR
+                cmdKABTL.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
+                cmdKABTL.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
                 cmdKABTL.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = _oz
                 ' Imported prices always go into part 99 of the position. The lookup, the update
                 ' and both inserts key on 99, so the number must stay the same in all of them.
@@ -331,8 +331,8 @@ Partial Public Class KABGO115
                 cmdKABEK1.Connection = cnnPGMKAIBS
                 cmdKABEK1.Parameters.Clear()
                 cmdKABEK1.CommandText = "SELECT * FROM KABEKT WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ? AND TL = ? AND NR >= ?"
-                cmdKABEK1.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = AppVar.PR_FIRMA
-                cmdKABEK1.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = AppVar.PROJEKT_NR
+                cmdKABEK1.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
+                cmdKABEK1.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
                 cmdKABEK1.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = _oz
                 cmdKABEK1.Parameters.Add("TL", Odbc.OdbcType.Int).Value = 99
                 cmdKABEK1.Parameters.Add("NR", Odbc.OdbcType.Int).Value = 1
@@ -358,8 +358,8 @@ Partial Public Class KABGO115
                             cmdKALST.Parameters.Clear()
                             cmdKALST.CommandText = "UPDATE KABEKT SET KOS = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ? AND TL = ? AND NR = ?"
                             cmdKALST.Parameters.Add("KOS", Odbc.OdbcType.Decimal).Value = _ep
-                            cmdKALST.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = AppVar.PR_FIRMA
-                            cmdKALST.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = AppVar.PROJEKT_NR
+                            cmdKALST.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
+                            cmdKALST.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
                             cmdKALST.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = _oz
                             cmdKALST.Parameters.Add("TL", Odbc.OdbcType.Int).Value = 99
                             cmdKALST.Parameters.Add("NR", Odbc.OdbcType.Int).Value = NNR
@@ -372,8 +372,8 @@ Partial Public Class KABGO115
 
                 Try
                     Dim dr As DataRow = dtKABEKT.NewRow
-                    dr("FIRMA") = AppVar.PR_FIRMA
-                    dr("PROJEKT") = AppVar.PROJEKT_NR
+                    dr("FIRMA") = PR_FIRMA
+                    dr("PROJEKT") = PROJEKT_NR
                     dr("OZ") = _oz
                     dr("TL") = 99
                     ' This assumes the existing lines of part 99 are numbered 1 to n without gaps;
@@ -400,8 +400,8 @@ Partial Public Class KABGO115
 
         Try
             Dim dr As DataRow = dtKABTL.NewRow
-            dr("FIRMA") = AppVar.PR_FIRMA
-            dr("PROJEKT") = AppVar.PROJEKT_NR
+            dr("FIRMA") = PR_FIRMA
+            dr("PROJEKT") = PROJEKT_NR
             dr("OZ") = _oz
             dr("NR") = 99
             If _name.Length > 80 Then
@@ -426,8 +426,8 @@ Partial Public Class KABGO115
 
         Try
             Dim dr As DataRow = dtKABEKT.NewRow
-            dr("FIRMA") = AppVar.PR_FIRMA
-            dr("PROJEKT") = AppVar.PROJEKT_NR
+            dr("FIRMA") = PR_FIRMA
+            dr("PROJEKT") = PROJEKT_NR
             dr("OZ") = _oz
             dr("TL") = 99
             dr("NR") = 1

@@ -12,7 +12,7 @@ Partial Friend Class KABLE220
     ''' Shows or hides the progress bar. "AUS" hides it and brings back B_MARK; any other value
     ''' resets and shows it, with V_MAX steps.
     ''' </summary>
-    Private Sub L_PB_ANZ(ART As String, V_MAX As Integer)
+    Private Sub L_PB_ANZ(Optional ART As String = "EIN", Optional V_MAX As Integer = 0)
 
         If ART = "AUS" Then
             Me.UPB.Hide()

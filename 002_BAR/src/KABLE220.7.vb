@@ -12,8 +12,8 @@ Partial Class KABLE220
 
     Dim rcnt As Integer
 
-    ASKText = "" : PutItemID(ASKText, "T0") = "Es sind keine EKT's zum Löschen markiert!"
-    PutItemID(ASKText, "T1") = "" : PutItemID(ASKText, "T2") = "" : PutItemID(ASKText, "T3") = "" : PutItemID(ASKText, "T4") = "" : PutItemID(ASKText, "T5") = ""
+    ASKText = "" : PutItemID(ASKText, "T0", "Es sind keine EKT's zum Löschen markiert!")
+    PutItemID(ASKText, "T1", "") : PutItemID(ASKText, "T2", "") : PutItemID(ASKText, "T3", "") : PutItemID(ASKText, "T4", "") : PutItemID(ASKText, "T5", "")
 
     For Each urowEKT As Infragistics.Win.UltraWinGrid.UltraGridRow In EKANZ.Rows
       If urowEKT.Cells("MAR").Value = True Then
@@ -22,18 +22,18 @@ Partial Class KABLE220
     Next
 
     If Anz = 0 Then
-      PutItemID(ASKText, "B0") = "OK"
-      PutItemID(ASKText, "B1") = "" : PutItemID(ASKText, "B2") = "" : PutItemID(ASKText, "B3") = "" : PutItemID(ASKText, "B4") = "" : PutItemID(ASKText, "B5") = "" : PutItemID(ASKText, "BI") = "W" : DollarStatus = 0
+      PutItemID(ASKText, "B0", "OK")
+      PutItemID(ASKText, "B1", "") : PutItemID(ASKText, "B2", "") : PutItemID(ASKText, "B3", "") : PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "") : PutItemID(ASKText, "BI", "W") : DollarStatus = 0
       ASK()
       Exit Sub
     End If
 
-    ASKText = "" : PutItemID(ASKText, "T0") = "Sollen die" : PutItemID(ASKText, "T1") = "" : PutItemID(ASKText, "T2") = CStr(Anz)
-    PutItemID(ASKText, "T3") = "" : PutItemID(ASKText, "T4") = "markierten EKT's wirklich gelöscht werden?" : PutItemID(ASKText, "T5") = ""
-    PutItemID(ASKText, "B0") = "OK"
-    PutItemID(ASKText, "B1") = "Abbruch und markierte EKT's entfernen"
-    PutItemID(ASKText, "B2") = "Abbruch und markierte EKT's 'nicht' entfernen"
-    PutItemID(ASKText, "B3") = "" : PutItemID(ASKText, "B4") = "" : PutItemID(ASKText, "B5") = "" : PutItemID(ASKText, "BI") = "?" : rcnt = 0
+    ASKText = "" : PutItemID(ASKText, "T0", "Sollen die") : PutItemID(ASKText, "T1", "") : PutItemID(ASKText, "T2", CStr(Anz))
+    PutItemID(ASKText, "T3", "") : PutItemID(ASKText, "T4", "markierten EKT's wirklich gelöscht werden?") : PutItemID(ASKText, "T5", "")
+    PutItemID(ASKText, "B0", "OK")
+    PutItemID(ASKText, "B1", "Abbruch und markierte EKT's entfernen")
+    PutItemID(ASKText, "B2", "Abbruch und markierte EKT's 'nicht' entfernen")
+    PutItemID(ASKText, "B3", "") : PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "") : PutItemID(ASKText, "BI", "?") : rcnt = 0
     ASK()
 
     ' Status 2 cancels and clears the MAR marks. Status 3 cancels but keeps the marks and only
@@ -74,10 +74,10 @@ Partial Class KABLE220
       ' clears LoeschenAktiv stops the loop on the next row.
       Application.DoEvents()
       If Not LoeschenAktiv Then
-        ASKText = "" : PutItemID(ASKText, "T0") = "Der Löschvorgang wurde vom Benutzer abgebrochen!"
-        PutItemID(ASKText, "T1") = "" : PutItemID(ASKText, "T2") = "" : PutItemID(ASKText, "T3") = "" : PutItemID(ASKText, "T4") = "" : PutItemID(ASKText, "T5") = ""
-        PutItemID(ASKText, "B0") = "OK"
-        PutItemID(ASKText, "B1") = "" : PutItemID(ASKText, "B2") = "" : PutItemID(ASKText, "B3") = "" : PutItemID(ASKText, "B4") = "" : PutItemID(ASKText, "B5") = "" : PutItemID(ASKText, "BI") = "I" : DollarStatus = 0
+        ASKText = "" : PutItemID(ASKText, "T0", "Der Löschvorgang wurde vom Benutzer abgebrochen!")
+        PutItemID(ASKText, "T1", "") : PutItemID(ASKText, "T2", "") : PutItemID(ASKText, "T3", "") : PutItemID(ASKText, "T4", "") : PutItemID(ASKText, "T5", "")
+        PutItemID(ASKText, "B0", "OK")
+        PutItemID(ASKText, "B1", "") : PutItemID(ASKText, "B2", "") : PutItemID(ASKText, "B3", "") : PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "") : PutItemID(ASKText, "BI", "I") : DollarStatus = 0
         ASK()
         Exit For
       End If
@@ -107,10 +107,10 @@ Partial Class KABLE220
             drPROTO = dtPROTO.NewRow
             drPROTO("TEXT") = "Fehler beim Löschen des EKT's '" & iBSStr(urowEKT.Cells("TL_").Value).Trim & "/" & iBSStr(urowEKT.Cells("NR_").Value).Trim & "' an Position '" & urowEKT.Cells("DOZ").Value & "'!"
             dtPROTO.Rows.Add(drPROTO)
-            ASKText = "" : PutItemID(ASKText, "T0") = "Fehler beim Löschen des EKT's '" & iBSStr(urowEKT.Cells("TL_").Value).Trim & "/" & iBSStr(urowEKT.Cells("NR_").Value).Trim & "' an Position '" & urowEKT.Cells("DOZ").Value & "'!"
-            PutItemID(ASKText, "T1") = "" : PutItemID(ASKText, "T2") = "" : PutItemID(ASKText, "T3") = "" : PutItemID(ASKText, "T4") = "" : PutItemID(ASKText, "T5") = ""
-            PutItemID(ASKText, "B0") = "OK"
-            PutItemID(ASKText, "B1") = "" : PutItemID(ASKText, "B2") = "" : PutItemID(ASKText, "B3") = "" : PutItemID(ASKText, "B4") = "" : PutItemID(ASKText, "B5") = "" : PutItemID(ASKText, "BI") = "F" : DollarStatus = 0
+            ASKText = "" : PutItemID(ASKText, "T0", "Fehler beim Löschen des EKT's '" & iBSStr(urowEKT.Cells("TL_").Value).Trim & "/" & iBSStr(urowEKT.Cells("NR_").Value).Trim & "' an Position '" & urowEKT.Cells("DOZ").Value & "'!")
+            PutItemID(ASKText, "T1", "") : PutItemID(ASKText, "T2", "") : PutItemID(ASKText, "T3", "") : PutItemID(ASKText, "T4", "") : PutItemID(ASKText, "T5", "")
+            PutItemID(ASKText, "B0", "OK")
+            PutItemID(ASKText, "B1", "") : PutItemID(ASKText, "B2", "") : PutItemID(ASKText, "B3", "") : PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "") : PutItemID(ASKText, "BI", "F") : DollarStatus = 0
             ASK()
           End Try
         End Using
@@ -120,10 +120,10 @@ Partial Class KABLE220
     ' This reads DollarStatus as left by the last ASK call, which may be the confirmation or a
     ' later error or cancel dialog.
     If DollarStatus = 1 Then
-      ASKText = "" : PutItemID(ASKText, "T0") = "Es wurden '" & CStr(Anz) & "' EKT's gelöscht!"
-      PutItemID(ASKText, "T1") = "" : PutItemID(ASKText, "T2") = "" : PutItemID(ASKText, "T3") = "" : PutItemID(ASKText, "T4") = "" : PutItemID(ASKText, "T5") = ""
-      PutItemID(ASKText, "B0") = "OK"
-      PutItemID(ASKText, "B1") = "" : PutItemID(ASKText, "B2") = "" : PutItemID(ASKText, "B3") = "" : PutItemID(ASKText, "B4") = "" : PutItemID(ASKText, "B5") = "" : PutItemID(ASKText, "BI") = "I" : DollarStatus = 0
+      ASKText = "" : PutItemID(ASKText, "T0", "Es wurden '" & CStr(Anz) & "' EKT's gelöscht!")
+      PutItemID(ASKText, "T1", "") : PutItemID(ASKText, "T2", "") : PutItemID(ASKText, "T3", "") : PutItemID(ASKText, "T4", "") : PutItemID(ASKText, "T5", "")
+      PutItemID(ASKText, "B0", "OK")
+      PutItemID(ASKText, "B1", "") : PutItemID(ASKText, "B2", "") : PutItemID(ASKText, "B3", "") : PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "") : PutItemID(ASKText, "BI", "I") : DollarStatus = 0
       ASK()
     End If
 

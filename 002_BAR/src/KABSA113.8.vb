@@ -13,6 +13,9 @@ Imports GL
 
 Partial Friend Class KABSA113
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    Private Enum FrmStatus
+        iBS_CENTER = 0
+    End Enum
     Dim Me_Text As String = "Sammeländerung Positionen [11.11.2020]"
     Dim AppVar As New AppVariable
     Dim AppFarbe As New AppFarben

@@ -10,6 +10,10 @@ Imports GL.GLModule
 
 Partial Public Class KABTK215
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    ' Position type numbers of POSART: 1 is the long-text item (KAS113 writes it so).
+    Private Enum Z_POSART
+        NK = 1
+    End Enum
 
     ''' <summary>
     ''' Builds the two-level outline tree (st2 → st1 → pos) for OZANZ and the flat position list for

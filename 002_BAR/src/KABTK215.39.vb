@@ -227,7 +227,7 @@ Partial Public Class KABTK215
 	End Sub
 
 	'------------------------------------------------------------------------------------------------------------
-	Private Sub L_PB_ANZ(ART As String, V_MAX As Integer)
+	Private Sub L_PB_ANZ(ART As String, Optional V_MAX As Integer = 0)
 		' Any ART other than "AUS" resets the bar and shows it.
 		If ART = "AUS" Then
 			UPB.Hide()

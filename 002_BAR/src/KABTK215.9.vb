@@ -8,8 +8,8 @@ Partial Public Class KABTK215
         ' Runs before the query. The loop writes into EKTTL.Rows by index and never adds rows.
         L_TLINI_EKTTL(_tnr)
 
-        Dim FAK As Decimal = IFIX(Me.TLEKT.ActiveRow.Cells("FAK").Value)
-        Dim LEI As Decimal = IFIX(Me.TLEKT.ActiveRow.Cells("LEI").Value)
+        Dim FAK As Decimal = iBSDec(Me.TLEKT.ActiveRow.Cells("FAK").Value)
+        Dim LEI As Decimal = iBSDec(Me.TLEKT.ActiveRow.Cells("LEI").Value)
         Dim LEI_Save As Decimal = LEI
 
         Dim cmdKABEKT As New Odbc.OdbcCommand

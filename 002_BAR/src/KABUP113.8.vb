@@ -3,6 +3,8 @@ Imports GL
 
 Partial Class KABUP113
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    ' Hidden when the window opens maximized; no designer piece of this form places it.
+    Friend HSP_ORT As New Control
 
     ''' <summary>
     ''' Copies a numeric editor's value into a Long column. An empty editor and a value of 0 are

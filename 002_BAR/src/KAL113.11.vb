@@ -56,7 +56,7 @@ Partial Public Class KAL113
             ' reload the template list.
             Dim LLK As New LLKommentar
             Dim Fehler As String = ""
-            LLK.SchreibeKommentar(DRUCKVORLAGEN & "\" & DVS(0) & ".LST", LL_LicensingInfo, DRUVOR_KOM.Text, Fehler)
+            LLK.SchreibeKommentar(DRUCKVORLAGEN & "\" & DVS(0) & ".LST", AppVar.LL_LicensingInfo, DRUVOR_KOM.Text, Fehler)
         End If
     End Sub
     Private Sub B_KOMMENTAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -87,7 +87,7 @@ Partial Public Class KAL113
             Dim Fehler As String = ""
             ' After writing, the editor is cleared and L_HOLE_DV reloads the templates so the list
             ' reflects the changed file.
-            LLK.SchreibeKommentar(DRUCKVORLAGEN & "\" & DVS(0) & ".LST", LL_LicensingInfo, DRUVOR_KOM.Text, Fehler)
+            LLK.SchreibeKommentar(DRUCKVORLAGEN & "\" & DVS(0) & ".LST", AppVar.LL_LicensingInfo, DRUVOR_KOM.Text, Fehler)
             DRUVOR_KOM.Text = ""
             L_HOLE_DV()
         End If

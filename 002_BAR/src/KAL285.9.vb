@@ -276,7 +276,7 @@ Partial Public Class KAL285
             Dim Pfad() As String
             ' The program name is the part of the title before "[". For example, a title of
             ' "KAL285 [Druck]" and an INFO item "Q" give PROGRAMM_INFO = "Q\KAL285".
-            Pfad = Form.Text.Split("[")
+            Pfad = Me.Text.Split("[")
 
             BAR_Global.PROGRAMM_INFO = GL.GLModule.iBSStr(GL.UFModule.GetItemID(Vorlage, "INFO")).Trim & "\" & GL.GLModule.iBSStr(Pfad(0)).Trim
 
@@ -294,7 +294,7 @@ Partial Public Class KAL285
         AddOwnedForm(infoDLG)
 
         infoDLG.ShowInTaskbar = True
-        infoDLG.Text = Form.Text
+        infoDLG.Text = Me.Text
 
         Try
             infoDLG.Show()
