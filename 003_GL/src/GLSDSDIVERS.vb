@@ -13,7 +13,7 @@ Imports CYLARIA.ENTW.iBS
 ''' "02" searches documents by file name. Eingangsdaten must be called before the form is shown,
 ''' because Load opens the connection from its string.
 ''' </summary>
-Public Class GLSDSDIVERS
+Partial Public Class GLSDSDIVERS
 
 #Region "Eingangsdaten"
     Private EincnnStrgDBIBS As String
@@ -768,7 +768,7 @@ Public Class GLSDSDIVERS
                     c.MaxWidth = c.Width
                     c.AllowRowFiltering = DefaultableBoolean.False
                     c.Style = ColumnStyle.Button
-                    c.ButtonDisplayStyle = ButtonDisplayStyle.OnMouseEnter
+                    c.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.OnMouseEnter
                     c.CellButtonAppearance.Image = My.Resources.docs_16
                     c.CellButtonAppearance.TextHAlign = HAlign.Center
                     c.Header.Appearance.TextHAlign = HAlign.Center
@@ -780,7 +780,7 @@ Public Class GLSDSDIVERS
                     c.MaxWidth = c.Width
                     c.AllowRowFiltering = DefaultableBoolean.False
                     c.Style = ColumnStyle.Button
-                    c.ButtonDisplayStyle = ButtonDisplayStyle.OnMouseEnter
+                    c.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.OnMouseEnter
                     c.CellButtonAppearance.Image = My.Resources.apps_16
                     c.CellButtonAppearance.TextHAlign = HAlign.Center
                     c.Header.Appearance.TextHAlign = HAlign.Center
@@ -1083,7 +1083,7 @@ Public Class GLSDSDIVERS
                     c.MaxWidth = c.Width
                     c.AllowRowFiltering = DefaultableBoolean.False
                     c.Style = ColumnStyle.Button
-                    c.ButtonDisplayStyle = ButtonDisplayStyle.OnMouseEnter
+                    c.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.OnMouseEnter
                     c.CellButtonAppearance.Image = My.Resources.docs_16
                     c.CellButtonAppearance.TextHAlign = HAlign.Center
                     c.Header.Appearance.TextHAlign = HAlign.Center
@@ -1095,7 +1095,7 @@ Public Class GLSDSDIVERS
                     c.MaxWidth = c.Width
                     c.AllowRowFiltering = DefaultableBoolean.False
                     c.Style = ColumnStyle.Button
-                    c.ButtonDisplayStyle = ButtonDisplayStyle.OnMouseEnter
+                    c.ButtonDisplayStyle = UltraWinGrid.ButtonDisplayStyle.OnMouseEnter
                     c.CellButtonAppearance.Image = My.Resources.apps_16
                     c.CellButtonAppearance.TextHAlign = HAlign.Center
                     c.Header.Appearance.TextHAlign = HAlign.Center

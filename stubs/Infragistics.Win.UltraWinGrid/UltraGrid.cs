@@ -50,8 +50,11 @@ namespace Infragistics.Win.UltraWinGrid
 		public event EventHandler<ErrorEventArgs> Error;
 
 		private bool inEditMode;
+		private Rectangle dragBox = Rectangle.Empty;
 
 		public RowUpdateCancelAction RowUpdateCancelAction { get; set; }
+
+		public RowScrollRegion ActiveRowScrollRegion { get { return new RowScrollRegion(this); } }
 
 		/// <summary>OnCellChangeOrLostFocus writes each cell change to the data source at once.</summary>
 		public UpdateMode UpdateMode { get; set; }
@@ -122,7 +125,7 @@ namespace Infragistics.Win.UltraWinGrid
 			{
 				UltraGridColumn col = ViewColumn(e.Column.Index);
 				if (col == null || Syncing) return;
-				col.Header.SetVisiblePositionFromView(e.Column.DisplayIndex);
+				col.Band.Columns.MoveInView(col, e.Column.DisplayIndex);
 				if (AfterColPosChanged != null) AfterColPosChanged(this, new AfterColPosChangedEventArgs(new[] { col.Header }));
 			};
 			View.Scroll += (s, e) =>
@@ -136,7 +139,51 @@ namespace Infragistics.Win.UltraWinGrid
 				if (row != null && !Syncing && AfterRowResize != null) AfterRowResize(this, new RowEventArgs(row));
 			};
 			View.SelectionChanged += (s, e) => { if (!Syncing) SelectionFromView(); };
+			View.CellMouseDown += (s, e) =>
+			{
+				UltraGridRow row = e.Button == MouseButtons.Left ? ViewRow(e.RowIndex) : null;
+				Size d = SystemInformation.DragSize;
+				dragBox = row == null ? Rectangle.Empty : new Rectangle(View.PointToClient(Cursor.Position) - new Size(d.Width / 2, d.Height / 2), d);
+			};
+			View.MouseUp += (s, e) => dragBox = Rectangle.Empty;
+			View.MouseMove += (s, e) =>
+			{
+				if (dragBox.IsEmpty || (e.Button & MouseButtons.Left) == 0 || dragBox.Contains(e.Location)) return;
+				dragBox = Rectangle.Empty;
+				if (Selected.Rows.Count == 0 || SelectionDrag == null) return;
+				SelectionDrag(this, new CancelEventArgs());
+			};
+			View.CellMouseClick += (s, e) =>
+			{
+				if (e.RowIndex == -1 && e.ColumnIndex == -1 && e.Button == MouseButtons.Left && HasColumnChooserButton) ShowColumnChooser();
+			};
 			View.DataError += (s, e) => { if (Error != null) Error(this, new ErrorEventArgs(e.Exception == null ? "" : e.Exception.Message)); };
+		}
+
+		/// <summary>The row selector header shows the column chooser button (Override.RowSelectorHeaderStyle).</summary>
+		internal bool HasColumnChooserButton
+		{
+			get
+			{
+				if (DisplayLayout.Bands.Count == 0) return false;
+				RowSelectorHeaderStyle style = DisplayLayout.Bands[0].OverrideResolved(o => o.RowSelectorHeaderStyle, RowSelectorHeaderStyle.Default);
+				return style == RowSelectorHeaderStyle.ColumnChooserButton || style == RowSelectorHeaderStyle.ColumnChooserButtonFixedSize
+					|| style == RowSelectorHeaderStyle.ColumnChooserButtonWithPrompt || style == RowSelectorHeaderStyle.ColumnChooserButtonAndExtender;
+			}
+		}
+
+		/// <summary>The column chooser button was clicked: BeforeColumnChooserDisplayed, then the chooser of band 0.</summary>
+		private void ShowColumnChooser()
+		{
+			var e = new BeforeColumnChooserDisplayedEventArgs();
+			if (BeforeColumnChooserDisplayed != null) BeforeColumnChooserDisplayed(this, e);
+			if (e.Cancel) return;
+			using (var dialog = new ColumnChooserDialog(1))
+			{
+				dialog.ColumnChooserControl.SourceGrid = this;
+				dialog.ColumnChooserControl.CurrentBand = DisplayLayout.Bands[0];
+				dialog.ShowDialog(FindForm());
+			}
 		}
 
 		/// <summary>A click on a check box that the CreationFilter put into a header turns it.</summary>

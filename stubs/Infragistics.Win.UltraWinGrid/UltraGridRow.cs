@@ -16,7 +16,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private readonly object listObject;
 		private CellsCollection cells;
 		private ChildBandsCollection childBands;
-		private AppearanceBase appearance;
+		private AppearanceBase appearance, cellAppearance, rowSelectorAppearance;
 		private bool hidden;
 		private bool expanded;
 		private bool edited;
@@ -95,6 +95,21 @@ namespace Infragistics.Win.UltraWinGrid
 
 		internal bool HasAppearance { get { return appearance != null; } }
 
+		/// <summary>The look of every cell of the row.</summary>
+		public AppearanceBase CellAppearance
+		{
+			get { return cellAppearance ?? (cellAppearance = new Appearance()); }
+			set { cellAppearance = value; Invalidate(); }
+		}
+
+		internal bool HasCellAppearance { get { return cellAppearance != null; } }
+
+		public AppearanceBase RowSelectorAppearance
+		{
+			get { return rowSelectorAppearance ?? (rowSelectorAppearance = new Appearance()); }
+			set { rowSelectorAppearance = value; }
+		}
+
 		public Activation Activation
 		{
 			get { return activation; }
@@ -121,6 +136,7 @@ namespace Infragistics.Win.UltraWinGrid
 				UltraGrid grid = Grid as UltraGrid;
 				if (grid != null && !grid.FireBeforeRowExpandedOrCollapsed(this, value)) return;
 				expanded = value;
+				if (Grid != null) Grid.RefreshView();
 				if (grid != null) grid.FireAfterRowExpandedOrCollapsed(this, value);
 			}
 		}
@@ -254,7 +270,7 @@ namespace Infragistics.Win.UltraWinGrid
 		internal void Invalidate()
 		{
 			UltraGridBase g = Grid;
-			if (g != null && parentRow == null) g.InvalidateRow(this);
+			if (g != null) g.InvalidateRow(this);
 		}
 
 		public override string ToString()
