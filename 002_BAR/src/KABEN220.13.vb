@@ -92,7 +92,7 @@ Partial Friend Class KABEN220
             ' here. This lets the rest of the layout still run when that column or group is not
             ' found.
             Try
-                Band0.Columns("MAR").Style = ColumnStyle.CheckBox
+                Band0.Columns("MAR").Style = Infragistics.Win.UltraWinGrid.ColumnStyle.CheckBox
                 Band0.Columns("MAR").Group = Band0.Groups("T1")
                 Band0.Columns("MAR").Level = 0
             Catch ex As Exception

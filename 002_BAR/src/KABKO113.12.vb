@@ -95,7 +95,7 @@ Partial Friend Class KABKO113
 
                 ' MARK, DROZ, KURZ, LVME, ME__ and EP__ must exist in the bound data. A missing
                 ' key throws, and the error is logged below.
-                .Columns("MARK").Style = ColumnStyle.CheckBox
+                .Columns("MARK").Style = Infragistics.Win.UltraWinGrid.ColumnStyle.CheckBox
                 .Columns("MARK").Group = .Groups("T1")
                 .Columns("MARK").Level = 0 'Gruppenlevel korrigiert.
 

@@ -54,7 +54,7 @@ Partial Public Class KABTK215
 
                 ' F8_ is set up as a button before the loop; the loop sets its group and level
                 ' again under "f8_".
-                .Columns("F8_").Style = ColumnStyle.Button
+                .Columns("F8_").Style = Infragistics.Win.UltraWinGrid.ColumnStyle.Button
                 .Columns("F8_").Group = .Groups("T1")
                 .Columns("F8_").Level = 0
 

@@ -155,7 +155,7 @@ Partial Public Class KAL113
 
         Catch ex As Exception
             Dim st As New StackTrace(True)
-            Dim errMSG As New Fehlermeldung(st, ex, False, My.Resources.MsgString002)
+            Dim errMSG As New Fehlermeldung(st, ex, False, My.Resources.ResourceManager.GetString("MsgString002"))
             Exit Sub
         Finally
             If Not sqlComm Is Nothing Then

@@ -9,24 +9,24 @@ Partial Public Class KAL113
     Private components As System.ComponentModel.IContainer
 
 #Region "Variablen"
-    Private cnnPGMDBIBS As Odbc.OdbcConnection
-    Private cnnPGMKAIBS As Odbc.OdbcConnection
+    Private cnnPGMDBIBS As New Odbc.OdbcConnection
+    Private cnnPGMKAIBS As New Odbc.OdbcConnection
 
     Private x_pos As Integer
     Private y_pos As Integer
 
-    Private daKAVOR As Odbc.OdbcDataAdapter
-    Private dtKAVOR As DataTable
+    Private daKAVOR As New Odbc.OdbcDataAdapter
+    Private dtKAVOR As New DataTable
 
-    Private daKABPRO As Odbc.OdbcDataAdapter
+    Private daKABPRO As New Odbc.OdbcDataAdapter
     Private dtKABPRO As DataTable
-    Private daKABPRZ As Odbc.OdbcDataAdapter
+    Private daKABPRZ As New Odbc.OdbcDataAdapter
     Private dtKABPRZ As DataTable
-    Private daKABPOS As Odbc.OdbcDataAdapter
+    Private daKABPOS As New Odbc.OdbcDataAdapter
     Private dtKABPOS As DataTable
-    Private daKABPOS_1 As Odbc.OdbcDataAdapter
+    Private daKABPOS_1 As New Odbc.OdbcDataAdapter
     Private dtKABPOS_1 As DataTable
-    Private daKABPON As Odbc.OdbcDataAdapter
+    Private daKABPON As New Odbc.OdbcDataAdapter
     Private dtKABPON As DataTable
     Private daFISTAMM As Odbc.OdbcDataAdapter
     Private dtFISTAMM As DataTable
@@ -34,6 +34,7 @@ Partial Public Class KAL113
     Private dtGLSL_UST As DataTable
     Private BAUAKTE_PROJEKT As String
     Private P_TRE As Boolean
+    Private Messagetxt As String = ""
 
     ''' <summary>
     ''' Boolean fields start as False and Integer fields as 0 for each new instance of the form, so

@@ -532,7 +532,7 @@ WEITER_C:
 
             Dim CACHE As String = ""
             Try
-                Dim OPT As LLAufruf.CLSAusgabeFormat = LLAufruf.CLSAusgabeFormat.LL_REPORTER
+                Dim OPT As LLAufruf.CLSAusgabeFormat = LLAufruf.CLSAusgabeFormat.UserDefinedOutput
 
                 ' The first checked option wins, with PDF before preview before Excel before
                 ' designer. Printer is used when none is checked.
@@ -543,7 +543,7 @@ WEITER_C:
                 ElseIf CB_EXL.Checked = True Then
                     OPT = LLAufruf.CLSAusgabeFormat.EXCEL
                 ElseIf CB_DRW.Checked = True Then
-                    OPT = LLAufruf.CLSAusgabeFormat.LL_REPORTER
+                    OPT = LLAufruf.CLSAusgabeFormat.UserDefinedOutput
                 Else
                     OPT = LLAufruf.CLSAusgabeFormat.PRINTER
                 End If
