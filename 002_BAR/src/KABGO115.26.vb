@@ -517,6 +517,18 @@ Partial Public Class KABGO115
     Private Sub tsm_I_Galdavel_Click(sender As Object, e As System.EventArgs) Handles tsm_I_Galdavel.Click
         Process.Start("http://www.software-partner.example/")
     End Sub
+    Private Sub tsm_I_Beck_Click(sender As Object, e As EventArgs) Handles tsm_I_Beck.Click
+        System.Diagnostics.Process.Start("http://www.software-partner.example/")
+    End Sub
+    Private Sub tsm_I_Breukel_Click(sender As Object, e As EventArgs) Handles tsm_I_Breukel.Click
+        System.Diagnostics.Process.Start("http://www.software-partner.example/")
+    End Sub
+    Private Sub tsm_I_Bumb_Click(sender As Object, e As EventArgs) Handles tsm_I_Bumb.Click
+        System.Diagnostics.Process.Start("http://www.software-partner.example/")
+    End Sub
+    Private Sub tsm_I_Höhne_Click(sender As Object, e As EventArgs) Handles tsm_I_Höhne.Click
+        System.Diagnostics.Process.Start("http://www.software-partner.example/")
+    End Sub
 
 #End Region
 

@@ -30,6 +30,15 @@ Partial Public Class KABPS115
     Private Sub tsm_I_Beck_Click(sender As System.Object, e As System.EventArgs) Handles tsm_I_Beck.Click
         System.Diagnostics.Process.Start("http://www.softwarehaus.example/")
     End Sub
+    Private Sub tsm_I_Breukel_Click(sender As Object, e As EventArgs) Handles tsm_I_Breukel.Click
+        System.Diagnostics.Process.Start("http://www.softwarehaus.example/")
+    End Sub
+    Private Sub tsm_I_Bumb_Click(sender As Object, e As EventArgs) Handles tsm_I_Bumb.Click
+        System.Diagnostics.Process.Start("http://www.softwarehaus.example/")
+    End Sub
+    Private Sub tsm_I_Höhne_Click(sender As Object, e As EventArgs) Handles tsm_I_Höhne.Click
+        System.Diagnostics.Process.Start("http://www.softwarehaus.example/")
+    End Sub
 #End Region
 
 #Region "CB_BINA"

@@ -641,7 +641,7 @@ Partial Public Class KABTK215
     ''' The movement keys set e.Handled so the grid does not apply its own handling as well. Enter
     ''' moves focus to POANZ and is not marked handled.
     ''' </summary>
-    Private Sub RLANZ_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub RLANZ_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RLANZ.KeyDown
 
         Select Case e.KeyValue
             Case Keys.Up
@@ -671,7 +671,7 @@ Partial Public Class KABTK215
 
     End Sub
 
-    Private Sub RLANZ_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub RLANZ_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RLANZ.MouseDoubleClick
 
 
         ' Expands the active row, which is the same action as the Right key.

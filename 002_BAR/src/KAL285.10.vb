@@ -501,4 +501,13 @@ Partial Public Class KAL285
     Private Sub tsm_I_Beck_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsm_I_Galdavel.Click
         Process.Start("http://www.softwarepartner.example/")
     End Sub
+    Private Sub tsm_I_Breukel_Click(sender As Object, e As EventArgs) Handles tsm_I_Breukel.Click
+        System.Diagnostics.Process.Start("http://www.softwarepartner.example/")
+    End Sub
+    Private Sub tsm_I_Bumb_Click(sender As Object, e As EventArgs) Handles tsm_I_Bumb.Click
+        System.Diagnostics.Process.Start("http://www.softwarepartner.example/")
+    End Sub
+    Private Sub tsm_I_Höhne_Click(sender As Object, e As EventArgs) Handles tsm_I_Höhne.Click
+        System.Diagnostics.Process.Start("http://www.softwarepartner.example/")
+    End Sub
 End Class

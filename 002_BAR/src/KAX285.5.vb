@@ -74,4 +74,16 @@ Partial Public Class KAX285
         Next
         EXANZ.DataSource = dtEX
     End Sub
+    ''' <summary>
+    ''' Remembers which bidder's price cell is active (BieNr, for KeyDown) and the price it held
+    ''' before editing (EPOrg, for AfterExitEditMode).
+    ''' </summary>
+    Private Sub EXANZ_AfterCellActivate(sender As Object, e As EventArgs) Handles EXANZ.AfterCellActivate
+        If EXANZ.ActiveCell Is Nothing Then Exit Sub
+        Dim key As String = EXANZ.ActiveCell.Column.Key
+        If key.Length = 3 AndAlso key.StartsWith("EP") AndAlso Char.IsDigit(key(2)) Then
+            BieNr = CInt(key.Substring(2))
+            EPOrg = iBSDec(EXANZ.ActiveCell.Value)
+        End If
+    End Sub
 End Class
