@@ -92,28 +92,28 @@ Partial Friend Class KABEN220
     ''' given. Fill and Update open a closed connection and close it again afterwards, but leave an
     ''' already open connection open.
     ''' </summary>
-    Dim cnnPGMDBIBS As OdbcConnection
-    Dim cnnPGMKAIBS As OdbcConnection
+    Dim cnnPGMDBIBS As New OdbcConnection
+    Dim cnnPGMKAIBS As New OdbcConnection
 
     Dim KeineEvents As Boolean
 
     '********************************************************************
     ' Für Kopfdaten
-    Dim daKAVOR As OdbcDataAdapter  'Auftragsdaten
+    Dim daKAVOR As New OdbcDataAdapter  'Auftragsdaten
     ''' <summary>
     ''' A DataTable is only filled by its adapter's Fill. Until then these fields are Nothing.
     ''' </summary>
-    Dim dtKAVOR As DataTable
+    Dim dtKAVOR As New DataTable
     Dim daGLME As OdbcDataAdapter   'Masseinheiten
     Dim dtGLME As DataTable
     'Stamm-Daten
-    Dim daKASKAT As OdbcDataAdapter    'Katalog
+    Dim daKASKAT As New OdbcDataAdapter    'Katalog
     Dim dtKASKAT As DataTable
-    Dim daKASGEW As OdbcDataAdapter    'Gewerke
+    Dim daKASGEW As New OdbcDataAdapter    'Gewerke
     Dim dtKASGEW As DataTable
-    Dim daKABPRO As OdbcDataAdapter    'Projekt
+    Dim daKABPRO As New OdbcDataAdapter    'Projekt
     Dim dtKABPRO As DataTable
-    Dim daKABPRZ As OdbcDataAdapter    'Projektzellen
+    Dim daKABPRZ As New OdbcDataAdapter    'Projektzellen
     Dim dtKABPRZ As DataTable
     ''' <summary>
     ''' OdbcCommandBuilder builds INSERT, UPDATE and DELETE commands from its adapter's
@@ -123,8 +123,8 @@ Partial Friend Class KABEN220
     ''' </summary>
     Dim cbKABPRZ As OdbcCommandBuilder
     'Aufbau
-    Dim daKABPOS As OdbcDataAdapter    'alle Ozs in Ka gleich welche stufe
-    Dim daKABPOS_STUFE As OdbcDataAdapter    'alle Ozs in Ka je stufe (1,2,3,4,5)
+    Dim daKABPOS As New OdbcDataAdapter    'alle Ozs in Ka gleich welche stufe
+    Dim daKABPOS_STUFE As New OdbcDataAdapter    'alle Ozs in Ka je stufe (1,2,3,4,5)
     Dim dtKABPOS As DataTable
     Dim dtKABPOS_STUFE As DataTable
     ''' <summary>
@@ -133,31 +133,31 @@ Partial Friend Class KABEN220
     ''' DBConcurrencyException.
     ''' </summary>
     Dim cbKABPOS As OdbcCommandBuilder
-    Dim daKABPO1 As OdbcDataAdapter
+    Dim daKABPO1 As New OdbcDataAdapter
     Dim dtKABPO1 As DataTable          'Positionen
     Dim cbKABPO1 As OdbcCommandBuilder
     Dim daKABPOS_ALL As OdbcDataAdapter
     Dim dtKABPOS_ALL As DataTable      'ALLE Ozs in Ka
     Dim daKABPOS_1 As OdbcDataAdapter
     Dim dtKABPOS_1 As DataTable        'GPs
-    Dim daKABPOV As OdbcDataAdapter
+    Dim daKABPOV As New OdbcDataAdapter
     Dim dtKABPOV As DataTable          'Vorlagepositionen
     Dim cbKABPOV As OdbcCommandBuilder
-    Dim daKABPON As OdbcDataAdapter
+    Dim daKABPON As New OdbcDataAdapter
     ''' <summary>
     ''' daKABPOA1 and dtKABPOA1 sit inside the KABPON group. The 'Notizen' comment refers to
     ''' dtKABPON, which pairs with daKABPON and cbKABPON.
     ''' </summary>
     Dim dtKABPOA1 As DataTable
-    Dim daKABPOA1 As OdbcDataAdapter
+    Dim daKABPOA1 As New OdbcDataAdapter
     Dim dtKABPON As DataTable          'Notizen
     Dim cbKABPON As OdbcCommandBuilder
     Dim daKABPOS_REF As OdbcDataAdapter
     Dim dtKABPOS_REF As DataTable
-    Dim daKABTL As OdbcDataAdapter     'App-Stamm
+    Dim daKABTL As New OdbcDataAdapter     'App-Stamm
     Dim dtKABTL As DataTable
     Dim cbKABTL As OdbcCommandBuilder
-    Dim daKABEKT As OdbcDataAdapter    'EKT
+    Dim daKABEKT As New OdbcDataAdapter    'EKT
     Dim dtKABEKT As DataTable
     Dim cbKABEKT As OdbcCommandBuilder
     Dim BAUAKTE_PROJEKT As String
@@ -246,13 +246,13 @@ Partial Friend Class KABEN220
     Dim uk_lo As String
 
     '********************************************************************
-    Dim daKASMAT As OdbcDataAdapter    'Las VIEWS aus dem UP
+    Dim daKASMAT As New OdbcDataAdapter    'Las VIEWS aus dem UP
     ''' <summary>
     ''' A flag pair, five level integers and a counter. The KASLON, KASGER and KASTL blocks below
     ''' repeat this layout, so a change in one block has three counterparts.
     ''' </summary>
     Dim dtKASMAT As DataTable
-    Dim daKASMAT_ALL As OdbcDataAdapter    'Last VIEWS aus dem UP
+    Dim daKASMAT_ALL As New OdbcDataAdapter    'Last VIEWS aus dem UP
     Dim dtKASMAT_ALL As DataTable
     Dim matre As Boolean
     Dim magru As Boolean
@@ -263,9 +263,9 @@ Partial Friend Class KABEN220
     Dim mast5 As Integer
     Dim mazae As Integer
     '********************************************************************
-    Dim daKASLON As OdbcDataAdapter    'Las VIEWS aus dem UP
+    Dim daKASLON As New OdbcDataAdapter    'Las VIEWS aus dem UP
     Dim dtKASLON As DataTable
-    Dim daKASLON_ALL As OdbcDataAdapter    'Last VIEWS aus dem UP
+    Dim daKASLON_ALL As New OdbcDataAdapter    'Last VIEWS aus dem UP
     Dim dtKASLON_ALL As DataTable
     Dim lotre As Boolean
     Dim logru As Boolean
@@ -276,9 +276,9 @@ Partial Friend Class KABEN220
     Dim lost5 As Integer
     Dim lozae As Integer
     '********************************************************************
-    Dim daKASGER As OdbcDataAdapter    'Las VIEWS aus dem UP
+    Dim daKASGER As New OdbcDataAdapter    'Las VIEWS aus dem UP
     Dim dtKASGER As DataTable
-    Dim daKASGER_ALL As OdbcDataAdapter    'Last VIEWS aus dem UP
+    Dim daKASGER_ALL As New OdbcDataAdapter    'Last VIEWS aus dem UP
     Dim dtKASGER_ALL As DataTable
     Dim getre As Boolean
     Dim gegru As Boolean
@@ -296,13 +296,13 @@ Partial Friend Class KABEN220
     Dim gesuk As Decimal
     Dim gesup As Decimal
     '********************************************************************
-    Dim daKASTL As OdbcDataAdapter     '        U  P     L    OP      STAMM
+    Dim daKASTL As New OdbcDataAdapter     '        U  P     L    OP      STAMM
     Dim dtKASTL As DataTable
     Dim cbKASTL As OdbcCommandBuilder
-    Dim daKASTL_ALL As OdbcDataAdapter         'U  P     lastVIEWS aus UP
+    Dim daKASTL_ALL As New OdbcDataAdapter         'U  P     lastVIEWS aus UP
     Dim dtKASTL_ALL As DataTable
     '********************************************************************
-    Dim daKASEKT As OdbcDataAdapter    'U  P  L     EK-Komponenten / TL
+    Dim daKASEKT As New OdbcDataAdapter    'U  P  L     EK-Komponenten / TL
     Dim dtKASEKT As DataTable
     Dim cbKASEKT As OdbcCommandBuilder
     '********************************************************************
@@ -369,8 +369,8 @@ Partial Friend Class KABEN220
 
     Dim ozanz_zh As Integer
 
-    Dim DS_MA As DataSet
-    Dim DS_TL As DataSet
+    Dim DS_MA As New DataSet
+    Dim DS_TL As New DataSet
 
     ''' <summary>
     ''' These hold splitter distances in pixels. SplitterDistance must lie between Panel1MinSize and
@@ -484,7 +484,7 @@ Partial Friend Class KABEN220
     '********************************************************************
     Dim dtPROVAR As DataTable
     Dim drPROVAR As DataRow
-    Dim dtGW As DataTable
+    Dim dtGW As New DataTable
     Dim drGW As DataRow
     ''' <summary>
     ''' GWNR is Nothing until it is sized or assigned, the same as PROREF and PROZUF.

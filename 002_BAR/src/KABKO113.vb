@@ -16,8 +16,8 @@ Partial Friend Class KABKO113
     ''' These are two separate connections. A transaction begun on one of them cannot include
     ''' commands that run on the other.
     ''' </summary>
-    Private cnnPGMDBIBS As System.Data.Odbc.OdbcConnection    'Datenbank-Connection
-    Private cnnPGMKAIBS As System.Data.Odbc.OdbcConnection    'Datenbank-Connection
+    Private cnnPGMDBIBS As New System.Data.Odbc.OdbcConnection    'Datenbank-Connection
+    Private cnnPGMKAIBS As New System.Data.Odbc.OdbcConnection    'Datenbank-Connection
 
     ''' <summary>
     ''' An OdbcTransaction belongs to the connection it was begun on. Every command that should be
@@ -31,15 +31,15 @@ Partial Friend Class KABKO113
     ''' KABPO1 and KABPOS_Z. Calling Update on one of them with changed rows fails unless matching
     ''' commands have been assigned to it.
     ''' </summary>
-    Private daKAVOR As System.Data.Odbc.OdbcDataAdapter        'Dataadapter für KAVOR
-    Private dtKAVOR As System.Data.DataTable                   'Aufwands-Positionsköpfe
+    Private daKAVOR As New System.Data.Odbc.OdbcDataAdapter        'Dataadapter für KAVOR
+    Private dtKAVOR As New System.Data.DataTable                   'Aufwands-Positionsköpfe
     Private daKASFIT As System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KASFIT
     Private dtKASFIT As System.Data.DataTable
-    Private daKABPRO As System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABPRO
-    Private dtKABPRO As System.Data.DataTable                  'Kostenansätze mit JOIN zu AKBPRO
-    Private daKABPRO_ALLE As System.Data.Odbc.OdbcDataAdapter
+    Private daKABPRO As New System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABPRO
+    Private dtKABPRO As New System.Data.DataTable                  'Kostenansätze mit JOIN zu AKBPRO
+    Private daKABPRO_ALLE As New System.Data.Odbc.OdbcDataAdapter
     Private dtKABPRO_ALLE As System.Data.DataTable
-    Private daKABPOS As System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABPOS
+    Private daKABPOS As New System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABPOS
     Private dtKABPOS As System.Data.DataTable                  'Kostenansätze-Positionen (Bedarf) - Aufwandspositionen (KALKULATION)
     ''' <summary>
     ''' A command builder creates the INSERT, UPDATE and DELETE statements from its adapter's SELECT
@@ -49,10 +49,10 @@ Partial Friend Class KABKO113
     ''' </summary>
     Private cbKABPOS As System.Data.Odbc.OdbcCommandBuilder
 
-    Private daKABPO1 As System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABPOS
+    Private daKABPO1 As New System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABPOS
     Private dtKABPO1 As System.Data.DataTable                  'Kostenansätze-Positionen (Bedarf) KALKULATION
 
-    Private daOKABPOS As System.Data.Odbc.OdbcDataAdapter      'Dataadapter für KABPOS
+    Private daOKABPOS As New System.Data.Odbc.OdbcDataAdapter      'Dataadapter für KABPOS
     ''' <summary>
     ''' This table is read from KABPOS, as is dtKABPOS, but each has its own adapter and builder.
     ''' Changes written through one are not seen in the other until that table is loaded again.
@@ -60,47 +60,47 @@ Partial Friend Class KABKO113
     Private dtOKABPOS As System.Data.DataTable                 'Kostenansätze-Positionen Ordungszahlen
     Private cbOKABPOS As System.Data.Odbc.OdbcCommandBuilder
 
-    Private daKABPON As System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABPON
+    Private daKABPON As New System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABPON
     Private dtKABPON As System.Data.DataTable                  'Kostenansätze Positionen Titel
     Private cbKABPON As System.Data.Odbc.OdbcCommandBuilder
 
-    Private daKABPOT As System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABPOT
+    Private daKABPOT As New System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABPOT
     Private dtKABPOT As System.Data.DataTable                  'Kostenansätze-Positionen (Bedarf)
     Private cbKABPOT As System.Data.Odbc.OdbcCommandBuilder
 
-    Private daKABPOV As System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABPOV
+    Private daKABPOV As New System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABPOV
     Private dtKABPOV As System.Data.DataTable                  'Kostenansätze-Positionen (Beschreibung)
     Private cbKABPOV As System.Data.Odbc.OdbcCommandBuilder
 
-    Private daKABTL As System.Data.Odbc.OdbcDataAdapter        'Dataadapter für KABTL
+    Private daKABTL As New System.Data.Odbc.OdbcDataAdapter        'Dataadapter für KABTL
     Private dtKABTL As System.Data.DataTable                   'Teileliste zur KABPOS
     Private cbKABTL As System.Data.Odbc.OdbcCommandBuilder
 
-    Private daKABEKT As System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABEKT (mit Join zu KABGRU und KAGRTK)
+    Private daKABEKT As New System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABEKT (mit Join zu KABGRU und KAGRTK)
     Private dtKABEKT As System.Data.DataTable                  'EKT der aktuellen KALKZHL
     Private cbKABEKT As System.Data.Odbc.OdbcCommandBuilder
 
-    Private daKABMEK As System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABMEK (mit Join zu KAGRMK)
+    Private daKABMEK As New System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABMEK (mit Join zu KAGRMK)
     Private dtKABMEK As System.Data.DataTable                  'EKT der aktuellen KALKZHL
     Private cbKABMEK As System.Data.Odbc.OdbcCommandBuilder
 
-    Private daKABMED As System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABMED
+    Private daKABMED As New System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABMED
     Private dtKABMED As System.Data.DataTable                  'Materialpositionen
     Private cbKABMED As System.Data.Odbc.OdbcCommandBuilder
 
-    Private daKABME4 As System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABME4
+    Private daKABME4 As New System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABME4
     Private dtKABME4 As System.Data.DataTable                  'Stäbe
     Private cbKABME4 As System.Data.Odbc.OdbcCommandBuilder
 
-    Private daKABKTM As System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABKTM
+    Private daKABKTM As New System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABKTM
     Private dtKABKTM As System.Data.DataTable                  'Kostenträgermaterial
     Private cbKABKTM As System.Data.Odbc.OdbcCommandBuilder
 
-    Private daKABGOZ As System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABGOZ
+    Private daKABGOZ As New System.Data.Odbc.OdbcDataAdapter       'Dataadapter für KABGOZ
     Private dtKABGOZ As System.Data.DataTable
     Private cbKABGOZ As System.Data.Odbc.OdbcCommandBuilder
 
-    Private daKABPOS_Z As System.Data.Odbc.OdbcDataAdapter     'Dataadapter für KABPOS
+    Private daKABPOS_Z As New System.Data.Odbc.OdbcDataAdapter     'Dataadapter für KABPOS
     Private dtKABPOS_Z As System.Data.DataTable                'Kostenansätze-Positionen (Bedarf)
 
     Private dtKABKOA As System.Data.DataTable                  'Kostenansätze zur Auswahl Kalkulationsköpfe
