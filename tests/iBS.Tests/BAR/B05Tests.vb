@@ -1,0 +1,107 @@
+Imports System.Data.Odbc
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+' BAR chunk B05: position print and price comparison, on the sample database.
+Public Class B05Tests
+
+    Private Const CnnKAIBS As String = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
+    Private Const Alle As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+
+    Private Shared ReadOnly Teil As Assembly = GetType(BAR.KAX285).Assembly
+
+    Private Shared Sub SetzeGlobal(ByVal name As String, ByVal wert As Object)
+        Teil.GetType("BAR.BAR_Global").GetField(name, Alle).SetValue(Nothing, wert)
+    End Sub
+
+    ' KAL285 (tender print, "Excel" ticked) writes the price comparison to a file and opens
+    ' KAX285 on it: headings, one line per position with the own price and each bidder's price,
+    ' section totals. KAX285 shows each total as quantity x price, none for a position with a
+    ' position type, and closes with the totals it edits against.
+    <Fact>
+    Public Sub Price_comparison_sheet_totals_the_own_and_each_bidders_prices()
+        Dim datei As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(datei, String.Join(vbCrLf, {
+            "U;Preisspiegel vom 14.12.2026",
+            "U;Projekt: B05T",
+            "U;Gewerk: 01 / Rohbau",
+            "U;Ordnungszahl;Kurztext;LV-Menge;ME;Po-Art;EP;Bau Meier;Huber GmbH;Niedrigster Bieter",
+            "P;01.0010;""Beton; C25/30"";10,000;m3;;100,00;90,00;110,00;90,00",
+            "P;01.0020;""Bewehrung"";2,000;t;N;500,00;450,00;520,00;450,00",
+            "S;01;Rohbau;1.000,00;900,00;1.100,00;900,00"}) & vbCrLf)
+        SetzeGlobal("VerbindungsOffizier", datei)
+        Try
+            Using frm As New BAR.KAX285
+                GetType(BAR.KAX285).GetMethod("L_LESE_SE", Alle).Invoke(frm, Nothing)
+                Dim dt As DataTable = CType(GetType(BAR.KAX285).GetField("dtEX", Alle).GetValue(frm), DataTable)
+
+                Assert.Equal("Bau Meier", GetType(BAR.KAX285).GetField("Bieter_01", Alle).GetValue(frm))
+                Assert.Equal("Huber GmbH", GetType(BAR.KAX285).GetField("Bieter_02", Alle).GetValue(frm))
+                Assert.Equal("", GetType(BAR.KAX285).GetField("Bieter_03", Alle).GetValue(frm))
+                Assert.Equal(10, dt.Rows.Count)
+
+                Dim beton As DataRow = dt.Rows(4)
+                Assert.Equal("01.0010 Beton; C25/30", beton("POS"))
+                Assert.Equal(1000D, Decimal.Parse(CStr(beton("GPE"))))
+                Assert.Equal(900D, Decimal.Parse(CStr(beton("GP1"))))
+                Assert.Equal(1100D, Decimal.Parse(CStr(beton("GP2"))))
+                Assert.Equal(0D, Decimal.Parse(CStr(dt.Rows(5)("GPE"))))
+
+                Assert.Equal("S G N D", String.Join(" ", dt.Rows(6)("ART"), dt.Rows(7)("ART"), dt.Rows(8)("ART"), dt.Rows(9)("ART")))
+                Assert.Equal(1000D, Decimal.Parse(CStr(dt.Rows(8)("GPE"))))
+                Assert.Equal(900D, Decimal.Parse(CStr(dt.Rows(8)("GP1"))))
+            End Using
+        Finally
+            IO.File.Delete(datei)
+        End Try
+    End Sub
+
+    ' KAL113 (print positions, opened from KABTP113) lists the project's positions with their
+    ' print mark, quantity and price (the target price where one is set), and offers the range
+    ' from the first to the last position.
+    <Fact>
+    Public Sub Position_print_lists_the_positions_and_offers_first_to_last()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            cmd.CommandText = "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05T'"
+            cmd.ExecuteNonQuery()
+            For Each z As Object() In {New Object() {"   :   :   :   :  1:        :   ", "T", "Rohbau", 0D, 0D, 0D},
+                                      New Object() {"   :   :   :   :  1:      10:   ", "F", "Beton", 12.5D, 80D, 0D},
+                                      New Object() {"   :   :   :   :  1:      20:   ", "F", "Schalung", 3D, 40D, 45D}}
+                cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, EP_KAL, EP_ZIEL) VALUES (1, 'B05T', ?, ?, ?, ?, ?, ?)"
+                cmd.Parameters.Clear()
+                For Each wert As Object In z
+                    cmd.Parameters.AddWithValue("P" & cmd.Parameters.Count, wert)
+                Next
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        SetzeGlobal("PR_FIRMA", 1)
+        SetzeGlobal("PROJEKT_NR", "B05T")
+        For Each st As String In {"G_OZST5", "G_OZST4", "G_OZST3", "G_OZST2", "G_OZIND"}
+            SetzeGlobal(st, 0)
+        Next
+        SetzeGlobal("G_OZST1", 2)
+        SetzeGlobal("G_OZPOS", 4)
+
+        Using frm As New BAR.KAL113
+            Dim cnn As OdbcConnection = CType(GetType(BAR.KAL113).GetField("cnnPGMKAIBS", Alle).GetValue(frm), OdbcConnection)
+            cnn.ConnectionString = CnnKAIBS
+            cnn.Open()
+            GetType(BAR.KAL113).GetMethod("L_OZ_LIST", Alle).Invoke(frm, Nothing)
+            cnn.Close()
+            Dim dt As DataTable = CType(GetType(BAR.KAL113).GetField("dtKABPOS", Alle).GetValue(frm), DataTable)
+
+            Assert.Equal(3, dt.Rows.Count)
+            Assert.Equal("01 01.0010 01.0020", String.Join(" ", dt.Rows(0)("DROZ"), dt.Rows(1)("DROZ"), dt.Rows(2)("DROZ")))
+            Assert.False(CBool(dt.Rows(1)("MARK")))
+            Assert.True(IsDBNull(dt.Rows(0)("EP__")))
+            Assert.Equal(80D, Decimal.Parse(CStr(dt.Rows(1)("EP__"))))
+            Assert.Equal(45D, Decimal.Parse(CStr(dt.Rows(2)("EP__"))))
+            Assert.Equal("0010", CStr(CallByName(GetType(BAR.KAL113).GetProperty("POS_VON", Alle).GetValue(frm), "Value", CallType.Get)))
+            Assert.Equal("0020", CStr(CallByName(GetType(BAR.KAL113).GetProperty("POS_BIS", Alle).GetValue(frm), "Value", CallType.Get)))
+        End Using
+    End Sub
+
+End Class
