@@ -101,10 +101,14 @@ Partial Public Class KAL113
             daKAVOR.UpdateCommand = oCB.GetUpdateCommand(True)
             daKAVOR.DeleteCommand = oCB.GetDeleteCommand(True)
 
-            ' The first start writes an empty row, so L_SETZE_VG always finds Rows(0).
+            ' The first start writes a row with the position only, so L_SETZE_VG always finds
+            ' Rows(0) with settings to add to.
             If dtKAVOR.Rows.Count = 0 Then
                 Dim drVOR As DataRow = dtKAVOR.NewRow
-                drVOR("DRVOR") = ""
+                Dim DrVorgabe As String = ""
+                PutItemID(DrVorgabe, "X_POS", "0")
+                PutItemID(DrVorgabe, "Y_POS", "0")
+                drVOR("DRVOR") = DrVorgabe
                 drVOR("PROGRAMM") = Me.Name
                 drVOR("BENUTZER") = AppVar.BENUTZER
                 dtKAVOR.Rows.Add(drVOR)
