@@ -211,7 +211,8 @@ Partial Public Class KAL113
             daKABPOS.SelectCommand = CMD
             dtKABPOS = New DataTable
             daKABPOS.Fill(dtKABPOS)
-            If dtKABPOS.Rows.Count > 0 Then KAS113.KAS113_LSHIFT(dtKABPOS.Rows(0)("OZ"), G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
+            ' The tree builders step the bar while they read the rows.
+            L_PB_ANZ("EIN", dtKABPOS.Rows.Count)
         Catch ex As Exception
             Dim FM As New Fehlermeldung(New StackTrace(), ex, False, "")
         Finally
@@ -261,13 +262,9 @@ Partial Public Class KAL113
     ''' Shows the positions as a tree of the OZ levels the project uses, or as the flat list.
     ''' </summary>
     Private Sub L_OZ_TREE()
-        If Not P_TRE Then
-            L_OZ_LIST()
-            Exit Sub
-        End If
-        L_OZ_LESEN()
+        If P_TRE Then L_OZ_LESEN()
         ' Five levels have no tree form: they are listed.
-        If G_OZST5 > 0 Then
+        If Not P_TRE OrElse G_OZST5 > 0 Then
             L_OZ_LIST()
         ElseIf G_OZST4 > 0 Then
             L_OZ_TREE4()
@@ -280,5 +277,6 @@ Partial Public Class KAL113
         Else
             L_OZ_LIST()
         End If
+        L_PB_ANZ("AUS", 0)
     End Sub
 End Class
