@@ -2,7 +2,8 @@
 // is one XML file in the store folder's "sords" subfolder, named by its id; document versions
 // are files in "docs"; keyword lists are XML files beside them, notes stay with their entry.
 // Ids count up from 2 (1 is the repository root). Masks are named by number or by name; the
-// file masks.txt keeps one "id;name" line for each mask the store has met.
+// file masks.txt keeps one "id;name" line for each mask the store has met, followed by
+// ";key" for each index line of the mask that has a key (the repository's mask definition).
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -63,11 +64,19 @@ namespace EloixClient.IndexServer
             if (File.Exists(file))
                 foreach (string line in File.ReadAllLines(file))
                 {
-                    string[] parts = line.Split(new[] { ';' }, 2);
+                    string[] parts = line.Split(';');
                     int id;
-                    if (parts.Length == 2 && int.TryParse(parts[0], out id)) masks[id] = parts[1];
+                    if (parts.Length >= 2 && int.TryParse(parts[0], out id)) masks[id] = parts[1];
                 }
             return masks;
+        }
+
+        // The key of a mask's index line; empty where masks.txt names none.
+        private string LineKey(int mask, int line)
+        {
+            string file = Path.Combine(root, "masks.txt");
+            string[] parts = (File.Exists(file) ? File.ReadAllLines(file) : new string[0]).Select(l => l.Split(';')).FirstOrDefault(p => p[0] == mask.ToString());
+            return parts != null && parts.Length > line + 2 ? parts[line + 2] : "";
         }
 
         private IEnumerable<Sord> All() =>
@@ -92,7 +101,7 @@ namespace EloixClient.IndexServer
         private Sord NewSord(string parentId, string maskId)
         {
             var sord = new Sord { parentId = parentId ?? "1", mask = MaskId(maskId), guid = Guid.NewGuid().ToString("B").ToUpperInvariant(), ownerName = user };
-            sord.objKeys = Enumerable.Range(0, MaskLines).Select(i => new ObjKey { id = i, data = new string[0] }).ToArray();
+            sord.objKeys = Enumerable.Range(0, MaskLines).Select(i => new ObjKey { id = i, name = LineKey(sord.mask, i), data = new string[0] }).ToArray();
             sord.IDateIso = DateTime.Now.ToString("yyyyMMddHHmmss");
             return sord;
         }
@@ -232,7 +241,7 @@ namespace EloixClient.IndexServer
         public DocMask checkoutDocMask(string maskId, DocMaskZ docMaskZ, LockZ lockZ)
         {
             int id = MaskId(maskId);
-            return new DocMask { id = id, name = Masks()[id], lines = Enumerable.Range(0, MaskLines).Select(i => new DocMaskLine { id = i, name = "" }).ToArray() };
+            return new DocMask { id = id, name = Masks()[id], lines = Enumerable.Range(0, MaskLines).Select(i => new DocMaskLine { id = i, name = LineKey(id, i) }).ToArray() };
         }
     }
 }

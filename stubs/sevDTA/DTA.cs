@@ -47,7 +47,8 @@ namespace sevSoft
             if (banks == null)
             {
                 var list = new List<string[]>();
-                string file = Path.Combine(Path.GetDirectoryName(typeof(DTA).Assembly.Location), "blz.csv");
+                // CodeBase, not Location: a test runner may load a shadow copy.
+                string file = Path.Combine(Path.GetDirectoryName(new Uri(typeof(DTA).Assembly.CodeBase).LocalPath), "blz.csv");
                 if (File.Exists(file))
                     foreach (string line in File.ReadAllLines(file, Encoding.UTF8))
                     {
