@@ -6,7 +6,7 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win.Printing
 {
-    public class UltraPrintPreviewControl : PrintPreviewControl
+    public class UltraPrintPreviewControl : PrintPreviewControl, System.ComponentModel.ISupportInitialize
     {
         private readonly PreviewSettings settings = new PreviewSettings();
 
@@ -68,5 +68,8 @@ namespace Infragistics.Win.Printing
                     break;
             }
         }
+    
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
     }
 }

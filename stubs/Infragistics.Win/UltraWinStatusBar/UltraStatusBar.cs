@@ -5,7 +5,7 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinStatusBar
 {
-    public class UltraStatusBar : StatusStrip
+    public class UltraStatusBar : StatusStrip, System.ComponentModel.ISupportInitialize
     {
         private readonly StatusPanelsCollection panels;
         private readonly Timer clock = new Timer { Interval = 1000 };
@@ -33,5 +33,8 @@ namespace Infragistics.Win.UltraWinStatusBar
             if (disposing) clock.Dispose();
             base.Dispose(disposing);
         }
+    
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
     }
 }
