@@ -1,0 +1,108 @@
+Imports System.Data.Odbc
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
+Imports Xunit
+
+''' <summary>
+''' GL's administration and master-data screens, opened as the program opens them, on the login
+''' that db/setup.sh writes; the rows a test needs are written by the test itself.
+''' </summary>
+Public Class GLScreensTests
+
+    Private Shared ReadOnly LoginXml As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "db", "out", "LOGIN.XML")
+    Private ReadOnly meldungen As New List(Of String)
+
+    ''' <summary>Reads the login XML as BAR does and fills GLDLLVar as BAR's AppVariable does.</summary>
+    Private Shared Sub Anmelden()
+        Dim programm = "", dsn = "", user = "", pwd = "", typ = "", kaDsn = "", kaUser = "", kaPwd = "", benutzer = ""
+        Dim firma As Integer
+        GL.iBSVariable.InitGLDLLVar()
+        GL.iBSVariable.GLDLLVar.AufrufAusDienst = True
+        Assert.True(GL.GLModule.Lese_LOGIN_XML({"BAR.exe", LoginXml}, "KA", programm, dsn, user, pwd, typ, kaDsn, kaUser, kaPwd, firma, benutzer, New DataSet))
+        GL.iBSVariable.GLDLLVar.cnnStrgDBIBS = "uid=" & user & ";dsn=" & dsn & ";pwd=" & pwd
+        GL.iBSVariable.GLDLLVar.DBIBS_DBTYP = typ
+        GL.iBSVariable.GLDLLVar.Firma = firma
+        GL.iBSVariable.GLDLLVar.Benutzer = benutzer
+    End Sub
+
+    Private Shared Function Sql(text As String, ParamArray werte As Object()) As DataTable
+        Using cnn As New OdbcConnection(GL.iBSVariable.GLDLLVar.cnnStrgDBIBS), cmd As New OdbcCommand(text, cnn)
+            cnn.Open()
+            For Each w In werte
+                cmd.Parameters.AddWithValue("p" & cmd.Parameters.Count, w)
+            Next
+            Dim dt As New DataTable
+            If text.StartsWith("SELECT") Then dt.Load(cmd.ExecuteReader()) Else cmd.ExecuteNonQuery()
+            Return dt
+        End Using
+    End Function
+
+    ''' <summary>Runs aktion with every message box answered by antwort, its text kept in meldungen.</summary>
+    Private Sub MitAntwort(antwort As DialogResult, aktion As Action)
+        Using t As New Timer With {.Interval = 200}
+            AddHandler t.Tick,
+                Sub()
+                    Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                    If box Is Nothing Then Return
+                    meldungen.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                    box.DialogResult = antwort
+                End Sub
+            t.Start()
+            aktion()
+            Application.DoEvents()
+        End Using
+    End Sub
+
+    Private Shared Function Finde(Of T As Control)(frm As Control, name As String) As T
+        Return CType(frm.Controls.Find(name, True).Single(), T)
+    End Function
+
+    Private Shared Sub Klick(frm As Control, name As String)
+        Finde(Of Button)(frm, name).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub FIBANKEN_legt_eine_Bank_an_und_verlangt_die_Banknummer()
+        Anmelden()
+        Sql("DELETE FROM FIBANK WHERE FIRMA = ? AND BANKNR = ?", 1, 77)
+        MitAntwort(DialogResult.OK,
+            Sub()
+                Using frm As New GL.FIBANKEN
+                    frm.Show()
+                    Application.DoEvents()
+                    Klick(frm, "btnNeu")
+                    Finde(Of Control)(frm, "uteBEZ1").Text = "Testbank Nord"
+                    Klick(frm, "btnSpeichern")
+                    Assert.Contains("Bitte eine Banknummer eingeben", meldungen)
+                    CType(Finde(Of Control)(frm, "uneBANKNR"), Object).Value = 77
+                    Klick(frm, "btnSpeichern")
+                End Using
+            End Sub)
+        Assert.Equal("Testbank Nord", CStr(Sql("SELECT BEZ1 FROM FIBANK WHERE FIRMA = ? AND BANKNR = ?", 1, 77).Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub GLEinstellungen_speichert_den_Proxy_in_GLPARAM()
+        Anmelden()
+        Sql("DELETE FROM GLPARAM WHERE FIRMA = ? AND IDENT = ?", 0, "PROXY")
+        MitAntwort(DialogResult.OK,
+            Sub()
+                Using frm As New GL.GLEinstellungen
+                    frm.Show()
+                    Application.DoEvents()
+                    Dim tabs As Object = Finde(Of Control)(frm, "utcPGM")
+                    tabs.ActiveTab = tabs.Tabs("PROXY")
+                    Application.DoEvents()
+                    Finde(Of Control)(frm, "utePROXY_IP").Text = "127.0.0.1"
+                    Finde(Of Control)(frm, "utePROXY_PORT").Text = "3128"
+                    Klick(frm, "btnSpeichern")
+                End Using
+            End Sub)
+        Dim daten = CStr(Sql("SELECT DATEN FROM GLPARAM WHERE FIRMA = ? AND IDENT = ?", 0, "PROXY").Rows(0)(0))
+        Assert.Contains("PROXY_IP=127.0.0.1" & ChrW(27) & "PROXY_PORT=3128" & ChrW(27), daten)
+    End Sub
+
+End Class
