@@ -150,4 +150,59 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLBENUTZER_legt_einen_Benutzer_an_und_verlangt_den_Namen()
+        Anmelden()
+        Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "TESTUSR")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLBENUTZER
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        Finde(Of Control)(frm, "uteBENUTZER").Text = "TESTUSR"
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte Name eingeben.", meldungen)
+                        Finde(Of Control)(frm, "uteNAME").Text = "Test Benutzer"
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Equal("Test Benutzer", CStr(Sql("SELECT NAME FROM ADUSER WHERE BENUTZER = ?", "TESTUSR").Rows(0)(0)).Trim())
+        Finally
+            Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "TESTUSR")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLFIRMA_legt_eine_Firma_an_und_verlangt_die_Kurzbezeichnung()
+        Anmelden()
+        Sql("DELETE FROM GLFIRMA WHERE FIRMA = ?", 98)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLFIRMA
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        CType(Finde(Of Control)(frm, "uneFIRMA"), Object).Value = 98
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte Kurzbezeichnung eingeben.", meldungen)
+                        For Each feld In {({"uteKBEZ", "TBAU"}), ({"uteBEZ1", "Testbau AG"}), ({"uteSTRASSE", "Hauptstr. 1"}), ({"utePLZ", "10115"}), ({"uteORT", "Berlin"})}
+                            Finde(Of Control)(frm, feld(0)).Text = feld(1)
+                        Next
+                        CType(Finde(Of Control)(frm, "ucboLKZ"), Object).Value = "D"
+                        For Each wahl In {({"uosRECHTSFORM", "K"}), ({"uosKZ_FIBU", "E"}), ({"uosKZ_BEBU", "E"})}
+                            CType(Finde(Of Control)(frm, wahl(0)), Object).Value = wahl(1)
+                        Next
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Dim firma = Sql("SELECT KBEZ, BEZ1, ORT FROM GLFIRMA WHERE FIRMA = ?", 98).Rows(0)
+            Assert.Equal({"TBAU", "Testbau AG", "Berlin"}, firma.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLFIRMA WHERE FIRMA = ?", 98)
+        End Try
+    End Sub
+
 End Class
