@@ -205,4 +205,24 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub FISTEUERSCHLUESSEL_listet_die_Steuerschluessel_mit_ihren_Konten()
+        Anmelden()
+        Sql("DELETE FROM GLSL_UST WHERE FIRMA = ? AND GRP = ? AND SL_UST = ?", 1, "GLOBAL", 97)
+        Sql("INSERT INTO GLSL_UST (FIRMA, GRP, SL_UST, BEZ, SATZ, KTO_STEUER) VALUES (?, ?, ?, ?, ?, ?)", 1, "GLOBAL", 97, "Vorsteuer 19 %", 19, 1576)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.FISTEUERSCHLUESSEL
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim zeile = Finde(Of UltraGrid)(frm, "ugAnzeige").Rows.Cast(Of UltraGridRow).Single(Function(r) CInt(r.Cells("SL_UST").Value) = 97)
+                        Assert.Equal(1576, CInt(zeile.Cells("KTO_STEUER").Value))
+                    End Using
+                End Sub)
+        Finally
+            Sql("DELETE FROM GLSL_UST WHERE FIRMA = ? AND GRP = ? AND SL_UST = ?", 1, "GLOBAL", 97)
+        End Try
+    End Sub
+
 End Class
