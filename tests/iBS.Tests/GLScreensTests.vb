@@ -225,4 +225,28 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact(Skip:="the UltraNumericEditor stand-in gives DBNull for the Nothing btnNeu sets, and CType(uneIDENT.Value, Long) in btnSpeichern_Click throws on it")>
+    Public Sub GLADRESSEN_legt_eine_Adresse_an_und_verlangt_das_Land()
+        Anmelden()
+        Sql("DELETE FROM GLADRES WHERE NAME1 = ?", "Neubau Test KG")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLADRESSEN
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        Finde(Of Control)(frm, "uteNAME1").Text = "Neubau Test KG"
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte Inland / EU-Land / Ausland eingeben", meldungen)
+                        CType(Finde(Of Control)(frm, "uosKZ_LAND"), Object).Value = "1"
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Equal(1, Sql("SELECT IDENT FROM GLADRES WHERE NAME1 = ?", "Neubau Test KG").Rows.Count)
+        Finally
+            Sql("DELETE FROM GLADRES WHERE NAME1 = ?", "Neubau Test KG")
+        End Try
+    End Sub
+
 End Class
