@@ -1,0 +1,252 @@
+Imports System.Data.Odbc
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
+Imports Xunit
+
+''' <summary>
+''' GL's administration and master-data screens, opened as the program opens them, on the login
+''' that db/setup.sh writes; the rows a test needs are written by the test itself.
+''' </summary>
+Public Class GLScreensTests
+
+    Private Shared ReadOnly LoginXml As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "db", "out", "LOGIN.XML")
+    Private ReadOnly meldungen As New List(Of String)
+
+    ''' <summary>Reads the login XML as BAR does and fills GLDLLVar as BAR's AppVariable does.</summary>
+    Private Shared Sub Anmelden()
+        Dim programm = "", dsn = "", user = "", pwd = "", typ = "", kaDsn = "", kaUser = "", kaPwd = "", benutzer = ""
+        Dim firma As Integer
+        GL.iBSVariable.InitGLDLLVar()
+        GL.iBSVariable.GLDLLVar.AufrufAusDienst = True
+        Assert.True(GL.GLModule.Lese_LOGIN_XML({"BAR.exe", LoginXml}, "KA", programm, dsn, user, pwd, typ, kaDsn, kaUser, kaPwd, firma, benutzer, New DataSet))
+        GL.iBSVariable.GLDLLVar.cnnStrgDBIBS = "uid=" & user & ";dsn=" & dsn & ";pwd=" & pwd
+        GL.iBSVariable.GLDLLVar.DBIBS_DBTYP = typ
+        GL.iBSVariable.GLDLLVar.Firma = firma
+        GL.iBSVariable.GLDLLVar.Benutzer = benutzer
+        GL.iBSVariable.GLDLLVar.VERFAHREN = "KA"
+    End Sub
+
+    Private Shared Function Sql(text As String, ParamArray werte As Object()) As DataTable
+        Using cnn As New OdbcConnection(GL.iBSVariable.GLDLLVar.cnnStrgDBIBS), cmd As New OdbcCommand(text, cnn)
+            cnn.Open()
+            For Each w In werte
+                cmd.Parameters.AddWithValue("p" & cmd.Parameters.Count, w)
+            Next
+            Dim dt As New DataTable
+            If text.StartsWith("SELECT") Then dt.Load(cmd.ExecuteReader()) Else cmd.ExecuteNonQuery()
+            Return dt
+        End Using
+    End Function
+
+    ''' <summary>Runs aktion with every message box answered by antwort, its text kept in meldungen.</summary>
+    Private Sub MitAntwort(antwort As DialogResult, aktion As Action)
+        Using t As New Timer With {.Interval = 200}
+            AddHandler t.Tick,
+                Sub()
+                    Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                    If box Is Nothing Then Return
+                    meldungen.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                    box.DialogResult = antwort
+                End Sub
+            t.Start()
+            aktion()
+            Application.DoEvents()
+        End Using
+    End Sub
+
+    Private Shared Function Finde(Of T As Control)(frm As Control, name As String) As T
+        Return CType(frm.Controls.Find(name, True).Single(), T)
+    End Function
+
+    Private Shared Sub Klick(frm As Control, name As String)
+        Finde(Of Button)(frm, name).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    <Fact(Skip:="hangs: the grid stand-in's RebuildView loops in DataGridView.RowCount after the saved bank is added to the list")>
+    Public Sub FIBANKEN_legt_eine_Bank_an_und_verlangt_die_Banknummer()
+        Anmelden()
+        Sql("DELETE FROM FIBANK WHERE FIRMA = ? AND BANKNR = ?", 1, 77)
+        MitAntwort(DialogResult.OK,
+            Sub()
+                Using frm As New GL.FIBANKEN
+                    frm.Show()
+                    Application.DoEvents()
+                    Klick(frm, "btnNeu")
+                    Finde(Of Control)(frm, "uteBEZ1").Text = "Testbank Nord"
+                    Klick(frm, "btnSpeichern")
+                    Assert.Contains("Bitte eine Banknummer eingeben", meldungen)
+                    CType(Finde(Of Control)(frm, "uneBANKNR"), Object).Value = 77
+                    Klick(frm, "btnSpeichern")
+                End Using
+            End Sub)
+        Assert.Equal("Testbank Nord", CStr(Sql("SELECT BEZ1 FROM FIBANK WHERE FIRMA = ? AND BANKNR = ?", 1, 77).Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub GLEinstellungen_speichert_den_Proxy_in_GLPARAM()
+        Anmelden()
+        Sql("DELETE FROM GLPARAM WHERE FIRMA = ? AND IDENT = ?", 0, "PROXY")
+        MitAntwort(DialogResult.OK,
+            Sub()
+                Using frm As New GL.GLEinstellungen
+                    frm.Show()
+                    Application.DoEvents()
+                    Dim tabs As Object = Finde(Of Control)(frm, "utcPGM")
+                    tabs.ActiveTab = tabs.Tabs("PROXY")
+                    Application.DoEvents()
+                    Finde(Of Control)(frm, "utePROXY_IP").Text = "127.0.0.1"
+                    Finde(Of Control)(frm, "utePROXY_PORT").Text = "3128"
+                    Klick(frm, "btnSpeichern")
+                End Using
+            End Sub)
+        Dim daten = CStr(Sql("SELECT DATEN FROM GLPARAM WHERE FIRMA = ? AND IDENT = ?", 0, "PROXY").Rows(0)(0))
+        Assert.Contains("PROXY_IP=127.0.0.1" & ChrW(27) & "PROXY_PORT=3128" & ChrW(27), daten)
+    End Sub
+
+    <Fact>
+    Public Sub FIZAHLUNGSBED_listet_die_Zahlungsbedingungen_der_Firma()
+        Anmelden()
+        Sql("DELETE FROM GLZB WHERE FIRMA = ? AND GRP = ? AND ZB = ?", 1, "GLOBAL", 99)
+        Sql("INSERT INTO GLZB (FIRMA, GRP, ZB, BEZ, TAGE1, PROZ1) VALUES (?, ?, ?, ?, ?, ?)", 1, "GLOBAL", 99, "14 Tage 2 %", 14, 2)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.FIZAHLUNGSBED
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim grid = Finde(Of UltraGrid)(frm, "ugAnzeige")
+                        Dim zeile = grid.Rows.Cast(Of UltraGridRow).Single(Function(r) CInt(r.Cells("ZB").Value) = 99)
+                        Assert.Equal("14 Tage 2 %", CStr(zeile.Cells("BEZ").Value).Trim())
+                    End Using
+                End Sub)
+        Finally
+            Sql("DELETE FROM GLZB WHERE FIRMA = ? AND GRP = ? AND ZB = ?", 1, "GLOBAL", 99)
+        End Try
+    End Sub
+
+    <Fact(Skip:="the UltraCombo stand-in's ActiveRow does not select the row, so ucboNAME.Value stays Nothing and MenuLaden exits")>
+    Public Sub GLMENUVERW_baut_das_Menue_aus_ADMEN_auf()
+        Anmelden()
+        Sql("DELETE FROM ADMEN WHERE VERFAHREN = ?", "KA")
+        Sql("INSERT INTO ADMEN (VERFAHREN, NAME, ART, TEXT, MEN_STUFE, UMEN_STUFE, LFD_NR) VALUES (?, ?, ?, ?, ?, ?, ?)", "KA", "KAMENU", "M", "Stammdaten", 1, 2, 1)
+        Sql("INSERT INTO ADMEN (VERFAHREN, NAME, ART, TEXT, MEN_STUFE, UMEN_STUFE, LFD_NR) VALUES (?, ?, ?, ?, ?, ?, ?)", "KA", "KAMENU", "T", "Hinweis", 2, 0, 2)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLMENUVERW
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim baum = Finde(Of Infragistics.Win.UltraWinTree.UltraTree)(frm, "uTreeMenu")
+                        Assert.Equal("Stammdaten", CStr(baum.Nodes(0).Text))
+                        Assert.Equal("Hinweis", CStr(baum.Nodes(0).Nodes(0).Text))
+                    End Using
+                End Sub)
+            Assert.Empty(meldungen)
+        Finally
+            Sql("DELETE FROM ADMEN WHERE VERFAHREN = ?", "KA")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLBENUTZER_legt_einen_Benutzer_an_und_verlangt_den_Namen()
+        Anmelden()
+        Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "TESTUSR")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLBENUTZER
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        Finde(Of Control)(frm, "uteBENUTZER").Text = "TESTUSR"
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte Name eingeben.", meldungen)
+                        Finde(Of Control)(frm, "uteNAME").Text = "Test Benutzer"
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Equal("Test Benutzer", CStr(Sql("SELECT NAME FROM ADUSER WHERE BENUTZER = ?", "TESTUSR").Rows(0)(0)).Trim())
+        Finally
+            Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "TESTUSR")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLFIRMA_legt_eine_Firma_an_und_verlangt_die_Kurzbezeichnung()
+        Anmelden()
+        Sql("DELETE FROM GLFIRMA WHERE FIRMA = ?", 98)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLFIRMA
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        CType(Finde(Of Control)(frm, "uneFIRMA"), Object).Value = 98
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte Kurzbezeichnung eingeben.", meldungen)
+                        For Each feld In {({"uteKBEZ", "TBAU"}), ({"uteBEZ1", "Testbau AG"}), ({"uteSTRASSE", "Hauptstr. 1"}), ({"utePLZ", "10115"}), ({"uteORT", "Berlin"})}
+                            Finde(Of Control)(frm, feld(0)).Text = feld(1)
+                        Next
+                        CType(Finde(Of Control)(frm, "ucboLKZ"), Object).Value = "D"
+                        For Each wahl In {({"uosRECHTSFORM", "K"}), ({"uosKZ_FIBU", "E"}), ({"uosKZ_BEBU", "E"})}
+                            CType(Finde(Of Control)(frm, wahl(0)), Object).Value = wahl(1)
+                        Next
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Dim firma = Sql("SELECT KBEZ, BEZ1, ORT FROM GLFIRMA WHERE FIRMA = ?", 98).Rows(0)
+            Assert.Equal({"TBAU", "Testbau AG", "Berlin"}, firma.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLFIRMA WHERE FIRMA = ?", 98)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FISTEUERSCHLUESSEL_listet_die_Steuerschluessel_mit_ihren_Konten()
+        Anmelden()
+        Sql("DELETE FROM GLSL_UST WHERE FIRMA = ? AND GRP = ? AND SL_UST = ?", 1, "GLOBAL", 97)
+        Sql("INSERT INTO GLSL_UST (FIRMA, GRP, SL_UST, BEZ, SATZ, KTO_STEUER) VALUES (?, ?, ?, ?, ?, ?)", 1, "GLOBAL", 97, "Vorsteuer 19 %", 19, 1576)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.FISTEUERSCHLUESSEL
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim zeile = Finde(Of UltraGrid)(frm, "ugAnzeige").Rows.Cast(Of UltraGridRow).Single(Function(r) CInt(r.Cells("SL_UST").Value) = 97)
+                        Assert.Equal(1576, CInt(zeile.Cells("KTO_STEUER").Value))
+                    End Using
+                End Sub)
+        Finally
+            Sql("DELETE FROM GLSL_UST WHERE FIRMA = ? AND GRP = ? AND SL_UST = ?", 1, "GLOBAL", 97)
+        End Try
+    End Sub
+
+    <Fact(Skip:="the UltraNumericEditor stand-in gives DBNull for the Nothing btnNeu sets, and CType(uneIDENT.Value, Long) in btnSpeichern_Click throws on it")>
+    Public Sub GLADRESSEN_legt_eine_Adresse_an_und_verlangt_das_Land()
+        Anmelden()
+        Sql("DELETE FROM GLADRES WHERE NAME1 = ?", "Neubau Test KG")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLADRESSEN
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        Finde(Of Control)(frm, "uteNAME1").Text = "Neubau Test KG"
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte Inland / EU-Land / Ausland eingeben", meldungen)
+                        CType(Finde(Of Control)(frm, "uosKZ_LAND"), Object).Value = "1"
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Equal(1, Sql("SELECT IDENT FROM GLADRES WHERE NAME1 = ?", "Neubau Test KG").Rows.Count)
+        Finally
+            Sql("DELETE FROM GLADRES WHERE NAME1 = ?", "Neubau Test KG")
+        End Try
+    End Sub
+
+End Class
