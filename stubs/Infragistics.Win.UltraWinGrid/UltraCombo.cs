@@ -241,5 +241,12 @@ namespace Infragistics.Win.UltraWinGrid
 		}
 
 		protected override void OnRowsRefreshed() { FillItems(); }
+
+		/// <summary>A row made active by the code is the combo's selected row.</summary>
+		protected override void OnAfterRowActivate()
+		{
+			if (ActiveRow != null && ActiveRow != selectedRow) SelectRow(ActiveRow, true);
+			base.OnAfterRowActivate();
+		}
 	}
 }

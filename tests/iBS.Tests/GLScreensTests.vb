@@ -127,7 +127,7 @@ Public Class GLScreensTests
         End Try
     End Sub
 
-    <Fact(Skip:="the UltraCombo stand-in's ActiveRow does not select the row, so ucboNAME.Value stays Nothing and MenuLaden exits")>
+    <Fact>
     Public Sub GLMENUVERW_baut_das_Menue_aus_ADMEN_auf()
         Anmelden()
         Sql("DELETE FROM ADMEN WHERE VERFAHREN = ?", "KA")
