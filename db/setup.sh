@@ -46,14 +46,15 @@ nohup setsid python3 "$here/../stubs/SqlFront/sqlfront.py" "$front" "$port" </de
 echo $! > "$data/front.pid"
 for _ in $(seq 20); do (exec 3<>"/dev/tcp/127.0.0.1/$front") 2>/dev/null && break; sleep 0.5; done
 
-# ODBC: one DSN per DSN of the login XML, through the front.
-touch /etc/odbc.ini
-awk '/^\[/{skip = ($0 ~ /^\[(DBIBS|KAIBS|GEIBS)\]/)} !skip' /etc/odbc.ini > /etc/odbc.ini.new
+# ODBC: one DSN per DSN of the login XML, through the front (in $ODBCINI where that is set).
+ini=${ODBCINI:-/etc/odbc.ini}
+touch "$ini"
+awk '/^\[/{skip = ($0 ~ /^\[(DBIBS|KAIBS|GEIBS)\]/)} !skip' "$ini" > "$ini.new"
 for dsn in DBIBS KAIBS GEIBS; do
   printf '[%s]\nDriver=MariaDB Unicode\nSERVER=127.0.0.1\nPORT=%s\nDATABASE=%s\nUSER=%s\nPASSWORD=%s\n\n' \
-    "$dsn" "$front" "$dsn" "$user" "$pwd" >> /etc/odbc.ini.new
+    "$dsn" "$front" "$dsn" "$user" "$pwd" >> "$ini.new"
 done
-mv /etc/odbc.ini.new /etc/odbc.ini
+mv "$ini.new" "$ini"
 
 # The sample login XML, pointing at this checkout.
 mkdir -p "$here/ka_home/TMP" "$here/out"
