@@ -258,6 +258,14 @@ NUM_RE = re.compile(r'^(FIRMA|.*_FIRMA|LFDNR|.*_LFDNR|IDENT|ID|JAHR|MONAT|.*MENG
                     r'SACH_KTO|LFD_NR|NR_.*|AP_LFDNR|SPNR|BEZNR|SO_NR|GRP|SEITE|ZEILE|SPALTE|POSITION)$')
 CLOB_RE = re.compile(r'^(DATEN|TEXT|.*RTF.*|.*LANGTEXT.*|.*LANG|NOTIZ|BEMERKUNG.*|.*_XML|XML|KOMMENTAR_LANG)$')
 BLOB_RE = re.compile(r'^(BILD|LOGO|DOKUMENT|BLOB|.*_BILD|BILD_.*|FOTO|UNTERSCHRIFT)$')
+# What the code's SQL does not tell: keys where its WHERE clauses name a row by fewer columns than
+# pick it (GLSL_UST: firm, group and key; BV_BUERG, GLADKLW: the tie the code's clauses leave),
+# text the code writes into a group number, and the display columns that the master-data lists
+# (KASMA020 and the lists beside it) add to their own DataTables, which the tables must not hold.
+HAND_PK = {'GLSL_UST': ['FIRMA', 'GRP', 'SL_UST'], 'BV_BUERG': ['ID_ADRESSE'], 'GLADKLW': ['NR_GLADTEXT']}
+HAND_TYPES = {'GLSL_UST': {'GRP': 'VARCHAR2(60)'}}
+DISPLAY_ONLY = {'KASGER': {'AFA_ANZ', 'BZ', 'EK', 'EP', 'OZ'}, 'KASLON': {'BZ', 'EK', 'OZ'}, 'KASMAT': {'BZ', 'EK', 'OZ'},
+                'KASTL': {'BZ', 'EK', 'OZ', 'ST'}}
 NOKEY_RE = re.compile(r'^(KZ_.*|.*_KZ|DAT.*|STATUS|LOESCH.*|.*_DAT|AKTIV|SL_UST|.*MENGE.*)$')
 
 
@@ -281,7 +289,7 @@ def key(sets, names):
     if not sets:
         return []
     sets = [tuple(x) for x in sets]
-    base = set(max(set(sets), key=lambda x: (sets.count(x), -len(x))))
+    base = set(max(sorted(set(sets)), key=lambda x: (sets.count(x), -len(x))))
     count = defaultdict(int)
     for x in sets:
         if base <= set(x):
@@ -310,10 +318,12 @@ def schema(d):
         names = dict.fromkeys(v['defs'])
         names.update(dict.fromkeys(c for c in v['cols'] if plausible(c)))
         names.update(dict.fromkeys(c for c in sorted(v['rowkeys']) if plausible(c)))
+        for c in DISPLAY_ONLY.get(t, ()):
+            names.pop(c, None)
         if not names:
             continue
-        pk = v['pk'] or key(v['ksets'], names)
-        types = {c: v['defs'].get(c) or coltype(c, v) for c in names}
+        pk = HAND_PK.get(t) or v['pk'] or key(v['ksets'], names)
+        types = {c: HAND_TYPES.get(t, {}).get(c) or v['defs'].get(c) or coltype(c, v) for c in names}
         fixed = sum(int(n) for x in types.values() if x for n in re.findall(r'CHAR2?\s*\((\d+)', x))
         width = min(255, (15000 - fixed) // max(1, sum(1 for x in types.values() if x is None)))
         lines = []
