@@ -158,7 +158,7 @@ Partial Public Class KABRK300
     Dim cbFIPERS As New OdbcCommandBuilder
     Dim daFIPERS1 As New OdbcDataAdapter
     Dim dtFIPERS1 As New DataTable
-    Dim cbFIPERS1 As New OdbcCommandBuilder
+    Dim cbFIPERS1 As New OdbcCommandBuilder(daFIPERS1)
     Dim daFIPER1 As New OdbcDataAdapter
     Dim dtFIPER1 As New DataTable
     Dim daFISACH As New OdbcDataAdapter
@@ -199,10 +199,10 @@ Partial Public Class KABRK300
     Dim dtKASTEX As New DataTable
     Dim daKABRKO As New OdbcDataAdapter
     Dim dtKABRKO As New DataTable
-    Dim cbKABRKO As New OdbcCommandBuilder
+    Dim cbKABRKO As New OdbcCommandBuilder(daKABRKO)
     Dim daKABRDA As New OdbcDataAdapter
     Dim dtKABRDA As New DataTable
-    Dim cbKABRDA As New OdbcCommandBuilder
+    Dim cbKABRDA As New OdbcCommandBuilder(daKABRDA)
     Dim daKABPRO As New OdbcDataAdapter
     Dim dtKABPRO As New DataTable
     Dim daKABPRA As New OdbcDataAdapter
