@@ -52,12 +52,10 @@ Partial Public Class KABRK300
                 daKAVOR.UpdateCommand = builder.GetUpdateCommand(True)
                 Dim DRVOR As String = iBSStr(dtKAVOR.Rows(0)("DRVOR"))
                 For Each id As String In schalter
-                    Dim item As Object = Nothing
-                    Try
-                        item = CallByName(Me, id, CallType.Get)
-                    Catch ex As MissingMemberException
-                        Continue For
-                    End Try
+                    ' The menu items are Friend, which late binding does not see.
+                    Dim p As Reflection.PropertyInfo = GetType(KABRK300).GetProperty(id, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.IgnoreCase)
+                    If p Is Nothing Then Continue For
+                    Dim item As Object = p.GetValue(Me)
                     If TypeOf item Is ToolStripMenuItem Then
                         PutItemID(DRVOR, id, If(CType(item, ToolStripMenuItem).Checked, "T", "F"))
                     ElseIf TypeOf item Is ToolStripItem Then

@@ -1,5 +1,6 @@
 Imports System.Data.Odbc
 Imports System.Reflection
+Imports System.Windows.Forms
 Imports Xunit
 
 ' BAR chunk B08: general invoicing (KABRK300) and its lists, on the sample database.
@@ -92,6 +93,81 @@ Public Class B08Tests
             cnn.Close()
             Assert.Equal(7D, CDec(GetType(BAR.KABBU300).GetField("mwst_satz", Alle).GetValue(frm)))
         End Using
+    End Sub
+
+    ' KABRK300 opened from KABPR111's menu (380 Allgemeinfaktura) as the program opens it, on the
+    ' firm the program start sets for general invoicing (LADE_GLOBAL, CB_ALF_FIRMA=T).
+    Private Shared Function Faktura(ByVal schritte As Action(Of B03Tests.Lauf, Form)) As B03Tests.Lauf
+        Dim l As New B03Tests.Lauf
+        Dim rk As Form = Nothing
+        l.Dann(Sub()
+                   B03Tests.Glob("ALF_FNR") = 1
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708"
+               End Sub)
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   rk = l.Offen("KABRK300")
+                   schritte(l, rk)
+               End Sub)
+        l.Dann(Sub()
+                   If Not rk.IsDisposed Then rk.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Return l
+    End Function
+
+    Private Shared Sub Klick(ByVal frm As Form, ByVal name As String)
+        Dim c As Object = B03Tests.Teil(frm, name)
+        c.GetType().GetMethod("PerformClick").Invoke(c, Nothing)
+    End Sub
+
+    ' F8 on a number the series does not hold offers to create it; "Anlegen" writes the invoice
+    ' (KZ N, dated today) from the series' template, which is made first under number 0.
+    <Fact>
+    Public Sub Invoicing_F8_creates_a_new_invoice_from_the_series_template()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('0', '908001')")
+        End Using
+        Dim l As B03Tests.Lauf = Faktura(Sub(lauf, rk)
+                                             B03Tests.Teil(rk, "H_RNR").Value = "908001"
+                                             Klick(rk, "F8")
+                                         End Sub)
+        Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, KZ, RDATUM FROM KABRKO WHERE FIRMA = 1 AND TYP = 'R' AND NUMMER IN ('0', '908001') ORDER BY NUMMER")
+        Assert.Equal(2, dt.Rows.Count)
+        Assert.Equal("908001", dt.Rows(1)("NUMMER").ToString.Trim)
+        Assert.Equal("N", dt.Rows(1)("KZ").ToString.Trim)
+        Assert.Equal(Date.Today, CDate(dt.Rows(1)("RDATUM")).Date)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("908001") AndAlso m.Contains("Anlegen"))
+    End Sub
+
+    ' Closing KABRK300 with F7 ("Allgemeinfaktura beenden?" - Ja) keeps the user's menu switches
+    ' in KAVOR (L_SETZE_VG), where the next start reads them.
+    <Fact>
+    Public Sub Invoicing_keeps_the_users_menu_switches_on_closing()
+        Dim l As B03Tests.Lauf = Faktura(Sub(lauf, rk)
+                                             CType(B03Tests.Teil(rk, "tsm_F8F2"), ToolStripMenuItem).Checked = True
+                                             CType(B03Tests.Teil(rk, "tsm_WIF_KUN"), ToolStripMenuItem).Checked = False
+                                             Klick(rk, "F7")
+                                         End Sub)
+        Dim drvor As String = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KABRK300' AND BENUTZER = 'IBS'").Rows(0)(0).ToString
+        Assert.Contains("tsm_F8F2=T", drvor)
+        Assert.Contains("tsm_WIF_KUN=F", drvor)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Allgemeinfaktura beenden?"))
+    End Sub
+
+    ' Pointing at F7 (Ende) marks it bold in the highlight colour; leaving it sets it back.
+    <Fact>
+    Public Sub Invoicing_F7_is_marked_while_the_mouse_is_on_it()
+        Dim fett As New List(Of Boolean)
+        Faktura(Sub(lauf, rk)
+                    Dim f7 As Control = CType(B03Tests.Teil(rk, "F7"), Control)
+                    GetType(Control).GetMethod("OnMouseEnter", Alle).Invoke(f7, {EventArgs.Empty})
+                    fett.Add(f7.Font.Bold)
+                    GetType(Control).GetMethod("OnMouseLeave", Alle).Invoke(f7, {EventArgs.Empty})
+                    fett.Add(f7.Font.Bold)
+                End Sub)
+        Assert.Equal({True, False}, fett.ToArray)
     End Sub
 
 End Class
