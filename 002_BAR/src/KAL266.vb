@@ -9,15 +9,15 @@ Partial Public Class KAL266
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Private Me_Text As String
-    Private AppVar As AppVariable
-    Private AppFarbe As AppFarben
+    Private Me_Text As String = "266 Formblatt 223 [EFB Preis 2]"
+    Private AppVar As New AppVariable
+    Private AppFarbe As New AppFarben
     ''' <summary>
     ''' Both ODBC connections live as long as the form. Dispose here does not close them; it
     ''' releases only components and the base form.
     ''' </summary>
-    Private cnnPGMDBIBS As Data.Odbc.OdbcConnection
-    Private cnnPGMKAIBS As Data.Odbc.OdbcConnection
+    Private cnnPGMDBIBS As New Data.Odbc.OdbcConnection
+    Private cnnPGMKAIBS As New Data.Odbc.OdbcConnection
     Private x_pos, y_pos As Integer
 
     ''' <summary>
@@ -25,21 +25,21 @@ Partial Public Class KAL266
     ''' be written back through that same adapter, whose commands match its columns, so keep the
     ''' pairs matched when renaming.
     ''' </summary>
-    Private daGLFIRMA As Data.Odbc.OdbcDataAdapter
-    Private dtGLFIRMA As Data.DataTable
-    Private daKAVOR As Data.Odbc.OdbcDataAdapter
-    Private dtKAVOR As Data.DataTable
+    Private daGLFIRMA As New Data.Odbc.OdbcDataAdapter
+    Private dtGLFIRMA As New Data.DataTable
+    Private daKAVOR As New Data.Odbc.OdbcDataAdapter
+    Private dtKAVOR As New Data.DataTable
 
-    Private daKABPRO As Data.Odbc.OdbcDataAdapter
-    Private dtKABPRO As Data.DataTable
-    Private daKABPRZ As Data.Odbc.OdbcDataAdapter
-    Private dtKABPRZ As Data.DataTable
-    Private daKABPOS As Data.Odbc.OdbcDataAdapter
-    Private dtKABPOS As Data.DataTable
-    Private daKABTL As Data.Odbc.OdbcDataAdapter
-    Private dtKABTL As Data.DataTable
-    Private daKABEKT As Data.Odbc.OdbcDataAdapter
-    Private dtKABEKT As Data.DataTable
+    Private daKABPRO As New Data.Odbc.OdbcDataAdapter
+    Private dtKABPRO As New Data.DataTable
+    Private daKABPRZ As New Data.Odbc.OdbcDataAdapter
+    Private dtKABPRZ As New Data.DataTable
+    Private daKABPOS As New Data.Odbc.OdbcDataAdapter
+    Private dtKABPOS As New Data.DataTable
+    Private daKABTL As New Data.Odbc.OdbcDataAdapter
+    Private dtKABTL As New Data.DataTable
+    Private daKABEKT As New Data.Odbc.OdbcDataAdapter
+    Private dtKABEKT As New Data.DataTable
     Private BAUAKTE_PROJEKT As String
 
     'Für Farberzeugung:
