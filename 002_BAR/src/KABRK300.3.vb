@@ -51,6 +51,9 @@ Partial Public Class KABRK300
                 daKABRKO.Fill(dtKABRKO)
             Catch ex As Exception
             End Try
+            ' The insert of the new invoice is built now: disposing cmdDB below leaves the
+            ' adapter's select without connection and text.
+            daKABRKO.InsertCommand = cbKABRKO.GetInsertCommand()
 
             ' Without a template, L_INI_RK runs and the user is told it was created under number
             ' 0.

@@ -6,7 +6,8 @@ Partial Public Class KABRK300
     ''' Start of the invoice screen, run from Load: opens the two connections (a failure leaves
     ''' DollarStatus -999 and the reads below report their own errors), records the program start,
     ''' then fills the firm list, the settings, the constant texts, the invoice types, the column
-    ''' captions, the units and the project list.
+    ''' captions, the units and the project list, and last, as a switch to the firm chosen in the
+    ''' list, that firm's lists, series and invoices.
     ''' </summary>
     Private Sub L_START()
         StartMerker = True
@@ -27,6 +28,7 @@ Partial Public Class KABRK300
         L_HOLE_MT()
         L_HOLE_ME()
         L_HOLE_PR()
+        L_FIRMENWECHSEL()
         StartMerker = False
     End Sub
 

@@ -95,15 +95,11 @@ Public Class B08Tests
         End Using
     End Sub
 
-    ' KABRK300 opened from KABPR111's menu (380 Allgemeinfaktura) as the program opens it, on the
-    ' firm the program start sets for general invoicing (LADE_GLOBAL, CB_ALF_FIRMA=T).
+    ' KABRK300 opened from KABPR111's menu (380 Allgemeinfaktura) as the program opens it.
     Private Shared Function Faktura(ByVal schritte As Action(Of B03Tests.Lauf, Form)) As B03Tests.Lauf
         Dim l As New B03Tests.Lauf
         Dim rk As Form = Nothing
-        l.Dann(Sub()
-                   B03Tests.Glob("ALF_FNR") = 1
-                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708"
-               End Sub)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
                    rk = l.Offen("KABRK300")
@@ -122,23 +118,27 @@ Public Class B08Tests
     End Sub
 
     ' F8 on a number the series does not hold offers to create it; "Anlegen" writes the invoice
-    ' (KZ N, dated today) from the series' template, which is made first under number 0.
+    ' (KZ N, dated today) for the firm chosen at the start, from the series' template, which the
+    ' first invoice makes under number 0. F7 goes back to the number, where the next one is made
+    ' from the stored template.
     <Fact>
-    Public Sub Invoicing_F8_creates_a_new_invoice_from_the_series_template()
+    Public Sub Invoicing_F8_creates_new_invoices_from_the_series_template()
         Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
-            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('0', '908001')")
+            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('0', '908001', '908002')")
         End Using
         Dim l As B03Tests.Lauf = Faktura(Sub(lauf, rk)
                                              B03Tests.Teil(rk, "H_RNR").Value = "908001"
                                              Klick(rk, "F8")
+                                             Klick(rk, "F7")
+                                             B03Tests.Teil(rk, "H_RNR").Value = "908002"
+                                             Klick(rk, "F8")
                                          End Sub)
-        Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, KZ, RDATUM FROM KABRKO WHERE FIRMA = 1 AND TYP = 'R' AND NUMMER IN ('0', '908001') ORDER BY NUMMER")
-        Assert.Equal(2, dt.Rows.Count)
-        Assert.Equal("908001", dt.Rows(1)("NUMMER").ToString.Trim)
-        Assert.Equal("N", dt.Rows(1)("KZ").ToString.Trim)
-        Assert.Equal(Date.Today, CDate(dt.Rows(1)("RDATUM")).Date)
-        Assert.Contains(l.Meldungen, Function(m) m.Contains("908001") AndAlso m.Contains("Anlegen"))
+        Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, KZ, RDATUM FROM KABRKO WHERE FIRMA = 1 AND TYP = 'R' AND NUMMER IN ('0', '908001', '908002') ORDER BY NUMMER")
+        Assert.Equal({"0", "908001", "908002"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r("NUMMER").ToString.Trim).ToArray)
+        Assert.Equal("N", dt.Rows(2)("KZ").ToString.Trim)
+        Assert.Equal(Date.Today, CDate(dt.Rows(2)("RDATUM")).Date)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("908002") AndAlso m.Contains("Anlegen"))
     End Sub
 
     ' Closing KABRK300 with F7 ("Allgemeinfaktura beenden?" - Ja) keeps the user's menu switches
