@@ -10,9 +10,20 @@ INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('GLOBAL', 'ALLE',
 -- KAS210_KOPIERE_TL (copying sub-items) and the sub-item screens keep the calculation formula
 -- text ("3*4=12,0000 m") in KABTL.RAF and RAL, as KABEKT does.
 ALTER TABLE KABTL MODIFY RAF VARCHAR2(255), MODIFY RAL VARCHAR2(255);
+-- KABNR220's recalculation (from KABUR255, KAL265) adds the display columns MLA ... UPR to the cost
+-- types it reads itself, so KABKOA does not hold them.
+ALTER TABLE KABKOA DROP COLUMN IF EXISTS MLA, DROP COLUMN IF EXISTS MLB, DROP COLUMN IF EXISTS STD,
+  DROP COLUMN IF EXISTS NET, DROP COLUMN IF EXISTS GEM, DROP COLUMN IF EXISTS BGA, DROP COLUMN IF EXISTS AGA,
+  DROP COLUMN IF EXISTS WUA, DROP COLUMN IF EXISTS SUM, DROP COLUMN IF EXISTS UPR;
 -- KABPR111 opens the chunk's screens (KABRK300, KAL250 ... KABVA220) for a project of company 1.
 DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B0708';
 INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1, KUBEZ2, KDNR) VALUES (1, 'B0708', 'MUSTER', 'A', 'Musterbau Schule', 'Neubau Turnhalle', '10000');
+-- The costing lists of project B0708 (KAL268 subcontractors, KABUR255 original costing) read its
+-- cost types: wages, material, equipment and subcontracting.
+DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B0708';
+INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK, AGK, WUG) VALUES
+  (1, 'B0708', 'A', '100', 'Lohn', 'Lohn', 'L', 1, 1, 1), (1, 'B0708', 'A', '200', 'Material', 'Mat.', 'M', 1, 1, 1),
+  (1, 'B0708', 'A', '300', 'Geräte', 'Ger.', 'G', 1, 1, 1), (1, 'B0708', 'A', '400', 'Nachunternehmer', 'NU', 'B', 1, 1, 1);
 -- KABRK300 (general invoicing) reads the units of measure kept for all firms (FIRMA 0).
 USE DBIBS;
 DELETE FROM GLME WHERE FIRMA = 0 AND ME IN ('m', 'm2', 'm3', 'St', 'h', 'psch');
