@@ -170,4 +170,33 @@ Public Class B08Tests
         Assert.Equal({True, False}, fett.ToArray)
     End Sub
 
+    ' KAL380 (invoice print), opened from KABRK300's menu, lists the invoices of the firm's series
+    ' (the one KABRK300 makes at its start, 0.0), each marked for printing, with number and mark.
+    <Fact>
+    Public Sub Invoice_print_lists_the_firms_invoices()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908003'")
+            Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, RDATUM) VALUES (1, 'R', 0, 0, '908003', 'N', 0, SYSDATE)")
+        End Using
+        Dim liste As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        Dim rk2 As Form = Nothing
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   rk2 = l.Offen("KABRK300")
+                   CType(B03Tests.Teil(rk2, "tsm_KAL380"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(l.Offen("KAL380"), "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       liste.Add(CStr(r.Cells("RENR").Value).Trim & "/" & CStr(r.Cells("KZ__").Value).Trim & "/" & CStr(r.Cells("DRUK").Value))
+                   Next
+                   l.Offen("KAL380").Close()
+               End Sub)
+        l.Dann(Sub() rk2.Close())
+        l.Starte("KABPR111")
+        Assert.Contains("908003/N/True", liste)
+    End Sub
+
 End Class
