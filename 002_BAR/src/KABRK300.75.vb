@@ -6,7 +6,8 @@ Partial Public Class KABRK300
     ''' Start of the invoice screen, run from Load: opens the two connections (a failure leaves
     ''' DollarStatus -999 and the reads below report their own errors), records the program start,
     ''' then fills the firm list, the settings, the constant texts, the invoice types, the column
-    ''' captions, the units and the project list.
+    ''' captions, the units and the project list, and last, as a switch to the firm chosen in the
+    ''' list, that firm's lists, series and invoices.
     ''' </summary>
     Private Sub L_START()
         StartMerker = True
@@ -27,6 +28,7 @@ Partial Public Class KABRK300
         L_HOLE_MT()
         L_HOLE_ME()
         L_HOLE_PR()
+        L_FIRMENWECHSEL()
         StartMerker = False
     End Sub
 
@@ -52,12 +54,10 @@ Partial Public Class KABRK300
                 daKAVOR.UpdateCommand = builder.GetUpdateCommand(True)
                 Dim DRVOR As String = iBSStr(dtKAVOR.Rows(0)("DRVOR"))
                 For Each id As String In schalter
-                    Dim item As Object = Nothing
-                    Try
-                        item = CallByName(Me, id, CallType.Get)
-                    Catch ex As MissingMemberException
-                        Continue For
-                    End Try
+                    ' The menu items are Friend, which late binding does not see.
+                    Dim p As Reflection.PropertyInfo = GetType(KABRK300).GetProperty(id, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.IgnoreCase)
+                    If p Is Nothing Then Continue For
+                    Dim item As Object = p.GetValue(Me)
                     If TypeOf item Is ToolStripMenuItem Then
                         PutItemID(DRVOR, id, If(CType(item, ToolStripMenuItem).Checked, "T", "F"))
                     ElseIf TypeOf item Is ToolStripItem Then

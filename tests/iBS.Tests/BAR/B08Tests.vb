@@ -1,5 +1,6 @@
 Imports System.Data.Odbc
 Imports System.Reflection
+Imports System.Windows.Forms
 Imports Xunit
 
 ' BAR chunk B08: general invoicing (KABRK300) and its lists, on the sample database.
@@ -92,6 +93,110 @@ Public Class B08Tests
             cnn.Close()
             Assert.Equal(7D, CDec(GetType(BAR.KABBU300).GetField("mwst_satz", Alle).GetValue(frm)))
         End Using
+    End Sub
+
+    ' KABRK300 opened from KABPR111's menu (380 Allgemeinfaktura) as the program opens it.
+    Private Shared Function Faktura(ByVal schritte As Action(Of B03Tests.Lauf, Form)) As B03Tests.Lauf
+        Dim l As New B03Tests.Lauf
+        Dim rk As Form = Nothing
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   rk = l.Offen("KABRK300")
+                   schritte(l, rk)
+               End Sub)
+        l.Dann(Sub()
+                   If Not rk.IsDisposed Then rk.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Return l
+    End Function
+
+    Private Shared Sub Klick(ByVal frm As Form, ByVal name As String)
+        Dim c As Object = B03Tests.Teil(frm, name)
+        c.GetType().GetMethod("PerformClick").Invoke(c, Nothing)
+    End Sub
+
+    ' F8 on a number the series does not hold offers to create it; "Anlegen" writes the invoice
+    ' (KZ N, dated today) for the firm chosen at the start, from the series' template, which the
+    ' first invoice makes under number 0. F7 goes back to the number, where the next one is made
+    ' from the stored template.
+    <Fact>
+    Public Sub Invoicing_F8_creates_new_invoices_from_the_series_template()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('0', '908001', '908002')")
+        End Using
+        Dim l As B03Tests.Lauf = Faktura(Sub(lauf, rk)
+                                             B03Tests.Teil(rk, "H_RNR").Value = "908001"
+                                             Klick(rk, "F8")
+                                             Klick(rk, "F7")
+                                             B03Tests.Teil(rk, "H_RNR").Value = "908002"
+                                             Klick(rk, "F8")
+                                         End Sub)
+        Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, KZ, RDATUM FROM KABRKO WHERE FIRMA = 1 AND TYP = 'R' AND NUMMER IN ('0', '908001', '908002') ORDER BY NUMMER")
+        Assert.Equal({"0", "908001", "908002"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r("NUMMER").ToString.Trim).ToArray)
+        Assert.Equal("N", dt.Rows(2)("KZ").ToString.Trim)
+        Assert.Equal(Date.Today, CDate(dt.Rows(2)("RDATUM")).Date)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("908002") AndAlso m.Contains("Anlegen"))
+    End Sub
+
+    ' Closing KABRK300 with F7 ("Allgemeinfaktura beenden?" - Ja) keeps the user's menu switches
+    ' in KAVOR (L_SETZE_VG), where the next start reads them.
+    <Fact>
+    Public Sub Invoicing_keeps_the_users_menu_switches_on_closing()
+        Dim l As B03Tests.Lauf = Faktura(Sub(lauf, rk)
+                                             CType(B03Tests.Teil(rk, "tsm_F8F2"), ToolStripMenuItem).Checked = True
+                                             CType(B03Tests.Teil(rk, "tsm_WIF_KUN"), ToolStripMenuItem).Checked = False
+                                             Klick(rk, "F7")
+                                         End Sub)
+        Dim drvor As String = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KABRK300' AND BENUTZER = 'IBS'").Rows(0)(0).ToString
+        Assert.Contains("tsm_F8F2=T", drvor)
+        Assert.Contains("tsm_WIF_KUN=F", drvor)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Allgemeinfaktura beenden?"))
+    End Sub
+
+    ' Pointing at F7 (Ende) marks it bold in the highlight colour; leaving it sets it back.
+    <Fact>
+    Public Sub Invoicing_F7_is_marked_while_the_mouse_is_on_it()
+        Dim fett As New List(Of Boolean)
+        Faktura(Sub(lauf, rk)
+                    Dim f7 As Control = CType(B03Tests.Teil(rk, "F7"), Control)
+                    GetType(Control).GetMethod("OnMouseEnter", Alle).Invoke(f7, {EventArgs.Empty})
+                    fett.Add(f7.Font.Bold)
+                    GetType(Control).GetMethod("OnMouseLeave", Alle).Invoke(f7, {EventArgs.Empty})
+                    fett.Add(f7.Font.Bold)
+                End Sub)
+        Assert.Equal({True, False}, fett.ToArray)
+    End Sub
+
+    ' KAL380 (invoice print), opened from KABRK300's menu, lists the invoices of the firm's series
+    ' (the one KABRK300 makes at its start, 0.0), each marked for printing, with number and mark.
+    <Fact>
+    Public Sub Invoice_print_lists_the_firms_invoices()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908003'")
+            Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, RDATUM) VALUES (1, 'R', 0, 0, '908003', 'N', 0, SYSDATE)")
+        End Using
+        Dim liste As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        Dim rk2 As Form = Nothing
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   rk2 = l.Offen("KABRK300")
+                   CType(B03Tests.Teil(rk2, "tsm_KAL380"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(l.Offen("KAL380"), "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       liste.Add(CStr(r.Cells("RENR").Value).Trim & "/" & CStr(r.Cells("KZ__").Value).Trim & "/" & CStr(r.Cells("DRUK").Value))
+                   Next
+                   l.Offen("KAL380").Close()
+               End Sub)
+        l.Dann(Sub() rk2.Close())
+        l.Starte("KABPR111")
+        Assert.Contains("908003/N/True", liste)
     End Sub
 
 End Class
