@@ -421,7 +421,7 @@ Partial Class KABEN220
     Private Sub tsm_I_Fenrivia_Click(sender As System.Object, e As System.EventArgs) Handles tsm_I_Fenrivia.Click
         System.Diagnostics.Process.Start("http://www.vendor.example/")
     End Sub
-    Private Sub tsm_I_Beck_Click(sender As System.Object, e As System.EventArgs) Handles tsm_I_Beck.Click
+    Private Sub tsm_I_Beck_Click(sender As System.Object, e As System.EventArgs) Handles tsm_I_Beck.Click, tsm_I_Galdavel.Click
         System.Diagnostics.Process.Start("http://www.vendor.example/")
     End Sub
 End Class

@@ -309,6 +309,7 @@ Partial Class KABEN220
         Me.ToolStripSeparator104 = New System.Windows.Forms.ToolStripSeparator()
         Me.tsm_I_Miberen = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsm_I_Fenrivia = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsm_I_Galdavel = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator105 = New System.Windows.Forms.ToolStripSeparator()
         Me.tsm_I_Beck = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator106 = New System.Windows.Forms.ToolStripSeparator()

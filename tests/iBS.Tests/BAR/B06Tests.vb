@@ -1,5 +1,7 @@
 Imports System.Data.Odbc
 Imports System.Reflection
+Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
 Imports Xunit
 
 ' BAR chunk B06: costing of the sub-items (KABTK215), on the sample database.
@@ -47,6 +49,91 @@ Public Class B06Tests
             Assert.Equal("[???]", marke("ZZ"))
             cnn.Close()
         End Using
+    End Sub
+
+    Private Shared Sub Klick(ctl As Object)
+        ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Project B06T with one stage and three positions; KABPR111 makes it current with F4 and
+    ''' opens the screen from its menu entry.
+    ''' </summary>
+    Private Shared Function ImProjekt(maske As String) As B03Tests.Lauf
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B06T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B06T'",
+                                       "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B06T', 'Kalkulation', 2, 4, 0)"}
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+            Next
+            For Each z As Object() In {New Object() {"   :   :   :   :  1:        :   ", "T", "Rohbau", 0D}, New Object() {"   :   :   :   :  1:      10:   ", "F", "Beton", 12.5D},
+                                      New Object() {"   :   :   :   :  1:      20:   ", "F", "Schalung", 3D}, New Object() {"   :   :   :   :  1:      30:   ", "F", "Bewehrung", 2D}}
+                cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, EP_KAL, EP_ZIEL) VALUES (1, 'B06T', ?, ?, ?, ?, 0, 0)"
+                cmd.Parameters.Clear()
+                For Each wert As Object In z
+                    cmd.Parameters.AddWithValue("P" & cmd.Parameters.Count, wert)
+                Next
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B06T")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_" & maske)))
+        Return l
+    End Function
+
+    ' KABTK215 (215 TL-Kalkulation) opened from KABPR111's menu: F6 steps to the next position
+    ' and stays on the last, F5 steps back, and F7 ends the screen.
+    <Fact>
+    Public Sub Costing_F6_F5_step_through_the_positions_and_F7_ends()
+        Dim l = ImProjekt("KABTK215")
+        Dim oz As New List(Of String)
+        Dim offen As Boolean = True
+        For Each taste As String In {"F6", "F6", "F6", "F5", "F5"}
+            l.Dann(Sub()
+                       Klick(B03Tests.Teil(l.Offen("KABTK215"), taste))
+                       oz.Add(CStr(B03Tests.Glob("OZAktuell")).Split(":"c)(5).Trim)
+                   End Sub)
+        Next
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F7")))
+        l.Dann(Sub() offen = l.Offen("KABTK215") IsNot Nothing)
+        l.Starte("KABPR111")
+        Assert.Equal("30 30 20 10", String.Join(" ", oz.Skip(1)))
+        Assert.False(offen)
+    End Sub
+
+    ' KABTK215's reference list RLANZ (positions grouped by stage): Down and Up move the active
+    ' row and are marked handled, a double-click or Right opens the stage, Left closes it.
+    <Fact>
+    Public Sub Costing_reference_list_keys_move_and_open_the_rows()
+        Dim l = ImProjekt("KABTK215")
+        Dim gesehen As New List(Of String)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABTK215")
+                   Dim grid As UltraGrid = CType(B03Tests.Teil(f, "RLANZ"), UltraGrid)
+                   f.GetType().GetField("rltre", Alle).SetValue(f, True)
+                   f.GetType().GetMethod("L_RL_TREE", Alle).Invoke(f, Nothing)
+                   grid.Show()
+                   grid.ActiveRow = grid.Rows(0)
+                   Dim taste = Function(k As Keys) As Boolean
+                                   Dim e As New KeyEventArgs(k)
+                                   GetType(Control).GetMethod("OnKeyDown", Alle).Invoke(grid, {e})
+                                   Return e.Handled
+                               End Function
+                   gesehen.Add(grid.Rows.Count & " " & grid.Rows(0).HasChild())
+                   gesehen.Add(taste(Keys.Down) & " " & (grid.ActiveRow Is grid.Rows(0).ChildBands(0).Rows(0)))
+                   gesehen.Add(taste(Keys.Up) & " " & (grid.ActiveRow Is grid.Rows(0)))
+                   gesehen.Add(taste(Keys.Left) & " " & grid.Rows(0).Expanded)
+                   GetType(Control).GetMethod("OnMouseDoubleClick", Alle).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)})
+                   gesehen.Add(CStr(grid.Rows(0).Expanded))
+                   taste(Keys.Left)
+                   gesehen.Add(taste(Keys.Right) & " " & grid.Rows(0).Expanded)
+               End Sub)
+        l.Dann(Sub() l.Offen("KABTK215").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("1 True|True True|True True|True False|True|True True", String.Join("|", gesehen))
     End Sub
 
 End Class
