@@ -62,14 +62,15 @@ Public Class B06Tests
     Private Shared Function ImProjekt(maske As String) As B03Tests.Lauf
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
-            For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B06T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B06T'",
+            For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B06T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B06T'",
+                                       "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NURTEXT, NEP) VALUES (1, 'B06T', 1, 'N', 'Normalposition', 'F', 'F')",
                                        "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B06T', 'Kalkulation', 2, 4, 0)"}
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
             Next
             For Each z As Object() In {New Object() {"   :   :   :   :  1:        :   ", "T", "Rohbau", 0D}, New Object() {"   :   :   :   :  1:      10:   ", "F", "Beton", 12.5D},
                                       New Object() {"   :   :   :   :  1:      20:   ", "F", "Schalung", 3D}, New Object() {"   :   :   :   :  1:      30:   ", "F", "Bewehrung", 2D}}
-                cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, EP_KAL, EP_ZIEL) VALUES (1, 'B06T', ?, ?, ?, ?, 0, 0)"
+                cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, EP_KAL, EP_ZIEL, POSART) VALUES (1, 'B06T', ?, ?, ?, ?, 0, 0, '1')"
                 cmd.Parameters.Clear()
                 For Each wert As Object In z
                     cmd.Parameters.AddWithValue("P" & cmd.Parameters.Count, wert)
@@ -102,6 +103,30 @@ Public Class B06Tests
         l.Starte("KABPR111")
         Assert.Equal("30 30 20 10", String.Join(" ", oz.Skip(1)))
         Assert.False(offen)
+    End Sub
+
+    ' KABTK215: a target unit price typed into EP_ZIEL is saved with F8 into the position, whose
+    ' total becomes target price x quantity.
+    <Fact>
+    Public Sub Costing_F8_saves_the_target_price_and_the_positions_total()
+        Dim l = ImProjekt("KABTK215")
+        Dim oz As String = ""
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F6")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F6")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABTK215")
+                   oz = CStr(B03Tests.Glob("OZAktuell"))
+                   Dim ep As Control = CType(B03Tests.Teil(f, "EP_ZIEL"), Control)
+                   GetType(Control).GetMethod("OnEnter", Alle).Invoke(ep, {EventArgs.Empty})
+                   CallByName(ep, "Value", CallType.Let, 45.5D)
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABTK215").Close())
+        l.Starte("KABPR111")
+        Dim dr As DataRow = B03Tests.Abfrage(CnnKAIBS, "SELECT EP_ZIEL, GP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = ?", oz).Rows(0)
+        Assert.Equal("30", oz.Split(":"c)(5).Trim)
+        Assert.Equal(45.5D, CDec(dr("EP_ZIEL")))
+        Assert.Equal(91D, CDec(dr("GP_KAL")))
     End Sub
 
     ' KABTK215's reference list RLANZ (positions grouped by stage): Down and Up move the active
