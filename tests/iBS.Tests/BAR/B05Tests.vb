@@ -1,6 +1,7 @@
 Imports System.Data.Odbc
 Imports System.Reflection
 Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
 Imports Xunit
 
 ' BAR chunk B05: position print and price comparison, on the sample database.
@@ -102,6 +103,49 @@ Public Class B05Tests
             Assert.Equal("0010", CStr(CallByName(GetType(BAR.KAL113).GetProperty("POS_VON", Alle).GetValue(frm), "Value", CallType.Get)))
             Assert.Equal("0020", CStr(CallByName(GetType(BAR.KAL113).GetProperty("POS_BIS", Alle).GetValue(frm), "Value", CallType.Get)))
         End Using
+    End Sub
+
+    ' KABGO115 (115 Ausschreibung) opened from KABPR111's menu for project B05T: in assignment
+    ' mode (tsm_EIZ) a click on a trade links the marked position to it (KABGOZ, sub 0) and shows
+    ' the trade at the position.
+    <Fact>
+    Public Sub Tender_click_on_a_trade_links_the_marked_position()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B05T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05T'",
+                                       "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B05T'", "DELETE FROM KASGEW WHERE FIRMA = 1 AND TYP = 'P' AND NUMMER = 'B5'",
+                                       "INSERT INTO KASGEW (FIRMA, TYP, NUMMER, BEZ1) VALUES (1, 'P', 'B5', 'Erdbau B05T')",
+                                       "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B05T', 'Ausschreibung', 2, 4, 0)",
+                                       "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B05T', '   :   :   :   :  1:        :   ', 'T', 'Erdbau', 0)",
+                                       "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B05T', '   :   :   :   :  1:      10:   ', 'F', 'Aushub', 120)"}
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim gewa As New List(Of String)
+        Dim links As New List(Of Integer)
+        Dim zaehle = Function() CInt(B03Tests.Abfrage(CnnKAIBS, "SELECT COUNT(*) FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B05T' AND GEWERK = 'B5' AND OZ = '   :   :   :   :  1:      10:   ' AND SUB = 0").Rows(0)(0))
+        Dim klick = Sub(ctl As Object) ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05T")
+        l.Dann(Sub() klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() klick(B03Tests.Teil(l.Haupt, "tsm_KABGO115")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABGO115")
+                   CType(B03Tests.Teil(f, "tsm_EIZ"), ToolStripMenuItem).Checked = True
+                   Dim oz As UltraGrid = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   Dim sg As UltraGrid = CType(B03Tests.Teil(f, "SGANZ"), UltraGrid)
+                   Dim pos As UltraGridRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ__").Value).Contains("10"))
+                   pos.Cells("MARK").Value = True
+                   sg.ActiveRow = sg.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("GNR").Value) = "B5")
+                   f.GetType().GetMethod("SGANZ_ClickCell", Alle).Invoke(f, {sg, Nothing})
+                   gewa.Add(CStr(pos.Cells("GEWA").Value))
+                   links.Add(zaehle())
+               End Sub)
+        l.Dann(Sub() l.Offen("KABGO115").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("B5", String.Join("|", gewa))
+        Assert.Equal("1", String.Join(" ", links))
     End Sub
 
 End Class
