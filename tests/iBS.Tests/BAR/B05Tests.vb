@@ -105,31 +105,45 @@ Public Class B05Tests
         End Using
     End Sub
 
+    Private Shared Sub Klick(ctl As Object)
+        ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
+    End Sub
+
+    ''' <summary>Project nr with stage 01 and its position 01.0010, no trade links.</summary>
+    Private Shared Sub Projekt(nr As String)
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = ?", "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = ?",
+                                       "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, ?, 'Ausschreibung', 2, 4, 0)",
+                                       "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, ?, '   :   :   :   :  1:        :   ', 'T', 'Erdbau', 0)",
+                                       "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, ?, '   :   :   :   :  1:      10:   ', 'F', 'Aushub', 120)"}
+                cmd.CommandText = sql
+                cmd.Parameters.Clear()
+                cmd.Parameters.AddWithValue("P", nr)
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
     ' KABGO115 (115 Ausschreibung) opened from KABPR111's menu for project B05T: in assignment
     ' mode (tsm_EIZ) a click on a trade links the marked position to it (KABGOZ, sub 0) and shows
     ' the trade at the position.
     <Fact>
     Public Sub Tender_click_on_a_trade_links_the_marked_position()
+        Projekt("B05T")
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
-            For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B05T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05T'",
-                                       "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B05T'", "DELETE FROM KASGEW WHERE FIRMA = 1 AND TYP = 'P' AND NUMMER = 'B5'",
-                                       "INSERT INTO KASGEW (FIRMA, TYP, NUMMER, BEZ1) VALUES (1, 'P', 'B5', 'Erdbau B05T')",
-                                       "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B05T', 'Ausschreibung', 2, 4, 0)",
-                                       "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B05T', '   :   :   :   :  1:        :   ', 'T', 'Erdbau', 0)",
-                                       "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B05T', '   :   :   :   :  1:      10:   ', 'F', 'Aushub', 120)"}
+            For Each sql As String In {"DELETE FROM KASGEW WHERE FIRMA = 1 AND TYP = 'P' AND NUMMER = 'B5'", "INSERT INTO KASGEW (FIRMA, TYP, NUMMER, BEZ1) VALUES (1, 'P', 'B5', 'Erdbau B05T')"}
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
             Next
         End Using
         Dim l As New B03Tests.Lauf
-        Dim gewa As New List(Of String)
-        Dim links As New List(Of Integer)
+        Dim gewa As String = "", links As Integer = -1
         Dim zaehle = Function() CInt(B03Tests.Abfrage(CnnKAIBS, "SELECT COUNT(*) FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B05T' AND GEWERK = 'B5' AND OZ = '   :   :   :   :  1:      10:   ' AND SUB = 0").Rows(0)(0))
-        Dim klick = Sub(ctl As Object) ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05T")
-        l.Dann(Sub() klick(B03Tests.Teil(l.Haupt, "F4")))
-        l.Dann(Sub() klick(B03Tests.Teil(l.Haupt, "tsm_KABGO115")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABGO115")))
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABGO115")
                    CType(B03Tests.Teil(f, "tsm_EIZ"), ToolStripMenuItem).Checked = True
@@ -139,13 +153,35 @@ Public Class B05Tests
                    pos.Cells("MARK").Value = True
                    sg.ActiveRow = sg.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("GNR").Value) = "B5")
                    f.GetType().GetMethod("SGANZ_ClickCell", Alle).Invoke(f, {sg, Nothing})
-                   gewa.Add(CStr(pos.Cells("GEWA").Value))
-                   links.Add(zaehle())
+                   gewa = CStr(pos.Cells("GEWA").Value)
+                   links = zaehle()
                End Sub)
         l.Dann(Sub() l.Offen("KABGO115").Close())
         l.Starte("KABPR111")
-        Assert.Equal("B5", String.Join("|", gewa))
-        Assert.Equal("1", String.Join(" ", links))
+        Assert.Equal("B5", gewa)
+        Assert.Equal(1, links)
+    End Sub
+
+    ' KABUP113 (rename positions) opened from KABPR111's menu: F8 gives the position 01.0010 the
+    ' new number 01.0015, and the project keeps one row under the new number, none under the old.
+    <Fact>
+    Public Sub Rename_F8_gives_the_position_its_new_number()
+        Projekt("B05U")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05U")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABUP113")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABUP113")
+                   For Each feld In {"ST1_ALT=01", "POS_ALT=0010", "ST1_NEU=01", "POS_NEU=0015"}
+                       B03Tests.Teil(f, feld.Split("="c)(0)).Value = feld.Split("="c)(1)
+                   Next
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABUP113").Close())
+        l.Starte("KABPR111")
+        Dim oz = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05U' AND KZ_STUFE = 'F'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim)
+        Assert.Equal("15", String.Join(" ", oz))
     End Sub
 
 End Class
