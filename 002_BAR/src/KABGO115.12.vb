@@ -310,6 +310,7 @@ Partial Public Class KABGO115
                             End If
                         Else
                             cmm.Connection = cnnPGMKAIBS
+                            cmm.Parameters.Clear()
                             cmm.CommandText = "DELETE FROM KABGOZ " & _
                                               "WHERE FIRMA = ? AND " & _
                                                     "PROJEKT = ? AND " & _

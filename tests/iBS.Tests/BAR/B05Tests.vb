@@ -127,9 +127,9 @@ Public Class B05Tests
 
     ' KABGO115 (115 Ausschreibung) opened from KABPR111's menu for project B05T: in assignment
     ' mode (tsm_EIZ) a click on a trade links the marked position to it (KABGOZ, sub 0) and shows
-    ' the trade at the position.
+    ' the trade at the position; a second click takes the link away again.
     <Fact>
-    Public Sub Tender_click_on_a_trade_links_the_marked_position()
+    Public Sub Tender_click_on_a_trade_links_and_unlinks_the_marked_position()
         Projekt("B05T")
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
@@ -139,27 +139,27 @@ Public Class B05Tests
             Next
         End Using
         Dim l As New B03Tests.Lauf
-        Dim gewa As String = "", links As Integer = -1
+        Dim gewa As New List(Of String)
         Dim zaehle = Function() CInt(B03Tests.Abfrage(CnnKAIBS, "SELECT COUNT(*) FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B05T' AND GEWERK = 'B5' AND OZ = '   :   :   :   :  1:      10:   ' AND SUB = 0").Rows(0)(0))
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05T")
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABGO115")))
-        l.Dann(Sub()
-                   Dim f As Form = l.Offen("KABGO115")
-                   CType(B03Tests.Teil(f, "tsm_EIZ"), ToolStripMenuItem).Checked = True
-                   Dim oz As UltraGrid = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
-                   Dim sg As UltraGrid = CType(B03Tests.Teil(f, "SGANZ"), UltraGrid)
-                   Dim pos As UltraGridRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ__").Value).Contains("10"))
-                   pos.Cells("MARK").Value = True
-                   sg.ActiveRow = sg.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("GNR").Value) = "B5")
-                   f.GetType().GetMethod("SGANZ_ClickCell", Alle).Invoke(f, {sg, Nothing})
-                   gewa = CStr(pos.Cells("GEWA").Value)
-                   links = zaehle()
-               End Sub)
+        For i As Integer = 1 To 2
+            l.Dann(Sub()
+                       Dim f As Form = l.Offen("KABGO115")
+                       CType(B03Tests.Teil(f, "tsm_EIZ"), ToolStripMenuItem).Checked = True
+                       Dim oz As UltraGrid = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                       Dim sg As UltraGrid = CType(B03Tests.Teil(f, "SGANZ"), UltraGrid)
+                       Dim pos As UltraGridRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ__").Value).Contains("10"))
+                       pos.Cells("MARK").Value = True
+                       sg.ActiveRow = sg.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("GNR").Value) = "B5")
+                       f.GetType().GetMethod("SGANZ_ClickCell", Alle).Invoke(f, {sg, Nothing})
+                       gewa.Add(pos.Cells("GEWA").Value & "/" & zaehle())
+                   End Sub)
+        Next
         l.Dann(Sub() l.Offen("KABGO115").Close())
         l.Starte("KABPR111")
-        Assert.Equal("B5", gewa)
-        Assert.Equal(1, links)
+        Assert.Equal("B5/1 /0", String.Join(" ", gewa))
     End Sub
 
     ' KABUP113 (rename positions) opened from KABPR111's menu: F8 gives the position 01.0010 the
