@@ -109,11 +109,12 @@ Public Class B05Tests
         ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
     End Sub
 
-    ''' <summary>Project nr with stage 01 and its position 01.0010, no trade links.</summary>
+    ''' <summary>Project nr with one position type, stage 01 and its position 01.0010, no trade links.</summary>
     Private Shared Sub Projekt(nr As String)
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
-            For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = ?", "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = ?",
+            For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = ?", "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = ?", "DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = ?",
+                                       "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NURTEXT, NEP) VALUES (1, ?, 1, 'N', 'Normalposition', 'F', 'F')",
                                        "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, ?, 'Ausschreibung', 2, 4, 0)",
                                        "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, ?, '   :   :   :   :  1:        :   ', 'T', 'Erdbau', 0)",
                                        "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, ?, '   :   :   :   :  1:      10:   ', 'F', 'Aushub', 120)"}
@@ -182,6 +183,35 @@ Public Class B05Tests
         l.Starte("KABPR111")
         Dim oz = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05U' AND KZ_STUFE = 'F'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim)
         Assert.Equal("15", String.Join(" ", oz))
+    End Sub
+
+    ' KABGL113 (global change of positions) opened from KABPR111's menu: F8 exports its position
+    ' list to TMPDIR\<user>.xls (KABPR111 clears the user's files when it ends), with the
+    ' project's position text in it.
+    <Fact>
+    Public Sub Global_change_F8_exports_the_position_list_to_the_users_workbook()
+        Projekt("B05G")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "b05g") & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        IO.File.Delete(tmp & "IBS.xls")
+        Dim texte As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05G")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABGL113")))
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Klick(B03Tests.Teil(l.Offen("KABGL113"), "F8"))
+                   Dim blatt = Infragistics.Documents.Excel.Workbook.Load(tmp & "IBS.xls").Worksheets(0)
+                   For z As Integer = 0 To 5
+                       For sp As Integer = 0 To 10
+                           texte.Add(CStr(blatt.Rows(z).Cells(sp).Value))
+                       Next
+                   Next
+               End Sub)
+        l.Dann(Sub() l.Offen("KABGL113").Close())
+        l.Starte("KABPR111")
+        Assert.Contains("Aushub", texte)
     End Sub
 
 End Class
