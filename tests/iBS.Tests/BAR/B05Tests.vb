@@ -1,6 +1,7 @@
 Imports System.Data.Odbc
 Imports System.Reflection
 Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
 Imports Xunit
 
 ' BAR chunk B05: position print and price comparison, on the sample database.
@@ -102,6 +103,115 @@ Public Class B05Tests
             Assert.Equal("0010", CStr(CallByName(GetType(BAR.KAL113).GetProperty("POS_VON", Alle).GetValue(frm), "Value", CallType.Get)))
             Assert.Equal("0020", CStr(CallByName(GetType(BAR.KAL113).GetProperty("POS_BIS", Alle).GetValue(frm), "Value", CallType.Get)))
         End Using
+    End Sub
+
+    Private Shared Sub Klick(ctl As Object)
+        ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
+    End Sub
+
+    ''' <summary>Project nr with one position type, stage 01 and its position 01.0010, no trade links.</summary>
+    Private Shared Sub Projekt(nr As String)
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = ?", "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = ?", "DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = ?",
+                                       "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NURTEXT, NEP) VALUES (1, ?, 1, 'N', 'Normalposition', 'F', 'F')",
+                                       "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, ?, 'Ausschreibung', 2, 4, 0)",
+                                       "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, ?, '   :   :   :   :  1:        :   ', 'T', 'Erdbau', 0)",
+                                       "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, ?, '   :   :   :   :  1:      10:   ', 'F', 'Aushub', 120)"}
+                cmd.CommandText = sql
+                cmd.Parameters.Clear()
+                cmd.Parameters.AddWithValue("P", nr)
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    ' KABGO115 (115 Ausschreibung) opened from KABPR111's menu for project B05T: in assignment
+    ' mode (tsm_EIZ) a click on a trade links the marked position to it (KABGOZ, sub 0) and shows
+    ' the trade at the position; a second click takes the link away again.
+    <Fact>
+    Public Sub Tender_click_on_a_trade_links_and_unlinks_the_marked_position()
+        Projekt("B05T")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each sql As String In {"DELETE FROM KASGEW WHERE FIRMA = 1 AND TYP = 'P' AND NUMMER = 'B5'", "INSERT INTO KASGEW (FIRMA, TYP, NUMMER, BEZ1) VALUES (1, 'P', 'B5', 'Erdbau B05T')"}
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim gewa As New List(Of String)
+        Dim zaehle = Function() CInt(B03Tests.Abfrage(CnnKAIBS, "SELECT COUNT(*) FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B05T' AND GEWERK = 'B5' AND OZ = '   :   :   :   :  1:      10:   ' AND SUB = 0").Rows(0)(0))
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05T")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABGO115")))
+        For i As Integer = 1 To 2
+            l.Dann(Sub()
+                       Dim f As Form = l.Offen("KABGO115")
+                       CType(B03Tests.Teil(f, "tsm_EIZ"), ToolStripMenuItem).Checked = True
+                       Dim oz As UltraGrid = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                       Dim sg As UltraGrid = CType(B03Tests.Teil(f, "SGANZ"), UltraGrid)
+                       Dim pos As UltraGridRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ__").Value).Contains("10"))
+                       pos.Cells("MARK").Value = True
+                       sg.ActiveRow = sg.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("GNR").Value) = "B5")
+                       f.GetType().GetMethod("SGANZ_ClickCell", Alle).Invoke(f, {sg, Nothing})
+                       gewa.Add(pos.Cells("GEWA").Value & "/" & zaehle())
+                   End Sub)
+        Next
+        l.Dann(Sub() l.Offen("KABGO115").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("B5/1 /0", String.Join(" ", gewa))
+    End Sub
+
+    ' KABUP113 (rename positions) opened from KABPR111's menu: F8 gives the position 01.0010 the
+    ' new number 01.0015, and the project keeps one row under the new number, none under the old.
+    <Fact>
+    Public Sub Rename_F8_gives_the_position_its_new_number()
+        Projekt("B05U")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05U")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABUP113")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABUP113")
+                   For Each feld In {"ST1_ALT=01", "POS_ALT=0010", "ST1_NEU=01", "POS_NEU=0015"}
+                       B03Tests.Teil(f, feld.Split("="c)(0)).Value = feld.Split("="c)(1)
+                   Next
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABUP113").Close())
+        l.Starte("KABPR111")
+        Dim oz = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05U' AND KZ_STUFE = 'F'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim)
+        Assert.Equal("15", String.Join(" ", oz))
+    End Sub
+
+    ' KABGL113 (global change of positions) opened from KABPR111's menu: F8 exports its position
+    ' list to TMPDIR\<user>.xls (KABPR111 clears the user's files when it ends), with the
+    ' project's position text in it.
+    <Fact>
+    Public Sub Global_change_F8_exports_the_position_list_to_the_users_workbook()
+        Projekt("B05G")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "b05g") & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        IO.File.Delete(tmp & "IBS.xls")
+        Dim texte As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05G")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABGL113")))
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Klick(B03Tests.Teil(l.Offen("KABGL113"), "F8"))
+                   Dim blatt = Infragistics.Documents.Excel.Workbook.Load(tmp & "IBS.xls").Worksheets(0)
+                   For z As Integer = 0 To 5
+                       For sp As Integer = 0 To 10
+                           texte.Add(CStr(blatt.Rows(z).Cells(sp).Value))
+                       Next
+                   Next
+               End Sub)
+        l.Dann(Sub() l.Offen("KABGL113").Close())
+        l.Starte("KABPR111")
+        Assert.Contains("Aushub", texte)
     End Sub
 
 End Class

@@ -1,5 +1,7 @@
 Imports System.Data.Odbc
 Imports System.Reflection
+Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
 Imports Xunit
 
 ' BAR chunk B06: costing of the sub-items (KABTK215), on the sample database.
@@ -46,6 +48,157 @@ Public Class B06Tests
             Assert.Equal("", marke("3"))
             Assert.Equal("[???]", marke("ZZ"))
             cnn.Close()
+        End Using
+    End Sub
+
+    Private Shared Sub Klick(ctl As Object)
+        ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Project B06T with one stage and three positions; KABPR111 makes it current with F4 and
+    ''' opens the screen from its menu entry.
+    ''' </summary>
+    Private Shared Function ImProjekt(maske As String) As B03Tests.Lauf
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B06T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B06T'",
+                                       "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NURTEXT, NEP) VALUES (1, 'B06T', 1, 'N', 'Normalposition', 'F', 'F')",
+                                       "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B06T', 'Kalkulation', 2, 4, 0)"}
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+            Next
+            For Each z As Object() In {New Object() {"   :   :   :   :  1:        :   ", "T", "Rohbau", 0D}, New Object() {"   :   :   :   :  1:      10:   ", "F", "Beton", 12.5D},
+                                      New Object() {"   :   :   :   :  1:      20:   ", "F", "Schalung", 3D}, New Object() {"   :   :   :   :  1:      30:   ", "F", "Bewehrung", 2D}}
+                cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, EP_KAL, EP_ZIEL, POSART) VALUES (1, 'B06T', ?, ?, ?, ?, 0, 0, '1')"
+                cmd.Parameters.Clear()
+                For Each wert As Object In z
+                    cmd.Parameters.AddWithValue("P" & cmd.Parameters.Count, wert)
+                Next
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B06T")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_" & maske)))
+        Return l
+    End Function
+
+    ' KABTK215 (215 TL-Kalkulation) opened from KABPR111's menu: F6 steps to the next position
+    ' and stays on the last, F5 steps back, and F7 ends the screen.
+    <Fact>
+    Public Sub Costing_F6_F5_step_through_the_positions_and_F7_ends()
+        Dim l = ImProjekt("KABTK215")
+        Dim oz As New List(Of String)
+        Dim offen As Boolean = True
+        For Each taste As String In {"F6", "F6", "F6", "F5", "F5"}
+            l.Dann(Sub()
+                       Klick(B03Tests.Teil(l.Offen("KABTK215"), taste))
+                       oz.Add(CStr(B03Tests.Glob("OZAktuell")).Split(":"c)(5).Trim)
+                   End Sub)
+        Next
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F7")))
+        l.Dann(Sub() offen = l.Offen("KABTK215") IsNot Nothing)
+        l.Starte("KABPR111")
+        Assert.Equal("30 30 20 10", String.Join(" ", oz.Skip(1)))
+        Assert.False(offen)
+    End Sub
+
+    ' KABTK215: a target unit price typed into EP_ZIEL is saved with F8 into the position, whose
+    ' total becomes target price x quantity.
+    <Fact>
+    Public Sub Costing_F8_saves_the_target_price_and_the_positions_total()
+        Dim l = ImProjekt("KABTK215")
+        Dim oz As String = ""
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F6")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F6")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABTK215")
+                   oz = CStr(B03Tests.Glob("OZAktuell"))
+                   Dim ep As Control = CType(B03Tests.Teil(f, "EP_ZIEL"), Control)
+                   GetType(Control).GetMethod("OnEnter", Alle).Invoke(ep, {EventArgs.Empty})
+                   CallByName(ep, "Value", CallType.Let, 45.5D)
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABTK215").Close())
+        l.Starte("KABPR111")
+        Dim dr As DataRow = B03Tests.Abfrage(CnnKAIBS, "SELECT EP_ZIEL, GP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = ?", oz).Rows(0)
+        Assert.Equal("30", oz.Split(":"c)(5).Trim)
+        Assert.Equal(45.5D, CDec(dr("EP_ZIEL")))
+        Assert.Equal(91D, CDec(dr("GP_KAL")))
+    End Sub
+
+    ' KABTK215's reference list RLANZ (positions grouped by stage): Down and Up move the active
+    ' row and are marked handled, a double-click or Right opens the stage, Left closes it.
+    <Fact>
+    Public Sub Costing_reference_list_keys_move_and_open_the_rows()
+        Dim l = ImProjekt("KABTK215")
+        Dim gesehen As New List(Of String)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABTK215")
+                   Dim grid As UltraGrid = CType(B03Tests.Teil(f, "RLANZ"), UltraGrid)
+                   f.GetType().GetField("rltre", Alle).SetValue(f, True)
+                   f.GetType().GetMethod("L_RL_TREE", Alle).Invoke(f, Nothing)
+                   grid.Show()
+                   grid.ActiveRow = grid.Rows(0)
+                   Dim taste = Function(k As Keys) As Boolean
+                                   Dim e As New KeyEventArgs(k)
+                                   GetType(Control).GetMethod("OnKeyDown", Alle).Invoke(grid, {e})
+                                   Return e.Handled
+                               End Function
+                   gesehen.Add(grid.Rows.Count & " " & grid.Rows(0).HasChild())
+                   gesehen.Add(taste(Keys.Down) & " " & (grid.ActiveRow Is grid.Rows(0).ChildBands(0).Rows(0)))
+                   gesehen.Add(taste(Keys.Up) & " " & (grid.ActiveRow Is grid.Rows(0)))
+                   gesehen.Add(taste(Keys.Left) & " " & grid.Rows(0).Expanded)
+                   GetType(Control).GetMethod("OnMouseDoubleClick", Alle).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)})
+                   gesehen.Add(CStr(grid.Rows(0).Expanded))
+                   taste(Keys.Left)
+                   gesehen.Add(taste(Keys.Right) & " " & grid.Rows(0).Expanded)
+               End Sub)
+        l.Dann(Sub() l.Offen("KABTK215").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("1 True|True True|True True|True False|True|True True", String.Join("|", gesehen))
+    End Sub
+
+
+    ' KABLM215 (material list of the costing, opened from KABTK215 and KABEN220) lists the
+    ' materials of the catalogue with the purchase price: list price less the flat discount, the
+    ' percent discount of the list price instead where one is set, no price for a zero list price.
+    <Fact>
+    Public Sub Material_list_shows_the_purchase_price_after_discounts()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            cmd.CommandText = "DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B06T'"
+            cmd.ExecuteNonQuery()
+            For Each z As Object() In {New Object() {"100", "Beton", "m3", 1234.5D, 34.5D, 0D},
+                                      New Object() {"200", "Kies", "t", 12.5D, 1D, 15D},
+                                      New Object() {"300", "Sand", "t", 0D, 0D, 10D}}
+                cmd.CommandText = "INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, ME, KPREIS, RAB_DM, RAB_PRO) VALUES (1, 'B06T', ?, ?, ?, ?, ?, ?)"
+                cmd.Parameters.Clear()
+                For Each wert As Object In z
+                    cmd.Parameters.AddWithValue("P" & cmd.Parameters.Count, wert)
+                Next
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim teil As Assembly = GetType(BAR.KABTK215).Assembly
+        teil.GetType("BAR.BAR_Global").GetField("MA_FIRMA", Alle).SetValue(Nothing, 1)
+
+        Dim kablm215 As Type = teil.GetType("BAR.KABLM215")
+        Using frm As Form = CType(Activator.CreateInstance(kablm215), Form)
+            kablm215.GetField("uk_ma", Alle).SetValue(frm, "B06T")
+            Dim cnn As OdbcConnection = CType(kablm215.GetField("cnnPGMKAIBS", Alle).GetValue(frm), OdbcConnection)
+            cnn.ConnectionString = CnnKAIBS
+            cnn.Open()
+            kablm215.GetMethod("L_MA_EIN", Alle).Invoke(frm, Nothing)
+            cnn.Close()
+            Dim dt As DataTable = CType(kablm215.GetField("dtKASMAT", Alle).GetValue(frm), DataTable)
+
+            Assert.Equal("Beton Kies Sand", String.Join(" ", dt.Rows(0)("BZ"), dt.Rows(1)("BZ"), dt.Rows(2)("BZ")))
+            Assert.Equal(1200D, Decimal.Parse(CStr(dt.Rows(0)("EK"))))
+            Assert.Equal(10.63D, Decimal.Parse(CStr(dt.Rows(1)("EK"))))
+            Assert.Equal("", dt.Rows(2)("EK"))
         End Using
     End Sub
 
