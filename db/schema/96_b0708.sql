@@ -7,9 +7,6 @@ USE KAIBS;
 DELETE FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE';
 INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('GLOBAL', 'ALLE',
   'CB_ALF_FIRMA=T' || CHR(27) || 'DLL=.' || CHR(27) || 'DRUCK=/tmp' || CHR(27) || 'REB=/tmp' || CHR(27));
--- KAS210_KOPIERE_TL (copying sub-items) and the sub-item screens keep the calculation formula
--- text ("3*4=12,0000 m") in KABTL.RAF and RAL, as KABEKT does.
-ALTER TABLE KABTL MODIFY RAF VARCHAR2(255), MODIFY RAL VARCHAR2(255);
 -- KABNR220's recalculation (from KABUR255, KAL265) adds the display columns MLA ... UPR to the cost
 -- types it reads itself, so KABKOA does not hold them.
 ALTER TABLE KABKOA DROP COLUMN IF EXISTS MLA, DROP COLUMN IF EXISTS MLB, DROP COLUMN IF EXISTS STD,
