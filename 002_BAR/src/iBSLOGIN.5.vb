@@ -192,10 +192,9 @@ Partial Public Class iBSLOGIN
                 ' An empty or all-blank menu name falls back to STANDARD.
                 If AppVar.MENNAME = "" OrElse AppVar.MENNAME = Nothing Then AppVar.MENNAME = "STANDARD"
 
-                ' In Windows Forms, setting DialogResult on a modal form closes it only after this
-                ' handler returns. The database, release and printer checks therefore still run
-                ' while the dialog is shown.
-                DialogResult = Windows.Forms.DialogResult.OK
+                ' The database, release and printer checks run while the dialog is shown, and
+                ' DialogResult is set after them: setting it fires FormClosing at once under Mono,
+                ' which closes the DBIBS connection that the checks use.
                 L_CHECK_DB()
                 L_REL_PRU()
                 L_CHECK_STL()
@@ -251,7 +250,7 @@ Partial Public Class iBSLOGIN
                     ' The detailed error report follows the short notice, as the notice announces.
                     Dim MyFehlermeldung As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                 End Try
-
+                DialogResult = Windows.Forms.DialogResult.OK
 
             End If
 

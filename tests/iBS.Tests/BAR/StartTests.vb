@@ -1,4 +1,8 @@
 Imports System.Data.Odbc
+Imports System.IO
+Imports System.Reflection
+Imports System.Runtime.InteropServices
+Imports System.Windows.Forms
 Imports Xunit
 
 ' BAR's start (iBSStartSettings.Main, PROGRAMM=LOGIN): iBSLOGIN.Pruefen_Benutzer reads the user's
@@ -6,6 +10,8 @@ Imports Xunit
 Public Class StartTests
 
     Private Const CnnDBIBS As String = "uid=DBIBS;dsn=DBIBS;pwd=ibs"
+    Private Const CnnKAIBS As String = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
+    Private Const F As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
 
     Private Shared Function GespeichertesPasswort(ByVal benutzer As String) As String
         Using cnn As New OdbcConnection(CnnDBIBS), cmd As New OdbcCommand("SELECT PASSWORT FROM ADUSER WHERE BENUTZER = ?", cnn)
@@ -14,6 +20,244 @@ Public Class StartTests
             Return cmd.ExecuteScalar().ToString.TrimEnd
         End Using
     End Function
+
+    Private Shared Function Abfrage(cnn As String, sql As String, ParamArray werte() As Object) As DataTable
+        Dim dt As New DataTable
+        Using da As New OdbcDataAdapter(sql, cnn)
+            For Each w In werte
+                da.SelectCommand.Parameters.AddWithValue("P", w)
+            Next
+            da.Fill(dt)
+        End Using
+        Return dt
+    End Function
+
+    Private Shared Sub Sql(cnn As String, sql As String, ParamArray werte() As Object)
+        Using con As New OdbcConnection(cnn), cmd As New OdbcCommand(sql, con)
+            For Each w In werte
+                cmd.Parameters.AddWithValue("P", w)
+            Next
+            con.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Function Teil(obj As Object, name As String) As Object
+        Dim p = obj.GetType().GetProperty(name, F)
+        If p IsNot Nothing Then Return p.GetValue(obj)
+        Return obj.GetType().GetField(name, F).GetValue(obj)
+    End Function
+
+    ''' <summary>What Main reads from the sample login XML before it shows the login dialog.</summary>
+    Private Shared Function LoginXml() As BAR.AppVariable
+        Dim App As New BAR.AppVariable("INIT")
+        App.dsiBS = New DataSet
+        App.PROGRAMM = "LOGIN"
+        App.DBIBS_DSN = "DBIBS" : App.DBIBS_USER = "DBIBS" : App.DBIBS_PWD = "ibs" : App.DBIBS_DBTYP = "ORACLE"
+        App.KAIBS_DSN = "KAIBS" : App.KAIBS_USER = "KAIBS" : App.KAIBS_PWD = "ibs"
+        App.BENUTZER = "IBS"
+        App.FIRMA = 0
+        GL.iBSVariable.GLDLLVar.AufrufAusDienst = True
+        Return App
+    End Function
+
+    ''' <summary>
+    ''' Runs the steps on the UI loop one after the other; message boxes and ASK dialogs that open
+    ''' meanwhile are answered with OK (their texts are kept in meldungen).
+    ''' </summary>
+    Private Shared Sub Schritte(meldungen As List(Of String), ParamArray schritte() As Action)
+        Dim offen As New Queue(Of Action)(schritte)
+        Dim anstoss As New Control
+        anstoss.CreateControl()
+        Using t As New Timer With {.Interval = 300}
+            AddHandler t.Tick,
+                Sub()
+                    For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
+                        If frm.GetType().Name = "MessageBoxForm" Then
+                            meldungen.Add(CStr(frm.GetType().GetField("msgbox_text", F).GetValue(frm)))
+                            frm.DialogResult = DialogResult.OK
+                            Return
+                        ElseIf frm.Name = "ASKMESS" Then
+                            meldungen.Add(CStr(Type.GetType("BAR.BAR_Global, BAR").GetField("ASKText").GetValue(Nothing)))
+                            Teil(frm, "F1").PerformClick()
+                            Return
+                        End If
+                    Next
+                    If Application.OpenForms.Cast(Of Form).Any(Function(x) x.Modal) Then
+                        Return
+                    ElseIf offen.Count > 0 Then
+                        anstoss.BeginInvoke(offen.Dequeue())
+                    Else
+                        t.Stop()
+                        Application.ExitThread()
+                    End If
+                End Sub
+            t.Start()
+            Application.Run()
+        End Using
+        anstoss.Dispose()
+    End Sub
+
+    ' ---- BAR.exe as the README starts it, in its own process on the test's X display ----
+
+    <StructLayout(LayoutKind.Explicit, Size:=192)>
+    Private Structure XEvent
+        <FieldOffset(0)> Public Typ As Integer
+        <FieldOffset(24)> Public Display As IntPtr
+        <FieldOffset(32)> Public Window As IntPtr
+        <FieldOffset(40)> Public Root As IntPtr     ' ClientMessage: message_type
+        <FieldOffset(48)> Public Format As Integer  ' ClientMessage: format
+        <FieldOffset(56)> Public Data0 As IntPtr    ' ClientMessage: data.l(0)
+        <FieldOffset(84)> Public Keycode As Integer
+        <FieldOffset(88)> Public SameScreen As Integer
+    End Structure
+
+    <DllImport("libX11.so.6")> Private Shared Function XOpenDisplay(name As IntPtr) As IntPtr
+    End Function
+    <DllImport("libX11.so.6")> Private Shared Function XCloseDisplay(d As IntPtr) As Integer
+    End Function
+    <DllImport("libX11.so.6")> Private Shared Function XDefaultRootWindow(d As IntPtr) As IntPtr
+    End Function
+    <DllImport("libX11.so.6")> Private Shared Function XQueryTree(d As IntPtr, w As IntPtr, ByRef root As IntPtr, ByRef parent As IntPtr, ByRef children As IntPtr, ByRef n As Integer) As Integer
+    End Function
+    <DllImport("libX11.so.6")> Private Shared Function XFetchName(d As IntPtr, w As IntPtr, ByRef name As IntPtr) As Integer
+    End Function
+    <DllImport("libX11.so.6")> Private Shared Function XFree(p As IntPtr) As Integer
+    End Function
+    <DllImport("libX11.so.6")> Private Shared Function XInternAtom(d As IntPtr, name As String, onlyIfExists As Boolean) As IntPtr
+    End Function
+    <DllImport("libX11.so.6")> Private Shared Function XKeysymToKeycode(d As IntPtr, keysym As IntPtr) As Byte
+    End Function
+    <DllImport("libX11.so.6")> Private Shared Function XSendEvent(d As IntPtr, w As IntPtr, propagate As Boolean, mask As IntPtr, ByRef ev As XEvent) As Integer
+    End Function
+    <DllImport("libX11.so.6")> Private Shared Function XFlush(d As IntPtr) As Integer
+    End Function
+
+    ''' <summary>
+    ''' BAR.exe run with a copy of the sample login XML (PROGRAMM and BENUTZER as given), watched
+    ''' through the X display the tests run on.
+    ''' </summary>
+    Private Class BarProzess
+        Implements IDisposable
+        Public ReadOnly Titel As New List(Of String)
+        Public ReadOnly Prozess As Process
+        Private ReadOnly dpy As IntPtr
+
+        Public Sub New(programm As String, benutzer As String)
+            Dim bin = AppDomain.CurrentDomain.BaseDirectory
+            Dim xml = File.ReadAllText(Path.Combine(bin, "..", "..", "..", "..", "..", "db", "out", "LOGIN.XML"))
+            xml = xml.Replace("<PROGRAMM>LOGIN</PROGRAMM>", "<PROGRAMM>" & programm & "</PROGRAMM>").Replace("<BENUTZER>IBS</BENUTZER>", "<BENUTZER>" & benutzer & "</BENUTZER>")
+            Dim datei = Path.Combine(Path.GetTempPath(), "STARTTEST.XML")
+            File.WriteAllText(datei, xml)
+            dpy = XOpenDisplay(IntPtr.Zero)
+            Prozess = Process.Start(New ProcessStartInfo("mono", "BAR.exe """ & datei & """") With {.WorkingDirectory = bin, .UseShellExecute = False})
+        End Sub
+
+        ''' <summary>Top-level windows with a title, as (window, title).</summary>
+        Public Function Fenster() As List(Of KeyValuePair(Of IntPtr, String))
+            Dim liste As New List(Of KeyValuePair(Of IntPtr, String))
+            Dim r, p, kinder As IntPtr, n As Integer
+            XQueryTree(dpy, XDefaultRootWindow(dpy), r, p, kinder, n)
+            For i = 0 To n - 1
+                Dim w = Marshal.ReadIntPtr(kinder, i * IntPtr.Size), name As IntPtr
+                If XFetchName(dpy, w, name) <> 0 AndAlso name <> IntPtr.Zero Then
+                    Dim bytes As New List(Of Byte)
+                    Do While Marshal.ReadByte(name, bytes.Count) <> 0
+                        bytes.Add(Marshal.ReadByte(name, bytes.Count))
+                    Loop
+                    XFree(name)
+                    Dim t = Text.Encoding.UTF8.GetString(bytes.ToArray)
+                    If t <> "mono" Then liste.Add(New KeyValuePair(Of IntPtr, String)(w, t))
+                End If
+            Next
+            If kinder <> IntPtr.Zero Then XFree(kinder)
+            Return liste
+        End Function
+
+        ''' <summary>Presses a key (X keysym: &amp;HFF0D Return, &amp;HFFBE F1, &amp;HFFC5 F8) in the window.</summary>
+        Public Sub Taste(w As IntPtr, keysym As Integer)
+            For Each typ In {2, 3}
+                Dim ev As New XEvent With {.Typ = typ, .Display = dpy, .Window = w, .Root = XDefaultRootWindow(dpy), .SameScreen = 1, .Keycode = XKeysymToKeycode(dpy, New IntPtr(keysym))}
+                XSendEvent(dpy, w, True, New IntPtr(If(typ = 2, 1, 2)), ev)
+            Next
+            XFlush(dpy)
+        End Sub
+
+        ''' <summary>Closes the window as its title bar's close button does (WM_DELETE_WINDOW).</summary>
+        Public Sub Schliessen(w As IntPtr)
+            Dim ev As New XEvent With {.Typ = 33, .Display = dpy, .Window = w, .Root = XInternAtom(dpy, "WM_PROTOCOLS", False), .Format = 32, .Data0 = XInternAtom(dpy, "WM_DELETE_WINDOW", False)}
+            XSendEvent(dpy, w, False, IntPtr.Zero, ev)
+            XFlush(dpy)
+        End Sub
+
+        ''' <summary>
+        ''' Every half second: keeps new titles, answers the program's notices (ASK with F1,
+        ''' message boxes with Return) and hands the other windows to schritt until it returns
+        ''' True, the program ends or the time is up.
+        ''' </summary>
+        Public Sub Laufe(sekunden As Integer, schritt As Func(Of List(Of KeyValuePair(Of IntPtr, String)), Boolean))
+            Dim ende = Now.AddSeconds(sekunden)
+            Do While Now < ende AndAlso Not Prozess.HasExited
+                Threading.Thread.Sleep(500)
+                Dim offen = Fenster()
+                For Each o In offen
+                    If Not Titel.Contains(o.Value) Then Titel.Add(o.Value)
+                Next
+                Dim meldung = offen.FirstOrDefault(Function(x) {"F r a g e", "I n f o r m a t i o n", "F e h l e r", "W a r n u n g", "A c h t u n g"}.Contains(x.Value))
+                Dim box = offen.FirstOrDefault(Function(x) {"List&Label", "Achtung !", "BAR", "Fehler", "iBS - BAR"}.Contains(x.Value))
+                If meldung.Value IsNot Nothing Then
+                    Taste(meldung.Key, &HFFBE)
+                ElseIf box.Value IsNot Nothing Then
+                    Taste(box.Key, &HFF0D)
+                ElseIf schritt(offen) Then
+                    Exit Do
+                End If
+            Loop
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            If Not Prozess.WaitForExit(15000) Then Prozess.Kill()
+            XCloseDisplay(dpy)
+        End Sub
+    End Class
+
+    ' PROGRAMM=<name> in the login XML: Main writes the company's KASFIT row when it is missing
+    ' (through OdbcCommandBuilder), starts the screen class of that name without the login, and
+    ' when it is closed removes the user's BARSTART rows from KAVOR and ends.
+    <Fact>
+    Public Sub Start_by_name_writes_KASFIT_opens_the_screen_and_clears_BARSTART_at_the_end()
+        Sql(CnnKAIBS, "DELETE FROM KASFIT WHERE FIRMA = 1")
+        Sql(CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'BARSTART' AND BENUTZER = 'IBS'")
+        Sql(CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('BARSTART', 'IBS', 'X')")
+        Dim kasfit As DataTable = Nothing
+        Using bar As New BarProzess("KABPR111", "IBS")
+            bar.Laufe(60, Function(offen)
+                              Dim haupt = offen.FirstOrDefault(Function(x) x.Value.StartsWith("Bauauftragsrechnung"))
+                              If haupt.Value IsNot Nothing Then
+                                  If kasfit Is Nothing Then kasfit = Abfrage(CnnKAIBS, "SELECT PR_FIRMA, GE_FIRMA, KUERZEL_EURO FROM KASFIT WHERE FIRMA = 1")
+                                  bar.Schliessen(haupt.Key)
+                              End If
+                              Return False
+                          End Function)
+            Assert.True(bar.Prozess.HasExited, String.Join(" | ", bar.Titel))
+            Assert.Contains("Bauauftragsrechnung {VS19.240701}", bar.Titel)
+            Assert.DoesNotContain(bar.Titel, Function(t) t.StartsWith("Anmeldung"))
+        End Using
+        Assert.Equal({1, 1}, {CInt(kasfit.Rows(0)(0)), CInt(kasfit.Rows(0)(1))})
+        Assert.Equal("€", CStr(kasfit.Rows(0)(2)).Trim)
+        Assert.Equal(0, Abfrage(CnnKAIBS, "SELECT * FROM KAVOR WHERE PROGRAMM = 'BARSTART' AND BENUTZER = 'IBS'").Rows.Count)
+    End Sub
+
+    ' An unknown name ends the start with the code's message.
+    <Fact>
+    Public Sub Start_by_unknown_name_ends_with_the_message()
+        Using bar As New BarProzess("KABXY999", "IBS")
+            bar.Laufe(40, Function(offen) False)
+            Assert.True(bar.Prozess.HasExited)
+            Assert.Contains("BAR", bar.Titel)
+            Assert.DoesNotContain(bar.Titel, Function(t) t.StartsWith("Bauauftragsrechnung"))
+        End Using
+    End Sub
 
     <Fact>
     Public Sub Login_takes_the_sample_users_password_and_refuses_a_wrong_one()
