@@ -61,6 +61,9 @@ Public Class StartTests
         Return App
     End Function
 
+    ''' <summary>The button that answers ASK dialogs (F1 is the first, F2 the second).</summary>
+    Private Shared Antwort As String = "F1"
+
     ''' <summary>
     ''' Runs the steps on the UI loop one after the other; message boxes and ASK dialogs that open
     ''' meanwhile are answered with OK (their texts are kept in meldungen).
@@ -79,7 +82,7 @@ Public Class StartTests
                             Return
                         ElseIf frm.Name = "ASKMESS" Then
                             meldungen.Add(CStr(Type.GetType("BAR.BAR_Global, BAR").GetField("ASKText").GetValue(Nothing)))
-                            Teil(frm, "F1").PerformClick()
+                            Teil(frm, Antwort).PerformClick()
                             Return
                         End If
                     Next
@@ -267,6 +270,159 @@ Public Class StartTests
         Assert.True(pw.KlarCode("ibs", gespeichert))
         Assert.False(pw.KlarCode("IBS", gespeichert))
         Assert.False(pw.KlarCode("ibs1", gespeichert))
+    End Sub
+
+    ''' <summary>
+    ''' What Main holds when it runs the main menu (KAUSERZ CB_HOE): the signed-on user of company 1,
+    ''' the program tables it makes, the company list of the login, the global data.
+    ''' </summary>
+    Private Shared Function Hauptmenue(menname As String) As BAR.iBSMENU
+        Dim App = Angemeldet(menname)
+        Dim menu As New BAR.iBSMENU
+        App.MENU = menu
+        menu.AppVar = App
+        Return menu
+    End Function
+
+    Private Shared Function Angemeldet(menname As String) As BAR.AppVariable
+        Dim App = LoginXml()
+        App.FIRMA = 1
+        App.cnnStrgDBIBS = CnnDBIBS
+        App.cnnStrgKAIBS = CnnKAIBS
+        App.MENNAME = menname
+        App.ADMINISTRATOR = True
+        Dim pgm = App.dsiBS.Tables.Add("PGM")
+        pgm.Columns.Add("NAME", GetType(String)) : pgm.Columns.Add("BEZ", GetType(String))
+        Dim aktiv = App.dsiBS.Tables.Add("AKTIVEPGM")
+        aktiv.Columns.Add("NAME", GetType(String)) : aktiv.Columns.Add("FORM", GetType(Object)) : aktiv.Columns.Add("MENUITEM", GetType(Object))
+        Dim firma = App.dsiBS.Tables.Add("FIRMA")
+        For Each c In {"FIRMA", "DISPLAY", "KBEZ", "BEZ1", "USERLEVEL", "MENNAME"}
+            firma.Columns.Add(c, If(c = "FIRMA", GetType(Integer), GetType(String)))
+        Next
+        firma.Rows.Add(1, "001 - Musterbau GmbH", "MUSTER", "Musterbau GmbH", "9", menname)
+        For Each n In {"PR", "SD", "MA", "KT", "FA", "US", "EH", "ZB", "PA", "KA", "LO", "GE", "TL", "GW", "ST", "UV"}
+            Type.GetType("BAR.BAR_Global, BAR").GetField(n & "_FIRMA").SetValue(Nothing, 1)
+        Next
+        Dim rc As Integer
+        Dim dbz As New BAR.DB_Zugriff
+        dbz.GET_ADGLDaten(rc)
+        Dim farben As New BAR.AppFarben("STARTSETTINGS")
+        Return App
+    End Function
+
+    Private Shared Function Knoten(tvw As TreeView) As List(Of String)
+        Dim liste As New List(Of String)
+        Dim sammle As Action(Of TreeNodeCollection) = Nothing
+        sammle = Sub(nodes)
+                     For Each n As TreeNode In nodes
+                         liste.Add(n.Level & ":" & n.Text & ":" & CStr(n.Tag))
+                         sammle(n.Nodes)
+                     Next
+                 End Sub
+        sammle(tvw.Nodes)
+        Return liste
+    End Function
+
+    ' iBSMENU builds its tree from the ADMEN rows of the user's menu (program names from ADPG,
+    ' folders without programs dropped, unknown programs left out), lists the favourites kept in
+    ' GLEINSTELL that the menu knows, and a double-click starts the entry's program with PGMStart:
+    ' its window opens and stands under Fenster.
+    <Fact>
+    Public Sub Main_menu_is_built_from_ADMEN_and_starts_an_entry()
+        Sql(CnnDBIBS, "DELETE FROM ADMEN WHERE VERFAHREN = 'KA' AND NAME = 'STARTT'")
+        For Each z In {"'Projekte', 'M', NULL, 1, 1, 2", "NULL, 'P', 'KABPR111', 2, 1, NULL", "'Hinweis', 'T', 'X', 2, 2, NULL", "NULL, 'P', 'KABXY999', 2, 3, NULL",
+                       "'Leer', 'M', NULL, 1, 2, 3", "'Nur Text', 'T', 'Y', 3, 1, NULL"}
+            Sql(CnnDBIBS, "INSERT INTO ADMEN (VERFAHREN, NAME, TEXT, ART, PROGRAMM, MEN_STUFE, LFD_NR, UMEN_STUFE) VALUES ('KA', 'STARTT', " & z & ")")
+        Next
+        Sql(CnnDBIBS, "DELETE FROM ADPG WHERE PROGRAMM = 'KABPR111'")
+        Sql(CnnDBIBS, "INSERT INTO ADPG (PROGRAMM, BEZ) VALUES ('KABPR111', 'Projektverwaltung')")
+        Sql(CnnDBIBS, "DELETE FROM GLEINSTELL WHERE FIRMA = 0 AND IDENT = 'KA-FAVORITEN' AND PROGRAMM = 'IBSMENU' AND BENUTZER = 'IBS'")
+        Sql(CnnDBIBS, "INSERT INTO GLEINSTELL (FIRMA, IDENT, PROGRAMM, BENUTZER, DATEN) VALUES (0, 'KA-FAVORITEN', 'IBSMENU', 'IBS', 'KABXY999¿KABPR111¿')")
+
+        Dim menu = Hauptmenue("STARTT")
+        Dim baum As List(Of String) = Nothing, favoriten As List(Of String) = Nothing, fenster As New List(Of String)
+        Dim geoeffnet As Boolean
+        Schritte(New List(Of String),
+                 Sub() menu.Show(),
+                 Sub()
+                     baum = Knoten(menu.tvwMenu)
+                     favoriten = Knoten(menu.tvwFAV)
+                     menu.tvwMenu.SelectedNode = menu.tvwMenu.Nodes(0).Nodes(0)
+                     menu.GetType().GetMethod("Menu_DoubleClick", F).Invoke(menu, {menu.tvwMenu})
+                 End Sub,
+                 Sub()
+                     geoeffnet = Application.OpenForms.Cast(Of Form).Any(Function(x) x.Name = "KABPR111" AndAlso x.Visible)
+                     fenster = menu.tsmiFenster.DropDownItems.Cast(Of ToolStripItem).Select(Function(x) x.Name).ToList
+                     menu.Close()
+                 End Sub)
+        For Each frm In Application.OpenForms.Cast(Of Form).ToList
+            frm.Close()
+        Next
+
+        Assert.Equal({"0:Projekte:M_002", "1:Projektverwaltung:P_KABPR111", "1:Hinweis:T_X"}, baum.Where(Function(k) Not k.Contains("GLMITTEILUNGEN")).ToArray)
+        Assert.Equal({"0:Projektverwaltung:P_KABPR111"}, favoriten.ToArray)
+        Assert.True(geoeffnet)
+        Assert.Contains("KABPR111", fenster)
+    End Sub
+
+    ' With xmlmenu:=<file> the menu comes from that XML file instead: one flat list, text lines
+    ' and programs as the file gives them.
+    <Fact>
+    Public Sub Main_menu_reads_an_XML_menu_file()
+        Dim datei = Path.Combine(Path.GetTempPath(), "STARTMENU.XML")
+        File.WriteAllText(datei, "<MENU><EINTRAG><ART>T</ART><PROGRAMM>A</PROGRAMM><BEZ>Bau</BEZ></EINTRAG>" &
+                                 "<EINTRAG><ART>P</ART><PROGRAMM>KABRK300</PROGRAMM><BEZ>Abrechnung</BEZ></EINTRAG></MENU>")
+        Dim menu = Hauptmenue(datei)
+        Dim baum As List(Of String) = Nothing
+        Schritte(New List(Of String),
+                 Sub() menu.Show(),
+                 Sub()
+                     baum = Knoten(menu.tvwMenu)
+                     menu.Close()
+                 End Sub)
+
+        Assert.Equal({"0:Bau:T_A", "0:Abrechnung:P_KABRK300"}, baum.Where(Function(k) Not k.Contains("GLMITTEILUNGEN")).ToArray)
+        Assert.Equal("Abrechnung", CStr(menu.AppVar.dsiBS.Tables("PGM").Select("NAME = 'KABRK300'")(0)("BEZ")))
+    End Sub
+
+    ' KABPR111 signing the user off a program's stored settings: with "Programmauswahl" on, the
+    ' program menu asks before it opens the screen, and "Ja (Löschen)" removes the user's KAVOR row
+    ' of that program with the code's DELETE KAVOR WHERE (no FROM), which the database front takes.
+    <Fact>
+    Public Sub Project_window_deletes_the_users_program_settings_when_asked()
+        Sql(CnnKAIBS, "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'STARTT1'")
+        Sql(CnnKAIBS, "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1) VALUES (1, 'STARTT1', 'Starttest')")
+        Sql(CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'KABKA111' AND BENUTZER = 'IBS'")
+        Sql(CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABKA111', 'IBS', 'X')")
+        Angemeldet("STANDARD")
+        Dim haupt As New BAR.KABPR111
+        Dim meldungen As New List(Of String)
+        Dim zeilen As Integer = -1
+        Dim schliesser As New Timer With {.Interval = 400}
+        AddHandler schliesser.Tick, Sub()
+                                        Dim maske = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "KABKA111" AndAlso x.Visible)
+                                        If maske Is Nothing Then Return
+                                        If zeilen < 0 Then zeilen = Abfrage(CnnKAIBS, "SELECT * FROM KAVOR WHERE PROGRAMM = 'KABKA111' AND BENUTZER = 'IBS' AND DRVOR = 'X'").Rows.Count
+                                        maske.Close()
+                                    End Sub
+        Schritte(meldungen,
+                 Sub() haupt.Show(),
+                 Sub()
+                     Teil(haupt, "H_NUMMER").Value = "STARTT1"
+                     CType(Teil(haupt, "tsm_Programmauswahl"), ToolStripMenuItem).Checked = True
+                     Antwort = "F2"
+                     schliesser.Start()
+                     CType(Teil(haupt, "tsm_KABKA111"), ToolStripMenuItem).PerformClick()
+                 End Sub,
+                 Sub()
+                     Antwort = "F1"
+                     schliesser.Dispose()
+                     haupt.Close()
+                 End Sub)
+        Antwort = "F1"
+
+        Assert.Contains(meldungen, Function(m) m.Contains("Das Programm 'KABKA111' wird jetzt aktiv!"))
+        Assert.Equal(0, zeilen)
     End Sub
 
     ' The password screens store KlarCode(text); CodeKlar gives the text back. Odd and even
