@@ -135,6 +135,11 @@ Public Class StartTests
     End Function
     <DllImport("libX11.so.6")> Private Shared Function XFlush(d As IntPtr) As Integer
     End Function
+    Private Delegate Function XFehler(d As IntPtr, e As IntPtr) As Integer
+    <DllImport("libX11.so.6")> Private Shared Function XSetErrorHandler(h As XFehler) As IntPtr
+    End Function
+    ' A window the program closed meanwhile is no error of the test (Xlib would end the process).
+    Private Shared ReadOnly Uebergehen As XFehler = Function(d, e) 0
 
     ''' <summary>
     ''' BAR.exe run with a copy of the sample login XML (PROGRAMM and BENUTZER as given), watched
@@ -153,6 +158,7 @@ Public Class StartTests
             Dim datei = Path.Combine(Path.GetTempPath(), "STARTTEST.XML")
             File.WriteAllText(datei, xml)
             dpy = XOpenDisplay(IntPtr.Zero)
+            XSetErrorHandler(Uebergehen)
             Prozess = Process.Start(New ProcessStartInfo("mono", "BAR.exe """ & datei & """") With {.WorkingDirectory = bin, .UseShellExecute = False})
         End Sub
 
@@ -177,7 +183,7 @@ Public Class StartTests
             Return liste
         End Function
 
-        ''' <summary>Presses a key (X keysym: &amp;HFF0D Return, &amp;HFFBE F1, &amp;HFFC5 F8) in the window.</summary>
+        ''' <summary>Presses a key (X keysym: &amp;HFF0D Return, &amp;HFF1B Escape, &amp;HFFBE F1, &amp;HFFC5 F8) in the window.</summary>
         Public Sub Taste(w As IntPtr, keysym As Integer)
             For Each typ In {2, 3}
                 Dim ev As New XEvent With {.Typ = typ, .Display = dpy, .Window = w, .Root = XDefaultRootWindow(dpy), .SameScreen = 1, .Keycode = XKeysymToKeycode(dpy, New IntPtr(keysym))}
@@ -322,6 +328,90 @@ Public Class StartTests
         sammle(tvw.Nodes)
         Return liste
     End Function
+
+    ' PROGRAMM=LOGIN: the login dialog signs the user on (ADANMELD), Main opens the main window
+    ' that the user's KAUSERZ flags choose (no row: project window; CB_HOE: main menu; CB_PFO:
+    ' program favourites; CB_ALF with KAVOR MENUE ALF=T: invoicing), and signs off when it closes.
+    <Theory>
+    <InlineData("", "ALF=F", "Bauauftragsrechnung {VS19.240701}")>
+    <InlineData("CB_HOE=T", "ALF=F", "iBS-BAR 001-Musterbau GmbH (DBIBS/STARTT)")>
+    <InlineData("CB_PFO=T", "ALF=F", "Programmfavoriten")>
+    <InlineData("CB_ALF=T", "ALF=T", "380 Allgemeinfaktura")>
+    Public Sub Login_opens_the_main_window_the_users_flags_choose_and_signs_off(flags As String, menue As String, titel As String)
+        Sql(CnnDBIBS, "DELETE FROM ADUSER WHERE BENUTZER = 'STARTT'")
+        Sql(CnnDBIBS, "INSERT INTO ADUSER (BENUTZER, PASSWORT, NAME, KZ_ADMIN) VALUES ('STARTT', ?, 'Starttest', 'T')", New BAR.iBS_PassWort().KlarCode("ibs"))
+        Sql(CnnDBIBS, "DELETE FROM ADFAUSER WHERE BENUTZER = 'STARTT'")
+        Sql(CnnDBIBS, "INSERT INTO ADFAUSER (VERFAHREN, BENUTZER, FIRMA, USERLEVEL) VALUES ('KA', 'STARTT', 1, 9)")
+        Sql(CnnKAIBS, "DELETE FROM KAUSERZ WHERE BENUTZER = 'STARTT'")
+        If flags <> "" Then Sql(CnnKAIBS, "INSERT INTO KAUSERZ (BENUTZER, DATEN) VALUES ('STARTT', ?)", flags)
+        Sql(CnnKAIBS, "UPDATE KAVOR SET DRVOR = ? WHERE PROGRAMM = 'MENUE' AND BENUTZER = 'firma'", menue)
+        Dim anmeldungen = CInt(Abfrage(CnnDBIBS, "SELECT COUNT(*) FROM ADANMELD WHERE BENUTZER = 'STARTT'").Rows(0)(0))
+        Dim gedrueckt = Date.MinValue
+        Try
+            Using bar As New BarProzess("LOGIN", "STARTT¿ibs")
+                bar.Laufe(90, Function(offen)
+                                  Dim login = offen.FirstOrDefault(Function(x) x.Value.StartsWith("Anmeldung"))
+                                  If login.Value IsNot Nothing Then
+                                      If Now > gedrueckt.AddSeconds(3) Then bar.Taste(login.Key, &HFFC5) : gedrueckt = Now
+                                  ElseIf bar.Titel.Any(Function(t) t.StartsWith(titel)) Then
+                                      For Each haupt In offen
+                                          bar.Taste(haupt.Key, &HFF1B)
+                                          bar.Schliessen(haupt.Key)
+                                      Next
+                                  End If
+                                  Return False
+                              End Function)
+                Assert.True(bar.Prozess.HasExited, String.Join(" | ", bar.Titel))
+                Assert.Contains(bar.Titel, Function(t) t.StartsWith(titel))
+                If Not titel.StartsWith("iBS-BAR") Then Assert.DoesNotContain(bar.Titel, Function(t) t.StartsWith("iBS-BAR"))
+            End Using
+        Finally
+            Sql(CnnKAIBS, "UPDATE KAVOR SET DRVOR = 'ALF=F' WHERE PROGRAMM = 'MENUE' AND BENUTZER = 'firma'")
+        End Try
+        Dim letzte = Abfrage(CnnDBIBS, "SELECT END_DATUM FROM ADANMELD WHERE BENUTZER = 'STARTT' ORDER BY LFDNR DESC")
+        Assert.Equal(anmeldungen + 1, letzte.Rows.Count)
+        Assert.False(IsDBNull(letzte.Rows(0)(0)))
+    End Sub
+
+    ' The login dialog as Main shows it: F8 checks user and password; a wrong one is refused with
+    ' the code's message, the right one lists the user's companies (ADFAUSER/GLFIRMA), and the
+    ' second F8 takes the company and closes the dialog with OK.
+    <Fact>
+    Public Sub Login_dialog_refuses_a_wrong_password_then_signs_on_to_company_1()
+        Dim App = LoginXml()
+        Dim meldungen As New List(Of String)
+        Dim dlg As New BAR.iBSLOGIN
+        Dim stufe As String = "", firmen As Integer = -1
+        Dim f8 As Button = Nothing
+        Schritte(meldungen,
+                 Sub()
+                     dlg.Show()
+                     f8 = CType(Teil(dlg, "F8"), Button)
+                     Teil(dlg, "txtPasswort").Text = "falsch"
+                     f8.PerformClick()
+                 End Sub,
+                 Sub()
+                     stufe = App.LOGIN_STATUS
+                     Teil(dlg, "txtPasswort").Text = "ibs"
+                     f8.PerformClick()
+                 End Sub,
+                 Sub()
+                     stufe &= "," & App.LOGIN_STATUS
+                     firmen = CType(Teil(dlg, "ucboFirma"), Infragistics.Win.UltraWinGrid.UltraCombo).Rows.Count
+                     f8.PerformClick()
+                 End Sub)
+        Dim ergebnis = dlg.DialogResult
+        dlg.Dispose()
+
+        Assert.Equal("BENUTZER,FIRMA", stufe)
+        Assert.Contains("Fehler beim Anmelden (IBS)", meldungen)
+        Assert.Equal(1, firmen)
+        Assert.Equal(DialogResult.OK, ergebnis)
+        Assert.Equal("OK", App.LOGIN_STATUS)
+        Assert.Equal(1, App.FIRMA)
+        Assert.Equal("IBS", App.BENUTZER)
+        Assert.Equal("STANDARD", App.MENNAME)
+    End Sub
 
     ' iBSMENU builds its tree from the ADMEN rows of the user's menu (program names from ADPG,
     ' folders without programs dropped, unknown programs left out), lists the favourites kept in
