@@ -329,6 +329,44 @@ Public Class StartTests
         Return liste
     End Function
 
+    ' iBSStartKlasse.CheckDB, run by Main at start: the scripts KA_HOME\SQL\DBIBS-ORACLE*.SQL (on
+    ' DBIBS) and GEIBS-ORACLE*.SQL (on KAIBS) run statement by statement in name order, leading
+    ' comment lines dropped; each statement is logged in BGWAktion, a failing one with its error,
+    ' and the others still run.
+    <Fact>
+    Public Sub Start_runs_the_SQL_scripts_of_KA_HOME_and_logs_each_statement()
+        Dim home = Path.Combine(Path.GetTempPath(), "STARTT_HOME")
+        If Directory.Exists(home) Then Directory.Delete(home, True)
+        Directory.CreateDirectory(Path.Combine(home, "SQL"))
+        File.WriteAllText(Path.Combine(home, "SQL", "DBIBS-ORACLE02.SQL"), "INSERT INTO STARTT_A VALUES (2)")
+        File.WriteAllText(Path.Combine(home, "SQL", "DBIBS-ORACLE01.SQL"), "-- Testtabelle" & vbCrLf & "CREATE TABLE STARTT_A (A NUMBER);" & vbCrLf & "INSERT INTO STARTT_FEHLT VALUES (1);" & vbCrLf & "INSERT INTO STARTT_A VALUES (1);")
+        File.WriteAllText(Path.Combine(home, "SQL", "GEIBS-ORACLE01.SQL"), "CREATE TABLE STARTT_G (A NUMBER)")
+        Sql(CnnDBIBS, "DROP TABLE IF EXISTS STARTT_A")
+        Sql(CnnKAIBS, "DROP TABLE IF EXISTS STARTT_G")
+        Dim App = Angemeldet("STANDARD")
+        App.KA_HOME = home
+        Dim log = App.dsiBS.Tables.Add("BGWAktion")
+        log.Columns.Add("LFDNR", GetType(Integer)).AutoIncrement = True
+        For Each c In {"DATUMZEIT", "PGM", "AKTIV", "AKTION", "ZUSATZ", "RESULT"}
+            log.Columns.Add(c, If(c = "AKTIV", GetType(Boolean), If(c = "DATUMZEIT", GetType(Date), GetType(String))))
+        Next
+
+        Dim start As New BAR.iBSStartKlasse
+        start.CheckDB()
+        Dim bis = Now.AddSeconds(20)
+        Do While Now < bis AndAlso Not (log.Rows.Count = 5 AndAlso log.Select("AKTIV = True").Length = 0)
+            Threading.Thread.Sleep(200)
+        Loop
+
+        Assert.Equal({"CREATE TABLE STARTT_A (A NUMBER)", "INSERT INTO STARTT_FEHLT VALUES (1)", "INSERT INTO STARTT_A VALUES (1)", "INSERT INTO STARTT_A VALUES (2)", "CREATE TABLE STARTT_G (A NUMBER)"},
+                     log.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("AKTION"))).ToArray)
+        Assert.Equal({False, True, False, False, False}, log.Rows.Cast(Of DataRow).Select(Function(r) Not IsDBNull(r("RESULT"))).ToArray)
+        Assert.Equal({1D, 2D}, Abfrage(CnnDBIBS, "SELECT A FROM STARTT_A ORDER BY A").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray)
+        Assert.Equal(0, Abfrage(CnnKAIBS, "SELECT * FROM STARTT_G").Rows.Count)
+        Sql(CnnDBIBS, "DROP TABLE STARTT_A")
+        Sql(CnnKAIBS, "DROP TABLE STARTT_G")
+    End Sub
+
     ' iBSMENU builds its tree from the ADMEN rows of the user's menu (program names from ADPG,
     ' folders without programs dropped, unknown programs left out), lists the favourites kept in
     ' GLEINSTELL that the menu knows, and a double-click starts the entry's program with PGMStart:
