@@ -615,6 +615,9 @@ Public MustInherit Class iBSStartSettings
             ElseIf strFrm = "QUICKY" Then
 
                 frmForm = QUICKY
+                ' Shown in the taskbar from the start, as a screen started by name is: QUICKY sets it
+                ' in its Load, and under Mono that change of the window raises Load a second time.
+                QUICKY.ShowInTaskbar = True
                 Application.Run(QUICKY)
             ElseIf strFrm = "" Then
                 MessageBox.Show("Der Aufruftyp [BAR_ALF] ist nicht definiert.", "BAR", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)

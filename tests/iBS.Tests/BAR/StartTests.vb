@@ -469,6 +469,50 @@ Public Class StartTests
         Assert.Equal(0, zeilen)
     End Sub
 
+    ' QUICKY (program favourites): the grid lists the ten slots of the user's KAUSERZ row (an
+    ' empty slot reads "Programm"), and Enter on a slot opens its program's window.
+    <Fact>
+    Public Sub Favourites_list_the_users_programs_and_Enter_opens_one()
+        Dim daten As String = ""
+        GL.UFModule.PutItemID(daten, "PROG_N02", "KABKA111")
+        GL.UFModule.PutItemID(daten, "PROG_B02", "Kalkulation")
+        Sql(CnnKAIBS, "DELETE FROM KAUSERZ WHERE BENUTZER = 'STARTT'")
+        Sql(CnnKAIBS, "INSERT INTO KAUSERZ (BENUTZER, DATEN) VALUES ('STARTT', ?)", daten)
+        Dim App = Angemeldet("STANDARD")
+        App.BENUTZER = "STARTT"
+        Dim haupt As New BAR.QUICKY With {.ShowInTaskbar = True}
+        Dim zeilen As New List(Of String), geoeffnet As Boolean
+        Dim schliesser As New Timer With {.Interval = 400}
+        AddHandler schliesser.Tick, Sub()
+                                        Dim maske = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "KABKA111" AndAlso x.Visible)
+                                        If maske Is Nothing Then Return
+                                        geoeffnet = True
+                                        maske.Close()
+                                    End Sub
+        Schritte(New List(Of String),
+                 Sub() haupt.Show(),
+                 Sub()
+                     Dim pfanz = CType(Teil(haupt, "PFANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                     For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In pfanz.Rows
+                         zeilen.Add(CStr(r.Cells("PRN").Value) & ":" & CStr(r.Cells("PRB").Value))
+                     Next
+                     pfanz.ActiveRow = pfanz.Rows(1)
+                     schliesser.Start()
+                     haupt.GetType().GetMethod("L_AUFRUF", F).Invoke(haupt, Nothing)
+                 End Sub,
+                 Sub()
+                     schliesser.Dispose()
+                     haupt.Close()
+                 End Sub)
+        For Each frm In Application.OpenForms.Cast(Of Form).ToList
+            frm.Close()
+        Next
+
+        Assert.Equal(10, zeilen.Count)
+        Assert.Equal({":Programm", "KABKA111:Kalkulation"}, zeilen.Take(2).ToArray)
+        Assert.True(geoeffnet)
+    End Sub
+
     ' The password screens store KlarCode(text); CodeKlar gives the text back. Odd and even
     ' positions shift in opposite directions and wrap round the alphabet; other signs stay.
     <Fact>
