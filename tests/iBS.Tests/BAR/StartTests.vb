@@ -409,6 +409,35 @@ Public Class StartTests
         Assert.Contains("KABPR111", fenster)
     End Sub
 
+    ' The hard-coded Administration menu starts the GL screens through iBSMENU's PGMStart (GL
+    ' names are found with ProgrammAusGLModule); each opened program stands under Fenster and
+    ' in the active list until it is closed.
+    <Fact>
+    Public Sub Main_menu_administration_starts_the_GL_company_screen()
+        Dim menu = Hauptmenue("STANDARD")
+        Dim eintraege As List(Of String) = Nothing, offen As Boolean, fenster As List(Of String) = Nothing, danach As Integer = -1
+        Schritte(New List(Of String),
+                 Sub() menu.Show(),
+                 Sub()
+                     eintraege = menu.tsmiAdministration.DropDownItems.Cast(Of ToolStripItem).Select(Function(x) x.Text).ToList
+                     menu.tsmiAdministration.DropDownItems.Cast(Of ToolStripItem).First(Function(x) CStr(x.Tag) = "GLFIRMA").PerformClick()
+                 End Sub,
+                 Sub()
+                     offen = Application.OpenForms.Cast(Of Form).Any(Function(x) x.GetType().FullName = "GL.GLFIRMA" AndAlso x.Visible)
+                     fenster = menu.tsmiFenster.DropDownItems.Cast(Of ToolStripItem).Select(Function(x) x.Name).ToList
+                     Application.OpenForms.Cast(Of Form).First(Function(x) x.GetType().FullName = "GL.GLFIRMA").Close()
+                 End Sub,
+                 Sub()
+                     danach = menu.AppVar.dsiBS.Tables("AKTIVEPGM").Rows.Count
+                     menu.Close()
+                 End Sub)
+
+        Assert.Contains("Menüs und Programme verwalten", eintraege)
+        Assert.True(offen)
+        Assert.Contains("GLFIRMA", fenster)
+        Assert.Equal(0, danach)
+    End Sub
+
     ' With xmlmenu:=<file> the menu comes from that XML file instead: one flat list, text lines
     ' and programs as the file gives them.
     <Fact>
