@@ -70,6 +70,7 @@ Public Class StartTests
     ''' </summary>
     Private Shared Sub Schritte(meldungen As List(Of String), ParamArray schritte() As Action)
         Dim offen As New Queue(Of Action)(schritte)
+        Dim ende = Now.AddSeconds(60)
         Dim anstoss As New Control
         anstoss.CreateControl()
         Using t As New Timer With {.Interval = 300}
@@ -86,9 +87,12 @@ Public Class StartTests
                             Return
                         End If
                     Next
-                    If Application.OpenForms.Cast(Of Form).Any(Function(x) x.Modal) Then
+                    If Now > ende Then
+                        offen.Clear()
+                    ElseIf Application.OpenForms.Cast(Of Form).Any(Function(x) x.Modal AndAlso x.Visible) Then
                         Return
-                    ElseIf offen.Count > 0 Then
+                    End If
+                    If offen.Count > 0 Then
                         anstoss.BeginInvoke(offen.Dequeue())
                     Else
                         t.Stop()
