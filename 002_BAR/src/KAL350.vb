@@ -28,8 +28,8 @@ Partial Public Class KAL350
     ''' ODBC binds parameters by position to each ? marker, not by name. Parameters have to be added
     ''' in the same order as the markers appear in the SQL text.
     ''' </summary>
-    Private cnnPGMDBIBS As OdbcConnection
-    Private cnnPGMKAIBS As OdbcConnection
+    Private cnnPGMDBIBS As New OdbcConnection
+    Private cnnPGMKAIBS As New OdbcConnection
     Private x_pos As Integer
     Private y_pos As Integer
     ''' <summary>
@@ -37,17 +37,17 @@ Partial Public Class KAL350
     ''' unless the table has a primary key, in which case rows with matching keys are overwritten
     ''' instead.
     ''' </summary>
-    Private daGLFIRMA As OdbcDataAdapter
+    Private daGLFIRMA As New OdbcDataAdapter
     Private dtGLFIRMA As DataTable
-    Private daGLADBEM As OdbcDataAdapter
+    Private daGLADBEM As New OdbcDataAdapter
     Private dtGLADBEM As DataTable
-    Private daGLADPOST As OdbcDataAdapter
+    Private daGLADPOST As New OdbcDataAdapter
     Private dtGLADPOST As DataTable
-    Private daGLRTFTEXT As OdbcDataAdapter
+    Private daGLRTFTEXT As New OdbcDataAdapter
     Private dtGLRTFTEXT As DataTable
-    Private daFISTAMM As OdbcDataAdapter
+    Private daFISTAMM As New OdbcDataAdapter
     Private dtFISTAMM As DataTable
-    Private daFIBUCH As OdbcDataAdapter
+    Private daFIBUCH As New OdbcDataAdapter
     Private dtFIBUCH As DataTable
     Private FIBUCHMerker As Boolean
     Private dtFIA As DataTable
@@ -58,11 +58,11 @@ Partial Public Class KAL350
     Private drFIA As DataRow
     Private dtFIF As DataTable
     Private drFIF As DataRow
-    Private daFIBANK As OdbcDataAdapter
+    Private daFIBANK As New OdbcDataAdapter
     Private dtFIBANK As DataTable
-    Private daFIFIRMA As OdbcDataAdapter
+    Private daFIFIRMA As New OdbcDataAdapter
     Private dtFIFIRMA As DataTable
-    Private daFIEINMAL As OdbcDataAdapter
+    Private daFIEINMAL As New OdbcDataAdapter
     Private dtFIEINMAL As DataTable
     ''' <summary>
     ''' The command builder derives INSERT, UPDATE and DELETE statements from the adapter's SELECT.
@@ -70,11 +70,11 @@ Partial Public Class KAL350
     ''' otherwise Update throws InvalidOperationException.
     ''' </summary>
     Private cbFIEINMAL As OdbcCommandBuilder
-    Private daFIPERS As OdbcDataAdapter
+    Private daFIPERS As New OdbcDataAdapter
     Private dtFIPERS As DataTable
-    Private daGLSL_UST As OdbcDataAdapter
+    Private daGLSL_UST As New OdbcDataAdapter
     Private dtGLSL_UST As DataTable
-    Private daGLZB As OdbcDataAdapter
+    Private daGLZB As New OdbcDataAdapter
     Private dtGLZB As DataTable
     Private glzb_text As String
     Private glzb_tag1 As Integer
@@ -86,37 +86,37 @@ Partial Public Class KAL350
     Private glzb_erg1 As Decimal
     Private glzb_erg2 As Decimal
     Private glzb_erg3 As Decimal
-    Private daKAVOR As OdbcDataAdapter
+    Private daKAVOR As New OdbcDataAdapter
     Private dtKAVOR As DataTable
-    Private daKASTEX As OdbcDataAdapter
+    Private daKASTEX As New OdbcDataAdapter
     Private dtKASTEX As DataTable
     Private dtTEX As DataTable
-    Private daKASBKR As OdbcDataAdapter
+    Private daKASBKR As New OdbcDataAdapter
     Private dtKASBKR As DataTable
     Private cbKASBKR As OdbcCommandBuilder
     Private bkr_1 As String
-    Private daKABPRO As OdbcDataAdapter
+    Private daKABPRO As New OdbcDataAdapter
     Private dtKABPRO As DataTable
     Private cbKABPRO As OdbcCommandBuilder
-    Private daKABPRZ As OdbcDataAdapter
+    Private daKABPRZ As New OdbcDataAdapter
     Private dtKABPRZ As DataTable
-    Private daKABPRA As OdbcDataAdapter
+    Private daKABPRA As New OdbcDataAdapter
     Private dtKABPRA As DataTable
     Private cbKABPRA As OdbcCommandBuilder
     Private daKABPRN As OdbcDataAdapter
     Private dtKABPRN As DataTable
-    Private daKABKTR As OdbcDataAdapter
+    Private daKABKTR As New OdbcDataAdapter
     Private dtKABKTR As DataTable
     Private daKABRKO As OdbcDataAdapter
     Private dtKABRKO As DataTable
-    Private daKABMEK As OdbcDataAdapter
+    Private daKABMEK As New OdbcDataAdapter
     Private dtKABMEK As DataTable
     Private cbKABMEK As OdbcCommandBuilder
-    Private daKABMED As OdbcDataAdapter
+    Private daKABMED As New OdbcDataAdapter
     Private dtKABMED As DataTable
-    Private daKABKTM As OdbcDataAdapter
+    Private daKABKTM As New OdbcDataAdapter
     Private dtKABKTM As DataTable
-    Private daKABPOS As OdbcDataAdapter
+    Private daKABPOS As New OdbcDataAdapter
     Private dtKABPOS As DataTable
     Private drKABPOS As DataRow
     ''' <summary>
@@ -124,7 +124,7 @@ Partial Public Class KAL350
     ''' before Update marks every row Unchanged, so nothing reaches the database.
     ''' </summary>
     Private cbKABPOS As OdbcCommandBuilder
-    Private daKABPOS_1 As OdbcDataAdapter
+    Private daKABPOS_1 As New OdbcDataAdapter
     Private dtKABPOS_1 As DataTable
     Private daKABTL As OdbcDataAdapter
     Private dtKABTL As DataTable

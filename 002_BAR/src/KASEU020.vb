@@ -19,15 +19,15 @@ Partial Friend Class KASEU020
     ''' cannot join it, and every command run under it must have its Transaction property set.
     ''' </summary>
     Dim transPGM As OdbcTransaction        '--- SETZT Transaktion zur KAIBSDB
-    Dim daKAVOR As OdbcDataAdapter
+    Dim daKAVOR As New OdbcDataAdapter
     Dim dtKAVOR As DataTable
     Dim daKASFIT As OdbcDataAdapter
     Dim dtKASFIT As DataTable
-    Dim daKASKAT As OdbcDataAdapter
+    Dim daKASKAT As New OdbcDataAdapter
     Dim dtKASKAT As DataTable
-    Dim daKASGEW As OdbcDataAdapter
+    Dim daKASGEW As New OdbcDataAdapter
     Dim dtKASGEW As DataTable
-    Dim daKASMAT As OdbcDataAdapter
+    Dim daKASMAT As New OdbcDataAdapter
     Dim dtKASMAT As DataTable
     ''' <summary>
     ''' The command builder derives insert, update and delete commands for daKASMAT from its select

@@ -35,8 +35,8 @@ Partial Friend Class KASKT015
     ''' table loaded over one of these two connections is written back over that same connection
     ''' unless the adapter's commands are reassigned.
     ''' </summary>
-    Private cnnPGMDBIBS As System.Data.Odbc.OdbcConnection
-    Private cnnPGMKAIBS As System.Data.Odbc.OdbcConnection
+    Private cnnPGMDBIBS As New System.Data.Odbc.OdbcConnection
+    Private cnnPGMKAIBS As New System.Data.Odbc.OdbcConnection
     ''' <summary>
     ''' The transaction belongs to whichever connection it was begun on. Commands on the other
     ''' connection are not part of it, so they are neither committed nor rolled back with it. While

@@ -241,14 +241,16 @@ namespace Aloaha_ZUGFeRD
                             paymentMeans, taxes, billingPeriod, charges, terms, totals))));
         }
 
-        // Writes the invoice XML; False (with Last_Error) when the file cannot be written.
+        // Writes the invoice XML in the standard the invoice was set to (ZUGfeRDStandard: the
+        // callers pass the same Version for ZUGFeRD and XRechnung); False (with Last_Error) when
+        // the file cannot be written.
         public bool SaveXML(string FileName, string p2, ZUGFeRDVersion Version)
         {
             Last_Error = "";
             Last_Error_Code = 0;
             try
             {
-                ToXDocument(Version).Save(FileName);
+                ToXDocument(ZUGfeRDStandard).Save(FileName);
                 return true;
             }
             catch (Exception ex)

@@ -1,5 +1,7 @@
 Imports System.Data.Odbc
 Imports System.Reflection
+Imports System.Windows.Forms
+Imports System.Xml.Linq
 Imports Xunit
 
 ' BAR chunk B10: the invoice print KAL350 and the lists, on the sample database.
@@ -40,6 +42,105 @@ Public Class B10Tests
             args = New Object() {"7", 0}
             lUpNeu.Invoke(frm, args)
             Assert.Equal(1, args(1))
+        End Using
+    End Sub
+
+    Private Shared Sub Setze(frm As Object, name As String, wert As Object)
+        frm.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frm, wert)
+    End Sub
+
+    Private Shared Sub Rufe(frm As Object, name As String, ParamArray args() As Object)
+        frm.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, args)
+    End Sub
+
+    ' Answers every message (ASKMESS) with its first button while a job runs.
+    Friend Shared Function Antworter() As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.Name = "ASKMESS" Then Dim b As Object = B03Tests.Teil(f, "F1") : b.GetType().GetMethod("PerformClick").Invoke(b, Nothing) : Exit For
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ' KAL350 ZUGFeRD invoice: L_ZUGFeRD_Anfang takes the seller from GLFIRMA and the invoice
+    ' number from H_BNR, L_ZUGFeRD_OZ adds each printed position (unit H87, amounts with a point),
+    ' and L_ZUGFeRD_Ende computes the tax from the net sum, writes the XML and embeds it in a copy
+    ' of the printed invoice PDF.
+    <Fact>
+    Public Sub ZUGFeRD_invoice_PDF_carries_the_invoice_XML()
+        B03Tests.Anmelden()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10Z_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        B03Tests.Glob("TMPDIR") = tmp
+        B03Tests.Glob("PROJEKT_NR") = "B10T"
+        Dim gedruckt As String = tmp & "Rechnung.pdf"
+        Using pdf As New PdfSharp.Pdf.PdfDocument
+            pdf.AddPage()
+            pdf.Save(gedruckt)
+        End Using
+
+        Dim kopf As New DataTable("KOPF")
+        For Each c In {"Leistungsstand", "Bruttosumme_Netto", "Bruttosumme_Betrag", "Anforderungs_Summe_Brutto", "Anforderungs_Summe_Brutto_DIF", "Anforderungs_Summe_Mwst_DIF", "Anforderungs_Summe_Netto_DIF", "Erhaltene_Zahlung_Brutto_ohne_Skonto_16", "Erhaltene_Zahlung_Brutto_ohne_Skonto", "Offene_Zahlung_Brutto_16", "Offene_Zahlung_Brutto", "Nachlaß_01_PRO", "Nachlaß_09_PRO"}
+            kopf.Columns.Add(c, GetType(Decimal)).DefaultValue = 0D
+        Next
+        For Each c In {"Nachlaß_01_BEZ", "Nachlaß_02_BEZ", "Nachlaß_03_BEZ", "Nachlaß_09_BEZ", "Zahlungsbedingung", "Zahlungsbedingung_Tage1", "Zahlungsbedingung_Tage1_Datum", "Zahlungsbedingung_Tage2", "Zahlungsbedingung_Tage2_Datum", "Zahlungsbedingung_Tage3", "Zahlungsbedingung_Tage3_Datum"}
+            kopf.Columns.Add(c, GetType(String)).DefaultValue = ""
+        Next
+        Dim r As DataRow = kopf.NewRow
+        r("Leistungsstand") = 1000.05D : r("Bruttosumme_Netto") = 1000.05D : r("Anforderungs_Summe_Brutto_DIF") = 1190.06D
+        r("Zahlungsbedingung") = "30 Tage netto" : r("Zahlungsbedingung_Tage1") = "14 Tage 2 %" : r("Zahlungsbedingung_Tage1_Datum") = "15.12.2026"
+        kopf.Rows.Add(r)
+        Dim lldruck As New DataSet
+        lldruck.Tables.Add(kopf)
+
+        Using frm As New BAR.KAL350, cnn As New OdbcConnection("uid=DBIBS;dsn=DBIBS;pwd=ibs"), t As Timer = Antworter()
+            cnn.Open()
+            Dim pro As New DataTable
+            pro.Columns.Add("BIETER", GetType(Integer))
+            pro.Rows.Add(0)
+            Setze(frm, "cnnPGMDBIBS", cnn)
+            Setze(frm, "dtKABPRO", pro)
+            Setze(frm, "verteiler_nr", 1)
+            Setze(frm, "XR_UST_Satz", 19D)
+            Setze(frm, "XR_Leitweg_ID", "991-12345-67")
+            Setze(frm, "XR_DB_VON", "2026-11-01")
+            Setze(frm, "XR_DB_BIS", "2026-11-30")
+            Setze(frm, "PKubez1", "Neubau Kita")
+            Setze(frm, "LLDRUCK", lldruck)
+            frm.CB_ZUG.Checked = True
+            frm.H_BNR.Value = "B10-4711"
+            Rufe(frm, "L_ZUGFeRD_Anfang")
+            B03Tests.Glob("G_DROZ") = "01.0010"
+            Rufe(frm, "L_ZUGFeRD_OZ", "m2", 12.5D, "Mauerwerk" & vbCrLf & "KS 24", 80.004D, 1000.05D)
+            Rufe(frm, "L_ZUGFeRD_Ende", gedruckt)
+        End Using
+
+        Dim x As XDocument = XDocument.Load(IO.Directory.GetFiles(tmp, "KAL350_*.XML").Single())
+        Dim ram As XNamespace = "urn:un:unece:uncefact:data:standard:ReusableAggregateBusinessInformationEntity:100"
+        Dim w = Function(n As String) x.Descendants(ram + n).First().Value
+        Dim rsm As XNamespace = "urn:un:unece:uncefact:data:standard:CrossIndustryInvoice:100"
+        Assert.Equal("urn:cen.eu:en16931:2017", x.Descendants(ram + "GuidelineSpecifiedDocumentContextParameter").Single().Value)
+        Assert.Equal("B10-4711", x.Descendants(rsm + "ExchangedDocument").Elements(ram + "ID").Single().Value)
+        Assert.Equal("Musterbau GmbH", x.Descendants(ram + "SellerTradeParty").Elements(ram + "Name").Single().Value)
+        Assert.Equal("991-12345-67", w("BuyerReference"))
+        Assert.Equal("B10T", x.Descendants(ram + "SpecifiedProcuringProject").Elements(ram + "ID").Single().Value)
+        Dim menge As XElement = x.Descendants(ram + "BilledQuantity").Single()
+        Assert.Equal("12.5000", menge.Value)
+        Assert.Equal("H87", menge.Attribute("unitCode").Value)
+        Assert.Equal("Mauerwerk KS 24", x.Descendants(ram + "SpecifiedTradeProduct").Elements(ram + "Name").Single().Value)
+        Assert.Equal("1000.0500", x.Descendants(ram + "SpecifiedTradeSettlementLineMonetarySummation").Elements(ram + "LineTotalAmount").Single().Value)
+        Assert.Equal("190.01", w("TaxTotalAmount"))
+        Assert.Equal("1190.06", w("GrandTotalAmount"))
+        Assert.Equal("20261215", x.Descendants(ram + "DueDateDateTime").Single().Value)
+        Assert.Equal("20261130", x.Descendants(ram + "BillingSpecifiedPeriod").Elements(ram + "EndDateTime").Single().Value)
+
+        Dim zugferd As String = IO.Directory.GetFiles(tmp, "350_Rechnung_ZUGFeRD_*.PDF").Single()
+        Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(zugferd, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+            Dim namen = pdf.Internals.Catalog.Elements.GetDictionary("/Names").Elements.GetDictionary("/EmbeddedFiles").Elements.GetArray("/Names")
+            Assert.Equal("factur-x.xml", namen.Elements.GetString(0))
         End Using
     End Sub
 
