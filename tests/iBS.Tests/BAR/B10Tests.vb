@@ -1,5 +1,6 @@
 Imports System.Data.Odbc
 Imports System.Reflection
+Imports System.Drawing
 Imports System.Windows.Forms
 Imports System.Xml.Linq
 Imports Xunit
@@ -43,6 +44,23 @@ Public Class B10Tests
             lUpNeu.Invoke(frm, args)
             Assert.Equal(1, args(1))
         End Using
+    End Sub
+
+
+    ' Project B10T with one position, for the screens that refuse a project without positions.
+    Private Shared Sub Projekt()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B10T'"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, BIETER, OZ_MASKE) VALUES (1, 'B10T', 'Neubau Kita', '0', '11PPPP')"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, EP_FAK) VALUES (1, 'B10T', '010010', 'P', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 80)"
+            cmd.ExecuteNonQuery()
+        End Using
+        B03Tests.Glob("PROJEKT_NR") = "B10T"
+        B03Tests.Glob("PROJEKT_AKT") = "B10T"
     End Sub
 
     Private Shared Sub Setze(frm As Object, name As String, wert As Object)
@@ -142,6 +160,51 @@ Public Class B10Tests
             Dim namen = pdf.Internals.Catalog.Elements.GetDictionary("/Names").Elements.GetDictionary("/EmbeddedFiles").Elements.GetArray("/Names")
             Assert.Equal("factur-x.xml", namen.Elements.GetString(0))
         End Using
+    End Sub
+
+    ' KAL370's menu and option entries (joined in KAL370.25.vb), clicked in the running screen:
+    ' tsm_OZ shows the position options, CB_UNZ (signature line) needs one position per page and
+    ' that excludes the single sheet print, the quantity transfer takes one target, tsm_NORM puts
+    ' the window at the desktop origin and tsm_KAL113 opens the position print.
+    <Fact>
+    Public Sub KAL370_menu_entries_do_what_their_handlers_say()
+        Dim l As New B03Tests.Lauf
+        Projekt()
+        Dim optionen As Boolean, unz As Boolean, einOz As Boolean, einBla As Boolean, lv As Boolean, va As Boolean
+        Dim ort As Point = New Point(-1, -1), kal113 As Boolean
+        Dim klick = Sub(n As String) CType(B03Tests.Teil(l.Haupt, n), ToolStripItem).PerformClick()
+        l.Dann(Sub()
+                   optionen = CType(B03Tests.Teil(l.Haupt, "GB_OPTIONEN"), Control).Visible
+                   klick("tsm_OZ")
+                   optionen = optionen <> CType(B03Tests.Teil(l.Haupt, "GB_OPTIONEN"), Control).Visible
+                   B03Tests.Teil(l.Haupt, "CB_1OZ").Checked = False
+                   B03Tests.Teil(l.Haupt, "CB_EINBLA").Checked = True
+                   B03Tests.Teil(l.Haupt, "CB_UNZ").Checked = True
+                   unz = B03Tests.Teil(l.Haupt, "CB_UNZ").Checked
+                   einOz = B03Tests.Teil(l.Haupt, "CB_1OZ").Checked
+                   einBla = B03Tests.Teil(l.Haupt, "CB_EINBLA").Checked
+                   B03Tests.Teil(l.Haupt, "tsm_MÜ_LV").Checked = True
+                   klick("tsm_MÜ_VA")
+                   lv = B03Tests.Teil(l.Haupt, "tsm_MÜ_LV").Checked
+                   B03Tests.Teil(l.Haupt, "tsm_MÜ_VA").Checked = True
+                   va = B03Tests.Teil(l.Haupt, "tsm_MÜ_VA").Checked
+                   l.Haupt.Location = New Point(50, 40)
+                   klick("tsm_NORM")
+                   ort = l.Haupt.Location
+               End Sub)
+        l.Dann(Sub() klick("tsb_KAL113"))
+        l.Dann(Sub()
+                   kal113 = l.Offen("KAL113") IsNot Nothing
+                   If kal113 Then l.Offen("KAL113").Close()
+               End Sub)
+        l.Starte("KAL370")
+        Assert.True(optionen)
+        Assert.True(unz And einOz)
+        Assert.False(einBla)
+        Assert.False(lv)
+        Assert.True(va)
+        Assert.Equal(New Point(0, 0), ort)
+        Assert.True(kal113)
     End Sub
 
 End Class
