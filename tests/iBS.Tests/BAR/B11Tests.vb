@@ -1,5 +1,6 @@
 Imports System.Data.Odbc
 Imports System.Reflection
+Imports System.Windows.Forms
 Imports Xunit
 
 ' BAR chunk B11: the master data screens (KAS*), on the sample database.
@@ -47,6 +48,53 @@ Public Class B11Tests
             Assert.Equal(0, Artikel(cmd, "B11K1"))
             Assert.Equal(1, Artikel(cmd, "B11K2"))
         End Using
+    End Sub
+
+    Private Shared Sub Taste(ctl As Object, k As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(k)})
+    End Sub
+
+    Private Shared Sub Klick(frm As Object, name As String)
+        Dim b As Object = B03Tests.Teil(frm, name)
+        b.GetType().GetMethod("PerformClick").Invoke(b, Nothing)
+    End Sub
+
+    ' KASKA010 (cost types), opened from KABPR111's menu: a new number entered with Enter makes
+    ' the cost type, F8 saves the factors with the total factor BFAK (their product) and BFAK_K
+    ' (without WUG), and F12 deletes it once the question is answered with "Kostenart löschen".
+    <Fact>
+    Public Sub KASKA010_new_cost_type_is_saved_with_its_total_factor_and_deleted()
+        Dim l As New B03Tests.Lauf
+        Dim gespeichert As DataTable = Nothing
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KASKOA WHERE FIRMA = 1 AND NUMMER = 'B11T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASKA010"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KASKA010")
+                   B03Tests.Teil(f, "H_NUMMER").Value = "B11T"
+                   Taste(B03Tests.Teil(f, "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KASKA010")
+                   B03Tests.Teil(f, "BEZ").Value = "Lohn B11"
+                   For Each w In {({"KFAK", 1D}), ({"ZFAK", 1.5D}), ({"BGK", 1.1D}), ({"AGK", 1.05D}), ({"WUG", 1.08D})}
+                       B03Tests.Teil(f, CStr(w(0))).Value = w(1)
+                   Next
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub()
+                   gespeichert = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, BFAK, BFAK_K FROM KASKOA WHERE FIRMA = 1 AND NUMMER = ?", "B11T")
+                   l.Antwort = "F2"
+                   Klick(l.Offen("KASKA010"), "F12")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASKA010").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("Lohn B11", CStr(gespeichert.Rows(0)("BEZ")))
+        Assert.Equal(1.8711D, CDec(gespeichert.Rows(0)("BFAK")))
+        Assert.Equal(1.7325D, CDec(gespeichert.Rows(0)("BFAK_K")))
+        Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER FROM KASKOA WHERE FIRMA = 1 AND NUMMER = ?", "B11T").Rows.Count)
     End Sub
 
 End Class
