@@ -1,5 +1,6 @@
 Imports System.Data.Odbc
 Imports System.Reflection
+Imports System.Windows.Forms
 Imports Xunit
 
 ' BAR chunk B09: the quantity take-off (KABME310 and its sheets), on the sample database.
@@ -48,6 +49,62 @@ Public Class B09Tests
             Assert.Equal("2,500/2", args(0))
             frm.cnnPGMKAIBS.Close()
         End Using
+    End Sub
+
+    ' KABME310's F3 opens the sheets KABBL310: a new sheet number entered with Enter makes the
+    ' sheet, F8 saves its text and quantity column (VA) and marks the sheet's lines with that
+    ' column's code (MKZ 2), and KABME310 shows the new sheet when the dialog closes.
+    <Fact>
+    Public Sub New_sheet_from_KABME310_is_saved_and_marks_its_lines()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            For Each befehl In {"DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B09T'",
+                             "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1) VALUES (1, 'B09T', 'Aufmass B09')",
+                             "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, DRUCK_OZ, TEXT, DIM) VALUES (1, 'B09T', '010010', '01.0010', 'Mauerwerk', 'm2')",
+                             "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG, MKZ) VALUES (1, 'B09T', '0001A1', '010010', 7, '2*2,5', 5, 3)"}
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim blatt As String = ""
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   CType(B03Tests.Teil(l.Haupt, "tsm_KABME310"), ToolStripItem).PerformClick()
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "F3"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT").Value = "07"
+                   Taste(B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABBL310")
+                   B03Tests.Teil(f, "TEXT_01").Value = "Kellergeschoss"
+                   CType(B03Tests.Teil(f, "DD_MKZ"), ComboBox).SelectedIndex = 2
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABBL310").Close())
+        l.Dann(Sub()
+                   blatt = CStr(B03Tests.Teil(l.Offen("KABME310"), "BLATT").Value)
+                   l.Offen("KABME310").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Dim kopf As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT TEXT_01, VA_MENGE, FA_MENGE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "07")
+        Assert.Equal("Kellergeschoss", CStr(kopf.Rows(0)("TEXT_01")))
+        Assert.True(GL.GLModule.iBSBool(kopf.Rows(0)("VA_MENGE")))
+        Assert.False(GL.GLModule.iBSBool(kopf.Rows(0)("FA_MENGE")))
+        Assert.Equal(2, CInt(B03Tests.Abfrage(CnnKAIBS, "SELECT MKZ FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ?", "B09T").Rows(0)(0)))
+        Assert.Equal("07", blatt.Trim)
+    End Sub
+
+    Private Shared Sub Taste(ctl As Object, k As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(k)})
+    End Sub
+
+    Private Shared Sub Klick(frm As Object, name As String)
+        Dim b As Object = B03Tests.Teil(frm, name)
+        b.GetType().GetMethod("PerformClick").Invoke(b, Nothing)
     End Sub
 
 End Class
