@@ -1,6 +1,7 @@
 Imports System.Data.Odbc
 Imports System.Reflection
 Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
 Imports Xunit
 
 ' BAR chunk B09: the quantity take-off (KABME310 and its sheets), on the sample database.
@@ -96,6 +97,49 @@ Public Class B09Tests
         Assert.False(GL.GLModule.iBSBool(kopf.Rows(0)("FA_MENGE")))
         Assert.Equal(2, CInt(B03Tests.Abfrage(CnnKAIBS, "SELECT MKZ FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ?", "B09T").Rows(0)(0)))
         Assert.Equal("07", blatt.Trim)
+    End Sub
+
+    ' KABME310 quantity line: with sheet 02 (column LV) and the position chosen in the position
+    ' list, the term "2*3,5" entered at address 0002A1 and F8 write the line to KABMED with its
+    ' result 7 and the sheet's column code (MKZ 1).
+    <Fact>
+    Public Sub Quantity_line_is_computed_and_written_to_its_sheet()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            For Each befehl In {"DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B09T'",
+                                "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B09T', 'Aufmass B09', 2, 4)",
+                                "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM) VALUES (1, 'B09T', '::::01:0010:', 'F', '01.0010', 'Mauerwerk', 'm2')",
+                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B09T', '02', 'Erdgeschoss', 'T', 'F', 'T', 'F')"}
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   CType(B03Tests.Teil(l.Haupt, "tsm_KABME310"), ToolStripItem).PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).Trim = "::::01:0010:")
+                   B03Tests.Teil(f, "ADRESSE").Value = "0002A1"
+                   B03Tests.Teil(f, "TERM").Value = "2*3,5"
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeile As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, BLATT, ERG, MKZ FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0002A1")
+        Assert.Equal("::::01:0010:", CStr(zeile.Rows(0)("OZ")).Trim)
+        Assert.Equal(2, CInt(zeile.Rows(0)("BLATT")))
+        Assert.Equal(7D, CDec(zeile.Rows(0)("ERG")))
+        Assert.Equal(1, CInt(zeile.Rows(0)("MKZ")))
     End Sub
 
     Private Shared Sub Taste(ctl As Object, k As Keys)
