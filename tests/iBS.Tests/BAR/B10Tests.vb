@@ -207,4 +207,38 @@ Public Class B10Tests
         Assert.True(kal113)
     End Sub
 
+    ' KABKO500 (cost entry), opened from KABPR111's menu: F8 books the entered cost under the next
+    ' number of its cost centre (highest IDENT + 1) with quantity and price read as German numbers.
+    <Fact>
+    Public Sub KABKO500_F8_books_the_cost_under_the_next_number_of_its_cost_centre()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABKOS WHERE FIRMA = 1 AND PROJEKT = 'B10K'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABKOS (FIRMA, PROJEKT, IDENT, KA, BEZ) VALUES (1, 'B10K', 4, '100', 'Vorhanden')"
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABKO500"), ToolStripItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABKO500")
+                   For Each w In {({"KA", "100"}), ({"KST", "B10K"}), ({"ANR", "M-1"}), ({"BEZ", "Kalksandstein"}), ({"MEN", "12,5"}), ({"H_ME", "m2"}), ({"H_EP", "8,40"})}
+                       B03Tests.Teil(f, w(0)).Value = w(1)
+                   Next
+                   B03Tests.Teil(f, "H_DAT").Value = New Date(2026, 12, 1)
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABKO500").Close())
+        l.Starte("KABPR111")
+        Dim neu As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT IDENT, KA, BEZ, MENGE, PREIS FROM KABKOS WHERE FIRMA = 1 AND PROJEKT = ? AND IDENT > 4", "B10K")
+        Assert.Equal(5, CInt(neu.Rows(0)("IDENT")))
+        Assert.Equal("Kalksandstein", CStr(neu.Rows(0)("BEZ")).Trim)
+        Assert.Equal(12.5D, CDec(neu.Rows(0)("MENGE")))
+        Assert.Equal(8.4D, CDec(neu.Rows(0)("PREIS")))
+    End Sub
+
+    Private Shared Sub Klick(frm As Object, name As String)
+        Dim b As Object = B03Tests.Teil(frm, name)
+        b.GetType().GetMethod("PerformClick").Invoke(b, Nothing)
+    End Sub
+
 End Class
