@@ -97,4 +97,48 @@ Public Class B11Tests
         Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER FROM KASKOA WHERE FIRMA = 1 AND NUMMER = ?", "B11T").Rows.Count)
     End Sub
 
+    ' KASST007 (project states), opened from KABPR111's menu: F12 (after F8 has saved the state
+    ' shown) refuses to delete a state that a project still has, and deletes it once no project
+    ' has it.
+    <Fact>
+    Public Sub KASST007_state_in_use_is_not_deleted()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KASPST WHERE FIRMA = 1 AND STATUS = 'Q'", cnn)
+            cnn.Open()
+            For Each befehl In {"DELETE FROM KASPST WHERE FIRMA = 1 AND STATUS = 'Q'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B11P'",
+                                "INSERT INTO KASPST (FIRMA, STATUS, BEZEICHNUNG) VALUES (1, 'Q', 'Ruhend')",
+                                "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, STATUS) VALUES (1, 'B11P', 'Ruhendes Projekt', 'Q')"}
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim nachErstem As Integer = -1
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASST007"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASST007"), "H_NUMMER").Value = "Q"
+                   Taste(B03Tests.Teil(l.Offen("KASST007"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KASST007"), "F8"))
+        l.Dann(Sub() Klick(l.Offen("KASST007"), "F12"))
+        l.Dann(Sub()
+                   nachErstem = B03Tests.Abfrage(CnnKAIBS, "SELECT STATUS FROM KASPST WHERE FIRMA = 1 AND STATUS = ?", "Q").Rows.Count
+                   Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPRO SET STATUS = NULL WHERE FIRMA = 1 AND NUMMER = 'B11P'", cnn)
+                       cnn.Open()
+                       cmd.ExecuteNonQuery()
+                   End Using
+                   B03Tests.Teil(l.Offen("KASST007"), "H_NUMMER").Value = "Q"
+                   Taste(B03Tests.Teil(l.Offen("KASST007"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KASST007"), "F8"))
+        l.Dann(Sub()
+                   l.Antwort = "F2"
+                   Klick(l.Offen("KASST007"), "F12")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASST007").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(1, nachErstem)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'1' Projekte mit diesem Status"))
+        Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT STATUS FROM KASPST WHERE FIRMA = 1 AND STATUS = ?", "Q").Rows.Count)
+    End Sub
+
 End Class
