@@ -87,7 +87,7 @@ Partial Public Class KAL350
     Private glzb_erg2 As Decimal
     Private glzb_erg3 As Decimal
     Private daKAVOR As New OdbcDataAdapter
-    Private dtKAVOR As DataTable
+    Private dtKAVOR As New DataTable
     Private daKASTEX As New OdbcDataAdapter
     Private dtKASTEX As DataTable
     Private dtTEX As DataTable
@@ -130,7 +130,7 @@ Partial Public Class KAL350
     Private dtKABTL As DataTable
     Private daKABEKT As OdbcDataAdapter
     Private dtKABEKT As DataTable
-    Private dtEX As DataTable
+    Private dtEX As New DataTable
     Private ProjektExcel As String
     Private dtBLASU As DataTable
     Private drBLASU As DataRow
@@ -286,7 +286,7 @@ Partial Public Class KAL350
     Private drPROTO As DataRow
     Private dtBLPR As DataTable
     Private drBLPR As DataRow
-    Private dtVT As DataTable
+    Private dtVT As New DataTable
     Private drVT As DataRow
     Private dtFUSS As DataTable
     Private drFUSS As DataRow

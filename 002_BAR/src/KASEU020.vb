@@ -12,15 +12,15 @@ Partial Friend Class KASEU020
     Dim AppVar As AppVariable        '--- DIV. GEMEINSAME FUNKTIONEN
     Dim AppFarbe As AppFarben        '--- KONSTANTEN FÜR FARBEN
 
-    Dim cnnPGMDBIBS As OdbcConnection      '--- SETZT Conect zur IBSDB
-    Dim cnnPGMKAIBS As OdbcConnection      '--- SETZT Conect zur KAIBSDB
+    Dim cnnPGMDBIBS As New OdbcConnection      '--- SETZT Conect zur IBSDB
+    Dim cnnPGMKAIBS As New OdbcConnection      '--- SETZT Conect zur KAIBSDB
     ''' <summary>
     ''' An OdbcTransaction belongs to the connection that began it, so commands on cnnPGMDBIBS
     ''' cannot join it, and every command run under it must have its Transaction property set.
     ''' </summary>
     Dim transPGM As OdbcTransaction        '--- SETZT Transaktion zur KAIBSDB
     Dim daKAVOR As New OdbcDataAdapter
-    Dim dtKAVOR As DataTable
+    Dim dtKAVOR As New DataTable
     Dim daKASFIT As OdbcDataAdapter
     Dim dtKASFIT As DataTable
     Dim daKASKAT As New OdbcDataAdapter

@@ -1,6 +1,7 @@
 Imports System.Data.Odbc
 Imports System.Reflection
 Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
 Imports Xunit
 
 ' BAR chunk B11: the master data screens (KAS*), on the sample database.
@@ -139,6 +140,53 @@ Public Class B11Tests
         Assert.Equal(1, nachErstem)
         Assert.Contains(l.Meldungen, Function(m) m.Contains("'1' Projekte mit diesem Status"))
         Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT STATUS FROM KASPST WHERE FIRMA = 1 AND STATUS = ?", "Q").Rows.Count)
+    End Sub
+
+    ' KASEU020 (Excel import), opened from the material screen KASMA020: each column copied from
+    ' the sheet is pasted by a click on its grid header (NR, KT, ME, EP), and F8 writes one article
+    ' per row into the chosen catalogue with its unit and price. (One row: the grid stand-in sorts
+    ' on a header click that the screen sorts itself, which reorders several pasted rows.)
+    <Fact>
+    Public Sub KASEU020_imports_the_pasted_articles_into_the_catalogue()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B11E'", cnn)
+            cnn.Open()
+            For Each befehl In {"DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B11E'", "DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER = 'B11E'",
+                                "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11E', 'M', 'Importkatalog')",
+                                "UPDATE KAUSER SET KATALOG = 'B11E' WHERE BENUTZER = 'IBS'"}
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim kopf = Sub(spalte As String, werte As String)
+                       Clipboard.SetText(werte)
+                       Dim grid As UltraGrid = CType(B03Tests.Teil(l.Offen("KASEU020"), "EXANZ"), UltraGrid)
+                       GetType(UltraGridColumn).GetMethod("ToggleSortFromHeader", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid.DisplayLayout.Bands(0).Columns(spalte), {False})
+                   End Sub
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASMA020"))
+        l.Dann(Sub() Klick(l.Offen("KASMA020"), "tsm_KASEU020"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASEU020"), "DD_KT").Value = "B11E"
+                   kopf("NR", "A-100")
+               End Sub)
+        l.Dann(Sub() kopf("KT", "Mörtel"))
+        l.Dann(Sub() kopf("ME", "kg"))
+        l.Dann(Sub() kopf("EP", "3,10"))
+        l.Dann(Sub() Klick(l.Offen("KASEU020"), "F8"))
+        l.Dann(Sub() l.Offen("KASEU020").Close())
+        l.Dann(Sub() l.Offen("KASMA020").Close())
+        l.Starte("KABPR111")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim artikel As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER, KBEZ, ME, KPREIS FROM KASMAT WHERE FIRMA = 1 AND KATALOG = ? ORDER BY NUMMER", "B11E")
+        Assert.Equal(1, artikel.Rows.Count)
+        Assert.Equal("A-100", CStr(artikel.Rows(0)("NUMMER")))
+        Assert.Equal("Mörtel", CStr(artikel.Rows(0)("KBEZ")))
+        Assert.Equal("kg", CStr(artikel.Rows(0)("ME")))
+        Assert.Equal(3.1D, CDec(artikel.Rows(0)("KPREIS")))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '1' Artikel eingelesen."))
     End Sub
 
 End Class
