@@ -189,4 +189,41 @@ Public Class B11Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '1' Artikel eingelesen."))
     End Sub
 
+    ' KASSM025 (structure of the master data numbers), opened from KABPR111's menu: F8 refuses a
+    ' material number whose upper levels have digits while the lowest has none, and otherwise
+    ' stores the levels in the company-wide setting STAUF and closes.
+    <Fact>
+    Public Sub KASSM025_stores_the_number_structure_only_with_a_lowest_level()
+        Dim vorher As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = ?", "STAUF", "ALLE")
+        Dim l As New B03Tests.Lauf
+        Dim nachErstem As Boolean
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASSM025"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASSM025"), "ma_st2").Value = "3"
+                   B03Tests.Teil(l.Offen("KASSM025"), "ma_st1").Value = ""
+                   Klick(l.Offen("KASSM025"), "F8")
+               End Sub)
+        l.Dann(Sub()
+                   nachErstem = l.Offen("KASSM025") IsNot Nothing
+                   B03Tests.Teil(l.Offen("KASSM025"), "ma_st1").Value = "4"
+                   Klick(l.Offen("KASSM025"), "F8")
+               End Sub)
+        l.Starte("KABPR111")
+        Dim drvor As String = CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = ?", "STAUF", "ALLE").Rows(0)(0))
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KAVOR WHERE PROGRAMM = 'STAUF' AND BENUTZER = 'ALLE'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            If vorher.Rows.Count > 0 Then
+                cmd.CommandText = "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('STAUF', 'ALLE', ?)"
+                cmd.Parameters.Add("DRVOR", OdbcType.VarChar).Value = vorher.Rows(0)(0)
+                cmd.ExecuteNonQuery()
+            End If
+        End Using
+        Assert.True(nachErstem)
+        Assert.Single(l.Meldungen, Function(m) m.Contains("Der Maskenaufbau ist nicht plausibel!"))
+        Assert.Contains("MA_ST2=3" & Chr(27), drvor)
+        Assert.Contains("MA_ST1=4" & Chr(27), drvor)
+        Assert.Null(l.Offen("KASSM025"))
+    End Sub
+
 End Class
