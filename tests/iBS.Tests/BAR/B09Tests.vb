@@ -72,8 +72,9 @@ Public Class B09Tests
         Dim blatt As String = ""
         l.Dann(Sub()
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
-                   CType(B03Tests.Teil(l.Haupt, "tsm_KABME310"), ToolStripItem).PerformClick()
+                   Klick(l.Haupt, "F4")
                End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
         l.Dann(Sub() Klick(l.Offen("KABME310"), "F3"))
         l.Dann(Sub()
                    B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT").Value = "07"
@@ -118,8 +119,9 @@ Public Class B09Tests
         Dim l As New B03Tests.Lauf
         l.Dann(Sub()
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
-                   CType(B03Tests.Teil(l.Haupt, "tsm_KABME310"), ToolStripItem).PerformClick()
+                   Klick(l.Haupt, "F4")
                End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABME310")
                    B03Tests.Teil(f, "BLATT").Value = "02"
