@@ -12,22 +12,22 @@ Partial Friend Class KASEU020
     Dim AppVar As AppVariable        '--- DIV. GEMEINSAME FUNKTIONEN
     Dim AppFarbe As AppFarben        '--- KONSTANTEN FÜR FARBEN
 
-    Dim cnnPGMDBIBS As OdbcConnection      '--- SETZT Conect zur IBSDB
-    Dim cnnPGMKAIBS As OdbcConnection      '--- SETZT Conect zur KAIBSDB
+    Dim cnnPGMDBIBS As New OdbcConnection      '--- SETZT Conect zur IBSDB
+    Dim cnnPGMKAIBS As New OdbcConnection      '--- SETZT Conect zur KAIBSDB
     ''' <summary>
     ''' An OdbcTransaction belongs to the connection that began it, so commands on cnnPGMDBIBS
     ''' cannot join it, and every command run under it must have its Transaction property set.
     ''' </summary>
     Dim transPGM As OdbcTransaction        '--- SETZT Transaktion zur KAIBSDB
-    Dim daKAVOR As OdbcDataAdapter
-    Dim dtKAVOR As DataTable
+    Dim daKAVOR As New OdbcDataAdapter
+    Dim dtKAVOR As New DataTable
     Dim daKASFIT As OdbcDataAdapter
     Dim dtKASFIT As DataTable
-    Dim daKASKAT As OdbcDataAdapter
+    Dim daKASKAT As New OdbcDataAdapter
     Dim dtKASKAT As DataTable
-    Dim daKASGEW As OdbcDataAdapter
+    Dim daKASGEW As New OdbcDataAdapter
     Dim dtKASGEW As DataTable
-    Dim daKASMAT As OdbcDataAdapter
+    Dim daKASMAT As New OdbcDataAdapter
     Dim dtKASMAT As DataTable
     ''' <summary>
     ''' The command builder derives insert, update and delete commands for daKASMAT from its select

@@ -1,5 +1,8 @@
 Imports System.Data.Odbc
 Imports System.Reflection
+Imports System.Drawing
+Imports System.Windows.Forms
+Imports System.Xml.Linq
 Imports Xunit
 
 ' BAR chunk B10: the invoice print KAL350 and the lists, on the sample database.
@@ -41,6 +44,201 @@ Public Class B10Tests
             lUpNeu.Invoke(frm, args)
             Assert.Equal(1, args(1))
         End Using
+    End Sub
+
+
+    ' Project B10T with one position, for the screens that refuse a project without positions.
+    Private Shared Sub Projekt()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B10T'"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, BIETER, OZ_MASKE) VALUES (1, 'B10T', 'Neubau Kita', '0', '11PPPP')"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, EP_FAK) VALUES (1, 'B10T', '010010', 'P', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 80)"
+            cmd.ExecuteNonQuery()
+        End Using
+        B03Tests.Glob("PROJEKT_NR") = "B10T"
+        B03Tests.Glob("PROJEKT_AKT") = "B10T"
+    End Sub
+
+    Private Shared Sub Setze(frm As Object, name As String, wert As Object)
+        frm.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frm, wert)
+    End Sub
+
+    Private Shared Sub Rufe(frm As Object, name As String, ParamArray args() As Object)
+        frm.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, args)
+    End Sub
+
+    ' Answers every message (ASKMESS) with its first button while a job runs.
+    Friend Shared Function Antworter() As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.Name = "ASKMESS" Then Dim b As Object = B03Tests.Teil(f, "F1") : b.GetType().GetMethod("PerformClick").Invoke(b, Nothing) : Exit For
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ' KAL350 ZUGFeRD invoice: L_ZUGFeRD_Anfang takes the seller from GLFIRMA and the invoice
+    ' number from H_BNR, L_ZUGFeRD_OZ adds each printed position (unit H87, amounts with a point),
+    ' and L_ZUGFeRD_Ende computes the tax from the net sum, writes the XML and embeds it in a copy
+    ' of the printed invoice PDF.
+    <Fact>
+    Public Sub ZUGFeRD_invoice_PDF_carries_the_invoice_XML()
+        B03Tests.Anmelden()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10Z_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        B03Tests.Glob("TMPDIR") = tmp
+        B03Tests.Glob("PROJEKT_NR") = "B10T"
+        Dim gedruckt As String = tmp & "Rechnung.pdf"
+        Using pdf As New PdfSharp.Pdf.PdfDocument
+            pdf.AddPage()
+            pdf.Save(gedruckt)
+        End Using
+
+        Dim kopf As New DataTable("KOPF")
+        For Each c In {"Leistungsstand", "Bruttosumme_Netto", "Bruttosumme_Betrag", "Anforderungs_Summe_Brutto", "Anforderungs_Summe_Brutto_DIF", "Anforderungs_Summe_Mwst_DIF", "Anforderungs_Summe_Netto_DIF", "Erhaltene_Zahlung_Brutto_ohne_Skonto_16", "Erhaltene_Zahlung_Brutto_ohne_Skonto", "Offene_Zahlung_Brutto_16", "Offene_Zahlung_Brutto", "Nachlaß_01_PRO", "Nachlaß_09_PRO"}
+            kopf.Columns.Add(c, GetType(Decimal)).DefaultValue = 0D
+        Next
+        For Each c In {"Nachlaß_01_BEZ", "Nachlaß_02_BEZ", "Nachlaß_03_BEZ", "Nachlaß_09_BEZ", "Zahlungsbedingung", "Zahlungsbedingung_Tage1", "Zahlungsbedingung_Tage1_Datum", "Zahlungsbedingung_Tage2", "Zahlungsbedingung_Tage2_Datum", "Zahlungsbedingung_Tage3", "Zahlungsbedingung_Tage3_Datum"}
+            kopf.Columns.Add(c, GetType(String)).DefaultValue = ""
+        Next
+        Dim r As DataRow = kopf.NewRow
+        r("Leistungsstand") = 1000.05D : r("Bruttosumme_Netto") = 1000.05D : r("Anforderungs_Summe_Brutto_DIF") = 1190.06D
+        r("Zahlungsbedingung") = "30 Tage netto" : r("Zahlungsbedingung_Tage1") = "14 Tage 2 %" : r("Zahlungsbedingung_Tage1_Datum") = "15.12.2026"
+        kopf.Rows.Add(r)
+        Dim lldruck As New DataSet
+        lldruck.Tables.Add(kopf)
+
+        Using frm As New BAR.KAL350, cnn As New OdbcConnection("uid=DBIBS;dsn=DBIBS;pwd=ibs"), t As Timer = Antworter()
+            cnn.Open()
+            Dim pro As New DataTable
+            pro.Columns.Add("BIETER", GetType(Integer))
+            pro.Rows.Add(0)
+            Setze(frm, "cnnPGMDBIBS", cnn)
+            Setze(frm, "dtKABPRO", pro)
+            Setze(frm, "verteiler_nr", 1)
+            Setze(frm, "XR_UST_Satz", 19D)
+            Setze(frm, "XR_Leitweg_ID", "991-12345-67")
+            Setze(frm, "XR_DB_VON", "2026-11-01")
+            Setze(frm, "XR_DB_BIS", "2026-11-30")
+            Setze(frm, "PKubez1", "Neubau Kita")
+            Setze(frm, "LLDRUCK", lldruck)
+            frm.CB_ZUG.Checked = True
+            frm.H_BNR.Value = "B10-4711"
+            Rufe(frm, "L_ZUGFeRD_Anfang")
+            B03Tests.Glob("G_DROZ") = "01.0010"
+            Rufe(frm, "L_ZUGFeRD_OZ", "m2", 12.5D, "Mauerwerk" & vbCrLf & "KS 24", 80.004D, 1000.05D)
+            Rufe(frm, "L_ZUGFeRD_Ende", gedruckt)
+        End Using
+
+        Dim x As XDocument = XDocument.Load(IO.Directory.GetFiles(tmp, "KAL350_*.XML").Single())
+        Dim ram As XNamespace = "urn:un:unece:uncefact:data:standard:ReusableAggregateBusinessInformationEntity:100"
+        Dim w = Function(n As String) x.Descendants(ram + n).First().Value
+        Dim rsm As XNamespace = "urn:un:unece:uncefact:data:standard:CrossIndustryInvoice:100"
+        Assert.Equal("urn:cen.eu:en16931:2017", x.Descendants(ram + "GuidelineSpecifiedDocumentContextParameter").Single().Value)
+        Assert.Equal("B10-4711", x.Descendants(rsm + "ExchangedDocument").Elements(ram + "ID").Single().Value)
+        Assert.Equal("Musterbau GmbH", x.Descendants(ram + "SellerTradeParty").Elements(ram + "Name").Single().Value)
+        Assert.Equal("991-12345-67", w("BuyerReference"))
+        Assert.Equal("B10T", x.Descendants(ram + "SpecifiedProcuringProject").Elements(ram + "ID").Single().Value)
+        Dim menge As XElement = x.Descendants(ram + "BilledQuantity").Single()
+        Assert.Equal("12.5000", menge.Value)
+        Assert.Equal("H87", menge.Attribute("unitCode").Value)
+        Assert.Equal("Mauerwerk KS 24", x.Descendants(ram + "SpecifiedTradeProduct").Elements(ram + "Name").Single().Value)
+        Assert.Equal("1000.0500", x.Descendants(ram + "SpecifiedTradeSettlementLineMonetarySummation").Elements(ram + "LineTotalAmount").Single().Value)
+        Assert.Equal("190.01", w("TaxTotalAmount"))
+        Assert.Equal("1190.06", w("GrandTotalAmount"))
+        Assert.Equal("20261215", x.Descendants(ram + "DueDateDateTime").Single().Value)
+        Assert.Equal("20261130", x.Descendants(ram + "BillingSpecifiedPeriod").Elements(ram + "EndDateTime").Single().Value)
+
+        Dim zugferd As String = IO.Directory.GetFiles(tmp, "350_Rechnung_ZUGFeRD_*.PDF").Single()
+        Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(zugferd, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+            Dim namen = pdf.Internals.Catalog.Elements.GetDictionary("/Names").Elements.GetDictionary("/EmbeddedFiles").Elements.GetArray("/Names")
+            Assert.Equal("factur-x.xml", namen.Elements.GetString(0))
+        End Using
+    End Sub
+
+    ' KAL370's menu and option entries (joined in KAL370.25.vb), clicked in the running screen:
+    ' tsm_OZ shows the position options, CB_UNZ (signature line) needs one position per page and
+    ' that excludes the single sheet print, the quantity transfer takes one target, tsm_NORM puts
+    ' the window at the desktop origin and tsm_KAL113 opens the position print.
+    <Fact>
+    Public Sub KAL370_menu_entries_do_what_their_handlers_say()
+        Dim l As New B03Tests.Lauf
+        Projekt()
+        Dim optionen As Boolean, unz As Boolean, einOz As Boolean, einBla As Boolean, lv As Boolean, va As Boolean
+        Dim ort As Point = New Point(-1, -1), kal113 As Boolean
+        Dim klick = Sub(n As String) CType(B03Tests.Teil(l.Haupt, n), ToolStripItem).PerformClick()
+        l.Dann(Sub()
+                   optionen = CType(B03Tests.Teil(l.Haupt, "GB_OPTIONEN"), Control).Visible
+                   klick("tsm_OZ")
+                   optionen = optionen <> CType(B03Tests.Teil(l.Haupt, "GB_OPTIONEN"), Control).Visible
+                   B03Tests.Teil(l.Haupt, "CB_1OZ").Checked = False
+                   B03Tests.Teil(l.Haupt, "CB_EINBLA").Checked = True
+                   B03Tests.Teil(l.Haupt, "CB_UNZ").Checked = True
+                   unz = B03Tests.Teil(l.Haupt, "CB_UNZ").Checked
+                   einOz = B03Tests.Teil(l.Haupt, "CB_1OZ").Checked
+                   einBla = B03Tests.Teil(l.Haupt, "CB_EINBLA").Checked
+                   B03Tests.Teil(l.Haupt, "tsm_MÜ_LV").Checked = True
+                   klick("tsm_MÜ_VA")
+                   lv = B03Tests.Teil(l.Haupt, "tsm_MÜ_LV").Checked
+                   B03Tests.Teil(l.Haupt, "tsm_MÜ_VA").Checked = True
+                   va = B03Tests.Teil(l.Haupt, "tsm_MÜ_VA").Checked
+                   l.Haupt.Location = New Point(50, 40)
+                   klick("tsm_NORM")
+                   ort = l.Haupt.Location
+               End Sub)
+        l.Dann(Sub() klick("tsb_KAL113"))
+        l.Dann(Sub()
+                   kal113 = l.Offen("KAL113") IsNot Nothing
+                   If kal113 Then l.Offen("KAL113").Close()
+               End Sub)
+        l.Starte("KAL370")
+        Assert.True(optionen)
+        Assert.True(unz And einOz)
+        Assert.False(einBla)
+        Assert.False(lv)
+        Assert.True(va)
+        Assert.Equal(New Point(0, 0), ort)
+        Assert.True(kal113)
+    End Sub
+
+    ' KABKO500 (cost entry), opened from KABPR111's menu: F8 books the entered cost under the next
+    ' number of its cost centre (highest IDENT + 1) with quantity and price read as German numbers.
+    <Fact>
+    Public Sub KABKO500_F8_books_the_cost_under_the_next_number_of_its_cost_centre()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABKOS WHERE FIRMA = 1 AND PROJEKT = 'B10K'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABKOS (FIRMA, PROJEKT, IDENT, KA, BEZ) VALUES (1, 'B10K', 4, '100', 'Vorhanden')"
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABKO500"), ToolStripItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABKO500")
+                   For Each w In {({"KA", "100"}), ({"KST", "B10K"}), ({"ANR", "M-1"}), ({"BEZ", "Kalksandstein"}), ({"MEN", "12,5"}), ({"H_ME", "m2"}), ({"H_EP", "8,40"})}
+                       B03Tests.Teil(f, w(0)).Value = w(1)
+                   Next
+                   B03Tests.Teil(f, "H_DAT").Value = New Date(2026, 12, 1)
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABKO500").Close())
+        l.Starte("KABPR111")
+        Dim neu As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT IDENT, KA, BEZ, MENGE, PREIS FROM KABKOS WHERE FIRMA = 1 AND PROJEKT = ? AND IDENT > 4", "B10K")
+        Assert.Equal(5, CInt(neu.Rows(0)("IDENT")))
+        Assert.Equal("Kalksandstein", CStr(neu.Rows(0)("BEZ")).Trim)
+        Assert.Equal(12.5D, CDec(neu.Rows(0)("MENGE")))
+        Assert.Equal(8.4D, CDec(neu.Rows(0)("PREIS")))
+    End Sub
+
+    Private Shared Sub Klick(frm As Object, name As String)
+        Dim b As Object = B03Tests.Teil(frm, name)
+        b.GetType().GetMethod("PerformClick").Invoke(b, Nothing)
     End Sub
 
 End Class

@@ -1,5 +1,7 @@
 Imports System.Data.Odbc
 Imports System.Reflection
+Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
 Imports Xunit
 
 ' BAR chunk B11: the master data screens (KAS*), on the sample database.
@@ -47,6 +49,181 @@ Public Class B11Tests
             Assert.Equal(0, Artikel(cmd, "B11K1"))
             Assert.Equal(1, Artikel(cmd, "B11K2"))
         End Using
+    End Sub
+
+    Private Shared Sub Taste(ctl As Object, k As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(k)})
+    End Sub
+
+    Private Shared Sub Klick(frm As Object, name As String)
+        Dim b As Object = B03Tests.Teil(frm, name)
+        b.GetType().GetMethod("PerformClick").Invoke(b, Nothing)
+    End Sub
+
+    ' KASKA010 (cost types), opened from KABPR111's menu: a new number entered with Enter makes
+    ' the cost type, F8 saves the factors with the total factor BFAK (their product) and BFAK_K
+    ' (without WUG), and F12 deletes it once the question is answered with "Kostenart löschen".
+    <Fact>
+    Public Sub KASKA010_new_cost_type_is_saved_with_its_total_factor_and_deleted()
+        Dim l As New B03Tests.Lauf
+        Dim gespeichert As DataTable = Nothing
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KASKOA WHERE FIRMA = 1 AND NUMMER = 'B11T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASKA010"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KASKA010")
+                   B03Tests.Teil(f, "H_NUMMER").Value = "B11T"
+                   Taste(B03Tests.Teil(f, "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KASKA010")
+                   B03Tests.Teil(f, "BEZ").Value = "Lohn B11"
+                   For Each w In {({"KFAK", 1D}), ({"ZFAK", 1.5D}), ({"BGK", 1.1D}), ({"AGK", 1.05D}), ({"WUG", 1.08D})}
+                       B03Tests.Teil(f, CStr(w(0))).Value = w(1)
+                   Next
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub()
+                   gespeichert = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, BFAK, BFAK_K FROM KASKOA WHERE FIRMA = 1 AND NUMMER = ?", "B11T")
+                   l.Antwort = "F2"
+                   Klick(l.Offen("KASKA010"), "F12")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASKA010").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("Lohn B11", CStr(gespeichert.Rows(0)("BEZ")))
+        Assert.Equal(1.8711D, CDec(gespeichert.Rows(0)("BFAK")))
+        Assert.Equal(1.7325D, CDec(gespeichert.Rows(0)("BFAK_K")))
+        Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER FROM KASKOA WHERE FIRMA = 1 AND NUMMER = ?", "B11T").Rows.Count)
+    End Sub
+
+    ' KASST007 (project states), opened from KABPR111's menu: F12 (after F8 has saved the state
+    ' shown) refuses to delete a state that a project still has, and deletes it once no project
+    ' has it.
+    <Fact>
+    Public Sub KASST007_state_in_use_is_not_deleted()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KASPST WHERE FIRMA = 1 AND STATUS = 'Q'", cnn)
+            cnn.Open()
+            For Each befehl In {"DELETE FROM KASPST WHERE FIRMA = 1 AND STATUS = 'Q'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B11P'",
+                                "INSERT INTO KASPST (FIRMA, STATUS, BEZEICHNUNG) VALUES (1, 'Q', 'Ruhend')",
+                                "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, STATUS) VALUES (1, 'B11P', 'Ruhendes Projekt', 'Q')"}
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim nachErstem As Integer = -1
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASST007"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASST007"), "H_NUMMER").Value = "Q"
+                   Taste(B03Tests.Teil(l.Offen("KASST007"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KASST007"), "F8"))
+        l.Dann(Sub() Klick(l.Offen("KASST007"), "F12"))
+        l.Dann(Sub()
+                   nachErstem = B03Tests.Abfrage(CnnKAIBS, "SELECT STATUS FROM KASPST WHERE FIRMA = 1 AND STATUS = ?", "Q").Rows.Count
+                   Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPRO SET STATUS = NULL WHERE FIRMA = 1 AND NUMMER = 'B11P'", cnn)
+                       cnn.Open()
+                       cmd.ExecuteNonQuery()
+                   End Using
+                   B03Tests.Teil(l.Offen("KASST007"), "H_NUMMER").Value = "Q"
+                   Taste(B03Tests.Teil(l.Offen("KASST007"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KASST007"), "F8"))
+        l.Dann(Sub()
+                   l.Antwort = "F2"
+                   Klick(l.Offen("KASST007"), "F12")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASST007").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(1, nachErstem)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'1' Projekte mit diesem Status"))
+        Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT STATUS FROM KASPST WHERE FIRMA = 1 AND STATUS = ?", "Q").Rows.Count)
+    End Sub
+
+    ' KASEU020 (Excel import), opened from the material screen KASMA020: each column copied from
+    ' the sheet is pasted by a click on its grid header (NR, KT, ME, EP), and F8 writes one article
+    ' per row into the chosen catalogue with its unit and price. (One row: the grid stand-in sorts
+    ' on a header click that the screen sorts itself, which reorders several pasted rows.)
+    <Fact>
+    Public Sub KASEU020_imports_the_pasted_articles_into_the_catalogue()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B11E'", cnn)
+            cnn.Open()
+            For Each befehl In {"DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B11E'", "DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER = 'B11E'",
+                                "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11E', 'M', 'Importkatalog')",
+                                "UPDATE KAUSER SET KATALOG = 'B11E' WHERE BENUTZER = 'IBS'"}
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim kopf = Sub(spalte As String, werte As String)
+                       Clipboard.SetText(werte)
+                       Dim grid As UltraGrid = CType(B03Tests.Teil(l.Offen("KASEU020"), "EXANZ"), UltraGrid)
+                       GetType(UltraGridColumn).GetMethod("ToggleSortFromHeader", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid.DisplayLayout.Bands(0).Columns(spalte), {False})
+                   End Sub
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASMA020"))
+        l.Dann(Sub() Klick(l.Offen("KASMA020"), "tsm_KASEU020"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASEU020"), "DD_KT").Value = "B11E"
+                   kopf("NR", "A-100")
+               End Sub)
+        l.Dann(Sub() kopf("KT", "Mörtel"))
+        l.Dann(Sub() kopf("ME", "kg"))
+        l.Dann(Sub() kopf("EP", "3,10"))
+        l.Dann(Sub() Klick(l.Offen("KASEU020"), "F8"))
+        l.Dann(Sub() l.Offen("KASEU020").Close())
+        l.Dann(Sub() l.Offen("KASMA020").Close())
+        l.Starte("KABPR111")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim artikel As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER, KBEZ, ME, KPREIS FROM KASMAT WHERE FIRMA = 1 AND KATALOG = ? ORDER BY NUMMER", "B11E")
+        Assert.Equal(1, artikel.Rows.Count)
+        Assert.Equal("A-100", CStr(artikel.Rows(0)("NUMMER")))
+        Assert.Equal("Mörtel", CStr(artikel.Rows(0)("KBEZ")))
+        Assert.Equal("kg", CStr(artikel.Rows(0)("ME")))
+        Assert.Equal(3.1D, CDec(artikel.Rows(0)("KPREIS")))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '1' Artikel eingelesen."))
+    End Sub
+
+    ' KASSM025 (structure of the master data numbers), opened from KABPR111's menu: F8 refuses a
+    ' material number whose upper levels have digits while the lowest has none, and otherwise
+    ' stores the levels in the company-wide setting STAUF and closes.
+    <Fact>
+    Public Sub KASSM025_stores_the_number_structure_only_with_a_lowest_level()
+        Dim vorher As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = ?", "STAUF", "ALLE")
+        Dim l As New B03Tests.Lauf
+        Dim nachErstem As Boolean
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASSM025"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASSM025"), "ma_st2").Value = "3"
+                   B03Tests.Teil(l.Offen("KASSM025"), "ma_st1").Value = ""
+                   Klick(l.Offen("KASSM025"), "F8")
+               End Sub)
+        l.Dann(Sub()
+                   nachErstem = l.Offen("KASSM025") IsNot Nothing
+                   B03Tests.Teil(l.Offen("KASSM025"), "ma_st1").Value = "4"
+                   Klick(l.Offen("KASSM025"), "F8")
+               End Sub)
+        l.Starte("KABPR111")
+        Dim drvor As String = CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = ?", "STAUF", "ALLE").Rows(0)(0))
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KAVOR WHERE PROGRAMM = 'STAUF' AND BENUTZER = 'ALLE'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            If vorher.Rows.Count > 0 Then
+                cmd.CommandText = "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('STAUF', 'ALLE', ?)"
+                cmd.Parameters.Add("DRVOR", OdbcType.VarChar).Value = vorher.Rows(0)(0)
+                cmd.ExecuteNonQuery()
+            End If
+        End Using
+        Assert.True(nachErstem)
+        Assert.Single(l.Meldungen, Function(m) m.Contains("Der Maskenaufbau ist nicht plausibel!"))
+        Assert.Contains("MA_ST2=3" & Chr(27), drvor)
+        Assert.Contains("MA_ST1=4" & Chr(27), drvor)
+        Assert.Null(l.Offen("KASSM025"))
     End Sub
 
 End Class
