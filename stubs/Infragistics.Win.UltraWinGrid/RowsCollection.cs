@@ -41,7 +41,8 @@ namespace Infragistics.Win.UltraWinGrid
 		/// </summary>
 		internal void ListChanged(ListChangedEventArgs e)
 		{
-			if (e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < list.Count) changedItems.Add(list[e.NewIndex]);
+			if (e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < list.Count
+				&& (band == null || band.Grid == null || band.Grid.InitializingItem != list[e.NewIndex])) changedItems.Add(list[e.NewIndex]);
 			loaded = false;
 			sorted = null;
 			if (band != null && band.Grid != null) band.Grid.RefreshView();

@@ -186,9 +186,15 @@ namespace Infragistics.Win.UltraWinGrid
 			rows.ListChanged(e);
 		}
 
+		/// <summary>The list item whose row InitializeRow is running for: what the handler writes to it does not fire it again.</summary>
+		internal object InitializingItem { get; private set; }
+
 		internal void FireInitializeRow(UltraGridRow row, bool reInitialize)
 		{
-			OnInitializeRow(new InitializeRowEventArgs(row, reInitialize));
+			object was = InitializingItem;
+			InitializingItem = row.ListObject;
+			try { OnInitializeRow(new InitializeRowEventArgs(row, reInitialize)); }
+			finally { InitializingItem = was; }
 		}
 
 		protected virtual void OnInitializeLayout(InitializeLayoutEventArgs e)

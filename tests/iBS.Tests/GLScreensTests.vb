@@ -65,7 +65,7 @@ Public Class GLScreensTests
         Application.DoEvents()
     End Sub
 
-    <Fact(Skip:="hangs: the grid stand-in's RebuildView loops in DataGridView.RowCount after the saved bank is added to the list")>
+    <Fact>
     Public Sub FIBANKEN_legt_eine_Bank_an_und_verlangt_die_Banknummer()
         Anmelden()
         Sql("DELETE FROM FIBANK WHERE FIRMA = ? AND BANKNR = ?", 1, 77)
@@ -225,7 +225,7 @@ Public Class GLScreensTests
         End Try
     End Sub
 
-    <Fact(Skip:="the UltraNumericEditor stand-in gives DBNull for the Nothing btnNeu sets, and CType(uneIDENT.Value, Long) in btnSpeichern_Click throws on it")>
+    <Fact>
     Public Sub GLADRESSEN_legt_eine_Adresse_an_und_verlangt_das_Land()
         Anmelden()
         Sql("DELETE FROM GLADRES WHERE NAME1 = ?", "Neubau Test KG")

@@ -1,7 +1,7 @@
 // Stand-in for Infragistics.Win.UltraWinEditors.UltraNumericEditor (Infragistics.Win assembly, not served):
 // a number field (a TextBox) that takes digits, the decimal separator and a minus sign as its MaskInput
 // allows ("-nnn,nnn.nn": n a digit, '-' a sign, '.' the decimals), keeps Value within MinValue..MaxValue
-// and shows it with the mask's decimals. Empty is DBNull when Nullable, else 0.
+// and shows it with the mask's decimals. Empty is DBNull when Nullable, else 0; Nothing set stays Nothing when Nullable.
 using System;
 using System.Globalization;
 using System.Windows.Forms;
@@ -95,6 +95,7 @@ namespace Infragistics.Win.UltraWinEditors
 
         private object Convert(object v)
         {
+            if (v == null && Nullable) return null;
             if (v == null || v is DBNull || (v is string && ((string)v).Trim().Length == 0))
                 return Nullable ? (object)DBNull.Value : Convert(0);
             if (v is string)
@@ -120,7 +121,7 @@ namespace Infragistics.Win.UltraWinEditors
 
         private object Clamp(object v)
         {
-            if (v is DBNull) return v;
+            if (v == null || v is DBNull) return v;
             double number = System.Convert.ToDouble(v);
             if (MinValue != null && number < System.Convert.ToDouble(MinValue)) return Convert(MinValue);
             if (MaxValue != null && number > System.Convert.ToDouble(MaxValue)) return Convert(MaxValue);
@@ -132,7 +133,7 @@ namespace Infragistics.Win.UltraWinEditors
             settingText = true;
             try
             {
-                if (value is DBNull) textBox.Text = "";
+                if (value == null || value is DBNull) textBox.Text = "";
                 else if (!string.IsNullOrEmpty(FormatString))
                     textBox.Text = System.Convert.ToDouble(value).ToString(FormatString, CultureInfo.CurrentCulture);
                 else
