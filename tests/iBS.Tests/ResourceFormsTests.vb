@@ -18,14 +18,18 @@ Partial Public Class ResourceFormsTests
     Public Sub New()
         GL.iBSVariable.InitGLDLLVar()
         GL.iBSVariable.GLDLLVar.AufrufAusDienst = True
-        ' A constructor's message box is answered, so that no dialog waits.
+        ' A constructor's message box or modal dialog (BAR's ASKMESS) is answered, so that no dialog waits.
         AddHandler antworter.Tick,
             Sub()
-                For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                ' The last one opened is answered: ASKMESS closes only through its first button.
+                Dim box = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal)
+                Dim erster = If(box Is Nothing, Nothing, box.Controls.Find("F1", True).OfType(Of Infragistics.Win.Misc.UltraButton)().FirstOrDefault())
+                If erster IsNot Nothing Then
+                    box.BeginInvoke(New Action(AddressOf erster.PerformClick))
+                ElseIf box IsNot Nothing Then
                     box.DialogResult = DialogResult.OK
-                Next
+                End If
             End Sub
-        antworter.Start()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -90,7 +94,10 @@ Partial Public Class ResourceFormsTests
     <Theory>
     <InlineData(GetType(GL.GLADRESSEN))>
     <InlineData(GetType(zalravo.frm_jalrinex))>
+    <InlineData(GetType(BAR.iBSStartSettings))>
     Public Sub Forms_load_their_resources(einer As Type)
+        ' The timer ticks on the thread that starts it: the test's own.
+        antworter.Start()
         Dim liste = Fehler(einer.Assembly)
         Assert.True(liste.Count = 0, String.Join(Environment.NewLine, liste))
     End Sub
