@@ -227,7 +227,8 @@ namespace Infragistics.Win.UltraWinGrid
 					if (v != null) row.Cells[c].Value = v;
 					else if (c.DefaultCellValue != null) row.Cells[c].Value = c.DefaultCellValue;
 				}
-				if (grid != null) grid.FireAfterRowInsert(row);
+				// The new row is the active row when AfterRowInsert runs (GLPGMVERW edits its ActiveRow there).
+				if (grid != null) { grid.RunSynced(() => grid.SetActiveCore(row, null)); grid.FireAfterRowInsert(row); }
 			}
 			if (band.Grid != null) band.Grid.RefreshView();
 			return row;
