@@ -249,4 +249,67 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLPGMVERW_legt_ein_Programm_in_der_Neuzeile_an_und_verlangt_den_Namen()
+        Anmelden()
+        Sql("DELETE FROM ADPG WHERE PROGRAMM = ?", "GLTESTPGM")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As GLMENUVERW and GLADM001 open it (btnPGM).
+                    Using frm As New GL.GLPGMVERW With {.EincnnStrgDBIBS = GL.iBSVariable.GLDLLVar.cnnStrgDBIBS, .EinVERFAHREN = "KA"}
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        Dim grid = Finde(Of UltraGrid)(frm, "ugDaten")
+                        Dim speichern = CType(Finde(Of ToolStrip)(frm, "toolstripPGM").Items("tsbSpeichern"), ToolStripButton)
+                        grid.ActiveRow.Cells("BEZ").Value = "Testprogramm"
+                        speichern.PerformClick()
+                        Application.DoEvents()
+                        Assert.Contains("Programm muss eingegeben werden !", meldungen)
+                        grid.ActiveRow.Cells("PROGRAMM").Value = "GLTESTPGM"
+                        speichern.PerformClick()
+                        Application.DoEvents()
+                    End Using
+                End Sub)
+            Dim pgm = Sql("SELECT BEZ, AUFRUF_TYP, U_VERSION FROM ADPG WHERE PROGRAMM = ?", "GLTESTPGM").Rows(0)
+            Assert.Equal({"Testprogramm", "DOTNET", "!"}, pgm.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM ADPG WHERE PROGRAMM = ?", "GLTESTPGM")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLPWDVERW_aendert_das_Passwort_erst_bei_gleicher_Bestaetigung()
+        Anmelden()
+        GL.iBSVariable.GLDLLVar.Benutzer = "PWDTEST"
+        Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "PWDTEST")
+        Sql("DELETE FROM ADPWDHIST WHERE BENUTZER = ?", "PWDTEST")
+        Sql("INSERT INTO ADUSER (BENUTZER, NAME, PASSWORT) VALUES (?, ?, ?)", "PWDTEST", "Passwort Test", "ALT")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As the menu entry GLPWDVERW opens it.
+                    Using frm As New GL.GLPWDVERW
+                        frm.Show()
+                        Application.DoEvents()
+                        Finde(Of Control)(frm, "uteNeu").Text = "Geheim7"
+                        Finde(Of Control)(frm, "uteAbgleich").Text = "Geheim8"
+                        Klick(frm, "btnOK")
+                        Assert.Contains("Neues Passwort und Bestätigung sind verschieden.", meldungen)
+                        Finde(Of Control)(frm, "uteAbgleich").Text = "Geheim7"
+                        Klick(frm, "btnOK")
+                    End Using
+                End Sub)
+            Assert.Contains("Passwort wurde erfolgreich geändert.", meldungen)
+            Dim neu = CStr(Sql("SELECT PASSWORT FROM ADUSER WHERE BENUTZER = ?", "PWDTEST").Rows(0)(0)).TrimEnd()
+            Assert.True(New GL.telleRioPassWort().KlarCode("Geheim7", neu))
+            Assert.False(New GL.telleRioPassWort().KlarCode("Geheim8", neu))
+            Assert.Equal("ALT", CStr(Sql("SELECT PASSWORT FROM ADPWDHIST WHERE BENUTZER = ?", "PWDTEST").Rows(0)(0)).Trim())
+        Finally
+            Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "PWDTEST")
+            Sql("DELETE FROM ADPWDHIST WHERE BENUTZER = ?", "PWDTEST")
+        End Try
+    End Sub
+
 End Class
