@@ -133,6 +133,9 @@ Partial Public Class FISTEUERSCHLUESSEL
             Else
                 FIGRP_SL_UST_FIRMA = 0
             End If
+            ' FISteuerschluesselKopieren, opened from here, copies from this company/group.
+            iBSVariable.GLDLLVar.FIGRP_SL_UST = FIGRP_SL_UST
+            iBSVariable.GLDLLVar.FIGRP_SL_UST_FIRMA = FIGRP_SL_UST_FIRMA
             ' The label tells the user whether edits affect only this company or the whole group.
             If FIGRP_SL_UST_FIRMA = iBSVariable.GLDLLVar.Firma AndAlso _
                                                FIGRP_SL_UST = "GLOBAL" Then

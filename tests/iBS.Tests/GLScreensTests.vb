@@ -312,4 +312,40 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub FISteuerschluesselKopieren_kopiert_den_Schluessel_in_eine_andere_Firma()
+        Anmelden()
+        Sql("DELETE FROM GLSL_UST WHERE FIRMA IN (?, ?) AND SL_UST = ?", 1, 95, 96)
+        Sql("DELETE FROM FIFIRMA WHERE FIRMA IN (?, ?)", 1, 95)
+        Sql("INSERT INTO FIFIRMA (FIRMA) VALUES (?)", 1)
+        Sql("INSERT INTO FIFIRMA (FIRMA) VALUES (?)", 95)
+        Sql("INSERT INTO GLSL_UST (FIRMA, GRP, SL_UST, BEZ, SATZ, KTO_STEUER) VALUES (?, ?, ?, ?, ?, ?)", 1, "GLOBAL", 96, "Umsatzsteuer 7 %", 7, 1771)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' FISTEUERSCHLUESSEL names its company/group, then its menu opens the copy dialog.
+                    Using frm As New GL.FISTEUERSCHLUESSEL, kopie As New GL.FISteuerschluesselKopieren
+                        frm.Show()
+                        Application.DoEvents()
+                        kopie.Show()
+                        Application.DoEvents()
+                        Dim quelle = Finde(Of UltraGrid)(kopie, "ugSL_UST").Rows.Cast(Of UltraGridRow).Single(Function(r) CInt(r.Cells("SL_UST").Value) = 96)
+                        Dim ziel = Finde(Of UltraGrid)(kopie, "ugZiel").Rows.Cast(Of UltraGridRow).Single(Function(r) CInt(r.Cells("FIRMA").Value) = 95)
+                        ziel.Cells("SL_UST").Value = 96
+                        Klick(kopie, "btnOk")
+                        Assert.Contains("Welcher Steuerschlüssel soll kopiert werden?", meldungen)
+                        quelle.Selected = True
+                        ziel.Cells("SL_UST").Value = 96
+                        Klick(kopie, "btnOk")
+                    End Using
+                End Sub)
+            Assert.Contains("Kopieren beendet.", meldungen)
+            Dim kopiert = Sql("SELECT GRP, BEZ, KTO_STEUER FROM GLSL_UST WHERE FIRMA = ? AND SL_UST = ?", 95, 96).Rows(0)
+            Assert.Equal({"GLOBAL", "Umsatzsteuer 7 %", "1771"}, kopiert.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLSL_UST WHERE FIRMA IN (?, ?) AND SL_UST = ?", 1, 95, 96)
+            Sql("DELETE FROM FIFIRMA WHERE FIRMA IN (?, ?)", 1, 95)
+        End Try
+    End Sub
+
 End Class
