@@ -348,4 +348,34 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLMenuVerwKopieren_kopiert_ein_Menue_unter_neuem_Namen()
+        Anmelden()
+        Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME IN (?, ?)", "KA", "GLTESTQ", "GLTESTZ")
+        Sql("INSERT INTO ADMEN (VERFAHREN, NAME, ART, TEXT, MEN_STUFE, UMEN_STUFE, LFD_NR) VALUES (?, ?, ?, ?, ?, ?, ?)", "KA", "GLTESTQ", "M", "Stammdaten", 1, 2, 1)
+        Sql("INSERT INTO ADMEN (VERFAHREN, NAME, ART, TEXT, MEN_STUFE, UMEN_STUFE, LFD_NR) VALUES (?, ?, ?, ?, ?, ?, ?)", "KA", "GLTESTQ", "T", "Hinweis", 2, 0, 2)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As GLMENUVERW opens it.
+                    Using frm As New GL.GLMenuVerwKopieren With {.EincnnstrgDBIBS = GL.iBSVariable.GLDLLVar.cnnStrgDBIBS, .EinVERFAHREN = "KA"}
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte einen Menünamen angeben", meldungen)
+                        CType(Finde(Of Control)(frm, "uosWoher"), Object).Value = "KOPIE"
+                        CType(Finde(Of Control)(frm, "ucboKOPIE"), Object).Value = "GLTESTQ"
+                        Finde(Of Control)(frm, "uteNAME").Text = "GLTESTZ"
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Contains("Menü wurde fehlerfrei angelegt", meldungen)
+            Dim kopie = Sql("SELECT TEXT, U_VERSION FROM ADMEN WHERE VERFAHREN = ? AND NAME = ? ORDER BY LFD_NR", "KA", "GLTESTZ")
+            Assert.Equal({"Stammdaten", "Hinweis"}, kopie.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim()).ToArray())
+            Assert.Equal("!", CStr(kopie.Rows(0)(1)))
+        Finally
+            Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME IN (?, ?)", "KA", "GLTESTQ", "GLTESTZ")
+        End Try
+    End Sub
+
 End Class
