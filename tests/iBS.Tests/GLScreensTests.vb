@@ -378,4 +378,32 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLME_legt_eine_Mengeneinheit_an_und_verlangt_die_Art()
+        Anmelden()
+        Sql("DELETE FROM GLME WHERE ME IN (?, ?)", "TSK", "TST")
+        ' The list must hold a unit, else the screen stays in its search.
+        Sql("INSERT INTO GLME (FIRMA, ME, TEXT, ART) VALUES (?, ?, ?, ?)", 0, "TST", "Test", "L")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLME
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        Finde(Of Control)(frm, "uteME").Text = "TSK"
+                        Finde(Of Control)(frm, "uteTEXT").Text = "Teststück"
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte Art / Zuordnung eingeben.", meldungen)
+                        CType(Finde(Of Control)(frm, "uosArt"), Object).Value = "L"
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Dim me_ = Sql("SELECT TEXT, ART FROM GLME WHERE ME = ?", "TSK").Rows(0)
+            Assert.Equal({"Teststück", "L"}, me_.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLME WHERE ME IN (?, ?)", "TSK", "TST")
+        End Try
+    End Sub
+
 End Class
