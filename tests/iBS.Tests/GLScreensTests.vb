@@ -406,4 +406,30 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DRA00001BEZEICHNUNG_setzt_die_Bezeichnung_der_Druckdatei_mit_Kennung()
+        Anmelden()
+        Sql("DELETE FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9901)
+        Sql("INSERT INTO DRKOPF (FIRMA, VERFAHREN, SPNR, BEZNR, BEZNR_LANG) VALUES (?, ?, ?, ?, ?)", 1, "KA", 9901, "KABRE111", "Rechnung")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As DRA00001's menu entry opens it for the active print file.
+                    Using frm As New GL.DRA00001BEZEICHNUNG With {.EinVerfahren = "KA", .EinFirma = 1, .EinSPNR = 9901}
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim funktion As Object = Finde(Of Control)(frm, "uosFunktion")
+                        Assert.Equal("", CStr(funktion.Value))
+                        Assert.Equal("Rechnung", Finde(Of Control)(frm, "uteBEZNR_LANG").Text)
+                        funktion.Value = "$"
+                        Finde(Of Control)(frm, "uteBEZNR_LANG").Text = "Entwurf"
+                        Klick(frm, "btnOK")
+                    End Using
+                End Sub)
+            Assert.Equal("$Entwurf", CStr(Sql("SELECT BEZNR_LANG FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9901).Rows(0)(0)))
+        Finally
+            Sql("DELETE FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9901)
+        End Try
+    End Sub
+
 End Class
