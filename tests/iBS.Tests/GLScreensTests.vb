@@ -432,4 +432,32 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLARCHIVIEREN_liest_den_Scan_Ordner_aus_der_SDS_INI_und_listet_ihn()
+        Anmelden()
+        ' The scan folder comes from the SDS INI through kernel32's GetPrivateProfileString.
+        Dim ordner = Path.Combine(Path.GetTempPath(), "glarchiv" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(ordner, "IBS"))
+        File.WriteAllText(Path.Combine(ordner, "IBS", "scan1.pdf"), "%PDF-1.4")
+        File.WriteAllText(Path.Combine(ordner, "sds.ini"), "[Pfade]" & vbCrLf & "WINARCHIVSCAN=" & ordner & vbCrLf)
+        GL.iBSVariable.GLDLLVar.SDSPfadINI = Path.Combine(ordner, "sds.ini")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLARCHIVIEREN
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim verzeichnis = Finde(Of Infragistics.Win.UltraWinEditors.UltraCheckEditor)(frm, "uchkVerzeichnis")
+                        verzeichnis.Checked = False
+                        verzeichnis.Checked = True
+                        Application.DoEvents()
+                        Dim dokumente = Finde(Of UltraGrid)(frm, "ugDokumente")
+                        Assert.Equal("scan1.pdf", Path.GetFileName(CStr(dokumente.Rows.Cast(Of UltraGridRow).Single().Cells("PFAD").Value)))
+                    End Using
+                End Sub)
+        Finally
+            Directory.Delete(ordner, True)
+        End Try
+    End Sub
+
 End Class
