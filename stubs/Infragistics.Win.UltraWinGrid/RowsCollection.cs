@@ -227,6 +227,7 @@ namespace Infragistics.Win.UltraWinGrid
 					if (v != null) row.Cells[c].Value = v;
 					else if (c.DefaultCellValue != null) row.Cells[c].Value = c.DefaultCellValue;
 				}
+				row.ClearEdited();
 				// The new row is the active row when AfterRowInsert runs (GLPGMVERW edits its ActiveRow there).
 				if (grid != null) { grid.RunSynced(() => grid.SetActiveCore(row, null)); grid.FireAfterRowInsert(row); }
 			}

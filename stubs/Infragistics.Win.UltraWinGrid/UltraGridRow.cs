@@ -183,6 +183,9 @@ namespace Infragistics.Win.UltraWinGrid
 				if (g == null) return;
 				if (value && IsTemplateAddRow)
 				{
+					// An add row still untouched stays the new row (GLPGMVERW activates the template row on load and on "Neu").
+					UltraGridRow current = g.ActiveRow;
+					if (current != null && current.IsAddRow && !current.DataChanged && current.ParentCollection == parentCollection) return;
 					UltraGridRow added = parentCollection.AddNewRow();
 					if (added != null) g.ActiveRow = added;
 					return;
@@ -201,6 +204,9 @@ namespace Infragistics.Win.UltraWinGrid
 		public bool DataChanged { get { return edited; } }
 
 		internal void MarkEdited() { edited = true; }
+
+		/// <summary>A new row holding only the template's values counts as untouched.</summary>
+		internal void ClearEdited() { edited = false; }
 
 		/// <summary>Writes the row's pending edits to the data source.</summary>
 		public bool Update()

@@ -253,6 +253,7 @@ Public Class GLScreensTests
     Public Sub GLPGMVERW_legt_ein_Programm_in_der_Neuzeile_an_und_verlangt_den_Namen()
         Anmelden()
         Sql("DELETE FROM ADPG WHERE PROGRAMM = ?", "GLTESTPGM")
+        Dim vorher = Sql("SELECT PROGRAMM FROM ADPG").Rows.Count
         Try
             MitAntwort(DialogResult.OK,
                 Sub()
@@ -260,8 +261,8 @@ Public Class GLScreensTests
                     Using frm As New GL.GLPGMVERW With {.EincnnStrgDBIBS = GL.iBSVariable.GLDLLVar.cnnStrgDBIBS, .EinVERFAHREN = "KA"}
                         frm.Show()
                         Application.DoEvents()
-                        Klick(frm, "btnNeu")
                         Dim grid = Finde(Of UltraGrid)(frm, "ugDaten")
+                        Klick(frm, "btnNeu")
                         Dim speichern = CType(Finde(Of ToolStrip)(frm, "toolstripPGM").Items("tsbSpeichern"), ToolStripButton)
                         grid.ActiveRow.Cells("BEZ").Value = "Testprogramm"
                         speichern.PerformClick()
@@ -274,6 +275,8 @@ Public Class GLScreensTests
                 End Sub)
             Dim pgm = Sql("SELECT BEZ, AUFRUF_TYP, U_VERSION FROM ADPG WHERE PROGRAMM = ?", "GLTESTPGM").Rows(0)
             Assert.Equal({"Testprogramm", "DOTNET", "!"}, pgm.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+            ' The add row the screen opens with and the one "Neu" asks for are one row: nothing else is written.
+            Assert.Equal(vorher + 1, Sql("SELECT PROGRAMM FROM ADPG").Rows.Count)
         Finally
             Sql("DELETE FROM ADPG WHERE PROGRAMM = ?", "GLTESTPGM")
         End Try

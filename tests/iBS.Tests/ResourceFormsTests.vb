@@ -34,7 +34,7 @@ Partial Public Class ResourceFormsTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         antworter.Dispose()
-        GL.iBSVariable.GLDLLVar.AufrufAusDienst = False
+        ' AufrufAusDienst stays set: an error a later test meets goes to the log, not to a dialog nobody answers.
     End Sub
 
     ''' <summary>
