@@ -393,6 +393,14 @@ Partial Public Class GLBENUTZERKOPIEREN
                                 drNew.Item(dc.ColumnName) = drOrg.Item(dc.ColumnName)
                             End If
 
+                        Case "NAME"
+                            ' The new user's name, as the dialog asks for it and lists it.
+                            If ue_TabellenName = "ADUSER" Then
+                                drNew.Item(dc.ColumnName) = uteNAME.Text.TrimEnd
+                            Else
+                                drNew.Item(dc.ColumnName) = drOrg.Item(dc.ColumnName)
+                            End If
+
                         Case "PASSWORT"
                             ' Only the ADUSER row gets the newly entered password, passed through
                             ' clsPasswort.PWD. Other tables keep their PASSWORT value as it is.

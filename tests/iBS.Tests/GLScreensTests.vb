@@ -463,4 +463,42 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLBENUTZERKOPIEREN_legt_den_neuen_Benutzer_mit_Name_Passwort_und_Firmen_an()
+        Anmelden()
+        For Each tabelle In {"ADUSER", "ADFAUSER"}
+            Sql("DELETE FROM " & tabelle & " WHERE BENUTZER IN (?, ?)", "KOPQ", "KOPZ")
+        Next
+        Sql("INSERT INTO ADUSER (BENUTZER, NAME, PASSWORT) VALUES (?, ?, ?)", "KOPQ", "Quelle", "X")
+        Sql("INSERT INTO ADFAUSER (VERFAHREN, BENUTZER, FIRMA) VALUES (?, ?, ?)", "KA", "KOPQ", 1)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As GLBENUTZER's copy entry opens it.
+                    Using frm As New GL.GLBENUTZERKOPIEREN
+                        frm.Show()
+                        Application.DoEvents()
+                        Finde(Of Control)(frm, "uteBENUTZER").Text = "KOPZ"
+                        Finde(Of Control)(frm, "uteNAME").Text = "Ziel Name"
+                        Finde(Of Control)(frm, "utePASSWORT").Text = "Pw1"
+                        Klick(frm, "btnOK")
+                        Assert.Contains("Bitte genau einen Benutzer zum Kopieren auswählen!", meldungen)
+                        Dim quelle = Finde(Of UltraGrid)(frm, "ugBenutzer").Rows.Cast(Of UltraGridRow).Single(Function(r) CStr(r.Cells("BENUTZER").Value) = "KOPQ")
+                        quelle.Activated = True
+                        quelle.Selected = True
+                        Klick(frm, "btnOK")
+                    End Using
+                End Sub)
+            Assert.Contains("Kopieren fehlerfrei durchgeführt.", meldungen)
+            Dim neu = Sql("SELECT NAME, PASSWORT FROM ADUSER WHERE BENUTZER = ?", "KOPZ").Rows(0)
+            Assert.Equal("Ziel Name", CStr(neu(0)).Trim())
+            Assert.True(New GL.telleRioPassWort().KlarCode("Pw1", CStr(neu(1)).TrimEnd()))
+            Assert.Equal(1, CInt(Sql("SELECT FIRMA FROM ADFAUSER WHERE BENUTZER = ? AND VERFAHREN = ?", "KOPZ", "KA").Rows(0)(0)))
+        Finally
+            For Each tabelle In {"ADUSER", "ADFAUSER"}
+                Sql("DELETE FROM " & tabelle & " WHERE BENUTZER IN (?, ?)", "KOPQ", "KOPZ")
+            Next
+        End Try
+    End Sub
+
 End Class
