@@ -41,7 +41,8 @@ namespace Infragistics.Win.UltraWinGrid
 		/// </summary>
 		internal void ListChanged(ListChangedEventArgs e)
 		{
-			if (e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < list.Count) changedItems.Add(list[e.NewIndex]);
+			if (e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < list.Count
+				&& (band == null || band.Grid == null || band.Grid.InitializingItem != list[e.NewIndex])) changedItems.Add(list[e.NewIndex]);
 			loaded = false;
 			sorted = null;
 			if (band != null && band.Grid != null) band.Grid.RefreshView();
@@ -226,7 +227,9 @@ namespace Infragistics.Win.UltraWinGrid
 					if (v != null) row.Cells[c].Value = v;
 					else if (c.DefaultCellValue != null) row.Cells[c].Value = c.DefaultCellValue;
 				}
-				if (grid != null) grid.FireAfterRowInsert(row);
+				row.ClearEdited();
+				// The new row is the active row when AfterRowInsert runs (GLPGMVERW edits its ActiveRow there).
+				if (grid != null) { grid.RunSynced(() => grid.SetActiveCore(row, null)); grid.FireAfterRowInsert(row); }
 			}
 			if (band.Grid != null) band.Grid.RefreshView();
 			return row;

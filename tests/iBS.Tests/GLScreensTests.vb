@@ -65,7 +65,7 @@ Public Class GLScreensTests
         Application.DoEvents()
     End Sub
 
-    <Fact(Skip:="hangs: the grid stand-in's RebuildView loops in DataGridView.RowCount after the saved bank is added to the list")>
+    <Fact>
     Public Sub FIBANKEN_legt_eine_Bank_an_und_verlangt_die_Banknummer()
         Anmelden()
         Sql("DELETE FROM FIBANK WHERE FIRMA = ? AND BANKNR = ?", 1, 77)
@@ -225,7 +225,7 @@ Public Class GLScreensTests
         End Try
     End Sub
 
-    <Fact(Skip:="the UltraNumericEditor stand-in gives DBNull for the Nothing btnNeu sets, and CType(uneIDENT.Value, Long) in btnSpeichern_Click throws on it")>
+    <Fact>
     Public Sub GLADRESSEN_legt_eine_Adresse_an_und_verlangt_das_Land()
         Anmelden()
         Sql("DELETE FROM GLADRES WHERE NAME1 = ?", "Neubau Test KG")
@@ -246,6 +246,258 @@ Public Class GLScreensTests
             Assert.Equal(1, Sql("SELECT IDENT FROM GLADRES WHERE NAME1 = ?", "Neubau Test KG").Rows.Count)
         Finally
             Sql("DELETE FROM GLADRES WHERE NAME1 = ?", "Neubau Test KG")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLPGMVERW_legt_ein_Programm_in_der_Neuzeile_an_und_verlangt_den_Namen()
+        Anmelden()
+        Sql("DELETE FROM ADPG WHERE PROGRAMM = ?", "GLTESTPGM")
+        Dim vorher = Sql("SELECT PROGRAMM FROM ADPG").Rows.Count
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As GLMENUVERW and GLADM001 open it (btnPGM).
+                    Using frm As New GL.GLPGMVERW With {.EincnnStrgDBIBS = GL.iBSVariable.GLDLLVar.cnnStrgDBIBS, .EinVERFAHREN = "KA"}
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim grid = Finde(Of UltraGrid)(frm, "ugDaten")
+                        Klick(frm, "btnNeu")
+                        Dim speichern = CType(Finde(Of ToolStrip)(frm, "toolstripPGM").Items("tsbSpeichern"), ToolStripButton)
+                        grid.ActiveRow.Cells("BEZ").Value = "Testprogramm"
+                        speichern.PerformClick()
+                        Application.DoEvents()
+                        Assert.Contains("Programm muss eingegeben werden !", meldungen)
+                        grid.ActiveRow.Cells("PROGRAMM").Value = "GLTESTPGM"
+                        speichern.PerformClick()
+                        Application.DoEvents()
+                    End Using
+                End Sub)
+            Dim pgm = Sql("SELECT BEZ, AUFRUF_TYP, U_VERSION FROM ADPG WHERE PROGRAMM = ?", "GLTESTPGM").Rows(0)
+            Assert.Equal({"Testprogramm", "DOTNET", "!"}, pgm.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+            ' The add row the screen opens with and the one "Neu" asks for are one row: nothing else is written.
+            Assert.Equal(vorher + 1, Sql("SELECT PROGRAMM FROM ADPG").Rows.Count)
+        Finally
+            Sql("DELETE FROM ADPG WHERE PROGRAMM = ?", "GLTESTPGM")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLPWDVERW_aendert_das_Passwort_erst_bei_gleicher_Bestaetigung()
+        Anmelden()
+        GL.iBSVariable.GLDLLVar.Benutzer = "PWDTEST"
+        Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "PWDTEST")
+        Sql("DELETE FROM ADPWDHIST WHERE BENUTZER = ?", "PWDTEST")
+        Sql("INSERT INTO ADUSER (BENUTZER, NAME, PASSWORT) VALUES (?, ?, ?)", "PWDTEST", "Passwort Test", "ALT")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As the menu entry GLPWDVERW opens it.
+                    Using frm As New GL.GLPWDVERW
+                        frm.Show()
+                        Application.DoEvents()
+                        Finde(Of Control)(frm, "uteNeu").Text = "Geheim7"
+                        Finde(Of Control)(frm, "uteAbgleich").Text = "Geheim8"
+                        Klick(frm, "btnOK")
+                        Assert.Contains("Neues Passwort und Bestätigung sind verschieden.", meldungen)
+                        Finde(Of Control)(frm, "uteAbgleich").Text = "Geheim7"
+                        Klick(frm, "btnOK")
+                    End Using
+                End Sub)
+            Assert.Contains("Passwort wurde erfolgreich geändert.", meldungen)
+            Dim neu = CStr(Sql("SELECT PASSWORT FROM ADUSER WHERE BENUTZER = ?", "PWDTEST").Rows(0)(0)).TrimEnd()
+            Assert.True(New GL.telleRioPassWort().KlarCode("Geheim7", neu))
+            Assert.False(New GL.telleRioPassWort().KlarCode("Geheim8", neu))
+            Assert.Equal("ALT", CStr(Sql("SELECT PASSWORT FROM ADPWDHIST WHERE BENUTZER = ?", "PWDTEST").Rows(0)(0)).Trim())
+        Finally
+            Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "PWDTEST")
+            Sql("DELETE FROM ADPWDHIST WHERE BENUTZER = ?", "PWDTEST")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FISteuerschluesselKopieren_kopiert_den_Schluessel_in_eine_andere_Firma()
+        Anmelden()
+        Sql("DELETE FROM GLSL_UST WHERE FIRMA IN (?, ?) AND SL_UST = ?", 1, 95, 96)
+        Sql("DELETE FROM FIFIRMA WHERE FIRMA IN (?, ?)", 1, 95)
+        Sql("INSERT INTO FIFIRMA (FIRMA) VALUES (?)", 1)
+        Sql("INSERT INTO FIFIRMA (FIRMA) VALUES (?)", 95)
+        Sql("INSERT INTO GLSL_UST (FIRMA, GRP, SL_UST, BEZ, SATZ, KTO_STEUER) VALUES (?, ?, ?, ?, ?, ?)", 1, "GLOBAL", 96, "Umsatzsteuer 7 %", 7, 1771)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' FISTEUERSCHLUESSEL names its company/group, then its menu opens the copy dialog.
+                    Using frm As New GL.FISTEUERSCHLUESSEL, kopie As New GL.FISteuerschluesselKopieren
+                        frm.Show()
+                        Application.DoEvents()
+                        kopie.Show()
+                        Application.DoEvents()
+                        Dim quelle = Finde(Of UltraGrid)(kopie, "ugSL_UST").Rows.Cast(Of UltraGridRow).Single(Function(r) CInt(r.Cells("SL_UST").Value) = 96)
+                        Dim ziel = Finde(Of UltraGrid)(kopie, "ugZiel").Rows.Cast(Of UltraGridRow).Single(Function(r) CInt(r.Cells("FIRMA").Value) = 95)
+                        ziel.Cells("SL_UST").Value = 96
+                        Klick(kopie, "btnOk")
+                        Assert.Contains("Welcher Steuerschlüssel soll kopiert werden?", meldungen)
+                        quelle.Selected = True
+                        ziel.Cells("SL_UST").Value = 96
+                        Klick(kopie, "btnOk")
+                    End Using
+                End Sub)
+            Assert.Contains("Kopieren beendet.", meldungen)
+            Dim kopiert = Sql("SELECT GRP, BEZ, KTO_STEUER FROM GLSL_UST WHERE FIRMA = ? AND SL_UST = ?", 95, 96).Rows(0)
+            Assert.Equal({"GLOBAL", "Umsatzsteuer 7 %", "1771"}, kopiert.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLSL_UST WHERE FIRMA IN (?, ?) AND SL_UST = ?", 1, 95, 96)
+            Sql("DELETE FROM FIFIRMA WHERE FIRMA IN (?, ?)", 1, 95)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLMenuVerwKopieren_kopiert_ein_Menue_unter_neuem_Namen()
+        Anmelden()
+        Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME IN (?, ?)", "KA", "GLTESTQ", "GLTESTZ")
+        Sql("INSERT INTO ADMEN (VERFAHREN, NAME, ART, TEXT, MEN_STUFE, UMEN_STUFE, LFD_NR) VALUES (?, ?, ?, ?, ?, ?, ?)", "KA", "GLTESTQ", "M", "Stammdaten", 1, 2, 1)
+        Sql("INSERT INTO ADMEN (VERFAHREN, NAME, ART, TEXT, MEN_STUFE, UMEN_STUFE, LFD_NR) VALUES (?, ?, ?, ?, ?, ?, ?)", "KA", "GLTESTQ", "T", "Hinweis", 2, 0, 2)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As GLMENUVERW opens it.
+                    Using frm As New GL.GLMenuVerwKopieren With {.EincnnstrgDBIBS = GL.iBSVariable.GLDLLVar.cnnStrgDBIBS, .EinVERFAHREN = "KA"}
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte einen Menünamen angeben", meldungen)
+                        CType(Finde(Of Control)(frm, "uosWoher"), Object).Value = "KOPIE"
+                        CType(Finde(Of Control)(frm, "ucboKOPIE"), Object).Value = "GLTESTQ"
+                        Finde(Of Control)(frm, "uteNAME").Text = "GLTESTZ"
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Contains("Menü wurde fehlerfrei angelegt", meldungen)
+            Dim kopie = Sql("SELECT TEXT, U_VERSION FROM ADMEN WHERE VERFAHREN = ? AND NAME = ? ORDER BY LFD_NR", "KA", "GLTESTZ")
+            Assert.Equal({"Stammdaten", "Hinweis"}, kopie.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim()).ToArray())
+            Assert.Equal("!", CStr(kopie.Rows(0)(1)))
+        Finally
+            Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME IN (?, ?)", "KA", "GLTESTQ", "GLTESTZ")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLME_legt_eine_Mengeneinheit_an_und_verlangt_die_Art()
+        Anmelden()
+        Sql("DELETE FROM GLME WHERE ME IN (?, ?)", "TSK", "TST")
+        ' The list must hold a unit, else the screen stays in its search.
+        Sql("INSERT INTO GLME (FIRMA, ME, TEXT, ART) VALUES (?, ?, ?, ?)", 0, "TST", "Test", "L")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLME
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        Finde(Of Control)(frm, "uteME").Text = "TSK"
+                        Finde(Of Control)(frm, "uteTEXT").Text = "Teststück"
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte Art / Zuordnung eingeben.", meldungen)
+                        CType(Finde(Of Control)(frm, "uosArt"), Object).Value = "L"
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Dim me_ = Sql("SELECT TEXT, ART FROM GLME WHERE ME = ?", "TSK").Rows(0)
+            Assert.Equal({"Teststück", "L"}, me_.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLME WHERE ME IN (?, ?)", "TSK", "TST")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DRA00001BEZEICHNUNG_setzt_die_Bezeichnung_der_Druckdatei_mit_Kennung()
+        Anmelden()
+        Sql("DELETE FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9901)
+        Sql("INSERT INTO DRKOPF (FIRMA, VERFAHREN, SPNR, BEZNR, BEZNR_LANG) VALUES (?, ?, ?, ?, ?)", 1, "KA", 9901, "KABRE111", "Rechnung")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As DRA00001's menu entry opens it for the active print file.
+                    Using frm As New GL.DRA00001BEZEICHNUNG With {.EinVerfahren = "KA", .EinFirma = 1, .EinSPNR = 9901}
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim funktion As Object = Finde(Of Control)(frm, "uosFunktion")
+                        Assert.Equal("", CStr(funktion.Value))
+                        Assert.Equal("Rechnung", Finde(Of Control)(frm, "uteBEZNR_LANG").Text)
+                        funktion.Value = "$"
+                        Finde(Of Control)(frm, "uteBEZNR_LANG").Text = "Entwurf"
+                        Klick(frm, "btnOK")
+                    End Using
+                End Sub)
+            Assert.Equal("$Entwurf", CStr(Sql("SELECT BEZNR_LANG FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9901).Rows(0)(0)))
+        Finally
+            Sql("DELETE FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9901)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLARCHIVIEREN_liest_den_Scan_Ordner_aus_der_SDS_INI_und_listet_ihn()
+        Anmelden()
+        ' The scan folder comes from the SDS INI through kernel32's GetPrivateProfileString.
+        Dim ordner = Path.Combine(Path.GetTempPath(), "glarchiv" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(ordner, "IBS"))
+        File.WriteAllText(Path.Combine(ordner, "IBS", "scan1.pdf"), "%PDF-1.4")
+        File.WriteAllText(Path.Combine(ordner, "sds.ini"), "[Pfade]" & vbCrLf & "WINARCHIVSCAN=" & ordner & vbCrLf)
+        GL.iBSVariable.GLDLLVar.SDSPfadINI = Path.Combine(ordner, "sds.ini")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLARCHIVIEREN
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim verzeichnis = Finde(Of Infragistics.Win.UltraWinEditors.UltraCheckEditor)(frm, "uchkVerzeichnis")
+                        verzeichnis.Checked = False
+                        verzeichnis.Checked = True
+                        Application.DoEvents()
+                        Dim dokumente = Finde(Of UltraGrid)(frm, "ugDokumente")
+                        Assert.Equal("scan1.pdf", Path.GetFileName(CStr(dokumente.Rows.Cast(Of UltraGridRow).Single().Cells("PFAD").Value)))
+                    End Using
+                End Sub)
+        Finally
+            Directory.Delete(ordner, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLBENUTZERKOPIEREN_legt_den_neuen_Benutzer_mit_Name_Passwort_und_Firmen_an()
+        Anmelden()
+        For Each tabelle In {"ADUSER", "ADFAUSER"}
+            Sql("DELETE FROM " & tabelle & " WHERE BENUTZER IN (?, ?)", "KOPQ", "KOPZ")
+        Next
+        Sql("INSERT INTO ADUSER (BENUTZER, NAME, PASSWORT) VALUES (?, ?, ?)", "KOPQ", "Quelle", "X")
+        Sql("INSERT INTO ADFAUSER (VERFAHREN, BENUTZER, FIRMA) VALUES (?, ?, ?)", "KA", "KOPQ", 1)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As GLBENUTZER's copy entry opens it.
+                    Using frm As New GL.GLBENUTZERKOPIEREN
+                        frm.Show()
+                        Application.DoEvents()
+                        Finde(Of Control)(frm, "uteBENUTZER").Text = "KOPZ"
+                        Finde(Of Control)(frm, "uteNAME").Text = "Ziel Name"
+                        Finde(Of Control)(frm, "utePASSWORT").Text = "Pw1"
+                        Klick(frm, "btnOK")
+                        Assert.Contains("Bitte genau einen Benutzer zum Kopieren auswählen!", meldungen)
+                        Dim quelle = Finde(Of UltraGrid)(frm, "ugBenutzer").Rows.Cast(Of UltraGridRow).Single(Function(r) CStr(r.Cells("BENUTZER").Value) = "KOPQ")
+                        quelle.Activated = True
+                        quelle.Selected = True
+                        Klick(frm, "btnOK")
+                    End Using
+                End Sub)
+            Assert.Contains("Kopieren fehlerfrei durchgeführt.", meldungen)
+            Dim neu = Sql("SELECT NAME, PASSWORT FROM ADUSER WHERE BENUTZER = ?", "KOPZ").Rows(0)
+            Assert.Equal("Ziel Name", CStr(neu(0)).Trim())
+            Assert.True(New GL.telleRioPassWort().KlarCode("Pw1", CStr(neu(1)).TrimEnd()))
+            Assert.Equal(1, CInt(Sql("SELECT FIRMA FROM ADFAUSER WHERE BENUTZER = ? AND VERFAHREN = ?", "KOPZ", "KA").Rows(0)(0)))
+        Finally
+            For Each tabelle In {"ADUSER", "ADFAUSER"}
+                Sql("DELETE FROM " & tabelle & " WHERE BENUTZER IN (?, ?)", "KOPQ", "KOPZ")
+            Next
         End Try
     End Sub
 
