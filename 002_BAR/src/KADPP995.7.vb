@@ -149,7 +149,7 @@ Partial Class KADPP995
                             .Connection = cnnPGMDBIBS
                             .Parameters.Clear()
                             .CommandText = "DELETE FROM GLADRES WHERE IDENT = ?"
-                            .Parameters.Add("IDENT", Odbc.OdbcType.Int).Value = iBSInt(dtPROTO.Rows(I).Item("KEY").Value)
+                            .Parameters.Add("IDENT", Odbc.OdbcType.Int).Value = iBSInt(dtPROTO.Rows(I).Item("KEY"))
                             .CommandType = CommandType.Text
                             .ExecuteNonQuery()
                         End With

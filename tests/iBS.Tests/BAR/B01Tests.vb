@@ -1,7 +1,136 @@
+Imports System.Data.Odbc
+Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
 Imports Xunit
 
-' BAR chunk B01: the shared modules that the screens compute with.
+' BAR chunk B01: the shared modules that the screens compute with, and the settings screens and
+' check programs, run as the menu starts them (B03Tests.Lauf) on the sample database.
 Public Class B01Tests
+
+    Private Shared Sub Sql(ByVal cnn As String, ByVal text As String, ParamArray werte() As Object)
+        Using c As New OdbcConnection(cnn), cmd As New OdbcCommand(text, c)
+            c.Open()
+            For Each wert As Object In werte
+                cmd.Parameters.AddWithValue("P" & cmd.Parameters.Count, wert)
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Sub Klick(ByVal form As Form, ByVal name As String)
+        Dim c As Object = B03Tests.Teil(form, name)
+        c.GetType().GetMethod("PerformClick").Invoke(c, Nothing)
+    End Sub
+
+    ' User B01T of procedure KA with its user settings (KAUSERZ) and two screen presets (KAVOR).
+    Private Shared Sub TestBenutzer()
+        Dim esc As String = Chr(27)
+        For Each n As String In {"B01T", "B01N"}
+            Sql(B03Tests.CnnDBIBS, "DELETE FROM ADUSER WHERE BENUTZER = ?", n)
+            Sql(B03Tests.CnnDBIBS, "DELETE FROM ADFAUSER WHERE BENUTZER = ?", n)
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KAUSERZ WHERE BENUTZER = ?", n)
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE BENUTZER = ?", n)
+        Next
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO ADUSER (BENUTZER, NAME, KZ_ADMIN) VALUES ('B01T', 'B01 Test', 'F')")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO ADFAUSER (VERFAHREN, BENUTZER, FIRMA, USERLEVEL) VALUES ('KA', 'B01T', 1, 9)")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAUSERZ (BENUTZER, DATEN) VALUES ('B01T', ?)", "ZEBRA_EIN=T" & esc & "TT_DELAY=500" & esc & "FARBE_AKT_VR=0")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('PROANZ', 'B01T', 'NUR_KA=F')")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KAL350', 'B01T', 'X_POS=0')")
+        ' KADFA900 keeps the signed-on user's KABPR111 colours in the row that KABPR111 writes at its start.
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) SELECT 'KABPR111', 'IBS', 'X_POS=0' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM KAVOR WHERE PROGRAMM = 'KABPR111' AND BENUTZER = 'IBS')")
+    End Sub
+
+    Private Shared Function Daten(ByVal benutzer As String) As String
+        Return CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DATEN FROM KAUSERZ WHERE BENUTZER = ?", benutzer).Rows(0)(0)) & Chr(27)
+    End Function
+
+    ' KADFA900 (user settings, iBSMENU Grunddaten) F8 writes the chosen user's settings into
+    ' KAUSERZ, whoever is signed on.
+    <Fact>
+    Public Sub KADFA900_F8_speichert_die_Einstellungen_des_gewaehlten_Benutzers()
+        TestBenutzer()
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "DD_USER").Value = "B01T")
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "CB_ZEBRA_EIN").Checked = False
+                   B03Tests.Teil(l.Haupt, "TT_DELAY").Value = 750
+                   Klick(l.Haupt, "F8")
+               End Sub)
+        l.Starte("KADFA900")
+        Assert.Contains("ZEBRA_EIN=F" & Chr(27), Daten("B01T"))
+        Assert.Contains("TT_DELAY=750" & Chr(27), Daten("B01T"))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'B01T' wurden gespeichert"))
+        Assert.Empty(l.Fehler)
+    End Sub
+
+    ' KADFA900 F3 then F8 makes a new user from the chosen one: its sign-on row with the new name,
+    ' its companies, its settings and its screen presets.
+    <Fact>
+    Public Sub KADFA900_neuer_Benutzer_uebernimmt_Firmen_Einstellungen_und_Vorgaben()
+        TestBenutzer()
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "DD_USER").Value = "B01T")
+        l.Dann(Sub() Klick(l.Haupt, "F3"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "USER_NEU").Value = "B01N"
+                   B03Tests.Teil(l.Haupt, "USER_NEU_NAME").Value = "B01 Neu"
+                   Klick(l.Haupt, "F8")
+               End Sub)
+        l.Starte("KADFA900")
+        Assert.Equal("B01 Neu", CStr(B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT NAME FROM ADUSER WHERE BENUTZER = ?", "B01N").Rows(0)(0)).Trim)
+        Assert.Equal(1, B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT FIRMA FROM ADFAUSER WHERE BENUTZER = ? AND VERFAHREN = 'KA'", "B01N").Rows.Count)
+        Assert.Equal(Daten("B01T"), Daten("B01N"))
+        Dim vorgaben As String = "SELECT PROGRAMM, DRVOR FROM KAVOR WHERE BENUTZER = ? ORDER BY PROGRAMM"
+        Assert.Equal(B03Tests.Abfrage(B03Tests.CnnKAIBS, vorgaben, "B01T").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & r(1).ToString),
+                     B03Tests.Abfrage(B03Tests.CnnKAIBS, vorgaben, "B01N").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & r(1).ToString))
+    End Sub
+
+    ' KADGL920 (global settings) F8 writes the fields into the GLOBAL row of all users in KAVOR.
+    <Fact>
+    Public Sub KADGL920_F8_speichert_die_Globaldaten()
+        Dim l As New B03Tests.Lauf
+        Dim vorher As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'")
+        Try
+            l.Dann(Sub()
+                       B03Tests.Teil(l.Haupt, "SP_RTF_CPI").Value = 13
+                       Klick(l.Haupt, "F8")
+                   End Sub)
+            l.Starte("KADGL920")
+            Dim drvor As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'").Rows(0)(0))
+            Assert.Contains("RTF_CPI=13" & Chr(27), drvor)
+            Assert.Contains(l.Meldungen, Function(m) m.Contains("Globaldaten wurden gespeichert"))
+        Finally
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'")
+            If vorher.Rows.Count > 0 Then Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('GLOBAL', 'ALLE', ?)", vorher.Rows(0)(0))
+        End Try
+    End Sub
+
+    ' KADPP995 (check programs) Adressen lists the addresses no project, contract or price list
+    ' names; F12 deletes the marked ones.
+    <Fact>
+    Public Sub KADPP995_listet_unbenutzte_Adressen_und_loescht_die_markierten()
+        Sql(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT IN (9101, 9102)")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1) VALUES (9101, 1, 'B01 Bauherr')")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1) VALUES (9102, 1, 'B01 frei')")
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B01T'")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KABPRO (FIRMA, NUMMER, BAUHERR1) VALUES (1, 'B01T', 9101)")
+        Dim gelistet As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "B_ADRESSEN"))
+        l.Dann(Sub()
+                   For Each r As UltraGridRow In CType(B03Tests.Teil(l.Haupt, "PPANZ"), UltraGrid).Rows
+                       gelistet.Add(CStr(r.Cells("KEY").Value))
+                       If CStr(r.Cells("KEY").Value) = "9102" Then r.Cells("MAR").Value = True
+                   Next
+                   Klick(l.Haupt, "F12")
+               End Sub)
+        l.Starte("KADPP995")
+        Assert.Contains("9102", gelistet)
+        Assert.DoesNotContain("9101", gelistet)
+        Dim bleiben As DataTable = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT IDENT FROM GLADRES WHERE IDENT IN (9101, 9102)")
+        Assert.Equal(1, bleiben.Rows.Count)
+        Assert.Equal(9101, CInt(bleiben.Rows(0)(0)))
+    End Sub
 
     ' KAS113_RSHIFT builds the sort key of a position (levels right-aligned in 3, position in 8),
     ' under which the imports delete and write KABPOS rows.
