@@ -85,6 +85,49 @@ Public Class B01Tests
                      B03Tests.Abfrage(B03Tests.CnnKAIBS, vorgaben, "B01N").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & r(1).ToString))
     End Sub
 
+    ' EMAIL (mail settings, KADFA900's button for the chosen user) F8 keeps the sender's settings
+    ' in the user's EMAIL preset in KAVOR.
+    <Fact>
+    Public Sub EMAIL_speichert_die_Absenderdaten_des_gewaehlten_Benutzers()
+        TestBenutzer()
+        Dim l As New B03Tests.Lauf
+        Using boxen As New Timer With {.Interval = 200}
+            AddHandler boxen.Tick, Sub()
+                                       For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                           box.DialogResult = DialogResult.OK
+                                       Next
+                                   End Sub
+            boxen.Start()
+            l.Dann(Sub() B03Tests.Teil(l.Haupt, "DD_USER").Value = "B01T")
+            l.Dann(Sub() Klick(l.Haupt, "B_EMAIL"))
+            l.Dann(Sub()
+                       Dim mail As Form = l.Offen("EMAIL")
+                       B03Tests.Teil(mail, "ABSENDER_ADRESSE").Value = "b01@firma.example"
+                       B03Tests.Teil(mail, "ABSENDER_PORT").Value = "587"
+                       Klick(mail, "F8")
+                   End Sub)
+            l.Starte("KADFA900")
+        End Using
+        Dim drvor As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = ?", "B01T").Rows(0)(0)) & Chr(27)
+        Assert.Contains("ABSENDER_ADRESSE=b01@firma.example" & Chr(27), drvor)
+        Assert.Contains("ABSENDER_PORT=587" & Chr(27), drvor)
+        Assert.Null(l.Offen("EMAIL"))
+    End Sub
+
+    ' ANZINFO (the screens' info window) shows the file PROGRAMM_INFO names, read as Windows-1252.
+    <Fact>
+    Public Sub ANZINFO_zeigt_die_Infodatei_des_Programms()
+        Dim datei As String = IO.Path.Combine(IO.Path.GetTempPath(), "B01 Info.txt")
+        IO.File.WriteAllText(datei, "Änderungen im Aufmaß", Text.Encoding.GetEncoding(1252))
+        B03Tests.Glob("PROGRAMM_INFO") = datei
+        Dim gezeigt As String = ""
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() gezeigt = CStr(B03Tests.Teil(l.Haupt, "INFO_ANZ").Value))
+        l.Starte("ANZINFO")
+        Assert.Equal("Änderungen im Aufmaß", gezeigt)
+        Assert.Empty(l.Meldungen)
+    End Sub
+
     ' KADGL920 (global settings) F8 writes the fields into the GLOBAL row of all users in KAVOR.
     <Fact>
     Public Sub KADGL920_F8_speichert_die_Globaldaten()
