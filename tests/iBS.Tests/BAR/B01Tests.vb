@@ -142,10 +142,41 @@ Public Class B01Tests
             Dim drvor As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'").Rows(0)(0))
             Assert.Contains("RTF_CPI=13" & Chr(27), drvor)
             Assert.Contains(l.Meldungen, Function(m) m.Contains("Globaldaten wurden gespeichert"))
+            ' The save reloads the globals (LADE_GLOBAL) that the screens read.
+            Assert.Equal(13, CInt(B03Tests.Glob("RTF_CPI")))
         Finally
+            B03Tests.Glob("RTF_CPI") = 11
             Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'")
             If vorher.Rows.Count > 0 Then Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('GLOBAL', 'ALLE', ?)", vorher.Rows(0)(0))
         End Try
+    End Sub
+
+    ' KAS111_LOEPRO (KABPR111's and KABAR700's project delete) removes the project head and the
+    ' project's rows from every project table, and leaves other projects alone.
+    <Fact>
+    Public Sub Projekt_loeschen_entfernt_alle_Daten_des_Projekts_und_nur_diese()
+        For Each p As String In {"B01L", "B01K"}
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", p)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABPRO (FIRMA, NUMMER) VALUES (1, ?)", p)
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = ?", p)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ) VALUES (1, ?, '01.0010')", p)
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = ?", p)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR) VALUES (1, ?, '01.0010', 1)", p)
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = ?", p)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, KAART, BGK_AUS) VALUES (1, ?, '1', '100', 'L', 'F')", p)
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ?", p)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT) VALUES (1, ?, '0001A1', '01.0010', 1)", p)
+        Next
+        BAR.AppVariable.cnnStrgKAIBS = B03Tests.CnnKAIBS
+        GetType(BAR.KABRK300).Assembly.GetType("BAR.KAS111").GetMethod("KAS111_LOEPRO").Invoke(Nothing, New Object() {1, "B01L"})
+
+        Dim zeilen As String = "SELECT 'KABPRO', NUMMER FROM KABPRO WHERE NUMMER IN ('B01L', 'B01K') UNION ALL " &
+                               "SELECT 'KABPOS', PROJEKT FROM KABPOS WHERE PROJEKT IN ('B01L', 'B01K') UNION ALL " &
+                               "SELECT 'KABTL', PROJEKT FROM KABTL WHERE PROJEKT IN ('B01L', 'B01K') UNION ALL " &
+                               "SELECT 'KABKOA', PROJEKT FROM KABKOA WHERE PROJEKT IN ('B01L', 'B01K') UNION ALL " &
+                               "SELECT 'KABMED', PROJEKT FROM KABMED WHERE PROJEKT IN ('B01L', 'B01K')"
+        Dim rest As List(Of String) = B03Tests.Abfrage(B03Tests.CnnKAIBS, zeilen).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & "/" & r(1).ToString.Trim).ToList
+        Assert.Equal({"KABKOA/B01K", "KABMED/B01K", "KABPOS/B01K", "KABPRO/B01K", "KABTL/B01K"}, rest.OrderBy(Function(x) x).ToArray)
     End Sub
 
     ' KADPP995 (check programs) Adressen lists the addresses no project, contract or price list
