@@ -179,6 +179,34 @@ Public Class B01Tests
         Assert.Equal({"KABKOA/B01K", "KABMED/B01K", "KABPOS/B01K", "KABPRO/B01K", "KABTL/B01K"}, rest.OrderBy(Function(x) x).ToArray)
     End Sub
 
+    ' iZALLELIN (iBSMENU's info, function FZINFO) lists the sign-on, the databases and the
+    ' programs the menu has open (AKTIVEPGM, as iBSStartSettings makes it).
+    <Fact>
+    Public Sub Info_zeigt_Anmeldung_Datenbanken_und_offene_Programme()
+        B03Tests.Anmelden()
+        Dim app As New BAR.AppVariable
+        app.KAIBS_DSN = "KAIBS"
+        app.KAIBS_USER = "KAIBS"
+        BAR.AppVariable.BENUTZERNAME = "iBS Benutzer"
+        Dim aktive As New DataTable("AKTIVEPGM")
+        aktive.Columns.Add("NAME", GetType(String))
+        aktive.Columns.Add("FORM", GetType(Object))
+        aktive.Columns.Add("MENUITEM", GetType(Object))
+        app.dsiBS.Tables.Add(aktive)
+        Dim zeilen As New List(Of String)
+        Using offen As New CYLARIA.ENTW.iBS.iBSForm With {.Name = "KADGL920", .Text = "Globaldaten"}, info As New BAR.iZALLELIN
+            aktive.Rows.Add("KADGL920", offen, Nothing)
+            info.Show()
+            For Each r As UltraGridRow In CType(B03Tests.Teil(info, "ugAnzeige"), UltraGrid).Rows
+                zeilen.Add(r.Cells("LABEL").Value.ToString & "=" & r.Cells("INHALT").Value.ToString)
+            Next
+            info.Close()
+        End Using
+        Assert.Contains("Benutzer=iBS Benutzer (IBS)", zeilen)
+        Assert.Contains("Datenbank (KAIBS)=KAIBS [KAIBS]", zeilen)
+        Assert.Equal("KADGL920=Globaldaten", zeilen.Last)
+    End Sub
+
     ' KADPP995 (check programs) Adressen lists the addresses no project, contract or price list
     ' names; F12 deletes the marked ones.
     <Fact>
