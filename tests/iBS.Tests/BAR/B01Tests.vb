@@ -207,6 +207,43 @@ Public Class B01Tests
         Assert.Equal("KADGL920=Globaldaten", zeilen.Last)
     End Sub
 
+    ' ASKMESS in invoice mode (DollarStatus 300, KABRK300's copy and new invoice) proposes the
+    ' next number of the preset document series (KASBKR RNR + 1, in RNR_300; the field starts
+    ' empty) and shows the next number of a series chosen in the dialog.
+    <Fact>
+    Public Sub Rechnungsdialog_schlaegt_die_naechste_Nummer_des_Belegkreises_vor()
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KASBKR WHERE FIRMA = 1 AND JAHR = 2099")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KASBKR (FIRMA, JAHR, BKR, RNR, BEZ) VALUES (1, 2099, 7, 41, 'B01 sieben')")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KASBKR (FIRMA, JAHR, BKR, RNR, BEZ) VALUES (1, 2099, 8, 5, 'B01 acht')")
+        ' The dialog also offers the company's VAT rates (GLSL_UST, group GLOBAL).
+        Sql(B03Tests.CnnDBIBS, "DELETE FROM GLSL_UST WHERE FIRMA = 1 AND GRP = 'GLOBAL' AND SL_UST = 91")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO GLSL_UST (FIRMA, GRP, SL_UST, ART, SATZ, BEZ) VALUES (1, 'GLOBAL', 91, 1, 19, 'B01 19 %')")
+        B03Tests.Anmelden()
+        Dim vorschlag As New List(Of String)
+        B03Tests.Glob("BKR_300") = "2099.7"
+        B03Tests.Glob("ASKText") = "T0=Neue Rechnung" & Chr(27) & "B0=OK" & Chr(27) & "B1=Abbruch" & Chr(27) & "BI=?"
+        B03Tests.Glob("DollarStatus") = 300
+        Using t As New Timer With {.Interval = 300}
+            AddHandler t.Tick, Sub()
+                                   Dim ask As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = "ASKMESS")
+                                   If ask Is Nothing Then Return
+                                   If vorschlag.Count = 0 Then
+                                       vorschlag.Add(CStr(B03Tests.Glob("RNR_300")))
+                                       B03Tests.Teil(ask, "DD_BKR").Value = "2099.8"
+                                   Else
+                                       vorschlag.Add(CStr(B03Tests.Teil(ask, "RNR").Value))
+                                       t.Stop()
+                                       Klick(ask, "F1")
+                                   End If
+                               End Sub
+            t.Start()
+            BAR.BAR_Subs.ASK()
+        End Using
+        Assert.Equal({"42", "6"}, vorschlag.ToArray)
+        Assert.Equal("6", CStr(B03Tests.Glob("RNR_300")))
+        Assert.Equal(1, CInt(B03Tests.Glob("DollarStatus")))
+    End Sub
+
     ' KADPP995 (check programs) Adressen lists the addresses no project, contract or price list
     ' names; F12 deletes the marked ones.
     <Fact>
