@@ -325,4 +325,25 @@ Public Class B01Tests
         Assert.Equal(2.0, r.Eval("Round(2,5)", "0"), 9)
     End Sub
 
+    ' KADPP995 Maskenvorgaben lists the chosen user's screen presets; F12 deletes the marked ones
+    ' of that user.
+    <Fact>
+    Public Sub KADPP995_loescht_markierte_Maskenvorgaben_des_gewaehlten_Benutzers()
+        TestBenutzer()
+        Dim gelistet As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "DD_USER").Value = "B01T")
+        l.Dann(Sub() Klick(l.Haupt, "B_KAVOR"))
+        l.Dann(Sub()
+                   For Each r As UltraGridRow In CType(B03Tests.Teil(l.Haupt, "PPANZ"), UltraGrid).Rows
+                       gelistet.Add(CStr(r.Cells("KEY").Value))
+                       If CStr(r.Cells("KEY").Value) = "KAL350" Then r.Cells("MAR").Value = True
+                   Next
+                   Klick(l.Haupt, "F12")
+               End Sub)
+        l.Starte("KADPP995")
+        Assert.Equal({"KAL350", "PROANZ"}, gelistet.ToArray)
+        Assert.Equal({"PROANZ"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = ?", "B01T").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim).ToArray)
+    End Sub
+
 End Class
