@@ -221,6 +221,8 @@ Public Class B01Tests
         B03Tests.Anmelden()
         Dim vorschlag As New List(Of String)
         B03Tests.Glob("BKR_300") = "2099.7"
+        ' A number the caller hands over (VerbindungsOffizier) would take the proposal's place.
+        B03Tests.Glob("VerbindungsOffizier") = ""
         B03Tests.Glob("ASKText") = "T0=Neue Rechnung" & Chr(27) & "B0=OK" & Chr(27) & "B1=Abbruch" & Chr(27) & "BI=?"
         B03Tests.Glob("DollarStatus") = 300
         Using t As New Timer With {.Interval = 300}
