@@ -1,7 +1,277 @@
+Imports System.Data.Odbc
+Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
 Imports Xunit
 
-' BAR chunk B01: the shared modules that the screens compute with.
+' BAR chunk B01: the shared modules that the screens compute with, and the settings screens and
+' check programs, run as the menu starts them (B03Tests.Lauf) on the sample database.
 Public Class B01Tests
+
+    Private Shared Sub Sql(ByVal cnn As String, ByVal text As String, ParamArray werte() As Object)
+        Using c As New OdbcConnection(cnn), cmd As New OdbcCommand(text, c)
+            c.Open()
+            For Each wert As Object In werte
+                cmd.Parameters.AddWithValue("P" & cmd.Parameters.Count, wert)
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Sub Klick(ByVal form As Form, ByVal name As String)
+        Dim c As Object = B03Tests.Teil(form, name)
+        c.GetType().GetMethod("PerformClick").Invoke(c, Nothing)
+    End Sub
+
+    ' User B01T of procedure KA with its user settings (KAUSERZ) and two screen presets (KAVOR).
+    Private Shared Sub TestBenutzer()
+        Dim esc As String = Chr(27)
+        For Each n As String In {"B01T", "B01N"}
+            Sql(B03Tests.CnnDBIBS, "DELETE FROM ADUSER WHERE BENUTZER = ?", n)
+            Sql(B03Tests.CnnDBIBS, "DELETE FROM ADFAUSER WHERE BENUTZER = ?", n)
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KAUSERZ WHERE BENUTZER = ?", n)
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE BENUTZER = ?", n)
+        Next
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO ADUSER (BENUTZER, NAME, KZ_ADMIN) VALUES ('B01T', 'B01 Test', 'F')")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO ADFAUSER (VERFAHREN, BENUTZER, FIRMA, USERLEVEL) VALUES ('KA', 'B01T', 1, 9)")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAUSERZ (BENUTZER, DATEN) VALUES ('B01T', ?)", "ZEBRA_EIN=T" & esc & "TT_DELAY=500" & esc & "FARBE_AKT_VR=0")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('PROANZ', 'B01T', 'NUR_KA=F')")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KAL350', 'B01T', 'X_POS=0')")
+        ' KADFA900 keeps the signed-on user's KABPR111 colours in the row that KABPR111 writes at its start.
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) SELECT 'KABPR111', 'IBS', 'X_POS=0' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM KAVOR WHERE PROGRAMM = 'KABPR111' AND BENUTZER = 'IBS')")
+    End Sub
+
+    Private Shared Function Daten(ByVal benutzer As String) As String
+        Return CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DATEN FROM KAUSERZ WHERE BENUTZER = ?", benutzer).Rows(0)(0)) & Chr(27)
+    End Function
+
+    ' KADFA900 (user settings, iBSMENU Grunddaten) F8 writes the chosen user's settings into
+    ' KAUSERZ, whoever is signed on.
+    <Fact>
+    Public Sub KADFA900_F8_speichert_die_Einstellungen_des_gewaehlten_Benutzers()
+        TestBenutzer()
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "DD_USER").Value = "B01T")
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "CB_ZEBRA_EIN").Checked = False
+                   B03Tests.Teil(l.Haupt, "TT_DELAY").Value = 750
+                   Klick(l.Haupt, "F8")
+               End Sub)
+        l.Starte("KADFA900")
+        Assert.Contains("ZEBRA_EIN=F" & Chr(27), Daten("B01T"))
+        Assert.Contains("TT_DELAY=750" & Chr(27), Daten("B01T"))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'B01T' wurden gespeichert"))
+        Assert.Empty(l.Fehler)
+    End Sub
+
+    ' KADFA900 F3 then F8 makes a new user from the chosen one: its sign-on row with the new name,
+    ' its companies, its settings and its screen presets.
+    <Fact>
+    Public Sub KADFA900_neuer_Benutzer_uebernimmt_Firmen_Einstellungen_und_Vorgaben()
+        TestBenutzer()
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "DD_USER").Value = "B01T")
+        l.Dann(Sub() Klick(l.Haupt, "F3"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "USER_NEU").Value = "B01N"
+                   B03Tests.Teil(l.Haupt, "USER_NEU_NAME").Value = "B01 Neu"
+                   Klick(l.Haupt, "F8")
+               End Sub)
+        l.Starte("KADFA900")
+        Assert.Equal("B01 Neu", CStr(B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT NAME FROM ADUSER WHERE BENUTZER = ?", "B01N").Rows(0)(0)).Trim)
+        Assert.Equal(1, B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT FIRMA FROM ADFAUSER WHERE BENUTZER = ? AND VERFAHREN = 'KA'", "B01N").Rows.Count)
+        Assert.Equal(Daten("B01T"), Daten("B01N"))
+        Dim vorgaben As String = "SELECT PROGRAMM, DRVOR FROM KAVOR WHERE BENUTZER = ? ORDER BY PROGRAMM"
+        Assert.Equal(B03Tests.Abfrage(B03Tests.CnnKAIBS, vorgaben, "B01T").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & r(1).ToString),
+                     B03Tests.Abfrage(B03Tests.CnnKAIBS, vorgaben, "B01N").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & r(1).ToString))
+    End Sub
+
+    ' EMAIL (mail settings, KADFA900's button for the chosen user) F8 keeps the sender's settings
+    ' in the user's EMAIL preset in KAVOR.
+    <Fact>
+    Public Sub EMAIL_speichert_die_Absenderdaten_des_gewaehlten_Benutzers()
+        TestBenutzer()
+        Dim l As New B03Tests.Lauf
+        Using boxen As New Timer With {.Interval = 200}
+            AddHandler boxen.Tick, Sub()
+                                       For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                           box.DialogResult = DialogResult.OK
+                                       Next
+                                   End Sub
+            boxen.Start()
+            l.Dann(Sub() B03Tests.Teil(l.Haupt, "DD_USER").Value = "B01T")
+            l.Dann(Sub() Klick(l.Haupt, "B_EMAIL"))
+            l.Dann(Sub()
+                       Dim mail As Form = l.Offen("EMAIL")
+                       B03Tests.Teil(mail, "ABSENDER_ADRESSE").Value = "b01@firma.example"
+                       B03Tests.Teil(mail, "ABSENDER_PORT").Value = "587"
+                       Klick(mail, "F8")
+                   End Sub)
+            l.Starte("KADFA900")
+        End Using
+        Dim drvor As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = ?", "B01T").Rows(0)(0)) & Chr(27)
+        Assert.Contains("ABSENDER_ADRESSE=b01@firma.example" & Chr(27), drvor)
+        Assert.Contains("ABSENDER_PORT=587" & Chr(27), drvor)
+        Assert.Null(l.Offen("EMAIL"))
+    End Sub
+
+    ' ANZINFO (the screens' info window) shows the file PROGRAMM_INFO names, read as Windows-1252.
+    <Fact>
+    Public Sub ANZINFO_zeigt_die_Infodatei_des_Programms()
+        Dim datei As String = IO.Path.Combine(IO.Path.GetTempPath(), "B01 Info.txt")
+        IO.File.WriteAllText(datei, "Änderungen im Aufmaß", Text.Encoding.GetEncoding(1252))
+        B03Tests.Glob("PROGRAMM_INFO") = datei
+        Dim gezeigt As String = ""
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() gezeigt = CStr(B03Tests.Teil(l.Haupt, "INFO_ANZ").Value))
+        l.Starte("ANZINFO")
+        Assert.Equal("Änderungen im Aufmaß", gezeigt)
+        Assert.Empty(l.Meldungen)
+    End Sub
+
+    ' KADGL920 (global settings) F8 writes the fields into the GLOBAL row of all users in KAVOR.
+    <Fact>
+    Public Sub KADGL920_F8_speichert_die_Globaldaten()
+        Dim l As New B03Tests.Lauf
+        Dim vorher As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'")
+        Try
+            l.Dann(Sub()
+                       B03Tests.Teil(l.Haupt, "SP_RTF_CPI").Value = 13
+                       Klick(l.Haupt, "F8")
+                   End Sub)
+            l.Starte("KADGL920")
+            Dim drvor As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'").Rows(0)(0))
+            Assert.Contains("RTF_CPI=13" & Chr(27), drvor)
+            Assert.Contains(l.Meldungen, Function(m) m.Contains("Globaldaten wurden gespeichert"))
+            ' The save reloads the globals (LADE_GLOBAL) that the screens read.
+            Assert.Equal(13, CInt(B03Tests.Glob("RTF_CPI")))
+        Finally
+            B03Tests.Glob("RTF_CPI") = 11
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'")
+            If vorher.Rows.Count > 0 Then Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('GLOBAL', 'ALLE', ?)", vorher.Rows(0)(0))
+        End Try
+    End Sub
+
+    ' KAS111_LOEPRO (KABPR111's and KABAR700's project delete) removes the project head and the
+    ' project's rows from every project table, and leaves other projects alone.
+    <Fact>
+    Public Sub Projekt_loeschen_entfernt_alle_Daten_des_Projekts_und_nur_diese()
+        For Each p As String In {"B01L", "B01K"}
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", p)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABPRO (FIRMA, NUMMER) VALUES (1, ?)", p)
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = ?", p)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ) VALUES (1, ?, '01.0010')", p)
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = ?", p)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR) VALUES (1, ?, '01.0010', 1)", p)
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = ?", p)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, KAART, BGK_AUS) VALUES (1, ?, '1', '100', 'L', 'F')", p)
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ?", p)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT) VALUES (1, ?, '0001A1', '01.0010', 1)", p)
+        Next
+        BAR.AppVariable.cnnStrgKAIBS = B03Tests.CnnKAIBS
+        GetType(BAR.KABRK300).Assembly.GetType("BAR.KAS111").GetMethod("KAS111_LOEPRO").Invoke(Nothing, New Object() {1, "B01L"})
+
+        Dim zeilen As String = "SELECT 'KABPRO', NUMMER FROM KABPRO WHERE NUMMER IN ('B01L', 'B01K') UNION ALL " &
+                               "SELECT 'KABPOS', PROJEKT FROM KABPOS WHERE PROJEKT IN ('B01L', 'B01K') UNION ALL " &
+                               "SELECT 'KABTL', PROJEKT FROM KABTL WHERE PROJEKT IN ('B01L', 'B01K') UNION ALL " &
+                               "SELECT 'KABKOA', PROJEKT FROM KABKOA WHERE PROJEKT IN ('B01L', 'B01K') UNION ALL " &
+                               "SELECT 'KABMED', PROJEKT FROM KABMED WHERE PROJEKT IN ('B01L', 'B01K')"
+        Dim rest As List(Of String) = B03Tests.Abfrage(B03Tests.CnnKAIBS, zeilen).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & "/" & r(1).ToString.Trim).ToList
+        Assert.Equal({"KABKOA/B01K", "KABMED/B01K", "KABPOS/B01K", "KABPRO/B01K", "KABTL/B01K"}, rest.OrderBy(Function(x) x).ToArray)
+    End Sub
+
+    ' iZALLELIN (iBSMENU's info, function FZINFO) lists the sign-on, the databases and the
+    ' programs the menu has open (AKTIVEPGM, as iBSStartSettings makes it).
+    <Fact>
+    Public Sub Info_zeigt_Anmeldung_Datenbanken_und_offene_Programme()
+        B03Tests.Anmelden()
+        Dim app As New BAR.AppVariable
+        app.KAIBS_DSN = "KAIBS"
+        app.KAIBS_USER = "KAIBS"
+        BAR.AppVariable.BENUTZERNAME = "iBS Benutzer"
+        Dim aktive As New DataTable("AKTIVEPGM")
+        aktive.Columns.Add("NAME", GetType(String))
+        aktive.Columns.Add("FORM", GetType(Object))
+        aktive.Columns.Add("MENUITEM", GetType(Object))
+        app.dsiBS.Tables.Add(aktive)
+        Dim zeilen As New List(Of String)
+        Using offen As New CYLARIA.ENTW.iBS.iBSForm With {.Name = "KADGL920", .Text = "Globaldaten"}, info As New BAR.iZALLELIN
+            aktive.Rows.Add("KADGL920", offen, Nothing)
+            info.Show()
+            For Each r As UltraGridRow In CType(B03Tests.Teil(info, "ugAnzeige"), UltraGrid).Rows
+                zeilen.Add(r.Cells("LABEL").Value.ToString & "=" & r.Cells("INHALT").Value.ToString)
+            Next
+            info.Close()
+        End Using
+        Assert.Contains("Benutzer=iBS Benutzer (IBS)", zeilen)
+        Assert.Contains("Datenbank (KAIBS)=KAIBS [KAIBS]", zeilen)
+        Assert.Equal("KADGL920=Globaldaten", zeilen.Last)
+    End Sub
+
+    ' ASKMESS in invoice mode (DollarStatus 300, KABRK300's copy and new invoice) proposes the
+    ' next number of the preset document series (KASBKR RNR + 1, in RNR_300; the field starts
+    ' empty) and shows the next number of a series chosen in the dialog.
+    <Fact>
+    Public Sub Rechnungsdialog_schlaegt_die_naechste_Nummer_des_Belegkreises_vor()
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KASBKR WHERE FIRMA = 1 AND JAHR = 2099")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KASBKR (FIRMA, JAHR, BKR, RNR, BEZ) VALUES (1, 2099, 7, 41, 'B01 sieben')")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KASBKR (FIRMA, JAHR, BKR, RNR, BEZ) VALUES (1, 2099, 8, 5, 'B01 acht')")
+        ' The dialog also offers the company's VAT rates (GLSL_UST, group GLOBAL).
+        Sql(B03Tests.CnnDBIBS, "DELETE FROM GLSL_UST WHERE FIRMA = 1 AND GRP = 'GLOBAL' AND SL_UST = 91")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO GLSL_UST (FIRMA, GRP, SL_UST, ART, SATZ, BEZ) VALUES (1, 'GLOBAL', 91, 1, 19, 'B01 19 %')")
+        B03Tests.Anmelden()
+        Dim vorschlag As New List(Of String)
+        B03Tests.Glob("BKR_300") = "2099.7"
+        ' A number the caller hands over (VerbindungsOffizier) would take the proposal's place.
+        B03Tests.Glob("VerbindungsOffizier") = ""
+        B03Tests.Glob("ASKText") = "T0=Neue Rechnung" & Chr(27) & "B0=OK" & Chr(27) & "B1=Abbruch" & Chr(27) & "BI=?"
+        B03Tests.Glob("DollarStatus") = 300
+        Using t As New Timer With {.Interval = 300}
+            AddHandler t.Tick, Sub()
+                                   Dim ask As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = "ASKMESS")
+                                   If ask Is Nothing Then Return
+                                   If vorschlag.Count = 0 Then
+                                       vorschlag.Add(CStr(B03Tests.Glob("RNR_300")))
+                                       B03Tests.Teil(ask, "DD_BKR").Value = "2099.8"
+                                   Else
+                                       vorschlag.Add(CStr(B03Tests.Teil(ask, "RNR").Value))
+                                       t.Stop()
+                                       Klick(ask, "F1")
+                                   End If
+                               End Sub
+            t.Start()
+            BAR.BAR_Subs.ASK()
+        End Using
+        Assert.Equal({"42", "6"}, vorschlag.ToArray)
+        Assert.Equal("6", CStr(B03Tests.Glob("RNR_300")))
+        Assert.Equal(1, CInt(B03Tests.Glob("DollarStatus")))
+    End Sub
+
+    ' KADPP995 (check programs) Adressen lists the addresses no project, contract or price list
+    ' names; F12 deletes the marked ones.
+    <Fact>
+    Public Sub KADPP995_listet_unbenutzte_Adressen_und_loescht_die_markierten()
+        Sql(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT IN (9101, 9102)")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1) VALUES (9101, 1, 'B01 Bauherr')")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1) VALUES (9102, 1, 'B01 frei')")
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B01T'")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KABPRO (FIRMA, NUMMER, BAUHERR1) VALUES (1, 'B01T', 9101)")
+        Dim gelistet As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "B_ADRESSEN"))
+        l.Dann(Sub()
+                   For Each r As UltraGridRow In CType(B03Tests.Teil(l.Haupt, "PPANZ"), UltraGrid).Rows
+                       gelistet.Add(CStr(r.Cells("KEY").Value))
+                       If CStr(r.Cells("KEY").Value) = "9102" Then r.Cells("MAR").Value = True
+                   Next
+                   Klick(l.Haupt, "F12")
+               End Sub)
+        l.Starte("KADPP995")
+        Assert.Contains("9102", gelistet)
+        Assert.DoesNotContain("9101", gelistet)
+        Dim bleiben As DataTable = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT IDENT FROM GLADRES WHERE IDENT IN (9101, 9102)")
+        Assert.Equal(1, bleiben.Rows.Count)
+        Assert.Equal(9101, CInt(bleiben.Rows(0)(0)))
+    End Sub
 
     ' KAS113_RSHIFT builds the sort key of a position (levels right-aligned in 3, position in 8),
     ' under which the imports delete and write KABPOS rows.
@@ -55,6 +325,27 @@ Public Class B01Tests
         Assert.Equal(1.0, r.Eval("sin(30)*2", "0"), 9)
         Assert.Equal(1.0, r.Eval("sin(100)", "1"), 9)
         Assert.Equal(2.0, r.Eval("Round(2,5)", "0"), 9)
+    End Sub
+
+    ' KADPP995 Maskenvorgaben lists the chosen user's screen presets; F12 deletes the marked ones
+    ' of that user.
+    <Fact>
+    Public Sub KADPP995_loescht_markierte_Maskenvorgaben_des_gewaehlten_Benutzers()
+        TestBenutzer()
+        Dim gelistet As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "DD_USER").Value = "B01T")
+        l.Dann(Sub() Klick(l.Haupt, "B_KAVOR"))
+        l.Dann(Sub()
+                   For Each r As UltraGridRow In CType(B03Tests.Teil(l.Haupt, "PPANZ"), UltraGrid).Rows
+                       gelistet.Add(CStr(r.Cells("KEY").Value))
+                       If CStr(r.Cells("KEY").Value) = "KAL350" Then r.Cells("MAR").Value = True
+                   Next
+                   Klick(l.Haupt, "F12")
+               End Sub)
+        l.Starte("KADPP995")
+        Assert.Equal({"KAL350", "PROANZ"}, gelistet.ToArray)
+        Assert.Equal({"PROANZ"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = ?", "B01T").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim).ToArray)
     End Sub
 
 End Class
