@@ -6,7 +6,7 @@ Imports Xunit
 ''' <summary>
 ''' BAR chunk B03: the project window KABPR111 (the program's main window), its program menu and
 ''' the search dialogs, run as the program runs them: KABPR111 started like iBSStartSettings.Main
-''' after the login, on the sample database (company 1, project ZTEST1).
+''' after the login, on the sample database (company 1, project B03T).
 ''' </summary>
 Public Class B03Tests
 
@@ -113,20 +113,7 @@ Public Class B03Tests
             Application.Run(Haupt)
             t.Dispose()
         End Sub
-        ' F4 makes the project in H_NUMMER the user's current one: KAUSER.PROJEKT is written, the
-    ' global PROJEKT_NR follows, and the confirmation names the project.
-    <Fact>
-    Public Sub KABPR111_F4_SetztDasAktuelleProjektDesBenutzers()
-        Dim l As New Lauf
-        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "ZTEST1")
-        l.Dann(Sub() CType(Teil(l.Haupt, "F4"), Control).GetType().GetMethod("PerformClick").Invoke(Teil(l.Haupt, "F4"), Nothing))
-        l.Starte("KABPR111")
-        Assert.Equal("ZTEST1", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS").Rows(0)(0)).Trim)
-        Assert.Equal("ZTEST1", CStr(Glob("PROJEKT_NR")))
-        Assert.Contains(l.Meldungen, Function(m) m.Contains("ZTEST1"))
-    End Sub
-
-End Class
+    End Class
 
     Friend Const CnnDBIBS As String = "uid=DBIBS;dsn=DBIBS;pwd=ibs"
     Friend Const CnnKAIBS As String = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
@@ -143,7 +130,7 @@ End Class
                    Next
                End Sub)
         l.Starte("KABPR111")
-        Assert.Contains("ZTEST1", nummern)
+        Assert.Contains("B03T", nummern)
         Assert.Empty(l.Meldungen)
         Assert.Equal("PROANZ", CStr(Abfrage(CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = ? AND PROGRAMM = ?", "IBS", "PROANZ").Rows(0)(0)).Trim)
     End Sub
@@ -154,7 +141,7 @@ End Class
     Public Sub KABPR111_Programmmenue_OeffnetDieMaskeZumProjekt()
         Dim l As New Lauf
         Dim titel As String = ""
-        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "ZTEST1")
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
         l.Dann(Sub() CType(Teil(l.Haupt, "tsm_KABKA111"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
                    titel = l.Offen("KABKA111").Text
@@ -162,8 +149,8 @@ End Class
                End Sub)
         l.Antwort = "F2"
         l.Starte("KABPR111")
-        Assert.Equal("ZTEST1", CStr(Glob("PROJEKT_AKT")))
-        Assert.Contains("ZTEST1", titel)
+        Assert.Equal("B03T", CStr(Glob("PROJEKT_AKT")))
+        Assert.Contains("B03T", titel)
     End Sub
 
     ' F4 makes the project in H_NUMMER the user's current one: KAUSER.PROJEKT is written, the
@@ -171,12 +158,12 @@ End Class
     <Fact>
     Public Sub KABPR111_F4_SetztDasAktuelleProjektDesBenutzers()
         Dim l As New Lauf
-        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "ZTEST1")
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
         l.Dann(Sub() CType(Teil(l.Haupt, "F4"), Control).GetType().GetMethod("PerformClick").Invoke(Teil(l.Haupt, "F4"), Nothing))
         l.Starte("KABPR111")
-        Assert.Equal("ZTEST1", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS").Rows(0)(0)).Trim)
-        Assert.Equal("ZTEST1", CStr(Glob("PROJEKT_NR")))
-        Assert.Contains(l.Meldungen, Function(m) m.Contains("ZTEST1"))
+        Assert.Equal("B03T", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS").Rows(0)(0)).Trim)
+        Assert.Equal("B03T", CStr(Glob("PROJEKT_NR")))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("B03T"))
     End Sub
 
     ' PRSUCH (search projects), opened with the toolbar button: it lists the company's projects,
@@ -189,14 +176,14 @@ End Class
         l.Dann(Sub()
                    Dim grid = CType(Teil(l.Offen("PRSUCH"), "PRANZ"), UltraGrid)
                    zeilen = grid.Rows.Count
-                   grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "ZTEST1")
+                   grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B03T")
                    GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {EventArgs.Empty})
                End Sub)
         l.Dann(Sub() Assert.Null(l.Offen("PRSUCH")))
         l.Starte("KABPR111")
         Assert.True(zeilen >= 1)
-        Assert.Equal("ZTEST1", CStr(Glob("PROJEKT_NR")))
-        Assert.Equal("ZTEST1", CStr(Teil(l.Haupt, "H_NUMMER").Value).Trim)
+        Assert.Equal("B03T", CStr(Glob("PROJEKT_NR")))
+        Assert.Equal("B03T", CStr(Teil(l.Haupt, "H_NUMMER").Value).Trim)
     End Sub
 
 End Class

@@ -11,10 +11,10 @@ Public Class B04Tests
         ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
     End Sub
 
-    ''' <summary>KABPR111: ZTEST1 wird aktuelles Projekt, dann öffnet der Menüpunkt die Maske.</summary>
+    ''' <summary>KABPR111: B03T wird aktuelles Projekt, dann öffnet der Menüpunkt die Maske.</summary>
     Private Shared Function ImProjekt(maske As String) As B03Tests.Lauf
         Dim l As New B03Tests.Lauf
-        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "ZTEST1")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B03T")
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_" & maske)))
         Return l
@@ -35,8 +35,8 @@ Public Class B04Tests
                End Sub)
         l.Dann(Sub() If l.Offen("KABAD111") IsNot Nothing Then l.Offen("KABAD111").Close())
         l.Starte("KABPR111")
-        Assert.Contains("ZTEST1", titel)
-        Assert.Equal(vertrag, CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT VERTRAG_NR FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "ZTEST1").Rows(0)(0)).Trim)
+        Assert.Contains("B03T", titel)
+        Assert.Equal(vertrag, CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT VERTRAG_NR FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T").Rows(0)(0)).Trim)
     End Sub
 
 End Class
