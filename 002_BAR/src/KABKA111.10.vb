@@ -333,7 +333,6 @@ Partial Friend Class KABKA111
         L_HOLE_HK()
         L_HOLE_ZO()
         L_HOLE_GR()
-        L_HOLE_KA()
 
         L_LESE_ST()
 
@@ -381,6 +380,9 @@ Partial Friend Class KABKA111
             Exit Sub
         Finally
         End Try
+
+        ' The project's cost types are read once the commands stand, so that "Jetzt Anlegen" can save.
+        L_HOLE_KA()
 
         Dim cmdKABKOE As New Odbc.OdbcCommand
         cmdKABKOE.Parameters.Clear()

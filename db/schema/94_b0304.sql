@@ -2,5 +2,20 @@
 USE KAIBS;
 -- KABPR111 lists the company's projects; its menu opens the project-data screens for this one.
 DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B03T';
-INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1, KUBEZ2, BAUHERR, OZ_MASKE, OZ_SCHRITT)
-  VALUES (1, 'B03T', 'MUSTER', 'AN', 'Musterprojekt B03', 'Rohbau', 'Stadt Berlin', 'S1S2PPPP', 10);
+INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1, KUBEZ2, BAUHERR, OZ_MASKE, OZ_SCHRITT, USTNR)
+  VALUES (1, 'B03T', 'MUSTER', 'AN', 'Musterprojekt B03', 'Rohbau', 'Stadt Berlin', 'S1S2PPPP', 10, 1);
+-- KABPO113 (positions) needs the project's position types; without them its load stops.
+DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B03T';
+INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, NURTEXT) VALUES (1, 'B03T', 1, 'N', 'Normalposition', 'F', 'F');
+INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, NURTEXT) VALUES (1, 'B03T', 2, 'E', 'Eventualposition', 'T', 'F');
+USE DBIBS;
+-- KABAZ111/KABKD111 read the VAT rates of the company (group GLOBAL) for the project's USTNR.
+DELETE FROM GLSL_UST WHERE FIRMA = 1 AND GRP = 'GLOBAL' AND SL_UST IN (1, 2);
+INSERT INTO GLSL_UST (FIRMA, GRP, SL_UST, ART, SATZ, BEZ) VALUES (1, 'GLOBAL', 1, 1, 19, 'Umsatzsteuer 19 %');
+INSERT INTO GLSL_UST (FIRMA, GRP, SL_UST, ART, SATZ, BEZ) VALUES (1, 'GLOBAL', 2, 1, 7, 'Umsatzsteuer 7 %');
+USE KAIBS;
+-- KABPO113: the sample user's window settings as the screen writes them on first use, but not
+-- maximized: maximizing without a window manager (Xvfb) gives Mono a window 65558 pixels high,
+-- whose background paint fails with a GDI+ error.
+DELETE FROM KAVOR WHERE PROGRAMM = 'KABPO113' AND BENUTZER = 'IBS';
+INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABPO113', 'IBS', 'PO113_HR=240' || CHR(27) || 'PO113_HG=240' || CHR(27) || 'PO113_HB=240' || CHR(27) || 'tsdd_RF=0' || CHR(27) || 'tsm_TT=T' || CHR(27) || 'FONT=Font 10' || CHR(27) || 'GRAD=8' || CHR(27) || 'DRANZ_ZH=25' || CHR(27) || 'PDF_QUER=F' || CHR(27) || 'SCHWARZ_WEISS=F' || CHR(27) || 'EXART_EXCEL=T' || CHR(27) || 'EXART_PDF=F' || CHR(27) || 'SPLITTER_VRE=600' || CHR(27) || 'SPLITTER_VER=360' || CHR(27) || 'SPLITTER_HLI=560' || CHR(27) || 'SPLITTER_HL2=160' || CHR(27) || 'REF_ALL=F' || CHR(27) || 'Mit_EPF=T' || CHR(27) || 'X_POS=0' || CHR(27) || 'Y_POS=0' || CHR(27) || 'ME_X=1280' || CHR(27) || 'ME_Y=960' || CHR(27) || 'MERKER_MAX=F');

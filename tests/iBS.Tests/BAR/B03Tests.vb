@@ -135,22 +135,32 @@ Public Class B03Tests
         Assert.Equal("PROANZ", CStr(Abfrage(CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = ? AND PROGRAMM = ?", "IBS", "PROANZ").Rows(0)(0)).Trim)
     End Sub
 
-    ' The program menu (Daten) opens the screen for the project typed into H_NUMMER and hands it
-    ' the project through PROJEKT_AKT; the screen's title names it.
+    ' The program menu opens each screen for the project typed into H_NUMMER and hands it the
+    ' project through PROJEKT_AKT: the project-data screens (B04) name it in their title, and the
+    ' menu reaches the screens of the other chunks as well.
     <Fact>
-    Public Sub KABPR111_Programmmenue_OeffnetDieMaskeZumProjekt()
+    Public Sub KABPR111_Programmmenue_OeffnetDieMaskenZumProjekt()
         Dim l As New Lauf
-        Dim titel As String = ""
+        Dim titel As New Dictionary(Of String, String)
         l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
-        l.Dann(Sub() CType(Teil(l.Haupt, "tsm_KABKA111"), ToolStripMenuItem).PerformClick())
-        l.Dann(Sub()
-                   titel = l.Offen("KABKA111").Text
-                   l.Offen("KABKA111").Close()
-               End Sub)
-        l.Antwort = "F2"
+        For Each m In {"KABOZ111", "KABKD111", "KABKA111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KABKK213", "KABAR700", "KAL250", "KABRK300"}
+            Dim maske As String = m
+            l.Dann(Sub()
+                       l.Antwort = If(maske = "KABKA111", "F2", "F1")
+                       CType(Teil(l.Haupt, "tsm_" & maske), ToolStripMenuItem).PerformClick()
+                   End Sub)
+            l.Dann(Sub()
+                       Dim f As Form = l.Offen(maske)
+                       titel(maske) = If(f Is Nothing, Nothing, f.Text)
+                       If f IsNot Nothing Then f.Close()
+                   End Sub)
+        Next
         l.Starte("KABPR111")
         Assert.Equal("B03T", CStr(Glob("PROJEKT_AKT")))
-        Assert.Contains("B03T", titel)
+        Assert.DoesNotContain(Nothing, titel.Values)
+        For Each m In {"KABOZ111", "KABKD111", "KABKA111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KAL250"}
+            Assert.Contains("B03T", titel(m))
+        Next
     End Sub
 
     ' F4 makes the project in H_NUMMER the user's current one: KAUSER.PROJEKT is written, the
@@ -184,6 +194,24 @@ Public Class B03Tests
         Assert.True(zeilen >= 1)
         Assert.Equal("B03T", CStr(Glob("PROJEKT_NR")))
         Assert.Equal("B03T", CStr(Teil(l.Haupt, "H_NUMMER").Value).Trim)
+    End Sub
+
+    ' KABPO113 (positions), opened from the menu for the project, offers the project's own
+    ' position types (KABPOA) for a new position, numbered and with their short code.
+    <Fact>
+    Public Sub KABPO113_ZeigtDiePositionsartenDesProjekts()
+        Dim l As New Lauf
+        Dim arten As New List(Of String)
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsm_KABPO113"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPO113")
+                   arten.AddRange(CType(Teil(f, "DD_PAneu"), ComboBox).Items.Cast(Of String))
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal({"001 · Normalposition (N)", "002 · Eventualposition (E) (***NEP)"}, arten)
+        Assert.Empty(l.Fehler)
     End Sub
 
 End Class

@@ -39,4 +39,31 @@ Public Class B04Tests
         Assert.Equal(vertrag, CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT VERTRAG_NR FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T").Rows(0)(0)).Trim)
     End Sub
 
+    ' KABKA111 (cost types) on a project without any: answered "Jetzt Anlegen", it copies the
+    ' company's cost types (KASKOA) into the project as group A.
+    <Fact>
+    Public Sub KABKA111_JetztAnlegen_UebernimmtDieKostenartenDerFirma()
+        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnKAIBS)
+            cnn.Open()
+            For Each befehl As String In {"DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B04K'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B04K'",
+                             "DELETE FROM KASKOA WHERE FIRMA = 1 AND NUMMER = '0B04'",
+                             "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, USTNR) VALUES (1, 'B04K', 'Kostenarten B04', 1)",
+                             "INSERT INTO KASKOA (FIRMA, NUMMER, BEZ, KBEZ, KAART, BGK_AUS, ART, ME) VALUES (1, '0B04', 'Lohn B04', 'LB4', 'L', 'F', 'L', 'h')"}
+                Using cmd As New Odbc.OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B04K")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKA111")))
+        l.Dann(Sub() If l.Offen("KABKA111") IsNot Nothing Then l.Offen("KABKA111").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Kostenarten"))
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT GRUPPE, BEZ, KAART FROM KABKOA WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B04K", "0B04")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal("A", CStr(dt.Rows(0)("GRUPPE")).Trim)
+        Assert.Equal("Lohn B04", CStr(dt.Rows(0)("BEZ")).Trim)
+    End Sub
+
 End Class
