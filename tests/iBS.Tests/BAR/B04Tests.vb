@@ -66,4 +66,57 @@ Public Class B04Tests
         Assert.Equal("Lohn B04", CStr(dt.Rows(0)("BEZ")).Trim)
     End Sub
 
+    ' KABKO111 (copy project), opened from the menu for the current project: F8 with a new target
+    ' number and no marked positions copies the project data into a new project.
+    <Fact>
+    Public Sub KABKO111_F8_KopiertDieProjektdatenInEinNeuesProjekt()
+        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnKAIBS), cmd As New Odbc.OdbcCommand("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B04C'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l = ImProjekt("KABKO111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKO111")
+                   B03Tests.Teil(f, "H_ZIEL").Value = "B04C"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABKO111") IsNot Nothing Then l.Offen("KABKO111").Close())
+        l.Starte("KABPR111")
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KUBEZ1, BAUHERR FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B04C")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal("Musterprojekt B03", CStr(dt.Rows(0)("KUBEZ1")).Trim)
+        Assert.Equal("Stadt Berlin", CStr(dt.Rows(0)("BAUHERR")).Trim)
+    End Sub
+
+    ' KABSB111 (project discounts): F8 refuses a percentage without its text and writes nothing;
+    ' with the text it writes both to the project (KABPRO NL_BEZ/NL_PRO).
+    <Fact>
+    Public Sub KABSB111_F8_SpeichertNachlassNurMitText()
+        Dim l = ImProjekt("KABSB111")
+        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnKAIBS), cmd As New Odbc.OdbcCommand("UPDATE KABPRO SET NL_BEZ02 = NULL, NL_PRO02 = NULL WHERE FIRMA = 1 AND NUMMER = 'B03T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim f As Form = Nothing
+        l.Dann(Sub()
+                   f = l.Offen("KABSB111")
+                   B03Tests.Teil(f, "NL_BEZ02").Value = ""
+                   B03Tests.Teil(f, "NL_PRO02").Value = 2.5D
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        Dim zwischen As Object = Nothing
+        l.Dann(Sub() zwischen = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NL_PRO02 FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T").Rows(0)(0))
+        l.Dann(Sub()
+                   B03Tests.Teil(f, "NL_BEZ02").Value = "Nachlass B04"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() f.Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("keinen dazu passenden Text"))
+        Assert.True(IsDBNull(zwischen) OrElse CDec(zwischen) = 0)
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NL_BEZ02, NL_PRO02 FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T")
+        Assert.Equal("Nachlass B04", CStr(dt.Rows(0)("NL_BEZ02")).Trim)
+        Assert.Equal(2.5D, CDec(dt.Rows(0)("NL_PRO02")))
+    End Sub
+
 End Class
