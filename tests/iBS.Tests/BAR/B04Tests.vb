@@ -119,4 +119,23 @@ Public Class B04Tests
         Assert.Equal(2.5D, CDec(dt.Rows(0)("NL_PRO02")))
     End Sub
 
+    ' KABOZ111 (OZ mask): F8 saves the digits per level and builds the project's OZ mask from them;
+    ' a level of 0 digits clears the levels below it.
+    <Fact>
+    Public Sub KABOZ111_F8_BautDieOZMaskeAusDenStellen()
+        Dim l = ImProjekt("KABOZ111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABOZ111")
+                   For Each st In {"S1=2", "S2=3", "S3=0", "S4=2", "S5=1", "PO=4", "IX=1"}
+                       B03Tests.Teil(f, "OZ_" & st.Split("="c)(0) & "_STELLEN").Value = st.Split("="c)(1)
+                   Next
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABOZ111") IsNot Nothing Then l.Offen("KABOZ111").Close())
+        l.Starte("KABPR111")
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ_MASKE, OZ_S3_STELLEN, OZ_S4_STELLEN, OZ_S5_STELLEN FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T").Rows(0)
+        Assert.Equal("11222PPPPI", CStr(r("OZ_MASKE")).Trim)
+        Assert.Equal({0, 0, 0}, {CInt(r("OZ_S3_STELLEN")), CInt(r("OZ_S4_STELLEN")), CInt(r("OZ_S5_STELLEN"))})
+    End Sub
+
 End Class
