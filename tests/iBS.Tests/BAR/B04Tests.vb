@@ -138,4 +138,23 @@ Public Class B04Tests
         Assert.Equal({0, 0, 0}, {CInt(r("OZ_S3_STELLEN")), CInt(r("OZ_S4_STELLEN")), CInt(r("OZ_S5_STELLEN"))})
     End Sub
 
+    ' KABKD111 (calculation data): the screen offers the company's VAT keys (GLSL_UST) and F8 writes
+    ' the chosen key, the calculator and the reference to the project.
+    <Fact>
+    Public Sub KABKD111_F8_SpeichertDieKalkulationsdaten()
+        Dim l = ImProjekt("KABKD111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKD111")
+                   B03Tests.Teil(f, "KALKULATOR").Value = "KB04"
+                   B03Tests.Teil(f, "REFERENZ").Value = "Ref B04"
+                   B03Tests.Teil(f, "USTNR").Value = 2
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABKD111") IsNot Nothing Then l.Offen("KABKD111").Close())
+        l.Starte("KABPR111")
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KALKULATOR, REFERENZ, USTNR FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T").Rows(0)
+        Assert.Equal({"KB04", "Ref B04", "2"}, {CStr(r(0)).Trim, CStr(r(1)).Trim, CStr(r(2))})
+        Assert.Empty(l.Meldungen.Where(Function(m) m.Contains("Umsatzsteuer")))
+    End Sub
+
 End Class
