@@ -4,10 +4,11 @@ USE KAIBS;
 DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B03T';
 INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1, KUBEZ2, BAUHERR, OZ_MASKE, OZ_SCHRITT, USTNR)
   VALUES (1, 'B03T', 'MUSTER', 'AN', 'Musterprojekt B03', 'Rohbau', 'Stadt Berlin', 'S1S2PPPP', 10, 1);
--- KABPO113 (positions) needs the project's position types; without them its load stops.
+-- KABPO113 (positions) needs the project's position types; without them its load stops. KABPA111
+-- shows each type's comment, print, GAEB and ASTRA codes.
 DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B03T';
-INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, NURTEXT) VALUES (1, 'B03T', 1, 'N', 'Normalposition', 'F', 'F');
-INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, NURTEXT) VALUES (1, 'B03T', 2, 'E', 'Eventualposition', 'T', 'F');
+INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, KOMMENTAR, DRNEP, GAEB, ASTRA, NEP, NURTEXT) VALUES (1, 'B03T', 1, 'N', 'Normalposition', 'Normalposition', 'F', 'N', 'N', 'F', 'F');
+INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, KOMMENTAR, DRNEP, GAEB, ASTRA, NEP, NURTEXT) VALUES (1, 'B03T', 2, 'E', 'Eventualposition', 'Bedarfsposition', 'F', 'E', 'E', 'T', 'F');
 USE DBIBS;
 -- KABAZ111/KABKD111 read the VAT rates of the company (group GLOBAL) for the project's USTNR.
 DELETE FROM GLSL_UST WHERE FIRMA = 1 AND GRP = 'GLOBAL' AND SL_UST IN (1, 2);

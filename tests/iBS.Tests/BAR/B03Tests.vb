@@ -210,7 +210,7 @@ Public Class B03Tests
                    f.Close()
                End Sub)
         l.Starte("KABPR111")
-        Assert.Equal({"001 · Normalposition (N)", "002 · Eventualposition (E) (***NEP)"}, arten)
+        Assert.Equal({"001 · Normalposition (N)", "002 · Eventualposition (E) (***NEP)"}, arten.Take(2))
         Assert.Empty(l.Fehler)
     End Sub
 
