@@ -190,4 +190,23 @@ Public Class B04Tests
         Assert.Equal({"Zulage B04", "Z", "T"}, {CStr(r(0)).Trim, CStr(r(1)).Trim, CStr(r(2)).Trim})
     End Sub
 
+    ' KABXR111 (XRechnung/ZUGFeRD data): F8 keeps the buyer's routing ID and order number in the
+    ' project's settings row (KABPRZ DATEN) that the invoice export reads.
+    <Fact>
+    Public Sub KABXR111_F8_SpeichertLeitwegIDUndBestellnummer()
+        Dim leitweg As String = "991-B04-" & (Now.Ticks Mod 10000).ToString
+        Dim l = ImProjekt("KABXR111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABXR111")
+                   B03Tests.Teil(f, "Leitweg_ID").Value = leitweg
+                   B03Tests.Teil(f, "Bestellnummer").Value = "BST-B04"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABXR111") IsNot Nothing Then l.Offen("KABXR111").Close())
+        l.Starte("KABPR111")
+        Dim daten As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DATEN FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03T").Rows(0)(0))
+        Assert.Equal(leitweg, GL.UFModule.GetItemID(daten, "Leitlinien_ID"))
+        Assert.Equal("BST-B04", GL.UFModule.GetItemID(daten, "Bestellnummer"))
+    End Sub
+
 End Class
