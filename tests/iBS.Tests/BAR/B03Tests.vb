@@ -143,10 +143,9 @@ Public Class B03Tests
         Dim l As New Lauf
         Dim titel As New Dictionary(Of String, String)
         l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
-        For Each m In {"KABOZ111", "KABKD111", "KABKA111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KABKK213", "KABAR700", "KAL250", "KABRK300"}
+        For Each m In {"KABOZ111", "KABKD111", "KABAT111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KABKK213", "KABAR700", "KAL250", "KABRK300"}
             Dim maske As String = m
             l.Dann(Sub()
-                       l.Antwort = If(maske = "KABKA111", "F2", "F1")
                        CType(Teil(l.Haupt, "tsm_" & maske), ToolStripMenuItem).PerformClick()
                    End Sub)
             l.Dann(Sub()
@@ -158,7 +157,7 @@ Public Class B03Tests
         l.Starte("KABPR111")
         Assert.Equal("B03T", CStr(Glob("PROJEKT_AKT")))
         Assert.DoesNotContain(Nothing, titel.Values)
-        For Each m In {"KABOZ111", "KABKD111", "KABKA111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KAL250"}
+        For Each m In {"KABOZ111", "KABKD111", "KABAT111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KAL250"}
             Assert.Contains("B03T", titel(m))
         Next
     End Sub
