@@ -188,8 +188,10 @@ Public Class B03Tests
                    grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B03T")
                    GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {EventArgs.Empty})
                End Sub)
-        l.Dann(Sub() Assert.Null(l.Offen("PRSUCH")))
+        Dim nochOffen As Boolean = True
+        l.Dann(Sub() nochOffen = l.Offen("PRSUCH") IsNot Nothing)
         l.Starte("KABPR111")
+        Assert.False(nochOffen)
         Assert.True(zeilen >= 1)
         Assert.Equal("B03T", CStr(Glob("PROJEKT_NR")))
         Assert.Equal("B03T", CStr(Teil(l.Haupt, "H_NUMMER").Value).Trim)
