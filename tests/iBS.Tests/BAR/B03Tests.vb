@@ -6,7 +6,7 @@ Imports Xunit
 ''' <summary>
 ''' BAR chunk B03: the project window KABPR111 (the program's main window), its program menu and
 ''' the search dialogs, run as the program runs them: KABPR111 started like iBSStartSettings.Main
-''' after the login, on the sample database (company 1, project ZTEST1).
+''' after the login, on the sample database (company 1, project B03T).
 ''' </summary>
 Public Class B03Tests
 
@@ -113,20 +113,7 @@ Public Class B03Tests
             Application.Run(Haupt)
             t.Dispose()
         End Sub
-        ' F4 makes the project in H_NUMMER the user's current one: KAUSER.PROJEKT is written, the
-    ' global PROJEKT_NR follows, and the confirmation names the project.
-    <Fact>
-    Public Sub KABPR111_F4_SetztDasAktuelleProjektDesBenutzers()
-        Dim l As New Lauf
-        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "ZTEST1")
-        l.Dann(Sub() CType(Teil(l.Haupt, "F4"), Control).GetType().GetMethod("PerformClick").Invoke(Teil(l.Haupt, "F4"), Nothing))
-        l.Starte("KABPR111")
-        Assert.Equal("ZTEST1", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS").Rows(0)(0)).Trim)
-        Assert.Equal("ZTEST1", CStr(Glob("PROJEKT_NR")))
-        Assert.Contains(l.Meldungen, Function(m) m.Contains("ZTEST1"))
-    End Sub
-
-End Class
+    End Class
 
     Friend Const CnnDBIBS As String = "uid=DBIBS;dsn=DBIBS;pwd=ibs"
     Friend Const CnnKAIBS As String = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
@@ -143,27 +130,36 @@ End Class
                    Next
                End Sub)
         l.Starte("KABPR111")
-        Assert.Contains("ZTEST1", nummern)
+        Assert.Contains("B03T", nummern)
         Assert.Empty(l.Meldungen)
         Assert.Equal("PROANZ", CStr(Abfrage(CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = ? AND PROGRAMM = ?", "IBS", "PROANZ").Rows(0)(0)).Trim)
     End Sub
 
-    ' The program menu (Daten) opens the screen for the project typed into H_NUMMER and hands it
-    ' the project through PROJEKT_AKT; the screen's title names it.
+    ' The program menu opens each screen for the project typed into H_NUMMER and hands it the
+    ' project through PROJEKT_AKT: the project-data screens (B04) name it in their title, and the
+    ' menu reaches the screens of the other chunks as well.
     <Fact>
-    Public Sub KABPR111_Programmmenue_OeffnetDieMaskeZumProjekt()
+    Public Sub KABPR111_Programmmenue_OeffnetDieMaskenZumProjekt()
         Dim l As New Lauf
-        Dim titel As String = ""
-        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "ZTEST1")
-        l.Dann(Sub() CType(Teil(l.Haupt, "tsm_KABKA111"), ToolStripMenuItem).PerformClick())
-        l.Dann(Sub()
-                   titel = l.Offen("KABKA111").Text
-                   l.Offen("KABKA111").Close()
-               End Sub)
-        l.Antwort = "F2"
+        Dim titel As New Dictionary(Of String, String)
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
+        For Each m In {"KABOZ111", "KABKD111", "KABAT111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KABKK213", "KABAR700", "KAL250", "KABRK300"}
+            Dim maske As String = m
+            l.Dann(Sub()
+                       CType(Teil(l.Haupt, "tsm_" & maske), ToolStripMenuItem).PerformClick()
+                   End Sub)
+            l.Dann(Sub()
+                       Dim f As Form = l.Offen(maske)
+                       titel(maske) = If(f Is Nothing, Nothing, f.Text)
+                       If f IsNot Nothing Then f.Close()
+                   End Sub)
+        Next
         l.Starte("KABPR111")
-        Assert.Equal("ZTEST1", CStr(Glob("PROJEKT_AKT")))
-        Assert.Contains("ZTEST1", titel)
+        Assert.Equal("B03T", CStr(Glob("PROJEKT_AKT")))
+        Assert.DoesNotContain(Nothing, titel.Values)
+        For Each m In {"KABOZ111", "KABKD111", "KABAT111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KAL250"}
+            Assert.Contains("B03T", titel(m))
+        Next
     End Sub
 
     ' F4 makes the project in H_NUMMER the user's current one: KAUSER.PROJEKT is written, the
@@ -171,12 +167,12 @@ End Class
     <Fact>
     Public Sub KABPR111_F4_SetztDasAktuelleProjektDesBenutzers()
         Dim l As New Lauf
-        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "ZTEST1")
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
         l.Dann(Sub() CType(Teil(l.Haupt, "F4"), Control).GetType().GetMethod("PerformClick").Invoke(Teil(l.Haupt, "F4"), Nothing))
         l.Starte("KABPR111")
-        Assert.Equal("ZTEST1", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS").Rows(0)(0)).Trim)
-        Assert.Equal("ZTEST1", CStr(Glob("PROJEKT_NR")))
-        Assert.Contains(l.Meldungen, Function(m) m.Contains("ZTEST1"))
+        Assert.Equal("B03T", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS").Rows(0)(0)).Trim)
+        Assert.Equal("B03T", CStr(Glob("PROJEKT_NR")))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("B03T"))
     End Sub
 
     ' PRSUCH (search projects), opened with the toolbar button: it lists the company's projects,
@@ -189,14 +185,34 @@ End Class
         l.Dann(Sub()
                    Dim grid = CType(Teil(l.Offen("PRSUCH"), "PRANZ"), UltraGrid)
                    zeilen = grid.Rows.Count
-                   grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "ZTEST1")
+                   grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B03T")
                    GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {EventArgs.Empty})
                End Sub)
-        l.Dann(Sub() Assert.Null(l.Offen("PRSUCH")))
+        Dim nochOffen As Boolean = True
+        l.Dann(Sub() nochOffen = l.Offen("PRSUCH") IsNot Nothing)
         l.Starte("KABPR111")
+        Assert.False(nochOffen)
         Assert.True(zeilen >= 1)
-        Assert.Equal("ZTEST1", CStr(Glob("PROJEKT_NR")))
-        Assert.Equal("ZTEST1", CStr(Teil(l.Haupt, "H_NUMMER").Value).Trim)
+        Assert.Equal("B03T", CStr(Glob("PROJEKT_NR")))
+        Assert.Equal("B03T", CStr(Teil(l.Haupt, "H_NUMMER").Value).Trim)
+    End Sub
+
+    ' KABPO113 (positions), opened from the menu for the project, offers the project's own
+    ' position types (KABPOA) for a new position, numbered and with their short code.
+    <Fact>
+    Public Sub KABPO113_ZeigtDiePositionsartenDesProjekts()
+        Dim l As New Lauf
+        Dim arten As New List(Of String)
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsm_KABPO113"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPO113")
+                   arten.AddRange(CType(Teil(f, "DD_PAneu"), ComboBox).Items.Cast(Of String))
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal({"001 · Normalposition (N)", "002 · Eventualposition (E) (***NEP)"}, arten.Take(2))
+        Assert.Empty(l.Fehler)
     End Sub
 
 End Class

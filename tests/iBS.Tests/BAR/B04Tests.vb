@@ -11,10 +11,10 @@ Public Class B04Tests
         ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
     End Sub
 
-    ''' <summary>KABPR111: ZTEST1 wird aktuelles Projekt, dann öffnet der Menüpunkt die Maske.</summary>
+    ''' <summary>KABPR111: B03T wird aktuelles Projekt, dann öffnet der Menüpunkt die Maske.</summary>
     Private Shared Function ImProjekt(maske As String) As B03Tests.Lauf
         Dim l As New B03Tests.Lauf
-        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "ZTEST1")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B03T")
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_" & maske)))
         Return l
@@ -35,8 +35,180 @@ Public Class B04Tests
                End Sub)
         l.Dann(Sub() If l.Offen("KABAD111") IsNot Nothing Then l.Offen("KABAD111").Close())
         l.Starte("KABPR111")
-        Assert.Contains("ZTEST1", titel)
-        Assert.Equal(vertrag, CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT VERTRAG_NR FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "ZTEST1").Rows(0)(0)).Trim)
+        Assert.Contains("B03T", titel)
+        Assert.Equal(vertrag, CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT VERTRAG_NR FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T").Rows(0)(0)).Trim)
+    End Sub
+
+    ' KABKA111 (cost types) on a project without any: answered "Jetzt Anlegen", it copies the
+    ' company's cost types (KASKOA) into the project as group A.
+    <Fact>
+    Public Sub KABKA111_JetztAnlegen_UebernimmtDieKostenartenDerFirma()
+        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnKAIBS)
+            cnn.Open()
+            For Each befehl As String In {"DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B04K'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B04K'",
+                             "DELETE FROM KASKOA WHERE FIRMA = 1 AND NUMMER = '0B04'",
+                             "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, USTNR) VALUES (1, 'B04K', 'Kostenarten B04', 1)",
+                             "INSERT INTO KASKOA (FIRMA, NUMMER, BEZ, KBEZ, KAART, BGK_AUS, ART, ME) VALUES (1, '0B04', 'Lohn B04', 'LB4', 'L', 'F', 'L', 'h')"}
+                Using cmd As New Odbc.OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        ' As in a fresh session: under Mono an earlier screen's builder stays on the shared adapter.
+        B03Tests.Glob("daKABKOA") = New Odbc.OdbcDataAdapter
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B04K")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKA111")))
+        l.Dann(Sub() If l.Offen("KABKA111") IsNot Nothing Then l.Offen("KABKA111").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Kostenarten"))
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT GRUPPE, BEZ, KAART FROM KABKOA WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B04K", "0B04")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal("A", CStr(dt.Rows(0)("GRUPPE")).Trim)
+        Assert.Equal("Lohn B04", CStr(dt.Rows(0)("BEZ")).Trim)
+    End Sub
+
+    ' KABKO111 (copy project), opened from the menu for the current project: F8 with a new target
+    ' number and no marked positions copies the project data into a new project.
+    <Fact>
+    Public Sub KABKO111_F8_KopiertDieProjektdatenInEinNeuesProjekt()
+        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnKAIBS), cmd As New Odbc.OdbcCommand("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B04C'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l = ImProjekt("KABKO111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKO111")
+                   B03Tests.Teil(f, "H_ZIEL").Value = "B04C"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABKO111") IsNot Nothing Then l.Offen("KABKO111").Close())
+        l.Starte("KABPR111")
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KUBEZ1, BAUHERR FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B04C")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal("Musterprojekt B03", CStr(dt.Rows(0)("KUBEZ1")).Trim)
+        Assert.Equal("Stadt Berlin", CStr(dt.Rows(0)("BAUHERR")).Trim)
+    End Sub
+
+    ' KABSB111 (project discounts): F8 refuses a percentage without its text and writes nothing;
+    ' with the text it writes both to the project (KABPRO NL_BEZ/NL_PRO).
+    <Fact>
+    Public Sub KABSB111_F8_SpeichertNachlassNurMitText()
+        Dim l = ImProjekt("KABSB111")
+        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnKAIBS), cmd As New Odbc.OdbcCommand("UPDATE KABPRO SET NL_BEZ02 = NULL, NL_PRO02 = NULL WHERE FIRMA = 1 AND NUMMER = 'B03T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim f As Form = Nothing
+        l.Dann(Sub()
+                   f = l.Offen("KABSB111")
+                   B03Tests.Teil(f, "NL_BEZ02").Value = ""
+                   B03Tests.Teil(f, "NL_PRO02").Value = 2.5D
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        Dim zwischen As Object = Nothing
+        l.Dann(Sub() zwischen = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NL_PRO02 FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T").Rows(0)(0))
+        l.Dann(Sub()
+                   B03Tests.Teil(f, "NL_BEZ02").Value = "Nachlass B04"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() f.Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("keinen dazu passenden Text"))
+        Assert.True(IsDBNull(zwischen) OrElse CDec(zwischen) = 0)
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NL_BEZ02, NL_PRO02 FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T")
+        Assert.Equal("Nachlass B04", CStr(dt.Rows(0)("NL_BEZ02")).Trim)
+        Assert.Equal(2.5D, CDec(dt.Rows(0)("NL_PRO02")))
+    End Sub
+
+    ' KABOZ111 (OZ mask): F8 saves the digits per level and builds the project's OZ mask from them;
+    ' a level of 0 digits clears the levels below it.
+    <Fact>
+    Public Sub KABOZ111_F8_BautDieOZMaskeAusDenStellen()
+        Dim l = ImProjekt("KABOZ111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABOZ111")
+                   For Each st In {"S1=2", "S2=3", "S3=0", "S4=2", "S5=1", "PO=4", "IX=1"}
+                       B03Tests.Teil(f, "OZ_" & st.Split("="c)(0) & "_STELLEN").Value = st.Split("="c)(1)
+                   Next
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABOZ111") IsNot Nothing Then l.Offen("KABOZ111").Close())
+        l.Starte("KABPR111")
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ_MASKE, OZ_S3_STELLEN, OZ_S4_STELLEN, OZ_S5_STELLEN FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T").Rows(0)
+        Assert.Equal("11222PPPPI", CStr(r("OZ_MASKE")).Trim)
+        Assert.Equal({0, 0, 0}, {CInt(r("OZ_S3_STELLEN")), CInt(r("OZ_S4_STELLEN")), CInt(r("OZ_S5_STELLEN"))})
+    End Sub
+
+    ' KABKD111 (calculation data): the screen offers the company's VAT keys (GLSL_UST) and F8 writes
+    ' the chosen key, the calculator and the reference to the project.
+    <Fact>
+    Public Sub KABKD111_F8_SpeichertDieKalkulationsdaten()
+        Dim l = ImProjekt("KABKD111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKD111")
+                   B03Tests.Teil(f, "KALKULATOR").Value = "KB04"
+                   B03Tests.Teil(f, "REFERENZ").Value = "Ref B04"
+                   B03Tests.Teil(f, "USTNR").Value = 2
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABKD111") IsNot Nothing Then l.Offen("KABKD111").Close())
+        l.Starte("KABPR111")
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KALKULATOR, REFERENZ, USTNR FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T").Rows(0)
+        Assert.Equal({"KB04", "Ref B04", "2"}, {CStr(r(0)).Trim, CStr(r(1)).Trim, CStr(r(2))})
+        Assert.Empty(l.Meldungen.Where(Function(m) m.Contains("Umsatzsteuer")))
+    End Sub
+
+    ' KABPA111 (project position types): Enter on a number loads the type, F8 writes it back to
+    ' KABPOA, its flags as T/F.
+    <Fact>
+    Public Sub KABPA111_F8_SpeichertDiePositionsart()
+        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnKAIBS)
+            cnn.Open()
+            For Each befehl As String In {"DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND NUMMER = 9",
+                                          "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, KOMMENTAR, DRNEP, GAEB, ASTRA, NEP, NURTEXT) VALUES (1, 'B03T', 9, 'X', 'Alt', 'Alt', 'F', 'N', 'N', 'F', 'F')"}
+                Using cmd As New Odbc.OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim l = ImProjekt("KABPA111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABPA111")
+                   B03Tests.Teil(f, "H_NUMMER").Value = "9"
+                   GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(f, "H_NUMMER"), {New KeyEventArgs(Keys.Enter)})
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABPA111")
+                   GetType(Control).GetMethod("OnEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(f, "BEZEICHNUNG"), {EventArgs.Empty})
+                   B03Tests.Teil(f, "BEZEICHNUNG").Value = "Zulage B04"
+                   B03Tests.Teil(f, "KURZ").Value = "Z"
+                   CType(B03Tests.Teil(f, "CB_NEP"), CheckBox).Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABPA111") IsNot Nothing Then l.Offen("KABPA111").Close())
+        l.Starte("KABPR111")
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZEICHNUNG, KURZ, NEP FROM KABPOA WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B03T", 9).Rows(0)
+        Assert.Equal({"Zulage B04", "Z", "T"}, {CStr(r(0)).Trim, CStr(r(1)).Trim, CStr(r(2)).Trim})
+    End Sub
+
+    ' KABXR111 (XRechnung/ZUGFeRD data): F8 keeps the buyer's routing ID and order number in the
+    ' project's settings row (KABPRZ DATEN) that the invoice export reads.
+    <Fact>
+    Public Sub KABXR111_F8_SpeichertLeitwegIDUndBestellnummer()
+        Dim leitweg As String = "991-B04-" & (Now.Ticks Mod 10000).ToString
+        Dim l = ImProjekt("KABXR111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABXR111")
+                   B03Tests.Teil(f, "Leitweg_ID").Value = leitweg
+                   B03Tests.Teil(f, "Bestellnummer").Value = "BST-B04"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABXR111") IsNot Nothing Then l.Offen("KABXR111").Close())
+        l.Starte("KABPR111")
+        Dim daten As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DATEN FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03T").Rows(0)(0))
+        Assert.Equal(leitweg, GL.UFModule.GetItemID(daten, "Leitlinien_ID"))
+        Assert.Equal("BST-B04", GL.UFModule.GetItemID(daten, "Bestellnummer"))
     End Sub
 
 End Class
