@@ -1,0 +1,9 @@
+-- Sample rows for BAR chunk B02 (GAEB and Excel import, archive and restore, master-data exchange).
+-- KAVOR is made by 30_zalravo.sql, which loads first.
+
+-- KABDT111 (GAEB import, XML handed to JALRINEX-Import.exe), KABAR700/KABRA710 (archive and
+-- restore): the global settings row. DLL is the program directory, here the one BAR runs in,
+-- where the build puts JALRINEX-Import.exe beside BAR.exe; ARCHIV is the archive folder, made
+-- by KABAR700 on first use.
+DELETE FROM KAIBS.KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE';
+INSERT INTO KAIBS.KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('GLOBAL', 'ALLE', 'DLL=.' || CHR(27) || 'ARCHIV=ARCHIV');

@@ -1,0 +1,186 @@
+Imports System.Data.Odbc
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' BAR chunk B02: GAEB and Excel import, project archive and restore, master-data exchange,
+''' each screen opened from its entry in KABPR111's Daten menu for the test project B02T (made
+''' current with F4), as the program opens it.
+''' </summary>
+Public Class B02Tests
+
+    Private Const Alle As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+    Private Shared ReadOnly Daten As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data"))
+
+    Private Shared Sub Sql(text As String, ParamArray werte As Object())
+        Using con As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand(text, con)
+            For Each w In werte
+                cmd.Parameters.AddWithValue("p", w)
+            Next
+            con.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Sub Klick(ctl As Object)
+        ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
+    End Sub
+
+    Private Shared Sub Rufe(obj As Object, methode As String, ParamArray args As Object())
+        obj.GetType().GetMethod(methode, Alle).Invoke(obj, args)
+    End Sub
+
+    ''' <summary>Das Testprojekt B02T mit einer Normal- und einer Textpositionsart, ohne Positionen.</summary>
+    Private Shared Sub Projekt()
+        For Each t In {"KABPOS", "KABPOA"}
+            Sql("DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B02T'")
+        Next
+        Sql("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02T'")
+        Sql("INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B02T', 'Testprojekt B02', 2, 4)")
+        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP) VALUES (1, 'B02T', 1, 'N', 'Normalposition', 'F')")
+        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, NURTEXT) VALUES (1, 'B02T', 2, 'T', 'Textposition', 'F', 'T')")
+        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, NURTEXT) VALUES (1, 'B02T', 3, 'HT', 'Hinweistext', 'F', 'T')")
+    End Sub
+
+    ''' <summary>
+    ''' Startet KABPR111 wie das Programm, macht B02T aktuell, öffnet die Maske über ihren
+    ''' Menüpunkt und führt dann die Schritte aus, jeden erst, wenn keine Meldung offen ist.
+    ''' Jede Meldung (ASKMESS) bekommt die Taste, die antwort zu ihrem Text nennt; MessageBoxen
+    ''' werden mit OK geschlossen. Alle Texte landen in Meldungen.
+    ''' </summary>
+    Private Class Sitzung
+        Public ReadOnly Meldungen As New List(Of String)
+        Public Haupt As Form
+        Public Fenster As Form
+        Private ReadOnly antwort As Func(Of String, String)
+        Private ReadOnly schritte As New Queue(Of Action(Of Form))
+
+        Public Sub New(antwort As Func(Of String, String))
+            Me.antwort = antwort
+        End Sub
+
+        Public Function Dann(a As Action(Of Form)) As Sitzung
+            schritte.Enqueue(a)
+            Return Me
+        End Function
+
+        Private Function Offen(typ As String) As Form
+            Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = typ)
+        End Function
+
+        Public Sub Starte(maske As String)
+            B03Tests.Anmelden()
+            Dim wecker As New Timer With {.Interval = 200}
+            Dim bereit As New Queue(Of Action)({
+                Sub() B03Tests.Teil(Haupt, "H_NUMMER").Value = "B02T",
+                Sub() Klick(B03Tests.Teil(Haupt, "F4")),
+                Sub() Klick(B03Tests.Teil(Haupt, "tsm_" & maske))})
+            Dim läuft As Boolean = False
+            AddHandler wecker.Tick,
+                Sub()
+                    Dim ask = Offen("ASKMESS"), box = Offen("MessageBoxForm")
+                    If ask IsNot Nothing Then
+                        Dim text = CStr(B03Tests.Glob("ASKText"))
+                        Meldungen.Add(text)
+                        Klick(B03Tests.Teil(ask, antwort(text)))
+                    ElseIf box IsNot Nothing Then
+                        Meldungen.Add(CStr(box.GetType().GetField("msgbox_text", Alle).GetValue(box)))
+                        box.DialogResult = DialogResult.OK
+                    ElseIf läuft Then
+                    ElseIf bereit.Count > 0 Then
+                        Haupt.BeginInvoke(bereit.Dequeue())
+                    ElseIf schritte.Count > 0 Then
+                        Fenster = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = maske)
+                        Dim s = schritte.Dequeue()
+                        läuft = True
+                        Haupt.BeginInvoke(Sub()
+                                              Try
+                                                  s(Fenster)
+                                              Finally
+                                                  läuft = False
+                                              End Try
+                                          End Sub)
+                    Else
+                        wecker.Stop()
+                        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot Haupt).ToList
+                            f.Close()
+                        Next
+                        Haupt.Close()
+                    End If
+                End Sub
+            Haupt = New BAR.KABPR111
+            wecker.Start()
+            Application.Run(Haupt)
+            wecker.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Function Positionen() As DataTable
+        Return B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T' ORDER BY OZ")
+    End Function
+
+    ' KABDT111 (720 Import GAEB): a GAEB XML file (DA 83) is read by the screen's own XML reader
+    ' into its grid (stages and positions, all marked); F8 writes them into the project's
+    ' positions with OZ, kind, short text and quantity, and the closing report counts them.
+    <Fact>
+    Public Sub KABDT111_GaebXml_F8_SchreibtStufenUndPositionen()
+        Projekt()
+        ' Positionsartenersetzungsliste des Benutzers: Bedarfspositionen ohne/mit GP -> Art 1.
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
+        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'IBS', ?)", "PA11=1" & Chr(27) & "PA12=1")
+        Dim zeilen As Integer = -1
+        Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F2", "F1"))
+        s.Dann(Sub(f) Rufe(f, "L_GAEB_EIN", IO.Path.Combine(Daten, "zalravo_lv.x83")))
+        s.Dann(Sub(f)
+                   zeilen = CType(B03Tests.Teil(f, "GAEB_EIN"), DataTable).Rows.Count
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABDT111")
+        Assert.Equal(7, zeilen)
+        Dim pos = Positionen()
+        Assert.Equal({"T", "F", "F", "T", "F"}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("KZ_STUFE"))).ToArray)
+        Assert.Equal("   :   :   :   :  2:      10:   ", CStr(pos.Rows(4)("OZ")))
+        Assert.Equal("Planum herstellen", CStr(pos.Rows(2)("TEXT")).Trim)
+        Assert.Equal({120D, 85.5D, 14.25D}, pos.Select("KZ_STUFE = 'F'").Select(Function(r) CDec(r("LV_MENGE"))).ToArray)
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '5' Stufen | Positionen eingelesen.") And m.Contains("Anzahl Positionen (ohne Textpositionen) = 3"))
+    End Sub
+
+    ' KABDT111 with "XML alt": the XML file goes to the GAEB XML import program. The screen starts
+    ' JALRINEX-Import.exe from the program directory of the global settings (KAVOR GLOBAL DLL=,
+    ' read at start by LADE_GLOBAL) with file, company, project, user, the KAIBS login and the
+    ' option flags, and closes; the program writes the bill of quantities into the project.
+    <Fact>
+    Public Sub KABDT111_XmlAlt_UebergibtDieDateiAnJalrinex()
+        Projekt()
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
+        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'IBS', ?)", "PA11=1")
+        Dim s As New Sitzung(Function(t) "F1")
+        s.Dann(Sub(f)
+                   Dim app As New BAR.AppVariable
+                   app.KAIBS_DSN = "KAIBS" : app.KAIBS_USER = "KAIBS" : app.KAIBS_PWD = "ibs"
+                   BAR.BAR_Subs.LADE_GLOBAL()
+                   CType(B03Tests.Teil(f, "tsm_XML_NEU"), ToolStripMenuItem).Checked = False
+                   CType(B03Tests.Teil(f, "tsm_XML_ALT"), ToolStripMenuItem).Checked = True
+                   Rufe(f, "L_GAEB_EIN", IO.Path.Combine(Daten, "zalravo_lv.x83"))
+               End Sub)
+        s.Starte("KABDT111")
+        Dim aufruf As String() = Nothing
+        For i = 1 To 40
+            For Each p In IO.Directory.GetDirectories("/proc").Select(Function(d) IO.Path.GetFileName(d)).Where(Function(d) d.All(AddressOf Char.IsDigit))
+                Try
+                    Dim teile = IO.File.ReadAllText("/proc/" & p & "/cmdline").Split(ChrW(0))
+                    If teile.Any(Function(t) t.EndsWith("JALRINEX-Import.exe")) AndAlso teile.Contains("B02T") Then
+                        aufruf = teile.SkipWhile(Function(t) Not t.EndsWith("JALRINEX-Import.exe")).Skip(1).Where(Function(t) t <> "").ToArray
+                        Process.GetProcessById(CInt(p)).Kill()
+                    End If
+                Catch ex As Exception
+                End Try
+            Next
+            If aufruf IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(250)
+        Next
+        Assert.Equal({IO.Path.Combine(Daten, "zalravo_lv.x83"), "1", "B02T", "IBS", ":KAIBS|KAIBS|ibs", "NNJNNN"}, aufruf)
+    End Sub
+
+End Class
