@@ -345,7 +345,9 @@ Partial Friend Class ARCHIV
     End Sub
 
     Private Sub ARCHIV_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        MyBase.Dispose()
+        ' Shown as a dialog, the form closes itself from Load; its callers dispose it after
+        ' ShowDialog, which still needs it when that close happens before the dialog loop runs.
+        If Not Modal Then MyBase.Dispose()
         ' Calling Close on an OdbcConnection that is already closed or was never opened does not
         ' throw.
         cnnPGMDBIBS.Close()

@@ -65,7 +65,7 @@ Partial Friend Class ARCHIV
                     If spalte = "FIRMA" Then
                         ' FIRMA is stored under a table-specific key, so the line shows which
                         ' table it came from; other columns keep their plain names.
-                        PutItemID(liste, "TELLERIO_PRI:FIRMA", iBSStr(dtKABPRI.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "IBS_PRI:FIRMA", iBSStr(dtKABPRI.Rows(z).Item(column)).Trim)
                     ElseIf spalte = "AN_SUMME" Or spalte = "ANGEBOT_PR" Or spalte = "ANGEBOT_BT" Or spalte = "AB_SUMME" Then
                         ' Zero-padded to ten integer digits with two decimals, comma turned into a
                         ' point, then leading zeros stripped, e.g. 1234.5 gives "0000001234.50",
@@ -131,7 +131,7 @@ Partial Friend Class ARCHIV
                 Try
                     spalte = column.ToString().ToUpper
                     If spalte = "FIRMA" Then
-                        PutItemID(liste, "TELLERIO_PRN:FIRMA", iBSStr(dtKABPRN.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "IBS_PRN:FIRMA", iBSStr(dtKABPRN.Rows(z).Item(column)).Trim)
                     ElseIf spalte = "DAT_ANL" Or spalte = "DAT_AEN" Or spalte = "DAT_VOR" Or spalte = "DAT_ERL" Then
                         ' Expects "dd.mm.yyyy" at the start and writes "yyyymmdd". Values of eight
                         ' characters or fewer are written as empty.
@@ -199,7 +199,7 @@ Partial Friend Class ARCHIV
                 Try
                     spalte = column.ToString().ToUpper
                     If spalte = "FIRMA" Then
-                        PutItemID(liste, "TELLERIO_PRT:FIRMA", iBSStr(dtKABPRT.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "IBS_PRT:FIRMA", iBSStr(dtKABPRT.Rows(z).Item(column)).Trim)
                     Else
                         ' allgemein alle Strings  können Returns enthalten, die umgewandelt werden müssen
                         satz = iBSStr(dtKABPRT.Rows(z).Item(column)).Trim.Replace(vbCrLf, "|")
@@ -256,7 +256,7 @@ Partial Friend Class ARCHIV
                 Try
                     spalte = column.ToString().ToUpper
                     If spalte = "FIRMA" Then
-                        PutItemID(liste, "TELLERIO_POS:FIRMA", iBSStr(dtKABPOS.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "IBS_POS:FIRMA", iBSStr(dtKABPOS.Rows(z).Item(column)).Trim)
                     ElseIf spalte = "OZ" Then                 ' OZ bleibt immer gleich
                         ' OZ is written untrimmed so its padding stays as stored.
                         satz = iBSStr(dtKABPOS.Rows(z).Item(column))
@@ -362,7 +362,7 @@ Partial Friend Class ARCHIV
                 Try
                     spalte = column.ToString().ToUpper
                     If spalte = "FIRMA" Then
-                        PutItemID(liste, "TELLERIO_OPO:FIRMA", iBSStr(dtOKABPOS.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "IBS_OPO:FIRMA", iBSStr(dtOKABPOS.Rows(z).Item(column)).Trim)
                     ElseIf spalte = "OZ" Then
                         satz = iBSStr(dtOKABPOS.Rows(z).Item(column))
                         PutItemID(liste, spalte, satz)
@@ -425,7 +425,7 @@ Partial Friend Class ARCHIV
                 Try
                     spalte = column.ToString().ToUpper
                     If spalte = "FIRMA" Then
-                        PutItemID(liste, "TELLERIO_PON:FIRMA", iBSStr(dtKABPON.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "IBS_PON:FIRMA", iBSStr(dtKABPON.Rows(z).Item(column)).Trim)
                     ElseIf spalte = "OZ" Then
                         satz = iBSStr(dtKABPON.Rows(z).Item(column))
                         PutItemID(liste, spalte, satz)
@@ -493,7 +493,7 @@ Partial Friend Class ARCHIV
                 Try
                     spalte = column.ToString().ToUpper
                     If spalte = "FIRMA" Then
-                        PutItemID(liste, "TELLERIO_POT:FIRMA", iBSStr(dtKABPOT.Rows(z).Item(column)).Trim)
+                        PutItemID(liste, "IBS_POT:FIRMA", iBSStr(dtKABPOT.Rows(z).Item(column)).Trim)
                     ElseIf spalte = "OZ" Then
                         satz = iBSStr(dtKABPOT.Rows(z).Item(column))
                         PutItemID(liste, spalte, satz)

@@ -6,4 +6,4 @@
 -- where the build puts JALRINEX-Import.exe beside BAR.exe; ARCHIV is the archive folder, made
 -- by KABAR700 on first use.
 DELETE FROM KAIBS.KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE';
-INSERT INTO KAIBS.KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('GLOBAL', 'ALLE', 'DLL=.' || CHR(27) || 'ARCHIV=ARCHIV');
+INSERT INTO KAIBS.KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('GLOBAL', 'ALLE', 'DLL=.' || CHR(27) || 'TMP=/tmp' || CHR(27) || 'ARCHIV=/tmp/ibs-archiv');

@@ -1,6 +1,7 @@
 Imports System.Data.Odbc
 Imports System.Reflection
 Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
 Imports Xunit
 
 ''' <summary>
@@ -29,6 +30,19 @@ Public Class B02Tests
 
     Private Shared Sub Rufe(obj As Object, methode As String, ParamArray args As Object())
         obj.GetType().GetMethod(methode, Alle).Invoke(obj, args)
+    End Sub
+
+    ''' <summary>
+    ''' Die Masken zeigen ihre Protokolle mit notepad.exe an, das es hier nicht gibt: ein Skript
+    ''' dieses Namens im PATH nimmt den Aufruf an.
+    ''' </summary>
+    Shared Sub New()
+        Dim ordner = IO.Path.Combine(IO.Path.GetTempPath(), "b02bin")
+        IO.Directory.CreateDirectory(ordner)
+        Dim editor = IO.Path.Combine(ordner, "notepad.exe")
+        IO.File.WriteAllText(editor, "#!/bin/sh" & vbLf & "exit 0" & vbLf)
+        Process.Start("chmod", "+x " & editor).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", ordner & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
     End Sub
 
     ''' <summary>Das Testprojekt B02T mit einer Normal- und einer Textpositionsart, ohne Positionen.</summary>
@@ -72,7 +86,11 @@ Public Class B02Tests
         Public Sub Starte(maske As String)
             B03Tests.Anmelden()
             Dim wecker As New Timer With {.Interval = 200}
+            Dim app As New BAR.AppVariable
+            app.KAIBS_DSN = "KAIBS" : app.KAIBS_USER = "KAIBS" : app.KAIBS_PWD = "ibs"
+            ' Die Globaleinstellungen (KAVOR GLOBAL), wie sie der Programmstart über iBSMENU lädt.
             Dim bereit As New Queue(Of Action)({
+                AddressOf BAR.BAR_Subs.LADE_GLOBAL,
                 Sub() B03Tests.Teil(Haupt, "H_NUMMER").Value = "B02T",
                 Sub() Klick(B03Tests.Teil(Haupt, "F4")),
                 Sub() Klick(B03Tests.Teil(Haupt, "tsm_" & maske))})
@@ -157,9 +175,6 @@ Public Class B02Tests
         Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'IBS', ?)", "PA11=1")
         Dim s As New Sitzung(Function(t) "F1")
         s.Dann(Sub(f)
-                   Dim app As New BAR.AppVariable
-                   app.KAIBS_DSN = "KAIBS" : app.KAIBS_USER = "KAIBS" : app.KAIBS_PWD = "ibs"
-                   BAR.BAR_Subs.LADE_GLOBAL()
                    CType(B03Tests.Teil(f, "tsm_XML_NEU"), ToolStripMenuItem).Checked = False
                    CType(B03Tests.Teil(f, "tsm_XML_ALT"), ToolStripMenuItem).Checked = True
                    Rufe(f, "L_GAEB_EIN", IO.Path.Combine(Daten, "zalravo_lv.x83"))
@@ -181,6 +196,52 @@ Public Class B02Tests
             Threading.Thread.Sleep(250)
         Next
         Assert.Equal({IO.Path.Combine(Daten, "zalravo_lv.x83"), "1", "B02T", "IBS", ":KAIBS|KAIBS|ibs", "NNJNNN"}, aufruf)
+    End Sub
+
+    ' KABAR700 (700 Projektarchivierung) with "delete after archiving": F8 writes the marked
+    ' project with its positions into a zip in the archive folder of the global settings and
+    ' deletes it; KABRA710 (710 Projektrearchivierung) lists the zips of that folder, and F8
+    ' reads the marked one back into the database.
+    <Fact>
+    Public Sub KABAR700_Archiviert_KABRA710_StelltWiederHer()
+        Projekt()
+        Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B02T', '   :   :   :   :  1:      10:   ', 'F', 'Beton', 12.5)")
+        Dim ordner = "/tmp/ibs-archiv"
+        If IO.Directory.Exists(ordner) Then
+            For Each z In IO.Directory.GetFiles(ordner, "B02T_*.zip")
+                IO.File.Delete(z)
+            Next
+        End If
+        Dim s As New Sitzung(Function(t) "F1")
+        s.Dann(Sub(f)
+                   For Each r As UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), UltraGrid).Rows
+                       If CStr(r.Cells("NUMMER").Value).Trim = "B02T" Then r.Cells("MARK").Value = True
+                   Next
+                   CType(B03Tests.Teil(f, "CB_LOE"), CheckBox).Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABAR700")
+        Dim zip = IO.Directory.GetFiles(ordner, "B02T_*.zip").Single
+        Using archiv = Ionic.Zip.ZipFile.Read(zip), inhalt As New IO.MemoryStream
+            archiv.Entries.Single.Extract(inhalt)
+            Assert.Contains("IBS_POS:FIRMA=1", Text.Encoding.Default.GetString(inhalt.ToArray))
+        End Using
+        Assert.Equal(0, Positionen().Rows.Count)
+        Assert.Equal(0, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02T'").Rows.Count)
+
+        Dim r2 As New Sitzung(Function(t) If(t.Contains("nicht vorhanden!"), "F2", "F1"))
+        r2.Dann(Sub(f)
+                    For Each r As UltraGridRow In CType(B03Tests.Teil(f, "ARANZ"), UltraGrid).Rows
+                        If CStr(r.Cells("BEZ").Value).Contains("B02T_") Then r.Cells("MAR").Value = True
+                    Next
+                    Klick(B03Tests.Teil(f, "F8"))
+                End Sub)
+        r2.Starte("KABRA710")
+        Assert.Contains(r2.Meldungen, Function(m) m.Contains("Es wurden '1' Projekt(e) rearchiviert."))
+        Assert.Equal("Testprojekt B02", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KUBEZ1 FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02T'").Rows(0)(0)).Trim)
+        Dim pos = Positionen()
+        Assert.Equal("Beton", CStr(pos.Rows.Cast(Of DataRow).Single()("TEXT")).Trim)
+        Assert.Equal(12.5D, CDec(pos.Rows(0)("LV_MENGE")))
     End Sub
 
 End Class
