@@ -120,11 +120,14 @@ Public Class B02Tests
                                               End Try
                                           End Sub)
                     Else
-                        wecker.Stop()
-                        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot Haupt).ToList
+                        Dim offen = Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot Haupt).ToList
+                        For Each f In offen
                             f.Close()
                         Next
-                        Haupt.Close()
+                        If offen.Count = 0 Then
+                            wecker.Stop()
+                            Haupt.Close()
+                        End If
                     End If
                 End Sub
             Haupt = New BAR.KABPR111
@@ -242,6 +245,42 @@ Public Class B02Tests
         Dim pos = Positionen()
         Assert.Equal("Beton", CStr(pos.Rows.Cast(Of DataRow).Single()("TEXT")).Trim)
         Assert.Equal(12.5D, CDec(pos.Rows(0)("LV_MENGE")))
+    End Sub
+
+    ' KABIE790 (790 Stammdaten Export+Import): F8 with an export file writes the ticked master
+    ' data of the company (here the materials) as exchange lines; F8 with that file as import and
+    ' a company mapping 1 -> 98 writes them into the other company.
+    <Fact>
+    Public Sub KABIE790_ExportImport_UebertraegtDasMaterialInEineAndereFirma()
+        Projekt()
+        Sql("DELETE FROM KASMAT WHERE FIRMA IN (1, 98) AND KATALOG = 'B02T'")
+        Sql("INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, KPREIS) VALUES (1, 'B02T', '4711', 'Beton C25/30', 89.5)")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_stammdaten.txt")
+        IO.File.Delete(datei)
+        Dim s As New Sitzung(Function(t) "F1")
+        s.Dann(Sub(f)
+                   B03Tests.Teil(f, "EXPORT").Value = datei
+                   B03Tests.Teil(f, "IMPORT").Value = ""
+                   For Each cb In {"CB_KASMAT", "CB_FNR"}
+                       CType(B03Tests.Teil(f, cb), CheckBox).Checked = True
+                   Next
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABIE790")
+        Assert.Contains("IBS_KASMAT:FIRMA=1" & Chr(27) & "KATALOG=B02T" & Chr(27) & "NUMMER=4711", IO.File.ReadAllText(datei, Text.Encoding.Default))
+        Dim i As New Sitzung(Function(t) "F1")
+        i.Dann(Sub(f)
+                   B03Tests.Teil(f, "EXPORT").Value = ""
+                   B03Tests.Teil(f, "IMPORT").Value = datei
+                   B03Tests.Teil(f, "FIRMA_Q").Value = "1"
+                   B03Tests.Teil(f, "FIRMA_Z").Value = "98"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        i.Starte("KABIE790")
+        Dim neu = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KBEZ, KPREIS FROM KASMAT WHERE FIRMA = 98 AND KATALOG = 'B02T' AND NUMMER = '4711'")
+        Assert.Equal("Beton C25/30", CStr(neu.Rows.Cast(Of DataRow).Single()("KBEZ")))
+        Assert.Equal(89.5D, CDec(neu.Rows(0)("KPREIS")))
+        Assert.Contains(i.Meldungen, Function(m) m.Contains("Ende Stammdatenimport"))
     End Sub
 
 End Class
