@@ -283,4 +283,64 @@ Public Class B02Tests
         Assert.Contains(i.Meldungen, Function(m) m.Contains("Ende Stammdatenimport"))
     End Sub
 
+    ''' <summary>Eine Excel-Datei (xlsx) mit einem Blatt, jede Zeile aus Textzellen A, B, C ...</summary>
+    Private Shared Sub Mappe(datei As String, zeilen As String()())
+        Dim blatt As New Text.StringBuilder("<?xml version=""1.0"" encoding=""UTF-8""?><worksheet xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><sheetData>")
+        For z = 0 To zeilen.Length - 1
+            blatt.Append("<row r=""" & (z + 1) & """>")
+            For sp = 0 To zeilen(z).Length - 1
+                blatt.Append("<c r=""" & ChrW(65 + sp) & (z + 1) & """ t=""inlineStr""><is><t>" & Security.SecurityElement.Escape(zeilen(z)(sp)) & "</t></is></c>")
+            Next
+            blatt.Append("</row>")
+        Next
+        blatt.Append("</sheetData></worksheet>")
+        Const R As String = "http://schemas.openxmlformats.org/officeDocument/2006/relationships"
+        IO.File.Delete(datei)
+        Using zip As New Ionic.Zip.ZipFile
+            zip.AddEntry("[Content_Types].xml", "<?xml version=""1.0"" encoding=""UTF-8""?><Types xmlns=""http://schemas.openxmlformats.org/package/2006/content-types""><Default Extension=""rels"" ContentType=""application/vnd.openxmlformats-package.relationships+xml""/><Default Extension=""xml"" ContentType=""application/xml""/><Override PartName=""/xl/workbook.xml"" ContentType=""application/vnd.openxmlformats-officedocument.spreadsheetml.sheet.main+xml""/><Override PartName=""/xl/worksheets/sheet1.xml"" ContentType=""application/vnd.openxmlformats-officedocument.spreadsheetml.worksheet+xml""/></Types>")
+            zip.AddEntry("_rels/.rels", "<?xml version=""1.0"" encoding=""UTF-8""?><Relationships xmlns=""http://schemas.openxmlformats.org/package/2006/relationships""><Relationship Id=""rId1"" Type=""" & R & "/officeDocument"" Target=""xl/workbook.xml""/></Relationships>")
+            zip.AddEntry("xl/workbook.xml", "<?xml version=""1.0"" encoding=""UTF-8""?><workbook xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main"" xmlns:r=""" & R & """><sheets><sheet name=""LV"" sheetId=""1"" r:id=""rId1""/></sheets></workbook>")
+            zip.AddEntry("xl/_rels/workbook.xml.rels", "<?xml version=""1.0"" encoding=""UTF-8""?><Relationships xmlns=""http://schemas.openxmlformats.org/package/2006/relationships""><Relationship Id=""rId1"" Type=""" & R & "/worksheet"" Target=""worksheets/sheet1.xml""/></Relationships>")
+            zip.AddEntry("xl/worksheets/sheet1.xml", blatt.ToString)
+            zip.Save(datei)
+        End Using
+    End Sub
+
+    ' KABEU111 (722 Datenimport Excel): the new-sheet import reads the rows of an Excel file into
+    ' the grid by the columns given for OZ, quantity, unit and short text; a click on a row makes
+    ' the numbering pattern, F2 takes it over, and F8 writes the positions into the project.
+    <Fact>
+    Public Sub KABEU111_ExcelImport_SchreibtDiePositionen()
+        Projekt()
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_lv.xlsx")
+        Mappe(datei, {New String() {"01.0010", "12,5", "m3", "Beton C25/30"}, New String() {"01.0020", "40", "m2", "Schalung"}})
+        Dim zeilen As Integer = -1
+        Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F3", "F1"))
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "tsm_DIREKT")))
+        s.Dann(Sub(f)
+                   B03Tests.Teil(f, "NEU_EIN").Value = datei
+                   B03Tests.Teil(f, "NEU_ZVON").Value = "1"
+                   B03Tests.Teil(f, "NEU_ZBIS").Value = "2"
+                   For Each sp In {"NEU_SP1_0=A", "NEU_SP2=B", "NEU_SP3=C", "NEU_SP4=D"}
+                       B03Tests.Teil(f, sp.Split("="c)(0)).Value = sp.Split("="c)(1)
+                   Next
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Dann(Sub(f)
+                   Dim grid = CType(B03Tests.Teil(f, "EXANZ"), UltraGrid)
+                   zeilen = grid.Rows.Count
+                   grid.ActiveRow = grid.Rows(0)
+                   GetType(Control).GetMethod("OnMouseClick", Alle).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                   Klick(B03Tests.Teil(f, "F2"))
+               End Sub)
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "F8")))
+        s.Starte("KABEU111")
+        Assert.Equal(2, zeilen)
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '2' Positionen eingelesen."))
+        Dim pos = Positionen()
+        Assert.Equal({"   :   :   :   :  1:      10:   ", "   :   :   :   :  1:      20:   "}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OZ"))).ToArray)
+        Assert.Equal({"Beton C25/30", "Schalung"}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TEXT")).Trim).ToArray)
+        Assert.Equal({12.5D, 40D}, pos.Rows.Cast(Of DataRow).Select(Function(r) CDec(r("LV_MENGE"))).ToArray)
+    End Sub
+
 End Class
