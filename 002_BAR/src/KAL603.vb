@@ -80,10 +80,10 @@ Partial Public Class KAL603
     Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
 
     Dim Me_Text As String
-    Dim AppVar As AppVariable             ' Klasse mit appweiten Variablen
-    Dim AppFarbe As AppFarben
-    Dim cnnPGMDBIBS As OdbcConnection
-    Dim cnnPGMKAIBS As OdbcConnection
+    Dim AppVar As New AppVariable             ' Klasse mit appweiten Variablen
+    Dim AppFarbe As New AppFarben
+    Dim cnnPGMDBIBS As New OdbcConnection
+    Dim cnnPGMKAIBS As New OdbcConnection
     ''' <summary>
     ''' x_pos zum Zentrieren des Menüs
     ''' </summary>
@@ -93,14 +93,14 @@ Partial Public Class KAL603
     ''' Deklaration aller benötigen DB-Felder
     ''' </summary>
     ''' <remarks>KASGER = Schnittstellentabelle zur LV-Übergabe</remarks>
-    Dim daKAVOR As OdbcDataAdapter
-    Dim dtKAVOR As DataTable
+    Dim daKAVOR As New OdbcDataAdapter
+    Dim dtKAVOR As New DataTable
 
-    Dim daKABPRO As OdbcDataAdapter
-    Dim dtKABPRO As DataTable
+    Dim daKABPRO As New OdbcDataAdapter
+    Dim dtKABPRO As New DataTable
 
-    Dim daKABPRZ As OdbcDataAdapter
-    Dim dtKABPRZ As DataTable
+    Dim daKABPRZ As New OdbcDataAdapter
+    Dim dtKABPRZ As New DataTable
     ''' <summary>
     ''' The command builder derives the Insert, Update and Delete commands for daKABPRZ from its
     ''' SelectCommand. That select must therefore return a primary key or unique column, or saving
@@ -108,27 +108,27 @@ Partial Public Class KAL603
     ''' </summary>
     Dim cbKABPRZ As OdbcCommandBuilder
 
-    Dim daKABPOS As OdbcDataAdapter
-    Dim dtKABPOS As DataTable
+    Dim daKABPOS As New OdbcDataAdapter
+    Dim dtKABPOS As New DataTable
 
-    Dim daKABTL As OdbcDataAdapter
-    Dim dtKABTL As DataTable
+    Dim daKABTL As New OdbcDataAdapter
+    Dim dtKABTL As New DataTable
 
-    Dim daKABEKT As OdbcDataAdapter
-    Dim dtKABEKT As DataTable
+    Dim daKABEKT As New OdbcDataAdapter
+    Dim dtKABEKT As New DataTable
 
-    Dim daKASGER As OdbcDataAdapter
-    Dim dtKASGER As DataTable
+    Dim daKASGER As New OdbcDataAdapter
+    Dim dtKASGER As New DataTable
 
-    Dim daFISTAMM As OdbcDataAdapter
-    Dim dtFISTAMM As DataTable
+    Dim daFISTAMM As New OdbcDataAdapter
+    Dim dtFISTAMM As New DataTable
 
-    Dim daGLSL_UST As OdbcDataAdapter
-    Dim dtGLSL_UST As DataTable
+    Dim daGLSL_UST As New OdbcDataAdapter
+    Dim dtGLSL_UST As New DataTable
 
     Dim BAUAKTE_PROJEKT As String
     Dim StartMerker As Boolean           ' Prozedur wird nicht erneut aufgerufen
-    Dim LLDRUCK As DataSet
+    Dim LLDRUCK As New DataSet
     Dim LLDesignerAufrufen As Boolean
 
     Dim AktDatumZeit As DateTime
