@@ -94,7 +94,7 @@ Public Class B02Tests
                 Sub() B03Tests.Teil(Haupt, "H_NUMMER").Value = "B02T",
                 Sub() Klick(B03Tests.Teil(Haupt, "F4")),
                 Sub() Klick(B03Tests.Teil(Haupt, "tsm_" & maske))})
-            Dim läuft As Boolean = False
+            Dim läuft As Boolean = False, ende As Integer = 0
             AddHandler wecker.Tick,
                 Sub()
                     Dim ask = Offen("ASKMESS"), box = Offen("MessageBoxForm")
@@ -124,13 +124,15 @@ Public Class B02Tests
                         For Each f In offen
                             f.Close()
                         Next
+                        ' Bis KABPR111 zu ist (eine Rückfrage beim Schließen wird oben beantwortet).
                         If offen.Count = 0 Then
-                            wecker.Stop()
-                            Haupt.Close()
+                            ende += 1
+                            If ende > 25 Then Application.ExitThread() Else Haupt.Close()
                         End If
                     End If
                 End Sub
             Haupt = New BAR.KABPR111
+            AddHandler Haupt.FormClosed, Sub() wecker.Stop()
             wecker.Start()
             Application.Run(Haupt)
             wecker.Dispose()
