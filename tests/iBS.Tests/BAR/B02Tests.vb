@@ -1,0 +1,348 @@
+Imports System.Data.Odbc
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
+Imports Xunit
+
+''' <summary>
+''' BAR chunk B02: GAEB and Excel import, project archive and restore, master-data exchange,
+''' each screen opened from its entry in KABPR111's Daten menu for the test project B02T (made
+''' current with F4), as the program opens it.
+''' </summary>
+Public Class B02Tests
+
+    Private Const Alle As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+    Private Shared ReadOnly Daten As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data"))
+
+    Private Shared Sub Sql(text As String, ParamArray werte As Object())
+        Using con As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand(text, con)
+            For Each w In werte
+                cmd.Parameters.AddWithValue("p", w)
+            Next
+            con.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Sub Klick(ctl As Object)
+        ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
+    End Sub
+
+    Private Shared Sub Rufe(obj As Object, methode As String, ParamArray args As Object())
+        obj.GetType().GetMethod(methode, Alle).Invoke(obj, args)
+    End Sub
+
+    ''' <summary>
+    ''' Die Masken zeigen ihre Protokolle mit notepad.exe an, das es hier nicht gibt: ein Skript
+    ''' dieses Namens im PATH nimmt den Aufruf an.
+    ''' </summary>
+    Shared Sub New()
+        Dim ordner = IO.Path.Combine(IO.Path.GetTempPath(), "b02bin")
+        IO.Directory.CreateDirectory(ordner)
+        Dim editor = IO.Path.Combine(ordner, "notepad.exe")
+        IO.File.WriteAllText(editor, "#!/bin/sh" & vbLf & "exit 0" & vbLf)
+        Process.Start("chmod", "+x " & editor).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", ordner & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+    End Sub
+
+    ''' <summary>Das Testprojekt B02T mit einer Normal- und einer Textpositionsart, ohne Positionen.</summary>
+    Private Shared Sub Projekt()
+        For Each t In {"KABPOS", "KABPOA"}
+            Sql("DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B02T'")
+        Next
+        Sql("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02T'")
+        Sql("INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B02T', 'Testprojekt B02', 2, 4)")
+        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP) VALUES (1, 'B02T', 1, 'N', 'Normalposition', 'F')")
+        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, NURTEXT) VALUES (1, 'B02T', 2, 'T', 'Textposition', 'F', 'T')")
+        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, NURTEXT) VALUES (1, 'B02T', 3, 'HT', 'Hinweistext', 'F', 'T')")
+    End Sub
+
+    ''' <summary>
+    ''' Startet KABPR111 wie das Programm, macht B02T aktuell, öffnet die Maske über ihren
+    ''' Menüpunkt und führt dann die Schritte aus, jeden erst, wenn keine Meldung offen ist.
+    ''' Jede Meldung (ASKMESS) bekommt die Taste, die antwort zu ihrem Text nennt; MessageBoxen
+    ''' werden mit OK geschlossen. Alle Texte landen in Meldungen.
+    ''' </summary>
+    Private Class Sitzung
+        Public ReadOnly Meldungen As New List(Of String)
+        Public Haupt As Form
+        Public Fenster As Form
+        Private ReadOnly antwort As Func(Of String, String)
+        Private ReadOnly schritte As New Queue(Of Action(Of Form))
+
+        Public Sub New(antwort As Func(Of String, String))
+            Me.antwort = antwort
+        End Sub
+
+        Public Function Dann(a As Action(Of Form)) As Sitzung
+            schritte.Enqueue(a)
+            Return Me
+        End Function
+
+        Private Function Offen(typ As String) As Form
+            Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = typ)
+        End Function
+
+        Public Sub Starte(maske As String)
+            B03Tests.Anmelden()
+            Dim wecker As New Timer With {.Interval = 200}
+            Dim app As New BAR.AppVariable
+            app.KAIBS_DSN = "KAIBS" : app.KAIBS_USER = "KAIBS" : app.KAIBS_PWD = "ibs"
+            ' Die Globaleinstellungen (KAVOR GLOBAL), wie sie der Programmstart über iBSMENU lädt.
+            Dim bereit As New Queue(Of Action)({
+                AddressOf BAR.BAR_Subs.LADE_GLOBAL,
+                Sub() B03Tests.Teil(Haupt, "H_NUMMER").Value = "B02T",
+                Sub() Klick(B03Tests.Teil(Haupt, "F4")),
+                Sub() Klick(B03Tests.Teil(Haupt, "tsm_" & maske))})
+            Dim läuft As Boolean = False, ende As Integer = 0
+            AddHandler wecker.Tick,
+                Sub()
+                    Dim ask = Offen("ASKMESS"), box = Offen("MessageBoxForm")
+                    If ask IsNot Nothing Then
+                        Dim text = CStr(B03Tests.Glob("ASKText"))
+                        Meldungen.Add(text)
+                        Klick(B03Tests.Teil(ask, antwort(text)))
+                    ElseIf box IsNot Nothing Then
+                        Meldungen.Add(CStr(box.GetType().GetField("msgbox_text", Alle).GetValue(box)))
+                        box.DialogResult = DialogResult.OK
+                    ElseIf läuft Then
+                    ElseIf bereit.Count > 0 Then
+                        Haupt.BeginInvoke(bereit.Dequeue())
+                    ElseIf schritte.Count > 0 Then
+                        Fenster = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = maske)
+                        Dim s = schritte.Dequeue()
+                        läuft = True
+                        Haupt.BeginInvoke(Sub()
+                                              Try
+                                                  s(Fenster)
+                                              Finally
+                                                  läuft = False
+                                              End Try
+                                          End Sub)
+                    Else
+                        Dim offen = Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot Haupt).ToList
+                        For Each f In offen
+                            f.Close()
+                        Next
+                        ' Bis KABPR111 zu ist (eine Rückfrage beim Schließen wird oben beantwortet).
+                        If offen.Count = 0 Then
+                            ende += 1
+                            If ende > 25 Then Application.ExitThread() Else Haupt.Close()
+                        End If
+                    End If
+                End Sub
+            Haupt = New BAR.KABPR111
+            AddHandler Haupt.FormClosed, Sub() wecker.Stop()
+            wecker.Start()
+            Application.Run(Haupt)
+            wecker.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Function Positionen() As DataTable
+        Return B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T' ORDER BY OZ")
+    End Function
+
+    ' KABDT111 (720 Import GAEB): a GAEB XML file (DA 83) is read by the screen's own XML reader
+    ' into its grid (stages and positions, all marked); F8 writes them into the project's
+    ' positions with OZ, kind, short text and quantity, and the closing report counts them.
+    <Fact>
+    Public Sub KABDT111_GaebXml_F8_SchreibtStufenUndPositionen()
+        Projekt()
+        ' Positionsartenersetzungsliste des Benutzers: Bedarfspositionen ohne/mit GP -> Art 1.
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
+        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'IBS', ?)", "PA11=1" & Chr(27) & "PA12=1")
+        Dim zeilen As Integer = -1
+        Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F2", "F1"))
+        s.Dann(Sub(f) Rufe(f, "L_GAEB_EIN", IO.Path.Combine(Daten, "zalravo_lv.x83")))
+        s.Dann(Sub(f)
+                   zeilen = CType(B03Tests.Teil(f, "GAEB_EIN"), DataTable).Rows.Count
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABDT111")
+        Assert.Equal(7, zeilen)
+        Dim pos = Positionen()
+        Assert.Equal({"T", "F", "F", "T", "F"}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("KZ_STUFE"))).ToArray)
+        Assert.Equal("   :   :   :   :  2:      10:   ", CStr(pos.Rows(4)("OZ")))
+        Assert.Equal("Planum herstellen", CStr(pos.Rows(2)("TEXT")).Trim)
+        Assert.Equal({120D, 85.5D, 14.25D}, pos.Select("KZ_STUFE = 'F'").Select(Function(r) CDec(r("LV_MENGE"))).ToArray)
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '5' Stufen | Positionen eingelesen.") And m.Contains("Anzahl Positionen (ohne Textpositionen) = 3"))
+    End Sub
+
+    ' KABDT111 with "XML alt": the XML file goes to the GAEB XML import program. The screen starts
+    ' JALRINEX-Import.exe from the program directory of the global settings (KAVOR GLOBAL DLL=,
+    ' read at start by LADE_GLOBAL) with file, company, project, user, the KAIBS login and the
+    ' option flags, and closes; the program writes the bill of quantities into the project.
+    <Fact>
+    Public Sub KABDT111_XmlAlt_UebergibtDieDateiAnJalrinex()
+        Projekt()
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
+        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'IBS', ?)", "PA11=1")
+        Dim s As New Sitzung(Function(t) "F1")
+        s.Dann(Sub(f)
+                   CType(B03Tests.Teil(f, "tsm_XML_NEU"), ToolStripMenuItem).Checked = False
+                   CType(B03Tests.Teil(f, "tsm_XML_ALT"), ToolStripMenuItem).Checked = True
+                   Rufe(f, "L_GAEB_EIN", IO.Path.Combine(Daten, "zalravo_lv.x83"))
+               End Sub)
+        s.Starte("KABDT111")
+        Dim aufruf As String() = Nothing
+        For i = 1 To 40
+            For Each p In IO.Directory.GetDirectories("/proc").Select(Function(d) IO.Path.GetFileName(d)).Where(Function(d) d.All(AddressOf Char.IsDigit))
+                Try
+                    Dim teile = IO.File.ReadAllText("/proc/" & p & "/cmdline").Split(ChrW(0))
+                    If teile.Any(Function(t) t.EndsWith("JALRINEX-Import.exe")) AndAlso teile.Contains("B02T") Then
+                        aufruf = teile.SkipWhile(Function(t) Not t.EndsWith("JALRINEX-Import.exe")).Skip(1).Where(Function(t) t <> "").ToArray
+                        Process.GetProcessById(CInt(p)).Kill()
+                    End If
+                Catch ex As Exception
+                End Try
+            Next
+            If aufruf IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(250)
+        Next
+        Assert.Equal({IO.Path.Combine(Daten, "zalravo_lv.x83"), "1", "B02T", "IBS", ":KAIBS|KAIBS|ibs", "NNJNNN"}, aufruf)
+    End Sub
+
+    ' KABAR700 (700 Projektarchivierung) with "delete after archiving": F8 writes the marked
+    ' project with its positions into a zip in the archive folder of the global settings and
+    ' deletes it; KABRA710 (710 Projektrearchivierung) lists the zips of that folder, and F8
+    ' reads the marked one back into the database.
+    <Fact>
+    Public Sub KABAR700_Archiviert_KABRA710_StelltWiederHer()
+        Projekt()
+        Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B02T', '   :   :   :   :  1:      10:   ', 'F', 'Beton', 12.5)")
+        Dim ordner = "/tmp/ibs-archiv"
+        If IO.Directory.Exists(ordner) Then
+            For Each z In IO.Directory.GetFiles(ordner, "B02T_*.zip")
+                IO.File.Delete(z)
+            Next
+        End If
+        Dim s As New Sitzung(Function(t) "F1")
+        s.Dann(Sub(f)
+                   For Each r As UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), UltraGrid).Rows
+                       If CStr(r.Cells("NUMMER").Value).Trim = "B02T" Then r.Cells("MARK").Value = True
+                   Next
+                   CType(B03Tests.Teil(f, "CB_LOE"), CheckBox).Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABAR700")
+        Dim zip = IO.Directory.GetFiles(ordner, "B02T_*.zip").Single
+        Using archiv = Ionic.Zip.ZipFile.Read(zip), inhalt As New IO.MemoryStream
+            archiv.Entries.Single.Extract(inhalt)
+            Assert.Contains("IBS_POS:FIRMA=1", Text.Encoding.Default.GetString(inhalt.ToArray))
+        End Using
+        Assert.Equal(0, Positionen().Rows.Count)
+        Assert.Equal(0, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02T'").Rows.Count)
+
+        Dim r2 As New Sitzung(Function(t) If(t.Contains("nicht vorhanden!"), "F2", "F1"))
+        r2.Dann(Sub(f)
+                    For Each r As UltraGridRow In CType(B03Tests.Teil(f, "ARANZ"), UltraGrid).Rows
+                        If CStr(r.Cells("BEZ").Value).Contains("B02T_") Then r.Cells("MAR").Value = True
+                    Next
+                    Klick(B03Tests.Teil(f, "F8"))
+                End Sub)
+        r2.Starte("KABRA710")
+        Assert.Contains(r2.Meldungen, Function(m) m.Contains("Es wurden '1' Projekt(e) rearchiviert."))
+        Assert.Equal("Testprojekt B02", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KUBEZ1 FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02T'").Rows(0)(0)).Trim)
+        Dim pos = Positionen()
+        Assert.Equal("Beton", CStr(pos.Rows.Cast(Of DataRow).Single()("TEXT")).Trim)
+        Assert.Equal(12.5D, CDec(pos.Rows(0)("LV_MENGE")))
+    End Sub
+
+    ' KABIE790 (790 Stammdaten Export+Import): F8 with an export file writes the ticked master
+    ' data of the company (here the materials) as exchange lines; F8 with that file as import and
+    ' a company mapping 1 -> 98 writes them into the other company.
+    <Fact>
+    Public Sub KABIE790_ExportImport_UebertraegtDasMaterialInEineAndereFirma()
+        Projekt()
+        Sql("DELETE FROM KASMAT WHERE FIRMA IN (1, 98) AND KATALOG = 'B02T'")
+        Sql("INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, KPREIS) VALUES (1, 'B02T', '4711', 'Beton C25/30', 89.5)")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_stammdaten.txt")
+        IO.File.Delete(datei)
+        Dim s As New Sitzung(Function(t) "F1")
+        s.Dann(Sub(f)
+                   B03Tests.Teil(f, "EXPORT").Value = datei
+                   B03Tests.Teil(f, "IMPORT").Value = ""
+                   For Each cb In {"CB_KASMAT", "CB_FNR"}
+                       CType(B03Tests.Teil(f, cb), CheckBox).Checked = True
+                   Next
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABIE790")
+        Assert.Contains("IBS_KASMAT:FIRMA=1" & Chr(27) & "KATALOG=B02T" & Chr(27) & "NUMMER=4711", IO.File.ReadAllText(datei, Text.Encoding.Default))
+        Dim i As New Sitzung(Function(t) "F1")
+        i.Dann(Sub(f)
+                   B03Tests.Teil(f, "EXPORT").Value = ""
+                   B03Tests.Teil(f, "IMPORT").Value = datei
+                   B03Tests.Teil(f, "FIRMA_Q").Value = "1"
+                   B03Tests.Teil(f, "FIRMA_Z").Value = "98"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        i.Starte("KABIE790")
+        Dim neu = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KBEZ, KPREIS FROM KASMAT WHERE FIRMA = 98 AND KATALOG = 'B02T' AND NUMMER = '4711'")
+        Assert.Equal("Beton C25/30", CStr(neu.Rows.Cast(Of DataRow).Single()("KBEZ")))
+        Assert.Equal(89.5D, CDec(neu.Rows(0)("KPREIS")))
+        Assert.Contains(i.Meldungen, Function(m) m.Contains("Ende Stammdatenimport"))
+    End Sub
+
+    ''' <summary>Eine Excel-Datei (xlsx) mit einem Blatt, jede Zeile aus Textzellen A, B, C ...</summary>
+    Private Shared Sub Mappe(datei As String, zeilen As String()())
+        Dim blatt As New Text.StringBuilder("<?xml version=""1.0"" encoding=""UTF-8""?><worksheet xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><sheetData>")
+        For z = 0 To zeilen.Length - 1
+            blatt.Append("<row r=""" & (z + 1) & """>")
+            For sp = 0 To zeilen(z).Length - 1
+                blatt.Append("<c r=""" & ChrW(65 + sp) & (z + 1) & """ t=""inlineStr""><is><t>" & Security.SecurityElement.Escape(zeilen(z)(sp)) & "</t></is></c>")
+            Next
+            blatt.Append("</row>")
+        Next
+        blatt.Append("</sheetData></worksheet>")
+        Const R As String = "http://schemas.openxmlformats.org/officeDocument/2006/relationships"
+        IO.File.Delete(datei)
+        Using zip As New Ionic.Zip.ZipFile
+            zip.AddEntry("[Content_Types].xml", "<?xml version=""1.0"" encoding=""UTF-8""?><Types xmlns=""http://schemas.openxmlformats.org/package/2006/content-types""><Default Extension=""rels"" ContentType=""application/vnd.openxmlformats-package.relationships+xml""/><Default Extension=""xml"" ContentType=""application/xml""/><Override PartName=""/xl/workbook.xml"" ContentType=""application/vnd.openxmlformats-officedocument.spreadsheetml.sheet.main+xml""/><Override PartName=""/xl/worksheets/sheet1.xml"" ContentType=""application/vnd.openxmlformats-officedocument.spreadsheetml.worksheet+xml""/></Types>")
+            zip.AddEntry("_rels/.rels", "<?xml version=""1.0"" encoding=""UTF-8""?><Relationships xmlns=""http://schemas.openxmlformats.org/package/2006/relationships""><Relationship Id=""rId1"" Type=""" & R & "/officeDocument"" Target=""xl/workbook.xml""/></Relationships>")
+            zip.AddEntry("xl/workbook.xml", "<?xml version=""1.0"" encoding=""UTF-8""?><workbook xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main"" xmlns:r=""" & R & """><sheets><sheet name=""LV"" sheetId=""1"" r:id=""rId1""/></sheets></workbook>")
+            zip.AddEntry("xl/_rels/workbook.xml.rels", "<?xml version=""1.0"" encoding=""UTF-8""?><Relationships xmlns=""http://schemas.openxmlformats.org/package/2006/relationships""><Relationship Id=""rId1"" Type=""" & R & "/worksheet"" Target=""worksheets/sheet1.xml""/></Relationships>")
+            zip.AddEntry("xl/worksheets/sheet1.xml", blatt.ToString)
+            zip.Save(datei)
+        End Using
+    End Sub
+
+    ' KABEU111 (722 Datenimport Excel): the new-sheet import reads the rows of an Excel file into
+    ' the grid by the columns given for OZ, quantity, unit and short text; a click on a row makes
+    ' the numbering pattern, F2 takes it over, and F8 writes the positions into the project.
+    <Fact>
+    Public Sub KABEU111_ExcelImport_SchreibtDiePositionen()
+        Projekt()
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_lv.xlsx")
+        Mappe(datei, {New String() {"01.0010", "12,5", "m3", "Beton C25/30"}, New String() {"01.0020", "40", "m2", "Schalung"}})
+        Dim zeilen As Integer = -1
+        Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F3", "F1"))
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "tsm_DIREKT")))
+        s.Dann(Sub(f)
+                   B03Tests.Teil(f, "NEU_EIN").Value = datei
+                   B03Tests.Teil(f, "NEU_ZVON").Value = "1"
+                   B03Tests.Teil(f, "NEU_ZBIS").Value = "2"
+                   For Each sp In {"NEU_SP1_0=A", "NEU_SP2=B", "NEU_SP3=C", "NEU_SP4=D"}
+                       B03Tests.Teil(f, sp.Split("="c)(0)).Value = sp.Split("="c)(1)
+                   Next
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Dann(Sub(f)
+                   Dim grid = CType(B03Tests.Teil(f, "EXANZ"), UltraGrid)
+                   zeilen = grid.Rows.Count
+                   grid.ActiveRow = grid.Rows(0)
+                   GetType(Control).GetMethod("OnMouseClick", Alle).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                   Klick(B03Tests.Teil(f, "F2"))
+               End Sub)
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "F8")))
+        s.Starte("KABEU111")
+        Assert.Equal(2, zeilen)
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '2' Positionen eingelesen."))
+        Dim pos = Positionen()
+        Assert.Equal({"   :   :   :   :  1:      10:   ", "   :   :   :   :  1:      20:   "}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OZ"))).ToArray)
+        Assert.Equal({"Beton C25/30", "Schalung"}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TEXT")).Trim).ToArray)
+        Assert.Equal({12.5D, 40D}, pos.Rows.Cast(Of DataRow).Select(Function(r) CDec(r("LV_MENGE"))).ToArray)
+    End Sub
+
+End Class
