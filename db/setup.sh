@@ -46,12 +46,13 @@ nohup setsid python3 "$here/../stubs/SqlFront/sqlfront.py" "$front" "$port" </de
 echo $! > "$data/front.pid"
 for _ in $(seq 20); do (exec 3<>"/dev/tcp/127.0.0.1/$front") 2>/dev/null && break; sleep 0.5; done
 
-# ODBC: one DSN per DSN of the login XML, through the front (in $ODBCINI where that is set).
+# ODBC: one DSN per DSN of the login XML, through the front (in $ODBCINI where that is set);
+# OPTION=2 counts the rows an UPDATE matches, as Oracle does, not only those it changed.
 ini=${ODBCINI:-/etc/odbc.ini}
 touch "$ini"
 awk '/^\[/{skip = ($0 ~ /^\[(DBIBS|KAIBS|GEIBS)\]/)} !skip' "$ini" > "$ini.new"
 for dsn in DBIBS KAIBS GEIBS; do
-  printf '[%s]\nDriver=MariaDB Unicode\nSERVER=127.0.0.1\nPORT=%s\nDATABASE=%s\nUSER=%s\nPASSWORD=%s\n\n' \
+  printf '[%s]\nDriver=MariaDB Unicode\nSERVER=127.0.0.1\nPORT=%s\nDATABASE=%s\nUSER=%s\nPASSWORD=%s\nOPTION=2\n\n' \
     "$dsn" "$front" "$dsn" "$user" "$pwd" >> "$ini.new"
 done
 mv "$ini.new" "$ini"

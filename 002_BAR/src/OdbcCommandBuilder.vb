@@ -4,17 +4,19 @@
 ' resource that naming parameters after columns reads). Every caller, with or without the
 ' namespace written out, binds to this class. It builds the commands with the framework's own
 ' builder; ODBC binds the "?" markers by position, so the parameter names do not matter. Public,
-' as screens hold their builders in public fields (GL's copy stays Friend, unseen here).
+' as screens hold their builders in public fields (GL's copy stays Friend, unseen here). As in
+' .NET, an adapter keeps only its newest builder (Mono's keeps the older ones attached).
 Namespace Global.System.Data.Odbc
 
     Public NotInheritable Class OdbcCommandBuilder
         Private ReadOnly m_Builder As Common.DbCommandBuilder = OdbcFactory.Instance.CreateCommandBuilder()
+        Private Shared ReadOnly m_Angehaengt As New Runtime.CompilerServices.ConditionalWeakTable(Of OdbcDataAdapter, OdbcCommandBuilder)
 
         Public Sub New()
         End Sub
 
         Public Sub New(ByVal adapter As OdbcDataAdapter)
-            m_Builder.DataAdapter = adapter
+            DataAdapter = adapter
         End Sub
 
         Public Function GetInsertCommand(Optional ByVal useColumnsForParameterNames As Boolean = False) As OdbcCommand
@@ -34,6 +36,12 @@ Namespace Global.System.Data.Odbc
                 Return CType(m_Builder.DataAdapter, OdbcDataAdapter)
             End Get
             Set(ByVal value As OdbcDataAdapter)
+                Dim alt As OdbcCommandBuilder = Nothing
+                If value IsNot Nothing AndAlso m_Angehaengt.TryGetValue(value, alt) Then
+                    If alt IsNot Me Then alt.m_Builder.DataAdapter = Nothing
+                    m_Angehaengt.Remove(value)
+                End If
+                If value IsNot Nothing Then m_Angehaengt.Add(value, Me)
                 m_Builder.DataAdapter = value
             End Set
         End Property

@@ -216,7 +216,6 @@ Partial Public Class GLPWDVERW
 
     If InitPGM() = False Then
       Me.Close()
-      Dispose()
     Else
       KeineEvents = False
     End If

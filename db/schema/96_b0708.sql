@@ -1,12 +1,7 @@
 -- Columns and rows for the BAR chunks B07 (other costing screens, KAS210) and B08 (general
 -- invoicing and the costing lists).
 USE KAIBS;
--- LADE_GLOBAL (program start, iBSMENU) reads the global settings; CB_ALF_FIRMA=T books general
--- invoices (KABRK300) under the logged-in firm; the program folder is the working folder, print
--- templates and REB pictures lie in /tmp, which every machine has.
-DELETE FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE';
-INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('GLOBAL', 'ALLE',
-  'CB_ALF_FIRMA=T' || CHR(27) || 'DLL=.' || CHR(27) || 'DRUCK=/tmp' || CHR(27) || 'REB=/tmp' || CHR(27));
+-- The global settings row (KAVOR GLOBAL/ALLE) that LADE_GLOBAL reads is in 93_b02.sql.
 -- KABNR220's recalculation (from KABUR255, KAL265) adds the display columns MLA ... UPR to the cost
 -- types it reads itself, so KABKOA does not hold them.
 ALTER TABLE KABKOA DROP COLUMN IF EXISTS MLA, DROP COLUMN IF EXISTS MLB, DROP COLUMN IF EXISTS STD,

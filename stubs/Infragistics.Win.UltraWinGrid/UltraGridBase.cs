@@ -250,6 +250,7 @@ namespace Infragistics.Win.UltraWinGrid
 		internal void SetActiveCore(UltraGridRow row, UltraGridCell cell)
 		{
 			if (cell != activeCell && activeCell != null && !OnBeforeCellDeactivate()) return;
+			UltraGridCell oldCell = activeCell;
 			if (row != activeRow)
 			{
 				if (row != null && !OnBeforeRowActivate(row)) return;
@@ -267,7 +268,7 @@ namespace Infragistics.Win.UltraWinGrid
 				activeCell = cell;
 				SyncViewToActive(true);
 			}
-			if (cell != null) OnAfterCellActivate();
+			if (cell != null && cell != oldCell) OnAfterCellActivate();
 		}
 
 		private void ActivateFromView()

@@ -77,7 +77,9 @@ Public Class StartTests
             AddHandler t.Tick,
                 Sub()
                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
-                        If frm.GetType().Name = "MessageBoxForm" Then
+                        If Now > ende Then
+                            Exit For
+                        ElseIf frm.GetType().Name = "MessageBoxForm" Then
                             meldungen.Add(CStr(frm.GetType().GetField("msgbox_text", F).GetValue(frm)))
                             frm.DialogResult = DialogResult.OK
                             Return
@@ -558,6 +560,90 @@ Public Class StartTests
         Assert.Equal(klar, pw.CodeKlar(code))
         Assert.True(pw.KlarCode(klar, code))
         Assert.True(pw.KlarCode(klar & "  ", code & " "))
+    End Sub
+
+    ' PROGRAMM=LOGIN: the login dialog signs the user on (ADANMELD), Main opens the main window
+    ' that the user's KAUSERZ flags choose (no row: project window; CB_HOE: main menu; CB_PFO:
+    ' program favourites; CB_ALF with KAVOR MENUE ALF=T: invoicing), and signs off when it closes.
+    <Theory>
+    <InlineData("", "ALF=F", "Bauauftragsrechnung {VS19.240701}")>
+    <InlineData("CB_HOE=T", "ALF=F", "iBS-BAR 001-Musterbau GmbH (DBIBS/STARTT)")>
+    <InlineData("CB_PFO=T", "ALF=F", "Programmfavoriten")>
+    <InlineData("CB_ALF=T", "ALF=T", "380 Allgemeinfaktura")>
+    Public Sub Login_opens_the_main_window_the_users_flags_choose_and_signs_off(flags As String, menue As String, titel As String)
+        Sql(CnnDBIBS, "DELETE FROM ADUSER WHERE BENUTZER = 'STARTT'")
+        Sql(CnnDBIBS, "INSERT INTO ADUSER (BENUTZER, PASSWORT, NAME, KZ_ADMIN) VALUES ('STARTT', ?, 'Starttest', 'T')", New BAR.iBS_PassWort().KlarCode("ibs"))
+        Sql(CnnDBIBS, "DELETE FROM ADFAUSER WHERE BENUTZER = 'STARTT'")
+        Sql(CnnDBIBS, "INSERT INTO ADFAUSER (VERFAHREN, BENUTZER, FIRMA, USERLEVEL) VALUES ('KA', 'STARTT', 1, 9)")
+        Sql(CnnKAIBS, "DELETE FROM KAUSERZ WHERE BENUTZER = 'STARTT'")
+        If flags <> "" Then Sql(CnnKAIBS, "INSERT INTO KAUSERZ (BENUTZER, DATEN) VALUES ('STARTT', ?)", flags)
+        Sql(CnnKAIBS, "UPDATE KAVOR SET DRVOR = ? WHERE PROGRAMM = 'MENUE' AND BENUTZER = 'firma'", menue)
+        Dim anmeldungen = CInt(Abfrage(CnnDBIBS, "SELECT COUNT(*) FROM ADANMELD WHERE BENUTZER = 'STARTT'").Rows(0)(0))
+        Dim gedrueckt = Date.MinValue
+        Try
+            Using bar As New BarProzess("LOGIN", "STARTT¿ibs")
+                bar.Laufe(90, Function(offen)
+                                  Dim login = offen.FirstOrDefault(Function(x) x.Value.StartsWith("Anmeldung"))
+                                  If login.Value IsNot Nothing Then
+                                      If Now > gedrueckt.AddSeconds(3) Then bar.Taste(login.Key, &HFFC5) : gedrueckt = Now
+                                  ElseIf bar.Titel.Any(Function(t) t.StartsWith(titel)) Then
+                                      For Each haupt In offen
+                                          bar.Taste(haupt.Key, &HFF1B)
+                                          bar.Schliessen(haupt.Key)
+                                      Next
+                                  End If
+                                  Return False
+                              End Function)
+                Assert.True(bar.Prozess.HasExited, String.Join(" | ", bar.Titel))
+                Assert.Contains(bar.Titel, Function(t) t.StartsWith(titel))
+                If Not titel.StartsWith("iBS-BAR") Then Assert.DoesNotContain(bar.Titel, Function(t) t.StartsWith("iBS-BAR"))
+            End Using
+        Finally
+            Sql(CnnKAIBS, "UPDATE KAVOR SET DRVOR = 'ALF=F' WHERE PROGRAMM = 'MENUE' AND BENUTZER = 'firma'")
+        End Try
+        Dim letzte = Abfrage(CnnDBIBS, "SELECT END_DATUM FROM ADANMELD WHERE BENUTZER = 'STARTT' ORDER BY LFDNR DESC")
+        Assert.Equal(anmeldungen + 1, letzte.Rows.Count)
+        Assert.False(IsDBNull(letzte.Rows(0)(0)))
+    End Sub
+
+    ' The login dialog as Main shows it: F8 checks user and password; a wrong one is refused with
+    ' the code's message, the right one lists the user's companies (ADFAUSER/GLFIRMA), and the
+    ' second F8 takes the company and closes the dialog with OK.
+    <Fact>
+    Public Sub Login_dialog_refuses_a_wrong_password_then_signs_on_to_company_1()
+        Dim App = LoginXml()
+        Dim meldungen As New List(Of String)
+        Dim dlg As New BAR.iBSLOGIN
+        Dim stufe As String = "", firmen As Integer = -1
+        Dim f8 As Button = Nothing
+        Schritte(meldungen,
+                 Sub()
+                     dlg.Show()
+                     f8 = CType(Teil(dlg, "F8"), Button)
+                     Teil(dlg, "txtPasswort").Text = "falsch"
+                     f8.PerformClick()
+                 End Sub,
+                 Sub()
+                     stufe = App.LOGIN_STATUS
+                     Teil(dlg, "txtPasswort").Text = "ibs"
+                     f8.PerformClick()
+                 End Sub,
+                 Sub()
+                     stufe &= "," & App.LOGIN_STATUS
+                     firmen = CType(Teil(dlg, "ucboFirma"), Infragistics.Win.UltraWinGrid.UltraCombo).Rows.Count
+                     f8.PerformClick()
+                 End Sub)
+        Dim ergebnis = dlg.DialogResult
+        dlg.Dispose()
+
+        Assert.Equal("BENUTZER,FIRMA", stufe)
+        Assert.Contains("Fehler beim Anmelden (IBS)", meldungen)
+        Assert.Equal(1, firmen)
+        Assert.Equal(DialogResult.OK, ergebnis)
+        Assert.Equal("OK", App.LOGIN_STATUS)
+        Assert.Equal(1, App.FIRMA)
+        Assert.Equal("IBS", App.BENUTZER)
+        Assert.Equal("STANDARD", App.MENNAME)
     End Sub
 
 End Class
