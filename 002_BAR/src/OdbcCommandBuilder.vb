@@ -37,11 +37,13 @@ Namespace Global.System.Data.Odbc
             End Get
             Set(ByVal value As OdbcDataAdapter)
                 Dim alt As OdbcCommandBuilder = Nothing
-                If value IsNot Nothing AndAlso m_Angehaengt.TryGetValue(value, alt) Then
-                    If alt IsNot Me Then alt.m_Builder.DataAdapter = Nothing
-                    m_Angehaengt.Remove(value)
+                If value IsNot Nothing Then
+                    If m_Angehaengt.TryGetValue(value, alt) Then
+                        If alt IsNot Me Then alt.m_Builder.DataAdapter = Nothing
+                        m_Angehaengt.Remove(value)
+                    End If
+                    m_Angehaengt.Add(value, Me)
                 End If
-                If value IsNot Nothing Then m_Angehaengt.Add(value, Me)
                 m_Builder.DataAdapter = value
             End Set
         End Property
