@@ -67,6 +67,8 @@ Public Class B02Tests
         Public ReadOnly Meldungen As New List(Of String)
         Public Haupt As Form
         Public Fenster As Form
+        ''' <summary>Der Name der angemeldeten Firma, wenn nicht der der Beispielfirma.</summary>
+        Public Firmenname As String
         Private ReadOnly antwort As Func(Of String, String)
         Private ReadOnly schritte As New Queue(Of Action(Of Form))
 
@@ -93,6 +95,7 @@ Public Class B02Tests
                 AddressOf BAR.BAR_Subs.LADE_GLOBAL,
                 Sub() B03Tests.Teil(Haupt, "H_NUMMER").Value = "B02T",
                 Sub() Klick(B03Tests.Teil(Haupt, "F4")),
+                Sub() If Firmenname IsNot Nothing Then BAR.AppVariable.BEZ_FIRMA = Firmenname,
                 Sub() Klick(B03Tests.Teil(Haupt, "tsm_" & maske))})
             Dim läuft As Boolean = False, ende As Integer = 0
             AddHandler wecker.Tick,
@@ -201,6 +204,45 @@ Public Class B02Tests
             Threading.Thread.Sleep(250)
         Next
         Assert.Equal({IO.Path.Combine(Daten, "zalravo_lv.x83"), "1", "B02T", "IBS", ":KAIBS|KAIBS|ibs", "NNJNNN"}, aufruf)
+    End Sub
+
+    ''' <summary>Ein GAEB-90-Satz: Satzart, dann die Felder ab ihrer Spalte (0-basiert), auf 80 Zeichen aufgefüllt.</summary>
+    Private Shared Function Satz(art As String, ParamArray felder As Object()) As String
+        Dim z As New Text.StringBuilder(art.PadRight(80))
+        For i = 0 To felder.Length - 1 Step 2
+            z.Remove(CInt(felder(i)), CStr(felder(i + 1)).Length).Insert(CInt(felder(i)), CStr(felder(i + 1)))
+        Next
+        Return z.ToString
+    End Function
+
+    ' KABDT111 with a GAEB 90 file (fixed 80-column records): the layout of the item number comes
+    ' from the opening record (here one two-digit level and a four-digit position), quantities
+    ' carry three implied decimals, the position kind is looked up by its GAEB pattern among the
+    ' project's kinds, and a position marked R (entfällt) is not taken over.
+    <Fact>
+    Public Sub KABDT111_Gaeb90_F8_SchreibtStufeUndPositionen()
+        Projekt()
+        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, GAEB) VALUES (1, 'B02T', 4, 'BE', 'Bedarfsposition', 'F', 'BE')")
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_lv.d83")
+        IO.File.WriteAllLines(datei, {
+            Satz("00", 10, "83", 62, "11PPPP"),
+            Satz("11", 2, "01"), Satz("12", 2, "Erdarbeiten"),
+            Satz("21", 2, "010010", 11, "BE", 23, "00000012500", 34, "m3"), Satz("25", 2, "Boden ausheben"),
+            Satz("21", 2, "010020", 23, "00000001000", 34, "St", 61, "R"), Satz("25", 2, "Entfaellt"),
+            Satz("21", 2, "010030", 23, "00000040000", 34, "m2"), Satz("25", 2, "Planum herstellen"),
+            Satz("99")}, Text.Encoding.GetEncoding(858))
+        Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F2", "F1"))
+        s.Dann(Sub(f) Rufe(f, "L_GAEB_EIN", datei))
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "F8")))
+        s.Starte("KABDT111")
+        Dim pos = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE, DIM, POSART FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T' ORDER BY OZ")
+        Assert.Equal({"   :   :   :   :  1:        :   ", "   :   :   :   :  1:      10:   ", "   :   :   :   :  1:      30:   "}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OZ"))).ToArray)
+        Assert.Equal({"Erdarbeiten", "Boden ausheben", "Planum herstellen"}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TEXT")).Trim).ToArray)
+        Assert.Equal({"T", "F", "F"}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("KZ_STUFE"))).ToArray)
+        Assert.Equal({12.5D, 40D}, {CDec(pos.Rows(1)("LV_MENGE")), CDec(pos.Rows(2)("LV_MENGE"))})
+        Assert.Equal({"m3", "m2"}, {CStr(pos.Rows(1)("DIM")).Trim, CStr(pos.Rows(2)("DIM")).Trim})
+        Assert.Equal(4, CInt(pos.Rows(1)("POSART")))
     End Sub
 
     ' KABAR700 (700 Projektarchivierung) with "delete after archiving": F8 writes the marked
@@ -343,6 +385,27 @@ Public Class B02Tests
         Assert.Equal({"   :   :   :   :  1:      10:   ", "   :   :   :   :  1:      20:   "}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OZ"))).ToArray)
         Assert.Equal({"Beton C25/30", "Schalung"}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TEXT")).Trim).ToArray)
         Assert.Equal({12.5D, 40D}, pos.Rows.Cast(Of DataRow).Select(Function(r) CDec(r("LV_MENGE"))).ToArray)
+    End Sub
+
+    ' KAL600 to KAL604 (600-604, the DB forms of the Daten menu) check at start whether the company
+    ' signed on is entitled to them (the code's licence check by company name). Signed on as a
+    ' company that is not, each screen opened from its menu entry says so and closes itself.
+    <Fact>
+    Public Sub KAL600bis604_OhneBerechtigung_MeldenUndSchliessen()
+        Projekt()
+        Dim offen As New List(Of String)
+        Dim s As New Sitzung(Function(t) "F1") With {.Firmenname = "B02 Testbau GmbH"}
+        Dim merke = Sub() offen.AddRange(Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name).Where(Function(n) n.StartsWith("KAL")))
+        For Each m In {"KAL601", "KAL602", "KAL603", "KAL604"}
+            s.Dann(Sub(f)
+                       merke()
+                       Klick(B03Tests.Teil(s.Haupt, "tsm_" & m))
+                   End Sub)
+        Next
+        s.Dann(Sub(f) merke())
+        s.Starte("KAL600")
+        Assert.Empty(offen)
+        Assert.Equal(5, s.Meldungen.Where(Function(m) m.Contains("keine Berechtigung oder die Berechtigung ist abgelaufen")).Count)
     End Sub
 
 End Class
