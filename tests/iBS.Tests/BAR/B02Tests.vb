@@ -245,6 +245,34 @@ Public Class B02Tests
         Assert.Equal(4, CInt(pos.Rows(1)("POSART")))
     End Sub
 
+    ' KABDT111 with a GAEB 2000 file (tagged lines): the item number layout comes from the LV
+    ' structure, quantities are read with a decimal point, and demand (Bedarf E) and dropped
+    ' (Entf j) positions get the kinds of the user's replacement list (PA01, PA07).
+    <Fact>
+    Public Sub KABDT111_Gaeb2000_F8_SchreibtStufeUndPositionen()
+        Projekt()
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
+        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'IBS', ?)", "PA01=3" & Chr(27) & "PA07=2")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_lv.p83")
+        IO.File.WriteAllLines(datei, {"#begin[GAEB]", "#begin[LVInfo]",
+            "#begin[LVGlied]", "[Typ]LVStufe[end]", "[Laenge]2[end]", "#end[LVGlied]",
+            "#begin[LVGlied]", "[Typ]Position[end]", "[Laenge]4[end]", "#end[LVGlied]",
+            "#begin[LVGlied]", "[Typ]Index[end]", "[Laenge]1[end]", "#end[LVGlied]", "#end[LVInfo]",
+            "#begin[LVBereich]", "[OZ]01[end]", "[Beztx]Erdarbeiten[end]",
+            "#begin[Position]", "[OZ]010010[end]", "[Menge]12.500[end]", "[ME]m3[end]", "[Bedarf]E[end]", "[Kurztext]Boden ausheben[end]", "#end[Position]",
+            "#begin[Position]", "[OZ]010020[end]", "[Menge]40[end]", "[ME]m2[end]", "[Entf]j[end]", "[Kurztext]Planum herstellen[end]", "#end[Position]",
+            "#end[LVBereich]", "#end[GAEB]"}, Text.Encoding.GetEncoding(1250))
+        Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F2", "F1"))
+        s.Dann(Sub(f) Rufe(f, "L_GAEB_EIN", datei))
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "F8")))
+        s.Starte("KABDT111")
+        Dim pos = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE, DIM, POSART FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T' ORDER BY OZ")
+        Assert.Equal({"   :   :   :   :  1:        :   ", "   :   :   :   :  1:      10:   ", "   :   :   :   :  1:      20:   "}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OZ"))).ToArray)
+        Assert.Equal({"Erdarbeiten", "Boden ausheben", "Planum herstellen"}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TEXT")).Trim).ToArray)
+        Assert.Equal({12.5D, 40D}, {CDec(pos.Rows(1)("LV_MENGE")), CDec(pos.Rows(2)("LV_MENGE"))})
+        Assert.Equal({3, 2}, {CInt(pos.Rows(1)("POSART")), CInt(pos.Rows(2)("POSART"))})
+    End Sub
+
     ' KABAR700 (700 Projektarchivierung) with "delete after archiving": F8 writes the marked
     ' project with its positions into a zip in the archive folder of the global settings and
     ' deletes it; KABRA710 (710 Projektrearchivierung) lists the zips of that folder, and F8
@@ -289,6 +317,36 @@ Public Class B02Tests
         Dim pos = Positionen()
         Assert.Equal("Beton", CStr(pos.Rows.Cast(Of DataRow).Single()("TEXT")).Trim)
         Assert.Equal(12.5D, CDec(pos.Rows(0)("LV_MENGE")))
+    End Sub
+
+    ' KABAR700 with "Löschstatus" (tsb_LOE): the projects whose status is the company's deletable
+    ' one (KASPST LOESCHEN = T) are marked and "delete after archiving" is ticked; F8 archives
+    ' them and deletes those without a delete lock (LOESCHSPERRE).
+    <Fact>
+    Public Sub KABAR700_Loeschstatus_ArchiviertUndLoeschtOhneSperre()
+        Projekt()
+        Sql("DELETE FROM KASPST WHERE FIRMA = 1 AND STATUS = 'B2'")
+        Sql("INSERT INTO KASPST (FIRMA, STATUS, BEZEICHNUNG, LOESCHEN) VALUES (1, 'B2', 'B02 abgeschlossen', 'T')")
+        Sql("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02S'")
+        Sql("INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, LOESCHSPERRE) VALUES (1, 'B02S', 'Gesperrt', 'T')")
+        Sql("UPDATE KABPRO SET STATUS = 'B2' WHERE FIRMA = 1 AND NUMMER IN ('B02T', 'B02S')")
+        For Each z In If(IO.Directory.Exists("/tmp/ibs-archiv"), IO.Directory.GetFiles("/tmp/ibs-archiv", "B02?_*.zip"), {})
+            IO.File.Delete(z)
+        Next
+        Dim markiert As String() = Nothing, loeschen As Boolean
+        Dim s As New Sitzung(Function(t) If(t.Contains("nicht vorhanden!"), "F2", "F1"))
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "tsb_LOE")))
+        s.Dann(Sub(f)
+                   markiert = CType(B03Tests.Teil(f, "PRANZ"), UltraGrid).Rows.Cast(Of UltraGridRow).Where(Function(r) CBool(r.Cells("MARK").Value)).Select(Function(r) CStr(r.Cells("NUMMER").Value).Trim).ToArray
+                   loeschen = CType(B03Tests.Teil(f, "CB_LOE"), CheckBox).Checked
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABAR700")
+        Assert.Equal({"B02S", "B02T"}, markiert)
+        Assert.True(loeschen)
+        Assert.Equal(2, IO.Directory.GetFiles("/tmp/ibs-archiv", "B02?_*.zip").Length)
+        Assert.Equal({"B02S"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER FROM KABPRO WHERE FIRMA = 1 AND NUMMER IN ('B02T', 'B02S')").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray)
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '1' Projekt(e) gelöscht.") And m.Contains("'1' Projekt(e) haben eine Löschsperre."))
     End Sub
 
     ' KABIE790 (790 Stammdaten Export+Import): F8 with an export file writes the ticked master
