@@ -385,6 +385,60 @@ Public Class B02Tests
         Assert.Contains(i.Meldungen, Function(m) m.Contains("Ende Stammdatenimport"))
     End Sub
 
+    ' KABIE790 with the other master data of the company: wages, devices, cost types (with their
+    ' extensions), position kinds and statuses each go through their own export and import into
+    ' the other company; the units of measure come back under their own company.
+    <Fact>
+    Public Sub KABIE790_WeitereStammdaten_KommenInDerAnderenFirmaAn()
+        Projekt()
+        For Each f In {1, 98}
+            For Each t In {"KASLON WHERE FIRMA = ? AND KATALOG = 'B02T'", "KASGER WHERE FIRMA = ? AND KATALOG = 'B02T'", "KASKOA WHERE FIRMA = ? AND NUMMER = 'B02'",
+                           "KASKOE WHERE FIRMA = ? AND NUMMER = 'B02'", "KASPOA WHERE FIRMA = ? AND NUMMER = 92", "KASPST WHERE FIRMA = ? AND STATUS = 'B3'"}
+                Sql("DELETE FROM " & t, f)
+            Next
+        Next
+        Sql("INSERT INTO KASLON (FIRMA, KATALOG, NUMMER, BEZ, STD) VALUES (1, 'B02T', 'L1', 'Polier', 1.5)")
+        Sql("INSERT INTO KASGER (FIRMA, KATALOG, NUMMER, BEZ) VALUES (1, 'B02T', 'G1', 'Bagger')")
+        Sql("INSERT INTO KASKOA (FIRMA, NUMMER, BEZ) VALUES (1, 'B02', 'Lohn B02')")
+        Sql("INSERT INTO KASKOE (FIRMA, NUMMER, KOMMENTAR) VALUES (1, 'B02', 'Zusatz B02')")
+        Sql("INSERT INTO KASPOA (FIRMA, NUMMER, BEZEICHNUNG) VALUES (1, 92, 'Wahlposition B02')")
+        Sql("INSERT INTO KASPST (FIRMA, STATUS, BEZEICHNUNG) VALUES (1, 'B3', 'Angebot B02')")
+        Sql("DELETE FROM DBIBS.GLME WHERE FIRMA IN (1, 98) AND ME = 'B2M'")
+        Sql("INSERT INTO DBIBS.GLME (FIRMA, ME, TEXT) VALUES (1, 'B2M', 'Einheit B02')")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_stammdaten2.txt")
+        IO.File.Delete(datei)
+        Dim s As New Sitzung(Function(t) "F1")
+        s.Dann(Sub(f)
+                   B03Tests.Teil(f, "EXPORT").Value = datei
+                   B03Tests.Teil(f, "IMPORT").Value = ""
+                   For Each cb In {"CB_KASLON", "CB_KASGER", "CB_KASKOA", "CB_KASPOA", "CB_KASPST", "CB_GLME", "CB_FNR"}
+                       CType(B03Tests.Teil(f, cb), CheckBox).Checked = True
+                   Next
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABIE790")
+        Sql("DELETE FROM DBIBS.GLME WHERE FIRMA = 1 AND ME = 'B2M'")
+        Dim i As New Sitzung(Function(t) "F1")
+        i.Dann(Sub(f)
+                   B03Tests.Teil(f, "EXPORT").Value = ""
+                   B03Tests.Teil(f, "IMPORT").Value = datei
+                   B03Tests.Teil(f, "FIRMA_Q").Value = "1"
+                   B03Tests.Teil(f, "FIRMA_Z").Value = "98"
+                   CType(B03Tests.Teil(f, "CB_DEL"), CheckBox).Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        i.Starte("KABIE790")
+        Dim wert = Function(sql As String) CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, sql).Rows.Cast(Of DataRow).Single()(0)).Trim
+        Assert.Equal("Polier", wert("SELECT BEZ FROM KASLON WHERE FIRMA = 98 AND KATALOG = 'B02T' AND NUMMER = 'L1'"))
+        Assert.Equal("Bagger", wert("SELECT BEZ FROM KASGER WHERE FIRMA = 98 AND KATALOG = 'B02T' AND NUMMER = 'G1'"))
+        Assert.Equal("Lohn B02", wert("SELECT BEZ FROM KASKOA WHERE FIRMA = 98 AND NUMMER = 'B02'"))
+        Assert.Equal("Zusatz B02", wert("SELECT KOMMENTAR FROM KASKOE WHERE FIRMA = 98 AND NUMMER = 'B02'"))
+        Assert.Equal("Wahlposition B02", wert("SELECT BEZEICHNUNG FROM KASPOA WHERE FIRMA = 98 AND NUMMER = 92"))
+        Assert.Equal("Angebot B02", wert("SELECT BEZEICHNUNG FROM KASPST WHERE FIRMA = 98 AND STATUS = 'B3'"))
+        ' Die Mengeneinheiten behalten ihre Firma.
+        Assert.Equal("Einheit B02", wert("SELECT TEXT FROM DBIBS.GLME WHERE FIRMA = 1 AND ME = 'B2M'"))
+    End Sub
+
     ''' <summary>Eine Excel-Datei (xlsx) mit einem Blatt, jede Zeile aus Textzellen A, B, C ...</summary>
     Private Shared Sub Mappe(datei As String, zeilen As String()())
         Dim blatt As New Text.StringBuilder("<?xml version=""1.0"" encoding=""UTF-8""?><worksheet xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><sheetData>")
