@@ -319,6 +319,42 @@ Public Class B02Tests
         Assert.Equal(12.5D, CDec(pos.Rows(0)("LV_MENGE")))
     End Sub
 
+    ' KABRA710 with a new project number: the archive of one project is read back as a copy under
+    ' that number, with its positions, and the archived project stays as it is.
+    <Fact>
+    Public Sub KABRA710_NeueProjektnummer_StelltAlsKopieWiederHer()
+        Projekt()
+        Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B02T', '   :   :   :   :  1:      10:   ', 'F', 'Beton', 12.5)")
+        For Each t In {"KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02N'", "KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02N'"}
+            Sql("DELETE FROM " & t)
+        Next
+        For Each z In If(IO.Directory.Exists("/tmp/ibs-archiv"), IO.Directory.GetFiles("/tmp/ibs-archiv", "B02?_*.zip"), {})
+            IO.File.Delete(z)
+        Next
+        Dim a As New Sitzung(Function(t) "F1")
+        a.Dann(Sub(f)
+                   For Each r As UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), UltraGrid).Rows
+                       If CStr(r.Cells("NUMMER").Value).Trim = "B02T" Then r.Cells("MARK").Value = True
+                   Next
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        a.Starte("KABAR700")
+        Dim r2 As New Sitzung(Function(t) "F1")
+        r2.Dann(Sub(f)
+                    For Each r As UltraGridRow In CType(B03Tests.Teil(f, "ARANZ"), UltraGrid).Rows
+                        If CStr(r.Cells("BEZ").Value).Contains("B02T_") Then r.Cells("MAR").Value = True
+                    Next
+                    B03Tests.Teil(f, "PROJEKT").Value = "B02N"
+                    Klick(B03Tests.Teil(f, "F8"))
+                End Sub)
+        r2.Starte("KABRA710")
+        Assert.Equal("Testprojekt B02", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KUBEZ1 FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02N'").Rows(0)(0)).Trim)
+        Dim neu = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT, LV_MENGE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02N'")
+        Assert.Equal("Beton", CStr(neu.Rows.Cast(Of DataRow).Single()("TEXT")).Trim)
+        Assert.Equal(12.5D, CDec(neu.Rows(0)("LV_MENGE")))
+        Assert.Single(Positionen().Rows.Cast(Of DataRow))
+    End Sub
+
     ' KABAR700 with "Löschstatus" (tsb_LOE): the projects whose status is the company's deletable
     ' one (KASPST LOESCHEN = T) are marked and "delete after archiving" is ticked; F8 archives
     ' them and deletes those without a delete lock (LOESCHSPERRE).
