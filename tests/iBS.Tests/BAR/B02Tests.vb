@@ -245,6 +245,35 @@ Public Class B02Tests
         Assert.Equal(4, CInt(pos.Rows(1)("POSART")))
     End Sub
 
+    ' KABDT111 with a GAEB 90 price file (DA 84, the bid): F8 writes each unit price into the
+    ' existing position as its target price; a zero price and a position the project lacks are
+    ' not taken over.
+    <Fact>
+    Public Sub KABDT111_Gaeb84_F8_UebernimmtDieEinheitspreise()
+        Projekt()
+        For Each oz In {"      10", "      20"}
+            Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, EP_ZIEL) VALUES (1, 'B02T', ?, 'F', 'Position', 7)", "   :   :   :   :  1:" & oz & ":   ")
+        Next
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_lv.d84")
+        IO.File.WriteAllLines(datei, {Satz("00", 10, "84", 62, "11PPPP"),
+            Satz("23", 2, "010010", 12, "0000004550"), Satz("23", 2, "010020", 12, "0000000000"), Satz("23", 2, "010030", 12, "0000001200"),
+            Satz("99")}, Text.Encoding.GetEncoding(858))
+        Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F2", "F1"))
+        s.Dann(Sub(f) Rufe(f, "L_GAEB_EIN", datei))
+        s.Dann(Sub(f)
+                   For Each cb In {"CB_84_EPF", "CB_84_TL", "CB_84_GOZ"}
+                       B03Tests.Teil(f, cb).Checked = False
+                   Next
+                   B03Tests.Teil(f, "CB_84_EPZ").Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABDT111")
+        Dim pos = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT EP_ZIEL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T' ORDER BY OZ")
+        Assert.Equal({45.5D, 7D}, pos.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray)
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '1' EP's eingelesen.") And m.Contains("Es wurden '1' EP's überlesen (EP = 0)."))
+    End Sub
+
     ' KABDT111 with a GAEB 2000 file (tagged lines): the item number layout comes from the LV
     ' structure, quantities are read with a decimal point, and demand (Bedarf E) and dropped
     ' (Entf j) positions get the kinds of the user's replacement list (PA01, PA07).
