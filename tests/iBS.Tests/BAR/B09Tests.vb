@@ -63,7 +63,7 @@ Public Class B09Tests
             For Each befehl In {"DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM IN ('KABME310', 'KABBL310')", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B09T'",
                              "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1) VALUES (1, 'B09T', 'Aufmass B09')",
                              "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, DRUCK_OZ, TEXT, DIM) VALUES (1, 'B09T', '010010', '01.0010', 'Mauerwerk', 'm2')",
-                             "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG, MKZ) VALUES (1, 'B09T', '0001A1', '010010', 7, '2*2,5', 5, 3)"}
+                             "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG, MKZ) VALUES (1, 'B09T', '0001A1', '010010', '07', '2*2,5', 5, 3)"}
                 cmd.CommandText = befehl
                 cmd.ExecuteNonQuery()
             Next
@@ -142,6 +142,41 @@ Public Class B09Tests
         Assert.Equal(2, CInt(zeile.Rows(0)("BLATT")))
         Assert.Equal(7D, CDec(zeile.Rows(0)("ERG")))
         Assert.Equal(1, CInt(zeile.Rows(0)("MKZ")))
+    End Sub
+
+    ' KABME310's recalculation (Funktionen > Nachrechnung, KABNR310) with the performance total
+    ' switched on: each line of an active sheet is computed again from its term and saved, and the
+    ' total (result times unit price) is reported.
+    <Fact>
+    Public Sub Recalculation_from_KABME310_computes_the_lines_again_and_reports_the_total()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            For Each befehl In {"DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM IN ('KABME310', 'KABBL310', 'KABNR310')", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B09T'",
+                                "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B09T', 'Aufmass B09', 2, 4)",
+                                "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, EP_FAK, PROZENT) VALUES (1, 'B09T', '::::01:0010:', 'F', '01.0010', 'Mauerwerk', 'm2', 10, 0)",
+                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B09T', '02', 'Erdgeschoss', 'T', 'F', 'T', 'F')",
+                                "DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "INSERT INTO KABPRZ (FIRMA, PROJEKT, DATEN) VALUES (1, 'B09T', 'NK2_RUND=F')",
+                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B09T', '0002A1', '::::01:0010:', '02', 91, '2*3,5', 0, 3)"}
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   CType(B03Tests.Teil(f, "tsm_SUMME"), ToolStripMenuItem).Checked = True
+                   Klick(f, "tsm_KABNR310")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(7D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0002A1").Rows(0)(0)))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Leistungsstand = '70,00"))
     End Sub
 
     Private Shared Sub Taste(ctl As Object, k As Keys)
