@@ -144,24 +144,33 @@ Public Class B09Tests
         Assert.Equal(1, CInt(zeile.Rows(0)("MKZ")))
     End Sub
 
+    ' Position 01.0010 as the program writes it (stages and position right-aligned).
+    Private Const Position As String = "   :   :   :   :  1:      10:   "
+
+    ' Project B09T with position 01.0010 (unit price 10), its active sheet 02 and line 0002A1
+    ' with the term 2*3,5 whose stored result is still 0.
+    Private Shared Sub Aufmass(daten As String)
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            For Each befehl In {"DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM IN ('KABME310', 'KABBL310', 'KABNR310', 'KABAZ111')", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B09T'",
+                                "DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "INSERT INTO KABPRZ (FIRMA, PROJEKT, DATEN) VALUES (1, 'B09T', '" & daten & "')",
+                                "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B09T', 'Aufmass B09', 2, 4)",
+                                "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, EP_FAK, PROZENT) VALUES (1, 'B09T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk', 'm2', 10, 0)",
+                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B09T', '02', 'Erdgeschoss', 'T', 'F', 'T', 'F')",
+                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B09T', '0002A1', '   :   :   :   :  1:      10:   ', '02', 91, '2*3,5', 0, 3)"}
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
     ' KABME310's recalculation (Funktionen > Nachrechnung, KABNR310) with the performance total
     ' switched on: each line of an active sheet is computed again from its term and saved, and the
     ' total (result times unit price) is reported.
     <Fact>
     Public Sub Recalculation_from_KABME310_computes_the_lines_again_and_reports_the_total()
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-            For Each befehl In {"DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM IN ('KABME310', 'KABBL310', 'KABNR310')", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B09T'",
-                                "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B09T', 'Aufmass B09', 2, 4)",
-                                "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, EP_FAK, PROZENT) VALUES (1, 'B09T', '::::01:0010:', 'F', '01.0010', 'Mauerwerk', 'm2', 10, 0)",
-                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B09T', '02', 'Erdgeschoss', 'T', 'F', 'T', 'F')",
-                                "DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "INSERT INTO KABPRZ (FIRMA, PROJEKT, DATEN) VALUES (1, 'B09T', 'NK2_RUND=F')",
-                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B09T', '0002A1', '::::01:0010:', '02', 91, '2*3,5', 0, 3)"}
-                cmd.CommandText = befehl
-                cmd.ExecuteNonQuery()
-            Next
-        End Using
+        Aufmass("NK2_RUND=F")
         Dim l As New B03Tests.Lauf
         l.Dann(Sub()
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
@@ -177,6 +186,75 @@ Public Class B09Tests
         l.Starte("KABPR111")
         Assert.Equal(7D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0002A1").Rows(0)(0)))
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Leistungsstand = '70,00"))
+        Assert.DoesNotContain(l.Fehler, Function(f) f.StartsWith("System.ObjectDisposedException"))
+    End Sub
+
+    ' The invoices screen KABAZ111 (Optionen > Leistungsstand) runs the recalculation quietly
+    ' and takes its total back: with P13 set in the project's settings the amount stays net.
+    <Fact>
+    Public Sub Invoices_screen_takes_the_performance_total_from_the_recalculation()
+        Aufmass("P13=T")
+        Dim l As New B03Tests.Lauf
+        Dim summe As Decimal = -1
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABAZ111"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABAZ111")
+                   If Not CType(B03Tests.Teil(f, "tsm_LEISTUNG"), ToolStripMenuItem).Checked Then Klick(f, "tsm_LEISTUNG")
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABAZ111")
+                   summe = CDec(B03Tests.Teil(f, "SUM_L"))
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal(70D, summe)
+        Assert.DoesNotContain(l.Fehler, Function(f) f.StartsWith("System.ObjectDisposedException"))
+        Assert.Equal(7D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0002A1").Rows(0)(0)))
+    End Sub
+
+    ' KABME310's tabular take-off (Funktionen > KABTA315): a row typed into the table with its
+    ' position and term is computed, and F8 writes the invoicing sheet anew with that line from
+    ' the start address on.
+    <Fact>
+    Public Sub Tabular_take_off_writes_the_typed_rows_to_the_sheet()
+        Aufmass("NK2_RUND=F")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B09T', '05', 'Dach', 'T', 'F', 'F', 'T')", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "tsm_KABTA315"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABTA315")
+                   B03Tests.Teil(f, "BLATT").Value = "05"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABTA315")
+                   B03Tests.Teil(f, "START_ADR").Value = "0001A1"
+                   Dim zeile As UltraGridRow = CType(B03Tests.Teil(f, "MEEIN"), UltraGrid).Rows(0)
+                   zeile.Cells("ST1").Value = "01"
+                   zeile.Cells("POS").Value = "0010"
+                   zeile.Cells("EIN").Value = "2*3,5+1"
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeilen As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, OZ, ERG, FORMEL, MKZ FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05")
+        Assert.Equal(1, zeilen.Rows.Count)
+        Assert.Equal("0001A1", CStr(zeilen.Rows(0)("ADRESSE")))
+        Assert.Equal(Position, CStr(zeilen.Rows(0)("OZ")))
+        Assert.Equal(8D, CDec(zeilen.Rows(0)("ERG")))
+        Assert.True(GL.GLModule.iBSBool(B03Tests.Abfrage(CnnKAIBS, "SELECT FA_MENGE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05").Rows(0)(0)))
     End Sub
 
     Private Shared Sub Taste(ctl As Object, k As Keys)
