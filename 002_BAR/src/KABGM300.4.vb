@@ -82,8 +82,7 @@ Partial Public Class KABGM300
             With e.Layout.Bands(0)
                 For Each COL As Infragistics.Win.UltraWinGrid.UltraGridColumn In .Columns
                     ' Every column defaults to activate-only and the single group T1. Cases below
-                    ' override this where editing differs: LV Menge allows edits and Fakturmenge
-                    ' allows none.
+                    ' override this where editing differs: only Fakturmenge allows edits.
                     COL.CellActivation = Infragistics.Win.UltraWinGrid.Activation.ActivateOnly
                     COL.Group = .Groups("T1")
 
@@ -112,7 +111,7 @@ Partial Public Class KABGM300
                             COL.Header.Appearance.TextHAlign = Infragistics.Win.HAlign.Center
                             COL.Header.Appearance.BackColor = HeaderFarbe
                             COL.CellAppearance.TextHAlign = Infragistics.Win.HAlign.Right
-                            COL.CellActivation = Infragistics.Win.UltraWinGrid.Activation.AllowEdit
+                            COL.CellActivation = Infragistics.Win.UltraWinGrid.Activation.ActivateOnly
                             If ZEBRA_EIN = False Then
                                 COL.CellAppearance.ForeColor = TLANZ_FARBE_V
                                 COL.CellAppearance.BackColor = TLANZ_FARBE_H
@@ -154,7 +153,7 @@ Partial Public Class KABGM300
                             COL.Header.Appearance.BackColor = HeaderFarbe
                             COL.CellAppearance.TextHAlign = Infragistics.Win.HAlign.Right
                             COL.CellAppearance.FontData.Bold = Infragistics.Win.DefaultableBoolean.True
-                            COL.CellActivation = Infragistics.Win.UltraWinGrid.Activation.NoEdit
+                            COL.CellActivation = Infragistics.Win.UltraWinGrid.Activation.AllowEdit
                             If ZEBRA_EIN = False Then
                                 COL.CellAppearance.ForeColor = TLANZ_FARBE_V
                                 COL.CellAppearance.BackColor = TLANZ_FARBE_H

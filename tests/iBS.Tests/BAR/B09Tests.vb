@@ -257,6 +257,38 @@ Public Class B09Tests
         Assert.True(GL.GLModule.iBSBool(B03Tests.Abfrage(CnnKAIBS, "SELECT FA_MENGE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05").Rows(0)(0)))
     End Sub
 
+    ' The total quantity invoicing KABGM300 (program menu of KABPR111) lists the positions; a
+    ' quantity typed into a position's invoiced-quantity cell is saved to the position and its
+    ' line total (quantity times unit price) shown.
+    <Fact>
+    Public Sub Total_quantity_invoicing_saves_the_typed_quantity_to_the_position()
+        Aufmass("NK2_RUND=F")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET EP_ZIEL = 0, LV_MENGE = 100 WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim gesamt As Object = Nothing
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABGM300"))
+        l.Dann(Sub()
+                   Dim liste = CType(B03Tests.Teil(l.Offen("KABGM300"), "OZANZ"), UltraGrid)
+                   liste.ActiveRow = liste.Rows(0)
+                   liste.ActiveCell = liste.Rows(0).Cells("SFME")
+                   liste.PerformAction(UltraGridAction.EnterEditMode)
+                   liste.Controls.OfType(Of DataGridView).First.EditingControl.Text = "12,5"
+                   liste.PerformAction(UltraGridAction.ExitEditMode)
+                   gesamt = liste.Rows(0).Cells("GPFN").Value
+               End Sub)
+        l.Dann(Sub() l.Offen("KABGM300").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(12.5D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT SF_MENGE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = ?", "B09T").Rows(0)(0)))
+        Assert.Equal(125D, CDec(gesamt))
+    End Sub
+
     Private Shared Sub Taste(ctl As Object, k As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(k)})
     End Sub
