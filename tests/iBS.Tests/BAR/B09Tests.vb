@@ -289,6 +289,44 @@ Public Class B09Tests
         Assert.Equal(125D, CDec(gesamt))
     End Sub
 
+    ' The partial quantity invoicing KABTM305 (program menu of KABPR111): for the invoice number
+    ' typed (7 becomes 007) it lists the positions; a new quantity typed for a position is kept in
+    ' KABKTM for that invoice and added to the quantity so far.
+    <Fact>
+    Public Sub Partial_quantity_invoicing_keeps_the_new_quantity_for_the_invoice()
+        Aufmass("NK2_RUND=F")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABKTM WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim gesamt As Object = Nothing
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABTM305"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABTM305"), "CE_ANR").Value = "7"
+                   Klick(l.Offen("KABTM305"), "B_ANR")
+               End Sub)
+        l.Dann(Sub()
+                   Dim liste = CType(B03Tests.Teil(l.Offen("KABTM305"), "OZANZ"), UltraGrid)
+                   liste.ActiveRow = liste.Rows(0)
+                   liste.ActiveCell = liste.Rows(0).Cells("NEU_")
+                   liste.PerformAction(UltraGridAction.EnterEditMode)
+                   liste.Controls.OfType(Of DataGridView).First.EditingControl.Text = "2,5"
+                   liste.PerformAction(UltraGridAction.ExitEditMode)
+                   gesamt = liste.Rows(0).Cells("GPFN").Value
+               End Sub)
+        l.Dann(Sub() l.Offen("KABTM305").Close())
+        l.Starte("KABPR111")
+        Dim satz As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BLATT, NEU FROM KABKTM WHERE FIRMA = 1 AND PROJEKT = ?", "B09T")
+        Assert.Equal("007", CStr(satz.Rows(0)("BLATT")).Trim)
+        Assert.Equal(2.5D, CDec(satz.Rows(0)("NEU")))
+        Assert.Equal(25D, CDec(gesamt))
+    End Sub
+
     Private Shared Sub Taste(ctl As Object, k As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(k)})
     End Sub
