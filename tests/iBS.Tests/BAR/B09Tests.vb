@@ -327,6 +327,53 @@ Public Class B09Tests
         Assert.Equal(25D, CDec(gesamt))
     End Sub
 
+    ' KABME310's formula 21 (term "#21", KAB21310 "Geraden aus Koordinaten"): a line from (0|0)
+    ' to (3|4) typed into the formula table and closed in its end point is measured (length 5);
+    ' F8 writes the rows to the sheet as formula-21 lines of the chosen position, the closing row
+    ' with the result.
+    <Fact>
+    Public Sub Formula_21_measures_a_line_from_its_coordinates_and_writes_it()
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value) = Position)
+                   B03Tests.Teil(f, "TERM").Value = "#21"
+                   Taste(B03Tests.Teil(f, "TERM"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAB21310")
+                   Dim zeile As UltraGridRow = CType(B03Tests.Teil(f, "FOEIN"), UltraGrid).Rows(0)
+                   zeile.Cells("WE2").Value = "0"
+                   zeile.Cells("WE3").Value = "0"
+                   zeile.Cells("WE4").Value = "3"
+                   zeile.Cells("WE5").Value = "4"
+                   zeile = CType(B03Tests.Teil(f, "FOEIN"), UltraGrid).Rows(1)
+                   zeile.Cells("WE2").Value = "3"
+                   zeile.Cells("WE3").Value = "4"
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeilen As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, ERG, WERT5, RZ3 FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND FORMEL = 21 ORDER BY ADRESSE", "B09T")
+        Assert.Equal(2, zeilen.Rows.Count)
+        Assert.Equal(Position, CStr(zeilen.Rows(1)("OZ")))
+        Assert.Equal(4D, CDec(zeilen.Rows(0)("WERT5")))
+        Assert.Equal("=", CStr(zeilen.Rows(1)("RZ3")))
+        Assert.Equal(5D, CDec(zeilen.Rows(1)("ERG")))
+    End Sub
+
     Private Shared Sub Taste(ctl As Object, k As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(k)})
     End Sub
