@@ -467,6 +467,9 @@ Falsch:
                     drKOORDINATEN("X") = iBSDec(ZEILE.Cells("WE2").Value)
                     drKOORDINATEN("Y") = iBSDec(ZEILE.Cells("WE3").Value)
                     dtKOORDINATEN.Rows.Add(drKOORDINATEN)
+                    ' The area is the ERG of the last row with a point, the row that closes the
+                    ' outline, for example 12.5 gives "Fläche = 12.500 Qm".
+                    FLAECHE = iBSDec(ZEILE.Cells("ERG").Value).ToString("#####0.000")
                 End If
                 If iBSStr(ZEILE.Cells("WE4").Value).Trim <> "" And
                 iBSStr(ZEILE.Cells("WE5").Value).Trim <> "" Then
@@ -475,9 +478,6 @@ Falsch:
                     drKOORDINATEN("Y") = iBSDec(ZEILE.Cells("WE5").Value)
                     dtKOORDINATEN.Rows.Add(drKOORDINATEN)
                 End If
-                ' Overwritten on every row, so the area shown is the ERG of the last row read, for
-                ' example 12.5 gives "Fläche = 12.500 Qm".
-                FLAECHE = iBSDec(ZEILE.Cells("ERG").Value).ToString("#####0.000")
             Next ZEILE
         End With
         ' A drawing needs at least two points. One point or none only shows this message.

@@ -153,7 +153,7 @@ Public Class B09Tests
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
             cnn.Open()
             cmd.ExecuteNonQuery()
-            For Each befehl In {"DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM IN ('KABME310', 'KABBL310', 'KABNR310', 'KABAZ111')", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B09T'",
+            For Each befehl In {"DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM IN ('KABME310', 'KABBL310', 'KABNR310', 'KABAZ111', 'KAB21310', 'KABGR310')", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B09T'",
                                 "DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "INSERT INTO KABPRZ (FIRMA, PROJEKT, DATEN) VALUES (1, 'B09T', '" & daten & "')",
                                 "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B09T', 'Aufmass B09', 2, 4)",
                                 "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, EP_FAK, PROZENT) VALUES (1, 'B09T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk', 'm2', 10, 0)",
@@ -372,6 +372,63 @@ Public Class B09Tests
         Assert.Equal(4D, CDec(zeilen.Rows(0)("WERT5")))
         Assert.Equal("=", CStr(zeilen.Rows(1)("RZ3")))
         Assert.Equal(5D, CDec(zeilen.Rows(1)("ERG")))
+    End Sub
+
+    ' Formula 22 (cross section from coordinates, KAB21310): the outline (0|0) (0|4) (2|4) (2|0)
+    ' back to (0|0) gives the area 8 with F5; the graphics button opens KABGR310, which names
+    ' that area and, with the fill switched on, draws the figure filled (beige by default).
+    <Fact>
+    Public Sub Formula_22_computes_the_cross_section_and_KABGR310_draws_it()
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        Dim text As String = ""
+        Dim gefuellt As Boolean = False
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value) = Position)
+                   B03Tests.Teil(f, "TERM").Value = "#22"
+                   Taste(B03Tests.Teil(f, "TERM"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAB21310")
+                   Dim zeilen = CType(B03Tests.Teil(f, "FOEIN"), UltraGrid).Rows
+                   For Each z In {({0, "0", "0", "0", "4"}), ({1, "2", "4", "2", "0"}), ({2, "0", "0", "", ""})}
+                       For w = 1 To 4
+                           zeilen(CInt(z(0))).Cells("WE" & (w + 1)).Value = z(w)
+                       Next
+                   Next
+                   Klick(f, "F5")
+                   Klick(f, "tsb_GRAFIK")
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABGR310")
+                   text = CStr(B03Tests.Teil(f, "KOMMENTAR").Value)
+                   CType(B03Tests.Teil(f, "tsm_FUELL"), ToolStripMenuItem).Checked = True
+                   Klick(f, "tsb_GRAFIK")
+                   Dim bild = CType(CType(B03Tests.Teil(f, "PiBo"), PictureBox).Image, Drawing.Bitmap)
+                   For x = 0 To bild.Width - 1 Step 2
+                       For y = 0 To bild.Height - 1 Step 2
+                           If bild.GetPixel(x, y).ToArgb = Drawing.Color.Beige.ToArgb Then gefuellt = True
+                       Next
+                   Next
+                   f.Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KAB21310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("Fläche = 8,000 Qm", text)
+        Assert.True(gefuellt)
     End Sub
 
     Private Shared Sub Taste(ctl As Object, k As Keys)
