@@ -431,6 +431,34 @@ Public Class B09Tests
         Assert.True(gefuellt)
     End Sub
 
+    ' KABME310's address list (Funktionen > KABAD310): a marked line is moved to the sheet number
+    ' typed in (Funktionen > Aufmaßblatt); a sheet that does not exist yet is made on the way.
+    <Fact>
+    Public Sub Address_list_moves_the_marked_lines_to_another_sheet()
+        Aufmass("NK2_RUND=F")
+        ' B02Tests puts a do-nothing notepad.exe on PATH for the protocol the screen shows.
+        Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(B02Tests).TypeHandle)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "tsm_KABAD310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABAD310")
+                   Dim liste = CType(B03Tests.Teil(f, "ADANZ"), UltraGrid)
+                   liste.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("ADR").Value).Trim = "0002A1").Cells("MAR").Value = True
+                   CType(B03Tests.Teil(f, "tstb_BNR"), ToolStripTextBox).Text = "05"
+                   Klick(f, "tsm_BLATT")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABAD310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("05", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT BLATT FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0002A1").Rows(0)(0)))
+        Assert.True(GL.GLModule.iBSBool(B03Tests.Abfrage(CnnKAIBS, "SELECT AKTIV_KZ FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05").Rows(0)(0)))
+    End Sub
+
     Private Shared Sub Taste(ctl As Object, k As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(k)})
     End Sub
