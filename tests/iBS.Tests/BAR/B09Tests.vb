@@ -459,6 +459,55 @@ Public Class B09Tests
         Assert.True(GL.GLModule.iBSBool(B03Tests.Abfrage(CnnKAIBS, "SELECT AKTIV_KZ FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05").Rows(0)(0)))
     End Sub
 
+    ' KABME310's formula list (F4, KABFO310): an own formula "L*B" chosen by its number takes the
+    ' values typed for its variables, and the term built from them goes back to KABME310, which
+    ' writes the line with its result.
+    <Fact>
+    Public Sub Own_formula_from_the_formula_list_is_filled_in_and_written()
+        Aufmass("NK2_RUND=F")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KASFOR WHERE NUMMER = '77'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KASFOR (NUMMER, BEZ, HFOR, VAR01, VAR02) VALUES ('77', 'Rechteck B09', 'L*B', 'L', 'B')"
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value) = Position)
+                   B03Tests.Teil(f, "ADRESSE").Value = "0003A1"
+                   Klick(f, "F4")
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABFO310")
+                   B03Tests.Teil(f, "FNR").Value = "77"
+                   GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, "FNR"), {EventArgs.Empty})
+                   B03Tests.Teil(f, "E01").Value = "2"
+                   Taste(B03Tests.Teil(f, "E01"), Keys.Return)
+                   B03Tests.Teil(f, "E02").Value = "3,5"
+                   Taste(B03Tests.Teil(f, "E02"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() l.Offen("KABFO310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeilen As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, TERM, ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE <> '0002A1'", "B09T")
+        Assert.Equal(1, zeilen.Rows.Count)
+        Assert.Equal("0003A1", CStr(zeilen.Rows(0)("ADRESSE")))
+        Assert.Equal("2,000*3,500=", CStr(zeilen.Rows(0)("TERM")))
+        Assert.Equal(7D, CDec(zeilen.Rows(0)("ERG")))
+    End Sub
+
     Private Shared Sub Taste(ctl As Object, k As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(k)})
     End Sub
