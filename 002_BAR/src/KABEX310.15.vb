@@ -331,6 +331,7 @@ Partial Class KABEX310
                 daKABMEK.SelectCommand = cmdKABMEK
                 dtKABMEK.Clear()
                 daKABMEK.Fill(dtKABMEK)
+                cbKABMEK.DataAdapter = daKABMEK
                 ' Rows(0) throws when the source header is missing; the outer handler below
                 ' reports it and the entry copy still runs afterwards.
                 Dim row As DataRow = dtKABMEK.Rows(0)
@@ -387,6 +388,7 @@ Partial Class KABEX310
                 daKABMEN.SelectCommand = comm_KABMEN
                 dtKABMEN.Clear()
                 daKABMEN.Fill(dtKABMEN)
+                cbKABMEN = New Odbc.OdbcCommandBuilder(daKABMEN)
                 ' With no entries only the header is copied and the progress bar is not switched
                 ' on.
                 If dtKABMEN.Rows.Count > 0 Then

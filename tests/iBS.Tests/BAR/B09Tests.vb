@@ -508,6 +508,44 @@ Public Class B09Tests
         Assert.Equal(7D, CDec(zeilen.Rows(0)("ERG")))
     End Sub
 
+    ' KABME310's F2 (KABEX310), switched to the sheets of the reference project (here the project
+    ' itself): the marked sheet is copied under the new sheet number with its lines.
+    <Fact>
+    Public Sub Sheet_copy_makes_the_sheet_anew_under_its_new_number_with_its_lines()
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "F2"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEX310")
+                   Klick(f, "tsb_BUM")
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEX310")
+                   Dim blaetter = CType(B03Tests.Teil(f, "BLANZ"), UltraGrid)
+                   blaetter.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("BNR").Value).Trim = "02").Cells("MAR").Value = True
+                   B03Tests.Teil(f, "BNR_NEU").Value = "09"
+                   Klick(f, "F3")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEX310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeilen As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, OZ, TERM FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "09")
+        Assert.Equal(1, zeilen.Rows.Count)
+        Assert.Equal("2*3,5", CStr(zeilen.Rows(0)("TERM")))
+        Assert.Equal("Erdgeschoss", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT TEXT_01 FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "09").Rows(0)(0)))
+        Assert.Equal(1, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "02").Rows.Count)
+    End Sub
+
     Private Shared Sub Taste(ctl As Object, k As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(k)})
     End Sub
