@@ -546,6 +546,42 @@ Public Class B09Tests
         Assert.Equal(1, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "02").Rows.Count)
     End Sub
 
+    ' The sheets dialog KABBL310 (F3 of KABME310) lists the positions of a sheet (KABBP310); F12
+    ' deletes the lines of the marked position on that sheet (not on other sheets) and closes
+    ' the list.
+    <Fact>
+    Public Sub Position_list_of_a_sheet_deletes_the_lines_of_the_marked_position()
+        Aufmass("NK2_RUND=F")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG, MKZ) VALUES (1, 'B09T', '0005A1', '" & Position & "', '05', '1', 1, 3)", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "F3"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT").Value = "02"
+                   Taste(B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KABBL310"), "tsb_POSUCH"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABBP310")
+                   Dim liste = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   liste.Rows(0).Cells("MAR").Value = True
+                   Klick(f, "F12")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABBL310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "02").Rows.Count)
+        Assert.Equal(1, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05").Rows.Count)
+        Assert.DoesNotContain(l.Fehler, Function(f) f.StartsWith("System.ObjectDisposedException"))
+    End Sub
+
     Private Shared Sub Taste(ctl As Object, k As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(k)})
     End Sub
