@@ -315,7 +315,7 @@ Partial Friend Class KABEN220
     Dim tlst5 As Integer
     Dim tlzae As Integer
     '********************************************************************
-    Dim PROREF() As String
+    Dim PROREF(9) As String
     Dim PROZUF() As String
     Dim tl_fak As Decimal
     Dim tl_lei As Decimal
@@ -487,7 +487,7 @@ Partial Friend Class KABEN220
     Dim dtGW As New DataTable
     Dim drGW As DataRow
     ''' <summary>
-    ''' GWNR is Nothing until it is sized or assigned, the same as PROREF and PROZUF.
+    ''' GWNR is Nothing until it is sized or assigned, the same as PROZUF.
     ''' </summary>
     Dim GWNR() As String
     Dim NichtsMachen_GW As Boolean

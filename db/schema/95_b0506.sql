@@ -8,3 +8,17 @@ INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ, UK_TL, UK_MA, UK_GE, UK_LO) VALUES 
 -- type P); without one the tender screen closes at once.
 DELETE FROM KASGEW WHERE FIRMA = 1 AND TYP = 'P' AND NUMMER = '01';
 INSERT INTO KASGEW (FIRMA, TYP, NUMMER, BEZ1) VALUES (1, 'P', '01', 'Rohbau');
+-- KABEN220 (detail costing) lists the company's master data types (KASSDA: wages, material,
+-- equipment) in its entry grid; without one it stops with "Keine Stammdatenarten vorhanden".
+DELETE FROM KASSDA WHERE FIRMA = 1 AND NUMMER IN ('L', 'M', 'G');
+INSERT INTO KASSDA (FIRMA, NUMMER, TABELLE, BEZ) VALUES (1, 'L', 'L', 'Lohn'), (1, 'M', 'M', 'Material'), (1, 'G', 'G', 'Geräte');
+-- KABEN220 builds its labour, equipment, material and sub-item trees from catalogue 1 and
+-- warns at every start while one of them is empty.
+DELETE FROM KASLON WHERE FIRMA = 1 AND KATALOG = '1' AND NUMMER = '100';
+INSERT INTO KASLON (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, '1', '100', 'Facharbeiter', 'h');
+DELETE FROM KASGER WHERE FIRMA = 1 AND KATALOG = '1' AND NUMMER = '100';
+INSERT INTO KASGER (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, '1', '100', 'Bagger', 'h');
+DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = '1' AND NUMMER = '100';
+INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, BEZ, ME) VALUES (1, '1', '100', 'Beton', 'Beton C25/30', 'm3');
+DELETE FROM KASTL WHERE FIRMA = 1 AND KATALOG = '1' AND NUMMER = '100';
+INSERT INTO KASTL (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, '1', '100', 'Mauerwerk', 'm2');

@@ -62,7 +62,8 @@ Public Class B06Tests
     Private Shared Function ImProjekt(maske As String) As B03Tests.Lauf
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
-            For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B06T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B06T'",
+            For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B06T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B06T'",
+                                       "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART) VALUES (1, 'B06T', 'A', '1', 'Lohn', 'Lohn', 'L'), (1, 'B06T', 'A', '2', 'Material', 'Mat.', 'M')",
                                        "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NURTEXT, NEP) VALUES (1, 'B06T', 1, 'N', 'Normalposition', 'F', 'F')",
                                        "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B06T', 'Kalkulation', 2, 4, 0)"}
                 cmd.CommandText = sql
@@ -200,6 +201,51 @@ Public Class B06Tests
             Assert.Equal(10.63D, Decimal.Parse(CStr(dt.Rows(1)("EK"))))
             Assert.Equal("", dt.Rows(2)("EK"))
         End Using
+    End Sub
+
+    ' KABEN220 (220 Einzelkalkulation) opened from KABPR111's menu: it starts on the first
+    ' position, F6 steps to the next and stays on the last, F5 steps back and stays on the first,
+    ' and F7 ends the screen.
+    <Fact>
+    Public Sub Detail_costing_F6_F5_step_through_the_positions_and_F7_ends()
+        Dim l = ImProjekt("KABEN220")
+        Dim oz As New List(Of String)
+        Dim offen As Boolean = True
+        For Each taste As String In {"F6", "F6", "F6", "F5", "F5", "F5"}
+            l.Dann(Sub()
+                       Klick(B03Tests.Teil(l.Offen("KABEN220"), taste))
+                       oz.Add(CStr(B03Tests.Glob("OZAktuell")).Split(":"c)(5).Trim)
+                   End Sub)
+        Next
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F7")))
+        l.Dann(Sub() offen = l.Offen("KABEN220") IsNot Nothing)
+        l.Starte("KABPR111")
+        Assert.Equal("20 30 30 20 10 10", String.Join(" ", oz))
+        Assert.False(offen)
+    End Sub
+
+    ' KABEN220: a target unit price typed into EP_ZIEL is saved with F8 into the position, whose
+    ' total becomes target price x quantity.
+    <Fact>
+    Public Sub Detail_costing_F8_saves_the_target_price_and_the_positions_total()
+        Dim l = ImProjekt("KABEN220")
+        Dim oz As String = ""
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F6")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F6")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEN220")
+                   oz = CStr(B03Tests.Glob("OZAktuell"))
+                   Dim ep As Control = CType(B03Tests.Teil(f, "EP_ZIEL"), Control)
+                   GetType(Control).GetMethod("OnEnter", Alle).Invoke(ep, {EventArgs.Empty})
+                   CallByName(ep, "Value", CallType.Let, 45.5D)
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Starte("KABPR111")
+        Dim dr As DataRow = B03Tests.Abfrage(CnnKAIBS, "SELECT EP_ZIEL, GP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = ?", oz).Rows(0)
+        Assert.Equal("30", oz.Split(":"c)(5).Trim)
+        Assert.Equal(45.5D, CDec(dr("EP_ZIEL")))
+        Assert.Equal(91D, CDec(dr("GP_KAL")))
     End Sub
 
 End Class
