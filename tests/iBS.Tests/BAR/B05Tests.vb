@@ -214,4 +214,25 @@ Public Class B05Tests
         Assert.Contains("Aushub", texte)
     End Sub
 
+    ' KABSA113 (collective change of positions) opened from KABPR111's menu: F5, confirmed, marks
+    ' every position of the project as an EFB position (KZ_WIEVOR), and a second F5 takes the
+    ' mark away again.
+    <Fact>
+    Public Sub Collective_change_F5_marks_and_unmarks_all_positions_as_EFB()
+        Projekt("B05S")
+        Dim marken As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        Dim efb = Function() String.Join(",", B03Tests.Abfrage(CnnKAIBS, "SELECT KZ_WIEVOR FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05S' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim))
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05S")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABSA113")))
+        For i As Integer = 1 To 2
+            l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABSA113"), "F5")))
+            l.Dann(Sub() marken.Add(efb()))
+        Next
+        l.Dann(Sub() l.Offen("KABSA113").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("T,T F,F", String.Join(" ", marken))
+    End Sub
+
 End Class
