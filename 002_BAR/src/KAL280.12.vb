@@ -278,6 +278,7 @@ Partial Public Class KAL280
                     dRow.Item("FIRMA") = PR_FIRMA
                     dRow.Item("PROJEKT") = PROJEKT_NR
                     dtKABPRZ.Rows.Add(dRow)
+                    daKABPRZ.InsertCommand = New Odbc.OdbcCommandBuilder(daKABPRZ).GetInsertCommand(True)
                     daKABPRZ.Update(dtKABPRZ)
                 End If
             End If
@@ -337,7 +338,7 @@ Partial Public Class KAL280
 
             ' This needs an existing row, which L_HOLE_PR creates when missing. Without one,
             ' Rows(0) throws, the catch reports it and nothing is saved.
-            Dim _daten As String = dtKABPRZ.Rows(0).Item("DATEN")
+            Dim _daten As String = iBSStr(dtKABPRZ.Rows(0).Item("DATEN"))
             ' These key names must match the ones GetItemID reads in L_HOLE_PR, or saved values
             ' will not load again.
             PutItemID(_daten, "AB_DATUM", AB_DATUM.Value)

@@ -235,4 +235,33 @@ Public Class B05Tests
         Assert.Equal("T,T F,F", String.Join(" ", marken))
     End Sub
 
+    ' KAL280 (tender print) for a project without print data: reading the project creates its
+    ' KABPRZ row, and saving keeps the award procedure typed in there.
+    <Fact>
+    Public Sub Tender_print_keeps_the_award_procedure_in_the_projects_print_data()
+        Projekt("B05P")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B05P'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        B03Tests.Anmelden()
+        SetzeGlobal("PR_FIRMA", 1)
+        SetzeGlobal("PROJEKT_NR", "B05P")
+        Dim zeilen As New List(Of Integer)
+        Using frm As New BAR.KAL280
+            Dim cnn As OdbcConnection = CType(GetType(BAR.KAL280).GetField("cnnPGMKAIBS", Alle).GetValue(frm), OdbcConnection)
+            cnn.ConnectionString = CnnKAIBS
+            cnn.Open()
+            GetType(BAR.KAL280).GetMethod("L_HOLE_PR", Alle).Invoke(frm, Nothing)
+            zeilen.Add(B03Tests.Abfrage(CnnKAIBS, "SELECT COUNT(*) FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B05P'").Rows(0)(0))
+            B03Tests.Teil(frm, "VERGABEART").Value = "Beschränkte Ausschreibung"
+            GetType(BAR.KAL280).GetMethod("L_SETZE_PR", Alle).Invoke(frm, Nothing)
+            cnn.Close()
+        End Using
+        Dim daten = B03Tests.Abfrage(CnnKAIBS, "SELECT DATEN FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B05P'")
+        Assert.Equal({1}, zeilen)
+        Assert.Equal(1, daten.Rows.Count)
+        Assert.Equal("Beschränkte Ausschreibung", GL.UFModule.GetItemID(CStr(daten.Rows(0)(0)), "VERGABEART"))
+    End Sub
+
 End Class
