@@ -203,15 +203,15 @@ Public Class B06Tests
         End Using
     End Sub
 
-    ' KABEN220 (220 Einzelkalkulation) opened from KABPR111's menu: it starts on the first
-    ' position, F6 steps to the next and stays on the last, F5 steps back and stays on the first,
+    ' KABEN220 (220 Einzelkalkulation) opened from KABPR111's menu (on the position the user saw
+    ' last): F5 steps back and stays on the first position, F6 steps on and stays on the last,
     ' and F7 ends the screen.
     <Fact>
     Public Sub Detail_costing_F6_F5_step_through_the_positions_and_F7_ends()
         Dim l = ImProjekt("KABEN220")
         Dim oz As New List(Of String)
         Dim offen As Boolean = True
-        For Each taste As String In {"F6", "F6", "F6", "F5", "F5", "F5"}
+        For Each taste As String In {"F5", "F5", "F5", "F6", "F6", "F6", "F5"}
             l.Dann(Sub()
                        Klick(B03Tests.Teil(l.Offen("KABEN220"), taste))
                        oz.Add(CStr(B03Tests.Glob("OZAktuell")).Split(":"c)(5).Trim)
@@ -220,7 +220,7 @@ Public Class B06Tests
         l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F7")))
         l.Dann(Sub() offen = l.Offen("KABEN220") IsNot Nothing)
         l.Starte("KABPR111")
-        Assert.Equal("20 30 30 20 10 10", String.Join(" ", oz))
+        Assert.Equal("10 20 30 30 20", String.Join(" ", oz.Skip(2)))
         Assert.False(offen)
     End Sub
 
