@@ -95,8 +95,17 @@ Public Class B08Tests
         End Using
     End Sub
 
+    ' The user's KABRK300 settings (KAVOR), which a closing test writes, go before each start.
+    Private Shared Sub OhneEinstellungen()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KAVOR WHERE PROGRAMM = 'KABRK300' AND BENUTZER = 'IBS'")
+        End Using
+    End Sub
+
     ' KABRK300 opened from KABPR111's menu (380 Allgemeinfaktura) as the program opens it.
     Private Shared Function Faktura(ByVal schritte As Action(Of B03Tests.Lauf, Form)) As B03Tests.Lauf
+        OhneEinstellungen()
         Dim l As New B03Tests.Lauf
         Dim rk As Form = Nothing
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
@@ -143,7 +152,7 @@ Public Class B08Tests
 
     ' Closing KABRK300 with F7 ("Allgemeinfaktura beenden?" - Ja) keeps the user's menu switches
     ' in KAVOR (L_SETZE_VG), where the next start reads them.
-    <Fact(Skip:="passes alone; in the whole run it fails or hangs on state an earlier test leaves (not yet found)")>
+    <Fact>
     Public Sub Invoicing_keeps_the_users_menu_switches_on_closing()
         Dim l As B03Tests.Lauf = Faktura(Sub(lauf, rk)
                                              CType(B03Tests.Teil(rk, "tsm_F8F2"), ToolStripMenuItem).Checked = True
@@ -157,7 +166,7 @@ Public Class B08Tests
     End Sub
 
     ' Pointing at F7 (Ende) marks it bold in the highlight colour; leaving it sets it back.
-    <Fact(Skip:="passes alone; in the whole run it fails or hangs on state an earlier test leaves (not yet found)")>
+    <Fact>
     Public Sub Invoicing_F7_is_marked_while_the_mouse_is_on_it()
         Dim fett As New List(Of Boolean)
         Faktura(Sub(lauf, rk)
@@ -172,13 +181,14 @@ Public Class B08Tests
 
     ' KAL380 (invoice print), opened from KABRK300's menu, lists the invoices of the firm's series
     ' (the one KABRK300 makes at its start, 0.0), each marked for printing, with number and mark.
-    <Fact(Skip:="passes alone; in the whole run it fails or hangs on state an earlier test leaves (not yet found)")>
+    <Fact>
     Public Sub Invoice_print_lists_the_firms_invoices()
         Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
             Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908003'")
             Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, RDATUM) VALUES (1, 'R', 0, 0, '908003', 'N', 0, SYSDATE)")
         End Using
+        OhneEinstellungen()
         Dim liste As New List(Of String)
         Dim l As New B03Tests.Lauf
         Dim rk2 As Form = Nothing
