@@ -16,6 +16,16 @@ DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B0708';
 INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK, AGK, WUG) VALUES
   (1, 'B0708', 'A', '100', 'Lohn', 'Lohn', 'L', 1, 1, 1), (1, 'B0708', 'A', '200', 'Material', 'Mat.', 'M', 1, 1, 1),
   (1, 'B0708', 'A', '300', 'Geräte', 'Ger.', 'G', 1, 1, 1), (1, 'B0708', 'A', '400', 'Nachunternehmer', 'NU', 'B', 1, 1, 1);
+-- The costing screens opened from KABPR111 for B0708 (KABSK210, KABKK213, KABKA215, KABVA220, KAL250 ...)
+-- close at once on a project without positions: a title and two positions of the project's type 1.
+DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B0708';
+INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, LV_MENGE, VA_MENGE, EP_KAL, EP_ZIEL, POSART) VALUES
+  (1, 'B0708', '   :   :   :   :  1:        :   ', 'T', 'Rohbau', NULL, 0, 0, 0, 0, NULL),
+  (1, 'B0708', '   :   :   :   :  1:      10:   ', 'F', 'Beton C25/30', 'm3', 12.5, 0, 80, 0, '1'),
+  (1, 'B0708', '   :   :   :   :  1:      20:   ', 'F', 'Schalung', 'm2', 3, 0, 40, 45, '1');
+DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B0708';
+INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, KOMMENTAR, DRNEP, GAEB, ASTRA, NEP, NURTEXT) VALUES
+  (1, 'B0708', 1, 'N', 'Normalposition', 'Normalposition', 'F', 'N', 'N', 'F', 'F');
 -- KABRK300 (general invoicing) reads the units of measure kept for all firms (FIRMA 0).
 USE DBIBS;
 DELETE FROM GLME WHERE FIRMA = 0 AND ME IN ('m', 'm2', 'm3', 'St', 'h', 'psch');

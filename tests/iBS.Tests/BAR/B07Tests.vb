@@ -123,4 +123,91 @@ Public Class B07Tests
         End Using
     End Sub
 
+    ' A project of its own for the screens opened from KABPR111: a title and two positions of the
+    ' project's position type 1, as KAS113 writes them (without positions the costing screens close
+    ' at once).
+    Private Shared Sub Projekt(ByVal nr As String)
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "KABPOS WHERE FIRMA = 1 AND PROJEKT = ?", "KABPOA WHERE FIRMA = 1 AND PROJEKT = ?"}
+                Sql(cmd, "DELETE FROM " & t, nr)
+            Next
+            Sql(cmd, "INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1) VALUES (1, ?, 'TEST', 'A', 'Testbau')", nr)
+            Sql(cmd, "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP) VALUES (1, ?, 1, 'N', 'Normalposition', 'F')", nr)
+            For Each z As Object() In {New Object() {nr, "   :   :   :   :  1:        :   ", "T", "Rohbau", 0D, 0D, DBNull.Value},
+                                      New Object() {nr, "   :   :   :   :  1:      10:   ", "F", "Beton", 12.5D, 80D, "1"},
+                                      New Object() {nr, "   :   :   :   :  1:      20:   ", "F", "Schalung", 3D, 40D, "1"}}
+                Sql(cmd, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, VA_MENGE, EP_KAL, EP_ZIEL, POSART) VALUES (1, ?, ?, ?, ?, ?, 0, ?, 0, ?)", z)
+            Next
+        End Using
+    End Sub
+
+    ' A screen of KABPR111's program menu, opened as the program opens it for the project made
+    ' current with F4; schritte runs on the open screen, which is closed after it.
+    Private Shared Function Menue(ByVal nr As String, ByVal maske As String, ByVal schritte As Action(Of B03Tests.Lauf, Form)) As B03Tests.Lauf
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = nr)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_" & maske), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen(maske)
+                   Try
+                       schritte(l, f)
+                   Finally
+                       If f IsNot Nothing AndAlso Not f.IsDisposed Then f.Close()
+                   End Try
+               End Sub)
+        l.Starte("KABPR111")
+        Return l
+    End Function
+
+    Private Shared Function Zeile(ByVal grid As Infragistics.Win.UltraWinGrid.UltraGrid, ByVal spalte As String, ByVal text As String) As Infragistics.Win.UltraWinGrid.UltraGridRow
+        Return grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells(spalte).Value).Trim = text)
+    End Function
+
+    ' KABSK210 (210 Schnellkalkulation) lists the project's positions; a target price typed into
+    ' EPZI is stored in KABPOS (EP_ZIEL, marked A) with the line total GP_KAL, and the project
+    ' total follows.
+    <Fact>
+    Public Sub Fixed_prices_store_the_target_price_and_line_total()
+        Projekt("B07S")
+        Dim zeilen As Integer = -1
+        Dim gesamt As String = Nothing
+        Menue("B07S", "KABSK210", Sub(l, f)
+                                      Dim grid = CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                      zeilen = grid.Rows.Count
+                                      Dim zelle = Zeile(grid, "KURZ", "Beton").Cells("EPZI")
+                                      grid.ActiveCell = zelle
+                                      zelle.Value = "90,00"
+                                      grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                      grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                      gesamt = CStr(B03Tests.Teil(f, "GESAMT_B").Value)
+                                  End Sub)
+        Assert.Equal(2, zeilen)
+        Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT EP_ZIEL, KZ_ZIEL, GP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07S' AND TEXT = 'Beton'")
+        Assert.Equal(90D, CDec(dt.Rows(0)("EP_ZIEL")))
+        Assert.Equal("A", CStr(dt.Rows(0)("KZ_ZIEL")).Trim)
+        Assert.Equal(1125D, CDec(dt.Rows(0)("GP_KAL")))
+        Assert.StartsWith("1.125,00", gesamt)
+    End Sub
+
+    ' KABVA220 (quantity editing) lists the project's positions; a noted quantity typed into VAME
+    ' is stored as VA_MENGE, and the row shows its difference to the bill's quantity.
+    <Fact>
+    Public Sub Quantity_editing_stores_the_noted_quantity_and_shows_the_difference()
+        Projekt("B07V")
+        Dim dife As String = Nothing
+        Menue("B07V", "KABVA220", Sub(l, f)
+                                      Dim grid = CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                      Dim zeile = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("OZ__").Value).EndsWith("10:   "))
+                                      grid.ActiveCell = zeile.Cells("VAME")
+                                      zeile.Cells("VAME").Value = "15"
+                                      grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                      grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                      dife = CStr(zeile.Cells("DIFE").Value)
+                                  End Sub)
+        Assert.Equal(15D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT VA_MENGE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07V' AND TEXT = 'Beton'").Rows(0)(0)))
+        Assert.Equal("2,500", dife)
+    End Sub
+
 End Class
