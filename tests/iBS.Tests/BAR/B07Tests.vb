@@ -210,4 +210,31 @@ Public Class B07Tests
         Assert.Equal("2,500", dife)
     End Sub
 
+    ' KABKK213 (213 Kurzkalkulation) shows a column per cost type 1 to 9 of the project's group A;
+    ' hours typed into the wage column (KA01) of a position become its cost element (KABEKT) for
+    ' sub-item 1 under that cost type.
+    <Fact>
+    Public Sub Short_costing_stores_the_hours_as_the_positions_cost_element()
+        Projekt("B07K")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07K'")
+            Sql(cmd, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07K'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ML, BFAK) VALUES (1, 'B07K', 'A', '1', 'Lohn', 'Lohn', 'L', 45, 1)")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ML, BFAK) VALUES (1, 'B07K', 'A', '2', 'Stoffe', 'Stoffe', 'M', 0, 1.1)")
+        End Using
+        Menue("B07K", "KABKK213", Sub(l, f)
+                                      Dim grid = CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                      Dim zeile = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).EndsWith("10:   "))
+                                      grid.ActiveCell = zeile.Cells("KA01")
+                                      zeile.Cells("KA01").Value = "2,5"
+                                      grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                      grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                  End Sub)
+        Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT TL, NR, KA, STD, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07K' AND OZ = '   :   :   :   :  1:      10:   '")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal("1/1/1", String.Join("/", CInt(dt.Rows(0)("TL")), CInt(dt.Rows(0)("NR")), CStr(dt.Rows(0)("KA")).Trim))
+        Assert.Equal(2.5D, CDec(dt.Rows(0)("STD")))
+    End Sub
+
 End Class
