@@ -31,3 +31,6 @@ USE DBIBS;
 DELETE FROM GLME WHERE FIRMA = 0 AND ME IN ('m', 'm2', 'm3', 'St', 'h', 'psch');
 INSERT INTO GLME (FIRMA, ME, TEXT) VALUES (0, 'm', 'Meter'), (0, 'm2', 'Quadratmeter'), (0, 'm3', 'Kubikmeter'),
   (0, 'St', 'Stück'), (0, 'h', 'Stunden'), (0, 'psch', 'pauschal');
+-- KABBU300 (booking invoices, from KABRK300) takes the booking month of the firm's bookkeeping.
+DELETE FROM FIFIRMA WHERE FIRMA = 1;
+INSERT INTO FIFIRMA (FIRMA, BUMO) VALUES (1, '01.12.2026');

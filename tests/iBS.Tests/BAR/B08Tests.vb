@@ -209,4 +209,56 @@ Public Class B08Tests
         Assert.Contains("908003/N/True", liste)
     End Sub
 
+    ' KABBU300 (booking), opened from KABRK300's menu, lists the printed invoices (KZ D); F8 books
+    ' the marked ones ("OK"): each becomes a one-off booking in FIEINMAL in the firm's booking
+    ' month, with the gross amount from the invoice's VAT key, and the invoice is marked booked (B).
+    <Fact>
+    Public Sub Booking_writes_the_marked_invoice_to_the_bookkeeping()
+        Daten(False)
+        OhneEinstellungen()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908010'")
+            Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, ART, USTNR, RSUMME, RDATUM) VALUES (1, 'R', 0, 0, '908010', 'D', 0, 'N', 1, 1000, SYSDATE)")
+        End Using
+        Using cnn As New OdbcConnection(CnnDBIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM FIEINMAL WHERE FIRMA = 1")
+        End Using
+        ' The customer code that the program's start reads from GLEINSTELL (none here).
+        Dim kuerzel As String = GL.iBSVariable.GLDLLVar.KundenKuerzel
+        GL.iBSVariable.GLDLLVar.KundenKuerzel = ""
+        Dim liste As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        Dim rk As Form = Nothing
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   rk = l.Offen("KABRK300")
+                   CType(B03Tests.Teil(rk, "tsm_KABBU300"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim bu As Form = l.Offen("KABBU300")
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(bu, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       liste.Add(CStr(r.Cells("RENR").Value).Trim)
+                       If CStr(r.Cells("RENR").Value).Trim = "908010" Then r.Cells("DRUK").Value = True
+                   Next
+                   Klick(bu, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABBU300").Close())
+        l.Dann(Sub() rk.Close())
+        Try
+            l.Starte("KABPR111")
+        Finally
+            GL.iBSVariable.GLDLLVar.KundenKuerzel = kuerzel
+        End Try
+        Assert.Contains("908010", liste)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("markierten Rechnungen jetzt gebucht werden?"))
+        Dim dt As DataTable = B03Tests.Abfrage(CnnDBIBS, "SELECT BUMO, BETRAG_EU, UST_BETRAG_EU FROM FIEINMAL WHERE FIRMA = 1")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal("12.2026", CStr(dt.Rows(0)("BUMO")).Trim)
+        Assert.Equal("1190/190", CDec(dt.Rows(0)("BETRAG_EU")).ToString("0") & "/" & CDec(dt.Rows(0)("UST_BETRAG_EU")).ToString("0"))
+        Assert.Equal("B", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908010'").Rows(0)(0)).Trim)
+    End Sub
+
 End Class
