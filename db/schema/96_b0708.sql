@@ -2,20 +2,22 @@
 -- invoicing and the costing lists).
 USE KAIBS;
 -- The global settings row (KAVOR GLOBAL/ALLE) that LADE_GLOBAL reads is in 93_b02.sql.
--- KABNR220's recalculation (from KABUR255, KAL265) adds the display columns MLA ... UPR to the cost
--- types it reads itself, so KABKOA does not hold them.
+-- KABNR220's recalculation (from KABUR255, KAL265), KABUR255's and KABZG220's cost type lists add
+-- the display columns KNR, KBZ, MLA ... UPR, HKA to the cost types they read, so KABKOA does not
+-- hold them.
 ALTER TABLE KABKOA DROP COLUMN IF EXISTS MLA, DROP COLUMN IF EXISTS MLB, DROP COLUMN IF EXISTS STD,
   DROP COLUMN IF EXISTS NET, DROP COLUMN IF EXISTS GEM, DROP COLUMN IF EXISTS BGA, DROP COLUMN IF EXISTS AGA,
-  DROP COLUMN IF EXISTS WUA, DROP COLUMN IF EXISTS SUM, DROP COLUMN IF EXISTS UPR;
+  DROP COLUMN IF EXISTS WUA, DROP COLUMN IF EXISTS SUM, DROP COLUMN IF EXISTS UPR, DROP COLUMN IF EXISTS KNR,
+  DROP COLUMN IF EXISTS KBZ, DROP COLUMN IF EXISTS MLZ, DROP COLUMN IF EXISTS HKA;
 -- KABPR111 opens the chunk's screens (KABRK300, KAL250 ... KABVA220) for a project of company 1.
 DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B0708';
 INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1, KUBEZ2, KDNR) VALUES (1, 'B0708', 'MUSTER', 'A', 'Musterbau Schule', 'Neubau Turnhalle', '10000');
 -- The costing lists of project B0708 (KAL268 subcontractors, KABUR255 original costing) read its
 -- cost types: wages, material, equipment and subcontracting.
 DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B0708';
-INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK, AGK, WUG) VALUES
-  (1, 'B0708', 'A', '100', 'Lohn', 'Lohn', 'L', 1, 1, 1), (1, 'B0708', 'A', '200', 'Material', 'Mat.', 'M', 1, 1, 1),
-  (1, 'B0708', 'A', '300', 'Geräte', 'Ger.', 'G', 1, 1, 1), (1, 'B0708', 'A', '400', 'Nachunternehmer', 'NU', 'B', 1, 1, 1);
+INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS, BGK, AGK, WUG) VALUES
+  (1, 'B0708', 'A', '100', 'Lohn', 'Lohn', 'L', 'F', 1, 1, 1), (1, 'B0708', 'A', '200', 'Material', 'Mat.', 'M', 'F', 1, 1, 1),
+  (1, 'B0708', 'A', '300', 'Geräte', 'Ger.', 'G', 'F', 1, 1, 1), (1, 'B0708', 'A', '400', 'Nachunternehmer', 'NU', 'B', 'F', 1, 1, 1);
 -- The costing screens opened from KABPR111 for B0708 (KABSK210, KABKK213, KABKA215, KABVA220, KAL250 ...)
 -- close at once on a project without positions: a title and two positions of the project's type 1.
 DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B0708';

@@ -220,8 +220,8 @@ Public Class B07Tests
             cnn.Open()
             Sql(cmd, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07K'")
             Sql(cmd, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07K'")
-            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ML, BFAK) VALUES (1, 'B07K', 'A', '1', 'Lohn', 'Lohn', 'L', 45, 1)")
-            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ML, BFAK) VALUES (1, 'B07K', 'A', '2', 'Stoffe', 'Stoffe', 'M', 0, 1.1)")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS, ML, BFAK) VALUES (1, 'B07K', 'A', '1', 'Lohn', 'Lohn', 'L', 'F', 45, 1)")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS, ML, BFAK) VALUES (1, 'B07K', 'A', '2', 'Stoffe', 'Stoffe', 'M', 'F', 0, 1.1)")
         End Using
         Menue("B07K", "KABKK213", Sub(l, f)
                                       Dim grid = CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
