@@ -261,4 +261,36 @@ Public Class B08Tests
         Assert.Equal("B", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908010'").Rows(0)(0)).Trim)
     End Sub
 
+    ' KABAD300 (the invoice's full addresses), opened with B_ERW in KABRK300, shows the client's
+    ' address of the invoice on screen (here the series template KABRK300 opens); F8 hands the
+    ' edited address back to KABRK300.
+    <Fact>
+    Public Sub Invoicing_takes_the_address_edited_in_the_address_screen()
+        OhneEinstellungen()
+        Dim gezeigt As String = Nothing, rechnung As String = Nothing, zurueck As String = Nothing
+        Dim l As New B03Tests.Lauf
+        Dim rk As Form = Nothing
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   rk = l.Offen("KABRK300")
+                   Klick(rk, "B_ERW")
+               End Sub)
+        l.Dann(Sub()
+                   Dim ad As Form = l.Offen("KABAD300")
+                   rechnung = CStr(B03Tests.Teil(rk, "AG_NAME1").Value) & "/" & CStr(B03Tests.Teil(rk, "AG_ORT").Value)
+                   gezeigt = CStr(B03Tests.Teil(ad, "AG_NAME1").Value) & "/" & CStr(B03Tests.Teil(ad, "AG_ORT").Value)
+                   B03Tests.Teil(ad, "AG_NAME1").Value = "Neu GmbH"
+                   B03Tests.Teil(ad, "AG_ORT").Value = "Bonn"
+                   Klick(ad, "F8")
+               End Sub)
+        l.Dann(Sub()
+                   zurueck = CStr(B03Tests.Teil(rk, "AG_NAME1").Value) & "/" & CStr(B03Tests.Teil(rk, "AG_ORT").Value)
+                   rk.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal(rechnung, gezeigt)
+        Assert.Equal("Neu GmbH/Bonn", zurueck)
+    End Sub
+
 End Class
