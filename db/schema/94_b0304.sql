@@ -20,3 +20,6 @@ USE KAIBS;
 -- whose background paint fails with a GDI+ error.
 DELETE FROM KAVOR WHERE PROGRAMM = 'KABPO113' AND BENUTZER = 'IBS';
 INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABPO113', 'IBS', 'PO113_HR=240' || CHR(27) || 'PO113_HG=240' || CHR(27) || 'PO113_HB=240' || CHR(27) || 'tsdd_RF=0' || CHR(27) || 'tsm_TT=T' || CHR(27) || 'FONT=Font 10' || CHR(27) || 'GRAD=8' || CHR(27) || 'DRANZ_ZH=25' || CHR(27) || 'PDF_QUER=F' || CHR(27) || 'SCHWARZ_WEISS=F' || CHR(27) || 'EXART_EXCEL=T' || CHR(27) || 'EXART_PDF=F' || CHR(27) || 'SPLITTER_VRE=600' || CHR(27) || 'SPLITTER_VER=360' || CHR(27) || 'SPLITTER_HLI=560' || CHR(27) || 'SPLITTER_HL2=160' || CHR(27) || 'REF_ALL=F' || CHR(27) || 'Mit_EPF=T' || CHR(27) || 'X_POS=0' || CHR(27) || 'Y_POS=0' || CHR(27) || 'ME_X=1280' || CHR(27) || 'ME_Y=960' || CHR(27) || 'MERKER_MAX=F');
+-- KABPO113 (trades dropdown, L_HOLE_GW) adds KEY and BEZ to the KASGEW rows it reads; BEZ is a
+-- column of the screens' own tables (KASGW006 dtGEW, KABGO115 SGANZdt), not of KASGEW.
+ALTER TABLE KASGEW DROP COLUMN IF EXISTS BEZ;

@@ -137,13 +137,14 @@ Public Class B03Tests
 
     ' The program menu opens each screen for the project typed into H_NUMMER and hands it the
     ' project through PROJEKT_AKT: the project-data screens (B04) name it in their title, and the
-    ' menu reaches the screens of the other chunks as well.
-    <Fact(Skip:="the screens take the user's current project (KAUSER.PROJEKT) that another test leaves; made current with F4 first, a screen of the menu keeps KABPR111 from closing")>
+    ' menu reaches the screens of the other chunks as well (KABRK300 is opened from the menu by
+    ' B08Tests).
+    <Fact>
     Public Sub KABPR111_Programmmenue_OeffnetDieMaskenZumProjekt()
         Dim l As New Lauf
         Dim titel As New Dictionary(Of String, String)
         l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
-        For Each m In {"KABOZ111", "KABKD111", "KABAT111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KABKK213", "KABAR700", "KAL250", "KABRK300"}
+        For Each m In {"KABOZ111", "KABKD111", "KABAT111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KABKK213", "KABAR700", "KAL250"}
             Dim maske As String = m
             l.Dann(Sub()
                        CType(Teil(l.Haupt, "tsm_" & maske), ToolStripMenuItem).PerformClick()
@@ -199,7 +200,7 @@ Public Class B03Tests
 
     ' KABPO113 (positions), opened from the menu for the project, offers the project's own
     ' position types (KABPOA) for a new position, numbered and with their short code.
-    <Fact(Skip:="passes alone; in the whole run it fails or hangs on state an earlier test leaves (not yet found)")>
+    <Fact>
     Public Sub KABPO113_ZeigtDiePositionsartenDesProjekts()
         Dim l As New Lauf
         Dim arten As New List(Of String)
