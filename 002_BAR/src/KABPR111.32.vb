@@ -85,7 +85,7 @@ Partial Friend Class KABPR111
 
     Dim daKABPRO As New Odbc.OdbcDataAdapter
     Dim dtKABPRO As New DataTable
-    Dim cbKABPRO As New Odbc.OdbcCommandBuilder
+    Dim cbKABPRO As New Odbc.OdbcCommandBuilder(daKABPRO)
     Dim orKABPRO As New DataTable
 
     Dim daPROBAT As New Odbc.OdbcDataAdapter
@@ -96,11 +96,11 @@ Partial Friend Class KABPR111
 
     Dim daKABPRN As New Odbc.OdbcDataAdapter
     Dim dtKABPRN As New DataTable
-    Dim cbKABPRN As New Odbc.OdbcCommandBuilder
+    Dim cbKABPRN As New Odbc.OdbcCommandBuilder(daKABPRN)
 
     Dim daKABPRZ As New Odbc.OdbcDataAdapter
     Dim dtKABPRZ As New DataTable
-    Dim cbKABPRZ As New Odbc.OdbcCommandBuilder
+    Dim cbKABPRZ As New Odbc.OdbcCommandBuilder(daKABPRZ)
 
     Dim daKABKOE As New Odbc.OdbcDataAdapter
     Dim dtKABKOE As New DataTable
@@ -108,9 +108,9 @@ Partial Friend Class KABPR111
 
     Dim daKABULV As New Odbc.OdbcDataAdapter
     Dim dtKABULV As New DataTable
-    Dim cbKABULV As New Odbc.OdbcCommandBuilder
+    Dim cbKABULV As New Odbc.OdbcCommandBuilder(daKABULV)
 
-    Dim cbKABPOA As New Odbc.OdbcCommandBuilder
+    Dim cbKABPOA As New Odbc.OdbcCommandBuilder(daKABPOA)
 
     Dim dtPROTO As New DataTable
     Dim drPROTO As DataRow = dtPROTO.NewRow

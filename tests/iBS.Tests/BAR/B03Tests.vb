@@ -216,4 +216,27 @@ Public Class B03Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KABPR111 shows a project that has no settings row yet (KABPRZ): L_ANZ_PRO writes one with
+    ' its two rounding and price-list switches off, through the screen's own builder.
+    <Fact>
+    Public Sub KABPR111_ProjektOhneEinstellungen_BekommtSeinenEinstellungssatz()
+        Using cnn As New OdbcConnection(CnnKAIBS)
+            cnn.Open()
+            For Each befehl As String In {"DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B03Z'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B03Z'",
+                                          "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, USTNR) VALUES (1, 'B03Z', 'Ohne Einstellungen', 1)"}
+                Using cmd As New OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim l As New Lauf
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03Z")
+        l.Dann(Sub() CType(Teil(l.Haupt, "F4"), Control).GetType().GetMethod("PerformClick").Invoke(Teil(l.Haupt, "F4"), Nothing))
+        l.Starte("KABPR111")
+        Dim dt = Abfrage(CnnKAIBS, "SELECT DATEN FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03Z")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal({"F", "F"}, {GL.UFModule.GetItemID(CStr(dt.Rows(0)(0)), "NK2_RUND"), GL.UFModule.GetItemID(CStr(dt.Rows(0)(0)), "BGLA")})
+        Assert.Empty(l.Fehler)
+    End Sub
+
 End Class

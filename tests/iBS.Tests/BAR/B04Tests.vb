@@ -11,6 +11,17 @@ Public Class B04Tests
         ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
     End Sub
 
+    Private Shared Sub Befehle(ParamArray sql() As String)
+        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnKAIBS)
+            cnn.Open()
+            For Each befehl As String In sql
+                Using cmd As New Odbc.OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
     ''' <summary>KABPR111: B03T wird aktuelles Projekt, dann öffnet der Menüpunkt die Maske.</summary>
     Private Shared Function ImProjekt(maske As String) As B03Tests.Lauf
         Dim l As New B03Tests.Lauf
@@ -209,6 +220,44 @@ Public Class B04Tests
         Dim daten As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DATEN FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03T").Rows(0)(0))
         Assert.Equal(leitweg, GL.UFModule.GetItemID(daten, "Leitlinien_ID"))
         Assert.Equal("BST-B04", GL.UFModule.GetItemID(daten, "Bestellnummer"))
+    End Sub
+
+    ' KABAZ111 (invoices of the project): Enter on a number the project does not hold offers
+    ' "Anlegen", which writes the invoice to KABPRA; F8 then saves its number and sums, an ABNR of
+    ' 999 making it the final invoice (ART S).
+    <Fact>
+    Public Sub KABAZ111_AnlegenUndF8_SchreibenDieRechnung()
+        ' The user's settings switch the work-done figure off (LEISTUNG, else KABNR310 opens first).
+        Befehle("DELETE FROM KABPRA WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND AZNR = 7", "DELETE FROM KAVOR WHERE PROGRAMM = 'KABAZ111' AND BENUTZER = 'IBS'",
+                "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABAZ111', 'IBS', 'LEISTUNG=F')")
+        Dim l = ImProjekt("KABAZ111")
+        Dim f As Form = Nothing
+        l.Dann(Sub()
+                   f = l.Offen("KABAZ111")
+                   B03Tests.Teil(f, "NUMMER").Value = "7"
+                   GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(f, "NUMMER"), {New KeyEventArgs(Keys.Enter)})
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(f, "BNR").Value = "RE-B04-7"
+                   B03Tests.Teil(f, "ZSUM_E").Value = 1234.5D
+                   B03Tests.Teil(f, "SB_ARNR").Value = 999
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        Dim liste As New List(Of String)
+        l.Dann(Sub()
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "AZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       liste.Add(CStr(r.Cells("AZNR").Value) & "/" & CStr(r.Cells("BNR").Value).Trim)
+                   Next
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Befehle("DELETE FROM KAVOR WHERE PROGRAMM = 'KABAZ111' AND BENUTZER = 'IBS'")
+        Assert.Contains("7/RE-B04-7", liste)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'7' ist nicht vorhanden"))
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BNR, ZSUM_E, ART, BENUTZER FROM KABPRA WHERE FIRMA = ? AND PROJEKT = ? AND AZNR = ?", 1, "B03T", 7)
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal({"RE-B04-7", "S", "IBS"}, {CStr(dt.Rows(0)("BNR")).Trim, CStr(dt.Rows(0)("ART")).Trim, CStr(dt.Rows(0)("BENUTZER")).Trim})
+        Assert.Equal(1234.5D, CDec(dt.Rows(0)("ZSUM_E")))
     End Sub
 
 End Class
