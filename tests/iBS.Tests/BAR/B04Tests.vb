@@ -260,4 +260,24 @@ Public Class B04Tests
         Assert.Equal(1234.5D, CDec(dt.Rows(0)("ZSUM_E")))
     End Sub
 
+    ' KABZG111 (surcharges): F8 writes the factors of each cost type of the group back to KABKOA,
+    ' the total factor BFAK as their product rounded to six places.
+    <Fact>
+    Public Sub KABZG111_F8_SpeichertDieZuschlagsfaktoren()
+        Dim l = ImProjekt("KABZG111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABZG111")
+                   Dim zeile = CType(B03Tests.Teil(f, "ZFANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(z) CStr(z.Cells("NUMMER").Value).Trim = "1")
+                   zeile.Cells("BGA").Value = "1,100000"
+                   zeile.Cells("AGA").Value = "1,080000"
+                   zeile.Cells("WUA").Value = "1,050000"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABZG111").Close())
+        l.Starte("KABPR111")
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BGK, AGK, WUG, BFAK FROM KABKOA WHERE FIRMA = ? AND PROJEKT = ? AND GRUPPE = ? AND NUMMER = ?", 1, "B03T", "A", "1").Rows(0)
+        Assert.Equal({1.1D, 1.08D, 1.05D, 1.2474D}, {CDec(r(0)), CDec(r(1)), CDec(r(2)), CDec(r(3))})
+        Assert.Empty(l.Fehler)
+    End Sub
+
 End Class
