@@ -280,4 +280,46 @@ Public Class B04Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' PASUCH (address search): for a user whose variants forbid the address module (002),
+    ' KABKT111's client button opens PASUCH; F8 on an address hands its IDENT back and KABKT111
+    ' fills the client from GLADRES.
+    <Fact>
+    Public Sub PASUCH_F8_GibtDieAnschriftAnKABKT111()
+        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnDBIBS)
+            cnn.Open()
+            For Each befehl As String In {"DELETE FROM GLADRES WHERE IDENT = 990304",
+                                          "INSERT INTO GLADRES (IDENT, FIRMA, NAME1, NAME2, STR, PLZ_STR, ORT) VALUES (990304, 1, 'Bauamt B04', 'Hochbau', 'Marktplatz 1', '10115', 'Berlin')"}
+                Using cmd As New Odbc.OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim zeilen As Integer = 0
+        Dim kunde As String = ""
+        Dim l = ImProjekt("KABKT111")
+        l.Dann(Sub()
+                   B03Tests.Glob("VerboteneVarianten") = "002"
+                   Klick(B03Tests.Teil(l.Offen("KABKT111"), "B_BAUHERR1"))
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("PASUCH")
+                   Dim grid = CType(B03Tests.Teil(f, "ADANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   zeilen = grid.Rows.Count
+                   grid.ActiveRow = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(z) CInt(z.Cells("IDENT").Value) = 990304)
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKT111")
+                   kunde = CStr(B03Tests.Teil(f, "AG_NAME1").Value) & "/" & CStr(B03Tests.Teil(f, "AG_ORT").Value)
+                   f.Close()
+               End Sub)
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Glob("VerboteneVarianten") = ""
+        End Try
+        Assert.True(zeilen >= 1)
+        Assert.Equal("Bauamt B04/Berlin", kunde)
+    End Sub
+
 End Class
