@@ -239,4 +239,41 @@ Public Class B03Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' POSUCH (search positions), opened with KABPR111's toolbar button for the project in
+    ' H_NUMMER, lists the project's positions under their total; a word typed into the search box
+    ' narrows the list to the positions whose texts hold it.
+    <Fact>
+    Public Sub POSUCH_Suchwort_FiltertDiePositionenDesProjekts()
+        Using cnn As New OdbcConnection(CnnKAIBS)
+            cnn.Open()
+            For Each befehl As String In {"DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B03T'",
+                                          "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, POSART, LV_MENGE, EP_KAL) VALUES (1, 'B03T', '   :   :   :   :  1:      10:   ', 'F', 'Mauerwerk KS 24', 'm2', '1', 100, 80)",
+                                          "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, POSART, LV_MENGE, EP_KAL) VALUES (1, 'B03T', '   :   :   :   :  1:      20:   ', 'F', 'Beton C25/30', 'm3', '1', 40, 120)"}
+                Using cmd As New OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim l As New Lauf
+        Dim alle As New List(Of String)
+        Dim gefunden As New List(Of String)
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsb_POSUCH"), ToolStripItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f = l.Offen("POSUCH")
+                   Dim grid = CType(Teil(f, "OZANZ"), UltraGrid)
+                   For Each r As UltraGridRow In grid.Rows
+                       alle.Add(CStr(r.Cells("KURZ").Value).Trim & "/" & CDec(r.Cells("GPLV").Value).ToString("0.00"))
+                   Next
+                   Teil(f, "SUEIN").Value = "beton"
+                   For Each r As UltraGridRow In grid.Rows
+                       gefunden.Add(CStr(r.Cells("KURZ").Value).Trim)
+                   Next
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal({"Beton C25/30"}, gefunden)
+        Assert.Equal({"Mauerwerk KS 24/8000,00", "Beton C25/30/4800,00", "***Gesamtsumme [Ohne Nachlässe!]:/12800,00"}, alle)
+    End Sub
+
 End Class
