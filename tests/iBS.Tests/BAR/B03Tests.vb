@@ -63,7 +63,7 @@ Public Class B03Tests
     ''' <summary>
     ''' Startet eine Maske wie das Programm (Application.Run) und führt die Schritte nacheinander
     ''' aus, jeden erst, wenn keine Meldung (ASKMESS) offen ist. Meldungen werden mit der Taste
-    ''' Antwort beantwortet und ihre Texte gesammelt; Fehler landen im ADLOGBUCH.
+    ''' Antwort beantwortet, MessageBoxen mit OK, und ihre Texte gesammelt; Fehler landen im ADLOGBUCH.
     ''' </summary>
     Friend Class Lauf
         Public ReadOnly Meldungen As New List(Of String)
@@ -96,19 +96,33 @@ Public Class B03Tests
             Dim anstoss As New Control
             anstoss.CreateControl()
             Dim t As New Timer With {.Interval = 700}
+            Dim ende As Integer = 0
             AddHandler t.Tick, Sub()
                                    Dim ask As Form = Offen("ASKMESS")
+                                   Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
                                    If ask IsNot Nothing Then
                                        Meldungen.Add(CStr(Glob("ASKText")))
                                        CType(Teil(ask, Antwort), Control).GetType().GetMethod("PerformClick").Invoke(Teil(ask, Antwort), Nothing)
+                                   ElseIf box IsNot Nothing Then
+                                       Meldungen.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+                                       box.DialogResult = DialogResult.OK
                                    ElseIf schritte.Count > 0 Then
                                        anstoss.BeginInvoke(schritte.Dequeue())
                                    Else
-                                       t.Stop()
-                                       Haupt.Close()
+                                       ' A screen that disposes itself while KABPR111 shows it modally
+                                       ' (KABDT111, KABNR310) leaves that modal loop running under
+                                       ' Mono, and KABPR111 does not close: the run then ends here.
+                                       ende += 1
+                                       If ende = 1 Then
+                                           Haupt.Close()
+                                       ElseIf ende > 10 Then
+                                           t.Stop()
+                                           Application.ExitThread()
+                                       End If
                                    End If
                                End Sub
             Haupt = CType(Activator.CreateInstance(Type.GetType("BAR." & programm & ", BAR")), Form)
+            AddHandler Haupt.FormClosed, Sub() t.Stop()
             t.Start()
             Application.Run(Haupt)
             t.Dispose()

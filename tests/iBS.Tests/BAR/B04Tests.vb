@@ -322,4 +322,31 @@ Public Class B04Tests
         Assert.Equal("Bauamt B04/Berlin", kunde)
     End Sub
 
+    ' KABPE111 (position types of the data import), opened from KABDT111's menu: F8 keeps the
+    ' mapping of the import's position types in the list it keeps for all users (KAVOR KABDT111,
+    ' PAEL), which it makes on first use.
+    <Fact>
+    Public Sub KABPE111_F8_SpeichertDieZuordnungDerPositionsarten()
+        Befehle("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'PAEL'")
+        Dim l = ImProjekt("KABDT111")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABDT111"), "tsm_PAEL"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABPE111")
+                   B03Tests.Teil(f, "PA01").Value = "2"
+                   B03Tests.Teil(f, "PA13_XML").Value = "Alternativ"
+                   B03Tests.Teil(f, "PA13_BAR").Value = "2"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        Dim nochOffen As Boolean = True
+        l.Dann(Sub()
+                   nochOffen = l.Offen("KABPE111") IsNot Nothing
+                   l.Offen("KABDT111").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Dim drvor As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = ?", "KABDT111", "PAEL").Rows(0)(0))
+        Befehle("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER IN ('IBS', 'PAEL')")
+        Assert.False(nochOffen)
+        Assert.Equal({"2", "Alternativ", "2"}, {GL.UFModule.GetItemID(drvor, "PA01"), GL.UFModule.GetItemID(drvor, "PA13_XML"), GL.UFModule.GetItemID(drvor, "PA13_BAR")})
+    End Sub
+
 End Class
