@@ -409,7 +409,7 @@ Partial Class KABPR111
             ElseIf FolgeProgramm = "KAL604" Then    '11.11.13
                 iBS_SetStatusText("Das Programm '604 DB Anlage 4.6' wird gestartet...")
                 Refresh()
-                myForm111 = KAL603
+                myForm111 = KAL604
                 LetztesDruckProgramm = "KAL604"
                 LetzteVariante = 604
             End If

@@ -67,6 +67,8 @@ Public Class B03Tests
     ''' </summary>
     Friend Class Lauf
         Public ReadOnly Meldungen As New List(Of String)
+        ''' <summary>Die Namen aller Masken, die während des Laufs offen waren.</summary>
+        Public ReadOnly Masken As New HashSet(Of String)
         Public Antwort As String = "F1"
         Public Haupt As Form
         Private ReadOnly schritte As New Queue(Of Action)
@@ -98,6 +100,7 @@ Public Class B03Tests
             Dim t As New Timer With {.Interval = 700}
             Dim ende As Integer = 0
             AddHandler t.Tick, Sub()
+                                   Masken.UnionWith(Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name))
                                    Dim ask As Form = Offen("ASKMESS")
                                    Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
                                    If ask IsNot Nothing Then
@@ -288,6 +291,24 @@ Public Class B03Tests
         l.Starte("KABPR111")
         Assert.Equal({"Beton C25/30"}, gefunden)
         Assert.Equal({"Mauerwerk KS 24/8000,00", "Beton C25/30/4800,00", "***Gesamtsumme [Ohne Nachlässe!]:/12800,00"}, alle)
+    End Sub
+
+    ' The follow-up program 604 (Tagesabschluss), chosen as KABPR111's next program (L_FOLGE),
+    ' opens KAL604 (not 603) and makes it the last print program.
+    <Fact>
+    Public Sub KABPR111_Folgeprogramm604_OeffnetKAL604()
+        Dim l As New Lauf
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
+        l.Dann(Sub() l.Haupt.GetType().GetMethod("L_FOLGE", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(l.Haupt, {"604"}))
+        l.Dann(Sub()
+                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Name.StartsWith("KAL60")).ToList
+                       f.Close()
+                   Next
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Contains("KAL604", l.Masken)
+        Assert.DoesNotContain("KAL603", l.Masken)
+        Assert.Equal("KAL604", CStr(Teil(l.Haupt, "LetztesDruckProgramm")))
     End Sub
 
 End Class
