@@ -110,7 +110,8 @@ namespace Infragistics.Win.UltraWinGrid
 		public void ExpandAll(bool recursive) { foreach (UltraGridRow r in SortedRows) r.ExpandAll(recursive, true); }
 		public void CollapseAll(bool recursive) { foreach (UltraGridRow r in SortedRows) r.ExpandAll(recursive, false); }
 
-		/// <summary>Rows sorted by the band's sorted columns (a stable sort of the list order).</summary>
+		/// <summary>Rows sorted by the band's sorted columns (a stable sort of the list order); under an external sort
+		/// action the code sorts the data itself and the rows keep the list order.</summary>
 		internal List<UltraGridRow> SortedRows
 		{
 			get
@@ -118,7 +119,7 @@ namespace Infragistics.Win.UltraWinGrid
 				EnsureRows();
 				if (sorted != null) return sorted;
 				sorted = new List<UltraGridRow>(rows);
-				if (band != null && band.SortedColumns.Count > 0)
+				if (band != null && band.SortedColumns.Count > 0 && !band.SortsExternally)
 				{
 					var keys = band.SortedColumns.ToArray();
 					var pos = new Dictionary<UltraGridRow, int>();

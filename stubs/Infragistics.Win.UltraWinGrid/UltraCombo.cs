@@ -174,7 +174,7 @@ namespace Infragistics.Win.UltraWinGrid
 		/// <summary>Sets value and row; showAgain puts the selected row's text back in the box.</summary>
 		private void SetValue(object newValue, UltraGridRow row, bool showAgain)
 		{
-			bool changed = !Equals(newValue, value) || row != selectedRow;
+			bool changed = !Equals(newValue, value);
 			value = newValue;
 			selectedRow = row;
 			filling = true;
@@ -232,7 +232,8 @@ namespace Infragistics.Win.UltraWinGrid
 				box.SelectedIndex = sel;
 			}
 			finally { filling = false; }
-			if (selectedRow != null && ViewIndexOf(selectedRow) < 0) SelectRow(null, true);
+			// A list without the selected row leaves the value as it was, without its row.
+			if (selectedRow != null && ViewIndexOf(selectedRow) < 0) SetValue(value, null);
 			else if (selectedRow == null && value != null && !(value is DBNull))
 			{
 				UltraGridRow row = FindRow(valueMember, value);

@@ -129,7 +129,7 @@ namespace Infragistics.Win.UltraWinGrid
 				if (ClickHeaderCheckBox(col, e.ColumnIndex, e.Location)) return;
 				HeaderClickAction action = col.Band.OverrideResolved(o => o.HeaderClickAction, HeaderClickAction.Default);
 				if (action == HeaderClickAction.Select || col.SortIndicator == SortIndicator.Disabled) return;
-				col.ToggleSortFromHeader(action == HeaderClickAction.SortMulti && (ModifierKeys & Keys.Control) != 0);
+				col.ToggleSortFromHeader((action == HeaderClickAction.SortMulti || action == HeaderClickAction.ExternalSortMulti) && (ModifierKeys & Keys.Control) != 0);
 			};
 			View.ColumnDisplayIndexChanged += (s, e) =>
 			{

@@ -85,6 +85,14 @@ namespace Infragistics.Win.UltraWinGrid
 			return unset;
 		}
 
+		internal bool SortsExternally
+		{
+			get
+			{
+				HeaderClickAction a = OverrideResolved(o => o.HeaderClickAction, HeaderClickAction.Default);
+				return a == HeaderClickAction.ExternalSortSingle || a == HeaderClickAction.ExternalSortMulti;
+			}
+		}
 		internal bool AllowsUpdate { get { return OverrideResolved(o => o.AllowUpdate, DefaultableBoolean.Default) != DefaultableBoolean.False; } }
 
 		public SortedColumnsCollection SortedColumns { get { return sortedColumns ?? (sortedColumns = new SortedColumnsCollection(this)); } }

@@ -250,6 +250,8 @@ namespace Infragistics.Win.UltraWinGrid
 		internal void SetActiveCore(UltraGridRow row, UltraGridCell cell)
 		{
 			if (cell != activeCell && activeCell != null && !OnBeforeCellDeactivate()) return;
+			// The edit of the cell being left ends while it is still the active cell.
+			if (cell != activeCell && !syncing && View.IsCurrentCellInEditMode) View.EndEdit();
 			UltraGridCell oldCell = activeCell;
 			if (row != activeRow)
 			{

@@ -101,6 +101,8 @@ namespace Infragistics.Win.UltraWinGrid
 				row.MarkEdited();
 			}
 			row.Invalidate();
+			// A value set by code while the cell is edited is shown by its editor, so that ending the edit keeps it.
+			if (!fromUser && IsInEditMode) grid.View.RefreshEdit();
 			if (grid != null) grid.FireAfterCellUpdate(this);
 			if (grid != null && grid.UpdateMode == UpdateMode.OnCellChangeOrLostFocus) row.Update();
 		}

@@ -105,4 +105,69 @@ Public Class UltraWinGridTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub HeaderClickUnderExternalSortLeavesTheOrderToTheCode()
+        Dim dt As DataTable = Positionen()
+        Using form As New Form()
+            Dim grid As UltraGrid = ShownGrid(dt, form)
+            grid.DisplayLayout.Bands(0).Override.HeaderClickAction = HeaderClickAction.ExternalSortSingle
+            Dim sortedBy As String = Nothing
+            AddHandler grid.AfterSortChange, Sub(s, e) sortedBy = e.Band.SortedColumns(0).Key
+            Dim view As DataGridView = grid.Controls.OfType(Of DataGridView)().Single()
+            Dim header As Rectangle = view.GetCellDisplayRectangle(1, -1, False)
+            Dim click As New DataGridViewCellMouseEventArgs(1, -1, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, header.X + 5, header.Y + 5, 0))
+            GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {click})
+            Assert.Equal("MENGE", sortedBy)
+            Assert.Equal({2.5D, 4D, 1D}, grid.Rows.Cast(Of UltraGridRow)().Select(Function(r) CDec(r.Cells("MENGE").Value)).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ValueSetByCodeInEditModeOutlastsTheEdit()
+        Dim dt As DataTable = Positionen()
+        dt.Columns.Add("LEME", GetType(String))
+        Using form As New Form()
+            Dim grid As UltraGrid = ShownGrid(dt, form)
+            AddHandler grid.AfterExitEditMode, Sub(s, e) grid.ActiveCell.Value = CDec(grid.ActiveCell.Value).ToString("0.000")
+            Dim view As DataGridView = grid.Controls.OfType(Of DataGridView)().Single()
+            view.CurrentCell = view(2, 0)
+            view.BeginEdit(True)
+            view.EditingControl.Text = "2,5"
+            grid.PerformAction(UltraGridAction.ExitEditMode)
+            Assert.Equal("2,500", dt.Rows(0)("LEME"))
+            view.BeginEdit(True)
+            view.EditingControl.Text = "3"
+            grid.ActiveCell.Value = "4"
+            grid.PerformAction(UltraGridAction.NextRow)
+            Assert.Equal("4,000", dt.Rows(0)("LEME"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ComboKeepsItsValueWhileItsListIsRebound()
+        Dim users As New DataTable()
+        users.Columns.Add("KEY", GetType(String))
+        users.Columns.Add("BEZ", GetType(String))
+        users.Rows.Add("AB", "AB - Test")
+        users.Rows.Add("CD", "CD - Zweiter")
+        Using form As New Form()
+            Dim combo As New UltraCombo()
+            form.Controls.Add(combo)
+            form.Show()
+            combo.DataSource = users
+            combo.DisplayMember = "BEZ"
+            combo.ValueMember = "KEY"
+            combo.Value = "CD"
+            Dim changes As New List(Of Object)
+            AddHandler combo.ValueChanged, Sub(s, e) changes.Add(combo.Value)
+            combo.DataSource = Nothing
+            combo.DataSource = users.Copy()
+            combo.Value = "CD"
+            Assert.Empty(changes)
+            Assert.Equal("CD - Zweiter", combo.Text)
+            combo.Value = "AB"
+            Assert.Equal({"AB"}, changes.ToArray())
+        End Using
+    End Sub
+
 End Class
