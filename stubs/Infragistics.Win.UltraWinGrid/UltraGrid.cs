@@ -106,8 +106,10 @@ namespace Infragistics.Win.UltraWinGrid
 			View.CurrentCellDirtyStateChanged += (s, e) =>
 			{
 				UltraGridCell cell = ActiveCell;
-				if (cell != null && View.IsCurrentCellDirty && CellChange != null) CellChange(this, new CellEventArgs(cell));
+				if (cell != null && View.IsCurrentCellDirty && !(View.EditingControl is TextBoxBase) && CellChange != null) CellChange(this, new CellEventArgs(cell));
 			};
+			// Each change of the text being typed is a CellChange (Mono's text editor does not mark the cell dirty).
+			View.EditingControlShowing += (s, e) => { e.Control.TextChanged -= EditTextChanged; e.Control.TextChanged += EditTextChanged; };
 			View.CellPainting += (s, e) =>
 			{
 				UltraGridColumn col = e.RowIndex == -1 ? ViewColumn(e.ColumnIndex) : null;
@@ -359,6 +361,12 @@ namespace Infragistics.Win.UltraWinGrid
 		public bool PerformAction(UltraGridAction action, bool shift, bool control)
 		{
 			return new GridActions(this).Perform(action);
+		}
+
+		private void EditTextChanged(object sender, EventArgs e)
+		{
+			UltraGridCell cell = ActiveCell;
+			if (cell != null && inEditMode && View.EditingControl == sender && CellChange != null) CellChange(this, new CellEventArgs(cell));
 		}
 
 		internal void EnterEditMode()

@@ -65,6 +65,24 @@ Public Class GLScreensTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Types text into a cell of the grid's line as the user does, ending the edit.</summary>
+    Private Shared Sub Tippe(grid As UltraGrid, zeile As Integer, spalte As String, text As String)
+        Dim view = grid.Controls.OfType(Of DataGridView)().Single()
+        view.CurrentCell = view(spalte, zeile)
+        view.BeginEdit(True)
+        view.EditingControl.Text = text
+        view.EndEdit()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Clicks a cell of the grid's line (a cell button answers with ClickCellButton).</summary>
+    Private Shared Sub KlickeZelle(grid As UltraGrid, zeile As Integer, spalte As String)
+        Dim view = grid.Controls.OfType(Of DataGridView)().Single()
+        view.CurrentCell = view(spalte, zeile)
+        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(view, {New DataGridViewCellEventArgs(view.Columns(spalte).Index, zeile)})
+        Application.DoEvents()
+    End Sub
+
     <Fact>
     Public Sub FIBANKEN_legt_eine_Bank_an_und_verlangt_die_Banknummer()
         Anmelden()
@@ -498,6 +516,39 @@ Public Class GLScreensTests
             For Each tabelle In {"ADUSER", "ADFAUSER"}
                 Sql("DELETE FROM " & tabelle & " WHERE BENUTZER IN (?, ?)", "KOPQ", "KOPZ")
             Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLGEWERKE_legt_Gewerke_einer_Kostenstelle_an_und_loescht_sie()
+        Anmelden()
+        Sql("DELETE FROM FIGEW WHERE FIRMA = ? AND KST = ?", 1, 4711)
+        Try
+            MitAntwort(DialogResult.Yes,
+                Sub()
+                    Using frm As New GL.GLGEWERKE
+                        frm.Show()
+                        Application.DoEvents()
+                        CType(Finde(Of Control)(frm, "uchkKST_Null"), Object).Checked = False
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte gegen Sie eine Kostenstelle ein.", meldungen)
+                        CType(Finde(Of Control)(frm, "uneKST"), Object).Value = 4711
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Die Kostenstelle ist nicht vorhanden. Gewerke trotzdem erfassen?", meldungen)
+                        Dim grid = Finde(Of UltraGrid)(frm, "ugGewerke")
+                        Tippe(grid, 0, "NR", "12")
+                        Tippe(grid, 0, "BEZ", "Maurerarbeiten")
+                        ' F8, as the user saves: the button takes the focus, so the grid hands on its new line.
+                        frm.GetType().GetMethod("ProcessDialogKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {Keys.F8})
+                        Application.DoEvents()
+                        Assert.Equal("Maurerarbeiten", CStr(Sql("SELECT BEZ FROM FIGEW WHERE FIRMA = ? AND KST = ? AND NR = ?", 1, 4711, 12).Rows(0)(0)).Trim())
+                        KlickeZelle(grid, 0, "XLOE")
+                    End Using
+                End Sub)
+            Assert.Contains("Soll das Gewerk wirklich gelöscht werden?", meldungen)
+            Assert.Equal(0, Sql("SELECT NR FROM FIGEW WHERE FIRMA = ? AND KST = ?", 1, 4711).Rows.Count)
+        Finally
+            Sql("DELETE FROM FIGEW WHERE FIRMA = ? AND KST = ?", 1, 4711)
         End Try
     End Sub
 

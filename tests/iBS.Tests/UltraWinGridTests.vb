@@ -35,12 +35,16 @@ Public Class UltraWinGridTests
             Dim grid As UltraGrid = ShownGrid(dt, form)
             Dim updated As String = Nothing
             AddHandler grid.AfterCellUpdate, Sub(s, e) updated = e.Cell.Column.Key
+            Dim changes As Integer
+            AddHandler grid.CellChange, Sub(s, e) changes += 1
             Dim view As DataGridView = grid.Controls.OfType(Of DataGridView)().Single()
             Assert.Equal("Menge", view.Columns(1).HeaderText)
 
             view.CurrentCell = view(1, 1)
             view.BeginEdit(True)
+            Assert.Equal(0, changes)
             view.EditingControl.Text = "7,25"
+            Assert.Equal(1, changes)
             view.EndEdit()
             Assert.Equal(grid.Rows(1), grid.ActiveRow)
             grid.PerformAction(UltraGridAction.NextRow)
