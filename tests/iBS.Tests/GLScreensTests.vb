@@ -552,4 +552,43 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLMEZO_legt_die_Umrechnung_mit_ihrem_Kehrwert_an()
+        Anmelden()
+        Sql("DELETE FROM GLMEZO WHERE FIRMA = ? AND (QUELL_ME = ? OR ZIEL_ME = ?)", 0, "TSM", "TSM")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As GLME's button opens it: its unit, and the units of its category as targets.
+                    Dim einheiten As New DataTable
+                    einheiten.Columns.Add("ME", GetType(String))
+                    einheiten.Columns.Add("TEXT", GetType(String))
+                    einheiten.Columns.Add("INAKTIV", GetType(Boolean))
+                    einheiten.Rows.Add("TSM", "Testmeter", False)
+                    einheiten.Rows.Add("TSC", "Testzentimeter", False)
+                    Dim ziele As New DataView(einheiten)
+                    Using frm As New GL.GLMEZO
+                        CObj(Finde(Of Control)(frm, "uteME")).Value = "TSM"
+                        For Each cbo As Object In {Finde(Of Control)(frm, "ucboZIEL_ME_Text"), Finde(Of Control)(frm, "ucbo_uZIEL_ME_Text")}
+                            cbo.DataSource = ziele
+                            cbo.DisplayMember = "TEXT"
+                            cbo.ValueMember = "ME"
+                        Next
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        CObj(Finde(Of Control)(frm, "ucboZIEL_ME_Text")).Value = "TSC"
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Faktor darf nicht 0 sein !", meldungen)
+                        CObj(Finde(Of Control)(frm, "uneFAKTOR")).Value = 100
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Dim regeln = Sql("SELECT QUELL_ME, ZIEL_ME, FAKTOR FROM GLMEZO WHERE FIRMA = ? AND (QUELL_ME = ? OR ZIEL_ME = ?) ORDER BY FAKTOR DESC", 0, "TSM", "TSM")
+            Assert.Equal({"TSM TSC 100", "TSC TSM 0,01"}, regeln.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim() & " " & CStr(r(1)).Trim() & " " & CDec(r(2)).ToString("0.######")).ToArray())
+        Finally
+            Sql("DELETE FROM GLMEZO WHERE FIRMA = ? AND (QUELL_ME = ? OR ZIEL_ME = ?)", 0, "TSM", "TSM")
+        End Try
+    End Sub
+
 End Class
