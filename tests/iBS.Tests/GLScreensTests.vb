@@ -591,4 +591,47 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLANSPRECHPARTNER_legt_zur_Adresse_einen_Ansprechpartner_an()
+        Anmelden()
+        Sql("DELETE FROM GLADAP WHERE IDENT = ?", 990011)
+        Sql("DELETE FROM GLADRES WHERE IDENT = ?", 990011)
+        Sql("INSERT INTO GLADRES (IDENT, NAME1, STATUS) VALUES (?, ?, ?)", 990011, "Kontakt Test GmbH", "A")
+        Sql("INSERT INTO GLADAP (IDENT, LFDNR, NAME) VALUES (?, ?, ?)", 990011, 1, "Erster")
+        Try
+            ' The contact dialog opens modally from the address list: its entries are made by a timer.
+            Using dialog As New Timer With {.Interval = 300}
+                AddHandler dialog.Tick,
+                    Sub()
+                        Dim ap = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "GLANSPRECHPARTNER")
+                        If ap Is Nothing OrElse Not ap.Visible Then Return
+                        dialog.Stop()
+                        Finde(Of Control)(ap, "uteNAME").Text = "Muster"
+                        Finde(Of Control)(ap, "uteVORNAME").Text = "Erika"
+                        Finde(Of Control)(ap, "uteTEL").Text = "0711 4711"
+                        Klick(ap, "btnSpeichern")
+                    End Sub
+                dialog.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        Using frm As New GL.GLADRESSEN
+                            frm.Show()
+                            Application.DoEvents()
+                            Klick(frm, "btnSpeichern")
+                            Dim grid = Finde(Of UltraGrid)(frm, "ugAnzeige")
+                            Dim view = grid.Controls.OfType(Of DataGridView)().Single()
+                            Dim zeile = Enumerable.Range(0, view.RowCount).Single(Function(i) CStr(view("IDENT", i).Value) = "990011")
+                            KlickeZelle(grid, zeile, "XADAP")
+                        End Using
+                    End Sub)
+            End Using
+            ' The next number after the address's existing contact.
+            Dim ap_ = Sql("SELECT LFDNR, NAME, VORNAME, TEL FROM GLADAP WHERE IDENT = ? AND NAME = ?", 990011, "Muster").Rows(0)
+            Assert.Equal({"2", "Muster", "Erika", "0711 4711"}, ap_.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLADAP WHERE IDENT = ?", 990011)
+            Sql("DELETE FROM GLADRES WHERE IDENT = ?", 990011)
+        End Try
+    End Sub
+
 End Class
