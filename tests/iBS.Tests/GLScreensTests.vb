@@ -634,4 +634,41 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLMenuVerwExport_schreibt_das_Menue_mit_seinen_Programmen_als_XML()
+        Anmelden()
+        Dim datei = Path.Combine(Path.GetTempPath(), "gl_menue_" & Guid.NewGuid().ToString("N") & ".xml")
+        Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME = ?", "KA", "GLTESTX")
+        Sql("DELETE FROM ADPG WHERE PROGRAMM IN (?, ?)", "GLTESTP1", "GLTESTP2")
+        Sql("INSERT INTO ADMEN (VERFAHREN, NAME, ART, TEXT, MEN_STUFE, UMEN_STUFE, LFD_NR) VALUES (?, ?, ?, ?, ?, ?, ?)", "KA", "GLTESTX", "M", "Stammdaten", 1, 2, 1)
+        Sql("INSERT INTO ADMEN (VERFAHREN, NAME, ART, TEXT, MEN_STUFE, UMEN_STUFE, LFD_NR, PROGRAMM) VALUES (?, ?, ?, ?, ?, ?, ?, ?)", "KA", "GLTESTX", "P", "Firmen", 2, 0, 2, "GLTESTP1")
+        Sql("INSERT INTO ADPG (PROGRAMM, BEZ, AUFRUF_TYP) VALUES (?, ?, ?)", "GLTESTP1", "Firmenverwaltung", "DOTNET")
+        Sql("INSERT INTO ADPG (PROGRAMM, BEZ, AUFRUF_TYP) VALUES (?, ?, ?)", "GLTESTP2", "nicht im Menü", "DOTNET")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As GLMENUVERW's menu entry opens it.
+                    Using frm As New GL.GLMenuVerwExport With {.EincnnstrgDBIBS = GL.iBSVariable.GLDLLVar.cnnStrgDBIBS, .EinVERFAHREN = "KA"}
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte ein Menü auswählen.", meldungen)
+                        CObj(Finde(Of Control)(frm, "ucboMENNAME")).Value = "GLTESTX"
+                        ' The file the save dialog of uteDatei gives.
+                        Finde(Of Control)(frm, "uteDatei").Text = datei
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Contains("Menü wurde fehlerfrei exportiert.", meldungen)
+            Dim export As New DataSet
+            export.ReadXml(datei)
+            Assert.Equal({"Stammdaten", "Firmen"}, export.Tables("ADMEN").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TEXT")).Trim()).ToArray())
+            Assert.Equal("GLTESTP1", CStr(export.Tables("ADPG").Rows.Cast(Of DataRow).Single()("PROGRAMM")).Trim())
+        Finally
+            Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME = ?", "KA", "GLTESTX")
+            Sql("DELETE FROM ADPG WHERE PROGRAMM IN (?, ?)", "GLTESTP1", "GLTESTP2")
+            File.Delete(datei)
+        End Try
+    End Sub
+
 End Class
