@@ -671,4 +671,38 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DRA00001_listet_die_Druckdatei_und_loescht_sie_mit_ihren_Dateien()
+        Anmelden()
+        Dim druckDir = Path.Combine(Path.GetTempPath(), "gl_druck_" & Guid.NewGuid().ToString("N"))
+        Dim ordner = Path.Combine(druckDir, "FA001")
+        Directory.CreateDirectory(ordner)
+        File.WriteAllBytes(Path.Combine(ordner, "KA9902.L"), New Byte(2047) {})
+        File.WriteAllText(Path.Combine(ordner, "KA9902.PDF"), "%PDF-1.4")
+        GL.iBSVariable.GLDLLVar.PfadDruckDir = druckDir
+        Sql("DELETE FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9902)
+        Sql("INSERT INTO DRKOPF (FIRMA, VERFAHREN, SPNR, BEZNR, BENUTZER, F_TYP, BEGINN, BEZNR_LANG) VALUES (?, ?, ?, ?, ?, ?, ?, ?)", 1, "KA", 9902, "KABRE111", "IBS", "L", Date.Now, "Rechnung")
+        Try
+            MitAntwort(DialogResult.Yes,
+                Sub()
+                    ' As the menu entry DRA00001 opens it.
+                    Using frm As New GL.DRA00001
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim grid = Finde(Of UltraGrid)(frm, "ugAnzeige")
+                        Dim zeile = grid.Rows.Cast(Of UltraGridRow).Single(Function(r) CInt(r.Cells("SPNR").Value) = 9902)
+                        Assert.Equal({"2", "ja", "Rechnung"}, {CStr(zeile.Cells("GROESSE").Value), CStr(zeile.Cells("PDF").Value), CStr(zeile.Cells("PGMBEZ").Value).Trim()})
+                        Dim view = grid.Controls.OfType(Of DataGridView)().Single()
+                        KlickeZelle(grid, Enumerable.Range(0, view.RowCount).Single(Function(i) CStr(view("SPNR", i).Value) = "9902"), "XLOE")
+                    End Using
+                End Sub)
+            Assert.Contains("Soll die Druckdatei wirklich gelöscht werden?", meldungen)
+            Assert.Empty(Directory.GetFiles(ordner))
+            Assert.Equal(0, Sql("SELECT SPNR FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9902).Rows.Count)
+        Finally
+            Sql("DELETE FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9902)
+            Directory.Delete(druckDir, True)
+        End Try
+    End Sub
+
 End Class
