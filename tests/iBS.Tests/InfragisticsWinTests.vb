@@ -61,4 +61,30 @@ Public Class InfragisticsWinTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TabControl_ShowsTheSharedPageControlsOnEachTabButTheExcluding()
+        ' Built as the designer builds GLSUBVERW: shared controls named first, placed on the shared page last.
+        Using form As New Form(), tabs As New Infragistics.Win.UltraWinTabControl.UltraTabControl()
+            Dim geteilt As New Infragistics.Win.UltraWinTabControl.UltraTabSharedControlsPage()
+            Dim seiteA As New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
+            Dim seiteB As New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
+            Dim speichern As New Button()
+            tabs.Controls.AddRange({geteilt, seiteA, seiteB})
+            tabs.SharedControlsPage = geteilt
+            tabs.SharedControls.AddRange(New Control() {speichern})
+            Dim a As New Infragistics.Win.UltraWinTabControl.UltraTab() With {.Key = "A", .TabPage = seiteA}
+            Dim b As New Infragistics.Win.UltraWinTabControl.UltraTab() With {.Key = "B", .TabPage = seiteB}
+            b.ExcludedSharedControls.AddRange(New Control() {speichern})
+            tabs.Tabs.AddRange({a, b})
+            geteilt.Controls.Add(speichern)
+            form.Controls.Add(tabs)
+            form.Show()
+            Assert.True(speichern.Visible)
+            tabs.SelectedTab = b
+            Assert.False(speichern.Visible)
+            tabs.SelectedTab = a
+            Assert.True(speichern.Visible)
+        End Using
+    End Sub
+
 End Class

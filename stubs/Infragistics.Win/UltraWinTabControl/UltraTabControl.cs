@@ -127,15 +127,29 @@ namespace Infragistics.Win.UltraWinTabControl
                 button.Checked = button.Tag == selectedTab;
             var page = selectedTab == null ? null : selectedTab.TabPage;
             if (page != null)
-                foreach (var control in sharedControls)
+            {
+                // The controls placed on the shared page are shared controls too.
+                var shared = new List<Control>(sharedControls);
+                if (SharedControlsPage != null)
+                    foreach (Control control in SharedControlsPage.Controls)
+                        if (!shared.Contains(control)) shared.Add(control);
+                foreach (var control in shared)
                     if (!selectedTab.ExcludedSharedControls.Contains(control))
                         control.Parent = page;
+            }
             var children = new Control[Controls.Count];
             Controls.CopyTo(children, 0);
             foreach (var control in children)
                 if (control is UltraTabPageControl)
                     control.Visible = control == page;
             PerformLayout();
+        }
+
+        /// <summary>The designer may fill the shared page after the tabs: the first showing places its controls.</summary>
+        protected override void OnCreateControl()
+        {
+            base.OnCreateControl();
+            ShowSelected();
         }
 
         protected override void OnLayout(LayoutEventArgs e)
