@@ -705,4 +705,54 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLADRESSENLOESCHEN_loescht_die_Adresse_mit_Ansprechpartner_nur_wenn_sie_unbenutzt_ist()
+        Anmelden()
+        Sql("DELETE FROM GLADAP WHERE IDENT IN (?, ?)", 990041, 990042)
+        Sql("DELETE FROM GLADRES WHERE IDENT IN (?, ?)", 990041, 990042)
+        Sql("DELETE FROM KAIBS.KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "GLT1")
+        Sql("INSERT INTO GLADRES (IDENT, NAME1, STATUS) VALUES (?, ?, ?)", 990041, "Loeschbar GmbH", "A")
+        Sql("INSERT INTO GLADRES (IDENT, NAME1, STATUS) VALUES (?, ?, ?)", 990042, "Bauherr GmbH", "A")
+        Sql("INSERT INTO GLADAP (IDENT, LFDNR, NAME) VALUES (?, ?, ?)", 990041, 1, "Muster")
+        Sql("INSERT INTO KAIBS.KABPRO (FIRMA, NUMMER, BAUHERR1) VALUES (?, ?, ?)", 1, "GLT1", 990042)
+        Dim loeschbar As New List(Of Boolean)
+        Try
+            ' The delete dialog opens modally from the address list: a timer answers it as the user would.
+            Using dialog As New Timer With {.Interval = 300}
+                AddHandler dialog.Tick,
+                    Sub()
+                        Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "GLADRESSENLOESCHEN" AndAlso f.Visible)
+                        If dlg Is Nothing Then Return
+                        Dim loeschen = Finde(Of Button)(dlg, "btnLoeschen")
+                        loeschbar.Add(loeschen.Enabled)
+                        Klick(dlg, If(loeschen.Enabled, "btnLoeschen", "btnEnde"))
+                    End Sub
+                dialog.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        Using frm As New GL.GLADRESSEN
+                            frm.Show()
+                            Application.DoEvents()
+                            Klick(frm, "btnSpeichern")
+                            Dim grid = Finde(Of UltraGrid)(frm, "ugAnzeige")
+                            Dim loeschenKnopf = Finde(Of ToolStrip)(frm, "toolstripPGM").Items("tsbLoeschen")
+                            For Each ident In {990042L, 990041L}
+                                grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).Single(Function(r) CLng(r.Cells("IDENT").Value) = ident)
+                                loeschenKnopf.PerformClick()
+                                Application.DoEvents()
+                            Next
+                        End Using
+                    End Sub)
+            End Using
+            Assert.Equal({False, True}, loeschbar.ToArray())
+            Assert.Contains("Die Adresse wurde gelöscht.", meldungen)
+            Assert.Equal({990042L}, Sql("SELECT IDENT FROM GLADRES WHERE IDENT IN (?, ?)", 990041, 990042).Rows.Cast(Of DataRow).Select(Function(r) CLng(r(0))).ToArray())
+            Assert.Equal(0, Sql("SELECT IDENT FROM GLADAP WHERE IDENT = ?", 990041).Rows.Count)
+        Finally
+            Sql("DELETE FROM GLADAP WHERE IDENT IN (?, ?)", 990041, 990042)
+            Sql("DELETE FROM GLADRES WHERE IDENT IN (?, ?)", 990041, 990042)
+            Sql("DELETE FROM KAIBS.KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "GLT1")
+        End Try
+    End Sub
+
 End Class
