@@ -755,4 +755,57 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLBLZEINLESEN_ersetzt_die_Bankleitzahlen_durch_die_der_Datei()
+        Anmelden()
+        Dim datei = Path.Combine(Path.GetTempPath(), "gl_blz_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Dim mappe As New Infragistics.Documents.Excel.Workbook()
+        Dim blatt = mappe.Worksheets.Add("Tabelle1")
+        Dim zeilen = {New String() {"BLZ", "EIGEN", "BEZ", "PLZ", "ORT", "KURZ", "PAN", "BIC", "PRUEF", "LFDNR", "AEND"},
+                      New String() {"10010010", "1", "Postbank Berlin", "10916", "Berlin", "Postbank", "24101", "PBNKDEFFXXX", "24", "000001", "U"},
+                      New String() {"99999992", "1", "Geloeschte Bank", "10000", "Berlin", "Alt", "", "", "00", "000002", "D"}}
+        For z = 0 To zeilen.Length - 1
+            For s = 0 To zeilen(z).Length - 1
+                blatt.Rows(z).Cells(s).Value = zeilen(z)(s)
+            Next
+        Next
+        mappe.Save(datei)
+        Sql("DELETE FROM GLBANKDB WHERE BLZ IN (?, ?, ?)", "99999991", "10010010", "99999992")
+        Sql("INSERT INTO GLBANKDB (BLZ, VKBEZ, LFDNR) VALUES (?, ?, ?)", "99999991", "Alte Bank", "000009")
+        Try
+            ' The file dialog of uteBLZ is answered with the file, as the user picks it.
+            Using auswahl As New Timer With {.Interval = 300}
+                AddHandler auswahl.Tick,
+                    Sub()
+                        Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm")
+                        If dlg Is Nothing Then Return
+                        auswahl.Stop()
+                        Dim alle = dlg.Controls.Cast(Of Control)()
+                        alle.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = datei
+                        alle.OfType(Of Button)().Single(Function(b) b.Text = "Open").PerformClick()
+                    End Sub
+                auswahl.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        ' As GLADRESSEN's menu entry opens it.
+                        Using frm As New GL.GLBLZEINLESEN
+                            frm.Show()
+                            Application.DoEvents()
+                            ' The file button beside uteBLZ.
+                            Finde(Of Control)(frm, "uteBLZ").Controls.OfType(Of Button)().Single().PerformClick()
+                            Application.DoEvents()
+                            Assert.Equal({1, 1}, {CInt(CObj(Finde(Of Control)(frm, "uneBLZinIBS")).Value), CInt(CObj(Finde(Of Control)(frm, "uneBLZinExcel")).Value)})
+                            Klick(frm, "btnOK")
+                        End Using
+                    End Sub)
+            End Using
+            Assert.Contains("Bankleitzahlen vollständig abgestellt.", meldungen)
+            Dim bank = Sql("SELECT BLZ, VKBEZ, BIC FROM GLBANKDB").Rows.Cast(Of DataRow).Single()
+            Assert.Equal({"10010010", "Postbank Berlin", "PBNKDEFFXXX"}, bank.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLBANKDB WHERE BLZ IN (?, ?, ?)", "99999991", "10010010", "99999992")
+            File.Delete(datei)
+        End Try
+    End Sub
+
 End Class
