@@ -808,4 +808,57 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLTRANSLATE_liest_Uebersetzungen_aus_XML_ein_und_ueberspringt_vorhandene()
+        Anmelden()
+        Dim datei = Path.Combine(Path.GetTempPath(), "gl_translate_" & Guid.NewGuid().ToString("N") & ".xml")
+        Dim ein As New DataSet()
+        Dim tabelle = ein.Tables.Add("GLTRANSLATE")
+        For Each spalte In {"ART", "PROGRAMM", "ID", "SPRACHE", "EBENE", "WERT"}
+            tabelle.Columns.Add(spalte, GetType(String))
+        Next
+        tabelle.Rows.Add("TEXT", "GLTESTTR", "btnende", "E", "I", "Close")
+        tabelle.Rows.Add("TEXT", "GLTESTTR", "btnneu", "E", "I", "New")
+        Using schreiber As New StreamWriter(datei, False, Text.Encoding.GetEncoding(1252))
+            ein.WriteXml(schreiber)
+        End Using
+        Sql("DELETE FROM GLTRANSLATE WHERE PROGRAMM = ?", "GLTESTTR")
+        Sql("INSERT INTO GLTRANSLATE (ART, PROGRAMM, ID, SPRACHE, EBENE, WERT) VALUES (?, ?, ?, ?, ?, ?)", "TEXT", "GLTESTTR", "btnneu", "E", "I", "Create")
+        Try
+            ' The file dialog is answered with the file, the preview of the rows read is confirmed.
+            Using dialoge As New Timer With {.Interval = 300}
+                AddHandler dialoge.Tick,
+                    Sub()
+                        Dim datei_ = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm")
+                        If datei_ IsNot Nothing Then
+                            Dim alle = datei_.Controls.Cast(Of Control)()
+                            alle.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = datei
+                            alle.OfType(Of Button)().Single(Function(b) b.Text = "Open").PerformClick()
+                        End If
+                        Dim vorschau = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "GLTRANSLATE_EXTEIN" AndAlso f.Visible)
+                        If vorschau IsNot Nothing Then Finde(Of Button)(vorschau, "btnSpeichern").PerformClick()
+                    End Sub
+                dialoge.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        ' As the administration menu opens it; Funktionen > Einlesen > XML.
+                        Using frm As New GL.GLTRANSLATE
+                            frm.Show()
+                            Application.DoEvents()
+                            Dim menue = Finde(Of MenuStrip)(frm, "mnuPGM")
+                            Dim funktionen = CType(menue.Items("tsmiFunktionen"), ToolStripMenuItem)
+                            CType(funktionen.DropDownItems("tsmiFktEinlesen"), ToolStripMenuItem).DropDownItems("tsmiFktEinlesenStdXML").PerformClick()
+                            Application.DoEvents()
+                        End Using
+                    End Sub)
+            End Using
+            Assert.Contains("1 Sätze von 2 eingelesen !", meldungen)
+            Dim werte = Sql("SELECT ID, WERT FROM GLTRANSLATE WHERE PROGRAMM = ? ORDER BY ID", "GLTESTTR")
+            Assert.Equal({"btnende Close", "btnneu Create"}, werte.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim() & " " & CStr(r(1)).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLTRANSLATE WHERE PROGRAMM = ?", "GLTESTTR")
+            File.Delete(datei)
+        End Try
+    End Sub
+
 End Class
