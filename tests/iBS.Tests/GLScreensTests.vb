@@ -861,4 +861,33 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub FIZAHLUNGSBED_legt_eine_Zahlungsbedingung_an_und_verlangt_den_Tag_des_Monats()
+        Anmelden()
+        Sql("DELETE FROM GLZB WHERE FIRMA = ? AND GRP = ? AND ZB = ?", 1, "GLOBAL", 98)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.FIZAHLUNGSBED
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        CObj(Finde(Of Control)(frm, "uneZB")).Value = 98
+                        Finde(Of Control)(frm, "uteBEZ").Text = "zum 15. des Folgemonats"
+                        CObj(Finde(Of Control)(frm, "uneTAGE1")).Value = 30
+                        CObj(Finde(Of Control)(frm, "unePROZ1")).Value = 0
+                        CObj(Finde(Of Control)(frm, "ucboFAELLIG1")).Value = 4
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte 'Tag des Monats 1' eingeben", meldungen)
+                        CObj(Finde(Of Control)(frm, "uneTAG_MONAT1")).Value = 15
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Dim zb = Sql("SELECT BEZ, TAGE1, FAELLIG1, TAG_MONAT1 FROM GLZB WHERE FIRMA = ? AND GRP = ? AND ZB = ?", 1, "GLOBAL", 98).Rows(0)
+            Assert.Equal({"zum 15. des Folgemonats", "30", "4", "15"}, zb.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLZB WHERE FIRMA = ? AND GRP = ? AND ZB = ?", 1, "GLOBAL", 98)
+        End Try
+    End Sub
+
 End Class
