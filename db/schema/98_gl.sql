@@ -32,3 +32,5 @@ ALTER TABLE GLADAP MODIFY LFDNR NUMBER NOT NULL, DROP PRIMARY KEY, ADD PRIMARY K
 -- GLTRANSLATE (new entry, import): a translation is keyed by kind, program, text id, language and level; the id is text
 ALTER TABLE GLTRANSLATE MODIFY ART VARCHAR2(20) NOT NULL, MODIFY ID VARCHAR2(255) NOT NULL, MODIFY EBENE VARCHAR2(10) NOT NULL,
   DROP PRIMARY KEY, ADD PRIMARY KEY (ART, PROGRAMM, ID, SPRACHE, EBENE);
+-- FISTEUERSCHLUESSEL (new tax key): the posting side of the down-payment account is a letter like the others
+ALTER TABLE GLSL_UST MODIFY SA_ANZ VARCHAR2(255);

@@ -890,4 +890,32 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub FISTEUERSCHLUESSEL_legt_einen_Steuerschluessel_an_und_verlangt_das_Steuerkonto()
+        Anmelden()
+        Sql("DELETE FROM GLSL_UST WHERE FIRMA = ? AND GRP = ? AND SL_UST = ?", 1, "GLOBAL", 94)
+        Try
+            MitAntwort(DialogResult.Yes,
+                Sub()
+                    Using frm As New GL.FISTEUERSCHLUESSEL
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        CObj(Finde(Of Control)(frm, "uneSL_UST")).Value = 94
+                        Finde(Of Control)(frm, "uteBEZ").Text = "Umsatzsteuer 19 % Bau"
+                        CObj(Finde(Of Control)(frm, "uneBELA_STEUER")).Value = 5
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte ein Steuerkonto eingeben", meldungen)
+                        CObj(Finde(Of Control)(frm, "uneKTO_STEUER")).Value = 1776
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Contains("Soll der Steuerschlüssel wirklich geändert werden?", meldungen)
+            Dim sl = Sql("SELECT BEZ, KTO_STEUER, BELA_STEUER FROM GLSL_UST WHERE FIRMA = ? AND GRP = ? AND SL_UST = ?", 1, "GLOBAL", 94).Rows(0)
+            Assert.Equal({"Umsatzsteuer 19 % Bau", "1776", "5"}, sl.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLSL_UST WHERE FIRMA = ? AND GRP = ? AND SL_UST = ?", 1, "GLOBAL", 94)
+        End Try
+    End Sub
+
 End Class
