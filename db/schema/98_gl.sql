@@ -27,3 +27,10 @@ ALTER TABLE ALDLGR ADD COLUMN IF NOT EXISTS (SDS_CHECK VARCHAR2(255), SDS_MASK V
 USE DBIBS;
 -- GLMenuVerwKopieren (menu copy/import): the version mark of a copied menu
 ALTER TABLE ADMEN ADD COLUMN IF NOT EXISTS (U_VERSION VARCHAR2(255));
+-- GLANSPRECHPARTNER (new contact): an address holds several contacts, numbered by LFDNR
+ALTER TABLE GLADAP MODIFY LFDNR NUMBER NOT NULL, DROP PRIMARY KEY, ADD PRIMARY KEY (IDENT, LFDNR);
+-- GLTRANSLATE (new entry, import): a translation is keyed by kind, program, text id, language and level; the id is text
+ALTER TABLE GLTRANSLATE MODIFY ART VARCHAR2(20) NOT NULL, MODIFY ID VARCHAR2(255) NOT NULL, MODIFY EBENE VARCHAR2(10) NOT NULL,
+  DROP PRIMARY KEY, ADD PRIMARY KEY (ART, PROGRAMM, ID, SPRACHE, EBENE);
+-- FISTEUERSCHLUESSEL (new tax key): the posting side of the down-payment account is a letter like the others
+ALTER TABLE GLSL_UST MODIFY SA_ANZ VARCHAR2(255);

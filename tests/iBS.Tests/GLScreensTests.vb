@@ -65,6 +65,24 @@ Public Class GLScreensTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Types text into a cell of the grid's line as the user does, ending the edit.</summary>
+    Private Shared Sub Tippe(grid As UltraGrid, zeile As Integer, spalte As String, text As String)
+        Dim view = grid.Controls.OfType(Of DataGridView)().Single()
+        view.CurrentCell = view(spalte, zeile)
+        view.BeginEdit(True)
+        view.EditingControl.Text = text
+        view.EndEdit()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Clicks a cell of the grid's line (a cell button answers with ClickCellButton).</summary>
+    Private Shared Sub KlickeZelle(grid As UltraGrid, zeile As Integer, spalte As String)
+        Dim view = grid.Controls.OfType(Of DataGridView)().Single()
+        view.CurrentCell = view(spalte, zeile)
+        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(view, {New DataGridViewCellEventArgs(view.Columns(spalte).Index, zeile)})
+        Application.DoEvents()
+    End Sub
+
     <Fact>
     Public Sub FIBANKEN_legt_eine_Bank_an_und_verlangt_die_Banknummer()
         Anmelden()
@@ -498,6 +516,405 @@ Public Class GLScreensTests
             For Each tabelle In {"ADUSER", "ADFAUSER"}
                 Sql("DELETE FROM " & tabelle & " WHERE BENUTZER IN (?, ?)", "KOPQ", "KOPZ")
             Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLGEWERKE_legt_Gewerke_einer_Kostenstelle_an_und_loescht_sie()
+        Anmelden()
+        Sql("DELETE FROM FIGEW WHERE FIRMA = ? AND KST = ?", 1, 4711)
+        Try
+            MitAntwort(DialogResult.Yes,
+                Sub()
+                    Using frm As New GL.GLGEWERKE
+                        frm.Show()
+                        Application.DoEvents()
+                        CType(Finde(Of Control)(frm, "uchkKST_Null"), Object).Checked = False
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte gegen Sie eine Kostenstelle ein.", meldungen)
+                        CType(Finde(Of Control)(frm, "uneKST"), Object).Value = 4711
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Die Kostenstelle ist nicht vorhanden. Gewerke trotzdem erfassen?", meldungen)
+                        Dim grid = Finde(Of UltraGrid)(frm, "ugGewerke")
+                        Tippe(grid, 0, "NR", "12")
+                        Tippe(grid, 0, "BEZ", "Maurerarbeiten")
+                        ' F8, as the user saves: the button takes the focus, so the grid hands on its new line.
+                        frm.GetType().GetMethod("ProcessDialogKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {Keys.F8})
+                        Application.DoEvents()
+                        Assert.Equal("Maurerarbeiten", CStr(Sql("SELECT BEZ FROM FIGEW WHERE FIRMA = ? AND KST = ? AND NR = ?", 1, 4711, 12).Rows(0)(0)).Trim())
+                        KlickeZelle(grid, 0, "XLOE")
+                    End Using
+                End Sub)
+            Assert.Contains("Soll das Gewerk wirklich gelöscht werden?", meldungen)
+            Assert.Equal(0, Sql("SELECT NR FROM FIGEW WHERE FIRMA = ? AND KST = ?", 1, 4711).Rows.Count)
+        Finally
+            Sql("DELETE FROM FIGEW WHERE FIRMA = ? AND KST = ?", 1, 4711)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLMEZO_legt_die_Umrechnung_mit_ihrem_Kehrwert_an()
+        Anmelden()
+        Sql("DELETE FROM GLMEZO WHERE FIRMA = ? AND (QUELL_ME = ? OR ZIEL_ME = ?)", 0, "TSM", "TSM")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As GLME's button opens it: its unit, and the units of its category as targets.
+                    Dim einheiten As New DataTable
+                    einheiten.Columns.Add("ME", GetType(String))
+                    einheiten.Columns.Add("TEXT", GetType(String))
+                    einheiten.Columns.Add("INAKTIV", GetType(Boolean))
+                    einheiten.Rows.Add("TSM", "Testmeter", False)
+                    einheiten.Rows.Add("TSC", "Testzentimeter", False)
+                    Dim ziele As New DataView(einheiten)
+                    Using frm As New GL.GLMEZO
+                        CObj(Finde(Of Control)(frm, "uteME")).Value = "TSM"
+                        For Each cbo As Object In {Finde(Of Control)(frm, "ucboZIEL_ME_Text"), Finde(Of Control)(frm, "ucbo_uZIEL_ME_Text")}
+                            cbo.DataSource = ziele
+                            cbo.DisplayMember = "TEXT"
+                            cbo.ValueMember = "ME"
+                        Next
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        CObj(Finde(Of Control)(frm, "ucboZIEL_ME_Text")).Value = "TSC"
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Faktor darf nicht 0 sein !", meldungen)
+                        CObj(Finde(Of Control)(frm, "uneFAKTOR")).Value = 100
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Dim regeln = Sql("SELECT QUELL_ME, ZIEL_ME, FAKTOR FROM GLMEZO WHERE FIRMA = ? AND (QUELL_ME = ? OR ZIEL_ME = ?) ORDER BY FAKTOR DESC", 0, "TSM", "TSM")
+            Assert.Equal({"TSM TSC 100", "TSC TSM 0,01"}, regeln.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim() & " " & CStr(r(1)).Trim() & " " & CDec(r(2)).ToString("0.######")).ToArray())
+        Finally
+            Sql("DELETE FROM GLMEZO WHERE FIRMA = ? AND (QUELL_ME = ? OR ZIEL_ME = ?)", 0, "TSM", "TSM")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLANSPRECHPARTNER_legt_zur_Adresse_einen_Ansprechpartner_an()
+        Anmelden()
+        Sql("DELETE FROM GLADAP WHERE IDENT = ?", 990011)
+        Sql("DELETE FROM GLADRES WHERE IDENT = ?", 990011)
+        Sql("INSERT INTO GLADRES (IDENT, NAME1, STATUS) VALUES (?, ?, ?)", 990011, "Kontakt Test GmbH", "A")
+        Sql("INSERT INTO GLADAP (IDENT, LFDNR, NAME) VALUES (?, ?, ?)", 990011, 1, "Erster")
+        Try
+            ' The contact dialog opens modally from the address list: its entries are made by a timer.
+            Using dialog As New Timer With {.Interval = 300}
+                AddHandler dialog.Tick,
+                    Sub()
+                        Dim ap = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "GLANSPRECHPARTNER")
+                        If ap Is Nothing OrElse Not ap.Visible Then Return
+                        dialog.Stop()
+                        Finde(Of Control)(ap, "uteNAME").Text = "Muster"
+                        Finde(Of Control)(ap, "uteVORNAME").Text = "Erika"
+                        Finde(Of Control)(ap, "uteTEL").Text = "0711 4711"
+                        Klick(ap, "btnSpeichern")
+                    End Sub
+                dialog.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        Using frm As New GL.GLADRESSEN
+                            frm.Show()
+                            Application.DoEvents()
+                            Klick(frm, "btnSpeichern")
+                            Dim grid = Finde(Of UltraGrid)(frm, "ugAnzeige")
+                            Dim view = grid.Controls.OfType(Of DataGridView)().Single()
+                            Dim zeile = Enumerable.Range(0, view.RowCount).Single(Function(i) CStr(view("IDENT", i).Value) = "990011")
+                            KlickeZelle(grid, zeile, "XADAP")
+                        End Using
+                    End Sub)
+            End Using
+            ' The next number after the address's existing contact.
+            Dim ap_ = Sql("SELECT LFDNR, NAME, VORNAME, TEL FROM GLADAP WHERE IDENT = ? AND NAME = ?", 990011, "Muster").Rows(0)
+            Assert.Equal({"2", "Muster", "Erika", "0711 4711"}, ap_.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLADAP WHERE IDENT = ?", 990011)
+            Sql("DELETE FROM GLADRES WHERE IDENT = ?", 990011)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLMenuVerwExport_schreibt_das_Menue_mit_seinen_Programmen_als_XML()
+        Anmelden()
+        Dim datei = Path.Combine(Path.GetTempPath(), "gl_menue_" & Guid.NewGuid().ToString("N") & ".xml")
+        Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME = ?", "KA", "GLTESTX")
+        Sql("DELETE FROM ADPG WHERE PROGRAMM IN (?, ?)", "GLTESTP1", "GLTESTP2")
+        Sql("INSERT INTO ADMEN (VERFAHREN, NAME, ART, TEXT, MEN_STUFE, UMEN_STUFE, LFD_NR) VALUES (?, ?, ?, ?, ?, ?, ?)", "KA", "GLTESTX", "M", "Stammdaten", 1, 2, 1)
+        Sql("INSERT INTO ADMEN (VERFAHREN, NAME, ART, TEXT, MEN_STUFE, UMEN_STUFE, LFD_NR, PROGRAMM) VALUES (?, ?, ?, ?, ?, ?, ?, ?)", "KA", "GLTESTX", "P", "Firmen", 2, 0, 2, "GLTESTP1")
+        Sql("INSERT INTO ADPG (PROGRAMM, BEZ, AUFRUF_TYP) VALUES (?, ?, ?)", "GLTESTP1", "Firmenverwaltung", "DOTNET")
+        Sql("INSERT INTO ADPG (PROGRAMM, BEZ, AUFRUF_TYP) VALUES (?, ?, ?)", "GLTESTP2", "nicht im Menü", "DOTNET")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' As GLMENUVERW's menu entry opens it.
+                    Using frm As New GL.GLMenuVerwExport With {.EincnnstrgDBIBS = GL.iBSVariable.GLDLLVar.cnnStrgDBIBS, .EinVERFAHREN = "KA"}
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte ein Menü auswählen.", meldungen)
+                        CObj(Finde(Of Control)(frm, "ucboMENNAME")).Value = "GLTESTX"
+                        ' The file the save dialog of uteDatei gives.
+                        Finde(Of Control)(frm, "uteDatei").Text = datei
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Contains("Menü wurde fehlerfrei exportiert.", meldungen)
+            Dim export As New DataSet
+            export.ReadXml(datei)
+            Assert.Equal({"Stammdaten", "Firmen"}, export.Tables("ADMEN").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TEXT")).Trim()).ToArray())
+            Assert.Equal("GLTESTP1", CStr(export.Tables("ADPG").Rows.Cast(Of DataRow).Single()("PROGRAMM")).Trim())
+        Finally
+            Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME = ?", "KA", "GLTESTX")
+            Sql("DELETE FROM ADPG WHERE PROGRAMM IN (?, ?)", "GLTESTP1", "GLTESTP2")
+            File.Delete(datei)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DRA00001_listet_die_Druckdatei_und_loescht_sie_mit_ihren_Dateien()
+        Anmelden()
+        Dim druckDir = Path.Combine(Path.GetTempPath(), "gl_druck_" & Guid.NewGuid().ToString("N"))
+        Dim ordner = Path.Combine(druckDir, "FA001")
+        Directory.CreateDirectory(ordner)
+        File.WriteAllBytes(Path.Combine(ordner, "KA9902.L"), New Byte(2047) {})
+        File.WriteAllText(Path.Combine(ordner, "KA9902.PDF"), "%PDF-1.4")
+        GL.iBSVariable.GLDLLVar.PfadDruckDir = druckDir
+        Sql("DELETE FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9902)
+        Sql("INSERT INTO DRKOPF (FIRMA, VERFAHREN, SPNR, BEZNR, BENUTZER, F_TYP, BEGINN, BEZNR_LANG) VALUES (?, ?, ?, ?, ?, ?, ?, ?)", 1, "KA", 9902, "KABRE111", "IBS", "L", Date.Now, "Rechnung")
+        Try
+            MitAntwort(DialogResult.Yes,
+                Sub()
+                    ' As the menu entry DRA00001 opens it.
+                    Using frm As New GL.DRA00001
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim grid = Finde(Of UltraGrid)(frm, "ugAnzeige")
+                        Dim zeile = grid.Rows.Cast(Of UltraGridRow).Single(Function(r) CInt(r.Cells("SPNR").Value) = 9902)
+                        Assert.Equal({"2", "ja", "Rechnung"}, {CStr(zeile.Cells("GROESSE").Value), CStr(zeile.Cells("PDF").Value), CStr(zeile.Cells("PGMBEZ").Value).Trim()})
+                        Dim view = grid.Controls.OfType(Of DataGridView)().Single()
+                        KlickeZelle(grid, Enumerable.Range(0, view.RowCount).Single(Function(i) CStr(view("SPNR", i).Value) = "9902"), "XLOE")
+                    End Using
+                End Sub)
+            Assert.Contains("Soll die Druckdatei wirklich gelöscht werden?", meldungen)
+            Assert.Empty(Directory.GetFiles(ordner))
+            Assert.Equal(0, Sql("SELECT SPNR FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9902).Rows.Count)
+        Finally
+            Sql("DELETE FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9902)
+            Directory.Delete(druckDir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLADRESSENLOESCHEN_loescht_die_Adresse_mit_Ansprechpartner_nur_wenn_sie_unbenutzt_ist()
+        Anmelden()
+        Sql("DELETE FROM GLADAP WHERE IDENT IN (?, ?)", 990041, 990042)
+        Sql("DELETE FROM GLADRES WHERE IDENT IN (?, ?)", 990041, 990042)
+        Sql("DELETE FROM KAIBS.KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "GLT1")
+        Sql("INSERT INTO GLADRES (IDENT, NAME1, STATUS) VALUES (?, ?, ?)", 990041, "Loeschbar GmbH", "A")
+        Sql("INSERT INTO GLADRES (IDENT, NAME1, STATUS) VALUES (?, ?, ?)", 990042, "Bauherr GmbH", "A")
+        Sql("INSERT INTO GLADAP (IDENT, LFDNR, NAME) VALUES (?, ?, ?)", 990041, 1, "Muster")
+        Sql("INSERT INTO KAIBS.KABPRO (FIRMA, NUMMER, BAUHERR1) VALUES (?, ?, ?)", 1, "GLT1", 990042)
+        Dim loeschbar As New List(Of Boolean)
+        Try
+            ' The delete dialog opens modally from the address list: a timer answers it as the user would.
+            Using dialog As New Timer With {.Interval = 300}
+                AddHandler dialog.Tick,
+                    Sub()
+                        Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "GLADRESSENLOESCHEN" AndAlso f.Visible)
+                        If dlg Is Nothing Then Return
+                        Dim loeschen = Finde(Of Button)(dlg, "btnLoeschen")
+                        loeschbar.Add(loeschen.Enabled)
+                        Klick(dlg, If(loeschen.Enabled, "btnLoeschen", "btnEnde"))
+                    End Sub
+                dialog.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        Using frm As New GL.GLADRESSEN
+                            frm.Show()
+                            Application.DoEvents()
+                            Klick(frm, "btnSpeichern")
+                            Dim grid = Finde(Of UltraGrid)(frm, "ugAnzeige")
+                            Dim loeschenKnopf = Finde(Of ToolStrip)(frm, "toolstripPGM").Items("tsbLoeschen")
+                            For Each ident In {990042L, 990041L}
+                                grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).Single(Function(r) CLng(r.Cells("IDENT").Value) = ident)
+                                loeschenKnopf.PerformClick()
+                                Application.DoEvents()
+                            Next
+                        End Using
+                    End Sub)
+            End Using
+            Assert.Equal({False, True}, loeschbar.ToArray())
+            Assert.Contains("Die Adresse wurde gelöscht.", meldungen)
+            Assert.Equal({990042L}, Sql("SELECT IDENT FROM GLADRES WHERE IDENT IN (?, ?)", 990041, 990042).Rows.Cast(Of DataRow).Select(Function(r) CLng(r(0))).ToArray())
+            Assert.Equal(0, Sql("SELECT IDENT FROM GLADAP WHERE IDENT = ?", 990041).Rows.Count)
+        Finally
+            Sql("DELETE FROM GLADAP WHERE IDENT IN (?, ?)", 990041, 990042)
+            Sql("DELETE FROM GLADRES WHERE IDENT IN (?, ?)", 990041, 990042)
+            Sql("DELETE FROM KAIBS.KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "GLT1")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLBLZEINLESEN_ersetzt_die_Bankleitzahlen_durch_die_der_Datei()
+        Anmelden()
+        Dim datei = Path.Combine(Path.GetTempPath(), "gl_blz_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Dim mappe As New Infragistics.Documents.Excel.Workbook()
+        Dim blatt = mappe.Worksheets.Add("Tabelle1")
+        Dim zeilen = {New String() {"BLZ", "EIGEN", "BEZ", "PLZ", "ORT", "KURZ", "PAN", "BIC", "PRUEF", "LFDNR", "AEND"},
+                      New String() {"10010010", "1", "Postbank Berlin", "10916", "Berlin", "Postbank", "24101", "PBNKDEFFXXX", "24", "000001", "U"},
+                      New String() {"99999992", "1", "Geloeschte Bank", "10000", "Berlin", "Alt", "", "", "00", "000002", "D"}}
+        For z = 0 To zeilen.Length - 1
+            For s = 0 To zeilen(z).Length - 1
+                blatt.Rows(z).Cells(s).Value = zeilen(z)(s)
+            Next
+        Next
+        mappe.Save(datei)
+        Sql("DELETE FROM GLBANKDB WHERE BLZ IN (?, ?, ?)", "99999991", "10010010", "99999992")
+        Sql("INSERT INTO GLBANKDB (BLZ, VKBEZ, LFDNR) VALUES (?, ?, ?)", "99999991", "Alte Bank", "000009")
+        Try
+            ' The file dialog of uteBLZ is answered with the file, as the user picks it.
+            Using auswahl As New Timer With {.Interval = 300}
+                AddHandler auswahl.Tick,
+                    Sub()
+                        Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm")
+                        If dlg Is Nothing Then Return
+                        auswahl.Stop()
+                        Dim alle = dlg.Controls.Cast(Of Control)()
+                        alle.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = datei
+                        alle.OfType(Of Button)().Single(Function(b) b.Text = "Open").PerformClick()
+                    End Sub
+                auswahl.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        ' As GLADRESSEN's menu entry opens it.
+                        Using frm As New GL.GLBLZEINLESEN
+                            frm.Show()
+                            Application.DoEvents()
+                            ' The file button beside uteBLZ.
+                            Finde(Of Control)(frm, "uteBLZ").Controls.OfType(Of Button)().Single().PerformClick()
+                            Application.DoEvents()
+                            Assert.Equal({1, 1}, {CInt(CObj(Finde(Of Control)(frm, "uneBLZinIBS")).Value), CInt(CObj(Finde(Of Control)(frm, "uneBLZinExcel")).Value)})
+                            Klick(frm, "btnOK")
+                        End Using
+                    End Sub)
+            End Using
+            Assert.Contains("Bankleitzahlen vollständig abgestellt.", meldungen)
+            Dim bank = Sql("SELECT BLZ, VKBEZ, BIC FROM GLBANKDB").Rows.Cast(Of DataRow).Single()
+            Assert.Equal({"10010010", "Postbank Berlin", "PBNKDEFFXXX"}, bank.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLBANKDB WHERE BLZ IN (?, ?, ?)", "99999991", "10010010", "99999992")
+            File.Delete(datei)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLTRANSLATE_liest_Uebersetzungen_aus_XML_ein_und_ueberspringt_vorhandene()
+        Anmelden()
+        Dim datei = Path.Combine(Path.GetTempPath(), "gl_translate_" & Guid.NewGuid().ToString("N") & ".xml")
+        Dim ein As New DataSet()
+        Dim tabelle = ein.Tables.Add("GLTRANSLATE")
+        For Each spalte In {"ART", "PROGRAMM", "ID", "SPRACHE", "EBENE", "WERT"}
+            tabelle.Columns.Add(spalte, GetType(String))
+        Next
+        tabelle.Rows.Add("TEXT", "GLTESTTR", "btnende", "E", "I", "Close")
+        tabelle.Rows.Add("TEXT", "GLTESTTR", "btnneu", "E", "I", "New")
+        Using schreiber As New StreamWriter(datei, False, Text.Encoding.GetEncoding(1252))
+            ein.WriteXml(schreiber)
+        End Using
+        Sql("DELETE FROM GLTRANSLATE WHERE PROGRAMM = ?", "GLTESTTR")
+        Sql("INSERT INTO GLTRANSLATE (ART, PROGRAMM, ID, SPRACHE, EBENE, WERT) VALUES (?, ?, ?, ?, ?, ?)", "TEXT", "GLTESTTR", "btnneu", "E", "I", "Create")
+        Try
+            ' The file dialog is answered with the file, the preview of the rows read is confirmed.
+            Using dialoge As New Timer With {.Interval = 300}
+                AddHandler dialoge.Tick,
+                    Sub()
+                        Dim datei_ = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm")
+                        If datei_ IsNot Nothing Then
+                            Dim alle = datei_.Controls.Cast(Of Control)()
+                            alle.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = datei
+                            alle.OfType(Of Button)().Single(Function(b) b.Text = "Open").PerformClick()
+                        End If
+                        Dim vorschau = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "GLTRANSLATE_EXTEIN" AndAlso f.Visible)
+                        If vorschau IsNot Nothing Then Finde(Of Button)(vorschau, "btnSpeichern").PerformClick()
+                    End Sub
+                dialoge.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        ' As the administration menu opens it; Funktionen > Einlesen > XML.
+                        Using frm As New GL.GLTRANSLATE
+                            frm.Show()
+                            Application.DoEvents()
+                            Dim menue = Finde(Of MenuStrip)(frm, "mnuPGM")
+                            Dim funktionen = CType(menue.Items("tsmiFunktionen"), ToolStripMenuItem)
+                            CType(funktionen.DropDownItems("tsmiFktEinlesen"), ToolStripMenuItem).DropDownItems("tsmiFktEinlesenStdXML").PerformClick()
+                            Application.DoEvents()
+                        End Using
+                    End Sub)
+            End Using
+            Assert.Contains("1 Sätze von 2 eingelesen !", meldungen)
+            Dim werte = Sql("SELECT ID, WERT FROM GLTRANSLATE WHERE PROGRAMM = ? ORDER BY ID", "GLTESTTR")
+            Assert.Equal({"btnende Close", "btnneu Create"}, werte.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim() & " " & CStr(r(1)).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLTRANSLATE WHERE PROGRAMM = ?", "GLTESTTR")
+            File.Delete(datei)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FIZAHLUNGSBED_legt_eine_Zahlungsbedingung_an_und_verlangt_den_Tag_des_Monats()
+        Anmelden()
+        Sql("DELETE FROM GLZB WHERE FIRMA = ? AND GRP = ? AND ZB = ?", 1, "GLOBAL", 98)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.FIZAHLUNGSBED
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        CObj(Finde(Of Control)(frm, "uneZB")).Value = 98
+                        Finde(Of Control)(frm, "uteBEZ").Text = "zum 15. des Folgemonats"
+                        CObj(Finde(Of Control)(frm, "uneTAGE1")).Value = 30
+                        CObj(Finde(Of Control)(frm, "unePROZ1")).Value = 0
+                        CObj(Finde(Of Control)(frm, "ucboFAELLIG1")).Value = 4
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte 'Tag des Monats 1' eingeben", meldungen)
+                        CObj(Finde(Of Control)(frm, "uneTAG_MONAT1")).Value = 15
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Dim zb = Sql("SELECT BEZ, TAGE1, FAELLIG1, TAG_MONAT1 FROM GLZB WHERE FIRMA = ? AND GRP = ? AND ZB = ?", 1, "GLOBAL", 98).Rows(0)
+            Assert.Equal({"zum 15. des Folgemonats", "30", "4", "15"}, zb.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLZB WHERE FIRMA = ? AND GRP = ? AND ZB = ?", 1, "GLOBAL", 98)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FISTEUERSCHLUESSEL_legt_einen_Steuerschluessel_an_und_verlangt_das_Steuerkonto()
+        Anmelden()
+        Sql("DELETE FROM GLSL_UST WHERE FIRMA = ? AND GRP = ? AND SL_UST = ?", 1, "GLOBAL", 94)
+        Try
+            MitAntwort(DialogResult.Yes,
+                Sub()
+                    Using frm As New GL.FISTEUERSCHLUESSEL
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        CObj(Finde(Of Control)(frm, "uneSL_UST")).Value = 94
+                        Finde(Of Control)(frm, "uteBEZ").Text = "Umsatzsteuer 19 % Bau"
+                        CObj(Finde(Of Control)(frm, "uneBELA_STEUER")).Value = 5
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte ein Steuerkonto eingeben", meldungen)
+                        CObj(Finde(Of Control)(frm, "uneKTO_STEUER")).Value = 1776
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Contains("Soll der Steuerschlüssel wirklich geändert werden?", meldungen)
+            Dim sl = Sql("SELECT BEZ, KTO_STEUER, BELA_STEUER FROM GLSL_UST WHERE FIRMA = ? AND GRP = ? AND SL_UST = ?", 1, "GLOBAL", 94).Rows(0)
+            Assert.Equal({"Umsatzsteuer 19 % Bau", "1776", "5"}, sl.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLSL_UST WHERE FIRMA = ? AND GRP = ? AND SL_UST = ?", 1, "GLOBAL", 94)
         End Try
     End Sub
 
