@@ -348,4 +348,149 @@ Public Class B01Tests
         Assert.Equal({"PROANZ"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = ?", "B01T").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim).ToArray)
     End Sub
 
+    ' A one-message mail server on this machine: it answers the SMTP dialogue and hands back
+    ' what the client sent after DATA.
+    Private Shared Function Postfach(ByRef port As Integer) As Threading.Tasks.Task(Of String)
+        Dim server As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        server.Start()
+        port = CType(server.LocalEndpoint, Net.IPEndPoint).Port
+        Return Threading.Tasks.Task.Run(Function()
+                                            Try
+                                                Using c = server.AcceptTcpClient(), s = c.GetStream(), r As New IO.StreamReader(s), w As New IO.StreamWriter(s) With {.AutoFlush = True, .NewLine = vbCrLf}
+                                                    w.WriteLine("220 b01")
+                                                    Dim inhalt As New Text.StringBuilder
+                                                    Do
+                                                        Dim zeile As String = r.ReadLine()
+                                                        If zeile Is Nothing Then Exit Do
+                                                        If zeile.ToUpper.StartsWith("DATA") Then
+                                                            w.WriteLine("354 weiter")
+                                                            zeile = r.ReadLine()
+                                                            While zeile IsNot Nothing AndAlso zeile <> "."
+                                                                inhalt.AppendLine(zeile)
+                                                                zeile = r.ReadLine()
+                                                            End While
+                                                            w.WriteLine("250 ok")
+                                                        ElseIf zeile.ToUpper.StartsWith("QUIT") Then
+                                                            w.WriteLine("221 tschuess")
+                                                            Exit Do
+                                                        Else
+                                                            w.WriteLine("250 ok")
+                                                        End If
+                                                    Loop
+                                                    Return inhalt.ToString
+                                                End Using
+                                            Finally
+                                                server.Stop()
+                                            End Try
+                                        End Function)
+    End Function
+
+    ' AMAIL (mail dispatch, started by name) F8 sends the typed mail with its attachment and the
+    ' user's standard text through the SMTP server of the user's mail settings (KAVOR EMAIL).
+    <Fact>
+    Public Sub AMAIL_sendet_die_Mail_ueber_den_Server_der_Benutzereinstellung()
+        Dim port As Integer
+        Dim post = Postfach(port)
+        Dim esc As String = Chr(27)
+        Dim anhang As String = IO.Path.Combine(IO.Path.GetTempPath(), "B01 Anhang.txt")
+        IO.File.WriteAllText(anhang, "Aufmass")
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('EMAIL', 'IBS', ?)",
+            "ABSENDER_ADRESSE=bau@firma.example" & esc & "ABSENDER_NAME=Bau" & esc & "ABSENDER_SMTP=127.0.0.1" & esc &
+            "ABSENDER_PORT=" & port & esc & "ABSENDER_AUTH=T" & esc & "ABSENDER_BENUTZER=bau" & esc & "ABSENDER_PASSWORT=geheim" & esc & "ABSENDER_TEXT=Gruss vom Bau" & esc)
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub()
+                       B03Tests.Teil(l.Haupt, "MAIL_AN").Value = "kunde@kunde.example"
+                       B03Tests.Teil(l.Haupt, "MAIL_BETREFF").Value = "Rechnung B01"
+                       B03Tests.Teil(l.Haupt, "MAIL_ANHANG").Value = anhang
+                       Klick(l.Haupt, "F8")
+                   End Sub)
+            l.Starte("AMAIL")
+            Assert.True(post.Wait(20000))
+            Dim mail As String = post.Result
+            Assert.Contains("kunde@kunde.example", mail)
+            Assert.Contains("bau@firma.example", mail)
+            Assert.Contains("Subject: Rechnung B01", mail)
+            Assert.Contains("Gruss vom Bau", mail)
+            Assert.Contains("B01 Anhang.txt", mail)
+            Assert.Empty(l.Meldungen)
+        Finally
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
+        End Try
+    End Sub
+
+    ' BIS990 (the information system, KABPR111's menu) shows the help text of a chosen topic from
+    ' the info folder of the global settings (INFO).
+    <Fact>
+    Public Sub BIS990_zeigt_den_Hilfetext_des_gewaehlten_Themas()
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b01info")
+        IO.Directory.CreateDirectory(IO.Path.Combine(ordner, "BIS", "ALG"))
+        IO.File.WriteAllText(IO.Path.Combine(ordner, "BIS", "ALG", "Programmfavoriten.rtf"), "{\rtf1\ansi Favoriten anlegen\par}")
+        Dim vorher As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'").Rows(0)(0))
+        Sql(B03Tests.CnnKAIBS, "UPDATE KAVOR SET DRVOR = ? WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'", vorher & "INFO=" & ordner & Chr(27))
+        Dim gezeigt As String = Nothing
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_BIS"), ToolStripMenuItem).PerformClick())
+            l.Dann(Sub()
+                       Dim bis As Form = l.Offen("BIS990")
+                       Dim tv As TreeView = CType(B03Tests.Teil(bis, "TV"), TreeView)
+                       For Each n As TreeNode In tv.Nodes
+                           For Each k As TreeNode In n.Nodes
+                               If k.Text = "Programmfavoriten" Then tv.SelectedNode = k
+                           Next
+                       Next
+                       gezeigt = CType(B03Tests.Teil(bis, "RTB"), RichTextBox).Text
+                       bis.Close()
+                   End Sub)
+            l.Starte("KABPR111")
+            Assert.Equal("Favoriten anlegen", gezeigt.Trim)
+            Assert.Empty(l.Meldungen)
+        Finally
+            Sql(B03Tests.CnnKAIBS, "UPDATE KAVOR SET DRVOR = ? WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'", vorher)
+        End Try
+    End Sub
+
+    ' TP001 (test panel, KABPR111's menu) F8 turns the Base64 text into an image and keeps it as
+    ' JPEG in the temp folder.
+    <Fact>
+    Public Sub TP001_macht_aus_Base64_ein_JPEG()
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b01tp" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(ordner)
+        Dim base64 As String
+        Using bild As New Drawing.Bitmap(7, 5), m As New IO.MemoryStream
+            bild.Save(m, Drawing.Imaging.ImageFormat.Png)
+            base64 = Convert.ToBase64String(m.ToArray)
+        End Using
+        Dim tmp As Object = B03Tests.Glob("TMPDIR")
+        B03Tests.Glob("TMPDIR") = ordner
+        Try
+            Using boxen As New Timer With {.Interval = 200}
+                AddHandler boxen.Tick, Sub()
+                                           For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                               box.DialogResult = DialogResult.OK
+                                           Next
+                                       End Sub
+                boxen.Start()
+                Dim l As New B03Tests.Lauf
+                l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_TP001"), ToolStripMenuItem).PerformClick())
+                l.Dann(Sub()
+                           Dim tp As Form = l.Offen("TP001")
+                           CType(B03Tests.Teil(tp, "RichTextBox1"), RichTextBox).Text = base64
+                           Klick(tp, "F8")
+                       End Sub)
+                l.Dann(Sub() l.Offen("TP001").Close())
+                l.Starte("KABPR111")
+            End Using
+            ' The file name as the code writes it (GDI+ under Mono takes the backslash as it is).
+            Using bild As New Drawing.Bitmap(ordner & "\bild1.jpg")
+                Assert.Equal(Drawing.Imaging.ImageFormat.Jpeg.Guid, bild.RawFormat.Guid)
+                Assert.Equal(New Drawing.Size(7, 5), bild.Size)
+            End Using
+        Finally
+            B03Tests.Glob("TMPDIR") = tmp
+        End Try
+    End Sub
+
 End Class
