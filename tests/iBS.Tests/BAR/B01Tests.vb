@@ -493,4 +493,54 @@ Public Class B01Tests
         End Try
     End Sub
 
+    ' KAS113_LSHIFT turns the sort key back into the printed number with the levels of the
+    ' project (zero-padded to their width); the index follows only a position.
+    <Fact>
+    Public Sub Printed_position_number_comes_back_from_the_key()
+        Dim h5 As String = "", h4 As String = "", h3 As String = "", h2 As String = "", h1 As String = "", hp As String = "", hi As String = "", droz As String = ""
+        BAR.KAS113.KAS113_LSHIFT("   :   :   :  1:  3:      12:A", 0, 0, 0, 2, 2, 4, 1, h5, h4, h3, h2, h1, hp, hi, droz)
+        Assert.Equal("01.03.0012 A", droz)
+        Assert.Equal("0012", hp)
+        BAR.KAS113.KAS113_LSHIFT("   :   :   :  1:  3:        :A", 0, 0, 0, 2, 2, 4, 1, h5, h4, h3, h2, h1, hp, hi, droz)
+        Assert.Equal("01.03", droz)
+    End Sub
+
+    ' KASOUT.OUTMAIL, as KABPR111's appointment button (B_ICS) calls it: the mail of the current
+    ' project's submission (made current with F4) carries the calendar file and goes to Outlook
+    ' for review.
+    <Fact>
+    Public Sub Submissionstermin_geht_als_Kalenderdatei_in_die_Mail()
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b01mail" & Guid.NewGuid.ToString("N"))
+        Environment.SetEnvironmentVariable("OUTLOOK_STANDIN_DIR", ordner)
+        B03Tests.Anmelden()
+        Dim projekt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = 'IBS'")
+        Dim global_nr As Object = B03Tests.Glob("PROJEKT_NR")
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B03T")
+            l.Dann(Sub() Klick(l.Haupt, "F4"))
+            l.Dann(Sub()
+                       B03Tests.Teil(l.Haupt, "SUBMISSION").Value = New Date(2099, 3, 4)
+                       B03Tests.Teil(l.Haupt, "UHRZEIT").Value = New Date(2099, 3, 4, 10, 30, 0)
+                       Klick(l.Haupt, "B_ICS")
+                   End Sub)
+            l.Starte("KABPR111")
+            Dim mails As String() = IO.Directory.GetFiles(ordner, "*.eml")
+            Assert.Single(mails)
+            Dim mail As String = IO.File.ReadAllText(mails(0))
+            Assert.Contains("SUMMARY:Submission: B03T - Musterprojekt B03", mail)
+            Assert.Contains("DTSTART:20990304T103000", mail)
+            Assert.Contains("Termin_IBS_", mail)
+        Finally
+            Environment.SetEnvironmentVariable("OUTLOOK_STANDIN_DIR", Nothing)
+            If IO.Directory.Exists(ordner) Then IO.Directory.Delete(ordner, True)
+            If projekt.Rows.Count = 0 Then
+                Sql(B03Tests.CnnKAIBS, "DELETE FROM KAUSER WHERE BENUTZER = 'IBS'")
+            Else
+                Sql(B03Tests.CnnKAIBS, "UPDATE KAUSER SET PROJEKT = ? WHERE BENUTZER = 'IBS'", projekt.Rows(0)(0))
+            End If
+            B03Tests.Glob("PROJEKT_NR") = global_nr
+        End Try
+    End Sub
+
 End Class
