@@ -179,6 +179,27 @@ Public Class B01Tests
         Assert.Equal({"KABKOA/B01K", "KABMED/B01K", "KABPOS/B01K", "KABPRO/B01K", "KABTL/B01K"}, rest.OrderBy(Function(x) x).ToArray)
     End Sub
 
+    ' KAS113_LOEPOS (the position delete of KABPO113, POSUCH and KABKO111) removes the position
+    ' from KABPOS and its quantities and texts, and leaves the other positions alone.
+    <Fact>
+    Public Sub Position_loeschen_entfernt_nur_diese_Position()
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B01P'")
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B01P'")
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B01P'")
+        For Each oz As String In {"01.0010", "01.0020"}
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ) VALUES (1, 'B01P', ?)", oz)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR) VALUES (1, 'B01P', ?, 1)", oz)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT) VALUES (1, 'B01P', '0001A1', ?, 1)", oz)
+        Next
+        B03Tests.Anmelden()
+        BAR.KAS113.KAS113_LOEPOS("B01P", "01.0010")
+        Dim zeilen As String = "SELECT 'KABPOS', OZ FROM KABPOS WHERE PROJEKT = 'B01P' UNION ALL " &
+                               "SELECT 'KABTL', OZ FROM KABTL WHERE PROJEKT = 'B01P' UNION ALL " &
+                               "SELECT 'KABMED', OZ FROM KABMED WHERE PROJEKT = 'B01P'"
+        Dim rest As List(Of String) = B03Tests.Abfrage(B03Tests.CnnKAIBS, zeilen).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & "/" & r(1).ToString.Trim).ToList
+        Assert.Equal({"KABMED/01.0020", "KABPOS/01.0020", "KABTL/01.0020"}, rest.OrderBy(Function(x) x).ToArray)
+    End Sub
+
     ' iZALLELIN (iBSMENU's info, function FZINFO) lists the sign-on, the databases and the
     ' programs the menu has open (AKTIVEPGM, as iBSStartSettings makes it).
     <Fact>
@@ -540,6 +561,77 @@ Public Class B01Tests
                 Sql(B03Tests.CnnKAIBS, "UPDATE KAUSER SET PROJEKT = ? WHERE BENUTZER = 'IBS'", projekt.Rows(0)(0))
             End If
             B03Tests.Glob("PROJEKT_NR") = global_nr
+        End Try
+    End Sub
+
+    ' BAR_Subs.SUCHEN, the search field of the look-up screens: every word must occur in the ALL
+    ' column (anywhere, or at the start with _art), runs of blanks count once, quotes are kept.
+    <Fact>
+    Public Sub Suchfeld_verlangt_jedes_Wort()
+        Dim t As New DataTable
+        t.Columns.Add("ALL", GetType(String))
+        For Each z As String In {"Beton Stahl C25", "Stahlbeton", "Holz", "O'Neill Stahl"}
+            t.Rows.Add(z)
+        Next
+        Dim dv As New DataView(t)
+        Dim treffer As Func(Of String()) = Function() dv.Cast(Of DataRowView).Select(Function(r) CStr(r("ALL"))).ToArray
+        BAR.BAR_Subs.SUCHEN(dv, "stahl  beton", False)
+        Assert.Equal({"Beton Stahl C25", "Stahlbeton"}, treffer())
+        BAR.BAR_Subs.SUCHEN(dv, "Sta", True)
+        Assert.Equal({"Stahlbeton"}, treffer())
+        BAR.BAR_Subs.SUCHEN(dv, "o'neill", False)
+        Assert.Equal({"O'Neill Stahl"}, treffer())
+        BAR.BAR_Subs.SUCHEN(dv, "", False)
+        Assert.Equal(4, dv.Count)
+    End Sub
+
+    ' BAR_Subs.PDF_Anzeige("A"), as the screens show a PDF they made: the user's viewer gets the
+    ' file as one argument, with .PDF added where the name has none.
+    <Fact>
+    Public Sub PDF_geht_als_ein_Argument_an_den_Anzeiger_des_Benutzers()
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b01pdf")
+        IO.Directory.CreateDirectory(ordner)
+        Dim aufruf As String = IO.Path.Combine(ordner, "aufruf.txt")
+        IO.File.Delete(aufruf)
+        Dim anzeiger As String = IO.Path.Combine(ordner, "pdfviewer.exe")
+        IO.File.WriteAllText(anzeiger, "#!/bin/sh" & vbLf & "printf '%s|' ""$@"" > '" & aufruf & "'" & vbLf)
+        Process.Start("chmod", "+x " & anzeiger).WaitForExit()
+        Dim vorher As Object = B03Tests.Glob("PDFVIEWER_USER")
+        B03Tests.Glob("PDFVIEWER_USER") = anzeiger
+        Try
+            BAR.BAR_Subs.PDF_Anzeige("A", IO.Path.Combine(ordner, "Angebot 1"))
+            Dim ende As Date = Now.AddSeconds(10)
+            While Not IO.File.Exists(aufruf) AndAlso Now < ende
+                Threading.Thread.Sleep(100)
+            End While
+            Threading.Thread.Sleep(200)
+            Assert.Equal(IO.Path.Combine(ordner, "Angebot 1.PDF") & "|", IO.File.ReadAllText(aufruf))
+        Finally
+            B03Tests.Glob("PDFVIEWER_USER") = vorher
+        End Try
+    End Sub
+
+    ' iBSFirmenWechsel.FirmenWechsel_BenutzerFirma (iBSMENU's company choice) takes the company's
+    ' name, and admin rights from the user's level (7 and up) in that company.
+    <Fact>
+    Public Sub Firmenwechsel_nimmt_Firmenname_und_Adminrecht_aus_der_Stufe()
+        TestBenutzer()
+        B03Tests.Anmelden()
+        Dim app As New BAR.AppVariable
+        Dim admin As Boolean = app.ADMINISTRATOR, menue As String = app.MENNAME, name As String = BAR.AppVariable.BEZ_FIRMA
+        Try
+            app.BENUTZER = "B01T"
+            BAR.iBSFirmenWechsel.FirmenWechsel_BenutzerFirma()
+            Assert.Equal("Musterbau GmbH", BAR.AppVariable.BEZ_FIRMA)
+            Assert.True(app.ADMINISTRATOR)
+            Sql(B03Tests.CnnDBIBS, "UPDATE ADFAUSER SET USERLEVEL = 6 WHERE BENUTZER = 'B01T'")
+            BAR.iBSFirmenWechsel.FirmenWechsel_BenutzerFirma()
+            Assert.False(app.ADMINISTRATOR)
+        Finally
+            app.BENUTZER = "IBS"
+            app.ADMINISTRATOR = admin
+            app.MENNAME = menue
+            BAR.AppVariable.BEZ_FIRMA = name
         End Try
     End Sub
 
