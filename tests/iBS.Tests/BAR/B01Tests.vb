@@ -441,6 +441,32 @@ Public Class B01Tests
         End Try
     End Sub
 
+    ' AMAIL's address button takes the recipient from the address chosen in GLADRESSEN (E_MAIL1).
+    <Fact>
+    Public Sub AMAIL_nimmt_den_Empfaenger_aus_der_gewaehlten_Adresse()
+        Sql(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT = 9103")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1, STATUS, E_MAIL1) VALUES (9103, 1, 'B01 Empfaenger', 'A', 'empfang@kunde.example')")
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('EMAIL', 'IBS', ?)", "ABSENDER_SMTP=127.0.0.1" & Chr(27))
+        Dim empfaenger As String = Nothing
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub() Klick(l.Haupt, "B_ADRESSE"))
+            l.Dann(Sub() Klick(l.Offen("GLADRESSEN"), "btnSpeichern"))
+            l.Dann(Sub()
+                       Dim adressen As Form = l.Offen("GLADRESSEN")
+                       Dim grid As UltraGrid = CType(B03Tests.Teil(adressen, "ugAnzeige"), UltraGrid)
+                       grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).First(Function(r) CLng(r.Cells("IDENT").Value) = 9103)
+                       Klick(adressen, "btnAdresseZuruek")
+                   End Sub)
+            l.Dann(Sub() empfaenger = CStr(B03Tests.Teil(l.Haupt, "MAIL_AN").Value))
+            l.Starte("AMAIL")
+            Assert.Equal("empfang@kunde.example", empfaenger)
+        Finally
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
+        End Try
+    End Sub
+
     ' BIS990 (the information system, KABPR111's menu) shows the help text of a chosen topic from
     ' the info folder of the global settings (INFO).
     <Fact>
