@@ -661,4 +661,50 @@ Public Class B01Tests
         End Try
     End Sub
 
+    ' ASKDAT (the date range of KABPR111's project export by submission date): only the projects
+    ' whose submission lies in the range go into the exported Excel list.
+    <Fact>
+    Public Sub Datumsbereich_grenzt_den_Projektexport_ein()
+        For Each p As Object() In {New Object() {"B01A", New Date(2099, 5, 10)}, New Object() {"B01B", New Date(2099, 8, 1)}}
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", p(0))
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, SUBMISSION) VALUES (1, ?, 'B01 Export', ?)", p(0), p(1))
+        Next
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b01ex") & "/"
+        IO.Directory.CreateDirectory(ordner)
+        IO.File.Delete(ordner & "IBS.xls")
+        Dim tmp As Object = B03Tests.Glob("TMPDIR")
+        Dim gezeigt As New List(Of String), exportiert As New List(Of String)
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub()
+                       B03Tests.Glob("TMPDIR") = ordner
+                       CType(B03Tests.Teil(l.Haupt, "tsm_EX_PRO_SUBMIS"), ToolStripMenuItem).Checked = True
+                       CType(B03Tests.Teil(l.Haupt, "tsm_EXART_PDF"), ToolStripMenuItem).Checked = False
+                       CType(B03Tests.Teil(l.Haupt, "tsc_STATUS"), ToolStripComboBox).Text = "-"
+                       CType(B03Tests.Teil(l.Haupt, "tsm_EX_PRO"), ToolStripMenuItem).PerformClick()
+                   End Sub)
+            l.Dann(Sub()
+                       Dim dialog As Form = l.Offen("ASKDAT")
+                       B03Tests.Teil(dialog, "DATUM_VON").Value = New Date(2099, 5, 1)
+                       B03Tests.Teil(dialog, "DATUM_BIS").Value = New Date(2099, 6, 30)
+                       Klick(dialog, "F8")
+                   End Sub)
+            l.Dann(Sub()
+                       For Each r As UltraGridRow In CType(B03Tests.Teil(l.Haupt, "PRAUS"), UltraGrid).Rows
+                           gezeigt.Add(CStr(r.Cells("NUMMER").Value))
+                       Next
+                       ' KABPR111 clears the user's temporary files when it closes.
+                       Dim blatt = Infragistics.Documents.Excel.Workbook.Load(ordner & "IBS.xls").Worksheets(0)
+                       For z As Integer = 1 To 3
+                           exportiert.Add(CStr(blatt.Rows(z).Cells(0).Value))
+                       Next
+                   End Sub)
+            l.Starte("KABPR111")
+            Assert.Equal({"B01A"}, gezeigt.ToArray)
+            Assert.Equal({"B01A", Nothing, Nothing}, exportiert.ToArray)
+        Finally
+            B03Tests.Glob("TMPDIR") = tmp
+        End Try
+    End Sub
+
 End Class
