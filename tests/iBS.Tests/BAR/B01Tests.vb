@@ -85,6 +85,37 @@ Public Class B01Tests
                      B03Tests.Abfrage(B03Tests.CnnKAIBS, vorgaben, "B01N").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & r(1).ToString))
     End Sub
 
+    ' KADFA900's delete button (for administrators) removes the chosen user after the question:
+    ' sign-on, companies, settings and screen presets, with a log row naming who deleted it.
+    <Fact>
+    Public Sub KADFA900_loescht_den_Benutzer_mit_allen_Vorgaben()
+        TestBenutzer()
+        Dim app As New BAR.AppVariable
+        app.ADMINISTRATOR = True
+        Dim l As New B03Tests.Lauf
+        Using frage As New Timer With {.Interval = 200}
+            AddHandler frage.Tick, Sub()
+                                       Dim ask As Form = l.Offen("ASKMESS")
+                                       If ask IsNot Nothing AndAlso CStr(B03Tests.Glob("ASKText")).Contains("gelöscht werden?") Then
+                                           l.Meldungen.Add(CStr(B03Tests.Glob("ASKText")))
+                                           Klick(ask, "F2")
+                                       End If
+                                   End Sub
+            frage.Start()
+            l.Dann(Sub() B03Tests.Teil(l.Haupt, "DD_USER").Value = "B01T")
+            l.Dann(Sub() Klick(l.Haupt, "B_LOESCH"))
+            Try
+                l.Starte("KADFA900")
+            Finally
+                app.ADMINISTRATOR = False
+            End Try
+        End Using
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'B01T' wurde mit allen Vorgabesätzen gelöscht"))
+        Assert.Equal(0, B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT BENUTZER FROM ADUSER WHERE BENUTZER = 'B01T' UNION ALL SELECT BENUTZER FROM ADFAUSER WHERE BENUTZER = 'B01T'").Rows.Count)
+        Assert.Equal(0, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BENUTZER FROM KAUSERZ WHERE BENUTZER = 'B01T' UNION ALL SELECT BENUTZER FROM KAVOR WHERE BENUTZER = 'B01T'").Rows.Count)
+        Assert.Equal(1, B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT DATEN FROM ADPROTO WHERE DATEN LIKE ?", "%'B01T' wurde von 'IBS' gelöscht%").Rows.Count)
+    End Sub
+
     ' EMAIL (mail settings, KADFA900's button for the chosen user) F8 keeps the sender's settings
     ' in the user's EMAIL preset in KAVOR.
     <Fact>
