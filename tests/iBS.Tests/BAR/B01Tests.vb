@@ -85,6 +85,37 @@ Public Class B01Tests
                      B03Tests.Abfrage(B03Tests.CnnKAIBS, vorgaben, "B01N").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & r(1).ToString))
     End Sub
 
+    ' KADFA900's delete button (for administrators) removes the chosen user after the question:
+    ' sign-on, companies, settings and screen presets, with a log row naming who deleted it.
+    <Fact>
+    Public Sub KADFA900_loescht_den_Benutzer_mit_allen_Vorgaben()
+        TestBenutzer()
+        Dim app As New BAR.AppVariable
+        app.ADMINISTRATOR = True
+        Dim l As New B03Tests.Lauf
+        Using frage As New Timer With {.Interval = 200}
+            AddHandler frage.Tick, Sub()
+                                       Dim ask As Form = l.Offen("ASKMESS")
+                                       If ask IsNot Nothing AndAlso CStr(B03Tests.Glob("ASKText")).Contains("gelöscht werden?") Then
+                                           l.Meldungen.Add(CStr(B03Tests.Glob("ASKText")))
+                                           Klick(ask, "F2")
+                                       End If
+                                   End Sub
+            frage.Start()
+            l.Dann(Sub() B03Tests.Teil(l.Haupt, "DD_USER").Value = "B01T")
+            l.Dann(Sub() Klick(l.Haupt, "B_LOESCH"))
+            Try
+                l.Starte("KADFA900")
+            Finally
+                app.ADMINISTRATOR = False
+            End Try
+        End Using
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'B01T' wurde mit allen Vorgabesätzen gelöscht"))
+        Assert.Equal(0, B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT BENUTZER FROM ADUSER WHERE BENUTZER = 'B01T' UNION ALL SELECT BENUTZER FROM ADFAUSER WHERE BENUTZER = 'B01T'").Rows.Count)
+        Assert.Equal(0, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BENUTZER FROM KAUSERZ WHERE BENUTZER = 'B01T' UNION ALL SELECT BENUTZER FROM KAVOR WHERE BENUTZER = 'B01T'").Rows.Count)
+        Assert.Equal(1, B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT DATEN FROM ADPROTO WHERE DATEN LIKE ?", "%'B01T' wurde von 'IBS' gelöscht%").Rows.Count)
+    End Sub
+
     ' EMAIL (mail settings, KADFA900's button for the chosen user) F8 keeps the sender's settings
     ' in the user's EMAIL preset in KAVOR.
     <Fact>
@@ -177,6 +208,27 @@ Public Class B01Tests
                                "SELECT 'KABMED', PROJEKT FROM KABMED WHERE PROJEKT IN ('B01L', 'B01K')"
         Dim rest As List(Of String) = B03Tests.Abfrage(B03Tests.CnnKAIBS, zeilen).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & "/" & r(1).ToString.Trim).ToList
         Assert.Equal({"KABKOA/B01K", "KABMED/B01K", "KABPOS/B01K", "KABPRO/B01K", "KABTL/B01K"}, rest.OrderBy(Function(x) x).ToArray)
+    End Sub
+
+    ' KAS113_LOEPOS (the position delete of KABPO113, POSUCH and KABKO111) removes the position
+    ' from KABPOS and its quantities and texts, and leaves the other positions alone.
+    <Fact>
+    Public Sub Position_loeschen_entfernt_nur_diese_Position()
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B01P'")
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B01P'")
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B01P'")
+        For Each oz As String In {"01.0010", "01.0020"}
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ) VALUES (1, 'B01P', ?)", oz)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR) VALUES (1, 'B01P', ?, 1)", oz)
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT) VALUES (1, 'B01P', '0001A1', ?, 1)", oz)
+        Next
+        B03Tests.Anmelden()
+        BAR.KAS113.KAS113_LOEPOS("B01P", "01.0010")
+        Dim zeilen As String = "SELECT 'KABPOS', OZ FROM KABPOS WHERE PROJEKT = 'B01P' UNION ALL " &
+                               "SELECT 'KABTL', OZ FROM KABTL WHERE PROJEKT = 'B01P' UNION ALL " &
+                               "SELECT 'KABMED', OZ FROM KABMED WHERE PROJEKT = 'B01P'"
+        Dim rest As List(Of String) = B03Tests.Abfrage(B03Tests.CnnKAIBS, zeilen).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & "/" & r(1).ToString.Trim).ToList
+        Assert.Equal({"KABMED/01.0020", "KABPOS/01.0020", "KABTL/01.0020"}, rest.OrderBy(Function(x) x).ToArray)
     End Sub
 
     ' iZALLELIN (iBSMENU's info, function FZINFO) lists the sign-on, the databases and the
@@ -346,6 +398,359 @@ Public Class B01Tests
         l.Starte("KADPP995")
         Assert.Equal({"KAL350", "PROANZ"}, gelistet.ToArray)
         Assert.Equal({"PROANZ"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = ?", "B01T").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim).ToArray)
+    End Sub
+
+    ' A one-message mail server on this machine: it answers the SMTP dialogue and hands back
+    ' what the client sent after DATA.
+    Private Shared Function Postfach(ByRef port As Integer) As Threading.Tasks.Task(Of String)
+        Dim server As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        server.Start()
+        port = CType(server.LocalEndpoint, Net.IPEndPoint).Port
+        Return Threading.Tasks.Task.Run(Function()
+                                            Try
+                                                Using c = server.AcceptTcpClient(), s = c.GetStream(), r As New IO.StreamReader(s), w As New IO.StreamWriter(s) With {.AutoFlush = True, .NewLine = vbCrLf}
+                                                    w.WriteLine("220 b01")
+                                                    Dim inhalt As New Text.StringBuilder
+                                                    Do
+                                                        Dim zeile As String = r.ReadLine()
+                                                        If zeile Is Nothing Then Exit Do
+                                                        If zeile.ToUpper.StartsWith("DATA") Then
+                                                            w.WriteLine("354 weiter")
+                                                            zeile = r.ReadLine()
+                                                            While zeile IsNot Nothing AndAlso zeile <> "."
+                                                                inhalt.AppendLine(zeile)
+                                                                zeile = r.ReadLine()
+                                                            End While
+                                                            w.WriteLine("250 ok")
+                                                        ElseIf zeile.ToUpper.StartsWith("QUIT") Then
+                                                            w.WriteLine("221 tschuess")
+                                                            Exit Do
+                                                        Else
+                                                            w.WriteLine("250 ok")
+                                                        End If
+                                                    Loop
+                                                    Return inhalt.ToString
+                                                End Using
+                                            Finally
+                                                server.Stop()
+                                            End Try
+                                        End Function)
+    End Function
+
+    ' AMAIL (mail dispatch, started by name) F8 sends the typed mail with its attachment and the
+    ' user's standard text through the SMTP server of the user's mail settings (KAVOR EMAIL).
+    <Fact>
+    Public Sub AMAIL_sendet_die_Mail_ueber_den_Server_der_Benutzereinstellung()
+        Dim port As Integer
+        Dim post = Postfach(port)
+        Dim esc As String = Chr(27)
+        Dim anhang As String = IO.Path.Combine(IO.Path.GetTempPath(), "B01 Anhang.txt")
+        IO.File.WriteAllText(anhang, "Aufmass")
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('EMAIL', 'IBS', ?)",
+            "ABSENDER_ADRESSE=bau@firma.example" & esc & "ABSENDER_NAME=Bau" & esc & "ABSENDER_SMTP=127.0.0.1" & esc &
+            "ABSENDER_PORT=" & port & esc & "ABSENDER_AUTH=T" & esc & "ABSENDER_BENUTZER=bau" & esc & "ABSENDER_PASSWORT=geheim" & esc & "ABSENDER_TEXT=Gruss vom Bau" & esc)
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub()
+                       B03Tests.Teil(l.Haupt, "MAIL_AN").Value = "kunde@kunde.example"
+                       B03Tests.Teil(l.Haupt, "MAIL_BETREFF").Value = "Rechnung B01"
+                       B03Tests.Teil(l.Haupt, "MAIL_ANHANG").Value = anhang
+                       Klick(l.Haupt, "F8")
+                   End Sub)
+            l.Starte("AMAIL")
+            Assert.True(post.Wait(20000))
+            Dim mail As String = post.Result
+            Assert.Contains("kunde@kunde.example", mail)
+            Assert.Contains("bau@firma.example", mail)
+            Assert.Contains("Subject: Rechnung B01", mail)
+            Assert.Contains("Gruss vom Bau", mail)
+            Assert.Contains("B01 Anhang.txt", mail)
+            Assert.Empty(l.Meldungen)
+        Finally
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
+        End Try
+    End Sub
+
+    ' AMAIL's address button takes the recipient from the address chosen in GLADRESSEN (E_MAIL1).
+    <Fact>
+    Public Sub AMAIL_nimmt_den_Empfaenger_aus_der_gewaehlten_Adresse()
+        Sql(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT = 9103")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1, STATUS, E_MAIL1) VALUES (9103, 1, 'B01 Empfaenger', 'A', 'empfang@kunde.example')")
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('EMAIL', 'IBS', ?)", "ABSENDER_SMTP=127.0.0.1" & Chr(27))
+        Dim empfaenger As String = Nothing
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub() Klick(l.Haupt, "B_ADRESSE"))
+            l.Dann(Sub() Klick(l.Offen("GLADRESSEN"), "btnSpeichern"))
+            l.Dann(Sub()
+                       Dim adressen As Form = l.Offen("GLADRESSEN")
+                       Dim grid As UltraGrid = CType(B03Tests.Teil(adressen, "ugAnzeige"), UltraGrid)
+                       grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).First(Function(r) CLng(r.Cells("IDENT").Value) = 9103)
+                       Klick(adressen, "btnAdresseZuruek")
+                   End Sub)
+            l.Dann(Sub() empfaenger = CStr(B03Tests.Teil(l.Haupt, "MAIL_AN").Value))
+            l.Starte("AMAIL")
+            Assert.Equal("empfang@kunde.example", empfaenger)
+        Finally
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
+        End Try
+    End Sub
+
+    ' BIS990 (the information system, KABPR111's menu) shows the help text of a chosen topic from
+    ' the info folder of the global settings (INFO); F11 keeps it as the user's RTF file in the
+    ' temp folder and hands it to WordPad (here a do-nothing one on PATH).
+    <Fact>
+    Public Sub BIS990_zeigt_den_Hilfetext_des_gewaehlten_Themas_und_druckt_ihn()
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b01info")
+        IO.Directory.CreateDirectory(IO.Path.Combine(ordner, "BIS", "ALG"))
+        IO.File.WriteAllText(IO.Path.Combine(ordner, "BIS", "ALG", "Programmfavoriten.rtf"), "{\rtf1\ansi Favoriten anlegen\par}")
+        Dim vorher As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'").Rows(0)(0))
+        Sql(B03Tests.CnnKAIBS, "UPDATE KAVOR SET DRVOR = ? WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'", vorher & "INFO=" & ordner & Chr(27))
+        Dim wordpad As String = IO.Path.Combine(ordner, "WordPad")
+        IO.File.WriteAllText(wordpad, "#!/bin/sh" & vbLf & "exit 0" & vbLf)
+        Process.Start("chmod", "+x " & wordpad).WaitForExit()
+        Dim pfad As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", ordner & IO.Path.PathSeparator & pfad)
+        Dim tmp As Object = B03Tests.Glob("TMPDIR")
+        B03Tests.Glob("TMPDIR") = ordner
+        IO.File.Delete(IO.Path.Combine(ordner, "BIS_IBS.rtf"))
+        Dim gezeigt As String = Nothing, gedruckt As String = Nothing
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_BIS"), ToolStripMenuItem).PerformClick())
+            l.Dann(Sub()
+                       Dim bis As Form = l.Offen("BIS990")
+                       Dim tv As TreeView = CType(B03Tests.Teil(bis, "TV"), TreeView)
+                       For Each n As TreeNode In tv.Nodes
+                           For Each k As TreeNode In n.Nodes
+                               If k.Text = "Programmfavoriten" Then tv.SelectedNode = k
+                           Next
+                       Next
+                       gezeigt = CType(B03Tests.Teil(bis, "RTB"), RichTextBox).Text
+                       Klick(bis, "F11")
+                       ' KABPR111 clears the user's temporary files when it closes.
+                       gedruckt = IO.File.ReadAllText(IO.Path.Combine(ordner, "BIS_IBS.rtf"))
+                       bis.Close()
+                   End Sub)
+            l.Starte("KABPR111")
+            Assert.Equal("Favoriten anlegen", gezeigt.Trim)
+            Assert.Contains("Favoriten anlegen", gedruckt)
+            Assert.Empty(l.Meldungen)
+        Finally
+            Sql(B03Tests.CnnKAIBS, "UPDATE KAVOR SET DRVOR = ? WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'", vorher)
+            B03Tests.Glob("TMPDIR") = tmp
+            Environment.SetEnvironmentVariable("PATH", pfad)
+        End Try
+    End Sub
+
+    ' TP001 (test panel, KABPR111's menu) F8 turns the Base64 text into an image and keeps it as
+    ' JPEG in the temp folder.
+    <Fact>
+    Public Sub TP001_macht_aus_Base64_ein_JPEG()
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b01tp" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(ordner)
+        Dim base64 As String
+        Using bild As New Drawing.Bitmap(7, 5), m As New IO.MemoryStream
+            bild.Save(m, Drawing.Imaging.ImageFormat.Png)
+            base64 = Convert.ToBase64String(m.ToArray)
+        End Using
+        Dim tmp As Object = B03Tests.Glob("TMPDIR")
+        B03Tests.Glob("TMPDIR") = ordner
+        Try
+            Using boxen As New Timer With {.Interval = 200}
+                AddHandler boxen.Tick, Sub()
+                                           For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                               box.DialogResult = DialogResult.OK
+                                           Next
+                                       End Sub
+                boxen.Start()
+                Dim l As New B03Tests.Lauf
+                l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_TP001"), ToolStripMenuItem).PerformClick())
+                l.Dann(Sub()
+                           Dim tp As Form = l.Offen("TP001")
+                           CType(B03Tests.Teil(tp, "RichTextBox1"), RichTextBox).Text = base64
+                           Klick(tp, "F8")
+                       End Sub)
+                l.Dann(Sub() l.Offen("TP001").Close())
+                l.Starte("KABPR111")
+            End Using
+            ' The file name as the code writes it (GDI+ under Mono takes the backslash as it is).
+            Using bild As New Drawing.Bitmap(ordner & "\bild1.jpg")
+                Assert.Equal(Drawing.Imaging.ImageFormat.Jpeg.Guid, bild.RawFormat.Guid)
+                Assert.Equal(New Drawing.Size(7, 5), bild.Size)
+            End Using
+        Finally
+            B03Tests.Glob("TMPDIR") = tmp
+        End Try
+    End Sub
+
+    ' KAS113_LSHIFT turns the sort key back into the printed number with the levels of the
+    ' project (zero-padded to their width); the index follows only a position.
+    <Fact>
+    Public Sub Printed_position_number_comes_back_from_the_key()
+        Dim h5 As String = "", h4 As String = "", h3 As String = "", h2 As String = "", h1 As String = "", hp As String = "", hi As String = "", droz As String = ""
+        BAR.KAS113.KAS113_LSHIFT("   :   :   :  1:  3:      12:A", 0, 0, 0, 2, 2, 4, 1, h5, h4, h3, h2, h1, hp, hi, droz)
+        Assert.Equal("01.03.0012 A", droz)
+        Assert.Equal("0012", hp)
+        BAR.KAS113.KAS113_LSHIFT("   :   :   :  1:  3:        :A", 0, 0, 0, 2, 2, 4, 1, h5, h4, h3, h2, h1, hp, hi, droz)
+        Assert.Equal("01.03", droz)
+    End Sub
+
+    ' KASOUT.OUTMAIL, as KABPR111's appointment button (B_ICS) calls it: the mail of the current
+    ' project's submission (made current with F4) carries the calendar file and goes to Outlook
+    ' for review.
+    <Fact>
+    Public Sub Submissionstermin_geht_als_Kalenderdatei_in_die_Mail()
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b01mail" & Guid.NewGuid.ToString("N"))
+        Environment.SetEnvironmentVariable("OUTLOOK_STANDIN_DIR", ordner)
+        B03Tests.Anmelden()
+        Dim projekt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = 'IBS'")
+        Dim global_nr As Object = B03Tests.Glob("PROJEKT_NR")
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B03T")
+            l.Dann(Sub() Klick(l.Haupt, "F4"))
+            l.Dann(Sub()
+                       B03Tests.Teil(l.Haupt, "SUBMISSION").Value = New Date(2099, 3, 4)
+                       B03Tests.Teil(l.Haupt, "UHRZEIT").Value = New Date(2099, 3, 4, 10, 30, 0)
+                       Klick(l.Haupt, "B_ICS")
+                   End Sub)
+            l.Starte("KABPR111")
+            Dim mails As String() = IO.Directory.GetFiles(ordner, "*.eml")
+            Assert.Single(mails)
+            Dim mail As String = IO.File.ReadAllText(mails(0))
+            Assert.Contains("SUMMARY:Submission: B03T - Musterprojekt B03", mail)
+            Assert.Contains("DTSTART:20990304T103000", mail)
+            Assert.Contains("Termin_IBS_", mail)
+        Finally
+            Environment.SetEnvironmentVariable("OUTLOOK_STANDIN_DIR", Nothing)
+            If IO.Directory.Exists(ordner) Then IO.Directory.Delete(ordner, True)
+            If projekt.Rows.Count = 0 Then
+                Sql(B03Tests.CnnKAIBS, "DELETE FROM KAUSER WHERE BENUTZER = 'IBS'")
+            Else
+                Sql(B03Tests.CnnKAIBS, "UPDATE KAUSER SET PROJEKT = ? WHERE BENUTZER = 'IBS'", projekt.Rows(0)(0))
+            End If
+            B03Tests.Glob("PROJEKT_NR") = global_nr
+        End Try
+    End Sub
+
+    ' BAR_Subs.SUCHEN, the search field of the look-up screens: every word must occur in the ALL
+    ' column (anywhere, or at the start with _art), runs of blanks count once, quotes are kept.
+    <Fact>
+    Public Sub Suchfeld_verlangt_jedes_Wort()
+        Dim t As New DataTable
+        t.Columns.Add("ALL", GetType(String))
+        For Each z As String In {"Beton Stahl C25", "Stahlbeton", "Holz", "O'Neill Stahl"}
+            t.Rows.Add(z)
+        Next
+        Dim dv As New DataView(t)
+        Dim treffer As Func(Of String()) = Function() dv.Cast(Of DataRowView).Select(Function(r) CStr(r("ALL"))).ToArray
+        BAR.BAR_Subs.SUCHEN(dv, "stahl  beton", False)
+        Assert.Equal({"Beton Stahl C25", "Stahlbeton"}, treffer())
+        BAR.BAR_Subs.SUCHEN(dv, "Sta", True)
+        Assert.Equal({"Stahlbeton"}, treffer())
+        BAR.BAR_Subs.SUCHEN(dv, "o'neill", False)
+        Assert.Equal({"O'Neill Stahl"}, treffer())
+        BAR.BAR_Subs.SUCHEN(dv, "", False)
+        Assert.Equal(4, dv.Count)
+    End Sub
+
+    ' BAR_Subs.PDF_Anzeige("A"), as the screens show a PDF they made: the user's viewer gets the
+    ' file as one argument, with .PDF added where the name has none.
+    <Fact>
+    Public Sub PDF_geht_als_ein_Argument_an_den_Anzeiger_des_Benutzers()
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b01pdf")
+        IO.Directory.CreateDirectory(ordner)
+        Dim aufruf As String = IO.Path.Combine(ordner, "aufruf.txt")
+        IO.File.Delete(aufruf)
+        Dim anzeiger As String = IO.Path.Combine(ordner, "pdfviewer.exe")
+        IO.File.WriteAllText(anzeiger, "#!/bin/sh" & vbLf & "printf '%s|' ""$@"" > '" & aufruf & "'" & vbLf)
+        Process.Start("chmod", "+x " & anzeiger).WaitForExit()
+        Dim vorher As Object = B03Tests.Glob("PDFVIEWER_USER")
+        B03Tests.Glob("PDFVIEWER_USER") = anzeiger
+        Try
+            BAR.BAR_Subs.PDF_Anzeige("A", IO.Path.Combine(ordner, "Angebot 1"))
+            Dim ende As Date = Now.AddSeconds(10)
+            While Not IO.File.Exists(aufruf) AndAlso Now < ende
+                Threading.Thread.Sleep(100)
+            End While
+            Threading.Thread.Sleep(200)
+            Assert.Equal(IO.Path.Combine(ordner, "Angebot 1.PDF") & "|", IO.File.ReadAllText(aufruf))
+        Finally
+            B03Tests.Glob("PDFVIEWER_USER") = vorher
+        End Try
+    End Sub
+
+    ' iBSFirmenWechsel.FirmenWechsel_BenutzerFirma (iBSMENU's company choice) takes the company's
+    ' name, and admin rights from the user's level (7 and up) in that company.
+    <Fact>
+    Public Sub Firmenwechsel_nimmt_Firmenname_und_Adminrecht_aus_der_Stufe()
+        TestBenutzer()
+        B03Tests.Anmelden()
+        Dim app As New BAR.AppVariable
+        Dim admin As Boolean = app.ADMINISTRATOR, menue As String = app.MENNAME, name As String = BAR.AppVariable.BEZ_FIRMA
+        Try
+            app.BENUTZER = "B01T"
+            BAR.iBSFirmenWechsel.FirmenWechsel_BenutzerFirma()
+            Assert.Equal("Musterbau GmbH", BAR.AppVariable.BEZ_FIRMA)
+            Assert.True(app.ADMINISTRATOR)
+            Sql(B03Tests.CnnDBIBS, "UPDATE ADFAUSER SET USERLEVEL = 6 WHERE BENUTZER = 'B01T'")
+            BAR.iBSFirmenWechsel.FirmenWechsel_BenutzerFirma()
+            Assert.False(app.ADMINISTRATOR)
+        Finally
+            app.BENUTZER = "IBS"
+            app.ADMINISTRATOR = admin
+            app.MENNAME = menue
+            BAR.AppVariable.BEZ_FIRMA = name
+        End Try
+    End Sub
+
+    ' ASKDAT (the date range of KABPR111's project export by submission date): only the projects
+    ' whose submission lies in the range go into the exported Excel list.
+    <Fact>
+    Public Sub Datumsbereich_grenzt_den_Projektexport_ein()
+        For Each p As Object() In {New Object() {"B01A", New Date(2099, 5, 10)}, New Object() {"B01B", New Date(2099, 8, 1)}}
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", p(0))
+            Sql(B03Tests.CnnKAIBS, "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, SUBMISSION) VALUES (1, ?, 'B01 Export', ?)", p(0), p(1))
+        Next
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b01ex") & "/"
+        IO.Directory.CreateDirectory(ordner)
+        IO.File.Delete(ordner & "IBS.xls")
+        Dim tmp As Object = B03Tests.Glob("TMPDIR")
+        Dim gezeigt As New List(Of String), exportiert As New List(Of String)
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub()
+                       B03Tests.Glob("TMPDIR") = ordner
+                       CType(B03Tests.Teil(l.Haupt, "tsm_EX_PRO_SUBMIS"), ToolStripMenuItem).Checked = True
+                       CType(B03Tests.Teil(l.Haupt, "tsm_EXART_PDF"), ToolStripMenuItem).Checked = False
+                       CType(B03Tests.Teil(l.Haupt, "tsc_STATUS"), ToolStripComboBox).Text = "-"
+                       CType(B03Tests.Teil(l.Haupt, "tsm_EX_PRO"), ToolStripMenuItem).PerformClick()
+                   End Sub)
+            l.Dann(Sub()
+                       Dim dialog As Form = l.Offen("ASKDAT")
+                       B03Tests.Teil(dialog, "DATUM_VON").Value = New Date(2099, 5, 1)
+                       B03Tests.Teil(dialog, "DATUM_BIS").Value = New Date(2099, 6, 30)
+                       Klick(dialog, "F8")
+                   End Sub)
+            l.Dann(Sub()
+                       For Each r As UltraGridRow In CType(B03Tests.Teil(l.Haupt, "PRAUS"), UltraGrid).Rows
+                           gezeigt.Add(CStr(r.Cells("NUMMER").Value))
+                       Next
+                       ' KABPR111 clears the user's temporary files when it closes.
+                       Dim blatt = Infragistics.Documents.Excel.Workbook.Load(ordner & "IBS.xls").Worksheets(0)
+                       For z As Integer = 1 To 3
+                           exportiert.Add(CStr(blatt.Rows(z).Cells(0).Value))
+                       Next
+                   End Sub)
+            l.Starte("KABPR111")
+            Assert.Equal({"B01A"}, gezeigt.ToArray)
+            Assert.Equal({"B01A", Nothing, Nothing}, exportiert.ToArray)
+        Finally
+            B03Tests.Glob("TMPDIR") = tmp
+        End Try
     End Sub
 
 End Class
