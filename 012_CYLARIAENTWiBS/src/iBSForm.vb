@@ -19,6 +19,7 @@ Public Class iBSForm
         So = Ohne
         Anzeige = Anzeigen
         Neu = Erfassen
+        Aendern_speichern = Erfassen
         Neuanlage = Erfassen
         Hinzufuegen = Erfassen
         Einfuegen = Erfassen
@@ -32,7 +33,6 @@ Public Class iBSForm
         Ändern = Aendern
         Aenderung = Aendern
         Änderung = Aendern
-        Aendern_speichern = Aendern
         Edit = Aendern
         Bearbeiten = Aendern
         AktualisierenVariante = Aendern

@@ -862,6 +862,34 @@ Public Class GLScreensTests
     End Sub
 
     <Fact>
+    Public Sub GLTRANSLATE_aendert_eine_vorhandene_Uebersetzung()
+        Anmelden()
+        Sql("DELETE FROM GLTRANSLATE WHERE PROGRAMM = ?", "GLTESTTR")
+        Sql("INSERT INTO GLTRANSLATE (ART, PROGRAMM, ID, SPRACHE, EBENE, WERT) VALUES (?, ?, ?, ?, ?, ?)", "TEXT", "GLTESTTR", "btnneu", "E", "I", "Create")
+        Try
+            MitAntwort(DialogResult.Yes,
+                Sub()
+                    Using frm As New GL.GLTRANSLATE
+                        frm.Show()
+                        Application.DoEvents()
+                        ' The entry is chosen in the list, its value typed over and saved (F8).
+                        Dim liste = Finde(Of UltraGrid)(frm, "udgAnzeige")
+                        liste.ActiveRow = liste.Rows.Cast(Of UltraGridRow)().Single(Function(r) CStr(r.Cells("PROGRAMM").Value).Trim() = "GLTESTTR")
+                        Application.DoEvents()
+                        Finde(Of Control)(frm, "uteWert").Text = "New"
+                        Application.DoEvents()
+                        Klick(frm, "btnSpeichern")
+                        Application.DoEvents()
+                    End Using
+                End Sub)
+            Dim werte = Sql("SELECT WERT FROM GLTRANSLATE WHERE PROGRAMM = ?", "GLTESTTR")
+            Assert.Equal({"New"}, werte.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM GLTRANSLATE WHERE PROGRAMM = ?", "GLTESTTR")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FIZAHLUNGSBED_legt_eine_Zahlungsbedingung_an_und_verlangt_den_Tag_des_Monats()
         Anmelden()
         Sql("DELETE FROM GLZB WHERE FIRMA = ? AND GRP = ? AND ZB = ?", 1, "GLOBAL", 98)
