@@ -6,3 +6,22 @@ ALTER TABLE KABMEK MODIFY FA_MENGE VARCHAR2(1), MODIFY LV_MENGE VARCHAR2(1), MOD
   MODIFY GS_MENGE VARCHAR2(1), MODIFY GL_MENGE VARCHAR2(1), MODIFY AU_MENGE VARCHAR2(1);
 -- KASST007 project states: a company holds many states, each under its number STATUS.
 ALTER TABLE KASPST MODIFY STATUS VARCHAR2(255) NOT NULL, DROP PRIMARY KEY, ADD PRIMARY KEY (FIRMA, STATUS);
+USE KAIBS;
+-- KASGE022, KASLO024, KASMA020, KASTL030 (master data): a goods, labour, material, trade and
+-- craft catalogue under the number the sample catalogue names (UK_GE, UK_LO, UK_MA).
+DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER = '1' AND TYP IN ('G', 'L', 'M', 'S', 'W');
+INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, '1', 'G', 'Geräte'), (1, '1', 'L', 'Lohn'),
+  (1, '1', 'M', 'Material'), (1, '1', 'S', 'Teilleistungen'), (1, '1', 'W', 'Gewerke');
+-- KASPA004 (position types): the list adds its own checkbox column NEPA to the KASPOA rows.
+ALTER TABLE KASPOA DROP COLUMN IF EXISTS NEPA;
+-- KASPA004 (position types): a new type is copied from the one shown last, so the company
+-- starts with a normal and a contingency position.
+DELETE FROM KASPOA WHERE FIRMA = 1 AND NUMMER IN (1, 2);
+INSERT INTO KASPOA (FIRMA, NUMMER, BEZEICHNUNG, KURZ, NEP) VALUES (1, 1, 'Normalposition', 'NP', 'F'),
+  (1, 2, 'Bedarfsposition', 'BP', 'T');
+-- KASFT001 (company tables): the company's row of linked companies, as KABPR111 writes it for a
+-- company without one.
+DELETE FROM KASFIT WHERE FIRMA = 1;
+INSERT INTO KASFIT (FIRMA, FA_FIRMA, ST_FIRMA, PA_FIRMA, KA_FIRMA, KT_FIRMA, GE_FIRMA, MA_FIRMA, LO_FIRMA,
+  TL_FIRMA, EH_FIRMA, ZB_FIRMA, US_FIRMA, SD_FIRMA, GW_FIRMA, UV_FIRMA, PR_FIRMA, KUERZEL_EURO)
+  VALUES (1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 'EUR');

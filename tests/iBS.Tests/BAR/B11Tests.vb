@@ -226,4 +226,57 @@ Public Class B11Tests
         Assert.Null(l.Offen("KASSM025"))
     End Sub
 
+    ' KASPA004 (position types), opened from KABPR111's menu: a new number entered with Enter
+    ' makes the type as a copy of the one shown (its flags, without its abbreviation), and F8
+    ' saves the name and the flags set on the screen.
+    <Fact>
+    Public Sub KASPA004_new_position_type_is_copied_and_saved()
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASPA004"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASPA004"), "H_NUMMER").Value = "2"
+                   Taste(B03Tests.Teil(l.Offen("KASPA004"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASPA004"), "H_NUMMER").Value = "77"
+                   Taste(B03Tests.Teil(l.Offen("KASPA004"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KASPA004")
+                   B03Tests.Teil(f, "BEZEICHNUNG").Value = "Wahlposition"
+                   B03Tests.Teil(f, "CB_NACHTRAG").Checked = True
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASPA004").Close())
+        l.Starte("KABPR111")
+        Dim pa As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZEICHNUNG, KURZ, NEP, NACHTRAG FROM KASPOA WHERE FIRMA = 1 AND NUMMER = ?", 77)
+        Assert.Equal(1, pa.Rows.Count)
+        Assert.Equal("Wahlposition", CStr(pa.Rows(0)("BEZEICHNUNG")))
+        Assert.True(IsDBNull(pa.Rows(0)("KURZ")))
+        Assert.Equal("T", CStr(pa.Rows(0)("NEP")))
+        Assert.Equal("T", CStr(pa.Rows(0)("NACHTRAG")))
+    End Sub
+
+    ' KASFT001 (company tables), opened from KABPR111's menu: it lists the companies and shows
+    ' the row of the first; F8 stores the links and texts entered for it.
+    <Fact>
+    Public Sub KASFT001_saves_the_company_table()
+        Dim l As New B03Tests.Lauf
+        Dim firmen As Integer = -1
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASFT001"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KASFT001")
+                   firmen = CType(B03Tests.Teil(f, "FAANZ"), UltraGrid).Rows.Count
+                   B03Tests.Teil(f, "KOMMENTAR").Value = "Stammfirma B11"
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASFT001").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(1, firmen)
+        Dim fit As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT KOMMENTAR, MA_FIRMA, KUERZEL_EURO FROM KASFIT WHERE FIRMA = ?", 1)
+        Assert.Equal("Stammfirma B11", CStr(fit.Rows(0)("KOMMENTAR")))
+        Assert.Equal(1, CInt(fit.Rows(0)("MA_FIRMA")))
+        Assert.Equal("EUR", CStr(fit.Rows(0)("KUERZEL_EURO")))
+    End Sub
+
 End Class
