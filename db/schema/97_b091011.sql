@@ -7,11 +7,11 @@ ALTER TABLE KABMEK MODIFY FA_MENGE VARCHAR2(1), MODIFY LV_MENGE VARCHAR2(1), MOD
 -- KASST007 project states: a company holds many states, each under its number STATUS.
 ALTER TABLE KASPST MODIFY STATUS VARCHAR2(255) NOT NULL, DROP PRIMARY KEY, ADD PRIMARY KEY (FIRMA, STATUS);
 USE KAIBS;
--- KASGE022, KASLO024, KASMA020, KASTL030 (master data): a goods, labour, material, trade and
--- craft catalogue under the number the sample catalogue names (UK_GE, UK_LO, UK_MA).
-DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER = '1' AND TYP IN ('G', 'L', 'M', 'S', 'W');
-INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, '1', 'G', 'Geräte'), (1, '1', 'L', 'Lohn'),
-  (1, '1', 'M', 'Material'), (1, '1', 'S', 'Teilleistungen'), (1, '1', 'W', 'Gewerke');
+-- KASGE022, KASLO024, KASMA020, KASTL030 (master data): a goods, labour, material, sub-item and
+-- trade catalogue each (numbers are unique across types: the screens look a number up alone).
+DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER IN ('2', '3', '4', '5', '6');
+INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, '2', 'G', 'Geräte'), (1, '3', 'L', 'Lohn'),
+  (1, '4', 'M', 'Material'), (1, '5', 'S', 'Teilleistungen'), (1, '6', 'W', 'Gewerke');
 -- KASPA004 (position types): the list adds its own checkbox column NEPA to the KASPOA rows.
 ALTER TABLE KASPOA DROP COLUMN IF EXISTS NEPA;
 -- KASPA004 (position types): a new type is copied from the one shown last, so the company
@@ -25,3 +25,9 @@ DELETE FROM KASFIT WHERE FIRMA = 1;
 INSERT INTO KASFIT (FIRMA, FA_FIRMA, ST_FIRMA, PA_FIRMA, KA_FIRMA, KT_FIRMA, GE_FIRMA, MA_FIRMA, LO_FIRMA,
   TL_FIRMA, EH_FIRMA, ZB_FIRMA, US_FIRMA, SD_FIRMA, GW_FIRMA, UV_FIRMA, PR_FIRMA, KUERZEL_EURO)
   VALUES (1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 'EUR');
+-- KASGE022, KASLO024 (devices, labour): the cost types a new entry is booked to.
+DELETE FROM KASKOA WHERE FIRMA = 1 AND NUMMER IN ('1', '2', '3');
+INSERT INTO KASKOA (FIRMA, NUMMER, BEZ, KFAK, ZFAK, BGK, AGK, WUG, BFAK, BFAK_K) VALUES
+  (1, '1', 'Lohn', 1, 1, 1, 1, 1, 1, 1), (1, '2', 'Material', 1, 1, 1, 1, 1, 1, 1), (1, '3', 'Geräte', 1, 1, 1, 1, 1, 1, 1);
+-- KASLO024 (labour): an item's cost type KA is a cost type number (KASKOA.NUMMER), saved as text.
+ALTER TABLE KASLON MODIFY KA VARCHAR2(100);

@@ -279,4 +279,70 @@ Public Class B11Tests
         Assert.Equal("EUR", CStr(fit.Rows(0)("KUERZEL_EURO")))
     End Sub
 
+    Private Shared Sub Ausfuehren(ParamArray befehle() As String)
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each befehl In befehle
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    ' Opens a catalogue screen from KABPR111's menu, for the user's catalogue B11T whose part
+    ' catalogues are B11G, B11L and B11M (each with an entry A), enters a new number with Enter, fills the fields given
+    ' and saves with F8.
+    Private Shared Function NeuerEintrag(maske As String, nummer As String, felder As Dictionary(Of String, Object)) As B03Tests.Lauf
+        Ausfuehren("DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER IN ('B11T', 'B11G', 'B11L', 'B11M')",
+                   "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ, UK_GE, UK_LO, UK_MA) VALUES (1, 'B11T', 'T', 'Testkatalog', 'B11G', 'B11L', 'B11M')",
+                   "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11G', 'G', 'Geräte B11'), (1, 'B11L', 'L', 'Lohn B11'), (1, 'B11M', 'M', 'Material B11')",
+                   "DELETE FROM KASGER WHERE FIRMA = 1 AND KATALOG = 'B11G'", "DELETE FROM KASLON WHERE FIRMA = 1 AND KATALOG = 'B11L'",
+                   "INSERT INTO KASGER (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11G', 'A', 'Radlader', 'Std')",
+                   "INSERT INTO KASLON (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11L', 'A', 'Helfer', 'Std')",
+                   "INSERT INTO KAUSER (BENUTZER, PROJEKT) SELECT 'IBS', '0' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM KAUSER WHERE BENUTZER = 'IBS')",
+                   "UPDATE KAUSER SET KATALOG = 'B11T' WHERE BENUTZER = 'IBS'")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_" & maske))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen(maske), "H_NUMMER").Value = nummer
+                   Taste(B03Tests.Teil(l.Offen(maske), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   For Each f In felder
+                       B03Tests.Teil(l.Offen(maske), f.Key).Value = f.Value
+                   Next
+                   Klick(l.Offen(maske), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen(maske).Close())
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Return l
+    End Function
+
+    ' KASGE022 (equipment), opened from KABPR111's menu on the user's equipment catalogue: a new
+    ' number makes the entry, F8 stores its name, unit and costs.
+    <Fact>
+    Public Sub KASGE022_new_equipment_is_saved()
+        NeuerEintrag("KASGE022", "B11G", New Dictionary(Of String, Object) From {{"BEZ", "Bagger B11"}, {"H_ME", "Std"}, {"AFA", 12.5D}, {"REP", 4.25D}})
+        Dim ge As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, ME, AFA, REP FROM KASGER WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = ?", "B11G", "B11G")
+        Assert.Equal(1, ge.Rows.Count)
+        Assert.Equal("Bagger B11", CStr(ge.Rows(0)("BEZ")))
+        Assert.Equal("Std", CStr(ge.Rows(0)("ME")))
+        Assert.Equal(12.5D, CDec(ge.Rows(0)("AFA")))
+        Assert.Equal(4.25D, CDec(ge.Rows(0)("REP")))
+    End Sub
+
+    ' KASLO024 (labour), opened from KABPR111's menu on the user's labour catalogue: a new number
+    ' makes the entry, F8 stores its name, hours, cost type and unit.
+    <Fact>
+    Public Sub KASLO024_new_labour_item_is_saved()
+        NeuerEintrag("KASLO024", "B11L", New Dictionary(Of String, Object) From {{"BEZ", "Maurer B11"}, {"STD", 1.5D}, {"KA", "1"}, {"H_ME", "m2"}})
+        Dim lo As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, STD, KA, ME FROM KASLON WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = ?", "B11L", "B11L")
+        Assert.Equal(1, lo.Rows.Count)
+        Assert.Equal("Maurer B11", CStr(lo.Rows(0)("BEZ")))
+        Assert.Equal(1.5D, CDec(lo.Rows(0)("STD")))
+        Assert.Equal("1", CStr(lo.Rows(0)("KA")))
+        Assert.Equal("m2", CStr(lo.Rows(0)("ME")))
+    End Sub
+
 End Class
