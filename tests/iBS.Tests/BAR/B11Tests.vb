@@ -299,6 +299,8 @@ Public Class B11Tests
                    "DELETE FROM KASGER WHERE FIRMA = 1 AND KATALOG = 'B11G'", "DELETE FROM KASLON WHERE FIRMA = 1 AND KATALOG = 'B11L'",
                    "INSERT INTO KASGER (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11G', 'A', 'Radlader', 'Std')",
                    "INSERT INTO KASLON (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11L', 'A', 'Helfer', 'Std')",
+                   "DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B11M'",
+                   "INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, ME) VALUES (1, 'B11M', 'A', 'Sand', 't')",
                    "INSERT INTO KAUSER (BENUTZER, PROJEKT) SELECT 'IBS', '0' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM KAUSER WHERE BENUTZER = 'IBS')",
                    "UPDATE KAUSER SET KATALOG = 'B11T' WHERE BENUTZER = 'IBS'")
         Dim l As New B03Tests.Lauf
@@ -343,6 +345,28 @@ Public Class B11Tests
         Assert.Equal(1.5D, CDec(lo.Rows(0)("STD")))
         Assert.Equal("1", CStr(lo.Rows(0)("KA")))
         Assert.Equal("m2", CStr(lo.Rows(0)("ME")))
+    End Sub
+
+    ' KASMA020 (material), opened from KABPR111's menu on the user's material catalogue: a new
+    ' number makes the article, F8 stores its name and price.
+    <Fact>
+    Public Sub KASMA020_new_article_is_saved()
+        NeuerEintrag("KASMA020", "B11A", New Dictionary(Of String, Object) From {{"KBEZ", "Kies B11"}, {"KPREIS", 18.4D}})
+        Dim ma As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT KBEZ, KPREIS FROM KASMAT WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = ?", "B11M", "B11A")
+        Assert.Equal(1, ma.Rows.Count)
+        Assert.Equal("Kies B11", CStr(ma.Rows(0)("KBEZ")))
+        Assert.Equal(18.4D, CDec(ma.Rows(0)("KPREIS")))
+    End Sub
+
+    ' KASTX009 (text modules), opened from KABPR111's menu: a new number makes the module, F8
+    ' stores its keyword and text.
+    <Fact>
+    Public Sub KASTX009_new_text_module_is_saved()
+        Dim l = NeuerEintrag("KASTX009", "B11X", New Dictionary(Of String, Object) From {{"STICH", "Abdichtung"}, {"TEBAU", "Bauwerksabdichtung nach DIN 18533"}})
+        Dim tx As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT STICH, TEXT FROM KASTEX WHERE NUMMER = ?", "B11X")
+        Assert.Equal(1, tx.Rows.Count)
+        Assert.Equal("Abdichtung", CStr(tx.Rows(0)("STICH")))
+        Assert.Equal("Bauwerksabdichtung nach DIN 18533", CStr(tx.Rows(0)("TEXT")))
     End Sub
 
 End Class
