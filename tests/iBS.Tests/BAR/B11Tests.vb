@@ -291,8 +291,9 @@ Public Class B11Tests
 
     ' Opens a catalogue screen from KABPR111's menu, for the user's catalogue B11T whose part
     ' catalogues are B11G, B11L and B11M (each with an entry A), enters a new number with Enter, fills the fields given
-    ' and saves with F8.
-    Private Shared Function NeuerEintrag(maske As String, nummer As String, felder As Dictionary(Of String, Object)) As B03Tests.Lauf
+    ' and saves with F8. The number goes into the field schluessel, after the fields of kopf.
+    Private Shared Function NeuerEintrag(maske As String, nummer As String, felder As Dictionary(Of String, Object),
+                                         Optional schluessel As String = "H_NUMMER", Optional kopf As Dictionary(Of String, Object) = Nothing) As B03Tests.Lauf
         Ausfuehren("DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER IN ('B11T', 'B11G', 'B11L', 'B11M')",
                    "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ, UK_GE, UK_LO, UK_MA) VALUES (1, 'B11T', 'T', 'Testkatalog', 'B11G', 'B11L', 'B11M')",
                    "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11G', 'G', 'Geräte B11'), (1, 'B11L', 'L', 'Lohn B11'), (1, 'B11M', 'M', 'Material B11')",
@@ -306,8 +307,13 @@ Public Class B11Tests
         Dim l As New B03Tests.Lauf
         l.Dann(Sub() Klick(l.Haupt, "tsm_" & maske))
         l.Dann(Sub()
-                   B03Tests.Teil(l.Offen(maske), "H_NUMMER").Value = nummer
-                   Taste(B03Tests.Teil(l.Offen(maske), "H_NUMMER"), Keys.Return)
+                   If kopf IsNot Nothing Then
+                       For Each f In kopf
+                           B03Tests.Teil(l.Offen(maske), f.Key).Value = f.Value
+                       Next
+                   End If
+                   B03Tests.Teil(l.Offen(maske), schluessel).Value = nummer
+                   Taste(B03Tests.Teil(l.Offen(maske), schluessel), Keys.Return)
                End Sub)
         l.Dann(Sub()
                    For Each f In felder
@@ -367,6 +373,52 @@ Public Class B11Tests
         Assert.Equal(1, tx.Rows.Count)
         Assert.Equal("Abdichtung", CStr(tx.Rows(0)("STICH")))
         Assert.Equal("Bauwerksabdichtung nach DIN 18533", CStr(tx.Rows(0)("TEXT")))
+    End Sub
+
+    ' KASBK008 (document number ranges), opened from KABPR111's menu: a new year and range
+    ' entered with Enter make the range, F8 stores its name and next number.
+    <Fact>
+    Public Sub KASBK008_new_number_range_is_saved()
+        NeuerEintrag("KASBK008", "7", New Dictionary(Of String, Object) From {{"BEZ", "Rechnungen B11"}, {"RNR", 1000}},
+                     "H_BKR", New Dictionary(Of String, Object) From {{"H_JAHR", "2026"}})
+        Dim bk As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, RNR FROM KASBKR WHERE FIRMA = 1 AND JAHR = ? AND BKR = ?", 2026, 7)
+        Assert.Equal(1, bk.Rows.Count)
+        Assert.Equal("Rechnungen B11", CStr(bk.Rows(0)("BEZ")))
+        Assert.Equal(1000, CInt(bk.Rows(0)("RNR")))
+    End Sub
+
+    ' KASGW006 (trades), opened from KABPR111's menu: a new number makes the trade, F8 stores
+    ' its name.
+    <Fact>
+    Public Sub KASGW006_new_trade_is_saved()
+        NeuerEintrag("KASGW006", "B7", New Dictionary(Of String, Object) From {{"BEZ1", "Dachdecker B11"}})
+        Dim gw As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ1 FROM KASGEW WHERE FIRMA = 1 AND TYP = 'P' AND NUMMER = ?", "B7")
+        Assert.Equal(1, gw.Rows.Count)
+        Assert.Equal("Dachdecker B11", CStr(gw.Rows(0)("BEZ1")))
+    End Sub
+
+    ' KASFO080 (formula modules), opened from KABPR111's menu: a new number makes the module as a
+    ' copy of the one shown, F8 stores its name, formula and variable.
+    <Fact>
+    Public Sub KASFO080_new_formula_is_saved()
+        Ausfuehren("DELETE FROM KASFOR WHERE NUMMER IN ('A', 'B11F')", "INSERT INTO KASFOR (NUMMER, BEZ, HFOR) VALUES ('A', 'Fläche', 'L*B')")
+        NeuerEintrag("KASFO080", "B11F", New Dictionary(Of String, Object) From {{"BEZ", "Rechteck B11"}, {"HFOR", "A*B"}, {"VAR01", "A"}})
+        Dim fo As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, HFOR, VAR01 FROM KASFOR WHERE NUMMER = ?", "B11F")
+        Assert.Equal(1, fo.Rows.Count)
+        Assert.Equal("Rechteck B11", CStr(fo.Rows(0)("BEZ")))
+        Assert.Equal("A*B", CStr(fo.Rows(0)("HFOR")))
+        Assert.Equal("A", CStr(fo.Rows(0)("VAR01")))
+    End Sub
+
+    ' KASSA012 (master data types), opened from KABPR111's menu: a new number makes the type,
+    ' F8 stores its name.
+    <Fact>
+    Public Sub KASSA012_new_master_data_type_is_saved()
+        Ausfuehren("DELETE FROM KASSDA WHERE FIRMA = 1 AND NUMMER IN (1, 7)", "INSERT INTO KASSDA (FIRMA, NUMMER, BEZ) VALUES (1, 1, 'Eigenleistung')")
+        NeuerEintrag("KASSA012", "7", New Dictionary(Of String, Object) From {{"BEZ", "Nachunternehmer"}})
+        Dim sa As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ FROM KASSDA WHERE FIRMA = 1 AND NUMMER = ?", 7)
+        Assert.Equal(1, sa.Rows.Count)
+        Assert.Equal("Nachunternehmer", CStr(sa.Rows(0)("BEZ")))
     End Sub
 
 End Class
