@@ -290,13 +290,15 @@ Public Class B11Tests
     End Sub
 
     ' Opens a catalogue screen from KABPR111's menu, for the user's catalogue B11T whose part
-    ' catalogues are B11G, B11L and B11M (each with an entry A), enters a new number with Enter, fills the fields given
+    ' catalogues are B11G, B11L, B11M and B11S (each with an entry A), enters a new number with Enter, fills the fields given
     ' and saves with F8. The number goes into the field schluessel, after the fields of kopf.
     Private Shared Function NeuerEintrag(maske As String, nummer As String, felder As Dictionary(Of String, Object),
                                          Optional schluessel As String = "H_NUMMER", Optional kopf As Dictionary(Of String, Object) = Nothing) As B03Tests.Lauf
-        Ausfuehren("DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER IN ('B11T', 'B11G', 'B11L', 'B11M')",
-                   "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ, UK_GE, UK_LO, UK_MA) VALUES (1, 'B11T', 'T', 'Testkatalog', 'B11G', 'B11L', 'B11M')",
-                   "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11G', 'G', 'Geräte B11'), (1, 'B11L', 'L', 'Lohn B11'), (1, 'B11M', 'M', 'Material B11')",
+        Ausfuehren("DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER IN ('B11T', 'B11G', 'B11L', 'B11M', 'B11S')",
+                   "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ, UK_GE, UK_LO, UK_MA, UK_TL) VALUES (1, 'B11T', 'T', 'Testkatalog', 'B11G', 'B11L', 'B11M', 'B11S')",
+                   "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11G', 'G', 'Geräte B11'), (1, 'B11L', 'L', 'Lohn B11'), (1, 'B11M', 'M', 'Material B11'), (1, 'B11S', 'S', 'Teilleistungen B11')",
+                   "DELETE FROM KASTL WHERE FIRMA = 1 AND KATALOG = 'B11S'",
+                   "INSERT INTO KASTL (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11S', 'A', 'Mauerwerk', 'm2')",
                    "DELETE FROM KASGER WHERE FIRMA = 1 AND KATALOG = 'B11G'", "DELETE FROM KASLON WHERE FIRMA = 1 AND KATALOG = 'B11L'",
                    "INSERT INTO KASGER (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11G', 'A', 'Radlader', 'Std')",
                    "INSERT INTO KASLON (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11L', 'A', 'Helfer', 'Std')",
@@ -419,6 +421,17 @@ Public Class B11Tests
         Dim sa As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ FROM KASSDA WHERE FIRMA = 1 AND NUMMER = ?", 7)
         Assert.Equal(1, sa.Rows.Count)
         Assert.Equal("Nachunternehmer", CStr(sa.Rows(0)("BEZ")))
+    End Sub
+
+    ' KASTL030 (sub-items), opened from KABPR111's menu on the user's sub-item catalogue: a new
+    ' number makes the sub-item, F8 stores its name and unit.
+    <Fact>
+    Public Sub KASTL030_new_sub_item_is_saved()
+        NeuerEintrag("KASTL030", "B11S", New Dictionary(Of String, Object) From {{"BEZ", "Putz B11"}, {"H_ME", "m2"}})
+        Dim tl As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, ME FROM KASTL WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = ?", "B11S", "B11S")
+        Assert.Equal(1, tl.Rows.Count)
+        Assert.Equal("Putz B11", CStr(tl.Rows(0)("BEZ")))
+        Assert.Equal("m2", CStr(tl.Rows(0)("ME")))
     End Sub
 
 End Class
