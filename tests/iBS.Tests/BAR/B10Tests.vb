@@ -236,6 +236,45 @@ Public Class B10Tests
         Assert.Equal(8.4D, CDec(neu.Rows(0)("PREIS")))
     End Sub
 
+    ' KABNK510 (quantities of the final invoice), opened from KABPR111's menu for the user's current
+    ' project: each position shows its tender quantity, the invoiced quantity (SF_MENGE without
+    ' measurements), the one entered here (FP_MENGE), their sum and what is left of the tender.
+    <Fact>
+    Public Sub KABNK510_shows_invoiced_entered_and_open_quantities()
+        Projekt()
+        Dim aktuell As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET SF_MENGE = 60, FP_MENGE = 25.5 WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KAUSER (BENUTZER) SELECT 'IBS' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM KAUSER WHERE BENUTZER = 'IBS')"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "UPDATE KAUSER SET PROJEKT = 'B10T' WHERE BENUTZER = 'IBS'"
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim zeile As DataRow = Nothing
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABNK510"))
+        l.Dann(Sub()
+                   Try
+                       Dim grid = CType(B03Tests.Teil(l.Offen("KABNK510"), "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                       zeile = CType(grid.DataSource, DataTable).Rows.Cast(Of DataRow).FirstOrDefault(Function(r) CStr(r("OZ__")).Trim = "010010")
+                   Finally
+                       l.Offen("KABNK510").Close()
+                   End Try
+               End Sub)
+        l.Starte("KABPR111")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KAUSER SET PROJEKT = ? WHERE BENUTZER = 'IBS'", cnn)
+            cnn.Open()
+            cmd.Parameters.Add("PROJEKT", OdbcType.VarChar).Value = If(aktuell.Rows.Count = 0, CObj(DBNull.Value), aktuell.Rows(0)(0))
+            cmd.ExecuteNonQuery()
+        End Using
+        Assert.Equal("100,000", CStr(zeile("LVME")))
+        Assert.Equal("60,000", CStr(zeile("REME")))
+        Assert.Equal("25,500", CStr(zeile("LEME")))
+        Assert.Equal("85,500", CStr(zeile("GSME")))
+        Assert.Equal("14,500", CStr(zeile("DIME")))
+    End Sub
+
     Private Shared Sub Klick(frm As Object, name As String)
         Dim b As Object = B03Tests.Teil(frm, name)
         b.GetType().GetMethod("PerformClick").Invoke(b, Nothing)
