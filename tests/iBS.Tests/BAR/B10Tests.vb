@@ -56,7 +56,7 @@ Public Class B10Tests
             cmd.ExecuteNonQuery()
             cmd.CommandText = "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, BIETER, OZ_MASKE) VALUES (1, 'B10T', 'Neubau Kita', '0', '11PPPP')"
             cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, EP_FAK) VALUES (1, 'B10T', '010010', 'P', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 80)"
+            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, EP_FAK) VALUES (1, 'B10T', '010010', 'F', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 80)"
             cmd.ExecuteNonQuery()
         End Using
         B03Tests.Glob("PROJEKT_NR") = "B10T"
@@ -242,15 +242,11 @@ Public Class B10Tests
     <Fact>
     Public Sub KABNK510_shows_invoiced_entered_and_open_quantities()
         Projekt()
-        Dim aktuell As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS")
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET SF_MENGE = 60, FP_MENGE = 25.5 WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
             cnn.Open()
             cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KAUSER (BENUTZER) SELECT 'IBS' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM KAUSER WHERE BENUTZER = 'IBS')"
-            cmd.ExecuteNonQuery()
-            cmd.CommandText = "UPDATE KAUSER SET PROJEKT = 'B10T' WHERE BENUTZER = 'IBS'"
-            cmd.ExecuteNonQuery()
         End Using
+        Dim vorher As Object = AktuellesProjekt("B10T")
         Dim l As New B03Tests.Lauf
         Dim zeile As DataRow = Nothing
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABNK510"))
@@ -263,16 +259,74 @@ Public Class B10Tests
                    End Try
                End Sub)
         l.Starte("KABPR111")
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KAUSER SET PROJEKT = ? WHERE BENUTZER = 'IBS'", cnn)
-            cnn.Open()
-            cmd.Parameters.Add("PROJEKT", OdbcType.VarChar).Value = If(aktuell.Rows.Count = 0, CObj(DBNull.Value), aktuell.Rows(0)(0))
-            cmd.ExecuteNonQuery()
-        End Using
+        AktuellesProjekt(vorher)
         Assert.Equal("100,000", CStr(zeile("LVME")))
         Assert.Equal("60,000", CStr(zeile("REME")))
         Assert.Equal("25,500", CStr(zeile("LEME")))
         Assert.Equal("85,500", CStr(zeile("GSME")))
         Assert.Equal("14,500", CStr(zeile("DIME")))
+    End Sub
+
+    ' Makes the project the user's current one (KAUSER.PROJEKT, which KABPR111 reads at its start)
+    ' and returns the one before.
+    Private Shared Function AktuellesProjekt(projekt As Object) As Object
+        Dim vorher As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KAUSER (BENUTZER) SELECT 'IBS' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM KAUSER WHERE BENUTZER = 'IBS')", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "UPDATE KAUSER SET PROJEKT = ? WHERE BENUTZER = 'IBS'"
+            cmd.Parameters.Add("PROJEKT", OdbcType.VarChar).Value = projekt
+            cmd.ExecuteNonQuery()
+        End Using
+        Return If(vorher.Rows.Count = 0, DBNull.Value, vorher.Rows(0)(0))
+    End Function
+
+    ' KAL374 (quantities over or under the tender, REB), opened from KABPR111's menu for the
+    ' user's current project: it lists the templates KAL374*.LST of the template folder, and F8
+    ' hands each position whose invoiced quantity (chosen instead of the measured one) is 10 %
+    ' or more off the tender, per cost type,
+    ' to the report, which writes KAL374_<user>.PDF into TMPDIR.
+    <Fact>
+    Public Sub KAL374_F8_prints_the_positions_off_the_tender_quantity_to_PDF()
+        Projekt()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART) VALUES (1, 'B10T', 'A', '1', 'Lohnkosten', 'Lohn', 'L')"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "UPDATE KABPOS SET SF_MENGE = 120 WHERE FIRMA = 1 AND PROJEKT = 'B10T'"
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim vorher As Object = AktuellesProjekt("B10T")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10L_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL374.LST", "")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B10T"
+                   Klick(l.Haupt, "tsm_KAL374")
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KAL374"), "CB_PDF").Checked = True
+                   GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(l.Offen("KAL374"), "CB_IST_SFA"), {EventArgs.Empty})
+                   Klick(l.Offen("KAL374"), "F8")
+               End Sub)
+        Dim seiten As Integer = 0
+        l.Dann(Sub()
+                   If l.Offen("KAL374") IsNot Nothing Then l.Offen("KAL374").Close()
+                   ' KABPR111 clears the temporary folder when it closes: the report is read before.
+                   If IO.File.Exists(tmp & "KAL374_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & "KAL374_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                           seiten = pdf.PageCount
+                       End Using
+                   End If
+               End Sub)
+        l.Starte("KABPR111")
+        AktuellesProjekt(vorher)
+        IO.Directory.Delete(tmp, True)
+        Assert.True(seiten > 0)
     End Sub
 
     Private Shared Sub Klick(frm As Object, name As String)
