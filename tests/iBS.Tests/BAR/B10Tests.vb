@@ -329,6 +329,33 @@ Public Class B10Tests
         Assert.True(seiten > 0)
     End Sub
 
+    ' KABUB795 (target costs to cost accounting), opened from KABPR111's menu: it lists only the
+    ' projects flagged for the transfer (KZ_SOLL_BEBU), and F8 with none of them marked transfers
+    ' nothing and says so.
+    <Fact>
+    Public Sub KABUB795_lists_the_flagged_projects_and_transfers_only_marked_ones()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER IN ('B10U1', 'B10U2')", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, KOSTENSTELLE, KZ_SOLL_BEBU) VALUES (1, 'B10U1', 'Halle', 4711, 'T'), (1, 'B10U2', 'Garage', 4712, 'F')"
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim nummern As New List(Of String)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABUB795"))
+        l.Dann(Sub()
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(l.Offen("KABUB795"), "PRANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       nummern.Add(CStr(r.Cells("NUMMER").Value).Trim)
+                   Next
+                   Klick(l.Offen("KABUB795"), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABUB795").Close())
+        l.Starte("KABPR111")
+        Assert.Contains("B10U1", nummern)
+        Assert.DoesNotContain("B10U2", nummern)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Sie haben keine Projekt(e) zur Übergabe markiert!"))
+    End Sub
+
     Private Shared Sub Klick(frm As Object, name As String)
         Dim b As Object = B03Tests.Teil(frm, name)
         b.GetType().GetMethod("PerformClick").Invoke(b, Nothing)
