@@ -281,13 +281,11 @@ Public Class B10Tests
         Return If(vorher.Rows.Count = 0, DBNull.Value, vorher.Rows(0)(0))
     End Function
 
-    ' KAL374 (quantities over or under the tender, REB), opened from KABPR111's menu for the
-    ' user's current project: it lists the templates KAL374*.LST of the template folder, and F8
-    ' hands each position whose invoiced quantity (chosen instead of the measured one) is 10 %
-    ' or more off the tender, per cost type,
-    ' to the report, which writes KAL374_<user>.PDF into TMPDIR.
-    <Fact>
-    Public Sub KAL374_F8_prints_the_positions_off_the_tender_quantity_to_PDF()
+    ' Opens a print screen from KABPR111's menu for the user's current project B10T (one
+    ' position, tender 100, invoiced 120, one cost type), with a template <screen>.LST in the
+    ' template folder, chooses PDF and the invoiced quantities and prints with F8; returns the
+    ' pages of <screen>_<user>.PDF in TMPDIR.
+    Private Shared Function DruckeProjekt(maske As String) As Integer
         Projekt()
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
             cnn.Open()
@@ -300,25 +298,25 @@ Public Class B10Tests
         Dim vorher As Object = AktuellesProjekt("B10T")
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10L_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp & "DV")
-        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL374.LST", "")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & maske & ".LST", "")
         Dim l As New B03Tests.Lauf
         l.Dann(Sub()
                    B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
                    B03Tests.Glob("TMPDIR") = tmp
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B10T"
-                   Klick(l.Haupt, "tsm_KAL374")
+                   Klick(l.Haupt, "tsm_" & maske)
                End Sub)
         l.Dann(Sub()
-                   B03Tests.Teil(l.Offen("KAL374"), "CB_PDF").Checked = True
-                   GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(l.Offen("KAL374"), "CB_IST_SFA"), {EventArgs.Empty})
-                   Klick(l.Offen("KAL374"), "F8")
+                   B03Tests.Teil(l.Offen(maske), "CB_PDF").Checked = True
+                   GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(l.Offen(maske), "CB_IST_SFA"), {EventArgs.Empty})
+                   Klick(l.Offen(maske), "F8")
                End Sub)
         Dim seiten As Integer = 0
         l.Dann(Sub()
-                   If l.Offen("KAL374") IsNot Nothing Then l.Offen("KAL374").Close()
+                   If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
                    ' KABPR111 clears the temporary folder when it closes: the report is read before.
-                   If IO.File.Exists(tmp & "KAL374_IBS.PDF") Then
-                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & "KAL374_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                   If IO.File.Exists(tmp & maske & "_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & maske & "_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
                            seiten = pdf.PageCount
                        End Using
                    End If
@@ -326,7 +324,15 @@ Public Class B10Tests
         l.Starte("KABPR111")
         AktuellesProjekt(vorher)
         IO.Directory.Delete(tmp, True)
-        Assert.True(seiten > 0)
+        Return seiten
+    End Function
+
+    ' KAL374 (quantities over or under the tender, REB), opened from KABPR111's menu: F8 hands
+    ' each position whose invoiced quantity (chosen instead of the measured one) is 10 % or more
+    ' off the tender, per cost type, to the report, which writes the PDF.
+    <Fact>
+    Public Sub KAL374_F8_prints_the_positions_off_the_tender_quantity_to_PDF()
+        Assert.True(DruckeProjekt("KAL374") > 0)
     End Sub
 
     ' KABUB795 (target costs to cost accounting), opened from KABPR111's menu: it lists only the
