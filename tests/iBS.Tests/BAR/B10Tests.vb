@@ -362,6 +362,40 @@ Public Class B10Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Sie haben keine Projekt(e) zur Übergabe markiert!"))
     End Sub
 
+    ' KAL350VT (distribution list), opened with B_VT from KAL370: F8 refuses a name that cannot
+    ' be part of a file name, stores the list under KAL370VT and closes, and KAL370 reads back
+    ' the entries marked for printing.
+    <Fact>
+    Public Sub KAL350VT_stores_the_distribution_list_that_KAL370_reads_back()
+        Dim l As New B03Tests.Lauf
+        Projekt()
+        Dim nachErstem As Boolean
+        Dim liste As DataTable = Nothing
+        l.Dann(Sub() Klick(l.Haupt, "B_VT"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KAL350VT"), "VT01").Text = "Bauherr/Architekt"
+                   Klick(l.Offen("KAL350VT"), "F8")
+               End Sub)
+        l.Dann(Sub()
+                   nachErstem = l.Offen("KAL350VT") IsNot Nothing
+                   B03Tests.Teil(l.Offen("KAL350VT"), "VT01").Text = "Bauherr"
+                   B03Tests.Teil(l.Offen("KAL350VT"), "VT01_DRU").Checked = True
+                   Klick(l.Offen("KAL350VT"), "F8")
+               End Sub)
+        l.Dann(Sub() liste = CType(l.Haupt.GetType().GetField("dtVT", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(l.Haupt), DataTable))
+        l.Starte("KAL370")
+        Dim drvor As String = CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = ?", "KAL370VT", "IBS").Rows(0)(0))
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KAVOR WHERE PROGRAMM = 'KAL370VT' AND BENUTZER = 'IBS'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Assert.True(nachErstem)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("/"))
+        Assert.Contains("VT01=Bauherr" & Chr(27), drvor)
+        Assert.Equal("Bauherr", CStr(liste.Rows(0)("BEZ")))
+        Assert.Equal("T", CStr(liste.Rows(0)("DRU")))
+    End Sub
+
     Private Shared Sub Klick(frm As Object, name As String)
         Dim b As Object = B03Tests.Teil(frm, name)
         b.GetType().GetMethod("PerformClick").Invoke(b, Nothing)
