@@ -67,6 +67,8 @@ Public Class B02Tests
         Public ReadOnly Meldungen As New List(Of String)
         Public Haupt As Form
         Public Fenster As Form
+        ''' <summary>Der Name der angemeldeten Firma, wenn nicht der der Beispielfirma.</summary>
+        Public Firmenname As String
         Private ReadOnly antwort As Func(Of String, String)
         Private ReadOnly schritte As New Queue(Of Action(Of Form))
 
@@ -93,6 +95,7 @@ Public Class B02Tests
                 AddressOf BAR.BAR_Subs.LADE_GLOBAL,
                 Sub() B03Tests.Teil(Haupt, "H_NUMMER").Value = "B02T",
                 Sub() Klick(B03Tests.Teil(Haupt, "F4")),
+                Sub() If Firmenname IsNot Nothing Then BAR.AppVariable.BEZ_FIRMA = Firmenname,
                 Sub() Klick(B03Tests.Teil(Haupt, "tsm_" & maske))})
             Dim läuft As Boolean = False, ende As Integer = 0
             AddHandler wecker.Tick,
@@ -203,6 +206,102 @@ Public Class B02Tests
         Assert.Equal({IO.Path.Combine(Daten, "zalravo_lv.x83"), "1", "B02T", "IBS", ":KAIBS|KAIBS|ibs", "NNJNNN"}, aufruf)
     End Sub
 
+    ''' <summary>Ein GAEB-90-Satz: Satzart, dann die Felder ab ihrer Spalte (0-basiert), auf 80 Zeichen aufgefüllt.</summary>
+    Private Shared Function Satz(art As String, ParamArray felder As Object()) As String
+        Dim z As New Text.StringBuilder(art.PadRight(80))
+        For i = 0 To felder.Length - 1 Step 2
+            z.Remove(CInt(felder(i)), CStr(felder(i + 1)).Length).Insert(CInt(felder(i)), CStr(felder(i + 1)))
+        Next
+        Return z.ToString
+    End Function
+
+    ' KABDT111 with a GAEB 90 file (fixed 80-column records): the layout of the item number comes
+    ' from the opening record (here one two-digit level and a four-digit position), quantities
+    ' carry three implied decimals, the position kind is looked up by its GAEB pattern among the
+    ' project's kinds, and a position marked R (entfällt) is not taken over.
+    <Fact>
+    Public Sub KABDT111_Gaeb90_F8_SchreibtStufeUndPositionen()
+        Projekt()
+        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, GAEB) VALUES (1, 'B02T', 4, 'BE', 'Bedarfsposition', 'F', 'BE')")
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_lv.d83")
+        IO.File.WriteAllLines(datei, {
+            Satz("00", 10, "83", 62, "11PPPP"),
+            Satz("11", 2, "01"), Satz("12", 2, "Erdarbeiten"),
+            Satz("21", 2, "010010", 11, "BE", 23, "00000012500", 34, "m3"), Satz("25", 2, "Boden ausheben"),
+            Satz("21", 2, "010020", 23, "00000001000", 34, "St", 61, "R"), Satz("25", 2, "Entfaellt"),
+            Satz("21", 2, "010030", 23, "00000040000", 34, "m2"), Satz("25", 2, "Planum herstellen"),
+            Satz("99")}, Text.Encoding.GetEncoding(858))
+        Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F2", "F1"))
+        s.Dann(Sub(f) Rufe(f, "L_GAEB_EIN", datei))
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "F8")))
+        s.Starte("KABDT111")
+        Dim pos = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE, DIM, POSART FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T' ORDER BY OZ")
+        Assert.Equal({"   :   :   :   :  1:        :   ", "   :   :   :   :  1:      10:   ", "   :   :   :   :  1:      30:   "}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OZ"))).ToArray)
+        Assert.Equal({"Erdarbeiten", "Boden ausheben", "Planum herstellen"}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TEXT")).Trim).ToArray)
+        Assert.Equal({"T", "F", "F"}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("KZ_STUFE"))).ToArray)
+        Assert.Equal({12.5D, 40D}, {CDec(pos.Rows(1)("LV_MENGE")), CDec(pos.Rows(2)("LV_MENGE"))})
+        Assert.Equal({"m3", "m2"}, {CStr(pos.Rows(1)("DIM")).Trim, CStr(pos.Rows(2)("DIM")).Trim})
+        Assert.Equal(4, CInt(pos.Rows(1)("POSART")))
+    End Sub
+
+    ' KABDT111 with a GAEB 90 price file (DA 84, the bid): F8 writes each unit price into the
+    ' existing position as its target price; a zero price and a position the project lacks are
+    ' not taken over.
+    <Fact>
+    Public Sub KABDT111_Gaeb84_F8_UebernimmtDieEinheitspreise()
+        Projekt()
+        For Each oz In {"      10", "      20"}
+            Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, EP_ZIEL) VALUES (1, 'B02T', ?, 'F', 'Position', 7)", "   :   :   :   :  1:" & oz & ":   ")
+        Next
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_lv.d84")
+        IO.File.WriteAllLines(datei, {Satz("00", 10, "84", 62, "11PPPP"),
+            Satz("23", 2, "010010", 12, "0000004550"), Satz("23", 2, "010020", 12, "0000000000"), Satz("23", 2, "010030", 12, "0000001200"),
+            Satz("99")}, Text.Encoding.GetEncoding(858))
+        Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F2", "F1"))
+        s.Dann(Sub(f) Rufe(f, "L_GAEB_EIN", datei))
+        s.Dann(Sub(f)
+                   For Each cb In {"CB_84_EPF", "CB_84_TL", "CB_84_GOZ"}
+                       B03Tests.Teil(f, cb).Checked = False
+                   Next
+                   B03Tests.Teil(f, "CB_84_EPZ").Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABDT111")
+        Dim pos = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT EP_ZIEL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T' ORDER BY OZ")
+        Assert.Equal({45.5D, 7D}, pos.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray)
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '1' EP's eingelesen.") And m.Contains("Es wurden '1' EP's überlesen (EP = 0)."))
+    End Sub
+
+    ' KABDT111 with a GAEB 2000 file (tagged lines): the item number layout comes from the LV
+    ' structure, quantities are read with a decimal point, and demand (Bedarf E) and dropped
+    ' (Entf j) positions get the kinds of the user's replacement list (PA01, PA07).
+    <Fact>
+    Public Sub KABDT111_Gaeb2000_F8_SchreibtStufeUndPositionen()
+        Projekt()
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
+        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'IBS', ?)", "PA01=3" & Chr(27) & "PA07=2")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_lv.p83")
+        IO.File.WriteAllLines(datei, {"#begin[GAEB]", "#begin[LVInfo]",
+            "#begin[LVGlied]", "[Typ]LVStufe[end]", "[Laenge]2[end]", "#end[LVGlied]",
+            "#begin[LVGlied]", "[Typ]Position[end]", "[Laenge]4[end]", "#end[LVGlied]",
+            "#begin[LVGlied]", "[Typ]Index[end]", "[Laenge]1[end]", "#end[LVGlied]", "#end[LVInfo]",
+            "#begin[LVBereich]", "[OZ]01[end]", "[Beztx]Erdarbeiten[end]",
+            "#begin[Position]", "[OZ]010010[end]", "[Menge]12.500[end]", "[ME]m3[end]", "[Bedarf]E[end]", "[Kurztext]Boden ausheben[end]", "#end[Position]",
+            "#begin[Position]", "[OZ]010020[end]", "[Menge]40[end]", "[ME]m2[end]", "[Entf]j[end]", "[Kurztext]Planum herstellen[end]", "#end[Position]",
+            "#end[LVBereich]", "#end[GAEB]"}, Text.Encoding.GetEncoding(1250))
+        Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F2", "F1"))
+        s.Dann(Sub(f) Rufe(f, "L_GAEB_EIN", datei))
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "F8")))
+        s.Starte("KABDT111")
+        Dim pos = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE, DIM, POSART FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T' ORDER BY OZ")
+        Assert.Equal({"   :   :   :   :  1:        :   ", "   :   :   :   :  1:      10:   ", "   :   :   :   :  1:      20:   "}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OZ"))).ToArray)
+        Assert.Equal({"Erdarbeiten", "Boden ausheben", "Planum herstellen"}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TEXT")).Trim).ToArray)
+        Assert.Equal({12.5D, 40D}, {CDec(pos.Rows(1)("LV_MENGE")), CDec(pos.Rows(2)("LV_MENGE"))})
+        Assert.Equal({3, 2}, {CInt(pos.Rows(1)("POSART")), CInt(pos.Rows(2)("POSART"))})
+    End Sub
+
     ' KABAR700 (700 Projektarchivierung) with "delete after archiving": F8 writes the marked
     ' project with its positions into a zip in the archive folder of the global settings and
     ' deletes it; KABRA710 (710 Projektrearchivierung) lists the zips of that folder, and F8
@@ -249,6 +348,72 @@ Public Class B02Tests
         Assert.Equal(12.5D, CDec(pos.Rows(0)("LV_MENGE")))
     End Sub
 
+    ' KABRA710 with a new project number: the archive of one project is read back as a copy under
+    ' that number, with its positions, and the archived project stays as it is.
+    <Fact>
+    Public Sub KABRA710_NeueProjektnummer_StelltAlsKopieWiederHer()
+        Projekt()
+        Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B02T', '   :   :   :   :  1:      10:   ', 'F', 'Beton', 12.5)")
+        For Each t In {"KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02N'", "KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02N'"}
+            Sql("DELETE FROM " & t)
+        Next
+        For Each z In If(IO.Directory.Exists("/tmp/ibs-archiv"), IO.Directory.GetFiles("/tmp/ibs-archiv", "B02?_*.zip"), {})
+            IO.File.Delete(z)
+        Next
+        Dim a As New Sitzung(Function(t) "F1")
+        a.Dann(Sub(f)
+                   For Each r As UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), UltraGrid).Rows
+                       If CStr(r.Cells("NUMMER").Value).Trim = "B02T" Then r.Cells("MARK").Value = True
+                   Next
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        a.Starte("KABAR700")
+        Dim r2 As New Sitzung(Function(t) "F1")
+        r2.Dann(Sub(f)
+                    For Each r As UltraGridRow In CType(B03Tests.Teil(f, "ARANZ"), UltraGrid).Rows
+                        If CStr(r.Cells("BEZ").Value).Contains("B02T_") Then r.Cells("MAR").Value = True
+                    Next
+                    B03Tests.Teil(f, "PROJEKT").Value = "B02N"
+                    Klick(B03Tests.Teil(f, "F8"))
+                End Sub)
+        r2.Starte("KABRA710")
+        Assert.Equal("Testprojekt B02", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KUBEZ1 FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02N'").Rows(0)(0)).Trim)
+        Dim neu = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT, LV_MENGE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02N'")
+        Assert.Equal("Beton", CStr(neu.Rows.Cast(Of DataRow).Single()("TEXT")).Trim)
+        Assert.Equal(12.5D, CDec(neu.Rows(0)("LV_MENGE")))
+        Assert.Single(Positionen().Rows.Cast(Of DataRow))
+    End Sub
+
+    ' KABAR700 with "Löschstatus" (tsb_LOE): the projects whose status is the company's deletable
+    ' one (KASPST LOESCHEN = T) are marked and "delete after archiving" is ticked; F8 archives
+    ' them and deletes those without a delete lock (LOESCHSPERRE).
+    <Fact>
+    Public Sub KABAR700_Loeschstatus_ArchiviertUndLoeschtOhneSperre()
+        Projekt()
+        Sql("DELETE FROM KASPST WHERE FIRMA = 1 AND STATUS = 'B2'")
+        Sql("INSERT INTO KASPST (FIRMA, STATUS, BEZEICHNUNG, LOESCHEN) VALUES (1, 'B2', 'B02 abgeschlossen', 'T')")
+        Sql("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02S'")
+        Sql("INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, LOESCHSPERRE) VALUES (1, 'B02S', 'Gesperrt', 'T')")
+        Sql("UPDATE KABPRO SET STATUS = 'B2' WHERE FIRMA = 1 AND NUMMER IN ('B02T', 'B02S')")
+        For Each z In If(IO.Directory.Exists("/tmp/ibs-archiv"), IO.Directory.GetFiles("/tmp/ibs-archiv", "B02?_*.zip"), {})
+            IO.File.Delete(z)
+        Next
+        Dim markiert As String() = Nothing, loeschen As Boolean
+        Dim s As New Sitzung(Function(t) If(t.Contains("nicht vorhanden!"), "F2", "F1"))
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "tsb_LOE")))
+        s.Dann(Sub(f)
+                   markiert = CType(B03Tests.Teil(f, "PRANZ"), UltraGrid).Rows.Cast(Of UltraGridRow).Where(Function(r) CBool(r.Cells("MARK").Value)).Select(Function(r) CStr(r.Cells("NUMMER").Value).Trim).ToArray
+                   loeschen = CType(B03Tests.Teil(f, "CB_LOE"), CheckBox).Checked
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABAR700")
+        Assert.Equal({"B02S", "B02T"}, markiert)
+        Assert.True(loeschen)
+        Assert.Equal(2, IO.Directory.GetFiles("/tmp/ibs-archiv", "B02?_*.zip").Length)
+        Assert.Equal({"B02S"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER FROM KABPRO WHERE FIRMA = 1 AND NUMMER IN ('B02T', 'B02S')").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray)
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '1' Projekt(e) gelöscht.") And m.Contains("'1' Projekt(e) haben eine Löschsperre."))
+    End Sub
+
     ' KABIE790 (790 Stammdaten Export+Import): F8 with an export file writes the ticked master
     ' data of the company (here the materials) as exchange lines; F8 with that file as import and
     ' a company mapping 1 -> 98 writes them into the other company.
@@ -283,6 +448,60 @@ Public Class B02Tests
         Assert.Equal("Beton C25/30", CStr(neu.Rows.Cast(Of DataRow).Single()("KBEZ")))
         Assert.Equal(89.5D, CDec(neu.Rows(0)("KPREIS")))
         Assert.Contains(i.Meldungen, Function(m) m.Contains("Ende Stammdatenimport"))
+    End Sub
+
+    ' KABIE790 with the other master data of the company: wages, devices, cost types (with their
+    ' extensions), position kinds and statuses each go through their own export and import into
+    ' the other company; the units of measure come back under their own company.
+    <Fact>
+    Public Sub KABIE790_WeitereStammdaten_KommenInDerAnderenFirmaAn()
+        Projekt()
+        For Each f In {1, 98}
+            For Each t In {"KASLON WHERE FIRMA = ? AND KATALOG = 'B02T'", "KASGER WHERE FIRMA = ? AND KATALOG = 'B02T'", "KASKOA WHERE FIRMA = ? AND NUMMER = 'B02'",
+                           "KASKOE WHERE FIRMA = ? AND NUMMER = 'B02'", "KASPOA WHERE FIRMA = ? AND NUMMER = 92", "KASPST WHERE FIRMA = ? AND STATUS = 'B3'"}
+                Sql("DELETE FROM " & t, f)
+            Next
+        Next
+        Sql("INSERT INTO KASLON (FIRMA, KATALOG, NUMMER, BEZ, STD) VALUES (1, 'B02T', 'L1', 'Polier', 1.5)")
+        Sql("INSERT INTO KASGER (FIRMA, KATALOG, NUMMER, BEZ) VALUES (1, 'B02T', 'G1', 'Bagger')")
+        Sql("INSERT INTO KASKOA (FIRMA, NUMMER, BEZ) VALUES (1, 'B02', 'Lohn B02')")
+        Sql("INSERT INTO KASKOE (FIRMA, NUMMER, KOMMENTAR) VALUES (1, 'B02', 'Zusatz B02')")
+        Sql("INSERT INTO KASPOA (FIRMA, NUMMER, BEZEICHNUNG) VALUES (1, 92, 'Wahlposition B02')")
+        Sql("INSERT INTO KASPST (FIRMA, STATUS, BEZEICHNUNG) VALUES (1, 'B3', 'Angebot B02')")
+        Sql("DELETE FROM DBIBS.GLME WHERE FIRMA IN (1, 98) AND ME = 'B2M'")
+        Sql("INSERT INTO DBIBS.GLME (FIRMA, ME, TEXT) VALUES (1, 'B2M', 'Einheit B02')")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_stammdaten2.txt")
+        IO.File.Delete(datei)
+        Dim s As New Sitzung(Function(t) "F1")
+        s.Dann(Sub(f)
+                   B03Tests.Teil(f, "EXPORT").Value = datei
+                   B03Tests.Teil(f, "IMPORT").Value = ""
+                   For Each cb In {"CB_KASLON", "CB_KASGER", "CB_KASKOA", "CB_KASPOA", "CB_KASPST", "CB_GLME", "CB_FNR"}
+                       CType(B03Tests.Teil(f, cb), CheckBox).Checked = True
+                   Next
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABIE790")
+        Sql("DELETE FROM DBIBS.GLME WHERE FIRMA = 1 AND ME = 'B2M'")
+        Dim i As New Sitzung(Function(t) "F1")
+        i.Dann(Sub(f)
+                   B03Tests.Teil(f, "EXPORT").Value = ""
+                   B03Tests.Teil(f, "IMPORT").Value = datei
+                   B03Tests.Teil(f, "FIRMA_Q").Value = "1"
+                   B03Tests.Teil(f, "FIRMA_Z").Value = "98"
+                   CType(B03Tests.Teil(f, "CB_DEL"), CheckBox).Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        i.Starte("KABIE790")
+        Dim wert = Function(sql As String) CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, sql).Rows.Cast(Of DataRow).Single()(0)).Trim
+        Assert.Equal("Polier", wert("SELECT BEZ FROM KASLON WHERE FIRMA = 98 AND KATALOG = 'B02T' AND NUMMER = 'L1'"))
+        Assert.Equal("Bagger", wert("SELECT BEZ FROM KASGER WHERE FIRMA = 98 AND KATALOG = 'B02T' AND NUMMER = 'G1'"))
+        Assert.Equal("Lohn B02", wert("SELECT BEZ FROM KASKOA WHERE FIRMA = 98 AND NUMMER = 'B02'"))
+        Assert.Equal("Zusatz B02", wert("SELECT KOMMENTAR FROM KASKOE WHERE FIRMA = 98 AND NUMMER = 'B02'"))
+        Assert.Equal("Wahlposition B02", wert("SELECT BEZEICHNUNG FROM KASPOA WHERE FIRMA = 98 AND NUMMER = 92"))
+        Assert.Equal("Angebot B02", wert("SELECT BEZEICHNUNG FROM KASPST WHERE FIRMA = 98 AND STATUS = 'B3'"))
+        ' Die Mengeneinheiten behalten ihre Firma.
+        Assert.Equal("Einheit B02", wert("SELECT TEXT FROM DBIBS.GLME WHERE FIRMA = 1 AND ME = 'B2M'"))
     End Sub
 
     ''' <summary>Eine Excel-Datei (xlsx) mit einem Blatt, jede Zeile aus Textzellen A, B, C ...</summary>
@@ -343,6 +562,27 @@ Public Class B02Tests
         Assert.Equal({"   :   :   :   :  1:      10:   ", "   :   :   :   :  1:      20:   "}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OZ"))).ToArray)
         Assert.Equal({"Beton C25/30", "Schalung"}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TEXT")).Trim).ToArray)
         Assert.Equal({12.5D, 40D}, pos.Rows.Cast(Of DataRow).Select(Function(r) CDec(r("LV_MENGE"))).ToArray)
+    End Sub
+
+    ' KAL600 to KAL604 (600-604, the DB forms of the Daten menu) check at start whether the company
+    ' signed on is entitled to them (the code's licence check by company name). Signed on as a
+    ' company that is not, each screen opened from its menu entry says so and closes itself.
+    <Fact>
+    Public Sub KAL600bis604_OhneBerechtigung_MeldenUndSchliessen()
+        Projekt()
+        Dim offen As New List(Of String)
+        Dim s As New Sitzung(Function(t) "F1") With {.Firmenname = "B02 Testbau GmbH"}
+        Dim merke = Sub() offen.AddRange(Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name).Where(Function(n) n.StartsWith("KAL")))
+        For Each m In {"KAL601", "KAL602", "KAL603", "KAL604"}
+            s.Dann(Sub(f)
+                       merke()
+                       Klick(B03Tests.Teil(s.Haupt, "tsm_" & m))
+                   End Sub)
+        Next
+        s.Dann(Sub(f) merke())
+        s.Starte("KAL600")
+        Assert.Empty(offen)
+        Assert.Equal(5, s.Meldungen.Where(Function(m) m.Contains("keine Berechtigung oder die Berechtigung ist abgelaufen")).Count)
     End Sub
 
 End Class

@@ -63,10 +63,12 @@ Public Class B03Tests
     ''' <summary>
     ''' Startet eine Maske wie das Programm (Application.Run) und führt die Schritte nacheinander
     ''' aus, jeden erst, wenn keine Meldung (ASKMESS) offen ist. Meldungen werden mit der Taste
-    ''' Antwort beantwortet und ihre Texte gesammelt; Fehler landen im ADLOGBUCH.
+    ''' Antwort beantwortet, MessageBoxen mit OK, und ihre Texte gesammelt; Fehler landen im ADLOGBUCH.
     ''' </summary>
     Friend Class Lauf
         Public ReadOnly Meldungen As New List(Of String)
+        ''' <summary>Die Namen aller Masken, die während des Laufs offen waren.</summary>
+        Public ReadOnly Masken As New HashSet(Of String)
         Public Antwort As String = "F1"
         Public Haupt As Form
         Private ReadOnly schritte As New Queue(Of Action)
@@ -96,19 +98,34 @@ Public Class B03Tests
             Dim anstoss As New Control
             anstoss.CreateControl()
             Dim t As New Timer With {.Interval = 700}
+            Dim ende As Integer = 0
             AddHandler t.Tick, Sub()
+                                   Masken.UnionWith(Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name))
                                    Dim ask As Form = Offen("ASKMESS")
+                                   Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
                                    If ask IsNot Nothing Then
                                        Meldungen.Add(CStr(Glob("ASKText")))
                                        CType(Teil(ask, Antwort), Control).GetType().GetMethod("PerformClick").Invoke(Teil(ask, Antwort), Nothing)
+                                   ElseIf box IsNot Nothing Then
+                                       Meldungen.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+                                       box.DialogResult = DialogResult.OK
                                    ElseIf schritte.Count > 0 Then
                                        anstoss.BeginInvoke(schritte.Dequeue())
                                    Else
-                                       t.Stop()
-                                       Haupt.Close()
+                                       ' A screen that disposes itself while KABPR111 shows it modally
+                                       ' (KABDT111, KABNR310) leaves that modal loop running under
+                                       ' Mono, and KABPR111 does not close: the run then ends here.
+                                       ende += 1
+                                       If ende = 1 Then
+                                           Haupt.Close()
+                                       ElseIf ende > 10 Then
+                                           t.Stop()
+                                           Application.ExitThread()
+                                       End If
                                    End If
                                End Sub
             Haupt = CType(Activator.CreateInstance(Type.GetType("BAR." & programm & ", BAR")), Form)
+            AddHandler Haupt.FormClosed, Sub() t.Stop()
             t.Start()
             Application.Run(Haupt)
             t.Dispose()
@@ -137,13 +154,14 @@ Public Class B03Tests
 
     ' The program menu opens each screen for the project typed into H_NUMMER and hands it the
     ' project through PROJEKT_AKT: the project-data screens (B04) name it in their title, and the
-    ' menu reaches the screens of the other chunks as well.
-    <Fact(Skip:="the screens take the user's current project (KAUSER.PROJEKT) that another test leaves; made current with F4 first, a screen of the menu keeps KABPR111 from closing")>
+    ' menu reaches the screens of the other chunks as well (KABRK300 is opened from the menu by
+    ' B08Tests).
+    <Fact>
     Public Sub KABPR111_Programmmenue_OeffnetDieMaskenZumProjekt()
         Dim l As New Lauf
         Dim titel As New Dictionary(Of String, String)
         l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
-        For Each m In {"KABOZ111", "KABKD111", "KABAT111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KABKK213", "KABAR700", "KAL250", "KABRK300"}
+        For Each m In {"KABOZ111", "KABKD111", "KABAT111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KABKK213", "KABAR700", "KAL250"}
             Dim maske As String = m
             l.Dann(Sub()
                        CType(Teil(l.Haupt, "tsm_" & maske), ToolStripMenuItem).PerformClick()
@@ -199,7 +217,7 @@ Public Class B03Tests
 
     ' KABPO113 (positions), opened from the menu for the project, offers the project's own
     ' position types (KABPOA) for a new position, numbered and with their short code.
-    <Fact(Skip:="passes alone; in the whole run it fails or hangs on state an earlier test leaves (not yet found)")>
+    <Fact>
     Public Sub KABPO113_ZeigtDiePositionsartenDesProjekts()
         Dim l As New Lauf
         Dim arten As New List(Of String)
@@ -213,6 +231,84 @@ Public Class B03Tests
         l.Starte("KABPR111")
         Assert.Equal({"001 · Normalposition (N)", "002 · Eventualposition (E) (***NEP)"}, arten.Take(2))
         Assert.Empty(l.Fehler)
+    End Sub
+
+    ' KABPR111 shows a project that has no settings row yet (KABPRZ): L_ANZ_PRO writes one with
+    ' its two rounding and price-list switches off, through the screen's own builder.
+    <Fact>
+    Public Sub KABPR111_ProjektOhneEinstellungen_BekommtSeinenEinstellungssatz()
+        Using cnn As New OdbcConnection(CnnKAIBS)
+            cnn.Open()
+            For Each befehl As String In {"DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B03Z'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B03Z'",
+                                          "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, USTNR) VALUES (1, 'B03Z', 'Ohne Einstellungen', 1)"}
+                Using cmd As New OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim l As New Lauf
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03Z")
+        l.Dann(Sub() CType(Teil(l.Haupt, "F4"), Control).GetType().GetMethod("PerformClick").Invoke(Teil(l.Haupt, "F4"), Nothing))
+        l.Starte("KABPR111")
+        Dim dt = Abfrage(CnnKAIBS, "SELECT DATEN FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03Z")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal({"F", "F"}, {GL.UFModule.GetItemID(CStr(dt.Rows(0)(0)), "NK2_RUND"), GL.UFModule.GetItemID(CStr(dt.Rows(0)(0)), "BGLA")})
+        Assert.Empty(l.Fehler)
+    End Sub
+
+    ' POSUCH (search positions), opened with KABPR111's toolbar button for the project in
+    ' H_NUMMER, lists the project's positions under their total; a word typed into the search box
+    ' narrows the list to the positions whose texts hold it.
+    <Fact>
+    Public Sub POSUCH_Suchwort_FiltertDiePositionenDesProjekts()
+        Using cnn As New OdbcConnection(CnnKAIBS)
+            cnn.Open()
+            For Each befehl As String In {"DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B03T'",
+                                          "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, POSART, LV_MENGE, EP_KAL) VALUES (1, 'B03T', '   :   :   :   :  1:      10:   ', 'F', 'Mauerwerk KS 24', 'm2', '1', 100, 80)",
+                                          "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, POSART, LV_MENGE, EP_KAL) VALUES (1, 'B03T', '   :   :   :   :  1:      20:   ', 'F', 'Beton C25/30', 'm3', '1', 40, 120)"}
+                Using cmd As New OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim l As New Lauf
+        Dim alle As New List(Of String)
+        Dim gefunden As New List(Of String)
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsb_POSUCH"), ToolStripItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f = l.Offen("POSUCH")
+                   Dim grid = CType(Teil(f, "OZANZ"), UltraGrid)
+                   For Each r As UltraGridRow In grid.Rows
+                       alle.Add(CStr(r.Cells("KURZ").Value).Trim & "/" & CDec(r.Cells("GPLV").Value).ToString("0.00"))
+                   Next
+                   Teil(f, "SUEIN").Value = "beton"
+                   For Each r As UltraGridRow In grid.Rows
+                       gefunden.Add(CStr(r.Cells("KURZ").Value).Trim)
+                   Next
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal({"Beton C25/30"}, gefunden)
+        Assert.Equal({"Mauerwerk KS 24/8000,00", "Beton C25/30/4800,00", "***Gesamtsumme [Ohne Nachlässe!]:/12800,00"}, alle)
+    End Sub
+
+    ' The follow-up program 604 (Tagesabschluss), chosen as KABPR111's next program (L_FOLGE),
+    ' opens KAL604 (not 603) and makes it the last print program.
+    <Fact>
+    Public Sub KABPR111_Folgeprogramm604_OeffnetKAL604()
+        Dim l As New Lauf
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
+        l.Dann(Sub() l.Haupt.GetType().GetMethod("L_FOLGE", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(l.Haupt, {"604"}))
+        l.Dann(Sub()
+                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Name.StartsWith("KAL60")).ToList
+                       f.Close()
+                   Next
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Contains("KAL604", l.Masken)
+        Assert.DoesNotContain("KAL603", l.Masken)
+        Assert.Equal("KAL604", CStr(Teil(l.Haupt, "LetztesDruckProgramm")))
     End Sub
 
 End Class

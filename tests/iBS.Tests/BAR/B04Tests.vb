@@ -11,6 +11,17 @@ Public Class B04Tests
         ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
     End Sub
 
+    Private Shared Sub Befehle(ParamArray sql() As String)
+        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnKAIBS)
+            cnn.Open()
+            For Each befehl As String In sql
+                Using cmd As New Odbc.OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
     ''' <summary>KABPR111: B03T wird aktuelles Projekt, dann öffnet der Menüpunkt die Maske.</summary>
     Private Shared Function ImProjekt(maske As String) As B03Tests.Lauf
         Dim l As New B03Tests.Lauf
@@ -209,6 +220,133 @@ Public Class B04Tests
         Dim daten As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DATEN FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03T").Rows(0)(0))
         Assert.Equal(leitweg, GL.UFModule.GetItemID(daten, "Leitlinien_ID"))
         Assert.Equal("BST-B04", GL.UFModule.GetItemID(daten, "Bestellnummer"))
+    End Sub
+
+    ' KABAZ111 (invoices of the project): Enter on a number the project does not hold offers
+    ' "Anlegen", which writes the invoice to KABPRA; F8 then saves its number and sums, an ABNR of
+    ' 999 making it the final invoice (ART S).
+    <Fact>
+    Public Sub KABAZ111_AnlegenUndF8_SchreibenDieRechnung()
+        ' The user's settings switch the work-done figure off (LEISTUNG, else KABNR310 opens first).
+        Befehle("DELETE FROM KABPRA WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND AZNR = 7", "DELETE FROM KAVOR WHERE PROGRAMM = 'KABAZ111' AND BENUTZER = 'IBS'",
+                "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABAZ111', 'IBS', 'LEISTUNG=F')")
+        Dim l = ImProjekt("KABAZ111")
+        Dim f As Form = Nothing
+        l.Dann(Sub()
+                   f = l.Offen("KABAZ111")
+                   B03Tests.Teil(f, "NUMMER").Value = "7"
+                   GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(f, "NUMMER"), {New KeyEventArgs(Keys.Enter)})
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(f, "BNR").Value = "RE-B04-7"
+                   B03Tests.Teil(f, "ZSUM_E").Value = 1234.5D
+                   B03Tests.Teil(f, "SB_ARNR").Value = 999
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        Dim liste As New List(Of String)
+        l.Dann(Sub()
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "AZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       liste.Add(CStr(r.Cells("AZNR").Value) & "/" & CStr(r.Cells("BNR").Value).Trim)
+                   Next
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Befehle("DELETE FROM KAVOR WHERE PROGRAMM = 'KABAZ111' AND BENUTZER = 'IBS'")
+        Assert.Contains("7/RE-B04-7", liste)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'7' ist nicht vorhanden"))
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BNR, ZSUM_E, ART, BENUTZER FROM KABPRA WHERE FIRMA = ? AND PROJEKT = ? AND AZNR = ?", 1, "B03T", 7)
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal({"RE-B04-7", "S", "IBS"}, {CStr(dt.Rows(0)("BNR")).Trim, CStr(dt.Rows(0)("ART")).Trim, CStr(dt.Rows(0)("BENUTZER")).Trim})
+        Assert.Equal(1234.5D, CDec(dt.Rows(0)("ZSUM_E")))
+    End Sub
+
+    ' KABZG111 (surcharges): F8 writes the factors of each cost type of the group back to KABKOA,
+    ' the total factor BFAK as their product rounded to six places.
+    <Fact>
+    Public Sub KABZG111_F8_SpeichertDieZuschlagsfaktoren()
+        Dim l = ImProjekt("KABZG111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABZG111")
+                   Dim zeile = CType(B03Tests.Teil(f, "ZFANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(z) CStr(z.Cells("NUMMER").Value).Trim = "1")
+                   zeile.Cells("BGA").Value = "1,100000"
+                   zeile.Cells("AGA").Value = "1,080000"
+                   zeile.Cells("WUA").Value = "1,050000"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABZG111").Close())
+        l.Starte("KABPR111")
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BGK, AGK, WUG, BFAK FROM KABKOA WHERE FIRMA = ? AND PROJEKT = ? AND GRUPPE = ? AND NUMMER = ?", 1, "B03T", "A", "1").Rows(0)
+        Assert.Equal({1.1D, 1.08D, 1.05D, 1.2474D}, {CDec(r(0)), CDec(r(1)), CDec(r(2)), CDec(r(3))})
+        Assert.Empty(l.Fehler)
+    End Sub
+
+    ' PASUCH (address search): for a user whose variants forbid the address module (002),
+    ' KABKT111's client button opens PASUCH; F8 on an address hands its IDENT back and KABKT111
+    ' fills the client from GLADRES.
+    <Fact>
+    Public Sub PASUCH_F8_GibtDieAnschriftAnKABKT111()
+        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnDBIBS)
+            cnn.Open()
+            For Each befehl As String In {"DELETE FROM GLADRES WHERE IDENT = 990304",
+                                          "INSERT INTO GLADRES (IDENT, FIRMA, NAME1, NAME2, STR, PLZ_STR, ORT) VALUES (990304, 1, 'Bauamt B04', 'Hochbau', 'Marktplatz 1', '10115', 'Berlin')"}
+                Using cmd As New Odbc.OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim zeilen As Integer = 0
+        Dim kunde As String = ""
+        Dim l = ImProjekt("KABKT111")
+        l.Dann(Sub()
+                   B03Tests.Glob("VerboteneVarianten") = "002"
+                   Klick(B03Tests.Teil(l.Offen("KABKT111"), "B_BAUHERR1"))
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("PASUCH")
+                   Dim grid = CType(B03Tests.Teil(f, "ADANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   zeilen = grid.Rows.Count
+                   grid.ActiveRow = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(z) CInt(z.Cells("IDENT").Value) = 990304)
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKT111")
+                   kunde = CStr(B03Tests.Teil(f, "AG_NAME1").Value) & "/" & CStr(B03Tests.Teil(f, "AG_ORT").Value)
+                   f.Close()
+               End Sub)
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Glob("VerboteneVarianten") = ""
+        End Try
+        Assert.True(zeilen >= 1)
+        Assert.Equal("Bauamt B04/Berlin", kunde)
+    End Sub
+
+    ' KABPE111 (position types of the data import), opened from KABDT111's menu: F8 keeps the
+    ' mapping of the import's position types in the list it keeps for all users (KAVOR KABDT111,
+    ' PAEL), which it makes on first use.
+    <Fact>
+    Public Sub KABPE111_F8_SpeichertDieZuordnungDerPositionsarten()
+        Befehle("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'PAEL'")
+        Dim l = ImProjekt("KABDT111")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABDT111"), "tsm_PAEL"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABPE111")
+                   B03Tests.Teil(f, "PA01").Value = "2"
+                   B03Tests.Teil(f, "PA13_XML").Value = "Alternativ"
+                   B03Tests.Teil(f, "PA13_BAR").Value = "2"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        Dim nochOffen As Boolean = True
+        l.Dann(Sub()
+                   nochOffen = l.Offen("KABPE111") IsNot Nothing
+                   l.Offen("KABDT111").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Dim drvor As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = ?", "KABDT111", "PAEL").Rows(0)(0))
+        Befehle("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER IN ('IBS', 'PAEL')")
+        Assert.False(nochOffen)
+        Assert.Equal({"2", "Alternativ", "2"}, {GL.UFModule.GetItemID(drvor, "PA01"), GL.UFModule.GetItemID(drvor, "PA13_XML"), GL.UFModule.GetItemID(drvor, "PA13_BAR")})
     End Sub
 
 End Class

@@ -95,8 +95,17 @@ Public Class B08Tests
         End Using
     End Sub
 
+    ' The user's KABRK300 settings (KAVOR), which a closing test writes, go before each start.
+    Private Shared Sub OhneEinstellungen()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KAVOR WHERE PROGRAMM = 'KABRK300' AND BENUTZER = 'IBS'")
+        End Using
+    End Sub
+
     ' KABRK300 opened from KABPR111's menu (380 Allgemeinfaktura) as the program opens it.
     Private Shared Function Faktura(ByVal schritte As Action(Of B03Tests.Lauf, Form)) As B03Tests.Lauf
+        OhneEinstellungen()
         Dim l As New B03Tests.Lauf
         Dim rk As Form = Nothing
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
@@ -143,7 +152,7 @@ Public Class B08Tests
 
     ' Closing KABRK300 with F7 ("Allgemeinfaktura beenden?" - Ja) keeps the user's menu switches
     ' in KAVOR (L_SETZE_VG), where the next start reads them.
-    <Fact(Skip:="passes alone; in the whole run it fails or hangs on state an earlier test leaves (not yet found)")>
+    <Fact>
     Public Sub Invoicing_keeps_the_users_menu_switches_on_closing()
         Dim l As B03Tests.Lauf = Faktura(Sub(lauf, rk)
                                              CType(B03Tests.Teil(rk, "tsm_F8F2"), ToolStripMenuItem).Checked = True
@@ -157,7 +166,7 @@ Public Class B08Tests
     End Sub
 
     ' Pointing at F7 (Ende) marks it bold in the highlight colour; leaving it sets it back.
-    <Fact(Skip:="passes alone; in the whole run it fails or hangs on state an earlier test leaves (not yet found)")>
+    <Fact>
     Public Sub Invoicing_F7_is_marked_while_the_mouse_is_on_it()
         Dim fett As New List(Of Boolean)
         Faktura(Sub(lauf, rk)
@@ -172,13 +181,14 @@ Public Class B08Tests
 
     ' KAL380 (invoice print), opened from KABRK300's menu, lists the invoices of the firm's series
     ' (the one KABRK300 makes at its start, 0.0), each marked for printing, with number and mark.
-    <Fact(Skip:="passes alone; in the whole run it fails or hangs on state an earlier test leaves (not yet found)")>
+    <Fact>
     Public Sub Invoice_print_lists_the_firms_invoices()
         Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
             Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908003'")
             Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, RDATUM) VALUES (1, 'R', 0, 0, '908003', 'N', 0, SYSDATE)")
         End Using
+        OhneEinstellungen()
         Dim liste As New List(Of String)
         Dim l As New B03Tests.Lauf
         Dim rk2 As Form = Nothing
@@ -197,6 +207,90 @@ Public Class B08Tests
         l.Dann(Sub() rk2.Close())
         l.Starte("KABPR111")
         Assert.Contains("908003/N/True", liste)
+    End Sub
+
+    ' KABBU300 (booking), opened from KABRK300's menu, lists the printed invoices (KZ D); F8 books
+    ' the marked ones ("OK"): each becomes a one-off booking in FIEINMAL in the firm's booking
+    ' month, with the gross amount from the invoice's VAT key, and the invoice is marked booked (B).
+    <Fact>
+    Public Sub Booking_writes_the_marked_invoice_to_the_bookkeeping()
+        Daten(False)
+        OhneEinstellungen()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908010'")
+            Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, ART, USTNR, RSUMME, RDATUM) VALUES (1, 'R', 0, 0, '908010', 'D', 0, 'N', 1, 1000, SYSDATE)")
+        End Using
+        Using cnn As New OdbcConnection(CnnDBIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM FIEINMAL WHERE FIRMA = 1")
+        End Using
+        ' The customer code that the program's start reads from GLEINSTELL (none here).
+        Dim kuerzel As String = GL.iBSVariable.GLDLLVar.KundenKuerzel
+        GL.iBSVariable.GLDLLVar.KundenKuerzel = ""
+        Dim liste As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        Dim rk As Form = Nothing
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   rk = l.Offen("KABRK300")
+                   CType(B03Tests.Teil(rk, "tsm_KABBU300"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim bu As Form = l.Offen("KABBU300")
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(bu, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       liste.Add(CStr(r.Cells("RENR").Value).Trim)
+                       If CStr(r.Cells("RENR").Value).Trim = "908010" Then r.Cells("DRUK").Value = True
+                   Next
+                   Klick(bu, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABBU300").Close())
+        l.Dann(Sub() rk.Close())
+        Try
+            l.Starte("KABPR111")
+        Finally
+            GL.iBSVariable.GLDLLVar.KundenKuerzel = kuerzel
+        End Try
+        Assert.Contains("908010", liste)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("markierten Rechnungen jetzt gebucht werden?"))
+        Dim dt As DataTable = B03Tests.Abfrage(CnnDBIBS, "SELECT BUMO, BETRAG_EU, UST_BETRAG_EU FROM FIEINMAL WHERE FIRMA = 1")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal("12.2026", CStr(dt.Rows(0)("BUMO")).Trim)
+        Assert.Equal("1190/190", CDec(dt.Rows(0)("BETRAG_EU")).ToString("0") & "/" & CDec(dt.Rows(0)("UST_BETRAG_EU")).ToString("0"))
+        Assert.Equal("B", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908010'").Rows(0)(0)).Trim)
+    End Sub
+
+    ' KABAD300 (the invoice's full addresses), opened with B_ERW in KABRK300, shows the client's
+    ' address of the invoice on screen (here the series template KABRK300 opens); F8 hands the
+    ' edited address back to KABRK300.
+    <Fact>
+    Public Sub Invoicing_takes_the_address_edited_in_the_address_screen()
+        OhneEinstellungen()
+        Dim gezeigt As String = Nothing, rechnung As String = Nothing, zurueck As String = Nothing
+        Dim l As New B03Tests.Lauf
+        Dim rk As Form = Nothing
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   rk = l.Offen("KABRK300")
+                   Klick(rk, "B_ERW")
+               End Sub)
+        l.Dann(Sub()
+                   Dim ad As Form = l.Offen("KABAD300")
+                   rechnung = CStr(B03Tests.Teil(rk, "AG_NAME1").Value) & "/" & CStr(B03Tests.Teil(rk, "AG_ORT").Value)
+                   gezeigt = CStr(B03Tests.Teil(ad, "AG_NAME1").Value) & "/" & CStr(B03Tests.Teil(ad, "AG_ORT").Value)
+                   B03Tests.Teil(ad, "AG_NAME1").Value = "Neu GmbH"
+                   B03Tests.Teil(ad, "AG_ORT").Value = "Bonn"
+                   Klick(ad, "F8")
+               End Sub)
+        l.Dann(Sub()
+                   zurueck = CStr(B03Tests.Teil(rk, "AG_NAME1").Value) & "/" & CStr(B03Tests.Teil(rk, "AG_ORT").Value)
+                   rk.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal(rechnung, gezeigt)
+        Assert.Equal("Neu GmbH/Bonn", zurueck)
     End Sub
 
 End Class

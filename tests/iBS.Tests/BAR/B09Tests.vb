@@ -63,7 +63,7 @@ Public Class B09Tests
             For Each befehl In {"DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM IN ('KABME310', 'KABBL310')", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B09T'",
                              "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1) VALUES (1, 'B09T', 'Aufmass B09')",
                              "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, DRUCK_OZ, TEXT, DIM) VALUES (1, 'B09T', '010010', '01.0010', 'Mauerwerk', 'm2')",
-                             "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG, MKZ) VALUES (1, 'B09T', '0001A1', '010010', 7, '2*2,5', 5, 3)"}
+                             "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG, MKZ) VALUES (1, 'B09T', '0001A1', '010010', '07', '2*2,5', 5, 3)"}
                 cmd.CommandText = befehl
                 cmd.ExecuteNonQuery()
             Next
@@ -142,6 +142,444 @@ Public Class B09Tests
         Assert.Equal(2, CInt(zeile.Rows(0)("BLATT")))
         Assert.Equal(7D, CDec(zeile.Rows(0)("ERG")))
         Assert.Equal(1, CInt(zeile.Rows(0)("MKZ")))
+    End Sub
+
+    ' Position 01.0010 as the program writes it (stages and position right-aligned).
+    Private Const Position As String = "   :   :   :   :  1:      10:   "
+
+    ' Project B09T with position 01.0010 (unit price 10), its active sheet 02 and line 0002A1
+    ' with the term 2*3,5 whose stored result is still 0.
+    Private Shared Sub Aufmass(daten As String)
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            For Each befehl In {"DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM IN ('KABME310', 'KABBL310', 'KABNR310', 'KABAZ111', 'KAB21310', 'KABGR310')", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B09T'",
+                                "DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "INSERT INTO KABPRZ (FIRMA, PROJEKT, DATEN) VALUES (1, 'B09T', '" & daten & "')",
+                                "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B09T', 'Aufmass B09', 2, 4)",
+                                "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, EP_FAK, PROZENT) VALUES (1, 'B09T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk', 'm2', 10, 0)",
+                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B09T', '02', 'Erdgeschoss', 'T', 'F', 'T', 'F')",
+                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B09T', '0002A1', '   :   :   :   :  1:      10:   ', '02', 91, '2*3,5', 0, 3)"}
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    ' KABME310's recalculation (Funktionen > Nachrechnung, KABNR310) with the performance total
+    ' switched on: each line of an active sheet is computed again from its term and saved, and the
+    ' total (result times unit price) is reported.
+    <Fact>
+    Public Sub Recalculation_from_KABME310_computes_the_lines_again_and_reports_the_total()
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   CType(B03Tests.Teil(f, "tsm_SUMME"), ToolStripMenuItem).Checked = True
+                   Klick(f, "tsm_KABNR310")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(7D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0002A1").Rows(0)(0)))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Leistungsstand = '70,00"))
+        Assert.DoesNotContain(l.Fehler, Function(f) f.StartsWith("System.ObjectDisposedException"))
+    End Sub
+
+    ' The invoices screen KABAZ111 (Optionen > Leistungsstand) runs the recalculation quietly
+    ' and takes its total back: with P13 set in the project's settings the amount stays net.
+    <Fact>
+    Public Sub Invoices_screen_takes_the_performance_total_from_the_recalculation()
+        Aufmass("P13=T")
+        Dim l As New B03Tests.Lauf
+        Dim summe As Decimal = -1
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABAZ111"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABAZ111")
+                   If Not CType(B03Tests.Teil(f, "tsm_LEISTUNG"), ToolStripMenuItem).Checked Then Klick(f, "tsm_LEISTUNG")
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABAZ111")
+                   summe = CDec(B03Tests.Teil(f, "SUM_L"))
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal(70D, summe)
+        Assert.DoesNotContain(l.Fehler, Function(f) f.StartsWith("System.ObjectDisposedException"))
+        Assert.Equal(7D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0002A1").Rows(0)(0)))
+    End Sub
+
+    ' KABME310's tabular take-off (Funktionen > KABTA315): a row typed into the table with its
+    ' position and term is computed, and F8 writes the invoicing sheet anew with that line from
+    ' the start address on.
+    <Fact>
+    Public Sub Tabular_take_off_writes_the_typed_rows_to_the_sheet()
+        Aufmass("NK2_RUND=F")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B09T', '05', 'Dach', 'T', 'F', 'F', 'T')", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "tsm_KABTA315"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABTA315")
+                   B03Tests.Teil(f, "BLATT").Value = "05"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABTA315")
+                   B03Tests.Teil(f, "START_ADR").Value = "0001A1"
+                   Dim zeile As UltraGridRow = CType(B03Tests.Teil(f, "MEEIN"), UltraGrid).Rows(0)
+                   zeile.Cells("ST1").Value = "01"
+                   zeile.Cells("POS").Value = "0010"
+                   zeile.Cells("EIN").Value = "2*3,5+1"
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeilen As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, OZ, ERG, FORMEL, MKZ FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05")
+        Assert.Equal(1, zeilen.Rows.Count)
+        Assert.Equal("0001A1", CStr(zeilen.Rows(0)("ADRESSE")))
+        Assert.Equal(Position, CStr(zeilen.Rows(0)("OZ")))
+        Assert.Equal(8D, CDec(zeilen.Rows(0)("ERG")))
+        Assert.True(GL.GLModule.iBSBool(B03Tests.Abfrage(CnnKAIBS, "SELECT FA_MENGE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05").Rows(0)(0)))
+    End Sub
+
+    ' The total quantity invoicing KABGM300 (program menu of KABPR111) lists the positions; a
+    ' quantity typed into a position's invoiced-quantity cell is saved to the position and its
+    ' line total (quantity times unit price) shown.
+    <Fact>
+    Public Sub Total_quantity_invoicing_saves_the_typed_quantity_to_the_position()
+        Aufmass("NK2_RUND=F")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET EP_ZIEL = 0, LV_MENGE = 100 WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim gesamt As Object = Nothing
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABGM300"))
+        l.Dann(Sub()
+                   Dim liste = CType(B03Tests.Teil(l.Offen("KABGM300"), "OZANZ"), UltraGrid)
+                   liste.ActiveRow = liste.Rows(0)
+                   liste.ActiveCell = liste.Rows(0).Cells("SFME")
+                   liste.PerformAction(UltraGridAction.EnterEditMode)
+                   liste.Controls.OfType(Of DataGridView).First.EditingControl.Text = "12,5"
+                   liste.PerformAction(UltraGridAction.ExitEditMode)
+                   gesamt = liste.Rows(0).Cells("GPFN").Value
+               End Sub)
+        l.Dann(Sub() l.Offen("KABGM300").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(12.5D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT SF_MENGE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = ?", "B09T").Rows(0)(0)))
+        Assert.Equal(125D, CDec(gesamt))
+    End Sub
+
+    ' The partial quantity invoicing KABTM305 (program menu of KABPR111): for the invoice number
+    ' typed (7 becomes 007) it lists the positions; a new quantity typed for a position is kept in
+    ' KABKTM for that invoice and added to the quantity so far.
+    <Fact>
+    Public Sub Partial_quantity_invoicing_keeps_the_new_quantity_for_the_invoice()
+        Aufmass("NK2_RUND=F")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABKTM WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim gesamt As Object = Nothing
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABTM305"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABTM305"), "CE_ANR").Value = "7"
+                   Klick(l.Offen("KABTM305"), "B_ANR")
+               End Sub)
+        l.Dann(Sub()
+                   Dim liste = CType(B03Tests.Teil(l.Offen("KABTM305"), "OZANZ"), UltraGrid)
+                   liste.ActiveRow = liste.Rows(0)
+                   liste.ActiveCell = liste.Rows(0).Cells("NEU_")
+                   liste.PerformAction(UltraGridAction.EnterEditMode)
+                   liste.Controls.OfType(Of DataGridView).First.EditingControl.Text = "2,5"
+                   liste.PerformAction(UltraGridAction.ExitEditMode)
+                   gesamt = liste.Rows(0).Cells("GPFN").Value
+               End Sub)
+        l.Dann(Sub() l.Offen("KABTM305").Close())
+        l.Starte("KABPR111")
+        Dim satz As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BLATT, NEU FROM KABKTM WHERE FIRMA = 1 AND PROJEKT = ?", "B09T")
+        Assert.Equal("007", CStr(satz.Rows(0)("BLATT")).Trim)
+        Assert.Equal(2.5D, CDec(satz.Rows(0)("NEU")))
+        Assert.Equal(25D, CDec(gesamt))
+    End Sub
+
+    ' KABME310's formula 21 (term "#21", KAB21310 "Geraden aus Koordinaten"): a line from (0|0)
+    ' to (3|4) typed into the formula table and closed in its end point is measured (length 5);
+    ' F8 writes the rows to the sheet as formula-21 lines of the chosen position, the closing row
+    ' with the result.
+    <Fact>
+    Public Sub Formula_21_measures_a_line_from_its_coordinates_and_writes_it()
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value) = Position)
+                   B03Tests.Teil(f, "TERM").Value = "#21"
+                   Taste(B03Tests.Teil(f, "TERM"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAB21310")
+                   Dim zeile As UltraGridRow = CType(B03Tests.Teil(f, "FOEIN"), UltraGrid).Rows(0)
+                   zeile.Cells("WE2").Value = "0"
+                   zeile.Cells("WE3").Value = "0"
+                   zeile.Cells("WE4").Value = "3"
+                   zeile.Cells("WE5").Value = "4"
+                   zeile = CType(B03Tests.Teil(f, "FOEIN"), UltraGrid).Rows(1)
+                   zeile.Cells("WE2").Value = "3"
+                   zeile.Cells("WE3").Value = "4"
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeilen As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, ERG, WERT5, RZ3 FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND FORMEL = 21 ORDER BY ADRESSE", "B09T")
+        Assert.Equal(2, zeilen.Rows.Count)
+        Assert.Equal(Position, CStr(zeilen.Rows(1)("OZ")))
+        Assert.Equal(4D, CDec(zeilen.Rows(0)("WERT5")))
+        Assert.Equal("=", CStr(zeilen.Rows(1)("RZ3")))
+        Assert.Equal(5D, CDec(zeilen.Rows(1)("ERG")))
+    End Sub
+
+    ' Formula 22 (cross section from coordinates, KAB21310): the outline (0|0) (0|4) (2|4) (2|0)
+    ' back to (0|0) gives the area 8 with F5; the graphics button opens KABGR310, which names
+    ' that area and, with the fill switched on, draws the figure filled (beige by default).
+    <Fact>
+    Public Sub Formula_22_computes_the_cross_section_and_KABGR310_draws_it()
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        Dim text As String = ""
+        Dim gefuellt As Boolean = False
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value) = Position)
+                   B03Tests.Teil(f, "TERM").Value = "#22"
+                   Taste(B03Tests.Teil(f, "TERM"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAB21310")
+                   Dim zeilen = CType(B03Tests.Teil(f, "FOEIN"), UltraGrid).Rows
+                   For Each z In {({0, "0", "0", "0", "4"}), ({1, "2", "4", "2", "0"}), ({2, "0", "0", "", ""})}
+                       For w = 1 To 4
+                           zeilen(CInt(z(0))).Cells("WE" & (w + 1)).Value = z(w)
+                       Next
+                   Next
+                   Klick(f, "F5")
+                   Klick(f, "tsb_GRAFIK")
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABGR310")
+                   text = CStr(B03Tests.Teil(f, "KOMMENTAR").Value)
+                   CType(B03Tests.Teil(f, "tsm_FUELL"), ToolStripMenuItem).Checked = True
+                   Klick(f, "tsb_GRAFIK")
+                   Dim bild = CType(CType(B03Tests.Teil(f, "PiBo"), PictureBox).Image, Drawing.Bitmap)
+                   For x = 0 To bild.Width - 1 Step 2
+                       For y = 0 To bild.Height - 1 Step 2
+                           If bild.GetPixel(x, y).ToArgb = Drawing.Color.Beige.ToArgb Then gefuellt = True
+                       Next
+                   Next
+                   f.Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KAB21310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("Fläche = 8,000 Qm", text)
+        Assert.True(gefuellt)
+    End Sub
+
+    ' KABME310's address list (Funktionen > KABAD310): a marked line is moved to the sheet number
+    ' typed in (Funktionen > Aufmaßblatt); a sheet that does not exist yet is made on the way.
+    <Fact>
+    Public Sub Address_list_moves_the_marked_lines_to_another_sheet()
+        Aufmass("NK2_RUND=F")
+        ' B02Tests puts a do-nothing notepad.exe on PATH for the protocol the screen shows.
+        Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(B02Tests).TypeHandle)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "tsm_KABAD310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABAD310")
+                   Dim liste = CType(B03Tests.Teil(f, "ADANZ"), UltraGrid)
+                   liste.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("ADR").Value).Trim = "0002A1").Cells("MAR").Value = True
+                   CType(B03Tests.Teil(f, "tstb_BNR"), ToolStripTextBox).Text = "05"
+                   Klick(f, "tsm_BLATT")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABAD310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("05", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT BLATT FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0002A1").Rows(0)(0)))
+        Assert.True(GL.GLModule.iBSBool(B03Tests.Abfrage(CnnKAIBS, "SELECT AKTIV_KZ FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05").Rows(0)(0)))
+    End Sub
+
+    ' KABME310's formula list (F4, KABFO310): an own formula "L*B" chosen by its number takes the
+    ' values typed for its variables, and the term built from them goes back to KABME310, which
+    ' writes the line with its result.
+    <Fact>
+    Public Sub Own_formula_from_the_formula_list_is_filled_in_and_written()
+        Aufmass("NK2_RUND=F")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KASFOR WHERE NUMMER = '77'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KASFOR (NUMMER, BEZ, HFOR, VAR01, VAR02) VALUES ('77', 'Rechteck B09', 'L*B', 'L', 'B')"
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value) = Position)
+                   B03Tests.Teil(f, "ADRESSE").Value = "0003A1"
+                   Klick(f, "F4")
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABFO310")
+                   B03Tests.Teil(f, "FNR").Value = "77"
+                   GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, "FNR"), {EventArgs.Empty})
+                   B03Tests.Teil(f, "E01").Value = "2"
+                   Taste(B03Tests.Teil(f, "E01"), Keys.Return)
+                   B03Tests.Teil(f, "E02").Value = "3,5"
+                   Taste(B03Tests.Teil(f, "E02"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() l.Offen("KABFO310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeilen As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, TERM, ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE <> '0002A1'", "B09T")
+        Assert.Equal(1, zeilen.Rows.Count)
+        Assert.Equal("0003A1", CStr(zeilen.Rows(0)("ADRESSE")))
+        Assert.Equal("2,000*3,500=", CStr(zeilen.Rows(0)("TERM")))
+        Assert.Equal(7D, CDec(zeilen.Rows(0)("ERG")))
+    End Sub
+
+    ' KABME310's F2 (KABEX310), switched to the sheets of the reference project (here the project
+    ' itself): the marked sheet is copied under the new sheet number with its lines.
+    <Fact>
+    Public Sub Sheet_copy_makes_the_sheet_anew_under_its_new_number_with_its_lines()
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "F2"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEX310")
+                   Klick(f, "tsb_BUM")
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEX310")
+                   Dim blaetter = CType(B03Tests.Teil(f, "BLANZ"), UltraGrid)
+                   blaetter.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("BNR").Value).Trim = "02").Cells("MAR").Value = True
+                   B03Tests.Teil(f, "BNR_NEU").Value = "09"
+                   Klick(f, "F3")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEX310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeilen As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, OZ, TERM FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "09")
+        Assert.Equal(1, zeilen.Rows.Count)
+        Assert.Equal("2*3,5", CStr(zeilen.Rows(0)("TERM")))
+        Assert.Equal("Erdgeschoss", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT TEXT_01 FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "09").Rows(0)(0)))
+        Assert.Equal(1, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "02").Rows.Count)
+    End Sub
+
+    ' The sheets dialog KABBL310 (F3 of KABME310) lists the positions of a sheet (KABBP310); F12
+    ' deletes the lines of the marked position on that sheet (not on other sheets) and closes
+    ' the list.
+    <Fact>
+    Public Sub Position_list_of_a_sheet_deletes_the_lines_of_the_marked_position()
+        Aufmass("NK2_RUND=F")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG, MKZ) VALUES (1, 'B09T', '0005A1', '" & Position & "', '05', '1', 1, 3)", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "F3"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT").Value = "02"
+                   Taste(B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KABBL310"), "tsb_POSUCH"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABBP310")
+                   Dim liste = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   liste.Rows(0).Cells("MAR").Value = True
+                   Klick(f, "F12")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABBL310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "02").Rows.Count)
+        Assert.Equal(1, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05").Rows.Count)
+        Assert.DoesNotContain(l.Fehler, Function(f) f.StartsWith("System.ObjectDisposedException"))
     End Sub
 
     Private Shared Sub Taste(ctl As Object, k As Keys)
