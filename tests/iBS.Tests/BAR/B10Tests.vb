@@ -56,7 +56,7 @@ Public Class B10Tests
             cmd.ExecuteNonQuery()
             cmd.CommandText = "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, BIETER, OZ_MASKE) VALUES (1, 'B10T', 'Neubau Kita', '0', '11PPPP')"
             cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, EP_FAK) VALUES (1, 'B10T', '010010', 'P', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 80)"
+            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, EP_FAK) VALUES (1, 'B10T', '010010', 'F', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 80)"
             cmd.ExecuteNonQuery()
         End Using
         B03Tests.Glob("PROJEKT_NR") = "B10T"
@@ -234,6 +234,166 @@ Public Class B10Tests
         Assert.Equal("Kalksandstein", CStr(neu.Rows(0)("BEZ")).Trim)
         Assert.Equal(12.5D, CDec(neu.Rows(0)("MENGE")))
         Assert.Equal(8.4D, CDec(neu.Rows(0)("PREIS")))
+    End Sub
+
+    ' KABNK510 (quantities of the final invoice), opened from KABPR111's menu for the user's current
+    ' project: each position shows its tender quantity, the invoiced quantity (SF_MENGE without
+    ' measurements), the one entered here (FP_MENGE), their sum and what is left of the tender.
+    <Fact>
+    Public Sub KABNK510_shows_invoiced_entered_and_open_quantities()
+        Projekt()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET SF_MENGE = 60, FP_MENGE = 25.5 WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim vorher As Object = AktuellesProjekt("B10T")
+        Dim l As New B03Tests.Lauf
+        Dim zeile As DataRow = Nothing
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABNK510"))
+        l.Dann(Sub()
+                   Try
+                       Dim grid = CType(B03Tests.Teil(l.Offen("KABNK510"), "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                       zeile = CType(grid.DataSource, DataTable).Rows.Cast(Of DataRow).FirstOrDefault(Function(r) CStr(r("OZ__")).Trim = "010010")
+                   Finally
+                       l.Offen("KABNK510").Close()
+                   End Try
+               End Sub)
+        l.Starte("KABPR111")
+        AktuellesProjekt(vorher)
+        Assert.Equal("100,000", CStr(zeile("LVME")))
+        Assert.Equal("60,000", CStr(zeile("REME")))
+        Assert.Equal("25,500", CStr(zeile("LEME")))
+        Assert.Equal("85,500", CStr(zeile("GSME")))
+        Assert.Equal("14,500", CStr(zeile("DIME")))
+    End Sub
+
+    ' Makes the project the user's current one (KAUSER.PROJEKT, which KABPR111 reads at its start)
+    ' and returns the one before.
+    Private Shared Function AktuellesProjekt(projekt As Object) As Object
+        Dim vorher As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KAUSER (BENUTZER) SELECT 'IBS' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM KAUSER WHERE BENUTZER = 'IBS')", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "UPDATE KAUSER SET PROJEKT = ? WHERE BENUTZER = 'IBS'"
+            cmd.Parameters.Add("PROJEKT", OdbcType.VarChar).Value = projekt
+            cmd.ExecuteNonQuery()
+        End Using
+        Return If(vorher.Rows.Count = 0, DBNull.Value, vorher.Rows(0)(0))
+    End Function
+
+    ' Opens a print screen from KABPR111's menu for the user's current project B10T (one
+    ' position, tender 100, invoiced 120, one cost type), with a template <screen>.LST in the
+    ' template folder, chooses PDF and the invoiced quantities and prints with F8; returns the
+    ' pages of <screen>_<user>.PDF in TMPDIR.
+    Private Shared Function DruckeProjekt(maske As String) As Integer
+        Projekt()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART) VALUES (1, 'B10T', 'A', '1', 'Lohnkosten', 'Lohn', 'L')"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "UPDATE KABPOS SET SF_MENGE = 120 WHERE FIRMA = 1 AND PROJEKT = 'B10T'"
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim vorher As Object = AktuellesProjekt("B10T")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10L_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & maske & ".LST", "")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B10T"
+                   Klick(l.Haupt, "tsm_" & maske)
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen(maske), "CB_PDF").Checked = True
+                   GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(l.Offen(maske), "CB_IST_SFA"), {EventArgs.Empty})
+                   Klick(l.Offen(maske), "F8")
+               End Sub)
+        Dim seiten As Integer = 0
+        l.Dann(Sub()
+                   If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                   ' KABPR111 clears the temporary folder when it closes: the report is read before.
+                   If IO.File.Exists(tmp & maske & "_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & maske & "_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                           seiten = pdf.PageCount
+                       End Using
+                   End If
+               End Sub)
+        l.Starte("KABPR111")
+        AktuellesProjekt(vorher)
+        IO.Directory.Delete(tmp, True)
+        Return seiten
+    End Function
+
+    ' KAL374 (quantities over or under the tender, REB), opened from KABPR111's menu: F8 hands
+    ' each position whose invoiced quantity (chosen instead of the measured one) is 10 % or more
+    ' off the tender, per cost type, to the report, which writes the PDF.
+    <Fact>
+    Public Sub KAL374_F8_prints_the_positions_off_the_tender_quantity_to_PDF()
+        Assert.True(DruckeProjekt("KAL374") > 0)
+    End Sub
+
+    ' KABUB795 (target costs to cost accounting), opened from KABPR111's menu: it lists only the
+    ' projects flagged for the transfer (KZ_SOLL_BEBU), and F8 with none of them marked transfers
+    ' nothing and says so.
+    <Fact>
+    Public Sub KABUB795_lists_the_flagged_projects_and_transfers_only_marked_ones()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER IN ('B10U1', 'B10U2')", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, KOSTENSTELLE, KZ_SOLL_BEBU) VALUES (1, 'B10U1', 'Halle', 4711, 'T'), (1, 'B10U2', 'Garage', 4712, 'F')"
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim nummern As New List(Of String)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABUB795"))
+        l.Dann(Sub()
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(l.Offen("KABUB795"), "PRANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       nummern.Add(CStr(r.Cells("NUMMER").Value).Trim)
+                   Next
+                   Klick(l.Offen("KABUB795"), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABUB795").Close())
+        l.Starte("KABPR111")
+        Assert.Contains("B10U1", nummern)
+        Assert.DoesNotContain("B10U2", nummern)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Sie haben keine Projekt(e) zur Übergabe markiert!"))
+    End Sub
+
+    ' KAL350VT (distribution list), opened with B_VT from KAL370: F8 refuses a name that cannot
+    ' be part of a file name, stores the list under KAL370VT and closes, and KAL370 reads back
+    ' the entries marked for printing.
+    <Fact>
+    Public Sub KAL350VT_stores_the_distribution_list_that_KAL370_reads_back()
+        Dim l As New B03Tests.Lauf
+        Projekt()
+        Dim nachErstem As Boolean
+        Dim liste As DataTable = Nothing
+        l.Dann(Sub() Klick(l.Haupt, "B_VT"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KAL350VT"), "VT01").Text = "Bauherr/Architekt"
+                   Klick(l.Offen("KAL350VT"), "F8")
+               End Sub)
+        l.Dann(Sub()
+                   nachErstem = l.Offen("KAL350VT") IsNot Nothing
+                   B03Tests.Teil(l.Offen("KAL350VT"), "VT01").Text = "Bauherr"
+                   B03Tests.Teil(l.Offen("KAL350VT"), "VT01_DRU").Checked = True
+                   Klick(l.Offen("KAL350VT"), "F8")
+               End Sub)
+        l.Dann(Sub() liste = CType(l.Haupt.GetType().GetField("dtVT", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(l.Haupt), DataTable))
+        l.Starte("KAL370")
+        Dim drvor As String = CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = ?", "KAL370VT", "IBS").Rows(0)(0))
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KAVOR WHERE PROGRAMM = 'KAL370VT' AND BENUTZER = 'IBS'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Assert.True(nachErstem)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("/"))
+        Assert.Contains("VT01=Bauherr" & Chr(27), drvor)
+        Assert.Equal("Bauherr", CStr(liste.Rows(0)("BEZ")))
+        Assert.Equal("T", CStr(liste.Rows(0)("DRU")))
     End Sub
 
     Private Shared Sub Klick(frm As Object, name As String)

@@ -226,4 +226,212 @@ Public Class B11Tests
         Assert.Null(l.Offen("KASSM025"))
     End Sub
 
+    ' KASPA004 (position types), opened from KABPR111's menu: a new number entered with Enter
+    ' makes the type as a copy of the one shown (its flags, without its abbreviation), and F8
+    ' saves the name and the flags set on the screen.
+    <Fact>
+    Public Sub KASPA004_new_position_type_is_copied_and_saved()
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASPA004"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASPA004"), "H_NUMMER").Value = "2"
+                   Taste(B03Tests.Teil(l.Offen("KASPA004"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASPA004"), "H_NUMMER").Value = "77"
+                   Taste(B03Tests.Teil(l.Offen("KASPA004"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KASPA004")
+                   B03Tests.Teil(f, "BEZEICHNUNG").Value = "Wahlposition"
+                   B03Tests.Teil(f, "CB_NACHTRAG").Checked = True
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASPA004").Close())
+        l.Starte("KABPR111")
+        Dim pa As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZEICHNUNG, KURZ, NEP, NACHTRAG FROM KASPOA WHERE FIRMA = 1 AND NUMMER = ?", 77)
+        Assert.Equal(1, pa.Rows.Count)
+        Assert.Equal("Wahlposition", CStr(pa.Rows(0)("BEZEICHNUNG")))
+        Assert.True(IsDBNull(pa.Rows(0)("KURZ")))
+        Assert.Equal("T", CStr(pa.Rows(0)("NEP")))
+        Assert.Equal("T", CStr(pa.Rows(0)("NACHTRAG")))
+    End Sub
+
+    ' KASFT001 (company tables), opened from KABPR111's menu: it lists the companies and shows
+    ' the row of the first; F8 stores the links and texts entered for it.
+    <Fact>
+    Public Sub KASFT001_saves_the_company_table()
+        Dim l As New B03Tests.Lauf
+        Dim firmen As Integer = -1
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASFT001"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KASFT001")
+                   firmen = CType(B03Tests.Teil(f, "FAANZ"), UltraGrid).Rows.Count
+                   B03Tests.Teil(f, "KOMMENTAR").Value = "Stammfirma B11"
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASFT001").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(1, firmen)
+        Dim fit As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT KOMMENTAR, MA_FIRMA, KUERZEL_EURO FROM KASFIT WHERE FIRMA = ?", 1)
+        Assert.Equal("Stammfirma B11", CStr(fit.Rows(0)("KOMMENTAR")))
+        Assert.Equal(1, CInt(fit.Rows(0)("MA_FIRMA")))
+        Assert.Equal("EUR", CStr(fit.Rows(0)("KUERZEL_EURO")))
+    End Sub
+
+    Private Shared Sub Ausfuehren(ParamArray befehle() As String)
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each befehl In befehle
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    ' Opens a catalogue screen from KABPR111's menu, for the user's catalogue B11T whose part
+    ' catalogues are B11G, B11L, B11M and B11S (each with an entry A), enters a new number with Enter, fills the fields given
+    ' and saves with F8. The number goes into the field schluessel, after the fields of kopf.
+    Private Shared Function NeuerEintrag(maske As String, nummer As String, felder As Dictionary(Of String, Object),
+                                         Optional schluessel As String = "H_NUMMER", Optional kopf As Dictionary(Of String, Object) = Nothing) As B03Tests.Lauf
+        Ausfuehren("DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER IN ('B11T', 'B11G', 'B11L', 'B11M', 'B11S')",
+                   "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ, UK_GE, UK_LO, UK_MA, UK_TL) VALUES (1, 'B11T', 'T', 'Testkatalog', 'B11G', 'B11L', 'B11M', 'B11S')",
+                   "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11G', 'G', 'Geräte B11'), (1, 'B11L', 'L', 'Lohn B11'), (1, 'B11M', 'M', 'Material B11'), (1, 'B11S', 'S', 'Teilleistungen B11')",
+                   "DELETE FROM KASTL WHERE FIRMA = 1 AND KATALOG = 'B11S'",
+                   "INSERT INTO KASTL (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11S', 'A', 'Mauerwerk', 'm2')",
+                   "DELETE FROM KASGER WHERE FIRMA = 1 AND KATALOG = 'B11G'", "DELETE FROM KASLON WHERE FIRMA = 1 AND KATALOG = 'B11L'",
+                   "INSERT INTO KASGER (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11G', 'A', 'Radlader', 'Std')",
+                   "INSERT INTO KASLON (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11L', 'A', 'Helfer', 'Std')",
+                   "DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B11M'",
+                   "INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, ME) VALUES (1, 'B11M', 'A', 'Sand', 't')",
+                   "INSERT INTO KAUSER (BENUTZER, PROJEKT) SELECT 'IBS', '0' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM KAUSER WHERE BENUTZER = 'IBS')",
+                   "UPDATE KAUSER SET KATALOG = 'B11T' WHERE BENUTZER = 'IBS'")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_" & maske))
+        l.Dann(Sub()
+                   If kopf IsNot Nothing Then
+                       For Each f In kopf
+                           B03Tests.Teil(l.Offen(maske), f.Key).Value = f.Value
+                       Next
+                   End If
+                   B03Tests.Teil(l.Offen(maske), schluessel).Value = nummer
+                   Taste(B03Tests.Teil(l.Offen(maske), schluessel), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   For Each f In felder
+                       B03Tests.Teil(l.Offen(maske), f.Key).Value = f.Value
+                   Next
+                   Klick(l.Offen(maske), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen(maske).Close())
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Return l
+    End Function
+
+    ' KASGE022 (equipment), opened from KABPR111's menu on the user's equipment catalogue: a new
+    ' number makes the entry, F8 stores its name, unit and costs.
+    <Fact>
+    Public Sub KASGE022_new_equipment_is_saved()
+        NeuerEintrag("KASGE022", "B11G", New Dictionary(Of String, Object) From {{"BEZ", "Bagger B11"}, {"H_ME", "Std"}, {"AFA", 12.5D}, {"REP", 4.25D}})
+        Dim ge As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, ME, AFA, REP FROM KASGER WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = ?", "B11G", "B11G")
+        Assert.Equal(1, ge.Rows.Count)
+        Assert.Equal("Bagger B11", CStr(ge.Rows(0)("BEZ")))
+        Assert.Equal("Std", CStr(ge.Rows(0)("ME")))
+        Assert.Equal(12.5D, CDec(ge.Rows(0)("AFA")))
+        Assert.Equal(4.25D, CDec(ge.Rows(0)("REP")))
+    End Sub
+
+    ' KASLO024 (labour), opened from KABPR111's menu on the user's labour catalogue: a new number
+    ' makes the entry, F8 stores its name, hours, cost type and unit.
+    <Fact>
+    Public Sub KASLO024_new_labour_item_is_saved()
+        NeuerEintrag("KASLO024", "B11L", New Dictionary(Of String, Object) From {{"BEZ", "Maurer B11"}, {"STD", 1.5D}, {"KA", "1"}, {"H_ME", "m2"}})
+        Dim lo As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, STD, KA, ME FROM KASLON WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = ?", "B11L", "B11L")
+        Assert.Equal(1, lo.Rows.Count)
+        Assert.Equal("Maurer B11", CStr(lo.Rows(0)("BEZ")))
+        Assert.Equal(1.5D, CDec(lo.Rows(0)("STD")))
+        Assert.Equal("1", CStr(lo.Rows(0)("KA")))
+        Assert.Equal("m2", CStr(lo.Rows(0)("ME")))
+    End Sub
+
+    ' KASMA020 (material), opened from KABPR111's menu on the user's material catalogue: a new
+    ' number makes the article, F8 stores its name and price.
+    <Fact>
+    Public Sub KASMA020_new_article_is_saved()
+        NeuerEintrag("KASMA020", "B11A", New Dictionary(Of String, Object) From {{"KBEZ", "Kies B11"}, {"KPREIS", 18.4D}})
+        Dim ma As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT KBEZ, KPREIS FROM KASMAT WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = ?", "B11M", "B11A")
+        Assert.Equal(1, ma.Rows.Count)
+        Assert.Equal("Kies B11", CStr(ma.Rows(0)("KBEZ")))
+        Assert.Equal(18.4D, CDec(ma.Rows(0)("KPREIS")))
+    End Sub
+
+    ' KASTX009 (text modules), opened from KABPR111's menu: a new number makes the module, F8
+    ' stores its keyword and text.
+    <Fact>
+    Public Sub KASTX009_new_text_module_is_saved()
+        Dim l = NeuerEintrag("KASTX009", "B11X", New Dictionary(Of String, Object) From {{"STICH", "Abdichtung"}, {"TEBAU", "Bauwerksabdichtung nach DIN 18533"}})
+        Dim tx As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT STICH, TEXT FROM KASTEX WHERE NUMMER = ?", "B11X")
+        Assert.Equal(1, tx.Rows.Count)
+        Assert.Equal("Abdichtung", CStr(tx.Rows(0)("STICH")))
+        Assert.Equal("Bauwerksabdichtung nach DIN 18533", CStr(tx.Rows(0)("TEXT")))
+    End Sub
+
+    ' KASBK008 (document number ranges), opened from KABPR111's menu: a new year and range
+    ' entered with Enter make the range, F8 stores its name and next number.
+    <Fact>
+    Public Sub KASBK008_new_number_range_is_saved()
+        NeuerEintrag("KASBK008", "7", New Dictionary(Of String, Object) From {{"BEZ", "Rechnungen B11"}, {"RNR", 1000}},
+                     "H_BKR", New Dictionary(Of String, Object) From {{"H_JAHR", "2026"}})
+        Dim bk As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, RNR FROM KASBKR WHERE FIRMA = 1 AND JAHR = ? AND BKR = ?", 2026, 7)
+        Assert.Equal(1, bk.Rows.Count)
+        Assert.Equal("Rechnungen B11", CStr(bk.Rows(0)("BEZ")))
+        Assert.Equal(1000, CInt(bk.Rows(0)("RNR")))
+    End Sub
+
+    ' KASGW006 (trades), opened from KABPR111's menu: a new number makes the trade, F8 stores
+    ' its name.
+    <Fact>
+    Public Sub KASGW006_new_trade_is_saved()
+        NeuerEintrag("KASGW006", "B7", New Dictionary(Of String, Object) From {{"BEZ1", "Dachdecker B11"}})
+        Dim gw As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ1 FROM KASGEW WHERE FIRMA = 1 AND TYP = 'P' AND NUMMER = ?", "B7")
+        Assert.Equal(1, gw.Rows.Count)
+        Assert.Equal("Dachdecker B11", CStr(gw.Rows(0)("BEZ1")))
+    End Sub
+
+    ' KASFO080 (formula modules), opened from KABPR111's menu: a new number makes the module as a
+    ' copy of the one shown, F8 stores its name, formula and variable.
+    <Fact>
+    Public Sub KASFO080_new_formula_is_saved()
+        Ausfuehren("DELETE FROM KASFOR WHERE NUMMER IN ('A', 'B11F')", "INSERT INTO KASFOR (NUMMER, BEZ, HFOR) VALUES ('A', 'Fläche', 'L*B')")
+        NeuerEintrag("KASFO080", "B11F", New Dictionary(Of String, Object) From {{"BEZ", "Rechteck B11"}, {"HFOR", "A*B"}, {"VAR01", "A"}})
+        Dim fo As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, HFOR, VAR01 FROM KASFOR WHERE NUMMER = ?", "B11F")
+        Assert.Equal(1, fo.Rows.Count)
+        Assert.Equal("Rechteck B11", CStr(fo.Rows(0)("BEZ")))
+        Assert.Equal("A*B", CStr(fo.Rows(0)("HFOR")))
+        Assert.Equal("A", CStr(fo.Rows(0)("VAR01")))
+    End Sub
+
+    ' KASSA012 (master data types), opened from KABPR111's menu: a new number makes the type,
+    ' F8 stores its name.
+    <Fact>
+    Public Sub KASSA012_new_master_data_type_is_saved()
+        Ausfuehren("DELETE FROM KASSDA WHERE FIRMA = 1 AND NUMMER IN (1, 7)", "INSERT INTO KASSDA (FIRMA, NUMMER, BEZ) VALUES (1, 1, 'Eigenleistung')")
+        NeuerEintrag("KASSA012", "7", New Dictionary(Of String, Object) From {{"BEZ", "Nachunternehmer"}})
+        Dim sa As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ FROM KASSDA WHERE FIRMA = 1 AND NUMMER = ?", 7)
+        Assert.Equal(1, sa.Rows.Count)
+        Assert.Equal("Nachunternehmer", CStr(sa.Rows(0)("BEZ")))
+    End Sub
+
+    ' KASTL030 (sub-items), opened from KABPR111's menu on the user's sub-item catalogue: a new
+    ' number makes the sub-item, F8 stores its name and unit.
+    <Fact>
+    Public Sub KASTL030_new_sub_item_is_saved()
+        NeuerEintrag("KASTL030", "B11S", New Dictionary(Of String, Object) From {{"BEZ", "Putz B11"}, {"H_ME", "m2"}})
+        Dim tl As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, ME FROM KASTL WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = ?", "B11S", "B11S")
+        Assert.Equal(1, tl.Rows.Count)
+        Assert.Equal("Putz B11", CStr(tl.Rows(0)("BEZ")))
+        Assert.Equal("m2", CStr(tl.Rows(0)("ME")))
+    End Sub
+
 End Class
