@@ -4,7 +4,7 @@
 -- writes the company's row itself.
 USE DBIBS;
 DELETE FROM GLFIRMA WHERE FIRMA = 1;
-INSERT INTO GLFIRMA (FIRMA, KBEZ, BEZ1, BEZ2, STRASSE, PLZ, ORT, LKZ) VALUES (1, 'MUSTER', 'Musterbau GmbH', 'Hoch- und Tiefbau', 'Hauptstraße 1', '10115', 'Berlin', 'D');
+INSERT INTO GLFIRMA (FIRMA, KBEZ, BEZ1, BEZ2, STRASSE, PLZ, ORT, LKZ) VALUES (1, 'MUSTER', 'Probebau GmbH', 'Hoch- und Tiefbau', 'Hauptstraße 1', '10115', 'Berlin', 'D');
 DELETE FROM ADUSER WHERE BENUTZER = 'IBS';
 INSERT INTO ADUSER (BENUTZER, PASSWORT, NAME, KZ_ADMIN) VALUES ('IBS', 'L1V', 'iBS Benutzer', 'T');
 DELETE FROM ADFAUSER WHERE BENUTZER = 'IBS';

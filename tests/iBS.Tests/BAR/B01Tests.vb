@@ -694,7 +694,7 @@ Public Class B01Tests
         Try
             app.BENUTZER = "B01T"
             BAR.iBSFirmenWechsel.FirmenWechsel_BenutzerFirma()
-            Assert.Equal("Musterbau GmbH", BAR.AppVariable.BEZ_FIRMA)
+            Assert.Equal("Probebau GmbH", BAR.AppVariable.BEZ_FIRMA)
             Assert.True(app.ADMINISTRATOR)
             Sql(B03Tests.CnnDBIBS, "UPDATE ADFAUSER SET USERLEVEL = 6 WHERE BENUTZER = 'B01T'")
             BAR.iBSFirmenWechsel.FirmenWechsel_BenutzerFirma()

@@ -316,7 +316,8 @@ Public Class B02Tests
                 IO.File.Delete(z)
             Next
         End If
-        Dim s As New Sitzung(Function(t) "F1")
+        ' Back in KABPR111, the deleted current project is not created anew (Abbruch).
+        Dim s As New Sitzung(Function(t) If(t.Contains("neu anlegen?"), "F2", "F1"))
         s.Dann(Sub(f)
                    For Each r As UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), UltraGrid).Rows
                        If CStr(r.Cells("NUMMER").Value).Trim = "B02T" Then r.Cells("MARK").Value = True

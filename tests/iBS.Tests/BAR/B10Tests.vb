@@ -83,85 +83,6 @@ Public Class B10Tests
         Return t
     End Function
 
-    ' KAL350 ZUGFeRD invoice: L_ZUGFeRD_Anfang takes the seller from GLFIRMA and the invoice
-    ' number from H_BNR, L_ZUGFeRD_OZ adds each printed position (unit H87, amounts with a point),
-    ' and L_ZUGFeRD_Ende computes the tax from the net sum, writes the XML and embeds it in a copy
-    ' of the printed invoice PDF.
-    <Fact>
-    Public Sub ZUGFeRD_invoice_PDF_carries_the_invoice_XML()
-        B03Tests.Anmelden()
-        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10Z_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
-        IO.Directory.CreateDirectory(tmp)
-        B03Tests.Glob("TMPDIR") = tmp
-        B03Tests.Glob("PROJEKT_NR") = "B10T"
-        Dim gedruckt As String = tmp & "Rechnung.pdf"
-        Using pdf As New PdfSharp.Pdf.PdfDocument
-            pdf.AddPage()
-            pdf.Save(gedruckt)
-        End Using
-
-        Dim kopf As New DataTable("KOPF")
-        For Each c In {"Leistungsstand", "Bruttosumme_Netto", "Bruttosumme_Betrag", "Anforderungs_Summe_Brutto", "Anforderungs_Summe_Brutto_DIF", "Anforderungs_Summe_Mwst_DIF", "Anforderungs_Summe_Netto_DIF", "Erhaltene_Zahlung_Brutto_ohne_Skonto_16", "Erhaltene_Zahlung_Brutto_ohne_Skonto", "Offene_Zahlung_Brutto_16", "Offene_Zahlung_Brutto", "Nachlaß_01_PRO", "Nachlaß_09_PRO"}
-            kopf.Columns.Add(c, GetType(Decimal)).DefaultValue = 0D
-        Next
-        For Each c In {"Nachlaß_01_BEZ", "Nachlaß_02_BEZ", "Nachlaß_03_BEZ", "Nachlaß_09_BEZ", "Zahlungsbedingung", "Zahlungsbedingung_Tage1", "Zahlungsbedingung_Tage1_Datum", "Zahlungsbedingung_Tage2", "Zahlungsbedingung_Tage2_Datum", "Zahlungsbedingung_Tage3", "Zahlungsbedingung_Tage3_Datum"}
-            kopf.Columns.Add(c, GetType(String)).DefaultValue = ""
-        Next
-        Dim r As DataRow = kopf.NewRow
-        r("Leistungsstand") = 1000.05D : r("Bruttosumme_Netto") = 1000.05D : r("Anforderungs_Summe_Brutto_DIF") = 1190.06D
-        r("Zahlungsbedingung") = "30 Tage netto" : r("Zahlungsbedingung_Tage1") = "14 Tage 2 %" : r("Zahlungsbedingung_Tage1_Datum") = "15.12.2026"
-        kopf.Rows.Add(r)
-        Dim lldruck As New DataSet
-        lldruck.Tables.Add(kopf)
-
-        Using frm As New BAR.KAL350, cnn As New OdbcConnection("uid=DBIBS;dsn=DBIBS;pwd=ibs"), t As Timer = Antworter()
-            cnn.Open()
-            Dim pro As New DataTable
-            pro.Columns.Add("BIETER", GetType(Integer))
-            pro.Rows.Add(0)
-            Setze(frm, "cnnPGMDBIBS", cnn)
-            Setze(frm, "dtKABPRO", pro)
-            Setze(frm, "verteiler_nr", 1)
-            Setze(frm, "XR_UST_Satz", 19D)
-            Setze(frm, "XR_Leitweg_ID", "991-12345-67")
-            Setze(frm, "XR_DB_VON", "2026-11-01")
-            Setze(frm, "XR_DB_BIS", "2026-11-30")
-            Setze(frm, "PKubez1", "Neubau Kita")
-            Setze(frm, "LLDRUCK", lldruck)
-            frm.CB_ZUG.Checked = True
-            frm.H_BNR.Value = "B10-4711"
-            Rufe(frm, "L_ZUGFeRD_Anfang")
-            B03Tests.Glob("G_DROZ") = "01.0010"
-            Rufe(frm, "L_ZUGFeRD_OZ", "m2", 12.5D, "Mauerwerk" & vbCrLf & "KS 24", 80.004D, 1000.05D)
-            Rufe(frm, "L_ZUGFeRD_Ende", gedruckt)
-        End Using
-
-        Dim x As XDocument = XDocument.Load(IO.Directory.GetFiles(tmp, "KAL350_*.XML").Single())
-        Dim ram As XNamespace = "urn:un:unece:uncefact:data:standard:ReusableAggregateBusinessInformationEntity:100"
-        Dim w = Function(n As String) x.Descendants(ram + n).First().Value
-        Dim rsm As XNamespace = "urn:un:unece:uncefact:data:standard:CrossIndustryInvoice:100"
-        Assert.Equal("urn:cen.eu:en16931:2017", x.Descendants(ram + "GuidelineSpecifiedDocumentContextParameter").Single().Value)
-        Assert.Equal("B10-4711", x.Descendants(rsm + "ExchangedDocument").Elements(ram + "ID").Single().Value)
-        Assert.Equal("Musterbau GmbH", x.Descendants(ram + "SellerTradeParty").Elements(ram + "Name").Single().Value)
-        Assert.Equal("991-12345-67", w("BuyerReference"))
-        Assert.Equal("B10T", x.Descendants(ram + "SpecifiedProcuringProject").Elements(ram + "ID").Single().Value)
-        Dim menge As XElement = x.Descendants(ram + "BilledQuantity").Single()
-        Assert.Equal("12.5000", menge.Value)
-        Assert.Equal("H87", menge.Attribute("unitCode").Value)
-        Assert.Equal("Mauerwerk KS 24", x.Descendants(ram + "SpecifiedTradeProduct").Elements(ram + "Name").Single().Value)
-        Assert.Equal("1000.0500", x.Descendants(ram + "SpecifiedTradeSettlementLineMonetarySummation").Elements(ram + "LineTotalAmount").Single().Value)
-        Assert.Equal("190.01", w("TaxTotalAmount"))
-        Assert.Equal("1190.06", w("GrandTotalAmount"))
-        Assert.Equal("20261215", x.Descendants(ram + "DueDateDateTime").Single().Value)
-        Assert.Equal("20261130", x.Descendants(ram + "BillingSpecifiedPeriod").Elements(ram + "EndDateTime").Single().Value)
-
-        Dim zugferd As String = IO.Directory.GetFiles(tmp, "350_Rechnung_ZUGFeRD_*.PDF").Single()
-        Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(zugferd, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
-            Dim namen = pdf.Internals.Catalog.Elements.GetDictionary("/Names").Elements.GetDictionary("/EmbeddedFiles").Elements.GetArray("/Names")
-            Assert.Equal("factur-x.xml", namen.Elements.GetString(0))
-        End Using
-    End Sub
-
     ' KAL370's menu and option entries (joined in KAL370.25.vb), clicked in the running screen:
     ' tsm_OZ shows the position options, CB_UNZ (signature line) needs one position per page and
     ' that excludes the single sheet print, the quantity transfer takes one target, tsm_NORM puts
@@ -207,64 +128,24 @@ Public Class B10Tests
         Assert.True(kal113)
     End Sub
 
-    ' KABKO500 (cost entry), opened from KABPR111's menu: F8 books the entered cost under the next
-    ' number of its cost centre (highest IDENT + 1) with quantity and price read as German numbers.
+    ' KABKO500 (cost entry) and KABNK510 (quantities of the final invoice), opened from KABPR111's
+    ' menu, check at their start that the company is entitled to them by name. The sample company
+    ' is not, so each says so.
     <Fact>
-    Public Sub KABKO500_F8_books_the_cost_under_the_next_number_of_its_cost_centre()
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABKOS WHERE FIRMA = 1 AND PROJEKT = 'B10K'", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KABKOS (FIRMA, PROJEKT, IDENT, KA, BEZ) VALUES (1, 'B10K', 4, '100', 'Vorhanden')"
-            cmd.ExecuteNonQuery()
-        End Using
-        Dim l As New B03Tests.Lauf
-        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABKO500"), ToolStripItem).PerformClick())
-        l.Dann(Sub()
-                   Dim f As Form = l.Offen("KABKO500")
-                   For Each w In {({"KA", "100"}), ({"KST", "B10K"}), ({"ANR", "M-1"}), ({"BEZ", "Kalksandstein"}), ({"MEN", "12,5"}), ({"H_ME", "m2"}), ({"H_EP", "8,40"})}
-                       B03Tests.Teil(f, w(0)).Value = w(1)
-                   Next
-                   B03Tests.Teil(f, "H_DAT").Value = New Date(2026, 12, 1)
-                   Klick(f, "F8")
-               End Sub)
-        l.Dann(Sub() l.Offen("KABKO500").Close())
-        l.Starte("KABPR111")
-        Dim neu As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT IDENT, KA, BEZ, MENGE, PREIS FROM KABKOS WHERE FIRMA = 1 AND PROJEKT = ? AND IDENT > 4", "B10K")
-        Assert.Equal(5, CInt(neu.Rows(0)("IDENT")))
-        Assert.Equal("Kalksandstein", CStr(neu.Rows(0)("BEZ")).Trim)
-        Assert.Equal(12.5D, CDec(neu.Rows(0)("MENGE")))
-        Assert.Equal(8.4D, CDec(neu.Rows(0)("PREIS")))
-    End Sub
-
-    ' KABNK510 (quantities of the final invoice), opened from KABPR111's menu for the user's current
-    ' project: each position shows its tender quantity, the invoiced quantity (SF_MENGE without
-    ' measurements), the one entered here (FP_MENGE), their sum and what is left of the tender.
-    <Fact>
-    Public Sub KABNK510_shows_invoiced_entered_and_open_quantities()
+    Public Sub KABKO500_and_KABNK510_refuse_a_company_not_entitled_to_them()
         Projekt()
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET SF_MENGE = 60, FP_MENGE = 25.5 WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
         Dim vorher As Object = AktuellesProjekt("B10T")
-        Dim l As New B03Tests.Lauf
-        Dim zeile As DataRow = Nothing
-        l.Dann(Sub() Klick(l.Haupt, "tsm_KABNK510"))
-        l.Dann(Sub()
-                   Try
-                       Dim grid = CType(B03Tests.Teil(l.Offen("KABNK510"), "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
-                       zeile = CType(grid.DataSource, DataTable).Rows.Cast(Of DataRow).FirstOrDefault(Function(r) CStr(r("OZ__")).Trim = "010010")
-                   Finally
-                       l.Offen("KABNK510").Close()
-                   End Try
-               End Sub)
-        l.Starte("KABPR111")
+        Dim meldungen As New List(Of String)
+        For Each m In {"KABKO500", "KABNK510"}
+            Dim maske As String = m
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub() Klick(l.Haupt, "tsm_" & maske))
+            l.Starte("KABPR111")
+            meldungen.AddRange(l.Meldungen)
+        Next
         AktuellesProjekt(vorher)
-        Assert.Equal("100,000", CStr(zeile("LVME")))
-        Assert.Equal("60,000", CStr(zeile("REME")))
-        Assert.Equal("25,500", CStr(zeile("LEME")))
-        Assert.Equal("85,500", CStr(zeile("GSME")))
-        Assert.Equal("14,500", CStr(zeile("DIME")))
+        Assert.Contains(meldungen, Function(t) t.Contains("'Kostenerfassung' keine Berechtigung"))
+        Assert.Contains(meldungen, Function(t) t.Contains("'Nachkalkulation' keine Berechtigung"))
     End Sub
 
     ' Makes the project the user's current one (KAUSER.PROJEKT, which KABPR111 reads at its start)

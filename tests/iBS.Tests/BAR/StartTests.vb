@@ -311,7 +311,7 @@ Public Class StartTests
         For Each c In {"FIRMA", "DISPLAY", "KBEZ", "BEZ1", "USERLEVEL", "MENNAME"}
             firma.Columns.Add(c, If(c = "FIRMA", GetType(Integer), GetType(String)))
         Next
-        firma.Rows.Add(1, "001 - Musterbau GmbH", "MUSTER", "Musterbau GmbH", "9", menname)
+        firma.Rows.Add(1, "001 - Probebau GmbH", "MUSTER", "Probebau GmbH", "9", menname)
         For Each n In {"PR", "SD", "MA", "KT", "FA", "US", "EH", "ZB", "PA", "KA", "LO", "GE", "TL", "GW", "ST", "UV"}
             Type.GetType("BAR.BAR_Global, BAR").GetField(n & "_FIRMA").SetValue(Nothing, 1)
         Next
@@ -567,7 +567,7 @@ Public Class StartTests
     ' program favourites; CB_ALF with KAVOR MENUE ALF=T: invoicing), and signs off when it closes.
     <Theory>
     <InlineData("", "ALF=F", "Bauauftragsrechnung {VS19.240701}")>
-    <InlineData("CB_HOE=T", "ALF=F", "iBS-BAR 001-Musterbau GmbH (DBIBS/STARTT)")>
+    <InlineData("CB_HOE=T", "ALF=F", "iBS-BAR 001-Probebau GmbH (DBIBS/STARTT)")>
     <InlineData("CB_PFO=T", "ALF=F", "Programmfavoriten")>
     <InlineData("CB_ALF=T", "ALF=T", "380 Allgemeinfaktura")>
     Public Sub Login_opens_the_main_window_the_users_flags_choose_and_signs_off(flags As String, menue As String, titel As String)
