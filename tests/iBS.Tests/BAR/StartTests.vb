@@ -94,15 +94,17 @@ Public Class StartTests
                     ElseIf Application.OpenForms.Cast(Of Form).Any(Function(x) x.Modal AndAlso x.Visible) Then
                         Return
                     End If
+                    ' The end is asked for on every tick until the loop ends: a screen that disposed
+                    ' itself inside its dialog (Mono) can leave a loop that takes the first request.
                     If offen.Count > 0 Then
                         anstoss.BeginInvoke(offen.Dequeue())
                     Else
-                        t.Stop()
                         Application.ExitThread()
                     End If
                 End Sub
             t.Start()
             Application.Run()
+            t.Stop()
         End Using
         anstoss.Dispose()
     End Sub
