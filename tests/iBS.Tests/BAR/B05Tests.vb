@@ -264,4 +264,28 @@ Public Class B05Tests
         Assert.Equal("Beschränkte Ausschreibung", GL.UFModule.GetItemID(CStr(daten.Rows(0)(0)), "VERGABEART"))
     End Sub
 
+    ' KABGO115's partner entry (tsm_I_Galdavel) hands the partner's address to the shell. Mono 6.8
+    ' tries the address as a program first and, that failing, gives up before it runs any opener
+    ' (xdg-open, gnome-open) found on PATH, so no opener can record it: the click ends in the
+    ' shell's "file not found" (2), and no network call is made.
+    <Fact>
+    Public Sub Tender_partner_entry_hands_the_address_to_the_shell()
+        Projekt("B05I")
+        Dim l As New B03Tests.Lauf
+        Dim fehler As Integer = 0
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05I")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABGO115")))
+        l.Dann(Sub()
+                   Try
+                       CType(B03Tests.Teil(l.Offen("KABGO115"), "tsm_I_Galdavel"), ToolStripMenuItem).PerformClick()
+                   Catch ex As System.ComponentModel.Win32Exception
+                       fehler = ex.NativeErrorCode
+                   End Try
+               End Sub)
+        l.Dann(Sub() l.Offen("KABGO115").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(2, fehler)
+    End Sub
+
 End Class
