@@ -248,4 +248,31 @@ Public Class B06Tests
         Assert.Equal(91D, CDec(dr("GP_KAL")))
     End Sub
 
+    ' KABLG215 (Geräteliste) opened from KABTK215's toolbar (tsb_LG) lists the equipment of the
+    ' catalogue that the user's catalogue (KASKAT UK_GE) names, number and description per row.
+    <Fact>
+    Public Sub Costing_equipment_list_shows_the_catalogues_equipment()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each sql As String In {"DELETE FROM KASGER WHERE FIRMA = 1 AND KATALOG = '1' AND NUMMER IN ('B06G1', 'B06G2')", "INSERT INTO KASGER (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, '1', 'B06G2', 'Rüttelplatte', 'h'), (1, '1', 'B06G1', 'Walze', 'h')"}
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l = ImProjekt("KABTK215")
+        Dim zeilen As New List(Of String)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "tsb_LG")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABLG215")
+                   For Each r As UltraGridRow In CType(B03Tests.Teil(f, "GEANZ"), UltraGrid).Rows
+                       zeilen.Add(CStr(r.Cells("OZ").Value).Trim & "=" & CStr(r.Cells("BZ").Value).Trim)
+                   Next
+                   f.Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABTK215").Close())
+        l.Starte("KABPR111")
+        Assert.Contains("B06G1=Walze", zeilen)
+        Assert.Contains("B06G2=Rüttelplatte", zeilen)
+    End Sub
+
 End Class
