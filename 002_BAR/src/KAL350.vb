@@ -22,7 +22,7 @@ Partial Public Class KAL350
     Private components As System.ComponentModel.IContainer
 
     Private Me_Text As String
-    Private AppVar As AppVariable
+    Private AppVar As New AppVariable
     Private AppFarbe As AppFarben
     ''' <summary>
     ''' ODBC binds parameters by position to each ? marker, not by name. Parameters have to be added
@@ -96,12 +96,12 @@ Partial Public Class KAL350
     Private cbKASBKR As OdbcCommandBuilder
     Private bkr_1 As String
     Private daKABPRO As New OdbcDataAdapter
-    Private dtKABPRO As DataTable
+    Private dtKABPRO As New DataTable
     Private cbKABPRO As OdbcCommandBuilder
     Private daKABPRZ As New OdbcDataAdapter
     Private dtKABPRZ As DataTable
     Private daKABPRA As New OdbcDataAdapter
-    Private dtKABPRA As DataTable
+    Private dtKABPRA As New DataTable
     Private cbKABPRA As OdbcCommandBuilder
     Private daKABPRN As OdbcDataAdapter
     Private dtKABPRN As DataTable

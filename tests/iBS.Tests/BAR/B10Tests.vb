@@ -216,6 +216,38 @@ Public Class B10Tests
         Assert.True(DruckeProjekt("KAL374") > 0)
     End Sub
 
+    ' KAL350 (invoice print), opened from KABPR111's menu for project B10T, reads the project at
+    ' its start and offers the e-invoice formats (ZUGFeRD, XRechnung, UBL) only to the companies
+    ' entitled to them by name; the sample company is not, so all three are off and locked.
+    <Fact>
+    Public Sub KAL350_starts_on_the_project_and_locks_e_invoices_for_a_company_not_entitled()
+        Projekt()
+        Dim vorher As Object = AktuellesProjekt("B10T")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10R_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        IO.File.WriteAllText(tmp & "KAL350.LST", "")
+        Dim l As New B03Tests.Lauf
+        Dim titel As String = Nothing, aus As New List(Of Boolean)
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B10T"
+                   Klick(l.Haupt, "tsm_KAL350")
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL350")
+                   titel = f.Text
+                   For Each n In {"CB_ZUG", "CB_XRECHNUNG", "CB_UBL"}
+                       aus.Add(Not B03Tests.Teil(f, n).Checked And Not B03Tests.Teil(f, n).Enabled)
+                   Next
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        AktuellesProjekt(vorher)
+        IO.Directory.Delete(tmp, True)
+        Assert.Contains("B10T / Neubau Kita", titel)
+        Assert.Equal({True, True, True}, aus)
+    End Sub
+
     ' KABUB795 (target costs to cost accounting), opened from KABPR111's menu: it lists only the
     ' projects flagged for the transfer (KZ_SOLL_BEBU), and F8 with none of them marked transfers
     ' nothing and says so.
