@@ -248,6 +248,49 @@ Public Class B10Tests
         Assert.Equal({True, True, True}, aus)
     End Sub
 
+    ' KAL350 (invoice print), opened from KABPR111's menu for project B10T with its standard
+    ' template KAL350_STD and a document range: F8 with PDF chosen prints the invoice to KAL350_<user>.PDF in TMPDIR
+    ' (the missing tax key 0 is answered with 19 %).
+    <Fact>
+    Public Sub KAL350_F8_prints_the_invoice_to_PDF()
+        Projekt()
+        Dim vorher As Object = AktuellesProjekt("B10T")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10R_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL350_STD.LST", "")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KASBKR WHERE FIRMA = 1 AND BKR = 97", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KASBKR (FIRMA, JAHR, BKR, RNR, BEZ, BEREICH) VALUES (1, ?, 97, 40, 'Rechnungen B10', 'R')"
+            cmd.Parameters.Add("JAHR", OdbcType.Int).Value = Date.Today.Year
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim seiten As Integer = 0
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B10T"
+                   Klick(l.Haupt, "tsm_KAL350")
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KAL350"), "CB_PDF").Checked = True
+                   Klick(l.Offen("KAL350"), "F8")
+               End Sub)
+        l.Dann(Sub()
+                   If IO.File.Exists(tmp & "KAL350_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & "KAL350_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                           seiten = pdf.PageCount
+                       End Using
+                   End If
+                   If l.Offen("KAL350") IsNot Nothing Then l.Offen("KAL350").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        AktuellesProjekt(vorher)
+        IO.Directory.Delete(tmp, True)
+        Assert.True(seiten > 0)
+    End Sub
+
     ' KABUB795 (target costs to cost accounting), opened from KABPR111's menu: it lists only the
     ' projects flagged for the transfer (KZ_SOLL_BEBU), and F8 with none of them marked transfers
     ' nothing and says so.
