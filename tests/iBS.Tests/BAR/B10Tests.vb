@@ -7,8 +7,17 @@ Imports Xunit
 
 ' BAR chunk B10: the invoice print KAL350 and the lists, on the sample database.
 Public Class B10Tests
+    Implements IDisposable
 
     Private Const CnnKAIBS As String = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
+
+    ' The closed screens are finalized after each test, while their fonts still live: left to the
+    ' end of the run, Mono finalizes the fonts first and a tool strip text box's finalizer then
+    ' throws (GDI+ InvalidParameter) and ends the runner.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
 
     ' KAL350 L_UP_NEU: an invoice that is not an instalment gets the next free number of its
     ' project and cost unit (highest AZNR + 1); a cost unit without invoices starts at 1.
