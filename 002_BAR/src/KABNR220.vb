@@ -2202,7 +2202,8 @@ Friend Class KABNR220
         '*                                                                            *
         '******************************************************************************
 
-        Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
 		cnnPGMDBIBS.Close()
 		cnnPGMKAIBS.Close()
 	End Sub

@@ -237,4 +237,40 @@ Public Class B07Tests
         Assert.Equal(2.5D, CDec(dt.Rows(0)("STD")))
     End Sub
 
+    ' KABNR220 (recalculation), opened by KABUM218's L_NR from KABKK213: it prices every position
+    ' from its sub-items' cost elements in its Load (cost x factor x BFAK), stores EP_KAL and GP_KAL, sums the cost
+    ' (cost x factor x quantity) into the cost type's KOS_D and closes itself.
+    <Fact>
+    Public Sub Recalculation_from_the_short_costing_prices_the_positions_and_the_project()
+        Projekt("B07N")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07N'")
+            Sql(cmd, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07N'")
+            Sql(cmd, "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B07N'")
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT = 'B07N'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, BFAK) VALUES (1, 'B07N', 'A', '2', 'Stoffe', 'M', 'M', 'F', 1, 1, 1.2)")
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B07N', '   :   :   :   :  1:      10:   ', 1, 'Beton', 1, 1)")
+            Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, FAK, LEI, KOS) VALUES (1, 'B07N', '   :   :   :   :  1:      10:   ', 1, 1, '2', 1, 1, 10)")
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07N")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABKK213"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABKK213"), "tsm_KABUM218"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABUM218")
+                   f.GetType().GetMethod("L_NR", Alle).Invoke(f, Nothing)
+                   f.Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABKK213").Close())
+        l.Starte("KABPR111")
+        Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT TEXT, EP_KAL, GP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07N' AND KZ_STUFE = 'F' ORDER BY OZ")
+        Dim werte = dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "/" & CDec(r(2)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Dim kosten As Object = B03Tests.Abfrage(CnnKAIBS, "SELECT KOS_D FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07N'").Rows(0)(0)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"Beton=12.00/150.00", "Schalung=0.00/0.00"}, werte)
+        Assert.Equal(125D, CDec(kosten))
+    End Sub
+
 End Class
