@@ -313,7 +313,8 @@ Partial Public Class KAL268
         ' cnnPGMKAIBS. Errors during teardown are ignored.
         Call L_SETZE_VG()
         Try
-            Me.Dispose()
+            ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+            If Not Me.Modal Then Me.Dispose()
             cnnPGMDBIBS.Close()
             cnnPGMKAIBS.Close()
             If Not Me.Modal Then

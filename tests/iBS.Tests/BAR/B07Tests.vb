@@ -273,4 +273,20 @@ Public Class B07Tests
         Assert.Equal(125D, CDec(kosten))
     End Sub
 
+    ' KAL268 (subcontractor services print), opened from KABPR111's menu: its first start makes
+    ' the user's settings row in KAVOR, and closing it returns to KABPR111 without an error.
+    <Fact>
+    Public Sub Subcontractor_print_makes_the_users_settings_row_and_closes()
+        Projekt("B07U")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KAVOR WHERE PROGRAMM = 'KAL268' AND BENUTZER = 'IBS'")
+        End Using
+        Dim l As B03Tests.Lauf = Menue("B07U", "KAL268", Sub(lauf, f) Assert.Equal("KAL268", f.Name))
+        Dim drvor As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KAL268' AND BENUTZER = 'IBS'")
+        Assert.Contains("KAL268", l.Masken)
+        Assert.DoesNotContain(l.Fehler, Function(f) f.Contains("ObjectDisposed"))
+        Assert.Equal(1, drvor.Rows.Count)
+    End Sub
+
 End Class
