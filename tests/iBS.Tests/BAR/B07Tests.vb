@@ -124,7 +124,7 @@ Public Class B07Tests
     End Sub
 
     ' A project of its own for the screens opened from KABPR111: a title and two positions of the
-    ' project's position type 1, as KAS113 writes them (without positions the costing screens close
+    ' project's position type 1, as KAS113 writes them (SCHUETTELN 0) (without positions the costing screens close
     ' at once).
     Private Shared Sub Projekt(ByVal nr As String)
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
@@ -137,7 +137,7 @@ Public Class B07Tests
             For Each z As Object() In {New Object() {nr, "   :   :   :   :  1:        :   ", "T", "Rohbau", 0D, 0D, DBNull.Value},
                                       New Object() {nr, "   :   :   :   :  1:      10:   ", "F", "Beton", 12.5D, 80D, "1"},
                                       New Object() {nr, "   :   :   :   :  1:      20:   ", "F", "Schalung", 3D, 40D, "1"}}
-                Sql(cmd, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, VA_MENGE, EP_KAL, EP_ZIEL, POSART) VALUES (1, ?, ?, ?, ?, ?, 0, ?, 0, ?)", z)
+                Sql(cmd, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, VA_MENGE, EP_KAL, EP_ZIEL, POSART, SCHUETTELN) VALUES (1, ?, ?, ?, ?, ?, 0, ?, 0, ?, 0)", z)
             Next
         End Using
     End Sub
@@ -287,6 +287,35 @@ Public Class B07Tests
         Assert.Contains("KAL268", l.Masken)
         Assert.DoesNotContain(l.Fehler, Function(f) f.Contains("ObjectDisposed"))
         Assert.Equal(1, drvor.Rows.Count)
+    End Sub
+
+    ' KABPF220 (position factors), opened from KABKK213's menu, lists the project's positions with
+    ' their line totals and sums them.
+    <Fact>
+    Public Sub Position_factors_list_the_positions_and_their_total()
+        Projekt("B07F")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET GP_KAL = LV_MENGE * EP_KAL WHERE FIRMA = 1 AND PROJEKT = 'B07F'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim zeilen As Integer = -1
+        Dim summe As Object = Nothing
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07F")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABKK213"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABKK213"), "tsm_KABPF220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPF220")
+                   zeilen = CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Count
+                   summe = B03Tests.Teil(f, "SUMME_IST").Value
+                   f.Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABKK213").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal(2, zeilen)
+        Assert.Equal(1120D, CDec(summe))
     End Sub
 
 End Class
