@@ -124,7 +124,7 @@ Public Class B07Tests
     End Sub
 
     ' A project of its own for the screens opened from KABPR111: a title and two positions of the
-    ' project's position type 1, as KAS113 writes them (without positions the costing screens close
+    ' project's position type 1, as KAS113 writes them (SCHUETTELN 0) (without positions the costing screens close
     ' at once).
     Private Shared Sub Projekt(ByVal nr As String)
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
@@ -137,7 +137,7 @@ Public Class B07Tests
             For Each z As Object() In {New Object() {nr, "   :   :   :   :  1:        :   ", "T", "Rohbau", 0D, 0D, DBNull.Value},
                                       New Object() {nr, "   :   :   :   :  1:      10:   ", "F", "Beton", 12.5D, 80D, "1"},
                                       New Object() {nr, "   :   :   :   :  1:      20:   ", "F", "Schalung", 3D, 40D, "1"}}
-                Sql(cmd, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, VA_MENGE, EP_KAL, EP_ZIEL, POSART) VALUES (1, ?, ?, ?, ?, ?, 0, ?, 0, ?)", z)
+                Sql(cmd, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, VA_MENGE, EP_KAL, EP_ZIEL, POSART, SCHUETTELN) VALUES (1, ?, ?, ?, ?, ?, 0, ?, 0, ?, 0)", z)
             Next
         End Using
     End Sub
@@ -235,6 +235,87 @@ Public Class B07Tests
         Assert.Equal(1, dt.Rows.Count)
         Assert.Equal("1/1/1", String.Join("/", CInt(dt.Rows(0)("TL")), CInt(dt.Rows(0)("NR")), CStr(dt.Rows(0)("KA")).Trim))
         Assert.Equal(2.5D, CDec(dt.Rows(0)("STD")))
+    End Sub
+
+    ' KABNR220 (recalculation), opened by KABUM218's L_NR from KABKK213: it prices every position
+    ' from its sub-items' cost elements in its Load (cost x factor x BFAK), stores EP_KAL and GP_KAL, sums the cost
+    ' (cost x factor x quantity) into the cost type's KOS_D and closes itself.
+    <Fact>
+    Public Sub Recalculation_from_the_short_costing_prices_the_positions_and_the_project()
+        Projekt("B07N")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07N'")
+            Sql(cmd, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07N'")
+            Sql(cmd, "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B07N'")
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT = 'B07N'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, BFAK) VALUES (1, 'B07N', 'A', '2', 'Stoffe', 'M', 'M', 'F', 1, 1, 1.2)")
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B07N', '   :   :   :   :  1:      10:   ', 1, 'Beton', 1, 1)")
+            Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, FAK, LEI, KOS) VALUES (1, 'B07N', '   :   :   :   :  1:      10:   ', 1, 1, '2', 1, 1, 10)")
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07N")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABKK213"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABKK213"), "tsm_KABUM218"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABUM218")
+                   f.GetType().GetMethod("L_NR", Alle).Invoke(f, Nothing)
+                   f.Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABKK213").Close())
+        l.Starte("KABPR111")
+        Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT TEXT, EP_KAL, GP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07N' AND KZ_STUFE = 'F' ORDER BY OZ")
+        Dim werte = dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "/" & CDec(r(2)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Dim kosten As Object = B03Tests.Abfrage(CnnKAIBS, "SELECT KOS_D FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07N'").Rows(0)(0)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"Beton=12.00/150.00", "Schalung=0.00/0.00"}, werte)
+        Assert.Equal(125D, CDec(kosten))
+    End Sub
+
+    ' KAL268 (subcontractor services print), opened from KABPR111's menu: its first start makes
+    ' the user's settings row in KAVOR, and closing it returns to KABPR111 without an error.
+    <Fact>
+    Public Sub Subcontractor_print_makes_the_users_settings_row_and_closes()
+        Projekt("B07U")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KAVOR WHERE PROGRAMM = 'KAL268' AND BENUTZER = 'IBS'")
+        End Using
+        Dim l As B03Tests.Lauf = Menue("B07U", "KAL268", Sub(lauf, f) Assert.Equal("KAL268", f.Name))
+        Dim drvor As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KAL268' AND BENUTZER = 'IBS'")
+        Assert.Contains("KAL268", l.Masken)
+        Assert.DoesNotContain(l.Fehler, Function(f) f.Contains("ObjectDisposed"))
+        Assert.Equal(1, drvor.Rows.Count)
+    End Sub
+
+    ' KABPF220 (position factors), opened from KABKK213's menu, lists the project's positions with
+    ' their line totals and sums them.
+    <Fact>
+    Public Sub Position_factors_list_the_positions_and_their_total()
+        Projekt("B07F")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET GP_KAL = LV_MENGE * EP_KAL WHERE FIRMA = 1 AND PROJEKT = 'B07F'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim zeilen As Integer = -1
+        Dim summe As Object = Nothing
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07F")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABKK213"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABKK213"), "tsm_KABPF220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPF220")
+                   zeilen = CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Count
+                   summe = B03Tests.Teil(f, "SUMME_IST").Value
+                   f.Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABKK213").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal(2, zeilen)
+        Assert.Equal(1120D, CDec(summe))
     End Sub
 
 End Class
