@@ -349,4 +349,49 @@ Public Class B04Tests
         Assert.Equal({"2", "Alternativ", "2"}, {GL.UFModule.GetItemID(drvor, "PA01"), GL.UFModule.GetItemID(drvor, "PA13_XML"), GL.UFModule.GetItemID(drvor, "PA13_BAR")})
     End Sub
 
+    ' KABAN111 (offer texts): F8 keeps the text block under the number typed in, as "BAR-" plus
+    ' that number, in GLRTFTEXT.
+    <Fact>
+    Public Sub KABAN111_F8_SpeichertDenTextbaustein()
+        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnDBIBS), cmd As New Odbc.OdbcCommand("DELETE FROM GLRTFTEXT WHERE PROGRAMM = 'BAR-B04A'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l = ImProjekt("KABAN111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABAN111")
+                   CType(B03Tests.Teil(f, "tstb_NUMMER"), ToolStripTextBox).Text = "B04A"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABAN111") IsNot Nothing Then l.Offen("KABAN111").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'B04A' gespeichert werden"))
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT USER_ANL FROM GLRTFTEXT WHERE PROGRAMM = ? AND LFDNR = ?", "BAR-B04A", 0)
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal("IBS", CStr(dt.Rows(0)(0)).Trim)
+    End Sub
+
+    ' KABEA111 (unit-price columns): F8 writes the cost types of the six columns and the version
+    ' to the project (KABPRO EPAUF_*) and closes the screen.
+    <Fact>
+    Public Sub KABEA111_F8_SpeichertDieSpaltentexte()
+        Dim l = ImProjekt("KABEA111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABEA111")
+                   B03Tests.Teil(f, "EPAUF_KA1").Value = "2"
+                   B03Tests.Teil(f, "EPAUF_VER").Value = "V04"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        Dim nochOffen As Boolean = True
+        l.Dann(Sub()
+                   nochOffen = l.Offen("KABEA111") IsNot Nothing
+                   If nochOffen Then l.Offen("KABEA111").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Empty(l.Fehler)
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT EPAUF_KA1, EPAUF_VER FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T").Rows(0)
+        Assert.Equal({"2", "V04"}, {CStr(r(0)).Trim, CStr(r(1)).Trim})
+        Assert.False(nochOffen)
+    End Sub
+
 End Class
