@@ -28,6 +28,8 @@ Partial Friend Class KABPR111
     Private Sub KABPR111_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         GL.GLModule.MenuPGMStart(AddressOf iBSMENU.PGMStart)
         GL.GLModule.MenuPGMEnde(AddressOf iBSMENU.PGMEnde)
+        ' dtAUTAR keeps the numbers of the projects opened in this session (L_AUFRUF), for KABAR700.
+        If dtAUTAR.Columns.Count = 0 Then dtAUTAR.Columns.Add("NUMMER")
         L_START()
         Call GL.iBSTranslate.iBSTranslateControl(Me)
     End Sub

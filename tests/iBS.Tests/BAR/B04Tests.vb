@@ -394,4 +394,33 @@ Public Class B04Tests
         Assert.False(nochOffen)
     End Sub
 
+    ' KABPR111 keeps each project a menu screen was opened for (dtAUTAR); for a user who archives
+    ' automatically (AutoBenutzer), closing KABPR111 opens KABAR700 with those projects marked.
+    <Fact>
+    Public Sub KABPR111_Ende_BietetDieBearbeitetenProjekteZumArchivierenAn()
+        Dim markiert As New List(Of String)
+        Dim l = ImProjekt("KABOZ111")
+        l.Dann(Sub() l.Offen("KABOZ111").Close())
+        l.Dann(Sub()
+                   B03Tests.Glob("AutoBenutzer") = True
+                   l.Haupt.Close()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABAR700")
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       If CBool(r.Cells("MARK").Value) Then markiert.Add(CStr(r.Cells("NUMMER").Value).Trim)
+                   Next
+                   f.Close()
+               End Sub)
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Glob("AutoBenutzer") = False
+            B03Tests.Glob("AutoArchiv") = False
+            CType(B03Tests.Glob("dtAUTAR"), DataTable).Rows.Clear()
+        End Try
+        Assert.Equal({"B03T"}, markiert)
+        Assert.Empty(l.Fehler)
+    End Sub
+
 End Class
