@@ -423,4 +423,23 @@ Public Class B04Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KABAT111 (offer start/end text): the screen makes the project's text row (KABPRN 250A/250E)
+    ' on first use; F8 writes the edited text into it and reports it saved.
+    <Fact>
+    Public Sub KABAT111_F8_SpeichertDenAnfangstext()
+        Befehle("DELETE FROM KABPRN WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND NUMMER IN ('250A', '250E')")
+        Dim l = ImProjekt("KABAT111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABAT111")
+                   B03Tests.Teil(f, "TEXT_ALT").Value = "Anfangstext B04"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABAT111") IsNot Nothing Then l.Offen("KABAT111").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Der Text wurde gespeichert"))
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, TEXT FROM KABPRN WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03T")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal({"250A", "Anfangstext B04"}, {CStr(dt.Rows(0)(0)).Trim, CStr(dt.Rows(0)(1)).Trim})
+    End Sub
+
 End Class
