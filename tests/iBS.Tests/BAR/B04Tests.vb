@@ -442,4 +442,28 @@ Public Class B04Tests
         Assert.Equal({"250A", "Anfangstext B04"}, {CStr(dt.Rows(0)(0)).Trim, CStr(dt.Rows(0)(1)).Trim})
     End Sub
 
+    ' KABSP111 (bidders' price list), on side offers as it starts: F8 rewrites the project's side
+    ' offers (KABPRI, from 501) from the grid rows that name a bidder, the net sum as the offer
+    ' less its discount.
+    <Fact>
+    Public Sub KABSP111_F8_SpeichertDieBieter()
+        Befehle("DELETE FROM KABPRI WHERE FIRMA = 1 AND PROJEKT = 'B03T'")
+        Dim l = ImProjekt("KABSP111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABSP111")
+                   Dim zeile = CType(B03Tests.Teil(f, "SPEIN"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows(0)
+                   zeile.Cells("BIE").Value = "Bieter B04"
+                   zeile.Cells("SUM").Value = "100000"
+                   zeile.Cells("ABP").Value = "3"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABSP111") IsNot Nothing Then l.Offen("KABSP111").Close())
+        l.Starte("KABPR111")
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, BIETER, ABSOLUT FROM KABPRI WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03T")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal({"501", "Bieter B04"}, {CStr(dt.Rows(0)(0)), CStr(dt.Rows(0)(1)).Trim})
+        Assert.Equal(97000D, CDec(dt.Rows(0)(2)))
+        Assert.Empty(l.Fehler)
+    End Sub
+
 End Class
