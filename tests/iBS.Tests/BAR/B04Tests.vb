@@ -349,4 +349,121 @@ Public Class B04Tests
         Assert.Equal({"2", "Alternativ", "2"}, {GL.UFModule.GetItemID(drvor, "PA01"), GL.UFModule.GetItemID(drvor, "PA13_XML"), GL.UFModule.GetItemID(drvor, "PA13_BAR")})
     End Sub
 
+    ' KABAN111 (offer texts): F8 keeps the text block under the number typed in, as "BAR-" plus
+    ' that number, in GLRTFTEXT.
+    <Fact>
+    Public Sub KABAN111_F8_SpeichertDenTextbaustein()
+        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnDBIBS), cmd As New Odbc.OdbcCommand("DELETE FROM GLRTFTEXT WHERE PROGRAMM = 'BAR-B04A'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l = ImProjekt("KABAN111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABAN111")
+                   CType(B03Tests.Teil(f, "tstb_NUMMER"), ToolStripTextBox).Text = "B04A"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABAN111") IsNot Nothing Then l.Offen("KABAN111").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'B04A' gespeichert werden"))
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT USER_ANL FROM GLRTFTEXT WHERE PROGRAMM = ? AND LFDNR = ?", "BAR-B04A", 0)
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal("IBS", CStr(dt.Rows(0)(0)).Trim)
+    End Sub
+
+    ' KABEA111 (unit-price columns): F8 writes the cost types of the six columns and the version
+    ' to the project (KABPRO EPAUF_*) and closes the screen.
+    <Fact>
+    Public Sub KABEA111_F8_SpeichertDieSpaltentexte()
+        Dim l = ImProjekt("KABEA111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABEA111")
+                   B03Tests.Teil(f, "EPAUF_KA1").Value = "2"
+                   B03Tests.Teil(f, "EPAUF_VER").Value = "V04"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        Dim nochOffen As Boolean = True
+        l.Dann(Sub()
+                   nochOffen = l.Offen("KABEA111") IsNot Nothing
+                   If nochOffen Then l.Offen("KABEA111").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Empty(l.Fehler)
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT EPAUF_KA1, EPAUF_VER FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T").Rows(0)
+        Assert.Equal({"2", "V04"}, {CStr(r(0)).Trim, CStr(r(1)).Trim})
+        Assert.False(nochOffen)
+    End Sub
+
+    ' KABPR111 keeps each project a menu screen was opened for (dtAUTAR); for a user who archives
+    ' automatically (AutoBenutzer), closing KABPR111 opens KABAR700 with those projects marked.
+    <Fact>
+    Public Sub KABPR111_Ende_BietetDieBearbeitetenProjekteZumArchivierenAn()
+        Dim markiert As New List(Of String)
+        Dim l = ImProjekt("KABOZ111")
+        l.Dann(Sub() l.Offen("KABOZ111").Close())
+        l.Dann(Sub()
+                   B03Tests.Glob("AutoBenutzer") = True
+                   l.Haupt.Close()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABAR700")
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       If CBool(r.Cells("MARK").Value) Then markiert.Add(CStr(r.Cells("NUMMER").Value).Trim)
+                   Next
+                   f.Close()
+               End Sub)
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Glob("AutoBenutzer") = False
+            B03Tests.Glob("AutoArchiv") = False
+            CType(B03Tests.Glob("dtAUTAR"), DataTable).Rows.Clear()
+        End Try
+        Assert.Equal({"B03T"}, markiert)
+        Assert.Empty(l.Fehler)
+    End Sub
+
+    ' KABAT111 (offer start/end text): the screen makes the project's text row (KABPRN 250A/250E)
+    ' on first use; F8 writes the edited text into it and reports it saved.
+    <Fact>
+    Public Sub KABAT111_F8_SpeichertDenAnfangstext()
+        Befehle("DELETE FROM KABPRN WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND NUMMER IN ('250A', '250E')")
+        Dim l = ImProjekt("KABAT111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABAT111")
+                   B03Tests.Teil(f, "TEXT_ALT").Value = "Anfangstext B04"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABAT111") IsNot Nothing Then l.Offen("KABAT111").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Der Text wurde gespeichert"))
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, TEXT FROM KABPRN WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03T")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal({"250A", "Anfangstext B04"}, {CStr(dt.Rows(0)(0)).Trim, CStr(dt.Rows(0)(1)).Trim})
+    End Sub
+
+    ' KABSP111 (bidders' price list), on side offers as it starts: F8 rewrites the project's side
+    ' offers (KABPRI, from 501) from the grid rows that name a bidder, the net sum as the offer
+    ' less its discount.
+    <Fact>
+    Public Sub KABSP111_F8_SpeichertDieBieter()
+        Befehle("DELETE FROM KABPRI WHERE FIRMA = 1 AND PROJEKT = 'B03T'")
+        Dim l = ImProjekt("KABSP111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABSP111")
+                   Dim zeile = CType(B03Tests.Teil(f, "SPEIN"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows(0)
+                   zeile.Cells("BIE").Value = "Bieter B04"
+                   zeile.Cells("SUM").Value = "100000"
+                   zeile.Cells("ABP").Value = "3"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABSP111") IsNot Nothing Then l.Offen("KABSP111").Close())
+        l.Starte("KABPR111")
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, BIETER, ABSOLUT FROM KABPRI WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03T")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal({"501", "Bieter B04"}, {CStr(dt.Rows(0)(0)), CStr(dt.Rows(0)(1)).Trim})
+        Assert.Equal(97000D, CDec(dt.Rows(0)(2)))
+        Assert.Empty(l.Fehler)
+    End Sub
+
 End Class
