@@ -2,7 +2,6 @@ Imports System.Data.Odbc
 Imports System.Reflection
 Imports System.Drawing
 Imports System.Windows.Forms
-Imports System.Xml.Linq
 Imports Xunit
 
 ' BAR chunk B10: the invoice print KAL350 and the lists, on the sample database.
@@ -71,26 +70,6 @@ Public Class B10Tests
         B03Tests.Glob("PROJEKT_NR") = "B10T"
         B03Tests.Glob("PROJEKT_AKT") = "B10T"
     End Sub
-
-    Private Shared Sub Setze(frm As Object, name As String, wert As Object)
-        frm.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frm, wert)
-    End Sub
-
-    Private Shared Sub Rufe(frm As Object, name As String, ParamArray args() As Object)
-        frm.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, args)
-    End Sub
-
-    ' Answers every message (ASKMESS) with its first button while a job runs.
-    Friend Shared Function Antworter() As Timer
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If f.Name = "ASKMESS" Then Dim b As Object = B03Tests.Teil(f, "F1") : b.GetType().GetMethod("PerformClick").Invoke(b, Nothing) : Exit For
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
 
     ' KAL370's menu and option entries (joined in KAL370.25.vb), clicked in the running screen:
     ' tsm_OZ shows the position options, CB_UNZ (signature line) needs one position per page and
