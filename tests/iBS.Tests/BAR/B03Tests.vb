@@ -129,6 +129,11 @@ Public Class B03Tests
             t.Start()
             Application.Run(Haupt)
             t.Dispose()
+            ' A run ended by ExitThread leaves its screens open: disposed here, not finalized at the
+            ' end of the run, where Mono's finalizers of their tool strips throw and end the runner.
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                f.Dispose()
+            Next
         End Sub
     End Class
 
