@@ -105,7 +105,10 @@ Public Class B03Tests
                                    Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
                                    If ask IsNot Nothing Then
                                        Meldungen.Add(CStr(Glob("ASKText")))
-                                       CType(Teil(ask, Antwort), Control).GetType().GetMethod("PerformClick").Invoke(Teil(ask, Antwort), Nothing)
+                                       ' Posted, not clicked in the tick: Mono does not tick a timer again while
+                                       ' its tick runs, so a dialog the answer opens would stay unanswered.
+                                       Dim knopf As Object = Teil(ask, Antwort)
+                                       anstoss.BeginInvoke(New Action(Sub() knopf.GetType().GetMethod("PerformClick").Invoke(knopf, Nothing)))
                                    ElseIf box IsNot Nothing Then
                                        Meldungen.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
                                        box.DialogResult = DialogResult.OK

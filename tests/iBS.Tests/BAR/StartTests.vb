@@ -85,7 +85,10 @@ Public Class StartTests
                             Return
                         ElseIf frm.Name = "ASKMESS" Then
                             meldungen.Add(CStr(Type.GetType("BAR.BAR_Global, BAR").GetField("ASKText").GetValue(Nothing)))
-                            Teil(frm, Antwort).PerformClick()
+                            ' Posted, not clicked in the tick: Mono does not tick a timer again while its
+                            ' tick runs, so a dialog the answer opens would stay unanswered.
+                            Dim knopf As Object = Teil(frm, Antwort)
+                            anstoss.BeginInvoke(New Action(Sub() knopf.PerformClick()))
                             Return
                         End If
                     Next
