@@ -68,7 +68,7 @@ Public Class InfragisticsWinTests
             Dim geteilt As New Infragistics.Win.UltraWinTabControl.UltraTabSharedControlsPage()
             Dim seiteA As New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
             Dim seiteB As New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
-            Dim speichern As New Button()
+            Dim speichern As New Button(), hinweis As New Label()
             tabs.Controls.AddRange({geteilt, seiteA, seiteB})
             tabs.SharedControlsPage = geteilt
             tabs.SharedControls.AddRange(New Control() {speichern})
@@ -76,12 +76,14 @@ Public Class InfragisticsWinTests
             Dim b As New Infragistics.Win.UltraWinTabControl.UltraTab() With {.Key = "B", .TabPage = seiteB}
             b.ExcludedSharedControls.AddRange(New Control() {speichern})
             tabs.Tabs.AddRange({a, b})
-            geteilt.Controls.Add(speichern)
+            geteilt.Controls.AddRange({speichern, hinweis})
             form.Controls.Add(tabs)
             form.Show()
             Assert.True(speichern.Visible)
             tabs.SelectedTab = b
             Assert.False(speichern.Visible)
+            ' A control only on the shared page still shows on the second tab.
+            Assert.True(hinweis.Visible)
             tabs.SelectedTab = a
             Assert.True(speichern.Visible)
         End Using

@@ -15,6 +15,7 @@ namespace Infragistics.Win.UltraWinTabControl
         private readonly List<CheckBox> buttons = new List<CheckBox>();
         private readonly UltraTabsCollection tabs;
         private readonly ControlsList sharedControls = new ControlsList();
+        private readonly List<Control> sharedPageControls = new List<Control>();
         private readonly Margins tabPageMargins = new Margins();
         private UltraTab activeTab, selectedTab;
         private Appearance clientAreaAppearance;
@@ -128,11 +129,14 @@ namespace Infragistics.Win.UltraWinTabControl
             var page = selectedTab == null ? null : selectedTab.TabPage;
             if (page != null)
             {
-                // The controls placed on the shared page are shared controls too.
-                var shared = new List<Control>(sharedControls);
+                // The controls placed on the shared page are shared controls too: kept once gathered, as showing
+                // them on a tab takes them off the page.
                 if (SharedControlsPage != null)
                     foreach (Control control in SharedControlsPage.Controls)
-                        if (!shared.Contains(control)) shared.Add(control);
+                        if (!sharedPageControls.Contains(control)) sharedPageControls.Add(control);
+                var shared = new List<Control>(sharedControls);
+                foreach (var control in sharedPageControls)
+                    if (!shared.Contains(control)) shared.Add(control);
                 foreach (var control in shared)
                     if (!selectedTab.ExcludedSharedControls.Contains(control))
                         control.Parent = page;
