@@ -117,7 +117,7 @@ Partial Public Class GLSUBVERW : Inherits CYLARIA.ENTW.iBS.iBSForm
             ' --- '
             ' Neu '
             ' --- '
-            MyBase.iBSVariante = iBSEnumVariante.bearbeiten
+            MyBase.iBSVariante = iBSEnumVariante.Korrekturmodus
             ' Blanks the viewer so no document from the previously activated row stays visible
             ' next to the new entry.
             If GLDLLVar.SDSArchiv = "JA" Then

@@ -946,4 +946,41 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+
+    <Fact>
+    Public Sub GLSUBVERW_legt_eine_Freistellung_an_und_verlangt_das_Ende_der_Gueltigkeit()
+        Anmelden()
+        Sql("DELETE FROM GLFREISTELLUNG WHERE IDENT = ?", 990051)
+        Sql("DELETE FROM GLADRES WHERE IDENT = ?", 990051)
+        Sql("INSERT INTO GLADRES (IDENT, NAME1, STATUS) VALUES (?, ?, ?)", 990051, "Subunternehmer GmbH", "A")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' Opened as GLADRESSEN's button opens it: on the address, at the exemption tab.
+                    Using frm As New GL.GLSUBVERW With {.EinIDENT = 990051, .EinReiter = "FS"}
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        CType(Finde(Of Control)(frm, "uosFS_ART"), Object).Value = "J"
+                        CType(Finde(Of Control)(frm, "udteFS_GUELTIG_VON"), Object).Value = New Date(2026, 1, 1)
+                        Finde(Of Control)(frm, "uteFS_STEUER_NR").Text = "12/345/67890"
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte geben Sie 'gültig bis' an.", meldungen)
+                        CType(Finde(Of Control)(frm, "udteFS_GUELTIG_BIS"), Object).Value = New Date(2026, 12, 31)
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Dim fs = Sql("SELECT LFDNR, ART, GUELTIG_BIS, STEUER_NR, IDENT_ARCHIV FROM GLFREISTELLUNG WHERE IDENT = ?", 990051)
+            Assert.Equal(1, fs.Rows.Count)
+            Assert.Equal(1, CInt(fs.Rows(0)("LFDNR")))
+            Assert.Equal("J", CStr(fs.Rows(0)("ART")))
+            Assert.Equal(New Date(2026, 12, 31), CDate(fs.Rows(0)("GUELTIG_BIS")))
+            Assert.Equal("12/345/67890", CStr(fs.Rows(0)("STEUER_NR")))
+            Assert.StartsWith("IBS-FSB", CStr(fs.Rows(0)("IDENT_ARCHIV")))
+        Finally
+            Sql("DELETE FROM GLFREISTELLUNG WHERE IDENT = ?", 990051)
+            Sql("DELETE FROM GLADRES WHERE IDENT = ?", 990051)
+        End Try
+    End Sub
+
 End Class
