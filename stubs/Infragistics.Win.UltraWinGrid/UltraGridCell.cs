@@ -104,7 +104,8 @@ namespace Infragistics.Win.UltraWinGrid
 			// A value set by code while the cell is edited is shown by its editor, so that ending the edit keeps it.
 			if (!fromUser && IsInEditMode) grid.View.RefreshEdit();
 			if (grid != null) grid.FireAfterCellUpdate(this);
-			if (grid != null && grid.UpdateMode == UpdateMode.OnCellChangeOrLostFocus) row.Update();
+			// An add row is written only when another row is activated (or by its Update), whatever the update mode.
+			if (grid != null && grid.UpdateMode == UpdateMode.OnCellChangeOrLostFocus && !row.IsAddRow) row.Update();
 		}
 
 		private object ToColumnType(object value)

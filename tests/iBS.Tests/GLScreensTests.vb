@@ -983,4 +983,37 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+
+    <Fact>
+    Public Sub GLDOKUMENTVORLAGE_legt_eine_Vorlage_in_der_Neuzeile_an()
+        Anmelden()
+        Sql("DELETE FROM GLRTFTEXT WHERE PROGRAMM = ?", "FISEPA")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' Found by name as the menu finds GL screens; the program whose letters it keeps is set as its caller sets it.
+                    Using frm = CType(Activator.CreateInstance(GL.GLModule.ProgrammAusGLModule("GLDOKUMENTVORLAGE")), Form)
+                        CType(frm, Object).EinProgramm = "FISEPA"
+                        frm.Show()
+                        Application.DoEvents()
+                        Finde(Of ToolStrip)(frm, "toolstripPGM").Items("tsbNeu").PerformClick()
+                        Application.DoEvents()
+                        Dim view = Finde(Of UltraGrid)(frm, "ugTexte").Controls.OfType(Of DataGridView)().Single()
+                        view.EditingControl.Text = "Anschreiben SEPA"
+                        view.EndEdit()
+                        Application.DoEvents()
+                        CType(Finde(Of Control)(frm, "LLRTFCTexte"), Object).Content = "{\rtf1 Sehr geehrte Damen und Herren}"
+                        Klick(frm, "btnTextSpeichern")
+                    End Using
+                End Sub)
+            Dim vorlage = Sql("SELECT LFDNR, BEZ, RTFTEXT FROM GLRTFTEXT WHERE PROGRAMM = ?", "FISEPA")
+            Assert.Equal(1, vorlage.Rows.Count)
+            Assert.Equal(1, CInt(vorlage.Rows(0)("LFDNR")))
+            Assert.Equal("Anschreiben SEPA", CStr(vorlage.Rows(0)("BEZ")).Trim())
+            Assert.Contains("Sehr geehrte Damen und Herren", CStr(vorlage.Rows(0)("RTFTEXT")))
+        Finally
+            Sql("DELETE FROM GLRTFTEXT WHERE PROGRAMM = ?", "FISEPA")
+        End Try
+    End Sub
+
 End Class
