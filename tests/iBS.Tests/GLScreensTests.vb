@@ -1016,4 +1016,77 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLMenuVerwKopieren_liest_ein_Menue_aus_XML_ein_und_ergaenzt_nur_fehlende_Programme()
+        Anmelden()
+        Dim datei = Path.Combine(Path.GetTempPath(), "gl_menue_" & Guid.NewGuid().ToString("N") & ".xml")
+        Dim ein As New DataSet()
+        Dim menue = ein.Tables.Add("ADMEN")
+        For Each spalte In {"VERFAHREN", "NAME", "ART", "TEXT", "PROGRAMM", "MEN_STUFE", "UMEN_STUFE", "LFD_NR"}
+            menue.Columns.Add(spalte)
+        Next
+        menue.Rows.Add("KA", "ANDERS", "M", "Stammdaten", Nothing, 1, 2, 1)
+        menue.Rows.Add("KA", "ANDERS", "P", Nothing, "GLTESTP1", 2, Nothing, 1)
+        Dim programme = ein.Tables.Add("ADPG")
+        For Each spalte In {"PROGRAMM", "U_VERSION", "BEZ", "AUFRUF_PROGRAMM", "AUFRUF_TYP", "ASSEMBLY"}
+            programme.Columns.Add(spalte)
+        Next
+        programme.Rows.Add("GLTESTP1", "1", "Neues Programm", "GLTESTP1", "FORM", "GL")
+        programme.Rows.Add("GLTESTP2", "1", "Aus der Datei", "GLTESTP2", "FORM", "GL")
+        ein.WriteXml(datei)
+        Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME = ?", "KA", "GLTESTI")
+        Sql("DELETE FROM ADPG WHERE PROGRAMM IN (?, ?)", "GLTESTP1", "GLTESTP2")
+        Sql("INSERT INTO ADPG (PROGRAMM, BEZ) VALUES (?, ?)", "GLTESTP2", "Vorhanden")
+        Try
+            Dim schritt = 0
+            Using dialoge As New Timer With {.Interval = 300}
+                AddHandler dialoge.Tick,
+                    Sub()
+                        Dim auswahl = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm")
+                        If auswahl IsNot Nothing Then
+                            Dim alle = auswahl.Controls.Cast(Of Control)()
+                            alle.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = datei
+                            alle.OfType(Of Button)().Single(Function(b) b.Text = "Open").PerformClick()
+                            Return
+                        End If
+                        Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "GLMenuVerwKopieren" AndAlso f.Visible)
+                        If dlg Is Nothing Then Return
+                        Dim dateiFeld = Finde(Of Control)(dlg, "uteDatei")
+                        If schritt = 0 Then
+                            ' Import from a file, missing programs added; the file is chosen by the field's button.
+                            schritt = 1
+                            CType(Finde(Of Control)(dlg, "uosWoher"), Object).Value = "DATEI"
+                            Finde(Of Control)(dlg, "uteNAME").Text = "GLTESTI"
+                            dlg.BeginInvoke(Sub() dateiFeld.Controls.OfType(Of Button)().Single().PerformClick())
+                        ElseIf schritt = 1 AndAlso dateiFeld.Text <> "" Then
+                            schritt = 2
+                            dlg.BeginInvoke(Sub() Klick(dlg, "btnSpeichern"))
+                        End If
+                    End Sub
+                dialoge.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        ' GLMENUVERW's "Neu" opens the dialog and loads the menu it makes.
+                        Using frm As New GL.GLMENUVERW
+                            frm.Show()
+                            Application.DoEvents()
+                            Finde(Of ToolStrip)(frm, "toolstripPGM").Items("tsbNeu").PerformClick()
+                            Application.DoEvents()
+                            Assert.Equal("GLTESTI", CStr(Finde(Of UltraCombo)(frm, "ucboNAME").Value))
+                        End Using
+                    End Sub)
+            End Using
+            Assert.Contains("Menü wurde fehlerfrei angelegt", meldungen)
+            Dim zeilen = Sql("SELECT ART, PROGRAMM, U_VERSION FROM ADMEN WHERE VERFAHREN = ? AND NAME = ? ORDER BY MEN_STUFE", "KA", "GLTESTI")
+            Assert.Equal({"M", "P GLTESTP1"}, zeilen.Rows.Cast(Of DataRow).Select(Function(r) (CStr(r(0)) & " " & If(IsDBNull(r(1)), "", CStr(r(1)).Trim())).Trim()).ToArray())
+            Assert.Equal("!", CStr(zeilen.Rows(0)(2)))
+            Dim pg = Sql("SELECT PROGRAMM, BEZ FROM ADPG WHERE PROGRAMM IN (?, ?) ORDER BY PROGRAMM", "GLTESTP1", "GLTESTP2")
+            Assert.Equal({"GLTESTP1 Neues Programm", "GLTESTP2 Vorhanden"}, pg.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim() & " " & CStr(r(1))).ToArray())
+        Finally
+            Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME = ?", "KA", "GLTESTI")
+            Sql("DELETE FROM ADPG WHERE PROGRAMM IN (?, ?)", "GLTESTP1", "GLTESTP2")
+            File.Delete(datei)
+        End Try
+    End Sub
+
 End Class
