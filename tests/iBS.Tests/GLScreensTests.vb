@@ -946,4 +946,147 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+
+    <Fact>
+    Public Sub GLSUBVERW_legt_eine_Freistellung_an_und_verlangt_das_Ende_der_Gueltigkeit()
+        Anmelden()
+        Sql("DELETE FROM GLFREISTELLUNG WHERE IDENT = ?", 990051)
+        Sql("DELETE FROM GLADRES WHERE IDENT = ?", 990051)
+        Sql("INSERT INTO GLADRES (IDENT, NAME1, STATUS) VALUES (?, ?, ?)", 990051, "Subunternehmer GmbH", "A")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' Opened as GLADRESSEN's button opens it: on the address, at the exemption tab.
+                    Using frm As New GL.GLSUBVERW With {.EinIDENT = 990051, .EinReiter = "FS"}
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        CType(Finde(Of Control)(frm, "uosFS_ART"), Object).Value = "J"
+                        CType(Finde(Of Control)(frm, "udteFS_GUELTIG_VON"), Object).Value = New Date(2026, 1, 1)
+                        Finde(Of Control)(frm, "uteFS_STEUER_NR").Text = "12/345/67890"
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains("Bitte geben Sie 'gültig bis' an.", meldungen)
+                        CType(Finde(Of Control)(frm, "udteFS_GUELTIG_BIS"), Object).Value = New Date(2026, 12, 31)
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Dim fs = Sql("SELECT LFDNR, ART, GUELTIG_BIS, STEUER_NR, IDENT_ARCHIV FROM GLFREISTELLUNG WHERE IDENT = ?", 990051)
+            Assert.Equal(1, fs.Rows.Count)
+            Assert.Equal(1, CInt(fs.Rows(0)("LFDNR")))
+            Assert.Equal("J", CStr(fs.Rows(0)("ART")))
+            Assert.Equal(New Date(2026, 12, 31), CDate(fs.Rows(0)("GUELTIG_BIS")))
+            Assert.Equal("12/345/67890", CStr(fs.Rows(0)("STEUER_NR")))
+            Assert.StartsWith("IBS-FSB", CStr(fs.Rows(0)("IDENT_ARCHIV")))
+        Finally
+            Sql("DELETE FROM GLFREISTELLUNG WHERE IDENT = ?", 990051)
+            Sql("DELETE FROM GLADRES WHERE IDENT = ?", 990051)
+        End Try
+    End Sub
+
+
+    <Fact>
+    Public Sub GLDOKUMENTVORLAGE_legt_eine_Vorlage_in_der_Neuzeile_an()
+        Anmelden()
+        Sql("DELETE FROM GLRTFTEXT WHERE PROGRAMM = ?", "FISEPA")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    ' Found by name as the menu finds GL screens; the program whose letters it keeps is set as its caller sets it.
+                    Using frm = CType(Activator.CreateInstance(GL.GLModule.ProgrammAusGLModule("GLDOKUMENTVORLAGE")), Form)
+                        CType(frm, Object).EinProgramm = "FISEPA"
+                        frm.Show()
+                        Application.DoEvents()
+                        Finde(Of ToolStrip)(frm, "toolstripPGM").Items("tsbNeu").PerformClick()
+                        Application.DoEvents()
+                        Dim view = Finde(Of UltraGrid)(frm, "ugTexte").Controls.OfType(Of DataGridView)().Single()
+                        view.EditingControl.Text = "Anschreiben SEPA"
+                        view.EndEdit()
+                        Application.DoEvents()
+                        CType(Finde(Of Control)(frm, "LLRTFCTexte"), Object).Content = "{\rtf1 Sehr geehrte Damen und Herren}"
+                        Klick(frm, "btnTextSpeichern")
+                    End Using
+                End Sub)
+            Dim vorlage = Sql("SELECT LFDNR, BEZ, RTFTEXT FROM GLRTFTEXT WHERE PROGRAMM = ?", "FISEPA")
+            Assert.Equal(1, vorlage.Rows.Count)
+            Assert.Equal(1, CInt(vorlage.Rows(0)("LFDNR")))
+            Assert.Equal("Anschreiben SEPA", CStr(vorlage.Rows(0)("BEZ")).Trim())
+            Assert.Contains("Sehr geehrte Damen und Herren", CStr(vorlage.Rows(0)("RTFTEXT")))
+        Finally
+            Sql("DELETE FROM GLRTFTEXT WHERE PROGRAMM = ?", "FISEPA")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLMenuVerwKopieren_liest_ein_Menue_aus_XML_ein_und_ergaenzt_nur_fehlende_Programme()
+        Anmelden()
+        Dim datei = Path.Combine(Path.GetTempPath(), "gl_menue_" & Guid.NewGuid().ToString("N") & ".xml")
+        Dim ein As New DataSet()
+        Dim menue = ein.Tables.Add("ADMEN")
+        For Each spalte In {"VERFAHREN", "NAME", "ART", "TEXT", "PROGRAMM", "MEN_STUFE", "UMEN_STUFE", "LFD_NR"}
+            menue.Columns.Add(spalte)
+        Next
+        menue.Rows.Add("KA", "ANDERS", "M", "Stammdaten", Nothing, 1, 2, 1)
+        menue.Rows.Add("KA", "ANDERS", "P", Nothing, "GLTESTP1", 2, Nothing, 1)
+        Dim programme = ein.Tables.Add("ADPG")
+        For Each spalte In {"PROGRAMM", "U_VERSION", "BEZ", "AUFRUF_PROGRAMM", "AUFRUF_TYP", "ASSEMBLY"}
+            programme.Columns.Add(spalte)
+        Next
+        programme.Rows.Add("GLTESTP1", "1", "Neues Programm", "GLTESTP1", "FORM", "GL")
+        programme.Rows.Add("GLTESTP2", "1", "Aus der Datei", "GLTESTP2", "FORM", "GL")
+        ein.WriteXml(datei)
+        Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME = ?", "KA", "GLTESTI")
+        Sql("DELETE FROM ADPG WHERE PROGRAMM IN (?, ?)", "GLTESTP1", "GLTESTP2")
+        Sql("INSERT INTO ADPG (PROGRAMM, BEZ) VALUES (?, ?)", "GLTESTP2", "Vorhanden")
+        Try
+            Dim schritt = 0
+            Using dialoge As New Timer With {.Interval = 300}
+                AddHandler dialoge.Tick,
+                    Sub()
+                        Dim auswahl = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm")
+                        If auswahl IsNot Nothing Then
+                            Dim alle = auswahl.Controls.Cast(Of Control)()
+                            alle.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = datei
+                            alle.OfType(Of Button)().Single(Function(b) b.Text = "Open").PerformClick()
+                            Return
+                        End If
+                        Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "GLMenuVerwKopieren" AndAlso f.Visible)
+                        If dlg Is Nothing Then Return
+                        Dim dateiFeld = Finde(Of Control)(dlg, "uteDatei")
+                        If schritt = 0 Then
+                            ' Import from a file, missing programs added; the file is chosen by the field's button.
+                            schritt = 1
+                            CType(Finde(Of Control)(dlg, "uosWoher"), Object).Value = "DATEI"
+                            Finde(Of Control)(dlg, "uteNAME").Text = "GLTESTI"
+                            dlg.BeginInvoke(Sub() dateiFeld.Controls.OfType(Of Button)().Single().PerformClick())
+                        ElseIf schritt = 1 AndAlso dateiFeld.Text <> "" Then
+                            schritt = 2
+                            dlg.BeginInvoke(Sub() Klick(dlg, "btnSpeichern"))
+                        End If
+                    End Sub
+                dialoge.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        ' GLMENUVERW's "Neu" opens the dialog and loads the menu it makes.
+                        Using frm As New GL.GLMENUVERW
+                            frm.Show()
+                            Application.DoEvents()
+                            Finde(Of ToolStrip)(frm, "toolstripPGM").Items("tsbNeu").PerformClick()
+                            Application.DoEvents()
+                            Assert.Equal("GLTESTI", CStr(Finde(Of UltraCombo)(frm, "ucboNAME").Value))
+                        End Using
+                    End Sub)
+            End Using
+            Assert.Contains("Menü wurde fehlerfrei angelegt", meldungen)
+            Dim zeilen = Sql("SELECT ART, PROGRAMM, U_VERSION FROM ADMEN WHERE VERFAHREN = ? AND NAME = ? ORDER BY MEN_STUFE", "KA", "GLTESTI")
+            Assert.Equal({"M", "P GLTESTP1"}, zeilen.Rows.Cast(Of DataRow).Select(Function(r) (CStr(r(0)) & " " & If(IsDBNull(r(1)), "", CStr(r(1)).Trim())).Trim()).ToArray())
+            Assert.Equal("!", CStr(zeilen.Rows(0)(2)))
+            Dim pg = Sql("SELECT PROGRAMM, BEZ FROM ADPG WHERE PROGRAMM IN (?, ?) ORDER BY PROGRAMM", "GLTESTP1", "GLTESTP2")
+            Assert.Equal({"GLTESTP1 Neues Programm", "GLTESTP2 Vorhanden"}, pg.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim() & " " & CStr(r(1))).ToArray())
+        Finally
+            Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME = ?", "KA", "GLTESTI")
+            Sql("DELETE FROM ADPG WHERE PROGRAMM IN (?, ?)", "GLTESTP1", "GLTESTP2")
+            File.Delete(datei)
+        End Try
+    End Sub
+
 End Class
