@@ -1,5 +1,5 @@
 // Stand-in for List & Label's RTF editor control, built on the Windows Forms RichTextBox.
-// Content is the RTF text; plain text handed to it is taken as text.
+// Content is the RTF text (empty while the editor holds no text); plain text handed to it is taken as text.
 using System;
 using System.ComponentModel;
 using System.Windows.Forms;
@@ -17,7 +17,7 @@ namespace combit.Reporting
         [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public string Content
         {
-            get { return Rtf; }
+            get { return TextLength == 0 ? "" : Rtf; }
             set
             {
                 if (value != null && value.TrimStart().StartsWith("{\\rtf", StringComparison.Ordinal)) Rtf = value;
