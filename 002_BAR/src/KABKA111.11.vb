@@ -633,7 +633,8 @@ Partial Friend Class KABKA111
         ' Preferences are saved before Dispose because they are read from the controls, and before
         ' the connections close because the save uses cnnPGMKAIBS.
         L_SETZE_VG()
-        Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Dispose()
 
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()

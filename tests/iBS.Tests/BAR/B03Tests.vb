@@ -95,11 +95,10 @@ Public Class B03Tests
 
         Public Sub Starte(programm As String)
             Anmelden()
-            Dim anstoss As New Control
-            anstoss.CreateControl()
-            Dim t As New Timer With {.Interval = 700}
             Dim ende As Integer = 0
-            AddHandler t.Tick, Sub()
+            Dim t As Takt = Nothing
+            Dim anstoss As Control = Nothing
+            t = New Takt(700, Sub()
                                    Masken.UnionWith(Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name))
                                    Dim ask As Form = Offen("ASKMESS")
                                    Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
@@ -126,10 +125,10 @@ Public Class B03Tests
                                            Application.ExitThread()
                                        End If
                                    End If
-                               End Sub
+                               End Sub)
+            anstoss = t.Anstoss
             Haupt = CType(Activator.CreateInstance(Type.GetType("BAR." & programm & ", BAR")), Form)
             AddHandler Haupt.FormClosed, Sub() t.Stop()
-            t.Start()
             Application.Run(Haupt)
             t.Dispose()
             ' A run ended by ExitThread leaves its screens open: disposed here, not finalized at the
@@ -137,6 +136,43 @@ Public Class B03Tests
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
                 f.Dispose()
             Next
+        End Sub
+    End Class
+
+    ''' <summary>Runs a tick on the UI thread every few milliseconds, posted through a control. A Windows
+    ''' Forms timer does not do under Mono: it skips a timer whose tick still runs (a dialog opened in
+    ''' the tick stays unanswered), and an exception that leaves a nested dialog loop keeps that loop's
+    ''' closed form as the thread's main form, so that no timer of the thread fires again.</summary>
+    Friend NotInheritable Class Takt
+        Implements IDisposable
+        Public ReadOnly Anstoss As New Control
+        Private ReadOnly uhr As Threading.Timer
+        Private laeuft As Boolean = True, gepostet As Boolean
+
+        Public Sub New(intervall As Integer, tick As Action)
+            Anstoss.CreateControl()
+            uhr = New Threading.Timer(Sub()
+                                          SyncLock Anstoss
+                                              If Not laeuft OrElse gepostet Then Return
+                                              gepostet = True
+                                              Anstoss.BeginInvoke(New Action(Sub()
+                                                                                 gepostet = False
+                                                                                 If laeuft Then tick()
+                                                                             End Sub))
+                                          End SyncLock
+                                      End Sub, Nothing, intervall, intervall)
+        End Sub
+
+        Public Sub [Stop]()
+            laeuft = False
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            SyncLock Anstoss
+                laeuft = False
+                uhr.Dispose()
+            End SyncLock
+            Anstoss.Dispose()
         End Sub
     End Class
 

@@ -73,8 +73,7 @@ Public Class StartTests
         Dim ende = Now.AddSeconds(60)
         Dim anstoss As New Control
         anstoss.CreateControl()
-        Using t As New Timer With {.Interval = 300}
-            AddHandler t.Tick,
+        Using t As New B03Tests.Takt(300,
                 Sub()
                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
                         If Now > ende Then
@@ -104,10 +103,8 @@ Public Class StartTests
                     Else
                         Application.ExitThread()
                     End If
-                End Sub
-            t.Start()
+                End Sub)
             Application.Run()
-            t.Stop()
         End Using
         anstoss.Dispose()
     End Sub
@@ -482,8 +479,8 @@ Public Class StartTests
         Dim haupt As New BAR.KABPR111
         Dim meldungen As New List(Of String)
         Dim zeilen As Integer = -1
-        Dim schliesser As New Timer With {.Interval = 400}
-        AddHandler schliesser.Tick, Sub()
+        Dim schliesser As B03Tests.Takt = Nothing
+        Dim schliessen As Action = Sub()
                                         Dim maske = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "KABKA111" AndAlso x.Visible)
                                         If maske Is Nothing Then Return
                                         If zeilen < 0 Then zeilen = Abfrage(CnnKAIBS, "SELECT * FROM KAVOR WHERE PROGRAMM = 'KABKA111' AND BENUTZER = 'IBS' AND DRVOR = 'X'").Rows.Count
@@ -495,7 +492,7 @@ Public Class StartTests
                      Teil(haupt, "H_NUMMER").Value = "STARTT1"
                      CType(Teil(haupt, "tsm_Programmauswahl"), ToolStripMenuItem).Checked = True
                      Antwort = "F2"
-                     schliesser.Start()
+                     schliesser = New B03Tests.Takt(400, schliessen)
                      CType(Teil(haupt, "tsm_KABKA111"), ToolStripMenuItem).PerformClick()
                  End Sub,
                  Sub()
@@ -522,8 +519,8 @@ Public Class StartTests
         App.BENUTZER = "STARTT"
         Dim haupt As New BAR.QUICKY With {.ShowInTaskbar = True}
         Dim zeilen As New List(Of String), geoeffnet As Boolean
-        Dim schliesser As New Timer With {.Interval = 400}
-        AddHandler schliesser.Tick, Sub()
+        Dim schliesser As B03Tests.Takt = Nothing
+        Dim schliessen As Action = Sub()
                                         Dim maske = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "KABKA111" AndAlso x.Visible)
                                         If maske Is Nothing Then Return
                                         geoeffnet = True
@@ -537,7 +534,7 @@ Public Class StartTests
                          zeilen.Add(CStr(r.Cells("PRN").Value) & ":" & CStr(r.Cells("PRB").Value))
                      Next
                      pfanz.ActiveRow = pfanz.Rows(1)
-                     schliesser.Start()
+                     schliesser = New B03Tests.Takt(400, schliessen)
                      haupt.GetType().GetMethod("L_AUFRUF", F).Invoke(haupt, Nothing)
                  End Sub,
                  Sub()
