@@ -234,10 +234,9 @@ Partial Friend Class KABDT111
 			With cmd
 				.Connection = cnnPGMKAIBS
 				.CommandText = "SELECT * FROM KAVOR WHERE PROGRAMM = ? and BENUTZER = ?"
-				' The defaults are stored per program name and user, so each user gets a separate
-				' row.
+				' The list is stored under KABDT111/PAEL, where KABPE111 writes it.
 				.Parameters.Add("PROGRAMM", OdbcType.Char).Value = "KABDT111"
-				.Parameters.Add("BENUTZER", OdbcType.Char).Value = AppVar.BENUTZER
+				.Parameters.Add("BENUTZER", OdbcType.Char).Value = "PAEL"
 
 				.CommandType = CommandType.Text
 			End With
@@ -297,14 +296,14 @@ Partial Friend Class KABDT111
 				' it.
 				dr.Item("DRVOR") = Vorgaben
 				dr.Item("PROGRAMM") = Me.Name
-				dr.Item("BENUTZER") = AppVar.BENUTZER
+				dr.Item("BENUTZER") = "PAEL"
 				dtKAVOR.Rows.Add(dr)
 				daKAVOR.Update(dtKAVOR)
 			Else
 				'******************************************************************
 				'es wurde eine Liste gefunden
 				'******************************************************************
-				Vorgaben = dtKAVOR.Rows(0).Item("DRVOR")
+				Vorgaben = iBSStr(dtKAVOR.Rows(0).Item("DRVOR"))
 
 			End If
 			'noch auspacken

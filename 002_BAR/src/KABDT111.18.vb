@@ -496,9 +496,10 @@ Partial Friend Class KABDT111
             F7.BackColor = F7_FARBE_H
             GAEB_EIN.Clear()
             ' Options must be saved before Dispose, because L_SETZE_VG reads the state of the
-            ' controls and uses cnnPGMKAIBS. The connections are closed only after saving.
+            ' controls and uses cnnPGMKAIBS. The connections are closed only after saving. A
+            ' dialog is disposed by its caller after ShowDialog.
             L_SETZE_VG()
-            Me.Dispose()
+            If Not Me.Modal Then Me.Dispose()
             cnnPGMDBIBS.Close()
             cnnPGMKAIBS.Close()
         End If

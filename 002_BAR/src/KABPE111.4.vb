@@ -102,7 +102,7 @@ Partial Public Class KABPE111
             Else
                 ' DRVOR holds every setting as one keyed string, read with GetItemID and written
                 ' with PutItemID.
-                drVOR = dtKAVOR.Rows(0).Item("DRVOR")
+                drVOR = GL.iBSStr(dtKAVOR.Rows(0).Item("DRVOR"))
             End If
 
 
@@ -295,7 +295,7 @@ Partial Public Class KABPE111
             daKAVOR.DeleteCommand = da.GetDeleteCommand(True)
 
             Dim drVOR As String = ""
-            drVOR = dtKAVOR.Rows(0).Item("DRVOR")
+            drVOR = GL.iBSStr(dtKAVOR.Rows(0).Item("DRVOR"))
 
             Dim reVOR As DataRow = dtKAVOR.Rows(0)
 

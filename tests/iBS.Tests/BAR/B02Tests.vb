@@ -139,6 +139,10 @@ Public Class B02Tests
             wecker.Start()
             Application.Run(Haupt)
             wecker.Dispose()
+            ' Was ein mit ExitThread beendeter Lauf offen lässt, wird hier freigegeben.
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                f.Dispose()
+            Next
         End Sub
     End Class
 
@@ -152,9 +156,9 @@ Public Class B02Tests
     <Fact>
     Public Sub KABDT111_GaebXml_F8_SchreibtStufenUndPositionen()
         Projekt()
-        ' Positionsartenersetzungsliste des Benutzers: Bedarfspositionen ohne/mit GP -> Art 1.
-        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
-        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'IBS', ?)", "PA11=1" & Chr(27) & "PA12=1")
+        ' Positionsartenersetzungsliste (KABPE111): Bedarfspositionen ohne/mit GP -> Art 1.
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER IN ('IBS', 'PAEL')")
+        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'PAEL', ?)", "PA11=1" & Chr(27) & "PA12=1")
         Dim zeilen As Integer = -1
         Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F2", "F1"))
         s.Dann(Sub(f) Rufe(f, "L_GAEB_EIN", IO.Path.Combine(Daten, "zalravo_lv.x83")))
@@ -175,12 +179,13 @@ Public Class B02Tests
     ' KABDT111 with "XML alt": the XML file goes to the GAEB XML import program. The screen starts
     ' JALRINEX-Import.exe from the program directory of the global settings (KAVOR GLOBAL DLL=,
     ' read at start by LADE_GLOBAL) with file, company, project, user, the KAIBS login and the
-    ' option flags, and closes; the program writes the bill of quantities into the project.
+    ' option flags (long text on, as the screen's default settings have it), and closes; the
+    ' program writes the bill of quantities into the project.
     <Fact>
     Public Sub KABDT111_XmlAlt_UebergibtDieDateiAnJalrinex()
         Projekt()
-        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
-        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'IBS', ?)", "PA11=1")
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER IN ('IBS', 'PAEL')")
+        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'PAEL', ?)", "PA11=1")
         Dim s As New Sitzung(Function(t) "F1")
         s.Dann(Sub(f)
                    CType(B03Tests.Teil(f, "tsm_XML_NEU"), ToolStripMenuItem).Checked = False
@@ -203,7 +208,55 @@ Public Class B02Tests
             If aufruf IsNot Nothing Then Exit For
             Threading.Thread.Sleep(250)
         Next
-        Assert.Equal({IO.Path.Combine(Daten, "zalravo_lv.x83"), "1", "B02T", "IBS", ":KAIBS|KAIBS|ibs", "NNJNNN"}, aufruf)
+        Assert.Equal({IO.Path.Combine(Daten, "zalravo_lv.x83"), "1", "B02T", "IBS", ":KAIBS|KAIBS|ibs", "JNJNNN"}, aufruf)
+    End Sub
+
+    ' KABPE111 (Positionsartenersetzungsliste, in KABDT111 under Funktionen): on first use
+    ' KABDT111 makes the empty list, KABPE111 shows it, F8 saves the kind given for demand
+    ' positions without total (11), and back in KABDT111 the XML import gives that kind to such
+    ' a position.
+    <Fact>
+    Public Sub KABPE111_Ersetzungsliste_GiltBeimXmlImport()
+        Projekt()
+        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP) VALUES (1, 'B02T', 4, 'BE', 'Bedarfsposition', 'F')")
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER IN ('IBS', 'PAEL')")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_bedarf.x83")
+        IO.File.WriteAllText(datei, IO.File.ReadAllText(IO.Path.Combine(Daten, "zalravo_lv.x83")).Replace("<Qty>85.500</Qty>", "<Provis>WithoutTotal</Provis><Qty>85.500</Qty>"))
+        Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F2", "F1"))
+        s.Dann(Sub(f) f.BeginInvoke(Sub() Klick(B03Tests.Teil(f, "tsm_PAEL"))))
+        s.Dann(Sub(f)
+                   Dim pe = Application.OpenForms.Cast(Of Form).Single(Function(x) x.Name = "KABPE111")
+                   B03Tests.Teil(pe, "PA11").Value = 4
+                   Klick(B03Tests.Teil(pe, "F8"))
+               End Sub)
+        ' KABPE111's dialog loop ends, and KABDT111 reads the list anew, within these messages.
+        s.Dann(Sub(f) Return).Dann(Sub(f) Return)
+        s.Dann(Sub(f) Rufe(f, "L_GAEB_EIN", datei))
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "F8")))
+        s.Starte("KABDT111")
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("Die Positionsartenersetzungsliste fehlt"))
+        Dim pos = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT, POSART FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T' AND KZ_STUFE = 'F' ORDER BY OZ")
+        Assert.Equal({"Oberboden abtragen", "Planum herstellen", "Streifenfundament C25/30"}, pos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TEXT")).Trim).ToArray)
+        Assert.Equal(4, CInt(pos.Rows(1)("POSART")))
+        Assert.NotEqual(4, CInt(pos.Rows(0)("POSART")))
+    End Sub
+
+    ' KABDT111 opened from the menu for a project that already holds positions asks before it
+    ' overwrites them; Abbruch closes the screen in its start and leaves the positions as they
+    ' are, and KABPR111 goes on: its menu opens the screen again.
+    <Fact>
+    Public Sub KABDT111_VorhandenePositionen_Abbruch_KABPR111BleibtBedienbar()
+        Projekt()
+        For Each oz In {"      10", "      20", "      30"}
+            Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT) VALUES (1, 'B02T', ?, 'F', 'Position')", "   :   :   :   :  1:" & oz & ":   ")
+        Next
+        Dim s As New Sitzung(Function(t) If(t.Contains("enthält bereits '3' Positionen"), "F2", "F1"))
+        ' Zwei Nachrichten, bis KABPR111s ShowDialog zurück ist; dann öffnet das Menü die Maske erneut.
+        s.Dann(Sub(f) Return).Dann(Sub(f) Return)
+        s.Dann(Sub(f) s.Haupt.BeginInvoke(Sub() Klick(B03Tests.Teil(s.Haupt, "tsm_KABDT111"))))
+        s.Starte("KABDT111")
+        Assert.Equal(2, s.Meldungen.Where(Function(m) m.Contains("enthält bereits '3' Positionen")).Count)
+        Assert.Equal(3, Positionen().Rows.Count)
     End Sub
 
     ''' <summary>Ein GAEB-90-Satz: Satzart, dann die Felder ab ihrer Spalte (0-basiert), auf 80 Zeichen aufgefüllt.</summary>
@@ -223,7 +276,7 @@ Public Class B02Tests
     Public Sub KABDT111_Gaeb90_F8_SchreibtStufeUndPositionen()
         Projekt()
         Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, GAEB) VALUES (1, 'B02T', 4, 'BE', 'Bedarfsposition', 'F', 'BE')")
-        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER IN ('IBS', 'PAEL')")
         Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_lv.d83")
         IO.File.WriteAllLines(datei, {
             Satz("00", 10, "83", 62, "11PPPP"),
@@ -254,7 +307,7 @@ Public Class B02Tests
         For Each oz In {"      10", "      20"}
             Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, EP_ZIEL) VALUES (1, 'B02T', ?, 'F', 'Position', 7)", "   :   :   :   :  1:" & oz & ":   ")
         Next
-        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER IN ('IBS', 'PAEL')")
         Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_lv.d84")
         IO.File.WriteAllLines(datei, {Satz("00", 10, "84", 62, "11PPPP"),
             Satz("23", 2, "010010", 12, "0000004550"), Satz("23", 2, "010020", 12, "0000000000"), Satz("23", 2, "010030", 12, "0000001200"),
@@ -276,12 +329,12 @@ Public Class B02Tests
 
     ' KABDT111 with a GAEB 2000 file (tagged lines): the item number layout comes from the LV
     ' structure, quantities are read with a decimal point, and demand (Bedarf E) and dropped
-    ' (Entf j) positions get the kinds of the user's replacement list (PA01, PA07).
+    ' (Entf j) positions get the kinds of the replacement list (KABPE111: PA01, PA07).
     <Fact>
     Public Sub KABDT111_Gaeb2000_F8_SchreibtStufeUndPositionen()
         Projekt()
-        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER = 'IBS'")
-        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'IBS', ?)", "PA01=3" & Chr(27) & "PA07=2")
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER IN ('IBS', 'PAEL')")
+        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'PAEL', ?)", "PA01=3" & Chr(27) & "PA07=2")
         Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_lv.p83")
         IO.File.WriteAllLines(datei, {"#begin[GAEB]", "#begin[LVInfo]",
             "#begin[LVGlied]", "[Typ]LVStufe[end]", "[Laenge]2[end]", "#end[LVGlied]",
