@@ -112,7 +112,7 @@ Partial Friend Class KABIE790
             drADFAUSER.Item("MENNAME") = iBSStr(GL.GetItemID(_x, "MENNAME")).Trim
             drADFAUSER.Item("VERFLEVEL") = iBSInt(GL.GetItemID(_x, "VERFLEVEL"))
             '!!-17.04.2020-!!
-            drADFAUSER.Item("MENNAME_DOTNET") = iBSStr(GL.GetItemID(_x, "_DOTNET")).Trim
+            drADFAUSER.Item("MENNAME_DOTNET") = iBSStr(GL.GetItemID(_x, "MENNAME_DOTNET")).Trim
             '!!-17.04.2020-!!
 
             dtADFAUSER.Rows.Add(drADFAUSER)

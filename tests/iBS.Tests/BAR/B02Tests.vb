@@ -558,6 +558,57 @@ Public Class B02Tests
         Assert.Equal("Einheit B02", wert("SELECT TEXT FROM DBIBS.GLME WHERE FIRMA = 1 AND ME = 'B2M'"))
     End Sub
 
+    ' KABIE790 with "Benutzervorgaben" for one user: F8 with an export file writes the user's
+    ' sign-on row (ADUSER), company rights (ADFAUSER), extra settings (KAUSERZ) and screen
+    ' settings (KAVOR) as exchange lines; F8 with that file as import writes them back into a
+    ' database that lacks them.
+    <Fact>
+    Public Sub KABIE790_Benutzervorgaben_ExportImport_StelltDenBenutzerWiederHer()
+        Projekt()
+        Dim leeren = Sub()
+                         For Each t In {"DBIBS.ADUSER", "DBIBS.ADFAUSER", "KAUSER", "KAUSERE", "KAUSERZ", "KAVOR"}
+                             Sql("DELETE FROM " & t & " WHERE BENUTZER = 'B02U'")
+                         Next
+                     End Sub
+        leeren()
+        Sql("INSERT INTO DBIBS.ADUSER (BENUTZER, PASSWORT, NAME, KZ_ADMIN) VALUES ('B02U', 'X1Y', 'Benutzer B02', 'F')")
+        Sql("INSERT INTO DBIBS.ADFAUSER (VERFAHREN, BENUTZER, FIRMA, USERLEVEL, MENNAME_DOTNET) VALUES ('KA', 'B02U', 1, 5, 'B02MEN')")
+        Sql("INSERT INTO KAUSER (BENUTZER, KATALOG) VALUES ('B02U', 'B02K')")
+        Sql("INSERT INTO KAUSERZ (BENUTZER, DATEN) VALUES ('B02U', 'CB_HOE=T')")
+        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABPR111', 'B02U', 'X_POS=5')")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_benutzer.txt")
+        IO.File.Delete(datei)
+        Try
+            Dim s As New Sitzung(Function(t) "F1")
+            s.Dann(Sub(f)
+                       B03Tests.Teil(f, "EXPORT").Value = datei
+                       B03Tests.Teil(f, "IMPORT").Value = ""
+                       CType(B03Tests.Teil(f, "CB_KAUSER"), CheckBox).Checked = True
+                       B03Tests.Teil(f, "NAME_KAUSER").Value = "B02U"
+                       Klick(B03Tests.Teil(f, "F8"))
+                   End Sub)
+            s.Starte("KABIE790")
+            leeren()
+            Dim i As New Sitzung(Function(t) "F1")
+            i.Dann(Sub(f)
+                       B03Tests.Teil(f, "EXPORT").Value = ""
+                       B03Tests.Teil(f, "IMPORT").Value = datei
+                       Klick(B03Tests.Teil(f, "F8"))
+                   End Sub)
+            i.Starte("KABIE790")
+        Finally
+            ' Der Export liest über die programmweiten Adapter der Anmeldung (BAR_Global).
+            For Each n In {"dtKAUSER", "dtKAUSERE"}
+                B03Tests.Glob(n) = New DataTable
+            Next
+        End Try
+        Dim zeile = Function(sql As String) String.Join("|", B03Tests.Abfrage(B03Tests.CnnKAIBS, sql).Rows.Cast(Of DataRow).Single().ItemArray.Select(Function(v) CStr(v).Trim))
+        Assert.Equal("Benutzer B02|X1Y", zeile("SELECT NAME, PASSWORT FROM DBIBS.ADUSER WHERE BENUTZER = 'B02U'"))
+        Assert.Equal("1|5|B02MEN", zeile("SELECT FIRMA, USERLEVEL, MENNAME_DOTNET FROM DBIBS.ADFAUSER WHERE BENUTZER = 'B02U'"))
+        Assert.Equal("CB_HOE=T", zeile("SELECT DATEN FROM KAUSERZ WHERE BENUTZER = 'B02U'"))
+        Assert.Equal("KABPR111|X_POS=5", zeile("SELECT PROGRAMM, DRVOR FROM KAVOR WHERE BENUTZER = 'B02U'"))
+    End Sub
+
     ''' <summary>Eine Excel-Datei (xlsx) mit einem Blatt, jede Zeile aus Textzellen A, B, C ...</summary>
     Private Shared Sub Mappe(datei As String, zeilen As String()())
         Dim blatt As New Text.StringBuilder("<?xml version=""1.0"" encoding=""UTF-8""?><worksheet xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><sheetData>")
