@@ -273,22 +273,6 @@ Public Class B07Tests
         Assert.Equal(125D, CDec(kosten))
     End Sub
 
-    ' KAL268 (subcontractor services print), opened from KABPR111's menu: its first start makes
-    ' the user's settings row in KAVOR, and closing it returns to KABPR111 without an error.
-    <Fact>
-    Public Sub Subcontractor_print_makes_the_users_settings_row_and_closes()
-        Projekt("B07U")
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
-            cnn.Open()
-            Sql(cmd, "DELETE FROM KAVOR WHERE PROGRAMM = 'KAL268' AND BENUTZER = 'IBS'")
-        End Using
-        Dim l As B03Tests.Lauf = Menue("B07U", "KAL268", Sub(lauf, f) Assert.Equal("KAL268", f.Name))
-        Dim drvor As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KAL268' AND BENUTZER = 'IBS'")
-        Assert.Contains("KAL268", l.Masken)
-        Assert.DoesNotContain(l.Fehler, Function(f) f.Contains("ObjectDisposed"))
-        Assert.Equal(1, drvor.Rows.Count)
-    End Sub
-
     ' KABPF220 (position factors), opened from KABKK213's menu, lists the project's positions with
     ' their line totals and sums them.
     <Fact>
@@ -316,6 +300,60 @@ Public Class B07Tests
         Assert.Equal(New String() {}, l.Fehler.ToArray)
         Assert.Equal(2, zeilen)
         Assert.Equal(1120D, CDec(summe))
+    End Sub
+
+    ' KAL268 (subcontractor services print), opened from KABPR111's menu with a template in the
+    ' template folder, lists the cost elements of the project's subcontracting cost types (KAART
+    ' B), each marked; F8 with PDF chosen prints them to KAL268_<user>.PDF in TMPDIR, and closing
+    ' keeps the user's choices in KAVOR (L_SETZE_VG).
+    <Fact>
+    Public Sub Subcontractor_print_prints_the_marked_elements_and_keeps_the_choices()
+        Projekt("B07U")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KAVOR WHERE PROGRAMM = 'KAL268' AND BENUTZER = 'IBS'")
+            Sql(cmd, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07U'")
+            Sql(cmd, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07U'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS) VALUES (1, 'B07U', 'A', '1', 'Lohn', 'Lohn', 'L', 'F')")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS) VALUES (1, 'B07U', 'A', '4', 'Nachunternehmer', 'NU', 'B', 'F')")
+            For Each z As Object() In {New Object() {1, "4", "Estrich Meier", 100D}, New Object() {2, "1", "Eigenleistung", 50D}}
+                Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B07U', '   :   :   :   :  1:      10:   ', 1, ?, ?, ?, 1, 1, ?)", z)
+            Next
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07U_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL268.LST", "")
+        Dim liste As New List(Of String)
+        Dim pdf As Boolean = False
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07U"
+               End Sub)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KAL268"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL268")
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "EKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       liste.Add(CStr(r.Cells("TNU").Value) & "/" & CStr(r.Cells("MAR").Value))
+                   Next
+                   B03Tests.Teil(f, "CB_PDF").Checked = True
+                   B03Tests.Teil(f, "CB_NU").Checked = True
+                   B03Tests.Teil(f, "F8").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   pdf = IO.File.Exists(tmp & "KAL268_IBS.PDF")
+                   If l.Offen("KAL268") IsNot Nothing Then l.Offen("KAL268").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Dim drvor As String = CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KAL268' AND BENUTZER = 'IBS'").Rows(0)(0))
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"Estrich Meier/True"}, liste.ToArray)
+        Assert.True(pdf)
+        Assert.Contains("CB_NU=T", drvor)
+        Assert.Contains("AUSGABE=P", drvor)
     End Sub
 
 End Class
