@@ -356,4 +356,47 @@ Public Class B07Tests
         Assert.Contains("AUSGABE=P", drvor)
     End Sub
 
+    ' KABPU220 (levies per position), opened from KABKK213's menu: a levy typed as a formula into
+    ' FAK_ gives the position's new target price ((GP - levy) / quantity); F8 ("OK") stores the
+    ' levy in KABAOP and the new price as EP_ZIEL, closes, and KABKK213 opens KABUM218 to spread
+    ' the levies' total.
+    <Fact>
+    Public Sub Levies_store_the_new_target_price_and_go_on_to_the_distribution()
+        Projekt("B07P")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "UPDATE KABPOS SET GP_KAL = LV_MENGE * EP_KAL WHERE FIRMA = 1 AND PROJEKT = 'B07P'")
+            Sql(cmd, "DELETE FROM KABAOP WHERE FIRMA = 1 AND PROJEKT = 'B07P'")
+        End Using
+        Dim neu As String = Nothing
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07P")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABKK213"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABKK213"), "tsm_KABPU220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim grid = CType(B03Tests.Teil(l.Offen("KABPU220"), "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   Dim z = Zeile(grid, "KURZ", "Beton")
+                   grid.ActiveCell = z.Cells("FAK_")
+                   z.Cells("FAK_").Value = "2*50"
+                   grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                   grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                   neu = CStr(z.Cells("NEU_").Value)
+               End Sub)
+        l.Dann(Sub() B03Tests.Teil(l.Offen("KABPU220"), "F8").PerformClick())
+        For Each n In {"KABUM218", "KABPU220", "KABKK213"}
+            Dim maske As String = n
+            l.Dann(Sub()
+                       If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                   End Sub)
+        Next
+        l.Starte("KABPR111")
+        Assert.Equal("72,00", neu)
+        Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT VS_01, KOMMENTAR FROM KABAOP WHERE FIRMA = 1 AND PROJEKT = 'B07P'")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal(100D, CDec(dt.Rows(0)("VS_01")))
+        Assert.Equal(72D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT EP_ZIEL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07P' AND TEXT = 'Beton'").Rows(0)(0)))
+        Assert.Contains("KABUM218", l.Masken)
+    End Sub
+
 End Class
