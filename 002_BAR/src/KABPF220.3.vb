@@ -77,7 +77,7 @@ Partial Friend Class KABPF220
             DergOz = ""
             LastOZ = ""
             Gesamtpreis = 0
-            If dtKABPOS.Rows(I).Item("SCHUETTELN") <> 0 Then zeile.Item("FAK_") = iBSDec(dtKABPOS.Rows(I).Item("SCHUETTELN")).ToString("0.000000")
+            If iBSDec(dtKABPOS.Rows(I).Item("SCHUETTELN")) <> 0 Then zeile.Item("FAK_") = iBSDec(dtKABPOS.Rows(I).Item("SCHUETTELN")).ToString("0.000000")
             zeile.Item("NEP_") = ""
             zeile.Item("LVN_") = iBSDec(dtKABPOS.Rows(I).Item("LV_MENGE"))
             zeile.Item("EPN_") = iBSDec(dtKABPOS.Rows(I).Item("EP_KAL"))
@@ -88,7 +88,7 @@ Partial Friend Class KABPF220
             L_LESE_PA(PosartSchluessel, Posart, dummy3)
             zeile.Item("NEP_") = Posart
             Gesamtpreis3 = Gesamtpreis3 + iBSDec(dtKABPOS.Rows(I).Item("GP_KAL"))
-            If dtKABPOS.Rows(I).Item("SCHUETTELN") = 0 Then
+            If iBSDec(dtKABPOS.Rows(I).Item("SCHUETTELN")) = 0 Then
                 Gesamtpreis2 = Gesamtpreis2 + iBSDec(dtKABPOS.Rows(I).Item("GP_KAL"))
             Else
                 zeile.Item("FAK_") = iBSDec(dtKABPOS.Rows(I).Item("SCHUETTELN")).ToString("0.000000")

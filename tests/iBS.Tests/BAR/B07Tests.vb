@@ -274,13 +274,14 @@ Public Class B07Tests
     End Sub
 
     ' KABPF220 (position factors), opened from KABKK213's menu, lists the project's positions with
-    ' their line totals and sums them.
+    ' their line totals and sums them, also a position with no factor stored (SCHUETTELN NULL).
     <Fact>
     Public Sub Position_factors_list_the_positions_and_their_total()
         Projekt("B07F")
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET GP_KAL = LV_MENGE * EP_KAL WHERE FIRMA = 1 AND PROJEKT = 'B07F'", cnn)
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
-            cmd.ExecuteNonQuery()
+            Sql(cmd, "UPDATE KABPOS SET GP_KAL = LV_MENGE * EP_KAL WHERE FIRMA = 1 AND PROJEKT = 'B07F'")
+            Sql(cmd, "UPDATE KABPOS SET SCHUETTELN = NULL WHERE FIRMA = 1 AND PROJEKT = 'B07F' AND TEXT = 'Schalung'")
         End Using
         Dim zeilen As Integer = -1
         Dim summe As Object = Nothing
