@@ -418,7 +418,8 @@ Partial Friend Class KABPV215
         Thread.Sleep(100)
         F7.BackColor = F7_FARBE_H
 
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
 
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()

@@ -400,4 +400,50 @@ Public Class B07Tests
         Assert.Contains("KABUM218", l.Masken)
     End Sub
 
+    ' KABPV215 (position variables), opened from KABEN220's menu on the position shown: a variable
+    ' with its value typed into an empty row is stored for that position in KABPOV with F8, which
+    ' closes the screen; a variable without a value is refused and nothing is stored.
+    <Fact>
+    Public Sub Position_variables_store_the_named_values_of_the_position()
+        Projekt("B07E")
+        For Each wert As String In {"", "2,5"}
+            Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPOV WHERE FIRMA = 1 AND PROJEKT = 'B07E'", cnn)
+                cnn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            Dim oz As String = Nothing
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07E")
+            l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+            l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABEN220"), ToolStripMenuItem).PerformClick())
+            l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_KABPV215"), ToolStripMenuItem).PerformClick())
+            l.Dann(Sub()
+                       oz = CStr(B03Tests.Glob("OZAktuell"))
+                       Dim f As Form = l.Offen("KABPV215")
+                       Dim z = CType(B03Tests.Teil(f, "PVEIN"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows(0)
+                       z.Cells("VNR").Value = "L"
+                       z.Cells("VWE").Value = wert
+                       z.Cells("BEZ").Value = "Laenge"
+                       B03Tests.Teil(f, "F8").PerformClick()
+                   End Sub)
+            ' After saving, KABEN220 renumbers the position with KABNR220, which closes in its Load.
+            For Each n In {"KABNR220", "KABPV215", "KABEN220"}
+                Dim maske As String = n
+                l.Dann(Sub()
+                           If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                       End Sub)
+            Next
+            l.Starte("KABPR111")
+            Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, NUMMER, WERT, BEZ FROM KABPOV WHERE FIRMA = 1 AND PROJEKT = 'B07E'")
+            If wert = "" Then
+                Assert.Contains(l.Meldungen, Function(m) m.Contains("Für die Variable 'L' haben Sie keinen Wert eingegeben!"))
+                Assert.Equal(0, dt.Rows.Count)
+            Else
+                Assert.Equal(1, dt.Rows.Count)
+                Assert.Equal(oz.TrimEnd, CStr(dt.Rows(0)("OZ")).TrimEnd)
+                Assert.Equal("L/2.50/Laenge", CStr(dt.Rows(0)("NUMMER")).Trim & "/" & CDec(dt.Rows(0)("WERT")).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "/" & CStr(dt.Rows(0)("BEZ")).Trim)
+            End If
+        Next
+    End Sub
+
 End Class
