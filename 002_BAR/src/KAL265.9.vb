@@ -471,7 +471,8 @@ Partial Friend Class KAL265
       L_SETZE_EF()
 
       Try
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
         ' Only forms started without a modal owner report their end to the menu. Any error in this

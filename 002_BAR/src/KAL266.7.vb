@@ -54,7 +54,8 @@ Partial Public Class KAL266
             ' silently skips closing both connections and notifying the menu.
             Try
 
-                Me.Dispose()
+                ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+                If Not Me.Modal Then Me.Dispose()
                 cnnPGMDBIBS.Close()
                 cnnPGMKAIBS.Close()
                 ' Only a non-modal instance reports its end to the menu. A modal caller gets

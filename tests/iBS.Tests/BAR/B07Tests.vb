@@ -446,4 +446,69 @@ Public Class B07Tests
         Next
     End Sub
 
+    ' Opens a costing print from KABPR111's menu for project B07D (position Beton with one material
+    ' cost element of 10, marked for the EFB sheets with KZ_WIEVOR; a wage cost type 1 of ART S),
+    ' with a template <screen>.LST in the template folder, chooses PDF and prints with F8;
+    ' returns the pages of <screen>_<user>.PDF in TMPDIR and the run's messages.
+    Private Shared Function Drucke(ByVal maske As String, ByVal l As B03Tests.Lauf) As Integer
+        Projekt("B07D")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABEKT", "KABTL"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07D'")
+            Next
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A', KZ_WIEVOR = 'T' WHERE FIRMA = 1 AND PROJEKT = 'B07D' AND TEXT = 'Beton'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, BFAK) VALUES (1, 'B07D', 'A', '1', 'Lohn', 'Lohn', 'L', 'S', 'F', 1, 1, 1)")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, BFAK) VALUES (1, 'B07D', 'A', '2', 'Stoffe', 'Stoffe', 'M', 'M', 'F', 1, 1, 1)")
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B07D', '   :   :   :   :  1:      10:   ', 1, 'Beton', 1, 1)")
+            Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B07D', '   :   :   :   :  1:      10:   ', 1, 1, '2', 'Beton', 1, 1, 10)")
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07D_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & maske & ".LST", "")
+        Dim seiten As Integer = 0
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07D"
+               End Sub)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_" & maske), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen(maske), "CB_PDF").Checked = True
+                   B03Tests.Teil(l.Offen(maske), "F8").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   ' KABPR111 clears the temporary folder when it closes: the report is read before.
+                   If IO.File.Exists(tmp & maske & "_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & maske & "_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                           seiten = pdf.PageCount
+                       End Using
+                   End If
+                   If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Return seiten
+    End Function
+
+    ' KAL265 (costing sheet), opened from KABPR111's menu: F8 recalculates the project (the
+    ' difference goes to the wage cost type, "OK") and prints the sheet to PDF.
+    <Fact>
+    Public Sub Costing_sheet_prints_the_recalculated_project_to_PDF()
+        Dim l As New B03Tests.Lauf
+        Assert.True(Drucke("KAL265", l) > 0)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("auf Lohn verrechnet werden?"))
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+    End Sub
+
+    ' KAL266 (EFB price sheets), opened from KABPR111's menu: F8 prints the positions marked for
+    ' the sheets (KZ_WIEVOR) to PDF.
+    <Fact>
+    Public Sub EFB_sheets_print_the_marked_positions_to_PDF()
+        Dim l As New B03Tests.Lauf
+        Assert.True(Drucke("KAL266", l) > 0)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+    End Sub
+
 End Class
