@@ -450,7 +450,7 @@ Public Class B07Tests
     ' cost element of 10, marked for the EFB sheets with KZ_WIEVOR; a wage cost type 1 of ART S),
     ' with a template <screen>.LST in the template folder, chooses PDF and prints with F8;
     ' returns the pages of <screen>_<user>.PDF in TMPDIR and the run's messages.
-    Private Shared Function Drucke(ByVal maske As String, ByVal l As B03Tests.Lauf) As Integer
+    Private Shared Function Drucke(ByVal maske As String, ByVal l As B03Tests.Lauf, Optional ByVal ausgabe As String = "CB_PDF", Optional ByVal danach As Action(Of String) = Nothing) As Integer
         Projekt("B07D")
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
@@ -475,9 +475,10 @@ Public Class B07Tests
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_" & maske), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
-                   B03Tests.Teil(l.Offen(maske), "CB_PDF").Checked = True
+                   B03Tests.Teil(l.Offen(maske), ausgabe).Checked = True
                    B03Tests.Teil(l.Offen(maske), "F8").PerformClick()
                End Sub)
+        If danach IsNot Nothing Then l.Dann(Sub() danach(tmp))
         l.Dann(Sub()
                    ' KABPR111 clears the temporary folder when it closes: the report is read before.
                    If IO.File.Exists(tmp & maske & "_IBS.PDF") Then
@@ -499,6 +500,24 @@ Public Class B07Tests
         Dim l As New B03Tests.Lauf
         Assert.True(Drucke("KAL265", l) > 0)
         Assert.Contains(l.Meldungen, Function(m) m.Contains("auf Lohn verrechnet werden?"))
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+    End Sub
+
+    ' KAL265 with "Excel" (CB_KAX265): F8 writes the sheet's lines to TMPDIR\KAL265 and shows them
+    ' in KAX265, whose F8 exports them to KAL265.xls.
+    <Fact>
+    Public Sub Costing_sheet_exports_its_lines_through_the_Excel_view()
+        Dim l As New B03Tests.Lauf
+        Dim zeilen As Integer = -1
+        Dim xls As Boolean = False
+        Drucke("KAL265", l, "CB_KAX265", Sub(tmp)
+                                                Dim f As Form = l.Offen("KAX265")
+                                                zeilen = CType(B03Tests.Teil(f, "EXANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Count
+                                                B03Tests.Teil(f, "F8").PerformClick()
+                                                xls = IO.File.Exists(tmp & "KAL265.xls")
+                                            End Sub)
+        Assert.True(zeilen > 0)
+        Assert.True(xls)
         Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
