@@ -475,7 +475,9 @@ Public Class B07Tests
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_" & maske), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
-                   B03Tests.Teil(l.Offen(maske), ausgabe).Checked = True
+                   For Each n As String In ausgabe.Split(","c)
+                       B03Tests.Teil(l.Offen(maske), n).Checked = True
+                   Next
                    B03Tests.Teil(l.Offen(maske), "F8").PerformClick()
                End Sub)
         If danach IsNot Nothing Then l.Dann(Sub() danach(tmp))
@@ -527,6 +529,24 @@ Public Class B07Tests
     Public Sub EFB_sheets_print_the_marked_positions_to_PDF()
         Dim l As New B03Tests.Lauf
         Assert.True(Drucke("KAL266", l) > 0)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+    End Sub
+
+    ' KAL266 with Excel and its view (CB_EXL, CB_KAX266): F8 writes the marked positions to
+    ' TMPDIR\KAL266_<user> and shows them in KAX266, whose F8 exports them to KAL266_<user>.xls.
+    <Fact>
+    Public Sub EFB_sheets_export_the_marked_positions_through_the_Excel_view()
+        Dim l As New B03Tests.Lauf
+        Dim zeilen As Integer = -1
+        Dim xls As Boolean = False
+        Drucke("KAL266", l, "CB_EXL,CB_KAX266", Sub(tmp)
+                                                       Dim f As Form = l.Offen("KAX266")
+                                                       zeilen = CType(B03Tests.Teil(f, "EXANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Count
+                                                       B03Tests.Teil(f, "F8").PerformClick()
+                                                       xls = IO.File.Exists(tmp & "KAL266_IBS.xls")
+                                                   End Sub)
+        Assert.True(zeilen > 0)
+        Assert.True(xls)
         Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
