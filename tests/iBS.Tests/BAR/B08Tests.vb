@@ -293,4 +293,59 @@ Public Class B08Tests
         Assert.Equal("Neu GmbH/Bonn", zurueck)
     End Sub
 
+    ' KAL380 (invoice print), opened from KABRK300's menu with the standard template KAL380_STD in
+    ' the template folder: F8 with PDF chosen prints the marked invoice to KAL380_<user>.PDF in
+    ' TMPDIR and marks it printed (KZ D); the unmarked one stays new.
+    <Fact>
+    Public Sub Invoice_print_F8_prints_the_marked_invoice_and_marks_it_printed()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('908004', '908005')")
+            For Each nr As String In {"908004", "908005"}
+                Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, ART, USTNR, RSUMME, RDATUM, AG_NAME1, AG_ORT) VALUES (1, 'R', 0, 0, ?, 'N', 0, 'N', 1, 1000, SYSDATE, 'Kunde GmbH', 'Bonn')", nr)
+            Next
+        End Using
+        Daten(False)
+        OhneEinstellungen()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B08P_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL380_STD.LST", "")
+        Dim seiten As Integer = 0
+        Dim l As New B03Tests.Lauf
+        Dim rk As Form = Nothing
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708"
+               End Sub)
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   rk = l.Offen("KABRK300")
+                   CType(B03Tests.Teil(rk, "tsm_KAL380"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL380")
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       r.Cells("DRUK").Value = (CStr(r.Cells("RENR").Value).Trim = "908004")
+                   Next
+                   B03Tests.Teil(f, "CB_PDF").Checked = True
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub()
+                   ' KABPR111 clears the temporary folder when it closes: the report is read before.
+                   If IO.File.Exists(tmp & "KAL380_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & "KAL380_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                           seiten = pdf.PageCount
+                       End Using
+                   End If
+                   If l.Offen("KAL380") IsNot Nothing Then l.Offen("KAL380").Close()
+               End Sub)
+        l.Dann(Sub() rk.Close())
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.True(seiten > 0)
+        Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('908004', '908005') ORDER BY NUMMER")
+        Assert.Equal({"908004/D", "908005/N"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "/" & CStr(r(1)).Trim).ToArray)
+    End Sub
+
 End Class
