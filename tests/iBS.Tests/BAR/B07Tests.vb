@@ -273,30 +273,15 @@ Public Class B07Tests
         Assert.Equal(125D, CDec(kosten))
     End Sub
 
-    ' KAL268 (subcontractor services print), opened from KABPR111's menu: its first start makes
-    ' the user's settings row in KAVOR, and closing it returns to KABPR111 without an error.
-    <Fact>
-    Public Sub Subcontractor_print_makes_the_users_settings_row_and_closes()
-        Projekt("B07U")
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
-            cnn.Open()
-            Sql(cmd, "DELETE FROM KAVOR WHERE PROGRAMM = 'KAL268' AND BENUTZER = 'IBS'")
-        End Using
-        Dim l As B03Tests.Lauf = Menue("B07U", "KAL268", Sub(lauf, f) Assert.Equal("KAL268", f.Name))
-        Dim drvor As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KAL268' AND BENUTZER = 'IBS'")
-        Assert.Contains("KAL268", l.Masken)
-        Assert.DoesNotContain(l.Fehler, Function(f) f.Contains("ObjectDisposed"))
-        Assert.Equal(1, drvor.Rows.Count)
-    End Sub
-
     ' KABPF220 (position factors), opened from KABKK213's menu, lists the project's positions with
-    ' their line totals and sums them.
+    ' their line totals and sums them, also a position with no factor stored (SCHUETTELN NULL).
     <Fact>
     Public Sub Position_factors_list_the_positions_and_their_total()
         Projekt("B07F")
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET GP_KAL = LV_MENGE * EP_KAL WHERE FIRMA = 1 AND PROJEKT = 'B07F'", cnn)
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
-            cmd.ExecuteNonQuery()
+            Sql(cmd, "UPDATE KABPOS SET GP_KAL = LV_MENGE * EP_KAL WHERE FIRMA = 1 AND PROJEKT = 'B07F'")
+            Sql(cmd, "UPDATE KABPOS SET SCHUETTELN = NULL WHERE FIRMA = 1 AND PROJEKT = 'B07F' AND TEXT = 'Schalung'")
         End Using
         Dim zeilen As Integer = -1
         Dim summe As Object = Nothing
@@ -316,6 +301,253 @@ Public Class B07Tests
         Assert.Equal(New String() {}, l.Fehler.ToArray)
         Assert.Equal(2, zeilen)
         Assert.Equal(1120D, CDec(summe))
+    End Sub
+
+    ' KAL268 (subcontractor services print), opened from KABPR111's menu with a template in the
+    ' template folder, lists the cost elements of the project's subcontracting cost types (KAART
+    ' B), each marked; F8 with PDF chosen prints them to KAL268_<user>.PDF in TMPDIR, and closing
+    ' keeps the user's choices in KAVOR (L_SETZE_VG).
+    <Fact>
+    Public Sub Subcontractor_print_prints_the_marked_elements_and_keeps_the_choices()
+        Projekt("B07U")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KAVOR WHERE PROGRAMM = 'KAL268' AND BENUTZER = 'IBS'")
+            Sql(cmd, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07U'")
+            Sql(cmd, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07U'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS) VALUES (1, 'B07U', 'A', '1', 'Lohn', 'Lohn', 'L', 'F')")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS) VALUES (1, 'B07U', 'A', '4', 'Nachunternehmer', 'NU', 'B', 'F')")
+            For Each z As Object() In {New Object() {1, "4", "Estrich Meier", 100D}, New Object() {2, "1", "Eigenleistung", 50D}}
+                Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B07U', '   :   :   :   :  1:      10:   ', 1, ?, ?, ?, 1, 1, ?)", z)
+            Next
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07U_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL268.LST", "")
+        Dim liste As New List(Of String)
+        Dim pdf As Boolean = False
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07U"
+               End Sub)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KAL268"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL268")
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "EKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       liste.Add(CStr(r.Cells("TNU").Value) & "/" & CStr(r.Cells("MAR").Value))
+                   Next
+                   B03Tests.Teil(f, "CB_PDF").Checked = True
+                   B03Tests.Teil(f, "CB_NU").Checked = True
+                   B03Tests.Teil(f, "F8").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   pdf = IO.File.Exists(tmp & "KAL268_IBS.PDF")
+                   If l.Offen("KAL268") IsNot Nothing Then l.Offen("KAL268").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Dim drvor As String = CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KAL268' AND BENUTZER = 'IBS'").Rows(0)(0))
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"Estrich Meier/True"}, liste.ToArray)
+        Assert.True(pdf)
+        Assert.Contains("CB_NU=T", drvor)
+        Assert.Contains("AUSGABE=P", drvor)
+    End Sub
+
+    ' KABPU220 (levies per position), opened from KABKK213's menu: a levy typed as a formula into
+    ' FAK_ gives the position's new target price ((GP - levy) / quantity); F8 ("OK") stores the
+    ' levy in KABAOP and the new price as EP_ZIEL, closes, and KABKK213 opens KABUM218 to spread
+    ' the levies' total.
+    <Fact>
+    Public Sub Levies_store_the_new_target_price_and_go_on_to_the_distribution()
+        Projekt("B07P")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "UPDATE KABPOS SET GP_KAL = LV_MENGE * EP_KAL WHERE FIRMA = 1 AND PROJEKT = 'B07P'")
+            Sql(cmd, "DELETE FROM KABAOP WHERE FIRMA = 1 AND PROJEKT = 'B07P'")
+        End Using
+        Dim neu As String = Nothing
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07P")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABKK213"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABKK213"), "tsm_KABPU220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim grid = CType(B03Tests.Teil(l.Offen("KABPU220"), "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   Dim z = Zeile(grid, "KURZ", "Beton")
+                   grid.ActiveCell = z.Cells("FAK_")
+                   z.Cells("FAK_").Value = "2*50"
+                   grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                   grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                   neu = CStr(z.Cells("NEU_").Value)
+               End Sub)
+        l.Dann(Sub() B03Tests.Teil(l.Offen("KABPU220"), "F8").PerformClick())
+        For Each n In {"KABUM218", "KABPU220", "KABKK213"}
+            Dim maske As String = n
+            l.Dann(Sub()
+                       If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                   End Sub)
+        Next
+        l.Starte("KABPR111")
+        Assert.Equal("72,00", neu)
+        Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT VS_01, KOMMENTAR FROM KABAOP WHERE FIRMA = 1 AND PROJEKT = 'B07P'")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal(100D, CDec(dt.Rows(0)("VS_01")))
+        Assert.Equal(72D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT EP_ZIEL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07P' AND TEXT = 'Beton'").Rows(0)(0)))
+        Assert.Contains("KABUM218", l.Masken)
+    End Sub
+
+    ' KABPV215 (position variables), opened from KABEN220's menu on the position shown: a variable
+    ' with its value typed into an empty row is stored for that position in KABPOV with F8, which
+    ' closes the screen; a variable without a value is refused and nothing is stored.
+    <Fact>
+    Public Sub Position_variables_store_the_named_values_of_the_position()
+        Projekt("B07E")
+        For Each wert As String In {"", "2,5"}
+            Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPOV WHERE FIRMA = 1 AND PROJEKT = 'B07E'", cnn)
+                cnn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            Dim oz As String = Nothing
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07E")
+            l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+            l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABEN220"), ToolStripMenuItem).PerformClick())
+            l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_KABPV215"), ToolStripMenuItem).PerformClick())
+            l.Dann(Sub()
+                       oz = CStr(B03Tests.Glob("OZAktuell"))
+                       Dim f As Form = l.Offen("KABPV215")
+                       Dim z = CType(B03Tests.Teil(f, "PVEIN"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows(0)
+                       z.Cells("VNR").Value = "L"
+                       z.Cells("VWE").Value = wert
+                       z.Cells("BEZ").Value = "Laenge"
+                       B03Tests.Teil(f, "F8").PerformClick()
+                   End Sub)
+            ' After saving, KABEN220 renumbers the position with KABNR220, which closes in its Load.
+            For Each n In {"KABNR220", "KABPV215", "KABEN220"}
+                Dim maske As String = n
+                l.Dann(Sub()
+                           If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                       End Sub)
+            Next
+            l.Starte("KABPR111")
+            Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, NUMMER, WERT, BEZ FROM KABPOV WHERE FIRMA = 1 AND PROJEKT = 'B07E'")
+            If wert = "" Then
+                Assert.Contains(l.Meldungen, Function(m) m.Contains("Für die Variable 'L' haben Sie keinen Wert eingegeben!"))
+                Assert.Equal(0, dt.Rows.Count)
+            Else
+                Assert.Equal(1, dt.Rows.Count)
+                Assert.Equal(oz.TrimEnd, CStr(dt.Rows(0)("OZ")).TrimEnd)
+                Assert.Equal("L/2.50/Laenge", CStr(dt.Rows(0)("NUMMER")).Trim & "/" & CDec(dt.Rows(0)("WERT")).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "/" & CStr(dt.Rows(0)("BEZ")).Trim)
+            End If
+        Next
+    End Sub
+
+    ' Opens a costing print from KABPR111's menu for project B07D (position Beton with one material
+    ' cost element of 10, marked for the EFB sheets with KZ_WIEVOR; a wage cost type 1 of ART S),
+    ' with a template <screen>.LST in the template folder, chooses PDF and prints with F8;
+    ' returns the pages of <screen>_<user>.PDF in TMPDIR and the run's messages.
+    Private Shared Function Drucke(ByVal maske As String, ByVal l As B03Tests.Lauf, Optional ByVal ausgabe As String = "CB_PDF", Optional ByVal danach As Action(Of String) = Nothing) As Integer
+        Projekt("B07D")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABEKT", "KABTL"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07D'")
+            Next
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A', KZ_WIEVOR = 'T' WHERE FIRMA = 1 AND PROJEKT = 'B07D' AND TEXT = 'Beton'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, BFAK) VALUES (1, 'B07D', 'A', '1', 'Lohn', 'Lohn', 'L', 'S', 'F', 1, 1, 1)")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, BFAK) VALUES (1, 'B07D', 'A', '2', 'Stoffe', 'Stoffe', 'M', 'M', 'F', 1, 1, 1)")
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B07D', '   :   :   :   :  1:      10:   ', 1, 'Beton', 1, 1)")
+            Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B07D', '   :   :   :   :  1:      10:   ', 1, 1, '2', 'Beton', 1, 1, 10)")
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07D_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & maske & ".LST", "")
+        Dim seiten As Integer = 0
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07D"
+               End Sub)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_" & maske), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   For Each n As String In ausgabe.Split(","c)
+                       B03Tests.Teil(l.Offen(maske), n).Checked = True
+                   Next
+                   B03Tests.Teil(l.Offen(maske), "F8").PerformClick()
+               End Sub)
+        If danach IsNot Nothing Then l.Dann(Sub() danach(tmp))
+        l.Dann(Sub()
+                   ' KABPR111 clears the temporary folder when it closes: the report is read before.
+                   If IO.File.Exists(tmp & maske & "_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & maske & "_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                           seiten = pdf.PageCount
+                       End Using
+                   End If
+                   If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Return seiten
+    End Function
+
+    ' KAL265 (costing sheet), opened from KABPR111's menu: F8 recalculates the project (the
+    ' difference goes to the wage cost type, "OK") and prints the sheet to PDF.
+    <Fact>
+    Public Sub Costing_sheet_prints_the_recalculated_project_to_PDF()
+        Dim l As New B03Tests.Lauf
+        Assert.True(Drucke("KAL265", l) > 0)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("auf Lohn verrechnet werden?"))
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+    End Sub
+
+    ' KAL265 with "Excel" (CB_KAX265): F8 writes the sheet's lines to TMPDIR\KAL265 and shows them
+    ' in KAX265, whose F8 exports them to KAL265.xls.
+    <Fact>
+    Public Sub Costing_sheet_exports_its_lines_through_the_Excel_view()
+        Dim l As New B03Tests.Lauf
+        Dim zeilen As Integer = -1
+        Dim xls As Boolean = False
+        Drucke("KAL265", l, "CB_KAX265", Sub(tmp)
+                                                Dim f As Form = l.Offen("KAX265")
+                                                zeilen = CType(B03Tests.Teil(f, "EXANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Count
+                                                B03Tests.Teil(f, "F8").PerformClick()
+                                                xls = IO.File.Exists(tmp & "KAL265.xls")
+                                            End Sub)
+        Assert.True(zeilen > 0)
+        Assert.True(xls)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+    End Sub
+
+    ' KAL266 (EFB price sheets), opened from KABPR111's menu: F8 prints the positions marked for
+    ' the sheets (KZ_WIEVOR) to PDF.
+    <Fact>
+    Public Sub EFB_sheets_print_the_marked_positions_to_PDF()
+        Dim l As New B03Tests.Lauf
+        Assert.True(Drucke("KAL266", l) > 0)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+    End Sub
+
+    ' KAL266 with Excel and its view (CB_EXL, CB_KAX266): F8 writes the marked positions to
+    ' TMPDIR\KAL266_<user> and shows them in KAX266, whose F8 exports them to KAL266_<user>.xls.
+    <Fact>
+    Public Sub EFB_sheets_export_the_marked_positions_through_the_Excel_view()
+        Dim l As New B03Tests.Lauf
+        Dim zeilen As Integer = -1
+        Dim xls As Boolean = False
+        Drucke("KAL266", l, "CB_EXL,CB_KAX266", Sub(tmp)
+                                                       Dim f As Form = l.Offen("KAX266")
+                                                       zeilen = CType(B03Tests.Teil(f, "EXANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Count
+                                                       B03Tests.Teil(f, "F8").PerformClick()
+                                                       xls = IO.File.Exists(tmp & "KAL266_IBS.xls")
+                                                   End Sub)
+        Assert.True(zeilen > 0)
+        Assert.True(xls)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
 End Class
