@@ -31,3 +31,6 @@ INSERT INTO KASKOA (FIRMA, NUMMER, BEZ, KFAK, ZFAK, BGK, AGK, WUG, BFAK, BFAK_K)
   (1, '1', 'Lohn', 1, 1, 1, 1, 1, 1, 1), (1, '2', 'Material', 1, 1, 1, 1, 1, 1, 1), (1, '3', 'Geräte', 1, 1, 1, 1, 1, 1, 1);
 -- KASLO024 (labour): an item's cost type KA is a cost type number (KASKOA.NUMMER), saved as text.
 ALTER TABLE KASLON MODIFY KA VARCHAR2(100);
+-- KAL370 F8 (take-off print): a sheet exists when the first column of its row (SELECT *), the
+-- company, is not 0.
+ALTER TABLE KABMEK MODIFY FIRMA NUMBER NOT NULL FIRST;

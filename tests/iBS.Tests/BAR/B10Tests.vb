@@ -62,9 +62,9 @@ Public Class B10Tests
             cmd.ExecuteNonQuery()
             cmd.CommandText = "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B10T'"
             cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, BIETER, OZ_MASKE) VALUES (1, 'B10T', 'Neubau Kita', '0', '11PPPP')"
+            cmd.CommandText = "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, BIETER, OZ_MASKE, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B10T', 'Neubau Kita', '0', '11PPPP', 2, 4)"
             cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, EP_FAK) VALUES (1, 'B10T', '010010', 'F', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 80)"
+            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, EP_FAK) VALUES (1, 'B10T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 80)"
             cmd.ExecuteNonQuery()
         End Using
         B03Tests.Glob("PROJEKT_NR") = "B10T"
@@ -151,10 +151,11 @@ Public Class B10Tests
     End Function
 
     ' Opens a print screen from KABPR111's menu for the user's current project B10T (one
-    ' position, tender 100, invoiced 120, one cost type), with a template <screen>.LST in the
-    ' template folder, chooses PDF and the invoiced quantities and prints with F8; returns the
-    ' pages of <screen>_<user>.PDF in TMPDIR.
-    Private Shared Function DruckeProjekt(maske As String) As Integer
+    ' position, tender 100, invoiced 120, one cost type), with an empty template <vorlage>.LST in
+    ' the template folder, chooses PDF and the given options and prints with F8; asserts that
+    ' <screen>_..._<user>.PDF was written to TMPDIR and returns the data the screen handed to the
+    ' report (its LLDRUCK).
+    Private Shared Function DruckeProjekt(maske As String, vorlage As String, ParamArray optionen() As String) As DataSet
         Projekt()
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
             cnn.Open()
@@ -167,7 +168,7 @@ Public Class B10Tests
         Dim vorher As Object = AktuellesProjekt("B10T")
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10L_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp & "DV")
-        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & maske & ".LST", "")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & vorlage & ".LST", "")
         Dim l As New B03Tests.Lauf
         l.Dann(Sub()
                    B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
@@ -175,25 +176,30 @@ Public Class B10Tests
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B10T"
                    Klick(l.Haupt, "tsm_" & maske)
                End Sub)
-        l.Dann(Sub()
-                   B03Tests.Teil(l.Offen(maske), "CB_PDF").Checked = True
-                   GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(l.Offen(maske), "CB_IST_SFA"), {EventArgs.Empty})
-                   Klick(l.Offen(maske), "F8")
-               End Sub)
         Dim seiten As Integer = 0
+        Dim maskeForm As Form = Nothing
+        l.Dann(Sub()
+                   maskeForm = l.Offen(maske)
+                   B03Tests.Teil(maskeForm, "CB_PDF").Checked = True
+                   For Each o In optionen
+                       GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(maskeForm, o), {EventArgs.Empty})
+                   Next
+                   Klick(maskeForm, "F8")
+               End Sub)
         l.Dann(Sub()
                    If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
                    ' KABPR111 clears the temporary folder when it closes: the report is read before.
-                   If IO.File.Exists(tmp & maske & "_IBS.PDF") Then
-                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & maske & "_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                   For Each datei In IO.Directory.GetFiles(tmp, maske & "_*IBS.PDF")
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(datei, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
                            seiten = pdf.PageCount
                        End Using
-                   End If
+                   Next
                End Sub)
         l.Starte("KABPR111")
         AktuellesProjekt(vorher)
         IO.Directory.Delete(tmp, True)
-        Return seiten
+        Assert.True(seiten > 0)
+        Return CType(B03Tests.Teil(maskeForm, "LLDRUCK"), DataSet)
     End Function
 
     ' KAL374 (quantities over or under the tender, REB), opened from KABPR111's menu: F8 hands
@@ -201,7 +207,41 @@ Public Class B10Tests
     ' off the tender, per cost type, to the report, which writes the PDF.
     <Fact>
     Public Sub KAL374_F8_prints_the_positions_off_the_tender_quantity_to_PDF()
-        Assert.True(DruckeProjekt("KAL374") > 0)
+        DruckeProjekt("KAL374", "KAL374", "CB_IST_SFA")
+    End Sub
+
+    ' KAL373 (tender against invoiced quantities), opened from KABPR111's menu: F8 with the
+    ' invoiced quantities hands each position with its quantities, their difference and its
+    ' percentage to the report, and the project's totals (tender 100 m2 and invoiced 120 m2 at 80).
+    <Fact>
+    Public Sub KAL373_F8_prints_tender_against_invoiced_quantities_to_PDF()
+        Dim daten As DataTable = DruckeProjekt("KAL373", "KAL373", "CB_IST_SFA").Tables("DATEN")
+        Dim pos As DataRow = daten.Select("GRUPPE = '105'").Single
+        Assert.Equal({"01.0010", "100,000", "120,000", "20,000", "20,00"}, {pos("OZ"), pos("Sollmenge"), pos("Istmenge"), pos("Soll-Ist_Menge"), pos("Soll-Ist_Menge_Pro")})
+        Dim summe As DataRow = daten.Select("GRUPPE = '320'").Single
+        Assert.Equal({"8.000,00", "9.600,00", "1.600,00"}, {summe("Sollbetrag"), summe("Istbetrag"), summe("Soll-Ist_Betrag")})
+    End Sub
+
+    ' KAL370 (take-off print), opened from KABPR111's menu with its standard template: F8 reads
+    ' the sheets of the project (sheet 01 with line 0001A1, 2*3,5) and hands each line with its
+    ' result and each position with its quantity and total from the sheets to the report.
+    <Fact>
+    Public Sub KAL370_F8_prints_the_take_off_sheets_to_PDF()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            For Each befehl In {"DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B10T'",
+                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B10T', '01', 'Erdgeschoss', 'T', 'F', 'T', 'F')",
+                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B10T', '0001A1', '   :   :   :   :  1:      10:   ', '01', 91, '2*3,5', 7, 3)"}
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim daten As DataTable = DruckeProjekt("KAL370", "KAL370_STD").Tables("POSITION")
+        Dim zeile As DataRow = daten.Select("GRUPPE = '210'").Single
+        Assert.Equal({"01", "0001A1", "2*3,5", "7,000"}, {zeile("BLATT"), zeile("ADRESSE"), zeile("TERM"), zeile("Ergebnis")})
+        Dim pos As DataRow = daten.Select("GRUPPE = '410'").Single
+        Assert.Equal({"01.0010", "7,000", "80,00", "560,00"}, {pos("OZ"), pos("MENGE"), pos("EP"), pos("GP")})
     End Sub
 
     ' KAL350 (invoice print), opened from KABPR111's menu for project B10T, reads the project at
