@@ -34,3 +34,8 @@ ALTER TABLE KASLON MODIFY KA VARCHAR2(100);
 -- KAL370 F8 (take-off print): a sheet exists when the first column of its row (SELECT *), the
 -- company, is not 0.
 ALTER TABLE KABMEK MODIFY FIRMA NUMBER NOT NULL FIRST;
+USE DBIBS;
+-- KABUB795 transfer (target costs to cost accounting): a posting is kept per company, month,
+-- cost centre, account and running number; the month is the date chosen in MONAT.
+ALTER TABLE CTEPOS MODIFY MONAT DATE NOT NULL, MODIFY SACH_KTO NUMBER NOT NULL, MODIFY LFD_NR NUMBER NOT NULL,
+  DROP PRIMARY KEY, ADD PRIMARY KEY (FIRMA, MONAT, KST, SACH_KTO, LFD_NR);

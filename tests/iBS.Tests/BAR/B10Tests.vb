@@ -55,7 +55,8 @@ Public Class B10Tests
     End Sub
 
 
-    ' Project B10T with one position, for the screens that refuse a project without positions.
+    ' Project B10T with one position (tender 100, invoiced 120), its type and one cost type, for
+    ' the screens that refuse a project without them.
     Private Shared Sub Projekt()
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
             cnn.Open()
@@ -64,7 +65,15 @@ Public Class B10Tests
             cmd.ExecuteNonQuery()
             cmd.CommandText = "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, BIETER, OZ_MASKE, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B10T', 'Neubau Kita', '0', '11PPPP', 2, 4)"
             cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, EP_FAK) VALUES (1, 'B10T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 80)"
+            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, SF_MENGE, EP_FAK, POSART) VALUES (1, 'B10T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 120, 80, '1')"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B10T'"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS, BGK, AGK, WUG) VALUES (1, 'B10T', 'A', '1', 'Lohnkosten', 'Lohn', 'L', 'F', 1, 1, 1)"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B10T'"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP) VALUES (1, 'B10T', 1, 'N', 'Normalposition', 'F')"
             cmd.ExecuteNonQuery()
         End Using
         B03Tests.Glob("PROJEKT_NR") = "B10T"
@@ -150,21 +159,12 @@ Public Class B10Tests
         Return If(vorher.Rows.Count = 0, DBNull.Value, vorher.Rows(0)(0))
     End Function
 
-    ' Opens a print screen from KABPR111's menu for the user's current project B10T (one
-    ' position, tender 100, invoiced 120, one cost type), with an empty template <vorlage>.LST in
+    ' Opens a print screen from KABPR111's menu for the user's current project B10T, with an empty template <vorlage>.LST in
     ' the template folder, chooses PDF and the given options and prints with F8; asserts that
     ' <screen>_..._<user>.PDF was written to TMPDIR and returns the data the screen handed to the
     ' report (its LLDRUCK).
     Private Shared Function DruckeProjekt(maske As String, vorlage As String, ParamArray optionen() As String) As DataSet
         Projekt()
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART) VALUES (1, 'B10T', 'A', '1', 'Lohnkosten', 'Lohn', 'L')"
-            cmd.ExecuteNonQuery()
-            cmd.CommandText = "UPDATE KABPOS SET SF_MENGE = 120 WHERE FIRMA = 1 AND PROJEKT = 'B10T'"
-            cmd.ExecuteNonQuery()
-        End Using
         Dim vorher As Object = AktuellesProjekt("B10T")
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10L_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp & "DV")
@@ -344,6 +344,110 @@ Public Class B10Tests
         Assert.Contains("B10U1", nummern)
         Assert.DoesNotContain("B10U2", nummern)
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Sie haben keine Projekt(e) zur Übergabe markiert!"))
+    End Sub
+
+    ' KABUB795 F8 with project B10U1 marked: the quantities of its sheets of the chosen month
+    ' (line 0001A1: 7 m2 of position 01.0010) times the costs of the position's items (10 per
+    ' unit, cost type 1 on account 4000) are posted to the project's cost centre; an open posting
+    ' of the cost centre from an earlier run is replaced.
+    <Fact>
+    Public Sub KABUB795_F8_posts_the_target_costs_of_the_marked_project()
+        Dim monat As New Date(Date.Today.Year, Date.Today.Month, 1)
+        Dim oz As String = "   :   :   :   :  1:      10:   "
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER IN ('B10U1', 'B10U2')", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            For Each befehl In {"INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, KOSTENSTELLE, KZ_SOLL_BEBU) VALUES (1, 'B10U1', 'Halle', 4711, 'T')",
+                                "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B10U1'", "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B10U1'",
+                                "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B10U1'", "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B10U1'",
+                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, DATUM_ERF) VALUES (1, 'B10U1', '01', 'Erdgeschoss', ?)",
+                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG) VALUES (1, 'B10U1', '0001A1', '" & oz & "', '01', '2*3,5', 7)",
+                                "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, ME, KOS, KOF) VALUES (1, 'B10U1', '" & oz & "', 0, 1, '1', 'Kalksandstein', 'm2', 10, 1)",
+                                "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, ART, BEBU_SACH, KFAK, ZFAK, BGK, AGK, WUG) VALUES (1, 'B10U1', 'A', '1', 'Material', 'M', 4000, 1, 1, 1, 1, 1)"}
+                cmd.CommandText = befehl
+                cmd.Parameters.Clear()
+                If befehl.Contains("?") Then cmd.Parameters.Add("DATUM_ERF", OdbcType.DateTime).Value = monat.AddDays(9)
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Using cnn As New OdbcConnection(B03Tests.CnnDBIBS), cmd As New OdbcCommand("DELETE FROM CTEPOS WHERE FIRMA = 1 AND KST = 4711", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO CTEPOS (FIRMA, MONAT, KST, SACH_KTO, LFD_NR, STAT, BETRAG) VALUES (1, ?, 4711, 4000, 1, 0, 999)"
+            cmd.Parameters.Add("MONAT", OdbcType.DateTime).Value = monat
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10U_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABUB795"))
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Dim f As Form = l.Offen("KABUB795")
+                   B03Tests.Teil(f, "MONAT").Value = monat
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       If CStr(r.Cells("NUMMER").Value).Trim = "B10U1" Then r.Cells("MARK").Value = True
+                   Next
+                   Klick(f, "F8")
+               End Sub)
+        ' The protocol is opened with notepad.exe: a viewer that does nothing stands in for it.
+        IO.File.WriteAllText(tmp & "notepad.exe", "#!/bin/sh" & vbLf)
+        Process.Start("chmod", "+x " & tmp & "notepad.exe").WaitForExit()
+        Dim pfad As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", tmp & IO.Path.PathSeparator & pfad)
+        l.Starte("KABPR111")
+        Environment.SetEnvironmentVariable("PATH", pfad)
+        IO.Directory.Delete(tmp, True)
+        Dim buchungen As DataTable = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT SACH_KTO, LFD_NR, BETRAG, MENGE, ME, STAMM_TEXT FROM CTEPOS WHERE FIRMA = 1 AND KST = 4711")
+        Assert.Equal(1, buchungen.Rows.Count)
+        Assert.Equal({4000D, 1D, 70D, 7D}, {CDec(buchungen.Rows(0)("SACH_KTO")), CDec(buchungen.Rows(0)("LFD_NR")), CDec(buchungen.Rows(0)("BETRAG")), CDec(buchungen.Rows(0)("MENGE"))})
+        Assert.Equal({"m2", "Kalksandstein"}, {CStr(buchungen.Rows(0)("ME")), CStr(buchungen.Rows(0)("STAMM_TEXT"))})
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("für '1' Projekt(e) die Sollkosten übergeben"))
+    End Sub
+
+    ' KAL374K (list for the Excel macro), opened with B_KAPELLMANN from KAL374 (from KABPR111's
+    ' menu): F8 writes the project's positions with their tender quantity and its 90 % and 110 %
+    ' bounds to the list file in TMPDIR, which the macro workbook then reads (Excel is a
+    ' stand-in here).
+    <Fact>
+    Public Sub KAL374K_F8_writes_the_list_for_the_Excel_macro()
+        Projekt()
+        Dim vorher As Object = AktuellesProjekt("B10T")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10K_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        Dim xls As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10X_" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(tmp)
+        IO.Directory.CreateDirectory(xls)
+        IO.File.WriteAllText(IO.Path.Combine(xls, "KAPELLMANN.XLS"), "")
+        IO.File.WriteAllText(IO.Path.Combine(xls, "KAL374.LST"), "")
+        Dim liste As String = Nothing
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = xls
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B10T"
+                   Klick(l.Haupt, "tsm_KAL374")
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KAL374"), "B_KAPELLMANN"))
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Glob("ExcelVerzeichnis") = xls
+                   Dim f As Form = l.Offen("KAL374K")
+                   B03Tests.Teil(f, "DNAME").Value = IO.Path.Combine(xls, "KAPELLMANN.XLS")
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub()
+                   liste = IO.File.ReadAllText(tmp & "Cyrovexliste_Projekt_B10T_IBS")
+                   If l.Offen("KAL374K") IsNot Nothing Then l.Offen("KAL374K").Close()
+               End Sub)
+        l.Dann(Sub() If l.Offen("KAL374") IsNot Nothing Then l.Offen("KAL374").Close())
+        l.Starte("KABPR111")
+        AktuellesProjekt(vorher)
+        IO.Directory.Delete(tmp, True)
+        IO.Directory.Delete(xls, True)
+        Dim zeilen() As String = liste.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal("0;0;", zeilen(1))
+        Assert.StartsWith("OZ;ME;PA;Kurztext;LV-Menge;90 %;100 %;", zeilen(2))
+        Assert.StartsWith("""01.0010"";m2;N;""Mauerwerk KS 24"";100,000;90,000;110,000;", zeilen(3))
+        Assert.Empty(l.Meldungen)
     End Sub
 
     ' KAL350VT (distribution list), opened with B_VT from KAL370: F8 refuses a name that cannot
