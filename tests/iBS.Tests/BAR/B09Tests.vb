@@ -6,8 +6,17 @@ Imports Xunit
 
 ' BAR chunk B09: the quantity take-off (KABME310 and its sheets), on the sample database.
 Public Class B09Tests
+    Implements IDisposable
 
     Private Const CnnKAIBS As String = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
+
+    ' The closed screens (and the menus KABGR310's test opens) are finalized after each test,
+    ' while their fonts still live: left to the end of the run, Mono finalizes the fonts first and
+    ' a tool strip text box's finalizer then throws and ends the runner.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
 
     Private Shared Sub Zeile(cmd As OdbcCommand, adresse As String, erg As Decimal, zsu As Decimal)
         cmd.CommandText = "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, ERG, ZSU) VALUES (?, ?, ?, ?, ?, ?, ?)"
@@ -376,13 +385,23 @@ Public Class B09Tests
 
     ' Formula 22 (cross section from coordinates, KAB21310): the outline (0|0) (0|4) (2|4) (2|0)
     ' back to (0|0) gives the area 8 with F5; the graphics button opens KABGR310, which names
-    ' that area and, with the fill switched on, draws the figure filled (beige by default).
+    ' that area and, with the fill switched on, draws the figure filled (beige by default, light
+    ' blue once that colour is chosen in Optionen > Füllfarbe).
     <Fact>
     Public Sub Formula_22_computes_the_cross_section_and_KABGR310_draws_it()
         Aufmass("NK2_RUND=F")
         Dim l As New B03Tests.Lauf
+        ' The fill is switched on in the user's saved settings of KABGR310 (under Mono a click on
+        ' the fill item opens its colour menu and does not switch it).
+        Dim vorgabe As String = ""
+        GL.UFModule.PutItemID(vorgabe, "FUELL", "T")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABGR310', 'IBS', ?)", cnn)
+            cnn.Open()
+            cmd.Parameters.Add("DRVOR", OdbcType.VarChar).Value = vorgabe
+            cmd.ExecuteNonQuery()
+        End Using
         Dim text As String = ""
-        Dim gefuellt As Boolean = False
+        Dim farben As New List(Of Boolean())
         l.Dann(Sub()
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
                    Klick(l.Haupt, "F4")
@@ -414,22 +433,42 @@ Public Class B09Tests
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABGR310")
                    text = CStr(B03Tests.Teil(f, "KOMMENTAR").Value)
-                   CType(B03Tests.Teil(f, "tsm_FUELL"), ToolStripMenuItem).Checked = True
                    Klick(f, "tsb_GRAFIK")
-                   Dim bild = CType(CType(B03Tests.Teil(f, "PiBo"), PictureBox).Image, Drawing.Bitmap)
-                   For x = 0 To bild.Width - 1 Step 2
-                       For y = 0 To bild.Height - 1 Step 2
-                           If bild.GetPixel(x, y).ToArgb = Drawing.Color.Beige.ToArgb Then gefuellt = True
-                       Next
-                   Next
+                   farben.Add(Flaeche(f))
+                   CType(B03Tests.Teil(f, "tsm_OPTIONEN"), ToolStripMenuItem).ShowDropDown()
+                   CType(B03Tests.Teil(f, "tsm_FUELL"), ToolStripMenuItem).ShowDropDown()
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KABGR310"), "tsm_FUELL_01"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABGR310")
+                   Dim optionen = CType(B03Tests.Teil(f, "tsm_OPTIONEN"), ToolStripMenuItem)
+                   optionen.HideDropDown()
+                   farben.Add(Flaeche(f))
                    f.Close()
+                   ' Mono leaves a menu that was shown (with its text box tsb_ANI) to the finalizer.
+                   optionen.DropDown.Dispose()
                End Sub)
         l.Dann(Sub() l.Offen("KAB21310").Close())
         l.Dann(Sub() l.Offen("KABME310").Close())
         l.Starte("KABPR111")
         Assert.Equal("Fläche = 8,000 Qm", text)
-        Assert.True(gefuellt)
+        Assert.Equal({True, False}, farben(0))
+        Assert.Equal({False, True}, farben(1))
     End Sub
+
+    ' Whether KABGR310's drawing shows the beige (default) and the light blue fill.
+    Private Shared Function Flaeche(f As Form) As Boolean()
+        Dim bild = CType(CType(B03Tests.Teil(f, "PiBo"), PictureBox).Image, Drawing.Bitmap)
+        Dim gefunden = {False, False}
+        For x = 0 To bild.Width - 1 Step 2
+            For y = 0 To bild.Height - 1 Step 2
+                Dim farbe As Integer = bild.GetPixel(x, y).ToArgb
+                If farbe = Drawing.Color.Beige.ToArgb Then gefunden(0) = True
+                If farbe = Drawing.Color.LightBlue.ToArgb Then gefunden(1) = True
+            Next
+        Next
+        Return gefunden
+    End Function
 
     ' KABME310's address list (Funktionen > KABAD310): a marked line is moved to the sheet number
     ' typed in (Funktionen > Aufmaßblatt); a sheet that does not exist yet is made on the way.
