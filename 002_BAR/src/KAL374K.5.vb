@@ -26,6 +26,7 @@ Partial Public Class KAL374K
             daKABKOA.SelectCommand = cmdKABKOA
             dtKABKOA = New DataTable
             daKABKOA.Fill(dtKABKOA)
+            daKABKOA.UpdateCommand = New OdbcCommandBuilder(daKABKOA).GetUpdateCommand(True)
             ' When a project has no cost types, only the message is shown and nothing is written.
             If dtKABKOA.Rows.Count = 0 Then
                 ASKText = ""

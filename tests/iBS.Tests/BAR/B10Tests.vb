@@ -67,6 +67,8 @@ Public Class B10Tests
             cmd.ExecuteNonQuery()
             cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, SF_MENGE, EP_FAK, POSART) VALUES (1, 'B10T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 120, 80, '1')"
             cmd.ExecuteNonQuery()
+            cmd.CommandText = "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B10T'"
+            cmd.ExecuteNonQuery()
             cmd.CommandText = "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B10T'"
             cmd.ExecuteNonQuery()
             cmd.CommandText = "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS, BGK, AGK, WUG) VALUES (1, 'B10T', 'A', '1', 'Lohnkosten', 'Lohn', 'L', 'F', 1, 1, 1)"
@@ -165,6 +167,10 @@ Public Class B10Tests
     ' report (its LLDRUCK).
     Private Shared Function DruckeProjekt(maske As String, vorlage As String, ParamArray optionen() As String) As DataSet
         Projekt()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, KOS, KOF) VALUES (1, 'B10T', '   :   :   :   :  1:      10:   ', 0, 1, '1', 'Maurer', 1, 25, 1)", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
         Dim vorher As Object = AktuellesProjekt("B10T")
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10L_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp & "DV")
@@ -204,10 +210,14 @@ Public Class B10Tests
 
     ' KAL374 (quantities over or under the tender, REB), opened from KABPR111's menu: F8 hands
     ' each position whose invoiced quantity (chosen instead of the measured one) is 10 % or more
-    ' off the tender, per cost type, to the report, which writes the PDF.
+    ' off the tender, per cost type, to the report, which writes the PDF: 120 invoiced against 100
+    ' tendered is 10 over the 110 % bound, at the position's cost of 25 for cost type 1.
     <Fact>
     Public Sub KAL374_F8_prints_the_positions_off_the_tender_quantity_to_PDF()
-        DruckeProjekt("KAL374", "KAL374", "CB_IST_SFA")
+        Dim daten As DataTable = DruckeProjekt("KAL374", "KAL374", "CB_IST_SFA").Tables("DATEN")
+        Dim pos As DataRow = daten.Select("GRUPPE = '100'").Single
+        Assert.Equal({"01.0010", "100,000", "120,000", "-10,000", "25,00", "-250,00"}, {pos("Gruppe_100_OZ"), pos("Gruppe_100_Sollmenge"), pos("Gruppe_100_Istmenge"), pos("Gruppe_100_Differenzmenge"), pos("Gruppe_100_Position_Kostenansatz"), CStr(pos("Gruppe_100_Position_Summe_Kostenansatz"))})
+        Assert.Equal("-250,00", daten.Select("GRUPPE = '300'").Single()("Gruppe_300_KA_Summe"))
     End Sub
 
     ' KAL373 (tender against invoiced quantities), opened from KABPR111's menu: F8 with the
@@ -448,6 +458,7 @@ Public Class B10Tests
         Assert.StartsWith("OZ;ME;PA;Kurztext;LV-Menge;90 %;100 %;", zeilen(2))
         Assert.StartsWith("""01.0010"";m2;N;""Mauerwerk KS 24"";100,000;90,000;110,000;", zeilen(3))
         Assert.Empty(l.Meldungen)
+        Assert.Empty(l.Fehler)
     End Sub
 
     ' KAL350VT (distribution list), opened with B_VT from KAL370: F8 refuses a name that cannot
