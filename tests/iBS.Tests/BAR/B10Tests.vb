@@ -400,13 +400,9 @@ Public Class B10Tests
                    Next
                    Klick(f, "F8")
                End Sub)
-        ' The protocol is opened with notepad.exe: a viewer that does nothing stands in for it.
-        IO.File.WriteAllText(tmp & "notepad.exe", "#!/bin/sh" & vbLf)
-        Process.Start("chmod", "+x " & tmp & "notepad.exe").WaitForExit()
-        Dim pfad As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", tmp & IO.Path.PathSeparator & pfad)
+        ' B02Tests puts a do-nothing notepad.exe on PATH for the protocol the screen shows.
+        Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(B02Tests).TypeHandle)
         l.Starte("KABPR111")
-        Environment.SetEnvironmentVariable("PATH", pfad)
         IO.Directory.Delete(tmp, True)
         Dim buchungen As DataTable = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT SACH_KTO, LFD_NR, BETRAG, MENGE, ME, STAMM_TEXT FROM CTEPOS WHERE FIRMA = 1 AND KST = 4711")
         Assert.Equal(1, buchungen.Rows.Count)
