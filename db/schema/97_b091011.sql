@@ -31,3 +31,11 @@ INSERT INTO KASKOA (FIRMA, NUMMER, BEZ, KFAK, ZFAK, BGK, AGK, WUG, BFAK, BFAK_K)
   (1, '1', 'Lohn', 1, 1, 1, 1, 1, 1, 1), (1, '2', 'Material', 1, 1, 1, 1, 1, 1, 1), (1, '3', 'Geräte', 1, 1, 1, 1, 1, 1, 1);
 -- KASLO024 (labour): an item's cost type KA is a cost type number (KASKOA.NUMMER), saved as text.
 ALTER TABLE KASLON MODIFY KA VARCHAR2(100);
+-- KAL370 F8 (take-off print): a sheet exists when the first column of its row (SELECT *), the
+-- company, is not 0.
+ALTER TABLE KABMEK MODIFY FIRMA NUMBER NOT NULL FIRST;
+USE DBIBS;
+-- KABUB795 transfer (target costs to cost accounting): a posting is kept per company, month,
+-- cost centre, account and running number; the month is the date chosen in MONAT.
+ALTER TABLE CTEPOS MODIFY MONAT DATE NOT NULL, MODIFY SACH_KTO NUMBER NOT NULL, MODIFY LFD_NR NUMBER NOT NULL,
+  DROP PRIMARY KEY, ADD PRIMARY KEY (FIRMA, MONAT, KST, SACH_KTO, LFD_NR);

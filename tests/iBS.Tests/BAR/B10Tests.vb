@@ -55,16 +55,27 @@ Public Class B10Tests
     End Sub
 
 
-    ' Project B10T with one position, for the screens that refuse a project without positions.
+    ' Project B10T with one position (tender 100, invoiced 120), its type and one cost type, for
+    ' the screens that refuse a project without them.
     Private Shared Sub Projekt()
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
             cnn.Open()
             cmd.ExecuteNonQuery()
             cmd.CommandText = "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B10T'"
             cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, BIETER, OZ_MASKE) VALUES (1, 'B10T', 'Neubau Kita', '0', '11PPPP')"
+            cmd.CommandText = "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, BIETER, OZ_MASKE, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B10T', 'Neubau Kita', '0', '11PPPP', 2, 4)"
             cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, EP_FAK) VALUES (1, 'B10T', '010010', 'F', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 80)"
+            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, SF_MENGE, EP_FAK, POSART) VALUES (1, 'B10T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 120, 80, '1')"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B10T'"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B10T'"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS, BGK, AGK, WUG) VALUES (1, 'B10T', 'A', '1', 'Lohnkosten', 'Lohn', 'L', 'F', 1, 1, 1)"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B10T'"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP) VALUES (1, 'B10T', 1, 'N', 'Normalposition', 'F')"
             cmd.ExecuteNonQuery()
         End Using
         B03Tests.Glob("PROJEKT_NR") = "B10T"
@@ -150,24 +161,20 @@ Public Class B10Tests
         Return If(vorher.Rows.Count = 0, DBNull.Value, vorher.Rows(0)(0))
     End Function
 
-    ' Opens a print screen from KABPR111's menu for the user's current project B10T (one
-    ' position, tender 100, invoiced 120, one cost type), with a template <screen>.LST in the
-    ' template folder, chooses PDF and the invoiced quantities and prints with F8; returns the
-    ' pages of <screen>_<user>.PDF in TMPDIR.
-    Private Shared Function DruckeProjekt(maske As String) As Integer
+    ' Opens a print screen from KABPR111's menu for the user's current project B10T, with an empty template <vorlage>.LST in
+    ' the template folder, chooses PDF and the given options and prints with F8; asserts that
+    ' <screen>_..._<user>.PDF was written to TMPDIR and returns the data the screen handed to the
+    ' report (its LLDRUCK).
+    Private Shared Function DruckeProjekt(maske As String, vorlage As String, ParamArray optionen() As String) As DataSet
         Projekt()
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, KOS, KOF) VALUES (1, 'B10T', '   :   :   :   :  1:      10:   ', 0, 1, '1', 'Maurer', 1, 25, 1)", cnn)
             cnn.Open()
-            cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART) VALUES (1, 'B10T', 'A', '1', 'Lohnkosten', 'Lohn', 'L')"
-            cmd.ExecuteNonQuery()
-            cmd.CommandText = "UPDATE KABPOS SET SF_MENGE = 120 WHERE FIRMA = 1 AND PROJEKT = 'B10T'"
             cmd.ExecuteNonQuery()
         End Using
         Dim vorher As Object = AktuellesProjekt("B10T")
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10L_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp & "DV")
-        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & maske & ".LST", "")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & vorlage & ".LST", "")
         Dim l As New B03Tests.Lauf
         l.Dann(Sub()
                    B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
@@ -175,33 +182,76 @@ Public Class B10Tests
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B10T"
                    Klick(l.Haupt, "tsm_" & maske)
                End Sub)
-        l.Dann(Sub()
-                   B03Tests.Teil(l.Offen(maske), "CB_PDF").Checked = True
-                   GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(l.Offen(maske), "CB_IST_SFA"), {EventArgs.Empty})
-                   Klick(l.Offen(maske), "F8")
-               End Sub)
         Dim seiten As Integer = 0
+        Dim maskeForm As Form = Nothing
+        l.Dann(Sub()
+                   maskeForm = l.Offen(maske)
+                   B03Tests.Teil(maskeForm, "CB_PDF").Checked = True
+                   For Each o In optionen
+                       GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(maskeForm, o), {EventArgs.Empty})
+                   Next
+                   Klick(maskeForm, "F8")
+               End Sub)
         l.Dann(Sub()
                    If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
                    ' KABPR111 clears the temporary folder when it closes: the report is read before.
-                   If IO.File.Exists(tmp & maske & "_IBS.PDF") Then
-                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & maske & "_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                   For Each datei In IO.Directory.GetFiles(tmp, maske & "_*IBS.PDF")
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(datei, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
                            seiten = pdf.PageCount
                        End Using
-                   End If
+                   Next
                End Sub)
         l.Starte("KABPR111")
         AktuellesProjekt(vorher)
         IO.Directory.Delete(tmp, True)
-        Return seiten
+        Assert.True(seiten > 0)
+        Return CType(B03Tests.Teil(maskeForm, "LLDRUCK"), DataSet)
     End Function
 
     ' KAL374 (quantities over or under the tender, REB), opened from KABPR111's menu: F8 hands
     ' each position whose invoiced quantity (chosen instead of the measured one) is 10 % or more
-    ' off the tender, per cost type, to the report, which writes the PDF.
+    ' off the tender, per cost type, to the report, which writes the PDF: 120 invoiced against 100
+    ' tendered is 10 over the 110 % bound, at the position's cost of 25 for cost type 1.
     <Fact>
     Public Sub KAL374_F8_prints_the_positions_off_the_tender_quantity_to_PDF()
-        Assert.True(DruckeProjekt("KAL374") > 0)
+        Dim daten As DataTable = DruckeProjekt("KAL374", "KAL374", "CB_IST_SFA").Tables("DATEN")
+        Dim pos As DataRow = daten.Select("GRUPPE = '100'").Single
+        Assert.Equal({"01.0010", "100,000", "120,000", "-10,000", "25,00", "-250,00"}, {pos("Gruppe_100_OZ"), pos("Gruppe_100_Sollmenge"), pos("Gruppe_100_Istmenge"), pos("Gruppe_100_Differenzmenge"), pos("Gruppe_100_Position_Kostenansatz"), CStr(pos("Gruppe_100_Position_Summe_Kostenansatz"))})
+        Assert.Equal("-250,00", daten.Select("GRUPPE = '300'").Single()("Gruppe_300_KA_Summe"))
+    End Sub
+
+    ' KAL373 (tender against invoiced quantities), opened from KABPR111's menu: F8 with the
+    ' invoiced quantities hands each position with its quantities, their difference and its
+    ' percentage to the report, and the project's totals (tender 100 m2 and invoiced 120 m2 at 80).
+    <Fact>
+    Public Sub KAL373_F8_prints_tender_against_invoiced_quantities_to_PDF()
+        Dim daten As DataTable = DruckeProjekt("KAL373", "KAL373", "CB_IST_SFA").Tables("DATEN")
+        Dim pos As DataRow = daten.Select("GRUPPE = '105'").Single
+        Assert.Equal({"01.0010", "100,000", "120,000", "20,000", "20,00"}, {pos("OZ"), pos("Sollmenge"), pos("Istmenge"), pos("Soll-Ist_Menge"), pos("Soll-Ist_Menge_Pro")})
+        Dim summe As DataRow = daten.Select("GRUPPE = '320'").Single
+        Assert.Equal({"8.000,00", "9.600,00", "1.600,00"}, {summe("Sollbetrag"), summe("Istbetrag"), summe("Soll-Ist_Betrag")})
+    End Sub
+
+    ' KAL370 (take-off print), opened from KABPR111's menu with its standard template: F8 reads
+    ' the sheets of the project (sheet 01 with line 0001A1, 2*3,5) and hands each line with its
+    ' result and each position with its quantity and total from the sheets to the report.
+    <Fact>
+    Public Sub KAL370_F8_prints_the_take_off_sheets_to_PDF()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            For Each befehl In {"DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B10T'",
+                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B10T', '01', 'Erdgeschoss', 'T', 'F', 'T', 'F')",
+                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B10T', '0001A1', '   :   :   :   :  1:      10:   ', '01', 91, '2*3,5', 7, 3)"}
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim daten As DataTable = DruckeProjekt("KAL370", "KAL370_STD").Tables("POSITION")
+        Dim zeile As DataRow = daten.Select("GRUPPE = '210'").Single
+        Assert.Equal({"01", "0001A1", "2*3,5", "7,000"}, {zeile("BLATT"), zeile("ADRESSE"), zeile("TERM"), zeile("Ergebnis")})
+        Dim pos As DataRow = daten.Select("GRUPPE = '410'").Single
+        Assert.Equal({"01.0010", "7,000", "80,00", "560,00"}, {pos("OZ"), pos("MENGE"), pos("EP"), pos("GP")})
     End Sub
 
     ' KAL350 (invoice print), opened from KABPR111's menu for project B10T, reads the project at
@@ -304,6 +354,107 @@ Public Class B10Tests
         Assert.Contains("B10U1", nummern)
         Assert.DoesNotContain("B10U2", nummern)
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Sie haben keine Projekt(e) zur Übergabe markiert!"))
+    End Sub
+
+    ' KABUB795 F8 with project B10U1 marked: the quantities of its sheets of the chosen month
+    ' (line 0001A1: 7 m2 of position 01.0010) times the costs of the position's items (10 per
+    ' unit, cost type 1 on account 4000) are posted to the project's cost centre; an open posting
+    ' of the cost centre from an earlier run is replaced.
+    <Fact>
+    Public Sub KABUB795_F8_posts_the_target_costs_of_the_marked_project()
+        Dim monat As New Date(Date.Today.Year, Date.Today.Month, 1)
+        Dim oz As String = "   :   :   :   :  1:      10:   "
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER IN ('B10U1', 'B10U2')", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            For Each befehl In {"INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, KOSTENSTELLE, KZ_SOLL_BEBU) VALUES (1, 'B10U1', 'Halle', 4711, 'T')",
+                                "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B10U1'", "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B10U1'",
+                                "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B10U1'", "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B10U1'",
+                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, DATUM_ERF) VALUES (1, 'B10U1', '01', 'Erdgeschoss', ?)",
+                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG) VALUES (1, 'B10U1', '0001A1', '" & oz & "', '01', '2*3,5', 7)",
+                                "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, ME, KOS, KOF) VALUES (1, 'B10U1', '" & oz & "', 0, 1, '1', 'Kalksandstein', 'm2', 10, 1)",
+                                "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, ART, BEBU_SACH, KFAK, ZFAK, BGK, AGK, WUG) VALUES (1, 'B10U1', 'A', '1', 'Material', 'M', 4000, 1, 1, 1, 1, 1)"}
+                cmd.CommandText = befehl
+                cmd.Parameters.Clear()
+                If befehl.Contains("?") Then cmd.Parameters.Add("DATUM_ERF", OdbcType.DateTime).Value = monat.AddDays(9)
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Using cnn As New OdbcConnection(B03Tests.CnnDBIBS), cmd As New OdbcCommand("DELETE FROM CTEPOS WHERE FIRMA = 1 AND KST = 4711", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO CTEPOS (FIRMA, MONAT, KST, SACH_KTO, LFD_NR, STAT, BETRAG) VALUES (1, ?, 4711, 4000, 1, 0, 999)"
+            cmd.Parameters.Add("MONAT", OdbcType.DateTime).Value = monat
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10U_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABUB795"))
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Dim f As Form = l.Offen("KABUB795")
+                   B03Tests.Teil(f, "MONAT").Value = monat
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       If CStr(r.Cells("NUMMER").Value).Trim = "B10U1" Then r.Cells("MARK").Value = True
+                   Next
+                   Klick(f, "F8")
+               End Sub)
+        ' B02Tests puts a do-nothing notepad.exe on PATH for the protocol the screen shows.
+        Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(B02Tests).TypeHandle)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Dim buchungen As DataTable = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT SACH_KTO, LFD_NR, BETRAG, MENGE, ME, STAMM_TEXT FROM CTEPOS WHERE FIRMA = 1 AND KST = 4711")
+        Assert.Equal(1, buchungen.Rows.Count)
+        Assert.Equal({4000D, 1D, 70D, 7D}, {CDec(buchungen.Rows(0)("SACH_KTO")), CDec(buchungen.Rows(0)("LFD_NR")), CDec(buchungen.Rows(0)("BETRAG")), CDec(buchungen.Rows(0)("MENGE"))})
+        Assert.Equal({"m2", "Kalksandstein"}, {CStr(buchungen.Rows(0)("ME")), CStr(buchungen.Rows(0)("STAMM_TEXT"))})
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("für '1' Projekt(e) die Sollkosten übergeben"))
+    End Sub
+
+    ' KAL374K (list for the Excel macro), opened with B_KAPELLMANN from KAL374 (from KABPR111's
+    ' menu): F8 writes the project's positions with their tender quantity and its 90 % and 110 %
+    ' bounds to the list file in TMPDIR, which the macro workbook then reads (Excel is a
+    ' stand-in here).
+    <Fact>
+    Public Sub KAL374K_F8_writes_the_list_for_the_Excel_macro()
+        Projekt()
+        Dim vorher As Object = AktuellesProjekt("B10T")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10K_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        Dim xls As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10X_" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(tmp)
+        IO.Directory.CreateDirectory(xls)
+        IO.File.WriteAllText(IO.Path.Combine(xls, "KAPELLMANN.XLS"), "")
+        IO.File.WriteAllText(IO.Path.Combine(xls, "KAL374.LST"), "")
+        Dim liste As String = Nothing
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = xls
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B10T"
+                   Klick(l.Haupt, "tsm_KAL374")
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KAL374"), "B_KAPELLMANN"))
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Glob("ExcelVerzeichnis") = xls
+                   Dim f As Form = l.Offen("KAL374K")
+                   B03Tests.Teil(f, "DNAME").Value = IO.Path.Combine(xls, "KAPELLMANN.XLS")
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub()
+                   liste = IO.File.ReadAllText(tmp & "Cyrovexliste_Projekt_B10T_IBS")
+                   If l.Offen("KAL374K") IsNot Nothing Then l.Offen("KAL374K").Close()
+               End Sub)
+        l.Dann(Sub() If l.Offen("KAL374") IsNot Nothing Then l.Offen("KAL374").Close())
+        l.Starte("KABPR111")
+        AktuellesProjekt(vorher)
+        IO.Directory.Delete(tmp, True)
+        IO.Directory.Delete(xls, True)
+        Dim zeilen() As String = liste.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal("0;0;", zeilen(1))
+        Assert.StartsWith("OZ;ME;PA;Kurztext;LV-Menge;90 %;100 %;", zeilen(2))
+        Assert.StartsWith("""01.0010"";m2;N;""Mauerwerk KS 24"";100,000;90,000;110,000;", zeilen(3))
+        Assert.Empty(l.Meldungen)
+        Assert.Empty(l.Fehler)
     End Sub
 
     ' KAL350VT (distribution list), opened with B_VT from KAL370: F8 refuses a name that cannot
