@@ -582,7 +582,8 @@ Partial Friend Class KABDD113
         ' Settings are saved before Dispose and before the connections are closed, because
         ' L_SETZE_VG reads and writes KAVOR through cnnPGMKAIBS.
         L_SETZE_VG()
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
 

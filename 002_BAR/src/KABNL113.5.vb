@@ -708,7 +708,8 @@ Friend Partial Class KABNL113
         ' Settings are saved before Dispose and before the connections close, because L_SETZE_VG
         ' reads and writes through cnnPGMKAIBS.
         L_SETZE_VG()
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
 

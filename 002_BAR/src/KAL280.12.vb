@@ -278,7 +278,7 @@ Partial Public Class KAL280
                     dRow.Item("FIRMA") = PR_FIRMA
                     dRow.Item("PROJEKT") = PROJEKT_NR
                     dtKABPRZ.Rows.Add(dRow)
-                    daKABPRZ.InsertCommand = New Odbc.OdbcCommandBuilder(daKABPRZ).GetInsertCommand(True)
+                    Dim objCommandBuilder As New Odbc.OdbcCommandBuilder(daKABPRZ)
                     daKABPRZ.Update(dtKABPRZ)
                 End If
             End If

@@ -245,7 +245,8 @@ Partial Public Class KAL280
     Private Sub L_ENDE()
         ' L_SETZE_VG runs first, while the form and its controls still exist.
         L_SETZE_VG()
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
         Me.Close()

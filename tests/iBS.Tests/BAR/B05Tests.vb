@@ -235,33 +235,103 @@ Public Class B05Tests
         Assert.Equal("T,T F,F", String.Join(" ", marken))
     End Sub
 
-    ' KAL280 (tender print) for a project without print data: reading the project creates its
-    ' KABPRZ row, and saving keeps the award procedure typed in there.
+    ' KAL280 (280 Druck Ausschreibung) opened from KABPR111's menu for a project with a trade and
+    ' without print data: opening creates the project's KABPRZ row, and F7 ends the screen and keeps the award
+    ' procedure typed in there.
     <Fact>
     Public Sub Tender_print_keeps_the_award_procedure_in_the_projects_print_data()
         Projekt("B05P")
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B05P'", cnn)
             cnn.Open()
             cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB) VALUES (1, 'B05P', '   :   :   :   :  1:      10:   ', '01', 0)"
+            cmd.ExecuteNonQuery()
         End Using
-        B03Tests.Anmelden()
-        SetzeGlobal("PR_FIRMA", 1)
-        SetzeGlobal("PROJEKT_NR", "B05P")
         Dim zeilen As New List(Of Integer)
-        Using frm As New BAR.KAL280
-            Dim cnn As OdbcConnection = CType(GetType(BAR.KAL280).GetField("cnnPGMKAIBS", Alle).GetValue(frm), OdbcConnection)
-            cnn.ConnectionString = CnnKAIBS
-            cnn.Open()
-            GetType(BAR.KAL280).GetMethod("L_HOLE_PR", Alle).Invoke(frm, Nothing)
-            zeilen.Add(B03Tests.Abfrage(CnnKAIBS, "SELECT COUNT(*) FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B05P'").Rows(0)(0))
-            B03Tests.Teil(frm, "VERGABEART").Value = "Beschränkte Ausschreibung"
-            GetType(BAR.KAL280).GetMethod("L_SETZE_PR", Alle).Invoke(frm, Nothing)
-            cnn.Close()
-        End Using
+        Dim offen As Boolean = True
+        Dim l As New B03Tests.Lauf
+        Dim zaehle = Function() CInt(B03Tests.Abfrage(CnnKAIBS, "SELECT COUNT(*) FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B05P'").Rows(0)(0))
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05P")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KAL280")))
+        l.Dann(Sub()
+                   zeilen.Add(zaehle())
+                   B03Tests.Teil(l.Offen("KAL280"), "VERGABEART").Value = "Beschränkte Ausschreibung"
+                   Klick(B03Tests.Teil(l.Offen("KAL280"), "F7"))
+               End Sub)
+        l.Dann(Sub() offen = l.Offen("KAL280") IsNot Nothing)
+        l.Starte("KABPR111")
         Dim daten = B03Tests.Abfrage(CnnKAIBS, "SELECT DATEN FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B05P'")
         Assert.Equal({1}, zeilen)
+        Assert.False(offen)
         Assert.Equal(1, daten.Rows.Count)
         Assert.Equal("Beschränkte Ausschreibung", GL.UFModule.GetItemID(CStr(daten.Rows(0)(0)), "VERGABEART"))
+    End Sub
+
+    ' KABNL113 (Neustrukturierung LV) opened from KABPR111's menu lists the project's stages;
+    ' F11 numbers them anew by the step set for the level (SW_1) and then offers F8.
+    <Fact>
+    Public Sub Restructure_F11_numbers_the_stages_by_the_step()
+        Projekt("B05N")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B05N', '   :   :   :   :  2:        :   ', 'T', 'Mauerwerk', 0)")
+        Dim stufen As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05N")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABNL113")))
+        Dim stufe As Action = Nothing
+        stufe = Sub()
+                    Dim f As Form = l.Offen("KABNL113")
+                    If Not CType(B03Tests.Teil(f, "OZANZ"), Control).Visible Then
+                        l.Dann(stufe)
+                        Return
+                    End If
+                    B03Tests.Teil(f, "SW_1").Value = 10
+                    Klick(B03Tests.Teil(f, "F11"))
+                    For Each r As UltraGridRow In CType(B03Tests.Teil(f, "OZANZ"), UltraGrid).Rows
+                        stufen.Add(r.Cells("O1").Value & ">" & r.Cells("S1").Value & " " & CStr(r.Cells("TX").Value))
+                    Next
+                    stufen.Add(CStr(CType(B03Tests.Teil(f, "F8"), Control).Enabled))
+                    f.Close()
+                End Sub
+        l.Dann(stufe)
+        l.Starte("KABPR111")
+        Assert.Equal("01>10 Erdbau|02>20 Mauerwerk|True", String.Join("|", stufen))
+    End Sub
+
+    ' KABDD113 (Neunummerierung) opened from KABPR111's menu: a click on a title lists its
+    ' positions, F11 numbers them by the step, and F8, confirmed, saves the new numbers, also
+    ' where a new number is one another position holds until then.
+    <Fact>
+    Public Sub Renumber_F8_saves_the_new_position_numbers_of_the_title()
+        Projekt("B05D")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B05D', '   :   :   :   :  1:      20:   ', 'F', 'Verfüllen', 80)")
+        Dim liste As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05D")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABDD113")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABDD113")
+                   Dim s1 As UltraGrid = CType(B03Tests.Teil(f, "S1ANZ"), UltraGrid)
+                   s1.ActiveRow = s1.Rows(0)
+                   f.GetType().GetMethod("PRANZ_ClickCell", Alle).Invoke(f, {s1, Nothing})
+                   Dim oz As UltraGrid = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   For Each r As UltraGridRow In oz.Rows
+                       liste.Add(CStr(r.Cells("KT").Value))
+                   Next
+                   B03Tests.Teil(f, "SCHRITTWEITE").Value = 20
+                   Klick(B03Tests.Teil(f, "F11"))
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABDD113")
+                   If f IsNot Nothing Then f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, TEXT FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05D' AND KZ_STUFE = 'F' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim & " " & CStr(r(1)))
+        Assert.Equal("Aushub Verfüllen", String.Join(" ", liste))
+        Assert.Equal("20 Aushub|40 Verfüllen", String.Join("|", pos))
     End Sub
 
     ' KABGO115's partner entry (tsm_I_Galdavel) hands the partner's address to the shell. Mono 6.8
