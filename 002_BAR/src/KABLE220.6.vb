@@ -105,7 +105,8 @@ Partial Class KABLE220
             nrPROTO = 0
         End If
 
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
 

@@ -193,7 +193,8 @@ Partial Public Class KABPS115
         ' L_SETZE_VG runs first, while the form and both connections are still open. This routine
         ' is reached from FormClosed as well as from tsm_ENDE.
         L_SETZE_VG()
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
         Me.Close()

@@ -1223,7 +1223,8 @@ Partial Friend Class KABZW215
         Me.Refresh()
         System.Threading.Thread.Sleep(100)
         F7.BackColor = BAR_Global.F7_FARBE_H
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
     End Sub

@@ -412,7 +412,8 @@ Partial Public Class KAL285
         ' values, which are not available after Dispose.
         L_SETZE_VG()
 
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
         Me.Close()

@@ -79,7 +79,8 @@ Partial Public Class KAX285
         L_SETZE_VG()
 
         Try
-            Me.Dispose()
+            ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+            If Not Me.Modal Then Me.Dispose()
             cnnPGMDBIBS.Close()
             cnnPGMKAIBS.Close()
             ' A modal form returns here. Only a modeless form reports its end to the menu, and

@@ -275,4 +275,36 @@ Public Class B06Tests
         Assert.Contains("B06G2=Rüttelplatte", zeilen)
     End Sub
 
+    ' KABLL215 (Lohnliste) and KABLT215 (Liste Stammteilleistungen) opened from KABTK215's
+    ' toolbar (tsb_LL, tsb_LT) list the labour and the sub-items of the catalogues that the
+    ' user's catalogue (KASKAT UK_LO, UK_TL) names.
+    <Fact>
+    Public Sub Costing_labour_and_sub_item_lists_show_the_catalogues_entries()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each sql As String In {"DELETE FROM KASLON WHERE FIRMA = 1 AND KATALOG = '1' AND NUMMER = 'B06L1'", "INSERT INTO KASLON (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, '1', 'B06L1', 'Polier', 'h')",
+                                       "DELETE FROM KASTL WHERE FIRMA = 1 AND KATALOG = '1' AND NUMMER = 'B06T1'", "INSERT INTO KASTL (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, '1', 'B06T1', 'Estrich', 'm2')"}
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l = ImProjekt("KABTK215")
+        Dim zeilen As New List(Of String)
+        For Each liste In {"LL=KABLL215=LOANZ", "LT=KABLT215=TLANZ"}
+            Dim t() As String = liste.Split("="c)
+            l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "tsb_" & t(0))))
+            l.Dann(Sub()
+                       Dim f As Form = l.Offen(t(1))
+                       For Each r As UltraGridRow In CType(B03Tests.Teil(f, t(2)), UltraGrid).Rows
+                           zeilen.Add(t(0) & ":" & CStr(r.Cells("OZ").Value).Trim & "=" & CStr(r.Cells("BZ").Value).Trim)
+                       Next
+                       f.Close()
+                   End Sub)
+        Next
+        l.Dann(Sub() l.Offen("KABTK215").Close())
+        l.Starte("KABPR111")
+        Assert.Contains("LL:B06L1=Polier", zeilen)
+        Assert.Contains("LT:B06T1=Estrich", zeilen)
+    End Sub
+
 End Class
