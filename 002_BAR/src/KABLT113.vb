@@ -584,7 +584,8 @@ Class KABLT113
         If F8_OK = False Then
             BAR_Global.VerbindungsOffizier = ""
         End If
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
     End Sub
