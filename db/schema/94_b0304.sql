@@ -38,3 +38,6 @@ ALTER TABLE KABKOA DROP COLUMN IF EXISTS KFA, DROP COLUMN IF EXISTS MLA, DROP CO
 -- KABEA111 (F8) keeps in KABPRO the cost-type numbers (KABKOA NUMMER) of the six unit-price
 -- columns and the default flag as T/F; KAL250 compares the numbers as text.
 ALTER TABLE KABPRO MODIFY EPAUF_STD CHAR(1), MODIFY EPAUF_KA1 VARCHAR2(100), MODIFY EPAUF_KA2 VARCHAR2(100), MODIFY EPAUF_KA3 VARCHAR2(100), MODIFY EPAUF_KA4 VARCHAR2(100), MODIFY EPAUF_KA5 VARCHAR2(100), MODIFY EPAUF_KA6 VARCHAR2(100);
+-- KABPR111 start (LADE_GLOBAL): the global row (93_b02.sql) names the remote-maintenance client;
+-- none is to be had here, so an existing program that does nothing stands in for it.
+UPDATE KAVOR SET DRVOR = DRVOR || 'FASTVIEWER=/bin/true' || CHR(27) WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE';

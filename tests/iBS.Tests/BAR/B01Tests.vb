@@ -514,11 +514,11 @@ Public Class B01Tests
         Dim pfad As String = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", ordner & IO.Path.PathSeparator & pfad)
         Dim tmp As Object = B03Tests.Glob("TMPDIR")
-        B03Tests.Glob("TMPDIR") = ordner
         IO.File.Delete(IO.Path.Combine(ordner, "BIS_IBS.rtf"))
         Dim gezeigt As String = Nothing, gedruckt As String = Nothing
         Try
             Dim l As New B03Tests.Lauf
+            l.Dann(Sub() B03Tests.Glob("TMPDIR") = ordner)
             l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_BIS"), ToolStripMenuItem).PerformClick())
             l.Dann(Sub()
                        Dim bis As Form = l.Offen("BIS990")
@@ -557,7 +557,6 @@ Public Class B01Tests
             base64 = Convert.ToBase64String(m.ToArray)
         End Using
         Dim tmp As Object = B03Tests.Glob("TMPDIR")
-        B03Tests.Glob("TMPDIR") = ordner
         Try
             Using boxen As New Timer With {.Interval = 200}
                 AddHandler boxen.Tick, Sub()
@@ -567,6 +566,8 @@ Public Class B01Tests
                                        End Sub
                 boxen.Start()
                 Dim l As New B03Tests.Lauf
+                ' After the start, whose LADE_GLOBAL sets the temp folder of the global settings.
+                l.Dann(Sub() B03Tests.Glob("TMPDIR") = ordner)
                 l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_TP001"), ToolStripMenuItem).PerformClick())
                 l.Dann(Sub()
                            Dim tp As Form = l.Offen("TP001")

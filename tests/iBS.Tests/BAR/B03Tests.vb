@@ -103,12 +103,16 @@ Public Class B03Tests
                                    Masken.UnionWith(Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name))
                                    Dim ask As Form = Offen("ASKMESS")
                                    Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
-                                   If ask IsNot Nothing Then
-                                       Meldungen.Add(CStr(Glob("ASKText")))
-                                       CType(Teil(ask, Antwort), Control).GetType().GetMethod("PerformClick").Invoke(Teil(ask, Antwort), Nothing)
-                                   ElseIf box IsNot Nothing Then
+                                   ' A MessageBox first: one shown by an answered ASKMESS (L_SETZE_VG's error) lies over it.
+                                   If box IsNot Nothing Then
                                        Meldungen.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
                                        box.DialogResult = DialogResult.OK
+                                   ElseIf ask IsNot Nothing Then
+                                       Meldungen.Add(CStr(Glob("ASKText")))
+                                       ' Posted, not clicked here: Mono fires no tick while this one runs, so a
+                                       ' dialog the answer opens would never be answered.
+                                       Dim taste As Object = Teil(ask, Antwort)
+                                       anstoss.BeginInvoke(Sub() taste.GetType().GetMethod("PerformClick").Invoke(taste, Nothing))
                                    ElseIf schritte.Count > 0 Then
                                        anstoss.BeginInvoke(schritte.Dequeue())
                                    Else

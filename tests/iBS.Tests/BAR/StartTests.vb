@@ -567,9 +567,12 @@ Public Class StartTests
     ' PROGRAMM=LOGIN: the login dialog signs the user on (ADANMELD), Main opens the main window
     ' that the user's KAUSERZ flags choose (no row: project window; CB_HOE: main menu; CB_PFO:
     ' program favourites; CB_ALF with KAVOR MENUE ALF=T: invoicing), and signs off when it closes.
+    ' The main menu's title at the end of its start (L_LESE_PR) names company and user; its
+    ' "iBS-BAR" title (FirmenWechsel_AusiBSMENU) shows only while its start is still running.
+    Private Const Menuetitel As String = "Bauauftragsrechnung {VS19.240701} · 1 - Probebau GmbH · Starttest"
     <Theory>
     <InlineData("", "ALF=F", "Bauauftragsrechnung {VS19.240701}")>
-    <InlineData("CB_HOE=T", "ALF=F", "iBS-BAR 001-Probebau GmbH (DBIBS/STARTT)")>
+    <InlineData("CB_HOE=T", "ALF=F", Menuetitel)>
     <InlineData("CB_PFO=T", "ALF=F", "Programmfavoriten")>
     <InlineData("CB_ALF=T", "ALF=T", "380 Allgemeinfaktura")>
     Public Sub Login_opens_the_main_window_the_users_flags_choose_and_signs_off(flags As String, menue As String, titel As String)
@@ -598,7 +601,7 @@ Public Class StartTests
                               End Function)
                 Assert.True(bar.Prozess.HasExited, String.Join(" | ", bar.Titel))
                 Assert.Contains(bar.Titel, Function(t) t.StartsWith(titel))
-                If Not titel.StartsWith("iBS-BAR") Then Assert.DoesNotContain(bar.Titel, Function(t) t.StartsWith("iBS-BAR"))
+                If titel <> Menuetitel Then Assert.DoesNotContain(bar.Titel, Function(t) t.StartsWith("iBS-BAR") OrElse t.StartsWith(Menuetitel))
             End Using
         Finally
             Sql(CnnKAIBS, "UPDATE KAVOR SET DRVOR = 'ALF=F' WHERE PROGRAMM = 'MENUE' AND BENUTZER = 'firma'")
