@@ -145,9 +145,11 @@ Public Class B03Tests
     Friend Const CnnKAIBS As String = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
 
     ' KABPR111 start: the project filter of the user (KAVOR PROANZ, written on the first start)
-    ' is read before the list, so an empty filter lists every project of the company.
+    ' is read before the list, so an empty filter lists every project of the company; the global
+    ' settings (KAVOR GLOBAL) are loaded without a message.
     <Fact>
     Public Sub KABPR111_Start_ListetDieProjekteDerFirma()
+        Glob("DRUCKVORLAGEN") = ""
         Dim l As New Lauf
         Dim nummern As New List(Of String)
         l.Dann(Sub()
@@ -158,6 +160,7 @@ Public Class B03Tests
         l.Starte("KABPR111")
         Assert.Contains("B03T", nummern)
         Assert.Empty(l.Meldungen)
+        Assert.Equal("/tmp", CStr(Glob("DRUCKVORLAGEN")))
         Assert.Equal("PROANZ", CStr(Abfrage(CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = ? AND PROGRAMM = ?", "IBS", "PROANZ").Rows(0)(0)).Trim)
     End Sub
 

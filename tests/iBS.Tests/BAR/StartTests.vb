@@ -76,7 +76,8 @@ Public Class StartTests
         Using t As New Timer With {.Interval = 300}
             AddHandler t.Tick,
                 Sub()
-                    For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
+                    ' ASKMESS last: a MessageBox its answer opened (L_SETZE_VG's error) lies over it.
+                    For Each frm As Form In Application.OpenForms.Cast(Of Form).OrderBy(Function(x) x.Name = "ASKMESS").ToList
                         If Now > ende Then
                             Exit For
                         ElseIf frm.GetType().Name = "MessageBoxForm" Then
@@ -85,7 +86,9 @@ Public Class StartTests
                             Return
                         ElseIf frm.Name = "ASKMESS" Then
                             meldungen.Add(CStr(Type.GetType("BAR.BAR_Global, BAR").GetField("ASKText").GetValue(Nothing)))
-                            Teil(frm, Antwort).PerformClick()
+                            ' Posted, not clicked here: Mono fires no tick while this one runs.
+                            Dim taste = Teil(frm, Antwort)
+                            anstoss.BeginInvoke(Sub() taste.PerformClick())
                             Return
                         End If
                     Next
