@@ -102,15 +102,16 @@ Public Class B03Tests
                                    Masken.UnionWith(Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name))
                                    Dim ask As Form = Offen("ASKMESS")
                                    Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
-                                   If ask IsNot Nothing Then
-                                       Meldungen.Add(CStr(Glob("ASKText")))
-                                       ' Posted, not clicked in the tick: Mono does not tick a timer again while
-                                       ' its tick runs, so a dialog the answer opens would stay unanswered.
-                                       Dim knopf As Object = Teil(ask, Antwort)
-                                       anstoss.BeginInvoke(New Action(Sub() knopf.GetType().GetMethod("PerformClick").Invoke(knopf, Nothing)))
-                                   ElseIf box IsNot Nothing Then
+                                   ' A MessageBox first: one shown by an answered ASKMESS (L_SETZE_VG's error) lies over it.
+                                   If box IsNot Nothing Then
                                        Meldungen.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
                                        box.DialogResult = DialogResult.OK
+                                   ElseIf ask IsNot Nothing Then
+                                       Meldungen.Add(CStr(Glob("ASKText")))
+                                       ' Posted, not clicked here, so that the tick has ended when a dialog the
+                                       ' answer opens is to be answered.
+                                       Dim taste As Object = Teil(ask, Antwort)
+                                       anstoss.BeginInvoke(Sub() taste.GetType().GetMethod("PerformClick").Invoke(taste, Nothing))
                                    ElseIf schritte.Count > 0 Then
                                        anstoss.BeginInvoke(schritte.Dequeue())
                                    Else
@@ -180,9 +181,11 @@ Public Class B03Tests
     Friend Const CnnKAIBS As String = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
 
     ' KABPR111 start: the project filter of the user (KAVOR PROANZ, written on the first start)
-    ' is read before the list, so an empty filter lists every project of the company.
+    ' is read before the list, so an empty filter lists every project of the company; the global
+    ' settings (KAVOR GLOBAL) are loaded without a message.
     <Fact>
     Public Sub KABPR111_Start_ListetDieProjekteDerFirma()
+        Glob("DRUCKVORLAGEN") = ""
         Dim l As New Lauf
         Dim nummern As New List(Of String)
         l.Dann(Sub()
@@ -193,6 +196,7 @@ Public Class B03Tests
         l.Starte("KABPR111")
         Assert.Contains("B03T", nummern)
         Assert.Empty(l.Meldungen)
+        Assert.Equal("/tmp", CStr(Glob("DRUCKVORLAGEN")))
         Assert.Equal("PROANZ", CStr(Abfrage(CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = ? AND PROGRAMM = ?", "IBS", "PROANZ").Rows(0)(0)).Trim)
     End Sub
 

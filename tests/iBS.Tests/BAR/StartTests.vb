@@ -75,7 +75,8 @@ Public Class StartTests
         anstoss.CreateControl()
         Using t As New B03Tests.Takt(300,
                 Sub()
-                    For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
+                    ' ASKMESS last: a MessageBox its answer opened (L_SETZE_VG's error) lies over it.
+                    For Each frm As Form In Application.OpenForms.Cast(Of Form).OrderBy(Function(x) x.Name = "ASKMESS").ToList
                         If Now > ende Then
                             Exit For
                         ElseIf frm.GetType().Name = "MessageBoxForm" Then
@@ -84,10 +85,10 @@ Public Class StartTests
                             Return
                         ElseIf frm.Name = "ASKMESS" Then
                             meldungen.Add(CStr(Type.GetType("BAR.BAR_Global, BAR").GetField("ASKText").GetValue(Nothing)))
-                            ' Posted, not clicked in the tick: Mono does not tick a timer again while its
-                            ' tick runs, so a dialog the answer opens would stay unanswered.
-                            Dim knopf As Object = Teil(frm, Antwort)
-                            anstoss.BeginInvoke(New Action(Sub() knopf.PerformClick()))
+                            ' Posted, not clicked here, so that the tick has ended when a dialog the
+                            ' answer opens is to be answered.
+                            Dim taste = Teil(frm, Antwort)
+                            anstoss.BeginInvoke(Sub() taste.PerformClick())
                             Return
                         End If
                     Next
@@ -567,9 +568,12 @@ Public Class StartTests
     ' PROGRAMM=LOGIN: the login dialog signs the user on (ADANMELD), Main opens the main window
     ' that the user's KAUSERZ flags choose (no row: project window; CB_HOE: main menu; CB_PFO:
     ' program favourites; CB_ALF with KAVOR MENUE ALF=T: invoicing), and signs off when it closes.
+    ' The main menu's title at the end of its start (L_LESE_PR) names company and user; its
+    ' "iBS-BAR" title (FirmenWechsel_AusiBSMENU) shows only while its start is still running.
+    Private Const Menuetitel As String = "Bauauftragsrechnung {VS19.240701} · 1 - Probebau GmbH · Starttest"
     <Theory>
     <InlineData("", "ALF=F", "Bauauftragsrechnung {VS19.240701}")>
-    <InlineData("CB_HOE=T", "ALF=F", "iBS-BAR 001-Probebau GmbH (DBIBS/STARTT)")>
+    <InlineData("CB_HOE=T", "ALF=F", Menuetitel)>
     <InlineData("CB_PFO=T", "ALF=F", "Programmfavoriten")>
     <InlineData("CB_ALF=T", "ALF=T", "380 Allgemeinfaktura")>
     Public Sub Login_opens_the_main_window_the_users_flags_choose_and_signs_off(flags As String, menue As String, titel As String)
@@ -598,7 +602,7 @@ Public Class StartTests
                               End Function)
                 Assert.True(bar.Prozess.HasExited, String.Join(" | ", bar.Titel))
                 Assert.Contains(bar.Titel, Function(t) t.StartsWith(titel))
-                If Not titel.StartsWith("iBS-BAR") Then Assert.DoesNotContain(bar.Titel, Function(t) t.StartsWith("iBS-BAR"))
+                If titel <> Menuetitel Then Assert.DoesNotContain(bar.Titel, Function(t) t.StartsWith("iBS-BAR") OrElse t.StartsWith(Menuetitel))
             End Using
         Finally
             Sql(CnnKAIBS, "UPDATE KAVOR SET DRVOR = 'ALF=F' WHERE PROGRAMM = 'MENUE' AND BENUTZER = 'firma'")
