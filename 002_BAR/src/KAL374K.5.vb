@@ -26,7 +26,7 @@ Partial Public Class KAL374K
             daKABKOA.SelectCommand = cmdKABKOA
             dtKABKOA = New DataTable
             daKABKOA.Fill(dtKABKOA)
-            daKABKOA.UpdateCommand = New OdbcCommandBuilder(daKABKOA).GetUpdateCommand(True)
+            Dim Builder As New OdbcCommandBuilder(daKABKOA)
             ' When a project has no cost types, only the message is shown and nothing is written.
             If dtKABKOA.Rows.Count = 0 Then
                 ASKText = ""
