@@ -100,8 +100,9 @@ Public Class B03Tests
             Dim anstoss As Control = Nothing
             t = New Takt(700, Sub()
                                    Masken.UnionWith(Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name))
-                                   Dim ask As Form = Offen("ASKMESS")
-                                   Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                                   ' Only a shown dialog waits for an answer (under Mono a disposed one can stay listed).
+                                   Dim ask As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = "ASKMESS" AndAlso f.Visible)
+                                   Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
                                    ' A MessageBox first: one shown by an answered ASKMESS (L_SETZE_VG's error) lies over it.
                                    If box IsNot Nothing Then
                                        Meldungen.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
@@ -148,14 +149,16 @@ Public Class B03Tests
         Implements IDisposable
         Public ReadOnly Anstoss As New Control
         Private ReadOnly uhr As Threading.Timer
-        Private laeuft As Boolean = True, gepostet As Boolean
+        Private laeuft As Boolean = True, gepostet As Boolean, gepostetUm As Date
 
         Public Sub New(intervall As Integer, tick As Action)
             Anstoss.CreateControl()
             uhr = New Threading.Timer(Sub()
                                           SyncLock Anstoss
-                                              If Not laeuft OrElse gepostet Then Return
+                                              ' A posted tick that has not run for seconds is posted again.
+                                              If Not laeuft OrElse (gepostet AndAlso Date.Now < gepostetUm.AddSeconds(5)) Then Return
                                               gepostet = True
+                                              gepostetUm = Date.Now
                                               Anstoss.BeginInvoke(New Action(Sub()
                                                                                  gepostet = False
                                                                                  If laeuft Then tick()

@@ -76,7 +76,7 @@ Public Class StartTests
         Using t As New B03Tests.Takt(300,
                 Sub()
                     ' ASKMESS last: a MessageBox its answer opened (L_SETZE_VG's error) lies over it.
-                    For Each frm As Form In Application.OpenForms.Cast(Of Form).OrderBy(Function(x) x.Name = "ASKMESS").ToList
+                    For Each frm As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).OrderBy(Function(x) x.Name = "ASKMESS").ToList
                         If Now > ende Then
                             Exit For
                         ElseIf frm.GetType().Name = "MessageBoxForm" Then
