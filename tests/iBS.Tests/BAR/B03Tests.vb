@@ -95,10 +95,11 @@ Public Class B03Tests
 
         Public Sub Starte(programm As String)
             Anmelden()
+            Dim anstoss As New Control
+            anstoss.CreateControl()
+            Dim t As New Timer With {.Interval = 700}
             Dim ende As Integer = 0
-            Dim t As Takt = Nothing
-            Dim anstoss As Control = Nothing
-            t = New Takt(700, Sub()
+            AddHandler t.Tick, Sub()
                                    Masken.UnionWith(Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name))
                                    ' Only a shown dialog waits for an answer (under Mono a disposed one can stay listed).
                                    Dim ask As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = "ASKMESS" AndAlso f.Visible)
@@ -109,8 +110,8 @@ Public Class B03Tests
                                        box.DialogResult = DialogResult.OK
                                    ElseIf ask IsNot Nothing Then
                                        Meldungen.Add(CStr(Glob("ASKText")))
-                                       ' Posted, not clicked here, so that the tick has ended when a dialog the
-                                       ' answer opens is to be answered.
+                                       ' Posted, not clicked here: Mono fires no tick while this one runs, so a
+                                       ' dialog the answer opens would never be answered.
                                        Dim taste As Object = Teil(ask, Antwort)
                                        anstoss.BeginInvoke(Sub() taste.GetType().GetMethod("PerformClick").Invoke(taste, Nothing))
                                    ElseIf schritte.Count > 0 Then
@@ -127,10 +128,10 @@ Public Class B03Tests
                                            Application.ExitThread()
                                        End If
                                    End If
-                               End Sub)
-            anstoss = t.Anstoss
+                               End Sub
             Haupt = CType(Activator.CreateInstance(Type.GetType("BAR." & programm & ", BAR")), Form)
             AddHandler Haupt.FormClosed, Sub() t.Stop()
+            t.Start()
             Application.Run(Haupt)
             t.Dispose()
             ' A run ended by ExitThread leaves its screens open: disposed here, not finalized at the
