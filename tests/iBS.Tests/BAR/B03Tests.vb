@@ -142,45 +142,6 @@ Public Class B03Tests
         End Sub
     End Class
 
-    ''' <summary>Runs a tick on the UI thread every few milliseconds, posted through a control. A Windows
-    ''' Forms timer does not do under Mono: it skips a timer whose tick still runs (a dialog opened in
-    ''' the tick stays unanswered), and an exception that leaves a nested dialog loop keeps that loop's
-    ''' closed form as the thread's main form, so that no timer of the thread fires again.</summary>
-    Friend NotInheritable Class Takt
-        Implements IDisposable
-        Public ReadOnly Anstoss As New Control
-        Private ReadOnly uhr As Threading.Timer
-        Private laeuft As Boolean = True, gepostet As Boolean, gepostetUm As Date
-
-        Public Sub New(intervall As Integer, tick As Action)
-            Anstoss.CreateControl()
-            uhr = New Threading.Timer(Sub()
-                                          SyncLock Anstoss
-                                              ' A posted tick that has not run for seconds is posted again.
-                                              If Not laeuft OrElse (gepostet AndAlso Date.Now < gepostetUm.AddSeconds(5)) Then Return
-                                              gepostet = True
-                                              gepostetUm = Date.Now
-                                              Anstoss.BeginInvoke(New Action(Sub()
-                                                                                 gepostet = False
-                                                                                 If laeuft Then tick()
-                                                                             End Sub))
-                                          End SyncLock
-                                      End Sub, Nothing, intervall, intervall)
-        End Sub
-
-        Public Sub [Stop]()
-            laeuft = False
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            SyncLock Anstoss
-                laeuft = False
-                uhr.Dispose()
-            End SyncLock
-            Anstoss.Dispose()
-        End Sub
-    End Class
-
     Friend Const CnnDBIBS As String = "uid=DBIBS;dsn=DBIBS;pwd=ibs"
     Friend Const CnnKAIBS As String = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
 

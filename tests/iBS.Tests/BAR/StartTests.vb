@@ -68,12 +68,45 @@ Public Class StartTests
     ''' Runs the steps on the UI loop one after the other; message boxes and ASK dialogs that open
     ''' meanwhile are answered with OK (their texts are kept in meldungen).
     ''' </summary>
+    ''' <summary>Runs a tick on the UI thread every few milliseconds, posted through a control. A Windows
+    ''' Forms timer does not do under Mono: it skips a timer whose tick still runs (a dialog opened in
+    ''' the tick stays unanswered), and an exception that leaves a nested dialog loop keeps that loop's
+    ''' closed form as the thread's main form, so that no timer of the thread fires again.</summary>
+    Private NotInheritable Class Takt
+        Implements IDisposable
+        Private ReadOnly anstoss As New Control
+        Private ReadOnly uhr As Threading.Timer
+        Private laeuft As Boolean = True, gepostet As Boolean
+
+        Public Sub New(intervall As Integer, tick As Action)
+            anstoss.CreateControl()
+            uhr = New Threading.Timer(Sub()
+                                          SyncLock anstoss
+                                              If Not laeuft OrElse gepostet Then Return
+                                              gepostet = True
+                                              anstoss.BeginInvoke(New Action(Sub()
+                                                                                 gepostet = False
+                                                                                 If laeuft Then tick()
+                                                                             End Sub))
+                                          End SyncLock
+                                      End Sub, Nothing, intervall, intervall)
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            SyncLock anstoss
+                laeuft = False
+                uhr.Dispose()
+            End SyncLock
+            anstoss.Dispose()
+        End Sub
+    End Class
+
     Private Shared Sub Schritte(meldungen As List(Of String), ParamArray schritte() As Action)
         Dim offen As New Queue(Of Action)(schritte)
         Dim ende = Now.AddSeconds(60)
         Dim anstoss As New Control
         anstoss.CreateControl()
-        Using t As New B03Tests.Takt(300,
+        Using t As New Takt(300,
                 Sub()
                     ' ASKMESS last: a MessageBox its answer opened (L_SETZE_VG's error) lies over it.
                     For Each frm As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).OrderBy(Function(x) x.Name = "ASKMESS").ToList
@@ -480,7 +513,7 @@ Public Class StartTests
         Dim haupt As New BAR.KABPR111
         Dim meldungen As New List(Of String)
         Dim zeilen As Integer = -1
-        Dim schliesser As B03Tests.Takt = Nothing
+        Dim schliesser As Takt = Nothing
         Dim schliessen As Action = Sub()
                                         Dim maske = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "KABKA111" AndAlso x.Visible)
                                         If maske Is Nothing Then Return
@@ -493,7 +526,7 @@ Public Class StartTests
                      Teil(haupt, "H_NUMMER").Value = "STARTT1"
                      CType(Teil(haupt, "tsm_Programmauswahl"), ToolStripMenuItem).Checked = True
                      Antwort = "F2"
-                     schliesser = New B03Tests.Takt(400, schliessen)
+                     schliesser = New Takt(400, schliessen)
                      CType(Teil(haupt, "tsm_KABKA111"), ToolStripMenuItem).PerformClick()
                  End Sub,
                  Sub()
@@ -520,7 +553,7 @@ Public Class StartTests
         App.BENUTZER = "STARTT"
         Dim haupt As New BAR.QUICKY With {.ShowInTaskbar = True}
         Dim zeilen As New List(Of String), geoeffnet As Boolean
-        Dim schliesser As B03Tests.Takt = Nothing
+        Dim schliesser As Takt = Nothing
         Dim schliessen As Action = Sub()
                                         Dim maske = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "KABKA111" AndAlso x.Visible)
                                         If maske Is Nothing Then Return
@@ -535,7 +568,7 @@ Public Class StartTests
                          zeilen.Add(CStr(r.Cells("PRN").Value) & ":" & CStr(r.Cells("PRB").Value))
                      Next
                      pfanz.ActiveRow = pfanz.Rows(1)
-                     schliesser = New B03Tests.Takt(400, schliessen)
+                     schliesser = New Takt(400, schliessen)
                      haupt.GetType().GetMethod("L_AUFRUF", F).Invoke(haupt, Nothing)
                  End Sub,
                  Sub()
