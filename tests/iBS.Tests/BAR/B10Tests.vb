@@ -232,8 +232,8 @@ Public Class B10Tests
         Assert.Equal({"8.000,00", "9.600,00", "1.600,00"}, {summe("Sollbetrag"), summe("Istbetrag"), summe("Soll-Ist_Betrag")})
     End Sub
 
-    ' KAL370 (take-off print), opened from KABPR111's menu with its standard template: F8 reads
-    ' the sheets of the project (sheet 01 with line 0001A1, 2*3,5) and hands each line with its
+    ' KAL370 (take-off print), opened from KABPR111's menu with its standard template: F8 puts the
+    ' company's address (umlauts read over ODBC) at the head and reads the sheets of the project (sheet 01 with line 0001A1, 2*3,5) and hands each line with its
     ' result and each position with its quantity and total from the sheets to the report.
     <Fact>
     Public Sub KAL370_F8_prints_the_take_off_sheets_to_PDF()
@@ -247,7 +247,9 @@ Public Class B10Tests
                 cmd.ExecuteNonQuery()
             Next
         End Using
-        Dim daten As DataTable = DruckeProjekt("KAL370", "KAL370_STD").Tables("POSITION")
+        Dim druck As DataSet = DruckeProjekt("KAL370", "KAL370_STD")
+        Assert.Equal("Probebau GmbH · Hoch- und Tiefbau · Hauptstraße 1 · D10115 Berlin", druck.Tables("KOPF").Rows(0)("Absender_Adresse"))
+        Dim daten As DataTable = druck.Tables("POSITION")
         Dim zeile As DataRow = daten.Select("GRUPPE = '210'").Single
         Assert.Equal({"01", "0001A1", "2*3,5", "7,000"}, {zeile("BLATT"), zeile("ADRESSE"), zeile("TERM"), zeile("Ergebnis")})
         Dim pos As DataRow = daten.Select("GRUPPE = '410'").Single
