@@ -24,8 +24,8 @@ Partial Public Class KABKR215
     Public ref_lvm As Decimal
 
 
-    Private cnnPGMDBIBS As System.Data.Odbc.OdbcConnection
-    Private cnnPGMKAIBS As System.Data.Odbc.OdbcConnection
+    Private cnnPGMDBIBS As New System.Data.Odbc.OdbcConnection
+    Private cnnPGMKAIBS As New System.Data.Odbc.OdbcConnection
 
     Private x_pos As Integer
     Private y_pos As Integer
@@ -52,13 +52,13 @@ Partial Public Class KABKR215
 
     Private HITS As Integer
 
-    Private daKAVOR As System.Data.Odbc.OdbcDataAdapter
-    Private dtKAVOR As DataTable
+    Private daKAVOR As New System.Data.Odbc.OdbcDataAdapter
+    Private dtKAVOR As New DataTable
 
-    Private daKABPRO As System.Data.Odbc.OdbcDataAdapter
+    Private daKABPRO As New System.Data.Odbc.OdbcDataAdapter
     Private dtKABPRO As DataTable
 
-    Private daKABPOS As System.Data.Odbc.OdbcDataAdapter
+    Private daKABPOS As New System.Data.Odbc.OdbcDataAdapter
     Private dtKABPOS As DataTable
     ''' <summary>
     ''' The command builder derives insert, update and delete commands from the adapter's select
@@ -67,7 +67,7 @@ Partial Public Class KABKR215
     ''' </summary>
     Private cbKABPOS As System.Data.Odbc.OdbcCommandBuilder
 
-    Private daKABTL As System.Data.Odbc.OdbcDataAdapter
+    Private daKABTL As New System.Data.Odbc.OdbcDataAdapter
     Private dtKABTL As DataTable
     ''' <summary>
     ''' Same rule as for cbKABPOS: the select of daKABTL must return a key column for generated
@@ -76,7 +76,7 @@ Partial Public Class KABKR215
     Private cbKABTL As System.Data.Odbc.OdbcCommandBuilder
 
 
-    Private daKABEKT As System.Data.Odbc.OdbcDataAdapter
+    Private daKABEKT As New System.Data.Odbc.OdbcDataAdapter
     Private dtKABEKT As DataTable
     ''' <summary>
     ''' Same rule as for cbKABPOS, applied to daKABEKT.

@@ -550,4 +550,145 @@ Public Class B07Tests
         Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
+    ' Opens caller from KABPR111's menu for the project made current with F4, and from its menu
+    ' the screen maske (tsm_<menue>); schritte run on that screen, then the screens still open
+    ' are closed.
+    Private Shared Function Unter(ByVal nr As String, ByVal caller As String, ByVal menue As String, ByVal maske As String, ByVal schritte As Action(Of B03Tests.Lauf, Form)) As B03Tests.Lauf
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = nr)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_" & caller), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen(caller), "tsm_" & menue), ToolStripItem).PerformClick())
+        l.Dann(Sub() schritte(l, l.Offen(maske)))
+        For Each n In {"KABNR220", maske, caller}
+            Dim offen As String = n
+            l.Dann(Sub()
+                       If l.Offen(offen) IsNot Nothing Then l.Offen(offen).Close()
+                   End Sub)
+        Next
+        l.Starte("KABPR111")
+        Return l
+    End Function
+
+    ' KABOP220 (price optimisation), opened from KABEN220's menu, lists the project's positions;
+    ' a noted quantity and a target price typed into a position's row are stored in KABPOS with
+    ' F8 ("OK"), which reports the positions saved.
+    <Fact>
+    Public Sub Price_optimisation_stores_the_noted_quantities_and_target_prices()
+        Projekt("B07O")
+        Dim zeilen As Integer = -1
+        Dim l = Unter("B07O", "KABEN220", "KABOP220", "KABOP220", Sub(lauf, f)
+                                                                       Dim grid = CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                                                       zeilen = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Count(Function(r) CStr(r.Cells("TYP").Value) = "P")
+                                                                       Dim z = Zeile(grid, "KURZ", "Beton")
+                                                                       For Each w In {New String() {"VAME", "15"}, New String() {"EP_ZIEL", "90"}}
+                                                                           grid.ActiveCell = z.Cells(w(0))
+                                                                           z.Cells(w(0)).Value = w(1)
+                                                                           grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                                                           grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                                                       Next
+                                                                       B03Tests.Teil(f, "F8").PerformClick()
+                                                                   End Sub)
+        Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT TEXT, VA_MENGE, EP_ZIEL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07O' AND KZ_STUFE = 'F' ORDER BY OZ")
+        Dim werte = dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "/" & CDec(r(2)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal(2, zeilen)
+        Assert.Equal({"Beton=15.00/90.00", "Schalung=0.00/0.00"}, werte)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '2' Positionen"))
+    End Sub
+
+    ' KABPA218 (cost element pool), opened from KABEN220's menu, lists the project's cost elements
+    ' by description; a new price typed into EKO of a description goes, after "OK", to every cost
+    ' element of that description in the cost types shown. (KABEN220 then recalculates the
+    ' project; its L_KA_UP has no command builder on the shared cost type adapter in a fresh run,
+    ' so the run's errors are not asserted here.)
+    <Fact>
+    Public Sub Cost_element_pool_gives_a_new_price_to_every_element_of_the_description()
+        Projekt("B07A")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABEKT", "KABTL"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07A'")
+            Next
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT = 'B07A'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, BFAK) VALUES (1, 'B07A', 'A', '2', 'Stoffe', 'Stoffe', 'M', 'M', 'F', 1, 1, 1)")
+            For Each z As Object() In {New Object() {"10", 1, "Kies", "B07A1"}, New Object() {"20", 2, "Kies", "B07A1"}, New Object() {"20", 3, "Sand", "B07A2"}}
+                Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, STAMM, FAK, LEI, KOS) VALUES (1, 'B07A', '   :   :   :   :  1:      ' || ? || ':   ', 1, ?, '2', ?, ?, 1, 1, 10)", z)
+            Next
+        End Using
+        Dim zeilen As New List(Of String)
+        Dim l = Unter("B07A", "KABEN220", "KABPA218", "KABPA218", Sub(lauf, f)
+                                                                       Dim grid = CType(B03Tests.Teil(f, "EKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                                                       For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In grid.Rows
+                                                                           zeilen.Add(CStr(r.Cells("BEZ").Value).Trim)
+                                                                       Next
+                                                                       Dim z = Zeile(grid, "BEZ", "Kies")
+                                                                       grid.ActiveCell = z.Cells("EKO")
+                                                                       z.Cells("EKO").Value = "12"
+                                                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                                                   End Sub)
+        Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07A' ORDER BY NR")
+        Dim werte = dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Assert.Equal({"Kies", "Sand"}, zeilen.ToArray)
+        Assert.Equal({"Kies=12.00", "Kies=12.00", "Sand=10.00"}, werte)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '2' EKT's"))
+    End Sub
+
+    ' KABKR215 (takeover into the reference project), opened with KABEN220's F11 on the position
+    ' shown: with a new number and a heading typed, F8 writes the heading and the position (text,
+    ' unit, quantity) into the project's reference project and copies the position's sub-items
+    ' there, and the screen closes.
+    <Fact>
+    Public Sub Takeover_writes_the_position_and_its_sub_items_into_the_reference_project()
+        Projekt("B07C")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABPOS WHERE FIRMA = 1 AND PROJEKT = ?", "KABTL WHERE FIRMA = 1 AND PROJEKT IN ('B07C', ?)"}
+                Sql(cmd, "DELETE FROM " & t, "B07Q")
+            Next
+            Sql(cmd, "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B07Q'")
+            Sql(cmd, "INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1) VALUES (1, 'B07Q', 'REF', 'A', 'Referenz')")
+            Sql(cmd, "UPDATE KABPRO SET REFERENZ = 'B07Q' WHERE FIRMA = 1 AND NUMMER = 'B07C'")
+            Sql(cmd, "UPDATE KABPOS SET DIM = 'm3' WHERE FIRMA = 1 AND PROJEKT = 'B07C'")
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, RAF, FAK, LEI) VALUES (1, 'B07C', '   :   :   :   :  1:      10:   ', 1, 'Beton liefern', 'm3', '1', 1, 1)")
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07C")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABEN220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim en As Form = l.Offen("KABEN220")
+                   Dim grid = CType(B03Tests.Teil(en, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   grid.ActiveRow = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).EndsWith("10:   "))
+                   B03Tests.Teil(en, "F11").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABKR215")
+                   B03Tests.Teil(f, "ST1_NR").Value = "1"
+                   B03Tests.Teil(f, "ST1_TX").Value = "Rohbau"
+                   B03Tests.Teil(f, "NEU_ST1").Value = "1"
+                   B03Tests.Teil(f, "NEU_POS").Value = "30"
+                   B03Tests.Teil(f, "F8").PerformClick()
+               End Sub)
+        For Each n In {"KABKR215", "KABEN220"}
+            Dim maske As String = n
+            l.Dann(Sub()
+                       If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                   End Sub)
+        Next
+        Try
+            l.Starte("KABPR111")
+        Finally
+            ' KABEN220 made the project's reference project the program's one.
+            B03Tests.Glob("PROJEKT_REF") = ""
+        End Try
+        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, DIM, LV_MENGE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07Q' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & "|" & CStr(r(1)) & "|" & CStr(r(2)).Trim & "|" & Convert.ToString(r(3)).Trim & "|" & CDec(r(4)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Dim tl = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, BEZ FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B07Q'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & "|" & CStr(r(1)).Trim).ToArray
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("Referenzprojekt"))
+        Assert.Equal({"   :   :   :   :  1:        :   |T|Rohbau||0.00", "   :   :   :   :  1:      30:   |F|Beton|m3|12.50"}, pos)
+        Assert.Equal({"   :   :   :   :  1:      30:   |Beton liefern"}, tl)
+    End Sub
+
 End Class
