@@ -691,4 +691,67 @@ Public Class B07Tests
         Assert.Equal({"   :   :   :   :  1:      30:   |Beton liefern"}, tl)
     End Sub
 
+    ' KABEX215 (takeover from the reference project), opened with KABEN220's F2 on the position
+    ' shown, lists the reference project's positions; on one of them the sub-items marked in
+    ' TLEKT are copied with F3 into the position shown in KABEN220, with their cost elements.
+    <Fact>
+    Public Sub Takeover_from_the_reference_project_copies_the_marked_sub_items()
+        Projekt("B07X")
+        Projekt("B07Y")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABTL", "KABEKT", "KABKOA"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT IN ('B07X', 'B07Y')")
+            Next
+            Sql(cmd, "UPDATE KABPRO SET REFERENZ = 'B07Y' WHERE FIRMA = 1 AND NUMMER = 'B07X'")
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT IN ('B07X', 'B07Y')")
+            For Each p As String In {"B07X", "B07Y"}
+                Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, ML, KFAK, ZFAK, BFAK) VALUES (1, ?, 'A', '1', 'Lohn', 'Lohn', 'L', 'S', 'F', 45, 1, 1, 1)", p)
+            Next
+            For Each z As Object() In {New Object() {1, "Schalung stellen"}, New Object() {2, "Schalung reinigen"}}
+                Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, RAF, FAK, LEI) VALUES (1, 'B07Y', '   :   :   :   :  1:      20:   ', ?, ?, 'm2', '1', 1, 1)", z)
+                Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B07Y', '   :   :   :   :  1:      20:   ', ?, 1, '1', ?, 1, 1, 5)", z)
+            Next
+        End Using
+        Dim zeilen As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07X")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABEN220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim en As Form = l.Offen("KABEN220")
+                   Dim grid = CType(B03Tests.Teil(en, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   grid.ActiveRow = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).EndsWith("10:   "))
+                   B03Tests.Teil(en, "F2").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEX215")
+                   Dim ro = CType(B03Tests.Teil(f, "ROANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   ro.ActiveRow = ro.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).EndsWith("20:   "))
+                   Dim tl = CType(B03Tests.Teil(f, "TLEKT"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In tl.Rows
+                       zeilen.Add(CStr(r.Cells("BEZ").Value))
+                   Next
+                   tl.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CInt(r.Cells("TNR").Value) = 2).Cells("MAR").Value = True
+                   B03Tests.Teil(f, "F3").PerformClick()
+               End Sub)
+        For Each n In {"KABEX215", "KABEN220"}
+            Dim maske As String = n
+            l.Dann(Sub()
+                       If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                   End Sub)
+        Next
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Glob("PROJEKT_REF") = ""
+        End Try
+        Dim tls = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, NR, BEZ FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B07X'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & "|" & CInt(r(1)) & "|" & CStr(r(2)).Trim).ToArray
+        Dim ekt = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, TL, BEZ, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07X'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & "|" & CInt(r(1)) & "|" & CStr(r(2)).Trim & "|" & CDec(r(3)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"Schalung stellen", "Schalung reinigen"}, zeilen.ToArray)
+        Assert.Equal({"   :   :   :   :  1:      10:   |1|Schalung reinigen"}, tls)
+        Assert.Equal({"   :   :   :   :  1:      10:   |1|Schalung reinigen|5.00"}, ekt)
+    End Sub
+
 End Class
