@@ -754,4 +754,40 @@ Public Class B07Tests
         Assert.Equal({"   :   :   :   :  1:      10:   |1|Schalung reinigen|5.00"}, ekt)
     End Sub
 
+    ' KABNO220 (new BGK factors), opened from KABKK213's menu, lists the project's cost types
+    ' with their BGK factor; a new factor typed into BGN is stored with F8 ("OK") as BGK and as
+    ' the cost type's total factor BFAK, and the cost of each of its cost elements is scaled
+    ' down by the same ratio (the default choice "EKT"), so their price stays as it was.
+    <Fact>
+    Public Sub New_BGK_factors_change_the_cost_types_and_keep_the_element_prices()
+        Projekt("B07B")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABEKT", "KABTL"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07B'")
+            Next
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT = 'B07B'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, AGK, WUG, BGK, BFAK) VALUES (1, 'B07B', 'A', '2', 'Stoffe', 'Stoffe', 'M', 'M', 'F', 1, 1, 1, 1, 1, 1)")
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B07B', '   :   :   :   :  1:      10:   ', 1, 'Beton', 1, 1)")
+            Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B07B', '   :   :   :   :  1:      10:   ', 1, 1, '2', 'Beton', 1, 1, 10)")
+        End Using
+        Dim l = Unter("B07B", "KABKK213", "KABNO220", "KABNO220", Sub(lauf, f)
+                                                                       Dim grid = CType(B03Tests.Teil(f, "KAANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                                                       Dim z = Zeile(grid, "NUMMER", "2")
+                                                                       grid.ActiveCell = z.Cells("BGN")
+                                                                       z.Cells("BGN").Value = "1,25"
+                                                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                                                       B03Tests.Teil(f, "F8").PerformClick()
+                                                                   End Sub)
+        Dim koa = B03Tests.Abfrage(CnnKAIBS, "SELECT BGK, BFAK FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07B'").Rows(0)
+        Dim ekt = B03Tests.Abfrage(CnnKAIBS, "SELECT FAK, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07B'").Rows(0)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal("1.25/1.25", CDec(koa(0)).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "/" & CDec(koa(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
+        Assert.Equal("1.00/8.00", CDec(ekt(0)).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "/" & CDec(ekt(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '1' Kostenarten"))
+        ' The recalculation (KABNR220) that follows prices the position as before: 8 x 1.25.
+        Assert.Equal(10D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT EP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07B' AND TEXT = 'Beton'").Rows(0)(0)))
+    End Sub
+
 End Class
