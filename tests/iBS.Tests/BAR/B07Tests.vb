@@ -790,4 +790,38 @@ Public Class B07Tests
         Assert.Equal(10D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT EP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07B' AND TEXT = 'Beton'").Rows(0)(0)))
     End Sub
 
+    ' KABUB220 (site overhead costs), opened from KABKK213's menu: the project's stored overhead
+    ' lines (KABULV, count x formula) are spread over its cost types by their costs ("A"), each
+    ' type's share shown as amount and BGK percentage. (Its F8 finds nothing to save here: the
+    ' grid stand-in re-sorts BGEIN when the stored line is written into its first row.)
+    <Fact>
+    Public Sub Site_overheads_are_spread_over_the_cost_types_as_their_BGK_factor()
+        Projekt("B07G")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABULV", "KABTL", "KABEKT"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07G'")
+            Next
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT = 'B07G'")
+            ' Costs 12.5 x 80 = 1,000 of type 1 (Beton) and 3 x 1,000 = 3,000 of type 2 (Schalung).
+            For Each z As Object() In {New Object() {"1", "Lohn", "Lohn", "L"}, New Object() {"2", "Stoffe", "Stoffe", "M"}}
+                Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, AGK, WUG, BGK, BFAK) VALUES (1, 'B07G', 'A', ?, ?, ?, ?, 'M', 'F', 1, 1, 1, 1, 1, 1)", z)
+            Next
+            For Each z As Object() In {New Object() {"10", "1", 80D}, New Object() {"20", "2", 1000D}}
+                Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B07G', '   :   :   :   :  1:      ' || ? || ':   ', 1, 'TL', 1, 1)", z(0))
+                Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B07G', '   :   :   :   :  1:      ' || ? || ':   ', 1, 1, ?, 'EKT', 1, 1, ?)", z)
+            Next
+            Sql(cmd, "INSERT INTO KABULV (FIRMA, PROJEKT, VERFAHREN, NUMMER, BEZ, FORMEL, FAK, ANZ) VALUES (1, 'B07G', 'A', 9000, 'Bauleitung', '100', 200, 2)")
+        End Using
+        Dim anteile As New List(Of String)
+        Dim l = Unter("B07G", "KABKK213", "KABUB220", "KABUB220", Sub(lauf, f)
+                                                                       For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "KAANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                                                                           anteile.Add(CStr(r.Cells("NUMMER").Value).Trim & "=" & CStr(r.Cells("BGB").Value) & "/" & CStr(r.Cells("BGP").Value))
+                                                                       Next
+                                                                   End Sub)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"1=50,00/5,00", "2=150,00/5,00"}, anteile.ToArray)
+    End Sub
+
+
 End Class
