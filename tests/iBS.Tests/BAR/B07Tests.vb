@@ -824,4 +824,40 @@ Public Class B07Tests
     End Sub
 
 
+    ' KABML220 (average wage), opened from KABKK213's menu, shows the project's wage lines
+    ' (KABULV, count x hourly wage); a changed wage gives the new average, which F8 stores as the
+    ' wage cost type's ML in KABKOA, with the lines.
+    <Fact>
+    Public Sub Average_wage_goes_to_the_wage_cost_type()
+        Projekt("B07L")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABULV"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07L'")
+            Next
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, AGK, WUG, BGK, BFAK, ML) VALUES (1, 'B07L', 'A', '1', 'Lohn', 'Lohn', 'L', 'S', 'F', 1, 1, 1, 1, 1, 1, 20)")
+            For Each z As Object() In {New Object() {9000, "Polier", 1D, 30D}, New Object() {9001, "Maurer", 3D, 20D}}
+                Sql(cmd, "INSERT INTO KABULV (FIRMA, PROJEKT, VERFAHREN, NUMMER, BEZ, ANZ, FAK) VALUES (1, 'B07L', 'M', ?, ?, ?, ?)", z)
+            Next
+        End Using
+        Dim mittel As New List(Of String)
+        Dim l = Unter("B07L", "KABKK213", "KABML220", "KABML220", Sub(lauf, f)
+                                                                       mittel.Add(CStr(B03Tests.Teil(f, "ML_N1").Value))
+                                                                       Dim grid = CType(B03Tests.Teil(f, "MLEIN"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                                                       Dim z = Zeile(grid, "BEZ", "Maurer")
+                                                                       grid.ActiveCell = z.Cells("FAK")
+                                                                       z.Cells("FAK").Value = "25"
+                                                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                                                       mittel.Add(CStr(B03Tests.Teil(f, "ML_N1").Value))
+                                                                       B03Tests.Teil(f, "F8").PerformClick()
+                                                                   End Sub)
+        Dim ulv = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, ANZ, FAK FROM KABULV WHERE FIRMA = 1 AND PROJEKT = 'B07L' AND VERFAHREN = 'M' ORDER BY NUMMER").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "x" & CDec(r(2)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Dim ml = B03Tests.Abfrage(CnnKAIBS, "SELECT ML FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07L'").Rows(0)(0)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({22.5D, 26.25D}, mittel.Select(Function(m) CDec(m)).ToArray)
+        Assert.Equal(26.25D, CDec(ml))
+        Assert.Equal({"Polier=1.00x30.00", "Maurer=3.00x25.00"}, ulv)
+    End Sub
+
 End Class
