@@ -495,11 +495,10 @@ Partial Public Class KABUR255
         '
         If StartMerker = False Then Exit Sub
         ' Runs only on the first paint. Clearing StartMerker here also releases tsm_NORM, which
-        ' does nothing before this point.
+        ' does nothing before this point; it is cleared before the repaint that Refresh runs.
+        StartMerker = False
         ME.iBS_SetStatusText("")
         Me.Refresh()
-        '
-        StartMerker = False
         '
         DRANZ.Focus()
         '

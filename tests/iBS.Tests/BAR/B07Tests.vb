@@ -448,9 +448,10 @@ Public Class B07Tests
 
     ' Opens a costing print from KABPR111's menu for project B07D (position Beton with one material
     ' cost element of 10, marked for the EFB sheets with KZ_WIEVOR; a wage cost type 1 of ART S),
-    ' with a template <screen>.LST in the template folder, chooses PDF and prints with F8;
-    ' returns the pages of <screen>_<user>.PDF in TMPDIR and the run's messages.
-    Private Shared Function Drucke(ByVal maske As String, ByVal l As B03Tests.Lauf, Optional ByVal ausgabe As String = "CB_PDF", Optional ByVal danach As Action(Of String) = Nothing) As Integer
+    ' with a template <screen>.LST (or vorlage.LST) in the template folder, presses taste if given,
+    ' chooses PDF and prints with F8; returns the pages of <screen or vorlage>_<user>.PDF in TMPDIR.
+    Private Shared Function Drucke(ByVal maske As String, ByVal l As B03Tests.Lauf, Optional ByVal ausgabe As String = "CB_PDF", Optional ByVal danach As Action(Of String) = Nothing, Optional ByVal vorlage As String = Nothing, Optional ByVal taste As String = Nothing) As Integer
+        If vorlage Is Nothing Then vorlage = maske
         Projekt("B07D")
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
@@ -465,7 +466,7 @@ Public Class B07Tests
         End Using
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07D_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp & "DV")
-        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & maske & ".LST", "")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & vorlage & ".LST", "")
         Dim seiten As Integer = 0
         l.Dann(Sub()
                    B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
@@ -474,6 +475,7 @@ Public Class B07Tests
                End Sub)
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_" & maske), ToolStripMenuItem).PerformClick())
+        If taste IsNot Nothing Then l.Dann(Sub() B03Tests.Teil(l.Offen(maske), taste).PerformClick())
         l.Dann(Sub()
                    For Each n As String In ausgabe.Split(","c)
                        B03Tests.Teil(l.Offen(maske), n).Checked = True
@@ -483,8 +485,8 @@ Public Class B07Tests
         If danach IsNot Nothing Then l.Dann(Sub() danach(tmp))
         l.Dann(Sub()
                    ' KABPR111 clears the temporary folder when it closes: the report is read before.
-                   If IO.File.Exists(tmp & maske & "_IBS.PDF") Then
-                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & maske & "_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                   If IO.File.Exists(tmp & vorlage & "_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & vorlage & "_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
                            seiten = pdf.PageCount
                        End Using
                    End If
@@ -858,6 +860,16 @@ Public Class B07Tests
         Assert.Equal({22.5D, 26.25D}, mittel.Select(Function(m) CDec(m)).ToArray)
         Assert.Equal(26.25D, CDec(ml))
         Assert.Equal({"Polier=1.00x30.00", "Maurer=3.00x25.00"}, ulv)
+    End Sub
+
+    ' KABUR255 (original costing print), opened from KABPR111's menu: F11 opens the print panel,
+    ' F8 with PDF chosen recalculates the project and prints it with the template KABUR220 to
+    ' KABUR220_<user>.PDF.
+    <Fact>
+    Public Sub Original_costing_prints_the_project_to_PDF()
+        Dim l As New B03Tests.Lauf
+        Assert.True(Drucke("KABUR255", l, vorlage:="KABUR220", taste:="F11") > 0)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
 End Class
