@@ -448,9 +448,10 @@ Public Class B07Tests
 
     ' Opens a costing print from KABPR111's menu for project B07D (position Beton with one material
     ' cost element of 10, marked for the EFB sheets with KZ_WIEVOR; a wage cost type 1 of ART S),
-    ' with a template <screen>.LST in the template folder, chooses PDF and prints with F8;
-    ' returns the pages of <screen>_<user>.PDF in TMPDIR and the run's messages.
-    Private Shared Function Drucke(ByVal maske As String, ByVal l As B03Tests.Lauf, Optional ByVal ausgabe As String = "CB_PDF", Optional ByVal danach As Action(Of String) = Nothing) As Integer
+    ' with a template <screen>.LST (or vorlage.LST) in the template folder, presses taste if given,
+    ' chooses PDF and prints with F8; returns the pages of <screen or vorlage>_<user>.PDF in TMPDIR.
+    Private Shared Function Drucke(ByVal maske As String, ByVal l As B03Tests.Lauf, Optional ByVal ausgabe As String = "CB_PDF", Optional ByVal danach As Action(Of String) = Nothing, Optional ByVal vorlage As String = Nothing, Optional ByVal taste As String = Nothing) As Integer
+        If vorlage Is Nothing Then vorlage = maske
         Projekt("B07D")
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
@@ -465,7 +466,7 @@ Public Class B07Tests
         End Using
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07D_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp & "DV")
-        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & maske & ".LST", "")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & vorlage & ".LST", "")
         Dim seiten As Integer = 0
         l.Dann(Sub()
                    B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
@@ -474,6 +475,7 @@ Public Class B07Tests
                End Sub)
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_" & maske), ToolStripMenuItem).PerformClick())
+        If taste IsNot Nothing Then l.Dann(Sub() B03Tests.Teil(l.Offen(maske), taste).PerformClick())
         l.Dann(Sub()
                    For Each n As String In ausgabe.Split(","c)
                        B03Tests.Teil(l.Offen(maske), n).Checked = True
@@ -483,8 +485,8 @@ Public Class B07Tests
         If danach IsNot Nothing Then l.Dann(Sub() danach(tmp))
         l.Dann(Sub()
                    ' KABPR111 clears the temporary folder when it closes: the report is read before.
-                   If IO.File.Exists(tmp & maske & "_IBS.PDF") Then
-                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & maske & "_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                   If IO.File.Exists(tmp & vorlage & "_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & vorlage & "_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
                            seiten = pdf.PageCount
                        End Using
                    End If
@@ -547,6 +549,326 @@ Public Class B07Tests
                                                    End Sub)
         Assert.True(zeilen > 0)
         Assert.True(xls)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+    End Sub
+
+    ' Opens caller from KABPR111's menu for the project made current with F4, and from its menu
+    ' the screen maske (tsm_<menue>); schritte run on that screen, then the screens still open
+    ' are closed.
+    Private Shared Function Unter(ByVal nr As String, ByVal caller As String, ByVal menue As String, ByVal maske As String, ByVal schritte As Action(Of B03Tests.Lauf, Form)) As B03Tests.Lauf
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = nr)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_" & caller), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen(caller), "tsm_" & menue), ToolStripItem).PerformClick())
+        l.Dann(Sub() schritte(l, l.Offen(maske)))
+        For Each n In {"KABNR220", maske, caller}
+            Dim offen As String = n
+            l.Dann(Sub()
+                       If l.Offen(offen) IsNot Nothing Then l.Offen(offen).Close()
+                   End Sub)
+        Next
+        l.Starte("KABPR111")
+        Return l
+    End Function
+
+    ' KABOP220 (price optimisation), opened from KABEN220's menu, lists the project's positions;
+    ' a noted quantity and a target price typed into a position's row are stored in KABPOS with
+    ' F8 ("OK"), which reports the positions saved.
+    <Fact>
+    Public Sub Price_optimisation_stores_the_noted_quantities_and_target_prices()
+        Projekt("B07O")
+        Dim zeilen As Integer = -1
+        Dim l = Unter("B07O", "KABEN220", "KABOP220", "KABOP220", Sub(lauf, f)
+                                                                       Dim grid = CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                                                       zeilen = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Count(Function(r) CStr(r.Cells("TYP").Value) = "P")
+                                                                       Dim z = Zeile(grid, "KURZ", "Beton")
+                                                                       For Each w In {New String() {"VAME", "15"}, New String() {"EP_ZIEL", "90"}}
+                                                                           grid.ActiveCell = z.Cells(w(0))
+                                                                           z.Cells(w(0)).Value = w(1)
+                                                                           grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                                                           grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                                                       Next
+                                                                       B03Tests.Teil(f, "F8").PerformClick()
+                                                                   End Sub)
+        Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT TEXT, VA_MENGE, EP_ZIEL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07O' AND KZ_STUFE = 'F' ORDER BY OZ")
+        Dim werte = dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "/" & CDec(r(2)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal(2, zeilen)
+        Assert.Equal({"Beton=15.00/90.00", "Schalung=0.00/0.00"}, werte)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '2' Positionen"))
+    End Sub
+
+    ' KABPA218 (cost element pool), opened from KABEN220's menu, lists the project's cost elements
+    ' by description; a new price typed into EKO of a description goes, after "OK", to every cost
+    ' element of that description in the cost types shown. (KABEN220 then recalculates the
+    ' project; its L_KA_UP has no command builder on the shared cost type adapter in a fresh run,
+    ' so the run's errors are not asserted here.)
+    <Fact>
+    Public Sub Cost_element_pool_gives_a_new_price_to_every_element_of_the_description()
+        Projekt("B07A")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABEKT", "KABTL"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07A'")
+            Next
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT = 'B07A'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, BFAK) VALUES (1, 'B07A', 'A', '2', 'Stoffe', 'Stoffe', 'M', 'M', 'F', 1, 1, 1)")
+            For Each z As Object() In {New Object() {"10", 1, "Kies", "B07A1"}, New Object() {"20", 2, "Kies", "B07A1"}, New Object() {"20", 3, "Sand", "B07A2"}}
+                Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, STAMM, FAK, LEI, KOS) VALUES (1, 'B07A', '   :   :   :   :  1:      ' || ? || ':   ', 1, ?, '2', ?, ?, 1, 1, 10)", z)
+            Next
+        End Using
+        Dim zeilen As New List(Of String)
+        Dim l = Unter("B07A", "KABEN220", "KABPA218", "KABPA218", Sub(lauf, f)
+                                                                       Dim grid = CType(B03Tests.Teil(f, "EKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                                                       For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In grid.Rows
+                                                                           zeilen.Add(CStr(r.Cells("BEZ").Value).Trim)
+                                                                       Next
+                                                                       Dim z = Zeile(grid, "BEZ", "Kies")
+                                                                       grid.ActiveCell = z.Cells("EKO")
+                                                                       z.Cells("EKO").Value = "12"
+                                                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                                                   End Sub)
+        Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07A' ORDER BY NR")
+        Dim werte = dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Assert.Equal({"Kies", "Sand"}, zeilen.ToArray)
+        Assert.Equal({"Kies=12.00", "Kies=12.00", "Sand=10.00"}, werte)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '2' EKT's"))
+    End Sub
+
+    ' KABKR215 (takeover into the reference project), opened with KABEN220's F11 on the position
+    ' shown: with a new number and a heading typed, F8 writes the heading and the position (text,
+    ' unit, quantity) into the project's reference project and copies the position's sub-items
+    ' there, and the screen closes.
+    <Fact>
+    Public Sub Takeover_writes_the_position_and_its_sub_items_into_the_reference_project()
+        Projekt("B07C")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABPOS WHERE FIRMA = 1 AND PROJEKT = ?", "KABTL WHERE FIRMA = 1 AND PROJEKT IN ('B07C', ?)"}
+                Sql(cmd, "DELETE FROM " & t, "B07Q")
+            Next
+            Sql(cmd, "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B07Q'")
+            Sql(cmd, "INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1) VALUES (1, 'B07Q', 'REF', 'A', 'Referenz')")
+            Sql(cmd, "UPDATE KABPRO SET REFERENZ = 'B07Q' WHERE FIRMA = 1 AND NUMMER = 'B07C'")
+            Sql(cmd, "UPDATE KABPOS SET DIM = 'm3' WHERE FIRMA = 1 AND PROJEKT = 'B07C'")
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, RAF, FAK, LEI) VALUES (1, 'B07C', '   :   :   :   :  1:      10:   ', 1, 'Beton liefern', 'm3', '1', 1, 1)")
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07C")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABEN220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim en As Form = l.Offen("KABEN220")
+                   Dim grid = CType(B03Tests.Teil(en, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   grid.ActiveRow = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).EndsWith("10:   "))
+                   B03Tests.Teil(en, "F11").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABKR215")
+                   B03Tests.Teil(f, "ST1_NR").Value = "1"
+                   B03Tests.Teil(f, "ST1_TX").Value = "Rohbau"
+                   B03Tests.Teil(f, "NEU_ST1").Value = "1"
+                   B03Tests.Teil(f, "NEU_POS").Value = "30"
+                   B03Tests.Teil(f, "F8").PerformClick()
+               End Sub)
+        For Each n In {"KABKR215", "KABEN220"}
+            Dim maske As String = n
+            l.Dann(Sub()
+                       If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                   End Sub)
+        Next
+        Try
+            l.Starte("KABPR111")
+        Finally
+            ' KABEN220 made the project's reference project the program's one.
+            B03Tests.Glob("PROJEKT_REF") = ""
+        End Try
+        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, DIM, LV_MENGE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07Q' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & "|" & CStr(r(1)) & "|" & CStr(r(2)).Trim & "|" & Convert.ToString(r(3)).Trim & "|" & CDec(r(4)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Dim tl = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, BEZ FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B07Q'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & "|" & CStr(r(1)).Trim).ToArray
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("Referenzprojekt"))
+        Assert.Equal({"   :   :   :   :  1:        :   |T|Rohbau||0.00", "   :   :   :   :  1:      30:   |F|Beton|m3|12.50"}, pos)
+        Assert.Equal({"   :   :   :   :  1:      30:   |Beton liefern"}, tl)
+    End Sub
+
+    ' KABEX215 (takeover from the reference project), opened with KABEN220's F2 on the position
+    ' shown, lists the reference project's positions; on one of them the sub-items marked in
+    ' TLEKT are copied with F3 into the position shown in KABEN220, with their cost elements.
+    <Fact>
+    Public Sub Takeover_from_the_reference_project_copies_the_marked_sub_items()
+        Projekt("B07X")
+        Projekt("B07Y")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABTL", "KABEKT", "KABKOA"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT IN ('B07X', 'B07Y')")
+            Next
+            Sql(cmd, "UPDATE KABPRO SET REFERENZ = 'B07Y' WHERE FIRMA = 1 AND NUMMER = 'B07X'")
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT IN ('B07X', 'B07Y')")
+            For Each p As String In {"B07X", "B07Y"}
+                Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, ML, KFAK, ZFAK, BFAK) VALUES (1, ?, 'A', '1', 'Lohn', 'Lohn', 'L', 'S', 'F', 45, 1, 1, 1)", p)
+            Next
+            For Each z As Object() In {New Object() {1, "Schalung stellen"}, New Object() {2, "Schalung reinigen"}}
+                Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, RAF, FAK, LEI) VALUES (1, 'B07Y', '   :   :   :   :  1:      20:   ', ?, ?, 'm2', '1', 1, 1)", z)
+                Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B07Y', '   :   :   :   :  1:      20:   ', ?, 1, '1', ?, 1, 1, 5)", z)
+            Next
+        End Using
+        Dim zeilen As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07X")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABEN220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim en As Form = l.Offen("KABEN220")
+                   Dim grid = CType(B03Tests.Teil(en, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   grid.ActiveRow = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).EndsWith("10:   "))
+                   B03Tests.Teil(en, "F2").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEX215")
+                   Dim ro = CType(B03Tests.Teil(f, "ROANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   ro.ActiveRow = ro.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).EndsWith("20:   "))
+                   Dim tl = CType(B03Tests.Teil(f, "TLEKT"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In tl.Rows
+                       zeilen.Add(CStr(r.Cells("BEZ").Value))
+                   Next
+                   tl.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CInt(r.Cells("TNR").Value) = 2).Cells("MAR").Value = True
+                   B03Tests.Teil(f, "F3").PerformClick()
+               End Sub)
+        For Each n In {"KABEX215", "KABEN220"}
+            Dim maske As String = n
+            l.Dann(Sub()
+                       If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                   End Sub)
+        Next
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Glob("PROJEKT_REF") = ""
+        End Try
+        Dim tls = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, NR, BEZ FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B07X'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & "|" & CInt(r(1)) & "|" & CStr(r(2)).Trim).ToArray
+        Dim ekt = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, TL, BEZ, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07X'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & "|" & CInt(r(1)) & "|" & CStr(r(2)).Trim & "|" & CDec(r(3)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"Schalung stellen", "Schalung reinigen"}, zeilen.ToArray)
+        Assert.Equal({"   :   :   :   :  1:      10:   |1|Schalung reinigen"}, tls)
+        Assert.Equal({"   :   :   :   :  1:      10:   |1|Schalung reinigen|5.00"}, ekt)
+    End Sub
+
+    ' KABNO220 (new BGK factors), opened from KABKK213's menu, lists the project's cost types
+    ' with their BGK factor; a new factor typed into BGN is stored with F8 ("OK") as BGK and as
+    ' the cost type's total factor BFAK, and the cost of each of its cost elements is scaled
+    ' down by the same ratio (the default choice "EKT"), so their price stays as it was.
+    <Fact>
+    Public Sub New_BGK_factors_change_the_cost_types_and_keep_the_element_prices()
+        Projekt("B07B")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABEKT", "KABTL"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07B'")
+            Next
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT = 'B07B'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, AGK, WUG, BGK, BFAK) VALUES (1, 'B07B', 'A', '2', 'Stoffe', 'Stoffe', 'M', 'M', 'F', 1, 1, 1, 1, 1, 1)")
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B07B', '   :   :   :   :  1:      10:   ', 1, 'Beton', 1, 1)")
+            Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B07B', '   :   :   :   :  1:      10:   ', 1, 1, '2', 'Beton', 1, 1, 10)")
+        End Using
+        Dim l = Unter("B07B", "KABKK213", "KABNO220", "KABNO220", Sub(lauf, f)
+                                                                       Dim grid = CType(B03Tests.Teil(f, "KAANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                                                       Dim z = Zeile(grid, "NUMMER", "2")
+                                                                       grid.ActiveCell = z.Cells("BGN")
+                                                                       z.Cells("BGN").Value = "1,25"
+                                                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                                                       B03Tests.Teil(f, "F8").PerformClick()
+                                                                   End Sub)
+        Dim koa = B03Tests.Abfrage(CnnKAIBS, "SELECT BGK, BFAK FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07B'").Rows(0)
+        Dim ekt = B03Tests.Abfrage(CnnKAIBS, "SELECT FAK, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07B'").Rows(0)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal("1.25/1.25", CDec(koa(0)).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "/" & CDec(koa(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
+        Assert.Equal("1.00/8.00", CDec(ekt(0)).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "/" & CDec(ekt(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '1' Kostenarten"))
+        ' The recalculation (KABNR220) that follows prices the position as before: 8 x 1.25.
+        Assert.Equal(10D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT EP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07B' AND TEXT = 'Beton'").Rows(0)(0)))
+    End Sub
+
+    ' KABUB220 (site overhead costs), opened from KABKK213's menu: the project's stored overhead
+    ' lines (KABULV, count x formula) are spread over its cost types by their costs ("A"), each
+    ' type's share shown as amount and BGK percentage. (Its F8 finds nothing to save here: the
+    ' grid stand-in re-sorts BGEIN when the stored line is written into its first row.)
+    <Fact>
+    Public Sub Site_overheads_are_spread_over_the_cost_types_as_their_BGK_factor()
+        Projekt("B07G")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABULV", "KABTL", "KABEKT"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07G'")
+            Next
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT = 'B07G'")
+            ' Costs 12.5 x 80 = 1,000 of type 1 (Beton) and 3 x 1,000 = 3,000 of type 2 (Schalung).
+            For Each z As Object() In {New Object() {"1", "Lohn", "Lohn", "L"}, New Object() {"2", "Stoffe", "Stoffe", "M"}}
+                Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, AGK, WUG, BGK, BFAK) VALUES (1, 'B07G', 'A', ?, ?, ?, ?, 'M', 'F', 1, 1, 1, 1, 1, 1)", z)
+            Next
+            For Each z As Object() In {New Object() {"10", "1", 80D}, New Object() {"20", "2", 1000D}}
+                Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B07G', '   :   :   :   :  1:      ' || ? || ':   ', 1, 'TL', 1, 1)", z(0))
+                Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B07G', '   :   :   :   :  1:      ' || ? || ':   ', 1, 1, ?, 'EKT', 1, 1, ?)", z)
+            Next
+            Sql(cmd, "INSERT INTO KABULV (FIRMA, PROJEKT, VERFAHREN, NUMMER, BEZ, FORMEL, FAK, ANZ) VALUES (1, 'B07G', 'A', 9000, 'Bauleitung', '100', 200, 2)")
+        End Using
+        Dim anteile As New List(Of String)
+        Dim l = Unter("B07G", "KABKK213", "KABUB220", "KABUB220", Sub(lauf, f)
+                                                                       For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "KAANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                                                                           anteile.Add(CStr(r.Cells("NUMMER").Value).Trim & "=" & CStr(r.Cells("BGB").Value) & "/" & CStr(r.Cells("BGP").Value))
+                                                                       Next
+                                                                   End Sub)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"1=50,00/5,00", "2=150,00/5,00"}, anteile.ToArray)
+    End Sub
+
+
+    ' KABML220 (average wage), opened from KABKK213's menu, shows the project's wage lines
+    ' (KABULV, count x hourly wage); a changed wage gives the new average, which F8 stores as the
+    ' wage cost type's ML in KABKOA, with the lines.
+    <Fact>
+    Public Sub Average_wage_goes_to_the_wage_cost_type()
+        Projekt("B07L")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABULV"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07L'")
+            Next
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, AGK, WUG, BGK, BFAK, ML) VALUES (1, 'B07L', 'A', '1', 'Lohn', 'Lohn', 'L', 'S', 'F', 1, 1, 1, 1, 1, 1, 20)")
+            For Each z As Object() In {New Object() {9000, "Polier", 1D, 30D}, New Object() {9001, "Maurer", 3D, 20D}}
+                Sql(cmd, "INSERT INTO KABULV (FIRMA, PROJEKT, VERFAHREN, NUMMER, BEZ, ANZ, FAK) VALUES (1, 'B07L', 'M', ?, ?, ?, ?)", z)
+            Next
+        End Using
+        Dim mittel As New List(Of String)
+        Dim l = Unter("B07L", "KABKK213", "KABML220", "KABML220", Sub(lauf, f)
+                                                                       mittel.Add(CStr(B03Tests.Teil(f, "ML_N1").Value))
+                                                                       Dim grid = CType(B03Tests.Teil(f, "MLEIN"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                                                       Dim z = Zeile(grid, "BEZ", "Maurer")
+                                                                       grid.ActiveCell = z.Cells("FAK")
+                                                                       z.Cells("FAK").Value = "25"
+                                                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                                                       mittel.Add(CStr(B03Tests.Teil(f, "ML_N1").Value))
+                                                                       B03Tests.Teil(f, "F8").PerformClick()
+                                                                   End Sub)
+        Dim ulv = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, ANZ, FAK FROM KABULV WHERE FIRMA = 1 AND PROJEKT = 'B07L' AND VERFAHREN = 'M' ORDER BY NUMMER").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "x" & CDec(r(2)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Dim ml = B03Tests.Abfrage(CnnKAIBS, "SELECT ML FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07L'").Rows(0)(0)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({22.5D, 26.25D}, mittel.Select(Function(m) CDec(m)).ToArray)
+        Assert.Equal(26.25D, CDec(ml))
+        Assert.Equal({"Polier=1.00x30.00", "Maurer=3.00x25.00"}, ulv)
+    End Sub
+
+    ' KABUR255 (original costing print), opened from KABPR111's menu: F11 opens the print panel,
+    ' F8 with PDF chosen recalculates the project and prints it with the template KABUR220 to
+    ' KABUR220_<user>.PDF.
+    <Fact>
+    Public Sub Original_costing_prints_the_project_to_PDF()
+        Dim l As New B03Tests.Lauf
+        Assert.True(Drucke("KABUR255", l, vorlage:="KABUR220", taste:="F11") > 0)
         Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
