@@ -402,7 +402,8 @@ Partial Public Class KAL250
         ' Any exception during disposal, closing or the menu notification is swallowed, so closing
         ' the form never fails here.
         Try
-            Me.Dispose()
+            ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+            If Not Me.Modal Then Me.Dispose()
             cnnPGMDBIBS.Close()
             cnnPGMKAIBS.Close()
 

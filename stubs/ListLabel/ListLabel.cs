@@ -6,6 +6,7 @@
 // data as text.
 using System;
 using System.Collections;
+using System.Collections.Generic;
 using System.ComponentModel;
 using System.Data;
 using System.IO;
@@ -67,7 +68,7 @@ namespace combit.Reporting
         {
             if ((printMode & LlPrintMode.Export) == 0)
             {
-                if (PreviewControl != null) PreviewControl.ShowReport(ReportText(SourceTable()));
+                if (PreviewControl != null) PreviewControl.ShowReport(ReportText(SourceTables()));
                 return;
             }
             string target = ExportOptions["Export.Target"].ToUpperInvariant();
@@ -84,27 +85,40 @@ namespace combit.Reporting
             string dir = Path.GetDirectoryName(file);
             if (!string.IsNullOrEmpty(dir)) Directory.CreateDirectory(dir);
 
-            DataTable table = SourceTable();
+            List<DataTable> tables = SourceTables();
             string title = Path.GetFileNameWithoutExtension(projectFile ?? "");
             if (target == "PDF")
-                ReportPdf.Write(file, title, table, Fields.Values);
+                ReportPdf.Write(file, title, tables, Fields.Values);
             else
-                File.WriteAllText(file, ReportText(table), Encoding.UTF8);
+                File.WriteAllText(file, ReportText(tables), Encoding.UTF8);
 
             if (ExportOptions["Export.SendAsMail"] == "1" && ExportOptions["Export.Mail.Provider"].ToUpperInvariant() == "SMTP")
                 Mail(file);
         }
 
-        // The table the data source stands for: a DataSet's member table, a DataTable, a DataView,
-        // or a list of objects read through their properties.
+        // The tables the data source stands for: a DataSet's member table and the tables its
+        // relations lead to from there (a report's master and detail data), a DataTable, a
+        // DataView, or a list of objects read through their properties.
+        private List<DataTable> SourceTables()
+        {
+            var tables = new List<DataTable>();
+            if (DataSource is DataSet ds)
+            {
+                if (ds.Tables.Count > 0)
+                    tables.Add(DataMember != "" && ds.Tables.Contains(DataMember) ? ds.Tables[DataMember] : ds.Tables[0]);
+                for (int i = 0; i < tables.Count; i++)
+                    foreach (DataRelation relation in tables[i].ChildRelations)
+                        if (!tables.Contains(relation.ChildTable)) tables.Add(relation.ChildTable);
+            }
+            else if (SourceTable() is DataTable table)
+                tables.Add(table);
+            return tables;
+        }
+
+        // A DataTable, a DataView, or a list of objects read through their properties.
         private DataTable SourceTable()
         {
             object source = DataSource;
-            if (source is DataSet ds)
-            {
-                if (ds.Tables.Count == 0) return null;
-                return DataMember != "" && ds.Tables.Contains(DataMember) ? ds.Tables[DataMember] : ds.Tables[0];
-            }
             if (source is DataTable dt) return dt;
             if (source is DataView dv) return dv.ToTable();
             if (source is IEnumerable list)
@@ -124,11 +138,17 @@ namespace combit.Reporting
             return null;
         }
 
-        private string ReportText(DataTable table)
+        private string ReportText(List<DataTable> tables)
         {
             var sb = new StringBuilder();
             foreach (var f in Fields.Values) sb.Append(f.Key).Append('\t').Append(f.Value).AppendLine();
-            if (table == null) return sb.ToString();
+            foreach (DataTable table in tables)
+                ReportText(sb, table);
+            return sb.ToString();
+        }
+
+        private static void ReportText(StringBuilder sb, DataTable table)
+        {
             var cells = new string[table.Columns.Count];
             for (int i = 0; i < cells.Length; i++) cells[i] = table.Columns[i].ColumnName;
             sb.AppendLine(string.Join("\t", cells));
@@ -137,7 +157,6 @@ namespace combit.Reporting
                 for (int i = 0; i < cells.Length; i++) cells[i] = Convert.ToString(row[i]);
                 sb.AppendLine(string.Join("\t", cells));
             }
-            return sb.ToString();
         }
 
         private void Mail(string file)

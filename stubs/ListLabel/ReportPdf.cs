@@ -1,5 +1,5 @@
 // Part of the List & Label stand-in: lays the report data out as plain text lines on A4 PDF pages
-// (PDFsharp, base font Helvetica, so no font files are needed), the fields first and then the
+// (PDFsharp, base font Helvetica, so no font files are needed), the fields first and then each
 // table with a header row.
 using System;
 using System.Collections.Generic;
@@ -13,11 +13,11 @@ namespace combit.Reporting
     {
         private static readonly Encoding Latin1 = Encoding.GetEncoding(1252);
 
-        internal static void Write(string file, string title, DataTable table, Dictionary<string, object> fields)
+        internal static void Write(string file, string title, List<DataTable> tables, Dictionary<string, object> fields)
         {
             var lines = new List<string>();
             foreach (var f in fields) lines.Add(f.Key + ": " + f.Value);
-            if (table != null)
+            foreach (DataTable table in tables)
             {
                 var cells = new string[table.Columns.Count];
                 for (int i = 0; i < cells.Length; i++) cells[i] = table.Columns[i].ColumnName;

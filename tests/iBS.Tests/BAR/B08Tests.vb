@@ -348,4 +348,73 @@ Public Class B08Tests
         Assert.Equal({"908004/D", "908005/N"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "/" & CStr(r(1)).Trim).ToArray)
     End Sub
 
+    ' KAL250 (offer print), opened from KABPR111's menu for project B08A with the template
+    ' KAL250_STD in the template folder, which it lists and takes: F8 with PDF chosen renumbers and
+    ' recalculates the project, prints the offer with its positions to KAL250_<user>.PDF in TMPDIR
+    ' and, the project not being an order, takes each position's unit price as its invoicing price
+    ' EP_FAK: the target price where one is set, else the price calculated from its cost elements.
+    <Fact>
+    Public Sub Offer_print_F8_prints_the_offer_and_sets_the_invoicing_prices()
+        Daten(False)
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABPRO WHERE FIRMA = 1 AND NUMMER = 'B08A'", "KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B08A'", "KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B08A'", "KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B08A'", "KABTL WHERE FIRMA = 1 AND PROJEKT = 'B08A'", "KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B08A'", "KAVOR WHERE PROGRAMM = 'KAL250' AND BENUTZER = 'IBS'"}
+                Sql(cmd, "DELETE FROM " & t)
+            Next
+            Sql(cmd, "INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1, USTNR, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B08A', 'TEST', 'A', 'Testbau', 1, 1, 2)")
+            Sql(cmd, "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP) VALUES (1, 'B08A', 1, 'N', 'Normalposition', 'F')")
+            For Each ka As String() In {New String() {"1", "Lohn", "L"}, New String() {"2", "Stoffe", "M"}}
+                Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, BFAK) VALUES (1, 'B08A', 'A', ?, ?, ?, ?, ?, 'F', 1, 1, 1)", ka(0), ka(1), ka(1), ka(2), ka(2))
+            Next
+            For Each z As Object() In {New Object() {"   :   :   :   :  1:        :   ", "T", "Rohbau", 0D, 0D, 0D, DBNull.Value},
+                                      New Object() {"   :   :   :   :  1:      10:   ", "F", "Beton", 12.5D, 80D, 0D, "1"},
+                                      New Object() {"   :   :   :   :  1:      20:   ", "F", "Schalung", 3D, 40D, 45D, "1"}}
+                Sql(cmd, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, VA_MENGE, EP_KAL, EP_ZIEL, POSART, SCHUETTELN) VALUES (1, 'B08A', ?, ?, ?, ?, 0, ?, ?, ?, 0)", z)
+            Next
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B08A', '   :   :   :   :  1:      10:   ', 1, 'Beton', 1, 1)")
+            Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B08A', '   :   :   :   :  1:      10:   ', 1, 1, '2', 'Beton', 1, 1, 10)")
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B08A_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL250_STD.LST", "")
+        Dim vorlage As String = Nothing, text As String = ""
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B08A"
+               End Sub)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KAL250"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL250")
+                   ' The start opens the options menu (CB_ABSEITE's click); a click into the screen
+                   ' closes it. Under Mono it stays open and fails to paint once the screen is gone.
+                   CType(B03Tests.Teil(f, "tsm_OPTIONEN"), ToolStripMenuItem).HideDropDown()
+                   vorlage = CStr(B03Tests.Teil(f, "DD_DV").Text)
+                   B03Tests.Teil(f, "CB_PDF").Checked = True
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub()
+                   ' KABPR111 clears the temporary folder when it closes: the report is read before.
+                   If IO.File.Exists(tmp & "KAL250_IBS.PDF") Then text = PdfText(tmp & "KAL250_IBS.PDF")
+                   If l.Offen("KAL250") IsNot Nothing Then l.Offen("KAL250").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal("KAL250_STD", vorlage)
+        Assert.Contains("Beton", text)
+        Assert.Contains("Schalung", text)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT, EP_FAK FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B08A' AND KZ_STUFE = 'F' ORDER BY OZ")
+        Assert.Equal({"Beton/10", "Schalung/45"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & "/" & CDec(r(1)).ToString("0")).ToArray)
+    End Sub
+
+    ' The text a report stand-in wrote into the PDF, all pages joined.
+    Private Shared Function PdfText(ByVal datei As String) As String
+        Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(datei, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+            Return String.Join(vbLf, pdf.Pages.Cast(Of PdfSharp.Pdf.PdfPage).SelectMany(Function(p) PdfSharp.Pdf.Content.ContentReader.ReadContent(p).OfType(Of PdfSharp.Pdf.Content.Objects.COperator)().SelectMany(Function(o) o.Operands.OfType(Of PdfSharp.Pdf.Content.Objects.CString)()).Select(Function(c) c.Value)))
+        End Using
+    End Function
+
 End Class
