@@ -22,7 +22,7 @@ Partial Public Class KABRK300
 			' captions unread and makes the next load write a fresh default record.
 			myCommand.Parameters.Add("PROGRAMM", Odbc.OdbcType.Char).Value = Me.Name 
 			' The user key is a fixed value, so every user of this form loads the same record.
-			myCommand.Parameters.Add("BENUTZER", Odbc.OdbcType.Char).Value = "MUSTERUSER" 
+			myCommand.Parameters.Add("BENUTZER", Odbc.OdbcType.Char).Value = "MATEX" 
 			myCommand.CommandType = CommandType.Text
 			daKAVOR.SelectCommand = myCommand
 
@@ -74,7 +74,7 @@ Partial Public Class KABRK300
 
 				row("DRVOR") = DRVOR
 				row("PROGRAMM") = Me.Name
-				row("BENUTZER") = "MUSTERUSER"
+				row("BENUTZER") = "MATEX"
 				dtKAVOR.Rows.Add(row)
 				' Only the new row is written. If this insert fails, DRVOR already holds the
 				' defaults, but the catch returns before any caption is shown.

@@ -1127,7 +1127,8 @@ Partial Class KAL250TX
         ' The layout is saved on every close, also after F7 or F8 have already saved it.
         L_SETZE_VG()
 
-        Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
 
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()

@@ -103,6 +103,18 @@ Public Class B08Tests
         End Using
     End Sub
 
+    ' KABPR111 started as the program starts it: the program's start (CreateTables) reads the
+    ' customer code from GLEINSTELL, none here, which KABRK300 reads at its start (L_HOLE_FS).
+    Private Shared Sub Starte(ByVal l As B03Tests.Lauf)
+        Dim kuerzel As String = GL.iBSVariable.GLDLLVar.KundenKuerzel
+        GL.iBSVariable.GLDLLVar.KundenKuerzel = ""
+        Try
+            l.Starte("KABPR111")
+        Finally
+            GL.iBSVariable.GLDLLVar.KundenKuerzel = kuerzel
+        End Try
+    End Sub
+
     ' KABRK300 opened from KABPR111's menu (380 Allgemeinfaktura) as the program opens it.
     Private Shared Function Faktura(ByVal schritte As Action(Of B03Tests.Lauf, Form)) As B03Tests.Lauf
         OhneEinstellungen()
@@ -117,7 +129,7 @@ Public Class B08Tests
         l.Dann(Sub()
                    If Not rk.IsDisposed Then rk.Close()
                End Sub)
-        l.Starte("KABPR111")
+        Starte(l)
         Return l
     End Function
 
@@ -148,6 +160,7 @@ Public Class B08Tests
         Assert.Equal("N", dt.Rows(2)("KZ").ToString.Trim)
         Assert.Equal(Date.Today, CDate(dt.Rows(2)("RDATUM")).Date)
         Assert.Contains(l.Meldungen, Function(m) m.Contains("908002") AndAlso m.Contains("Anlegen"))
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
     ' Closing KABRK300 with F7 ("Allgemeinfaktura beenden?" - Ja) keeps the user's menu switches
@@ -205,7 +218,7 @@ Public Class B08Tests
                    l.Offen("KAL380").Close()
                End Sub)
         l.Dann(Sub() rk2.Close())
-        l.Starte("KABPR111")
+        Starte(l)
         Assert.Contains("908003/N/True", liste)
     End Sub
 
@@ -225,9 +238,6 @@ Public Class B08Tests
             cnn.Open()
             Sql(cmd, "DELETE FROM FIEINMAL WHERE FIRMA = 1")
         End Using
-        ' The customer code that the program's start reads from GLEINSTELL (none here).
-        Dim kuerzel As String = GL.iBSVariable.GLDLLVar.KundenKuerzel
-        GL.iBSVariable.GLDLLVar.KundenKuerzel = ""
         Dim liste As New List(Of String)
         Dim l As New B03Tests.Lauf
         Dim rk As Form = Nothing
@@ -247,11 +257,7 @@ Public Class B08Tests
                End Sub)
         l.Dann(Sub() l.Offen("KABBU300").Close())
         l.Dann(Sub() rk.Close())
-        Try
-            l.Starte("KABPR111")
-        Finally
-            GL.iBSVariable.GLDLLVar.KundenKuerzel = kuerzel
-        End Try
+        Starte(l)
         Assert.Contains("908010", liste)
         Assert.Contains(l.Meldungen, Function(m) m.Contains("markierten Rechnungen jetzt gebucht werden?"))
         Dim dt As DataTable = B03Tests.Abfrage(CnnDBIBS, "SELECT BUMO, BETRAG_EU, UST_BETRAG_EU FROM FIEINMAL WHERE FIRMA = 1")
@@ -288,7 +294,7 @@ Public Class B08Tests
                    zurueck = CStr(B03Tests.Teil(rk, "AG_NAME1").Value) & "/" & CStr(B03Tests.Teil(rk, "AG_ORT").Value)
                    rk.Close()
                End Sub)
-        l.Starte("KABPR111")
+        Starte(l)
         Assert.Equal(rechnung, gezeigt)
         Assert.Equal("Neu GmbH/Bonn", zurueck)
     End Sub
@@ -341,20 +347,60 @@ Public Class B08Tests
                    If l.Offen("KAL380") IsNot Nothing Then l.Offen("KAL380").Close()
                End Sub)
         l.Dann(Sub() rk.Close())
-        l.Starte("KABPR111")
+        Starte(l)
         IO.Directory.Delete(tmp, True)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
         Assert.True(seiten > 0)
         Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('908004', '908005') ORDER BY NUMMER")
         Assert.Equal({"908004/D", "908005/N"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "/" & CStr(r(1)).Trim).ToArray)
     End Sub
 
-    ' KAL250 (offer print), opened from KABPR111's menu for project B08A with the template
-    ' KAL250_STD in the template folder, which it lists and takes: F8 with PDF chosen renumbers and
-    ' recalculates the project, prints the offer with its positions to KAL250_<user>.PDF in TMPDIR
-    ' and, the project not being an order, takes each position's unit price as its invoicing price
-    ' EP_FAK: the target price where one is set, else the price calculated from its cost elements.
+    ' KABRK300's field captions (menu "Maskentexte", the text boxes of KABRK300_Kalkulation): a
+    ' caption typed there names its field when the box is left and is kept for all users (KAVOR
+    ' KABRK300/MATEX), where the next start reads it.
     <Fact>
-    Public Sub Offer_print_F8_prints_the_offer_and_sets_the_invoicing_prices()
+    Public Sub Invoicing_keeps_a_renamed_field_caption_for_the_next_start()
+        Dim loeschen As String = "DELETE FROM KAVOR WHERE PROGRAMM = 'KABRK300' AND BENUTZER = 'MATEX'"
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, loeschen)
+        End Using
+        OhneEinstellungen()
+        Dim gleich As String = Nothing, danach As String = Nothing
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        For Each lauf As Integer In {1, 2}
+            Dim erster As Boolean = (lauf = 1)
+            l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+            l.Dann(Sub()
+                       Dim rk As Form = l.Offen("KABRK300")
+                       If erster Then
+                           Dim feld As ToolStripTextBox = CType(B03Tests.Teil(rk, "tst_Typ"), ToolStripTextBox)
+                           feld.Text = "Belegart"
+                           GetType(ToolStripControlHost).GetMethod("OnLostFocus", Alle).Invoke(feld, {EventArgs.Empty})
+                           gleich = CStr(B03Tests.Teil(rk, "LB_Typ").Text)
+                       Else
+                           danach = CStr(B03Tests.Teil(rk, "LB_Typ").Text)
+                       End If
+                       rk.Close()
+                   End Sub)
+        Next
+        Starte(l)
+        Dim drvor As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KABRK300' AND BENUTZER = 'MATEX'").Rows(0)(0))
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, loeschen)
+        End Using
+        Assert.Equal("Belegart", gleich)
+        Assert.Equal("Belegart", danach)
+        Assert.Contains("LB_Typ=Belegart", drvor)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+    End Sub
+
+    ' Project B08A for the offer print: VAT key 1, a title with two positions of type 1, Beton
+    ' with a cost element of 10 (wage and material cost types) and Schalung with a target price;
+    ' the user's KAL250 settings go.
+    Private Shared Sub Angebot()
         Daten(False)
         Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
@@ -374,10 +420,13 @@ Public Class B08Tests
             Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B08A', '   :   :   :   :  1:      10:   ', 1, 'Beton', 1, 1)")
             Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B08A', '   :   :   :   :  1:      10:   ', 1, 1, '2', 'Beton', 1, 1, 10)")
         End Using
-        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B08A_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
-        IO.Directory.CreateDirectory(tmp & "DV")
-        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL250_STD.LST", "")
-        Dim vorlage As String = Nothing, text As String = ""
+    End Sub
+
+    ' KAL250 opened from KABPR111's menu for project B08A, with the templates folder vorlagen;
+    ' schritte runs on the open screen. The start opens KAL250's options menu (CB_ABSEITE's click),
+    ' which a click into the screen closes; under Mono it stays open and fails to paint once the
+    ' screen is gone: it is closed first.
+    Private Shared Function Angebotsdruck(ByVal tmp As String, ByVal schritte As Action(Of B03Tests.Lauf, Form)) As B03Tests.Lauf
         Dim l As New B03Tests.Lauf
         l.Dann(Sub()
                    B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
@@ -388,19 +437,35 @@ Public Class B08Tests
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KAL250"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KAL250")
-                   ' The start opens the options menu (CB_ABSEITE's click); a click into the screen
-                   ' closes it. Under Mono it stays open and fails to paint once the screen is gone.
                    CType(B03Tests.Teil(f, "tsm_OPTIONEN"), ToolStripMenuItem).HideDropDown()
-                   vorlage = CStr(B03Tests.Teil(f, "DD_DV").Text)
-                   B03Tests.Teil(f, "CB_PDF").Checked = True
-                   Klick(f, "F8")
+                   schritte(l, f)
                End Sub)
+        Return l
+    End Function
+
+    ' KAL250 (offer print), opened from KABPR111's menu for project B08A with the template
+    ' KAL250_STD in the template folder, which it lists and takes: F8 with PDF chosen renumbers and
+    ' recalculates the project, prints the offer with its positions to KAL250_<user>.PDF in TMPDIR
+    ' and, the project not being an order, takes each position's unit price as its invoicing price
+    ' EP_FAK: the target price where one is set, else the price calculated from its cost elements.
+    <Fact>
+    Public Sub Offer_print_F8_prints_the_offer_and_sets_the_invoicing_prices()
+        Angebot()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B08A_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL250_STD.LST", "")
+        Dim vorlage As String = Nothing, text As String = ""
+        Dim l As B03Tests.Lauf = Angebotsdruck(tmp, Sub(lauf, f)
+                                                        vorlage = CStr(B03Tests.Teil(f, "DD_DV").Text)
+                                                        B03Tests.Teil(f, "CB_PDF").Checked = True
+                                                        Klick(f, "F8")
+                                                    End Sub)
         l.Dann(Sub()
                    ' KABPR111 clears the temporary folder when it closes: the report is read before.
                    If IO.File.Exists(tmp & "KAL250_IBS.PDF") Then text = PdfText(tmp & "KAL250_IBS.PDF")
                    If l.Offen("KAL250") IsNot Nothing Then l.Offen("KAL250").Close()
                End Sub)
-        l.Starte("KABPR111")
+        Starte(l)
         IO.Directory.Delete(tmp, True)
         Assert.Equal("KAL250_STD", vorlage)
         Assert.Contains("Beton", text)
@@ -408,6 +473,46 @@ Public Class B08Tests
         Assert.Equal(New String() {}, l.Fehler.ToArray)
         Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT, EP_FAK FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B08A' AND KZ_STUFE = 'F' ORDER BY OZ")
         Assert.Equal({"Beton/10", "Schalung/45"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & "/" & CDec(r(1)).ToString("0")).ToArray)
+    End Sub
+
+    ' KAL250TX (text modules), opened with B_ANFANG in KAL250: it lists the text modules of all
+    ' firms (KASTEX, firm 0) with number and keyword; F8 takes the chosen one, whose text KAL250
+    ' puts into the offer's opening text.
+    <Fact>
+    Public Sub Offer_print_takes_the_chosen_text_module_as_opening_text()
+        Angebot()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KASTEX WHERE FIRMA = 0 AND NUMMER IN ('B8T1', 'B8T2')")
+            Sql(cmd, "INSERT INTO KASTEX (FIRMA, NUMMER, STICH, TEXT) VALUES (0, 'B8T1', 'Gruss', 'Mit freundlichen Gruessen')")
+            Sql(cmd, "INSERT INTO KASTEX (FIRMA, NUMMER, STICH, TEXT) VALUES (0, 'B8T2', 'Anrede', 'Sehr geehrte Damen und Herren')")
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B08T_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL250_STD.LST", "")
+        Dim liste As New List(Of String)
+        Dim anfang As String = Nothing
+        Dim l As B03Tests.Lauf = Angebotsdruck(tmp, Sub(lauf, f) Klick(f, "B_ANFANG"))
+        l.Dann(Sub()
+                   Dim tx As Form = l.Offen("KAL250TX")
+                   Dim grid As Infragistics.Win.UltraWinGrid.UltraGrid = CType(B03Tests.Teil(tx, "TXANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In grid.Rows
+                       liste.Add(CStr(r.Cells("TNR").Value) & "/" & CStr(r.Cells("STI").Value))
+                       If CStr(r.Cells("TNR").Value) = "B8T2" Then grid.ActiveRow = r
+                   Next
+                   Klick(tx, "F8")
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL250")
+                   anfang = CStr(B03Tests.Teil(f, "H_ANFANG").Text)
+                   f.Close()
+               End Sub)
+        Starte(l)
+        IO.Directory.Delete(tmp, True)
+        Assert.Contains("B8T1/Gruss", liste)
+        Assert.Contains("B8T2/Anrede", liste)
+        Assert.Equal("Sehr geehrte Damen und Herren", anfang)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
     ' The text a report stand-in wrote into the PDF, all pages joined.
