@@ -301,14 +301,16 @@ Public Class B08Tests
 
     ' KAL380 (invoice print), opened from KABRK300's menu with the standard template KAL380_STD in
     ' the template folder: F8 with PDF chosen prints the marked invoice to KAL380_<user>.PDF in
-    ' TMPDIR and marks it printed (KZ D); the unmarked one stays new.
+    ' TMPDIR, with its lines, and marks it printed (KZ D); the unmarked one stays new.
     <Fact>
     Public Sub Invoice_print_F8_prints_the_marked_invoice_and_marks_it_printed()
         Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
             Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('908004', '908005')")
+            Sql(cmd, "DELETE FROM KABRDA WHERE FIRMA = 1 AND NUMMER IN ('908004', '908005')")
             For Each nr As String In {"908004", "908005"}
                 Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, ART, USTNR, RSUMME, RDATUM, AG_NAME1, AG_ORT) VALUES (1, 'R', 0, 0, ?, 'N', 0, 'N', 1, 1000, SYSDATE, 'Kunde GmbH', 'Bonn')", nr)
+                Sql(cmd, "INSERT INTO KABRDA (FIRMA, TYP, JAHR, BKR, NUMMER, ZEILE, KZ, TEXT, MENGE, ME, FAKTOR, UST) VALUES (1, 'R', 0, 0, ?, 1, 'R', ?, 2, 'St', 500, 1)", nr, "Mauerwerk " & nr)
             Next
         End Using
         Daten(False)
@@ -316,7 +318,7 @@ Public Class B08Tests
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B08P_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp & "DV")
         IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL380_STD.LST", "")
-        Dim seiten As Integer = 0
+        Dim text As String = ""
         Dim l As New B03Tests.Lauf
         Dim rk As Form = Nothing
         l.Dann(Sub()
@@ -339,18 +341,15 @@ Public Class B08Tests
                End Sub)
         l.Dann(Sub()
                    ' KABPR111 clears the temporary folder when it closes: the report is read before.
-                   If IO.File.Exists(tmp & "KAL380_IBS.PDF") Then
-                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & "KAL380_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
-                           seiten = pdf.PageCount
-                       End Using
-                   End If
+                   If IO.File.Exists(tmp & "KAL380_IBS.PDF") Then text = PdfText(tmp & "KAL380_IBS.PDF")
                    If l.Offen("KAL380") IsNot Nothing Then l.Offen("KAL380").Close()
                End Sub)
         l.Dann(Sub() rk.Close())
         Starte(l)
         IO.Directory.Delete(tmp, True)
         Assert.Equal(New String() {}, l.Fehler.ToArray)
-        Assert.True(seiten > 0)
+        Assert.Contains("Mauerwerk 908004", text)
+        Assert.DoesNotContain("Mauerwerk 908005", text)
         Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('908004', '908005') ORDER BY NUMMER")
         Assert.Equal({"908004/D", "908005/N"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "/" & CStr(r(1)).Trim).ToArray)
     End Sub
