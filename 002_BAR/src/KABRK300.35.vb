@@ -195,6 +195,7 @@ Partial Public Class KABRK300
         L_HOLE_MW() 'Mehrwehrsteuer
         L_HOLE_ZB() 'Zahlungsbedingung
         L_HOLE_KT() 'Angebote
+        L_EIN_MB() 'Texte des Rechnungskopfes aus dem Katalog tst_KAT
 
         L_HOLE_BK() 'KOMBO - BEARBEITER
 

@@ -192,6 +192,33 @@ Public Class B08Tests
         Assert.Equal({True, False}, fett.ToArray)
     End Sub
 
+    ' KABRK300 lists the texts of the catalogue for the invoice head (tst_KAT, "M" when none is
+    ' set) in MBANZ, shown beside the head text fields: clicking one while in the subject text
+    ' TEXT_01 puts its short text there.
+    <Fact>
+    Public Sub Invoicing_takes_a_head_text_from_the_catalogue()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'M' AND NUMMER IN ('B8M1', 'B8M2')")
+            Sql(cmd, "INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, ME) VALUES (1, 'M', 'B8M1', 'Abschlagsrechnung Rohbau', 'St')")
+            Sql(cmd, "INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, ME) VALUES (1, 'M', 'B8M2', 'Schlussrechnung Rohbau', 'St')")
+        End Using
+        Dim liste As New List(Of String)
+        Dim betreff As String = Nothing
+        Faktura(Sub(lauf, rk)
+                    Dim mb As Infragistics.Win.UltraWinGrid.UltraGrid = CType(B03Tests.Teil(rk, "MBANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                    GetType(Control).GetMethod("OnEnter", Alle).Invoke(B03Tests.Teil(rk, "TEXT_01"), {EventArgs.Empty})
+                    For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In mb.Rows
+                        liste.Add(CStr(r.Cells("OZ").Value) & "/" & CStr(r.Cells("BZ").Value))
+                        If CStr(r.Cells("OZ").Value) = "B8M2" Then mb.ActiveRow = r
+                    Next
+                    GetType(Control).GetMethod("OnMouseClick", Alle).Invoke(mb, {New MouseEventArgs(MouseButtons.Left, 1, 10, 40, 0)})
+                    betreff = CStr(B03Tests.Teil(rk, "TEXT_01").Value)
+                End Sub)
+        Assert.Equal({"B8M1/Abschlagsrechnung Rohbau", "B8M2/Schlussrechnung Rohbau"}, liste.ToArray)
+        Assert.Equal("Schlussrechnung Rohbau", betreff)
+    End Sub
+
     ' KAL380 (invoice print), opened from KABRK300's menu, lists the invoices of the firm's series
     ' (the one KABRK300 makes at its start, 0.0), each marked for printing, with number and mark.
     <Fact>
