@@ -44,7 +44,8 @@ namespace Infragistics.Win.UltraWinGrid
 			if (e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < list.Count
 				&& (band == null || band.Grid == null || band.Grid.InitializingItem != list[e.NewIndex])) changedItems.Add(list[e.NewIndex]);
 			loaded = false;
-			sorted = null;
+			// A changed value keeps the order shown until the sort is refreshed, as in the grid.
+			if (e.ListChangedType != ListChangedType.ItemChanged) sorted = null;
 			if (band != null && band.Grid != null) band.Grid.RefreshView();
 		}
 
@@ -190,9 +191,9 @@ namespace Infragistics.Win.UltraWinGrid
 			}
 			byItem.Clear();
 			foreach (var kv in seen) byItem[kv.Key] = kv.Value;
+			if (added.Count > 0 || fresh.Count != rows.Count) sorted = null;
 			rows.Clear();
 			rows.AddRange(fresh);
-			sorted = null;
 			UltraGridBase grid = band == null ? null : band.Grid;
 			if (grid == null) return;
 			if (grid.ActiveRow != null && grid.ActiveRow.Band == band && grid.ActiveRow.ParentCollection == this && !rows.Contains(grid.ActiveRow))

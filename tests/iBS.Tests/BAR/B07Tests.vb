@@ -794,8 +794,8 @@ Public Class B07Tests
 
     ' KABUB220 (site overhead costs), opened from KABKK213's menu: the project's stored overhead
     ' lines (KABULV, count x formula) are spread over its cost types by their costs ("A"), each
-    ' type's share shown as amount and BGK percentage. (Its F8 finds nothing to save here: the
-    ' grid stand-in re-sorts BGEIN when the stored line is written into its first row.)
+    ' type's share shown as amount and BGK percentage; F8 stores the line again and each type's
+    ' BGK factor (5 % gives 1.05).
     <Fact>
     Public Sub Site_overheads_are_spread_over_the_cost_types_as_their_BGK_factor()
         Projekt("B07G")
@@ -820,9 +820,14 @@ Public Class B07Tests
                                                                        For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "KAANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
                                                                            anteile.Add(CStr(r.Cells("NUMMER").Value).Trim & "=" & CStr(r.Cells("BGB").Value) & "/" & CStr(r.Cells("BGP").Value))
                                                                        Next
+                                                                       B03Tests.Teil(f, "F8").PerformClick()
                                                                    End Sub)
+        Dim bgk = B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER, BGK, BFAK FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07G' ORDER BY NUMMER").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.0000", Globalization.CultureInfo.InvariantCulture) & "/" & CDec(r(2)).ToString("0.0000", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Dim ulv = B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER, BEZ FROM KABULV WHERE FIRMA = 1 AND PROJEKT = 'B07G'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & "=" & CStr(r(1)).Trim).ToArray
         Assert.Equal(New String() {}, l.Fehler.ToArray)
         Assert.Equal({"1=50,00/5,00", "2=150,00/5,00"}, anteile.ToArray)
+        Assert.Equal({"9000=Bauleitung"}, ulv)
+        Assert.Equal({"1=1.0500/1.0500", "2=1.0500/1.0500"}, bgk)
     End Sub
 
 
