@@ -103,7 +103,7 @@ Partial Public Class KAL285
         'Datei in die dt-import
         If CB_EXL.Checked = True And CB_ZUS.Checked = True Then
             For i210 = 0 To dtST.Rows.Count - 1
-                If iBSStr(dtST.Rows(i210)("SNR")).Trim = st_sta Then
+                If iBSStr(dtST.Rows(i210)("SNR")) = st_sta Then
                     ' The section totals are appended in the stored order of dtST, not in the
                     ' sorted order. The last field of the row is the cheapest total.
                     roEX = roEX + ";" + iBSDec(dtST.Rows(i210)("SUM")).ToString("###,###,##0.00")

@@ -58,6 +58,57 @@ Public Class B05Tests
         End Try
     End Sub
 
+    ' KAL285 (285 Druck Preisspiegel) opened from KABPR111's menu for a project with one trade,
+    ' two bidders and their prices: F8 with "Excel" and KAX285 ticked writes the price comparison
+    ' (position line with the own and each bidder's price, section line with each one's total)
+    ' and opens KAX285 on it, whose F8 exports the sheet with the totals to <file>.xls.
+    <Fact>
+    Public Sub Price_comparison_F8_exports_each_bidders_prices_and_section_totals()
+        Projekt("B05K")
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABPOS SET EP_KAL = 100, LV_MENGE = 10, POSART = '1', DIM = 'm3' WHERE FIRMA = 1 AND PROJEKT = 'B05K' AND KZ_STUFE = 'F'")
+        For Each gebot As String In {"0,NULL", "95051,90", "95052,110"}
+            B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB, EP) VALUES (1, 'B05K', '   :   :   :   :  1:      10:   ', '01', " & gebot & ")")
+        Next
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT IN (95051, 95052)")
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1) VALUES (95051, 1, 'Bau Meier'), (95052, 1, 'Huber GmbH')")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05K_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL285.LST", "")
+        Dim datei As New List(Of String)
+        Dim blatt As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05K"
+                   Klick(B03Tests.Teil(l.Haupt, "F4"))
+               End Sub)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KAL285")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL285")
+                   CType(B03Tests.Teil(f, "GWANZ"), UltraGrid).Rows(0).Cells("DRU").Value = True
+                   B03Tests.Teil(f, "CB_EXL").Checked = True
+                   B03Tests.Teil(f, "CB_KAX285").Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KAX285"), "F8")))
+        l.Dann(Sub()
+                   ' KABPR111 clears the user's files when it ends: both are read before.
+                   datei.AddRange(IO.File.ReadAllLines(tmp & "KAL285IBS").Skip(3))
+                   Dim ws = Infragistics.Documents.Excel.Workbook.Load(tmp & "KAL285IBS.xls").Worksheets(0)
+                   For z As Integer = 5 To 6
+                       blatt.Add(String.Join("|", Enumerable.Range(0, 10).Select(Function(sp) CStr(ws.Rows(z).Cells(sp).Value))))
+                   Next
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal({"U;Ordnungszahl;Kurztext;LV-Menge;ME;Po-Art;EP;Bau Meier;Huber GmbH;Niedrigster Bieter",
+                      "P;01.0010;""Aushub"";10,000;m3;;100,00;90,00;110,00;90,00",
+                      "S;01;Erdbau;1.000,00;900,00;1.100,00;900,00"}, datei)
+        Assert.Equal({"01.0010 Aushub|10,000|m3||100,00|1.000,00|90,00|900,00|110,00|1.100,00",
+                      "01 Erdbau|||||1.000,00||900,00||1.100,00"}, blatt)
+    End Sub
+
     ' KAL113 (print positions, opened from KABTP113) lists the project's positions with their
     ' print mark, quantity and price (the target price where one is set), and offers the range
     ' from the first to the last position.
