@@ -58,19 +58,27 @@ Public Class B05Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Project nr (see Projekt) with its position 01.0010 (10 m3 at 100) in trade 01 (sub 0) and the
+    ''' offers of two bidders (subs 95051 and 95052, addresses of those idents) at 90 and 110.
+    ''' </summary>
+    Private Shared Sub Angebote(nr As String)
+        Projekt(nr)
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABPOS SET EP_KAL = 100, LV_MENGE = 10, POSART = '1', DIM = 'm3' WHERE FIRMA = 1 AND PROJEKT = ? AND KZ_STUFE = 'F'", nr)
+        For Each gebot As String In {"0,NULL", "95051,90", "95052,110"}
+            B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB, EP) VALUES (1, ?, '   :   :   :   :  1:      10:   ', '01', " & gebot & ")", nr)
+        Next
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT IN (95051, 95052)")
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1) VALUES (95051, 1, 'Bau Meier'), (95052, 1, 'Huber GmbH')")
+    End Sub
+
     ' KAL285 (285 Druck Preisspiegel) opened from KABPR111's menu for a project with one trade,
     ' two bidders and their prices: F8 with "Excel" and KAX285 ticked writes the price comparison
     ' (position line with the own and each bidder's price, section line with each one's total)
     ' and opens KAX285 on it, whose F8 exports the sheet with the totals to <file>.xls.
     <Fact>
     Public Sub Price_comparison_F8_exports_each_bidders_prices_and_section_totals()
-        Projekt("B05K")
-        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABPOS SET EP_KAL = 100, LV_MENGE = 10, POSART = '1', DIM = 'm3' WHERE FIRMA = 1 AND PROJEKT = 'B05K' AND KZ_STUFE = 'F'")
-        For Each gebot As String In {"0,NULL", "95051,90", "95052,110"}
-            B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB, EP) VALUES (1, 'B05K', '   :   :   :   :  1:      10:   ', '01', " & gebot & ")")
-        Next
-        B03Tests.Abfrage(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT IN (95051, 95052)")
-        B03Tests.Abfrage(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1) VALUES (95051, 1, 'Bau Meier'), (95052, 1, 'Huber GmbH')")
+        Angebote("B05K")
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05K_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp & "DV")
         IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL285.LST", "")
@@ -80,6 +88,7 @@ Public Class B05Tests
         l.Dann(Sub()
                    B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
                    B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Glob("GEWERK_NR") = ""
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05K"
                    Klick(B03Tests.Teil(l.Haupt, "F4"))
                End Sub)
@@ -107,6 +116,43 @@ Public Class B05Tests
                       "S;01;Erdbau;1.000,00;900,00;1.100,00;900,00"}, datei)
         Assert.Equal({"01.0010 Aushub|10,000|m3||100,00|1.000,00|90,00|900,00|110,00|1.100,00",
                       "01 Erdbau|||||1.000,00||900,00||1.100,00"}, blatt)
+    End Sub
+
+    ' KABPS115 (Preisspiegel) opened from KABPR111's menu for a project with one trade and two
+    ' bidders: choosing the trade lists each position with the own price and each bidder's unit
+    ' price, total and share of the lowest price, the sums and the bidders' ranks; the Excel entry
+    ' exports that list to TMPDIR\<user>.xls.
+    <Fact>
+    Public Sub Price_comparison_screen_exports_the_bidders_prices_and_ranks()
+        Angebote("B05V")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05V_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim blatt As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Glob("GEWERK_NR") = ""
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05V"
+                   Klick(B03Tests.Teil(l.Haupt, "F4"))
+               End Sub)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABPS115")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPS115")
+                   B03Tests.Teil(f, "DD_GW").Value = "01"
+                   CType(B03Tests.Teil(f, "tsm_EXCEL"), ToolStripMenuItem).PerformClick()
+                   ' KABPR111 clears the user's files when it ends: the sheet is read before.
+                   Dim ws = Infragistics.Documents.Excel.Workbook.Load(tmp & "IBS.xls").Worksheets(0)
+                   For z As Integer = 0 To 3
+                       blatt.Add(String.Join("|", Enumerable.Range(0, 7).Select(Function(sp) (ws.Rows(z).Cells(sp).Value & "").Replace(vbCrLf, "/").Replace(vbLf, "/"))))
+                   Next
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal("Position|Kurztext|Menge ME|EP €|Idealer Bieter|Bau Meier|Huber GmbH", blatt(0))
+        Assert.Equal("01.0010|Aushub|10,000 m3|100,00/1.000,00/111,1 %|90,00/900,00/0,0 %|90,00/900,00/100,0 %|110,00/1.100,00/122,2 %", blatt(1))
+        Assert.Equal("|Abgabesummen: Rohbau/Summe Fehlpreise:/Gesamtsummen:||1.000,00|900,00|900,00/0,00/900,00|1.100,00/0,00/1.100,00", blatt(2))
+        Assert.Equal("|Rang: //||||1//|2//", blatt(3))
     End Sub
 
     ' KAL113 (print positions, opened from KABTP113) lists the project's positions with their
