@@ -63,7 +63,7 @@ Public Class B06Tests
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
             For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B06T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B06T'",
-                                       "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART) VALUES (1, 'B06T', 'A', '1', 'Lohn', 'Lohn', 'L'), (1, 'B06T', 'A', '2', 'Material', 'Mat.', 'M')",
+                                       "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS) VALUES (1, 'B06T', 'A', '1', 'Lohn', 'Lohn', 'L', 'F'), (1, 'B06T', 'A', '2', 'Material', 'Mat.', 'M', 'F')",
                                        "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NURTEXT, NEP) VALUES (1, 'B06T', 1, 'N', 'Normalposition', 'F', 'F')",
                                        "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B06T', 'Kalkulation', 2, 4, 0)"}
                 cmd.CommandText = sql
@@ -305,6 +305,123 @@ Public Class B06Tests
         l.Starte("KABPR111")
         Assert.Contains("LL:B06L1=Polier", zeilen)
         Assert.Contains("LT:B06T1=Estrich", zeilen)
+    End Sub
+
+    ''' <summary>
+    ''' Project B06T (ImProjekt, KABEN220 from the menu) with its cost types priced (factor 1, hourly
+    ''' wage 30) and two cost items in sub-item 1 of position 01.0010: 2 h of labour (cost type 1) and
+    ''' 80 for material (cost type 2).
+    ''' </summary>
+    Private Shared Function MitEkt() As B03Tests.Lauf
+        Dim l = ImProjekt("KABEN220")
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABKOA SET BFAK = 1, ML = 30, ART = 'B' WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B06T', '   :   :   :   :  1:      10:   ', 1, 'Betonieren', 1, 1)")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, ART, BEZ, ME, FAK, LEI, KOS, KOF, STD) VALUES " &
+                         "(1, 'B06T', '   :   :   :   :  1:      10:   ', 1, 1, '1', 'L', 'Maurer', 'h', 1, 1, 0, 1, 2), (1, 'B06T', '   :   :   :   :  1:      10:   ', 1, 2, '2', 'M', 'Beton', 'm3', 1, 1, 80, 1, 0)")
+        Return l
+    End Function
+
+    ''' <summary>KABEN220 (see MitEkt) opens KABLE220 (EKT Liste) from its menu, and schritt runs on it.</summary>
+    Private Shared Function EktListe(schritt As Action(Of Form)) As B03Tests.Lauf
+        Dim l = MitEkt()
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_KABLE220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABLE220")
+                   Try
+                       schritt(f)
+                   Catch ex As TargetInvocationException When TypeOf ex.InnerException Is System.ComponentModel.Win32Exception
+                       ' The log opens in notepad.exe, which Mono cannot start here.
+                   End Try
+                   f.Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        Return l
+    End Function
+
+    Private Shared Function Ekt() As String
+        Return String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT NR, KA FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T' ORDER BY NR").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "=" & CStr(r(1)).Trim))
+    End Function
+
+    ' KABLE220 (EKT Liste) opened from KABEN220's menu lists the project's cost items with unit
+    ' price (hours x hourly wage, or the amount) and total (x quantity 12.5), and F8 exports the
+    ' marked ones to TMPDIR\<user>.xls.
+    <Fact>
+    Public Sub Cost_item_list_prices_the_items_and_F8_exports_the_marked_ones()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B06E_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim zeilen As New List(Of String)
+        Dim blatt As New List(Of String)
+        Dim l = EktListe(Sub(f)
+                             Dim g As UltraGrid = CType(B03Tests.Teil(f, "EKANZ"), UltraGrid)
+                             For Each r As UltraGridRow In g.Rows
+                                 zeilen.Add(r.Cells("BEZ").Value & " " & r.Cells("EP_").Value & " " & r.Cells("GP_").Value)
+                             Next
+                             g.Rows(1).Cells("MAR").Value = True
+                             B03Tests.Glob("TMPDIR") = tmp
+                             Klick(B03Tests.Teil(f, "F8"))
+                             Dim ws = Infragistics.Documents.Excel.Workbook.Load(tmp & "IBS.xls").Worksheets(0)
+                             For z As Integer = 0 To 2
+                                 For sp As Integer = 0 To 17
+                                     blatt.Add(ws.Rows(z).Cells(sp).Value & "")
+                                 Next
+                             Next
+                         End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal({"Maurer 60,00 750,00", "Beton 80,00 1.000,00"}, zeilen)
+        Assert.Contains("Beton", blatt)
+        Assert.DoesNotContain("Maurer", blatt)
+    End Sub
+
+    ' KABLE220: F12, confirmed, deletes the marked cost item from the project, the others stay.
+    <Fact>
+    Public Sub Cost_item_list_F12_deletes_the_marked_items()
+        Dim l = EktListe(Sub(f)
+                             CType(B03Tests.Teil(f, "EKANZ"), UltraGrid).Rows(0).Cells("MAR").Value = True
+                             Klick(B03Tests.Teil(f, "F12"))
+                         End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("2=2", Ekt())
+    End Sub
+
+    ' KABLE220: the cost type exchange (tsm_KA) gives the marked cost items of the old cost type
+    ' the new one, confirmed; unmarked items keep theirs.
+    <Fact>
+    Public Sub Cost_item_list_exchanges_the_cost_type_of_the_marked_items()
+        Dim l = EktListe(Sub(f)
+                             CType(B03Tests.Teil(f, "EKANZ"), UltraGrid).Rows(0).Cells("MAR").Value = True
+                             CType(B03Tests.Teil(f, "tsm_KA"), ToolStripMenuItem).PerformClick()
+                             B03Tests.Teil(f, "DD_KAA").Value = "1"
+                             B03Tests.Teil(f, "DD_KAN").Value = "2"
+                             Klick(B03Tests.Teil(f, "B_KA"))
+                         End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("1=2 2=2", Ekt())
+    End Sub
+
+    ' KABZW215 (Zielwertsuche) opened from KABEN220's menu on position 01.0010 (price 0): for the
+    ' chosen cost type and cost item, F8 raises the item's amount so that the position reaches
+    ' the target price (10 more at factor 1), and closes.
+    <Fact>
+    Public Sub Goal_seek_F8_raises_the_cost_item_to_reach_the_target_price()
+        Dim l = MitEkt()
+        Dim offen As Boolean = True
+        For i As Integer = 1 To 3
+            l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F5")))
+        Next
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_KABZW215"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABZW215")
+                   B03Tests.Teil(f, "DD_KA").Text = "Mat. [2]"
+                   B03Tests.Teil(f, "EP_SOLL").Value = 10D
+                   Klick(B03Tests.Teil(f, "F8"))
+                   offen = l.Offen("KABZW215") IsNot Nothing
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Starte("KABPR111")
+        Assert.False(offen)
+        Assert.Equal({90D, 0D}, B03Tests.Abfrage(CnnKAIBS, "SELECT KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T' ORDER BY NR DESC").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))))
     End Sub
 
 End Class
