@@ -93,7 +93,7 @@ Public Class B06Tests
         Dim l = ImProjekt("KABTK215")
         Dim oz As New List(Of String)
         Dim offen As Boolean = True
-        For Each taste As String In {"F6", "F6", "F6", "F5", "F5"}
+        For Each taste As String In {"F6", "F6", "F6", "F6", "F5", "F5"}
             l.Dann(Sub()
                        Klick(B03Tests.Teil(l.Offen("KABTK215"), taste))
                        oz.Add(CStr(B03Tests.Glob("OZAktuell")).Split(":"c)(5).Trim)
@@ -102,7 +102,7 @@ Public Class B06Tests
         l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F7")))
         l.Dann(Sub() offen = l.Offen("KABTK215") IsNot Nothing)
         l.Starte("KABPR111")
-        Assert.Equal("30 30 20 10", String.Join(" ", oz.Skip(1)))
+        Assert.Equal("30 30 20 10", String.Join(" ", oz.Skip(2)))
         Assert.False(offen)
     End Sub
 
@@ -112,6 +112,7 @@ Public Class B06Tests
     Public Sub Costing_F8_saves_the_target_price_and_the_positions_total()
         Dim l = ImProjekt("KABTK215")
         Dim oz As String = ""
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F6")))
         l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F6")))
         l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F6")))
         l.Dann(Sub()
@@ -204,14 +205,14 @@ Public Class B06Tests
     End Sub
 
     ' KABEN220 (220 Einzelkalkulation) opened from KABPR111's menu (on the position the user saw
-    ' last): F5 steps back and stays on the first position, F6 steps on and stays on the last,
+    ' last): F6 steps on and stays on the last position, F5 steps back and stays on the first,
     ' and F7 ends the screen.
     <Fact>
     Public Sub Detail_costing_F6_F5_step_through_the_positions_and_F7_ends()
         Dim l = ImProjekt("KABEN220")
         Dim oz As New List(Of String)
         Dim offen As Boolean = True
-        For Each taste As String In {"F5", "F5", "F5", "F6", "F6", "F6", "F5"}
+        For Each taste As String In {"F6", "F6", "F6", "F6", "F5", "F5", "F5"}
             l.Dann(Sub()
                        Klick(B03Tests.Teil(l.Offen("KABEN220"), taste))
                        oz.Add(CStr(B03Tests.Glob("OZAktuell")).Split(":"c)(5).Trim)
@@ -220,7 +221,7 @@ Public Class B06Tests
         l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F7")))
         l.Dann(Sub() offen = l.Offen("KABEN220") IsNot Nothing)
         l.Starte("KABPR111")
-        Assert.Equal("10 20 30 30 20", String.Join(" ", oz.Skip(2)))
+        Assert.Equal("30 30 20 10 10", String.Join(" ", oz.Skip(2)))
         Assert.False(offen)
     End Sub
 
@@ -230,6 +231,7 @@ Public Class B06Tests
     Public Sub Detail_costing_F8_saves_the_target_price_and_the_positions_total()
         Dim l = ImProjekt("KABEN220")
         Dim oz As String = ""
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F6")))
         l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F6")))
         l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F6")))
         l.Dann(Sub()
@@ -339,6 +341,13 @@ Public Class B06Tests
         Return l
     End Function
 
+    ''' <summary>KABEN220 steps to the last position and back to the first, 01.0010, from wherever it opened.</summary>
+    Private Shared Sub ZurErstenPosition(l As B03Tests.Lauf)
+        For Each taste As String In {"F6", "F6", "F6", "F5", "F5"}
+            l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), taste)))
+        Next
+    End Sub
+
     Private Shared Function Ekt() As String
         Return String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT NR, KA FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T' ORDER BY NR").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "=" & CStr(r(1)).Trim))
     End Function
@@ -407,9 +416,7 @@ Public Class B06Tests
     Public Sub Goal_seek_F8_raises_the_cost_item_to_reach_the_target_price()
         Dim l = MitEkt()
         Dim offen As Boolean = True
-        For i As Integer = 1 To 3
-            l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F5")))
-        Next
+        ZurErstenPosition(l)
         l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_KABZW215"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABZW215")
@@ -422,6 +429,45 @@ Public Class B06Tests
         l.Starte("KABPR111")
         Assert.False(offen)
         Assert.Equal({90D, 0D}, B03Tests.Abfrage(CnnKAIBS, "SELECT KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T' ORDER BY NR DESC").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))))
+    End Sub
+
+    ' KABAL220 (long text and note window), which KABEN220 opens when its option tsm_ANZ_LT is
+    ' ticked, follows KABEN220 to position 01.0010, shows its long text and note, and F8 saves
+    ' the edited note.
+    <Fact>
+    Public Sub Long_text_window_shows_the_position_and_F8_saves_its_note()
+        Dim l = ImProjekt("KABEN220")
+        Dim oz As String = "   :   :   :   :  1:      10:   "
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABPOS SET LANG = 'Beton C25/30 liefern und einbauen' WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = ?", oz)
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPON (FIRMA, PROJEKT, OZ, NOTIZ) VALUES (1, 'B06T', ?, 'Pumpe bestellen')", oz)
+        ' The option ticked in the user's settings, as tsm_ANZ_LT leaves it (its click reopens the
+        ' options menu, which Mono's finalizer fails to dispose).
+        Dim vor As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KABEN220' AND BENUTZER = 'IBS'")
+        Dim drvor As String = If(vor.Rows.Count = 0, "", CStr(vor.Rows(0)(0)))
+        GL.UFModule.PutItemID(drvor, "tsm_ANZ_LT", "T")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'KABEN220' AND BENUTZER = 'IBS'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABEN220', 'IBS', ?)", drvor)
+        Dim gezeigt As New List(Of String)
+        ZurErstenPosition(l)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABAL220")
+                   gezeigt.Add(CStr(B03Tests.Teil(f, "RichTextBox").Text))
+                   gezeigt.Add(CStr(B03Tests.Teil(f, "NOTIZ").Value))
+                   B03Tests.Teil(f, "NOTIZ").Value = "Pumpe bestellt"
+                   Klick(B03Tests.Teil(f, "F8"))
+                   ' Disposed, not closed: under Mono its close (it disposes itself in FormClosed
+                   ' while KABEN220 is a dialog) ends the program's message loop.
+                   f.Dispose()
+               End Sub)
+        l.Dann(Sub()
+                   ' Unticked again: KABEN220 keeps the option in the user's settings.
+                   CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_ANZ_LT"), ToolStripMenuItem).Checked = False
+                   l.Offen("KABEN220").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal({"Beton C25/30 liefern und einbauen", "Pumpe bestellen"}, gezeigt)
+        Assert.Equal("Pumpe bestellt", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT NOTIZ FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = ?", oz).Rows(0)(0)))
     End Sub
 
 End Class
