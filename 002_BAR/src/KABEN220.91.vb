@@ -193,8 +193,8 @@ Partial Friend Class KABEN220
             Dim LT As New KABLT113
             LT.ShowInTaskbar = False
             ' The RTF reaches the dialog through the shared VerbindungsOffizier and returns the
-            ' same way. It is copied back, and F8 clicked, only when DollarStatus is 0 after the
-            ' dialog.
+            ' same way. It is copied back, and F8 clicked, only when the dialog was confirmed
+            ' (its F8 sets DollarStatus 123).
             VerbindungsOffizier = RTF_TEXT.Rtf
 
             Try
@@ -207,7 +207,7 @@ Partial Friend Class KABEN220
             Finally
                 Me.Enabled = True
             End Try
-            If DollarStatus = 0 Then
+            If DollarStatus = 123 Then
                 RTF_TEXT.Rtf = VerbindungsOffizier
                 F8.PerformClick()
             End If

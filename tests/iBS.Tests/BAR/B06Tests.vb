@@ -470,4 +470,31 @@ Public Class B06Tests
         Assert.Equal("Pumpe bestellt", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT NOTIZ FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = ?", oz).Rows(0)(0)))
     End Sub
 
+    ' KABLT113 (long text editor) opened from KABEN220's long text entry (tsm_LANG, RTF mode) on
+    ' position 01.0010: the text confirmed with F8 comes back to KABEN220, which saves it as the
+    ' position's RTF long text.
+    <Fact>
+    Public Sub Long_text_editor_F8_hands_the_text_back_and_the_costing_saves_it()
+        Dim l = ImProjekt("KABEN220")
+        Dim rtf As Object = B03Tests.Glob("RTF_AKTIV")
+        ZurErstenPosition(l)
+        l.Dann(Sub()
+                   B03Tests.Glob("RTF_AKTIV") = True
+                   CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_LANG"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABLT113")
+                   CallByName(B03Tests.Teil(f, "RTF_TEXT"), "Content", CallType.Let, "{\rtf1\ansi{\fonttbl{\f0 Arial;}}\f0\fs20 Beton C30/37 einbauen\par}")
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Glob("RTF_AKTIV") = rtf
+        End Try
+        Dim lang As String = CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT RTF_LANG FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = '   :   :   :   :  1:      10:   '").Rows(0)(0))
+        Assert.Contains("Beton C30/37 einbauen", lang)
+    End Sub
+
 End Class
