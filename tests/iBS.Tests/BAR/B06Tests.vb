@@ -63,7 +63,7 @@ Public Class B06Tests
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
             For Each sql As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B06T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B06T'", "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B06T'",
-                                       "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART) VALUES (1, 'B06T', 'A', '1', 'Lohn', 'Lohn', 'L'), (1, 'B06T', 'A', '2', 'Material', 'Mat.', 'M')",
+                                       "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS) VALUES (1, 'B06T', 'A', '1', 'Lohn', 'Lohn', 'L', 'F'), (1, 'B06T', 'A', '2', 'Material', 'Mat.', 'M', 'F')",
                                        "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NURTEXT, NEP) VALUES (1, 'B06T', 1, 'N', 'Normalposition', 'F', 'F')",
                                        "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B06T', 'Kalkulation', 2, 4, 0)"}
                 cmd.CommandText = sql
@@ -93,7 +93,7 @@ Public Class B06Tests
         Dim l = ImProjekt("KABTK215")
         Dim oz As New List(Of String)
         Dim offen As Boolean = True
-        For Each taste As String In {"F6", "F6", "F6", "F5", "F5"}
+        For Each taste As String In {"F6", "F6", "F6", "F6", "F5", "F5"}
             l.Dann(Sub()
                        Klick(B03Tests.Teil(l.Offen("KABTK215"), taste))
                        oz.Add(CStr(B03Tests.Glob("OZAktuell")).Split(":"c)(5).Trim)
@@ -102,7 +102,7 @@ Public Class B06Tests
         l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F7")))
         l.Dann(Sub() offen = l.Offen("KABTK215") IsNot Nothing)
         l.Starte("KABPR111")
-        Assert.Equal("30 30 20 10", String.Join(" ", oz.Skip(1)))
+        Assert.Equal("30 30 20 10", String.Join(" ", oz.Skip(2)))
         Assert.False(offen)
     End Sub
 
@@ -112,6 +112,7 @@ Public Class B06Tests
     Public Sub Costing_F8_saves_the_target_price_and_the_positions_total()
         Dim l = ImProjekt("KABTK215")
         Dim oz As String = ""
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F6")))
         l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F6")))
         l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F6")))
         l.Dann(Sub()
@@ -204,14 +205,14 @@ Public Class B06Tests
     End Sub
 
     ' KABEN220 (220 Einzelkalkulation) opened from KABPR111's menu (on the position the user saw
-    ' last): F5 steps back and stays on the first position, F6 steps on and stays on the last,
+    ' last): F6 steps on and stays on the last position, F5 steps back and stays on the first,
     ' and F7 ends the screen.
     <Fact>
     Public Sub Detail_costing_F6_F5_step_through_the_positions_and_F7_ends()
         Dim l = ImProjekt("KABEN220")
         Dim oz As New List(Of String)
         Dim offen As Boolean = True
-        For Each taste As String In {"F5", "F5", "F5", "F6", "F6", "F6", "F5"}
+        For Each taste As String In {"F6", "F6", "F6", "F6", "F5", "F5", "F5"}
             l.Dann(Sub()
                        Klick(B03Tests.Teil(l.Offen("KABEN220"), taste))
                        oz.Add(CStr(B03Tests.Glob("OZAktuell")).Split(":"c)(5).Trim)
@@ -220,7 +221,7 @@ Public Class B06Tests
         l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F7")))
         l.Dann(Sub() offen = l.Offen("KABEN220") IsNot Nothing)
         l.Starte("KABPR111")
-        Assert.Equal("10 20 30 30 20", String.Join(" ", oz.Skip(2)))
+        Assert.Equal("30 30 20 10 10", String.Join(" ", oz.Skip(2)))
         Assert.False(offen)
     End Sub
 
@@ -230,6 +231,7 @@ Public Class B06Tests
     Public Sub Detail_costing_F8_saves_the_target_price_and_the_positions_total()
         Dim l = ImProjekt("KABEN220")
         Dim oz As String = ""
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F6")))
         l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F6")))
         l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F6")))
         l.Dann(Sub()
@@ -305,6 +307,194 @@ Public Class B06Tests
         l.Starte("KABPR111")
         Assert.Contains("LL:B06L1=Polier", zeilen)
         Assert.Contains("LT:B06T1=Estrich", zeilen)
+    End Sub
+
+    ''' <summary>
+    ''' Project B06T (ImProjekt, KABEN220 from the menu) with its cost types priced (factor 1, hourly
+    ''' wage 30) and two cost items in sub-item 1 of position 01.0010: 2 h of labour (cost type 1) and
+    ''' 80 for material (cost type 2).
+    ''' </summary>
+    Private Shared Function MitEkt() As B03Tests.Lauf
+        Dim l = ImProjekt("KABEN220")
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABKOA SET BFAK = 1, ML = 30, ART = 'B' WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B06T', '   :   :   :   :  1:      10:   ', 1, 'Betonieren', 1, 1)")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, ART, BEZ, ME, FAK, LEI, KOS, KOF, STD) VALUES " &
+                         "(1, 'B06T', '   :   :   :   :  1:      10:   ', 1, 1, '1', 'L', 'Maurer', 'h', 1, 1, 0, 1, 2), (1, 'B06T', '   :   :   :   :  1:      10:   ', 1, 2, '2', 'M', 'Beton', 'm3', 1, 1, 80, 1, 0)")
+        Return l
+    End Function
+
+    ''' <summary>KABEN220 (see MitEkt) opens KABLE220 (EKT Liste) from its menu, and schritt runs on it.</summary>
+    Private Shared Function EktListe(schritt As Action(Of Form)) As B03Tests.Lauf
+        Dim l = MitEkt()
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_KABLE220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABLE220")
+                   Try
+                       schritt(f)
+                   Catch ex As TargetInvocationException When TypeOf ex.InnerException Is System.ComponentModel.Win32Exception
+                       ' The log opens in notepad.exe, which Mono cannot start here.
+                   End Try
+                   f.Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        Return l
+    End Function
+
+    ''' <summary>KABEN220 steps to the last position and back to the first, 01.0010, from wherever it opened.</summary>
+    Private Shared Sub ZurErstenPosition(l As B03Tests.Lauf)
+        For Each taste As String In {"F6", "F6", "F6", "F5", "F5"}
+            l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), taste)))
+        Next
+    End Sub
+
+    Private Shared Function Ekt() As String
+        Return String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT NR, KA FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T' ORDER BY NR").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "=" & CStr(r(1)).Trim))
+    End Function
+
+    ' KABLE220 (EKT Liste) opened from KABEN220's menu lists the project's cost items with unit
+    ' price (hours x hourly wage, or the amount) and total (x quantity 12.5), and F8 exports the
+    ' marked ones to TMPDIR\<user>.xls.
+    <Fact>
+    Public Sub Cost_item_list_prices_the_items_and_F8_exports_the_marked_ones()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B06E_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim zeilen As New List(Of String)
+        Dim blatt As New List(Of String)
+        Dim l = EktListe(Sub(f)
+                             Dim g As UltraGrid = CType(B03Tests.Teil(f, "EKANZ"), UltraGrid)
+                             For Each r As UltraGridRow In g.Rows
+                                 zeilen.Add(r.Cells("BEZ").Value & " " & r.Cells("EP_").Value & " " & r.Cells("GP_").Value)
+                             Next
+                             g.Rows(1).Cells("MAR").Value = True
+                             B03Tests.Glob("TMPDIR") = tmp
+                             Klick(B03Tests.Teil(f, "F8"))
+                             Dim ws = Infragistics.Documents.Excel.Workbook.Load(tmp & "IBS.xls").Worksheets(0)
+                             For z As Integer = 0 To 2
+                                 For sp As Integer = 0 To 17
+                                     blatt.Add(ws.Rows(z).Cells(sp).Value & "")
+                                 Next
+                             Next
+                         End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal({"Maurer 60,00 750,00", "Beton 80,00 1.000,00"}, zeilen)
+        Assert.Contains("Beton", blatt)
+        Assert.DoesNotContain("Maurer", blatt)
+    End Sub
+
+    ' KABLE220: F12, confirmed, deletes the marked cost item from the project, the others stay.
+    <Fact>
+    Public Sub Cost_item_list_F12_deletes_the_marked_items()
+        Dim l = EktListe(Sub(f)
+                             CType(B03Tests.Teil(f, "EKANZ"), UltraGrid).Rows(0).Cells("MAR").Value = True
+                             Klick(B03Tests.Teil(f, "F12"))
+                         End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("2=2", Ekt())
+    End Sub
+
+    ' KABLE220: the cost type exchange (tsm_KA) gives the marked cost items of the old cost type
+    ' the new one, confirmed; unmarked items keep theirs.
+    <Fact>
+    Public Sub Cost_item_list_exchanges_the_cost_type_of_the_marked_items()
+        Dim l = EktListe(Sub(f)
+                             CType(B03Tests.Teil(f, "EKANZ"), UltraGrid).Rows(0).Cells("MAR").Value = True
+                             CType(B03Tests.Teil(f, "tsm_KA"), ToolStripMenuItem).PerformClick()
+                             B03Tests.Teil(f, "DD_KAA").Value = "1"
+                             B03Tests.Teil(f, "DD_KAN").Value = "2"
+                             Klick(B03Tests.Teil(f, "B_KA"))
+                         End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("1=2 2=2", Ekt())
+    End Sub
+
+    ' KABZW215 (Zielwertsuche) opened from KABEN220's menu on position 01.0010 (price 0): for the
+    ' chosen cost type and cost item, F8 raises the item's amount so that the position reaches
+    ' the target price (10 more at factor 1), and closes.
+    <Fact>
+    Public Sub Goal_seek_F8_raises_the_cost_item_to_reach_the_target_price()
+        Dim l = MitEkt()
+        Dim offen As Boolean = True
+        ZurErstenPosition(l)
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_KABZW215"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABZW215")
+                   B03Tests.Teil(f, "DD_KA").Text = "Mat. [2]"
+                   B03Tests.Teil(f, "EP_SOLL").Value = 10D
+                   Klick(B03Tests.Teil(f, "F8"))
+                   offen = l.Offen("KABZW215") IsNot Nothing
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Starte("KABPR111")
+        Assert.False(offen)
+        Assert.Equal({90D, 0D}, B03Tests.Abfrage(CnnKAIBS, "SELECT KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T' ORDER BY NR DESC").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))))
+    End Sub
+
+    ' KABAL220 (long text and note window), which KABEN220 opens when its option tsm_ANZ_LT is
+    ' ticked, follows KABEN220 to position 01.0010, shows its long text and note, and F8 saves
+    ' the edited note.
+    <Fact>
+    Public Sub Long_text_window_shows_the_position_and_F8_saves_its_note()
+        Dim l = ImProjekt("KABEN220")
+        Dim oz As String = "   :   :   :   :  1:      10:   "
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABPOS SET LANG = 'Beton C25/30 liefern und einbauen' WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = ?", oz)
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPON (FIRMA, PROJEKT, OZ, NOTIZ) VALUES (1, 'B06T', ?, 'Pumpe bestellen')", oz)
+        ' The option ticked in the user's settings, as tsm_ANZ_LT leaves it (its click reopens the
+        ' options menu, which Mono's finalizer fails to dispose).
+        Dim vor As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KABEN220' AND BENUTZER = 'IBS'")
+        Dim drvor As String = If(vor.Rows.Count = 0, "", CStr(vor.Rows(0)(0)))
+        GL.UFModule.PutItemID(drvor, "tsm_ANZ_LT", "T")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'KABEN220' AND BENUTZER = 'IBS'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABEN220', 'IBS', ?)", drvor)
+        Dim gezeigt As New List(Of String)
+        ZurErstenPosition(l)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABAL220")
+                   gezeigt.Add(CStr(B03Tests.Teil(f, "RichTextBox").Text))
+                   gezeigt.Add(CStr(B03Tests.Teil(f, "NOTIZ").Value))
+                   B03Tests.Teil(f, "NOTIZ").Value = "Pumpe bestellt"
+                   Klick(B03Tests.Teil(f, "F8"))
+                   ' Disposed, not closed: under Mono its close (it disposes itself in FormClosed
+                   ' while KABEN220 is a dialog) ends the program's message loop.
+                   f.Dispose()
+               End Sub)
+        l.Dann(Sub()
+                   ' Unticked again: KABEN220 keeps the option in the user's settings.
+                   CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_ANZ_LT"), ToolStripMenuItem).Checked = False
+                   l.Offen("KABEN220").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal({"Beton C25/30 liefern und einbauen", "Pumpe bestellen"}, gezeigt)
+        Assert.Equal("Pumpe bestellt", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT NOTIZ FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = ?", oz).Rows(0)(0)))
+    End Sub
+
+    ' KABLT113 (long text editor) opened from KABEN220's long text entry (tsm_LANG, RTF mode) on
+    ' position 01.0010: the text confirmed with F8 comes back to KABEN220, which saves it as the
+    ' position's RTF long text.
+    <Fact>
+    Public Sub Long_text_editor_F8_hands_the_text_back_and_the_costing_saves_it()
+        Dim l = ImProjekt("KABEN220")
+        Dim rtf As Object = B03Tests.Glob("RTF_AKTIV")
+        ZurErstenPosition(l)
+        l.Dann(Sub()
+                   B03Tests.Glob("RTF_AKTIV") = True
+                   CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_LANG"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABLT113")
+                   CallByName(B03Tests.Teil(f, "RTF_TEXT"), "Content", CallType.Let, "{\rtf1\ansi{\fonttbl{\f0 Arial;}}\f0\fs20 Beton C30/37 einbauen\par}")
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Glob("RTF_AKTIV") = rtf
+        End Try
+        Dim lang As String = CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT RTF_LANG FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = '   :   :   :   :  1:      10:   '").Rows(0)(0))
+        Assert.Contains("Beton C30/37 einbauen", lang)
     End Sub
 
 End Class
