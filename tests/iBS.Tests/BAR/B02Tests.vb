@@ -60,8 +60,10 @@ Public Class B02Tests
     ''' <summary>
     ''' Startet KABPR111 wie das Programm, macht B02T aktuell, öffnet die Maske über ihren
     ''' Menüpunkt und führt dann die Schritte aus, jeden erst, wenn keine Meldung offen ist.
-    ''' Jede Meldung (ASKMESS) bekommt die Taste, die antwort zu ihrem Text nennt; MessageBoxen
-    ''' werden mit OK geschlossen. Alle Texte landen in Meldungen.
+    ''' Jede gezeigte Meldung (ASKMESS) bekommt die Taste, die antwort zu ihrem Text nennt;
+    ''' MessageBoxen werden mit OK geschlossen. Alle Texte landen in Meldungen. Klicks und
+    ''' Schritte werden gepostet, nicht im Tick ausgeführt: Mono lässt den Timer aus, solange sein
+    ''' Tick läuft, ein darin geöffneter Dialog bliebe unbeantwortet.
     ''' </summary>
     Private Class Sitzung
         Public ReadOnly Meldungen As New List(Of String)
@@ -69,6 +71,8 @@ Public Class B02Tests
         Public Fenster As Form
         ''' <summary>Der Name der angemeldeten Firma, wenn nicht der der Beispielfirma.</summary>
         Public Firmenname As String
+        ''' <summary>Vor KABPR111 über die Anmeldung (iBSLOGIN) anmelden, wie iBSStartSettings.Main.</summary>
+        Public Anmeldung As Boolean
         Private ReadOnly antwort As Func(Of String, String)
         Private ReadOnly schritte As New Queue(Of Action(Of Form))
 
@@ -82,14 +86,27 @@ Public Class B02Tests
         End Function
 
         Private Function Offen(typ As String) As Form
-            Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = typ)
+            Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = typ AndAlso f.Visible)
         End Function
 
         Public Sub Starte(maske As String)
             B03Tests.Anmelden()
             Dim wecker As New Timer With {.Interval = 200}
+            Dim anstoss As New Control
+            anstoss.CreateControl()
             Dim app As New BAR.AppVariable
+            app.DBIBS_DSN = "DBIBS" : app.DBIBS_USER = "DBIBS" : app.DBIBS_PWD = "ibs"
             app.KAIBS_DSN = "KAIBS" : app.KAIBS_USER = "KAIBS" : app.KAIBS_PWD = "ibs"
+            ' Die Anmeldung: Benutzer IBS mit Passwort (F8), dann die Firma (F8).
+            Dim login As BAR.iBSLOGIN = If(Anmeldung, New BAR.iBSLOGIN, Nothing)
+            Dim anmelden As New Queue(Of Action)
+            If Anmeldung Then
+                anmelden.Enqueue(Sub()
+                                     B03Tests.Teil(login, "txtPasswort").Text = "ibs"
+                                     Klick(B03Tests.Teil(login, "F8"))
+                                 End Sub)
+                anmelden.Enqueue(Sub() Klick(B03Tests.Teil(login, "F8")))
+            End If
             ' Die Globaleinstellungen (KAVOR GLOBAL), wie sie der Programmstart über iBSMENU lädt.
             Dim bereit As New Queue(Of Action)({
                 AddressOf BAR.BAR_Subs.LADE_GLOBAL,
@@ -98,30 +115,38 @@ Public Class B02Tests
                 Sub() If Firmenname IsNot Nothing Then BAR.AppVariable.BEZ_FIRMA = Firmenname,
                 Sub() Klick(B03Tests.Teil(Haupt, "tsm_" & maske))})
             Dim läuft As Boolean = False, ende As Integer = 0
+            Dim poste = Sub(a As Action)
+                            läuft = True
+                            anstoss.BeginInvoke(Sub()
+                                                    Try
+                                                        a()
+                                                    Finally
+                                                        läuft = False
+                                                    End Try
+                                                End Sub)
+                        End Sub
             AddHandler wecker.Tick,
                 Sub()
                     Dim ask = Offen("ASKMESS"), box = Offen("MessageBoxForm")
-                    If ask IsNot Nothing Then
-                        Dim text = CStr(B03Tests.Glob("ASKText"))
-                        Meldungen.Add(text)
-                        Klick(B03Tests.Teil(ask, antwort(text)))
-                    ElseIf box IsNot Nothing Then
+                    If box IsNot Nothing Then
                         Meldungen.Add(CStr(box.GetType().GetField("msgbox_text", Alle).GetValue(box)))
                         box.DialogResult = DialogResult.OK
+                    ElseIf ask IsNot Nothing Then
+                        Dim text = CStr(B03Tests.Glob("ASKText"))
+                        Meldungen.Add(text)
+                        Dim taste = B03Tests.Teil(ask, antwort(text))
+                        anstoss.BeginInvoke(Sub() Klick(taste))
                     ElseIf läuft Then
+                    ElseIf anmelden.Count > 0 Then
+                        poste(anmelden.Dequeue())
+                    ElseIf Haupt Is Nothing Then
                     ElseIf bereit.Count > 0 Then
-                        Haupt.BeginInvoke(bereit.Dequeue())
+                        ' Ohne Warten: der letzte öffnet die Maske als Dialog.
+                        anstoss.BeginInvoke(bereit.Dequeue())
                     ElseIf schritte.Count > 0 Then
                         Fenster = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = maske)
                         Dim s = schritte.Dequeue()
-                        läuft = True
-                        Haupt.BeginInvoke(Sub()
-                                              Try
-                                                  s(Fenster)
-                                              Finally
-                                                  läuft = False
-                                              End Try
-                                          End Sub)
+                        poste(Sub() s(Fenster))
                     Else
                         Dim offen = Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot Haupt).ToList
                         For Each f In offen
@@ -134,11 +159,17 @@ Public Class B02Tests
                         End If
                     End If
                 End Sub
+            wecker.Start()
+            If login IsNot Nothing Then
+                Dim ok = login.ShowDialog()
+                login.Dispose()
+                Assert.Equal(DialogResult.OK, ok)
+            End If
             Haupt = New BAR.KABPR111
             AddHandler Haupt.FormClosed, Sub() wecker.Stop()
-            wecker.Start()
             Application.Run(Haupt)
             wecker.Dispose()
+            anstoss.Dispose()
             ' Was ein mit ExitThread beendeter Lauf offen lässt, wird hier freigegeben.
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
                 f.Dispose()
@@ -558,10 +589,11 @@ Public Class B02Tests
         Assert.Equal("Einheit B02", wert("SELECT TEXT FROM DBIBS.GLME WHERE FIRMA = 1 AND ME = 'B2M'"))
     End Sub
 
-    ' KABIE790 with "Benutzervorgaben" for one user: F8 with an export file writes the user's
-    ' sign-on row (ADUSER), company rights (ADFAUSER), extra settings (KAUSERZ) and screen
-    ' settings (KAVOR) as exchange lines; F8 with that file as import writes them back into a
-    ' database that lacks them.
+    ' KABIE790 with "Benutzervorgaben" for one user, each run after the program's sign-on
+    ' (iBSLOGIN, whose adapter for the user's rights KAUSERE the import writes through): F8 with an
+    ' export file writes the user's sign-on row (ADUSER), company rights (ADFAUSER), settings
+    ' (KAUSER), rights (KAUSERE), extra settings (KAUSERZ) and screen settings (KAVOR) as exchange
+    ' lines; F8 with that file as import writes them back into a database that lacks them.
     <Fact>
     Public Sub KABIE790_Benutzervorgaben_ExportImport_StelltDenBenutzerWiederHer()
         Projekt()
@@ -574,12 +606,13 @@ Public Class B02Tests
         Sql("INSERT INTO DBIBS.ADUSER (BENUTZER, PASSWORT, NAME, KZ_ADMIN) VALUES ('B02U', 'X1Y', 'Benutzer B02', 'F')")
         Sql("INSERT INTO DBIBS.ADFAUSER (VERFAHREN, BENUTZER, FIRMA, USERLEVEL, MENNAME_DOTNET) VALUES ('KA', 'B02U', 1, 5, 'B02MEN')")
         Sql("INSERT INTO KAUSER (BENUTZER, KATALOG) VALUES ('B02U', 'B02K')")
+        Sql("INSERT INTO KAUSERE (BENUTZER, PROJEKT_VON, PROJEKT_BIS) VALUES ('B02U', 'A', 'M')")
         Sql("INSERT INTO KAUSERZ (BENUTZER, DATEN) VALUES ('B02U', 'CB_HOE=T')")
         Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABPR111', 'B02U', 'X_POS=5')")
         Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_benutzer.txt")
         IO.File.Delete(datei)
         Try
-            Dim s As New Sitzung(Function(t) "F1")
+            Dim s As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
             s.Dann(Sub(f)
                        B03Tests.Teil(f, "EXPORT").Value = datei
                        B03Tests.Teil(f, "IMPORT").Value = ""
@@ -589,7 +622,7 @@ Public Class B02Tests
                    End Sub)
             s.Starte("KABIE790")
             leeren()
-            Dim i As New Sitzung(Function(t) "F1")
+            Dim i As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
             i.Dann(Sub(f)
                        B03Tests.Teil(f, "EXPORT").Value = ""
                        B03Tests.Teil(f, "IMPORT").Value = datei
@@ -607,6 +640,8 @@ Public Class B02Tests
         Assert.Equal("1|5|B02MEN", zeile("SELECT FIRMA, USERLEVEL, MENNAME_DOTNET FROM DBIBS.ADFAUSER WHERE BENUTZER = 'B02U'"))
         Assert.Equal("CB_HOE=T", zeile("SELECT DATEN FROM KAUSERZ WHERE BENUTZER = 'B02U'"))
         Assert.Equal("KABPR111|X_POS=5", zeile("SELECT PROGRAMM, DRVOR FROM KAVOR WHERE BENUTZER = 'B02U'"))
+        Assert.Equal("B02K", zeile("SELECT KATALOG FROM KAUSER WHERE BENUTZER = 'B02U'"))
+        Assert.Equal("A|M", zeile("SELECT PROJEKT_VON, PROJEKT_BIS FROM KAUSERE WHERE BENUTZER = 'B02U'"))
     End Sub
 
     ''' <summary>Eine Excel-Datei (xlsx) mit einem Blatt, jede Zeile aus Textzellen A, B, C ...</summary>
