@@ -509,7 +509,7 @@ Public Class B02Tests
         Sql("INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, KPREIS) VALUES (1, 'B02T', '4711', 'Beton C25/30', 89.5)")
         Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_stammdaten.txt")
         IO.File.Delete(datei)
-        Dim s As New Sitzung(Function(t) "F1")
+        Dim s As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
         s.Dann(Sub(f)
                    B03Tests.Teil(f, "EXPORT").Value = datei
                    B03Tests.Teil(f, "IMPORT").Value = ""
@@ -520,7 +520,7 @@ Public Class B02Tests
                End Sub)
         s.Starte("KABIE790")
         Assert.Contains("IBS_KASMAT:FIRMA=1" & Chr(27) & "KATALOG=B02T" & Chr(27) & "NUMMER=4711", IO.File.ReadAllText(datei, Text.Encoding.Default))
-        Dim i As New Sitzung(Function(t) "F1")
+        Dim i As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
         i.Dann(Sub(f)
                    B03Tests.Teil(f, "EXPORT").Value = ""
                    B03Tests.Teil(f, "IMPORT").Value = datei
@@ -533,17 +533,22 @@ Public Class B02Tests
         Assert.Equal("Beton C25/30", CStr(neu.Rows.Cast(Of DataRow).Single()("KBEZ")))
         Assert.Equal(89.5D, CDec(neu.Rows(0)("KPREIS")))
         Assert.Contains(i.Meldungen, Function(m) m.Contains("Ende Stammdatenimport"))
+        Assert.DoesNotContain(i.Meldungen, Function(m) m.Contains("Fehler"))
     End Sub
 
     ' KABIE790 with the other master data of the company: wages, devices, cost types (with their
-    ' extensions), position kinds and statuses each go through their own export and import into
-    ' the other company; the units of measure come back under their own company.
+    ' extensions), position kinds, statuses, master-data types, catalogues, document ranges, sub-
+    ' items and trades each go through their own export and import into the other company; the
+    ' units of measure come back under their own company, formulas and addresses (kept for all
+    ' companies) and the bookings of the cost centre given come back as they were.
     <Fact>
     Public Sub KABIE790_WeitereStammdaten_KommenInDerAnderenFirmaAn()
         Projekt()
         For Each f In {1, 98}
             For Each t In {"KASLON WHERE FIRMA = ? AND KATALOG = 'B02T'", "KASGER WHERE FIRMA = ? AND KATALOG = 'B02T'", "KASKOA WHERE FIRMA = ? AND NUMMER = 'B02'",
-                           "KASKOE WHERE FIRMA = ? AND NUMMER = 'B02'", "KASPOA WHERE FIRMA = ? AND NUMMER = 92", "KASPST WHERE FIRMA = ? AND STATUS = 'B3'"}
+                           "KASKOE WHERE FIRMA = ? AND NUMMER = 'B02'", "KASPOA WHERE FIRMA = ? AND NUMMER = 92", "KASPST WHERE FIRMA = ? AND STATUS = 'B3'",
+                           "KASSDA WHERE FIRMA = ? AND NUMMER = 'B2S'", "KASKAT WHERE FIRMA = ? AND NUMMER = 'B2K'", "KASBKR WHERE FIRMA = ? AND JAHR = 2092",
+                           "KASTL WHERE FIRMA = ? AND KATALOG = 'B02T'", "KASGEW WHERE FIRMA = ? AND NUMMER = 'B2G'"}
                 Sql("DELETE FROM " & t, f)
             Next
         Next
@@ -553,22 +558,37 @@ Public Class B02Tests
         Sql("INSERT INTO KASKOE (FIRMA, NUMMER, KOMMENTAR) VALUES (1, 'B02', 'Zusatz B02')")
         Sql("INSERT INTO KASPOA (FIRMA, NUMMER, BEZEICHNUNG) VALUES (1, 92, 'Wahlposition B02')")
         Sql("INSERT INTO KASPST (FIRMA, STATUS, BEZEICHNUNG) VALUES (1, 'B3', 'Angebot B02')")
+        Sql("INSERT INTO KASSDA (FIRMA, NUMMER, BEZ) VALUES (1, 'B2S', 'Stammdatenart B02')")
+        Sql("INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B2K', 'T', 'Katalog B02')")
+        Sql("INSERT INTO KASBKR (FIRMA, JAHR, BKR, BEZ) VALUES (1, 2092, 7, 'Belegkreis B02')")
+        Sql("INSERT INTO KASTL (FIRMA, KATALOG, NUMMER, BEZ, STD) VALUES (1, 'B02T', 'T1', 'Teilleistung B02', 2.5)")
+        Sql("INSERT INTO KASGEW (FIRMA, TYP, NUMMER, BEZ1) VALUES (1, 'G', 'B2G', 'Gewerk B02')")
+        Sql("DELETE FROM KASFOR WHERE NUMMER = 'B2F'")
+        Sql("INSERT INTO KASFOR (NUMMER, BEZ) VALUES ('B2F', 'Formel B02')")
+        Sql("DELETE FROM DBIBS.GLADRES WHERE IDENT = 99902")
+        Sql("INSERT INTO DBIBS.GLADRES (IDENT, NAME1) VALUES (99902, 'Adresse B02')")
+        Sql("DELETE FROM DBIBS.FIBUCH WHERE KOSTENSTELLE = 9902")
+        Sql("INSERT INTO DBIBS.FIBUCH (FIRMA, JOURNAL_NR, BELKR, USER_NR, LFD_NR_USER, LFD_NR_USER_PR, KOSTENSTELLE, BETRAG_EU, TEXT) VALUES (1, 9902, 1, 1, 1, '1', 9902, 123.45, 'Buchung B02')")
         Sql("DELETE FROM DBIBS.GLME WHERE FIRMA IN (1, 98) AND ME = 'B2M'")
         Sql("INSERT INTO DBIBS.GLME (FIRMA, ME, TEXT) VALUES (1, 'B2M', 'Einheit B02')")
         Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_stammdaten2.txt")
         IO.File.Delete(datei)
-        Dim s As New Sitzung(Function(t) "F1")
+        Dim s As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
         s.Dann(Sub(f)
                    B03Tests.Teil(f, "EXPORT").Value = datei
                    B03Tests.Teil(f, "IMPORT").Value = ""
-                   For Each cb In {"CB_KASLON", "CB_KASGER", "CB_KASKOA", "CB_KASPOA", "CB_KASPST", "CB_GLME", "CB_FNR"}
+                   For Each cb In {"CB_KASLON", "CB_KASGER", "CB_KASKOA", "CB_KASPOA", "CB_KASPST", "CB_GLME", "CB_FNR", "CB_KASSDA", "CB_KASKAT", "CB_KASBKR", "CB_KASTL", "CB_KASGEW", "CB_KASFOR", "CB_GLADRES", "CB_FIBUCH"}
                        CType(B03Tests.Teil(f, cb), CheckBox).Checked = True
                    Next
+                   B03Tests.Teil(f, "KST_FIBUCH").Value = "9902"
                    Klick(B03Tests.Teil(f, "F8"))
                End Sub)
         s.Starte("KABIE790")
         Sql("DELETE FROM DBIBS.GLME WHERE FIRMA = 1 AND ME = 'B2M'")
-        Dim i As New Sitzung(Function(t) "F1")
+        Sql("DELETE FROM KASFOR WHERE NUMMER = 'B2F'")
+        Sql("DELETE FROM DBIBS.GLADRES WHERE IDENT = 99902")
+        Sql("DELETE FROM DBIBS.FIBUCH WHERE KOSTENSTELLE = 9902")
+        Dim i As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
         i.Dann(Sub(f)
                    B03Tests.Teil(f, "EXPORT").Value = ""
                    B03Tests.Teil(f, "IMPORT").Value = datei
@@ -587,6 +607,16 @@ Public Class B02Tests
         Assert.Equal("Angebot B02", wert("SELECT BEZEICHNUNG FROM KASPST WHERE FIRMA = 98 AND STATUS = 'B3'"))
         ' Die Mengeneinheiten behalten ihre Firma.
         Assert.Equal("Einheit B02", wert("SELECT TEXT FROM DBIBS.GLME WHERE FIRMA = 1 AND ME = 'B2M'"))
+        Assert.Equal("Stammdatenart B02", wert("SELECT BEZ FROM KASSDA WHERE FIRMA = 98 AND NUMMER = 'B2S'"))
+        Assert.Equal("Katalog B02", wert("SELECT BEZ FROM KASKAT WHERE FIRMA = 98 AND NUMMER = 'B2K'"))
+        Assert.Equal("Belegkreis B02", wert("SELECT BEZ FROM KASBKR WHERE FIRMA = 98 AND JAHR = 2092"))
+        Assert.Equal("Teilleistung B02", wert("SELECT BEZ FROM KASTL WHERE FIRMA = 98 AND KATALOG = 'B02T'"))
+        Assert.Equal(2.5D, CDec(wert("SELECT STD FROM KASTL WHERE FIRMA = 98 AND KATALOG = 'B02T'")))
+        Assert.Equal("Gewerk B02", wert("SELECT BEZ1 FROM KASGEW WHERE FIRMA = 98 AND NUMMER = 'B2G'"))
+        Assert.Equal("Formel B02", wert("SELECT BEZ FROM KASFOR WHERE NUMMER = 'B2F'"))
+        Assert.Equal("Adresse B02", wert("SELECT NAME1 FROM DBIBS.GLADRES WHERE IDENT = 99902"))
+        Assert.Equal("Buchung B02|123,45", wert("SELECT TEXT FROM DBIBS.FIBUCH WHERE KOSTENSTELLE = 9902") & "|" & CDec(wert("SELECT BETRAG_EU FROM DBIBS.FIBUCH WHERE KOSTENSTELLE = 9902")))
+        Assert.DoesNotContain(i.Meldungen, Function(m) m.Contains("Fehler"))
     End Sub
 
     ' KABIE790 with "Benutzervorgaben" for one user, each run after the program's sign-on
@@ -706,23 +736,40 @@ Public Class B02Tests
 
     ' KAL600 to KAL604 (600-604, the DB forms of the Daten menu) check at start whether the company
     ' signed on is entitled to them (the code's licence check by company name). Signed on as a
-    ' company that is not, each screen opened from its menu entry says so and closes itself.
+    ' company that is not, each screen opened from its menu entry says so and closes itself, and
+    ' KABPR111 records it as the last variant. With "Programmauswahl" ticked, the entries of 603
+    ' and 604 first offer to delete the user's settings of that screen, and Ja deletes them.
     <Fact>
     Public Sub KAL600bis604_OhneBerechtigung_MeldenUndSchliessen()
         Projekt()
+        For Each m In {"KAL602", "KAL603", "KAL604"}
+            Sql("DELETE FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = 'IBS'", m)
+            Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES (?, 'IBS', 'B02=1')", m)
+        Next
         Dim offen As New List(Of String)
-        Dim s As New Sitzung(Function(t) "F1") With {.Firmenname = "B02 Testbau GmbH"}
+        Dim variante As String = ""
+        Dim s As New Sitzung(Function(t) If(t.Contains("wird jetzt aktiv"), "F2", "F1")) With {.Firmenname = "B02 Testbau GmbH"}
         Dim merke = Sub() offen.AddRange(Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name).Where(Function(n) n.StartsWith("KAL")))
         For Each m In {"KAL601", "KAL602", "KAL603", "KAL604"}
             s.Dann(Sub(f)
                        merke()
+                       CType(B03Tests.Teil(s.Haupt, "tsm_Programmauswahl"), ToolStripMenuItem).Checked = m >= "KAL603"
                        Klick(B03Tests.Teil(s.Haupt, "tsm_" & m))
                    End Sub)
         Next
-        s.Dann(Sub(f) merke())
+        s.Dann(Sub(f)
+                   merke()
+                   variante = CType(B03Tests.Teil(s.Haupt, "tsb_KABKA215"), ToolStripItem).ToolTipText
+               End Sub)
         s.Starte("KAL600")
+        ' Die Masken schreiben beim Schließen ihren Vorgabesatz neu; nur der von 602 behält den alten Inhalt.
+        Dim vorgaben = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM LIKE 'KAL60%' AND DRVOR LIKE '%B02=1%'")
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM LIKE 'KAL60%' AND BENUTZER = 'IBS'")
         Assert.Empty(offen)
         Assert.Equal(5, s.Meldungen.Where(Function(m) m.Contains("keine Berechtigung oder die Berechtigung ist abgelaufen")).Count)
+        Assert.Equal(2, s.Meldungen.Where(Function(m) m.Contains("wird jetzt aktiv")).Count)
+        Assert.Equal({"KAL602"}, vorgaben.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray)
+        Assert.EndsWith("= 604", variante)
     End Sub
 
 End Class
