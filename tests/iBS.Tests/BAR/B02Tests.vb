@@ -125,8 +125,12 @@ Public Class B02Tests
                                                     End Try
                                                 End Sub)
                         End Sub
+            Dim takte As Integer = 0
             AddHandler wecker.Tick,
                 Sub()
+                    ' Eine Sitzung, die nach zwei Minuten noch läuft, wird beendet.
+                    takte += 1
+                    If takte > 600 Then Application.ExitThread()
                     Dim ask = Offen("ASKMESS"), box = Offen("MessageBoxForm")
                     If box IsNot Nothing Then
                         Meldungen.Add(CStr(box.GetType().GetField("msgbox_text", Alle).GetValue(box)))
@@ -140,29 +144,40 @@ Public Class B02Tests
                     ElseIf anmelden.Count > 0 Then
                         poste(anmelden.Dequeue())
                     ElseIf Haupt Is Nothing Then
+                        ' Eine Anmeldung, die nach zehn Sekunden noch offen ist, wird abgebrochen.
+                        ende += 1
+                        If ende > 50 Then login.DialogResult = DialogResult.Cancel
                     ElseIf bereit.Count > 0 Then
                         ' Ohne Warten: der letzte öffnet die Maske als Dialog.
                         anstoss.BeginInvoke(bereit.Dequeue())
                     ElseIf schritte.Count > 0 Then
-                        Fenster = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = maske)
-                        Dim s = schritte.Dequeue()
-                        poste(Sub() s(Fenster))
-                    Else
-                        Dim offen = Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot Haupt).ToList
-                        For Each f In offen
-                            f.Close()
-                        Next
-                        ' Bis KABPR111 zu ist (eine Rückfrage beim Schließen wird oben beantwortet).
-                        If offen.Count = 0 Then
-                            ende += 1
-                            If ende > 25 Then Application.ExitThread() Else Haupt.Close()
+                        ' Eine eben erschienene Maske bekommt einen Takt Zeit (Shown, Fokus), bevor ein Schritt sie bedient.
+                        Dim maskeOffen = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = maske AndAlso f.Visible)
+                        If maskeOffen IsNot Nothing AndAlso maskeOffen IsNot Fenster Then
+                            Fenster = maskeOffen
+                        Else
+                            Fenster = maskeOffen
+                            Dim s = schritte.Dequeue()
+                            poste(Sub() s(Fenster))
                         End If
+                    Else
+                        ' Die gezeigten Masken, dann KABPR111 schließen, gepostet: dabei kann gefragt
+                        ' werden (oben beantwortet). Unter Mono bleibt eine verworfene Maske gelistet.
+                        Dim offen = Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot Haupt AndAlso x.Visible).ToList
+                        For Each f In If(offen.Count = 0, New List(Of Form) From {Haupt}, offen)
+                            anstoss.BeginInvoke(Sub() If Not f.IsDisposed Then f.Close())
+                        Next
+                        ' Was nach fünf Sekunden nicht zu ist, beendet die Schleife.
+                        ende += 1
+                        If ende > 25 Then Application.ExitThread()
                     End If
                 End Sub
             wecker.Start()
             If login IsNot Nothing Then
                 Dim ok = login.ShowDialog()
                 login.Dispose()
+                ende = 0
+                If ok <> DialogResult.OK Then wecker.Dispose() : anstoss.Dispose()
                 Assert.Equal(DialogResult.OK, ok)
             End If
             Haupt = New BAR.KABPR111
