@@ -60,8 +60,10 @@ Public Class B02Tests
     ''' <summary>
     ''' Startet KABPR111 wie das Programm, macht B02T aktuell, öffnet die Maske über ihren
     ''' Menüpunkt und führt dann die Schritte aus, jeden erst, wenn keine Meldung offen ist.
-    ''' Jede Meldung (ASKMESS) bekommt die Taste, die antwort zu ihrem Text nennt; MessageBoxen
-    ''' werden mit OK geschlossen. Alle Texte landen in Meldungen.
+    ''' Jede gezeigte Meldung (ASKMESS) bekommt die Taste, die antwort zu ihrem Text nennt;
+    ''' MessageBoxen werden mit OK geschlossen. Alle Texte landen in Meldungen. Klicks und
+    ''' Schritte werden gepostet, nicht im Tick ausgeführt: Mono lässt den Timer aus, solange sein
+    ''' Tick läuft, ein darin geöffneter Dialog bliebe unbeantwortet.
     ''' </summary>
     Private Class Sitzung
         Public ReadOnly Meldungen As New List(Of String)
@@ -69,6 +71,8 @@ Public Class B02Tests
         Public Fenster As Form
         ''' <summary>Der Name der angemeldeten Firma, wenn nicht der der Beispielfirma.</summary>
         Public Firmenname As String
+        ''' <summary>Vor KABPR111 über die Anmeldung (iBSLOGIN) anmelden, wie iBSStartSettings.Main.</summary>
+        Public Anmeldung As Boolean
         Private ReadOnly antwort As Func(Of String, String)
         Private ReadOnly schritte As New Queue(Of Action(Of Form))
 
@@ -82,14 +86,27 @@ Public Class B02Tests
         End Function
 
         Private Function Offen(typ As String) As Form
-            Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = typ)
+            Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = typ AndAlso f.Visible)
         End Function
 
         Public Sub Starte(maske As String)
             B03Tests.Anmelden()
             Dim wecker As New Timer With {.Interval = 200}
+            Dim anstoss As New Control
+            anstoss.CreateControl()
             Dim app As New BAR.AppVariable
+            app.DBIBS_DSN = "DBIBS" : app.DBIBS_USER = "DBIBS" : app.DBIBS_PWD = "ibs"
             app.KAIBS_DSN = "KAIBS" : app.KAIBS_USER = "KAIBS" : app.KAIBS_PWD = "ibs"
+            ' Die Anmeldung: Benutzer IBS mit Passwort (F8), dann die Firma (F8).
+            Dim login As BAR.iBSLOGIN = If(Anmeldung, New BAR.iBSLOGIN, Nothing)
+            Dim anmelden As New Queue(Of Action)
+            If Anmeldung Then
+                anmelden.Enqueue(Sub()
+                                     B03Tests.Teil(login, "txtPasswort").Text = "ibs"
+                                     Klick(B03Tests.Teil(login, "F8"))
+                                 End Sub)
+                anmelden.Enqueue(Sub() Klick(B03Tests.Teil(login, "F8")))
+            End If
             ' Die Globaleinstellungen (KAVOR GLOBAL), wie sie der Programmstart über iBSMENU lädt.
             Dim bereit As New Queue(Of Action)({
                 AddressOf BAR.BAR_Subs.LADE_GLOBAL,
@@ -98,47 +115,76 @@ Public Class B02Tests
                 Sub() If Firmenname IsNot Nothing Then BAR.AppVariable.BEZ_FIRMA = Firmenname,
                 Sub() Klick(B03Tests.Teil(Haupt, "tsm_" & maske))})
             Dim läuft As Boolean = False, ende As Integer = 0
+            Dim poste = Sub(a As Action)
+                            läuft = True
+                            anstoss.BeginInvoke(Sub()
+                                                    Try
+                                                        a()
+                                                    Finally
+                                                        läuft = False
+                                                    End Try
+                                                End Sub)
+                        End Sub
+            Dim takte As Integer = 0
             AddHandler wecker.Tick,
                 Sub()
+                    ' Eine Sitzung, die nach zwei Minuten noch läuft, wird beendet.
+                    takte += 1
+                    If takte > 600 Then Application.ExitThread()
                     Dim ask = Offen("ASKMESS"), box = Offen("MessageBoxForm")
-                    If ask IsNot Nothing Then
-                        Dim text = CStr(B03Tests.Glob("ASKText"))
-                        Meldungen.Add(text)
-                        Klick(B03Tests.Teil(ask, antwort(text)))
-                    ElseIf box IsNot Nothing Then
+                    If box IsNot Nothing Then
                         Meldungen.Add(CStr(box.GetType().GetField("msgbox_text", Alle).GetValue(box)))
                         box.DialogResult = DialogResult.OK
+                    ElseIf ask IsNot Nothing Then
+                        Dim text = CStr(B03Tests.Glob("ASKText"))
+                        Meldungen.Add(text)
+                        Dim taste = B03Tests.Teil(ask, antwort(text))
+                        anstoss.BeginInvoke(Sub() Klick(taste))
                     ElseIf läuft Then
+                    ElseIf anmelden.Count > 0 Then
+                        poste(anmelden.Dequeue())
+                    ElseIf Haupt Is Nothing Then
+                        ' Eine Anmeldung, die nach zehn Sekunden noch offen ist, wird abgebrochen.
+                        ende += 1
+                        If ende > 50 Then login.DialogResult = DialogResult.Cancel
                     ElseIf bereit.Count > 0 Then
-                        Haupt.BeginInvoke(bereit.Dequeue())
+                        ' Ohne Warten: der letzte öffnet die Maske als Dialog.
+                        anstoss.BeginInvoke(bereit.Dequeue())
                     ElseIf schritte.Count > 0 Then
-                        Fenster = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = maske)
-                        Dim s = schritte.Dequeue()
-                        läuft = True
-                        Haupt.BeginInvoke(Sub()
-                                              Try
-                                                  s(Fenster)
-                                              Finally
-                                                  läuft = False
-                                              End Try
-                                          End Sub)
-                    Else
-                        Dim offen = Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot Haupt).ToList
-                        For Each f In offen
-                            f.Close()
-                        Next
-                        ' Bis KABPR111 zu ist (eine Rückfrage beim Schließen wird oben beantwortet).
-                        If offen.Count = 0 Then
-                            ende += 1
-                            If ende > 25 Then Application.ExitThread() Else Haupt.Close()
+                        ' Eine eben erschienene Maske bekommt einen Takt Zeit (Shown, Fokus), bevor ein Schritt sie bedient.
+                        Dim maskeOffen = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = maske AndAlso f.Visible)
+                        If maskeOffen IsNot Nothing AndAlso maskeOffen IsNot Fenster Then
+                            Fenster = maskeOffen
+                        Else
+                            Fenster = maskeOffen
+                            Dim s = schritte.Dequeue()
+                            poste(Sub() s(Fenster))
                         End If
+                    Else
+                        ' Die gezeigten Masken, dann KABPR111 schließen, gepostet: dabei kann gefragt
+                        ' werden (oben beantwortet). Unter Mono bleibt eine verworfene Maske gelistet.
+                        Dim offen = Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot Haupt AndAlso x.Visible).ToList
+                        For Each f In If(offen.Count = 0, New List(Of Form) From {Haupt}, offen)
+                            anstoss.BeginInvoke(Sub() If Not f.IsDisposed Then f.Close())
+                        Next
+                        ' Was nach fünf Sekunden nicht zu ist, beendet die Schleife.
+                        ende += 1
+                        If ende > 25 Then Application.ExitThread()
                     End If
                 End Sub
+            wecker.Start()
+            If login IsNot Nothing Then
+                Dim ok = login.ShowDialog()
+                login.Dispose()
+                ende = 0
+                If ok <> DialogResult.OK Then wecker.Dispose() : anstoss.Dispose()
+                Assert.Equal(DialogResult.OK, ok)
+            End If
             Haupt = New BAR.KABPR111
             AddHandler Haupt.FormClosed, Sub() wecker.Stop()
-            wecker.Start()
             Application.Run(Haupt)
             wecker.Dispose()
+            anstoss.Dispose()
             ' Was ein mit ExitThread beendeter Lauf offen lässt, wird hier freigegeben.
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
                 f.Dispose()
@@ -478,7 +524,7 @@ Public Class B02Tests
         Sql("INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, KPREIS) VALUES (1, 'B02T', '4711', 'Beton C25/30', 89.5)")
         Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_stammdaten.txt")
         IO.File.Delete(datei)
-        Dim s As New Sitzung(Function(t) "F1")
+        Dim s As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
         s.Dann(Sub(f)
                    B03Tests.Teil(f, "EXPORT").Value = datei
                    B03Tests.Teil(f, "IMPORT").Value = ""
@@ -489,7 +535,7 @@ Public Class B02Tests
                End Sub)
         s.Starte("KABIE790")
         Assert.Contains("IBS_KASMAT:FIRMA=1" & Chr(27) & "KATALOG=B02T" & Chr(27) & "NUMMER=4711", IO.File.ReadAllText(datei, Text.Encoding.Default))
-        Dim i As New Sitzung(Function(t) "F1")
+        Dim i As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
         i.Dann(Sub(f)
                    B03Tests.Teil(f, "EXPORT").Value = ""
                    B03Tests.Teil(f, "IMPORT").Value = datei
@@ -502,17 +548,22 @@ Public Class B02Tests
         Assert.Equal("Beton C25/30", CStr(neu.Rows.Cast(Of DataRow).Single()("KBEZ")))
         Assert.Equal(89.5D, CDec(neu.Rows(0)("KPREIS")))
         Assert.Contains(i.Meldungen, Function(m) m.Contains("Ende Stammdatenimport"))
+        Assert.DoesNotContain(i.Meldungen, Function(m) m.Contains("Fehler"))
     End Sub
 
     ' KABIE790 with the other master data of the company: wages, devices, cost types (with their
-    ' extensions), position kinds and statuses each go through their own export and import into
-    ' the other company; the units of measure come back under their own company.
+    ' extensions), position kinds, statuses, master-data types, catalogues, document ranges, sub-
+    ' items and trades each go through their own export and import into the other company; the
+    ' units of measure come back under their own company, formulas and addresses (kept for all
+    ' companies) and the bookings of the cost centre given come back as they were.
     <Fact>
     Public Sub KABIE790_WeitereStammdaten_KommenInDerAnderenFirmaAn()
         Projekt()
         For Each f In {1, 98}
             For Each t In {"KASLON WHERE FIRMA = ? AND KATALOG = 'B02T'", "KASGER WHERE FIRMA = ? AND KATALOG = 'B02T'", "KASKOA WHERE FIRMA = ? AND NUMMER = 'B02'",
-                           "KASKOE WHERE FIRMA = ? AND NUMMER = 'B02'", "KASPOA WHERE FIRMA = ? AND NUMMER = 92", "KASPST WHERE FIRMA = ? AND STATUS = 'B3'"}
+                           "KASKOE WHERE FIRMA = ? AND NUMMER = 'B02'", "KASPOA WHERE FIRMA = ? AND NUMMER = 92", "KASPST WHERE FIRMA = ? AND STATUS = 'B3'",
+                           "KASSDA WHERE FIRMA = ? AND NUMMER = 'B2S'", "KASKAT WHERE FIRMA = ? AND NUMMER = 'B2K'", "KASBKR WHERE FIRMA = ? AND JAHR = 2092",
+                           "KASTL WHERE FIRMA = ? AND KATALOG = 'B02T'", "KASGEW WHERE FIRMA = ? AND NUMMER = 'B2G'"}
                 Sql("DELETE FROM " & t, f)
             Next
         Next
@@ -522,22 +573,37 @@ Public Class B02Tests
         Sql("INSERT INTO KASKOE (FIRMA, NUMMER, KOMMENTAR) VALUES (1, 'B02', 'Zusatz B02')")
         Sql("INSERT INTO KASPOA (FIRMA, NUMMER, BEZEICHNUNG) VALUES (1, 92, 'Wahlposition B02')")
         Sql("INSERT INTO KASPST (FIRMA, STATUS, BEZEICHNUNG) VALUES (1, 'B3', 'Angebot B02')")
+        Sql("INSERT INTO KASSDA (FIRMA, NUMMER, BEZ) VALUES (1, 'B2S', 'Stammdatenart B02')")
+        Sql("INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B2K', 'T', 'Katalog B02')")
+        Sql("INSERT INTO KASBKR (FIRMA, JAHR, BKR, BEZ) VALUES (1, 2092, 7, 'Belegkreis B02')")
+        Sql("INSERT INTO KASTL (FIRMA, KATALOG, NUMMER, BEZ, STD) VALUES (1, 'B02T', 'T1', 'Teilleistung B02', 2.5)")
+        Sql("INSERT INTO KASGEW (FIRMA, TYP, NUMMER, BEZ1) VALUES (1, 'G', 'B2G', 'Gewerk B02')")
+        Sql("DELETE FROM KASFOR WHERE NUMMER = 'B2F'")
+        Sql("INSERT INTO KASFOR (NUMMER, BEZ) VALUES ('B2F', 'Formel B02')")
+        Sql("DELETE FROM DBIBS.GLADRES WHERE IDENT = 99902")
+        Sql("INSERT INTO DBIBS.GLADRES (IDENT, NAME1) VALUES (99902, 'Adresse B02')")
+        Sql("DELETE FROM DBIBS.FIBUCH WHERE KOSTENSTELLE = 9902")
+        Sql("INSERT INTO DBIBS.FIBUCH (FIRMA, JOURNAL_NR, BELKR, USER_NR, LFD_NR_USER, LFD_NR_USER_PR, KOSTENSTELLE, BETRAG_EU, TEXT) VALUES (1, 9902, 1, 1, 1, '1', 9902, 123.45, 'Buchung B02')")
         Sql("DELETE FROM DBIBS.GLME WHERE FIRMA IN (1, 98) AND ME = 'B2M'")
         Sql("INSERT INTO DBIBS.GLME (FIRMA, ME, TEXT) VALUES (1, 'B2M', 'Einheit B02')")
         Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_stammdaten2.txt")
         IO.File.Delete(datei)
-        Dim s As New Sitzung(Function(t) "F1")
+        Dim s As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
         s.Dann(Sub(f)
                    B03Tests.Teil(f, "EXPORT").Value = datei
                    B03Tests.Teil(f, "IMPORT").Value = ""
-                   For Each cb In {"CB_KASLON", "CB_KASGER", "CB_KASKOA", "CB_KASPOA", "CB_KASPST", "CB_GLME", "CB_FNR"}
+                   For Each cb In {"CB_KASLON", "CB_KASGER", "CB_KASKOA", "CB_KASPOA", "CB_KASPST", "CB_GLME", "CB_FNR", "CB_KASSDA", "CB_KASKAT", "CB_KASBKR", "CB_KASTL", "CB_KASGEW", "CB_KASFOR", "CB_GLADRES", "CB_FIBUCH"}
                        CType(B03Tests.Teil(f, cb), CheckBox).Checked = True
                    Next
+                   B03Tests.Teil(f, "KST_FIBUCH").Value = "9902"
                    Klick(B03Tests.Teil(f, "F8"))
                End Sub)
         s.Starte("KABIE790")
         Sql("DELETE FROM DBIBS.GLME WHERE FIRMA = 1 AND ME = 'B2M'")
-        Dim i As New Sitzung(Function(t) "F1")
+        Sql("DELETE FROM KASFOR WHERE NUMMER = 'B2F'")
+        Sql("DELETE FROM DBIBS.GLADRES WHERE IDENT = 99902")
+        Sql("DELETE FROM DBIBS.FIBUCH WHERE KOSTENSTELLE = 9902")
+        Dim i As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
         i.Dann(Sub(f)
                    B03Tests.Teil(f, "EXPORT").Value = ""
                    B03Tests.Teil(f, "IMPORT").Value = datei
@@ -556,12 +622,23 @@ Public Class B02Tests
         Assert.Equal("Angebot B02", wert("SELECT BEZEICHNUNG FROM KASPST WHERE FIRMA = 98 AND STATUS = 'B3'"))
         ' Die Mengeneinheiten behalten ihre Firma.
         Assert.Equal("Einheit B02", wert("SELECT TEXT FROM DBIBS.GLME WHERE FIRMA = 1 AND ME = 'B2M'"))
+        Assert.Equal("Stammdatenart B02", wert("SELECT BEZ FROM KASSDA WHERE FIRMA = 98 AND NUMMER = 'B2S'"))
+        Assert.Equal("Katalog B02", wert("SELECT BEZ FROM KASKAT WHERE FIRMA = 98 AND NUMMER = 'B2K'"))
+        Assert.Equal("Belegkreis B02", wert("SELECT BEZ FROM KASBKR WHERE FIRMA = 98 AND JAHR = 2092"))
+        Assert.Equal("Teilleistung B02", wert("SELECT BEZ FROM KASTL WHERE FIRMA = 98 AND KATALOG = 'B02T'"))
+        Assert.Equal(2.5D, CDec(wert("SELECT STD FROM KASTL WHERE FIRMA = 98 AND KATALOG = 'B02T'")))
+        Assert.Equal("Gewerk B02", wert("SELECT BEZ1 FROM KASGEW WHERE FIRMA = 98 AND NUMMER = 'B2G'"))
+        Assert.Equal("Formel B02", wert("SELECT BEZ FROM KASFOR WHERE NUMMER = 'B2F'"))
+        Assert.Equal("Adresse B02", wert("SELECT NAME1 FROM DBIBS.GLADRES WHERE IDENT = 99902"))
+        Assert.Equal("Buchung B02|123,45", wert("SELECT TEXT FROM DBIBS.FIBUCH WHERE KOSTENSTELLE = 9902") & "|" & CDec(wert("SELECT BETRAG_EU FROM DBIBS.FIBUCH WHERE KOSTENSTELLE = 9902")))
+        Assert.DoesNotContain(i.Meldungen, Function(m) m.Contains("Fehler"))
     End Sub
 
-    ' KABIE790 with "Benutzervorgaben" for one user: F8 with an export file writes the user's
-    ' sign-on row (ADUSER), company rights (ADFAUSER), extra settings (KAUSERZ) and screen
-    ' settings (KAVOR) as exchange lines; F8 with that file as import writes them back into a
-    ' database that lacks them.
+    ' KABIE790 with "Benutzervorgaben" for one user, each run after the program's sign-on
+    ' (iBSLOGIN, whose adapter for the user's rights KAUSERE the import writes through): F8 with an
+    ' export file writes the user's sign-on row (ADUSER), company rights (ADFAUSER), settings
+    ' (KAUSER), rights (KAUSERE), extra settings (KAUSERZ) and screen settings (KAVOR) as exchange
+    ' lines; F8 with that file as import writes them back into a database that lacks them.
     <Fact>
     Public Sub KABIE790_Benutzervorgaben_ExportImport_StelltDenBenutzerWiederHer()
         Projekt()
@@ -574,12 +651,13 @@ Public Class B02Tests
         Sql("INSERT INTO DBIBS.ADUSER (BENUTZER, PASSWORT, NAME, KZ_ADMIN) VALUES ('B02U', 'X1Y', 'Benutzer B02', 'F')")
         Sql("INSERT INTO DBIBS.ADFAUSER (VERFAHREN, BENUTZER, FIRMA, USERLEVEL, MENNAME_DOTNET) VALUES ('KA', 'B02U', 1, 5, 'B02MEN')")
         Sql("INSERT INTO KAUSER (BENUTZER, KATALOG) VALUES ('B02U', 'B02K')")
+        Sql("INSERT INTO KAUSERE (BENUTZER, PROJEKT_VON, PROJEKT_BIS) VALUES ('B02U', 'A', 'M')")
         Sql("INSERT INTO KAUSERZ (BENUTZER, DATEN) VALUES ('B02U', 'CB_HOE=T')")
         Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABPR111', 'B02U', 'X_POS=5')")
         Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_benutzer.txt")
         IO.File.Delete(datei)
         Try
-            Dim s As New Sitzung(Function(t) "F1")
+            Dim s As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
             s.Dann(Sub(f)
                        B03Tests.Teil(f, "EXPORT").Value = datei
                        B03Tests.Teil(f, "IMPORT").Value = ""
@@ -589,7 +667,7 @@ Public Class B02Tests
                    End Sub)
             s.Starte("KABIE790")
             leeren()
-            Dim i As New Sitzung(Function(t) "F1")
+            Dim i As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
             i.Dann(Sub(f)
                        B03Tests.Teil(f, "EXPORT").Value = ""
                        B03Tests.Teil(f, "IMPORT").Value = datei
@@ -607,6 +685,8 @@ Public Class B02Tests
         Assert.Equal("1|5|B02MEN", zeile("SELECT FIRMA, USERLEVEL, MENNAME_DOTNET FROM DBIBS.ADFAUSER WHERE BENUTZER = 'B02U'"))
         Assert.Equal("CB_HOE=T", zeile("SELECT DATEN FROM KAUSERZ WHERE BENUTZER = 'B02U'"))
         Assert.Equal("KABPR111|X_POS=5", zeile("SELECT PROGRAMM, DRVOR FROM KAVOR WHERE BENUTZER = 'B02U'"))
+        Assert.Equal("B02K", zeile("SELECT KATALOG FROM KAUSER WHERE BENUTZER = 'B02U'"))
+        Assert.Equal("A|M", zeile("SELECT PROJEKT_VON, PROJEKT_BIS FROM KAUSERE WHERE BENUTZER = 'B02U'"))
     End Sub
 
     ''' <summary>Eine Excel-Datei (xlsx) mit einem Blatt, jede Zeile aus Textzellen A, B, C ...</summary>
@@ -671,23 +751,40 @@ Public Class B02Tests
 
     ' KAL600 to KAL604 (600-604, the DB forms of the Daten menu) check at start whether the company
     ' signed on is entitled to them (the code's licence check by company name). Signed on as a
-    ' company that is not, each screen opened from its menu entry says so and closes itself.
+    ' company that is not, each screen opened from its menu entry says so and closes itself, and
+    ' KABPR111 records it as the last variant. With "Programmauswahl" ticked, the entries of 603
+    ' and 604 first offer to delete the user's settings of that screen, and Ja deletes them.
     <Fact>
     Public Sub KAL600bis604_OhneBerechtigung_MeldenUndSchliessen()
         Projekt()
+        For Each m In {"KAL602", "KAL603", "KAL604"}
+            Sql("DELETE FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = 'IBS'", m)
+            Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES (?, 'IBS', 'B02=1')", m)
+        Next
         Dim offen As New List(Of String)
-        Dim s As New Sitzung(Function(t) "F1") With {.Firmenname = "B02 Testbau GmbH"}
+        Dim variante As String = ""
+        Dim s As New Sitzung(Function(t) If(t.Contains("wird jetzt aktiv"), "F2", "F1")) With {.Firmenname = "B02 Testbau GmbH"}
         Dim merke = Sub() offen.AddRange(Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name).Where(Function(n) n.StartsWith("KAL")))
         For Each m In {"KAL601", "KAL602", "KAL603", "KAL604"}
             s.Dann(Sub(f)
                        merke()
+                       CType(B03Tests.Teil(s.Haupt, "tsm_Programmauswahl"), ToolStripMenuItem).Checked = m >= "KAL603"
                        Klick(B03Tests.Teil(s.Haupt, "tsm_" & m))
                    End Sub)
         Next
-        s.Dann(Sub(f) merke())
+        s.Dann(Sub(f)
+                   merke()
+                   variante = CType(B03Tests.Teil(s.Haupt, "tsb_KABKA215"), ToolStripItem).ToolTipText
+               End Sub)
         s.Starte("KAL600")
+        ' Die Masken schreiben beim Schließen ihren Vorgabesatz neu; nur der von 602 behält den alten Inhalt.
+        Dim vorgaben = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM LIKE 'KAL60%' AND DRVOR LIKE '%B02=1%'")
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM LIKE 'KAL60%' AND BENUTZER = 'IBS'")
         Assert.Empty(offen)
         Assert.Equal(5, s.Meldungen.Where(Function(m) m.Contains("keine Berechtigung oder die Berechtigung ist abgelaufen")).Count)
+        Assert.Equal(2, s.Meldungen.Where(Function(m) m.Contains("wird jetzt aktiv")).Count)
+        Assert.Equal({"KAL602"}, vorgaben.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray)
+        Assert.EndsWith("= 604", variante)
     End Sub
 
 End Class
