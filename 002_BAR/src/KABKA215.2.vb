@@ -98,8 +98,8 @@ Partial Friend Class KABKA215
         Dim swFILE As StreamWriter = File.CreateText(PFAD)
 
         swFILE.Write("Protokoll Kostenabgleich: " & Date.Now() & " von: " & AppVar.BENUTZERNAME & vbNewLine)
-        swFILE.Write("Quellprojekt: " & QProjekt & " · " & ZProjektKubez1 & vbNewLine)
-        swFILE.Write("Zielprojekt : " & ZProjekt & " · " & QProjektKubez1 & vbNewLine & vbNewLine)
+        swFILE.Write("Quellprojekt: " & QProjekt & " · " & QProjektKubez1 & vbNewLine)
+        swFILE.Write("Zielprojekt : " & ZProjekt & " · " & ZProjektKubez1 & vbNewLine & vbNewLine)
 
         For Each ROW As DataRow In dtPROTO.Rows
             swFILE.Write(ROW("TEXT") & vbNewLine)

@@ -572,8 +572,9 @@ Partial Friend Class KABKA215
         ' Settings are written before the connections close, because L_SETZE_VG uses cnnPGMKAIBS.
         L_SETZE_VG()
 
-        ' The connections are fields, so they can still be closed after Dispose.
-        Me.Dispose()
+        ' The connections are fields, so they can still be closed after Dispose. Shown modally
+        ' (from KABPR111), the caller disposes it after ShowDialog.
+        If Not Me.Modal Then Me.Dispose()
 
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()

@@ -3,8 +3,8 @@ Partial Friend Class KABPR111
     ''' <summary>
     ''' Start of the project screen, run from Load: opens the two connections (a failure leaves
     ''' DollarStatus -999 and the reads below report their own errors), sets the title and font,
-    ''' binds the grids and reads the settings (L_HOLE_VG), loads the global settings (LADE_GLOBAL,
-    ''' as iBSMENU does at its start), records the program start in KAVOR
+    ''' binds the grids and reads the settings (L_HOLE_VG), loads the global and user settings
+    ''' (LADE_GLOBAL, LADE_USER, as iBSMENU does at its start), records the program start in KAVOR
     ''' (L_ANMELDEN), reads the project filter (L_HOLE_PR), lists the projects and shows today's follow-ups (L_HOLE_WV).
     ''' </summary>
     Private Sub L_START()
@@ -21,6 +21,7 @@ Partial Friend Class KABPR111
         L_SCHRIST()
         L_HOLE_VG()
         LADE_GLOBAL()
+        LADE_USER()
         L_ANMELDEN()
         L_HOLE_PR()
         L_PR_LIST()

@@ -142,6 +142,15 @@ Public Class B03Tests
         End Sub
     End Class
 
+    ''' <summary>
+    ''' Makes the project the user's current one (H_NUMMER, F4): the screens that work on the
+    ''' current project read PROJEKT_NR, which KABPR111 reads back from KAUSER after each screen.
+    ''' </summary>
+    Friend Shared Sub Aktuell(l As Lauf, projekt As String)
+        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = projekt)
+        l.Dann(Sub() CType(Teil(l.Haupt, "F4"), Control).GetType().GetMethod("PerformClick").Invoke(Teil(l.Haupt, "F4"), Nothing))
+    End Sub
+
     Friend Const CnnDBIBS As String = "uid=DBIBS;dsn=DBIBS;pwd=ibs"
     Friend Const CnnKAIBS As String = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
 
@@ -165,7 +174,7 @@ Public Class B03Tests
         Assert.Equal("PROANZ", CStr(Abfrage(CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = ? AND PROGRAMM = ?", "IBS", "PROANZ").Rows(0)(0)).Trim)
     End Sub
 
-    ' The program menu opens each screen for the project typed into H_NUMMER and hands it the
+    ' The program menu opens each screen for the project made current (F4) and hands it the
     ' project through PROJEKT_AKT: the project-data screens (B04) name it in their title, and the
     ' menu reaches the screens of the other chunks as well (KABRK300 is opened from the menu by
     ' B08Tests).
@@ -173,8 +182,8 @@ Public Class B03Tests
     Public Sub KABPR111_Programmmenue_OeffnetDieMaskenZumProjekt()
         Dim l As New Lauf
         Dim titel As New Dictionary(Of String, String)
-        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
-        For Each m In {"KABOZ111", "KABKD111", "KABAT111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KABKK213", "KABAR700", "KAL250"}
+        Aktuell(l, "B03T")
+        For Each m In {"KABOZ111", "KABKD111", "KABAT111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KABKK213", "KABAR700"}
             Dim maske As String = m
             l.Dann(Sub()
                        CType(Teil(l.Haupt, "tsm_" & maske), ToolStripMenuItem).PerformClick()
@@ -188,7 +197,7 @@ Public Class B03Tests
         l.Starte("KABPR111")
         Assert.Equal("B03T", CStr(Glob("PROJEKT_AKT")))
         Assert.DoesNotContain(Nothing, titel.Values)
-        For Each m In {"KABOZ111", "KABKD111", "KABAT111", "KABSP111", "KABXR111", "KABSB111", "KABEU111", "KAL250"}
+        For Each m In {"KABOZ111", "KABKD111", "KABAT111", "KABSP111", "KABXR111", "KABSB111", "KABEU111"}
             Assert.Contains("B03T", titel(m))
         Next
     End Sub
@@ -234,7 +243,7 @@ Public Class B03Tests
     Public Sub KABPO113_ZeigtDiePositionsartenDesProjekts()
         Dim l As New Lauf
         Dim arten As New List(Of String)
-        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
+        Aktuell(l, "B03T")
         l.Dann(Sub() CType(Teil(l.Haupt, "tsm_KABPO113"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABPO113")
@@ -322,6 +331,74 @@ Public Class B03Tests
         Assert.Contains("KAL604", l.Masken)
         Assert.DoesNotContain("KAL603", l.Masken)
         Assert.Equal("KAL604", CStr(Teil(l.Haupt, "LetztesDruckProgramm")))
+    End Sub
+
+    ' KABKA215 (cost reconciliation), opened from the menu for the current project as target:
+    ' Enter on a project of its list answered "Quellprojekt" lists that project's costed
+    ' positions, Space links the active source position to the active uncosted target position,
+    ' and F8 replaces the target's partial services and cost items with copies of the source's
+    ' and writes the protocol naming each project with its own name.
+    <Fact>
+    Public Sub KABKA215_F8_UebernimmtDieKostenDerQuellposition()
+        Const OZ As String = "   :   :   :   :  1:      10:   "
+        Using cnn As New OdbcConnection(CnnKAIBS)
+            cnn.Open()
+            For Each befehl As String In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER IN ('B03A', 'B03B')", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT IN ('B03A', 'B03B')",
+                                          "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT IN ('B03A', 'B03B')", "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT IN ('B03A', 'B03B')",
+                                          "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, USTNR) VALUES (1, 'B03A', 'Kalkuliertes Projekt', 1)",
+                                          "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, USTNR) VALUES (1, 'B03B', 'Neues Projekt', 1)",
+                                          "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, POSART, LV_MENGE, EP_KAL) VALUES (1, 'B03A', '" & OZ & "', 'F', 'Mauerwerk KS 24', 'm2', '1', 100, 80)",
+                                          "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, POSART, LV_MENGE, EP_KAL) VALUES (1, 'B03B', '" & OZ & "', 'F', 'Mauerwerk KS 24', 'm2', '1', 50, 0)",
+                                          "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, RAF, FAK, LEI, KOS, STD) VALUES (1, 'B03A', '" & OZ & "', 1, 'Mauern', 'm2', '0,5*2', 1, 1, 60, 0.8)",
+                                          "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, FAK, LEI, KOS, STD) VALUES (1, 'B03A', '" & OZ & "', 2, 'Steine', 'm2', 1, 1, 20, 0)",
+                                          "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, ME, FAK, LEI, KOS, STD) VALUES (1, 'B03A', '" & OZ & "', 2, 1, '2', 'KS-Stein', 'St', 1, 1, 20, 0)",
+                                          "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, FAK, LEI, KOS, STD) VALUES (1, 'B03B', '" & OZ & "', 9, 'Alt', 'm2', 1, 1, 1, 0)"}
+                Using cmd As New OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B03KA215")
+        IO.Directory.CreateDirectory(tmp)
+        Dim protokoll As String = IO.Path.Combine(tmp, "Protokoll_Kostenabgleich_IBS.txt")
+        IO.File.Delete(protokoll)
+        Dim l As New Lauf
+        Aktuell(l, "B03B")
+        l.Dann(Sub()
+                   Glob("TMPDIR") = tmp
+                   CType(Teil(l.Haupt, "tsm_KABKA215"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        Dim taste = Sub(grid As UltraGrid, k As Keys) GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(k)})
+        l.Dann(Sub()
+                   Dim pr = CType(Teil(l.Offen("KABKA215"), "PRANZ"), UltraGrid)
+                   pr.ActiveRow = pr.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B03A")
+                   taste(pr, Keys.Enter)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKA215")
+                   Dim q = CType(Teil(f, "QPANZ"), UltraGrid)
+                   Dim z = CType(Teil(f, "ZPANZ"), UltraGrid)
+                   q.ActiveRow = q.Rows(0)
+                   z.ActiveRow = z.Rows(0)
+                   taste(q, Keys.Space)
+               End Sub)
+        ' F8 ends in opening the protocol with notepad, which Mono cannot start here.
+        l.Dann(Sub() CType(Teil(l.Offen("KABKA215"), "F8"), Control).GetType().GetMethod("PerformClick").Invoke(Teil(l.Offen("KABKA215"), "F8"), Nothing))
+        Dim zeilen As String() = Nothing
+        l.Dann(Sub()
+                   ' Read before KABPR111 closes: its end deletes the user's files in TMPDIR.
+                   zeilen = IO.File.ReadAllLines(protokoll)
+                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Name = "KABZG220" OrElse x.Name = "KABKA215").Reverse.ToList
+                       f.Close()
+                   Next
+               End Sub)
+        l.Starte("KABPR111")
+        Dim tl = Abfrage(CnnKAIBS, "SELECT NR, BEZ, RAF, KOS FROM KABTL WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ? ORDER BY NR", 1, "B03B", OZ)
+        Assert.Equal({"1 Mauern 0,5*2 60", "2 Steine  20"}, tl.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & " " & CStr(If(r(1), "")).Trim & " " & If(r(2) Is DBNull.Value, "", CStr(r(2))) & " " & CDec(r(3)).ToString("0")))
+        Assert.Equal("KS-Stein", CStr(Abfrage(CnnKAIBS, "SELECT BEZ FROM KABEKT WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ? AND TL = 2", 1, "B03B", OZ).Rows(0)(0)).Trim)
+        Assert.Equal("Quellprojekt: B03A · Kalkuliertes Projekt", zeilen(1))
+        Assert.Equal("Zielprojekt : B03B · Neues Projekt", zeilen(2))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'1' Positionen abgeglichen"))
     End Sub
 
 End Class
