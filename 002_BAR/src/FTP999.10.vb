@@ -7,9 +7,8 @@ Partial Public Class FTP999
     ''' <summary>
     ''' Uploads the top-level files of 17 fixed local picture folders to matching folders on the FTP
     ''' server, with one progress step per folder. Everything runs on the UI thread, so the window
-    ''' only repaints and reacts during the DoEvents and Refresh calls. Kopieren_Aktiv must be True
-    ''' on entry: this method never sets it True, and the first file it reaches would otherwise be
-    ''' treated as a cancel.
+    ''' only repaints and reacts during the DoEvents and Refresh calls. Kopieren_Aktiv is set once
+    ''' the upload is confirmed; F8 clears it, which cancels before the next file.
     ''' </summary>
     Private Sub L_FTP_Bilder()
 
@@ -34,6 +33,7 @@ Partial Public Class FTP999
         DollarStatus = 0
         ASK()
         If DollarStatus > 1 Then Exit Sub
+        Kopieren_Aktiv = True
 
         Dim StarTime As Date
         ' Taken after the confirmation dialog, so the time the user spends deciding is not part of
@@ -1143,6 +1143,7 @@ Partial Public Class FTP999
 
         ' Reached only when no per-file error and no cancel occurred. Folders whose listing failed
         ' do not prevent this.
+        Kopieren_Aktiv = False
         L_PB_ANZ("AUS", 0)
 
         ' Taken after the progress bar is switched off. The span from StarTime covers every folder

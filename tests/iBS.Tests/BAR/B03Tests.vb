@@ -401,4 +401,55 @@ Public Class B03Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("'1' Positionen abgeglichen"))
     End Sub
 
+    ' POSUCH's search in all projects (tsm_U, a word and Enter, answered "OK und Anzeigen") lists
+    ' every position and stage of the company whose text holds the word, one line each with its
+    ' project, the position with quantity and unit and the text cut to 40 characters, into
+    ' TMPDIR\Suchen_Positionen_<user>.txt, which it then opens in notepad.
+    <Fact>
+    Public Sub POSUCH_SucheInAllenProjekten_SchreibtDieTrefferliste()
+        Const Lang As String = "Sichtbeton B03WORT in Wandschalung, glatt, Klasse SB3"
+        Using cnn As New OdbcConnection(CnnKAIBS)
+            cnn.Open()
+            For Each befehl As String In {"DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT IN ('B03T', 'B03A')",
+                                          "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, POSART, LV_MENGE, EP_KAL) VALUES (1, 'B03T', '   :   :   :   :  1:      10:   ', 'F', '" & Lang & "', 'm3', '1', 12.5, 300)",
+                                          "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT) VALUES (1, 'B03A', '   :   :   :   :  2:        :   ', 'T', 'Rohbau b03wort')",
+                                          "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, POSART, LV_MENGE, EP_KAL) VALUES (1, 'B03T', '   :   :   :   :  1:      20:   ', 'F', 'Mauerwerk', 'm2', '1', 1, 1)"}
+                Using cmd As New OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B03POSUCH")
+        IO.Directory.CreateDirectory(tmp)
+        Dim datei As String = IO.Path.Combine(tmp, "Suchen_Positionen_IBS.txt")
+        IO.File.Delete(datei)
+        Dim l As New Lauf
+        Dim zeilen As String() = Nothing
+        l.Dann(Sub()
+                   Glob("TMPDIR") = tmp
+                   Teil(l.Haupt, "H_NUMMER").Value = "B03T"
+               End Sub)
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsb_POSUCH"), ToolStripItem).PerformClick())
+        ' Enter ends in opening the list with notepad, which Mono cannot start here.
+        l.Dann(Sub()
+                   Dim f = l.Offen("POSUCH")
+                   CType(Teil(f, "tsm_U"), ToolStripMenuItem).PerformClick()
+                   Dim feld = CType(Teil(f, "UEBERALL"), Control)
+                   Teil(f, "UEBERALL").Value = "B03wort"
+                   GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(feld, {New KeyEventArgs(Keys.Enter)})
+               End Sub)
+        l.Dann(Sub()
+                   ' Read before KABPR111 closes: its end deletes the user's files in TMPDIR.
+                   zeilen = IO.File.ReadAllLines(datei)
+                   l.Offen("POSUCH").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.StartsWith("Suchen in allen Projekten nach: 'B03wort' am: ", zeilen(0))
+        Dim treffer = zeilen.Skip(2).Take(2).OrderBy(Function(z) z).ToList
+        Assert.Matches("^Projekt: 'B03A' -->Los/Titel: '.*' Rohbau b03wort$", treffer(0))
+        Assert.Matches("^Projekt: 'B03T' -->Position: '.*' 12,500 m3 " & Lang.Substring(0, 40) & "$", treffer(1))
+        Assert.Equal("Anzahl Treffer: '2'", zeilen.Last)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("wurde in '2' Position(en) gefunden!"))
+    End Sub
+
 End Class
