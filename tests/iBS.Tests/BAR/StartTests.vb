@@ -127,7 +127,8 @@ Public Class StartTests
                     Next
                     If Now > ende Then
                         offen.Clear()
-                    ElseIf Application.OpenForms.Cast(Of Form).Any(Function(x) x.Modal AndAlso x.Visible) Then
+                    ElseIf Application.OpenForms.Cast(Of Form).Any(Function(x) x.Modal AndAlso Not x.IsDisposed) Then
+                        ' A dialog counts from its start on: one still loading is not yet visible.
                         Return
                     End If
                     ' The end is asked for on every tick until the loop ends: a screen that disposed
