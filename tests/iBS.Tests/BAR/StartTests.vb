@@ -517,7 +517,8 @@ Public Class StartTests
         Dim schliesser As Takt = Nothing
         Dim schliessen As Action = Sub()
                                         Dim maske = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "KABKA111" AndAlso x.Visible)
-                                        If maske Is Nothing Then Return
+                                        ' Not while a message of its start is open over it (answered by Schritte).
+                                        If maske Is Nothing OrElse Application.OpenForms.Cast(Of Form).Any(Function(x) x.Name = "ASKMESS" AndAlso x.Visible) Then Return
                                         If zeilen < 0 Then zeilen = Abfrage(CnnKAIBS, "SELECT * FROM KAVOR WHERE PROGRAMM = 'KABKA111' AND BENUTZER = 'IBS' AND DRVOR = 'X'").Rows.Count
                                         maske.Close()
                                     End Sub
@@ -557,7 +558,8 @@ Public Class StartTests
         Dim schliesser As Takt = Nothing
         Dim schliessen As Action = Sub()
                                         Dim maske = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "KABKA111" AndAlso x.Visible)
-                                        If maske Is Nothing Then Return
+                                        ' Not while a message of its start is open over it (answered by Schritte).
+                                        If maske Is Nothing OrElse Application.OpenForms.Cast(Of Form).Any(Function(x) x.Name = "ASKMESS" AndAlso x.Visible) Then Return
                                         geoeffnet = True
                                         maske.Close()
                                     End Sub
