@@ -510,6 +510,9 @@ Public Class StartTests
         Sql(CnnKAIBS, "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1) VALUES (1, 'STARTT1', 'Starttest')")
         Sql(CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'KABKA111' AND BENUTZER = 'IBS'")
         Sql(CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABKA111', 'IBS', 'X')")
+        ' A cost type, so that KABKA111 opens on the project (made current with F4) with no message.
+        Sql(CnnKAIBS, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'STARTT1'")
+        Sql(CnnKAIBS, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, AGK, WUG, BGK, BFAK) VALUES (1, 'STARTT1', 'A', '1', 'Lohn', 'Lohn', 'L', 'S', 'F', 1, 1, 1, 1, 1, 1)")
         Angemeldet("STANDARD")
         Dim haupt As New BAR.KABPR111
         Dim meldungen As New List(Of String)
@@ -524,6 +527,10 @@ Public Class StartTests
                                     End Sub
         Schritte(meldungen,
                  Sub() haupt.Show(),
+                 Sub()
+                     Teil(haupt, "H_NUMMER").Value = "STARTT1"
+                     Teil(haupt, "F4").PerformClick()
+                 End Sub,
                  Sub()
                      Teil(haupt, "H_NUMMER").Value = "STARTT1"
                      CType(Teil(haupt, "tsm_Programmauswahl"), ToolStripMenuItem).Checked = True
