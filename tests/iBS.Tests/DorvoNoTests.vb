@@ -22,7 +22,7 @@ Public Class DorvoNoTests
         Return file
     End Function
 
-    Private Shared Function PageStrings(ByVal Page As PdfPage) As String
+    Friend Shared Function PageStrings(ByVal Page As PdfPage) As String
         Return String.Join("", ContentReader.ReadContent(Page).OfType(Of COperator)().SelectMany(Function(o) o.Operands.OfType(Of CString)()).Select(Function(s) s.Value))
     End Function
 

@@ -22,6 +22,8 @@ Public Class B03Tests
         App.cnnStrgKAIBS = "uid=KAIBS;dsn=KAIBS;pwd=ibs"
         ' Fehlermeldung schreibt dann nur ins ADLOGBUCH, statt eine MessageBox zu zeigen.
         GL.iBSVariable.GLDLLVar.AufrufAusDienst = True
+        ' Der Programmstart (CreateTables) liest das Kundenkürzel aus GLEINSTELL, hier keines.
+        GL.iBSVariable.GLDLLVar.KundenKuerzel = ""
         For Each n In {"PR", "SD", "MA", "KT", "FA", "US", "EH", "ZB", "PA", "KA", "LO", "GE", "TL", "GW", "ST", "UV"}
             Glob(n & "_FIRMA") = 1
         Next

@@ -557,8 +557,7 @@ Public Class B07Tests
     ' are closed.
     Private Shared Function Unter(ByVal nr As String, ByVal caller As String, ByVal menue As String, ByVal maske As String, ByVal schritte As Action(Of B03Tests.Lauf, Form)) As B03Tests.Lauf
         Dim l As New B03Tests.Lauf
-        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = nr)
-        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        B03Tests.Aktuell(l, nr)
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_" & caller), ToolStripMenuItem).PerformClick())
         l.Dann(Sub() CType(B03Tests.Teil(l.Offen(caller), "tsm_" & menue), ToolStripItem).PerformClick())
         l.Dann(Sub() schritte(l, l.Offen(maske)))

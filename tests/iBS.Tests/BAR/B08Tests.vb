@@ -103,18 +103,6 @@ Public Class B08Tests
         End Using
     End Sub
 
-    ' KABPR111 started as the program starts it: the program's start (CreateTables) reads the
-    ' customer code from GLEINSTELL, none here, which KABRK300 reads at its start (L_HOLE_FS).
-    Private Shared Sub Starte(ByVal l As B03Tests.Lauf)
-        Dim kuerzel As String = GL.iBSVariable.GLDLLVar.KundenKuerzel
-        GL.iBSVariable.GLDLLVar.KundenKuerzel = ""
-        Try
-            l.Starte("KABPR111")
-        Finally
-            GL.iBSVariable.GLDLLVar.KundenKuerzel = kuerzel
-        End Try
-    End Sub
-
     ' KABRK300 opened from KABPR111's menu (380 Allgemeinfaktura) as the program opens it.
     Private Shared Function Faktura(ByVal schritte As Action(Of B03Tests.Lauf, Form)) As B03Tests.Lauf
         OhneEinstellungen()
@@ -129,7 +117,7 @@ Public Class B08Tests
         l.Dann(Sub()
                    If Not rk.IsDisposed Then rk.Close()
                End Sub)
-        Starte(l)
+        l.Starte("KABPR111")
         Return l
     End Function
 
@@ -245,7 +233,7 @@ Public Class B08Tests
                    l.Offen("KAL380").Close()
                End Sub)
         l.Dann(Sub() rk2.Close())
-        Starte(l)
+        l.Starte("KABPR111")
         Assert.Contains("908003/N/True", liste)
     End Sub
 
@@ -284,7 +272,7 @@ Public Class B08Tests
                End Sub)
         l.Dann(Sub() l.Offen("KABBU300").Close())
         l.Dann(Sub() rk.Close())
-        Starte(l)
+        l.Starte("KABPR111")
         Assert.Contains("908010", liste)
         Assert.Contains(l.Meldungen, Function(m) m.Contains("markierten Rechnungen jetzt gebucht werden?"))
         Dim dt As DataTable = B03Tests.Abfrage(CnnDBIBS, "SELECT BUMO, BETRAG_EU, UST_BETRAG_EU FROM FIEINMAL WHERE FIRMA = 1")
@@ -321,7 +309,7 @@ Public Class B08Tests
                    zurueck = CStr(B03Tests.Teil(rk, "AG_NAME1").Value) & "/" & CStr(B03Tests.Teil(rk, "AG_ORT").Value)
                    rk.Close()
                End Sub)
-        Starte(l)
+        l.Starte("KABPR111")
         Assert.Equal(rechnung, gezeigt)
         Assert.Equal("Neu GmbH/Bonn", zurueck)
     End Sub
@@ -372,7 +360,7 @@ Public Class B08Tests
                    If l.Offen("KAL380") IsNot Nothing Then l.Offen("KAL380").Close()
                End Sub)
         l.Dann(Sub() rk.Close())
-        Starte(l)
+        l.Starte("KABPR111")
         IO.Directory.Delete(tmp, True)
         Assert.Equal(New String() {}, l.Fehler.ToArray)
         Assert.Contains("Mauerwerk 908004", text)
@@ -411,7 +399,7 @@ Public Class B08Tests
                        rk.Close()
                    End Sub)
         Next
-        Starte(l)
+        l.Starte("KABPR111")
         Dim drvor As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KABRK300' AND BENUTZER = 'MATEX'").Rows(0)(0))
         Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
@@ -491,7 +479,7 @@ Public Class B08Tests
                    If IO.File.Exists(tmp & "KAL250_IBS.PDF") Then text = PdfText(tmp & "KAL250_IBS.PDF")
                    If l.Offen("KAL250") IsNot Nothing Then l.Offen("KAL250").Close()
                End Sub)
-        Starte(l)
+        l.Starte("KABPR111")
         IO.Directory.Delete(tmp, True)
         Assert.Equal("KAL250_STD", vorlage)
         Assert.Contains("Beton", text)
@@ -533,7 +521,7 @@ Public Class B08Tests
                    anfang = CStr(B03Tests.Teil(f, "H_ANFANG").Text)
                    f.Close()
                End Sub)
-        Starte(l)
+        l.Starte("KABPR111")
         IO.Directory.Delete(tmp, True)
         Assert.Contains("B8T1/Gruss", liste)
         Assert.Contains("B8T2/Anrede", liste)
@@ -544,7 +532,7 @@ Public Class B08Tests
     ' The text a report stand-in wrote into the PDF, all pages joined.
     Private Shared Function PdfText(ByVal datei As String) As String
         Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(datei, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
-            Return String.Join(vbLf, pdf.Pages.Cast(Of PdfSharp.Pdf.PdfPage).SelectMany(Function(p) PdfSharp.Pdf.Content.ContentReader.ReadContent(p).OfType(Of PdfSharp.Pdf.Content.Objects.COperator)().SelectMany(Function(o) o.Operands.OfType(Of PdfSharp.Pdf.Content.Objects.CString)()).Select(Function(c) c.Value)))
+            Return String.Join(vbLf, pdf.Pages.Cast(Of PdfSharp.Pdf.PdfPage).Select(AddressOf DorvoNoTests.PageStrings))
         End Using
     End Function
 
