@@ -514,6 +514,47 @@ Public Class B02Tests
         Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '1' Projekt(e) gelöscht.") And m.Contains("'1' Projekt(e) haben eine Löschsperre."))
     End Sub
 
+    ' KABNL113 (Neustrukturierung LV) from KABPR111's menu: F11 numbers the stages by their step,
+    ' F8, confirmed, first archives the project through ARCHIV (mode X) into <archive>\B02T_001.zip,
+    ' then writes the stages and, below each, its positions by the position step under their new
+    ' numbers, each position's texts (KABPOT) with it.
+    <Fact>
+    Public Sub KABNL113_F8_ArchiviertUndNummeriertStufenUndPositionenNeu()
+        Projekt()
+        Sql("DELETE FROM KABPOT WHERE PROJEKT = 'B02T'")
+        For Each z In {"'   :   :   :   :  1:        :   ', 'T', 'Erdbau'", "'   :   :   :   :  1:      10:   ', 'F', 'Aushub'", "'   :   :   :   :  1:      30:   ', 'F', 'Verfüllen'", "'   :   :   :   :  2:        :   ', 'T', 'Mauerwerk'"}
+            Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT) VALUES (1, 'B02T', " & z & ")")
+        Next
+        Sql("INSERT INTO KABPOT (FIRMA, PROJEKT, OZ, IDENT, TEXT) VALUES (1, 'B02T', '   :   :   :   :  1:      30:   ', 1, 'lagenweise verdichten')")
+        IO.Directory.CreateDirectory("/tmp/ibs-archiv")
+        For Each z In IO.Directory.GetFiles("/tmp/ibs-archiv", "B02T_*.zip")
+            IO.File.Delete(z)
+        Next
+        Dim s As New Sitzung(Function(t) "F1")
+        Dim schritt As Action(Of Form) = Nothing
+        schritt = Sub(f)
+                      If Not CType(B03Tests.Teil(f, "OZANZ"), Control).Visible Then s.Dann(schritt) : Return
+                      B03Tests.Teil(f, "SW_1").Value = 10
+                      B03Tests.Teil(f, "SW_P").Value = 5
+                      Klick(B03Tests.Teil(f, "F11"))
+                      Klick(B03Tests.Teil(f, "F8"))
+                  End Sub
+        s.Dann(schritt)
+        s.Starte("KABNL113")
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '4' Positionen geschrieben!"))
+        Assert.Equal({"   :   :   :   : 10:        :   Erdbau", "   :   :   :   : 10:       5:   Aushub", "   :   :   :   : 10:      10:   Verfüllen", "   :   :   :   : 20:        :   Mauerwerk"},
+                     Positionen().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OZ")) & CStr(r("TEXT")).Trim).ToArray)
+        Dim texte = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ FROM KABPOT WHERE FIRMA = 1 AND PROJEKT = 'B02T'")
+        Sql("DELETE FROM KABPOT WHERE PROJEKT = 'B02T'")
+        Assert.Equal("   :   :   :   : 10:      10:   ", CStr(texte.Rows.Cast(Of DataRow).Single()(0)))
+        ' The backup holds the project as it was before.
+        Using archiv = Ionic.Zip.ZipFile.Read("/tmp/ibs-archiv/B02T_001.zip"), inhalt As New IO.MemoryStream
+            archiv.Entries.Single.Extract(inhalt)
+            Dim zeilen = Text.Encoding.Default.GetString(inhalt.ToArray).Split(ChrW(10))
+            Assert.Contains(zeilen, Function(z) z.StartsWith("IBS_POT:") AndAlso z.Contains("OZ=   :   :   :   :  1:      30:   "))
+        End Using
+    End Sub
+
     ' KABIE790 (790 Stammdaten Export+Import): F8 with an export file writes the ticked master
     ' data of the company (here the materials) as exchange lines; F8 with that file as import and
     ' a company mapping 1 -> 98 writes them into the other company.
