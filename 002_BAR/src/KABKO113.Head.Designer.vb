@@ -1,6 +1,6 @@
 ' Head of the designer code: creates the controls the parts and the code use.
 ' The designer layout of this form is not in the tree: the controls get their names, stand in
-' their strips and are placed in rows; the screen's code does the rest.
+' their strips and in the containers their names and the screen's code imply.
 Partial Class KABKO113
 
     <System.Diagnostics.DebuggerStepThrough()>
@@ -249,51 +249,67 @@ Partial Class KABKO113
         Me.toolstripPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsb_EXCEL, Me.tsb_KOAB_PR, Me.tsb_KOAB_ST, Me.tsb_ZIEL, Me.tsb_NORM, Me.tsb_MARK, Me.tstb_NN, Me.tstb_NNE, Me.tsbHardCopy, Me.tsb_CALC})
         Me.cmnAnzeige.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiLoeschen})
         Me.cnm218.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cnm218_Rechner, Me.cnm218_Editor, Me.cnm_CUT, Me.cnm_COPY, Me.cnm_PASTE})
-        Me.Controls.Add(Me.ZIANZ)
-        Me.Controls.Add(Me.QUANZ)
-        Me.Controls.Add(Me.F11)
-        Me.Controls.Add(Me.SCHRITTWEITE)
-        Me.Controls.Add(Me.UPB)
-        Me.Controls.Add(Me.OZANZ)
-        Me.Controls.Add(Me.SPLITTER_HLI)
-        Me.Controls.Add(Me.RTF_LANG)
-        Me.Controls.Add(Me.B_ALLE)
-        Me.Controls.Add(Me.START_GE)
-        Me.Controls.Add(Me.F8)
-        Me.Controls.Add(Me.F7)
-        Me.Controls.Add(Me.F5)
-        Me.Controls.Add(Me.F6)
-        Me.Controls.Add(Me.F2)
-        Me.Controls.Add(Me.F3)
-        Me.Controls.Add(Me.F12)
-        Me.Controls.Add(Me.SPLITTER_VLI)
+        ' Panel1 holds the screen's splitters: left the projects (PRANZ) over the position tree
+        ' (OZANZ), right the source (QUANZ) beside the target (ZIANZ) over their long texts.
+        Me.SPLITTER_VLI.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SPLITTER_HLI.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SPLITTER_HLI.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.SPLITTER_HRE.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SPLITTER_HRE.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.SPLITTER_VR1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SPLITTER_VR2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GB_PROJEKT.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GB_PROJEKT.Height = 56
+        Me.GB_Q.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GB_Q.Height = 56
+        Me.GB_Z.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GB_Z.Height = 56
+        Me.LANG_Q.Multiline = True
+        Me.LANG_Q.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LANG_Z.Multiline = True
+        Me.LANG_Z.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.QUANZ.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ZIANZ.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.RTF_LANG.Visible = False
+        Me.SUEIN.SetBounds(8, 24, 200, 21)
+        Me.B_SUCH.SetBounds(216, 23, 60, 23)
+        Me.B_ALLE.SetBounds(284, 23, 60, 23)
+        Me.GB_PROJEKT.Controls.AddRange(New System.Windows.Forms.Control() {Me.SUEIN, Me.B_SUCH, Me.B_ALLE})
+        Me.Q_PROJEKT.SetBounds(8, 24, 320, 21)
+        Me.ANZ_Q.SetBounds(336, 24, 80, 21)
+        Me.GB_Q.Controls.AddRange(New System.Windows.Forms.Control() {Me.Q_PROJEKT, Me.ANZ_Q})
+        Me.Z_PROJEKT.SetBounds(8, 24, 320, 21)
+        Me.GB_Z.Controls.Add(Me.Z_PROJEKT)
+        Me.SPLITTER_HLI.Panel1.Controls.Add(Me.PRANZ)
+        Me.SPLITTER_HLI.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.OZANZ, Me.RTF_LANG})
+        Me.SPLITTER_VLI.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.SPLITTER_HLI, Me.GB_PROJEKT})
+        Me.SPLITTER_VR1.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.QUANZ, Me.GB_Q})
+        Me.SPLITTER_VR1.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.ZIANZ, Me.GB_Z})
+        Me.SPLITTER_VR2.Panel1.Controls.Add(Me.LANG_Q)
+        Me.SPLITTER_VR2.Panel2.Controls.Add(Me.LANG_Z)
+        Me.SPLITTER_HRE.Panel1.Controls.Add(Me.SPLITTER_VR1)
+        Me.SPLITTER_HRE.Panel2.Controls.Add(Me.SPLITTER_VR2)
+        Me.SPLITTER_VLI.Panel2.Controls.Add(Me.SPLITTER_HRE)
+        Me.Panel1.Controls.Add(Me.SPLITTER_VLI)
+        Me.Panel1.SetBounds(0, 57, 1272, 828)
+        Me.Panel1.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.Controls.Add(Me.Panel1)
-        Me.Controls.Add(Me.PRANZ)
-        Me.Controls.Add(Me.SPLITTER_HRE)
-        Me.Controls.Add(Me.SPLITTER_VR1)
-        Me.Controls.Add(Me.GB_Q)
-        Me.Controls.Add(Me.GB_Z)
-        Me.Controls.Add(Me.SPLITTER_VR2)
-        Me.Controls.Add(Me.LANG_Q)
-        Me.Controls.Add(Me.LANG_Z)
-        Me.Controls.Add(Me.ANZ_Q)
-        Me.Controls.Add(Me.Q_PROJEKT)
-        Me.Controls.Add(Me.Z_PROJEKT)
-        Me.Controls.Add(Me.GB_PROJEKT)
-        Me.Controls.Add(Me.B_SUCH)
-        Me.Controls.Add(Me.SUEIN)
-        Me.Controls.Add(Me.F4)
+        ' The progress bar, the step width and the function keys stand in a row below it.
+        Me.UPB.Width = 250
+        Me.SCHRITTWEITE.Width = 60
+        Dim x As Integer = 8
+        For Each ctl As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me.UPB, Me.SCHRITTWEITE, Me.START_GE, Me.F2, Me.F3, Me.F4, Me.F5, Me.F6, Me.F7, Me.F8, Me.F11, Me.F12}
+            If TypeOf ctl Is CYLARIA.ENTW.iBS.iBSButton Then ctl.Width = 80
+            ctl.Location = New System.Drawing.Point(x, 890)
+            ctl.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left, System.Windows.Forms.AnchorStyles)
+            Me.Controls.Add(ctl)
+            x += ctl.Width + 8
+        Next
         Me.Controls.Add(Me.mnuPGM)
         Me.Controls.Add(Me.toolstripPGM)
         Me.MainMenuStrip = Me.mnuPGM
-        Dim x As Integer = 8, y As Integer = 64, h As Integer = 0
-        For Each ctl As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me.ZIANZ, Me.QUANZ, Me.F11, Me.SCHRITTWEITE, Me.UPB, Me.OZANZ, Me.SPLITTER_HLI, Me.RTF_LANG, Me.B_ALLE, Me.START_GE, Me.F8, Me.F7, Me.F5, Me.F6, Me.F2, Me.F3, Me.F12, Me.SPLITTER_VLI, Me.Panel1, Me.PRANZ, Me.SPLITTER_HRE, Me.SPLITTER_VR1, Me.GB_Q, Me.GB_Z, Me.SPLITTER_VR2, Me.LANG_Q, Me.LANG_Z, Me.ANZ_Q, Me.Q_PROJEKT, Me.Z_PROJEKT, Me.GB_PROJEKT, Me.B_SUCH, Me.SUEIN, Me.F4}
-            If x + ctl.Width > 1200 Then x = 8 : y += h + 8 : h = 0
-            ctl.Location = New System.Drawing.Point(x, y)
-            x += ctl.Width + 8 : h = Math.Max(h, ctl.Height)
-        Next
         Me.AutoScroll = True
-        Me.ClientSize = New System.Drawing.Size(1216, 720)
+        Me.ClientSize = New System.Drawing.Size(1272, 951)
         Me.Name = "KABKO113"
         Me.ResumeLayout(False)
         Me.PerformLayout()
