@@ -456,31 +456,28 @@ Public Class B05Tests
     End Sub
 
 
-    ' KABKO113 (Kopieren von Positionen) opened from KABPR111's menu on the target project B05Z:
-    ' a click on the project B05Q, answered "Quellprojekt", lists its positions; F5 hands the
-    ' marked stage 02 and its position to the target list, F12 numbers them by the step under
-    ' that stage, and F8, confirmed, writes both into the target's KABPOS with the source's text
-    ' and quantity; the target's own positions stay as they were.
-    <Fact>
-    Public Sub Copy_F8_writes_the_marked_stage_and_position_into_the_target_project()
-        Projekt("B05Z")
-        Projekt("B05Q")
-        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, DIM) VALUES (1, 'B05Q', '   :   :   :   :  2:        :   ', 'T', 'Mauerwerk', 0, NULL), (1, 'B05Q', '   :   :   :   :  2:      30:   ', 'F', 'Mauern', 50, 'm2')")
+    ''' <summary>
+    ''' Opens KABKO113 from KABPR111's menu on the target project ziel, makes quelle the source
+    ''' (a click on it in PRANZ, answered "Quellprojekt"), hands the source rows whose OZ holds
+    ''' stufe to the target list (F5), numbers the list by step 10 (F12), lets vorher act on the
+    ''' screen and copies (F8, confirmed). Returns the numbered target list.
+    ''' </summary>
+    Private Shared Function Kopiere(ziel As String, quelle As String, stufe As String, vorher As Action(Of Form)) As List(Of String)
         Dim l As New B03Tests.Lauf
-        Dim ziel As New List(Of String)
-        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05Z")
+        Dim liste As New List(Of String)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = ziel)
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKO113")))
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABKO113")
                    Dim pr As UltraGrid = CType(B03Tests.Teil(f, "PRANZ"), UltraGrid)
-                   pr.ActiveRow = pr.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B05Q")
+                   pr.ActiveRow = pr.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = quelle)
                    f.GetType().GetMethod("PRANZ_ClickCell", Alle).Invoke(f, {pr, Nothing})
                End Sub)
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABKO113")
                    For Each r As UltraGridRow In CType(B03Tests.Teil(f, "QUANZ"), UltraGrid).Rows
-                       r.Cells("MARK").Value = CStr(r.Cells("OZ").Value).Contains(" 2:")
+                       r.Cells("MARK").Value = CStr(r.Cells("OZ").Value).Contains(stufe)
                    Next
                    Klick(B03Tests.Teil(f, "F5"))
                End Sub)
@@ -489,15 +486,44 @@ Public Class B05Tests
                    B03Tests.Teil(f, "SCHRITTWEITE").Value = 10
                    Klick(B03Tests.Teil(f, "F12"))
                    For Each r As UltraGridRow In CType(B03Tests.Teil(f, "ZIANZ"), UltraGrid).Rows
-                       ziel.Add(r.Cells("ST1").Value & "." & r.Cells("POS").Value & " " & r.Cells("KURZ").Value)
+                       liste.Add(r.Cells("ST1").Value & "." & r.Cells("POS").Value & " " & r.Cells("KURZ").Value)
                    Next
+                   vorher(f)
                    Klick(B03Tests.Teil(f, "F8"))
                End Sub)
         l.Dann(Sub() l.Offen("KABKO113").Close())
         l.Starte("KABPR111")
+        Return liste
+    End Function
+
+    ' KABKO113 (Kopieren von Positionen) opened from KABPR111's menu on the target project B05Z:
+    ' the marked stage 02 of the source B05Q and its position 02.0030 go to the target list, F12
+    ' numbers the position 02.0010 under that stage, and F8 writes both into the target's KABPOS
+    ' with the source's text, quantity and unit; the target's own positions stay as they were.
+    <Fact>
+    Public Sub Copy_F8_writes_the_marked_stage_and_position_into_the_target_project()
+        Projekt("B05Z")
+        Projekt("B05Q")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, DIM) VALUES (1, 'B05Q', '   :   :   :   :  2:        :   ', 'T', 'Mauerwerk', 0, NULL), (1, 'B05Q', '   :   :   :   :  2:      30:   ', 'F', 'Mauern', 50, 'm2')")
+        Dim ziel = Kopiere("B05Z", "B05Q", " 2:", Sub(f)
+                                                  End Sub)
         Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE, DIM FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05Z' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(4).Trim & "." & CStr(r(0)).Split(":"c)(5).Trim & " " & CStr(r(1)) & " " & CStr(r(2)) & " " & CInt(r(3)) & " " & (r(4) & "").Trim)
         Assert.Equal("01. Erdbau|01.0010 Aushub|02. Mauerwerk|02.0010 Mauern", String.Join("|", ziel))
         Assert.Equal("1. T Erdbau 0 |1.10 F Aushub 120 |2. T Mauerwerk 0 |2.10 F Mauern 50 m2", String.Join("|", pos))
+    End Sub
+
+    ' A supplement number typed in KABKO113's tool bar (tstb_NNE), confirmed, goes into each
+    ' copy (NACH_NR) with the target project's supplement position type (KABPOA NACHTRAG = 'T')
+    ' as its POSART; the target's own position keeps neither.
+    <Fact>
+    Public Sub Copy_with_a_supplement_number_marks_the_copies_as_supplement_positions()
+        Projekt("B05Y")
+        Projekt("B05W")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NACHTRAG) VALUES (1, 'B05Y', 7, 'NA', 'Nachtragsposition', 'T')")
+        Dim ziel = Kopiere("B05Y", "B05W", "  10:", Sub(f) CType(B03Tests.Teil(f, "tstb_NNE"), ToolStripTextBox).Text = "3")
+        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, NACH_NR, POSART FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05Y' AND KZ_STUFE = 'F' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim & " " & (r(1) & "") & " " & (r(2) & "").Trim)
+        Assert.Equal("01. Erdbau|01.0010 Aushub|01.0020 Aushub", String.Join("|", ziel))
+        Assert.Equal("10  |20 3 7", String.Join("|", pos))
     End Sub
 
 End Class
