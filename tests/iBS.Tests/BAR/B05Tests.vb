@@ -526,4 +526,33 @@ Public Class B05Tests
         Assert.Equal("10  |20 3 7", String.Join("|", pos))
     End Sub
 
+    ' KABKO113's Excel entry (tsm_EXCEL), opened from KABPR111's menu on the target project B05E,
+    ' exports the target list to TMPDIR\<user>.xls: each stage and position with its number,
+    ' quantity, unit and text.
+    <Fact>
+    Public Sub Copy_screen_exports_the_target_list_to_the_users_workbook()
+        Projekt("B05E")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05E_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim texte As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05E")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKO113")))
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Dim f As Form = l.Offen("KABKO113")
+                   CType(B03Tests.Teil(f, "tsm_EXCEL"), ToolStripMenuItem).PerformClick()
+                   ' KABPR111 clears the user's files when it ends: the sheet is read before.
+                   Dim ws = Infragistics.Documents.Excel.Workbook.Load(tmp & "IBS.xls").Worksheets(0)
+                   For z As Integer = 0 To 2
+                       texte.Add(String.Join("|", Enumerable.Range(0, 30).Select(Function(sp) ws.Rows(z).Cells(sp).Value & "").Where(Function(t) t <> "")))
+                   Next
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal({"St 1|Po-Nr|LV Menge|ME|Kurztext", "01|Erdbau", "01|0010|120,000|•|Aushub"}, texte)
+    End Sub
+
 End Class
