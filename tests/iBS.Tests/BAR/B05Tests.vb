@@ -555,4 +555,51 @@ Public Class B05Tests
         Assert.Equal({"St 1|Po-Nr|LV Menge|ME|Kurztext", "01|Erdbau", "01|0010|120,000|•|Aushub"}, texte)
     End Sub
 
+    ' KABKO113's cost reconciliation (tsb_KOAB_PR), opened from KABPR111's menu on the target
+    ' project B05C with the source B05R: each target position takes the sub-items (KABTL) and
+    ' cost records (KABEKT) of the source position with its number in place of its own, and the
+    ' log is written to TMPDIR; the log's viewer (notepad) cannot be started under Mono here.
+    <Fact>
+    Public Sub Cost_reconciliation_replaces_the_target_positions_sub_items_by_the_sources()
+        Projekt("B05C")
+        Projekt("B05R")
+        Dim oz As String = "   :   :   :   :  1:      10:   "
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT IN ('B05C', 'B05R')")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT IN ('B05C', 'B05R')")
+        For Each sql As String In {"INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, STAMM, BEZ, ME, FAK, LEI, KOS, STD) VALUES (1, 'B05C', ?, 5, '999', 'Alt', 'h', 1, 1, 1, 1)",
+                                   "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, STAMM, BEZ, ME, FAK, LEI, KOS, STD) VALUES (1, 'B05R', ?, 1, '100', 'Bagger', 'h', 2, 5, 80, 0.4)",
+                                   "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, ART, STAMM, KOS, STD) VALUES (1, 'B05R', ?, 1, 1, 'G', 'G', '100', 80, 0.4)"}
+            B03Tests.Abfrage(CnnKAIBS, sql, oz)
+        Next
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05C_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim protokoll As String = ""
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05C")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKO113")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABKO113")
+                   Dim pr As UltraGrid = CType(B03Tests.Teil(f, "PRANZ"), UltraGrid)
+                   pr.ActiveRow = pr.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B05R")
+                   f.GetType().GetMethod("PRANZ_ClickCell", Alle).Invoke(f, {pr, Nothing})
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Try
+                       CType(B03Tests.Teil(l.Offen("KABKO113"), "tsb_KOAB_PR"), ToolStripButton).PerformClick()
+                   Catch ex As System.ComponentModel.Win32Exception
+                   End Try
+                   protokoll = IO.File.ReadAllText(IO.Directory.GetFiles(tmp, "*Protokoll_Kostenabgleich_IBS.txt").Single)
+               End Sub)
+        l.Dann(Sub() l.Offen("KABKO113").Close())
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Dim tl = B03Tests.Abfrage(CnnKAIBS, "SELECT NR, STAMM, BEZ, FAK, LEI, KOS FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B05C' ORDER BY NR").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(w) CStr(If(TypeOf w Is Decimal, CDec(w).ToString("0.##"), w)))))
+        Dim ekt = B03Tests.Abfrage(CnnKAIBS, "SELECT TL, NR, KA, STAMM, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B05C'").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(w) CStr(If(TypeOf w Is Decimal, CDec(w).ToString("0.##"), w)))))
+        Assert.Equal({"1 100 Bagger 2 5 80"}, tl)
+        Assert.Equal({"1 1 G 100 80"}, ekt)
+        Assert.Contains("Projekt: B05C", protokoll)
+    End Sub
+
 End Class
