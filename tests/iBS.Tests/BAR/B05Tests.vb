@@ -455,7 +455,6 @@ Public Class B05Tests
         Assert.Equal(2, fehler)
     End Sub
 
-
     ''' <summary>
     ''' Opens KABKO113 from KABPR111's menu on the target project ziel, makes quelle the source
     ''' (a click on it in PRANZ, answered "Quellprojekt"), hands the source rows whose OZ holds
