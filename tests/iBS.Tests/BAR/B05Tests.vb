@@ -455,4 +455,150 @@ Public Class B05Tests
         Assert.Equal(2, fehler)
     End Sub
 
+    ''' <summary>
+    ''' Opens KABKO113 from KABPR111's menu on the target project ziel, makes quelle the source
+    ''' (a click on it in PRANZ, answered "Quellprojekt"), hands the source rows whose OZ holds
+    ''' stufe to the target list (F5), numbers the list by step 10 (F12), lets vorher act on the
+    ''' screen and copies (F8, confirmed). Returns the numbered target list.
+    ''' </summary>
+    Private Shared Function Kopiere(ziel As String, quelle As String, stufe As String, vorher As Action(Of Form)) As List(Of String)
+        Dim l As New B03Tests.Lauf
+        Dim liste As New List(Of String)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = ziel)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKO113")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABKO113")
+                   Dim pr As UltraGrid = CType(B03Tests.Teil(f, "PRANZ"), UltraGrid)
+                   pr.ActiveRow = pr.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = quelle)
+                   f.GetType().GetMethod("PRANZ_ClickCell", Alle).Invoke(f, {pr, Nothing})
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABKO113")
+                   For Each r As UltraGridRow In CType(B03Tests.Teil(f, "QUANZ"), UltraGrid).Rows
+                       r.Cells("MARK").Value = CStr(r.Cells("OZ").Value).Contains(stufe)
+                   Next
+                   Klick(B03Tests.Teil(f, "F5"))
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABKO113")
+                   B03Tests.Teil(f, "SCHRITTWEITE").Value = 10
+                   Klick(B03Tests.Teil(f, "F12"))
+                   For Each r As UltraGridRow In CType(B03Tests.Teil(f, "ZIANZ"), UltraGrid).Rows
+                       liste.Add(r.Cells("ST1").Value & "." & r.Cells("POS").Value & " " & r.Cells("KURZ").Value)
+                   Next
+                   vorher(f)
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABKO113").Close())
+        l.Starte("KABPR111")
+        Return liste
+    End Function
+
+    ' KABKO113 (Kopieren von Positionen) opened from KABPR111's menu on the target project B05Z:
+    ' the marked stage 02 of the source B05Q and its position 02.0030 go to the target list, F12
+    ' numbers the position 02.0010 under that stage, and F8 writes both into the target's KABPOS
+    ' with the source's text, quantity and unit; the target's own positions stay as they were.
+    <Fact>
+    Public Sub Copy_F8_writes_the_marked_stage_and_position_into_the_target_project()
+        Projekt("B05Z")
+        Projekt("B05Q")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, DIM) VALUES (1, 'B05Q', '   :   :   :   :  2:        :   ', 'T', 'Mauerwerk', 0, NULL), (1, 'B05Q', '   :   :   :   :  2:      30:   ', 'F', 'Mauern', 50, 'm2')")
+        Dim ziel = Kopiere("B05Z", "B05Q", " 2:", Sub(f)
+                                                  End Sub)
+        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE, DIM FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05Z' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(4).Trim & "." & CStr(r(0)).Split(":"c)(5).Trim & " " & CStr(r(1)) & " " & CStr(r(2)) & " " & CInt(r(3)) & " " & (r(4) & "").Trim)
+        Assert.Equal("01. Erdbau|01.0010 Aushub|02. Mauerwerk|02.0010 Mauern", String.Join("|", ziel))
+        Assert.Equal("1. T Erdbau 0 |1.10 F Aushub 120 |2. T Mauerwerk 0 |2.10 F Mauern 50 m2", String.Join("|", pos))
+    End Sub
+
+    ' A supplement number typed in KABKO113's tool bar (tstb_NNE), confirmed, goes into each
+    ' copy (NACH_NR) with the target project's supplement position type (KABPOA NACHTRAG = 'T')
+    ' as its POSART; the target's own position keeps neither.
+    <Fact>
+    Public Sub Copy_with_a_supplement_number_marks_the_copies_as_supplement_positions()
+        Projekt("B05Y")
+        Projekt("B05W")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NACHTRAG) VALUES (1, 'B05Y', 7, 'NA', 'Nachtragsposition', 'T')")
+        Dim ziel = Kopiere("B05Y", "B05W", "  10:", Sub(f) CType(B03Tests.Teil(f, "tstb_NNE"), ToolStripTextBox).Text = "3")
+        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, NACH_NR, POSART FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05Y' AND KZ_STUFE = 'F' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim & " " & (r(1) & "") & " " & (r(2) & "").Trim)
+        Assert.Equal("01. Erdbau|01.0010 Aushub|01.0020 Aushub", String.Join("|", ziel))
+        Assert.Equal("10  |20 3 7", String.Join("|", pos))
+    End Sub
+
+    ' KABKO113's Excel entry (tsm_EXCEL), opened from KABPR111's menu on the target project B05E,
+    ' exports the target list to TMPDIR\<user>.xls: each stage and position with its number,
+    ' quantity, unit and text.
+    <Fact>
+    Public Sub Copy_screen_exports_the_target_list_to_the_users_workbook()
+        Projekt("B05E")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05E_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim texte As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05E")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKO113")))
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Dim f As Form = l.Offen("KABKO113")
+                   CType(B03Tests.Teil(f, "tsm_EXCEL"), ToolStripMenuItem).PerformClick()
+                   ' KABPR111 clears the user's files when it ends: the sheet is read before.
+                   Dim ws = Infragistics.Documents.Excel.Workbook.Load(tmp & "IBS.xls").Worksheets(0)
+                   For z As Integer = 0 To 2
+                       texte.Add(String.Join("|", Enumerable.Range(0, 30).Select(Function(sp) ws.Rows(z).Cells(sp).Value & "").Where(Function(t) t <> "")))
+                   Next
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal({"St 1|Po-Nr|LV Menge|ME|Kurztext", "01|Erdbau", "01|0010|120,000|•|Aushub"}, texte)
+    End Sub
+
+    ' KABKO113's cost reconciliation (tsb_KOAB_PR), opened from KABPR111's menu on the target
+    ' project B05C with the source B05R: each target position takes the sub-items (KABTL) and
+    ' cost records (KABEKT) of the source position with its number in place of its own, and the
+    ' log is written to TMPDIR; the log's viewer (notepad) cannot be started under Mono here.
+    <Fact>
+    Public Sub Cost_reconciliation_replaces_the_target_positions_sub_items_by_the_sources()
+        Projekt("B05C")
+        Projekt("B05R")
+        Dim oz As String = "   :   :   :   :  1:      10:   "
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT IN ('B05C', 'B05R')")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT IN ('B05C', 'B05R')")
+        For Each sql As String In {"INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, STAMM, BEZ, ME, FAK, LEI, KOS, STD) VALUES (1, 'B05C', ?, 5, '999', 'Alt', 'h', 1, 1, 1, 1)",
+                                   "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, STAMM, BEZ, ME, FAK, LEI, KOS, STD) VALUES (1, 'B05R', ?, 1, '100', 'Bagger', 'h', 2, 5, 80, 0.4)",
+                                   "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, ART, STAMM, KOS, STD) VALUES (1, 'B05R', ?, 1, 1, 'G', 'G', '100', 80, 0.4)"}
+            B03Tests.Abfrage(CnnKAIBS, sql, oz)
+        Next
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05C_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim protokoll As String = ""
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05C")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKO113")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABKO113")
+                   Dim pr As UltraGrid = CType(B03Tests.Teil(f, "PRANZ"), UltraGrid)
+                   pr.ActiveRow = pr.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B05R")
+                   f.GetType().GetMethod("PRANZ_ClickCell", Alle).Invoke(f, {pr, Nothing})
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Try
+                       CType(B03Tests.Teil(l.Offen("KABKO113"), "tsb_KOAB_PR"), ToolStripButton).PerformClick()
+                   Catch ex As System.ComponentModel.Win32Exception
+                   End Try
+                   protokoll = IO.File.ReadAllText(IO.Directory.GetFiles(tmp, "*Protokoll_Kostenabgleich_IBS.txt").Single)
+               End Sub)
+        l.Dann(Sub() l.Offen("KABKO113").Close())
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Dim tl = B03Tests.Abfrage(CnnKAIBS, "SELECT NR, STAMM, BEZ, FAK, LEI, KOS FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B05C' ORDER BY NR").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(w) CStr(If(TypeOf w Is Decimal, CDec(w).ToString("0.##"), w)))))
+        Dim ekt = B03Tests.Abfrage(CnnKAIBS, "SELECT TL, NR, KA, STAMM, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B05C'").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(w) CStr(If(TypeOf w Is Decimal, CDec(w).ToString("0.##"), w)))))
+        Assert.Equal({"1 100 Bagger 2 5 80"}, tl)
+        Assert.Equal({"1 1 G 100 80"}, ekt)
+        Assert.Contains("Projekt: B05C", protokoll)
+    End Sub
+
 End Class
