@@ -192,6 +192,14 @@ Public Class B02Tests
         End Sub
     End Class
 
+    ''' <summary>The text of the one file an archive zip holds.</summary>
+    Private Shared Function ArchivText(zip As String) As String
+        Using archiv = Ionic.Zip.ZipFile.Read(zip), inhalt As New IO.MemoryStream
+            archiv.Entries.Single.Extract(inhalt)
+            Return Text.Encoding.Default.GetString(inhalt.ToArray)
+        End Using
+    End Function
+
     Private Shared Function Positionen() As DataTable
         Return B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T' ORDER BY OZ")
     End Function
@@ -426,10 +434,7 @@ Public Class B02Tests
                End Sub)
         s.Starte("KABAR700")
         Dim zip = IO.Directory.GetFiles(ordner, "B02T_*.zip").Single
-        Using archiv = Ionic.Zip.ZipFile.Read(zip), inhalt As New IO.MemoryStream
-            archiv.Entries.Single.Extract(inhalt)
-            Assert.Contains("IBS_POS:FIRMA=1", Text.Encoding.Default.GetString(inhalt.ToArray))
-        End Using
+        Assert.Contains("IBS_POS:FIRMA=1", ArchivText(zip))
         Assert.Equal(0, Positionen().Rows.Count)
         Assert.Equal(0, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02T'").Rows.Count)
 
@@ -548,11 +553,7 @@ Public Class B02Tests
         Sql("DELETE FROM KABPOT WHERE PROJEKT = 'B02T'")
         Assert.Equal("   :   :   :   : 10:      10:   ", CStr(texte.Rows.Cast(Of DataRow).Single()(0)))
         ' The backup holds the project as it was before.
-        Using archiv = Ionic.Zip.ZipFile.Read("/tmp/ibs-archiv/B02T_001.zip"), inhalt As New IO.MemoryStream
-            archiv.Entries.Single.Extract(inhalt)
-            Dim zeilen = Text.Encoding.Default.GetString(inhalt.ToArray).Split(ChrW(10))
-            Assert.Contains(zeilen, Function(z) z.StartsWith("IBS_POT:") AndAlso z.Contains("OZ=   :   :   :   :  1:      30:   "))
-        End Using
+        Assert.Contains(ArchivText("/tmp/ibs-archiv/B02T_001.zip").Split(ChrW(10)), Function(z) z.StartsWith("IBS_POT:") AndAlso z.Contains("OZ=   :   :   :   :  1:      30:   "))
     End Sub
 
     ' KABIE790 (790 Stammdaten Export+Import): F8 with an export file writes the ticked master

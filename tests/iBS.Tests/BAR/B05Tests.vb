@@ -456,23 +456,32 @@ Public Class B05Tests
     End Sub
 
     ''' <summary>
-    ''' Opens KABKO113 from KABPR111's menu on the target project ziel, makes quelle the source
-    ''' (a click on it in PRANZ, answered "Quellprojekt"), hands the source rows whose OZ holds
-    ''' stufe to the target list (F5), numbers the list by step 10 (F12), lets vorher act on the
-    ''' screen and copies (F8, confirmed). Returns the numbered target list.
+    ''' Queues the opening of KABKO113 from KABPR111's menu on the target project ziel (made
+    ''' current with F4) and, where quelle is given, makes it the source (a click on it in PRANZ,
+    ''' answered "Quellprojekt").
     ''' </summary>
-    Private Shared Function Kopiere(ziel As String, quelle As String, stufe As String, vorher As Action(Of Form)) As List(Of String)
-        Dim l As New B03Tests.Lauf
-        Dim liste As New List(Of String)
-        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = ziel)
-        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+    Private Shared Sub Oeffne(l As B03Tests.Lauf, ziel As String, quelle As String)
+        B03Tests.Aktuell(l, ziel)
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKO113")))
+        If quelle Is Nothing Then Return
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABKO113")
                    Dim pr As UltraGrid = CType(B03Tests.Teil(f, "PRANZ"), UltraGrid)
                    pr.ActiveRow = pr.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = quelle)
                    f.GetType().GetMethod("PRANZ_ClickCell", Alle).Invoke(f, {pr, Nothing})
                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Opens KABKO113 on the target project ziel with the source quelle (Oeffne), hands the
+    ''' source rows whose OZ holds stufe to the target list (F5), numbers the list by step 10
+    ''' (F12), lets vorher act on the screen and copies (F8, confirmed). Returns the numbered
+    ''' target list.
+    ''' </summary>
+    Private Shared Function Kopiere(ziel As String, quelle As String, stufe As String, vorher As Action(Of Form)) As List(Of String)
+        Dim l As New B03Tests.Lauf
+        Dim liste As New List(Of String)
+        Oeffne(l, ziel, quelle)
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABKO113")
                    For Each r As UltraGridRow In CType(B03Tests.Teil(f, "QUANZ"), UltraGrid).Rows
@@ -535,9 +544,7 @@ Public Class B05Tests
         IO.Directory.CreateDirectory(tmp)
         Dim texte As New List(Of String)
         Dim l As New B03Tests.Lauf
-        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05E")
-        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
-        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKO113")))
+        Oeffne(l, "B05E", Nothing)
         l.Dann(Sub()
                    B03Tests.Glob("TMPDIR") = tmp
                    Dim f As Form = l.Offen("KABKO113")
@@ -574,15 +581,7 @@ Public Class B05Tests
         IO.Directory.CreateDirectory(tmp)
         Dim protokoll As String = ""
         Dim l As New B03Tests.Lauf
-        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05C")
-        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
-        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKO113")))
-        l.Dann(Sub()
-                   Dim f As Form = l.Offen("KABKO113")
-                   Dim pr As UltraGrid = CType(B03Tests.Teil(f, "PRANZ"), UltraGrid)
-                   pr.ActiveRow = pr.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B05R")
-                   f.GetType().GetMethod("PRANZ_ClickCell", Alle).Invoke(f, {pr, Nothing})
-               End Sub)
+        Oeffne(l, "B05C", "B05R")
         l.Dann(Sub()
                    B03Tests.Glob("TMPDIR") = tmp
                    Try
@@ -594,8 +593,9 @@ Public Class B05Tests
         l.Dann(Sub() l.Offen("KABKO113").Close())
         l.Starte("KABPR111")
         IO.Directory.Delete(tmp, True)
-        Dim tl = B03Tests.Abfrage(CnnKAIBS, "SELECT NR, STAMM, BEZ, FAK, LEI, KOS FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B05C' ORDER BY NR").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(w) CStr(If(TypeOf w Is Decimal, CDec(w).ToString("0.##"), w)))))
-        Dim ekt = B03Tests.Abfrage(CnnKAIBS, "SELECT TL, NR, KA, STAMM, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B05C'").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(w) CStr(If(TypeOf w Is Decimal, CDec(w).ToString("0.##"), w)))))
+        Dim zeilen = Function(sql As String) B03Tests.Abfrage(CnnKAIBS, sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(w) CStr(If(TypeOf w Is Decimal, CDec(w).ToString("0.##"), w)))))
+        Dim tl = zeilen("SELECT NR, STAMM, BEZ, FAK, LEI, KOS FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B05C' ORDER BY NR")
+        Dim ekt = zeilen("SELECT TL, NR, KA, STAMM, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B05C'")
         Assert.Equal({"1 100 Bagger 2 5 80"}, tl)
         Assert.Equal({"1 1 G 100 80"}, ekt)
         Assert.Contains("Projekt: B05C", protokoll)
