@@ -66,7 +66,7 @@ Partial Friend Class KABPA111
         KURZ.Appearance.ForeColor = FARBE_ANZ_V
         KURZ.Appearance.BackColor = FARBE_ANZ_H
 
-        KURZ.Value = Mid(dtKABPOA.Rows(0).Item("KURZ"), 1).Trim
+        KURZ.Value = iBSStr(dtKABPOA.Rows(0).Item("KURZ")).Trim
         DRNEP.Appearance.ForeColor = FARBE_ANZ_V
         DRNEP.Appearance.BackColor = FARBE_ANZ_H
         DRNEP.Value = Mid(dtKABPOA.Rows(0).Item("DRNEP"), 1).Trim

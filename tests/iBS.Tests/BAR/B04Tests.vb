@@ -170,19 +170,12 @@ Public Class B04Tests
         Assert.Empty(l.Meldungen.Where(Function(m) m.Contains("Umsatzsteuer")))
     End Sub
 
-    ' KABPA111 (project position types): Enter on a number loads the type, F8 writes it back to
-    ' KABPOA, its flags as T/F.
+    ' KABPA111 (project position types): Enter on a number the project does not hold, answered
+    ' "Ja", makes the type from the one shown, without its short name; F8 writes what is typed
+    ' to KABPOA, its flags as T/F.
     <Fact>
-    Public Sub KABPA111_F8_SpeichertDiePositionsart()
-        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnKAIBS)
-            cnn.Open()
-            For Each befehl As String In {"DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND NUMMER = 9",
-                                          "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, KOMMENTAR, DRNEP, GAEB, ASTRA, NEP, NURTEXT) VALUES (1, 'B03T', 9, 'X', 'Alt', 'Alt', 'F', 'N', 'N', 'F', 'F')"}
-                Using cmd As New Odbc.OdbcCommand(befehl, cnn)
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
+    Public Sub KABPA111_NeueArt_F8_SpeichertDiePositionsart()
+        Befehle("DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND NUMMER = 9")
         Dim l = ImProjekt("KABPA111")
         l.Dann(Sub()
                    Dim f = l.Offen("KABPA111")
@@ -199,6 +192,8 @@ Public Class B04Tests
                End Sub)
         l.Dann(Sub() If l.Offen("KABPA111") IsNot Nothing Then l.Offen("KABPA111").Close())
         l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'9' ist nicht vorhanden"))
+        Assert.Empty(l.Fehler)
         Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZEICHNUNG, KURZ, NEP FROM KABPOA WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B03T", 9).Rows(0)
         Assert.Equal({"Zulage B04", "Z", "T"}, {CStr(r(0)).Trim, CStr(r(1)).Trim, CStr(r(2)).Trim})
     End Sub
