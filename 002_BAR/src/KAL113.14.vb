@@ -166,6 +166,14 @@ Partial Public Class KAL113
                 daKABPRO.SelectCommand = cmd
                 dtKABPRO = New DataTable
                 daKABPRO.Fill(dtKABPRO)
+                ' The project's OZ mask, which the range fields and the position keys are built on.
+                G_OZST5 = iBSInt(dtKABPRO.Rows(0)("OZ_S5_STELLEN"))
+                G_OZST4 = iBSInt(dtKABPRO.Rows(0)("OZ_S4_STELLEN"))
+                G_OZST3 = iBSInt(dtKABPRO.Rows(0)("OZ_S3_STELLEN"))
+                G_OZST2 = iBSInt(dtKABPRO.Rows(0)("OZ_S2_STELLEN"))
+                G_OZST1 = iBSInt(dtKABPRO.Rows(0)("OZ_S1_STELLEN"))
+                G_OZPOS = iBSInt(dtKABPRO.Rows(0)("OZ_PO_STELLEN"))
+                G_OZIND = iBSInt(dtKABPRO.Rows(0)("OZ_IX_STELLEN"))
 
                 cmd.CommandText = "SELECT * FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?"
                 daKABPRZ.SelectCommand = cmd

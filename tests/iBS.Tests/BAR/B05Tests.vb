@@ -202,6 +202,61 @@ Public Class B05Tests
         End Using
     End Sub
 
+    ' KAL113 (print positions), opened from KABPR111's menu for B0708 after its OZ mask was typed
+    ' in KABOZ111 (2-digit stage, 4-digit position): the range 01.0010 to 01.0040 with a
+    ' template and PDF ticked writes TMPDIR\KAL113_<user>.PDF holding the positions' texts.
+    <Fact>
+    Public Sub Position_print_F8_writes_the_positions_of_the_range_to_the_PDF()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05P_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL113.LST", "")
+        Dim text As String = ""
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABOZ111")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABOZ111")
+                   B03Tests.Teil(f, "OZ_S1_STELLEN").Value = "2"
+                   B03Tests.Teil(f, "OZ_PO_STELLEN").Value = "4"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   If l.Offen("KABOZ111") IsNot Nothing Then l.Offen("KABOZ111").Close()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Klick(B03Tests.Teil(l.Haupt, "tsm_KAL113"))
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL113")
+                   B03Tests.Teil(f, "ST1_VON").Value = "01"
+                   B03Tests.Teil(f, "POS_VON").Value = "0010"
+                   B03Tests.Teil(f, "ST1_BIS").Value = "01"
+                   B03Tests.Teil(f, "POS_BIS").Value = "0040"
+                   B03Tests.Teil(f, "CB_PDF").Checked = True
+                   B03Tests.Teil(f, "CB_KT").Checked = True
+                   B03Tests.Teil(f, "CB_LT").Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   ' KABPR111 clears the user's files when it ends: the PDF is read before.
+                   If IO.File.Exists(tmp & "KAL113_IBS.PDF") Then text = PdfText(tmp & "KAL113_IBS.PDF")
+                   If l.Offen("KAL113") IsNot Nothing Then l.Offen("KAL113").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("keine Positionen") OrElse m.Contains("'0' Stellen"))
+        Assert.Contains("Beton C25/30", text)
+        Assert.Contains("Schalung", text)
+        Assert.Empty(l.Fehler)
+    End Sub
+
+    ' The text a report stand-in wrote into the PDF, all pages joined.
+    Private Shared Function PdfText(datei As String) As String
+        Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(datei, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+            Return String.Join(vbLf, pdf.Pages.Cast(Of PdfSharp.Pdf.PdfPage).Select(AddressOf DorvoNoTests.PageStrings))
+        End Using
+    End Function
+
     Private Shared Sub Klick(ctl As Object)
         ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
     End Sub
