@@ -250,6 +250,29 @@ Public Class B05Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KABGL113 (Globaländerung), opened from KABPR111's menu for B0708: the discount button with
+    ' no position marked is refused; F2 marks every row, and the button, answered with the first
+    ' choice, writes the percentage typed into each marked position (KABPOS PROZENT).
+    <Fact>
+    Public Sub Global_change_writes_the_percentage_into_the_marked_positions()
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABGL113")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABGL113"), "B_NL")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABGL113")
+                   Klick(B03Tests.Teil(f, "F2"))
+                   B03Tests.Teil(f, "PROZENT").Value = -5D
+                   Klick(B03Tests.Teil(f, "B_NL"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABGL113").Close())
+        l.Starte("KABPR111")
+        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, PROZENT FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND KZ_STUFE = 'F' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim & " " & CDec(r(1)).ToString("0.##"))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Positionen markiert"))
+        Assert.Equal("10 -5|20 -5", String.Join("|", pos))
+        Assert.Empty(l.Fehler)
+    End Sub
+
     ' The text a report stand-in wrote into the PDF, all pages joined.
     Private Shared Function PdfText(datei As String) As String
         Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(datei, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
