@@ -273,6 +273,40 @@ Public Class B05Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KABSA113 (Sammeländerung), opened from KABPR111's menu for B0708: choosing "LV Mengen" in
+    ' its list of kinds opens the positions on their quantity, and a quantity typed into a
+    ' position's cell is written to KABPOS when the cell is left.
+    <Fact>
+    Public Sub Collective_change_writes_the_quantity_typed_into_the_position()
+        Dim l As New B03Tests.Lauf
+        Dim zeilen As New List(Of String)
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABSA113")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABSA113")
+                   Dim sa As UltraGrid = CType(B03Tests.Teil(f, "SAANZ"), UltraGrid)
+                   sa.ActiveCell = sa.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("S1").Value) = "01").Cells("ART")
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABSA113")
+                   Dim oz As UltraGrid = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   For Each r As UltraGridRow In oz.Rows
+                       zeilen.Add(CStr(r.Cells("OZ").Value).Split(":"c)(5).Trim & " " & CStr(r.Cells("LVME").Value))
+                   Next
+                   Dim zeile = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).Contains("  20:"))
+                   oz.ActiveCell = zeile.Cells("LVME")
+                   oz.PerformAction(UltraGridAction.EnterEditMode)
+                   zeile.Cells("LVME").Value = "7,25"
+                   oz.PerformAction(UltraGridAction.ExitEditMode)
+               End Sub)
+        l.Dann(Sub() l.Offen("KABSA113").Close())
+        l.Starte("KABPR111")
+        Dim menge = B03Tests.Abfrage(CnnKAIBS, "SELECT LV_MENGE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND OZ = '   :   :   :   :  1:      20:   '").Rows(0)(0)
+        Assert.Equal("10 12,500|20 3,000", String.Join("|", zeilen))
+        Assert.Equal(7.25D, CDec(menge))
+        Assert.Empty(l.Fehler)
+    End Sub
+
     ' The text a report stand-in wrote into the PDF, all pages joined.
     Private Shared Function PdfText(datei As String) As String
         Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(datei, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
