@@ -101,6 +101,47 @@ Public Class B04Tests
         Assert.Equal("Stadt Berlin", CStr(dt.Rows(0)("BAUHERR")).Trim)
     End Sub
 
+    ' Funktionen > Projekt löschen in KABPR111, on a copy of B03T made with KABKO111: refused while
+    ' the delete lock is ticked; without it, answered "JA" twice and "Nein" to archiving first, it
+    ' deletes the project with its positions and names it in its last message.
+    <Fact>
+    Public Sub ProjektLoeschen_LoeschtDieKopieMitIhrenDaten()
+        Befehle("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B04L'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B04L'", "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B04L'")
+        Dim l = ImProjekt("KABKO111")
+        Dim vorher As Integer = 0
+        ' The questions of the delete are answered "JA" and "Nein" (F2), its messages OK (F1).
+        Dim antwort As New Timer With {.Interval = 100}
+        AddHandler antwort.Tick, Sub() l.Antwort = If({"Sind Sie sicher", "Wirklich", "archivieren"}.Any(Function(t) CStr(B03Tests.Glob("ASKText")).Contains(t)), "F2", "F1")
+        antwort.Start()
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKO111")
+                   B03Tests.Teil(f, "H_ZIEL").Value = "B04L"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   If l.Offen("KABKO111") IsNot Nothing Then l.Offen("KABKO111").Close()
+                   vorher = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABKOA WHERE FIRMA = ? AND PROJEKT = ?", 1, "B04L").Rows.Count
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B04L"
+                   Klick(B03Tests.Teil(l.Haupt, "F4"))
+               End Sub)
+        l.Dann(Sub()
+                   CType(B03Tests.Teil(l.Haupt, "CB_LOESCHSPERRE"), CheckBox).Checked = True
+                   CType(B03Tests.Teil(l.Haupt, "tsm_LOESCHEN"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   CType(B03Tests.Teil(l.Haupt, "CB_LOESCHSPERRE"), CheckBox).Checked = False
+                   CType(B03Tests.Teil(l.Haupt, "tsm_LOESCHEN"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Starte("KABPR111")
+        antwort.Dispose()
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Löschsperre"))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'B04L' wurde von"))
+        Assert.True(vorher > 0)
+        Assert.Empty(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B04L").Rows)
+        Assert.Empty(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABKOA WHERE FIRMA = ? AND PROJEKT = ?", 1, "B04L").Rows)
+        Assert.Empty(l.Fehler)
+    End Sub
+
     ' KABSB111 (project discounts): F8 refuses a percentage without its text and writes nothing;
     ' with the text it writes both to the project (KABPRO NL_BEZ/NL_PRO).
     <Fact>
