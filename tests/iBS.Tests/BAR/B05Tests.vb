@@ -307,6 +307,67 @@ Public Class B05Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KABPO113 (positions), opened from KABPR111's menu for B03T after its OZ mask was typed in
+    ' KABOZ111 (2-digit stage, 4-digit position): each stage and position is keyed in its number
+    ' fields (left with the index field), given its short text, quantity, unit and long text, and
+    ' saved with F8; a stage number longer than the mask allows is refused.
+    <Fact>
+    Public Sub Positions_F8_saves_the_stages_and_positions_typed()
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B03T'")
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B03T")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABOZ111")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABOZ111")
+                   B03Tests.Teil(f, "OZ_S1_STELLEN").Value = "2"
+                   B03Tests.Teil(f, "OZ_PO_STELLEN").Value = "4"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   If l.Offen("KABOZ111") IsNot Nothing Then l.Offen("KABOZ111").Close()
+                   Klick(B03Tests.Teil(l.Haupt, "tsm_KABPO113"))
+               End Sub)
+        Dim verlasse = Sub(f As Form, feld As String) GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, feld), {EventArgs.Empty})
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPO113")
+                   B03Tests.Teil(f, "H_ST1").Value = "123"
+                   verlasse(f, "H_ST1")
+               End Sub)
+        For Each eingabe As String() In {New String() {"1", "", "Erdarbeiten", "", "", ""},
+                                        New String() {"1", "10", "Aushub Baugrube", "120,5", "m3", "Boden der Klasse 3 lösen und laden"},
+                                        New String() {"1", "20", "Verfüllen", "80", "m3", "Arbeitsraum lagenweise verfüllen"},
+                                        New String() {"2", "", "Mauerarbeiten", "", "", ""},
+                                        New String() {"2", "10", "Mauerwerk KS 24", "250", "m2", "Kalksandstein 24 cm, MG IIa"}}
+            Dim e As String() = eingabe
+            l.Dann(Sub()
+                       Dim f As Form = l.Offen("KABPO113")
+                       B03Tests.Teil(f, "H_ST1").Value = e(0)
+                       B03Tests.Teil(f, "H_POS").Value = e(1)
+                       B03Tests.Teil(f, "H_IND").Value = ""
+                       verlasse(f, "H_ST1")
+                       verlasse(f, "H_POS")
+                       verlasse(f, "H_IND")
+                   End Sub)
+            l.Dann(Sub()
+                       Dim f As Form = l.Offen("KABPO113")
+                       B03Tests.Teil(f, "H_TEXT").Value = e(2)
+                       If e(1) <> "" Then
+                           B03Tests.Teil(f, "LV_MENGE").Value = CDec(e(3))
+                           B03Tests.Teil(f, "H_ME").Value = e(4)
+                           B03Tests.Teil(f, "H_LANG").Value = e(5)
+                       End If
+                       Klick(B03Tests.Teil(f, "F8"))
+                   End Sub)
+        Next
+        l.Dann(Sub() l.Offen("KABPO113").Close())
+        l.Starte("KABPR111")
+        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE, DIM, LANG FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B03T' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(4).Trim & "." & CStr(r(0)).Split(":"c)(5).Trim & " " & CStr(r(1)) & " " & CStr(r(2)) & " " & CDec(r(3)).ToString("0.##") & " " & (r(4) & "").Trim & " " & (r(5) & "").Trim)
+        Assert.Equal({"1. T Erdarbeiten 0", "1.10 F Aushub Baugrube 120,5 m3 Boden der Klasse 3 lösen und laden", "1.20 F Verfüllen 80 m3 Arbeitsraum lagenweise verfüllen",
+                      "2. T Mauerarbeiten 0", "2.10 F Mauerwerk KS 24 250 m2 Kalksandstein 24 cm, MG IIa"}, pos.Select(Function(z) z.Trim))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("genau '2' Stellen"))
+        Assert.Empty(l.Fehler)
+    End Sub
+
     ' The text a report stand-in wrote into the PDF, all pages joined.
     Private Shared Function PdfText(datei As String) As String
         Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(datei, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
