@@ -111,9 +111,10 @@ Public Class B09Tests
 
     ' KABME310 quantity line: with sheet 02 (column LV) and the position chosen in the position
     ' list, the term "2*3,5" entered at address 0002A1 and F8 write the line to KABMED with its
-    ' result 7 and the sheet's column code (MKZ 1).
+    ' result 7 and the sheet's column code (MKZ 1); the entry fields stand side by side.
     <Fact>
     Public Sub Quantity_line_is_computed_and_written_to_its_sheet()
+        Dim felder As List(Of Drawing.Rectangle) = Nothing
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
             cnn.Open()
             cmd.ExecuteNonQuery()
@@ -140,12 +141,18 @@ Public Class B09Tests
                    Dim f As Form = l.Offen("KABME310")
                    Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
                    oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).Trim = "::::01:0010:")
+                   felder = {"BLATT", "KOM_9", "FAKTOR", "KZ", "TERM", "ADRESSE"}.Select(Function(n) CType(B03Tests.Teil(f, n), Control).Bounds).ToList
                    B03Tests.Teil(f, "ADRESSE").Value = "0002A1"
                    B03Tests.Teil(f, "TERM").Value = "2*3,5"
                    Klick(f, "F8")
                End Sub)
         l.Dann(Sub() l.Offen("KABME310").Close())
         l.Starte("KABPR111")
+        ' The entry line: each field on BLATT's line, right of the one before it in the tab order.
+        For i = 1 To felder.Count - 1
+            Assert.Equal(felder(0).Y, felder(i).Y)
+            Assert.True(felder(i).X >= felder(i - 1).Right, String.Join(" ", felder))
+        Next
         Dim zeile As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, BLATT, ERG, MKZ FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0002A1")
         Assert.Equal("::::01:0010:", CStr(zeile.Rows(0)("OZ")).Trim)
         Assert.Equal(2, CInt(zeile.Rows(0)("BLATT")))
