@@ -249,11 +249,12 @@ Partial Public Class KAL380
     If tsm_RNRVON.Checked Then
       RNR_VON.Focus()
     Else
-      If Not StartMerker Then
+      If Not StartMerker OrElse ichbinzugange Then
         RKANZ.Focus()
       Else
         ' Paint fires often. StartMerker makes sure B_NEU runs only on the first paint, while
-        ' focus is set again on every paint.
+        ' focus is set again on every paint; a paint while B_NEU loads (ichbinzugange) clicks
+        ' nothing.
         StartMerker = False
         B_NEU.PerformClick()
         RKANZ.Focus()
@@ -519,7 +520,7 @@ Partial Public Class KAL380
       Case Else
         Exit Sub
     End Select
-    LLDesignerAufrufen = False : F8.PerformClick()
+    ' A left click goes on to F8_Click.
   End Sub
 
   '>> Neues Verfahren seit WIN7 --> DRUVOR_KOM auswerten.

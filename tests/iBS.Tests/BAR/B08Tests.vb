@@ -316,7 +316,8 @@ Public Class B08Tests
 
     ' KAL380 (invoice print), opened from KABRK300's menu with the standard template KAL380_STD in
     ' the template folder: F8 with PDF chosen prints the marked invoice to KAL380_<user>.PDF in
-    ' TMPDIR, with its lines, and marks it printed (KZ D); the unmarked one stays new.
+    ' TMPDIR, with its lines, and marks it printed (KZ D); the unmarked one stays new. "Alle Neuen"
+    ' counts the new invoices first.
     <Fact>
     Public Sub Invoice_print_F8_prints_the_marked_invoice_and_marks_it_printed()
         Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
@@ -335,7 +336,7 @@ Public Class B08Tests
         IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL380_STD.LST", "")
         Dim text As String = ""
         Dim l As New B03Tests.Lauf
-        Dim rk As Form = Nothing
+        Dim rk As Form = Nothing, neu As String = ""
         l.Dann(Sub()
                    B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
                    B03Tests.Glob("TMPDIR") = tmp
@@ -346,12 +347,16 @@ Public Class B08Tests
                    rk = l.Offen("KABRK300")
                    CType(B03Tests.Teil(rk, "tsm_KAL380"), ToolStripMenuItem).PerformClick()
                End Sub)
+        l.Dann(Sub() Klick(l.Offen("KAL380"), "B_NEU"))
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KAL380")
+                   neu = CStr(B03Tests.Teil(f, "B_NEU").Text)
                    For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
                        r.Cells("DRUK").Value = (CStr(r.Cells("RENR").Value).Trim = "908004")
                    Next
                    B03Tests.Teil(f, "CB_PDF").Checked = True
+                   ' F8 clicked with the mouse: its MouseDown, then its Click.
+                   GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, "F8"), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
                    Klick(f, "F8")
                End Sub)
         l.Dann(Sub()
@@ -363,8 +368,10 @@ Public Class B08Tests
         l.Starte("KABPR111")
         IO.Directory.Delete(tmp, True)
         Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal("Alle Neuen [2]", neu)
         Assert.Contains("Mauerwerk 908004", text)
         Assert.DoesNotContain("Mauerwerk 908005", text)
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("abgebrochen"))
         Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('908004', '908005') ORDER BY NUMMER")
         Assert.Equal({"908004/D", "908005/N"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "/" & CStr(r(1)).Trim).ToArray)
     End Sub
