@@ -45,16 +45,16 @@ Public Class B02Tests
         Environment.SetEnvironmentVariable("PATH", ordner & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
     End Sub
 
-    ''' <summary>Das Testprojekt B02T mit einer Normal- und einer Textpositionsart, ohne Positionen.</summary>
-    Private Shared Sub Projekt()
+    ''' <summary>Das Testprojekt B02T (oder nummer) mit einer Normal- und einer Textpositionsart, ohne Positionen.</summary>
+    Private Shared Sub Projekt(Optional nummer As String = "B02T")
         For Each t In {"KABPOS", "KABPOA"}
-            Sql("DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B02T'")
+            Sql("DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = ?", nummer)
         Next
-        Sql("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02T'")
-        Sql("INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B02T', 'Testprojekt B02', 2, 4)")
-        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP) VALUES (1, 'B02T', 1, 'N', 'Normalposition', 'F')")
-        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, NURTEXT) VALUES (1, 'B02T', 2, 'T', 'Textposition', 'F', 'T')")
-        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, NURTEXT) VALUES (1, 'B02T', 3, 'HT', 'Hinweistext', 'F', 'T')")
+        Sql("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", nummer)
+        Sql("INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, ?, 'Testprojekt B02', 2, 4)", nummer)
+        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP) VALUES (1, ?, 1, 'N', 'Normalposition', 'F')", nummer)
+        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, NURTEXT) VALUES (1, ?, 2, 'T', 'Textposition', 'F', 'T')", nummer)
+        Sql("INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP, NURTEXT) VALUES (1, ?, 3, 'HT', 'Hinweistext', 'F', 'T')", nummer)
     End Sub
 
     ''' <summary>
@@ -73,6 +73,8 @@ Public Class B02Tests
         Public Firmenname As String
         ''' <summary>Vor KABPR111 über die Anmeldung (iBSLOGIN) anmelden, wie iBSStartSettings.Main.</summary>
         Public Anmeldung As Boolean
+        ''' <summary>Das Projekt, das KABPR111 mit F4 aktuell macht.</summary>
+        Public Nummer As String = "B02T"
         Private ReadOnly antwort As Func(Of String, String)
         Private ReadOnly schritte As New Queue(Of Action(Of Form))
 
@@ -110,7 +112,7 @@ Public Class B02Tests
             ' Die Globaleinstellungen (KAVOR GLOBAL), wie sie der Programmstart über iBSMENU lädt.
             Dim bereit As New Queue(Of Action)({
                 AddressOf BAR.BAR_Subs.LADE_GLOBAL,
-                Sub() B03Tests.Teil(Haupt, "H_NUMMER").Value = "B02T",
+                Sub() B03Tests.Teil(Haupt, "H_NUMMER").Value = Nummer,
                 Sub() Klick(B03Tests.Teil(Haupt, "F4")),
                 Sub() If Firmenname IsNot Nothing Then BAR.AppVariable.BEZ_FIRMA = Firmenname,
                 Sub() Klick(B03Tests.Teil(Haupt, "tsm_" & maske))})
@@ -228,6 +230,36 @@ Public Class B02Tests
         Assert.Equal("Planum herstellen", CStr(pos.Rows(2)("TEXT")).Trim)
         Assert.Equal({120D, 85.5D, 14.25D}, pos.Select("KZ_STUFE = 'F'").Select(Function(r) CDec(r("LV_MENGE"))).ToArray)
         Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '5' Stufen | Positionen eingelesen.") And m.Contains("Anzahl Positionen (ohne Textpositionen) = 3"))
+    End Sub
+
+    ' KABA8730 (730 Datenexport GAEB) from KABPR111's menu: F8 writes the current project, read
+    ' in from a GAEB file by KABDT111, as a GAEB XML file (DA 83), and KABDT111 reads that file
+    ' into another project with the same stages, positions, quantities, units and texts.
+    <Fact>
+    Public Sub KABA8730_Export_KABDT111_LiestIhnInEinAnderesProjektEin()
+        Projekt()
+        Projekt("B02X")
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER IN ('IBS', 'PAEL')")
+        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'PAEL', ?)", "PA11=1" & Chr(27) & "PA12=1")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_export.X83")
+        Dim einlesen = Sub(nummer As String, gaeb As String)
+                           Dim e As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F2", "F1")) With {.Nummer = nummer}
+                           e.Dann(Sub(f) Rufe(f, "L_GAEB_EIN", gaeb))
+                           e.Dann(Sub(f) Klick(B03Tests.Teil(f, "F8")))
+                           e.Starte("KABDT111")
+                       End Sub
+        einlesen("B02T", IO.Path.Combine(Daten, "zalravo_lv.x83"))
+        Dim s As New Sitzung(Function(t) "F1")
+        s.Dann(Sub(f)
+                   B03Tests.Teil(f, "DATEI").Text = datei
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABA8730")
+        einlesen("B02X", datei)
+        Dim lv = Function(nummer As String) B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LANG, LV_MENGE, DIM FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY OZ", nummer).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray.Select(Function(v) v.ToString.Trim))).ToArray
+        Assert.Contains(s.Meldungen, Function(m) m.StartsWith("3 Positionen nach"))
+        Assert.Equal(5, lv("B02T").Length)
+        Assert.Equal(lv("B02T"), lv("B02X"))
     End Sub
 
     ' KABDT111 with "XML alt": the XML file goes to the GAEB XML import program. The screen starts
