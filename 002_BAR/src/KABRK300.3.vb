@@ -361,6 +361,8 @@ Partial Public Class KABRK300
 
             cmdDB.CommandType = CommandType.Text
             daKASBKR.SelectCommand = cmdDB
+            ' The counter is written back through the builder's commands.
+            cbKASBKR.DataAdapter = daKASBKR
 
             dtKASBKR = New DataTable
 

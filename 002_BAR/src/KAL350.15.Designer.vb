@@ -264,8 +264,9 @@ Partial Class KAL350
             Refresh()
             Threading.Thread.Sleep(100)
             F7.BackColor = F7_FARBE_H
+            ' Opened modally, the caller disposes it after ShowDialog.
             Try
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
             Catch ex As Exception
             End Try
 

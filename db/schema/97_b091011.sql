@@ -34,6 +34,9 @@ ALTER TABLE KASLON MODIFY KA VARCHAR2(100);
 -- KAL370 F8 (take-off print): a sheet exists when the first column of its row (SELECT *), the
 -- company, is not 0.
 ALTER TABLE KABMEK MODIFY FIRMA NUMBER NOT NULL FIRST;
+-- KAL350 F8 (invoice): a position is invoiced when the first column of one of its take-off
+-- lines (SELECT * FROM KABMED), the company, is not 0.
+ALTER TABLE KABMED MODIFY FIRMA NUMBER NOT NULL FIRST;
 USE DBIBS;
 -- KABUB795 transfer (target costs to cost accounting): a posting is kept per company, month,
 -- cost centre, account and running number; the month is the date chosen in MONAT.

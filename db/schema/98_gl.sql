@@ -34,3 +34,7 @@ ALTER TABLE GLTRANSLATE MODIFY ART VARCHAR2(20) NOT NULL, MODIFY ID VARCHAR2(255
   DROP PRIMARY KEY, ADD PRIMARY KEY (ART, PROGRAMM, ID, SPRACHE, EBENE);
 -- FISTEUERSCHLUESSEL (new tax key): the posting side of the down-payment account is a letter like the others
 ALTER TABLE GLSL_UST MODIFY SA_ANZ VARCHAR2(255);
+-- KAL350 (a user's first project invoice): the invoices' default tax key 0 at 19 %, and the
+-- company's document range 0.0 as KABRK300 makes it where none is (numbers 0 to 999999999).
+INSERT INTO GLSL_UST (FIRMA, GRP, SL_UST, ART, SATZ, BEZ) VALUES (1, 'GLOBAL', 0, 1, 19, 'Umsatzsteuer 19 %');
+INSERT INTO KAIBS.KASBKR (FIRMA, JAHR, BKR, RNR, BEZ, FINR, RNR_VON, RNR_BIS, BEREICH) VALUES (1, 0, 0, 0, 'Rechnungen', 0, 0, 999999999, 'B');

@@ -537,7 +537,7 @@ Public Class B08Tests
     End Sub
 
     ' The text a report stand-in wrote into the PDF, all pages joined.
-    Private Shared Function PdfText(ByVal datei As String) As String
+    Friend Shared Function PdfText(ByVal datei As String) As String
         Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(datei, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
             Return String.Join(vbLf, pdf.Pages.Cast(Of PdfSharp.Pdf.PdfPage).Select(AddressOf DorvoNoTests.PageStrings))
         End Using

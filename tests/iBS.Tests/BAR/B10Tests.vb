@@ -288,47 +288,55 @@ Public Class B10Tests
         Assert.Equal({True, True, True}, aus)
     End Sub
 
-    ' KAL350 (invoice print), opened from KABPR111's menu for project B10T with its standard
-    ' template KAL350_STD and a document range: F8 with PDF chosen prints the invoice to KAL350_<user>.PDF in TMPDIR
-    ' (the missing tax key 0 is answered with 19 %).
+    ' KAL350 (invoice print), opened from KABPR111's menu for the sample project B0708 on the
+    ' sample's document range and tax key, with its take-off (01.0010: 7 m3, 01.0020: 5 m2 on
+    ' sheet 01) and invoice prices 80 and 45: F3 gives the number, and F8 with PDF and the sheets'
+    ' quantities chosen prints the invoice to KAL350_<user>.PDF in TMPDIR, books it in KABPRA
+    ' under its number and closes, which gives KABPR111 back to the user.
     <Fact>
     Public Sub KAL350_F8_prints_the_invoice_to_PDF()
-        Projekt()
-        Dim vorher As Object = AktuellesProjekt("B10T")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET EP_FAK = CASE WHEN TEXT = 'Schalung' THEN 45 ELSE 80 END WHERE FIRMA = 1 AND PROJEKT = 'B0708'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            For Each befehl In {"INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B0708', '01', 'Halle', 'T', 'F', 'T', 'F')",
+                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B0708', '0001A1', '   :   :   :   :  1:      10:   ', '01', 91, '2*3,5', 7, 3)",
+                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B0708', '0001A2', '   :   :   :   :  1:      20:   ', '01', 91, '4*1,25', 5, 3)"}
+                cmd.CommandText = befehl
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10R_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp & "DV")
         IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL350_STD.LST", "")
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KASBKR WHERE FIRMA = 1 AND BKR = 97", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KASBKR (FIRMA, JAHR, BKR, RNR, BEZ, BEREICH) VALUES (1, ?, 97, 40, 'Rechnungen B10', 'R')"
-            cmd.Parameters.Add("JAHR", OdbcType.Int).Value = Date.Today.Year
-            cmd.ExecuteNonQuery()
-        End Using
         Dim l As New B03Tests.Lauf
-        Dim seiten As Integer = 0
+        Dim text As String = "", frei As Boolean = False
+        B03Tests.Aktuell(l, "B0708")
         l.Dann(Sub()
                    B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
                    B03Tests.Glob("TMPDIR") = tmp
-                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B10T"
                    Klick(l.Haupt, "tsm_KAL350")
                End Sub)
+        l.Dann(Sub() Klick(l.Offen("KAL350"), "F3"))
         l.Dann(Sub()
                    B03Tests.Teil(l.Offen("KAL350"), "CB_PDF").Checked = True
+                   B03Tests.Teil(l.Offen("KAL350"), "H_BNR").Value = CStr(B03Tests.Teil(l.Offen("KAL350"), "H_BNR").Text)
+                   ' The quantities of the take-off sheets (list quantity), sheet 01.
+                   B03Tests.Teil(l.Offen("KAL350"), "DD_MKZ").Value = "3"
+                   B03Tests.Teil(l.Offen("KAL350"), "H_BLVON").Value = "01"
+                   B03Tests.Teil(l.Offen("KAL350"), "H_BLBIS").Value = "01"
                    Klick(l.Offen("KAL350"), "F8")
                End Sub)
         l.Dann(Sub()
-                   If IO.File.Exists(tmp & "KAL350_IBS.PDF") Then
-                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & "KAL350_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
-                           seiten = pdf.PageCount
-                       End Using
-                   End If
+                   If IO.File.Exists(tmp & "KAL350_IBS.PDF") Then text = B08Tests.PdfText(tmp & "KAL350_IBS.PDF")
                    If l.Offen("KAL350") IsNot Nothing Then l.Offen("KAL350").Close()
                End Sub)
+        l.Dann(Sub() frei = l.Haupt.Enabled)
         l.Starte("KABPR111")
-        AktuellesProjekt(vorher)
         IO.Directory.Delete(tmp, True)
-        Assert.True(seiten > 0)
+        Assert.True(frei)
+        Dim rechnung As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT * FROM KABPRA WHERE FIRMA = 1 AND PROJEKT = ?", "B0708")
+        Assert.Equal("1", CStr(rechnung.Rows.Cast(Of DataRow).Single()("BNR")).Trim)
+        Assert.NotEqual("", text)
     End Sub
 
     ' KABUB795 (target costs to cost accounting), opened from KABPR111's menu: it lists only the
