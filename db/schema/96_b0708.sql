@@ -25,12 +25,13 @@ INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS, B
   (1, 'B0708', 'A', '100', 'Lohn', 'Lohn', 'L', 'F', 1, 1, 1), (1, 'B0708', 'A', '200', 'Material', 'Mat.', 'M', 'F', 1, 1, 1),
   (1, 'B0708', 'A', '300', 'Geräte', 'Ger.', 'G', 'F', 1, 1, 1), (1, 'B0708', 'A', '400', 'Nachunternehmer', 'NU', 'B', 'F', 1, 1, 1);
 -- The costing screens opened from KABPR111 for B0708 (KABSK210, KABKK213, KABKA215, KABVA220, KAL250 ...)
--- close at once on a project without positions: a title and two positions of the project's type 1.
+-- close at once on a project without positions: a title and two positions of the project's type 1
+-- (no planned hours, STD_VOR 0, which KAL350 reads as a number).
 DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B0708';
-INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, LV_MENGE, VA_MENGE, EP_KAL, EP_ZIEL, POSART) VALUES
-  (1, 'B0708', '   :   :   :   :  1:        :   ', 'T', 'Rohbau', NULL, 0, 0, 0, 0, NULL),
-  (1, 'B0708', '   :   :   :   :  1:      10:   ', 'F', 'Beton C25/30', 'm3', 12.5, 0, 80, 0, '1'),
-  (1, 'B0708', '   :   :   :   :  1:      20:   ', 'F', 'Schalung', 'm2', 3, 0, 40, 45, '1');
+INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, LV_MENGE, VA_MENGE, EP_KAL, EP_ZIEL, POSART, STD_VOR) VALUES
+  (1, 'B0708', '   :   :   :   :  1:        :   ', 'T', 'Rohbau', NULL, 0, 0, 0, 0, NULL, 0),
+  (1, 'B0708', '   :   :   :   :  1:      10:   ', 'F', 'Beton C25/30', 'm3', 12.5, 0, 80, 0, '1', 0),
+  (1, 'B0708', '   :   :   :   :  1:      20:   ', 'F', 'Schalung', 'm2', 3, 0, 40, 45, '1', 0);
 DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B0708';
 INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, KOMMENTAR, DRNEP, GAEB, ASTRA, NEP, NURTEXT) VALUES
   (1, 'B0708', 1, 'N', 'Normalposition', 'Normalposition', 'F', 'N', 'N', 'F', 'F');

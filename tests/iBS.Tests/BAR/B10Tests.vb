@@ -291,8 +291,9 @@ Public Class B10Tests
     ' KAL350 (invoice print), opened from KABPR111's menu for the sample project B0708 on the
     ' sample's document range and tax key, with its take-off (01.0010: 7 m3, 01.0020: 5 m2 on
     ' sheet 01) and invoice prices 80 and 45: F3 gives the number, and F8 with PDF and the sheets'
-    ' quantities chosen prints the invoice to KAL350_<user>.PDF in TMPDIR, books it in KABPRA
-    ' under its number and closes, which gives KABPR111 back to the user.
+    ' quantities chosen prints the invoice (7 x 80 + 5 x 45 = 785,00 net, 149,15 VAT) to
+    ' KAL350_<user>.PDF in TMPDIR, books it in KABPRA under its number (934,15 gross) and closes,
+    ' which gives KABPR111 back to the user.
     <Fact>
     Public Sub KAL350_F8_prints_the_invoice_to_PDF()
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET EP_FAK = CASE WHEN TEXT = 'Schalung' THEN 45 ELSE 80 END WHERE FIRMA = 1 AND PROJEKT = 'B0708'", cnn)
@@ -334,9 +335,10 @@ Public Class B10Tests
         l.Starte("KABPR111")
         IO.Directory.Delete(tmp, True)
         Assert.True(frei)
-        Dim rechnung As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT * FROM KABPRA WHERE FIRMA = 1 AND PROJEKT = ?", "B0708")
-        Assert.Equal("1", CStr(rechnung.Rows.Cast(Of DataRow).Single()("BNR")).Trim)
-        Assert.NotEqual("", text)
+        Dim r As DataRow = B03Tests.Abfrage(CnnKAIBS, "SELECT * FROM KABPRA WHERE FIRMA = 1 AND PROJEKT = ?", "B0708").Rows.Cast(Of DataRow).Single()
+        Assert.Equal({"1", "785,00", "934,15"}, {CStr(r("BNR")).Trim, CDec(r("LSTAND")).ToString("0.00"), CDec(r("RSUM_E")).ToString("0.00")})
+        Assert.Contains("560,00", text)
+        Assert.Contains("149,15", text)
     End Sub
 
     ' KABUB795 (target costs to cost accounting), opened from KABPR111's menu: it lists only the
