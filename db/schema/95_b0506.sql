@@ -10,8 +10,9 @@ DELETE FROM KASGEW WHERE FIRMA = 1 AND TYP = 'P' AND NUMMER = '01';
 INSERT INTO KASGEW (FIRMA, TYP, NUMMER, BEZ1) VALUES (1, 'P', '01', 'Rohbau');
 -- KABEN220 (detail costing) lists the company's master data types (KASSDA: wages, material,
 -- equipment) in its entry grid; without one it stops with "Keine Stammdatenarten vorhanden".
+-- Each has the calculation kind (RART) that KASSA012 offers for it; KAL603 and KAL604 read it.
 DELETE FROM KASSDA WHERE FIRMA = 1 AND NUMMER IN ('L', 'M', 'G');
-INSERT INTO KASSDA (FIRMA, NUMMER, TABELLE, BEZ) VALUES (1, 'L', 'L', 'Lohn'), (1, 'M', 'M', 'Material'), (1, 'G', 'G', 'Geräte');
+INSERT INTO KASSDA (FIRMA, NUMMER, TABELLE, BEZ, RART) VALUES (1, 'L', 'L', 'Lohn', 'S'), (1, 'M', 'M', 'Material', 'M'), (1, 'G', 'G', 'Geräte', 'L');
 -- KABEN220 builds its labour, equipment, material and sub-item trees from catalogue 1 and
 -- warns at every start while one of them is empty.
 DELETE FROM KASLON WHERE FIRMA = 1 AND KATALOG = '1' AND NUMMER = '100';

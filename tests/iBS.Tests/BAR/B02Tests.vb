@@ -837,6 +837,7 @@ Public Class B02Tests
         Next
         Dim offen As New List(Of String)
         Dim variante As String = ""
+        Dim seit = CInt(B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT NVL(MAX(LFDNR), 0) FROM ADLOGBUCH").Rows(0)(0))
         Dim s As New Sitzung(Function(t) If(t.Contains("wird jetzt aktiv"), "F2", "F1")) With {.Firmenname = "B02 Testbau GmbH"}
         Dim merke = Sub() offen.AddRange(Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name).Where(Function(n) n.StartsWith("KAL")))
         For Each m In {"KAL601", "KAL602", "KAL603", "KAL604"}
@@ -856,6 +857,8 @@ Public Class B02Tests
         Sql("DELETE FROM KAVOR WHERE PROGRAMM LIKE 'KAL60%' AND BENUTZER = 'IBS'")
         Assert.Empty(offen)
         Assert.Equal(5, s.Meldungen.Where(Function(m) m.Contains("keine Berechtigung oder die Berechtigung ist abgelaufen")).Count)
+        ' 603 and 604 read the calculation kind of the equipment master-data types before they refuse.
+        Assert.Empty(B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT LTEXT FROM ADLOGBUCH WHERE SPEZIAL_FUNKTION = 'FEHLER' AND LFDNR > ?", seit).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
         Assert.Equal(2, s.Meldungen.Where(Function(m) m.Contains("wird jetzt aktiv")).Count)
         Assert.Equal({"KAL602"}, vorgaben.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray)
         Assert.EndsWith("= 604", variante)
