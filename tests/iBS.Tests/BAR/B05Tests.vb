@@ -212,16 +212,8 @@ Public Class B05Tests
         IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL113.LST", "")
         Dim text As String = ""
         Dim l As New B03Tests.Lauf
-        B03Tests.Aktuell(l, "B0708")
-        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABOZ111")))
+        OzMaske(l, "B0708")
         l.Dann(Sub()
-                   Dim f As Form = l.Offen("KABOZ111")
-                   B03Tests.Teil(f, "OZ_S1_STELLEN").Value = "2"
-                   B03Tests.Teil(f, "OZ_PO_STELLEN").Value = "4"
-                   Klick(B03Tests.Teil(f, "F8"))
-               End Sub)
-        l.Dann(Sub()
-                   If l.Offen("KABOZ111") IsNot Nothing Then l.Offen("KABOZ111").Close()
                    B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
                    B03Tests.Glob("TMPDIR") = tmp
                    Klick(B03Tests.Teil(l.Haupt, "tsm_KAL113"))
@@ -315,18 +307,8 @@ Public Class B05Tests
     Public Sub Positions_F8_saves_the_stages_and_positions_typed()
         B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B03T'")
         Dim l As New B03Tests.Lauf
-        B03Tests.Aktuell(l, "B03T")
-        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABOZ111")))
-        l.Dann(Sub()
-                   Dim f As Form = l.Offen("KABOZ111")
-                   B03Tests.Teil(f, "OZ_S1_STELLEN").Value = "2"
-                   B03Tests.Teil(f, "OZ_PO_STELLEN").Value = "4"
-                   Klick(B03Tests.Teil(f, "F8"))
-               End Sub)
-        l.Dann(Sub()
-                   If l.Offen("KABOZ111") IsNot Nothing Then l.Offen("KABOZ111").Close()
-                   Klick(B03Tests.Teil(l.Haupt, "tsm_KABPO113"))
-               End Sub)
+        OzMaske(l, "B03T")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABPO113")))
         Dim verlasse = Sub(f As Form, feld As String) GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, feld), {EventArgs.Empty})
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABPO113")
@@ -366,6 +348,22 @@ Public Class B05Tests
                       "2. T Mauerarbeiten 0", "2.10 F Mauerwerk KS 24 250 m2 Kalksandstein 24 cm, MG IIa"}, pos.Select(Function(z) z.Trim))
         Assert.Contains(l.Meldungen, Function(m) m.Contains("genau '2' Stellen"))
         Assert.Empty(l.Fehler)
+    End Sub
+
+    ''' <summary>
+    ''' Queues making the project current (F4) and typing its OZ mask in KABOZ111 from KABPR111's
+    ''' menu: a 2-digit stage and a 4-digit position, saved with F8.
+    ''' </summary>
+    Private Shared Sub OzMaske(l As B03Tests.Lauf, projekt As String)
+        B03Tests.Aktuell(l, projekt)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABOZ111")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABOZ111")
+                   B03Tests.Teil(f, "OZ_S1_STELLEN").Value = "2"
+                   B03Tests.Teil(f, "OZ_PO_STELLEN").Value = "4"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABOZ111") IsNot Nothing Then l.Offen("KABOZ111").Close())
     End Sub
 
     ' The text a report stand-in wrote into the PDF, all pages joined.
