@@ -79,15 +79,21 @@ Public Class B04Tests
         Assert.Equal("Lohn B04", CStr(dt.Rows(0)("BEZ")).Trim)
     End Sub
 
-    ' KABKO111 (copy project), opened from the menu for the current project: F8 with a new target
-    ' number and no marked positions copies the project data into a new project.
+    ' KABKO111 (copy project), opened from the menu for B0708 (made current with F4): F8 with an
+    ' existing target (B03T) asks first and, answered "Abbrechen", copies nothing; with a new
+    ' target it copies the project data and its positions.
     <Fact>
-    Public Sub KABKO111_F8_KopiertDieProjektdatenInEinNeuesProjekt()
-        Using cnn As New Odbc.OdbcConnection(B03Tests.CnnKAIBS), cmd As New Odbc.OdbcCommand("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B04C'", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-        Dim l = ImProjekt("KABKO111")
+    Public Sub KABKO111_F8_KopiertProjektUndPositionen()
+        Befehle("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B04C'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B04C'")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKO111")))
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKO111")
+                   B03Tests.Teil(f, "H_ZIEL").Value = "B03T"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
         l.Dann(Sub()
                    Dim f = l.Offen("KABKO111")
                    B03Tests.Teil(f, "H_ZIEL").Value = "B04C"
@@ -95,10 +101,13 @@ Public Class B04Tests
                End Sub)
         l.Dann(Sub() If l.Offen("KABKO111") IsNot Nothing Then l.Offen("KABKO111").Close())
         l.Starte("KABPR111")
-        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KUBEZ1, BAUHERR FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B04C")
-        Assert.Equal(1, dt.Rows.Count)
-        Assert.Equal("Musterprojekt B03", CStr(dt.Rows(0)("KUBEZ1")).Trim)
-        Assert.Equal("Stadt Berlin", CStr(dt.Rows(0)("BAUHERR")).Trim)
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KUBEZ1 FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B04C")
+        Dim pos = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ, TEXT, LV_MENGE FROM KABPOS WHERE FIRMA = ? AND PROJEKT = ? ORDER BY OZ", 1, "B04C").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim & " " & CStr(r(1)).Trim & " " & CDec(r(2)).ToString("0.##"))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'B03T' existiert bereits"))
+        Assert.Equal("Musterbau Schule", CStr(dt.Rows(0)("KUBEZ1")).Trim)
+        Assert.Equal({" Rohbau 0", "10 Beton C25/30 12,5", "20 Schalung 3"}, pos)
+        Assert.Empty(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABPOS WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03T").Rows)
+        Assert.Empty(l.Fehler)
     End Sub
 
     ' Funktionen > Projekt löschen in KABPR111, on a copy of B03T made with KABKO111: refused while
