@@ -84,6 +84,7 @@ Partial Class KABPR111
                 BAR_Global.daKAUSER.SelectCommand = cmdKat
                 ' Only Rows(0) is changed below. If the user has no KAUSER row, the outer Catch
                 ' reports it and nothing is saved.
+                BAR_Global.dtKAUSER.Clear()
                 BAR_Global.daKAUSER.Fill(BAR_Global.dtKAUSER)
                 ' The builder derives insert, update and delete commands from the SELECT. If that
                 ' fails, the Catch below reports it and nothing is saved.
@@ -289,7 +290,9 @@ Partial Class KABPR111
             End If
         Next
         tscb_LPROJEKT.Items.Add(H_NUMMER.Value & " · " & KUBEZ1.Value)
-        tscb_LPROJEKT.Text = H_NUMMER.Value & " · " & KUBEZ1.Value
+        ' Selected rather than typed in: under Mono, setting Text to a listed entry raises
+        ' TextChanged with the old text first, which made tscb_LPROJEKT_TextChanged run L_PR_AKT again.
+        tscb_LPROJEKT.SelectedIndex = tscb_LPROJEKT.Items.Count - 1
         ' The first empty field of the ten takes the entry. When all are full, the entries shift
         ' up one field, tstb_01 is dropped and tstb_10 gets the new entry.
         If tstb_01.Text = "" Then

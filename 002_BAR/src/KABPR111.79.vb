@@ -5,7 +5,9 @@ Partial Friend Class KABPR111
     ''' DollarStatus -999 and the reads below report their own errors), sets the title and font,
     ''' binds the grids and reads the settings (L_HOLE_VG), loads the global and user settings
     ''' (LADE_GLOBAL, LADE_USER, as iBSMENU does at its start), records the program start in KAVOR
-    ''' (L_ANMELDEN), reads the project filter (L_HOLE_PR), lists the projects and shows today's follow-ups (L_HOLE_WV).
+    ''' (L_ANMELDEN), fills the favourites and the project favourites (L_HOLE_PF), the status list
+    ''' (L_HOLE_ST), reads the project filter (L_HOLE_PR), lists the projects, shows today's
+    ''' follow-ups (L_HOLE_WV) and the user's current project ("0" is none).
     ''' </summary>
     Private Sub L_START()
         StartMerker = True
@@ -23,9 +25,12 @@ Partial Friend Class KABPR111
         LADE_GLOBAL()
         LADE_USER()
         L_ANMELDEN()
+        L_HOLE_PF()
+        L_HOLE_ST()
         L_HOLE_PR()
         L_PR_LIST()
         L_HOLE_WV()
+        If BAR_Global.PROJEKT_NR <> "0" Then L_ANZ_PRO(BAR_Global.PROJEKT_NR)
         StartMerker = False
     End Sub
 

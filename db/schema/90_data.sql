@@ -13,6 +13,9 @@ INSERT INTO ADFAUSER (VERFAHREN, BENUTZER, FIRMA, USERLEVEL) VALUES ('KA', 'IBS'
 USE KAIBS;
 DELETE FROM KAUSERZ WHERE BENUTZER = 'IBS';
 INSERT INTO KAUSERZ (BENUTZER, DATEN) VALUES ('IBS', 'CB_HOE=T');
+-- The user's KA row (current project, catalogue): "0" is the project the program gives a new user.
+DELETE FROM KAUSER WHERE BENUTZER = 'IBS';
+INSERT INTO KAUSER (BENUTZER, FIRMA, PROJEKT) VALUES ('IBS', 1, '0');
 -- KAVOR is the GAEB import's table (30_zalravo.sql); its rows go in once it stands.
 DELIMITER //
 DECLARE

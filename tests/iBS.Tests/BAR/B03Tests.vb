@@ -204,17 +204,60 @@ Public Class B03Tests
         Next
     End Sub
 
+    ''' <summary>Clicks a row of the project list as the mouse does: the cell becomes current, then the click.</summary>
+    Friend Shared Sub Klicke(grid As UltraGrid, nummer As String)
+        Dim view = grid.Controls.OfType(Of DataGridView)().Single()
+        view.CurrentCell = view("NUMMER", grid.Rows.Cast(Of UltraGridRow).ToList.FindIndex(Function(r) CStr(r.Cells("NUMMER").Value).Trim = nummer))
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {New DataGridViewCellEventArgs(view.CurrentCell.ColumnIndex, view.CurrentCell.RowIndex)})
+    End Sub
+
+    Private Shared Function Gespeichert() As String
+        Return GL.GLModule.iBSStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS").Rows(0)(0)).Trim
+    End Function
+
     ' F4 makes the project in H_NUMMER the user's current one: KAUSER.PROJEKT is written, the
-    ' global PROJEKT_NR follows, and the confirmation names the project.
+    ' global PROJEKT_NR follows, the confirmation names the project, the project favourites
+    ' (PVANZ, filled at start) are searched for it and it joins the last projects; the next start
+    ' of KABPR111 shows it.
     <Fact>
     Public Sub KABPR111_F4_SetztDasAktuelleProjektDesBenutzers()
         Dim l As New Lauf
-        l.Dann(Sub() Teil(l.Haupt, "H_NUMMER").Value = "B03T")
-        l.Dann(Sub() CType(Teil(l.Haupt, "F4"), Control).GetType().GetMethod("PerformClick").Invoke(Teil(l.Haupt, "F4"), Nothing))
+        Dim favoriten As Integer = -1
+        l.Dann(Sub() favoriten = CType(Teil(l.Haupt, "PVANZ"), UltraGrid).Rows.Count)
+        Aktuell(l, "B03T")
+        Aktuell(l, "B0708")
         l.Starte("KABPR111")
-        Assert.Equal("B03T", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = ?", "IBS").Rows(0)(0)).Trim)
-        Assert.Equal("B03T", CStr(Glob("PROJEKT_NR")))
-        Assert.Contains(l.Meldungen, Function(m) m.Contains("B03T"))
+        Assert.Equal("B0708", Gespeichert())
+        Assert.Equal("B0708", CStr(Glob("PROJEKT_NR")))
+        Assert.Equal(10, favoriten)
+        Assert.Equal(2, l.Meldungen.Count)
+        Assert.Contains("B0708", l.Meldungen(1))
+        Assert.Equal("B03T · Musterprojekt B03", CType(Teil(l.Haupt, "tstb_01"), ToolStripItem).Text)
+        Assert.Equal("B0708 · Musterbau Schule", CType(Teil(l.Haupt, "tstb_02"), ToolStripItem).Text)
+        Dim neu As New Lauf
+        Dim angezeigt As String = Nothing
+        neu.Dann(Sub() angezeigt = CStr(Teil(neu.Haupt, "H_NUMMER").Value) & " " & CStr(Teil(neu.Haupt, "KUBEZ1").Value))
+        neu.Starte("KABPR111")
+        Assert.Equal("B0708 Musterbau Schule", angezeigt)
+        Assert.Empty(neu.Meldungen)
+    End Sub
+
+    ' A click on a row of the project list makes that project current (with "Enter" on, as
+    ' set at first start): once per click, each stored in KAUSER.
+    <Fact>
+    Public Sub KABPR111_KlickAufProjekt_MachtEsAktuell()
+        Dim l As New Lauf
+        Dim nacheinander As New List(Of String)
+        For Each nr In {"B03T", "B0708"}
+            Dim nummer As String = nr
+            l.Dann(Sub() Klicke(CType(Teil(l.Haupt, "PRANZ"), UltraGrid), nummer))
+            l.Dann(Sub() nacheinander.Add(Gespeichert()))
+        Next
+        l.Starte("KABPR111")
+        Assert.Equal({"B03T", "B0708"}, nacheinander)
+        Assert.Equal(2, l.Meldungen.Count)
+        Assert.Equal("B0708 · Musterbau Schule", CType(Teil(l.Haupt, "tscb_LPROJEKT"), ToolStripComboBox).Text)
+        Assert.Empty(l.Fehler)
     End Sub
 
     ' PRSUCH (search projects), opened with the toolbar button: it lists the company's projects,
