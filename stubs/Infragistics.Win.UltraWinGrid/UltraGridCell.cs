@@ -101,8 +101,19 @@ namespace Infragistics.Win.UltraWinGrid
 				row.MarkEdited();
 			}
 			row.Invalidate();
-			// A value set by code while the cell is edited is shown by its editor, so that ending the edit keeps it.
-			if (!fromUser && IsInEditMode) grid.View.RefreshEdit();
+			// A value set by code while the cell is edited is shown by its editor, so that ending the edit keeps it
+			// (a check box is its own editor, without an editing control).
+			if (!fromUser && IsInEditMode)
+			{
+				var box = grid.View.CurrentCell as System.Windows.Forms.IDataGridViewEditingCell;
+				if (grid.View.EditingControl != null) grid.View.RefreshEdit();
+				else if (box != null)
+				{
+					box.EditingCellFormattedValue = Value is bool && (bool)Value;
+					box.EditingCellValueChanged = false;
+					grid.View.InvalidateCell(grid.View.CurrentCell);
+				}
+			}
 			if (grid != null) grid.FireAfterCellUpdate(this);
 			// An add row is written only when another row is activated (or by its Update), whatever the update mode.
 			if (grid != null && grid.UpdateMode == UpdateMode.OnCellChangeOrLostFocus && !row.IsAddRow) row.Update();
