@@ -323,7 +323,7 @@ Partial Friend Class KABEN220
     Dim stamm_art_alt As String
     Dim stamm_snr_alt As String
     Dim stamm_anz As String
-    Dim LetzteKostenart As String
+    Dim LetzteKostenart As String = ""
     Dim speichern_aktiv As Boolean
     Dim kopieren_aktiv As Boolean
     Dim NichtsMachen As Boolean
@@ -482,7 +482,7 @@ Partial Friend Class KABEN220
     Dim EKSAM_KA As String
 
     '********************************************************************
-    Dim dtPROVAR As DataTable
+    Dim dtPROVAR As New DataTable
     Dim drPROVAR As DataRow
     Dim dtGW As New DataTable
     Dim drGW As DataRow

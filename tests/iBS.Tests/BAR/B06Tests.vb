@@ -352,6 +352,68 @@ Public Class B06Tests
         Return String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT NR, KA FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T' ORDER BY NR").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "=" & CStr(r(1)).Trim))
     End Function
 
+    ''' <summary>
+    ''' Project B06T (ImProjekt, KABEN220 from the menu, on position 01.0010) with three cost types
+    ''' priced: wage 100 in hours (40 EUR/h, factor 1,25), material 200 (1,10) and equipment 300 (1,15).
+    ''' </summary>
+    Private Shared Function MitKostenarten() As B03Tests.Lauf
+        Dim l = ImProjekt("KABEN220")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, ML, ZFAK, BFAK, MIT_FAK, MIT_LEI) VALUES " &
+                         "(1, 'B06T', 'A', '100', 'Lohn', 'Lohn', 'L', 'S', 'F', 40, 1, 1.25, 'T', 'T'), (1, 'B06T', 'A', '200', 'Material', 'Mat.', 'M', 'B', 'F', 0, 1, 1.1, 'T', 'T'), (1, 'B06T', 'A', '300', 'Geräte', 'Ger.', 'G', 'B', 'F', 0, 1, 1.15, 'T', 'T')")
+        ZurErstenPosition(l)
+        Return l
+    End Function
+
+    ''' <summary>
+    ''' Types cost elements into KABEN220's EKEIN as the user does, one row each ("BEZ=Maurer KA_=100
+    ''' STD=0,8"): Enter steps from cell to cell as the screen leads, each value typed into its cell's
+    ''' editor when the cursor reaches it, PageDown starts the next row. Gives the rows' prices.
+    ''' </summary>
+    Friend Shared Function Erfasse(f As Form, ParamArray zeilen() As String) As List(Of String)
+        Dim grid As UltraGrid = CType(B03Tests.Teil(f, "EKEIN"), UltraGrid)
+        Dim taste = Sub(k As Keys) GetType(Control).GetMethod("OnKeyDown", Alle).Invoke(grid, {New KeyEventArgs(k)})
+        Dim preise As New List(Of String)
+        grid.ActiveCell = grid.Rows(0).Cells("KA_")
+        For Each z In zeilen
+            Dim werte As Dictionary(Of String, String) = z.Split(" "c).ToDictionary(Function(w) w.Split("="c)(0), Function(w) w.Split("="c)(1))
+            Do While werte.Count > 0
+                Dim spalte As String = grid.ActiveCell.Column.Key
+                If werte.ContainsKey(spalte) AndAlso grid.ActiveCell.IsInEditMode Then
+                    CType(grid.Controls(0), DataGridView).EditingControl.Text = werte(spalte)
+                    werte.Remove(spalte)
+                End If
+                taste(Keys.Enter)
+            Loop
+            preise.Add(CStr(grid.ActiveRow.Cells("EP_").Value))
+            taste(Keys.PageDown)
+        Next
+        Return preise
+    End Function
+
+    ' KABEN220: cost elements typed into EKEIN (cost type, hours or amount) are priced as they are
+    ' typed (0,8 h x 40 x 1,25 = 40,00; 70 x 1,10 = 77,00; 5 x 1,15 = 5,75), and F8 stores them in
+    ' KABEKT under their three-digit cost types and the sub-item's total 122,75 as the position's
+    ' EP_KAL.
+    <Fact>
+    Public Sub Detail_costing_F8_stores_the_cost_elements_and_the_positions_price()
+        Dim l = MitKostenarten()
+        Dim preise As New List(Of String)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEN220")
+                   preise = Erfasse(f, "BEZ=Maurer ME_=h KA_=100 STD=0,8", "BEZ=Beton ME_=m3 KA_=200 KOS=70", "BEZ=Rüttler ME_=h KA_=300 KOS=5")
+                   preise.Add(CStr(CType(B03Tests.Teil(f, "TLEIN"), UltraGrid).Rows(0).Cells("EP_").Value))
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"40,00", "77,00", "5,75", "122,75"}, preise)
+        Assert.Equal("1=100 2=200 3=300", Ekt())
+        Assert.Equal(122.75D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT EP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = '   :   :   :   :  1:      10:   '").Rows(0)(0)))
+    End Sub
+
     ' KABLE220 (EKT Liste) opened from KABEN220's menu lists the project's cost items with unit
     ' price (hours x hourly wage, or the amount) and total (x quantity 12.5), and F8 exports the
     ' marked ones to TMPDIR\<user>.xls.
