@@ -226,7 +226,7 @@ Partial Class KABKO500
             cnnPGMKAIBS.Close()
         End If
         Try
-            Me.Dispose()
+            If Not Me.Modal Then Me.Dispose()
         Catch ex As Exception
 
         End Try

@@ -554,7 +554,7 @@ Partial Friend Class KABNK510
         '---------------------------------------------------------------------------------
 
         Try
-            Me.Dispose()
+            If Not Me.Modal Then Me.Dispose()
         Catch ex As Exception
         End Try
         cnnPGMDBIBS.Close()

@@ -460,7 +460,7 @@ Partial Public Class KAL370
 
         Else
             Try
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
             Catch ex As Exception
 
             End Try

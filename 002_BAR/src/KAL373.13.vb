@@ -424,7 +424,7 @@ Partial Public Class KAL373
         ' VerboteneVarianten. Dispose errors are ignored.
         If VerboteneVarianten.IndexOf("373") < 0 Then
             Try
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
             Catch ex As Exception
                 Exit Try
             End Try

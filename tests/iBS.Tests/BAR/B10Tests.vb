@@ -129,20 +129,25 @@ Public Class B10Tests
 
     ' KABKO500 (cost entry) and KABNK510 (quantities of the final invoice), opened from KABPR111's
     ' menu, check at their start that the company is entitled to them by name. The sample company
-    ' is not, so each says so.
+    ' is not, so each says so and closes, giving KABPR111 back to the user.
     <Fact>
     Public Sub KABKO500_and_KABNK510_refuse_a_company_not_entitled_to_them()
         Projekt()
         Dim vorher As Object = AktuellesProjekt("B10T")
         Dim meldungen As New List(Of String)
+        Dim frei As New List(Of Boolean), fehler As New List(Of String)
         For Each m In {"KABKO500", "KABNK510"}
             Dim maske As String = m
             Dim l As New B03Tests.Lauf
             l.Dann(Sub() Klick(l.Haupt, "tsm_" & maske))
+            l.Dann(Sub() frei.Add(l.Haupt.Enabled))
             l.Starte("KABPR111")
             meldungen.AddRange(l.Meldungen)
+            fehler.AddRange(l.Fehler)
         Next
         AktuellesProjekt(vorher)
+        Assert.Equal({True, True}, frei)
+        Assert.DoesNotContain(fehler, Function(f) f.StartsWith("System.ObjectDisposedException"))
         Assert.Contains(meldungen, Function(t) t.Contains("'Kostenerfassung' keine Berechtigung"))
         Assert.Contains(meldungen, Function(t) t.Contains("'Nachkalkulation' keine Berechtigung"))
     End Sub
@@ -163,8 +168,8 @@ Public Class B10Tests
 
     ' Opens a print screen from KABPR111's menu for the user's current project B10T, with an empty template <vorlage>.LST in
     ' the template folder, chooses PDF and the given options and prints with F8; asserts that
-    ' <screen>_..._<user>.PDF was written to TMPDIR and returns the data the screen handed to the
-    ' report (its LLDRUCK).
+    ' <screen>_..._<user>.PDF was written to TMPDIR, that the screen then closed and gave KABPR111
+    ' back to the user, and returns the data the screen handed to the report (its LLDRUCK).
     Private Shared Function DruckeProjekt(maske As String, vorlage As String, ParamArray optionen() As String) As DataSet
         Projekt()
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, KOS, KOF) VALUES (1, 'B10T', '   :   :   :   :  1:      10:   ', 0, 1, '1', 'Maurer', 1, 25, 1)", cnn)
@@ -201,10 +206,14 @@ Public Class B10Tests
                        End Using
                    Next
                End Sub)
+        Dim frei As Boolean = False
+        l.Dann(Sub() frei = l.Haupt.Enabled)
         l.Starte("KABPR111")
         AktuellesProjekt(vorher)
         IO.Directory.Delete(tmp, True)
         Assert.True(seiten > 0)
+        Assert.True(frei)
+        Assert.DoesNotContain(l.Fehler, Function(f) f.StartsWith("System.ObjectDisposedException"))
         Return CType(B03Tests.Teil(maskeForm, "LLDRUCK"), DataSet)
     End Function
 
