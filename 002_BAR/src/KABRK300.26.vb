@@ -114,8 +114,8 @@ Partial Public Class KABRK300
                     With enumerator.Current
 
                         ' Every column starts as editable, and each case that should be read-only
-                        ' resets this to NoEdit. Only USB and ERG stay editable among the visible
-                        ' columns.
+                        ' resets this to NoEdit. Quantity, unit and price (MEN, ME_, FAK) are typed in the grid, the
+                        ' text through RD_TEXT; USB and ERG stay editable as well.
                         .CellActivation = Activation.AllowEdit
                         ' Every column, hidden ones included, goes into T1. T1 must be added
                         ' before this loop, or the Groups("T1") lookup fails.
@@ -221,7 +221,7 @@ Partial Public Class KABRK300
                                 .Header.Appearance.BackColor = BAR_Global.HeaderFarbe
                                 .CellAppearance.TextHAlign = HAlign.Right
 
-                                .CellActivation = Activation.NoEdit
+                                .CellActivation = Activation.AllowEdit
                                 .SortIndicator = SortIndicator.Ascending
 
                                 ' N3 shows three decimals with group separators; under an English
@@ -247,7 +247,7 @@ Partial Public Class KABRK300
                                 .Header.Appearance.TextHAlign = HAlign.Center
                                 .CellAppearance.TextHAlign = HAlign.Center
 
-                                .CellActivation = Activation.NoEdit
+                                .CellActivation = Activation.AllowEdit
                                 .SortIndicator = SortIndicator.Ascending
                                 If BAR_Global.ZEBRA_EIN = False Then
                                     .CellAppearance.ForeColor = BAR_Global.OZANZ_FARBE_V
@@ -313,7 +313,7 @@ Partial Public Class KABRK300
                                 .Format = "N2"
                                 .MaskInput = "-nnn,nnn,nnn.nn"
 
-                                .CellActivation = Activation.NoEdit
+                                .CellActivation = Activation.AllowEdit
                                 .SortIndicator = SortIndicator.Ascending
                                 If BAR_Global.ZEBRA_EIN = False Then
                                     .CellAppearance.ForeColor = BAR_Global.OZANZ_FARBE_V

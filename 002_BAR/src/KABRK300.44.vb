@@ -550,7 +550,7 @@ Partial Public Class KABRK300
 
 
             Try
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
             Catch
 
             End Try

@@ -41,6 +41,9 @@ Partial Public Class KABRK300
         ' All stored lines under this document key are deleted first, then rebuilt from the grid.
         ' Line numbers are therefore assigned fresh on every save.
         L_RD_LOE()
+        ' The builder writes the lines by the table's columns, read through a select (the commands
+        ' the adapter was given before are disposed).
+        daKABRDA.SelectCommand = New Odbc.OdbcCommand("SELECT * FROM KABRDA WHERE FIRMA = -1", cnnPGMKAIBS)
 
         If tsm_SA.Checked = True Then
             ' The progress bar advances once per row that is stored.

@@ -376,6 +376,55 @@ Public Class B08Tests
         Assert.Equal({"908004/D", "908005/N"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "/" & CStr(r(1)).Trim).ToArray)
     End Sub
 
+    ' KABRK300 (general invoicing), opened from KABPR111's menu: F3 makes the next invoice of the
+    ' sample range 0.0 and advances its counter; with the customer's address typed in, F8 saves the
+    ' head and F2 (Bericht) opens its lines, where quantity, unit and price are typed in the grid
+    ' and the text through the text box below it; F8 saves both lines and the invoice's net total
+    ' (2 x 100 + 3 x 45).
+    <Fact>
+    Public Sub Invoicing_saves_an_invoice_with_two_lines_typed_in()
+        OhneEinstellungen()
+        Dim l As New B03Tests.Lauf
+        Dim rk As Form = Nothing, nummer As String = ""
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   rk = l.Offen("KABRK300")
+                   Klick(rk, "F3")
+               End Sub)
+        l.Dann(Sub()
+                   nummer = CStr(B03Tests.Teil(rk, "H_RNR").Text).Trim
+                   B03Tests.Teil(rk, "AG_NAME1").Value = "Kunde GmbH"
+                   B03Tests.Teil(rk, "AG_ORT").Value = "Bonn"
+                   Klick(rk, "F8")
+               End Sub)
+        l.Dann(Sub() Klick(rk, "F2"))
+        l.Dann(Sub()
+                   Dim g = CType(B03Tests.Teil(rk, "RDANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   For Each z In {({"2", "St", "Mauerwerk", "100"}), ({"3", "h", "Regie", "45"})}
+                       Dim zeile = g.Rows(If(z(0) = "2", 0, 1))
+                       For Each sp In {({"MEN", z(0)}), ({"ME_", z(1)}), ({"FAK", z(3)})}
+                           g.ActiveCell = zeile.Cells(sp(0))
+                           g.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                           Dim feld As Control = g.Controls.OfType(Of DataGridView).First.EditingControl
+                           If feld IsNot Nothing Then feld.Text = sp(1)
+                           g.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                       Next
+                       g.ActiveCell = zeile.Cells("BEZ")
+                       B03Tests.Teil(rk, "RD_TEXT").Value = z(2)
+                   Next
+                   Klick(rk, "F8")
+               End Sub)
+        l.Dann(Sub() rk.Close())
+        l.Starte("KABPR111")
+        Dim zeilen As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT MENGE, ME, TEXT, FAKTOR FROM KABRDA WHERE FIRMA = 1 AND NUMMER = ? ORDER BY ZEILE", nummer)
+        Assert.Equal({"2 St Mauerwerk 100", "3 h Regie 45"}, zeilen.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0.##") & " " & CStr(r(1)).Trim & " " & CStr(r(2)).Trim & " " & CDec(r(3)).ToString("0.##")).ToArray)
+        Dim kopf As DataRow = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT AG_NAME1, RSUMME FROM KABRKO WHERE FIRMA = 1 AND NUMMER = ?", nummer).Rows(0)
+        Assert.Equal("Kunde GmbH", CStr(kopf(0)).Trim)
+        Assert.Equal(335D, CDec(kopf(1)))
+        Assert.Equal(nummer, CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT RNR FROM KASBKR WHERE FIRMA = 1 AND JAHR = 0 AND BKR = 0").Rows(0)(0)))
+    End Sub
+
     ' KABRK300's field captions (menu "Maskentexte", the text boxes of KABRK300_Kalkulation): a
     ' caption typed there names its field when the box is left and is kept for all users (KAVOR
     ' KABRK300/MATEX), where the next start reads it.
