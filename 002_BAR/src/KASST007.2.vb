@@ -181,11 +181,12 @@ Partial Class KASST007
         Next
         L_ANZ_PR()
         ' With search text present and search active, focus returns to the search field with the
-        ' caret at the end so typing can continue.
+        ' caret at the end so typing can continue. On the edit level (L_SCHALTEN) the field being
+        ' entered keeps the focus.
         If SUEIN.Value <> "" And BAR_Global.SUEIN_AKTIV Then
             SUEIN.Focus()
             SUEIN.SelectionStart = SUEIN.TextLength
-        Else
+        ElseIf ebene = 1 Then
             H_NUMMER.Focus()
         End If
     End Sub

@@ -293,6 +293,12 @@ Partial Class KASST007
 
         Try
 
+            ' Only SNR and BEZ are copied. InitializeLayout hides every column with another key. Made
+            ' first, so that L_ANL_NEU can add the first status to an empty list.
+            dtPST = New DataTable
+            dtPST.Columns.Add("SNR", GetType(String))
+            dtPST.Columns.Add("BEZ", GetType(String))
+
             If SUEIN.Value = "" Then
 
                 'Datenbankcommand erzeugen
@@ -395,11 +401,6 @@ Partial Class KASST007
 
             ' UPB is prepared for the row count and steps once per row in the loop below.
             L_PB_ANZ("EIN", dtKASPST.Rows.Count)
-
-            ' Only SNR and BEZ are copied. InitializeLayout hides every column with another key.
-            dtPST = New DataTable
-            dtPST.Columns.Add("SNR", GetType(String))
-            dtPST.Columns.Add("BEZ", GetType(String))
 
             Dim merk As Integer = 0
 

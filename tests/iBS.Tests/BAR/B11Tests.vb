@@ -142,6 +142,31 @@ Public Class B11Tests
         Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT STATUS FROM KASPST WHERE FIRMA = 1 AND STATUS = ?", "Q").Rows.Count)
     End Sub
 
+    ' KASST007 (project states) on an empty state table, as the sample has it: a new state typed
+    ' with Enter puts the cursor into its description; what is typed there is saved with F8.
+    <Fact>
+    Public Sub KASST007_new_state_gets_the_description_typed_after_Enter()
+        Ausfuehren("DELETE FROM KASPST WHERE FIRMA = 1")
+        Dim l As New B03Tests.Lauf
+        Dim fokus As Boolean
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASST007"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASST007"), "H_NUMMER").Value = "A"
+                   Taste(B03Tests.Teil(l.Offen("KASST007"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KASST007")
+                   fokus = CType(B03Tests.Teil(f, "BEZEICHNUNG"), Control).ContainsFocus
+                   B03Tests.Teil(f, "BEZEICHNUNG").Value = "Angebot"
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASST007").Close())
+        l.Starte("KABPR111")
+        Assert.Empty(l.Fehler)
+        Assert.True(fokus)
+        Assert.Equal("Angebot", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT BEZEICHNUNG FROM KASPST WHERE FIRMA = 1 AND STATUS = 'A'").Rows(0)(0)))
+    End Sub
+
     ' KASEU020 (Excel import), opened from the material screen KASMA020: each column copied from
     ' the sheet is pasted by a click on its grid header (NR, KT, ME, EP), and F8 writes one article
     ' per row into the chosen catalogue with its unit and price. (One row: the grid stand-in sorts
