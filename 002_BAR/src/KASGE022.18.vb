@@ -459,7 +459,7 @@ Partial Friend Class KASGE022
 
         ' The new active row's GNR becomes the lookup number, so the detail view follows grid
         ' navigation.
-        Me.GEANZ.PerformAction(UltraGridAction.NextRow, False, False)
+        Me.GEANZ.PerformAction(UltraGridAction.PrevRow, False, False)
         Try
             H_NUMMER.Value = iBSStr(GEANZ.ActiveRow.Cells("GNR").Value).Trim
             L_ANZ()
@@ -471,7 +471,7 @@ Partial Friend Class KASGE022
 
     Private Sub F6_Click(sender As Object, e As EventArgs) Handles F6.Click
 
-        Me.GEANZ.PerformAction(UltraGridAction.PrevRow, False, False)
+        Me.GEANZ.PerformAction(UltraGridAction.NextRow, False, False)
         Try
             H_NUMMER.Value = iBSStr(GEANZ.ActiveRow.Cells("GNR").Value).Trim
             L_ANZ()

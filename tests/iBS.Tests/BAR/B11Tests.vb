@@ -314,11 +314,8 @@ Public Class B11Tests
         End Using
     End Sub
 
-    ' Opens a catalogue screen from KABPR111's menu, for the user's catalogue B11T whose part
-    ' catalogues are B11G, B11L, B11M and B11S (each with an entry A), enters a new number with Enter, fills the fields given
-    ' and saves with F8. The number goes into the field schluessel, after the fields of kopf.
-    Private Shared Function NeuerEintrag(maske As String, nummer As String, felder As Dictionary(Of String, Object),
-                                         Optional schluessel As String = "H_NUMMER", Optional kopf As Dictionary(Of String, Object) = Nothing) As B03Tests.Lauf
+    ' The user's catalogue B11T and its part catalogues B11G, B11L, B11M and B11S, each with an entry A.
+    Private Shared Sub Kataloge()
         Ausfuehren("DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER IN ('B11T', 'B11G', 'B11L', 'B11M', 'B11S')",
                    "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ, UK_GE, UK_LO, UK_MA, UK_TL) VALUES (1, 'B11T', 'T', 'Testkatalog', 'B11G', 'B11L', 'B11M', 'B11S')",
                    "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11G', 'G', 'Geräte B11'), (1, 'B11L', 'L', 'Lohn B11'), (1, 'B11M', 'M', 'Material B11'), (1, 'B11S', 'S', 'Teilleistungen B11')",
@@ -331,6 +328,14 @@ Public Class B11Tests
                    "INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, ME) VALUES (1, 'B11M', 'A', 'Sand', 't')",
                    "INSERT INTO KAUSER (BENUTZER, PROJEKT) SELECT 'IBS', '0' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM KAUSER WHERE BENUTZER = 'IBS')",
                    "UPDATE KAUSER SET KATALOG = 'B11T' WHERE BENUTZER = 'IBS'")
+    End Sub
+
+    ' Opens a catalogue screen from KABPR111's menu, for the user's catalogue B11T whose part
+    ' catalogues are B11G, B11L, B11M and B11S (each with an entry A), enters a new number with Enter, fills the fields given
+    ' and saves with F8. The number goes into the field schluessel, after the fields of kopf.
+    Private Shared Function NeuerEintrag(maske As String, nummer As String, felder As Dictionary(Of String, Object),
+                                         Optional schluessel As String = "H_NUMMER", Optional kopf As Dictionary(Of String, Object) = Nothing) As B03Tests.Lauf
+        Kataloge()
         Dim l As New B03Tests.Lauf
         l.Dann(Sub() Klick(l.Haupt, "tsm_" & maske))
         l.Dann(Sub()
@@ -365,6 +370,34 @@ Public Class B11Tests
         Assert.Equal("Std", CStr(ge.Rows(0)("ME")))
         Assert.Equal(12.5D, CDec(ge.Rows(0)("AFA")))
         Assert.Equal(4.25D, CDec(ge.Rows(0)("REP")))
+    End Sub
+
+    ' KASGE022 on the user's equipment catalogue with the entries A and B: F12 on the last entry,
+    ' answered with "Satz löschen", deletes it and steps back to the entry before it.
+    <Fact>
+    Public Sub KASGE022_deleting_the_last_entry_steps_back_to_the_one_before()
+        Kataloge()
+        Ausfuehren("INSERT INTO KASGER (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11G', 'B', 'Walze', 'Std')")
+        Dim l As New B03Tests.Lauf
+        Dim gezeigt As String = Nothing
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASGE022"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASGE022"), "H_NUMMER").Value = "B"
+                   Taste(B03Tests.Teil(l.Offen("KASGE022"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KASGE022"), "F8"))
+        l.Dann(Sub()
+                   l.Antwort = "F2"
+                   Klick(l.Offen("KASGE022"), "F12")
+               End Sub)
+        l.Dann(Sub()
+                   gezeigt = CStr(B03Tests.Teil(l.Offen("KASGE022"), "H_NUMMER").Value)
+                   l.Offen("KASGE022").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Assert.Equal("A", gezeigt)
+        Assert.Equal({"A"}, B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER FROM KASGER WHERE FIRMA = 1 AND KATALOG = 'B11G'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray)
     End Sub
 
     ' KASLO024 (labour), opened from KABPR111's menu on the user's labour catalogue: a new number
