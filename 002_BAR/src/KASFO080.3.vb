@@ -207,12 +207,13 @@ Partial Class KASFO080
         'Anzeigen
         If SUEIN.Value <> "" And SUEIN_AKTIV = True Then
             ' The search field keeps the focus only when it holds text and SUEIN_AKTIV is set.
-            ' Otherwise the cursor goes to the number field.
+            ' Otherwise the cursor goes to the number field, on the edit level (L_SCHALTEN) it
+            ' stays in the field entered.
             SUEIN.Focus()
             ' The caret is placed after the existing text, so further typing extends the search
             ' instead of replacing it.
             SUEIN.SelectionStart = SUEIN.TextLength
-        Else
+        ElseIf ebene = 1 Then
             H_NUMMER.Focus()
         End If
     End Sub 'L_ANZ

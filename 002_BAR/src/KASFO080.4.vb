@@ -71,9 +71,9 @@ Partial Friend Class KASFO080
 		Finally
 		End Try
 
-		' FNR values are compared as numbers, not text, so 10 sorts after 9. dtFOR must hold at
-		' least one row here.
-		If CDec(dtFOR.Rows(dtFOR.Rows.Count - 1).Item("FNR")) < H_NUMMER.Value Then
+		' FNR values are compared as numbers, not text, so 10 sorts after 9. The first entry goes
+		' into an empty list.
+		If dtFOR.Rows.Count = 0 OrElse CDec(dtFOR.Rows(dtFOR.Rows.Count - 1).Item("FNR")) < H_NUMMER.Value Then
 			Dim dr1 As DataRow
 			dr1 = dtFOR.NewRow
 			dr1("FNR") = iBSStr(H_NUMMER.Value).Trim
@@ -304,8 +304,8 @@ Partial Friend Class KASFO080
 		
 		' The number of the entry shown before the lookup is read first, because dtKASFOR is
 		' replaced below. If the typed number does not exist yet, that entry becomes the template
-		' for L_ANL_NEU. dtKASFOR must hold a row here.
-		aka = iBSStr(dtKASFOR.Rows(0).Item("NUMMER")).Trim
+		' for L_ANL_NEU; with none shown (no entries yet), the placeholder "0" as in L_ANZ.
+		aka = If(dtKASFOR.Rows.Count = 0, "0", iBSStr(dtKASFOR.Rows(0).Item("NUMMER")).Trim)
 		
 		cmd = New OdbcCommand
 		cmd.Parameters.Clear()

@@ -14,6 +14,13 @@ Partial Class KASFO080
 
         Try
 
+            dtFOR = New DataTable
+            ' Column keys FNR and BEZ must match the keys InitializeLayout checks in lower case
+            ' and the names used in AfterRowActivate. Made first, so that L_ANL_NEU can add the
+            ' first entry to an empty list.
+            dtFOR.Columns.Add("FNR", GetType(String))
+            dtFOR.Columns.Add("BEZ", GetType(String))
+
             ' With no search term every row whose NUMMER is greater than the text "0" is loaded,
             ' since the parameter is bound as Char.
             If SUEIN.Value = "" Then
@@ -91,12 +98,6 @@ Partial Class KASFO080
             ' per row through PerformStep, so it reaches its end exactly when the last row is
             ' copied.
             L_PB_ANZ("EIN", dtKASFOR.Rows.Count)
-
-            dtFOR = New DataTable
-            ' Column keys FNR and BEZ must match the keys InitializeLayout checks in lower case
-            ' and the names used in AfterRowActivate.
-            dtFOR.Columns.Add("FNR", GetType(String))
-            dtFOR.Columns.Add("BEZ", GetType(String))
 
             Dim z As Integer = 0
 

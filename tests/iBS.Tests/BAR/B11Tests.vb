@@ -332,9 +332,11 @@ Public Class B11Tests
 
     ' Opens a catalogue screen from KABPR111's menu, for the user's catalogue B11T whose part
     ' catalogues are B11G, B11L, B11M and B11S (each with an entry A), enters a new number with Enter, fills the fields given
-    ' and saves with F8. The number goes into the field schluessel, after the fields of kopf.
+    ' and saves with F8. The number goes into the field schluessel, after the fields of kopf; nach
+    ' sees the screen after Enter, before the fields are filled.
     Private Shared Function NeuerEintrag(maske As String, nummer As String, felder As Dictionary(Of String, Object),
-                                         Optional schluessel As String = "H_NUMMER", Optional kopf As Dictionary(Of String, Object) = Nothing) As B03Tests.Lauf
+                                         Optional schluessel As String = "H_NUMMER", Optional kopf As Dictionary(Of String, Object) = Nothing,
+                                         Optional nach As Action(Of Form) = Nothing) As B03Tests.Lauf
         Kataloge()
         Dim l As New B03Tests.Lauf
         l.Dann(Sub() Klick(l.Haupt, "tsm_" & maske))
@@ -348,6 +350,7 @@ Public Class B11Tests
                    Taste(B03Tests.Teil(l.Offen(maske), schluessel), Keys.Return)
                End Sub)
         l.Dann(Sub()
+                   If nach IsNot Nothing Then nach(l.Offen(maske))
                    For Each f In felder
                        B03Tests.Teil(l.Offen(maske), f.Key).Value = f.Value
                    Next
@@ -457,13 +460,18 @@ Public Class B11Tests
         Assert.Equal("Dachdecker B11", CStr(gw.Rows(0)("BEZ1")))
     End Sub
 
-    ' KASFO080 (formula modules), opened from KABPR111's menu: a new number makes the module as a
-    ' copy of the one shown, F8 stores its name, formula and variable.
+    ' KASFO080 (formula modules), opened from KABPR111's menu on an empty formula table, as the
+    ' sample has it: the first number entered with Enter makes the module (as a copy of the
+    ' placeholder "0"), the cursor stands in its name, and F8 stores its name, formula and variable.
     <Fact>
-    Public Sub KASFO080_new_formula_is_saved()
-        Ausfuehren("DELETE FROM KASFOR WHERE NUMMER IN ('A', 'B11F')", "INSERT INTO KASFOR (NUMMER, BEZ, HFOR) VALUES ('A', 'Fläche', 'L*B')")
-        NeuerEintrag("KASFO080", "B11F", New Dictionary(Of String, Object) From {{"BEZ", "Rechteck B11"}, {"HFOR", "A*B"}, {"VAR01", "A"}})
-        Dim fo As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, HFOR, VAR01 FROM KASFOR WHERE NUMMER = ?", "B11F")
+    Public Sub KASFO080_first_formula_is_saved()
+        Ausfuehren("DELETE FROM KASFOR")
+        Dim imNamen As Boolean
+        Dim l = NeuerEintrag("KASFO080", "1", New Dictionary(Of String, Object) From {{"BEZ", "Rechteck B11"}, {"HFOR", "A*B"}, {"VAR01", "A"}},
+                             nach:=Sub(f) imNamen = CType(B03Tests.Teil(f, "BEZ"), Control).ContainsFocus)
+        Assert.Empty(l.Fehler)
+        Assert.True(imNamen)
+        Dim fo As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, HFOR, VAR01 FROM KASFOR WHERE NUMMER = ?", "1")
         Assert.Equal(1, fo.Rows.Count)
         Assert.Equal("Rechteck B11", CStr(fo.Rows(0)("BEZ")))
         Assert.Equal("A*B", CStr(fo.Rows(0)("HFOR")))
