@@ -282,6 +282,8 @@ Public Class B04Tests
                    B03Tests.Teil(f, "NUMMER").Value = "7"
                    GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(f, "NUMMER"), {New KeyEventArgs(Keys.Enter)})
                End Sub)
+        ' Enter again on the number shows the invoice just made.
+        l.Dann(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(f, "NUMMER"), {New KeyEventArgs(Keys.Enter)}))
         l.Dann(Sub()
                    B03Tests.Teil(f, "BNR").Value = "RE-B04-7"
                    B03Tests.Teil(f, "ZSUM_E").Value = 1234.5D
@@ -303,6 +305,7 @@ Public Class B04Tests
         Assert.Equal(1, dt.Rows.Count)
         Assert.Equal({"RE-B04-7", "S", "IBS"}, {CStr(dt.Rows(0)("BNR")).Trim, CStr(dt.Rows(0)("ART")).Trim, CStr(dt.Rows(0)("BENUTZER")).Trim})
         Assert.Equal(1234.5D, CDec(dt.Rows(0)("ZSUM_E")))
+        Assert.Empty(l.Fehler)
     End Sub
 
     ' KABZG111 (surcharges): F8 writes the factors of each cost type of the group back to KABKOA,
