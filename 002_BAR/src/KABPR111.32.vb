@@ -104,13 +104,14 @@ Partial Friend Class KABPR111
 
     Dim daKABKOE As New Odbc.OdbcDataAdapter
     Dim dtKABKOE As New DataTable
-    Dim cbKABKOE As New Odbc.OdbcCommandBuilder
+    Dim cbKABKOE As New Odbc.OdbcCommandBuilder(daKABKOE)
 
     Dim daKABULV As New Odbc.OdbcDataAdapter
     Dim dtKABULV As New DataTable
     Dim cbKABULV As New Odbc.OdbcCommandBuilder(daKABULV)
 
     Dim cbKABPOA As New Odbc.OdbcCommandBuilder(daKABPOA)
+    Dim cbKABKOA As New Odbc.OdbcCommandBuilder(daKABKOA)
 
     Dim dtPROTO As New DataTable
     Dim drPROTO As DataRow = dtPROTO.NewRow

@@ -698,6 +698,9 @@ Partial Class KABPR111
                 daKABPOA.SelectCommand = cmd
                 dtKABPOA = New DataTable
                 daKABPOA.Fill(dtKABPOA)
+                ' Built while the select is open: a new project's copies (L_ANL_PA) are inserted
+                ' after it has been disposed.
+                daKABPOA.InsertCommand = cbKABPOA.GetInsertCommand(True)
 
                 ' A project without positions gets them created here.
                 If dtKABPOA.Rows.Count = 0 Then
@@ -724,6 +727,7 @@ Partial Class KABPR111
                 daKABKOA.SelectCommand = cmd
                 dtKABKOA = New DataTable
                 daKABKOA.Fill(dtKABKOA)
+                daKABKOA.InsertCommand = cbKABKOA.GetInsertCommand(True)
 
                 If dtKABKOA.Rows.Count = 0 Then
                     ' A project without group "A" cost rows gets them created here.

@@ -383,6 +383,7 @@ Partial Friend Class KABPR111
                 dtKABKOE.Clear()
                 dtKABKOE = New DataTable
                 daKABKOE.Fill(dtKABKOE)
+                daKABKOE.InsertCommand = cbKABKOE.GetInsertCommand(True)
 
                 'Keine Vorlage vorhanden
                 If dtKABKOE.Rows.Count = 0 Then

@@ -260,6 +260,46 @@ Public Class B03Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ''' <summary>Types a number into Kennung and presses Enter, as the user does.</summary>
+    Friend Shared Sub Kennung(l As Lauf, nummer As String)
+        Dim feld = CType(Teil(l.Haupt, "H_NUMMER"), Control)
+        Teil(l.Haupt, "H_NUMMER").Value = nummer
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(feld, {New KeyEventArgs(Keys.Enter)})
+    End Sub
+
+    ' A number that no project has, typed into Kennung with Enter and answered "Ja (Vorlageprojekt
+    ' = '0')", makes a new project with the company's cost types (KASKOA) and position types
+    ' (KASPOA); answered with the template project named under Funktionen > Vorlagenprojekte, with
+    ' that project's cost types, their comments (KABKOE) and position types. Only the questions
+    ' show, no error.
+    <Fact>
+    Public Sub KABPR111_NeuesProjekt_BekommtDieKostenUndPositionsartenDerVorlage()
+        Using cnn As New OdbcConnection(CnnKAIBS)
+            cnn.Open()
+            For Each befehl As String In {"DELETE FROM KABKOE WHERE FIRMA = 1", "INSERT INTO KABKOE (FIRMA, PROJEKT, GRUPPE, NUMMER, BEBU_ZUF, KOMMENTAR) VALUES (1, 'B0708', 'A', '100', 1, 'Tariflohn')"}
+                Using cmd As New OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim l As New Lauf
+        l.Dann(Sub() Kennung(l, "B03N0"))
+        l.Dann(Sub()
+                   l.Antwort = "F2"
+                   CType(Teil(l.Haupt, "tst_VOR1"), ToolStripTextBox).Text = "B0708 Musterbau"
+                   Kennung(l, "B03N1")
+               End Sub)
+        l.Starte("KABPR111")
+        Dim zeilen = Function(sql As String, projekt As String) String.Join(",", Abfrage(CnnKAIBS, sql, projekt).Rows.Cast(Of DataRow).Select(Function(r) String.Join("/", r.ItemArray.Select(Function(x) CStr(x).Trim))))
+        Assert.Equal("1/Lohn,2/Material,3/Geräte", zeilen("SELECT NUMMER, BEZ FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B03N0"))
+        Assert.Equal("1/Normalposition,2/Bedarfsposition", zeilen("SELECT NUMMER, BEZEICHNUNG FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B03N0"))
+        Assert.Equal("100/Lohn,200/Material,300/Geräte,400/Nachunternehmer", zeilen("SELECT NUMMER, BEZ FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B03N1"))
+        Assert.Equal("100/Tariflohn", zeilen("SELECT NUMMER, KOMMENTAR FROM KABKOE WHERE FIRMA = 1 AND PROJEKT = ?", "B03N1"))
+        Assert.Equal(zeilen("SELECT NUMMER, BEZEICHNUNG FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B0708"), zeilen("SELECT NUMMER, BEZEICHNUNG FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B03N1"))
+        Assert.All(l.Meldungen, Sub(m) Assert.Matches("neu anlegen\?|Vorlageprojekt '0' ist neu angelegt", m))
+        Assert.Empty(l.Fehler)
+    End Sub
+
     ' PRSUCH (search projects), opened with the toolbar button: it lists the company's projects,
     ' a double-click takes the row's number, and KABPR111 shows that project.
     <Fact>
