@@ -262,23 +262,35 @@ Partial Class KABPR111
         tsm_OPTIONEN.ShowDropDown()
     End Sub
 
+    ''' <summary>
+    ''' Opens a web address with the machine's opener. Mono 6.8's shell-execute finds xdg-open but returns
+    ''' before it runs it (strace shows no exec), so under Mono the address goes to xdg-open itself.
+    ''' </summary>
+    Private Sub L_LINK(ByVal adresse As String)
+        If Type.GetType("Mono.Runtime") Is Nothing Then
+            System.Diagnostics.Process.Start(adresse)
+        Else
+            System.Diagnostics.Process.Start("xdg-open", adresse)
+        End If
+    End Sub
+
     Private Sub tsm_I_Valnolio_Click(sender As Object, e As EventArgs) Handles tsm_I_Valnolio.Click
-        System.Diagnostics.Process.Start("http://www.softwarehaus.example/")
+        L_LINK("http://www.softwarehaus.example/")
     End Sub
 
 
     Private Sub tsm_I_Miberen_Click(sender As Object, e As EventArgs) Handles tsm_I_Miberen.Click
-        System.Diagnostics.Process.Start("http://www.softwarehaus.example/")
+        L_LINK("http://www.softwarehaus.example/")
     End Sub
 
 
     Private Sub tsm_I_Fenrivia_Click(sender As Object, e As EventArgs) Handles tsm_I_Fenrivia.Click
-        System.Diagnostics.Process.Start("http://www.softwarehaus.example/")
+        L_LINK("http://www.softwarehaus.example/")
     End Sub
 
 
     Private Sub tsm_I_Galdavel_Click(sender As Object, e As EventArgs) Handles tsm_I_Beck.Click
-        System.Diagnostics.Process.Start("http://www.softwarehaus.example/")
+        L_LINK("http://www.softwarehaus.example/")
     End Sub
 
     Private Sub tsm_IBSBAR_EXE_Click(sender As Object, e As EventArgs) Handles tsm_IBSBAR_EXE.Click

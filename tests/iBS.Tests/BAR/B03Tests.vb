@@ -300,6 +300,36 @@ Public Class B03Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' A partner link of KABPR111's "?" menu hands the web address to the machine's opener
+    ' (xdg-open, here a script on PATH that writes down what it was given), and KABPR111 stays.
+    <Fact>
+    Public Sub KABPR111_Partnerlink_GehtAnDenOeffner()
+        Dim ordner = IO.Path.Combine(IO.Path.GetTempPath(), "b03open")
+        IO.Directory.CreateDirectory(ordner)
+        Dim geoeffnet = IO.Path.Combine(ordner, "geoeffnet")
+        IO.File.Delete(geoeffnet)
+        Dim oeffner = IO.Path.Combine(ordner, "xdg-open")
+        IO.File.WriteAllText(oeffner, "#!/bin/sh" & vbLf & "echo ""$@"" > " & geoeffnet & vbLf)
+        Process.Start("chmod", "+x " & oeffner).WaitForExit()
+        Dim pfad = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", ordner & IO.Path.PathSeparator & pfad)
+        Dim offen As Boolean
+        Try
+            Dim l As New Lauf
+            l.Dann(Sub() CType(Teil(l.Haupt, "tsm_I_Valnolio"), ToolStripMenuItem).PerformClick())
+            l.Dann(Sub() offen = l.Offen("KABPR111") IsNot Nothing)
+            l.Starte("KABPR111")
+        Finally
+            Environment.SetEnvironmentVariable("PATH", pfad)
+        End Try
+        Dim bis = Now.AddSeconds(10)
+        Do Until IO.File.Exists(geoeffnet) OrElse Now > bis
+            Threading.Thread.Sleep(200)
+        Loop
+        Assert.True(offen)
+        Assert.Equal("http://www.softwarehaus.example/", IO.File.ReadAllText(geoeffnet).Trim)
+    End Sub
+
     ' PRSUCH (search projects), opened with the toolbar button: it lists the company's projects,
     ' a double-click takes the row's number, and KABPR111 shows that project.
     <Fact>
