@@ -111,7 +111,6 @@ Partial Friend Class KABPR111
     Dim cbKABULV As New Odbc.OdbcCommandBuilder(daKABULV)
 
     Dim cbKABPOA As New Odbc.OdbcCommandBuilder(daKABPOA)
-    Dim cbKABKOA As New Odbc.OdbcCommandBuilder(daKABKOA)
 
     Dim dtPROTO As New DataTable
     Dim drPROTO As DataRow = dtPROTO.NewRow
