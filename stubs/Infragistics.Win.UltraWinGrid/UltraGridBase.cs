@@ -28,6 +28,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private bool viewDirty;
 		private bool templateLine;
 		private bool refreshQueued;
+		private bool followFirst, activationQueued;
 		private readonly System.Collections.Generic.List<UltraGridColumn> viewColumns = new System.Collections.Generic.List<UltraGridColumn>();
 		private readonly System.Collections.Generic.List<UltraGridRow> viewRows = new System.Collections.Generic.List<UltraGridRow>();
 		private readonly System.Collections.Generic.Dictionary<UltraGridBand, System.Collections.Generic.List<UltraGridColumn>> bandColumns
@@ -171,6 +172,7 @@ namespace Infragistics.Win.UltraWinGrid
 			rows = new RowsCollection(layout.Bands.Count > 0 ? layout.Bands[0] : null, null, boundList);
 			if (boundList != null) OnInitializeLayout(new InitializeLayoutEventArgs(layout));
 			rows.EnsureRows();
+			followFirst = true;
 			RefreshView();
 			EnsureView();
 		}
@@ -183,6 +185,8 @@ namespace Infragistics.Win.UltraWinGrid
 				Bind(false);
 				return;
 			}
+			// The data's current position goes to its first item when the list is reset or gets its first item.
+			if (e.ListChangedType == ListChangedType.Reset || (e.ListChangedType == ListChangedType.ItemAdded && boundList.Count == 1)) followFirst = true;
 			rows.ListChanged(e);
 		}
 
@@ -334,6 +338,7 @@ namespace Infragistics.Win.UltraWinGrid
 		{
 			base.OnHandleCreated(e);
 			EnsureView();
+			ActivateFirstRow();
 		}
 
 		/// <summary>Makes the view again if it is out of date, but not while the user edits a cell or a new row.</summary>
@@ -391,6 +396,27 @@ namespace Infragistics.Win.UltraWinGrid
 			SyncViewToActive(false);
 			if (selected != null) selected.WriteToView();
 			OnRowsRefreshed();
+			ActivateFirstRow();
+		}
+
+		/// <summary>
+		/// A grid follows the current position of its data: without an active row, the row of the first item
+		/// becomes active, as its line shows, once the code that bound or filled the data has run.
+		/// </summary>
+		private void ActivateFirstRow()
+		{
+			if (!followFirst || !IsHandleCreated || activationQueued) return;
+			activationQueued = true;
+			BeginInvoke((Action)(() =>
+			{
+				activationQueued = false;
+				EnsureView();
+				if (!followFirst || viewDirty) return;
+				followFirst = false;
+				if (this is UltraGrid && activeRow == null)
+					foreach (UltraGridRow row in viewRows)
+						if (row.ParentRow == null && row.ListIndex == 0) { SetActiveCore(row, null); break; }
+			}));
 		}
 
 		private static int Level(UltraGridRow row)

@@ -80,4 +80,45 @@ Public Class ScreenControlsTests
         Assert.Equal({True, False}, ticks)
     End Sub
 
+    ' KABEX215 (takeover from the reference project), opened with KABEN220's F2 for project B38X
+    ' with reference project B38Y: its list of the reference positions starts with the first row
+    ' active, as shown, so F8 ("Alle TL kopieren") without a click works on that position (which
+    ' has no sub-items to copy).
+    <Fact>
+    Public Sub KABEX215_F8_works_on_the_first_row_shown_active()
+        For Each nr In {"B38X", "B38Y"}
+            Sql("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = '" & nr & "'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = '" & nr & "'",
+                "DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = '" & nr & "'", "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = '" & nr & "'",
+                "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, ML, KFAK, ZFAK, BFAK) VALUES (1, '" & nr & "', 'A', '1', 'Lohn', 'Lohn', 'L', 'S', 'F', 45, 1, 1, 1)",
+                "INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1, REFERENZ) VALUES (1, '" & nr & "', 'TEST', 'A', 'Testbau', 'B38Y')",
+                "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP) VALUES (1, '" & nr & "', 1, 'N', 'Normalposition', 'F')",
+                "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, VA_MENGE, EP_KAL, EP_ZIEL, POSART, SCHUETTELN) VALUES " &
+                "(1, '" & nr & "', '   :   :   :   :  1:        :   ', 'T', 'Rohbau', 0, 0, 0, 0, NULL, 0), (1, '" & nr & "', '   :   :   :   :  1:      10:   ', 'F', 'Beton', 12.5, 0, 80, 0, '1', 0)")
+        Next
+        Dim aktiv As String = Nothing
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B38X")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABEN220")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F2")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEX215")
+                   Dim ro As UltraGrid = CType(B03Tests.Teil(f, "ROANZ"), UltraGrid)
+                   aktiv = If(ro.ActiveRow Is Nothing, Nothing, CStr(ro.ActiveRow.Cells("OZ").Value))
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        For Each n In {"KABEX215", "KABEN220"}
+            Dim maske As String = n
+            l.Dann(Sub()
+                       If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                   End Sub)
+        Next
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Glob("PROJEKT_REF") = ""
+        End Try
+        Assert.Equal("   :   :   :   :  1:      10:   ", aktiv)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Keine TL in der Position vorhanden!"))
+    End Sub
+
 End Class
