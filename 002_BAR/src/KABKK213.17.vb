@@ -117,7 +117,8 @@ Partial Public Class KABKK213
         k1_bez = iBSStr(dtKABKOA.Rows.Item(0).Item("KBEZ")).Trim
         ' A blank description is shown as "????", so the column header is never empty.
         If k1_bez = "" Then k1_bez = "????"
-        k1_zuf = iBSDec(dtKABKOA.Rows.Item(0).Item("BFAK"))
+        ' Column 1 takes hours, so its rate is ML x BFAK, as at the start (L_LESE_KOA).
+        k1_zuf = Math.Round(iBSDec(dtKABKOA.Rows.Item(0).Item("ML")) * iBSDec(dtKABKOA.Rows.Item(0).Item("BFAK")), 2, MidpointRounding.AwayFromZero)
         ' The list is rebuilt so the column shows the newly chosen cost type.
         L_OZ_LIST()
     End Sub

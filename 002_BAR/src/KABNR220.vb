@@ -1187,19 +1187,19 @@ Friend Class KABNR220
 						' whole-project run, so a single-position run adds on top of the stored
 						' values.
 						If KABZG220_MH = "FA" Then
-							dtKABKOA.Rows(iKO)("KOS_FA") = dtKABKOA.Rows(iKO)("KOS_FA") + KOSa + KOSanep
-							dtKABKOA.Rows(iKO)("STD_FA") = dtKABKOA.Rows(iKO)("STD_FA") + Math.Round(STDanep + STDa * _lvm, 2, MidpointRounding.AwayFromZero)
+							dtKABKOA.Rows(iKO)("KOS_FA") = iBSDec(dtKABKOA.Rows(iKO)("KOS_FA")) + KOSa + KOSanep
+							dtKABKOA.Rows(iKO)("STD_FA") = iBSDec(dtKABKOA.Rows(iKO)("STD_FA")) + Math.Round(STDanep + STDa * _lvm, 2, MidpointRounding.AwayFromZero)
 							AnzahlMO += 1
 						ElseIf KABZG220_MH = "VA" Then
-							dtKABKOA.Rows(iKO)("KOS_VA") = dtKABKOA.Rows(iKO)("KOS_VA") + KOSa
+							dtKABKOA.Rows(iKO)("KOS_VA") = iBSDec(dtKABKOA.Rows(iKO)("KOS_VA")) + KOSa
 							AnzahlMO += 1
-							dtKABKOA.Rows(iKO)("STD_VA") = dtKABKOA.Rows(iKO)("STD_VA") + Math.Round(STDa * _lvm, 2, MidpointRounding.AwayFromZero)
+							dtKABKOA.Rows(iKO)("STD_VA") = iBSDec(dtKABKOA.Rows(iKO)("STD_VA")) + Math.Round(STDa * _lvm, 2, MidpointRounding.AwayFromZero)
 						Else
-							dtKABKOA.Rows(iKO)("KOS_U") = dtKABKOA.Rows(iKO)("KOS_U") + KOSa
+							dtKABKOA.Rows(iKO)("KOS_U") = iBSDec(dtKABKOA.Rows(iKO)("KOS_U")) + KOSa
 							AnzahlMO += 2
-							dtKABKOA.Rows(iKO)("STUNDEN") = dtKABKOA.Rows(iKO)("STUNDEN") + Math.Round(STDa * _lvm, 2, MidpointRounding.AwayFromZero)
-							dtKABKOA.Rows(iKO)("KOS_D") = dtKABKOA.Rows(iKO)("KOS_D") + KOSa
-							dtKABKOA.Rows(iKO)("KOS_NEP") = dtKABKOA.Rows(iKO)("KOS_NEP") + KOSanep
+							dtKABKOA.Rows(iKO)("STUNDEN") = iBSDec(dtKABKOA.Rows(iKO)("STUNDEN")) + Math.Round(STDa * _lvm, 2, MidpointRounding.AwayFromZero)
+							dtKABKOA.Rows(iKO)("KOS_D") = iBSDec(dtKABKOA.Rows(iKO)("KOS_D")) + KOSa
+							dtKABKOA.Rows(iKO)("KOS_NEP") = iBSDec(dtKABKOA.Rows(iKO)("KOS_NEP")) + KOSanep
 						End If
 
 					Else
@@ -1216,13 +1216,13 @@ Friend Class KABNR220
 						End If
 
 						If KABZG220_MH = "FA" Then
-							dtKABKOA.Rows(iKO)("KOS_FA") = dtKABKOA.Rows(iKO)("KOS_FA") + KOSa + KOSanep
+							dtKABKOA.Rows(iKO)("KOS_FA") = iBSDec(dtKABKOA.Rows(iKO)("KOS_FA")) + KOSa + KOSanep
 						ElseIf KABZG220_MH = "VA" Then
-							dtKABKOA.Rows(iKO)("KOS_VA") = dtKABKOA.Rows(iKO)("KOS_VA") + KOSa
+							dtKABKOA.Rows(iKO)("KOS_VA") = iBSDec(dtKABKOA.Rows(iKO)("KOS_VA")) + KOSa
 						Else
-							dtKABKOA.Rows(iKO)("KOS_U") = dtKABKOA.Rows(iKO)("KOS_U") + KOSa
-							dtKABKOA.Rows(iKO)("KOS_D") = dtKABKOA.Rows(iKO)("KOS_D") + KOSa
-							dtKABKOA.Rows(iKO)("KOS_NEP") = dtKABKOA.Rows(iKO)("KOS_NEP") + KOSanep
+							dtKABKOA.Rows(iKO)("KOS_U") = iBSDec(dtKABKOA.Rows(iKO)("KOS_U")) + KOSa
+							dtKABKOA.Rows(iKO)("KOS_D") = iBSDec(dtKABKOA.Rows(iKO)("KOS_D")) + KOSa
+							dtKABKOA.Rows(iKO)("KOS_NEP") = iBSDec(dtKABKOA.Rows(iKO)("KOS_NEP")) + KOSanep
 						End If
 					End If
 

@@ -202,6 +202,7 @@ Partial Public Class KAL268
                     row.Item("OZ") = strOZX
                     row.Item("KURZTEXT") = strBESCHREIBUNG
                     row.Item("ME") = strME
+                    row.Item("LV_Menge") = iBSDec(Sub_GL)
 
                     row.Item("Sub_Name") = Sub_NAME
 

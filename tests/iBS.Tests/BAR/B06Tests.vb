@@ -493,6 +493,34 @@ Public Class B06Tests
         Assert.Equal({90D, 0D}, B03Tests.Abfrage(CnnKAIBS, "SELECT KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T' ORDER BY NR DESC").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))))
     End Sub
 
+    ' KABZW215 (Zielwertsuche) on cost elements entered in KABEN220 (material 70 at BFAK 1,10, cost
+    ' types whose sums KABKOA holds none of yet), opened on the position shown again: F8 raises the
+    ' element by (99 - 77) / 1,10 to 90, and the one-position recalculation gives the position the
+    ' target price 99 as its EP_KAL.
+    <Fact>
+    Public Sub Goal_seek_recalculates_the_position_to_the_target_price()
+        Dim l = MitKostenarten()
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEN220")
+                   Erfasse(f, "BEZ=Beton ME_=m3 KA_=200 KOS=70")
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        ' The screen shows the stored price again once it comes back to the position.
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F6")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F5")))
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_KABZW215"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABZW215")
+                   B03Tests.Teil(f, "DD_KA").Text = "Mat. [200]"
+                   B03Tests.Teil(f, "EP_SOLL").Value = 99D
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(90D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T'").Rows(0)(0)))
+        Assert.Equal(99D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT EP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = '   :   :   :   :  1:      10:   '").Rows(0)(0)))
+    End Sub
+
     ' KABAL220 (long text and note window), which KABEN220 opens when its option tsm_ANZ_LT is
     ' ticked, follows KABEN220 to position 01.0010, shows its long text and note, and F8 saves
     ' the edited note.

@@ -237,6 +237,38 @@ Public Class B07Tests
         Assert.Equal(2.5D, CDec(dt.Rows(0)("STD")))
     End Sub
 
+    ' KABKK213: a column defined anew through "Spalten neu definieren" takes its cost type's rate:
+    ' the hours column 1 set to wage 100 prices 0,8 h at ML 40 x BFAK 1,25, column 2 set to
+    ' material 200 prices 70 at BFAK 1,10; the position's EP is 40,00 + 77,00.
+    <Fact>
+    Public Sub Short_costing_prices_columns_defined_anew_at_their_cost_types_rates()
+        Projekt("B07D")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07D'")
+            Sql(cmd, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07D'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, ML, BFAK) VALUES (1, 'B07D', 'A', '100', 'Lohn', 'Lohn', 'L', 'S', 'F', 40, 1.25), (1, 'B07D', 'A', '200', 'Material', 'Mat.', 'M', 'B', 'F', 0, 1.1)")
+        End Using
+        Dim ep As String = Nothing
+        Menue("B07D", "KABKK213", Sub(l, f)
+                                      For Each s In {"1=100·Lohn", "2=200·Mat."}
+                                          Dim combo = CType(B03Tests.Teil(f, "tscb_SPADEF" & s.Split("="c)(0)), ToolStripComboBox)
+                                          combo.SelectedIndex = combo.Items.IndexOf(s.Split("="c)(1))
+                                      Next
+                                      Dim grid = CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                      For Each s In {"KA01=0,8", "KA02=70"}
+                                          Dim zeile = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).EndsWith("10:   "))
+                                          grid.ActiveCell = zeile.Cells(s.Split("="c)(0))
+                                          zeile.Cells(s.Split("="c)(0)).Value = s.Split("="c)(1)
+                                          grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                          grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                      Next
+                                      ep = CStr(grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).EndsWith("10:   ")).Cells("EP__").Value)
+                                  End Sub)
+        Assert.Equal("117,00", ep)
+        Assert.Equal("100=0.8/0 200=0/70", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT KA, STD, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07D' ORDER BY KA").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.##", Globalization.CultureInfo.InvariantCulture) & "/" & CDec(r(2)).ToString("0.##", Globalization.CultureInfo.InvariantCulture))))
+    End Sub
+
     ' KABNR220 (recalculation), opened by KABUM218's L_NR from KABKK213: it prices every position
     ' from its sub-items' cost elements in its Load (cost x factor x BFAK), stores EP_KAL and GP_KAL, sums the cost
     ' (cost x factor x quantity) into the cost type's KOS_D and closes itself.
@@ -305,8 +337,8 @@ Public Class B07Tests
 
     ' KAL268 (subcontractor services print), opened from KABPR111's menu with a template in the
     ' template folder, lists the cost elements of the project's subcontracting cost types (KAART
-    ' B), each marked; F8 with PDF chosen prints them to KAL268_<user>.PDF in TMPDIR, and closing
-    ' keeps the user's choices in KAVOR (L_SETZE_VG).
+    ' B), each marked; F8 with PDF chosen prints them with their position's quantity to
+    ' KAL268_<user>.PDF in TMPDIR, and closing keeps the user's choices in KAVOR (L_SETZE_VG).
     <Fact>
     Public Sub Subcontractor_print_prints_the_marked_elements_and_keeps_the_choices()
         Projekt("B07U")
@@ -326,6 +358,7 @@ Public Class B07Tests
         IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL268.LST", "")
         Dim liste As New List(Of String)
         Dim pdf As Boolean = False
+        Dim text As String = ""
         Dim l As New B03Tests.Lauf
         l.Dann(Sub()
                    B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
@@ -345,6 +378,11 @@ Public Class B07Tests
                End Sub)
         l.Dann(Sub()
                    pdf = IO.File.Exists(tmp & "KAL268_IBS.PDF")
+                   If pdf Then
+                       Using doc = PdfSharp.Pdf.IO.PdfReader.Open(tmp & "KAL268_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                           text = String.Join(vbLf, doc.Pages.Cast(Of PdfSharp.Pdf.PdfPage).Select(AddressOf DorvoNoTests.PageStrings))
+                       End Using
+                   End If
                    If l.Offen("KAL268") IsNot Nothing Then l.Offen("KAL268").Close()
                End Sub)
         l.Starte("KABPR111")
@@ -353,6 +391,7 @@ Public Class B07Tests
         Assert.Equal(New String() {}, l.Fehler.ToArray)
         Assert.Equal({"Estrich Meier/True"}, liste.ToArray)
         Assert.True(pdf)
+        Assert.Contains("| 10 | Beton | 12,500 |", text)
         Assert.Contains("CB_NU=T", drvor)
         Assert.Contains("AUSGABE=P", drvor)
     End Sub
