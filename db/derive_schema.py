@@ -262,7 +262,7 @@ BLOB_RE = re.compile(r'^(BILD|LOGO|DOKUMENT|BLOB|.*_BILD|BILD_.*|FOTO|UNTERSCHRI
 # pick it (GLSL_UST: firm, group and key; BV_BUERG, GLADKLW: the tie the code's clauses leave),
 # text the code writes into a group number, and the display columns that the master-data lists
 # (KASMA020 and the lists beside it) add to their own DataTables, which the tables must not hold.
-HAND_PK = {'GLSL_UST': ['FIRMA', 'GRP', 'SL_UST'], 'BV_BUERG': ['ID_ADRESSE'], 'GLADKLW': ['NR_GLADTEXT']}
+HAND_PK = {'GLSL_UST': ['FIRMA', 'GRP', 'SL_UST'], 'KABBIE': ['FIRMA', 'PROJEKT', 'NUMMER', 'BIETER'], 'BV_BUERG': ['ID_ADRESSE'], 'GLADKLW': ['NR_GLADTEXT']}
 HAND_TYPES = {'GLSL_UST': {'GRP': 'VARCHAR2(60)'}}
 DISPLAY_ONLY = {'KASGER': {'AFA_ANZ', 'BZ', 'EK', 'EP', 'OZ'}, 'KASLON': {'BZ', 'EK', 'OZ'}, 'KASMAT': {'BZ', 'EK', 'OZ'},
                 'KASTL': {'BZ', 'EK', 'OZ', 'ST'}}
