@@ -202,6 +202,179 @@ Public Class B05Tests
         End Using
     End Sub
 
+    ' KAL113 (print positions), opened from KABPR111's menu for B0708 after its OZ mask was typed
+    ' in KABOZ111 (2-digit stage, 4-digit position): the range 01.0010 to 01.0040 with a
+    ' template and PDF ticked writes TMPDIR\KAL113_<user>.PDF holding the positions' texts.
+    <Fact>
+    Public Sub Position_print_F8_writes_the_positions_of_the_range_to_the_PDF()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05P_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL113.LST", "")
+        Dim text As String = ""
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABOZ111")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABOZ111")
+                   B03Tests.Teil(f, "OZ_S1_STELLEN").Value = "2"
+                   B03Tests.Teil(f, "OZ_PO_STELLEN").Value = "4"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   If l.Offen("KABOZ111") IsNot Nothing Then l.Offen("KABOZ111").Close()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Klick(B03Tests.Teil(l.Haupt, "tsm_KAL113"))
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL113")
+                   B03Tests.Teil(f, "ST1_VON").Value = "01"
+                   B03Tests.Teil(f, "POS_VON").Value = "0010"
+                   B03Tests.Teil(f, "ST1_BIS").Value = "01"
+                   B03Tests.Teil(f, "POS_BIS").Value = "0040"
+                   B03Tests.Teil(f, "CB_PDF").Checked = True
+                   B03Tests.Teil(f, "CB_KT").Checked = True
+                   B03Tests.Teil(f, "CB_LT").Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   ' KABPR111 clears the user's files when it ends: the PDF is read before.
+                   If IO.File.Exists(tmp & "KAL113_IBS.PDF") Then text = PdfText(tmp & "KAL113_IBS.PDF")
+                   If l.Offen("KAL113") IsNot Nothing Then l.Offen("KAL113").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("keine Positionen") OrElse m.Contains("'0' Stellen"))
+        Assert.Contains("Beton C25/30", text)
+        Assert.Contains("Schalung", text)
+        Assert.Empty(l.Fehler)
+    End Sub
+
+    ' KABGL113 (Globaländerung), opened from KABPR111's menu for B0708: the discount button with
+    ' no position marked is refused; F2 marks every row, and the button, answered with the first
+    ' choice, writes the percentage typed into each marked position (KABPOS PROZENT).
+    <Fact>
+    Public Sub Global_change_writes_the_percentage_into_the_marked_positions()
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABGL113")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABGL113"), "B_NL")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABGL113")
+                   Klick(B03Tests.Teil(f, "F2"))
+                   B03Tests.Teil(f, "PROZENT").Value = -5D
+                   Klick(B03Tests.Teil(f, "B_NL"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABGL113").Close())
+        l.Starte("KABPR111")
+        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, PROZENT FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND KZ_STUFE = 'F' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim & " " & CDec(r(1)).ToString("0.##"))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Positionen markiert"))
+        Assert.Equal("10 -5|20 -5", String.Join("|", pos))
+        Assert.Empty(l.Fehler)
+    End Sub
+
+    ' KABSA113 (Sammeländerung), opened from KABPR111's menu for B0708: choosing "LV Mengen" in
+    ' its list of kinds opens the positions on their quantity, and a quantity typed into a
+    ' position's cell is written to KABPOS when the cell is left.
+    <Fact>
+    Public Sub Collective_change_writes_the_quantity_typed_into_the_position()
+        Dim l As New B03Tests.Lauf
+        Dim zeilen As New List(Of String)
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABSA113")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABSA113")
+                   Dim sa As UltraGrid = CType(B03Tests.Teil(f, "SAANZ"), UltraGrid)
+                   sa.ActiveCell = sa.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("S1").Value) = "01").Cells("ART")
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABSA113")
+                   Dim oz As UltraGrid = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   For Each r As UltraGridRow In oz.Rows
+                       zeilen.Add(CStr(r.Cells("OZ").Value).Split(":"c)(5).Trim & " " & CStr(r.Cells("LVME").Value))
+                   Next
+                   Dim zeile = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).Contains("  20:"))
+                   oz.ActiveCell = zeile.Cells("LVME")
+                   oz.PerformAction(UltraGridAction.EnterEditMode)
+                   zeile.Cells("LVME").Value = "7,25"
+                   oz.PerformAction(UltraGridAction.ExitEditMode)
+               End Sub)
+        l.Dann(Sub() l.Offen("KABSA113").Close())
+        l.Starte("KABPR111")
+        Dim menge = B03Tests.Abfrage(CnnKAIBS, "SELECT LV_MENGE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND OZ = '   :   :   :   :  1:      20:   '").Rows(0)(0)
+        Assert.Equal("10 12,500|20 3,000", String.Join("|", zeilen))
+        Assert.Equal(7.25D, CDec(menge))
+        Assert.Empty(l.Fehler)
+    End Sub
+
+    ' KABPO113 (positions), opened from KABPR111's menu for B03T after its OZ mask was typed in
+    ' KABOZ111 (2-digit stage, 4-digit position): each stage and position is keyed in its number
+    ' fields (left with the index field), given its short text, quantity, unit and long text, and
+    ' saved with F8; a stage number longer than the mask allows is refused.
+    <Fact>
+    Public Sub Positions_F8_saves_the_stages_and_positions_typed()
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B03T'")
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B03T")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABOZ111")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABOZ111")
+                   B03Tests.Teil(f, "OZ_S1_STELLEN").Value = "2"
+                   B03Tests.Teil(f, "OZ_PO_STELLEN").Value = "4"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   If l.Offen("KABOZ111") IsNot Nothing Then l.Offen("KABOZ111").Close()
+                   Klick(B03Tests.Teil(l.Haupt, "tsm_KABPO113"))
+               End Sub)
+        Dim verlasse = Sub(f As Form, feld As String) GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, feld), {EventArgs.Empty})
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPO113")
+                   B03Tests.Teil(f, "H_ST1").Value = "123"
+                   verlasse(f, "H_ST1")
+               End Sub)
+        For Each eingabe As String() In {New String() {"1", "", "Erdarbeiten", "", "", ""},
+                                        New String() {"1", "10", "Aushub Baugrube", "120,5", "m3", "Boden der Klasse 3 lösen und laden"},
+                                        New String() {"1", "20", "Verfüllen", "80", "m3", "Arbeitsraum lagenweise verfüllen"},
+                                        New String() {"2", "", "Mauerarbeiten", "", "", ""},
+                                        New String() {"2", "10", "Mauerwerk KS 24", "250", "m2", "Kalksandstein 24 cm, MG IIa"}}
+            Dim e As String() = eingabe
+            l.Dann(Sub()
+                       Dim f As Form = l.Offen("KABPO113")
+                       B03Tests.Teil(f, "H_ST1").Value = e(0)
+                       B03Tests.Teil(f, "H_POS").Value = e(1)
+                       B03Tests.Teil(f, "H_IND").Value = ""
+                       verlasse(f, "H_ST1")
+                       verlasse(f, "H_POS")
+                       verlasse(f, "H_IND")
+                   End Sub)
+            l.Dann(Sub()
+                       Dim f As Form = l.Offen("KABPO113")
+                       B03Tests.Teil(f, "H_TEXT").Value = e(2)
+                       If e(1) <> "" Then
+                           B03Tests.Teil(f, "LV_MENGE").Value = CDec(e(3))
+                           B03Tests.Teil(f, "H_ME").Value = e(4)
+                           B03Tests.Teil(f, "H_LANG").Value = e(5)
+                       End If
+                       Klick(B03Tests.Teil(f, "F8"))
+                   End Sub)
+        Next
+        l.Dann(Sub() l.Offen("KABPO113").Close())
+        l.Starte("KABPR111")
+        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE, DIM, LANG FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B03T' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(4).Trim & "." & CStr(r(0)).Split(":"c)(5).Trim & " " & CStr(r(1)) & " " & CStr(r(2)) & " " & CDec(r(3)).ToString("0.##") & " " & (r(4) & "").Trim & " " & (r(5) & "").Trim)
+        Assert.Equal({"1. T Erdarbeiten 0", "1.10 F Aushub Baugrube 120,5 m3 Boden der Klasse 3 lösen und laden", "1.20 F Verfüllen 80 m3 Arbeitsraum lagenweise verfüllen",
+                      "2. T Mauerarbeiten 0", "2.10 F Mauerwerk KS 24 250 m2 Kalksandstein 24 cm, MG IIa"}, pos.Select(Function(z) z.Trim))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("genau '2' Stellen"))
+        Assert.Empty(l.Fehler)
+    End Sub
+
+    ' The text a report stand-in wrote into the PDF, all pages joined.
+    Private Shared Function PdfText(datei As String) As String
+        Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(datei, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+            Return String.Join(vbLf, pdf.Pages.Cast(Of PdfSharp.Pdf.PdfPage).Select(AddressOf DorvoNoTests.PageStrings))
+        End Using
+    End Function
+
     Private Shared Sub Klick(ctl As Object)
         ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
     End Sub
