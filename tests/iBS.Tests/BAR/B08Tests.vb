@@ -404,11 +404,7 @@ Public Class B08Tests
                    For Each z In {({"2", "St", "Mauerwerk", "100"}), ({"3", "h", "Regie", "45"})}
                        Dim zeile = g.Rows(If(z(0) = "2", 0, 1))
                        For Each sp In {({"MEN", z(0)}), ({"ME_", z(1)}), ({"FAK", z(3)})}
-                           g.ActiveCell = zeile.Cells(sp(0))
-                           g.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
-                           Dim feld As Control = g.Controls.OfType(Of DataGridView).First.EditingControl
-                           If feld IsNot Nothing Then feld.Text = sp(1)
-                           g.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                           Tippe(g, zeile.Cells(sp(0)), sp(1))
                        Next
                        g.ActiveCell = zeile.Cells("BEZ")
                        B03Tests.Teil(rk, "RD_TEXT").Value = z(2)
@@ -424,6 +420,47 @@ Public Class B08Tests
         Assert.Equal(335D, CDec(kopf(1)))
         Assert.Equal(nummer, CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT RNR FROM KASBKR WHERE FIRMA = 1 AND JAHR = 0 AND BKR = 0").Rows(0)(0)))
     End Sub
+
+    ' KABRK300's invoice list (RKANZ): a paid amount, a payment date and a subject typed into the
+    ' row of a new invoice are checked and written to the invoice in KABRKO, the amount also as
+    ' the number the list sorts by; the row of a booked invoice is not changed and says so.
+    <Fact>
+    Public Sub Invoicing_list_writes_what_is_typed_into_it_and_keeps_booked_invoices()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('908006', '908007')")
+            For Each nr As String In {"908006", "908007"}
+                Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, ART, USTNR, RSUMME, ZSUMME, RDATUM, AG_NAME1) VALUES (1, 'R', 0, 0, ?, ?, 0, 'N', 1, 1000, 0, SYSDATE, 'Kunde GmbH')", nr, If(nr = "908006", "N", "B"))
+            Next
+        End Using
+        Dim zahlung As Object = Nothing, gesperrt As Boolean = False
+        Dim l As B03Tests.Lauf = Faktura(Sub(lauf, rk)
+                                             Dim g = CType(B03Tests.Teil(rk, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                             Dim zeile = Function(nr As String) g.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("RENR").Value).Trim = nr)
+                                             For Each sp In {({"ZSUM", "500"}), ({"ZDAT", "10.12.2026"}), ({"TE01", "Teilzahlung"})}
+                                                 Tippe(g, zeile("908006").Cells(sp(0)), sp(1))
+                                             Next
+                                             zahlung = zeile("908006").Cells("ZSUN").Value
+                                             gesperrt = Not Tippe(g, zeile("908007").Cells("ZSUM"), "700")
+                                         End Sub)
+        Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, ZSUMME, ZDATUM, TEXT_01 FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('908006', '908007') ORDER BY NUMMER")
+        Assert.Equal({"500", "10.12.2026", "Teilzahlung"}, {CDec(dt.Rows(0)("ZSUMME")).ToString("0"), CDate(dt.Rows(0)("ZDATUM")).ToString("dd.MM.yyyy"), CStr(dt.Rows(0)("TEXT_01")).Trim})
+        Assert.Equal(500D, CDec(zahlung))
+        Assert.True(gesperrt)
+        Assert.Equal(0D, CDec(dt.Rows(1)("ZSUMME")))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Gebuchte oder stornierte Rechnungen"))
+    End Sub
+
+    ' Types a value into a grid cell as the user does (activate, edit, leave); False where the cell
+    ' takes no input.
+    Private Shared Function Tippe(ByVal g As Infragistics.Win.UltraWinGrid.UltraGrid, ByVal zelle As Infragistics.Win.UltraWinGrid.UltraGridCell, ByVal wert As String) As Boolean
+        g.ActiveCell = zelle
+        g.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+        Dim feld As Control = g.Controls.OfType(Of DataGridView).First.EditingControl
+        If feld IsNot Nothing Then feld.Text = wert
+        g.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+        Return feld IsNot Nothing
+    End Function
 
     ' KABRK300's field captions (menu "Maskentexte", the text boxes of KABRK300_Kalkulation): a
     ' caption typed there names its field when the box is left and is kept for all users (KAVOR
