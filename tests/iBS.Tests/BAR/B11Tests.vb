@@ -142,6 +142,31 @@ Public Class B11Tests
         Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT STATUS FROM KASPST WHERE FIRMA = 1 AND STATUS = ?", "Q").Rows.Count)
     End Sub
 
+    ' KASST007 (project states) on an empty state table, as the sample has it: a new state typed
+    ' with Enter puts the cursor into its description; what is typed there is saved with F8.
+    <Fact>
+    Public Sub KASST007_new_state_gets_the_description_typed_after_Enter()
+        Ausfuehren("DELETE FROM KASPST WHERE FIRMA = 1")
+        Dim l As New B03Tests.Lauf
+        Dim fokus As Boolean
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASST007"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASST007"), "H_NUMMER").Value = "A"
+                   Taste(B03Tests.Teil(l.Offen("KASST007"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KASST007")
+                   fokus = CType(B03Tests.Teil(f, "BEZEICHNUNG"), Control).ContainsFocus
+                   B03Tests.Teil(f, "BEZEICHNUNG").Value = "Angebot"
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASST007").Close())
+        l.Starte("KABPR111")
+        Assert.Empty(l.Fehler)
+        Assert.True(fokus)
+        Assert.Equal("Angebot", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT BEZEICHNUNG FROM KASPST WHERE FIRMA = 1 AND STATUS = 'A'").Rows(0)(0)))
+    End Sub
+
     ' KASEU020 (Excel import), opened from the material screen KASMA020: each column copied from
     ' the sheet is pasted by a click on its grid header (NR, KT, ME, EP), and F8 writes one article
     ' per row into the chosen catalogue with its unit and price. (One row: the grid stand-in sorts
@@ -289,11 +314,8 @@ Public Class B11Tests
         End Using
     End Sub
 
-    ' Opens a catalogue screen from KABPR111's menu, for the user's catalogue B11T whose part
-    ' catalogues are B11G, B11L, B11M and B11S (each with an entry A), enters a new number with Enter, fills the fields given
-    ' and saves with F8. The number goes into the field schluessel, after the fields of kopf.
-    Private Shared Function NeuerEintrag(maske As String, nummer As String, felder As Dictionary(Of String, Object),
-                                         Optional schluessel As String = "H_NUMMER", Optional kopf As Dictionary(Of String, Object) = Nothing) As B03Tests.Lauf
+    ' The user's catalogue B11T and its part catalogues B11G, B11L, B11M and B11S, each with an entry A.
+    Private Shared Sub Kataloge()
         Ausfuehren("DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER IN ('B11T', 'B11G', 'B11L', 'B11M', 'B11S')",
                    "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ, UK_GE, UK_LO, UK_MA, UK_TL) VALUES (1, 'B11T', 'T', 'Testkatalog', 'B11G', 'B11L', 'B11M', 'B11S')",
                    "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11G', 'G', 'Geräte B11'), (1, 'B11L', 'L', 'Lohn B11'), (1, 'B11M', 'M', 'Material B11'), (1, 'B11S', 'S', 'Teilleistungen B11')",
@@ -306,6 +328,16 @@ Public Class B11Tests
                    "INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, ME) VALUES (1, 'B11M', 'A', 'Sand', 't')",
                    "INSERT INTO KAUSER (BENUTZER, PROJEKT) SELECT 'IBS', '0' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM KAUSER WHERE BENUTZER = 'IBS')",
                    "UPDATE KAUSER SET KATALOG = 'B11T' WHERE BENUTZER = 'IBS'")
+    End Sub
+
+    ' Opens a catalogue screen from KABPR111's menu, for the user's catalogue B11T whose part
+    ' catalogues are B11G, B11L, B11M and B11S (each with an entry A), enters a new number with Enter, fills the fields given
+    ' and saves with F8. The number goes into the field schluessel, after the fields of kopf; nach
+    ' sees the screen after Enter, before the fields are filled.
+    Private Shared Function NeuerEintrag(maske As String, nummer As String, felder As Dictionary(Of String, Object),
+                                         Optional schluessel As String = "H_NUMMER", Optional kopf As Dictionary(Of String, Object) = Nothing,
+                                         Optional nach As Action(Of Form) = Nothing) As B03Tests.Lauf
+        Kataloge()
         Dim l As New B03Tests.Lauf
         l.Dann(Sub() Klick(l.Haupt, "tsm_" & maske))
         l.Dann(Sub()
@@ -318,6 +350,7 @@ Public Class B11Tests
                    Taste(B03Tests.Teil(l.Offen(maske), schluessel), Keys.Return)
                End Sub)
         l.Dann(Sub()
+                   If nach IsNot Nothing Then nach(l.Offen(maske))
                    For Each f In felder
                        B03Tests.Teil(l.Offen(maske), f.Key).Value = f.Value
                    Next
@@ -340,6 +373,34 @@ Public Class B11Tests
         Assert.Equal("Std", CStr(ge.Rows(0)("ME")))
         Assert.Equal(12.5D, CDec(ge.Rows(0)("AFA")))
         Assert.Equal(4.25D, CDec(ge.Rows(0)("REP")))
+    End Sub
+
+    ' KASGE022 on the user's equipment catalogue with the entries A and B: F12 on the last entry,
+    ' answered with "Satz löschen", deletes it and steps back to the entry before it.
+    <Fact>
+    Public Sub KASGE022_deleting_the_last_entry_steps_back_to_the_one_before()
+        Kataloge()
+        Ausfuehren("INSERT INTO KASGER (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11G', 'B', 'Walze', 'Std')")
+        Dim l As New B03Tests.Lauf
+        Dim gezeigt As String = Nothing
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASGE022"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASGE022"), "H_NUMMER").Value = "B"
+                   Taste(B03Tests.Teil(l.Offen("KASGE022"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KASGE022"), "F8"))
+        l.Dann(Sub()
+                   l.Antwort = "F2"
+                   Klick(l.Offen("KASGE022"), "F12")
+               End Sub)
+        l.Dann(Sub()
+                   gezeigt = CStr(B03Tests.Teil(l.Offen("KASGE022"), "H_NUMMER").Value)
+                   l.Offen("KASGE022").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Assert.Equal("A", gezeigt)
+        Assert.Equal({"A"}, B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER FROM KASGER WHERE FIRMA = 1 AND KATALOG = 'B11G'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray)
     End Sub
 
     ' KASLO024 (labour), opened from KABPR111's menu on the user's labour catalogue: a new number
@@ -399,13 +460,18 @@ Public Class B11Tests
         Assert.Equal("Dachdecker B11", CStr(gw.Rows(0)("BEZ1")))
     End Sub
 
-    ' KASFO080 (formula modules), opened from KABPR111's menu: a new number makes the module as a
-    ' copy of the one shown, F8 stores its name, formula and variable.
+    ' KASFO080 (formula modules), opened from KABPR111's menu on an empty formula table, as the
+    ' sample has it: the first number entered with Enter makes the module (as a copy of the
+    ' placeholder "0"), the cursor stands in its name, and F8 stores its name, formula and variable.
     <Fact>
-    Public Sub KASFO080_new_formula_is_saved()
-        Ausfuehren("DELETE FROM KASFOR WHERE NUMMER IN ('A', 'B11F')", "INSERT INTO KASFOR (NUMMER, BEZ, HFOR) VALUES ('A', 'Fläche', 'L*B')")
-        NeuerEintrag("KASFO080", "B11F", New Dictionary(Of String, Object) From {{"BEZ", "Rechteck B11"}, {"HFOR", "A*B"}, {"VAR01", "A"}})
-        Dim fo As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, HFOR, VAR01 FROM KASFOR WHERE NUMMER = ?", "B11F")
+    Public Sub KASFO080_first_formula_is_saved()
+        Ausfuehren("DELETE FROM KASFOR")
+        Dim imNamen As Boolean
+        Dim l = NeuerEintrag("KASFO080", "1", New Dictionary(Of String, Object) From {{"BEZ", "Rechteck B11"}, {"HFOR", "A*B"}, {"VAR01", "A"}},
+                             nach:=Sub(f) imNamen = CType(B03Tests.Teil(f, "BEZ"), Control).ContainsFocus)
+        Assert.Empty(l.Fehler)
+        Assert.True(imNamen)
+        Dim fo As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, HFOR, VAR01 FROM KASFOR WHERE NUMMER = ?", "1")
         Assert.Equal(1, fo.Rows.Count)
         Assert.Equal("Rechteck B11", CStr(fo.Rows(0)("BEZ")))
         Assert.Equal("A*B", CStr(fo.Rows(0)("HFOR")))
