@@ -329,6 +329,7 @@ Public Class B10Tests
         l.Dann(Sub() Klick(l.Offen("KAL350"), "F3"))
         l.Dann(Sub()
                    B03Tests.Teil(l.Offen("KAL350"), "CB_PDF").Checked = True
+                   ' The number typed again: the editor stand-in hands F3's number to F8 as a number.
                    B03Tests.Teil(l.Offen("KAL350"), "H_BNR").Value = CStr(B03Tests.Teil(l.Offen("KAL350"), "H_BNR").Text)
                    ' The quantities of the take-off sheets (list quantity), sheet 01.
                    B03Tests.Teil(l.Offen("KAL350"), "DD_MKZ").Value = "3"
@@ -430,6 +431,54 @@ Public Class B10Tests
         Assert.Equal({4000D, 1D, 70D, 7D}, {CDec(buchungen.Rows(0)("SACH_KTO")), CDec(buchungen.Rows(0)("LFD_NR")), CDec(buchungen.Rows(0)("BETRAG")), CDec(buchungen.Rows(0)("MENGE"))})
         Assert.Equal({"m2", "Kalksandstein"}, {CStr(buchungen.Rows(0)("ME")), CStr(buchungen.Rows(0)("STAMM_TEXT"))})
         Assert.Contains(l.Meldungen, Function(m) m.Contains("für '1' Projekt(e) die Sollkosten übergeben"))
+    End Sub
+
+    ' KABUB795 on a cost element typed in KABEN220 (material 200 at 10 per m2 for 01.0010, saved
+    ' with F8) and the sheet's take-off of 7 m2: F8 posts 7 x 10 to the project's cost centre on
+    ' the cost type's account.
+    <Fact>
+    Public Sub KABUB795_posts_the_cost_elements_typed_in_KABEN220()
+        Dim monat As New Date(Date.Today.Year, Date.Today.Month, 1)
+        Dim oz As String = "   :   :   :   :  1:      10:   "
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each befehl In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B10U3'", "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, KOSTENSTELLE, KZ_SOLL_BEBU, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B10U3', 'Lager', 4713, 'T', 2, 4, 0)",
+                                "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NURTEXT, NEP) VALUES (1, 'B10U3', 1, 'N', 'Normalposition', 'F', 'F')",
+                                "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, EP_KAL, EP_ZIEL, POSART) VALUES (1, 'B10U3', '" & oz & "', 'F', 'Mauerwerk', 7, 0, 0, '1')",
+                                "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, BEBU_SACH, ML, ZFAK, BFAK, KFAK, BGK, AGK, WUG, MIT_FAK, MIT_LEI) VALUES (1, 'B10U3', 'A', '200', 'Material', 'Mat.', 'M', 'B', 'F', 4000, 0, 1, 1, 1, 1, 1, 1, 'T', 'T')",
+                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, DATUM_ERF) VALUES (1, 'B10U3', '01', 'Erdgeschoss', ?)",
+                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG) VALUES (1, 'B10U3', '0001A1', '" & oz & "', '01', '2*3,5', 7)"}
+                cmd.CommandText = befehl
+                cmd.Parameters.Clear()
+                If befehl.Contains("?") Then cmd.Parameters.Add("DATUM_ERF", OdbcType.DateTime).Value = monat.AddDays(9)
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10U_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B10U3")
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABEN220"))
+        l.Dann(Sub()
+                   B06Tests.Erfasse(l.Offen("KABEN220"), "BEZ=Kalksandstein ME_=m2 KA_=200 KOS=10")
+                   Klick(l.Offen("KABEN220"), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABUB795"))
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Dim f As Form = l.Offen("KABUB795")
+                   B03Tests.Teil(f, "MONAT").Value = monat
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       r.Cells("MARK").Value = (CStr(r.Cells("NUMMER").Value).Trim = "B10U3")
+                   Next
+                   Klick(f, "F8")
+               End Sub)
+        Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(B02Tests).TypeHandle)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Dim buchungen As DataTable = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT SACH_KTO, BETRAG, MENGE, STAMM_TEXT FROM CTEPOS WHERE FIRMA = 1 AND KST = 4713")
+        Assert.Equal({"4000 70 7 Kalksandstein"}, buchungen.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0") & " " & CDec(r(1)).ToString("0.##") & " " & CDec(r(2)).ToString("0.##") & " " & CStr(r(3)).Trim).ToArray)
     End Sub
 
     ' KAL374K (list for the Excel macro), opened with B_KAPELLMANN from KAL374 (from KABPR111's
