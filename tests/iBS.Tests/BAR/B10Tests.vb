@@ -166,25 +166,29 @@ Public Class B10Tests
         Return If(vorher.Rows.Count = 0, DBNull.Value, vorher.Rows(0)(0))
     End Function
 
-    ' Opens a print screen from KABPR111's menu for the user's current project B10T, with an empty template <vorlage>.LST in
+    ' Types the cost element of B10T's position in KABEN220, then opens a print screen from
+    ' KABPR111's menu for the user's current project B10T, with an empty template <vorlage>.LST in
     ' the template folder, chooses PDF and the given options and prints with F8; asserts that
     ' <screen>_..._<user>.PDF was written to TMPDIR, that the screen then closed and gave KABPR111
     ' back to the user, and returns the data the screen handed to the report (its LLDRUCK).
     Private Shared Function DruckeProjekt(maske As String, vorlage As String, ParamArray optionen() As String) As DataSet
         Projekt()
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, KOS, KOF) VALUES (1, 'B10T', '   :   :   :   :  1:      10:   ', 0, 1, '1', 'Maurer', 1, 25, 1)", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
         Dim vorher As Object = AktuellesProjekt("B10T")
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10L_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp & "DV")
         IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & vorlage & ".LST", "")
         Dim l As New B03Tests.Lauf
+        ' The position's cost element (wage 1, 25 per unit), typed in KABEN220.
+        B03Tests.Aktuell(l, "B10T")
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABEN220"))
+        l.Dann(Sub()
+                   B06Tests.Erfasse(l.Offen("KABEN220"), "BEZ=Maurer KA_=1 KOS=25")
+                   Klick(l.Offen("KABEN220"), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
         l.Dann(Sub()
                    B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
                    B03Tests.Glob("TMPDIR") = tmp
-                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B10T"
                    Klick(l.Haupt, "tsm_" & maske)
                End Sub)
         Dim seiten As Integer = 0
