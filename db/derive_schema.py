@@ -259,12 +259,13 @@ NUM_RE = re.compile(r'^(FIRMA|.*_FIRMA|LFDNR|.*_LFDNR|IDENT|ID|JAHR|MONAT|.*MENG
 CLOB_RE = re.compile(r'^(DATEN|TEXT|.*RTF.*|.*LANGTEXT.*|.*LANG|NOTIZ|BEMERKUNG.*|.*_XML|XML|KOMMENTAR_LANG)$')
 BLOB_RE = re.compile(r'^(BILD|LOGO|DOKUMENT|BLOB|.*_BILD|BILD_.*|FOTO|UNTERSCHRIFT)$')
 # What the code's SQL does not tell: keys where its WHERE clauses name a row by fewer columns than
-# pick it (GLSL_UST: firm, group and key; KABRDA: an invoice's lines; BV_BUERG, GLADKLW: the tie
-# the code's clauses leave),
+# pick it (GLSL_UST: firm, group and key; KABRDA: an invoice's lines; KASEKT: a sub-item's cost
+# lines, numbered EKT; BV_BUERG, GLADKLW: the tie the code's clauses leave),
 # text the code writes into a group number, and the display columns that the master-data lists
 # (KASMA020 and the lists beside it) add to their own DataTables, which the tables must not hold.
 HAND_PK = {'GLSL_UST': ['FIRMA', 'GRP', 'SL_UST'], 'BV_BUERG': ['ID_ADRESSE'], 'GLADKLW': ['NR_GLADTEXT'],
-           'KABRDA': ['BKR', 'FIRMA', 'JAHR', 'NUMMER', 'TYP', 'ZEILE']}
+           'KABRDA': ['BKR', 'FIRMA', 'JAHR', 'NUMMER', 'TYP', 'ZEILE'],
+           'KASEKT': ['FIRMA', 'KATALOG', 'NUMMER', 'EKT']}
 HAND_TYPES = {'GLSL_UST': {'GRP': 'VARCHAR2(60)'}}
 DISPLAY_ONLY = {'KASGER': {'AFA_ANZ', 'BZ', 'EK', 'EP', 'OZ'}, 'KASLON': {'BZ', 'EK', 'OZ'}, 'KASMAT': {'BZ', 'EK', 'OZ'},
                 'KASTL': {'BZ', 'EK', 'OZ', 'ST'}}

@@ -490,14 +490,31 @@ Public Class B11Tests
     End Sub
 
     ' KASTL030 (sub-items), opened from KABPR111's menu on the user's sub-item catalogue: a new
-    ' number makes the sub-item, F8 stores its name and unit.
+    ' number makes the sub-item; a double click on the labour entry, then (with "Material" ticked)
+    ' on the material entry adds a cost line each, and F8 stores its name and unit with both lines.
     <Fact>
-    Public Sub KASTL030_new_sub_item_is_saved()
-        NeuerEintrag("KASTL030", "B11S", New Dictionary(Of String, Object) From {{"BEZ", "Putz B11"}, {"H_ME", "m2"}})
+    Public Sub KASTL030_new_sub_item_is_saved_with_two_cost_lines()
+        Ausfuehren("DELETE FROM KASEKT WHERE FIRMA = 1 AND KATALOG = 'B11S'")
+        Dim waehle = Sub(f As Form, art As String, liste As String)
+                         CType(B03Tests.Teil(f, art), CheckBox).Checked = True
+                         GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, art), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                         Dim grid = CType(B03Tests.Teil(f, liste), UltraGrid)
+                         grid.ActiveRow = grid.Rows(0)
+                         GetType(Control).GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, 5, 30, 0)})
+                     End Sub
+        Dim l = NeuerEintrag("KASTL030", "B11S", New Dictionary(Of String, Object) From {{"BEZ", "Putz B11"}, {"H_ME", "m2"}},
+                             nach:=Sub(f)
+                                       Ausfuehren("UPDATE KASLON SET KA = '1', STD = 0.5 WHERE FIRMA = 1 AND KATALOG = 'B11L'", "UPDATE KASMAT SET KA = '2', KPREIS = 12 WHERE FIRMA = 1 AND KATALOG = 'B11M'")
+                                       waehle(f, "CB_LO", "LOANZ")
+                                       waehle(f, "CB_MA", "MAANZ")
+                                   End Sub)
+        Assert.Empty(l.Fehler)
         Dim tl As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, ME FROM KASTL WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = ?", "B11S", "B11S")
         Assert.Equal(1, tl.Rows.Count)
         Assert.Equal("Putz B11", CStr(tl.Rows(0)("BEZ")))
         Assert.Equal("m2", CStr(tl.Rows(0)("ME")))
+        Dim ek = B03Tests.Abfrage(CnnKAIBS, "SELECT EKT, ART, BEZ FROM KASEKT WHERE FIRMA = 1 AND KATALOG = 'B11S' AND NUMMER = 'B11S' ORDER BY EKT")
+        Assert.Equal({"1 L Helfer", "2 M Sand"}, ek.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & " " & CStr(r(1)) & " " & CStr(r(2))).ToArray)
     End Sub
 
 End Class
