@@ -470,6 +470,27 @@ Partial Class KABEU111
         Me.GB_EIN.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
+        ' The menu and the tool bar: the screen's functions, options and help, each entry under the
+        ' text of the panel or question it opens; Calvavel and ITM only for the companies L_START names.
+        Me.mnuPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmFunktion, Me.tsm_OPTIONEN, Me.tsm_HILFE})
+        Me.tsmFunktion.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_DIREKT, Me.tsm_EXCEL, Me.ToolStripSeparator18, Me.tsm_LOE, Me.ToolStripSeparator19, Me.tsm_QUICKY, Me.tsm_NORM, Me.ToolStripSeparator4, Me.tsm_ENDE})
+        Me.tsm_LOE.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_LOE_OZ, Me.ToolStripSeparator12, Me.tsm_LOE_LV, Me.tsm_LOE_ME, Me.tsm_LOE_KT, Me.tsm_LOE_LT, Me.tsm_LOE_EP, Me.tsm_LOE_DO})
+        Me.tsm_OPTIONEN.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_LVADD, Me.ToolStripSeparator13, Me.tsm_SCHRIST, Me.tsm_TT, Me.ToolStripSeparator14, Me.tsm_FAVI})
+        Me.tsm_HILFE.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_INFO})
+        Me.toolstripPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsbHardCopy, Me.tsb_CALC, Me.ToolStripSeparator3, Me.tsb_QUICKY, Me.ToolStripSeparator5, Me.NEU_DIREKT, Me.tsb_NORM, Me.B_DELCB, Me.ToolStripSeparator7, Me.tstb_Q, Me.tstb_Z, Me.tsb_QZ, Me.ToolStripSeparator8, Me.tsb_Calvavel, Me.tsb_ITM})
+        For Each eintrag In {({Me.tsmFunktion, "Funktionen"}), ({Me.tsm_DIREKT, "Einlesen aus Excel direkt"}), ({Me.tsm_EXCEL, "Excelsheet wählen"}), ({Me.tsm_LOE, "Spalte löschen"}),
+                             ({Me.tsm_LOE_OZ, "OZ"}), ({Me.tsm_LOE_LV, "Menge"}), ({Me.tsm_LOE_ME, "ME"}), ({Me.tsm_LOE_KT, "Kurztext"}), ({Me.tsm_LOE_LT, "Langtext"}), ({Me.tsm_LOE_EP, "EP"}),
+                             ({Me.tsm_LOE_DO, "Druck OZ"}), ({Me.tsm_QUICKY, "Programmfavoriten"}), ({Me.tsm_NORM, "Maske normieren"}), ({Me.tsm_ENDE, "Ende"}), ({Me.tsm_OPTIONEN, "Optionen"}),
+                             ({Me.tsm_LVADD, "LV Mengen addieren"}), ({Me.tsm_SCHRIST, "Starke Schriftstärke"}), ({Me.tsm_TT, "Tooltips anzeigen"}), ({Me.tsm_FAVI, "Fernwartung"}), ({Me.tsm_HILFE, "?"}),
+                             ({Me.tsm_INFO, "Info"}), ({Me.tsbHardCopy, "Hardcopy"}), ({Me.tsb_CALC, "Rechner"}), ({Me.tsb_QUICKY, "Programmfavoriten"}), ({Me.NEU_DIREKT, "Einlesen aus Excel direkt"}),
+                             ({Me.tsb_NORM, "Maske normieren"}), ({Me.B_DELCB, "Zwischenablage löschen"}), ({Me.tsb_QZ, "Zeichen ersetzen"}), ({Me.tsb_Calvavel, "Calvavel"}), ({Me.tsb_ITM, "Teilmengen"})}
+            CType(eintrag(0), System.Windows.Forms.ToolStripItem).Text = CStr(eintrag(1))
+        Next
+        Me.tsm_LVADD.CheckOnClick = True
+        Me.tsm_SCHRIST.CheckOnClick = True
+        Me.tsm_TT.CheckOnClick = True
+        Me.tsb_Calvavel.Visible = False
+        Me.tsb_ITM.Visible = False
         InitializeComponentPart2()
         InitializeComponentPart3()
         InitializeComponentPart4()

@@ -786,7 +786,7 @@ Public Class B02Tests
         End Using
     End Sub
 
-    ' KABEU111 (722 Datenimport Excel): the new-sheet import reads the rows of an Excel file into
+    ' KABEU111 (722 Datenimport Excel): the tool bar's direct import (NEU_DIREKT) reads the rows of an Excel file into
     ' the grid by the columns given for OZ, quantity, unit and short text; a click on a row makes
     ' the numbering pattern, F2 takes it over, and F8 writes the positions into the project.
     <Fact>
@@ -796,7 +796,11 @@ Public Class B02Tests
         Mappe(datei, {New String() {"01.0010", "12,5", "m3", "Beton C25/30"}, New String() {"01.0020", "40", "m2", "Schalung"}})
         Dim zeilen As Integer = -1
         Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F3", "F1"))
-        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "tsm_DIREKT")))
+        Dim imBalken As Boolean
+        s.Dann(Sub(f)
+                   imBalken = CType(B03Tests.Teil(f, "toolstripPGM"), ToolStrip).Items.Contains(B03Tests.Teil(f, "NEU_DIREKT"))
+                   Klick(B03Tests.Teil(f, "NEU_DIREKT"))
+               End Sub)
         s.Dann(Sub(f)
                    B03Tests.Teil(f, "NEU_EIN").Value = datei
                    B03Tests.Teil(f, "NEU_ZVON").Value = "1"
@@ -815,6 +819,7 @@ Public Class B02Tests
                End Sub)
         s.Dann(Sub(f) Klick(B03Tests.Teil(f, "F8")))
         s.Starte("KABEU111")
+        Assert.True(imBalken)
         Assert.Equal(2, zeilen)
         Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '2' Positionen eingelesen."))
         Dim pos = Positionen()
