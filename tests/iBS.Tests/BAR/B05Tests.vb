@@ -299,15 +299,19 @@ Public Class B05Tests
         Assert.Empty(l.Fehler)
     End Sub
 
-    ' KABPO113 (positions), opened from KABPR111's menu for B03T after its OZ mask was typed in
-    ' KABOZ111 (2-digit stage, 4-digit position): each stage and position is keyed in its number
-    ' fields (left with the index field), given its short text, quantity, unit and long text, and
-    ' saved with F8; a stage number longer than the mask allows is refused.
+    ' KABPO113 (positions), opened from KABPR111's menu for B05P, made new in Kennung (template
+    ' '0'), after its OZ mask was typed in KABOZ111 (2-digit stage, 4-digit position): each stage
+    ' and position is keyed in its number fields (left with the index field), given its short
+    ' text, quantity, unit and long text, and saved with F8; a stage number longer than the mask
+    ' allows is refused.
     <Fact>
     Public Sub Positions_F8_saves_the_stages_and_positions_typed()
-        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B03T'")
+        For Each tabelle In {"KABPRO WHERE NUMMER", "KABPOS WHERE PROJEKT", "KABKOA WHERE PROJEKT", "KABPOA WHERE PROJEKT"}
+            B03Tests.Abfrage(CnnKAIBS, "DELETE FROM " & tabelle & " = 'B05P' AND FIRMA = 1")
+        Next
         Dim l As New B03Tests.Lauf
-        OzMaske(l, "B03T")
+        l.Dann(Sub() B03Tests.Kennung(l, "B05P"))
+        OzMaske(l, "B05P")
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABPO113")))
         Dim verlasse = Sub(f As Form, feld As String) GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, feld), {EventArgs.Empty})
         l.Dann(Sub()
@@ -343,7 +347,7 @@ Public Class B05Tests
         Next
         l.Dann(Sub() l.Offen("KABPO113").Close())
         l.Starte("KABPR111")
-        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE, DIM, LANG FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B03T' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(4).Trim & "." & CStr(r(0)).Split(":"c)(5).Trim & " " & CStr(r(1)) & " " & CStr(r(2)) & " " & CDec(r(3)).ToString("0.##") & " " & (r(4) & "").Trim & " " & (r(5) & "").Trim)
+        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE, DIM, LANG FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05P' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(4).Trim & "." & CStr(r(0)).Split(":"c)(5).Trim & " " & CStr(r(1)) & " " & CStr(r(2)) & " " & CDec(r(3)).ToString("0.##") & " " & (r(4) & "").Trim & " " & (r(5) & "").Trim)
         Assert.Equal({"1. T Erdarbeiten 0", "1.10 F Aushub Baugrube 120,5 m3 Boden der Klasse 3 lösen und laden", "1.20 F Verfüllen 80 m3 Arbeitsraum lagenweise verfüllen",
                       "2. T Mauerarbeiten 0", "2.10 F Mauerwerk KS 24 250 m2 Kalksandstein 24 cm, MG IIa"}, pos.Select(Function(z) z.Trim))
         Assert.Contains(l.Meldungen, Function(m) m.Contains("genau '2' Stellen"))
