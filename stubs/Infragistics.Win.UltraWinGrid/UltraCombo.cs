@@ -171,9 +171,10 @@ namespace Infragistics.Win.UltraWinGrid
 			SetValue(newValue, row, false);
 		}
 
-		/// <summary>Sets value and row; showAgain puts the selected row's text back in the box.</summary>
+		/// <summary>Sets value and row (without a value, DBNull included, it is Nothing); showAgain puts the selected row's text back in the box.</summary>
 		private void SetValue(object newValue, UltraGridRow row, bool showAgain)
 		{
+			if (newValue is DBNull) newValue = null;
 			bool changed = !Equals(newValue, value);
 			value = newValue;
 			selectedRow = row;

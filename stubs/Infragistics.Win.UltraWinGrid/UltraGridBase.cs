@@ -28,7 +28,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private bool viewDirty;
 		private bool templateLine;
 		private bool refreshQueued;
-		private bool followFirst, activationQueued;
+		private bool followFirst, activationQueued, inCellActivate;
 		private readonly System.Collections.Generic.List<UltraGridColumn> viewColumns = new System.Collections.Generic.List<UltraGridColumn>();
 		private readonly System.Collections.Generic.List<UltraGridRow> viewRows = new System.Collections.Generic.List<UltraGridRow>();
 		private readonly System.Collections.Generic.Dictionary<UltraGridBand, System.Collections.Generic.List<UltraGridColumn>> bandColumns
@@ -274,7 +274,24 @@ namespace Infragistics.Win.UltraWinGrid
 				activeCell = cell;
 				SyncViewToActive(true);
 			}
-			if (cell != null && cell != oldCell) OnAfterCellActivate();
+			if (cell != null && cell != oldCell) RaiseAfterCellActivate();
+		}
+
+		/// <summary>
+		/// AfterCellActivate for the new active cell. A handler that activates other cells sees them at once; when it
+		/// returns, the event is raised again only if it left another cell active than the one it ran for.
+		/// </summary>
+		private void RaiseAfterCellActivate()
+		{
+			if (inCellActivate) return;
+			inCellActivate = true;
+			try
+			{
+				UltraGridCell raised;
+				do { raised = activeCell; OnAfterCellActivate(); }
+				while (activeCell != null && activeCell != raised);
+			}
+			finally { inCellActivate = false; }
 		}
 
 		private void ActivateFromView()

@@ -1,5 +1,5 @@
 // Stand-in for Infragistics.Win.UltraWinEditors.TextEditorControlBase (Infragistics.Win assembly, not
-// served): an editor showing a TextBox; typing changes Text and Value and raises ValueChanged.
+// served): an editor showing a TextBox; its Value is its text, and typing changes it and raises ValueChanged.
 using System;
 using System.Windows.Forms;
 
@@ -8,42 +8,22 @@ namespace Infragistics.Win.UltraWinEditors
     public abstract class TextEditorControlBase : EditorButtonControlBase
     {
         private readonly TextBox textBox = new TextBox();
-        private object value;
-        private bool settingValue;
 
         protected TextEditorControlBase()
         {
             Host(textBox);
             textBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            textBox.TextChanged += (s, e) =>
-            {
-                if (!settingValue)
-                    value = textBox.Text;
-                OnValueChanged(EventArgs.Empty);
-            };
+            textBox.TextChanged += (s, e) => OnValueChanged(EventArgs.Empty);
             Size = new System.Drawing.Size(100, textBox.PreferredHeight);
         }
 
         protected TextBox TextBox { get { return textBox; } }
 
-        /// <summary>The value last set, or the typed text.</summary>
+        /// <summary>The text: a value set (a number, say) is shown and read back as its text; empty is an empty string.</summary>
         public override object Value
         {
-            get { return value ?? (object)textBox.Text; }
-            set
-            {
-                settingValue = true;
-                try
-                {
-                    this.value = value;
-                    string text = value == null || value is DBNull ? "" : value.ToString();
-                    textBox.Text = text;
-                }
-                finally
-                {
-                    settingValue = false;
-                }
-            }
+            get { return textBox.Text; }
+            set { textBox.Text = value == null || value is DBNull ? "" : value.ToString(); }
         }
 
         public int MaxLength { get { return textBox.MaxLength; } set { textBox.MaxLength = value; } }

@@ -1,7 +1,7 @@
 // Stand-in for Infragistics.Win.UltraWinEditors.UltraNumericEditor (Infragistics.Win assembly, not served):
 // a number field (a TextBox) that takes digits, the decimal separator and a minus sign as its MaskInput
 // allows ("-nnn,nnn.nn": n a digit, '-' a sign, '.' the decimals), keeps Value within MinValue..MaxValue
-// and shows it with the mask's decimals. Empty is DBNull when Nullable, else 0; Nothing set stays Nothing when Nullable.
+// and shows it with the mask's decimals. Empty (or Nothing, DBNull or "" set) is Nothing when Nullable, else 0.
 using System;
 using System.Globalization;
 using System.Windows.Forms;
@@ -95,9 +95,8 @@ namespace Infragistics.Win.UltraWinEditors
 
         private object Convert(object v)
         {
-            if (v == null && Nullable) return null;
             if (v == null || v is DBNull || (v is string && ((string)v).Trim().Length == 0))
-                return Nullable ? (object)DBNull.Value : Convert(0);
+                return Nullable ? null : Convert(0);
             if (v is string)
                 return Parse((string)v);
             switch (numericType)
@@ -113,7 +112,7 @@ namespace Infragistics.Win.UltraWinEditors
             double number;
             text = text.Trim();
             if (text.Length == 0 || text == "-")
-                return Nullable ? (object)DBNull.Value : Convert(0);
+                return Nullable ? null : Convert(0);
             if (!double.TryParse(text, NumberStyles.Number, CultureInfo.CurrentCulture, out number))
                 return value;
             return Convert(number);

@@ -6,8 +6,8 @@ Imports Infragistics.Win.UltraWinGrid
 Imports Xunit
 
 ' The steps of the screens that rest on how their grids and editors behave: a click into a
-' check-box cell, the first row active after binding, the cell activation events, a click into a
-' grid after its columns were made again, and what the editors' Value gives.
+' check-box cell, the first row active after binding, the cell activation events and what the
+' editors' Value gives.
 Public Class ScreenControlsTests
     Implements IDisposable
 
@@ -19,12 +19,21 @@ Public Class ScreenControlsTests
         GC.WaitForPendingFinalizers()
     End Sub
 
-    Private Shared Sub Klick(ctl As Object)
-        ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
+    ''' <summary>Clicks a button or menu entry; what its handler throws is kept in Ausnahmen.</summary>
+    Private Sub Klick(ctl As Object)
+        Try
+            ctl.GetType().GetMethod("PerformClick").Invoke(ctl, Nothing)
+        Catch ex As TargetInvocationException
+            Ausnahmen.Add(ex.InnerException.Message)
+        End Try
     End Sub
 
     Private Shared Sub Sql(ParamArray befehle() As String)
-        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS)
+        SqlIn(B03Tests.CnnKAIBS, befehle)
+    End Sub
+
+    Private Shared Sub SqlIn(verbindung As String, ParamArray befehle() As String)
+        Using cnn As New OdbcConnection(verbindung)
             cnn.Open()
             For Each befehl As String In befehle
                 Using cmd As New OdbcCommand(befehl, cnn)
@@ -119,6 +128,97 @@ Public Class ScreenControlsTests
         End Try
         Assert.Equal("   :   :   :   :  1:      10:   ", aktiv)
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Keine TL in der Position vorhanden!"))
+    End Sub
+
+    ' KABGO115 (trades and bidders), opened from KABPR111's menu for project B0708 whose trade 01
+    ' has bidder 7 with a price on position 10: in price entry (tsm_PREIN) a click on the bidder
+    ' opens its prices with the unit price of the first position ready to type; the screen's own
+    ' AfterCellActivate moves through the row and back to that cell.
+    <Fact>
+    Public Sub KABGO115_click_on_a_bidder_opens_its_price_entry()
+        Sql("DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B0708'",
+            "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB, EP) VALUES (1, 'B0708', '   :   :   :   :  1:      10:   ', '01', '0', 0), (1, 'B0708', '   :   :   :   :  1:      10:   ', '01', '7', 85)")
+        Dim l As New B03Tests.Lauf
+        Dim zelle As String = Nothing, bearbeitet As Boolean
+        Dim go = Function() l.Offen("KABGO115")
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABGO115")))
+        l.Dann(Sub() Klicke(B03Tests.Teil(go(), "PGANZ"), 0, "BEZ"))
+        l.Dann(Sub()
+                   B03Tests.Teil(go(), "tsm_PREIN").Checked = True
+                   Klicke(B03Tests.Teil(go(), "BIANZ"), 0, "NAM")
+               End Sub)
+        l.Dann(Sub()
+                   Dim prein As UltraGrid = CType(B03Tests.Teil(go(), "PREIN"), UltraGrid)
+                   zelle = If(prein.ActiveCell Is Nothing, Nothing, prein.ActiveCell.Column.Key)
+                   bearbeitet = prein.IsInEditMode
+                   go().Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Empty(Ausnahmen)
+        Assert.Equal("EP1", zelle)
+        Assert.True(bearbeitet)
+    End Sub
+
+    ' GLADRESSEN (addresses): with an address shown (found by F8 and chosen in the list), "Neuer
+    ' Satz" empties the fields for a new address without an error: the emptied number (a
+    ' nullable numeric editor) reads as Nothing, which the field checks take for 0.
+    <Fact>
+    Public Sub GLADRESSEN_new_record_while_an_address_is_shown()
+        SqlIn(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT = 990381", "INSERT INTO GLADRES (IDENT, NAME1, STATUS) VALUES (990381, 'Testbau Neu', 'A')")
+        B03Tests.Anmelden()
+        Dim l As New B03Tests.Lauf
+        Dim gezeigt As Object, ident As Object
+        Using frm As New GL.GLADRESSEN
+            frm.Show()
+            Application.DoEvents()
+            Klick(B03Tests.Teil(frm, "btnSpeichern"))
+            Application.DoEvents()
+            Dim liste As UltraGrid = CType(B03Tests.Teil(frm, "ugAnzeige"), UltraGrid)
+            liste.ActiveRow = liste.Rows.Cast(Of UltraGridRow).Single(Function(r) CLng(r.Cells("IDENT").Value) = 990381)
+            Application.DoEvents()
+            gezeigt = B03Tests.Teil(frm, "uneIDENT").Value
+            Klick(B03Tests.Teil(frm, "btnNeu"))
+            Application.DoEvents()
+            ident = B03Tests.Teil(frm, "uneIDENT").Value
+        End Using
+        Assert.Equal(990381L, CLng(gezeigt))
+        Assert.Empty(l.Fehler)
+        Assert.Null(ident)
+    End Sub
+
+    ' KAL350 (invoice print) for project B0708 on a range of measurement numbers (BEREICH B):
+    ' F3 proposes the range's next number in H_BNR, and F8 then checks that number (a text field
+    ' reads back the number as its text) and prints to PDF.
+    <Fact>
+    Public Sub KAL350_F8_after_F3_checks_the_proposed_number_and_prints()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "SC38_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL350_STD.LST", "")
+        Sql("DELETE FROM KASBKR WHERE FIRMA = 1", "INSERT INTO KASBKR (FIRMA, JAHR, BKR, RNR, BEZ, BEREICH) VALUES (1, " & Date.Today.Year & ", 96, 40, 'Aufmaß 2026', 'B')")
+        Dim l As New B03Tests.Lauf
+        Dim nummer As Object = Nothing, pdf As Boolean
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Klick(B03Tests.Teil(l.Haupt, "tsm_KAL350"))
+               End Sub)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KAL350"), "F3")))
+        l.Dann(Sub()
+                   nummer = B03Tests.Teil(l.Offen("KAL350"), "H_BNR").Value
+                   B03Tests.Teil(l.Offen("KAL350"), "CB_PDF").Checked = True
+                   Klick(B03Tests.Teil(l.Offen("KAL350"), "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   pdf = IO.File.Exists(tmp & "KAL350_IBS.PDF")
+                   If l.Offen("KAL350") IsNot Nothing Then l.Offen("KAL350").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Empty(Ausnahmen)
+        Assert.Equal("41", nummer)
+        Assert.True(pdf)
     End Sub
 
 End Class
