@@ -15,9 +15,10 @@ ALTER TABLE KABKOA DROP COLUMN IF EXISTS AGA, DROP COLUMN IF EXISTS AGP, DROP CO
   DROP COLUMN IF EXISTS STD, DROP COLUMN IF EXISTS SUM, DROP COLUMN IF EXISTS UMB,
   DROP COLUMN IF EXISTS UMP, DROP COLUMN IF EXISTS UMR, DROP COLUMN IF EXISTS UPR,
   DROP COLUMN IF EXISTS WUA, DROP COLUMN IF EXISTS WUP, DROP COLUMN IF EXISTS ZFA;
--- KABPR111 opens the chunk's screens (KABRK300, KAL250 ... KABVA220) for a project of company 1.
+-- KABPR111 opens the chunk's screens (KABRK300, KAL250 ... KABVA220) for a project of company 1; its OZ
+-- mask (a two-digit stage, four-digit positions) reads the stage part its positions carry.
 DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B0708';
-INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1, KUBEZ2, KDNR) VALUES (1, 'B0708', 'MUSTER', 'A', 'Musterbau Schule', 'Neubau Turnhalle', '10000');
+INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1, KUBEZ2, KDNR, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B0708', 'MUSTER', 'A', 'Musterbau Schule', 'Neubau Turnhalle', '10000', 2, 4, 0);
 -- The costing lists of project B0708 (KAL268 subcontractors, KABUR255 original costing) read its
 -- cost types: wages, material, equipment and subcontracting.
 DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B0708';

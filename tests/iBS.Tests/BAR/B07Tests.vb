@@ -269,6 +269,26 @@ Public Class B07Tests
         Assert.Equal("100=0.8/0 200=0/70", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT KA, STD, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07D' ORDER BY KA").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.##", Globalization.CultureInfo.InvariantCulture) & "/" & CDec(r(2)).ToString("0.##", Globalization.CultureInfo.InvariantCulture))))
     End Sub
 
+    ' KABUR255 (Urkalkulation) opened from KABPR111's menu for the sample project B0708: F11 offers
+    ' the print range as the project's stage with its positions, read by the project's OZ mask.
+    <Fact>
+    Public Sub Original_costing_F11_lists_the_stage_and_its_positions()
+        Dim zeilen As New List(Of String)
+        Menue("B0708", "KABUR255", Sub(l, f)
+                                       CType(B03Tests.Teil(f, "F11"), Control).GetType().GetMethod("PerformClick").Invoke(B03Tests.Teil(f, "F11"), Nothing)
+                                       For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                                           zeilen.Add(r.Cells("TX").Text)
+                                           zeilen.AddRange(r.ChildBands(0).Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Select(Function(k) k.Cells("TX").Text))
+                                       Next
+                                       ' F7 leaves the print setup before the screen closes.
+                                       CType(B03Tests.Teil(f, "F7"), Control).GetType().GetMethod("PerformClick").Invoke(B03Tests.Teil(f, "F7"), Nothing)
+                                   End Sub)
+        ' The settings KABUR255 kept for the user go, as Original_costing_prints_the_project_to_PDF
+        ' starts from none (with these kept its print does not end).
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'KABUR255' AND BENUTZER = 'IBS'")
+        Assert.Equal({"01 Rohbau", "01.0010 Beton C25/30", "01.0020 Schalung"}, zeilen)
+    End Sub
+
     ' KABNR220 (recalculation), opened by KABUM218's L_NR from KABKK213: it prices every position
     ' from its sub-items' cost elements in its Load (cost x factor x BFAK), stores EP_KAL and GP_KAL, sums the cost
     ' (cost x factor x quantity) into the cost type's KOS_D and closes itself.
