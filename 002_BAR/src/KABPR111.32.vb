@@ -104,7 +104,7 @@ Partial Friend Class KABPR111
 
     Dim daKABKOE As New Odbc.OdbcDataAdapter
     Dim dtKABKOE As New DataTable
-    Dim cbKABKOE As New Odbc.OdbcCommandBuilder
+    Dim cbKABKOE As New Odbc.OdbcCommandBuilder(daKABKOE)
 
     Dim daKABULV As New Odbc.OdbcDataAdapter
     Dim dtKABULV As New DataTable
