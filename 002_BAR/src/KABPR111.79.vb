@@ -6,7 +6,8 @@ Partial Friend Class KABPR111
     ''' binds the grids and reads the settings (L_HOLE_VG), loads the global and user settings
     ''' (LADE_GLOBAL, LADE_USER, as iBSMENU does at its start), records the program start in KAVOR
     ''' (L_ANMELDEN), fills the favourites and the project favourites (L_HOLE_PF), the status list
-    ''' (L_HOLE_ST), reads the project filter (L_HOLE_PR), lists the projects, shows today's
+    ''' (L_HOLE_ST), reads the project filter (L_HOLE_PR) and the company's project-number pattern
+    ''' (L_HOLE_PM, which offers Projekt anlegen when there is one), lists the projects, shows today's
     ''' follow-ups (L_HOLE_WV) and the user's current project ("0" is none).
     ''' </summary>
     Private Sub L_START()
@@ -28,6 +29,7 @@ Partial Friend Class KABPR111
         L_HOLE_PF()
         L_HOLE_ST()
         L_HOLE_PR()
+        L_HOLE_PM()
         L_PR_LIST()
         L_HOLE_WV()
         If BAR_Global.PROJEKT_NR <> "0" Then L_ANZ_PRO(BAR_Global.PROJEKT_NR)

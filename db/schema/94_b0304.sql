@@ -9,6 +9,10 @@ INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1, KUBEZ2, BAUHERR, OZ_
 DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B03T';
 INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, KOMMENTAR, DRNEP, GAEB, ASTRA, NEP, NURTEXT) VALUES (1, 'B03T', 1, 'N', 'Normalposition', 'Normalposition', 'F', 'N', 'N', 'F', 'F');
 INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, KOMMENTAR, DRNEP, GAEB, ASTRA, NEP, NURTEXT) VALUES (1, 'B03T', 2, 'E', 'Eventualposition', 'Bedarfsposition', 'F', 'E', 'E', 'T', 'F');
+-- KABPR111's Projekt anlegen numbers a new project after the company's pattern (KAVOR, the company
+-- as three digits, user PROJEKT): the last number given, its digits counted up.
+DELETE FROM KAVOR WHERE PROGRAMM = '001' AND BENUTZER = 'PROJEKT';
+INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('001', 'PROJEKT', 'Projektkennung=P26-000' || CHR(27));
 USE DBIBS;
 -- KABAZ111/KABKD111 read the VAT rates of the company (group GLOBAL) for the project's USTNR.
 DELETE FROM GLSL_UST WHERE FIRMA = 1 AND GRP = 'GLOBAL' AND SL_UST IN (1, 2);

@@ -330,6 +330,18 @@ Public Class B03Tests
         Assert.Equal("http://www.softwarehaus.example/", IO.File.ReadAllText(geoeffnet).Trim)
     End Sub
 
+    ' Funktionen > Projekt anlegen numbers the new project after the company's pattern (the sample's
+    ' P26-000 gives P26-001), creates it on "Ja" and keeps its number as the next pattern.
+    <Fact>
+    Public Sub KABPR111_ProjektAnlegen_NummeriertNachDemMuster()
+        Dim l As New Lauf
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsm_ANLAGE"), ToolStripMenuItem).PerformClick())
+        l.Starte("KABPR111")
+        Assert.Equal(1, Abfrage(CnnKAIBS, "SELECT NUMMER FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "P26-001").Rows.Count)
+        Assert.Equal("Projektkennung=P26-001", CStr(Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = '001' AND BENUTZER = 'PROJEKT'").Rows(0)(0)).TrimEnd(Chr(27)))
+        Assert.Empty(l.Fehler)
+    End Sub
+
     ' PRSUCH (search projects), opened with the toolbar button: it lists the company's projects,
     ' a double-click takes the row's number, and KABPR111 shows that project.
     <Fact>
