@@ -142,7 +142,7 @@ Partial Public Class iBSMENU
                 Exit Sub
             End If
 
-            Dim drVor As String = CType(dtKAVOR.Rows(0).Item("DRVOR"), String)
+            Dim drVor As String = iBSStr(dtKAVOR.Rows(0).Item("DRVOR"))
             ' A zero value is treated as unset and replaced by 40.
             PVANZ_ZH = iBSInt(GetItemID(drVor, "PVANZ_ZH"))
             If PVANZ_ZH = 0 Then
@@ -612,7 +612,7 @@ Partial Public Class iBSMENU
 
             End If
 
-            drAufteil = CType(dtKAVOR.Rows(0).Item("DRVOR"), String)
+            drAufteil = iBSStr(dtKAVOR.Rows(0).Item("DRVOR"))
 
             splitterpos = 0
 

@@ -452,6 +452,28 @@ Public Class StartTests
         Assert.Contains("KABPR111", fenster)
     End Sub
 
+    ' iBSMENU's start reads the user's KAUSER row (the current project), the user's KABPR111 list
+    ' options and its own window row in KAVOR, which the first start wrote with an empty DRVOR
+    ' (stored as NULL): all with no error,
+    ' and a project row activated becomes the user's current project.
+    <Fact>
+    Public Sub Main_menu_starts_again_and_makes_the_activated_project_current()
+        Sql(CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM IN ('iBSMENU', 'KABPR111') AND BENUTZER = 'IBS'")
+        Sql(CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('iBSMENU', 'IBS', '')")
+        Sql(CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABPR111', 'IBS', 'PVANZ_ZH=40')")
+        Dim seit = CInt(Abfrage(CnnDBIBS, "SELECT NVL(MAX(LFDNR),0) FROM ADLOGBUCH").Rows(0)(0))
+        Dim menu = Hauptmenue("STANDARD")
+        Schritte(New List(Of String),
+                 Sub() menu.Show(),
+                 Sub()
+                     Dim grid = CType(Teil(menu, "PRANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                     grid.ActiveRow = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B0708")
+                 End Sub,
+                 Sub() menu.Close())
+        Assert.Equal("B0708", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = 'IBS'").Rows(0)(0)).Trim)
+        Assert.Empty(Abfrage(CnnDBIBS, "SELECT LTEXT FROM ADLOGBUCH WHERE SPEZIAL_FUNKTION = 'FEHLER' AND LFDNR > ?", seit).Rows)
+    End Sub
+
     ' The hard-coded Administration menu starts the GL screens through iBSMENU's PGMStart (GL
     ' names are found with ProgrammAusGLModule); each opened program stands under Fenster and
     ' in the active list until it is closed.
