@@ -99,7 +99,9 @@ Public Class AMAIL
                 Smtp_Server.UseDefaultCredentials = False
                 Smtp_Server.Credentials = New System.Net.NetworkCredential(absender_benutzer, absender_passwort)
             Else
-                Smtp_Server.UseDefaultCredentials = True
+                ' The user's default network credentials, as UseDefaultCredentials = True sets them
+                ' (Mono's SmtpClient refuses that setter with NotImplementedException).
+                Smtp_Server.Credentials = System.Net.CredentialCache.DefaultNetworkCredentials
             End If
 
             Dim E_Mail As New System.Net.Mail.MailMessage()

@@ -387,6 +387,7 @@ Partial Public Class KADGL920
                 ALF_FNR = FIRMA
             ElseIf iBSStr(GetItemID(DRVOR, "CB_ALF_FIRMA")).Trim = "T" Then
                 ALF_FNR = PR_FIRMA
+                CB_ALF_FIRMA.Checked = True
             Else
                 ALF_FNR = FIRMA
             End If

@@ -159,7 +159,8 @@ Public Class B01Tests
         Assert.Empty(l.Meldungen)
     End Sub
 
-    ' KADGL920 (global settings) F8 writes the fields into the GLOBAL row of all users in KAVOR.
+    ' KADGL920 (global settings) F8 writes the fields into the GLOBAL row of all users in KAVOR,
+    ' the settings it was opened with kept (the sample row's CB_ALF_FIRMA=T).
     <Fact>
     Public Sub KADGL920_F8_speichert_die_Globaldaten()
         Dim l As New B03Tests.Lauf
@@ -172,6 +173,7 @@ Public Class B01Tests
             l.Starte("KADGL920")
             Dim drvor As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'").Rows(0)(0))
             Assert.Contains("RTF_CPI=13" & Chr(27), drvor)
+            Assert.Contains("CB_ALF_FIRMA=T" & Chr(27), drvor)
             Assert.Contains(l.Meldungen, Function(m) m.Contains("Globaldaten wurden gespeichert"))
             ' The save reloads the globals (LADE_GLOBAL) that the screens read.
             Assert.Equal(13, CInt(B03Tests.Glob("RTF_CPI")))
@@ -438,7 +440,8 @@ Public Class B01Tests
     End Function
 
     ' AMAIL (mail dispatch, started by name) F8 sends the typed mail with its attachment and the
-    ' user's standard text through the SMTP server of the user's mail settings (KAVOR EMAIL).
+    ' user's standard text through the SMTP server of the user's mail settings (KAVOR EMAIL), here
+    ' one without authentication.
     <Fact>
     Public Sub AMAIL_sendet_die_Mail_ueber_den_Server_der_Benutzereinstellung()
         Dim port As Integer
@@ -449,7 +452,7 @@ Public Class B01Tests
         Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
         Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('EMAIL', 'IBS', ?)",
             "ABSENDER_ADRESSE=bau@firma.example" & esc & "ABSENDER_NAME=Bau" & esc & "ABSENDER_SMTP=127.0.0.1" & esc &
-            "ABSENDER_PORT=" & port & esc & "ABSENDER_AUTH=T" & esc & "ABSENDER_BENUTZER=bau" & esc & "ABSENDER_PASSWORT=geheim" & esc & "ABSENDER_TEXT=Gruss vom Bau" & esc)
+            "ABSENDER_PORT=" & port & esc & "ABSENDER_AUTH=F" & esc & "ABSENDER_TEXT=Gruss vom Bau" & esc)
         Try
             Dim l As New B03Tests.Lauf
             l.Dann(Sub()
