@@ -350,7 +350,8 @@ Partial Public Class QUICKY
             cmdKAUSERZ.Parameters.Add("BENUTZER", OdbcType.Char).Value = AppVar.BENUTZER
             cmdKAUSERZ.CommandType = CommandType.Text
             daKAUSERZ.SelectCommand = cmdKAUSERZ
-            ' dtKAUSERZ is not cleared before Fill; only Rows(0) is read and written.
+            ' Cleared first: only Rows(0) is read and written, and it must be the row as stored now.
+            dtKAUSERZ.Clear()
             daKAUSERZ.Fill(dtKAUSERZ)
         Catch ex As Exception
             Dim st As New StackTrace()

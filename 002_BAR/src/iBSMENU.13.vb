@@ -174,6 +174,8 @@ Partial Public Class iBSMENU : Inherits CYLARIA.ENTW.iBS.iBSForm
             Exit Sub
         Finally
             Me.Enabled = True
+            ' The marker left by the dialog (no project chosen in it) is no project number.
+            If BAR_Global.PROZUF_NR = "PROZUF_NR" Then BAR_Global.PROZUF_NR = ""
         End Try
 
     End Sub
