@@ -248,6 +248,10 @@ Public Class B08Tests
             cnn.Open()
             Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908010'")
             Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, ART, USTNR, RSUMME, RDATUM) VALUES (1, 'R', 0, 0, '908010', 'D', 0, 'N', 1, 1000, SYSDATE)")
+            ' KABRK300 opens on its newest invoice and totals it from its lines: a newer one without lines
+            ' is shown, so the printed invoice keeps the sum it was printed with.
+            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908011'")
+            Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, ART, USTNR, RSUMME, RDATUM) VALUES (1, 'R', 0, 0, '908011', 'N', 0, 'N', 1, 0, SYSDATE)")
         End Using
         Using cnn As New OdbcConnection(CnnDBIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
