@@ -221,4 +221,36 @@ Public Class ScreenControlsTests
         Assert.True(pdf)
     End Sub
 
+    ' KABBL310 (measurement sheets), opened with KABME310's F3 for project B38M: sheet 07, which
+    ' has no cost unit, is read with Enter (its cost unit combo gets no value) and F8 saves its
+    ' new text without offering a cost unit to copy.
+    <Fact>
+    Public Sub KABBL310_F8_saves_a_sheet_without_cost_unit()
+        Sql("DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM IN ('KABME310', 'KABBL310')",
+            "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B38M'", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B38M'",
+            "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B38M'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B38M'",
+            "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1) VALUES (1, 'B38M', 'Aufmass B38')",
+            "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, DRUCK_OZ, TEXT, DIM) VALUES (1, 'B38M', '010010', '01.0010', 'Mauerwerk', 'm2')",
+            "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01) VALUES (1, 'B38M', '07', 'Erdgeschoss')",
+            "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG, MKZ) VALUES (1, 'B38M', '0001A1', '010010', '07', '2*2,5', 5, 3)")
+        Dim l As New B03Tests.Lauf
+        Dim bl = Function() l.Offen("KABBL310")
+        B03Tests.Aktuell(l, "B38M")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABME310")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABME310"), "F3")))
+        l.Dann(Sub()
+                   B03Tests.Teil(bl(), "H_BLATT").Value = "07"
+                   GetType(Control).GetMethod("OnKeyDown", Alle).Invoke(B03Tests.Teil(bl(), "H_BLATT"), {New KeyEventArgs(Keys.Return)})
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(bl(), "TEXT_01").Value = "Kellergeschoss"
+                   Klick(B03Tests.Teil(bl(), "F8"))
+               End Sub)
+        l.Dann(Sub() bl().Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Empty(Ausnahmen)
+        Assert.Equal("Kellergeschoss", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT_01 FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B38M' AND BLATT = '07'").Rows(0)(0)))
+    End Sub
+
 End Class
