@@ -32,7 +32,8 @@ Partial Friend Class KABPR111
         L_HOLE_PM()
         L_PR_LIST()
         L_HOLE_WV()
-        If BAR_Global.PROJEKT_NR <> "0" Then L_ANZ_PRO(BAR_Global.PROJEKT_NR)
+        ' Only the project that the user's KAUSER row names (L_HOLE_VG falls back to another one).
+        If BAR_Global.dtKAUSER.Rows.Count > 0 AndAlso BAR_Global.PROJEKT_NR <> "0" AndAlso iBSStr(BAR_Global.dtKAUSER.Rows(0)("PROJEKT")).Trim = BAR_Global.PROJEKT_NR Then L_ANZ_PRO(BAR_Global.PROJEKT_NR)
         StartMerker = False
     End Sub
 

@@ -281,6 +281,8 @@ Public Class StartTests
         Sql(CnnKAIBS, "DELETE FROM KASFIT WHERE FIRMA = 1")
         Sql(CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'BARSTART' AND BENUTZER = 'IBS'")
         Sql(CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('BARSTART', 'IBS', 'X')")
+        ' No current project (as in the sample), so that KABPR111 starts under the program's title.
+        Sql(CnnKAIBS, "UPDATE KAUSER SET PROJEKT = '0' WHERE BENUTZER = 'IBS'")
         Dim kasfit As DataTable = Nothing
         Using bar As New BarProzess("KABPR111", "IBS")
             bar.Laufe(60, Function(offen)
@@ -647,6 +649,8 @@ Public Class StartTests
         Sql(CnnDBIBS, "DELETE FROM ADFAUSER WHERE BENUTZER = 'STARTT'")
         Sql(CnnDBIBS, "INSERT INTO ADFAUSER (VERFAHREN, BENUTZER, FIRMA, USERLEVEL) VALUES ('KA', 'STARTT', 1, 9)")
         Sql(CnnKAIBS, "DELETE FROM KAUSERZ WHERE BENUTZER = 'STARTT'")
+        ' A new user: no current project yet (the project window's first start writes the row).
+        Sql(CnnKAIBS, "DELETE FROM KAUSER WHERE BENUTZER = 'STARTT'")
         If flags <> "" Then Sql(CnnKAIBS, "INSERT INTO KAUSERZ (BENUTZER, DATEN) VALUES ('STARTT', ?)", flags)
         Sql(CnnKAIBS, "UPDATE KAVOR SET DRVOR = ? WHERE PROGRAMM = 'MENUE' AND BENUTZER = 'firma'", menue)
         Dim anmeldungen = CInt(Abfrage(CnnDBIBS, "SELECT COUNT(*) FROM ADANMELD WHERE BENUTZER = 'STARTT'").Rows(0)(0))
