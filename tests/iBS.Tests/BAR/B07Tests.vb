@@ -935,4 +935,54 @@ Public Class B07Tests
         Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
+    ' KAL285 (price comparison print), opened from KABPR111's menu with a template: a click ticks
+    ' the project's trade and F8 with PDF chosen prints it to KAL285_<user>.PDF in TMPDIR.
+    <Fact>
+    Public Sub Price_comparison_prints_the_ticked_trade_to_PDF()
+        Projekt("B07P")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B07P'")
+            Sql(cmd, "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB, EP) VALUES (1, 'B07P', '   :   :   :   :  1:      10:   ', '01', 0, NULL), (1, 'B07P', '   :   :   :   :  1:      10:   ', '01', 7, 90)")
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07P_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL285.LST", "")
+        Dim tick As Object = Nothing, seiten As Integer = 0
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07P"
+               End Sub)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KAL285"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim gw As Infragistics.Win.UltraWinGrid.UltraGrid = CType(B03Tests.Teil(l.Offen("KAL285"), "GWANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   Dim view As DataGridView = gw.Controls.OfType(Of DataGridView)().Single()
+                   Dim r As Drawing.Rectangle = view.GetCellDisplayRectangle(view.Columns("DRU").Index, 0, False)
+                   For Each m In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+                       GetType(DataGridView).GetMethod(m, Alle).Invoke(view, {New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)})
+                   Next
+                   tick = gw.Rows(0).Cells("DRU").Value
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KAL285"), "CB_PDF").Checked = True
+                   B03Tests.Teil(l.Offen("KAL285"), "F8").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   If IO.File.Exists(tmp & "KAL285_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & "KAL285_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                           seiten = pdf.PageCount
+                       End Using
+                   End If
+                   If l.Offen("KAL285") IsNot Nothing Then l.Offen("KAL285").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal(True, tick)
+        Assert.True(seiten > 0)
+    End Sub
+
 End Class
