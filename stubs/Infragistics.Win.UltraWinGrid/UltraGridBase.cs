@@ -418,7 +418,7 @@ namespace Infragistics.Win.UltraWinGrid
 
 		/// <summary>
 		/// A grid follows the current position of its data: without an active row, the row of the first item
-		/// becomes active, as its line shows, once the code that bound or filled the data has run.
+		/// becomes the active row, as its line shows, once the code that bound or filled the data has run.
 		/// </summary>
 		private void ActivateFirstRow()
 		{
@@ -430,9 +430,11 @@ namespace Infragistics.Win.UltraWinGrid
 				EnsureView();
 				if (!followFirst || viewDirty) return;
 				followFirst = false;
+				// Set as the code's own start finds it: no AfterRowActivate here, which would reach the
+				// screens' handlers after their start guards (StartMerker) were reset.
 				if (this is UltraGrid && activeRow == null)
 					foreach (UltraGridRow row in viewRows)
-						if (row.ParentRow == null && row.ListIndex == 0) { SetActiveCore(row, null); break; }
+						if (row.ParentRow == null && row.ListIndex == 0) { activeRow = row; InvalidateRow(row); SyncViewToActive(true); break; }
 			}));
 		}
 

@@ -242,21 +242,22 @@ Public Class B03Tests
         Assert.Empty(neu.Meldungen)
     End Sub
 
-    ' A click on a row of the project list makes that project current (with "Enter" on, as
-    ' set at first start): once per click, each stored in KAUSER.
+    ' A click on another row of the project list (the first is the active row from the start)
+    ' makes that project current (with "Enter" on, as set at first start): once per click, each
+    ' stored in KAUSER.
     <Fact>
     Public Sub KABPR111_KlickAufProjekt_MachtEsAktuell()
         Dim l As New Lauf
         Dim nacheinander As New List(Of String)
-        For Each nr In {"B03T", "B0708"}
+        For Each nr In {"B0708", "B03T"}
             Dim nummer As String = nr
             l.Dann(Sub() Klicke(CType(Teil(l.Haupt, "PRANZ"), UltraGrid), nummer))
             l.Dann(Sub() nacheinander.Add(Gespeichert()))
         Next
         l.Starte("KABPR111")
-        Assert.Equal({"B03T", "B0708"}, nacheinander)
+        Assert.Equal({"B0708", "B03T"}, nacheinander)
         Assert.Equal(2, l.Meldungen.Count)
-        Assert.Equal("B0708 · Musterbau Schule", CType(Teil(l.Haupt, "tscb_LPROJEKT"), ToolStripComboBox).Text)
+        Assert.Equal("B03T · Musterprojekt B03", CType(Teil(l.Haupt, "tscb_LPROJEKT"), ToolStripComboBox).Text)
         Assert.Empty(l.Fehler)
     End Sub
 
@@ -330,11 +331,12 @@ Public Class B03Tests
         Assert.Equal("http://www.softwarehaus.example/", IO.File.ReadAllText(geoeffnet).Trim)
     End Sub
 
-    ' Funktionen > Projekt anlegen numbers the new project after the company's pattern (the sample's
+    ' Funktionen > Projekt anlegen, on a project shown, numbers the new project after the company's pattern (the sample's
     ' P26-000 gives P26-001), creates it on "Ja" and keeps its number as the next pattern.
     <Fact>
     Public Sub KABPR111_ProjektAnlegen_NummeriertNachDemMuster()
         Dim l As New Lauf
+        l.Dann(Sub() Klicke(CType(Teil(l.Haupt, "PRANZ"), UltraGrid), "B0708"))
         l.Dann(Sub() CType(Teil(l.Haupt, "tsm_ANLAGE"), ToolStripMenuItem).PerformClick())
         l.Starte("KABPR111")
         Assert.Equal(1, Abfrage(CnnKAIBS, "SELECT NUMMER FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "P26-001").Rows.Count)
