@@ -335,6 +335,10 @@ Public Class B03Tests
     ' P26-000 gives P26-001), creates it on "Ja" and keeps its number as the next pattern.
     <Fact>
     Public Sub KABPR111_ProjektAnlegen_NummeriertNachDemMuster()
+        ' As on the sample: no current project (the F4 tests leave one) and no template project "0"
+        ' (the new-project test makes one).
+        Abfrage(CnnKAIBS, "UPDATE KAUSER SET PROJEKT = '0' WHERE BENUTZER = ?", "IBS")
+        Abfrage(CnnKAIBS, "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "0")
         Dim l As New Lauf
         l.Dann(Sub() Klicke(CType(Teil(l.Haupt, "PRANZ"), UltraGrid), "B0708"))
         l.Dann(Sub() CType(Teil(l.Haupt, "tsm_ANLAGE"), ToolStripMenuItem).PerformClick())

@@ -67,6 +67,8 @@ Public Class B04Tests
         End Using
         ' As in a fresh session: under Mono an earlier screen's builder stays on the shared adapter.
         B03Tests.Glob("daKABKOA") = New Odbc.OdbcDataAdapter
+        ' As on the sample: no current project (an earlier test leaves one).
+        B03Tests.Abfrage(B03Tests.CnnKAIBS, "UPDATE KAUSER SET PROJEKT = '0' WHERE BENUTZER = ?", "IBS")
         Dim l As New B03Tests.Lauf
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B04K")
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKA111")))
