@@ -874,6 +874,8 @@ Public Class GLScreensTests
                         Application.DoEvents()
                         ' The entry is chosen in the list, its value typed over and saved (F8).
                         Dim liste = Finde(Of UltraGrid)(frm, "udgAnzeige")
+                        ' The list starts on its first row as the active one; the entry is chosen anew.
+                        liste.ActiveRow = Nothing
                         liste.ActiveRow = liste.Rows.Cast(Of UltraGridRow)().Single(Function(r) CStr(r.Cells("PROGRAMM").Value).Trim() = "GLTESTTR")
                         Application.DoEvents()
                         Finde(Of Control)(frm, "uteWert").Text = "New"
