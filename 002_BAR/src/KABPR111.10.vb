@@ -31,6 +31,14 @@ Partial Friend Class KABPR111
                     If dtKASPOA.Rows.Count = 0 Then
                         Exit Sub
                     End If
+                    ' The new project's (still empty) position types give dtKABPOA its columns and
+                    ' daKABPOA its insert command, as L_ANZ_PRO does for a project shown.
+                    daKABPOA.SelectCommand = New Odbc.OdbcCommand("SELECT * FROM KABPOA WHERE FIRMA = ? AND PROJEKT = ?", cnnPGMKAIBS)
+                    daKABPOA.SelectCommand.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
+                    daKABPOA.SelectCommand.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = iBSStr(H_NUMMER.Value).Trim
+                    dtKABPOA = New DataTable
+                    daKABPOA.Fill(dtKABPOA)
+                    daKABPOA.InsertCommand = New Odbc.OdbcCommandBuilder(daKABPOA).GetInsertCommand(True)
 
                     For I = 0 To dtKASPOA.Rows.Count - 1
                         Dim r_kabpoa As DataRow

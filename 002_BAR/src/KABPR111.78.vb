@@ -220,9 +220,10 @@ Partial Class KABPR111
 
         Dim iZaehler As Integer = 0
         ' Only one header window is kept and reused. If Show fails, the instance is thrown away
-        ' and the loop tries again with a new one.
+        ' and the loop tries again with a new one; one that closed itself (Mono's Show does not
+        ' fail on it) is replaced too.
         Do
-            If X_KABAN111 Is Nothing Then
+            If X_KABAN111 Is Nothing OrElse X_KABAN111.IsDisposed Then
                 X_KABAN111 = New KABAN111
                 ' As an owned form, it is minimized and closed together with this window.
                 Me.AddOwnedForm(X_KABAN111)

@@ -64,11 +64,16 @@ Partial Friend Class KABPR111
                     ' PR_FIRMA only gets this default in the template branch. The project branch
                     ' uses it as it stands.
                     If iBSInt(PR_FIRMA) = 0 Then PR_FIRMA = AppVar.FIRMA
+                    ' The new project's (still empty) cost types give dtKABKOA its columns and
+                    ' daKABKOA its insert command, as L_ANZ_PRO does for a project shown.
+                    daKABKOA.SelectCommand = New OdbcCommand("SELECT * FROM KABKOA WHERE FIRMA = ? AND PROJEKT = ?", cnnPGMKAIBS)
+                    daKABKOA.SelectCommand.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
+                    daKABKOA.SelectCommand.Parameters.Add("PROJEKT", OdbcType.Char).Value = H_NUMMER.Value
+                    dtKABKOA = New DataTable
+                    daKABKOA.Fill(dtKABKOA)
+                    daKABKOA.InsertCommand = New OdbcCommandBuilder(daKABKOA).GetInsertCommand(True)
 
                     For i = 0 To dtKASKOA.Rows.Count - 1
-                        ' dtKABKOA is not loaded in this branch. It and daKABKOA must already
-                        ' carry the KABKOA columns and update commands before this runs, or NewRow
-                        ' and Update fail.
                         rowKABKOA = dtKABKOA.NewRow
                         rowKABKOA.Item("FIRMA") = PR_FIRMA
                         rowKABKOA.Item("PROJEKT") = H_NUMMER.Value

@@ -270,14 +270,15 @@ Public Class B03Tests
 
     ' A number that no project has, typed into Kennung with Enter and answered "Ja (Vorlageprojekt
     ' = '0')", makes a new project with the company's cost types (KASKOA) and position types
-    ' (KASPOA); answered with the template project named under Funktionen > Vorlagenprojekte, with
-    ' that project's cost types, their comments (KABKOE) and position types. Only the questions
-    ' show, no error.
+    ' (KASPOA), and keeps the Bezeichnungen typed in (F8); answered with the template project
+    ' named under Funktionen > Vorlagenprojekte, with that project's cost types, their comments
+    ' (KABKOE) and position types. Only the questions show, no error.
     <Fact>
     Public Sub KABPR111_NeuesProjekt_BekommtDieKostenUndPositionsartenDerVorlage()
         Using cnn As New OdbcConnection(CnnKAIBS)
             cnn.Open()
-            For Each befehl As String In {"DELETE FROM KABKOE WHERE FIRMA = 1", "INSERT INTO KABKOE (FIRMA, PROJEKT, GRUPPE, NUMMER, BEBU_ZUF, KOMMENTAR) VALUES (1, 'B0708', 'A', '100', 1, 'Tariflohn')"}
+            ' As on the sample: no project shown at start (the F4 tests leave a current one).
+            For Each befehl As String In {"UPDATE KAUSER SET PROJEKT = '0' WHERE BENUTZER = 'IBS'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = '0'", "DELETE FROM KABKOE WHERE FIRMA = 1", "INSERT INTO KABKOE (FIRMA, PROJEKT, GRUPPE, NUMMER, BEBU_ZUF, KOMMENTAR) VALUES (1, 'B0708', 'A', '100', 1, 'Tariflohn')"}
                 Using cmd As New OdbcCommand(befehl, cnn)
                     cmd.ExecuteNonQuery()
                 End Using
@@ -285,6 +286,15 @@ Public Class B03Tests
         End Using
         Dim l As New Lauf
         l.Dann(Sub() Kennung(l, "B03N0"))
+        ' Bezeichnung 1 (showing "????") and 2 typed in, kept by F8.
+        For Each feld In {"KUBEZ1", "KUBEZ2"}
+            Dim f As String = feld
+            l.Dann(Sub()
+                       CType(Teil(l.Haupt, f), Control).Focus()
+                       Teil(l.Haupt, f).Value = "Halle " & f
+                   End Sub)
+        Next
+        l.Dann(Sub() Teil(l.Haupt, "F8").PerformClick())
         l.Dann(Sub()
                    l.Antwort = "F2"
                    CType(Teil(l.Haupt, "tst_VOR1"), ToolStripTextBox).Text = "B0708 Musterbau"
@@ -292,6 +302,7 @@ Public Class B03Tests
                End Sub)
         l.Starte("KABPR111")
         Dim zeilen = Function(sql As String, projekt As String) String.Join(",", Abfrage(CnnKAIBS, sql, projekt).Rows.Cast(Of DataRow).Select(Function(r) String.Join("/", r.ItemArray.Select(Function(x) CStr(x).Trim))))
+        Assert.Equal("Halle KUBEZ1/Halle KUBEZ2", zeilen("SELECT KUBEZ1, KUBEZ2 FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "B03N0"))
         Assert.Equal("1/Lohn,2/Material,3/Geräte", zeilen("SELECT NUMMER, BEZ FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B03N0"))
         Assert.Equal("1/Normalposition,2/Bedarfsposition", zeilen("SELECT NUMMER, BEZEICHNUNG FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B03N0"))
         Assert.Equal("100/Lohn,200/Material,300/Geräte,400/Nachunternehmer", zeilen("SELECT NUMMER, BEZ FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B03N1"))
@@ -345,6 +356,20 @@ Public Class B03Tests
         l.Starte("KABPR111")
         Assert.Equal(1, Abfrage(CnnKAIBS, "SELECT NUMMER FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "P26-001").Rows.Count)
         Assert.Equal("Projektkennung=P26-001", CStr(Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = '001' AND BENUTZER = 'PROJEKT'").Rows(0)(0)).TrimEnd(Chr(27)))
+        Assert.Empty(l.Fehler)
+    End Sub
+
+    ' KABAN111 (Headdaten), opened from the menu on the current project with RTF editing off (the
+    ' sample's setting), says so and closes; opened again, it says so again.
+    <Fact>
+    Public Sub KABAN111_OhneRTF_MeldetSichBeiJedemAufruf()
+        Dim l As New Lauf
+        Aktuell(l, "B03T")
+        For i = 1 To 2
+            l.Dann(Sub() CType(Teil(l.Haupt, "tsm_KABAN111"), ToolStripMenuItem).PerformClick())
+        Next
+        l.Starte("KABPR111")
+        Assert.Equal(2, l.Meldungen.Where(Function(m) m.Contains("RTF Bearbeitung deaktiviert")).Count)
         Assert.Empty(l.Fehler)
     End Sub
 
