@@ -490,6 +490,7 @@ Partial Friend Class KABPR111
             ' Groups are collapsed and any cell edit is ended before the active row is read.
             PRANZ.PerformAction(UltraGridAction.CollapseAll, False, False)
             PRANZ.PerformAction(UltraGridAction.ExitEditMode, False, False)
+            PRANZ.PerformAction(UltraGridAction.AboveRow, False, False)
             Try
                 ' With no active row this access throws, and the method returns without changing
                 ' the screen.
@@ -500,6 +501,7 @@ Partial Friend Class KABPR111
         Else
             STANZ.PerformAction(UltraGridAction.CollapseAll, False, False)
             STANZ.PerformAction(UltraGridAction.ExitEditMode, False, False)
+            STANZ.PerformAction(UltraGridAction.AboveRow, False, False)
             Try
                 ' In the item view the key column is TNR, not NUMMER.
                 MOINR = GL.iBSStr(STANZ.ActiveRow.Cells("TNR").Value).Trim

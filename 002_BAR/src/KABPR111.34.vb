@@ -17,16 +17,16 @@ Partial Class KABPR111
         KASOUT.SOUND("Page_Turn", 0)
         Dim aStr As String = ""
         If tsm_ANZ_LI.Checked = True Or tsm_ANZ_GR.Checked = True Then
-            PRANZ.PerformAction(UltraGridAction.FirstRowInBand, False, False)
+            PRANZ.PerformAction(UltraGridAction.BelowRow, False, False)
             Try
                 aStr = iBSStr(PRANZ.ActiveRow.Cells("NUMMER").Value).Trim
             Catch ex As Exception
                 Exit Sub
             End Try
         Else
-            ' Ends any open cell edit before jumping to the first row.
+            ' Ends any open cell edit before stepping to the next row.
             STANZ.PerformAction(UltraGridAction.ExitEditMode, False, False)
-            STANZ.PerformAction(UltraGridAction.FirstRowInBand, False, False)
+            STANZ.PerformAction(UltraGridAction.BelowRow, False, False)
             Try
                 aStr = iBSStr(STANZ.ActiveRow.Cells("TNR").Value).Trim
             Catch ex As Exception

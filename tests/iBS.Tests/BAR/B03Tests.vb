@@ -261,6 +261,27 @@ Public Class B03Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' F6 (Projekt +) shows the project in the list's next row, F5 (Projekt -) the one above.
+    <Fact>
+    Public Sub KABPR111_F6F5_BlaetternDurchDieProjekte()
+        Dim l As New Lauf
+        Dim gezeigt As New List(Of String), liste As New List(Of String)
+        l.Dann(Sub()
+                   Dim grid = CType(Teil(l.Haupt, "PRANZ"), UltraGrid)
+                   liste.AddRange(grid.Rows.Cast(Of UltraGridRow).Select(Function(r) CStr(r.Cells("NUMMER").Value).Trim))
+                   Klicke(grid, "B03T")
+               End Sub)
+        For Each t In {"F6", "F5"}
+            Dim taste As String = t
+            l.Dann(Sub()
+                       Teil(l.Haupt, taste).PerformClick()
+                       gezeigt.Add(CStr(Teil(l.Haupt, "H_NUMMER").Value))
+                   End Sub)
+        Next
+        l.Starte("KABPR111")
+        Assert.Equal({liste(liste.IndexOf("B03T") + 1), "B03T"}, gezeigt)
+    End Sub
+
     ''' <summary>Types a number into Kennung and presses Enter, as the user does.</summary>
     Friend Shared Sub Kennung(l As Lauf, nummer As String)
         Dim feld = CType(Teil(l.Haupt, "H_NUMMER"), Control)
