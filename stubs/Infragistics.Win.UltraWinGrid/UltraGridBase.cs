@@ -156,6 +156,8 @@ namespace Infragistics.Win.UltraWinGrid
 
 		private void Bind(bool hideNewColumns)
 		{
+			// The edit of a cell ends with its row: the rows are shown anew from the new data.
+			if (View.IsCurrentCellInEditMode) RunSynced(() => View.CancelEdit());
 			if (hookedList != null) hookedList.ListChanged -= ListChanged;
 			hookedList = null;
 			activeRow = null;

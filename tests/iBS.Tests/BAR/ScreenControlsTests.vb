@@ -130,17 +130,27 @@ Public Class ScreenControlsTests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Keine TL in der Position vorhanden!"))
     End Sub
 
+    ''' <summary>Presses a key in a control as the message loop hands it on (the form's and the grid's key handling first).</summary>
+    Private Shared Sub Taste(ctl As Control, taste As Keys)
+        Dim m As Message = Message.Create(ctl.Handle, &H100, New IntPtr(taste), IntPtr.Zero)      ' WM_KEYDOWN
+        If Not ctl.PreProcessMessage(m) Then GetType(Control).GetMethod("WndProc", Alle).Invoke(ctl, {m})
+    End Sub
+
     ' KABGO115 (trades and bidders), opened from KABPR111's menu for project B0708 whose trade 01
-    ' has bidder 7 with a price on position 10: in price entry (tsm_PREIN) a click on the bidder
-    ' opens its prices with the unit price of the first position ready to type; the screen's own
-    ' AfterCellActivate moves through the row and back to that cell.
+    ' has bidder 7 with a price on position 10 and none on 20: in price entry (tsm_PREIN) a click
+    ' on the bidder opens its prices with the unit price of the first position ready to type (the
+    ' screen's own AfterCellActivate moves through the row and back to that cell); a price typed
+    ' there is taken with Enter, which the screen's KeyDown turns into a step to the next
+    ' position's unit price, and priced (12,5 x 90,00).
     <Fact>
     Public Sub KABGO115_click_on_a_bidder_opens_its_price_entry()
         Sql("DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B0708'",
-            "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB, EP) VALUES (1, 'B0708', '   :   :   :   :  1:      10:   ', '01', '0', 0), (1, 'B0708', '   :   :   :   :  1:      10:   ', '01', '7', 85)")
+            "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB, EP) VALUES (1, 'B0708', '   :   :   :   :  1:      10:   ', '01', '0', 0), (1, 'B0708', '   :   :   :   :  1:      10:   ', '01', '7', 85), " &
+            "(1, 'B0708', '   :   :   :   :  1:      20:   ', '01', '0', 0), (1, 'B0708', '   :   :   :   :  1:      20:   ', '01', '7', 0)")
         Dim l As New B03Tests.Lauf
-        Dim zelle As String = Nothing, bearbeitet As Boolean
+        Dim zelle As String = Nothing, weiter As String = Nothing, preis As String = Nothing, gesamt As String = Nothing
         Dim go = Function() l.Offen("KABGO115")
+        Dim prein = Function() CType(B03Tests.Teil(go(), "PREIN"), UltraGrid)
         B03Tests.Aktuell(l, "B0708")
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABGO115")))
         l.Dann(Sub() Klicke(B03Tests.Teil(go(), "PGANZ"), 0, "BEZ"))
@@ -149,15 +159,26 @@ Public Class ScreenControlsTests
                    Klicke(B03Tests.Teil(go(), "BIANZ"), 0, "NAM")
                End Sub)
         l.Dann(Sub()
-                   Dim prein As UltraGrid = CType(B03Tests.Teil(go(), "PREIN"), UltraGrid)
-                   zelle = If(prein.ActiveCell Is Nothing, Nothing, prein.ActiveCell.Column.Key)
-                   bearbeitet = prein.IsInEditMode
+                   zelle = If(prein().ActiveCell Is Nothing, Nothing, prein().ActiveCell.Column.Key)
+                   Dim feld As Control = prein().Controls.OfType(Of DataGridView).Single().EditingControl
+                   feld.Text = "90"
+                   Try
+                       Taste(feld, Keys.Enter)
+                   Catch ex As TargetInvocationException
+                       Ausnahmen.Add(ex.InnerException.Message)
+                   End Try
+               End Sub)
+        l.Dann(Sub()
+                   weiter = prein().ActiveRow.Index & " " & prein().ActiveCell.Column.Key & " " & prein().IsInEditMode
+                   preis = CStr(prein().Rows(0).Cells("EP1").Value)
+                   gesamt = CStr(prein().Rows(0).Cells("GP_").Value)
                    go().Close()
                End Sub)
         l.Starte("KABPR111")
         Assert.Empty(Ausnahmen)
+        Assert.Empty(l.Fehler)
         Assert.Equal("EP1", zelle)
-        Assert.True(bearbeitet)
+        Assert.Equal({"90,00", "1.125,00", "1 EP1 True"}, {preis, gesamt, weiter})
     End Sub
 
     ' GLADRESSEN (addresses): with an address shown (found by F8 and chosen in the list), "Neuer
