@@ -985,4 +985,62 @@ Public Class B07Tests
         Assert.True(seiten > 0)
     End Sub
 
+    ' KAL280 (tender print), opened from KABPR111's menu for project B0708 with its trade 01 ticked:
+    ' "Bieter" takes the addresses chosen in GLADRESSEN as bidders, and F8 with PDF and the
+    ' template KAL280_STD prints the tender for each to KAL280_01_Rohbau_<user>.PDF and records
+    ' them as the project's bidders (KABPRI).
+    <Fact>
+    Public Sub Tender_print_prints_for_the_chosen_bidders_and_records_them()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
+            Sql(cmd, "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB) VALUES (1, 'B0708', '   :   :   :   :  1:      10:   ', '01', 0), (1, 'B0708', '   :   :   :   :  1:      20:   ', '01', 0)")
+        End Using
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT IN (7001, 7002)")
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1, STATUS, E_MAIL1) VALUES (7001, 1, 'Bau Eins', 'A', 'eins@bau.example'), (7002, 1, 'Bau Zwei', 'A', 'zwei@bau.example')")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07A_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL280_STD.LST", "")
+        Dim bieter As New List(Of String)
+        Dim seiten As Integer = 0
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+               End Sub)
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KAL280"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() B03Tests.Teil(l.Offen("KAL280"), "B_BIETER").PerformClick())
+        l.Dann(Sub() B03Tests.Teil(l.Offen("GLADRESSEN"), "btnSpeichern").PerformClick())
+        l.Dann(Sub()
+                   Dim adressen As Form = l.Offen("GLADRESSEN")
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(adressen, "ugAnzeige"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       r.Selected = {7001L, 7002L}.Contains(CLng(r.Cells("IDENT").Value))
+                   Next
+                   B03Tests.Teil(adressen, "btnAdresseZuruek").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL280")
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "BIANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       bieter.Add(CStr(r.Cells("BEZ").Value))
+                   Next
+                   B03Tests.Teil(f, "CB_PDF").Checked = True
+                   B03Tests.Teil(f, "F8").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   If IO.File.Exists(tmp & "KAL280_01_Rohbau_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & "KAL280_01_Rohbau_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                           seiten = pdf.PageCount
+                       End Using
+                   End If
+                   If l.Offen("KAL280") IsNot Nothing Then l.Offen("KAL280").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"Bau Eins", "Bau Zwei"}, bieter)
+        Assert.True(seiten > 0)
+        Assert.Equal("7001=Bau Eins 7002=Bau Zwei", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, BIETER FROM KABPRI WHERE FIRMA = 1 AND PROJEKT = 'B0708' ORDER BY ADRESSE").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "=" & CStr(r(1)).Trim)))
+    End Sub
+
 End Class
