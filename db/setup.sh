@@ -4,7 +4,7 @@
 # their users (the code names schemas by user: DBIBS.GLADRES), the SQL front (stubs/SqlFront)
 # that rewrites the Oracle forms MariaDB rejects, the ODBC DSNs DBIBS, KAIBS and GEIBS ("MariaDB
 # Unicode" driver, through the front), the schema (db/schema/*.sql, in name order) and the sample
-# login XML (db/out/LOGIN.XML, KA_HOME = db/ka_home of this checkout).
+# login XML (db/out/LOGIN.XML, KA_HOME = db/ka_home of this checkout; @KA_HOME@ in either is filled in).
 # Safe to run again: a running server is reused, the front restarted, the schema loaded anew.
 set -euo pipefail
 here=$(cd "$(dirname "$0")" && pwd)
@@ -36,7 +36,7 @@ done
 sql -e "FLUSH PRIVILEGES;"
 for f in "$here"/schema/*.sql; do
   [ -e "$f" ] || continue
-  sql < "$f"
+  sed "s#@KA_HOME@#$here/ka_home#g" "$f" | sql
 done
 
 # The SQL front, restarted so that it runs the checkout's code.

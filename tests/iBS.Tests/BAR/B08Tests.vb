@@ -318,8 +318,8 @@ Public Class B08Tests
         Assert.Equal("Neu GmbH/Bonn", zurueck)
     End Sub
 
-    ' KAL380 (invoice print), opened from KABRK300's menu with the standard template KAL380_STD in
-    ' the template folder: F8 with PDF chosen prints the marked invoice to KAL380_<user>.PDF in
+    ' KAL380 (invoice print), opened from KABRK300's menu with the sample's standard template
+    ' KAL380_STD: F8 with PDF chosen prints the marked invoice to KAL380_<user>.PDF in
     ' TMPDIR, with its lines, and marks it printed (KZ D); the unmarked one stays new. "Alle Neuen"
     ' counts the new invoices first.
     <Fact>
@@ -336,13 +336,11 @@ Public Class B08Tests
         Daten(False)
         OhneEinstellungen()
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B08P_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
-        IO.Directory.CreateDirectory(tmp & "DV")
-        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL380_STD.LST", "")
+        IO.Directory.CreateDirectory(tmp)
         Dim text As String = ""
         Dim l As New B03Tests.Lauf
         Dim rk As Form = Nothing, neu As String = ""
         l.Dann(Sub()
-                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
                    B03Tests.Glob("TMPDIR") = tmp
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708"
                End Sub)

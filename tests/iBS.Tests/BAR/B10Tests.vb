@@ -167,16 +167,16 @@ Public Class B10Tests
     End Function
 
     ' Types the cost element of B10T's position in KABEN220, then opens a print screen from
-    ' KABPR111's menu for the user's current project B10T, with an empty template <vorlage>.LST in
-    ' the template folder, chooses PDF and the given options and prints with F8; asserts that
+    ' KABPR111's menu for the user's current project B10T, with the sample's template folder,
+    ' chooses PDF and the given options and prints with F8; asserts that
     ' <screen>_..._<user>.PDF was written to TMPDIR, that the screen then closed and gave KABPR111
-    ' back to the user, and returns the data the screen handed to the report (its LLDRUCK).
-    Private Shared Function DruckeProjekt(maske As String, vorlage As String, ParamArray optionen() As String) As DataSet
+    ' back to the user, and returns the data the screen handed to the report (its LLDRUCK) and the
+    ' messages answered with OK on the way.
+    Private Shared Function DruckeProjekt(maske As String, Optional meldungen As List(Of String) = Nothing, Optional optionen() As String = Nothing) As DataSet
         Projekt()
         Dim vorher As Object = AktuellesProjekt("B10T")
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10L_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
-        IO.Directory.CreateDirectory(tmp & "DV")
-        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & vorlage & ".LST", "")
+        IO.Directory.CreateDirectory(tmp)
         Dim l As New B03Tests.Lauf
         ' The position's cost element (wage 1, 25 per unit), typed in KABEN220.
         B03Tests.Aktuell(l, "B10T")
@@ -187,7 +187,6 @@ Public Class B10Tests
                End Sub)
         l.Dann(Sub() l.Offen("KABEN220").Close())
         l.Dann(Sub()
-                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
                    B03Tests.Glob("TMPDIR") = tmp
                    Klick(l.Haupt, "tsm_" & maske)
                End Sub)
@@ -196,7 +195,7 @@ Public Class B10Tests
         l.Dann(Sub()
                    maskeForm = l.Offen(maske)
                    B03Tests.Teil(maskeForm, "CB_PDF").Checked = True
-                   For Each o In optionen
+                   For Each o In If(optionen, {})
                        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(maskeForm, o), {EventArgs.Empty})
                    Next
                    Klick(maskeForm, "F8")
@@ -215,6 +214,7 @@ Public Class B10Tests
         l.Starte("KABPR111")
         AktuellesProjekt(vorher)
         IO.Directory.Delete(tmp, True)
+        meldungen?.AddRange(l.Meldungen)
         Assert.True(seiten > 0)
         Assert.True(frei)
         Assert.DoesNotContain(l.Fehler, Function(f) f.StartsWith("System.ObjectDisposedException"))
@@ -227,7 +227,7 @@ Public Class B10Tests
     ' tendered is 10 over the 110 % bound, at the position's cost of 25 for cost type 1.
     <Fact>
     Public Sub KAL374_F8_prints_the_positions_off_the_tender_quantity_to_PDF()
-        Dim daten As DataTable = DruckeProjekt("KAL374", "KAL374", "CB_IST_SFA").Tables("DATEN")
+        Dim daten As DataTable = DruckeProjekt("KAL374", optionen:={"CB_IST_SFA"}).Tables("DATEN")
         Dim pos As DataRow = daten.Select("GRUPPE = '100'").Single
         Assert.Equal({"01.0010", "100,000", "120,000", "-10,000", "25,00", "-250,00"}, {pos("Gruppe_100_OZ"), pos("Gruppe_100_Sollmenge"), pos("Gruppe_100_Istmenge"), pos("Gruppe_100_Differenzmenge"), pos("Gruppe_100_Position_Kostenansatz"), CStr(pos("Gruppe_100_Position_Summe_Kostenansatz"))})
         Assert.Equal("-250,00", daten.Select("GRUPPE = '300'").Single()("Gruppe_300_KA_Summe"))
@@ -238,7 +238,7 @@ Public Class B10Tests
     ' percentage to the report, and the project's totals (tender 100 m2 and invoiced 120 m2 at 80).
     <Fact>
     Public Sub KAL373_F8_prints_tender_against_invoiced_quantities_to_PDF()
-        Dim daten As DataTable = DruckeProjekt("KAL373", "KAL373", "CB_IST_SFA").Tables("DATEN")
+        Dim daten As DataTable = DruckeProjekt("KAL373", optionen:={"CB_IST_SFA"}).Tables("DATEN")
         Dim pos As DataRow = daten.Select("GRUPPE = '105'").Single
         Assert.Equal({"01.0010", "100,000", "120,000", "20,000", "20,00"}, {pos("OZ"), pos("Sollmenge"), pos("Istmenge"), pos("Soll-Ist_Menge"), pos("Soll-Ist_Menge_Pro")})
         Dim summe As DataRow = daten.Select("GRUPPE = '320'").Single
@@ -260,7 +260,10 @@ Public Class B10Tests
                 cmd.ExecuteNonQuery()
             Next
         End Using
-        Dim druck As DataSet = DruckeProjekt("KAL370", "KAL370_STD")
+        Dim meldungen As New List(Of String)
+        Dim druck As DataSet = DruckeProjekt("KAL370", meldungen)
+        ' Without a PDF viewer the screen says so; after OK the windows stay (checked above).
+        Assert.Contains(meldungen, Function(m) m.Contains("PDF Standardanzeigeprogramm (Acrobat.exe oder AcroRd32.exe) wurde nicht gefunden"))
         Assert.Equal("Probebau GmbH · Hoch- und Tiefbau · Hauptstraße 1 · D10115 Berlin", druck.Tables("KOPF").Rows(0)("Absender_Adresse"))
         Dim daten As DataTable = druck.Tables("POSITION")
         Dim zeile As DataRow = daten.Select("GRUPPE = '210'").Single
@@ -276,13 +279,9 @@ Public Class B10Tests
     Public Sub KAL350_starts_on_the_project_and_locks_e_invoices_for_a_company_not_entitled()
         Projekt()
         Dim vorher As Object = AktuellesProjekt("B10T")
-        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10R_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
-        IO.Directory.CreateDirectory(tmp)
-        IO.File.WriteAllText(tmp & "KAL350.LST", "")
         Dim l As New B03Tests.Lauf
         Dim titel As String = Nothing, aus As New List(Of Boolean)
         l.Dann(Sub()
-                   B03Tests.Glob("DRUCKVORLAGEN") = tmp
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B10T"
                    Klick(l.Haupt, "tsm_KAL350")
                End Sub)
@@ -296,13 +295,12 @@ Public Class B10Tests
                End Sub)
         l.Starte("KABPR111")
         AktuellesProjekt(vorher)
-        IO.Directory.Delete(tmp, True)
         Assert.Contains("B10T / Neubau Kita", titel)
         Assert.Equal({True, True, True}, aus)
     End Sub
 
     ' KAL350 (invoice print), opened from KABPR111's menu for the sample project B0708 on the
-    ' sample's document range and tax key, with its take-off (01.0010: 7 m3, 01.0020: 5 m2 on
+    ' sample's document range, tax key and template folder (KAL350_STD.LST), with its take-off (01.0010: 7 m3, 01.0020: 5 m2 on
     ' sheet 01) and invoice prices 80 and 45: F3 gives the number, and F8 with PDF and the sheets'
     ' quantities chosen prints the invoice (7 x 80 + 5 x 45 = 785,00 net, 149,15 VAT) to
     ' KAL350_<user>.PDF in TMPDIR, books it in KABPRA under its number (934,15 gross) and closes,
@@ -320,21 +318,17 @@ Public Class B10Tests
             Next
         End Using
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10R_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
-        IO.Directory.CreateDirectory(tmp & "DV")
-        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL350_STD.LST", "")
+        IO.Directory.CreateDirectory(tmp)
         Dim l As New B03Tests.Lauf
         Dim text As String = "", frei As Boolean = False
         B03Tests.Aktuell(l, "B0708")
         l.Dann(Sub()
-                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
                    B03Tests.Glob("TMPDIR") = tmp
                    Klick(l.Haupt, "tsm_KAL350")
                End Sub)
         l.Dann(Sub() Klick(l.Offen("KAL350"), "F3"))
         l.Dann(Sub()
                    B03Tests.Teil(l.Offen("KAL350"), "CB_PDF").Checked = True
-                   ' The number typed again: the editor stand-in hands F3's number to F8 as a number.
-                   B03Tests.Teil(l.Offen("KAL350"), "H_BNR").Value = CStr(B03Tests.Teil(l.Offen("KAL350"), "H_BNR").Text)
                    ' The quantities of the take-off sheets (list quantity), sheet 01.
                    B03Tests.Teil(l.Offen("KAL350"), "DD_MKZ").Value = "3"
                    B03Tests.Teil(l.Offen("KAL350"), "H_BLVON").Value = "01"
