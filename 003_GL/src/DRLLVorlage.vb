@@ -926,7 +926,7 @@ nurWeiter:
                 ' Fehler beim Einlesen
                 RueckLLPfad = ""
                 Me.Close()
-                Dispose()
+                If Not Me.Modal Then Me.Dispose()
                 Return
             End If
 
@@ -939,7 +939,7 @@ nurWeiter:
                     MessageBox.Show("Es gibt keine Vorlage für >" & EinVorlagenName & "<", Me.Name, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Me.DialogResult = Windows.Forms.DialogResult.Cancel
                     Me.Close()
-                    Dispose()
+                    If Not Me.Modal Then Me.Dispose()
                     Return
 
                 ElseIf dtAnzeige.Rows.Count = 1 Then

@@ -335,7 +335,7 @@ Partial Public Class DRXLSVorlage
             If Not InitPGM() Then
                 RueckPfad = ""
                 Me.Close()
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
                 Exit Sub
             End If
             ' Grid row activations during setup are ignored until this point.
@@ -349,7 +349,7 @@ Partial Public Class DRXLSVorlage
                         MessageBox.Show("Es gibt keine Vorlage für >" & EinVorlagenName & "<", Me.Name, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Me.DialogResult = DialogResult.Cancel
                         Me.Close()
-                        Me.Dispose()
+                        If Not Me.Modal Then Me.Dispose()
                     ElseIf dtAnzeige.Rows.Count = 1 Then
                         ' With exactly one template, the grid is hidden and RueckPfad is fixed
                         ' here. btnOK then skips the grid lookup.

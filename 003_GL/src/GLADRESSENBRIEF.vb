@@ -923,7 +923,7 @@ Partial Public Class GLADRESSENBRIEF
             ' Finally still clears KeineEvents.
             If Not InitPGM() Then
                 Me.Close()
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
                 Exit Sub
             End If
 

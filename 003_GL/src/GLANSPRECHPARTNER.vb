@@ -750,7 +750,7 @@ Partial Public Class GLANSPRECHPARTNER
                 ' KeineEvents is still True at this point, so FormClosing returns early and
                 ' MenuPGMEnde is not raised.
                 Me.Close()
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
 
                 Exit Sub
             End If

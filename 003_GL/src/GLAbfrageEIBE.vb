@@ -468,7 +468,7 @@ Partial Public Class GLAbfrageEIBE
                 ' mode.
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
                 Exit Sub
             End If
 

@@ -218,7 +218,7 @@ Partial Public Class GLABFRAGEFINANZAMT
                 '---- Programmausstieg
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
                 Exit Sub
             End If
         Catch Exc As System.Exception

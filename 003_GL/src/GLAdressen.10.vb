@@ -241,7 +241,7 @@ Partial Public Class GLADRESSEN
             ' handling below never run.
             If Me.InitPGM = False Then
                 Me.Close()
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
                 Exit Sub
             End If
 

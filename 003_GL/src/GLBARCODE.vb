@@ -316,7 +316,7 @@ Partial Public Class GLBARCODE
         ' If setup fails, the form closes right after loading.
         If Not InitPGM() Then
             Me.Close()
-            Me.Dispose()
+            If Not Me.Modal Then Me.Dispose()
         Else
             ' Events count as active only after a successful setup.
             KeineEvents = False

@@ -168,10 +168,10 @@ Partial Public Class GLBENUTZER
             cnnPGMDBIBS.ConnectionString = GLDLLVar.cnnStrgDBIBS
             cnnPGMDBIBS.Open()
             ' The connection must be open before InitPGM runs. If InitPGM fails, the form is
-            ' closed and disposed at once.
+            ' closed at once (disposed by its caller when shown as a dialog).
             If Not InitPGM() Then
                 Me.Close()
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
                 Exit Sub
             End If
             iBSEbene = 99

@@ -111,7 +111,7 @@ Partial Public Class GLBLZSuchen
             If Not InitPGM() Then
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
                 Exit Sub
             End If
 

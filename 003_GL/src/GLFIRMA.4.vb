@@ -427,7 +427,7 @@ Partial Public Class GLFIRMA
 
                 If Not InitPGM() Then
                     Me.Close()
-                    Me.Dispose()
+                    If Not Me.Modal Then Me.Dispose()
                     Exit Sub
                 End If
 

@@ -225,7 +225,7 @@ Partial Public Class GLFensterVerwalten
             KeineEvents = False
         Else
             Me.Close()
-            Me.Dispose()
+            If Not Me.Modal Then Me.Dispose()
         End If
     End Sub
 

@@ -101,7 +101,7 @@ Partial Public Class GLKUNDENKUERZEL
 
       If Not InitPGM() Then
         Me.Close()
-        Me.Dispose()
+        If Not Me.Modal Then Me.Dispose()
         Exit Sub
       End If
 

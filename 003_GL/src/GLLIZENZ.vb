@@ -123,7 +123,7 @@ Partial Public Class GLLIZENZ
         'Initialisierung Programm
         If InitPGM() = False Then
             Me.Close()
-            MyBase.Dispose()
+            If Not Me.Modal Then Me.Dispose()
         Else
             ' Grid row events are ignored until initialisation has succeeded.
             KeineEvents = False

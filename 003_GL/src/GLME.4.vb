@@ -183,7 +183,7 @@ Partial Public Class GLME
 			If Not InitPGM() Then
 				' InitPGM failed, so the form closes without loading the list.
 				Me.Close()
-				Me.Dispose()
+				If Not Me.Modal Then Me.Dispose()
 				Exit Sub
 			End If
 			

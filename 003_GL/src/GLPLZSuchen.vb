@@ -156,7 +156,7 @@ Partial Public Class GLPLZSuchen
             If Not InitPGM() Then
                 DialogResult = DialogResult.OK
                 Me.Close()
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
                 Exit Sub
             End If
 

@@ -50,7 +50,7 @@ Partial Public Class GLPROXYUSER
 
         If InitPGM() = False Then
             Me.Close()
-            Me.Dispose()
+            If Not Me.Modal Then Me.Dispose()
             Exit Sub
         End If
         KeineEvents = False

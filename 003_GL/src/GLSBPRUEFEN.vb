@@ -375,7 +375,7 @@ Partial Public Class GLSBPRUEFEN
       If InitPGM() = False Then
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
-        Me.Dispose()
+        If Not Me.Modal Then Me.Dispose()
         Exit Sub
       End If
 
@@ -389,7 +389,7 @@ Partial Public Class GLSBPRUEFEN
           Me.DialogResult = DialogResult.Cancel
         End If
         Me.Close()
-        Me.Dispose()
+        If Not Me.Modal Then Me.Dispose()
         Exit Sub
       End If
 
@@ -402,7 +402,7 @@ Partial Public Class GLSBPRUEFEN
           Me.RausResult = enumResult.OK
           Me.DialogResult = DialogResult.OK
           Me.Close()
-          Me.Dispose()
+          If Not Me.Modal Then Me.Dispose()
           Exit Sub
         End If
       End If

@@ -487,11 +487,11 @@ Partial Public Class GLSDSDIVERS
 
         End Try
 
-        ' Close and Dispose run inside Load when init fails, so the form never becomes usable.
+        ' Close (and Dispose when not a dialog) run inside Load when init fails, so the form never becomes usable.
         ' KeineEvents then stays True.
         If Not InitPGM() Then
             Me.Close()
-            Me.Dispose()
+            If Not Me.Modal Then Me.Dispose()
         Else
             btnEnde.Select()
 

@@ -149,11 +149,11 @@ Partial Public Class GLSUBVERW
             cnnPGMDBIBS.ConnectionString = iBSVariable.GLDLLVar.cnnStrgDBIBS
             cnnPGMDBIBS.Open()
 
-            ' On a failed initialisation the form is closed and disposed, but the Finally block
+            ' On a failed initialisation the form is closed (disposed when not a dialog), but the Finally block
             ' below still runs.
             If Not InitPGM() Then
                 Me.Close()
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
                 Exit Sub
             End If
 

@@ -193,7 +193,7 @@ Partial Public Class GLSUBVERW_SB2KTO
             ' been reported inside InitPGM.
             If Not InitPGM() Then
                 Me.Close()
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
                 Exit Try
             End If
         Catch ex As Exception

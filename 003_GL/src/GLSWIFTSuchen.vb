@@ -138,7 +138,7 @@ Partial Public Class GLSWIFTSuchen
             If Not (Me.InitPGM()) Then
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
                 Exit Sub
             End If
 

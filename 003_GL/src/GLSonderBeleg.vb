@@ -550,7 +550,7 @@ Partial Public Class GLSonderBeleg
                 ' If initialization fails, the form closes during Load and no number is assigned.
                 If InitPGM() = False Then
                     Me.Close()
-                    Me.Dispose()
+                    If Not Me.Modal Then Me.Dispose()
                     Exit Sub
                 End If
 

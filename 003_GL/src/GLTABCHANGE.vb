@@ -414,7 +414,7 @@ Partial Public Class GLTABCHANGE
             ' cursor.
             If Not Me.InitPGM() Then
                 Me.Close()
-                Me.Dispose()
+                If Not Me.Modal Then Me.Dispose()
                 Exit Sub
             End If
 

@@ -83,24 +83,38 @@ Public Class GLScreensTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Whether the window takes input: a dialog that breaks Mono's modal loop leaves its caller disabled in the window system, not in Enabled.</summary>
+    Private Shared Function Bedienbar(frm As Form) As Boolean
+        Dim hwnd = GetType(Form).Assembly.GetType("System.Windows.Forms.Hwnd")
+        Return CBool(hwnd.GetProperty("Enabled", BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(hwnd.GetMethod("ObjectFromHandle").Invoke(Nothing, {frm.Handle})))
+    End Function
+
     <Fact>
     Public Sub FIBANKEN_legt_eine_Bank_an_und_verlangt_die_Banknummer()
         Anmelden()
         Sql("DELETE FROM FIBANK WHERE FIRMA = ? AND BANKNR = ?", 1, 77)
+        Sql("DELETE FROM GLBANKDB WHERE BLZ = ?", "20050550")
+        Sql("INSERT INTO GLBANKDB (BLZ, LFDNR, VKBEZ, PLZ, ORT, BIC) VALUES (?, ?, ?, ?, ?, ?)", "20050550", "1", "Testbank Nord", "20457", "Hamburg", "HASPDEHHXXX")
         MitAntwort(DialogResult.OK,
             Sub()
                 Using frm As New GL.FIBANKEN
                     frm.Show()
                     Application.DoEvents()
                     Klick(frm, "btnNeu")
-                    Finde(Of Control)(frm, "uteBEZ1").Text = "Testbank Nord"
+                    ' Leaving the bank code opens GLBLZSuchen, which finds one bank, closes and gives its name.
+                    Finde(Of Control)(frm, "uneBLZ").Focus()
+                    CType(Finde(Of Control)(frm, "uneBLZ"), Object).Value = 20050550
+                    Finde(Of Control)(frm, "uteBEZ1").Focus()
+                    Application.DoEvents()
+                    Assert.True(Bedienbar(frm))
                     Klick(frm, "btnSpeichern")
                     Assert.Contains("Bitte eine Banknummer eingeben", meldungen)
                     CType(Finde(Of Control)(frm, "uneBANKNR"), Object).Value = 77
                     Klick(frm, "btnSpeichern")
                 End Using
             End Sub)
-        Assert.Equal("Testbank Nord", CStr(Sql("SELECT BEZ1 FROM FIBANK WHERE FIRMA = ? AND BANKNR = ?", 1, 77).Rows(0)(0)))
+        Sql("DELETE FROM GLBANKDB WHERE BLZ = ?", "20050550")
+        Assert.Equal({"Testbank Nord", "Hamburg"}, Sql("SELECT BEZ1, ORT FROM FIBANK WHERE FIRMA = ? AND BANKNR = ?", 1, 77).Rows(0).ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
     End Sub
 
     <Fact>
@@ -207,8 +221,12 @@ Public Class GLScreensTests
                         Klick(frm, "btnSpeichern")
                         Assert.Contains("Bitte Kurzbezeichnung eingeben.", meldungen)
                         For Each feld In {({"uteKBEZ", "TBAU"}), ({"uteBEZ1", "Testbau AG"}), ({"uteSTRASSE", "Hauptstr. 1"}), ({"utePLZ", "10115"}), ({"uteORT", "Berlin"})}
+                            ' Typed field by field: leaving the unknown postcode opens GLPLZSuchen, which finds nothing and closes.
+                            Finde(Of Control)(frm, feld(0)).Focus()
                             Finde(Of Control)(frm, feld(0)).Text = feld(1)
+                            Application.DoEvents()
                         Next
+                        Assert.True(Bedienbar(frm))
                         CType(Finde(Of Control)(frm, "ucboLKZ"), Object).Value = "D"
                         For Each wahl In {({"uosRECHTSFORM", "K"}), ({"uosKZ_FIBU", "E"}), ({"uosKZ_BEBU", "E"})}
                             CType(Finde(Of Control)(frm, wahl(0)), Object).Value = wahl(1)
