@@ -367,9 +367,10 @@ Partial Public Class GLADRESSEN
         Try
             ' dtSTATUS is shared by every row, so this filter is temporary and the Finally block
             ' clears it again. The tooltip is set only when exactly one status row matches; with
-            ' no match or several matches the cell keeps its previous tooltip.
-            dtSTATUS.DefaultView.RowFilter = "STATUS='" & e.Row.Cells("STATUS").Value.ToString & "'"
-            If dtSTATUS.DefaultView.Count = 1 Then
+            ' no match or several matches the cell keeps its previous tooltip. Contact rows
+            ' (band 1, GLADAP) have no status.
+            If e.Row.Band.Index = 0 Then dtSTATUS.DefaultView.RowFilter = "STATUS='" & e.Row.Cells("STATUS").Value.ToString & "'"
+            If e.Row.Band.Index = 0 AndAlso dtSTATUS.DefaultView.Count = 1 Then
                 e.Row.Cells("STATUS").ToolTipText = dtSTATUS.DefaultView(0).Item("T_STATUS").ToString
             End If
 

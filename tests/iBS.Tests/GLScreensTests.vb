@@ -262,26 +262,50 @@ Public Class GLScreensTests
     End Sub
 
     <Fact>
-    Public Sub GLADRESSEN_legt_eine_Adresse_an_und_verlangt_das_Land()
+    Public Sub GLADRESSEN_legt_zwei_Adressen_nacheinander_an_die_erste_mit_Ansprechpartner()
         Anmelden()
-        Sql("DELETE FROM GLADRES WHERE NAME1 = ?", "Neubau Test KG")
+        GL.iBSVariable.GLDLLVar.AufrufAusDienst = False
+        Sql("DELETE FROM GLADAP WHERE IDENT IN (SELECT IDENT FROM GLADRES WHERE NAME1 LIKE ?)", "Neubau Test%")
+        Sql("DELETE FROM GLADRES WHERE NAME1 LIKE ?", "Neubau Test%")
         Try
-            MitAntwort(DialogResult.OK,
-                Sub()
-                    Using frm As New GL.GLADRESSEN
-                        frm.Show()
-                        Application.DoEvents()
-                        Klick(frm, "btnNeu")
-                        Finde(Of Control)(frm, "uteNAME1").Text = "Neubau Test KG"
-                        Klick(frm, "btnSpeichern")
-                        Assert.Contains("Bitte Inland / EU-Land / Ausland eingeben", meldungen)
-                        CType(Finde(Of Control)(frm, "uosKZ_LAND"), Object).Value = "1"
-                        Klick(frm, "btnSpeichern")
-                    End Using
-                End Sub)
-            Assert.Equal(1, Sql("SELECT IDENT FROM GLADRES WHERE NAME1 = ?", "Neubau Test KG").Rows.Count)
+            ' The contact dialog opens modally from the address list: its entries are made by a timer.
+            Using dialog As New Timer With {.Interval = 300}
+                AddHandler dialog.Tick,
+                    Sub()
+                        Dim ap = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "GLANSPRECHPARTNER" AndAlso f.Visible)
+                        If ap Is Nothing Then Return
+                        dialog.Stop()
+                        Finde(Of Control)(ap, "uteNAME").Text = "Muster"
+                        Klick(ap, "btnSpeichern")
+                    End Sub
+                dialog.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        Using frm As New GL.GLADRESSEN
+                            frm.Show()
+                            Application.DoEvents()
+                            For Each name In {"Neubau Test KG", "Neubau Test GmbH"}
+                                Klick(frm, "btnNeu")
+                                Finde(Of Control)(frm, "uteNAME1").Text = name
+                                Klick(frm, "btnSpeichern")
+                                Assert.Contains("Bitte Inland / EU-Land / Ausland eingeben", meldungen)
+                                CType(Finde(Of Control)(frm, "uosKZ_LAND"), Object).Value = "1"
+                                Klick(frm, "btnSpeichern")
+                                If name.EndsWith("KG") Then
+                                    ' The saved address is the list's active row: its contact cell adds a contact.
+                                    Dim grid = Finde(Of UltraGrid)(frm, "ugAnzeige")
+                                    KlickeZelle(grid, grid.ActiveRow.Index, "XADAP")
+                                End If
+                            Next
+                        End Using
+                    End Sub)
+            End Using
+            Assert.DoesNotContain(meldungen, Function(m) m.Contains("Exception"))
+            Dim adressen = Sql("SELECT NAME1, (SELECT COUNT(*) FROM GLADAP WHERE GLADAP.IDENT = GLADRES.IDENT) FROM GLADRES WHERE NAME1 LIKE ? ORDER BY NAME1", "Neubau Test%")
+            Assert.Equal({"Neubau Test GmbH 0", "Neubau Test KG 1"}, adressen.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim() & " " & CStr(r(1))).ToArray())
         Finally
-            Sql("DELETE FROM GLADRES WHERE NAME1 = ?", "Neubau Test KG")
+            Sql("DELETE FROM GLADAP WHERE IDENT IN (SELECT IDENT FROM GLADRES WHERE NAME1 LIKE ?)", "Neubau Test%")
+            Sql("DELETE FROM GLADRES WHERE NAME1 LIKE ?", "Neubau Test%")
         End Try
     End Sub
 
