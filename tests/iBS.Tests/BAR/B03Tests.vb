@@ -172,7 +172,7 @@ Public Class B03Tests
         l.Starte("KABPR111")
         Assert.Contains("B03T", nummern)
         Assert.Empty(l.Meldungen)
-        Assert.Equal("/tmp", CStr(Glob("DRUCKVORLAGEN")))
+        Assert.EndsWith("/db/ka_home/DRUCKVORLAGEN", CStr(Glob("DRUCKVORLAGEN")))
         Assert.Equal("PROANZ", CStr(Abfrage(CnnKAIBS, "SELECT PROGRAMM FROM KAVOR WHERE BENUTZER = ? AND PROGRAMM = ?", "IBS", "PROANZ").Rows(0)(0)).Trim)
     End Sub
 
