@@ -112,6 +112,7 @@ Partial Friend Class KABPR111
                 ' same table.
                 dtKABPOA = New DataTable
                 daKABPOA.Fill(dtKABPOA)
+                daKABPOA.InsertCommand = New Odbc.OdbcCommandBuilder(daKABPOA).GetInsertCommand(True)
                 If dtKABPOA.Rows.Count = 0 Then
                     Exit Sub
                 End If

@@ -698,13 +698,12 @@ Partial Class KABPR111
                 daKABPOA.SelectCommand = cmd
                 dtKABPOA = New DataTable
                 daKABPOA.Fill(dtKABPOA)
-                ' Built while the select is open, by a builder of its own (another screen may have
-                ' taken the adapter's): a new project's copies (L_ANL_PA) are inserted after the
-                ' select has been disposed.
-                daKABPOA.InsertCommand = New Odbc.OdbcCommandBuilder(daKABPOA).GetInsertCommand(True)
 
                 ' A project without positions gets them created here.
                 If dtKABPOA.Rows.Count = 0 Then
+                    ' Built while the select is open, by a builder of its own (another screen may
+                    ' have taken the adapter's).
+                    daKABPOA.InsertCommand = New Odbc.OdbcCommandBuilder(daKABPOA).GetInsertCommand(True)
                     L_ANL_PANEU()
                 End If
 
@@ -728,10 +727,10 @@ Partial Class KABPR111
                 daKABKOA.SelectCommand = cmd
                 dtKABKOA = New DataTable
                 daKABKOA.Fill(dtKABKOA)
-                daKABKOA.InsertCommand = New Odbc.OdbcCommandBuilder(daKABKOA).GetInsertCommand(True)
 
                 If dtKABKOA.Rows.Count = 0 Then
                     ' A project without group "A" cost rows gets them created here.
+                    daKABKOA.InsertCommand = New Odbc.OdbcCommandBuilder(daKABKOA).GetInsertCommand(True)
                     L_ANL_KANEU()
                 End If
 

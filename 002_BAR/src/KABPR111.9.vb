@@ -319,6 +319,7 @@ Partial Friend Class KABPR111
                 dtKABKOA.Clear()
                 dtKABKOA = New DataTable
                 daKABKOA.Fill(dtKABKOA)
+                daKABKOA.InsertCommand = New OdbcCommandBuilder(daKABKOA).GetInsertCommand(True)
 
                 'Keine Vorlage vorhanden
                 If dtKABKOA.Rows.Count = 0 Then

@@ -153,12 +153,11 @@ Partial Public Class iBSMENU : Inherits CYLARIA.ENTW.iBS.iBSForm
 
         BAR_Global.PROZUF_NR = "PROZUF_NR" 'damit in ASK abfragbar
 
-        ' This needs dtKABPRO to hold at least one row. For example, project " 123 " with KUBEZ1
-        ' "Neubau " gives "123 | Neubau".
-        BAR_Global.PROJEKT_ANZ = iBSStr(BAR_Global.PROJEKT_NR).Trim & " | " & iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim
-
-
         Try
+            ' This needs dtKABPRO to hold at least one row (with no current project the error is
+            ' reported, and Finally clears the marker). For example, project " 123 " with KUBEZ1
+            ' "Neubau " gives "123 | Neubau".
+            BAR_Global.PROJEKT_ANZ = iBSStr(BAR_Global.PROJEKT_NR).Trim & " | " & iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim
 
             Me.Enabled = False
             GSPOSUCH.ShowDialog()

@@ -282,6 +282,35 @@ Public Class B03Tests
         Assert.Equal({liste(liste.IndexOf("B03T") + 1), "B03T"}, gezeigt)
     End Sub
 
+    ' QUICKY (tool bar of KABPR111): a program clicked in the menu list and dropped on a
+    ' favourite slot is stored at once (KAUSERZ), the second one too.
+    <Fact>
+    Public Sub QUICKY_ZweiGezogeneProgramme_WerdenGespeichert()
+        Dim l As New Lauf
+        Dim klick = Sub(grid As UltraGrid, text As String)
+                        Dim v = grid.Controls.OfType(Of DataGridView)().Single()
+                        v.CurrentCell = v.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)).First(Function(c) CStr(c.Value) = text)
+                        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(v, {New DataGridViewCellEventArgs(v.CurrentCell.ColumnIndex, v.CurrentCell.RowIndex)})
+                    End Sub
+        Dim ziehe = Sub(programm As String, platz As Integer)
+                        Dim q = l.Offen("QUICKY")
+                        klick(CType(Teil(q, "PMANZ"), UltraGrid), programm)
+                        Dim pf = CType(Teil(q, "PFANZ"), UltraGrid)
+                        Dim r = pf.Controls.OfType(Of DataGridView)().Single().GetRowDisplayRectangle(platz, False)
+                        Dim p = pf.PointToScreen(New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+                        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(pf, {New DragEventArgs(New DataObject("x"), 0, p.X, p.Y, DragDropEffects.Move, DragDropEffects.Move)})
+                    End Sub
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsb_QUICKY"), ToolStripItem).PerformClick())
+        l.Dann(Sub() klick(CType(Teil(l.Offen("QUICKY"), "PMANZ"), UltraGrid), "Stammdaten"))
+        l.Dann(Sub() ziehe("002 Adressen", 0))
+        l.Dann(Sub() ziehe("003 Mengeneinheiten", 1))
+        l.Dann(Sub() l.Offen("QUICKY").Close())
+        l.Starte("KABPR111")
+        Dim daten = CStr(Abfrage(CnnKAIBS, "SELECT DATEN FROM KAUSERZ WHERE BENUTZER = ?", "IBS").Rows(0)(0))
+        Assert.Equal({"GLADRESSEN", "GLME"}, {GL.UFModule.GetItemID(daten, "PROG_N01"), GL.UFModule.GetItemID(daten, "PROG_N02")})
+        Assert.Empty(l.Fehler)
+    End Sub
+
     ''' <summary>Types a number into Kennung and presses Enter, as the user does.</summary>
     Friend Shared Sub Kennung(l As Lauf, nummer As String)
         Dim feld = CType(Teil(l.Haupt, "H_NUMMER"), Control)

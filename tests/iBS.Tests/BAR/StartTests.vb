@@ -476,6 +476,34 @@ Public Class StartTests
         Assert.Empty(Abfrage(CnnDBIBS, "SELECT LTEXT FROM ADLOGBUCH WHERE SPEZIAL_FUNKTION = 'FEHLER' AND LFDNR > ?", seit).Rows)
     End Sub
 
+    ' After the position search (POSUCH, tool bar), on the sample's start with no current
+    ' project, the next project row activated becomes the user's current project.
+    <Fact>
+    Public Sub Main_menu_after_the_position_search_makes_the_activated_project_current()
+        Dim menu = Hauptmenue("STANDARD")
+        Dim schliesser As Takt = Nothing
+        Schritte(New List(Of String),
+                 Sub() menu.Show(),
+                 Sub()
+                     Dim gesehen As Integer = 0
+                     ' Closed with its F7 once it has been shown for a while.
+                     schliesser = New Takt(400, Sub()
+                                                    Dim suche = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "POSUCH" AndAlso x.Visible)
+                                                    If suche Is Nothing Then Return
+                                                    gesehen += 1
+                                                    If gesehen = 3 Then Teil(suche, "F7").PerformClick()
+                                                End Sub)
+                     CType(Teil(menu, "tsb_POSUCH"), ToolStripItem).PerformClick()
+                 End Sub,
+                 Sub()
+                     schliesser.Dispose()
+                     Dim grid = CType(Teil(menu, "PRANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                     grid.ActiveRow = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B0708")
+                 End Sub,
+                 Sub() menu.Close())
+        Assert.Equal("B0708", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = 'IBS'").Rows(0)(0)).Trim)
+    End Sub
+
     ' The hard-coded Administration menu starts the GL screens through iBSMENU's PGMStart (GL
     ' names are found with ProgrammAusGLModule); each opened program stands under Fenster and
     ' in the active list until it is closed.
