@@ -51,6 +51,8 @@ Partial Class KABPR111
 			' columns even when no row is found.
 			dtKABPRO = New DataTable
 			daKABPRO.Fill(dtKABPRO)
+			' Built while the select is open: the copy below is inserted after it has been disposed.
+			daKABPRO.InsertCommand = cbKABPRO.GetInsertCommand(True)
 			If dtKABPRO.Rows.Count = 0 Then
 				' Only template "0" is created automatically. Any other missing template shows a
 				' message and restores H_NUMMER to PROJEKT_NR.

@@ -335,7 +335,15 @@ Public Class B03Tests
             Next
         End Using
         Dim l As New Lauf
-        l.Dann(Sub() Kennung(l, "B03N0"))
+        l.Dann(Sub()
+                   l.Antwort = "F2"
+                   CType(Teil(l.Haupt, "tst_VOR1"), ToolStripTextBox).Text = "B0708 Musterbau"
+                   Kennung(l, "B03N1")
+               End Sub)
+        l.Dann(Sub()
+                   l.Antwort = "F1"
+                   Kennung(l, "B03N0")
+               End Sub)
         ' Bezeichnung 1 (showing "????") and 2 typed in, kept by F8.
         For Each feld In {"KUBEZ1", "KUBEZ2"}
             Dim f As String = feld
@@ -345,11 +353,6 @@ Public Class B03Tests
                    End Sub)
         Next
         l.Dann(Sub() Teil(l.Haupt, "F8").PerformClick())
-        l.Dann(Sub()
-                   l.Antwort = "F2"
-                   CType(Teil(l.Haupt, "tst_VOR1"), ToolStripTextBox).Text = "B0708 Musterbau"
-                   Kennung(l, "B03N1")
-               End Sub)
         l.Starte("KABPR111")
         Dim zeilen = Function(sql As String, projekt As String) String.Join(",", Abfrage(CnnKAIBS, sql, projekt).Rows.Cast(Of DataRow).Select(Function(r) String.Join("/", r.ItemArray.Select(Function(x) CStr(x).Trim))))
         Assert.Equal("Halle KUBEZ1/Halle KUBEZ2", zeilen("SELECT KUBEZ1, KUBEZ2 FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "B03N0"))
