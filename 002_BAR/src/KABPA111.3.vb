@@ -62,20 +62,20 @@ Partial Friend Class KABPA111
 
         BEZEICHNUNG.Appearance.ForeColor = FARBE_ANZ_V
         BEZEICHNUNG.Appearance.BackColor = FARBE_ANZ_H
-        BEZEICHNUNG.Value = Mid(dtKABPOA.Rows(0).Item("BEZEICHNUNG"), 1).Trim
+        BEZEICHNUNG.Value = iBSStr(dtKABPOA.Rows(0).Item("BEZEICHNUNG")).Trim
         KURZ.Appearance.ForeColor = FARBE_ANZ_V
         KURZ.Appearance.BackColor = FARBE_ANZ_H
 
         KURZ.Value = iBSStr(dtKABPOA.Rows(0).Item("KURZ")).Trim
         DRNEP.Appearance.ForeColor = FARBE_ANZ_V
         DRNEP.Appearance.BackColor = FARBE_ANZ_H
-        DRNEP.Value = Mid(dtKABPOA.Rows(0).Item("DRNEP"), 1).Trim
+        DRNEP.Value = iBSStr(dtKABPOA.Rows(0).Item("DRNEP")).Trim
         GAEB.Appearance.ForeColor = FARBE_ANZ_V
         GAEB.Appearance.BackColor = FARBE_ANZ_H
-        GAEB.Value = Mid(dtKABPOA.Rows(0).Item("GAEB"), 1).Trim
+        GAEB.Value = iBSStr(dtKABPOA.Rows(0).Item("GAEB")).Trim
         ASTRA.Appearance.ForeColor = FARBE_ANZ_V
         ASTRA.Appearance.BackColor = FARBE_ANZ_H
-        ASTRA.Value = Mid(dtKABPOA.Rows(0).Item("ASTRA"), 1).Trim
+        ASTRA.Value = iBSStr(dtKABPOA.Rows(0).Item("ASTRA")).Trim
         ' NEP controls both whether DRNEP is visible and the state of CB_NEP.
         If iBSBool(dtKABPOA.Rows(0).Item("NEP")) = True Then
             DRNEP.Show()
@@ -134,7 +134,7 @@ Partial Friend Class KABPA111
         End If
         KOMMENTAR.Appearance.ForeColor = FARBE_ANZ_V
         KOMMENTAR.Appearance.BackColor = FARBE_ANZ_H
-        KOMMENTAR.Value = Mid(dtKABPOA.Rows(0).Item("KOMMENTAR"), 1).Trim
+        KOMMENTAR.Value = iBSStr(dtKABPOA.Rows(0).Item("KOMMENTAR")).Trim
         ' Return focus to the search field, with the cursor at its end, if it is active and holds
         ' text. Otherwise focus goes to the number field.
         If SUEIN.Value <> "" And SUEIN_AKTIV = True Then

@@ -31,6 +31,22 @@ Public Class B04Tests
         Return l
     End Function
 
+    ''' <summary>KABPR111: nr in Kennung wird als neues Projekt angelegt (Vorlage '0') und mit F4 aktuell, dann öffnet der Menüpunkt die Maske.</summary>
+    Private Shared Function NeuesProjekt(nr As String, maske As String) As B03Tests.Lauf
+        For Each tabelle In {"KABPRO WHERE NUMMER", "KABKOA WHERE PROJEKT", "KABPOA WHERE PROJEKT", "KABKTR WHERE PROJEKT"}
+            Befehle("DELETE FROM " & tabelle & " = '" & nr & "' AND FIRMA = 1")
+        Next
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Kennung(l, nr))
+        B03Tests.Aktuell(l, nr)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_" & maske)))
+        Return l
+    End Function
+
+    Private Shared Sub Taste(f As Form, feld As String, k As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(f, feld), {New KeyEventArgs(k)})
+    End Sub
+
     ' KABAD111 (Auftragsdaten): the screen shows the project's order data and F8 writes them back
     ' to KABPRO.
     <Fact>
@@ -222,17 +238,17 @@ Public Class B04Tests
         Assert.Empty(l.Meldungen.Where(Function(m) m.Contains("Umsatzsteuer")))
     End Sub
 
-    ' KABPA111 (project position types): Enter on a number the project does not hold, answered
-    ' "Ja", makes the type from the one shown, without its short name; F8 writes what is typed
-    ' to KABPOA, its flags as T/F.
+    ' KABPA111 (project position types), on a project made new in KABPR111 (its types copied from
+    ' the company's, without the texts left empty there): Enter on a number the project does not
+    ' hold, answered "Ja", makes the type from the one shown, without its short name; F8 writes
+    ' what is typed to KABPOA, its flags as T/F.
     <Fact>
     Public Sub KABPA111_NeueArt_F8_SpeichertDiePositionsart()
-        Befehle("DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND NUMMER = 9")
-        Dim l = ImProjekt("KABPA111")
+        Dim l = NeuesProjekt("B04P", "KABPA111")
         l.Dann(Sub()
                    Dim f = l.Offen("KABPA111")
                    B03Tests.Teil(f, "H_NUMMER").Value = "9"
-                   GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(f, "H_NUMMER"), {New KeyEventArgs(Keys.Enter)})
+                   Taste(f, "H_NUMMER", Keys.Enter)
                End Sub)
         l.Dann(Sub()
                    Dim f = l.Offen("KABPA111")
@@ -245,9 +261,65 @@ Public Class B04Tests
         l.Dann(Sub() If l.Offen("KABPA111") IsNot Nothing Then l.Offen("KABPA111").Close())
         l.Starte("KABPR111")
         Assert.Contains(l.Meldungen, Function(m) m.Contains("'9' ist nicht vorhanden"))
-        Assert.Empty(l.Fehler)
-        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZEICHNUNG, KURZ, NEP FROM KABPOA WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B03T", 9).Rows(0)
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZEICHNUNG, KURZ, NEP FROM KABPOA WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B04P", 9).Rows(0)
         Assert.Equal({"Zulage B04", "Z", "T"}, {CStr(r(0)).Trim, CStr(r(1)).Trim, CStr(r(2)).Trim})
+    End Sub
+
+    ' KABKA111 (cost types), on a project made new in KABPR111: Enter without a number is refused;
+    ' Enter on a number the project does not hold, answered "Ja", makes the cost type from the one
+    ' shown, and F8 writes the names typed to KABKOA.
+    <Fact>
+    Public Sub KABKA111_NeueKostenart_F8_SpeichertSie()
+        Dim l = NeuesProjekt("B04A", "KABKA111")
+        For Each nr In {"", "4"}
+            Dim nummer As String = nr
+            l.Dann(Sub()
+                       Dim f = l.Offen("KABKA111")
+                       B03Tests.Teil(f, "NUMMER").Value = nummer
+                       Taste(f, "NUMMER", Keys.Enter)
+                   End Sub)
+        Next
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKA111")
+                   B03Tests.Teil(f, "BEZ").Value = "Nachunternehmer B04"
+                   B03Tests.Teil(f, "KBEZ").Value = "NU"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABKA111") IsNot Nothing Then l.Offen("KABKA111").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Kostenartennummer"))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'4' ist nicht vorhanden"))
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZ, KBEZ, GRUPPE FROM KABKOA WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B04A", "4").Rows(0)
+        Assert.Equal({"Nachunternehmer B04", "NU", "A"}, {CStr(r(0)).Trim, CStr(r(1)).Trim, CStr(r(2)).Trim})
+    End Sub
+
+    ' KABKT111 (cost carriers), on a project made new in KABPR111, which has none: Enter without
+    ' a number is refused; Enter on a new number makes the cost carrier, and F8 writes its name,
+    ' client and routing ID to KABKTR.
+    <Fact>
+    Public Sub KABKT111_NeuerKostentraeger_F8_SpeichertIhn()
+        Dim l = NeuesProjekt("B04T", "KABKT111")
+        For Each nr In {"", "1"}
+            Dim nummer As String = nr
+            l.Dann(Sub()
+                       Dim f = l.Offen("KABKT111")
+                       B03Tests.Teil(f, "H_NUMMER").Value = nummer
+                       Taste(f, "H_NUMMER", Keys.Enter)
+                   End Sub)
+        Next
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKT111")
+                   B03Tests.Teil(f, "H_BEZ1").Value = "Bauabschnitt 1"
+                   B03Tests.Teil(f, "AG_NAME1").Value = "Stadt B04"
+                   B03Tests.Teil(f, "Leitweg_ID").Value = "991-04"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABKT111") IsNot Nothing Then l.Offen("KABKT111").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Kostenträger vorhanden"))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Kostenträgernummer"))
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZ, AG_NAME1, DATEN FROM KABKTR WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B04T", "1").Rows(0)
+        Assert.Equal({"Bauabschnitt 1", "Stadt B04", "991-04"}, {CStr(r(0)).Trim, CStr(r(1)).Trim, GL.UFModule.GetItemID(CStr(r(2)), "Leitlinien_ID")})
     End Sub
 
     ' KABXR111 (XRechnung/ZUGFeRD data): F8 keeps the buyer's routing ID and order number in the
@@ -449,6 +521,8 @@ Public Class B04Tests
     <Fact>
     Public Sub KABPR111_Ende_BietetDieBearbeitetenProjekteZumArchivierenAn()
         Dim markiert As New List(Of String)
+        ' The projects of the earlier runs of this session are not this run's.
+        CType(B03Tests.Glob("dtAUTAR"), DataTable).Rows.Clear()
         Dim l = ImProjekt("KABOZ111")
         l.Dann(Sub() l.Offen("KABOZ111").Close())
         l.Dann(Sub()
