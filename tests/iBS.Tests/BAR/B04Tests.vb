@@ -265,28 +265,37 @@ Public Class B04Tests
         Assert.Equal({"Zulage B04", "Z", "T"}, {CStr(r(0)).Trim, CStr(r(1)).Trim, CStr(r(2)).Trim})
     End Sub
 
+    ''' <summary>
+    ''' In the screen opened on the project made new (NeuesProjekt): Enter in the number field feld
+    ''' without a number, then with nummer (a question answered with its first choice), the values
+    ''' "FELD=Wert" typed and F8.
+    ''' </summary>
+    Private Shared Function NeuerEintrag(projekt As String, maske As String, feld As String, nummer As String, ParamArray werte() As String) As B03Tests.Lauf
+        Dim l = NeuesProjekt(projekt, maske)
+        For Each nr In {"", nummer}
+            Dim n As String = nr
+            l.Dann(Sub()
+                       B03Tests.Teil(l.Offen(maske), feld).Value = n
+                       Taste(l.Offen(maske), feld, Keys.Enter)
+                   End Sub)
+        Next
+        l.Dann(Sub()
+                   For Each w In werte
+                       B03Tests.Teil(l.Offen(maske), w.Split("="c)(0)).Value = w.Split("="c)(1)
+                   Next
+                   Klick(B03Tests.Teil(l.Offen(maske), "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close())
+        l.Starte("KABPR111")
+        Return l
+    End Function
+
     ' KABKA111 (cost types), on a project made new in KABPR111: Enter without a number is refused;
     ' Enter on a number the project does not hold, answered "Ja", makes the cost type from the one
     ' shown, and F8 writes the names typed to KABKOA.
     <Fact>
     Public Sub KABKA111_NeueKostenart_F8_SpeichertSie()
-        Dim l = NeuesProjekt("B04A", "KABKA111")
-        For Each nr In {"", "4"}
-            Dim nummer As String = nr
-            l.Dann(Sub()
-                       Dim f = l.Offen("KABKA111")
-                       B03Tests.Teil(f, "NUMMER").Value = nummer
-                       Taste(f, "NUMMER", Keys.Enter)
-                   End Sub)
-        Next
-        l.Dann(Sub()
-                   Dim f = l.Offen("KABKA111")
-                   B03Tests.Teil(f, "BEZ").Value = "Nachunternehmer B04"
-                   B03Tests.Teil(f, "KBEZ").Value = "NU"
-                   Klick(B03Tests.Teil(f, "F8"))
-               End Sub)
-        l.Dann(Sub() If l.Offen("KABKA111") IsNot Nothing Then l.Offen("KABKA111").Close())
-        l.Starte("KABPR111")
+        Dim l = NeuerEintrag("B04A", "KABKA111", "NUMMER", "4", "BEZ=Nachunternehmer B04", "KBEZ=NU")
         Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Kostenartennummer"))
         Assert.Contains(l.Meldungen, Function(m) m.Contains("'4' ist nicht vorhanden"))
         Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZ, KBEZ, GRUPPE FROM KABKOA WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B04A", "4").Rows(0)
@@ -298,24 +307,7 @@ Public Class B04Tests
     ' client and routing ID to KABKTR.
     <Fact>
     Public Sub KABKT111_NeuerKostentraeger_F8_SpeichertIhn()
-        Dim l = NeuesProjekt("B04T", "KABKT111")
-        For Each nr In {"", "1"}
-            Dim nummer As String = nr
-            l.Dann(Sub()
-                       Dim f = l.Offen("KABKT111")
-                       B03Tests.Teil(f, "H_NUMMER").Value = nummer
-                       Taste(f, "H_NUMMER", Keys.Enter)
-                   End Sub)
-        Next
-        l.Dann(Sub()
-                   Dim f = l.Offen("KABKT111")
-                   B03Tests.Teil(f, "H_BEZ1").Value = "Bauabschnitt 1"
-                   B03Tests.Teil(f, "AG_NAME1").Value = "Stadt B04"
-                   B03Tests.Teil(f, "Leitweg_ID").Value = "991-04"
-                   Klick(B03Tests.Teil(f, "F8"))
-               End Sub)
-        l.Dann(Sub() If l.Offen("KABKT111") IsNot Nothing Then l.Offen("KABKT111").Close())
-        l.Starte("KABPR111")
+        Dim l = NeuerEintrag("B04T", "KABKT111", "H_NUMMER", "1", "H_BEZ1=Bauabschnitt 1", "AG_NAME1=Stadt B04", "Leitweg_ID=991-04")
         Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Kostenträger vorhanden"))
         Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Kostenträgernummer"))
         Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZ, AG_NAME1, DATEN FROM KABKTR WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B04T", "1").Rows(0)
