@@ -374,23 +374,31 @@ Public Class B04Tests
         Assert.Empty(l.Fehler)
     End Sub
 
-    ' KABZG111 (surcharges): F8 writes the factors of each cost type of the group back to KABKOA,
-    ' the total factor BFAK as their product rounded to six places.
+    ' KABZG111 (surcharges): the factors typed into the cells of a cost type, the last one still
+    ' in its editor, F8 writes back to KABKOA, the total factor BFAK as their product rounded to
+    ' six places, and the grid shows them again read from there.
     <Fact>
     Public Sub KABZG111_F8_SpeichertDieZuschlagsfaktoren()
         Dim l = ImProjekt("KABZG111")
+        Dim zeile = Function() CType(B03Tests.Teil(l.Offen("KABZG111"), "ZFANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(z) CStr(z.Cells("NUMMER").Value).Trim = "1")
+        Dim angezeigt As String = ""
         l.Dann(Sub()
-                   Dim f = l.Offen("KABZG111")
-                   Dim zeile = CType(B03Tests.Teil(f, "ZFANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(z) CStr(z.Cells("NUMMER").Value).Trim = "1")
-                   zeile.Cells("BGA").Value = "1,100000"
-                   zeile.Cells("AGA").Value = "1,080000"
-                   zeile.Cells("WUA").Value = "1,050000"
-                   Klick(B03Tests.Teil(f, "F8"))
+                   Dim grid = CType(B03Tests.Teil(l.Offen("KABZG111"), "ZFANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   For Each w In {"BGA=1,100000", "AGA=1,080000", "WUA=1,050000"}
+                       grid.ActiveCell = zeile().Cells(w.Split("="c)(0))
+                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                       grid.ActiveCell.Value = w.Split("="c)(1)
+                   Next
+                   Klick(B03Tests.Teil(l.Offen("KABZG111"), "F8"))
                End Sub)
-        l.Dann(Sub() l.Offen("KABZG111").Close())
+        l.Dann(Sub()
+                   angezeigt = String.Join(" ", {"BGA", "AGA", "WUA", "BFA"}.Select(Function(sp) CStr(zeile().Cells(sp).Value)))
+                   l.Offen("KABZG111").Close()
+               End Sub)
         l.Starte("KABPR111")
         Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BGK, AGK, WUG, BFAK FROM KABKOA WHERE FIRMA = ? AND PROJEKT = ? AND GRUPPE = ? AND NUMMER = ?", 1, "B03T", "A", "1").Rows(0)
         Assert.Equal({1.1D, 1.08D, 1.05D, 1.2474D}, {CDec(r(0)), CDec(r(1)), CDec(r(2)), CDec(r(3))})
+        Assert.Equal("1,100000 1,080000 1,050000 1,247400", angezeigt)
         Assert.Empty(l.Fehler)
     End Sub
 
