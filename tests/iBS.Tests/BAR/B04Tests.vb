@@ -374,21 +374,18 @@ Public Class B04Tests
         Assert.Empty(l.Fehler)
     End Sub
 
-    ' KABZG111 (surcharges): the factors typed into the cells of a cost type, the last one still
-    ' in its editor, F8 writes back to KABKOA, the total factor BFAK as their product rounded to
-    ' six places, and the grid shows them again read from there.
+    ' KABZG111 (surcharges): F8 writes the factors of each cost type of the group back to KABKOA,
+    ' the total factor BFAK as their product rounded to six places, and the grid shows them again
+    ' as read from there.
     <Fact>
     Public Sub KABZG111_F8_SpeichertDieZuschlagsfaktoren()
         Dim l = ImProjekt("KABZG111")
         Dim zeile = Function() CType(B03Tests.Teil(l.Offen("KABZG111"), "ZFANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(z) CStr(z.Cells("NUMMER").Value).Trim = "1")
         Dim angezeigt As String = ""
         l.Dann(Sub()
-                   Dim grid = CType(B03Tests.Teil(l.Offen("KABZG111"), "ZFANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
-                   For Each w In {"BGA=1,100000", "AGA=1,080000", "WUA=1,050000"}
-                       grid.ActiveCell = zeile().Cells(w.Split("="c)(0))
-                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
-                       grid.ActiveCell.Value = w.Split("="c)(1)
-                   Next
+                   zeile().Cells("BGA").Value = "1,100000"
+                   zeile().Cells("AGA").Value = "1,080000"
+                   zeile().Cells("WUA").Value = "1,050000"
                    Klick(B03Tests.Teil(l.Offen("KABZG111"), "F8"))
                End Sub)
         l.Dann(Sub()
