@@ -306,7 +306,7 @@ Partial Friend Class KABSA113
         System.Threading.Thread.Sleep(100)
         F7.BackColor = F7_FARBE_H
         L_SETZE_VG()
-        Me.Dispose()
+        If Not Me.Modal Then Me.Dispose()
         '
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()

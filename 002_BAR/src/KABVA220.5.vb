@@ -455,7 +455,7 @@ Partial Friend Class KABVA220
         System.Threading.Thread.Sleep(100)
         F7.BackColor = F7_FARBE_H
         L_SETZE_VG()
-        Me.Dispose()
+        If Not Me.Modal Then Me.Dispose()
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
     End Sub

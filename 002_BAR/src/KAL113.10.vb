@@ -363,7 +363,7 @@ Partial Public Class KAL113
         ' Settings are saved first, while the controls still hold the user's choices.
         L_SETZE_VG()
 
-        Me.Dispose()
+        If Not Me.Modal Then Me.Dispose()
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
         Me.Close()
