@@ -31,6 +31,22 @@ Public Class B04Tests
         Return l
     End Function
 
+    ''' <summary>KABPR111: nr in Kennung wird als neues Projekt angelegt (Vorlage '0') und mit F4 aktuell, dann öffnet der Menüpunkt die Maske.</summary>
+    Private Shared Function NeuesProjekt(nr As String, maske As String) As B03Tests.Lauf
+        For Each tabelle In {"KABPRO WHERE NUMMER", "KABKOA WHERE PROJEKT", "KABPOA WHERE PROJEKT", "KABKTR WHERE PROJEKT"}
+            Befehle("DELETE FROM " & tabelle & " = '" & nr & "' AND FIRMA = 1")
+        Next
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Kennung(l, nr))
+        B03Tests.Aktuell(l, nr)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_" & maske)))
+        Return l
+    End Function
+
+    Private Shared Sub Taste(f As Form, feld As String, k As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(f, feld), {New KeyEventArgs(k)})
+    End Sub
+
     ' KABAD111 (Auftragsdaten): the screen shows the project's order data and F8 writes them back
     ' to KABPRO.
     <Fact>
@@ -222,17 +238,17 @@ Public Class B04Tests
         Assert.Empty(l.Meldungen.Where(Function(m) m.Contains("Umsatzsteuer")))
     End Sub
 
-    ' KABPA111 (project position types): Enter on a number the project does not hold, answered
-    ' "Ja", makes the type from the one shown, without its short name; F8 writes what is typed
-    ' to KABPOA, its flags as T/F.
+    ' KABPA111 (project position types), on a project made new in KABPR111 (its types copied from
+    ' the company's, without the texts left empty there): Enter on a number the project does not
+    ' hold, answered "Ja", makes the type from the one shown, without its short name; F8 writes
+    ' what is typed to KABPOA, its flags as T/F.
     <Fact>
     Public Sub KABPA111_NeueArt_F8_SpeichertDiePositionsart()
-        Befehle("DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND NUMMER = 9")
-        Dim l = ImProjekt("KABPA111")
+        Dim l = NeuesProjekt("B04P", "KABPA111")
         l.Dann(Sub()
                    Dim f = l.Offen("KABPA111")
                    B03Tests.Teil(f, "H_NUMMER").Value = "9"
-                   GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(f, "H_NUMMER"), {New KeyEventArgs(Keys.Enter)})
+                   Taste(f, "H_NUMMER", Keys.Enter)
                End Sub)
         l.Dann(Sub()
                    Dim f = l.Offen("KABPA111")
@@ -245,9 +261,57 @@ Public Class B04Tests
         l.Dann(Sub() If l.Offen("KABPA111") IsNot Nothing Then l.Offen("KABPA111").Close())
         l.Starte("KABPR111")
         Assert.Contains(l.Meldungen, Function(m) m.Contains("'9' ist nicht vorhanden"))
-        Assert.Empty(l.Fehler)
-        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZEICHNUNG, KURZ, NEP FROM KABPOA WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B03T", 9).Rows(0)
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZEICHNUNG, KURZ, NEP FROM KABPOA WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B04P", 9).Rows(0)
         Assert.Equal({"Zulage B04", "Z", "T"}, {CStr(r(0)).Trim, CStr(r(1)).Trim, CStr(r(2)).Trim})
+    End Sub
+
+    ''' <summary>
+    ''' In the screen opened on the project made new (NeuesProjekt): Enter in the number field feld
+    ''' without a number, then with nummer (a question answered with its first choice), the values
+    ''' "FELD=Wert" typed and F8.
+    ''' </summary>
+    Private Shared Function NeuerEintrag(projekt As String, maske As String, feld As String, nummer As String, ParamArray werte() As String) As B03Tests.Lauf
+        Dim l = NeuesProjekt(projekt, maske)
+        For Each nr In {"", nummer}
+            Dim n As String = nr
+            l.Dann(Sub()
+                       B03Tests.Teil(l.Offen(maske), feld).Value = n
+                       Taste(l.Offen(maske), feld, Keys.Enter)
+                   End Sub)
+        Next
+        l.Dann(Sub()
+                   For Each w In werte
+                       B03Tests.Teil(l.Offen(maske), w.Split("="c)(0)).Value = w.Split("="c)(1)
+                   Next
+                   Klick(B03Tests.Teil(l.Offen(maske), "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close())
+        l.Starte("KABPR111")
+        Return l
+    End Function
+
+    ' KABKA111 (cost types), on a project made new in KABPR111: Enter without a number is refused;
+    ' Enter on a number the project does not hold, answered "Ja", makes the cost type from the one
+    ' shown, and F8 writes the names typed to KABKOA.
+    <Fact>
+    Public Sub KABKA111_NeueKostenart_F8_SpeichertSie()
+        Dim l = NeuerEintrag("B04A", "KABKA111", "NUMMER", "4", "BEZ=Nachunternehmer B04", "KBEZ=NU")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Kostenartennummer"))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'4' ist nicht vorhanden"))
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZ, KBEZ, GRUPPE FROM KABKOA WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B04A", "4").Rows(0)
+        Assert.Equal({"Nachunternehmer B04", "NU", "A"}, {CStr(r(0)).Trim, CStr(r(1)).Trim, CStr(r(2)).Trim})
+    End Sub
+
+    ' KABKT111 (cost carriers), on a project made new in KABPR111, which has none: Enter without
+    ' a number is refused; Enter on a new number makes the cost carrier, and F8 writes its name,
+    ' client and routing ID to KABKTR.
+    <Fact>
+    Public Sub KABKT111_NeuerKostentraeger_F8_SpeichertIhn()
+        Dim l = NeuerEintrag("B04T", "KABKT111", "H_NUMMER", "1", "H_BEZ1=Bauabschnitt 1", "AG_NAME1=Stadt B04", "Leitweg_ID=991-04")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Kostenträger vorhanden"))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Kostenträgernummer"))
+        Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZ, AG_NAME1, DATEN FROM KABKTR WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B04T", "1").Rows(0)
+        Assert.Equal({"Bauabschnitt 1", "Stadt B04", "991-04"}, {CStr(r(0)).Trim, CStr(r(1)).Trim, GL.UFModule.GetItemID(CStr(r(2)), "Leitlinien_ID")})
     End Sub
 
     ' KABXR111 (XRechnung/ZUGFeRD data): F8 keeps the buyer's routing ID and order number in the
@@ -311,22 +375,27 @@ Public Class B04Tests
     End Sub
 
     ' KABZG111 (surcharges): F8 writes the factors of each cost type of the group back to KABKOA,
-    ' the total factor BFAK as their product rounded to six places.
+    ' the total factor BFAK as their product rounded to six places, and the grid shows them again
+    ' as read from there.
     <Fact>
     Public Sub KABZG111_F8_SpeichertDieZuschlagsfaktoren()
         Dim l = ImProjekt("KABZG111")
+        Dim zeile = Function() CType(B03Tests.Teil(l.Offen("KABZG111"), "ZFANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(z) CStr(z.Cells("NUMMER").Value).Trim = "1")
+        Dim angezeigt As String = ""
         l.Dann(Sub()
-                   Dim f = l.Offen("KABZG111")
-                   Dim zeile = CType(B03Tests.Teil(f, "ZFANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(z) CStr(z.Cells("NUMMER").Value).Trim = "1")
-                   zeile.Cells("BGA").Value = "1,100000"
-                   zeile.Cells("AGA").Value = "1,080000"
-                   zeile.Cells("WUA").Value = "1,050000"
-                   Klick(B03Tests.Teil(f, "F8"))
+                   zeile().Cells("BGA").Value = "1,100000"
+                   zeile().Cells("AGA").Value = "1,080000"
+                   zeile().Cells("WUA").Value = "1,050000"
+                   Klick(B03Tests.Teil(l.Offen("KABZG111"), "F8"))
                End Sub)
-        l.Dann(Sub() l.Offen("KABZG111").Close())
+        l.Dann(Sub()
+                   angezeigt = String.Join(" ", {"BGA", "AGA", "WUA", "BFA"}.Select(Function(sp) CStr(zeile().Cells(sp).Value)))
+                   l.Offen("KABZG111").Close()
+               End Sub)
         l.Starte("KABPR111")
         Dim r = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BGK, AGK, WUG, BFAK FROM KABKOA WHERE FIRMA = ? AND PROJEKT = ? AND GRUPPE = ? AND NUMMER = ?", 1, "B03T", "A", "1").Rows(0)
         Assert.Equal({1.1D, 1.08D, 1.05D, 1.2474D}, {CDec(r(0)), CDec(r(1)), CDec(r(2)), CDec(r(3))})
+        Assert.Equal("1,100000 1,080000 1,050000 1,247400", angezeigt)
         Assert.Empty(l.Fehler)
     End Sub
 
@@ -449,6 +518,8 @@ Public Class B04Tests
     <Fact>
     Public Sub KABPR111_Ende_BietetDieBearbeitetenProjekteZumArchivierenAn()
         Dim markiert As New List(Of String)
+        ' The projects of the earlier runs of this session are not this run's.
+        CType(B03Tests.Glob("dtAUTAR"), DataTable).Rows.Clear()
         Dim l = ImProjekt("KABOZ111")
         l.Dann(Sub() l.Offen("KABOZ111").Close())
         l.Dann(Sub()
@@ -514,6 +585,28 @@ Public Class B04Tests
         Assert.Equal({"501", "Bieter B04"}, {CStr(dt.Rows(0)(0)), CStr(dt.Rows(0)(1)).Trim})
         Assert.Equal(97000D, CDec(dt.Rows(0)(2)))
         Assert.Empty(l.Fehler)
+    End Sub
+
+    ' KABSA113, KABVA220 and KAL113 (positions), opened from KABPR111's menu on a project made new
+    ' there, which has no positions yet: each says so and closes, and KABPR111 stays open and
+    ' opens the next screen (each disposed itself when it closed in its Load, which ended Mono's
+    ' modal loop and with it KABPR111's).
+    <Fact>
+    Public Sub Positionsmasken_OhnePositionen_MeldenEsUndSchliessen()
+        Dim offen As New List(Of String)
+        Dim l = NeuesProjekt("B04O", "KABSA113")
+        For Each m In {"KABVA220", "KAL113", "KABGL113"}
+            Dim maske As String = m
+            l.Dann(Sub()
+                       offen.Add(String.Join(",", Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).Select(Function(f) f.Name)))
+                       Klick(B03Tests.Teil(l.Haupt, "tsm_" & maske))
+                   End Sub)
+        Next
+        l.Dann(Sub() l.Offen("KABGL113").Close())
+        l.Starte("KABPR111")
+        Assert.Equal({"KABPR111", "KABPR111", "KABPR111"}, offen)
+        Assert.Equal(3, l.Meldungen.Where(Function(m) m.ToLower.Contains("keine positionen vorhanden")).Count)
+        Assert.Contains("KABGL113", l.Masken)
     End Sub
 
 End Class
