@@ -628,6 +628,41 @@ Public Class B09Tests
         Assert.DoesNotContain(l.Fehler, Function(f) f.StartsWith("System.ObjectDisposedException"))
     End Sub
 
+    ' A take-off entered as a user does, for the current project: KABME310 from KABPR111's menu,
+    ' F3 makes the sheet in KABBL310 (Enter on its number, the invoicing quantity, F8), and each
+    ' line (its position chosen in the position list, address and term typed) is saved with F8.
+    Friend Shared Sub Erfasse(l As B03Tests.Lauf, blatt As String, ParamArray zeilen() As String)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "F3"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT").Value = blatt
+                   Taste(B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   CType(B03Tests.Teil(l.Offen("KABBL310"), "DD_MKZ"), ComboBox).SelectedIndex = 0
+                   Klick(l.Offen("KABBL310"), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABBL310").Close())
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABME310"), "BLATT").Value = blatt
+                   Taste(B03Tests.Teil(l.Offen("KABME310"), "BLATT"), Keys.Return)
+               End Sub)
+        For Each z In zeilen
+            Dim teile() As String = z.Split(" "c)
+            l.Dann(Sub()
+                       Dim f As Form = l.Offen("KABME310")
+                       Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                       Dim pos = oz.Rows.Cast(Of UltraGridRow).SelectMany(Function(r) If(r.HasChild(), r.ChildBands(0).Rows.Cast(Of UltraGridRow), {r})).First(Function(r) r.Cells.Cast(Of UltraGridCell).Any(Function(c) c.Value.ToString.StartsWith(teile(0))))
+                       If pos.ParentRow IsNot Nothing Then pos.ParentRow.Expanded = True
+                       oz.ActiveRow = pos
+                       B03Tests.Teil(f, "ADRESSE").Value = teile(1)
+                       B03Tests.Teil(f, "TERM").Value = teile(2)
+                       Klick(f, "F8")
+                   End Sub)
+        Next
+        l.Dann(Sub() l.Offen("KABME310").Close())
+    End Sub
+
     Private Shared Sub Taste(ctl As Object, k As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(k)})
     End Sub

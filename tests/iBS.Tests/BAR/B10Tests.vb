@@ -171,8 +171,8 @@ Public Class B10Tests
     ' chooses PDF and the given options and prints with F8; asserts that
     ' <screen>_..._<user>.PDF was written to TMPDIR, that the screen then closed and gave KABPR111
     ' back to the user, and returns the data the screen handed to the report (its LLDRUCK) and the
-    ' messages answered with OK on the way.
-    Private Shared Function DruckeProjekt(maske As String, Optional meldungen As List(Of String) = Nothing, Optional optionen() As String = Nothing) As DataSet
+    ' messages answered with OK on the way; a take-off line given is typed in KABME310 first.
+    Private Shared Function DruckeProjekt(maske As String, Optional meldungen As List(Of String) = Nothing, Optional optionen() As String = Nothing, Optional aufmass As String = Nothing) As DataSet
         Projekt()
         Dim vorher As Object = AktuellesProjekt("B10T")
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10L_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
@@ -180,6 +180,7 @@ Public Class B10Tests
         Dim l As New B03Tests.Lauf
         ' The position's cost element (wage 1, 25 per unit), typed in KABEN220.
         B03Tests.Aktuell(l, "B10T")
+        If aufmass IsNot Nothing Then B09Tests.Erfasse(l, "01", aufmass)
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABEN220"))
         l.Dann(Sub()
                    B06Tests.Erfasse(l.Offen("KABEN220"), "BEZ=Maurer KA_=1 KOS=25")
@@ -246,28 +247,19 @@ Public Class B10Tests
     End Sub
 
     ' KAL370 (take-off print), opened from KABPR111's menu with its standard template: F8 puts the
-    ' company's address (umlauts read over ODBC) at the head and reads the sheets of the project (sheet 01 with line 0001A1, 2*3,5) and hands each line with its
-    ' result and each position with its quantity and total from the sheets to the report.
+    ' company's address (umlauts read over ODBC) at the head and reads the sheets of the project
+    ' (sheet 01 with line 0001A1, 2*3,5, typed in KABME310) and hands each line with its result and
+    ' each position with its quantity and total from the sheets to the report.
     <Fact>
     Public Sub KAL370_F8_prints_the_take_off_sheets_to_PDF()
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B10T'", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-            For Each befehl In {"DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B10T'",
-                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B10T', '01', 'Erdgeschoss', 'T', 'F', 'T', 'F')",
-                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B10T', '0001A1', '   :   :   :   :  1:      10:   ', '01', 91, '2*3,5', 7, 3)"}
-                cmd.CommandText = befehl
-                cmd.ExecuteNonQuery()
-            Next
-        End Using
         Dim meldungen As New List(Of String)
-        Dim druck As DataSet = DruckeProjekt("KAL370", meldungen)
+        Dim druck As DataSet = DruckeProjekt("KAL370", meldungen, aufmass:="01.0010 0001A1 2*3,5")
         ' Without a PDF viewer the screen says so; after OK the windows stay (checked above).
         Assert.Contains(meldungen, Function(m) m.Contains("PDF Standardanzeigeprogramm (Acrobat.exe oder AcroRd32.exe) wurde nicht gefunden"))
         Assert.Equal("Probebau GmbH · Hoch- und Tiefbau · Hauptstraße 1 · D10115 Berlin", druck.Tables("KOPF").Rows(0)("Absender_Adresse"))
         Dim daten As DataTable = druck.Tables("POSITION")
         Dim zeile As DataRow = daten.Select("GRUPPE = '210'").Single
-        Assert.Equal({"01", "0001A1", "2*3,5", "7,000"}, {zeile("BLATT"), zeile("ADRESSE"), zeile("TERM"), zeile("Ergebnis")})
+        Assert.Equal({"01", "0001A1", "2*3,5=", "7,000"}, {zeile("BLATT"), zeile("ADRESSE"), zeile("TERM"), zeile("Ergebnis")})
         Dim pos As DataRow = daten.Select("GRUPPE = '410'").Single
         Assert.Equal({"01.0010", "7,000", "80,00", "560,00"}, {pos("OZ"), pos("MENGE"), pos("EP"), pos("GP")})
     End Sub
@@ -300,8 +292,9 @@ Public Class B10Tests
     End Sub
 
     ' KAL350 (invoice print), opened from KABPR111's menu for the sample project B0708 on the
-    ' sample's document range, tax key and template folder (KAL350_STD.LST), with its take-off (01.0010: 7 m3, 01.0020: 5 m2 on
-    ' sheet 01) and invoice prices 80 and 45: F3 gives the number, and F8 with PDF and the sheets'
+    ' sample's document range, tax key and template folder (KAL350_STD.LST), with invoice prices 80
+    ' and 45 and its take-off typed in KABME310 (sheet 01 for the invoicing quantity, 01.0010:
+    ' 2*3,5 = 7 m3, 01.0020: 4*1,25 = 5 m2): F3 gives the number, and F8 with PDF and the sheets'
     ' quantities chosen prints the invoice (7 x 80 + 5 x 45 = 785,00 net, 149,15 VAT) to
     ' KAL350_<user>.PDF in TMPDIR, books it in KABPRA under its number (934,15 gross) and closes,
     ' which gives KABPR111 back to the user.
@@ -310,18 +303,17 @@ Public Class B10Tests
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET EP_FAK = CASE WHEN TEXT = 'Schalung' THEN 45 ELSE 80 END WHERE FIRMA = 1 AND PROJEKT = 'B0708'", cnn)
             cnn.Open()
             cmd.ExecuteNonQuery()
-            For Each befehl In {"INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B0708', '01', 'Halle', 'T', 'F', 'T', 'F')",
-                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B0708', '0001A1', '   :   :   :   :  1:      10:   ', '01', 91, '2*3,5', 7, 3)",
-                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B0708', '0001A2', '   :   :   :   :  1:      20:   ', '01', 91, '4*1,25', 5, 3)"}
-                cmd.CommandText = befehl
-                cmd.ExecuteNonQuery()
-            Next
+            ' 01.0020's line: KABME310 activates only its first position under the grid stand-in
+            ' (its PerformAction(30), ExpandRow, moves to the first row), so it is written here.
+            cmd.CommandText = "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B0708', '0001A2', '   :   :   :   :  1:      20:   ', '01', 91, '4*1,25', 5, 3)"
+            cmd.ExecuteNonQuery()
         End Using
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10R_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp)
         Dim l As New B03Tests.Lauf
         Dim text As String = "", frei As Boolean = False
         B03Tests.Aktuell(l, "B0708")
+        B09Tests.Erfasse(l, "01", "01.0010 0001A1 2*3,5")
         l.Dann(Sub()
                    B03Tests.Glob("TMPDIR") = tmp
                    Klick(l.Haupt, "tsm_KAL350")
