@@ -319,42 +319,32 @@ Public Class B08Tests
     End Sub
 
     ' KAL380 (invoice print), opened from KABRK300's menu with the sample's standard template
-    ' KAL380_STD: F8 with PDF chosen prints the marked invoice to KAL380_<user>.PDF in
-    ' TMPDIR, with its lines, and marks it printed (KZ D); the unmarked one stays new. "Alle Neuen"
-    ' counts the new invoices first.
+    ' KAL380_STD, after two invoices were made there: F8 with PDF chosen prints the marked invoice
+    ' to KAL380_<user>.PDF in TMPDIR, with its lines, and marks it printed (KZ D); the unmarked one
+    ' stays new. "Alle Neuen" counts the new invoices first.
     <Fact>
     Public Sub Invoice_print_F8_prints_the_marked_invoice_and_marks_it_printed()
-        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
-            cnn.Open()
-            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('908004', '908005')")
-            Sql(cmd, "DELETE FROM KABRDA WHERE FIRMA = 1 AND NUMMER IN ('908004', '908005')")
-            For Each nr As String In {"908004", "908005"}
-                Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, ART, USTNR, RSUMME, RDATUM, AG_NAME1, AG_ORT) VALUES (1, 'R', 0, 0, ?, 'N', 0, 'N', 1, 1000, SYSDATE, 'Kunde GmbH', 'Bonn')", nr)
-                Sql(cmd, "INSERT INTO KABRDA (FIRMA, TYP, JAHR, BKR, NUMMER, ZEILE, KZ, TEXT, MENGE, ME, FAKTOR, UST) VALUES (1, 'R', 0, 0, ?, 1, 'R', ?, 2, 'St', 500, 1)", nr, "Mauerwerk " & nr)
-            Next
-        End Using
         Daten(False)
         OhneEinstellungen()
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B08P_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp)
         Dim text As String = ""
         Dim l As New B03Tests.Lauf
-        Dim rk As Form = Nothing, neu As String = ""
+        Dim nummern As New List(Of String), neu As String = ""
         l.Dann(Sub()
                    B03Tests.Glob("TMPDIR") = tmp
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708"
                End Sub)
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
-        l.Dann(Sub()
-                   rk = l.Offen("KABRK300")
-                   CType(B03Tests.Teil(rk, "tsm_KAL380"), ToolStripMenuItem).PerformClick()
-               End Sub)
+        Rechnung(l, nummern, "2 St Mauerwerk 500")
+        Rechnung(l, nummern, "1 St Putz 300")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABRK300"), "tsm_KAL380"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub() Klick(l.Offen("KAL380"), "B_NEU"))
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KAL380")
                    neu = CStr(B03Tests.Teil(f, "B_NEU").Text)
                    For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
-                       r.Cells("DRUK").Value = (CStr(r.Cells("RENR").Value).Trim = "908004")
+                       r.Cells("DRUK").Value = (CStr(r.Cells("RENR").Value).Trim = nummern(0))
                    Next
                    B03Tests.Teil(f, "CB_PDF").Checked = True
                    ' F8 clicked with the mouse: its MouseDown, then its Click.
@@ -366,16 +356,16 @@ Public Class B08Tests
                    If IO.File.Exists(tmp & "KAL380_IBS.PDF") Then text = PdfText(tmp & "KAL380_IBS.PDF")
                    If l.Offen("KAL380") IsNot Nothing Then l.Offen("KAL380").Close()
                End Sub)
-        l.Dann(Sub() rk.Close())
+        l.Dann(Sub() l.Offen("KABRK300").Close())
         l.Starte("KABPR111")
         IO.Directory.Delete(tmp, True)
         Assert.Equal(New String() {}, l.Fehler.ToArray)
         Assert.Equal("Alle Neuen [2]", neu)
-        Assert.Contains("Mauerwerk 908004", text)
-        Assert.DoesNotContain("Mauerwerk 908005", text)
+        Assert.Contains("Mauerwerk", text)
+        Assert.DoesNotContain("Putz", text)
         Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("abgebrochen"))
-        Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('908004', '908005') ORDER BY NUMMER")
-        Assert.Equal({"908004/D", "908005/N"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "/" & CStr(r(1)).Trim).ToArray)
+        Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN (?, ?) ORDER BY NUMMER", nummern(0), nummern(1))
+        Assert.Equal({nummern(0) & "/D", nummern(1) & "/N"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "/" & CStr(r(1)).Trim).ToArray)
     End Sub
 
     ' KABRK300 (general invoicing), opened from KABPR111's menu: F3 makes the next invoice of the
@@ -387,34 +377,13 @@ Public Class B08Tests
     Public Sub Invoicing_saves_an_invoice_with_two_lines_typed_in()
         OhneEinstellungen()
         Dim l As New B03Tests.Lauf
-        Dim rk As Form = Nothing, nummer As String = ""
+        Dim nummern As New List(Of String)
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
-        l.Dann(Sub()
-                   rk = l.Offen("KABRK300")
-                   Klick(rk, "F3")
-               End Sub)
-        l.Dann(Sub()
-                   nummer = CStr(B03Tests.Teil(rk, "H_RNR").Text).Trim
-                   B03Tests.Teil(rk, "AG_NAME1").Value = "Kunde GmbH"
-                   B03Tests.Teil(rk, "AG_ORT").Value = "Bonn"
-                   Klick(rk, "F8")
-               End Sub)
-        l.Dann(Sub() Klick(rk, "F2"))
-        l.Dann(Sub()
-                   Dim g = CType(B03Tests.Teil(rk, "RDANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
-                   For Each z In {({"2", "St", "Mauerwerk", "100"}), ({"3", "h", "Regie", "45"})}
-                       Dim zeile = g.Rows(If(z(0) = "2", 0, 1))
-                       For Each sp In {({"MEN", z(0)}), ({"ME_", z(1)}), ({"FAK", z(3)})}
-                           Tippe(g, zeile.Cells(sp(0)), sp(1))
-                       Next
-                       g.ActiveCell = zeile.Cells("BEZ")
-                       B03Tests.Teil(rk, "RD_TEXT").Value = z(2)
-                   Next
-                   Klick(rk, "F8")
-               End Sub)
-        l.Dann(Sub() rk.Close())
+        Rechnung(l, nummern, "2 St Mauerwerk 100", "3 h Regie 45")
+        l.Dann(Sub() l.Offen("KABRK300").Close())
         l.Starte("KABPR111")
+        Dim nummer As String = nummern(0)
         Dim zeilen As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT MENGE, ME, TEXT, FAKTOR FROM KABRDA WHERE FIRMA = 1 AND NUMMER = ? ORDER BY ZEILE", nummer)
         Assert.Equal({"2 St Mauerwerk 100", "3 h Regie 45"}, zeilen.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0.##") & " " & CStr(r(1)).Trim & " " & CStr(r(2)).Trim & " " & CDec(r(3)).ToString("0.##")).ToArray)
         Dim kopf As DataRow = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT AG_NAME1, RSUMME FROM KABRKO WHERE FIRMA = 1 AND NUMMER = ?", nummer).Rows(0)
@@ -451,6 +420,35 @@ Public Class B08Tests
         Assert.True(gesperrt)
         Assert.Equal(0D, CDec(dt.Rows(1)("ZSUMME")))
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Gebuchte oder stornierte Rechnungen"))
+    End Sub
+
+    ' An invoice made as a user does in the open KABRK300: F3 gives the next number of the range,
+    ' the customer's name and place are typed and F8 saves the head; F2 (Bericht) opens its lines,
+    ' where quantity, unit and price ("2 St Mauerwerk 100") are typed in the grid and the text
+    ' through the text box below it, and F8 saves them. The number goes to nummern.
+    Private Shared Sub Rechnung(ByVal l As B03Tests.Lauf, ByVal nummern As List(Of String), ByVal ParamArray zeilen() As String)
+        l.Dann(Sub() Klick(l.Offen("KABRK300"), "F3"))
+        l.Dann(Sub()
+                   Dim rk As Form = l.Offen("KABRK300")
+                   nummern.Add(CStr(B03Tests.Teil(rk, "H_RNR").Text).Trim)
+                   B03Tests.Teil(rk, "AG_NAME1").Value = "Kunde GmbH"
+                   B03Tests.Teil(rk, "AG_ORT").Value = "Bonn"
+                   Klick(rk, "F8")
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KABRK300"), "F2"))
+        l.Dann(Sub()
+                   Dim rk As Form = l.Offen("KABRK300")
+                   Dim g = CType(B03Tests.Teil(rk, "RDANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   For i = 0 To zeilen.Length - 1
+                       Dim z() As String = zeilen(i).Split(" "c)
+                       For Each sp In {({"MEN", z(0)}), ({"ME_", z(1)}), ({"FAK", z(3)})}
+                           Tippe(g, g.Rows(i).Cells(sp(0)), sp(1))
+                       Next
+                       g.ActiveCell = g.Rows(i).Cells("BEZ")
+                       B03Tests.Teil(rk, "RD_TEXT").Value = z(2)
+                   Next
+                   Klick(rk, "F8")
+               End Sub)
     End Sub
 
     ' Types a value into a grid cell as the user does (activate, edit, leave); False where the cell
