@@ -303,17 +303,13 @@ Public Class B10Tests
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET EP_FAK = CASE WHEN TEXT = 'Schalung' THEN 45 ELSE 80 END WHERE FIRMA = 1 AND PROJEKT = 'B0708'", cnn)
             cnn.Open()
             cmd.ExecuteNonQuery()
-            ' 01.0020's line: KABME310 activates only its first position under the grid stand-in
-            ' (its PerformAction(30), ExpandRow, moves to the first row), so it is written here.
-            cmd.CommandText = "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B0708', '0001A2', '   :   :   :   :  1:      20:   ', '01', 91, '4*1,25', 5, 3)"
-            cmd.ExecuteNonQuery()
         End Using
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10R_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp)
         Dim l As New B03Tests.Lauf
         Dim text As String = "", frei As Boolean = False
         B03Tests.Aktuell(l, "B0708")
-        B09Tests.Erfasse(l, "01", "01.0010 0001A1 2*3,5")
+        B09Tests.Erfasse(l, "01", "01.0010 0001A1 2*3,5", "01.0020 0001A2 4*1,25")
         l.Dann(Sub()
                    B03Tests.Glob("TMPDIR") = tmp
                    Klick(l.Haupt, "tsm_KAL350")
