@@ -243,8 +243,6 @@ Partial Class KABPS115
             Me.Height = SCREEN_VER - 50
         End If
         Panel1.AutoScroll = True
-        ' For example, a screen width of 1920 gives a panel width of 1911.
-        Panel1.Width = SCREEN_HOR - 9
         Dim myCommand As New Odbc.OdbcCommand
         myCommand.Parameters.Clear()
         Try
@@ -327,6 +325,9 @@ Partial Class KABPS115
         End Try
         Call iBS_SetStatusText("Einlesen der Vorgaben...")
         Call L_HOLE_VG()
+        ' After the window has its size: a panel anchored to the right would otherwise grow with it past the screen's width.
+        ' For example, a screen width of 1920 gives a panel width of 1911.
+        Panel1.Width = SCREEN_HOR - 9
         Call iBS_SetStatusText("Einlesen der Bauakte....")
         Call L_HOLE_BA()
         Call iBS_SetStatusText("Einlesen der Kostenarten...")

@@ -8,6 +8,11 @@ INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ, UK_TL, UK_MA, UK_GE, UK_LO) VALUES 
 -- type P); without one the tender screen closes at once.
 DELETE FROM KASGEW WHERE FIRMA = 1 AND TYP = 'P' AND NUMMER = '01';
 INSERT INTO KASGEW (FIRMA, TYP, NUMMER, BEZ1) VALUES (1, 'P', '01', 'Rohbau');
+-- KABPS115: the sample user's window settings as the screen writes them on first use, but not
+-- maximized: under Xvfb without a window manager Mono cannot maximize it, and its trade list DD_GW
+-- (right in a panel as wide as the screen) would lie beyond the narrower window.
+DELETE FROM KAVOR WHERE PROGRAMM = 'KABPS115' AND BENUTZER = 'IBS';
+INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABPS115', 'IBS', 'tsm_TT=T' || CHR(27) || 'TLB=U' || CHR(27) || 'ANZ_IB=T' || CHR(27) || 'GRAD=8' || CHR(27) || 'DRANZ_ZH=25' || CHR(27) || 'PDF_QUER=F' || CHR(27) || 'SCHWARZ_WEISS=F' || CHR(27) || 'KZ_HOCH=K' || CHR(27) || 'KZ_TIEF=K' || CHR(27) || 'FEHL_PREIS=H' || CHR(27) || 'EXART_EXCEL=T' || CHR(27) || 'EXART_PDF=F' || CHR(27) || 'KA_UEB=2' || CHR(27) || 'BIEANZ=T' || CHR(27) || 'MAANZ_BI=6' || CHR(27) || 'OZANZ_ZH=55' || CHR(27) || 'FAUTO=T' || CHR(27) || 'X_POS=0' || CHR(27) || 'Y_POS=0' || CHR(27) || 'ME_X=1600' || CHR(27) || 'ME_Y=950' || CHR(27) || 'MERKER_MAX=F');
 -- KABEN220 (detail costing) lists the company's master data types (KASSDA: wages, material,
 -- equipment) in its entry grid; without one it stops with "Keine Stammdatenarten vorhanden".
 -- Each has the calculation kind (RART) that KASSA012 offers for it; KAL603 and KAL604 read it.

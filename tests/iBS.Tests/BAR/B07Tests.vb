@@ -1043,4 +1043,38 @@ Public Class B07Tests
         Assert.Equal("7001=Bau Eins 7002=Bau Zwei", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, BIETER FROM KABPRI WHERE FIRMA = 1 AND PROJEKT = 'B0708' ORDER BY ADRESSE").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "=" & CStr(r(1)).Trim)))
     End Sub
 
+    ' KABPS115 (price comparison), opened from KABPR111's menu for project B0708 with trade 01 on
+    ' its positions: the trade list DD_GW, which has the focus at the start, lies within the window
+    ' (the panel that holds it is sized to the screen once the window has its size), and the trade
+    ' chosen there lists the trade's positions.
+    <Fact>
+    Public Sub Price_comparison_screen_lists_the_positions_of_the_trade_chosen_in_its_trade_list()
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB) VALUES (1, 'B0708', '   :   :   :   :  1:      10:   ', '01', 0), (1, 'B0708', '   :   :   :   :  1:      20:   ', '01', 0)")
+        Dim imFenster As Boolean = False, aktiv As String = ""
+        Dim zeilen As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Glob("GEWERK_NR") = "")
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABPS115"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPS115")
+                   Dim gw As Control = CType(B03Tests.Teil(f, "DD_GW"), Control)
+                   imFenster = f.ClientRectangle.Contains(f.RectangleToClient(gw.RectangleToScreen(gw.ClientRectangle)))
+                   aktiv = f.ActiveControl.Name
+                   gw.Controls.OfType(Of ComboBox)().Single().SelectedIndex = 0
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPS115")
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       zeilen.Add((r.Cells(0).Value & "").Trim)
+                   Next
+               End Sub)
+        l.Dann(Sub() l.Offen("KABPS115").Close())
+        l.Starte("KABPR111")
+        Assert.True(imFenster)
+        Assert.Equal("DD_GW", aktiv)
+        Assert.Equal({":   :   :   :  1:      10:", ":   :   :   :  1:      20:"}, zeilen.Take(2))
+    End Sub
+
 End Class
