@@ -1077,4 +1077,70 @@ Public Class B07Tests
         Assert.Equal({":   :   :   :  1:      10:", ":   :   :   :  1:      20:"}, zeilen.Take(2))
     End Sub
 
+    ''' <summary>A click into a grid's cell as the mouse gives it (down, up, click).</summary>
+    Private Shared Sub Klicke(grid As Object, zeile As Integer, spalte As String)
+        Dim view As DataGridView = CType(grid, Control).Controls.OfType(Of DataGridView)().Single()
+        Dim r As Drawing.Rectangle = view.GetCellDisplayRectangle(view.Columns(spalte).Index, zeile, False)
+        For Each m In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            GetType(DataGridView).GetMethod(m, Alle).Invoke(view, {New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)})
+        Next
+        GetType(DataGridView).GetMethod("OnClick", Alle).Invoke(view, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Presses a key in a control as the message loop hands it on (the form's and the grid's key handling first).</summary>
+    Private Shared Sub Taste(ctl As Control, taste As Keys)
+        Dim m As Message = Message.Create(ctl.Handle, &H100, New IntPtr(taste), IntPtr.Zero)
+        If Not ctl.PreProcessMessage(m) Then GetType(Control).GetMethod("WndProc", Alle).Invoke(ctl, {m})
+    End Sub
+
+    ' KABGO115 (trades and bidders), opened from KABPR111's menu for project B0708 whose trade 01
+    ' has two bidders without prices: in price entry (tsm_PREIN) a click on a bidder opens its
+    ' prices, the prices typed there (each taken with Enter) are stored with the key F8, and F4 ranks the
+    ' bidders by their totals: 12,5 x 90 + 3 x 40 = 1.245,00 (rank 2) and 12,5 x 70 + 3 x 30 =
+    ' 965,00 (rank 1).
+    <Fact>
+    Public Sub Tender_prices_typed_for_two_bidders_are_stored_and_ranked_by_their_totals()
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
+        For Each gebot In {"0", "7001", "7002"}
+            B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB, EP) VALUES (1, 'B0708', '   :   :   :   :  1:      10:   ', '01', ?, 0), (1, 'B0708', '   :   :   :   :  1:      20:   ', '01', ?, 0)", CInt(gebot), CInt(gebot))
+        Next
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT IN (7001, 7002)")
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1, STATUS) VALUES (7001, 1, 'Bau Eins', 'A'), (7002, 1, 'Bau Zwei', 'A')")
+        Dim l As New B03Tests.Lauf
+        Dim go = Function() l.Offen("KABGO115")
+        Dim bieter = Function() CType(B03Tests.Teil(go(), "BIANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+        Dim rang As New List(Of String)
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABGO115"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() Klicke(B03Tests.Teil(go(), "PGANZ"), 0, "BEZ"))
+        l.Dann(Sub() B03Tests.Teil(go(), "tsm_PREIN").Checked = True)
+        For Each gebot In {"Bau Eins=90=40", "Bau Zwei=70=30"}
+            Dim w() As String = gebot.Split("="c)
+            l.Dann(Sub() Klicke(bieter(), bieter().Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("NAM").Value) = w(0)).Index, "NAM"))
+            For Each ep In w.Skip(1)
+                Dim preis As String = ep
+                l.Dann(Sub()
+                           Dim feld As Control = CType(B03Tests.Teil(go(), "PREIN"), Control).Controls.OfType(Of DataGridView).Single().EditingControl
+                           feld.Text = preis
+                           Taste(feld, Keys.Enter)
+                       End Sub)
+            Next
+            l.Dann(Sub()
+                       Dim view As DataGridView = CType(B03Tests.Teil(go(), "PREIN"), Control).Controls.OfType(Of DataGridView).Single()
+                       Taste(If(view.EditingControl, view), Keys.F8)
+                   End Sub)
+        Next
+        l.Dann(Sub() B03Tests.Teil(go(), "F4").PerformClick())
+        l.Dann(Sub()
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In bieter().Rows
+                       rang.Add(CStr(r.Cells("NAM").Value) & "=" & CStr(r.Cells("SUM").Value) & "=" & CStr(r.Cells("RNG").Value))
+                   Next
+                   go().Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"Bau Zwei=965,00=1", "Bau Eins=1.245,00=2"}, rang)
+        Assert.Equal("7001=90,40 7002=70,30", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT SUB, EP FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND SUB > 0 ORDER BY SUB, OZ").Rows.Cast(Of DataRow).GroupBy(Function(r) CInt(r(0))).Select(Function(g) g.Key & "=" & String.Join(",", g.Select(Function(r) CDec(r(1)).ToString("0"))))))
+    End Sub
+
 End Class
