@@ -38,3 +38,8 @@ ALTER TABLE GLSL_UST MODIFY SA_ANZ VARCHAR2(255);
 -- company's document range 0.0 as KABRK300 makes it where none is (numbers 0 to 999999999).
 INSERT INTO GLSL_UST (FIRMA, GRP, SL_UST, ART, SATZ, BEZ) VALUES (1, 'GLOBAL', 0, 1, 19, 'Umsatzsteuer 19 %');
 INSERT INTO KAIBS.KASBKR (FIRMA, JAHR, BKR, RNR, BEZ, FINR, RNR_VON, RNR_BIS, BEREICH) VALUES (1, 0, 0, 0, 'Rechnungen', 0, 0, 999999999, 'B');
+-- GLBENUTZER (a new user's companies): the procedures a user is given companies in; KA is the
+-- procedure BAR signs on to (iBSLOGIN lists the user's ADFAUSER companies of KA). The user level
+-- is text, as GLBENUTZER writes it and iBSLOGIN reads it.
+ALTER TABLE ADFAUSER MODIFY USERLEVEL VARCHAR2(10);
+INSERT INTO GLPARAM (FIRMA, IDENT, SO_NR, DATEN) VALUES (0, 'VERFAHREN', 'KA', 'Bauauftragsrechnung');
