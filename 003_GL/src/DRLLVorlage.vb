@@ -150,9 +150,6 @@ Partial Public Class DRLLVorlage
             ' Only the top level is searched, with the pattern name*ext. For example, name ABC
             ' with project type List gives ABC*.LST.
             For Each Datei In My.Computer.FileSystem.GetFiles(Pfad, Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, EinVorlagenName & "*." & VorlagenExtension)
-                ' The path is upper-cased, so PFAD and NAME are always upper case. Later
-                ' comparisons rely on ToUpper.
-                Datei = Datei.ToUpper
 
                 ' Haben wir eine Datei (keine Kopieruhr)?
                 Dim detailInfo As New IO.FileInfo(Datei)

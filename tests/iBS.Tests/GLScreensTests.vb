@@ -46,6 +46,8 @@ Public Class GLScreensTests
             AddHandler t.Tick,
                 Sub()
                     Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                    Dim ask = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "ASKMESS" AndAlso f.Visible)
+                    If ask IsNot Nothing Then CObj(Finde(Of Control)(ask, "F1")).PerformClick()
                     If box Is Nothing Then Return
                     meldungen.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
                     box.DialogResult = antwort
@@ -183,9 +185,10 @@ Public Class GLScreensTests
     End Sub
 
     <Fact>
-    Public Sub GLBENUTZER_legt_einen_Benutzer_an_und_verlangt_den_Namen()
+    Public Sub GLBENUTZER_legt_einen_Benutzer_mit_Firma_1_an_der_sich_anmeldet()
         Anmelden()
         Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "TESTUSR")
+        Sql("DELETE FROM ADFAUSER WHERE BENUTZER = ?", "TESTUSR")
         Try
             MitAntwort(DialogResult.OK,
                 Sub()
@@ -194,15 +197,36 @@ Public Class GLScreensTests
                         Application.DoEvents()
                         Klick(frm, "btnNeu")
                         Finde(Of Control)(frm, "uteBENUTZER").Text = "TESTUSR"
+                        Finde(Of Control)(frm, "utePASSWORT").Text = "geheim"
                         Klick(frm, "btnSpeichern")
                         Assert.Contains("Bitte Name eingeben.", meldungen)
                         Finde(Of Control)(frm, "uteNAME").Text = "Test Benutzer"
+                        ' Company 1 is ticked under procedure KA in the assignment list.
+                        Dim ka = Finde(Of UltraGrid)(frm, "ugZuordnung").Rows.Cast(Of UltraGridRow)().Single(Function(r) CStr(r.Cells("VERFAHREN").Value) = "KA")
+                        ka.ChildBands(0).Rows.Cast(Of UltraGridRow)().Single(Function(r) CInt(r.Cells("FIRMA").Value) = 1).Cells("XZU").Value = True
                         Klick(frm, "btnSpeichern")
                     End Using
                 End Sub)
-            Assert.Equal("Test Benutzer", CStr(Sql("SELECT NAME FROM ADUSER WHERE BENUTZER = ?", "TESTUSR").Rows(0)(0)).Trim())
+            ' The new user signs on through the login dialog as BAR's start shows it: user and password (F8), then the company (F8).
+            Dim app As New BAR.AppVariable("INIT") With {.dsiBS = New DataSet, .DBIBS_DSN = "DBIBS", .DBIBS_USER = "DBIBS", .DBIBS_PWD = "ibs", .DBIBS_DBTYP = "ORACLE", .KAIBS_DSN = "KAIBS", .KAIBS_USER = "KAIBS", .KAIBS_PWD = "ibs"}
+            BAR.AppVariable.BENUTZER = "TESTUSR¿geheim"
+            GL.iBSVariable.GLDLLVar.AufrufAusDienst = True
+            Dim ergebnis As DialogResult
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using login As New BAR.iBSLOGIN
+                        login.Show()
+                        Application.DoEvents()
+                        Klick(login, "F8")
+                        Klick(login, "F8")
+                        ergebnis = login.DialogResult
+                    End Using
+                End Sub)
+            Assert.Equal(DialogResult.OK, ergebnis)
+            Assert.Equal({"TESTUSR", "1"}, {BAR.AppVariable.BENUTZER, CStr(app.FIRMA)})
         Finally
             Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "TESTUSR")
+            Sql("DELETE FROM ADFAUSER WHERE BENUTZER = ?", "TESTUSR")
         End Try
     End Sub
 
@@ -306,6 +330,58 @@ Public Class GLScreensTests
         Finally
             Sql("DELETE FROM GLADAP WHERE IDENT IN (SELECT IDENT FROM GLADRES WHERE NAME1 LIKE ?)", "Neubau Test%")
             Sql("DELETE FROM GLADRES WHERE NAME1 LIKE ?", "Neubau Test%")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLADRESSENBRIEF_meldet_die_fehlende_Vorlage_und_schreibt_mit_Vorlage_die_Briefe_der_markierten_Adressen()
+        Anmelden()
+        GL.iBSVariable.GLDLLVar.AufrufAusDienst = False
+        Sql("DELETE FROM GLADRES WHERE IDENT IN (?, ?)", 990061, 990062)
+        Sql("INSERT INTO GLADRES (IDENT, NAME1, STATUS) VALUES (?, ?, ?)", 990061, "Brief Test A", "A")
+        Sql("INSERT INTO GLADRES (IDENT, NAME1, STATUS) VALUES (?, ?, ?)", 990062, "Brief Test B", "A")
+        Dim leer = Path.Combine(Path.GetTempPath(), "glbrief" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(leer)
+        Dim pdf = Path.Combine(Path.GetTempPath(), "IBS-GLADRESSENBRIEF0.PDF")
+        File.Delete(pdf)
+        Dim serie As DataTable = Nothing
+        Try
+            ' The template dialog: PDF chosen, OK.
+            Using dialog As New Timer With {.Interval = 300}
+                AddHandler dialog.Tick,
+                    Sub()
+                        Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "DRLLVorlage" AndAlso f.Visible)
+                        If dlg Is Nothing Then Return
+                        CType(Finde(Of Control)(dlg, "uosAusgabeFormat"), Object).Value = "PDF"
+                        Klick(dlg, "btnOK")
+                    End Sub
+                dialog.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        ' As GLADRESSEN's menu (Serienbriefe und Aufkleber) starts it; the template folder is the global setting's.
+                        Using frm As New GL.GLADRESSENBRIEF
+                            frm.Show()
+                            Application.DoEvents()
+                            Dim auswahl = Finde(Of UltraGrid)(frm, "ugAuswahl")
+                            For Each ident In {990061, 990062}
+                                KlickeZelle(auswahl, auswahl.Rows.Cast(Of UltraGridRow)().Single(Function(r) CInt(r.Cells("IDENT").Value) = ident).Index, "NAME1")
+                            Next
+                            GL.iBSVariable.GLDLLVar.PfadLLVorlagen = leer
+                            Klick(frm, "btnAusgabe")
+                            Assert.Contains("Es gibt keine Vorlage für >GLADRESSENBRIEF<", meldungen)
+                            Assert.True(Bedienbar(frm))
+                            GL.iBSVariable.GLDLLVar.PfadLLVorlagen = Path.Combine(Path.GetDirectoryName(Path.GetDirectoryName(LoginXml)), "ka_home", "DRUCKVORLAGEN")
+                            Klick(frm, "btnAusgabe")
+                            serie = CType(frm.GetType().GetField("LLdsDRUCK", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), DataSet).Tables("Serie")
+                        End Using
+                    End Sub)
+            End Using
+            Assert.DoesNotContain(meldungen, Function(m) m.Contains("Exception"))
+            Assert.Equal({"Brief Test A", "Brief Test B"}, serie.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Name_1"))).OrderBy(Function(n) n).ToArray())
+            Assert.True(New FileInfo(pdf).Length > 0)
+        Finally
+            Sql("DELETE FROM GLADRES WHERE IDENT IN (?, ?)", 990061, 990062)
+            Directory.Delete(leer, True)
         End Try
     End Sub
 
