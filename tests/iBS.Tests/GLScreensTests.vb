@@ -386,6 +386,23 @@ Public Class GLScreensTests
     End Sub
 
     <Fact>
+    Public Sub GLLIZENZ_aus_dem_Hauptmenue_meldet_das_fehlende_Kundenkuerzel_und_laesst_die_Fenster_bedienbar()
+        Anmelden()
+        GL.iBSVariable.GLDLLVar.AufrufAusDienst = False
+        MitAntwort(DialogResult.OK,
+            Sub()
+                ' The main menu's entry, with a window of the program open.
+                Using menu As New BAR.iBSMENU, offen As New Form
+                    offen.Show()
+                    menu.tsm_GLLIZENZ.PerformClick()
+                    Application.DoEvents()
+                    Assert.True(Bedienbar(offen))
+                End Using
+            End Sub)
+        Assert.Equal({"Kundenkürzel ist nicht hinterlegt."}, meldungen)
+    End Sub
+
+    <Fact>
     Public Sub GLPGMVERW_legt_ein_Programm_in_der_Neuzeile_an_und_verlangt_den_Namen()
         Anmelden()
         Sql("DELETE FROM ADPG WHERE PROGRAMM = ?", "GLTESTPGM")
