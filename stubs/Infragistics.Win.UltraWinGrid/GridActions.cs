@@ -36,15 +36,25 @@ namespace Infragistics.Win.UltraWinGrid
 			return true;
 		}
 
-		/// <summary>Moves to the next (or previous) cell, wrapping to the next (previous) row.</summary>
-		private bool Step(int delta)
+		/// <summary>
+		/// Moves to the next (or previous) cell, wrapping to the next (previous) row. A disabled cell cannot be
+		/// activated and is passed over; by Tab, so is a cell of a column that is no tab stop.
+		/// </summary>
+		private bool Step(int delta, bool byTab)
 		{
 			int r = RowPos, c = ColPos, n = ColCount;
 			if (r < 0 || n == 0) return GoCell(0, 0);
-			c += delta;
-			if (c >= n) { c = 0; r++; }
-			else if (c < 0) { c = n - 1; r--; }
-			return GoCell(r, c);
+			for (int tries = n * 2; tries > 0; tries--)
+			{
+				c += delta;
+				if (c >= n) { c = 0; r++; }
+				else if (c < 0) { c = n - 1; r--; }
+				UltraGridRow row = grid.ViewRow(r);
+				UltraGridColumn col = grid.ViewColumnOf(row, c);
+				if (row == null || col == null) return false;
+				if (row.Cells[col].Activation != Activation.Disabled && (!byTab || col.TabStop)) return GoCell(r, c);
+			}
+			return false;
 		}
 
 		internal bool Perform(UltraGridAction action)
@@ -67,21 +77,23 @@ namespace Infragistics.Win.UltraWinGrid
 				case UltraGridAction.AboveCell:
 					return grid.ActiveCell == null ? GoRow(r - 1, false) : GoCell(r - 1, c);
 				case UltraGridAction.NextCell:
-				case UltraGridAction.NextCellByTab:
 				case UltraGridAction.CellRight:
 				case UltraGridAction.NextColumn:
 				case UltraGridAction.NextColByPos:
 				case UltraGridAction.NextColVisibleCell:
+					return Step(1, false);
+				case UltraGridAction.NextCellByTab:
 				case UltraGridAction.NextCellByTabAcrossRows:
-					return Step(1);
+					return Step(1, true);
 				case UltraGridAction.PrevCell:
-				case UltraGridAction.PrevCellByTab:
 				case UltraGridAction.CellLeft:
 				case UltraGridAction.PrevColumn:
 				case UltraGridAction.PrevColByPos:
 				case UltraGridAction.PrevColVisibleCell:
+					return Step(-1, false);
+				case UltraGridAction.PrevCellByTab:
 				case UltraGridAction.PrevCellByTabAcrossRows:
-					return Step(-1);
+					return Step(-1, true);
 				case UltraGridAction.FirstRowInGrid:
 				case UltraGridAction.FirstRowInBand:
 				case UltraGridAction.FirstRowInPage:

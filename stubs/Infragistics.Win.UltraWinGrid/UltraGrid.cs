@@ -151,12 +151,6 @@ namespace Infragistics.Win.UltraWinGrid
 				if (row != null && !Syncing && AfterRowResize != null) AfterRowResize(this, new RowEventArgs(row));
 			};
 			View.SelectionChanged += (s, e) => { if (!Syncing) SelectionFromView(); };
-			View.KeyDown += (s, e) =>
-			{
-				if (e.Handled || e.KeyCode != Keys.Delete || e.Modifiers != Keys.None || View.IsCurrentCellInEditMode) return;
-				if (DisplayLayout.Bands.Count == 0 || DisplayLayout.Bands[0].OverrideResolved(o => o.AllowDelete, DefaultableBoolean.Default) == DefaultableBoolean.False) return;
-				e.Handled = DeleteSelectedRows(true);
-			};
 			View.CellMouseDown += (s, e) =>
 			{
 				UltraGridRow row = e.Button == MouseButtons.Left ? ViewRow(e.RowIndex) : null;
@@ -181,6 +175,15 @@ namespace Infragistics.Win.UltraWinGrid
 				CellDataError?.Invoke(this, dataError);
 				if (dataError.RaiseErrorEvent && Error != null) Error(this, new ErrorEventArgs(e.Exception == null ? "" : e.Exception.Message));
 			};
+		}
+
+		/// <summary>Delete, where the code's KeyDown left it, deletes the selected rows.</summary>
+		protected override void OnKeyDown(KeyEventArgs e)
+		{
+			base.OnKeyDown(e);
+			if (e.Handled || e.KeyCode != Keys.Delete || e.Modifiers != Keys.None || View.IsCurrentCellInEditMode) return;
+			if (DisplayLayout.Bands.Count == 0 || DisplayLayout.Bands[0].OverrideResolved(o => o.AllowDelete, DefaultableBoolean.Default) == DefaultableBoolean.False) return;
+			e.Handled = DeleteSelectedRows(true);
 		}
 
 		/// <summary>The row selector header shows the column chooser button (Override.RowSelectorHeaderStyle).</summary>

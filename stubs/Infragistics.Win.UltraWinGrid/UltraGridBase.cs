@@ -40,8 +40,9 @@ namespace Infragistics.Win.UltraWinGrid
 		protected UltraGridBase()
 		{
 			layout = new UltraGridLayout(this);
-			View = new DataGridView
+			View = new GridView
 			{
+				KeyDownFirst = e => OnKeyDown(e),
 				Dock = DockStyle.Fill, VirtualMode = true, AutoGenerateColumns = false,
 				AllowUserToAddRows = false, AllowUserToDeleteRows = false, AllowUserToResizeRows = false,
 				RowHeadersWidth = 24, BackgroundColor = SystemColors.Window,
@@ -69,7 +70,18 @@ namespace Infragistics.Win.UltraWinGrid
 				UltraGridRow row = ViewRow(e.RowIndex);
 				if (row != null && e.Button == MouseButtons.Left && e.X < 16 + 8 * Level(row) && row.HasChild()) row.Expanded = !row.Expanded;
 			};
-			View.CellValuePushed += (s, e) => { var c = ViewCell(e.RowIndex, e.ColumnIndex); if (c != null) c.SetValueFromUser(e.Value); };
+			View.CellValuePushed += (s, e) =>
+			{
+				var c = ViewCell(e.RowIndex, e.ColumnIndex);
+				if (c == null) return;
+				// A value list's cell is edited in the text it shows: that text stands for its item's value.
+				ValueList vl = c.ValueList ?? c.Column.ValueList;
+				object value = e.Value;
+				if (vl != null && value is string)
+					foreach (ValueListItem item in vl.ValueListItems)
+						if (item.DisplayText == (string)value) { value = item.DataValue; break; }
+				c.SetValueFromUser(value);
+			};
 			View.CellFormatting += ViewCellFormatting;
 			View.CurrentCellChanged += (s, e) => { if (!syncing) ActivateFromView(); };
 			View.DataError += (s, e) => { e.ThrowException = false; };
@@ -79,7 +91,6 @@ namespace Infragistics.Win.UltraWinGrid
 			View.MouseDoubleClick += (s, e) => OnMouseDoubleClick(e);
 			View.Click += (s, e) => OnClick(e);
 			View.DoubleClick += (s, e) => OnDoubleClick(e);
-			View.KeyDown += (s, e) => OnKeyDown(e);
 			View.KeyPress += (s, e) => OnKeyPress(e);
 			View.KeyUp += (s, e) => OnKeyUp(e);
 			View.Enter += (s, e) => OnEnter(e);
@@ -96,6 +107,37 @@ namespace Infragistics.Win.UltraWinGrid
 				UltraGridColumn col = syncing ? null : ViewColumn(e.Column.Index);
 				if (col != null) col.SetWidthFromView(e.Column.Width);
 			};
+		}
+
+		/// <summary>
+		/// The DataGridView that shows the rows. Each key pressed in it or in a cell's editor is the grid's KeyDown: a key
+		/// it would handle itself (Enter, Tab, Escape, the arrows) first, so that a handler that sets Handled keeps it
+		/// from its own move; a key the editor keeps, from the editor.
+		/// </summary>
+		private sealed class GridView : DataGridView
+		{
+			internal Action<KeyEventArgs> KeyDownFirst;
+			private Keys passed = Keys.None;
+
+			internal GridView()
+			{
+				EditingControlShowing += (s, e) => { e.Control.KeyDown -= EditorKeyDown; e.Control.KeyDown += EditorKeyDown; };
+			}
+
+			protected override bool ProcessDataGridViewKey(KeyEventArgs e)
+			{
+				KeyDownFirst(e);
+				bool done = e.Handled || base.ProcessDataGridViewKey(e);
+				// A key left to the editor reaches its KeyDown next: the grid's KeyDown was raised for it already.
+				passed = done ? Keys.None : e.KeyData;
+				return done;
+			}
+
+			private void EditorKeyDown(object sender, KeyEventArgs e)
+			{
+				if (passed == e.KeyData) passed = Keys.None;
+				else KeyDownFirst(e);
+			}
 		}
 
 		/// <summary>Drops go to the DataGridView that shows the rows; its drag events are the grid's.</summary>

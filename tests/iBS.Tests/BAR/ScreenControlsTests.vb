@@ -181,6 +181,57 @@ Public Class ScreenControlsTests
         Assert.Equal({"90,00", "1.125,00", "1 EP1 True"}, {preis, gesamt, weiter})
     End Sub
 
+    ' KABEN220 (detail costing) for project B38E, whose cost type 100 is priced in hours (40 EUR/h,
+    ' factor 1,25): in the cost-element grid Enter, which the screen's KeyDown turns into a step by
+    ' Tab, leads from the type to the cost type; 100 and Enter lead to the hours, as the cost type
+    ' wants; 0,8 hours and Enter price the element (40,00) and step on past the amount, which an
+    ' hourly cost type disables, to the factor. PageDown starts the next element, whose cost type
+    ' cell proposes the last one, shown with its name ("100-Lohn"): Enter takes it as 100.
+    <Fact>
+    Public Sub KABEN220_Enter_steps_from_cell_to_cell_past_disabled_ones()
+        Sql("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B38E'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B38E'",
+            "DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B38E'", "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B38E'",
+            "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, ML, ZFAK, BFAK, MIT_FAK, MIT_LEI) VALUES (1, 'B38E', 'A', '100', 'Lohn', 'Lohn', 'L', 'S', 'F', 40, 1, 1.25, 'T', 'T'), " &
+            "(1, 'B38E', 'A', '200', 'Material', 'Mat.', 'M', 'B', 'F', 0, 1, 1.1, 'T', 'T'), (1, 'B38E', 'A', '300', 'Geräte', 'Ger.', 'G', 'B', 'F', 0, 1, 1.15, 'T', 'T')",
+            "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NURTEXT, NEP) VALUES (1, 'B38E', 1, 'N', 'Normalposition', 'F', 'F')",
+            "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B38E', 'Kalkulation', 2, 4, 0)",
+            "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, EP_KAL, EP_ZIEL, POSART) VALUES " &
+            "(1, 'B38E', '   :   :   :   :  1:        :   ', 'T', 'Rohbau', 0, 0, 0, NULL), (1, 'B38E', '   :   :   :   :  1:      10:   ', 'F', 'Beton', 12.5, 0, 0, '1')")
+        Dim l As New B03Tests.Lauf
+        Dim schritte As New List(Of String)
+        Dim ek = Function() CType(B03Tests.Teil(l.Offen("KABEN220"), "EKEIN"), UltraGrid)
+        Dim tippe = Sub(text As String, taste As Keys)
+                        Dim feld As Control = ek().Controls.OfType(Of DataGridView).Single().EditingControl
+                        If text IsNot Nothing Then feld.Text = text
+                        Me.Taste(feld, taste)
+                        schritte.Add(ek().ActiveCell.Column.Key & If(ek().IsInEditMode, "", " (no edit)"))
+                    End Sub
+        B03Tests.Aktuell(l, "B38E")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABEN220")))
+        l.Dann(Sub()
+                   ek().ActiveCell = ek().Rows(0).Cells("ART")
+                   ek().PerformAction(UltraGridAction.EnterEditMode)
+               End Sub)
+        l.Dann(Sub()
+                   For i As Integer = 1 To 4
+                       tippe("", Keys.Enter)
+                   Next
+                   tippe("100", Keys.Enter)
+                   tippe("0,8", Keys.Enter)
+                   schritte.Add(CStr(ek().Rows(0).Cells("EP_").Value))
+                   tippe(Nothing, Keys.PageDown)
+                   For i As Integer = 1 To 5
+                       tippe(Nothing, Keys.Enter)
+                   Next
+                   schritte.Add(CStr(ek().Rows(1).Cells("KA_").Value))
+                   l.Offen("KABEN220").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Empty(l.Fehler)
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("nicht vorhanden"))
+        Assert.Equal({"SNR", "BEZ", "ME_", "KA_", "STD", "KOF", "40,00", "ART", "SNR", "BEZ", "ME_", "KA_", "STD", "100"}, schritte)
+    End Sub
+
     ' GLADRESSEN (addresses): with an address shown (found by F8 and chosen in the list), "Neuer
     ' Satz" empties the fields for a new address without an error: the emptied number (a
     ' nullable numeric editor) reads as Nothing, which the field checks take for 0.
