@@ -122,6 +122,21 @@ namespace Infragistics.Win
                 base.OnLostFocus(e);
         }
 
+        /// <summary>
+        /// A control disabled while it has the focus hands it on to the next control, as Windows Forms does. Mono raises
+        /// Enter before it moves the focus: the focus is handed on once the change under way is done, if it stayed here.
+        /// </summary>
+        protected override void OnEnabledChanged(EventArgs e)
+        {
+            base.OnEnabledChanged(e);
+            if (Enabled || inner == null || !inner.Focused || !IsHandleCreated) return;
+            BeginInvoke((Action)(() =>
+            {
+                Control container = GetContainerControl() as Control;
+                if (!Enabled && inner.Focused && container != null) container.SelectNextControl(this, true, true, true, true);
+            }));
+        }
+
         protected override void Select(bool directed, bool forward)
         {
             if (inner != null) inner.Select();

@@ -325,4 +325,42 @@ Public Class ScreenControlsTests
         Assert.Equal("Kellergeschoss", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT_01 FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B38M' AND BLATT = '07'").Rows(0)(0)))
     End Sub
 
+    ''' <summary>The innermost control that has the keyboard focus.</summary>
+    Private Shared Function Fokus(ctl As Control) As Control
+        For Each k As Control In ctl.Controls
+            Dim f As Control = Fokus(k)
+            If f IsNot Nothing Then Return f
+        Next
+        Return If(ctl.Focused, ctl, Nothing)
+    End Function
+
+    ''' <summary>Types text into the control that has the focus, as the keyboard does.</summary>
+    Private Shared Sub Schreibe(frm As Form, text As String)
+        Dim ziel As Control = Fokus(frm)
+        For Each c As Char In text
+            GetType(Control).GetMethod("WndProc", Alle).Invoke(ziel, {Message.Create(ziel.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})      ' WM_CHAR
+        Next
+    End Sub
+
+    ' KASSA012 (master data types), opened from KABPR111's menu: a new number typed into Nummer
+    ' and Enter make the type and put the cursor into Bezeichnung, while the number field is
+    ' locked; the name typed next goes there, and F8 stores it.
+    <Fact>
+    Public Sub KASSA012_name_typed_after_a_new_number_goes_into_its_field()
+        Sql("DELETE FROM KASSDA WHERE FIRMA = 1 AND NUMMER = 7")
+        Dim l As New B03Tests.Lauf
+        Dim sa = Function() l.Offen("KASSA012")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KASSA012")))
+        l.Dann(Sub()
+                   CType(B03Tests.Teil(sa(), "H_NUMMER"), Control).Focus()
+                   Schreibe(sa(), "7")
+                   Taste(Fokus(sa()), Keys.Enter)
+               End Sub)
+        l.Dann(Sub() Schreibe(sa(), "Nachunternehmer"))
+        l.Dann(Sub() Klick(B03Tests.Teil(sa(), "F8")))
+        l.Dann(Sub() sa().Close())
+        l.Starte("KABPR111")
+        Assert.Equal({"Nachunternehmer"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZ FROM KASSDA WHERE FIRMA = 1 AND NUMMER = 7").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
+    End Sub
+
 End Class
