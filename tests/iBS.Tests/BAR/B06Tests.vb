@@ -587,4 +587,43 @@ Public Class B06Tests
         Assert.Contains("Beton C30/37 einbauen", lang)
     End Sub
 
+    ''' <summary>The control of the window that has the focus, as "name<parent's name".</summary>
+    Private Shared Function Fokus(c As Control) As String
+        If c.Focused Then Return c.Name & "<" & If(c.Parent Is Nothing, "", c.Parent.Name)
+        For Each k As Control In c.Controls
+            Dim r As String = Fokus(k)
+            If r <> "" Then Return r
+        Next
+        Return ""
+    End Function
+
+    ' KABEN220 (see MitKostenarten): Enter leads through a new cost element's cells to its unit
+    ' (ME_), where the cost type is the last one used (empty at the start); Tab from there goes
+    ' on to the cost type cell, and the focus stays in the entry grid EKEIN.
+    <Fact>
+    Public Sub Detail_costing_Tab_from_the_unit_goes_on_to_the_cost_type_within_the_screen()
+        Dim l = MitKostenarten()
+        Dim vorher As String = "", nachher As String = "", fokusIn As String = ""
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEN220")
+                   Dim grid As UltraGrid = CType(B03Tests.Teil(f, "EKEIN"), UltraGrid)
+                   Dim view As DataGridView = CType(grid.Controls(0), DataGridView)
+                   grid.ActiveCell = grid.Rows(0).Cells("KA_")
+                   For n As Integer = 1 To 12
+                       If grid.ActiveCell.Column.Key = "ME_" AndAlso grid.IsInEditMode Then Exit For
+                       If grid.ActiveCell.Column.Key = "BEZ" AndAlso grid.IsInEditMode Then view.EditingControl.Text = "Maurer"
+                       GetType(Control).GetMethod("OnKeyDown", Alle).Invoke(grid, {New KeyEventArgs(Keys.Enter)})
+                   Next
+                   vorher = grid.ActiveCell.Column.Key
+                   view.EditingControl.Text = "h"
+                   Dim m As Message = Message.Create(view.EditingControl.Handle, &H100, New IntPtr(Keys.Tab), IntPtr.Zero)
+                   If Not view.EditingControl.PreProcessMessage(m) Then GetType(Control).GetMethod("WndProc", Alle).Invoke(view.EditingControl, {m})
+                   nachher = grid.ActiveCell.Column.Key & "=" & CStr(grid.Rows(0).Cells("ME_").Value)
+                   fokusIn = Fokus(f)
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Starte("KABPR111")
+        Assert.Equal({"ME_", "KA_=h", "<EKEIN"}, {vorher, nachher, fokusIn})
+    End Sub
+
 End Class
