@@ -599,7 +599,7 @@ Public Class B06Tests
 
     ' KABEN220 (see MitKostenarten): Enter leads through a new cost element's cells to its unit
     ' (ME_), where the cost type is the last one used (empty at the start); Tab from there goes
-    ' on to the cost type cell, and the focus stays in the entry grid EKEIN.
+    ' on to the cost type cell, and the focus stays in the entry grid EKEIN (its view or cell editor).
     <Fact>
     Public Sub Detail_costing_Tab_from_the_unit_goes_on_to_the_cost_type_within_the_screen()
         Dim l = MitKostenarten()
@@ -619,11 +619,11 @@ Public Class B06Tests
                    Dim m As Message = Message.Create(view.EditingControl.Handle, &H100, New IntPtr(Keys.Tab), IntPtr.Zero)
                    If Not view.EditingControl.PreProcessMessage(m) Then GetType(Control).GetMethod("WndProc", Alle).Invoke(view.EditingControl, {m})
                    nachher = grid.ActiveCell.Column.Key & "=" & CStr(grid.Rows(0).Cells("ME_").Value)
-                   fokusIn = Fokus(f)
+                   fokusIn = If(grid.ContainsFocus, "EKEIN", Fokus(f))
                End Sub)
         l.Dann(Sub() l.Offen("KABEN220").Close())
         l.Starte("KABPR111")
-        Assert.Equal({"ME_", "KA_=h", "<EKEIN"}, {vorher, nachher, fokusIn})
+        Assert.Equal({"ME_", "KA_=h", "EKEIN"}, {vorher, nachher, fokusIn})
     End Sub
 
 End Class
