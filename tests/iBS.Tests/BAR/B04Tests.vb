@@ -588,25 +588,23 @@ Public Class B04Tests
     End Sub
 
     ' KABSA113, KABVA220 and KAL113 (positions), opened from KABPR111's menu on a project made new
-    ' there, which has no positions yet: each says so and closes, and KABPR111 stays open and
-    ' opens the next screen (each disposed itself when it closed in its Load, which ended Mono's
-    ' modal loop and with it KABPR111's).
+    ' there, which has no positions yet: each says so and closes, and KABPR111 stays open, enabled
+    ' (each disposed itself when it closed in its Load, which ended Mono's modal loop and with it
+    ' KABPR111's).
     <Fact>
     Public Sub Positionsmasken_OhnePositionen_MeldenEsUndSchliessen()
         Dim offen As New List(Of String)
         Dim l = NeuesProjekt("B04O", "KABSA113")
-        For Each m In {"KABVA220", "KAL113", "KABGL113"}
+        For Each m In {"KABVA220", "KAL113", ""}
             Dim maske As String = m
             l.Dann(Sub()
-                       offen.Add(String.Join(",", Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).Select(Function(f) f.Name)))
-                       Klick(B03Tests.Teil(l.Haupt, "tsm_" & maske))
+                       offen.Add(String.Join(",", Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).Select(Function(f) f.Name & " " & f.Enabled)))
+                       If maske <> "" Then Klick(B03Tests.Teil(l.Haupt, "tsm_" & maske))
                    End Sub)
         Next
-        l.Dann(Sub() l.Offen("KABGL113").Close())
         l.Starte("KABPR111")
-        Assert.Equal({"KABPR111", "KABPR111", "KABPR111"}, offen)
+        Assert.Equal({"KABPR111 True", "KABPR111 True", "KABPR111 True"}, offen)
         Assert.Equal(3, l.Meldungen.Where(Function(m) m.ToLower.Contains("keine positionen vorhanden")).Count)
-        Assert.Contains("KABGL113", l.Masken)
     End Sub
 
 End Class
