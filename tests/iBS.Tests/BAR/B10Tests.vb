@@ -291,24 +291,33 @@ Public Class B10Tests
         Assert.Equal({True, True, True}, aus)
     End Sub
 
+    ' The invoice prices as a user sets them: KABGL113 (global change of positions) from
+    ' KABPR111's menu, F2 marks every position and B_EP, answered OK, takes each one's target
+    ' price, or its calculated price where it has none, as its invoice price (KABPOS EP_FAK).
+    Private Shared Sub Preise(l As B03Tests.Lauf)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABGL113"))
+        l.Dann(Sub()
+                   Klick(l.Offen("KABGL113"), "F2")
+                   Klick(l.Offen("KABGL113"), "B_EP")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABGL113").Close())
+    End Sub
+
     ' KAL350 (invoice print), opened from KABPR111's menu for the sample project B0708 on the
-    ' sample's document range, tax key and template folder (KAL350_STD.LST), with invoice prices 80
-    ' and 45 and its take-off typed in KABME310 (sheet 01 for the invoicing quantity, 01.0010:
+    ' sample's document range, tax key and template folder (KAL350_STD.LST), with the invoice
+    ' prices taken over in KABGL113 (01.0010: calculated 80, 01.0020: target 45) and its take-off typed in KABME310 (sheet 01 for the invoicing quantity, 01.0010:
     ' 2*3,5 = 7 m3, 01.0020: 4*1,25 = 5 m2): F3 gives the number, and F8 with PDF and the sheets'
     ' quantities chosen prints the invoice (7 x 80 + 5 x 45 = 785,00 net, 149,15 VAT) to
     ' KAL350_<user>.PDF in TMPDIR, books it in KABPRA under its number (934,15 gross) and closes,
     ' which gives KABPR111 back to the user.
     <Fact>
     Public Sub KAL350_F8_prints_the_invoice_to_PDF()
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET EP_FAK = CASE WHEN TEXT = 'Schalung' THEN 45 ELSE 80 END WHERE FIRMA = 1 AND PROJEKT = 'B0708'", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10R_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp)
         Dim l As New B03Tests.Lauf
         Dim text As String = "", frei As Boolean = False
         B03Tests.Aktuell(l, "B0708")
+        Preise(l)
         B09Tests.Erfasse(l, "01", "01.0010 0001A1 2*3,5", "01.0020 0001A2 4*1,25")
         l.Dann(Sub()
                    B03Tests.Glob("TMPDIR") = tmp
