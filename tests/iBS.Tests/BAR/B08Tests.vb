@@ -208,38 +208,33 @@ Public Class B08Tests
     End Sub
 
     ' KAL380 (invoice print), opened from KABRK300's menu, lists the invoices of the firm's series
-    ' (the one KABRK300 makes at its start, 0.0), each marked for printing, with number and mark.
+    ' (the one KABRK300 makes at its start, 0.0), each marked for printing, with number and mark:
+    ' here the new invoice made there.
     <Fact>
     Public Sub Invoice_print_lists_the_firms_invoices()
-        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
-            cnn.Open()
-            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908003'")
-            Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, RDATUM) VALUES (1, 'R', 0, 0, '908003', 'N', 0, SYSDATE)")
-        End Using
         OhneEinstellungen()
-        Dim liste As New List(Of String)
+        Dim liste As New List(Of String), nummern As New List(Of String)
         Dim l As New B03Tests.Lauf
-        Dim rk2 As Form = Nothing
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
-        l.Dann(Sub()
-                   rk2 = l.Offen("KABRK300")
-                   CType(B03Tests.Teil(rk2, "tsm_KAL380"), ToolStripMenuItem).PerformClick()
-               End Sub)
+        Rechnung(l, nummern, "1 St Mauerwerk 100")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABRK300"), "tsm_KAL380"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
                    For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(l.Offen("KAL380"), "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
                        liste.Add(CStr(r.Cells("RENR").Value).Trim & "/" & CStr(r.Cells("KZ__").Value).Trim & "/" & CStr(r.Cells("DRUK").Value))
                    Next
                    l.Offen("KAL380").Close()
                End Sub)
-        l.Dann(Sub() rk2.Close())
+        l.Dann(Sub() l.Offen("KABRK300").Close())
         l.Starte("KABPR111")
-        Assert.Contains("908003/N/True", liste)
+        Assert.Contains(nummern(0) & "/N/True", liste)
     End Sub
 
     ' KABBU300 (booking), opened from KABRK300's menu, lists the printed invoices (KZ D); F8 books
     ' the marked ones ("OK"): each becomes a one-off booking in FIEINMAL in the firm's booking
     ' month, with the gross amount from the invoice's VAT key, and the invoice is marked booked (B).
+    ' The printed invoice is written here without lines: L_HOLE_EB adds each line's FAKTOR to the
+    ' invoice's sum, so one made in KABRK300 (1 x 1000) would be booked at 2000 net.
     <Fact>
     Public Sub Booking_writes_the_marked_invoice_to_the_bookkeeping()
         Daten(False)
@@ -257,25 +252,12 @@ Public Class B08Tests
             cnn.Open()
             Sql(cmd, "DELETE FROM FIEINMAL WHERE FIRMA = 1")
         End Using
-        Dim liste As New List(Of String)
+        Dim liste As New List(Of String), nummern As New List(Of String) From {"908010"}
         Dim l As New B03Tests.Lauf
-        Dim rk As Form = Nothing
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
-        l.Dann(Sub()
-                   rk = l.Offen("KABRK300")
-                   CType(B03Tests.Teil(rk, "tsm_KABBU300"), ToolStripMenuItem).PerformClick()
-               End Sub)
-        l.Dann(Sub()
-                   Dim bu As Form = l.Offen("KABBU300")
-                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(bu, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
-                       liste.Add(CStr(r.Cells("RENR").Value).Trim)
-                       If CStr(r.Cells("RENR").Value).Trim = "908010" Then r.Cells("DRUK").Value = True
-                   Next
-                   Klick(bu, "F8")
-               End Sub)
-        l.Dann(Sub() l.Offen("KABBU300").Close())
-        l.Dann(Sub() rk.Close())
+        Buche(l, nummern, 0, liste)
+        l.Dann(Sub() l.Offen("KABRK300").Close())
         l.Starte("KABPR111")
         Assert.Contains("908010", liste)
         Assert.Contains(l.Meldungen, Function(m) m.Contains("markierten Rechnungen jetzt gebucht werden?"))
@@ -330,7 +312,7 @@ Public Class B08Tests
         IO.Directory.CreateDirectory(tmp)
         Dim text As String = ""
         Dim l As New B03Tests.Lauf
-        Dim nummern As New List(Of String), neu As String = ""
+        Dim nummern As New List(Of String), neu As New List(Of String)
         l.Dann(Sub()
                    B03Tests.Glob("TMPDIR") = tmp
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708"
@@ -338,19 +320,7 @@ Public Class B08Tests
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
         Rechnung(l, nummern, "2 St Mauerwerk 500")
         Rechnung(l, nummern, "1 St Putz 300")
-        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABRK300"), "tsm_KAL380"), ToolStripMenuItem).PerformClick())
-        l.Dann(Sub() Klick(l.Offen("KAL380"), "B_NEU"))
-        l.Dann(Sub()
-                   Dim f As Form = l.Offen("KAL380")
-                   neu = CStr(B03Tests.Teil(f, "B_NEU").Text)
-                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
-                       r.Cells("DRUK").Value = (CStr(r.Cells("RENR").Value).Trim = nummern(0))
-                   Next
-                   B03Tests.Teil(f, "CB_PDF").Checked = True
-                   ' F8 clicked with the mouse: its MouseDown, then its Click.
-                   GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, "F8"), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
-                   Klick(f, "F8")
-               End Sub)
+        Drucke(l, nummern, 0, neu)
         l.Dann(Sub()
                    ' KABPR111 clears the temporary folder when it closes: the report is read before.
                    If IO.File.Exists(tmp & "KAL380_IBS.PDF") Then text = PdfText(tmp & "KAL380_IBS.PDF")
@@ -360,12 +330,46 @@ Public Class B08Tests
         l.Starte("KABPR111")
         IO.Directory.Delete(tmp, True)
         Assert.Equal(New String() {}, l.Fehler.ToArray)
-        Assert.Equal("Alle Neuen [2]", neu)
+        Assert.Equal({"Alle Neuen [2]"}, neu)
         Assert.Contains("Mauerwerk", text)
         Assert.DoesNotContain("Putz", text)
         Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("abgebrochen"))
         Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN (?, ?) ORDER BY NUMMER", nummern(0), nummern(1))
         Assert.Equal({nummern(0) & "/D", nummern(1) & "/N"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "/" & CStr(r(1)).Trim).ToArray)
+    End Sub
+
+    ' Prints the invoice nummern(i) as a user does in the open KABRK300: KAL380 from its menu,
+    ' with neu first "Alle Neuen" (its caption goes to neu), then only that invoice's row marked
+    ' and selected (a selected row is printed too), PDF chosen and F8 clicked with the mouse (its MouseDown, then its Click).
+    Private Shared Sub Drucke(ByVal l As B03Tests.Lauf, ByVal nummern As List(Of String), ByVal i As Integer, Optional ByVal neu As List(Of String) = Nothing)
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABRK300"), "tsm_KAL380"), ToolStripMenuItem).PerformClick())
+        If neu IsNot Nothing Then l.Dann(Sub() Klick(l.Offen("KAL380"), "B_NEU"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL380")
+                   neu?.Add(CStr(B03Tests.Teil(f, "B_NEU").Text))
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       r.Cells("DRUK").Value = (CStr(r.Cells("RENR").Value).Trim = nummern(i))
+                       r.Selected = CBool(r.Cells("DRUK").Value)
+                   Next
+                   B03Tests.Teil(f, "CB_PDF").Checked = True
+                   GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, "F8"), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                   Klick(f, "F8")
+               End Sub)
+    End Sub
+
+    ' Books the printed invoice nummern(i) as a user does in the open KABRK300: KABBU300 from its
+    ' menu, that invoice's row marked and F8 ("OK"); the row texts of its list go to liste.
+    Private Shared Sub Buche(ByVal l As B03Tests.Lauf, ByVal nummern As List(Of String), ByVal i As Integer, Optional ByVal liste As List(Of String) = Nothing)
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABRK300"), "tsm_KABBU300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim bu As Form = l.Offen("KABBU300")
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(bu, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       liste?.Add(CStr(r.Cells("RENR").Value).Trim)
+                       If CStr(r.Cells("RENR").Value).Trim = nummern(i) Then r.Cells("DRUK").Value = True
+                   Next
+                   Klick(bu, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABBU300").Close())
     End Sub
 
     ' KABRK300 (general invoicing), opened from KABPR111's menu: F3 makes the next invoice of the
@@ -394,27 +398,33 @@ Public Class B08Tests
 
     ' KABRK300's invoice list (RKANZ): a paid amount, a payment date and a subject typed into the
     ' row of a new invoice are checked and written to the invoice in KABRKO, the amount also as
-    ' the number the list sorts by; the row of a booked invoice is not changed and says so.
+    ' the number the list sorts by; the row of a booked invoice is not changed and says so. Both
+    ' invoices are made in KABRK300, the second printed in KAL380 and booked in KABBU300.
     <Fact>
     Public Sub Invoicing_list_writes_what_is_typed_into_it_and_keeps_booked_invoices()
-        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
-            cnn.Open()
-            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('908006', '908007')")
-            For Each nr As String In {"908006", "908007"}
-                Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, ART, USTNR, RSUMME, ZSUMME, RDATUM, AG_NAME1) VALUES (1, 'R', 0, 0, ?, ?, 0, 'N', 1, 1000, 0, SYSDATE, 'Kunde GmbH')", nr, If(nr = "908006", "N", "B"))
-            Next
-        End Using
+        OhneEinstellungen()
+        Dim nummern As New List(Of String)
+        Dim vorher As New B03Tests.Lauf
+        vorher.Dann(Sub() B03Tests.Teil(vorher.Haupt, "H_NUMMER").Value = "B0708")
+        vorher.Dann(Sub() CType(B03Tests.Teil(vorher.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        Rechnung(vorher, nummern, "1 St Mauerwerk 1000")
+        Rechnung(vorher, nummern, "1 St Putz 1000")
+        Drucke(vorher, nummern, 1)
+        vorher.Dann(Sub() vorher.Offen("KAL380").Close())
+        Buche(vorher, nummern, 1)
+        vorher.Dann(Sub() vorher.Offen("KABRK300").Close())
+        vorher.Starte("KABPR111")
         Dim zahlung As Object = Nothing, gesperrt As Boolean = False
         Dim l As B03Tests.Lauf = Faktura(Sub(lauf, rk)
                                              Dim g = CType(B03Tests.Teil(rk, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
                                              Dim zeile = Function(nr As String) g.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("RENR").Value).Trim = nr)
                                              For Each sp In {({"ZSUM", "500"}), ({"ZDAT", "10.12.2026"}), ({"TE01", "Teilzahlung"})}
-                                                 Tippe(g, zeile("908006").Cells(sp(0)), sp(1))
+                                                 Tippe(g, zeile(nummern(0)).Cells(sp(0)), sp(1))
                                              Next
-                                             zahlung = zeile("908006").Cells("ZSUN").Value
-                                             gesperrt = Not Tippe(g, zeile("908007").Cells("ZSUM"), "700")
+                                             zahlung = zeile(nummern(0)).Cells("ZSUN").Value
+                                             gesperrt = Not Tippe(g, zeile(nummern(1)).Cells("ZSUM"), "700")
                                          End Sub)
-        Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, ZSUMME, ZDATUM, TEXT_01 FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('908006', '908007') ORDER BY NUMMER")
+        Dim dt As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, ZSUMME, ZDATUM, TEXT_01 FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN (?, ?) ORDER BY NUMMER", nummern(0), nummern(1))
         Assert.Equal({"500", "10.12.2026", "Teilzahlung"}, {CDec(dt.Rows(0)("ZSUMME")).ToString("0"), CDate(dt.Rows(0)("ZDATUM")).ToString("dd.MM.yyyy"), CStr(dt.Rows(0)("TEXT_01")).Trim})
         Assert.Equal(500D, CDec(zahlung))
         Assert.True(gesperrt)
@@ -423,7 +433,7 @@ Public Class B08Tests
     End Sub
 
     ' An invoice made as a user does in the open KABRK300: F3 gives the next number of the range,
-    ' the customer's name and place are typed and F8 saves the head; F2 (Bericht) opens its lines,
+    ' the customer's name and place and the VAT key 1 (19 %) are typed and F8 saves the head; F2 (Bericht) opens its lines,
     ' where quantity, unit and price ("2 St Mauerwerk 100") are typed in the grid and the text
     ' through the text box below it, and F8 saves them. The number goes to nummern.
     Private Shared Sub Rechnung(ByVal l As B03Tests.Lauf, ByVal nummern As List(Of String), ByVal ParamArray zeilen() As String)
@@ -433,6 +443,7 @@ Public Class B08Tests
                    nummern.Add(CStr(B03Tests.Teil(rk, "H_RNR").Text).Trim)
                    B03Tests.Teil(rk, "AG_NAME1").Value = "Kunde GmbH"
                    B03Tests.Teil(rk, "AG_ORT").Value = "Bonn"
+                   B03Tests.Teil(rk, "USTNR").Value = "1"
                    Klick(rk, "F8")
                End Sub)
         l.Dann(Sub() Klick(l.Offen("KABRK300"), "F2"))
