@@ -429,8 +429,8 @@ Public Class B10Tests
     End Sub
 
     ' KABUB795 on a cost element typed in KABEN220 (material 200 at 10 per m2 for 01.0010, saved
-    ' with F8) and the sheet's take-off of 7 m2: F8 posts 7 x 10 to the project's cost centre on
-    ' the cost type's account.
+    ' with F8) and the take-off of 7 m2 typed in KABME310 this month (sheet 01, 2*3,5): F8 posts
+    ' 7 x 10 to the project's cost centre on the cost type's account.
     <Fact>
     Public Sub KABUB795_posts_the_cost_elements_typed_in_KABEN220()
         Dim monat As New Date(Date.Today.Year, Date.Today.Month, 1)
@@ -440,12 +440,8 @@ Public Class B10Tests
             For Each befehl In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B10U3'", "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, KOSTENSTELLE, KZ_SOLL_BEBU, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B10U3', 'Lager', 4713, 'T', 2, 4, 0)",
                                 "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NURTEXT, NEP) VALUES (1, 'B10U3', 1, 'N', 'Normalposition', 'F', 'F')",
                                 "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, EP_KAL, EP_ZIEL, POSART) VALUES (1, 'B10U3', '" & oz & "', 'F', 'Mauerwerk', 7, 0, 0, '1')",
-                                "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, BEBU_SACH, ML, ZFAK, BFAK, KFAK, BGK, AGK, WUG, MIT_FAK, MIT_LEI) VALUES (1, 'B10U3', 'A', '200', 'Material', 'Mat.', 'M', 'B', 'F', 4000, 0, 1, 1, 1, 1, 1, 1, 'T', 'T')",
-                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, DATUM_ERF) VALUES (1, 'B10U3', '01', 'Erdgeschoss', ?)",
-                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG) VALUES (1, 'B10U3', '0001A1', '" & oz & "', '01', '2*3,5', 7)"}
+                                "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, BEBU_SACH, ML, ZFAK, BFAK, KFAK, BGK, AGK, WUG, MIT_FAK, MIT_LEI) VALUES (1, 'B10U3', 'A', '200', 'Material', 'Mat.', 'M', 'B', 'F', 4000, 0, 1, 1, 1, 1, 1, 1, 'T', 'T')"}
                 cmd.CommandText = befehl
-                cmd.Parameters.Clear()
-                If befehl.Contains("?") Then cmd.Parameters.Add("DATUM_ERF", OdbcType.DateTime).Value = monat.AddDays(9)
                 cmd.ExecuteNonQuery()
             Next
         End Using
@@ -453,6 +449,7 @@ Public Class B10Tests
         IO.Directory.CreateDirectory(tmp)
         Dim l As New B03Tests.Lauf
         B03Tests.Aktuell(l, "B10U3")
+        B09Tests.Erfasse(l, "01", "01.0010 0001A1 2*3,5")
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABEN220"))
         l.Dann(Sub()
                    B06Tests.Erfasse(l.Offen("KABEN220"), "BEZ=Kalksandstein ME_=m2 KA_=200 KOS=10")
