@@ -373,64 +373,10 @@ Public Class B10Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Sie haben keine Projekt(e) zur Übergabe markiert!"))
     End Sub
 
-    ' KABUB795 F8 with project B10U1 marked: the quantities of its sheets of the chosen month
-    ' (line 0001A1: 7 m2 of position 01.0010) times the costs of the position's items (10 per
-    ' unit, cost type 1 on account 4000) are posted to the project's cost centre; an open posting
-    ' of the cost centre from an earlier run is replaced.
-    <Fact>
-    Public Sub KABUB795_F8_posts_the_target_costs_of_the_marked_project()
-        Dim monat As New Date(Date.Today.Year, Date.Today.Month, 1)
-        Dim oz As String = "   :   :   :   :  1:      10:   "
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER IN ('B10U1', 'B10U2')", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-            For Each befehl In {"INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, KOSTENSTELLE, KZ_SOLL_BEBU) VALUES (1, 'B10U1', 'Halle', 4711, 'T')",
-                                "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B10U1'", "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B10U1'",
-                                "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B10U1'", "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B10U1'",
-                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, DATUM_ERF) VALUES (1, 'B10U1', '01', 'Erdgeschoss', ?)",
-                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG) VALUES (1, 'B10U1', '0001A1', '" & oz & "', '01', '2*3,5', 7)",
-                                "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, ME, KOS, KOF) VALUES (1, 'B10U1', '" & oz & "', 0, 1, '1', 'Kalksandstein', 'm2', 10, 1)",
-                                "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, ART, BEBU_SACH, KFAK, ZFAK, BGK, AGK, WUG) VALUES (1, 'B10U1', 'A', '1', 'Material', 'M', 4000, 1, 1, 1, 1, 1)"}
-                cmd.CommandText = befehl
-                cmd.Parameters.Clear()
-                If befehl.Contains("?") Then cmd.Parameters.Add("DATUM_ERF", OdbcType.DateTime).Value = monat.AddDays(9)
-                cmd.ExecuteNonQuery()
-            Next
-        End Using
-        Using cnn As New OdbcConnection(B03Tests.CnnDBIBS), cmd As New OdbcCommand("DELETE FROM CTEPOS WHERE FIRMA = 1 AND KST = 4711", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO CTEPOS (FIRMA, MONAT, KST, SACH_KTO, LFD_NR, STAT, BETRAG) VALUES (1, ?, 4711, 4000, 1, 0, 999)"
-            cmd.Parameters.Add("MONAT", OdbcType.DateTime).Value = monat
-            cmd.ExecuteNonQuery()
-        End Using
-        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10U_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
-        IO.Directory.CreateDirectory(tmp)
-        Dim l As New B03Tests.Lauf
-        l.Dann(Sub() Klick(l.Haupt, "tsm_KABUB795"))
-        l.Dann(Sub()
-                   B03Tests.Glob("TMPDIR") = tmp
-                   Dim f As Form = l.Offen("KABUB795")
-                   B03Tests.Teil(f, "MONAT").Value = monat
-                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
-                       If CStr(r.Cells("NUMMER").Value).Trim = "B10U1" Then r.Cells("MARK").Value = True
-                   Next
-                   Klick(f, "F8")
-               End Sub)
-        ' B02Tests puts a do-nothing notepad.exe on PATH for the protocol the screen shows.
-        Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(B02Tests).TypeHandle)
-        l.Starte("KABPR111")
-        IO.Directory.Delete(tmp, True)
-        Dim buchungen As DataTable = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT SACH_KTO, LFD_NR, BETRAG, MENGE, ME, STAMM_TEXT FROM CTEPOS WHERE FIRMA = 1 AND KST = 4711")
-        Assert.Equal(1, buchungen.Rows.Count)
-        Assert.Equal({4000D, 1D, 70D, 7D}, {CDec(buchungen.Rows(0)("SACH_KTO")), CDec(buchungen.Rows(0)("LFD_NR")), CDec(buchungen.Rows(0)("BETRAG")), CDec(buchungen.Rows(0)("MENGE"))})
-        Assert.Equal({"m2", "Kalksandstein"}, {CStr(buchungen.Rows(0)("ME")), CStr(buchungen.Rows(0)("STAMM_TEXT"))})
-        Assert.Contains(l.Meldungen, Function(m) m.Contains("für '1' Projekt(e) die Sollkosten übergeben"))
-    End Sub
-
     ' KABUB795 on a cost element typed in KABEN220 (material 200 at 10 per m2 for 01.0010, saved
-    ' with F8) and the take-off of 7 m2 typed in KABME310 this month (sheet 01, 2*3,5): F8 posts
-    ' 7 x 10 to the project's cost centre on the cost type's account.
+    ' with F8) and the take-off of 7 m2 typed in KABME310 this month (sheet 01, 2*3,5): F8 with
+    ' the project marked posts 7 x 10 to the project's cost centre on the cost type's account; an
+    ' open posting of the cost centre from an earlier run is replaced.
     <Fact>
     Public Sub KABUB795_posts_the_cost_elements_typed_in_KABEN220()
         Dim monat As New Date(Date.Today.Year, Date.Today.Month, 1)
@@ -444,6 +390,11 @@ Public Class B10Tests
                 cmd.CommandText = befehl
                 cmd.ExecuteNonQuery()
             Next
+        End Using
+        Using cnn As New OdbcConnection(B03Tests.CnnDBIBS), cmd As New OdbcCommand("INSERT INTO CTEPOS (FIRMA, MONAT, KST, SACH_KTO, LFD_NR, STAT, BETRAG) VALUES (1, ?, 4713, 4000, 1, 0, 999)", cnn)
+            cnn.Open()
+            cmd.Parameters.Add("MONAT", OdbcType.DateTime).Value = monat
+            cmd.ExecuteNonQuery()
         End Using
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10U_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp)
@@ -469,8 +420,9 @@ Public Class B10Tests
         Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(B02Tests).TypeHandle)
         l.Starte("KABPR111")
         IO.Directory.Delete(tmp, True)
-        Dim buchungen As DataTable = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT SACH_KTO, BETRAG, MENGE, STAMM_TEXT FROM CTEPOS WHERE FIRMA = 1 AND KST = 4713")
-        Assert.Equal({"4000 70 7 Kalksandstein"}, buchungen.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0") & " " & CDec(r(1)).ToString("0.##") & " " & CDec(r(2)).ToString("0.##") & " " & CStr(r(3)).Trim).ToArray)
+        Dim buchungen As DataTable = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT SACH_KTO, BETRAG, MENGE, ME, STAMM_TEXT FROM CTEPOS WHERE FIRMA = 1 AND KST = 4713")
+        Assert.Equal({"4000 70 7 m2 Kalksandstein"}, buchungen.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0") & " " & CDec(r(1)).ToString("0.##") & " " & CDec(r(2)).ToString("0.##") & " " & CStr(r(3)).Trim & " " & CStr(r(4)).Trim).ToArray)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("für '1' Projekt(e) die Sollkosten übergeben"))
     End Sub
 
     ' KAL374K (list for the Excel macro), opened with B_KAPELLMANN from KAL374 (from KABPR111's
