@@ -65,7 +65,7 @@ Public Class B10Tests
             cmd.ExecuteNonQuery()
             cmd.CommandText = "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, BIETER, OZ_MASKE, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B10T', 'Neubau Kita', '0', '11PPPP', 2, 4)"
             cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, SF_MENGE, EP_FAK, POSART) VALUES (1, 'B10T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 120, 80, '1')"
+            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, SF_MENGE, POSART) VALUES (1, 'B10T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 120, '1')"
             cmd.ExecuteNonQuery()
             cmd.CommandText = "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B10T'"
             cmd.ExecuteNonQuery()
@@ -166,7 +166,7 @@ Public Class B10Tests
         Return If(vorher.Rows.Count = 0, DBNull.Value, vorher.Rows(0)(0))
     End Function
 
-    ' Types the cost element of B10T's position in KABEN220, then opens a print screen from
+    ' Types the cost element of B10T's position in KABEN220 and its invoice price 80 in KABPO113, then opens a print screen from
     ' KABPR111's menu for the user's current project B10T, with the sample's template folder,
     ' chooses PDF and the given options and prints with F8; asserts that
     ' <screen>_..._<user>.PDF was written to TMPDIR, that the screen then closed and gave KABPR111
@@ -187,6 +187,7 @@ Public Class B10Tests
                    Klick(l.Offen("KABEN220"), "F8")
                End Sub)
         l.Dann(Sub() l.Offen("KABEN220").Close())
+        Preis(l, "1", "10", 80D)
         l.Dann(Sub()
                    B03Tests.Glob("TMPDIR") = tmp
                    Klick(l.Haupt, "tsm_" & maske)
@@ -301,6 +302,26 @@ Public Class B10Tests
                    Klick(l.Offen("KABGL113"), "B_EP")
                End Sub)
         l.Dann(Sub() l.Offen("KABGL113").Close())
+    End Sub
+
+    ' An invoice price typed as a user does: KABPO113 (positions) from KABPR111's menu, the
+    ' position's stage and number typed and left, which loads it, its EP-Faktura typed and F8.
+    Private Shared Sub Preis(l As B03Tests.Lauf, stufe As String, position As String, preis As Decimal)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABPO113"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPO113")
+                   B03Tests.Teil(f, "H_ST1").Value = stufe
+                   B03Tests.Teil(f, "H_POS").Value = position
+                   B03Tests.Teil(f, "H_IND").Value = ""
+                   For Each feld In {"H_ST1", "H_POS", "H_IND"}
+                       GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, feld), {EventArgs.Empty})
+                   Next
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABPO113"), "EP_FAK").Value = preis
+                   Klick(l.Offen("KABPO113"), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABPO113").Close())
     End Sub
 
     ' KAL350 (invoice print), opened from KABPR111's menu for the sample project B0708 on the
