@@ -163,8 +163,9 @@ Public Class B09Tests
     ' Position 01.0010 as the program writes it (stages and position right-aligned).
     Private Const Position As String = "   :   :   :   :  1:      10:   "
 
-    ' Project B09T with position 01.0010 (unit price 10), its active sheet 02 and line 0002A1
-    ' with the term 2*3,5 whose stored result is still 0.
+    ' Project B09T with position 01.0010 (its unit price 10 typed in KABPO113 by the tests that
+    ' need it, B10Tests.Preis), its active sheet 02 and line 0002A1 with the term 2*3,5 whose
+    ' stored result is still 0.
     Private Shared Sub Aufmass(daten As String)
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
             cnn.Open()
@@ -172,7 +173,7 @@ Public Class B09Tests
             For Each befehl In {"DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM IN ('KABME310', 'KABBL310', 'KABNR310', 'KABAZ111', 'KAB21310', 'KABGR310')", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B09T'",
                                 "DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "INSERT INTO KABPRZ (FIRMA, PROJEKT, DATEN) VALUES (1, 'B09T', '" & daten & "')",
                                 "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B09T', 'Aufmass B09', 2, 4)",
-                                "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, EP_FAK, PROZENT) VALUES (1, 'B09T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk', 'm2', 10, 0)",
+                                "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, PROZENT) VALUES (1, 'B09T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk', 'm2', 0)",
                                 "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B09T', '02', 'Erdgeschoss', 'T', 'F', 'T', 'F')",
                                 "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B09T', '0002A1', '   :   :   :   :  1:      10:   ', '02', 91, '2*3,5', 0, 3)"}
                 cmd.CommandText = befehl
@@ -192,6 +193,7 @@ Public Class B09Tests
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
                    Klick(l.Haupt, "F4")
                End Sub)
+        B10Tests.Preis(l, "1", "10", 10D)
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABME310")
@@ -216,6 +218,7 @@ Public Class B09Tests
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
                    Klick(l.Haupt, "F4")
                End Sub)
+        B10Tests.Preis(l, "1", "10", 10D)
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABAZ111"))
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABAZ111")
@@ -289,6 +292,7 @@ Public Class B09Tests
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
                    Klick(l.Haupt, "F4")
                End Sub)
+        B10Tests.Preis(l, "1", "10", 10D)
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABGM300"))
         l.Dann(Sub()
                    Dim liste = CType(B03Tests.Teil(l.Offen("KABGM300"), "OZANZ"), UltraGrid)
@@ -321,6 +325,7 @@ Public Class B09Tests
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
                    Klick(l.Haupt, "F4")
                End Sub)
+        B10Tests.Preis(l, "1", "10", 10D)
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABTM305"))
         l.Dann(Sub()
                    B03Tests.Teil(l.Offen("KABTM305"), "CE_ANR").Value = "7"

@@ -306,7 +306,7 @@ Public Class B10Tests
 
     ' An invoice price typed as a user does: KABPO113 (positions) from KABPR111's menu, the
     ' position's stage and number typed and left, which loads it, its EP-Faktura typed and F8.
-    Private Shared Sub Preis(l As B03Tests.Lauf, stufe As String, position As String, preis As Decimal)
+    Friend Shared Sub Preis(l As B03Tests.Lauf, stufe As String, position As String, preis As Decimal)
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABPO113"))
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABPO113")
