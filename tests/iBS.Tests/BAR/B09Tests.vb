@@ -236,20 +236,17 @@ Public Class B09Tests
     End Sub
 
     ' KABME310's tabular take-off (Funktionen > KABTA315): a row typed into the table with its
-    ' position and term is computed, and F8 writes the invoicing sheet anew with that line from
-    ' the start address on.
+    ' position and term is computed, and F8 writes the invoicing sheet (05, made in KABBL310)
+    ' anew with that line from the start address on.
     <Fact>
     Public Sub Tabular_take_off_writes_the_typed_rows_to_the_sheet()
         Aufmass("NK2_RUND=F")
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B09T', '05', 'Dach', 'T', 'F', 'F', 'T')", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
         Dim l As New B03Tests.Lauf
         l.Dann(Sub()
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
                    Klick(l.Haupt, "F4")
                End Sub)
+        Erfasse(l, "05")
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
         l.Dann(Sub() Klick(l.Offen("KABME310"), "tsm_KABTA315"))
         l.Dann(Sub()
@@ -598,20 +595,17 @@ Public Class B09Tests
     End Sub
 
     ' The sheets dialog KABBL310 (F3 of KABME310) lists the positions of a sheet (KABBP310); F12
-    ' deletes the lines of the marked position on that sheet (not on other sheets) and closes
-    ' the list.
+    ' deletes the lines of the marked position on that sheet (not on other sheets: sheet 05's line
+    ' of the same position, typed in KABME310) and closes the list.
     <Fact>
     Public Sub Position_list_of_a_sheet_deletes_the_lines_of_the_marked_position()
         Aufmass("NK2_RUND=F")
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG, MKZ) VALUES (1, 'B09T', '0005A1', '" & Position & "', '05', '1', 1, 3)", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
         Dim l As New B03Tests.Lauf
         l.Dann(Sub()
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
                    Klick(l.Haupt, "F4")
                End Sub)
+        Erfasse(l, "05", "01.0010 0005A1 1")
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
         l.Dann(Sub() Klick(l.Offen("KABME310"), "F3"))
         l.Dann(Sub()
