@@ -516,8 +516,7 @@ Public Class B08Tests
     End Sub
 
     ' Project B08A for the offer print: VAT key 1, a title with two positions of type 1, Beton
-    ' with a cost element of 10 (wage and material cost types) and Schalung with a target price;
-    ' the user's KAL250 settings go.
+    ' and Schalung with a target price, wage and material cost types; the user's KAL250 settings go.
     Private Shared Sub Angebot()
         Daten(False)
         Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
@@ -535,13 +534,11 @@ Public Class B08Tests
                                       New Object() {"   :   :   :   :  1:      20:   ", "F", "Schalung", 3D, 40D, 45D, "1"}}
                 Sql(cmd, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, VA_MENGE, EP_KAL, EP_ZIEL, POSART, SCHUETTELN) VALUES (1, 'B08A', ?, ?, ?, ?, 0, ?, ?, ?, 0)", z)
             Next
-            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B08A', '   :   :   :   :  1:      10:   ', 1, 'Beton', 1, 1)")
-            Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B08A', '   :   :   :   :  1:      10:   ', 1, 1, '2', 'Beton', 1, 1, 10)")
         End Using
     End Sub
 
-    ' KAL250 opened from KABPR111's menu for project B08A, with the templates folder vorlagen;
-    ' schritte runs on the open screen. The start opens KAL250's options menu (CB_ABSEITE's click),
+    ' KAL250 opened from KABPR111's menu for project B08A, with the templates folder vorlagen, after
+    ' Beton's cost element (material 10) was typed in KABEN220; schritte runs on the open screen. The start opens KAL250's options menu (CB_ABSEITE's click),
     ' which a click into the screen closes; under Mono it stays open and fails to paint once the
     ' screen is gone: it is closed first.
     Private Shared Function Angebotsdruck(ByVal tmp As String, ByVal schritte As Action(Of B03Tests.Lauf, Form)) As B03Tests.Lauf
@@ -552,6 +549,12 @@ Public Class B08Tests
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B08A"
                End Sub)
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABEN220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   B06Tests.Erfasse(l.Offen("KABEN220"), "BEZ=Beton KA_=2 KOS=10")
+                   Klick(l.Offen("KABEN220"), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KAL250"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KAL250")
