@@ -163,8 +163,9 @@ Public Class B09Tests
     ' Position 01.0010 as the program writes it (stages and position right-aligned).
     Private Const Position As String = "   :   :   :   :  1:      10:   "
 
-    ' Project B09T with position 01.0010 (unit price 10), its active sheet 02 and line 0002A1
-    ' with the term 2*3,5 whose stored result is still 0.
+    ' Project B09T with position 01.0010 (its unit price 10 typed in KABPO113 by the tests that
+    ' need it, B10Tests.Preis), its active sheet 02 and line 0002A1 with the term 2*3,5 whose
+    ' stored result is still 0.
     Private Shared Sub Aufmass(daten As String)
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
             cnn.Open()
@@ -172,7 +173,7 @@ Public Class B09Tests
             For Each befehl In {"DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM IN ('KABME310', 'KABBL310', 'KABNR310', 'KABAZ111', 'KAB21310', 'KABGR310')", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B09T'",
                                 "DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B09T'", "INSERT INTO KABPRZ (FIRMA, PROJEKT, DATEN) VALUES (1, 'B09T', '" & daten & "')",
                                 "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B09T', 'Aufmass B09', 2, 4)",
-                                "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, EP_FAK, PROZENT) VALUES (1, 'B09T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk', 'm2', 10, 0)",
+                                "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, PROZENT) VALUES (1, 'B09T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk', 'm2', 0)",
                                 "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B09T', '02', 'Erdgeschoss', 'T', 'F', 'T', 'F')",
                                 "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B09T', '0002A1', '   :   :   :   :  1:      10:   ', '02', 91, '2*3,5', 0, 3)"}
                 cmd.CommandText = befehl
@@ -192,6 +193,7 @@ Public Class B09Tests
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
                    Klick(l.Haupt, "F4")
                End Sub)
+        B10Tests.Preis(l, "1", "10", 10D)
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABME310")
@@ -216,6 +218,7 @@ Public Class B09Tests
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
                    Klick(l.Haupt, "F4")
                End Sub)
+        B10Tests.Preis(l, "1", "10", 10D)
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABAZ111"))
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABAZ111")
@@ -233,20 +236,17 @@ Public Class B09Tests
     End Sub
 
     ' KABME310's tabular take-off (Funktionen > KABTA315): a row typed into the table with its
-    ' position and term is computed, and F8 writes the invoicing sheet anew with that line from
-    ' the start address on.
+    ' position and term is computed, and F8 writes the invoicing sheet (05, made in KABBL310)
+    ' anew with that line from the start address on.
     <Fact>
     Public Sub Tabular_take_off_writes_the_typed_rows_to_the_sheet()
         Aufmass("NK2_RUND=F")
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, AKTIV_KZ, ERL_KZ, LV_MENGE, FA_MENGE) VALUES (1, 'B09T', '05', 'Dach', 'T', 'F', 'F', 'T')", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
         Dim l As New B03Tests.Lauf
         l.Dann(Sub()
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
                    Klick(l.Haupt, "F4")
                End Sub)
+        Erfasse(l, "05")
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
         l.Dann(Sub() Klick(l.Offen("KABME310"), "tsm_KABTA315"))
         l.Dann(Sub()
@@ -289,6 +289,7 @@ Public Class B09Tests
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
                    Klick(l.Haupt, "F4")
                End Sub)
+        B10Tests.Preis(l, "1", "10", 10D)
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABGM300"))
         l.Dann(Sub()
                    Dim liste = CType(B03Tests.Teil(l.Offen("KABGM300"), "OZANZ"), UltraGrid)
@@ -321,6 +322,7 @@ Public Class B09Tests
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
                    Klick(l.Haupt, "F4")
                End Sub)
+        B10Tests.Preis(l, "1", "10", 10D)
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABTM305"))
         l.Dann(Sub()
                    B03Tests.Teil(l.Offen("KABTM305"), "CE_ANR").Value = "7"
@@ -593,20 +595,17 @@ Public Class B09Tests
     End Sub
 
     ' The sheets dialog KABBL310 (F3 of KABME310) lists the positions of a sheet (KABBP310); F12
-    ' deletes the lines of the marked position on that sheet (not on other sheets) and closes
-    ' the list.
+    ' deletes the lines of the marked position on that sheet (not on other sheets: sheet 05's line
+    ' of the same position, typed in KABME310) and closes the list.
     <Fact>
     Public Sub Position_list_of_a_sheet_deletes_the_lines_of_the_marked_position()
         Aufmass("NK2_RUND=F")
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG, MKZ) VALUES (1, 'B09T', '0005A1', '" & Position & "', '05', '1', 1, 3)", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
         Dim l As New B03Tests.Lauf
         l.Dann(Sub()
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
                    Klick(l.Haupt, "F4")
                End Sub)
+        Erfasse(l, "05", "01.0010 0005A1 1")
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
         l.Dann(Sub() Klick(l.Offen("KABME310"), "F3"))
         l.Dann(Sub()

@@ -65,7 +65,7 @@ Public Class B10Tests
             cmd.ExecuteNonQuery()
             cmd.CommandText = "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, BIETER, OZ_MASKE, OZ_S1_STELLEN, OZ_PO_STELLEN) VALUES (1, 'B10T', 'Neubau Kita', '0', '11PPPP', 2, 4)"
             cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, SF_MENGE, EP_FAK, POSART) VALUES (1, 'B10T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 120, 80, '1')"
+            cmd.CommandText = "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, LV_MENGE, SF_MENGE, POSART) VALUES (1, 'B10T', '   :   :   :   :  1:      10:   ', 'F', '01.0010', 'Mauerwerk KS 24', 'm2', 100, 120, '1')"
             cmd.ExecuteNonQuery()
             cmd.CommandText = "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B10T'"
             cmd.ExecuteNonQuery()
@@ -166,7 +166,7 @@ Public Class B10Tests
         Return If(vorher.Rows.Count = 0, DBNull.Value, vorher.Rows(0)(0))
     End Function
 
-    ' Types the cost element of B10T's position in KABEN220, then opens a print screen from
+    ' Types the cost element of B10T's position in KABEN220 and its invoice price 80 in KABPO113, then opens a print screen from
     ' KABPR111's menu for the user's current project B10T, with the sample's template folder,
     ' chooses PDF and the given options and prints with F8; asserts that
     ' <screen>_..._<user>.PDF was written to TMPDIR, that the screen then closed and gave KABPR111
@@ -187,6 +187,7 @@ Public Class B10Tests
                    Klick(l.Offen("KABEN220"), "F8")
                End Sub)
         l.Dann(Sub() l.Offen("KABEN220").Close())
+        Preis(l, "1", "10", 80D)
         l.Dann(Sub()
                    B03Tests.Glob("TMPDIR") = tmp
                    Klick(l.Haupt, "tsm_" & maske)
@@ -291,24 +292,53 @@ Public Class B10Tests
         Assert.Equal({True, True, True}, aus)
     End Sub
 
+    ' The invoice prices as a user sets them: KABGL113 (global change of positions) from
+    ' KABPR111's menu, F2 marks every position and B_EP, answered OK, takes each one's target
+    ' price, or its calculated price where it has none, as its invoice price (KABPOS EP_FAK).
+    Private Shared Sub Preise(l As B03Tests.Lauf)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABGL113"))
+        l.Dann(Sub()
+                   Klick(l.Offen("KABGL113"), "F2")
+                   Klick(l.Offen("KABGL113"), "B_EP")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABGL113").Close())
+    End Sub
+
+    ' An invoice price typed as a user does: KABPO113 (positions) from KABPR111's menu, the
+    ' position's stage and number typed and left, which loads it, its EP-Faktura typed and F8.
+    Friend Shared Sub Preis(l As B03Tests.Lauf, stufe As String, position As String, preis As Decimal)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABPO113"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPO113")
+                   B03Tests.Teil(f, "H_ST1").Value = stufe
+                   B03Tests.Teil(f, "H_POS").Value = position
+                   B03Tests.Teil(f, "H_IND").Value = ""
+                   For Each feld In {"H_ST1", "H_POS", "H_IND"}
+                       GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, feld), {EventArgs.Empty})
+                   Next
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABPO113"), "EP_FAK").Value = preis
+                   Klick(l.Offen("KABPO113"), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABPO113").Close())
+    End Sub
+
     ' KAL350 (invoice print), opened from KABPR111's menu for the sample project B0708 on the
-    ' sample's document range, tax key and template folder (KAL350_STD.LST), with invoice prices 80
-    ' and 45 and its take-off typed in KABME310 (sheet 01 for the invoicing quantity, 01.0010:
+    ' sample's document range, tax key and template folder (KAL350_STD.LST), with the invoice
+    ' prices taken over in KABGL113 (01.0010: calculated 80, 01.0020: target 45) and its take-off typed in KABME310 (sheet 01 for the invoicing quantity, 01.0010:
     ' 2*3,5 = 7 m3, 01.0020: 4*1,25 = 5 m2): F3 gives the number, and F8 with PDF and the sheets'
     ' quantities chosen prints the invoice (7 x 80 + 5 x 45 = 785,00 net, 149,15 VAT) to
     ' KAL350_<user>.PDF in TMPDIR, books it in KABPRA under its number (934,15 gross) and closes,
     ' which gives KABPR111 back to the user.
     <Fact>
     Public Sub KAL350_F8_prints_the_invoice_to_PDF()
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABPOS SET EP_FAK = CASE WHEN TEXT = 'Schalung' THEN 45 ELSE 80 END WHERE FIRMA = 1 AND PROJEKT = 'B0708'", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10R_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp)
         Dim l As New B03Tests.Lauf
         Dim text As String = "", frei As Boolean = False
         B03Tests.Aktuell(l, "B0708")
+        Preise(l)
         B09Tests.Erfasse(l, "01", "01.0010 0001A1 2*3,5", "01.0020 0001A2 4*1,25")
         l.Dann(Sub()
                    B03Tests.Glob("TMPDIR") = tmp
@@ -364,64 +394,10 @@ Public Class B10Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Sie haben keine Projekt(e) zur Übergabe markiert!"))
     End Sub
 
-    ' KABUB795 F8 with project B10U1 marked: the quantities of its sheets of the chosen month
-    ' (line 0001A1: 7 m2 of position 01.0010) times the costs of the position's items (10 per
-    ' unit, cost type 1 on account 4000) are posted to the project's cost centre; an open posting
-    ' of the cost centre from an earlier run is replaced.
-    <Fact>
-    Public Sub KABUB795_F8_posts_the_target_costs_of_the_marked_project()
-        Dim monat As New Date(Date.Today.Year, Date.Today.Month, 1)
-        Dim oz As String = "   :   :   :   :  1:      10:   "
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER IN ('B10U1', 'B10U2')", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-            For Each befehl In {"INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, KOSTENSTELLE, KZ_SOLL_BEBU) VALUES (1, 'B10U1', 'Halle', 4711, 'T')",
-                                "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B10U1'", "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B10U1'",
-                                "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B10U1'", "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B10U1'",
-                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, DATUM_ERF) VALUES (1, 'B10U1', '01', 'Erdgeschoss', ?)",
-                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG) VALUES (1, 'B10U1', '0001A1', '" & oz & "', '01', '2*3,5', 7)",
-                                "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, ME, KOS, KOF) VALUES (1, 'B10U1', '" & oz & "', 0, 1, '1', 'Kalksandstein', 'm2', 10, 1)",
-                                "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, ART, BEBU_SACH, KFAK, ZFAK, BGK, AGK, WUG) VALUES (1, 'B10U1', 'A', '1', 'Material', 'M', 4000, 1, 1, 1, 1, 1)"}
-                cmd.CommandText = befehl
-                cmd.Parameters.Clear()
-                If befehl.Contains("?") Then cmd.Parameters.Add("DATUM_ERF", OdbcType.DateTime).Value = monat.AddDays(9)
-                cmd.ExecuteNonQuery()
-            Next
-        End Using
-        Using cnn As New OdbcConnection(B03Tests.CnnDBIBS), cmd As New OdbcCommand("DELETE FROM CTEPOS WHERE FIRMA = 1 AND KST = 4711", cnn)
-            cnn.Open()
-            cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO CTEPOS (FIRMA, MONAT, KST, SACH_KTO, LFD_NR, STAT, BETRAG) VALUES (1, ?, 4711, 4000, 1, 0, 999)"
-            cmd.Parameters.Add("MONAT", OdbcType.DateTime).Value = monat
-            cmd.ExecuteNonQuery()
-        End Using
-        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10U_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
-        IO.Directory.CreateDirectory(tmp)
-        Dim l As New B03Tests.Lauf
-        l.Dann(Sub() Klick(l.Haupt, "tsm_KABUB795"))
-        l.Dann(Sub()
-                   B03Tests.Glob("TMPDIR") = tmp
-                   Dim f As Form = l.Offen("KABUB795")
-                   B03Tests.Teil(f, "MONAT").Value = monat
-                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
-                       If CStr(r.Cells("NUMMER").Value).Trim = "B10U1" Then r.Cells("MARK").Value = True
-                   Next
-                   Klick(f, "F8")
-               End Sub)
-        ' B02Tests puts a do-nothing notepad.exe on PATH for the protocol the screen shows.
-        Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(B02Tests).TypeHandle)
-        l.Starte("KABPR111")
-        IO.Directory.Delete(tmp, True)
-        Dim buchungen As DataTable = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT SACH_KTO, LFD_NR, BETRAG, MENGE, ME, STAMM_TEXT FROM CTEPOS WHERE FIRMA = 1 AND KST = 4711")
-        Assert.Equal(1, buchungen.Rows.Count)
-        Assert.Equal({4000D, 1D, 70D, 7D}, {CDec(buchungen.Rows(0)("SACH_KTO")), CDec(buchungen.Rows(0)("LFD_NR")), CDec(buchungen.Rows(0)("BETRAG")), CDec(buchungen.Rows(0)("MENGE"))})
-        Assert.Equal({"m2", "Kalksandstein"}, {CStr(buchungen.Rows(0)("ME")), CStr(buchungen.Rows(0)("STAMM_TEXT"))})
-        Assert.Contains(l.Meldungen, Function(m) m.Contains("für '1' Projekt(e) die Sollkosten übergeben"))
-    End Sub
-
     ' KABUB795 on a cost element typed in KABEN220 (material 200 at 10 per m2 for 01.0010, saved
-    ' with F8) and the sheet's take-off of 7 m2: F8 posts 7 x 10 to the project's cost centre on
-    ' the cost type's account.
+    ' with F8) and the take-off of 7 m2 typed in KABME310 this month (sheet 01, 2*3,5): F8 with
+    ' the project marked posts 7 x 10 to the project's cost centre on the cost type's account; an
+    ' open posting of the cost centre from an earlier run is replaced.
     <Fact>
     Public Sub KABUB795_posts_the_cost_elements_typed_in_KABEN220()
         Dim monat As New Date(Date.Today.Year, Date.Today.Month, 1)
@@ -431,19 +407,21 @@ Public Class B10Tests
             For Each befehl In {"DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B10U3'", "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, KOSTENSTELLE, KZ_SOLL_BEBU, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B10U3', 'Lager', 4713, 'T', 2, 4, 0)",
                                 "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NURTEXT, NEP) VALUES (1, 'B10U3', 1, 'N', 'Normalposition', 'F', 'F')",
                                 "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, EP_KAL, EP_ZIEL, POSART) VALUES (1, 'B10U3', '" & oz & "', 'F', 'Mauerwerk', 7, 0, 0, '1')",
-                                "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, BEBU_SACH, ML, ZFAK, BFAK, KFAK, BGK, AGK, WUG, MIT_FAK, MIT_LEI) VALUES (1, 'B10U3', 'A', '200', 'Material', 'Mat.', 'M', 'B', 'F', 4000, 0, 1, 1, 1, 1, 1, 1, 'T', 'T')",
-                                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, DATUM_ERF) VALUES (1, 'B10U3', '01', 'Erdgeschoss', ?)",
-                                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG) VALUES (1, 'B10U3', '0001A1', '" & oz & "', '01', '2*3,5', 7)"}
+                                "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, BEBU_SACH, ML, ZFAK, BFAK, KFAK, BGK, AGK, WUG, MIT_FAK, MIT_LEI) VALUES (1, 'B10U3', 'A', '200', 'Material', 'Mat.', 'M', 'B', 'F', 4000, 0, 1, 1, 1, 1, 1, 1, 'T', 'T')"}
                 cmd.CommandText = befehl
-                cmd.Parameters.Clear()
-                If befehl.Contains("?") Then cmd.Parameters.Add("DATUM_ERF", OdbcType.DateTime).Value = monat.AddDays(9)
                 cmd.ExecuteNonQuery()
             Next
+        End Using
+        Using cnn As New OdbcConnection(B03Tests.CnnDBIBS), cmd As New OdbcCommand("INSERT INTO CTEPOS (FIRMA, MONAT, KST, SACH_KTO, LFD_NR, STAT, BETRAG) VALUES (1, ?, 4713, 4000, 1, 0, 999)", cnn)
+            cnn.Open()
+            cmd.Parameters.Add("MONAT", OdbcType.DateTime).Value = monat
+            cmd.ExecuteNonQuery()
         End Using
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10U_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp)
         Dim l As New B03Tests.Lauf
         B03Tests.Aktuell(l, "B10U3")
+        B09Tests.Erfasse(l, "01", "01.0010 0001A1 2*3,5")
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABEN220"))
         l.Dann(Sub()
                    B06Tests.Erfasse(l.Offen("KABEN220"), "BEZ=Kalksandstein ME_=m2 KA_=200 KOS=10")
@@ -463,8 +441,9 @@ Public Class B10Tests
         Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(B02Tests).TypeHandle)
         l.Starte("KABPR111")
         IO.Directory.Delete(tmp, True)
-        Dim buchungen As DataTable = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT SACH_KTO, BETRAG, MENGE, STAMM_TEXT FROM CTEPOS WHERE FIRMA = 1 AND KST = 4713")
-        Assert.Equal({"4000 70 7 Kalksandstein"}, buchungen.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0") & " " & CDec(r(1)).ToString("0.##") & " " & CDec(r(2)).ToString("0.##") & " " & CStr(r(3)).Trim).ToArray)
+        Dim buchungen As DataTable = B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT SACH_KTO, BETRAG, MENGE, ME, STAMM_TEXT FROM CTEPOS WHERE FIRMA = 1 AND KST = 4713")
+        Assert.Equal({"4000 70 7 m2 Kalksandstein"}, buchungen.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0") & " " & CDec(r(1)).ToString("0.##") & " " & CDec(r(2)).ToString("0.##") & " " & CStr(r(3)).Trim & " " & CStr(r(4)).Trim).ToArray)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("für '1' Projekt(e) die Sollkosten übergeben"))
     End Sub
 
     ' KAL374K (list for the Excel macro), opened with B_KAPELLMANN from KAL374 (from KABPR111's
