@@ -366,18 +366,18 @@ Public Class B03Tests
     End Sub
 
     ' A partner link of KABPR111's "?" menu hands the web address to the machine's opener
-    ' (xdg-open, here a script on PATH that writes down what it was given), and KABPR111 stays.
+    ' (xdg-open, which hands it to $BROWSER, here a script that writes down what it was given), and KABPR111 stays.
     <Fact>
     Public Sub KABPR111_Partnerlink_GehtAnDenOeffner()
         Dim ordner = IO.Path.Combine(IO.Path.GetTempPath(), "b03open")
         IO.Directory.CreateDirectory(ordner)
         Dim geoeffnet = IO.Path.Combine(ordner, "geoeffnet")
         IO.File.Delete(geoeffnet)
-        Dim oeffner = IO.Path.Combine(ordner, "xdg-open")
+        Dim oeffner = IO.Path.Combine(ordner, "browser")
         IO.File.WriteAllText(oeffner, "#!/bin/sh" & vbLf & "echo ""$@"" > " & geoeffnet & vbLf)
         Process.Start("chmod", "+x " & oeffner).WaitForExit()
-        Dim pfad = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", ordner & IO.Path.PathSeparator & pfad)
+        Dim pfad = Environment.GetEnvironmentVariable("BROWSER")
+        Environment.SetEnvironmentVariable("BROWSER", oeffner)
         Dim offen As Boolean
         Try
             Dim l As New Lauf
@@ -385,7 +385,7 @@ Public Class B03Tests
             l.Dann(Sub() offen = l.Offen("KABPR111") IsNot Nothing)
             l.Starte("KABPR111")
         Finally
-            Environment.SetEnvironmentVariable("PATH", pfad)
+            Environment.SetEnvironmentVariable("BROWSER", pfad)
         End Try
         Dim bis = Now.AddSeconds(10)
         Do Until IO.File.Exists(geoeffnet) OrElse Now > bis
