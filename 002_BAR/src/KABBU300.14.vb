@@ -69,8 +69,6 @@ Partial Public Class KABBU300
                     Continue For
                 End If
 
-                ' Adds FAKTOR alone, for every non-note line, whether taxed or not.
-                _summe += iBSDec(dtKABRDA.Rows(i)("FAKTOR"))
                 If iBSInt(dtKABRDA.Rows(i)("UST")) <> 0 Then
                     ' Each line is rounded before summing, e.g. 2.5 × 0.333 = 0.8325 becomes 0.83.
                     Dim pos As Decimal = Math.Round(iBSDec(dtKABRDA.Rows(i)("FAKTOR")) * iBSDec(dtKABRDA.Rows(i)("MENGE")), 2, MidpointRounding.AwayFromZero)

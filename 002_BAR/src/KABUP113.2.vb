@@ -33,8 +33,8 @@ Partial Class KABUP113
                 ' happens next.
                 DollarStatus = 0
                 ASK()
-                DollarStatus = -1
                 POS_ALT.Focus()
+                DollarStatus = -1
                 Exit Sub
             End If
             If POS_NEU.Value = "" Then
@@ -54,8 +54,8 @@ Partial Class KABUP113
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 ASK()
-                DollarStatus = -1
                 POS_NEU.Focus()
+                DollarStatus = -1
                 Exit Sub
             End If
             '
@@ -102,10 +102,10 @@ Partial Class KABUP113
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    DollarStatus = -1
                     ' Focus goes back to the field that caused the stop, so the user can correct
                     ' it and start again.
                     POS_ALT.Focus()
+                    DollarStatus = -1
                     Exit Sub
                 End If
             Catch ex As Exception
@@ -184,8 +184,8 @@ Partial Class KABUP113
                         ' target again.
                         KAS113_LOEPOS(PROJEKT_NR, LEPO)
                     Else
-                        DollarStatus = -1
                         POS_NEU.Focus()
+                        DollarStatus = -1
                         Exit Sub
                     End If
                 End If

@@ -174,6 +174,8 @@ Partial Public Class KAL113
                 G_OZST1 = iBSInt(dtKABPRO.Rows(0)("OZ_S1_STELLEN"))
                 G_OZPOS = iBSInt(dtKABPRO.Rows(0)("OZ_PO_STELLEN"))
                 G_OZIND = iBSInt(dtKABPRO.Rows(0)("OZ_IX_STELLEN"))
+                ' The rate of the project's VAT key, which the total line and the header sums print.
+                L_LESE_MW(iBSInt(dtKABPRO.Rows(0)("USTNR")))
 
                 cmd.CommandText = "SELECT * FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?"
                 daKABPRZ.SelectCommand = cmd
@@ -186,6 +188,41 @@ Partial Public Class KAL113
                     BAUAKTE_PROJEKT = BAUAKTE & "\" & ba
                     If iBSStr(BAUAKTE_PR).Trim <> "" Then BAUAKTE_PROJEKT &= "\" & BAUAKTE_PR
                 End If
+            Catch ex As Exception
+                Dim fm As New Fehlermeldung(New StackTrace(), ex)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Reads the rate of VAT key _ustnr (GLSL_UST) into mwst_satz, as the other prints do: under
+    ''' company 0 and the group SL_UST_GRP where FISTAMM's FIGLOBAL row says GLOBAL=T and SL_UST=G,
+    ''' else under the user's company and group GLOBAL. Without a row the rate is 19.
+    ''' </summary>
+    Private Sub L_LESE_MW(ByVal _ustnr As Integer)
+        Dim hl_firma As Integer = US_FIRMA
+        Dim hl_grp As String = "GLOBAL"
+        mwst_satz = 19
+        Using cmd As New OdbcCommand("SELECT DATEN FROM FISTAMM WHERE FIRMA = ? AND IDENT = ? AND SO_NR = ? AND BENUTZER = ?", cnnPGMDBIBS)
+            Try
+                cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = hl_firma
+                cmd.Parameters.Add("IDENT", OdbcType.Char).Value = "PARA"
+                cmd.Parameters.Add("SO_NR", OdbcType.Char).Value = "FIGLOBAL"
+                cmd.Parameters.Add("BENUTZER", OdbcType.Char).Value = "*"
+                Dim [GLOBAL] As String = iBSStr(cmd.ExecuteScalar())
+                If iBSStr(GetItemID([GLOBAL], "GLOBAL")).Trim = "T" And iBSStr(GetItemID([GLOBAL], "SL_UST")).Trim = "G" Then
+                    hl_grp = iBSStr(GetItemID([GLOBAL], "SL_UST_GRP")).Trim
+                    hl_firma = 0
+                End If
+                cmd.CommandText = "SELECT * FROM GLSL_UST WHERE FIRMA = ? AND GRP = ? AND SL_UST = ?"
+                cmd.Parameters.Clear()
+                cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = hl_firma
+                cmd.Parameters.Add("GRP", OdbcType.Char).Value = hl_grp
+                cmd.Parameters.Add("SL_UST", OdbcType.Int).Value = _ustnr
+                daGLSL_UST = New OdbcDataAdapter(cmd)
+                dtGLSL_UST = New DataTable
+                daGLSL_UST.Fill(dtGLSL_UST)
+                If dtGLSL_UST.Rows.Count > 0 Then mwst_satz = iBSDec(dtGLSL_UST.Rows(0)("SATZ"))
             Catch ex As Exception
                 Dim fm As New Fehlermeldung(New StackTrace(), ex)
             End Try

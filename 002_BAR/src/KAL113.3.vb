@@ -478,9 +478,8 @@ Partial Public Class KAL113
         ' Net in the header is derived back from gross rather than copied from gpg. At 19 %, a
         ' gross of 1469.13 gives 1469.13 / 1.19 = 1234.56.
         LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_Brutto") = dbl_gpmwst.ToString("###,###,##0.00") & " €"
-        ' This reads back the Summe_Netto string written on the line above via iBSDec, so net must
-        ' be written before VAT, and the VAT equals gross minus the rounded net.
-        LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_MWST") = (dbl_gpmwst - iBSDec(LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_Netto"))).ToString("###,###,##0.00") & " €"
+        ' The VAT equals gross minus the rounded net.
+        LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_MWST") = (dbl_gpmwst - Math.Round(dbl_gpmwst / (1 + (mwst_satz / 100)), 2, MidpointRounding.AwayFromZero)).ToString("###,###,##0.00") & " €"
         LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_MWST_Prozent") = mwst_satz.ToString("##0.00") & " %"
         ' Unlike the row above, "#####0" prints "0" for zero.
         LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_Anzahl_Positionen") = anzpo.ToString("#####0")

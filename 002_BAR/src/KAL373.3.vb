@@ -114,6 +114,8 @@ Partial Public Class KAL373
 
         DOZ_M_SOL += SOL_M
         DOZ_M_IST += IST_M
+        DOZ_B_SOL += SOL_BTR
+        DOZ_B_IST += IST_BTR
         ' Each amount goes into every level at once. Each level's total is cleared only when that
         ' level changes; for level 1 this happens in L_GR110.
         DSUM_GS_SOL += SOL_BTR

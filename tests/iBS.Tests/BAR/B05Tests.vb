@@ -242,6 +242,44 @@ Public Class B05Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KAL113 with "Wie in Rechnung" and sums, for B0708 given VAT key 2 (7 %) in KABPR111 (F8
+    ' saves it) and the invoice price 80 for 01.0010 (12,5 m3) in KABPO113: the total line and
+    ' the header sums carry the project's rate, its VAT and the net.
+    <Fact>
+    Public Sub Position_print_sums_carry_the_projects_VAT_rate()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05M_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL113.LST", "")
+        Dim f As Form = Nothing
+        Dim l As New B03Tests.Lauf
+        OzMaske(l, "B0708")
+        B10Tests.Preis(l, "1", "10", 80D)
+        l.Dann(Sub()
+                   CType(B03Tests.Teil(l.Haupt, "DD_UST"), Control).Focus()
+                   B03Tests.Teil(l.Haupt, "DD_UST").Value = "2"
+                   Klick(B03Tests.Teil(l.Haupt, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Klick(B03Tests.Teil(l.Haupt, "tsm_KAL113"))
+               End Sub)
+        l.Dann(Sub()
+                   f = l.Offen("KAL113")
+                   For Each cb In {"CB_PDF", "CB_FAK", "CB_SUM"}
+                       B03Tests.Teil(f, cb).Checked = True
+                   Next
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KAL113") IsNot Nothing Then l.Offen("KAL113").Close())
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Dim druck As DataSet = CType(B03Tests.Teil(f, "LLDRUCK"), DataSet)
+        Dim kopf As DataRow = druck.Tables("KOPF").Rows(0)
+        Assert.Equal({"1.000,00 €", "70,00 €", "1.070,00 €", "7,00 %"}, {kopf("Summe_Netto"), kopf("Summe_MWST"), kopf("Summe_Brutto"), kopf("Summe_MWST_Prozent")})
+        Assert.Contains(druck.Tables("KABPOS").Rows.Cast(Of DataRow), Function(r) CStr(r("A_KURZTEXT")) = "Gesamtsumme [+7,00 %]")
+    End Sub
+
     ' KABGL113 (Globaländerung), opened from KABPR111's menu for B0708: the discount button with
     ' no position marked is refused; F2 marks every row, and the button, answered with the first
     ' choice, writes the percentage typed into each marked position (KABPOS PROZENT).
@@ -455,6 +493,37 @@ Public Class B05Tests
         l.Starte("KABPR111")
         Dim oz = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05U' AND KZ_STUFE = 'F'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim)
         Assert.Equal("15", String.Join(" ", oz))
+    End Sub
+
+    ' KABUP113: F8 from 01.0020 to the existing 01.0010 is refused ("Zielposition existiert
+    ' bereits", OK) and 01.0020 stays chosen, so the next F8, to 01.0030, renames it.
+    <Fact>
+    Public Sub Rename_F8_keeps_the_chosen_position_after_a_refused_target()
+        Projekt("B05W")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B05W', '   :   :   :   :  1:      20:   ', 'F', 'Verfuellen', 80)", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05W")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABUP113")))
+        For Each felder In {({"ST1_ALT=01", "POS_ALT=0020", "ST1_NEU=01", "POS_NEU=0010"}), ({"POS_NEU=0030"})}
+            Dim fs() As String = felder
+            l.Dann(Sub()
+                       For Each feld In fs
+                           B03Tests.Teil(l.Offen("KABUP113"), feld.Split("="c)(0)).Value = feld.Split("="c)(1)
+                       Next
+                   End Sub)
+            ' F8 clicked with the mouse: it takes the focus first.
+            l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABUP113"), "F8"), Control).Focus())
+            l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABUP113"), "F8")))
+        Next
+        l.Dann(Sub() l.Offen("KABUP113").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Zielposition existiert bereits"))
+        Dim oz = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05W' AND KZ_STUFE = 'F' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim)
+        Assert.Equal("10 30", String.Join(" ", oz))
     End Sub
 
     ' KABGL113 (global change of positions) opened from KABPR111's menu: F8 exports its position

@@ -232,40 +232,33 @@ Public Class B08Tests
 
     ' KABBU300 (booking), opened from KABRK300's menu, lists the printed invoices (KZ D); F8 books
     ' the marked ones ("OK"): each becomes a one-off booking in FIEINMAL in the firm's booking
-    ' month, with the gross amount from the invoice's VAT key, and the invoice is marked booked (B).
-    ' The printed invoice is written here without lines: L_HOLE_EB adds each line's FAKTOR to the
-    ' invoice's sum, so one made in KABRK300 (1 x 1000) would be booked at 2000 net.
+    ' month, at the net, VAT and gross of its lines as KAL380 prints them (2 x 100 + 3 x 45 at
+    ' 19 %), and the invoice is marked booked (B). The invoice is made in KABRK300 and printed in KAL380.
     <Fact>
     Public Sub Booking_writes_the_marked_invoice_to_the_bookkeeping()
         Daten(False)
         OhneEinstellungen()
-        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
-            cnn.Open()
-            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908010'")
-            Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, ART, USTNR, RSUMME, RDATUM) VALUES (1, 'R', 0, 0, '908010', 'D', 0, 'N', 1, 1000, SYSDATE)")
-            ' KABRK300 opens on its newest invoice and totals it from its lines: a newer one without lines
-            ' is shown, so the printed invoice keeps the sum it was printed with.
-            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908011'")
-            Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KD, ART, USTNR, RSUMME, RDATUM) VALUES (1, 'R', 0, 0, '908011', 'N', 0, 'N', 1, 0, SYSDATE)")
-        End Using
         Using cnn As New OdbcConnection(CnnDBIBS), cmd As New OdbcCommand("", cnn)
             cnn.Open()
             Sql(cmd, "DELETE FROM FIEINMAL WHERE FIRMA = 1")
         End Using
-        Dim liste As New List(Of String), nummern As New List(Of String) From {"908010"}
+        Dim liste As New List(Of String), nummern As New List(Of String)
         Dim l As New B03Tests.Lauf
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        Rechnung(l, nummern, "2 St Mauerwerk 100", "3 h Regie 45")
+        Drucke(l, nummern, 0)
+        l.Dann(Sub() l.Offen("KAL380").Close())
         Buche(l, nummern, 0, liste)
         l.Dann(Sub() l.Offen("KABRK300").Close())
         l.Starte("KABPR111")
-        Assert.Contains("908010", liste)
+        Assert.Contains(nummern(0), liste)
         Assert.Contains(l.Meldungen, Function(m) m.Contains("markierten Rechnungen jetzt gebucht werden?"))
         Dim dt As DataTable = B03Tests.Abfrage(CnnDBIBS, "SELECT BUMO, BETRAG_EU, UST_BETRAG_EU FROM FIEINMAL WHERE FIRMA = 1")
         Assert.Equal(1, dt.Rows.Count)
         Assert.Equal("12.2026", CStr(dt.Rows(0)("BUMO")).Trim)
-        Assert.Equal("1190/190", CDec(dt.Rows(0)("BETRAG_EU")).ToString("0") & "/" & CDec(dt.Rows(0)("UST_BETRAG_EU")).ToString("0"))
-        Assert.Equal("B", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908010'").Rows(0)(0)).Trim)
+        Assert.Equal("398,65/63,65", CDec(dt.Rows(0)("BETRAG_EU")).ToString("0.00") & "/" & CDec(dt.Rows(0)("UST_BETRAG_EU")).ToString("0.00"))
+        Assert.Equal("B", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER = ?", nummern(0)).Rows(0)(0)).Trim)
     End Sub
 
     ' KABAD300 (the invoice's full addresses), opened with B_ERW in KABRK300, shows the client's

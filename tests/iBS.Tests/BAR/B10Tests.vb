@@ -237,12 +237,14 @@ Public Class B10Tests
 
     ' KAL373 (tender against invoiced quantities), opened from KABPR111's menu: F8 with the
     ' invoiced quantities hands each position with its quantities, their difference and its
-    ' percentage to the report, and the project's totals (tender 100 m2 and invoiced 120 m2 at 80).
+    ' percentage, and its amounts at the invoice price, to the report, and the project's totals
+    ' (tender 100 m2 and invoiced 120 m2 at 80).
     <Fact>
     Public Sub KAL373_F8_prints_tender_against_invoiced_quantities_to_PDF()
         Dim daten As DataTable = DruckeProjekt("KAL373", optionen:={"CB_IST_SFA"}).Tables("DATEN")
         Dim pos As DataRow = daten.Select("GRUPPE = '105'").Single
         Assert.Equal({"01.0010", "100,000", "120,000", "20,000", "20,00"}, {pos("OZ"), pos("Sollmenge"), pos("Istmenge"), pos("Soll-Ist_Menge"), pos("Soll-Ist_Menge_Pro")})
+        Assert.Equal({"8.000,00", "9.600,00", "-1.600,00"}, {pos("Sollbetrag"), pos("Istbetrag"), pos("Soll-Ist_Betrag")})
         Dim summe As DataRow = daten.Select("GRUPPE = '320'").Single
         Assert.Equal({"8.000,00", "9.600,00", "1.600,00"}, {summe("Sollbetrag"), summe("Istbetrag"), summe("Soll-Ist_Betrag")})
     End Sub
