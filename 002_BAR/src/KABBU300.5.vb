@@ -98,7 +98,7 @@ Partial Public Class KABBU300
 
                 Me.UltraGridExcelExporter.Export(Me.PRANZ, ExcelFile)
 
-                Process.Start("excel.exe", ExcelFile)
+                Process.Start("excel.exe", Chr(34) & ExcelFile & Chr(34))
             Catch ex As Exception
             End Try
         End If
