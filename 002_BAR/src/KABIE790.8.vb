@@ -55,6 +55,7 @@ Partial Class KABIE790
             drKASMAT("ARTNR") = iBSStr(GetItemID(_x, "ARTNR")).Trim
             drKASMAT("ARTNR_ALTERN") = iBSStr(GetItemID(_x, "ARTNR_ALTERN")).Trim
             drKASMAT("ART_RP") = iBSStr(GetItemID(_x, "ART_RP")).Trim
+            drKASMAT("BEZ") = iBSStr(GetItemID(_x, "BEZ")).Trim
             Try
                 ' The text 01.01.0001 means no date, and the column is left unset. A value shorter
                 ' than ten characters throws in Substring, and the outer Catch also leaves the

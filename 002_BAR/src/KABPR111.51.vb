@@ -400,7 +400,7 @@ Partial Class KABPR111
                 ' The grid is written to the .xls file first, then that file is opened in Excel.
                 UltraGridExcelExporter.Export(ADANZ, CON)
 
-                Process.Start("excel.exe", CON)
+                Process.Start("excel.exe", Chr(34) & CON & Chr(34))
 
             Catch ex As Exception
 

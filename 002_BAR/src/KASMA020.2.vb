@@ -115,8 +115,9 @@ Partial Friend Class KASMA020
 
             Try
                 cmdKASEKT.Connection = cnnPGMKAIBS
-                cmdKASEKT.CommandText = "SELECT * FROM KASEKT WHERE FIRMA = ? AND STAMM = ?"
+                cmdKASEKT.CommandText = "SELECT * FROM KASEKT WHERE FIRMA = ? AND ART = ? AND STAMM = ?"
                 cmdKASEKT.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = TL_FIRMA
+                cmdKASEKT.Parameters.Add("ART", Odbc.OdbcType.Char).Value = "M"
                 cmdKASEKT.Parameters.Add("STAMM", Odbc.OdbcType.Char).Value = H_NUMMER.Value
                 cmdKASEKT.CommandType = CommandType.Text
                 daKASEKT.SelectCommand = cmdKASEKT
@@ -126,11 +127,12 @@ Partial Friend Class KASMA020
 
                 If dtKASEKT.Rows.Count > 0 Then
 
-                    ' Every row whose STAMM equals this material number gets the per-unit price,
-                    ' not the entered price. The count in the message is the number of these rows.
+                    ' Every material line (ART "M") of this number gets the per-unit price, not the
+                    ' entered price. The count in the message is the number of these rows.
                     For ZZ As Integer = 0 To dtKASEKT.Rows.Count - 1
                         dtKASEKT.Rows(ZZ)!KOS = KPREIS_NEU.Value
                     Next ZZ
+                    daKASEKT.Update(dtKASEKT)
 
                     ASKText = ""
                     PutItemID(ASKText, "T0", "Es wurden '" & dtKASEKT.Rows.Count & "' Stammteilleistungen [EKT's] mit dem eingegebenen Materialpreis aktualisiert!")

@@ -43,3 +43,5 @@ INSERT INTO KAIBS.KASBKR (FIRMA, JAHR, BKR, RNR, BEZ, FINR, RNR_VON, RNR_BIS, BE
 -- is text, as GLBENUTZER writes it and iBSLOGIN reads it.
 ALTER TABLE ADFAUSER MODIFY USERLEVEL VARCHAR2(10);
 INSERT INTO GLPARAM (FIRMA, IDENT, SO_NR, DATEN) VALUES (0, 'VERFAHREN', 'KA', 'Bauauftragsrechnung');
+-- The country list (GLFIRMA, the address screens): LKZ=name, the items parted by ESC.
+INSERT INTO GLPARAM (FIRMA, IDENT, SO_NR, DATEN) VALUES (0, 'LAND', '#', 'D=Deutschland' || CHR(27) || 'A=Österreich' || CHR(27) || 'CH=Schweiz');

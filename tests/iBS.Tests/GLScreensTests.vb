@@ -258,10 +258,33 @@ Public Class GLScreensTests
                         Klick(frm, "btnSpeichern")
                     End Using
                 End Sub)
-            Dim firma = Sql("SELECT KBEZ, BEZ1, ORT FROM GLFIRMA WHERE FIRMA = ?", 98).Rows(0)
-            Assert.Equal({"TBAU", "Testbau AG", "Berlin"}, firma.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+            Dim firma = Sql("SELECT KBEZ, BEZ1, ORT, LKZ FROM GLFIRMA WHERE FIRMA = ?", 98).Rows(0)
+            Assert.Equal({"TBAU", "Testbau AG", "Berlin", "D"}, firma.ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
         Finally
             Sql("DELETE FROM GLFIRMA WHERE FIRMA = ?", 98)
+        End Try
+    End Sub
+
+    ' GLFIRMA opens on the sample company: a changed street is saved, and its country D stays.
+    <Fact>
+    Public Sub GLFIRMA_speichert_die_geaenderte_Musterfirma_mit_ihrem_Land()
+        Anmelden()
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLFIRMA
+                        frm.Show()
+                        Application.DoEvents()
+                        Finde(Of Control)(frm, "uteSTRASSE").Focus()
+                        Finde(Of Control)(frm, "uteSTRASSE").Text = "Nebenweg 2"
+                        Application.DoEvents()
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Empty(meldungen)
+            Assert.Equal({"Nebenweg 2", "D"}, Sql("SELECT STRASSE, LKZ FROM GLFIRMA WHERE FIRMA = ?", 1).Rows(0).ItemArray.Select(Function(w) CStr(w).Trim()).ToArray())
+        Finally
+            Sql("UPDATE GLFIRMA SET STRASSE = ?, LKZ = ? WHERE FIRMA = ?", "Hauptstraße 1", "D", 1)
         End Try
     End Sub
 

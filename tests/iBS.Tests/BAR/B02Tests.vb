@@ -590,12 +590,12 @@ Public Class B02Tests
 
     ' KABIE790 (790 Stammdaten Export+Import): F8 with an export file writes the ticked master
     ' data of the company (here the materials) as exchange lines; F8 with that file as import and
-    ' a company mapping 1 -> 98 writes them into the other company.
+    ' a company mapping 1 -> 98 writes them into the other company, with their long names.
     <Fact>
     Public Sub KABIE790_ExportImport_UebertraegtDasMaterialInEineAndereFirma()
         Projekt()
         Sql("DELETE FROM KASMAT WHERE FIRMA IN (1, 98) AND KATALOG = 'B02T'")
-        Sql("INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, KPREIS) VALUES (1, 'B02T', '4711', 'Beton C25/30', 89.5)")
+        Sql("INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, BEZ, KPREIS) VALUES (1, 'B02T', '4711', 'Beton C25/30', 'Transportbeton C25/30 XC1', 89.5)")
         Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_stammdaten.txt")
         IO.File.Delete(datei)
         Dim s As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
@@ -618,8 +618,9 @@ Public Class B02Tests
                    Klick(B03Tests.Teil(f, "F8"))
                End Sub)
         i.Starte("KABIE790")
-        Dim neu = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KBEZ, KPREIS FROM KASMAT WHERE FIRMA = 98 AND KATALOG = 'B02T' AND NUMMER = '4711'")
+        Dim neu = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KBEZ, BEZ, KPREIS FROM KASMAT WHERE FIRMA = 98 AND KATALOG = 'B02T' AND NUMMER = '4711'")
         Assert.Equal("Beton C25/30", CStr(neu.Rows.Cast(Of DataRow).Single()("KBEZ")))
+        Assert.Equal("Transportbeton C25/30 XC1", neu.Rows(0)("BEZ") & "")
         Assert.Equal(89.5D, CDec(neu.Rows(0)("KPREIS")))
         Assert.Contains(i.Meldungen, Function(m) m.Contains("Ende Stammdatenimport"))
         Assert.DoesNotContain(i.Meldungen, Function(m) m.Contains("Fehler"))

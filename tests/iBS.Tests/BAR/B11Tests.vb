@@ -517,4 +517,17 @@ Public Class B11Tests
         Assert.Equal({"1 L Helfer", "2 M Sand"}, ek.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & " " & CStr(r(1)) & " " & CStr(r(2))).ToArray)
     End Sub
 
+    ' KASMA020 after the sub-item above (labour line L A, material line M A): a changed price of
+    ' material A is written, as it says, to the sub-item's material line, not to its labour line.
+    <Fact>
+    Public Sub KASMA020_changed_price_is_written_to_the_sub_items_material_lines()
+        KASTL030_new_sub_item_is_saved_with_two_cost_lines()
+        Dim kosten = Function() String.Join("|", B03Tests.Abfrage(CnnKAIBS, "SELECT ART, KOS FROM KASEKT WHERE FIRMA = 1 AND KATALOG = 'B11S' ORDER BY EKT").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
+        Dim vorher = kosten()
+        Dim l = NeuerEintrag("KASMA020", "A", New Dictionary(Of String, Object) From {{"KPREIS", 20D}})
+        Assert.Empty(l.Fehler)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'1' Stammteilleistungen"))
+        Assert.Equal(vorher.Split("|"c)(0) & "|M 20", kosten())
+    End Sub
+
 End Class
