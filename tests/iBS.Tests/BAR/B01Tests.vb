@@ -757,4 +757,38 @@ Public Class B01Tests
         End Try
     End Sub
 
+    ' KABPR111's address export (Funktionen > Export > Adressen > Alle Adressen) writes the
+    ' addresses to TMPDIR\<user>.xls, TMPDIR ending in "\" as the program forms it, and hands that
+    ' file to Excel (here one in the working folder that notes the file it is given).
+    <Fact>
+    Public Sub Adressexport_gibt_Excel_die_geschriebene_Datei()
+        Sql(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT IN (9101, 9102)")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, NAME1) VALUES (9101, 'Gemeinde Talheim'), (9102, 'Bauamt Nord')")
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b01ad")
+        IO.Directory.CreateDirectory(ordner)
+        IO.File.Delete(ordner & "/excel.txt")
+        IO.File.WriteAllText(ordner & "/excel.exe", "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > " & ordner & "/excel.txt" & vbLf)
+        Process.Start("chmod", "+x " & ordner & "/excel.exe").WaitForExit()
+        Dim tmp As Object = B03Tests.Glob("TMPDIR"), bin As String = Environment.CurrentDirectory
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub()
+                       B03Tests.Glob("TMPDIR") = ordner & "\"
+                       CType(B03Tests.Teil(l.Haupt, "tsm_EXART_PDF"), ToolStripMenuItem).Checked = False
+                       Environment.CurrentDirectory = ordner
+                       CType(B03Tests.Teil(l.Haupt, "tsm_AD_ALL"), ToolStripMenuItem).PerformClick()
+                       Environment.CurrentDirectory = bin
+                   End Sub)
+            l.Starte("KABPR111")
+        Finally
+            Environment.CurrentDirectory = bin
+            B03Tests.Glob("TMPDIR") = tmp
+        End Try
+        For i As Integer = 1 To 50
+            If IO.File.Exists(ordner & "/excel.txt") Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.Equal(ordner & "/IBS.xls", IO.File.ReadAllText(ordner & "/excel.txt").Replace("\", "/"))
+    End Sub
+
 End Class
