@@ -122,18 +122,33 @@ namespace Infragistics.Win
                 base.OnLostFocus(e);
         }
 
+        /// <summary>The control whose Enter is being raised, while it is.</summary>
+        private static Control entering;
+
+        protected override void OnEnter(EventArgs e)
+        {
+            Control before = entering;
+            entering = this;
+            try { base.OnEnter(e); }
+            finally { entering = before; }
+        }
+
         /// <summary>
-        /// A control disabled while it has the focus hands it on to the next control, as Windows Forms does. Mono raises
-        /// Enter before it moves the focus: the focus is handed on once the change under way is done, if it stayed here.
+        /// A control disabled while it has the focus hands it on, as Windows Forms does. Mono raises Enter before it moves
+        /// the focus, and moves none once the control it leaves is disabled: once the change under way is done, if the
+        /// focus stayed here, it goes to the control being entered (the one the code focused), else to the next control.
         /// </summary>
         protected override void OnEnabledChanged(EventArgs e)
         {
             base.OnEnabledChanged(e);
             if (Enabled || inner == null || !inner.Focused || !IsHandleCreated) return;
+            Control target = entering;
             BeginInvoke((Action)(() =>
             {
                 Control container = GetContainerControl() as Control;
-                if (!Enabled && inner.Focused && container != null) container.SelectNextControl(this, true, true, true, true);
+                if (Enabled || !inner.Focused || container == null) return;
+                if (target != null && target.CanFocus) target.Focus();
+                else container.SelectNextControl(this, true, true, true, true);
             }));
         }
 

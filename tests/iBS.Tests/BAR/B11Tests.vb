@@ -427,6 +427,30 @@ Public Class B11Tests
         Assert.Equal(18.4D, CDec(ma.Rows(0)("KPREIS")))
     End Sub
 
+    ' KASGE022, KASLO024 and KASMA020 on the user's catalogue, as KASSA012: a new number typed into
+    ' Nummer and Enter lock the number field and put the cursor into the name; the name typed next
+    ' goes there (not to the group box's "Neuer Satz" button, which its space would press), and F8 stores it.
+    <Theory>
+    <InlineData("KASGE022", "SELECT BEZ FROM KASGER WHERE FIRMA = 1 AND KATALOG = 'B11G' AND NUMMER = 'B11N'")>
+    <InlineData("KASLO024", "SELECT BEZ FROM KASLON WHERE FIRMA = 1 AND KATALOG = 'B11L' AND NUMMER = 'B11N'")>
+    <InlineData("KASMA020", "SELECT KBEZ FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B11M' AND NUMMER = 'B11N'")>
+    Public Sub Name_typed_after_Enter_on_a_new_number_is_saved(maske As String, abfrage As String)
+        Kataloge()
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_" & maske))
+        l.Dann(Sub()
+                   CType(B03Tests.Teil(l.Offen(maske), "H_NUMMER"), Control).Focus()
+                   ScreenControlsTests.Schreibe(l.Offen(maske), "B11N")
+                   Taste(ScreenControlsTests.Fokus(l.Offen(maske)), Keys.Enter)
+               End Sub)
+        l.Dann(Sub() ScreenControlsTests.Schreibe(l.Offen(maske), "Kleiner Bagger"))
+        l.Dann(Sub() Klick(l.Offen(maske), "F8"))
+        l.Dann(Sub() l.Offen(maske).Close())
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Assert.Equal({"Kleiner Bagger"}, B03Tests.Abfrage(CnnKAIBS, abfrage).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
+    End Sub
+
     ' KASTX009 (text modules), opened from KABPR111's menu: a new number makes the module, F8
     ' stores its keyword and text.
     <Fact>

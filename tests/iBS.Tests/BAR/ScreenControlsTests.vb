@@ -326,7 +326,7 @@ Public Class ScreenControlsTests
     End Sub
 
     ''' <summary>The innermost control that has the keyboard focus.</summary>
-    Private Shared Function Fokus(ctl As Control) As Control
+    Friend Shared Function Fokus(ctl As Control) As Control
         For Each k As Control In ctl.Controls
             Dim f As Control = Fokus(k)
             If f IsNot Nothing Then Return f
@@ -335,7 +335,7 @@ Public Class ScreenControlsTests
     End Function
 
     ''' <summary>Types text into the control that has the focus, as the keyboard does.</summary>
-    Private Shared Sub Schreibe(frm As Form, text As String)
+    Friend Shared Sub Schreibe(frm As Form, text As String)
         Dim ziel As Control = Fokus(frm)
         For Each c As Char In text
             GetType(Control).GetMethod("WndProc", Alle).Invoke(ziel, {Message.Create(ziel.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})      ' WM_CHAR
