@@ -11,6 +11,8 @@ namespace Infragistics.Win.UltraWinEditors
     {
         private readonly DateTimePicker picker = new DateTimePicker { Format = DateTimePickerFormat.Custom };
         private bool isNull;
+        /// <summary>The date, also one before the picker's first day (01.01.0001, the code's "no date"), which the picker shows as that day.</summary>
+        private DateTime date = DateTime.Today;
         private string formatString, maskInput;
         private bool settingValue;
 
@@ -24,6 +26,7 @@ namespace Infragistics.Win.UltraWinEditors
             picker.ValueChanged += (s, e) =>
             {
                 if (settingValue) return;
+                date = picker.Value;
                 isNull = false;
                 ShowFormat();
                 OnValueChanged(EventArgs.Empty);
@@ -69,17 +72,17 @@ namespace Infragistics.Win.UltraWinEditors
 
         public DateTime DateTime
         {
-            get { return picker.Value; }
+            get { return date; }
             set { Value = value; }
         }
 
         public override object Value
         {
-            get { return isNull ? null : (object)picker.Value; }
+            get { return isNull ? null : (object)date; }
             set
             {
                 bool wasNull = isNull;
-                DateTime old = picker.Value;
+                DateTime old = date;
                 settingValue = true;
                 try
                 {
@@ -87,7 +90,7 @@ namespace Infragistics.Win.UltraWinEditors
                         isNull = Nullable;
                     else
                     {
-                        DateTime date = Convert.ToDateTime(value);
+                        date = Convert.ToDateTime(value);
                         picker.Value = date < picker.MinDate ? picker.MinDate : date > picker.MaxDate ? picker.MaxDate : date;
                         isNull = false;
                     }
@@ -97,7 +100,7 @@ namespace Infragistics.Win.UltraWinEditors
                     settingValue = false;
                 }
                 ShowFormat();
-                if (wasNull != isNull || old != picker.Value)
+                if (wasNull != isNull || old != date)
                     OnValueChanged(EventArgs.Empty);
             }
         }

@@ -365,6 +365,18 @@ Public Class B03Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' A new project saved with F8 without a submission date keeps it empty (NULL): the screen
+    ' reads the missing date as 01.01.0001, which it shows as empty.
+    <Fact>
+    Public Sub KABPR111_NeuesProjektOhneSubmission_BleibtOhneDatum()
+        Abfrage(CnnKAIBS, "UPDATE KAUSER SET PROJEKT = '0' WHERE BENUTZER = ?", "IBS")
+        Dim l As New Lauf
+        l.Dann(Sub() Kennung(l, "B03S"))
+        l.Dann(Sub() Teil(l.Haupt, "F8").PerformClick())
+        l.Starte("KABPR111")
+        Assert.IsType(Of DBNull)(Abfrage(CnnKAIBS, "SELECT SUBMISSION FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "B03S").Rows(0)(0))
+    End Sub
+
     ' A partner link of KABPR111's "?" menu hands the web address to the machine's opener
     ' (xdg-open, here a script on PATH that writes down what it was given), and KABPR111 stays.
     <Fact>
