@@ -520,7 +520,7 @@ Partial Public Class KAL380
       Case Else
         Exit Sub
     End Select
-    ' A left click goes on to F8_Click.
+    LLDesignerAufrufen = False : F8.PerformClick()
   End Sub
 
   '>> Neues Verfahren seit WIN7 --> DRUVOR_KOM auswerten.

@@ -340,7 +340,7 @@ Public Class B08Tests
 
     ' Prints the invoice nummern(i) as a user does in the open KABRK300: KAL380 from its menu,
     ' with neu first "Alle Neuen" (its caption goes to neu), then only that invoice's row marked
-    ' and selected (a selected row is printed too), PDF chosen and F8 clicked with the mouse (its MouseDown, then its Click).
+    ' and selected (a selected row is printed too), PDF chosen and F8 clicked with the mouse (pressed and let go).
     Private Shared Sub Drucke(ByVal l As B03Tests.Lauf, ByVal nummern As List(Of String), ByVal i As Integer, Optional ByVal neu As List(Of String) = Nothing)
         l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABRK300"), "tsm_KAL380"), ToolStripMenuItem).PerformClick())
         If neu IsNot Nothing Then l.Dann(Sub() Klick(l.Offen("KAL380"), "B_NEU"))
@@ -352,8 +352,7 @@ Public Class B08Tests
                        r.Selected = CBool(r.Cells("DRUK").Value)
                    Next
                    B03Tests.Teil(f, "CB_PDF").Checked = True
-                   GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, "F8"), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
-                   Klick(f, "F8")
+                   B10Tests.Maus(B03Tests.Teil(f, "F8"))
                End Sub)
     End Sub
 

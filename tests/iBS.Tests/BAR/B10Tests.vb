@@ -328,7 +328,7 @@ Public Class B10Tests
     ' sample's document range, tax key and template folder (KAL350_STD.LST), with the invoice
     ' prices taken over in KABGL113 (01.0010: calculated 80, 01.0020: target 45) and its take-off typed in KABME310 (sheet 01 for the invoicing quantity, 01.0010:
     ' 2*3,5 = 7 m3, 01.0020: 4*1,25 = 5 m2): F3 gives the number, and F8 with PDF and the sheets'
-    ' quantities chosen prints the invoice (7 x 80 + 5 x 45 = 785,00 net, 149,15 VAT) to
+    ' quantities chosen, clicked with the mouse, prints the invoice once (7 x 80 + 5 x 45 = 785,00 net, 149,15 VAT) to
     ' KAL350_<user>.PDF in TMPDIR, books it in KABPRA under its number (934,15 gross) and closes,
     ' which gives KABPR111 back to the user.
     <Fact>
@@ -351,7 +351,7 @@ Public Class B10Tests
                    B03Tests.Teil(l.Offen("KAL350"), "DD_MKZ").Value = "3"
                    B03Tests.Teil(l.Offen("KAL350"), "H_BLVON").Value = "01"
                    B03Tests.Teil(l.Offen("KAL350"), "H_BLBIS").Value = "01"
-                   Klick(l.Offen("KAL350"), "F8")
+                   Maus(B03Tests.Teil(l.Offen("KAL350"), "F8"))
                End Sub)
         l.Dann(Sub()
                    If IO.File.Exists(tmp & "KAL350_IBS.PDF") Then text = B08Tests.PdfText(tmp & "KAL350_IBS.PDF")
@@ -529,6 +529,14 @@ Public Class B10Tests
     Private Shared Sub Klick(frm As Object, name As String)
         Dim b As Object = B03Tests.Teil(frm, name)
         b.GetType().GetMethod("PerformClick").Invoke(b, Nothing)
+    End Sub
+
+    ''' <summary>Clicks a button with the mouse: its left button pressed and let go, as Windows Forms gets them.</summary>
+    Friend Shared Sub Maus(knopf As Object)
+        Dim b As Control = CType(knopf, Control), h As IntPtr = b.Handle
+        For Each m In {&H201, &H202}      ' WM_LBUTTONDOWN (left button), WM_LBUTTONUP
+            GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(b, {Message.Create(h, m, New IntPtr(&H202 - m), New IntPtr(5 << 16 Or 5))})
+        Next
     End Sub
 
 End Class
