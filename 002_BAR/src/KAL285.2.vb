@@ -245,9 +245,10 @@ Partial Public Class KAL285
 
                 ' NEU: Bietersummen
                 '#################################
-                dtBI.Columns.Clear()
+                dtBI = New DataTable
                 ' One row per bidder, with INR taken from SUB and SUM from the SUMME of the row
-                ' where the bidder first appears. The columns are rebuilt for each trade.
+                ' where the bidder first appears. A fresh table per trade and print keeps the
+                ' bidders of a previous one out.
                 dtBI.Columns.Add("INR", GetType(Int32))
                 dtBI.Columns.Add("BEZ", GetType(String))
                 dtBI.Columns.Add("GEW", GetType(Decimal))

@@ -945,15 +945,41 @@ Public Class B07Tests
             Sql(cmd, "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B07P'")
             Sql(cmd, "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB, EP) VALUES (1, 'B07P', '   :   :   :   :  1:      10:   ', '01', 0, NULL), (1, 'B07P', '   :   :   :   :  1:      10:   ', '01', 7, 90)")
         End Using
+        Dim l As New B03Tests.Lauf
+        Dim druck = Preisspiegel(l, "B07P")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal(True, druck.Tick)
+        Assert.True(druck.Seiten > 0)
+    End Sub
+
+    ' KAL285 after the prices of two bidders were typed in KABGO115 (Gebote): the comparison of
+    ' trade 01 lists both bidders on its positions and prints to PDF, also when F8 prints it again
+    ' from the screen, which stays open after a print.
+    <Fact>
+    Public Sub Price_comparison_prints_the_two_bidders_typed_in_the_tender()
+        Dim l As New B03Tests.Lauf
+        Gebote(l)
+        l.Dann(Sub() l.Offen("KABGO115").Close())
+        Dim druck = Preisspiegel(l, "B0708", 2)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.True(druck.Seiten > 0)
+        Assert.Equal({"Bau Zwei", "Bau Eins"}, druck.Bieter)
+    End Sub
+
+    ''' <summary>
+    ''' KAL285 from KABPR111's menu for project nr with the template KAL285.LST: a click ticks the
+    ''' first trade, F8 prints with PDF chosen (drucke times). Gives the tick, the PDF's pages and
+    ''' the bidders the report was handed.
+    ''' </summary>
+    Private Shared Function Preisspiegel(l As B03Tests.Lauf, nr As String, Optional drucke As Integer = 1) As (Tick As Object, Seiten As Integer, Bieter As String())
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07P_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp & "DV")
         IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL285.LST", "")
-        Dim tick As Object = Nothing, seiten As Integer = 0
-        Dim l As New B03Tests.Lauf
+        Dim tick As Object = Nothing, seiten As Integer = 0, bieter As String() = {}, f As Form = Nothing
         l.Dann(Sub()
                    B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
                    B03Tests.Glob("TMPDIR") = tmp
-                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07P"
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = nr
                End Sub)
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KAL285"), ToolStripMenuItem).PerformClick())
@@ -967,23 +993,26 @@ Public Class B07Tests
                    tick = gw.Rows(0).Cells("DRU").Value
                End Sub)
         l.Dann(Sub()
-                   B03Tests.Teil(l.Offen("KAL285"), "CB_PDF").Checked = True
-                   B03Tests.Teil(l.Offen("KAL285"), "F8").PerformClick()
+                   f = l.Offen("KAL285")
+                   B03Tests.Teil(f, "CB_PDF").Checked = True
+                   B03Tests.Teil(f, "F8").PerformClick()
                End Sub)
+        For i As Integer = 2 To drucke
+            l.Dann(Sub() B03Tests.Teil(f, "F8").PerformClick())
+        Next
         l.Dann(Sub()
                    If IO.File.Exists(tmp & "KAL285_IBS.PDF") Then
                        Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & "KAL285_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
                            seiten = pdf.PageCount
                        End Using
                    End If
+                   bieter = CType(B03Tests.Teil(f, "LLDRUCK"), DataSet).Tables("POSITION").Select("GRUPPE = '252'").Select(Function(r) GL.GLModule.iBSStr(r("Bieter_Name1")).Trim).ToArray
                    If l.Offen("KAL285") IsNot Nothing Then l.Offen("KAL285").Close()
                End Sub)
         l.Starte("KABPR111")
         IO.Directory.Delete(tmp, True)
-        Assert.Equal(New String() {}, l.Fehler.ToArray)
-        Assert.Equal(True, tick)
-        Assert.True(seiten > 0)
-    End Sub
+        Return (tick, seiten, bieter)
+    End Function
 
     ' KAL280 (tender print), opened from KABPR111's menu for project B0708 with its trade 01 ticked:
     ' "Bieter" takes the addresses chosen in GLADRESSEN as bidders, and F8 with PDF and the
@@ -1100,16 +1129,36 @@ Public Class B07Tests
     ' 965,00 (rank 1).
     <Fact>
     Public Sub Tender_prices_typed_for_two_bidders_are_stored_and_ranked_by_their_totals()
+        Dim l As New B03Tests.Lauf
+        Dim go = Function() l.Offen("KABGO115")
+        Dim rang As New List(Of String)
+        Gebote(l)
+        l.Dann(Sub() B03Tests.Teil(go(), "F4").PerformClick())
+        l.Dann(Sub()
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(go(), "BIANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       rang.Add(CStr(r.Cells("NAM").Value) & "=" & CStr(r.Cells("SUM").Value) & "=" & CStr(r.Cells("RNG").Value))
+                   Next
+                   go().Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"Bau Zwei=965,00=1", "Bau Eins=1.245,00=2"}, rang)
+        Assert.Equal("7001=90,40 7002=70,30", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT SUB, EP FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND SUB > 0 ORDER BY SUB, OZ").Rows.Cast(Of DataRow).GroupBy(Function(r) CInt(r(0))).Select(Function(g) g.Key & "=" & String.Join(",", g.Select(Function(r) CDec(r(1)).ToString("0"))))))
+    End Sub
+
+    ''' <summary>
+    ''' B0708 made current and KABGO115 opened from the menu: the prices of trade 01's two bidders,
+    ''' Bau Eins (90 and 40) and Bau Zwei (70 and 30), typed in its price entry and stored with F8.
+    ''' </summary>
+    Private Shared Sub Gebote(l As B03Tests.Lauf)
         B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
         For Each gebot In {"0", "7001", "7002"}
             B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB, EP) VALUES (1, 'B0708', '   :   :   :   :  1:      10:   ', '01', ?, 0), (1, 'B0708', '   :   :   :   :  1:      20:   ', '01', ?, 0)", CInt(gebot), CInt(gebot))
         Next
         B03Tests.Abfrage(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT IN (7001, 7002)")
         B03Tests.Abfrage(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1, STATUS) VALUES (7001, 1, 'Bau Eins', 'A'), (7002, 1, 'Bau Zwei', 'A')")
-        Dim l As New B03Tests.Lauf
         Dim go = Function() l.Offen("KABGO115")
         Dim bieter = Function() CType(B03Tests.Teil(go(), "BIANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
-        Dim rang As New List(Of String)
         B03Tests.Aktuell(l, "B0708")
         l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABGO115"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub() Klicke(B03Tests.Teil(go(), "PGANZ"), 0, "BEZ"))
@@ -1130,17 +1179,6 @@ Public Class B07Tests
                        Taste(If(view.EditingControl, view), Keys.F8)
                    End Sub)
         Next
-        l.Dann(Sub() B03Tests.Teil(go(), "F4").PerformClick())
-        l.Dann(Sub()
-                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In bieter().Rows
-                       rang.Add(CStr(r.Cells("NAM").Value) & "=" & CStr(r.Cells("SUM").Value) & "=" & CStr(r.Cells("RNG").Value))
-                   Next
-                   go().Close()
-               End Sub)
-        l.Starte("KABPR111")
-        Assert.Equal(New String() {}, l.Fehler.ToArray)
-        Assert.Equal({"Bau Zwei=965,00=1", "Bau Eins=1.245,00=2"}, rang)
-        Assert.Equal("7001=90,40 7002=70,30", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT SUB, EP FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND SUB > 0 ORDER BY SUB, OZ").Rows.Cast(Of DataRow).GroupBy(Function(r) CInt(r(0))).Select(Function(g) g.Key & "=" & String.Join(",", g.Select(Function(r) CDec(r(1)).ToString("0"))))))
     End Sub
 
 End Class
