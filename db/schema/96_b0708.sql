@@ -20,11 +20,13 @@ ALTER TABLE KABKOA DROP COLUMN IF EXISTS AGA, DROP COLUMN IF EXISTS AGP, DROP CO
 DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B0708';
 INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1, KUBEZ2, KDNR, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B0708', 'MUSTER', 'A', 'Musterbau Schule', 'Neubau Turnhalle', '10000', 2, 4, 0);
 -- The costing lists of project B0708 (KAL268 subcontractors, KABUR255 original costing) read its
--- cost types: wages, material, equipment and subcontracting.
+-- cost types: wages, material, equipment and subcontracting, numbered 1 to 4 as KABTK215 reads
+-- them (KA 1 hours, 2-9 amounts) and KAL265 its wage type 1; the wage in hours (ART S, at a mean
+-- wage ML of 40), the others in amounts (ART B), as KASKA010 writes them.
 DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B0708';
-INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS, BGK, AGK, WUG) VALUES
-  (1, 'B0708', 'A', '100', 'Lohn', 'Lohn', 'L', 'F', 1, 1, 1), (1, 'B0708', 'A', '200', 'Material', 'Mat.', 'M', 'F', 1, 1, 1),
-  (1, 'B0708', 'A', '300', 'Geräte', 'Ger.', 'G', 'F', 1, 1, 1), (1, 'B0708', 'A', '400', 'Nachunternehmer', 'NU', 'B', 'F', 1, 1, 1);
+INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, ML, KFAK, ZFAK, BFAK, BGK, AGK, WUG) VALUES
+  (1, 'B0708', 'A', '1', 'Lohn', 'Lohn', 'L', 'S', 'F', 40, 1, 1, 1, 1, 1, 1), (1, 'B0708', 'A', '2', 'Material', 'Mat.', 'M', 'B', 'F', 0, 1, 1, 1, 1, 1, 1),
+  (1, 'B0708', 'A', '3', 'Geräte', 'Ger.', 'G', 'B', 'F', 0, 1, 1, 1, 1, 1, 1), (1, 'B0708', 'A', '4', 'Nachunternehmer', 'NU', 'B', 'B', 'F', 0, 1, 1, 1, 1, 1, 1);
 -- The costing screens opened from KABPR111 for B0708 (KABSK210, KABKK213, KABKA215, KABVA220, KAL250 ...)
 -- close at once on a project without positions: a title and two positions of the project's type 1
 -- (no planned hours, STD_VOR 0, which KAL350 reads as a number).

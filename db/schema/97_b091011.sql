@@ -27,10 +27,11 @@ INSERT INTO KASFIT (FIRMA, FA_FIRMA, ST_FIRMA, PA_FIRMA, KA_FIRMA, KT_FIRMA, GE_
   VALUES (1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 'EUR');
 -- KASGE022, KASLO024 (devices, labour): the cost types a new entry is booked to.
 DELETE FROM KASKOA WHERE FIRMA = 1 AND NUMMER IN ('1', '2', '3');
--- Each with its kind (KAART L/M/G, as KASKA010 offers them), ART and BGK_AUS, which a new project's
--- cost types (KABPR111, KABKOA) take over.
+-- Each with its kind (KAART L/M/G, as KASKA010 offers them), ART (S priced in hours, B in amounts,
+-- as KASKA010 writes it: wage in hours) and BGK_AUS, which a new project's cost types (KABPR111,
+-- KABKOA) take over.
 INSERT INTO KASKOA (FIRMA, NUMMER, BEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, BGK, AGK, WUG, BFAK, BFAK_K) VALUES
-  (1, '1', 'Lohn', 'L', 'S', 'F', 1, 1, 1, 1, 1, 1, 1), (1, '2', 'Material', 'M', 'S', 'F', 1, 1, 1, 1, 1, 1, 1), (1, '3', 'Geräte', 'G', 'S', 'F', 1, 1, 1, 1, 1, 1, 1);
+  (1, '1', 'Lohn', 'L', 'S', 'F', 1, 1, 1, 1, 1, 1, 1), (1, '2', 'Material', 'M', 'B', 'F', 1, 1, 1, 1, 1, 1, 1), (1, '3', 'Geräte', 'G', 'B', 'F', 1, 1, 1, 1, 1, 1, 1);
 -- KASLO024 (labour): an item's cost type KA is a cost type number (KASKOA.NUMMER), saved as text.
 ALTER TABLE KASLON MODIFY KA VARCHAR2(100);
 -- KAL370 F8 (take-off print): a sheet exists when the first column of its row (SELECT *), the

@@ -328,7 +328,7 @@ Public Class B03Tests
         Using cnn As New OdbcConnection(CnnKAIBS)
             cnn.Open()
             ' As on the sample: no project shown at start (the F4 tests leave a current one).
-            For Each befehl As String In {"UPDATE KAUSER SET PROJEKT = '0' WHERE BENUTZER = 'IBS'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = '0'", "DELETE FROM KABKOE WHERE FIRMA = 1", "INSERT INTO KABKOE (FIRMA, PROJEKT, GRUPPE, NUMMER, BEBU_ZUF, KOMMENTAR) VALUES (1, 'B0708', 'A', '100', 1, 'Tariflohn')"}
+            For Each befehl As String In {"UPDATE KAUSER SET PROJEKT = '0' WHERE BENUTZER = 'IBS'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = '0'", "DELETE FROM KABKOE WHERE FIRMA = 1", "INSERT INTO KABKOE (FIRMA, PROJEKT, GRUPPE, NUMMER, BEBU_ZUF, KOMMENTAR) VALUES (1, 'B0708', 'A', '1', 1, 'Tariflohn')"}
                 Using cmd As New OdbcCommand(befehl, cnn)
                     cmd.ExecuteNonQuery()
                 End Using
@@ -358,8 +358,8 @@ Public Class B03Tests
         Assert.Equal("Halle KUBEZ1/Halle KUBEZ2", zeilen("SELECT KUBEZ1, KUBEZ2 FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "B03N0"))
         Assert.Equal("1/Lohn,2/Material,3/Geräte", zeilen("SELECT NUMMER, BEZ FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B03N0"))
         Assert.Equal("1/Normalposition,2/Bedarfsposition", zeilen("SELECT NUMMER, BEZEICHNUNG FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B03N0"))
-        Assert.Equal("100/Lohn,200/Material,300/Geräte,400/Nachunternehmer", zeilen("SELECT NUMMER, BEZ FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B03N1"))
-        Assert.Equal("100/Tariflohn", zeilen("SELECT NUMMER, KOMMENTAR FROM KABKOE WHERE FIRMA = 1 AND PROJEKT = ?", "B03N1"))
+        Assert.Equal("1/Lohn,2/Material,3/Geräte,4/Nachunternehmer", zeilen("SELECT NUMMER, BEZ FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B03N1"))
+        Assert.Equal("1/Tariflohn", zeilen("SELECT NUMMER, KOMMENTAR FROM KABKOE WHERE FIRMA = 1 AND PROJEKT = ?", "B03N1"))
         Assert.Equal(zeilen("SELECT NUMMER, BEZEICHNUNG FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B0708"), zeilen("SELECT NUMMER, BEZEICHNUNG FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY NUMMER", "B03N1"))
         Assert.All(l.Meldungen, Sub(m) Assert.Matches("neu anlegen\?|Vorlageprojekt '0' ist neu angelegt", m))
         Assert.Empty(l.Fehler)

@@ -131,6 +131,40 @@ Public Class B06Tests
         Assert.Equal(91D, CDec(dr("GP_KAL")))
     End Sub
 
+    ' KABTK215 on the sample project B0708 after cost elements were typed in KABEN220 (wage 1 in
+    ' hours at 40, material 2 and equipment 3 in amounts: 32,00 + 70,00 + 5,00): its sub-item grid
+    ' shows them under their cost types KA1-KA3 with the price 107,00, and with the material
+    ' changed to 80 F8 stores the sub-item at 117,00 and the material element at 80.
+    <Fact>
+    Public Sub Costing_shows_the_elements_typed_in_the_detail_costing_and_F8_stores_the_sub_items_price()
+        Dim l As New B03Tests.Lauf
+        Dim preise As New List(Of String), zeile As String = ""
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABEN220")))
+        l.Dann(Sub()
+                   preise = Erfasse(l.Offen("KABEN220"), "BEZ=Maurer ME_=h KA_=1 STD=0,8", "BEZ=Beton ME_=m3 KA_=2 KOS=70", "BEZ=Rüttler ME_=h KA_=3 KOS=5")
+                   Klick(B03Tests.Teil(l.Offen("KABEN220"), "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABTK215")))
+        l.Dann(Sub()
+                   Dim g As UltraGrid = CType(B03Tests.Teil(l.Offen("KABTK215"), "TLEIN"), UltraGrid)
+                   zeile = String.Join(" ", {"KA1", "KA2", "KA3", "EP_"}.Select(Function(k) CStr(g.Rows(0).Cells(k).Value)))
+                   g.ActiveCell = g.Rows(0).Cells("KA2")
+                   g.PerformAction(UltraGridAction.EnterEditMode)
+                   CType(g.Controls(0), DataGridView).EditingControl.Text = "80"
+                   g.PerformAction(UltraGridAction.ExitEditMode)
+                   Klick(B03Tests.Teil(l.Offen("KABTK215"), "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABTK215").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"32,00", "70,00", "5,00"}, preise)
+        Assert.Equal("0,8000 70,00 5,00 107,00", zeile)
+        Assert.Equal(117D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT KOS FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND OZ = '   :   :   :   :  1:      10:   '").Rows(0)(0)))
+        Assert.Equal(80D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND KA = '2'").Rows(0)(0)))
+    End Sub
+
     ' KABTK215's reference list RLANZ (positions grouped by stage): Down and Up move the active
     ' row and are marked handled, a double-click or Right opens the stage, Left closes it.
     <Fact>
