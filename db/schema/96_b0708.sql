@@ -29,12 +29,13 @@ INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_A
   (1, 'B0708', 'A', '3', 'Geräte', 'Ger.', 'G', 'B', 'F', 0, 1, 1, 1, 1, 1, 1), (1, 'B0708', 'A', '4', 'Nachunternehmer', 'NU', 'B', 'B', 'F', 0, 1, 1, 1, 1, 1, 1);
 -- The costing screens opened from KABPR111 for B0708 (KABSK210, KABKK213, KABKA215, KABVA220, KAL250 ...)
 -- close at once on a project without positions: a title and two positions of the project's type 1
--- (no planned hours, STD_VOR 0, which KAL350 reads as a number).
+-- (no planned hours, STD_VOR 0, which KAL350 reads as a number; the total GP_KAL of the target or
+-- costed price, which KAL265 adds up for the fixed prices).
 DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B0708';
-INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, LV_MENGE, VA_MENGE, EP_KAL, EP_ZIEL, POSART, STD_VOR) VALUES
-  (1, 'B0708', '   :   :   :   :  1:        :   ', 'T', 'Rohbau', NULL, 0, 0, 0, 0, NULL, 0),
-  (1, 'B0708', '   :   :   :   :  1:      10:   ', 'F', 'Beton C25/30', 'm3', 12.5, 0, 80, 0, '1', 0),
-  (1, 'B0708', '   :   :   :   :  1:      20:   ', 'F', 'Schalung', 'm2', 3, 0, 40, 45, '1', 0);
+INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, LV_MENGE, VA_MENGE, EP_KAL, EP_ZIEL, GP_KAL, POSART, STD_VOR) VALUES
+  (1, 'B0708', '   :   :   :   :  1:        :   ', 'T', 'Rohbau', NULL, 0, 0, 0, 0, 0, NULL, 0),
+  (1, 'B0708', '   :   :   :   :  1:      10:   ', 'F', 'Beton C25/30', 'm3', 12.5, 0, 80, 0, 1000, '1', 0),
+  (1, 'B0708', '   :   :   :   :  1:      20:   ', 'F', 'Schalung', 'm2', 3, 0, 40, 45, 135, '1', 0);
 DELETE FROM KABPOA WHERE FIRMA = 1 AND PROJEKT = 'B0708';
 INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, KOMMENTAR, DRNEP, GAEB, ASTRA, NEP, NURTEXT) VALUES
   (1, 'B0708', 1, 'N', 'Normalposition', 'Normalposition', 'F', 'N', 'N', 'F', 'F');

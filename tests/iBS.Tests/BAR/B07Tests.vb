@@ -566,6 +566,51 @@ Public Class B07Tests
         Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
+    ' KAL265 on the sample project B0708 after a cost element was typed in KABEN220: with the fixed
+    ' prices split 40/50/10 over wage, material and equipment, F8 finds the wage cost type 1 (in
+    ' hours), recalculates and prints form 221 to PDF.
+    <Fact>
+    Public Sub Costing_sheet_prints_the_sample_project_with_its_fixed_prices_split()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07K_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL265.LST", "")
+        Dim seiten As Integer = 0
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABEN220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   B06Tests.Erfasse(l.Offen("KABEN220"), "BEZ=Maurer KA_=1 STD=0,8")
+                   B03Tests.Teil(l.Offen("KABEN220"), "F8").PerformClick()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   CType(B03Tests.Teil(l.Haupt, "tsm_KAL265"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL265")
+                   For Each anteil In {"H_LO=40", "H_MA=50", "H_GE=10", "H_SO=0", "H_NU=0"}
+                       B03Tests.Teil(f, anteil.Split("="c)(0)).Value = CDec(anteil.Split("="c)(1))
+                   Next
+                   GetType(Control).GetMethod("OnLeave", Alle).Invoke(B03Tests.Teil(f, "H_LO"), {EventArgs.Empty})
+                   B03Tests.Teil(f, "CB_PDF").Checked = True
+                   B03Tests.Teil(f, "F8").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   If IO.File.Exists(tmp & "KAL265_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & "KAL265_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                           seiten = pdf.PageCount
+                       End Using
+                   End If
+                   If l.Offen("KAL265") IsNot Nothing Then l.Offen("KAL265").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.True(seiten > 0)
+    End Sub
+
     ' KAL265 with "Excel" (CB_KAX265): F8 writes the sheet's lines to TMPDIR\KAL265 and shows them
     ' in KAX265, whose F8 exports them to KAL265.xls.
     <Fact>
