@@ -162,10 +162,9 @@ Partial Friend Class KABEN220
         KABZW215.KABZW215_OZ = OZAktuell
 
         Try
-            ' Formatted with group separators and two decimals, e.g. 1234.5 gives "1,234.50"
-            ' (separators follow the current culture). If dtKABPO1 has no row, this is skipped and
-            ' the dialog opens without a price.
-            KABZW215.KABZW215_EP = iBSDec(dtKABPO1.Rows(0).Item("EP_KAL")).ToString("###,###,##0.00")
+            ' The stored EP_KAL as EP_KALK shows it (the position's, or the one F8 stored since),
+            ' with group separators and two decimals, e.g. "1.234,50".
+            KABZW215.KABZW215_EP = iBSStr(EP_KALK.Value).Replace(" €", "")
         Catch ex As Exception
         End Try
 

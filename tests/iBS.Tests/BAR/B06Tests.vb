@@ -528,9 +528,9 @@ Public Class B06Tests
     End Sub
 
     ' KABZW215 (Zielwertsuche) on cost elements entered in KABEN220 (material 70 at BFAK 1,10, cost
-    ' types whose sums KABKOA holds none of yet), opened on the position shown again: F8 raises the
-    ' element by (99 - 77) / 1,10 to 90, and the one-position recalculation gives the position the
-    ' target price 99 as its EP_KAL.
+    ' types whose sums KABKOA holds none of yet), opened right after KABEN220's F8 stored the
+    ' position's price 77: F8 raises the element by (99 - 77) / 1,10 to 90, and the one-position
+    ' recalculation gives the position the target price 99 as its EP_KAL.
     <Fact>
     Public Sub Goal_seek_recalculates_the_position_to_the_target_price()
         Dim l = MitKostenarten()
@@ -539,9 +539,6 @@ Public Class B06Tests
                    Erfasse(f, "BEZ=Beton ME_=m3 KA_=200 KOS=70")
                    Klick(B03Tests.Teil(f, "F8"))
                End Sub)
-        ' The screen shows the stored price again once it comes back to the position.
-        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F6")))
-        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F5")))
         l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_KABZW215"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABZW215")
