@@ -313,26 +313,45 @@ Public Class B05Tests
         l.Dann(Sub() B03Tests.Kennung(l, "B05P"))
         OzMaske(l, "B05P")
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABPO113")))
-        Dim verlasse = Sub(f As Form, feld As String) GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, feld), {EventArgs.Empty})
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABPO113")
                    B03Tests.Teil(f, "H_ST1").Value = "123"
-                   verlasse(f, "H_ST1")
+                   Verlasse(f, "H_ST1")
                End Sub)
-        For Each eingabe As String() In {New String() {"1", "", "Erdarbeiten", "", "", ""},
-                                        New String() {"1", "10", "Aushub Baugrube", "120,5", "m3", "Boden der Klasse 3 lösen und laden"},
-                                        New String() {"1", "20", "Verfüllen", "80", "m3", "Arbeitsraum lagenweise verfüllen"},
-                                        New String() {"2", "", "Mauerarbeiten", "", "", ""},
-                                        New String() {"2", "10", "Mauerwerk KS 24", "250", "m2", "Kalksandstein 24 cm, MG IIa"}}
+        Positionen(l, New String() {"1", "", "Erdarbeiten", "", "", ""},
+                   New String() {"1", "10", "Aushub Baugrube", "120,5", "m3", "Boden der Klasse 3 lösen und laden"},
+                   New String() {"1", "20", "Verfüllen", "80", "m3", "Arbeitsraum lagenweise verfüllen"},
+                   New String() {"2", "", "Mauerarbeiten", "", "", ""},
+                   New String() {"2", "10", "Mauerwerk KS 24", "250", "m2", "Kalksandstein 24 cm, MG IIa"})
+        l.Dann(Sub() l.Offen("KABPO113").Close())
+        l.Starte("KABPR111")
+        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE, DIM, LANG FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05P' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(4).Trim & "." & CStr(r(0)).Split(":"c)(5).Trim & " " & CStr(r(1)) & " " & CStr(r(2)) & " " & CDec(r(3)).ToString("0.##") & " " & (r(4) & "").Trim & " " & (r(5) & "").Trim)
+        Assert.Equal({"1. T Erdarbeiten 0", "1.10 F Aushub Baugrube 120,5 m3 Boden der Klasse 3 lösen und laden", "1.20 F Verfüllen 80 m3 Arbeitsraum lagenweise verfüllen",
+                      "2. T Mauerarbeiten 0", "2.10 F Mauerwerk KS 24 250 m2 Kalksandstein 24 cm, MG IIa"}, pos.Select(Function(z) z.Trim))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("genau '2' Stellen"))
+        Assert.Empty(l.Fehler)
+    End Sub
+
+    Private Shared Sub Verlasse(f As Form, feld As String)
+        GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, feld), {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Queues typing stages and positions in the open KABPO113 (stage, position, short text,
+    ''' quantity, unit, long text): each keyed in its number fields (left with the index field),
+    ''' given its texts, quantity and unit, and saved with F8.
+    ''' </summary>
+    Friend Shared Sub Positionen(l As B03Tests.Lauf, ParamArray eingaben As String()())
+        For Each eingabe As String() In eingaben
             Dim e As String() = eingabe
             l.Dann(Sub()
                        Dim f As Form = l.Offen("KABPO113")
                        B03Tests.Teil(f, "H_ST1").Value = e(0)
                        B03Tests.Teil(f, "H_POS").Value = e(1)
                        B03Tests.Teil(f, "H_IND").Value = ""
-                       verlasse(f, "H_ST1")
-                       verlasse(f, "H_POS")
-                       verlasse(f, "H_IND")
+                       Verlasse(f, "H_ST1")
+                       Verlasse(f, "H_POS")
+                       Verlasse(f, "H_IND")
                    End Sub)
             l.Dann(Sub()
                        Dim f As Form = l.Offen("KABPO113")
@@ -345,20 +364,13 @@ Public Class B05Tests
                        Klick(B03Tests.Teil(f, "F8"))
                    End Sub)
         Next
-        l.Dann(Sub() l.Offen("KABPO113").Close())
-        l.Starte("KABPR111")
-        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, KZ_STUFE, TEXT, LV_MENGE, DIM, LANG FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05P' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(4).Trim & "." & CStr(r(0)).Split(":"c)(5).Trim & " " & CStr(r(1)) & " " & CStr(r(2)) & " " & CDec(r(3)).ToString("0.##") & " " & (r(4) & "").Trim & " " & (r(5) & "").Trim)
-        Assert.Equal({"1. T Erdarbeiten 0", "1.10 F Aushub Baugrube 120,5 m3 Boden der Klasse 3 lösen und laden", "1.20 F Verfüllen 80 m3 Arbeitsraum lagenweise verfüllen",
-                      "2. T Mauerarbeiten 0", "2.10 F Mauerwerk KS 24 250 m2 Kalksandstein 24 cm, MG IIa"}, pos.Select(Function(z) z.Trim))
-        Assert.Contains(l.Meldungen, Function(m) m.Contains("genau '2' Stellen"))
-        Assert.Empty(l.Fehler)
     End Sub
 
     ''' <summary>
     ''' Queues making the project current (F4) and typing its OZ mask in KABOZ111 from KABPR111's
     ''' menu: a 2-digit stage and a 4-digit position, saved with F8.
     ''' </summary>
-    Private Shared Sub OzMaske(l As B03Tests.Lauf, projekt As String)
+    Friend Shared Sub OzMaske(l As B03Tests.Lauf, projekt As String)
         B03Tests.Aktuell(l, projekt)
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABOZ111")))
         l.Dann(Sub()

@@ -448,6 +448,34 @@ Public Class B06Tests
         Assert.Equal(122.75D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT EP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = '   :   :   :   :  1:      10:   '").Rows(0)(0)))
     End Sub
 
+    ' KABEN220 on a project made new in KABPR111 from template '0', which takes over the company's
+    ' cost types (KASKOA), with its OZ mask typed in KABOZ111 and a position in KABPO113: the wage 1
+    ' is taken in hours (0,8 h; no mean wage, so 0,00), material 2 and equipment 3 in amounts
+    ' (70,00 and 5,00 at factor 1), and F8 stores them.
+    <Fact>
+    Public Sub Detail_costing_on_a_new_project_takes_wage_hours_and_material_and_equipment_amounts()
+        For Each tabelle In {"KABPRO WHERE NUMMER", "KABPOS WHERE PROJEKT", "KABKOA WHERE PROJEKT", "KABPOA WHERE PROJEKT", "KABTL WHERE PROJEKT", "KABEKT WHERE PROJEKT"}
+            B03Tests.Abfrage(CnnKAIBS, "DELETE FROM " & tabelle & " = 'B06N' AND FIRMA = 1")
+        Next
+        Dim l As New B03Tests.Lauf
+        Dim preise As New List(Of String)
+        l.Dann(Sub() B03Tests.Kennung(l, "B06N"))
+        B05Tests.OzMaske(l, "B06N")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABPO113")))
+        B05Tests.Positionen(l, New String() {"1", "", "Rohbau", "", "", ""}, New String() {"1", "10", "Beton", "10", "m3", "Beton C25/30"})
+        l.Dann(Sub() l.Offen("KABPO113").Close())
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABEN220")))
+        l.Dann(Sub()
+                   preise = Erfasse(l.Offen("KABEN220"), "BEZ=Maurer ME_=h KA_=1 STD=0,8", "BEZ=Beton ME_=m3 KA_=2 KOS=70", "BEZ=Rüttler ME_=h KA_=3 KOS=5")
+                   Klick(B03Tests.Teil(l.Offen("KABEN220"), "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"0,00", "70,00", "5,00"}, preise)
+        Assert.Equal("1=0,8/0 2=0/70 3=0/5", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT KA, STD, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06N' ORDER BY NR").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.##") & "/" & CDec(r(2)).ToString("0.##"))))
+    End Sub
+
     ' KABLE220 (EKT Liste) opened from KABEN220's menu lists the project's cost items with unit
     ' price (hours x hourly wage, or the amount) and total (x quantity 12.5), and F8 exports the
     ' marked ones to TMPDIR\<user>.xls.
