@@ -131,6 +131,40 @@ Public Class B06Tests
         Assert.Equal(91D, CDec(dr("GP_KAL")))
     End Sub
 
+    ' KABTK215 on the sample project B0708 after cost elements were typed in KABEN220 (wage 1 in
+    ' hours at 40, material 2 and equipment 3 in amounts: 32,00 + 70,00 + 5,00): its sub-item grid
+    ' shows them under their cost types KA1-KA3 with the price 107,00, and with the material
+    ' changed to 80 F8 stores the sub-item at 117,00 and the material element at 80.
+    <Fact>
+    Public Sub Costing_shows_the_elements_typed_in_the_detail_costing_and_F8_stores_the_sub_items_price()
+        Dim l As New B03Tests.Lauf
+        Dim preise As New List(Of String), zeile As String = ""
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABEN220")))
+        l.Dann(Sub()
+                   preise = Erfasse(l.Offen("KABEN220"), "BEZ=Maurer ME_=h KA_=1 STD=0,8", "BEZ=Beton ME_=m3 KA_=2 KOS=70", "BEZ=Rüttler ME_=h KA_=3 KOS=5")
+                   Klick(B03Tests.Teil(l.Offen("KABEN220"), "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABTK215")))
+        l.Dann(Sub()
+                   Dim g As UltraGrid = CType(B03Tests.Teil(l.Offen("KABTK215"), "TLEIN"), UltraGrid)
+                   zeile = String.Join(" ", {"KA1", "KA2", "KA3", "EP_"}.Select(Function(k) CStr(g.Rows(0).Cells(k).Value)))
+                   g.ActiveCell = g.Rows(0).Cells("KA2")
+                   g.PerformAction(UltraGridAction.EnterEditMode)
+                   CType(g.Controls(0), DataGridView).EditingControl.Text = "80"
+                   g.PerformAction(UltraGridAction.ExitEditMode)
+                   Klick(B03Tests.Teil(l.Offen("KABTK215"), "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABTK215").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"32,00", "70,00", "5,00"}, preise)
+        Assert.Equal("0,8000 70,00 5,00 107,00", zeile)
+        Assert.Equal(117D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT KOS FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND OZ = '   :   :   :   :  1:      10:   '").Rows(0)(0)))
+        Assert.Equal(80D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND KA = '2'").Rows(0)(0)))
+    End Sub
+
     ' KABTK215's reference list RLANZ (positions grouped by stage): Down and Up move the active
     ' row and are marked handled, a double-click or Right opens the stage, Left closes it.
     <Fact>
@@ -414,6 +448,34 @@ Public Class B06Tests
         Assert.Equal(122.75D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT EP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = '   :   :   :   :  1:      10:   '").Rows(0)(0)))
     End Sub
 
+    ' KABEN220 on a project made new in KABPR111 from template '0', which takes over the company's
+    ' cost types (KASKOA), with its OZ mask typed in KABOZ111 and a position in KABPO113: the wage 1
+    ' is taken in hours (0,8 h; no mean wage, so 0,00), material 2 and equipment 3 in amounts
+    ' (70,00 and 5,00 at factor 1), and F8 stores them.
+    <Fact>
+    Public Sub Detail_costing_on_a_new_project_takes_wage_hours_and_material_and_equipment_amounts()
+        For Each tabelle In {"KABPRO WHERE NUMMER", "KABPOS WHERE PROJEKT", "KABKOA WHERE PROJEKT", "KABPOA WHERE PROJEKT", "KABTL WHERE PROJEKT", "KABEKT WHERE PROJEKT"}
+            B03Tests.Abfrage(CnnKAIBS, "DELETE FROM " & tabelle & " = 'B06N' AND FIRMA = 1")
+        Next
+        Dim l As New B03Tests.Lauf
+        Dim preise As New List(Of String)
+        l.Dann(Sub() B03Tests.Kennung(l, "B06N"))
+        B05Tests.OzMaske(l, "B06N")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABPO113")))
+        B05Tests.Positionen(l, New String() {"1", "", "Rohbau", "", "", ""}, New String() {"1", "10", "Beton", "10", "m3", "Beton C25/30"})
+        l.Dann(Sub() l.Offen("KABPO113").Close())
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABEN220")))
+        l.Dann(Sub()
+                   preise = Erfasse(l.Offen("KABEN220"), "BEZ=Maurer ME_=h KA_=1 STD=0,8", "BEZ=Beton ME_=m3 KA_=2 KOS=70", "BEZ=Rüttler ME_=h KA_=3 KOS=5")
+                   Klick(B03Tests.Teil(l.Offen("KABEN220"), "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"0,00", "70,00", "5,00"}, preise)
+        Assert.Equal("1=0,8/0 2=0/70 3=0/5", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT KA, STD, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06N' ORDER BY NR").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.##") & "/" & CDec(r(2)).ToString("0.##"))))
+    End Sub
+
     ' KABLE220 (EKT Liste) opened from KABEN220's menu lists the project's cost items with unit
     ' price (hours x hourly wage, or the amount) and total (x quantity 12.5), and F8 exports the
     ' marked ones to TMPDIR\<user>.xls.
@@ -494,9 +556,9 @@ Public Class B06Tests
     End Sub
 
     ' KABZW215 (Zielwertsuche) on cost elements entered in KABEN220 (material 70 at BFAK 1,10, cost
-    ' types whose sums KABKOA holds none of yet), opened on the position shown again: F8 raises the
-    ' element by (99 - 77) / 1,10 to 90, and the one-position recalculation gives the position the
-    ' target price 99 as its EP_KAL.
+    ' types whose sums KABKOA holds none of yet), opened right after KABEN220's F8 stored the
+    ' position's price 77: F8 raises the element by (99 - 77) / 1,10 to 90, and the one-position
+    ' recalculation gives the position the target price 99 as its EP_KAL.
     <Fact>
     Public Sub Goal_seek_recalculates_the_position_to_the_target_price()
         Dim l = MitKostenarten()
@@ -505,9 +567,6 @@ Public Class B06Tests
                    Erfasse(f, "BEZ=Beton ME_=m3 KA_=200 KOS=70")
                    Klick(B03Tests.Teil(f, "F8"))
                End Sub)
-        ' The screen shows the stored price again once it comes back to the position.
-        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F6")))
-        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F5")))
         l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_KABZW215"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABZW215")
