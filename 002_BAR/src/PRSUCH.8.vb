@@ -442,9 +442,8 @@ Partial Public Class PRSUCH
         ' this call must stay before the Close calls below.
         L_SETZE_VG()
 
-        ' The form is disposed before the connections are closed. The second flash below runs
-        ' after that.
-        MyBase.Dispose() '2 FORMS-MULTI-THREADS.EXE-FEHLERMELDUNG
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Modal Then MyBase.Dispose() '2 FORMS-MULTI-THREADS.EXE-FEHLERMELDUNG
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
 
