@@ -448,6 +448,42 @@ Public Class B03Tests
         Assert.Equal("B03T", CStr(Teil(l.Haupt, "H_NUMMER").Value).Trim)
     End Sub
 
+    ' PRSUCH from the main menu's tool bar (iBSMENU shows it as a dialog): a double-click makes
+    ' the project the user's current one, and the menu stays open and usable.
+    <Fact>
+    Public Sub PRSUCH_Doppelklick_LaesstDasHauptmenueOffen()
+        Const F As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.Instance
+        Dim l As New Lauf
+        Dim menu As Form = Nothing, offen As Boolean, fehler As String = ""
+        l.Dann(Sub()
+                   menu = CType(GetType(StartTests).GetMethod("Hauptmenue", F).Invoke(Nothing, {"STANDARD"}), Form)
+                   menu.Show()
+               End Sub)
+        l.Dann(Sub() CType(Teil(menu, "tsb_PRSUCH"), ToolStripItem).PerformClick())
+        l.Dann(Sub()
+                   Dim grid = CType(Teil(l.Offen("PRSUCH"), "PRANZ"), UltraGrid)
+                   grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B0708")
+                   ' Double-clicked in the grid's view, where the mouse's double-click arrives (Mono
+                   ' ends the program on an exception there, Application.OnThreadException).
+                   Try
+                       GetType(Control).GetMethod("OnDoubleClick", F).Invoke(GetType(UltraGridBase).GetField("View", F).GetValue(grid), {EventArgs.Empty})
+                   Catch ex As Reflection.TargetInvocationException
+                       fehler = ex.InnerException.Message
+                   End Try
+               End Sub)
+        ' One tick for the dialog's loop to end and the menu to take the project.
+        l.Dann(Sub() Application.DoEvents())
+        l.Dann(Sub()
+                   offen = Not menu.IsDisposed AndAlso menu.Visible AndAlso menu.Enabled
+                   If Not menu.IsDisposed Then menu.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("", fehler)
+        Assert.True(offen)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'B0708' ist jetzt das aktuelle Projekt!"))
+        Assert.Equal("B0708", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = 'IBS'").Rows(0)(0)).Trim)
+    End Sub
+
     ' KABPO113 (positions), opened from the menu for the project, offers the project's own
     ' position types (KABPOA) for a new position, numbered and with their short code.
     <Fact>
