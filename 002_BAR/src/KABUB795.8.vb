@@ -519,7 +519,8 @@ Partial Class KABUB795
 
         L_SETZE_VG()
 
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
 
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()

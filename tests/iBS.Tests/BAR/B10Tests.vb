@@ -394,6 +394,19 @@ Public Class B10Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Sie haben keine Projekt(e) zur Übergabe markiert!"))
     End Sub
 
+    ' KABUB795 with no project flagged for the transfer (as in the sample): its message, and
+    ' KABPR111, which showed it as a dialog, stays open and usable.
+    <Fact>
+    Public Sub KABUB795_without_flagged_projects_says_so_and_leaves_KABPR111_usable()
+        Dim l As New B03Tests.Lauf
+        Dim frei As Boolean
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABUB795"))
+        l.Dann(Sub() frei = l.Haupt.Visible AndAlso l.Haupt.Enabled AndAlso l.Offen("KABUB795") Is Nothing)
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Es sind keine Projekte mit dem Kennzeichen 'Übergabe Bebu' vorhanden"))
+        Assert.True(frei)
+    End Sub
+
     ' KABUB795 on a cost element typed in KABEN220 (material 200 at 10 per m2 for 01.0010, saved
     ' with F8) and the take-off of 7 m2 typed in KABME310 this month (sheet 01, 2*3,5): F8 with
     ' the project marked posts 7 x 10 to the project's cost centre on the cost type's account; an
