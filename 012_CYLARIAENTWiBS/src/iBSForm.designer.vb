@@ -8,6 +8,7 @@ Partial Class iBSForm
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
         End If
+        If disposing Then iBS_DropDownsEntsorgen(Me)
         MyBase.Dispose(disposing)
     End Sub
 

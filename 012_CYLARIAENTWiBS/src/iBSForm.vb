@@ -295,6 +295,28 @@ Public Class iBSForm
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Disposes the drop-downs of the form's tool strips and menus with their items. Mono disposes
+    ''' no drop-down with its menu item, and a tool strip text box left in one is finalized after its
+    ''' font (GDI+ Font.get_Height in the finalizer ends the program).
+    ''' </summary>
+    Private Shared Sub iBS_DropDownsEntsorgen(ByVal ue_Control As Control)
+        For Each c As Control In ue_Control.Controls
+            iBS_DropDownsEntsorgen(c)
+        Next
+        If TypeOf ue_Control Is ToolStrip Then iBS_DropDownsEntsorgen(CType(ue_Control, ToolStrip).Items)
+    End Sub
+
+    Private Shared Sub iBS_DropDownsEntsorgen(ByVal ue_Items As ToolStripItemCollection)
+        For Each item As ToolStripItem In New ArrayList(ue_Items)
+            Dim menue = TryCast(item, ToolStripDropDownItem)
+            If menue IsNot Nothing AndAlso menue.HasDropDownItems Then
+                iBS_DropDownsEntsorgen(menue.DropDownItems)
+                menue.DropDown.Dispose()
+            End If
+        Next
+    End Sub
+
     Private Sub iBSForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Runs after InitializeComponent of the derived form, so values set there decide what is

@@ -106,6 +106,21 @@ Public Class B06Tests
         Assert.False(offen)
     End Sub
 
+    ' KABTK215 left by Programme > Beenden goes with the text boxes of its menus (Benutzertexte):
+    ' one left to the finalizer after its font ends the program (GDI+ Font.get_Height).
+    <Fact>
+    Public Sub Costing_left_by_the_menu_goes_with_the_text_boxes_of_its_menus()
+        Dim l = ImProjekt("KABTK215")
+        Dim f As Form = Nothing
+        l.Dann(Sub()
+                   f = l.Offen("KABTK215")
+                   Klick(B03Tests.Teil(f, "tsm_ENDE"))
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.True(f.IsDisposed)
+        Assert.True(CType(B03Tests.Teil(f, "tst_T1"), ToolStripItem).IsDisposed)
+    End Sub
+
     ' KABTK215: a target unit price typed into EP_ZIEL is saved with F8 into the position, whose
     ' total becomes target price x quantity.
     <Fact>
