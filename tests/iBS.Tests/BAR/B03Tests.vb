@@ -478,6 +478,9 @@ Public Class B03Tests
                    If Not menu.IsDisposed Then menu.Close()
                End Sub)
         l.Starte("KABPR111")
+        ' The session's menu (AppVariable.MENU, shared) goes with it: the next screens report to none.
+        Dim app As New BAR.AppVariable
+        app.MENU = Nothing
         Assert.Equal("", fehler)
         Assert.True(offen)
         Assert.Contains(l.Meldungen, Function(m) m.Contains("'B0708' ist jetzt das aktuelle Projekt!"))
