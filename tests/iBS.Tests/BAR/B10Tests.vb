@@ -398,6 +398,7 @@ Public Class B10Tests
     ' KABPR111, which showed it as a dialog, stays open and usable.
     <Fact>
     Public Sub KABUB795_without_flagged_projects_says_so_and_leaves_KABPR111_usable()
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABPRO SET KZ_SOLL_BEBU = 'F' WHERE FIRMA = 1")
         Dim l As New B03Tests.Lauf
         Dim frei As Boolean
         l.Dann(Sub() Klick(l.Haupt, "tsm_KABUB795"))
