@@ -90,6 +90,8 @@ namespace Infragistics.Win.UltraWinGrid
 					AddViewRow(added);
 					RunSynced(() => SetActiveCore(added, added.Cells[cell.Column]));
 				}
+				// A cell begins editing as the active cell (a click on the current cell shown before any was activated).
+				else if (cell != ActiveCell) RunSynced(() => SetActiveCore(cell.Row, cell));
 				var c = new CancelEventArgs();
 				if (BeforeEnterEditMode != null) BeforeEnterEditMode(this, c);
 				e.Cancel = c.Cancel;

@@ -626,4 +626,32 @@ Public Class B06Tests
         Assert.Equal({"ME_", "KA_=h", "EKEIN"}, {vorher, nachher, fokusIn})
     End Sub
 
+    ' KABEN220 (see MitKostenarten): a click on the entry grid's current cell, shown but not yet
+    ' activated, then a key typed there and Enter: the cell being edited is the active cell, and
+    ' the screen stays open.
+    <Fact>
+    Public Sub Detail_costing_click_on_the_current_cell_then_typing_keeps_the_screen()
+        Dim l = MitKostenarten()
+        Dim zelle As String = "", aktiv As String = "", offen As Boolean = False
+        l.Dann(Sub()
+                   Dim grid As UltraGrid = CType(B03Tests.Teil(l.Offen("KABEN220"), "EKEIN"), UltraGrid)
+                   Dim view As DataGridView = CType(grid.Controls(0), DataGridView)
+                   zelle = view.Columns(view.CurrentCell.ColumnIndex).Name
+                   Try
+                       B07Tests.Klicke(grid, view.CurrentCell.RowIndex, zelle)
+                       B07Tests.Taste(view, Keys.D5)
+                       aktiv = grid.ActiveCell.Column.Key
+                       B07Tests.Taste(If(view.EditingControl, view), Keys.Enter)
+                   Catch ex As Exception
+                       aktiv = ex.GetBaseException.Message
+                   End Try
+               End Sub)
+        l.Dann(Sub()
+                   offen = l.Offen("KABEN220") IsNot Nothing
+                   l.Offen("KABEN220").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal({zelle, "True"}, {aktiv, offen.ToString})
+    End Sub
+
 End Class

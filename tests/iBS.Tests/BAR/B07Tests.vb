@@ -1078,7 +1078,7 @@ Public Class B07Tests
     End Sub
 
     ''' <summary>A click into a grid's cell as the mouse gives it (down, up, click).</summary>
-    Private Shared Sub Klicke(grid As Object, zeile As Integer, spalte As String)
+    Friend Shared Sub Klicke(grid As Object, zeile As Integer, spalte As String)
         Dim view As DataGridView = CType(grid, Control).Controls.OfType(Of DataGridView)().Single()
         Dim r As Drawing.Rectangle = view.GetCellDisplayRectangle(view.Columns(spalte).Index, zeile, False)
         For Each m In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
@@ -1088,7 +1088,7 @@ Public Class B07Tests
     End Sub
 
     ''' <summary>Presses a key in a control as the message loop hands it on (the form's and the grid's key handling first).</summary>
-    Private Shared Sub Taste(ctl As Control, taste As Keys)
+    Friend Shared Sub Taste(ctl As Control, taste As Keys)
         Dim m As Message = Message.Create(ctl.Handle, &H100, New IntPtr(taste), IntPtr.Zero)
         If Not ctl.PreProcessMessage(m) Then GetType(Control).GetMethod("WndProc", Alle).Invoke(ctl, {m})
     End Sub
