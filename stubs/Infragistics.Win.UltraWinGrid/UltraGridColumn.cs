@@ -198,7 +198,10 @@ namespace Infragistics.Win.UltraWinGrid
 			vc.SortMode = DataGridViewColumnSortMode.Programmatic;
 			vc.HeaderCell.SortGlyphDirection = sortIndicator == SortIndicator.Ascending ? SortOrder.Ascending
 				: sortIndicator == SortIndicator.Descending ? SortOrder.Descending : SortOrder.None;
-			vc.ReadOnly = cellActivation != Activation.AllowEdit || (property != null && property.IsReadOnly);
+			// A click that only selects (CellSelect, RowSelect) does not turn a check box: the screens' ClickCell does.
+			CellClickAction click = CellClickAction != CellClickAction.Default || band == null ? CellClickAction : band.OverrideResolved(o => o.CellClickAction, CellClickAction.Default);
+			vc.ReadOnly = cellActivation != Activation.AllowEdit || (property != null && property.IsReadOnly)
+				|| (vc is DataGridViewCheckBoxColumn && (click == CellClickAction.CellSelect || click == CellClickAction.RowSelect));
 			vc.DefaultCellStyle.Format = format;
 			if (cellAppearance != null)
 			{

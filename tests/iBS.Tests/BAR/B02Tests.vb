@@ -441,10 +441,17 @@ Public Class B02Tests
         Assert.Equal({3, 2}, {CInt(pos.Rows(1)("POSART")), CInt(pos.Rows(2)("POSART"))})
     End Sub
 
-    ' KABAR700 (700 Projektarchivierung) with "delete after archiving": F8 writes the marked
-    ' project with its positions into a zip in the archive folder of the global settings and
-    ' deletes it; KABRA710 (710 Projektrearchivierung) lists the zips of that folder, and F8
-    ' reads the marked one back into the database.
+    ''' <summary>Clicks the mark cell of the grid's line whose column spalte holds text, as the mouse does (the grid takes the focus).</summary>
+    Private Shared Sub KlickeMarke(f As Form, grid As String, spalte As String, text As String, marke As String)
+        Dim view As DataGridView = CType(B03Tests.Teil(f, grid), Control).Controls.OfType(Of DataGridView).Single
+        view.Focus()
+        B07Tests.Klicke(B03Tests.Teil(f, grid), Enumerable.Range(0, view.RowCount).First(Function(i) CStr(view(spalte, i).Value).Contains(text)), marke)
+    End Sub
+
+    ' KABAR700 (700 Projektarchivierung) with "delete after archiving": F8 writes the project
+    ' marked with a click, with its positions, into a zip in the archive folder of the global
+    ' settings and deletes it; KABRA710 (710 Projektrearchivierung) lists the zips of that folder,
+    ' and F8 reads the one marked with a click back into the database.
     <Fact>
     Public Sub KABAR700_Archiviert_KABRA710_StelltWiederHer()
         Projekt()
@@ -457,10 +464,8 @@ Public Class B02Tests
         End If
         ' Back in KABPR111, the deleted current project is not created anew (Abbruch).
         Dim s As New Sitzung(Function(t) If(t.Contains("neu anlegen?"), "F2", "F1"))
+        s.Dann(Sub(f) KlickeMarke(f, "PRANZ", "NUMMER", "B02T", "MARK"))
         s.Dann(Sub(f)
-                   For Each r As UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), UltraGrid).Rows
-                       If CStr(r.Cells("NUMMER").Value).Trim = "B02T" Then r.Cells("MARK").Value = True
-                   Next
                    CType(B03Tests.Teil(f, "CB_LOE"), CheckBox).Checked = True
                    Klick(B03Tests.Teil(f, "F8"))
                End Sub)
@@ -471,10 +476,10 @@ Public Class B02Tests
         Assert.Equal(0, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02T'").Rows.Count)
 
         Dim r2 As New Sitzung(Function(t) If(t.Contains("nicht vorhanden!"), "F2", "F1"))
+        r2.Dann(Sub(f) KlickeMarke(f, "ARANZ", "BEZ", "B02T_", "MAR"))
         r2.Dann(Sub(f)
-                    For Each r As UltraGridRow In CType(B03Tests.Teil(f, "ARANZ"), UltraGrid).Rows
-                        If CStr(r.Cells("BEZ").Value).Contains("B02T_") Then r.Cells("MAR").Value = True
-                    Next
+                    ' The mouse on F8 takes the focus from the grid first.
+                    f.ActiveControl = CType(B03Tests.Teil(f, "F8"), Control)
                     Klick(B03Tests.Teil(f, "F8"))
                 End Sub)
         r2.Starte("KABRA710")
