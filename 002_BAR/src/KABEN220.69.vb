@@ -413,6 +413,10 @@ Partial Class KABEN220
             BAR_Global.daKABKOA.SelectCommand = cmdKABKOA
             dtKABKOA = New DataTable
             daKABKOA.Fill(dtKABKOA)
+            cbKABKOA = New OdbcCommandBuilder(daKABKOA)
+            daKABKOA.InsertCommand = cbKABKOA.GetInsertCommand(True)
+            daKABKOA.UpdateCommand = cbKABKOA.GetUpdateCommand(True)
+            daKABKOA.DeleteCommand = cbKABKOA.GetDeleteCommand(True)
             ' With no cost types nothing is written; only the message is shown.
             If dtKABKOA.Rows.Count = 0 Then
                 ASKText = ""

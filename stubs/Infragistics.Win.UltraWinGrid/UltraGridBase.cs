@@ -112,7 +112,7 @@ namespace Infragistics.Win.UltraWinGrid
 		/// <summary>
 		/// The DataGridView that shows the rows. Each key pressed in it or in a cell's editor is the grid's KeyDown: a key
 		/// it would handle itself (Enter, Tab, Escape, the arrows) first, so that a handler that sets Handled keeps it
-		/// from its own move; a key the editor keeps, from the editor.
+		/// from its own move; a key the editor keeps, from the editor, except the keys that type the cell's text.
 		/// </summary>
 		private sealed class GridView : DataGridView
 		{
@@ -136,7 +136,16 @@ namespace Infragistics.Win.UltraWinGrid
 			private void EditorKeyDown(object sender, KeyEventArgs e)
 			{
 				if (passed == e.KeyData) passed = Keys.None;
-				else KeyDownFirst(e);
+				else if (!TypesText(e)) KeyDownFirst(e);
+			}
+
+			/// <summary>A key that types into the cell's text (a character, or Shift and Caps Lock for one) stays the editor's.</summary>
+			private static bool TypesText(KeyEventArgs e)
+			{
+				Keys k = e.KeyCode;
+				if (k == Keys.ShiftKey || k == Keys.Capital) return true;
+				return (e.Modifiers & (Keys.Control | Keys.Alt)) == 0 && (k == Keys.Space || (k >= Keys.D0 && k <= Keys.Z)
+					|| (k >= Keys.NumPad0 && k <= Keys.Divide) || (k >= Keys.OemSemicolon && k <= Keys.OemBackslash));
 			}
 		}
 

@@ -658,10 +658,9 @@ Public Class B07Tests
     End Sub
 
     ' KABPA218 (cost element pool), opened from KABEN220's menu, lists the project's cost elements
-    ' by description; a new price typed into EKO of a description goes, after "OK", to every cost
-    ' element of that description in the cost types shown. (KABEN220 then recalculates the
-    ' project; its L_KA_UP has no command builder on the shared cost type adapter in a fresh run,
-    ' so the run's errors are not asserted here.)
+    ' by description; a new price of several digits typed key by key into EKO of a description
+    ' and Enter go, after "OK", to every cost element of that description in the cost types
+    ' shown, and KABEN220 then recalculates the project without an error.
     <Fact>
     Public Sub Cost_element_pool_gives_a_new_price_to_every_element_of_the_description()
         Projekt("B07A")
@@ -684,15 +683,20 @@ Public Class B07Tests
                                                                        Next
                                                                        Dim z = Zeile(grid, "BEZ", "Kies")
                                                                        grid.ActiveCell = z.Cells("EKO")
-                                                                       z.Cells("EKO").Value = "12"
                                                                        grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
-                                                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                                                       Dim feld As Control = grid.Controls.OfType(Of DataGridView).Single().EditingControl
+                                                                       For Each c As Char In "95,5"
+                                                                           Taste(feld, If(c = ","c, Keys.Oemcomma, CType(AscW(c), Keys)))
+                                                                           GetType(Control).GetMethod("WndProc", Alle).Invoke(feld, {Message.Create(feld.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+                                                                       Next
+                                                                       Taste(feld, Keys.Enter)
                                                                    End Sub)
         Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07A' ORDER BY NR")
         Dim werte = dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).ToArray
         Assert.Equal({"Kies", "Sand"}, zeilen.ToArray)
-        Assert.Equal({"Kies=12.00", "Kies=12.00", "Sand=10.00"}, werte)
+        Assert.Equal({"Kies=95.50", "Kies=95.50", "Sand=10.00"}, werte)
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '2' EKT's"))
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
     ' KABKR215 (takeover into the reference project), opened with KABEN220's F11 on the position
