@@ -318,6 +318,8 @@ namespace Infragistics.Win.UltraWinGrid
 				if (old != null) InvalidateRow(old);
 				if (row != null) InvalidateRow(row);
 				if (old != null) old.Update();
+				// An add row stays one, also written back when the grid lost the focus, until another row is activated.
+				if (old != null) old.IsAddRow = false;
 				activeCell = cell;
 				SyncViewToActive(true);
 				if (row != null) OnAfterRowActivate();

@@ -221,7 +221,6 @@ namespace Infragistics.Win.UltraWinGrid
 			var eo = listObject as IEditableObject;
 			if (eo != null) eo.EndEdit();
 			edited = false;
-			IsAddRow = false;
 			if (grid != null) grid.FireAfterRowUpdate(this);
 			return true;
 		}

@@ -20,9 +20,19 @@ namespace combit.Reporting
             get { return TextLength == 0 ? "" : Rtf; }
             set
             {
-                if (value != null && value.TrimStart().StartsWith("{\\rtf", StringComparison.Ordinal)) Rtf = value;
-                else Text = value ?? "";
+                loading = true;
+                try
+                {
+                    if (value != null && value.TrimStart().StartsWith("{\\rtf", StringComparison.Ordinal)) Rtf = value;
+                    else Text = value ?? "";
+                }
+                finally { loading = false; }
             }
         }
+
+        private bool loading;
+
+        /// <summary>TextChanged tells of the user's changes: a Content the code sets is none (GLADRESSENBRIEF keeps its text list usable).</summary>
+        protected override void OnTextChanged(EventArgs e) { if (!loading) base.OnTextChanged(e); }
     }
 }

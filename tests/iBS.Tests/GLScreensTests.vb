@@ -385,6 +385,44 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    ' GLADRESSENBRIEF, tab of the texts: "Neuer Text" opens the name cell of the text list's add row
+    ' for typing; the name typed there, then the letter typed into the editor and "Text speichern"
+    ' save a new text, which the list shows again.
+    <Fact>
+    Public Sub GLADRESSENBRIEF_speichert_einen_neuen_Text_aus_der_Neuzeile()
+        Anmelden()
+        Sql("DELETE FROM GLRTFTEXT WHERE PROGRAMM = ?", "GLADRESSENBRIEF")
+        Dim liste As String() = Nothing
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLADRESSENBRIEF
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim texte = Finde(Of UltraGrid)(frm, "ugTexte")
+                        Dim reiter As Object = Finde(Of Control)(frm, "utcPGM")
+                        reiter.SelectedTab = reiter.Tabs(1)
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        Dim zelle As Control = texte.Controls.OfType(Of DataGridView)().Single().EditingControl
+                        Assert.True(zelle IsNot Nothing AndAlso zelle.Focused, "Neuer Text: no cell takes the keys")
+                        zelle.Text = "Testbrief"
+                        Dim editor = Finde(Of Control)(frm, "LLRTFCTexte")
+                        editor.Focus()
+                        Application.DoEvents()
+                        editor.Text = "Sehr geehrte Damen und Herren"
+                        Klick(frm, "btnTextSpeichern")
+                        liste = texte.Rows.Cast(Of UltraGridRow)().Select(Function(r) CStr(r.Cells("BEZ").Value)).ToArray()
+                    End Using
+                End Sub)
+            Assert.DoesNotContain(meldungen, Function(m) m.Contains("Exception") OrElse m.Contains("position"))
+            Assert.Equal({"Testbrief"}, liste)
+            Assert.Contains("Sehr geehrte", CStr(Sql("SELECT RTFTEXT FROM GLRTFTEXT WHERE PROGRAMM = ? AND BEZ = ?", "GLADRESSENBRIEF", "Testbrief").Rows(0)(0)))
+        Finally
+            Sql("DELETE FROM GLRTFTEXT WHERE PROGRAMM = ?", "GLADRESSENBRIEF")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub GLLIZENZ_aus_dem_Hauptmenue_meldet_das_fehlende_Kundenkuerzel_und_laesst_die_Fenster_bedienbar()
         Anmelden()
