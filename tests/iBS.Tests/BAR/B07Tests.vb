@@ -638,6 +638,49 @@ Public Class B07Tests
         Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
+    ' KAL266 on the sample project B0708 after a cost element was typed in KABEN220 and KABSA113's
+    ' F5 marked every position for the EFB sheets: F8 recalculates the project (KABNR220, which
+    ' closes itself) and prints form 223 to PDF.
+    <Fact>
+    Public Sub EFB_sheets_print_the_sample_project_after_its_recalculation()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07E_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL266.LST", "")
+        Dim seiten As Integer = 0
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABEN220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   B06Tests.Erfasse(l.Offen("KABEN220"), "BEZ=Maurer KA_=1 STD=0,8")
+                   B03Tests.Teil(l.Offen("KABEN220"), "F8").PerformClick()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABSA113"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() B03Tests.Teil(l.Offen("KABSA113"), "F5").PerformClick())
+        l.Dann(Sub() l.Offen("KABSA113").Close())
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   CType(B03Tests.Teil(l.Haupt, "tsm_KAL266"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KAL266"), "CB_PDF").Checked = True
+                   B03Tests.Teil(l.Offen("KAL266"), "F8").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   If IO.File.Exists(tmp & "KAL266_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & "KAL266_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                           seiten = pdf.PageCount
+                       End Using
+                   End If
+                   If l.Offen("KAL266") IsNot Nothing Then l.Offen("KAL266").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.True(seiten > 0)
+    End Sub
+
     ' KAL266 with Excel and its view (CB_EXL, CB_KAX266): F8 writes the marked positions to
     ' TMPDIR\KAL266_<user> and shows them in KAX266, whose F8 exports them to KAL266_<user>.xls.
     <Fact>
