@@ -21,7 +21,7 @@ Public Class KABA8730
         Name = "KABA8730"
         Text = "730 Datenexport GAEB"
         KeyPreview = True
-        ClientSize = New Size(460, 150)
+        ClientSize = New Size(460, 176)
         Dim zeile As Integer = 12
         For Each paar As Object() In New Object() {New Object() {"Projekt", PROJEKT}, New Object() {"Datenart", DATENART}, New Object() {"Datei", DATEI}}
             Controls.Add(New Label With {.Text = CStr(paar(0)), .Location = New Point(12, zeile + 3), .AutoSize = True})

@@ -262,6 +262,20 @@ Public Class B02Tests
         Assert.Equal(lv("B02T"), lv("B02X"))
     End Sub
 
+    ' KABA8730 as KABPR111's menu opens it shows F8 and F7 whole, above the status strip at its foot.
+    <Fact>
+    Public Sub KABA8730_F8UndF7_ZeigenSichGanzUeberDerStatusleiste()
+        Projekt()
+        Dim ganz As Boolean
+        Dim s As New Sitzung(Function(t) "F1")
+        s.Dann(Sub(f)
+                   Dim leiste = CType(B03Tests.Teil(f, "iBS_StatusStrip"), Control)
+                   ganz = leiste.Visible AndAlso {"F8", "F7"}.Select(Function(n) CType(B03Tests.Teil(f, n), Control).Bounds).All(Function(b) f.ClientRectangle.Contains(b) AndAlso b.Bottom <= leiste.Top)
+               End Sub)
+        s.Starte("KABA8730")
+        Assert.True(ganz)
+    End Sub
+
     ' KABDT111 with "XML alt": the XML file goes to the GAEB XML import program. The screen starts
     ' JALRINEX-Import.exe from the program directory of the global settings (KAVOR GLOBAL DLL=,
     ' read at start by LADE_GLOBAL) with file, company, project, user, the KAIBS login and the

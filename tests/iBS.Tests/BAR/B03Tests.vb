@@ -377,6 +377,21 @@ Public Class B03Tests
         Assert.IsType(Of DBNull)(Abfrage(CnnKAIBS, "SELECT SUBMISSION FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "B03S").Rows(0)(0))
     End Sub
 
+    ' A submission date typed into the empty field of a new project is taken as typed and stored with F8.
+    <Fact>
+    Public Sub KABPR111_SubmissionInsLeereFeldGetippt_WirdGespeichert()
+        Abfrage(CnnKAIBS, "UPDATE KAUSER SET PROJEKT = '0' WHERE BENUTZER = ?", "IBS")
+        Dim l As New Lauf
+        l.Dann(Sub() Kennung(l, "B03D"))
+        l.Dann(Sub()
+                   CType(Teil(l.Haupt, "SUBMISSION"), Control).Focus()
+                   ScreenControlsTests.Schreibe(l.Haupt, "15.01.2027")
+               End Sub)
+        l.Dann(Sub() Teil(l.Haupt, "F8").PerformClick())
+        l.Starte("KABPR111")
+        Assert.Equal(#1/15/2027#, CDate(Abfrage(CnnKAIBS, "SELECT SUBMISSION FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", "B03D").Rows(0)(0)))
+    End Sub
+
     ' A partner link of KABPR111's "?" menu hands the web address to the machine's opener
     ' (xdg-open, which hands it to $BROWSER, here a script that writes down what it was given), and KABPR111 stays.
     <Fact>
