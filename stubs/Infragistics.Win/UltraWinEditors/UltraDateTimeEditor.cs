@@ -123,7 +123,10 @@ namespace Infragistics.Win.UltraWinEditors
             if (DateTime.TryParseExact(typed, DisplayFormat(), null, System.Globalization.DateTimeStyles.None, out typedDate))
                 Value = typedDate;
             else
+            {
                 picker.CustomFormat = "'" + typed + "'";
+                picker.Invalidate();
+            }
             OnKeyPress(new KeyPressEventArgs(c));
             return true;
         }
