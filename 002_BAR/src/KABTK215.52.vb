@@ -268,9 +268,14 @@ Partial Class KABTK215
         End If
 
 
-        ' The click handler shows the entry kind of the stored check state (Mono's PerformClick
-        ' does not toggle CheckOnClick on an item with drop-down items).
-        tsm_EKT_Click(tsm_EKT, EventArgs.Empty)
+        ' The check state is flipped before PerformClick, so the click handler starts from the
+        ' opposite state. Keep these two steps together.
+        If tsm_EKT.Checked = True Then
+            tsm_EKT.Checked = False
+        Else
+            tsm_EKT.Checked = True
+        End If
+        tsm_EKT.PerformClick()
 
         If ErfassungsArt = "T" Then
             TLEIN.Focus()

@@ -317,6 +317,37 @@ Public Class iBSForm
         Next
     End Sub
 
+    ''' <summary>
+    ''' Mono toggles no CheckOnClick on a menu item with drop-down items of its own, neither on a click
+    ''' nor on PerformClick, and raises only Click: a handler put before the form's Click handlers
+    ''' toggles it first, as Windows does.
+    ''' </summary>
+    Private Shared Sub iBS_UntermenuesUmschalten(ByVal ue_Control As Control)
+        For Each c As Control In ue_Control.Controls
+            iBS_UntermenuesUmschalten(c)
+        Next
+        If TypeOf ue_Control Is ToolStrip Then iBS_UntermenuesUmschalten(CType(ue_Control, ToolStrip).Items)
+    End Sub
+
+    Private Shared Sub iBS_UntermenuesUmschalten(ByVal ue_Items As ToolStripItemCollection)
+        For Each item As ToolStripItem In ue_Items
+            Dim menue = TryCast(item, ToolStripMenuItem)
+            If menue Is Nothing OrElse Not menue.HasDropDownItems Then Continue For
+            iBS_UntermenuesUmschalten(menue.DropDownItems)
+            If Not menue.CheckOnClick Then Continue For
+            Dim ereignisse = CType(GetType(System.ComponentModel.Component).GetProperty("Events", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(menue), System.ComponentModel.EventHandlerList)
+            Dim klick = GetType(ToolStripItem).GetField("ClickEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+            Dim umschalten As New EventHandler(AddressOf iBS_Umschalten)
+            ereignisse.RemoveHandler(klick, umschalten)
+            ereignisse(klick) = [Delegate].Combine(umschalten, ereignisse(klick))
+        Next
+    End Sub
+
+    Private Shared Sub iBS_Umschalten(ByVal sender As Object, ByVal e As EventArgs)
+        Dim menue = CType(sender, ToolStripMenuItem)
+        If menue.HasDropDownItems Then menue.Checked = Not menue.Checked
+    End Sub
+
     Private Sub iBSForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Runs after InitializeComponent of the derived form, so values set there decide what is
@@ -324,6 +355,7 @@ Public Class iBSForm
         iBS_StatusStrip.Visible = m_MitStausStrip
         iBS_Fortschritt.Visible = m_MitFortschritt
         iBS_F2Taste(m_ArtF2Taste)
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then iBS_UntermenuesUmschalten(Me)
 
     End Sub
 

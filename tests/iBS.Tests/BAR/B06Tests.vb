@@ -180,6 +180,24 @@ Public Class B06Tests
         Assert.Equal(80D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND KA = '2'").Rows(0)(0)))
     End Sub
 
+    ' KABTK215's Optionen > EKT Erfassung (an item with drop-down items of its own) and its tool-bar
+    ' button switch between sub-item (T) and cost-element entry (E), both ways.
+    <Fact>
+    Public Sub Costing_menu_item_and_button_switch_between_sub_item_and_cost_element_entry()
+        Dim l = ImProjekt("KABTK215")
+        Dim arten As New List(Of String)
+        For Each teil As String In {"tsm_EKT", "tsm_EKT", "tsb_EKT", "tsb_EKT"}
+            l.Dann(Sub()
+                       Dim f As Form = l.Offen("KABTK215")
+                       Klick(B03Tests.Teil(f, teil))
+                       arten.Add(CStr(B03Tests.Teil(f, "ErfassungsArt")) & CType(B03Tests.Teil(f, "Panel_EKT"), Control).Visible)
+                   End Sub)
+        Next
+        l.Dann(Sub() l.Offen("KABTK215").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("ETrue TFalse ETrue TFalse", String.Join(" ", arten))
+    End Sub
+
     ' KABTK215's reference list RLANZ (positions grouped by stage): Down and Up move the active
     ' row and are marked handled, a double-click or Right opens the stage, Left closes it.
     <Fact>
