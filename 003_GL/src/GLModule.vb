@@ -1268,6 +1268,11 @@ Public Module GLModule
       lokAdresse = HttpUtility.UrlEncode(lokAdresse, System.Text.Encoding.Default)
 
       lokProzess.StartInfo.FileName = "http://maps.google.de/?&ie=iso&hl=de&q=" & lokAdresse
+      ' Mono 6.8's shell execution throws for a web address (Win32Exception): under Mono it goes to xdg-open.
+      If Type.GetType("Mono.Runtime") IsNot Nothing Then
+        lokProzess.StartInfo.Arguments = lokProzess.StartInfo.FileName
+        lokProzess.StartInfo.FileName = "xdg-open"
+      End If
       lokProzess.Start()
 
     Catch ex As Exception
@@ -1295,6 +1300,11 @@ Public Module GLModule
       lokAdresse = HttpUtility.UrlEncode(lokAdresse, System.Text.Encoding.Default)
 
       lokProzess.StartInfo.FileName = "http://maps.google.de/?&ie=iso&hl=de&q=" & lokAdresse
+      ' Mono 6.8's shell execution throws for a web address (Win32Exception): under Mono it goes to xdg-open.
+      If Type.GetType("Mono.Runtime") IsNot Nothing Then
+        lokProzess.StartInfo.Arguments = lokProzess.StartInfo.FileName
+        lokProzess.StartInfo.FileName = "xdg-open"
+      End If
       lokProzess.Start()
 
     Catch ex As Exception

@@ -356,6 +356,50 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    ' GLADRESSEN's "Adresse auf Karte anzeigen" on an address hands its map address to the machine's
+    ' opener (xdg-open, which hands it to $BROWSER, here a script that writes down what it was given),
+    ' with no error box.
+    <Fact>
+    Public Sub GLADRESSEN_zeigt_die_Adresse_auf_der_Karte()
+        Anmelden()
+        GL.iBSVariable.GLDLLVar.AufrufAusDienst = False
+        Dim ordner = Path.Combine(Path.GetTempPath(), "glkarte")
+        Directory.CreateDirectory(ordner)
+        Dim geoeffnet = Path.Combine(ordner, "geoeffnet")
+        File.Delete(geoeffnet)
+        Dim oeffner = Path.Combine(ordner, "browser")
+        File.WriteAllText(oeffner, "#!/bin/sh" & vbLf & "echo ""$@"" > " & geoeffnet & vbLf)
+        Process.Start("chmod", "+x " & oeffner).WaitForExit()
+        Dim pfad = Environment.GetEnvironmentVariable("BROWSER")
+        Environment.SetEnvironmentVariable("BROWSER", oeffner)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLADRESSEN
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        For Each feld In {"uteNAME1=Karte Test GmbH", "uteSTR=Hauptstr 5", "utePLZ_STR=70173", "uteORT=Stuttgart"}
+                            Finde(Of Control)(frm, feld.Split("="c)(0)).Text = feld.Split("="c)(1)
+                        Next
+                        CType(Finde(Of Control)(frm, "uosKZ_LAND"), Object).Value = "1"
+                        Klick(frm, "btnSpeichern")
+                        CType(frm.GetType().GetProperty("tsbKarte", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), ToolStripItem).PerformClick()
+                        Application.DoEvents()
+                    End Using
+                End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("BROWSER", pfad)
+            Sql("DELETE FROM GLADRES WHERE NAME1 = ?", "Karte Test GmbH")
+        End Try
+        Dim bis = Now.AddSeconds(10)
+        Do Until File.Exists(geoeffnet) OrElse Now > bis
+            Threading.Thread.Sleep(200)
+        Loop
+        Assert.Empty(meldungen)
+        Assert.Equal("http://maps.google.de/?&ie=iso&hl=de&q=Hauptstr+5%2b70173%2bStuttgart", File.ReadAllText(geoeffnet).Trim)
+    End Sub
+
     <Fact>
     Public Sub GLADRESSENBRIEF_meldet_die_fehlende_Vorlage_und_schreibt_mit_Vorlage_die_Briefe_der_markierten_Adressen()
         Anmelden()
