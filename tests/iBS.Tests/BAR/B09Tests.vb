@@ -394,21 +394,12 @@ Public Class B09Tests
 
     ' Formula 22 (cross section from coordinates, KAB21310): the outline (0|0) (0|4) (2|4) (2|0)
     ' back to (0|0) gives the area 8 with F5; the graphics button opens KABGR310, which names
-    ' that area and, with the fill switched on, draws the figure filled (beige by default, light
-    ' blue once that colour is chosen in Optionen > Füllfarbe).
+    ' that area and, with Optionen > Grafik ausfüllen clicked on, draws the figure filled (beige by
+    ' default, light blue once that colour is chosen in Optionen > Füllfarbe).
     <Fact>
     Public Sub Formula_22_computes_the_cross_section_and_KABGR310_draws_it()
         Aufmass("NK2_RUND=F")
         Dim l As New B03Tests.Lauf
-        ' The fill is switched on in the user's saved settings of KABGR310 (under Mono a click on
-        ' the fill item opens its colour menu and does not switch it).
-        Dim vorgabe As String = ""
-        GL.UFModule.PutItemID(vorgabe, "FUELL", "T")
-        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABGR310', 'IBS', ?)", cnn)
-            cnn.Open()
-            cmd.Parameters.Add("DRVOR", OdbcType.VarChar).Value = vorgabe
-            cmd.ExecuteNonQuery()
-        End Using
         Dim text As String = ""
         Dim farben As New List(Of Boolean())
         l.Dann(Sub()
@@ -442,7 +433,7 @@ Public Class B09Tests
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABGR310")
                    text = CStr(B03Tests.Teil(f, "KOMMENTAR").Value)
-                   Klick(f, "tsb_GRAFIK")
+                   Klick(f, "tsm_FUELL")
                    farben.Add(Flaeche(f))
                    CType(B03Tests.Teil(f, "tsm_OPTIONEN"), ToolStripMenuItem).ShowDropDown()
                    CType(B03Tests.Teil(f, "tsm_FUELL"), ToolStripMenuItem).ShowDropDown()
