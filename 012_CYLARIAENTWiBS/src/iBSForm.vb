@@ -320,7 +320,7 @@ Public Class iBSForm
     ''' <summary>
     ''' Mono toggles no CheckOnClick on a menu item with drop-down items of its own, neither on a click
     ''' nor on PerformClick, and raises only Click: a handler put before the form's Click handlers
-    ''' toggles it first, as Windows does.
+    ''' (once, should Load come again) toggles it first, as Windows does.
     ''' </summary>
     Private Shared Sub iBS_UntermenuesUmschalten(ByVal ue_Control As Control)
         For Each c As Control In ue_Control.Controls
