@@ -78,7 +78,7 @@ Partial Friend Class ARCHIV
         Try
             ' Append mode still starts an empty file, because any old file was deleted above.
             ' Encoding.Default writes in the system ANSI code page.
-            sw = New IO.StreamWriter(TMP_DAT, True, System.Text.Encoding.Default) ' Datei anlegen und öffnen
+            sw = New IO.StreamWriter(TMP_DAT, True, System.Text.Encoding.Default) With {.NewLine = vbCrLf} ' Datei anlegen und öffnen
         Catch ex As Exception
             ASKText = ""
             PutItemID(ASKText, "T0", "Fehler beim Öffnen der Temporärdatei: " & TMP_DAT)

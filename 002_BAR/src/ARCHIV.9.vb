@@ -343,6 +343,7 @@ Partial Friend Class ARCHIV
             row("SL_UST") = iBSInt(GetItemID(_satz, "SL_UST"))
             row("ART") = iBSStr(GetItemID(_satz, "ART")).Trim
             row("TEXT") = iBSStr(GetItemID(_satz, "TEXT")).Trim
+            row("LSTAND") = iBSDec(GetItemID(_satz, "LSTAND"))
             row("BLVON") = iBSStr(GetItemID(_satz, "BLVON")).Trim
             row("BLBIS") = iBSStr(GetItemID(_satz, "BLBIS")).Trim
 

@@ -295,7 +295,7 @@ Partial Public Class frm_jalrinex
 
         For Each dr As DataRow In dtkavor.Rows
 
-            kavor_posarten = CStr(dr.Item("DRVOR"))
+            kavor_posarten = dr.Item("DRVOR").ToString
             Try
                 pa01 = poa_vor.GetItemID(kavor_posarten, "PA01")
             Catch ex As Exception

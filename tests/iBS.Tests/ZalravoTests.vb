@@ -98,6 +98,20 @@ Public Class ZalravoTests
         End Using
     End Sub
 
+    ' BAR's KABDT111, opened once, makes the empty position-kind replacement list (KAVOR
+    ' KABDT111/PAEL); the import started afterwards reads it and writes the bill of quantities.
+    <Fact>
+    Public Sub ImportAfterKABDT111ReadsItsEmptyReplacementList()
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER IN ('IBS', 'PAEL')")
+        Dim s As New B02Tests.Sitzung(Function(t) "F1") With {.Nummer = Projekt}
+        s.Starte("KABDT111")
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("Die Positionsartenersetzungsliste fehlt"))
+
+        Importieren(DialogResult.OK, Path.Combine(Daten, "zalravo_lv.x83"), "1", Projekt, "ZTEST", ":KAIBS|IBS|ibs", "JNJNJN")
+
+        Assert.Equal(5, Positionen().Rows.Count)
+    End Sub
+
     <Fact>
     Public Sub ImportIntoProjectWithPositionsAsksAndUpdatesThemInPlace()
         Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, LV_MENGE) VALUES (1, ?, '   :   :   :   :  1:      10:   ', 'F', 1)", Projekt)

@@ -65,7 +65,7 @@ Public Class B02Tests
     ''' Schritte werden gepostet, nicht im Tick ausgeführt: Mono lässt den Timer aus, solange sein
     ''' Tick läuft, ein darin geöffneter Dialog bliebe unbeantwortet.
     ''' </summary>
-    Private Class Sitzung
+    Friend Class Sitzung
         Public ReadOnly Meldungen As New List(Of String)
         Public Haupt As Form
         Public Fenster As Form
@@ -491,38 +491,50 @@ Public Class B02Tests
     End Sub
 
     ' KABRA710 with a new project number: the archive of one project is read back as a copy under
-    ' that number, with its positions, and the archived project stays as it is.
+    ' that number, with its rows in every table the archive holds, and the archived project stays
+    ' as it is.
     <Fact>
     Public Sub KABRA710_NeueProjektnummer_StelltAlsKopieWiederHer()
         Projekt()
-        Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B02T', '   :   :   :   :  1:      10:   ', 'F', 'Beton', 12.5)")
-        For Each t In {"KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02N'", "KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02N'"}
-            Sql("DELETE FROM " & t)
+        Const oz As String = "'   :   :   :   :  1:      10:   '"
+        Dim tabellen = {({"KABPOS", "OZ, KZ_STUFE, TEXT, LV_MENGE", oz & ", 'F', 'Beton', 12.5"}), ({"KABKOA", "GRUPPE, NUMMER, BEZ", "'A', '01', 'Lohn'"}),
+            ({"KABKTR", "NUMMER, BEZ", "'1', 'Hauptauftrag'"}), ({"KABULV", "VERFAHREN, NUMMER, BEZ", "'U', 1, 'Umlage'"}),
+            ({"KABPRA", "KTR, AZNR, BNR, LSTAND", "'1', 1, 'R1', 100"}), ({"KABPRA", "KTR, AZNR, BNR, LSTAND", "'1', 2, 'R2', 250"}),
+            ({"KABPRB", "JAHR, NUMMER", "2026, '1'"}), ({"KABPRI", "NUMMER, BIETER", "1, 'Bieter A'"}), ({"KABPRN", "NUMMER, STICH", "'1', 'Nachtrag'"}),
+            ({"KABPRT", "A_NAME1", "'Bauherr'"}), ({"KABPRZ", "DATEN", "'GEW_NR=1'"}), ({"OKABPOS", "OZ, SEGM, DATA", oz & ", '1', 'alt'"}),
+            ({"KABPON", "OZ, NOTIZ", oz & ", 'Notiz'"}), ({"KABPOT", "OZ, IDENT, TEXT", oz & ", 1, 'Zusatz'"}), ({"KABPOV", "OZ, NUMMER, WERT", oz & ", '1', 2.5"}),
+            ({"KABTL", "OZ, NR, BEZ", oz & ", 1, 'Teilleistung'"}), ({"KABEKT", "OZ, TL, NR, BEZ", oz & ", 1, 1, 'Einzelkosten'"}),
+            ({"KABMEK", "BLATT, TEXT_01", "'01', 'Blatt 1'"}), ({"KABMET", "BLATT, ORT", "'01', 'Halle'"}),
+            ({"KABMED", "BLATT, ADRESSE, OZ, ERG", "'01', '1', " & oz & ", 12.5"}), ({"KABMED", "BLATT, ADRESSE, OZ, ERG", "'01', '2', " & oz & ", 3"}),
+            ({"KABME4", "BLATT, ADRESSE, OZ, ERG", "'01', '1', " & oz & ", 4"}), ({"KABKTM", "BLATT, OZ, KTR, NEU", "'01', " & oz & ", '1', 12.5"}),
+            ({"KABAUS", "NUMMER, BEZ", "'1', 'Vergabe'"}), ({"KABGOZ", "OZ, GEWERK, SUB, EP", oz & ", 'G1', '1', 10"}), ({"KABBIE", "NUMMER, BIETER, B1", "'1', 1, 5"})}
+        For Each t In tabellen.Select(Function(x) x(0)).Distinct
+            Sql("DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT IN ('B02T', 'B02N')")
         Next
+        For Each t In tabellen
+            Sql("INSERT INTO " & t(0) & " (FIRMA, PROJEKT, " & t(1) & ") VALUES (1, 'B02T', " & t(2) & ")")
+        Next
+        Sql("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02N'")
         For Each z In If(IO.Directory.Exists("/tmp/ibs-archiv"), IO.Directory.GetFiles("/tmp/ibs-archiv", "B02?_*.zip"), {})
             IO.File.Delete(z)
         Next
         Dim a As New Sitzung(Function(t) "F1")
-        a.Dann(Sub(f)
-                   For Each r As UltraGridRow In CType(B03Tests.Teil(f, "PRANZ"), UltraGrid).Rows
-                       If CStr(r.Cells("NUMMER").Value).Trim = "B02T" Then r.Cells("MARK").Value = True
-                   Next
-                   Klick(B03Tests.Teil(f, "F8"))
-               End Sub)
+        a.Dann(Sub(f) KlickeMarke(f, "PRANZ", "NUMMER", "B02T", "MARK"))
+        a.Dann(Sub(f) Klick(B03Tests.Teil(f, "F8")))
         a.Starte("KABAR700")
         Dim r2 As New Sitzung(Function(t) "F1")
+        r2.Dann(Sub(f) KlickeMarke(f, "ARANZ", "BEZ", "B02T_", "MAR"))
         r2.Dann(Sub(f)
-                    For Each r As UltraGridRow In CType(B03Tests.Teil(f, "ARANZ"), UltraGrid).Rows
-                        If CStr(r.Cells("BEZ").Value).Contains("B02T_") Then r.Cells("MAR").Value = True
-                    Next
                     B03Tests.Teil(f, "PROJEKT").Value = "B02N"
+                    f.ActiveControl = CType(B03Tests.Teil(f, "F8"), Control)
                     Klick(B03Tests.Teil(f, "F8"))
                 End Sub)
         r2.Starte("KABRA710")
         Assert.Equal("Testprojekt B02", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KUBEZ1 FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02N'").Rows(0)(0)).Trim)
-        Dim neu = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT, LV_MENGE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02N'")
-        Assert.Equal("Beton", CStr(neu.Rows.Cast(Of DataRow).Single()("TEXT")).Trim)
-        Assert.Equal(12.5D, CDec(neu.Rows(0)("LV_MENGE")))
+        Dim zeilen = Function(t As String(), nr As String) t(0) & ": " & String.Join(" | ", B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT " & t(1) & " FROM " & t(0) & " WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY " & t(1), nr).Rows.Cast(Of DataRow).Select(Function(r) String.Join(";", r.ItemArray.Select(Function(w) w.ToString.Trim))))
+        ' KABPRZ comes back with the archived record as its DATEN.
+        Dim alle = Function(nr As String) String.Join(vbLf, tabellen.GroupBy(Function(x) x(0)).Where(Function(g) g.Key <> "KABPRZ").Select(Function(g) zeilen(g.First, nr)))
+        Assert.Equal(alle("B02T"), alle("B02N"))
         Assert.Single(Positionen().Rows.Cast(Of DataRow))
     End Sub
 
