@@ -45,3 +45,6 @@ ALTER TABLE ADFAUSER MODIFY USERLEVEL VARCHAR2(10);
 INSERT INTO GLPARAM (FIRMA, IDENT, SO_NR, DATEN) VALUES (0, 'VERFAHREN', 'KA', 'Bauauftragsrechnung');
 -- The country list (GLFIRMA, the address screens): LKZ=name, the items parted by ESC.
 INSERT INTO GLPARAM (FIRMA, IDENT, SO_NR, DATEN) VALUES (0, 'LAND', '#', 'D=Deutschland' || CHR(27) || 'A=Österreich' || CHR(27) || 'CH=Schweiz');
+-- Postcodes the address screens' look-up (GLPLZSuchen) finds: PLZ is text and keeps its leading
+-- zero; ART 1 marks a PO-box postcode, which the look-up leaves out.
+INSERT INTO GLPLZ (LKZ, PLZ, NAME, ART) VALUES ('D', '04109', 'Leipzig', '0'), ('D', '01067', 'Dresden', '0');

@@ -356,31 +356,25 @@ Public Class GLScreensTests
         End Try
     End Sub
 
-    ' GLADRESSEN: a postcode with a leading zero, typed in a new address, fills its town from GLPLZ when the field is left.
+    ' GLADRESSEN: a postcode with a leading zero (sample GLPLZ row), typed in a new address, fills its town when the field is left.
     <Fact>
     Public Sub GLADRESSEN_fuellt_zur_Postleitzahl_mit_fuehrender_Null_den_Ort()
         Anmelden()
         GL.iBSVariable.GLDLLVar.AufrufAusDienst = False
-        Sql("DELETE FROM GLPLZ WHERE LKZ = ? AND NAME = ?", "D", "Leipzig")
-        Sql("INSERT INTO GLPLZ (LKZ, PLZ, NAME, ART) VALUES (?, ?, ?, ?)", "D", "04109", "Leipzig", "0")
-        Try
-            MitAntwort(DialogResult.OK,
-                Sub()
-                    Using frm As New GL.GLADRESSEN
-                        frm.Show()
-                        Application.DoEvents()
-                        Klick(frm, "btnNeu")
-                        Finde(Of Control)(frm, "utePLZ_STR").Focus()
-                        Finde(Of Control)(frm, "utePLZ_STR").Text = "04109"
-                        Application.DoEvents()
-                        Finde(Of Control)(frm, "uteORT").Focus()
-                        Application.DoEvents()
-                        Assert.Equal({"04109", "Leipzig"}, {Finde(Of Control)(frm, "utePLZ_STR").Text, Finde(Of Control)(frm, "uteORT").Text})
-                    End Using
-                End Sub)
-        Finally
-            Sql("DELETE FROM GLPLZ WHERE LKZ = ? AND NAME = ?", "D", "Leipzig")
-        End Try
+        MitAntwort(DialogResult.OK,
+            Sub()
+                Using frm As New GL.GLADRESSEN
+                    frm.Show()
+                    Application.DoEvents()
+                    Klick(frm, "btnNeu")
+                    Finde(Of Control)(frm, "utePLZ_STR").Focus()
+                    Finde(Of Control)(frm, "utePLZ_STR").Text = "04109"
+                    Application.DoEvents()
+                    Finde(Of Control)(frm, "uteORT").Focus()
+                    Application.DoEvents()
+                    Assert.Equal({"04109", "Leipzig"}, {Finde(Of Control)(frm, "utePLZ_STR").Text, Finde(Of Control)(frm, "uteORT").Text})
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
