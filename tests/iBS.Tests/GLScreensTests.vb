@@ -400,6 +400,27 @@ Public Class GLScreensTests
         Assert.Equal("http://maps.google.de/?&ie=iso&hl=de&q=Hauptstr+5%2b70173%2bStuttgart", File.ReadAllText(geoeffnet).Trim)
     End Sub
 
+    ' GLADRESSEN: a postcode with a leading zero (sample GLPLZ row), typed in a new address, fills its town when the field is left.
+    <Fact>
+    Public Sub GLADRESSEN_fuellt_zur_Postleitzahl_mit_fuehrender_Null_den_Ort()
+        Anmelden()
+        GL.iBSVariable.GLDLLVar.AufrufAusDienst = False
+        MitAntwort(DialogResult.OK,
+            Sub()
+                Using frm As New GL.GLADRESSEN
+                    frm.Show()
+                    Application.DoEvents()
+                    Klick(frm, "btnNeu")
+                    Finde(Of Control)(frm, "utePLZ_STR").Focus()
+                    Finde(Of Control)(frm, "utePLZ_STR").Text = "04109"
+                    Application.DoEvents()
+                    Finde(Of Control)(frm, "uteORT").Focus()
+                    Application.DoEvents()
+                    Assert.Equal({"04109", "Leipzig"}, {Finde(Of Control)(frm, "utePLZ_STR").Text, Finde(Of Control)(frm, "uteORT").Text})
+                End Using
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub GLADRESSENBRIEF_meldet_die_fehlende_Vorlage_und_schreibt_mit_Vorlage_die_Briefe_der_markierten_Adressen()
         Anmelden()
