@@ -503,7 +503,7 @@ Public Class B01Tests
 
     ' BIS990 (the information system, KABPR111's menu) shows the help text of a chosen topic from
     ' the info folder of the global settings (INFO); F11 keeps it as the user's RTF file in the
-    ' temp folder and hands it to WordPad (here a do-nothing one on PATH).
+    ' temp folder and hands it to WordPad (the Notepad stand-in, under that name beside BAR.exe).
     <Fact>
     Public Sub BIS990_zeigt_den_Hilfetext_des_gewaehlten_Themas_und_druckt_ihn()
         Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b01info")
@@ -511,11 +511,6 @@ Public Class B01Tests
         IO.File.WriteAllText(IO.Path.Combine(ordner, "BIS", "ALG", "Programmfavoriten.rtf"), "{\rtf1\ansi Favoriten anlegen\par}")
         Dim vorher As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'").Rows(0)(0))
         Sql(B03Tests.CnnKAIBS, "UPDATE KAVOR SET DRVOR = ? WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'", vorher & "INFO=" & ordner & Chr(27))
-        Dim wordpad As String = IO.Path.Combine(ordner, "WordPad")
-        IO.File.WriteAllText(wordpad, "#!/bin/sh" & vbLf & "exit 0" & vbLf)
-        Process.Start("chmod", "+x " & wordpad).WaitForExit()
-        Dim pfad As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", ordner & IO.Path.PathSeparator & pfad)
         Dim tmp As Object = B03Tests.Glob("TMPDIR")
         IO.File.Delete(IO.Path.Combine(ordner, "BIS_IBS.rtf"))
         Dim gezeigt As String = Nothing, gedruckt As String = Nothing
@@ -544,7 +539,6 @@ Public Class B01Tests
         Finally
             Sql(B03Tests.CnnKAIBS, "UPDATE KAVOR SET DRVOR = ? WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'", vorher)
             B03Tests.Glob("TMPDIR") = tmp
-            Environment.SetEnvironmentVariable("PATH", pfad)
         End Try
     End Sub
 

@@ -32,19 +32,6 @@ Public Class B02Tests
         obj.GetType().GetMethod(methode, Alle).Invoke(obj, args)
     End Sub
 
-    ''' <summary>
-    ''' Die Masken zeigen ihre Protokolle mit notepad.exe an, das es hier nicht gibt: ein Skript
-    ''' dieses Namens im PATH nimmt den Aufruf an.
-    ''' </summary>
-    Shared Sub New()
-        Dim ordner = IO.Path.Combine(IO.Path.GetTempPath(), "b02bin")
-        IO.Directory.CreateDirectory(ordner)
-        Dim editor = IO.Path.Combine(ordner, "notepad.exe")
-        IO.File.WriteAllText(editor, "#!/bin/sh" & vbLf & "exit 0" & vbLf)
-        Process.Start("chmod", "+x " & editor).WaitForExit()
-        Environment.SetEnvironmentVariable("PATH", ordner & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
-    End Sub
-
     ''' <summary>Das Testprojekt B02T (oder nummer) mit einer Normal- und einer Textpositionsart, ohne Positionen.</summary>
     Private Shared Sub Projekt(Optional nummer As String = "B02T")
         For Each t In {"KABPOS", "KABPOA"}

@@ -614,7 +614,9 @@ Public Class B03Tests
                                           "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, RAF, FAK, LEI, KOS, STD) VALUES (1, 'B03A', '" & OZ & "', 1, 'Mauern', 'm2', '0,5*2', 1, 1, 60, 0.8)",
                                           "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, FAK, LEI, KOS, STD) VALUES (1, 'B03A', '" & OZ & "', 2, 'Steine', 'm2', 1, 1, 20, 0)",
                                           "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, ME, FAK, LEI, KOS, STD) VALUES (1, 'B03A', '" & OZ & "', 2, 1, '2', 'KS-Stein', 'St', 1, 1, 20, 0)",
-                                          "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, FAK, LEI, KOS, STD) VALUES (1, 'B03B', '" & OZ & "', 9, 'Alt', 'm2', 1, 1, 1, 0)"}
+                                          "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, FAK, LEI, KOS, STD) VALUES (1, 'B03B', '" & OZ & "', 9, 'Alt', 'm2', 1, 1, 1, 0)",
+                                          "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B03B'",
+                                          "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS) VALUES (1, 'B03B', 'A', '2', 'Stoffe', 'Stoffe', 'M', 'S', 'F')"}
                 Using cmd As New OdbcCommand(befehl, cnn)
                     cmd.ExecuteNonQuery()
                 End Using
@@ -644,16 +646,15 @@ Public Class B03Tests
                    z.ActiveRow = z.Rows(0)
                    taste(q, Keys.Space)
                End Sub)
-        ' F8 ends in opening the protocol with notepad, which Mono cannot start here.
+        ' F8 shows the protocol in Notepad (the stand-in) and opens KABZG220 on the target's cost types.
         l.Dann(Sub() CType(Teil(l.Offen("KABKA215"), "F8"), Control).GetType().GetMethod("PerformClick").Invoke(Teil(l.Offen("KABKA215"), "F8"), Nothing))
         Dim zeilen As String() = Nothing
         l.Dann(Sub()
                    ' Read before KABPR111 closes: its end deletes the user's files in TMPDIR.
                    zeilen = IO.File.ReadAllLines(protokoll)
-                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Name = "KABZG220" OrElse x.Name = "KABKA215").Reverse.ToList
-                       f.Close()
-                   Next
+                   l.Offen("KABZG220").Close()
                End Sub)
+        l.Dann(Sub() l.Offen("KABKA215").Close())
         l.Starte("KABPR111")
         Dim tl = Abfrage(CnnKAIBS, "SELECT NR, BEZ, RAF, KOS FROM KABTL WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ? ORDER BY NR", 1, "B03B", OZ)
         Assert.Equal({"1 Mauern 0,5*2 60", "2 Steine  20"}, tl.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & " " & CStr(If(r(1), "")).Trim & " " & If(r(2) Is DBNull.Value, "", CStr(r(2))) & " " & CDec(r(3)).ToString("0")))
@@ -692,7 +693,7 @@ Public Class B03Tests
                    Teil(l.Haupt, "H_NUMMER").Value = "B03T"
                End Sub)
         l.Dann(Sub() CType(Teil(l.Haupt, "tsb_POSUCH"), ToolStripItem).PerformClick())
-        ' Enter ends in opening the list with notepad, which Mono cannot start here.
+        ' Enter ends in showing the list in Notepad (the stand-in).
         l.Dann(Sub()
                    Dim f = l.Offen("POSUCH")
                    CType(Teil(f, "tsm_U"), ToolStripMenuItem).PerformClick()

@@ -820,7 +820,7 @@ Public Class B05Tests
     ' KABKO113's cost reconciliation (tsb_KOAB_PR), opened from KABPR111's menu on the target
     ' project B05C with the source B05R: each target position takes the sub-items (KABTL) and
     ' cost records (KABEKT) of the source position with its number in place of its own, and the
-    ' log is written to TMPDIR; the log's viewer (notepad) cannot be started under Mono here.
+    ' log is written to TMPDIR and shown in Notepad (the stand-in) before KABZG220 opens.
     <Fact>
     Public Sub Cost_reconciliation_replaces_the_target_positions_sub_items_by_the_sources()
         Projekt("B05C")
@@ -833,6 +833,9 @@ Public Class B05Tests
                                    "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, ART, STAMM, KOS, STD) VALUES (1, 'B05R', ?, 1, 1, 'G', 'G', '100', 80, 0.4)"}
             B03Tests.Abfrage(CnnKAIBS, sql, oz)
         Next
+        ' The target's cost types, which KABZG220 shows after the log.
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B05C'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS) VALUES (1, 'B05C', 'A', '1', 'Lohnkosten', 'Lohn', 'L', 'S', 'F')")
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05C_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp)
         Dim protokoll As String = ""
@@ -840,11 +843,11 @@ Public Class B05Tests
         Oeffne(l, "B05C", "B05R")
         l.Dann(Sub()
                    B03Tests.Glob("TMPDIR") = tmp
-                   Try
-                       CType(B03Tests.Teil(l.Offen("KABKO113"), "tsb_KOAB_PR"), ToolStripButton).PerformClick()
-                   Catch ex As System.ComponentModel.Win32Exception
-                   End Try
+                   CType(B03Tests.Teil(l.Offen("KABKO113"), "tsb_KOAB_PR"), ToolStripButton).PerformClick()
+               End Sub)
+        l.Dann(Sub()
                    protokoll = IO.File.ReadAllText(IO.Directory.GetFiles(tmp, "*Protokoll_Kostenabgleich_IBS.txt").Single)
+                   l.Offen("KABZG220").Close()
                End Sub)
         l.Dann(Sub() l.Offen("KABKO113").Close())
         l.Starte("KABPR111")

@@ -379,11 +379,7 @@ Public Class B06Tests
         l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_KABLE220"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABLE220")
-                   Try
-                       schritt(f)
-                   Catch ex As TargetInvocationException When TypeOf ex.InnerException Is System.ComponentModel.Win32Exception
-                       ' The log opens in notepad.exe, which Mono cannot start here.
-                   End Try
+                   schritt(f)
                    f.Close()
                End Sub)
         l.Dann(Sub() l.Offen("KABEN220").Close())

@@ -588,6 +588,75 @@ Public Class B08Tests
         Assert.Equal({"Beton/10", "Schalung/45"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & "/" & CDec(r(1)).ToString("0")).ToArray)
     End Sub
 
+    ' The offer print as above with the option "EP=0 überlesen" ticked in KAL250's options menu:
+    ' F8 counts it among the notices, and OK (F1) writes them to TMPDIR\KAL250_<user>.txt and
+    ' starts Notepad with it (the stand-in beside BAR.exe: its window shows the file's text on the
+    ' display); the offer is printed to PDF after it.
+    <Fact>
+    Public Sub Offer_print_F8_shows_the_notices_in_Notepad_and_prints_the_offer()
+        Angebot()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B08H_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL250_STD.LST", "")
+        Dim hinweise As String = Nothing, pdf As Boolean = False
+        Dim l As B03Tests.Lauf = Angebotsdruck(tmp, Sub(lauf, f)
+                                                        CType(B03Tests.Teil(f, "tsm_EP0"), ToolStripMenuItem).PerformClick()
+                                                        B03Tests.Teil(f, "CB_PDF").Checked = True
+                                                        Klick(f, "F8")
+                                                    End Sub)
+        l.Dann(Sub()
+                   ' KABPR111 clears the temporary folder when it closes: the files are read before.
+                   pdf = IO.File.Exists(tmp & "KAL250_IBS.PDF")
+                   hinweise = IO.File.ReadAllText(tmp & "KAL250_IBS.txt")
+                   If l.Offen("KAL250") IsNot Nothing Then l.Offen("KAL250").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Dim namen As New List(Of String)
+        For i As Integer = 1 To 40
+            namen = Fensternamen(XOpenDisplay(IntPtr.Zero), IntPtr.Zero)
+            If namen.Contains(hinweise) Then Exit For
+            Threading.Thread.Sleep(250)
+        Next
+        For Each p As String In IO.Directory.GetDirectories("/proc").Select(Function(d) IO.Path.GetFileName(d)).Where(Function(d) d.All(AddressOf Char.IsDigit))
+            Try
+                If IO.File.ReadAllText("/proc/" & p & "/cmdline").Contains(tmp) Then Process.GetProcessById(CInt(p)).Kill()
+            Catch ex As Exception
+            End Try
+        Next
+        IO.Directory.Delete(tmp, True)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Hinweise aufgelistet worden!"))
+        Assert.Contains("Die Option 'EP = 0 überlesen' ist aktiviert!", hinweise)
+        Assert.True(pdf)
+        Assert.Contains(hinweise, namen)
+    End Sub
+
+    <Runtime.InteropServices.DllImport("libX11.so.6")> Private Shared Function XOpenDisplay(ByVal name As IntPtr) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11.so.6")> Private Shared Function XDefaultRootWindow(ByVal d As IntPtr) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11.so.6")> Private Shared Function XQueryTree(ByVal d As IntPtr, ByVal w As IntPtr, ByRef root As IntPtr, ByRef parent As IntPtr, ByRef children As IntPtr, ByRef n As Integer) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libX11.so.6")> Private Shared Function XFetchName(ByVal d As IntPtr, ByVal w As IntPtr, ByRef name As IntPtr) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libX11.so.6")> Private Shared Function XCloseDisplay(ByVal d As IntPtr) As Integer
+    End Function
+
+    ''' <summary>
+    ''' The names of all windows on the display below w (the root window for Zero), the display
+    ''' closed at the end: Mono's Windows Forms name each control's window with its text.
+    ''' </summary>
+    Private Shared Function Fensternamen(ByVal dpy As IntPtr, ByVal w As IntPtr) As List(Of String)
+        Dim namen As New List(Of String), r, p, kinder, name As IntPtr, n As Integer
+        XQueryTree(dpy, If(w = IntPtr.Zero, XDefaultRootWindow(dpy), w), r, p, kinder, n)
+        For i As Integer = 0 To n - 1
+            Dim k As IntPtr = Runtime.InteropServices.Marshal.ReadIntPtr(kinder, i * IntPtr.Size)
+            If XFetchName(dpy, k, name) <> 0 AndAlso name <> IntPtr.Zero Then namen.Add(Runtime.InteropServices.Marshal.PtrToStringAnsi(name))
+            namen.AddRange(Fensternamen(dpy, k))
+        Next
+        If w = IntPtr.Zero Then XCloseDisplay(dpy)
+        Return namen
+    End Function
+
     ' KAL250TX (text modules), opened with B_ANFANG in KAL250: it lists the text modules of all
     ' firms (KASTEX, firm 0) with number and keyword; F8 takes the chosen one, whose text KAL250
     ' puts into the offer's opening text.

@@ -484,8 +484,6 @@ Public Class B09Tests
     <Fact>
     Public Sub Address_list_moves_the_marked_lines_to_another_sheet()
         Aufmass("NK2_RUND=F")
-        ' B02Tests puts a do-nothing notepad.exe on PATH for the protocol the screen shows.
-        Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(B02Tests).TypeHandle)
         Dim l As New B03Tests.Lauf
         l.Dann(Sub()
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
