@@ -19,12 +19,14 @@ INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABPS115', 'IBS', 'tsm_TT
 DELETE FROM KASSDA WHERE FIRMA = 1 AND NUMMER IN ('L', 'M', 'G');
 INSERT INTO KASSDA (FIRMA, NUMMER, TABELLE, BEZ, RART) VALUES (1, 'L', 'L', 'Lohn', 'S'), (1, 'M', 'M', 'Material', 'M'), (1, 'G', 'G', 'Geräte', 'L');
 -- KABEN220 builds its labour, equipment, material and sub-item trees from catalogue 1 and
--- warns at every start while one of them is empty.
+-- warns at every start while one of them is empty. Labour and material carry the cost types
+-- (KASKOA 1 wage, 2 material) that KASLO024 and KASMA020 give a new entry and KASTL030 reads,
+-- with their prices (hours per unit, material price).
 DELETE FROM KASLON WHERE FIRMA = 1 AND KATALOG = '1' AND NUMMER = '100';
-INSERT INTO KASLON (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, '1', '100', 'Facharbeiter', 'h');
+INSERT INTO KASLON (FIRMA, KATALOG, NUMMER, BEZ, ME, KA, STD) VALUES (1, '1', '100', 'Facharbeiter', 'h', '1', 1);
 DELETE FROM KASGER WHERE FIRMA = 1 AND KATALOG = '1' AND NUMMER = '100';
 INSERT INTO KASGER (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, '1', '100', 'Bagger', 'h');
 DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = '1' AND NUMMER = '100';
-INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, BEZ, ME) VALUES (1, '1', '100', 'Beton', 'Beton C25/30', 'm3');
+INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, BEZ, ME, KA, KPREIS) VALUES (1, '1', '100', 'Beton', 'Beton C25/30', 'm3', '2', 95);
 DELETE FROM KASTL WHERE FIRMA = 1 AND KATALOG = '1' AND NUMMER = '100';
 INSERT INTO KASTL (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, '1', '100', 'Mauerwerk', 'm2');

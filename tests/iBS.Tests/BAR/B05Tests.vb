@@ -242,6 +242,42 @@ Public Class B05Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KAL113 on fresh sample data, opened twice in a row from KABPR111's menu for B0708: it offers
+    ' the sample template KAL113 (db/ka_home/DRUCKVORLAGEN), and F8 with PDF and short texts ticked
+    ' prints the positions and closes it. F8's print loop lets the timer go on (DoEvents): the PDF
+    ' is read when the print has ended.
+    <Fact>
+    Public Sub Position_print_prints_twice_with_the_sample_template()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05Z_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim texte As New List(Of String)
+        Dim fertig As Boolean = False
+        Dim l As New B03Tests.Lauf
+        Dim oeffne As Action = Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KAL113"))
+        Dim drucke As Action = Sub()
+                                   fertig = False
+                                   B03Tests.Teil(l.Offen("KAL113"), "CB_PDF").Checked = True
+                                   B03Tests.Teil(l.Offen("KAL113"), "CB_KT").Checked = True
+                                   Klick(B03Tests.Teil(l.Offen("KAL113"), "F8"))
+                                   fertig = True
+                               End Sub
+        Dim lies As Action = Nothing
+        lies = Sub()
+                   If Not fertig Then l.Dann(lies) : Exit Sub
+                   texte.Add(If(IO.File.Exists(tmp & "KAL113_IBS.PDF"), PdfText(tmp & "KAL113_IBS.PDF"), ""))
+                   IO.File.Delete(tmp & "KAL113_IBS.PDF")
+                   If l.Offen("KAL113") IsNot Nothing Then l.Offen("KAL113").Close()
+                   If texte.Count < 2 AndAlso texte(0) <> "" Then l.Dann(oeffne).Dann(drucke).Dann(lies)
+               End Sub
+        l.Dann(Sub() B03Tests.Glob("TMPDIR") = tmp)
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(oeffne).Dann(drucke).Dann(lies)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("keine Druckvorlage"))
+        Assert.Equal(2, texte.Where(Function(t) t.Contains("Beton C25/30")).Count)
+    End Sub
+
     ' KAL113 with "Wie in Rechnung" and sums, for B0708 given VAT key 2 (7 %) in KABPR111 (F8
     ' saves it) and the invoice price 80 for 01.0010 (12,5 m3) in KABPO113: the total line and
     ' the header sums carry the project's rate, its VAT and the net.

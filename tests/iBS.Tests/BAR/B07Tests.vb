@@ -1027,6 +1027,47 @@ Public Class B07Tests
         Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
+    ' KABUR255 on fresh sample data, opened from KABPR111's menu for B0708: F11 offers the sample
+    ' template KABUR220 (db/ka_home/DRUCKVORLAGEN) and F8 with PDF chosen prints; the second F11
+    ' and F8 print again. F8's recalculation (KABNR220) runs a dialog's loop, where the timer goes
+    ' on: each step waits for the print to end before the next F11.
+    <Fact>
+    Public Sub Original_costing_prints_twice_with_the_sample_template()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07U_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim seiten As New List(Of Integer)
+        Dim fertig As Boolean = False
+        Dim l As New B03Tests.Lauf
+        Dim drucke As Action = Sub()
+                                   Dim f As Form = l.Offen("KABUR255")
+                                   fertig = False
+                                   B03Tests.Teil(f, "F11").PerformClick()
+                                   B03Tests.Teil(f, "CB_PDF").Checked = True
+                                   B03Tests.Teil(f, "F8").PerformClick()
+                                   fertig = True
+                               End Sub
+        Dim lies As Action = Nothing
+        lies = Sub()
+                   If Not fertig Then l.Dann(lies) : Exit Sub
+                   seiten.Add(0)
+                   If IO.File.Exists(tmp & "KABUR220_IBS.PDF") Then
+                       Using pdf = PdfSharp.Pdf.IO.PdfReader.Open(tmp & "KABUR220_IBS.PDF", PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                           seiten(seiten.Count - 1) = pdf.PageCount
+                       End Using
+                       IO.File.Delete(tmp & "KABUR220_IBS.PDF")
+                   End If
+                   If seiten.Count < 2 Then l.Dann(drucke).Dann(lies) Else l.Offen("KABUR255").Close()
+               End Sub
+        l.Dann(Sub() B03Tests.Glob("TMPDIR") = tmp)
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABUR255"), ToolStripMenuItem).PerformClick())
+        l.Dann(drucke).Dann(lies)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("keine Druckvorlage"))
+        Assert.Equal(2, seiten.Where(Function(n) n > 0).Count)
+    End Sub
+
     ' KAL285 (price comparison print), opened from KABPR111's menu with a template: a click ticks
     ' the project's trade and F8 with PDF chosen prints it to KAL285_<user>.PDF in TMPDIR.
     <Fact>

@@ -519,18 +519,11 @@ Public Class B11Tests
     <Fact>
     Public Sub KASTL030_new_sub_item_is_saved_with_two_cost_lines()
         Ausfuehren("DELETE FROM KASEKT WHERE FIRMA = 1 AND KATALOG = 'B11S'")
-        Dim waehle = Sub(f As Form, art As String, liste As String)
-                         CType(B03Tests.Teil(f, art), CheckBox).Checked = True
-                         GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, art), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
-                         Dim grid = CType(B03Tests.Teil(f, liste), UltraGrid)
-                         grid.ActiveRow = grid.Rows(0)
-                         GetType(Control).GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, 5, 30, 0)})
-                     End Sub
         Dim l = NeuerEintrag("KASTL030", "B11S", New Dictionary(Of String, Object) From {{"BEZ", "Putz B11"}, {"H_ME", "m2"}},
                              nach:=Sub(f)
                                        Ausfuehren("UPDATE KASLON SET KA = '1', STD = 0.5 WHERE FIRMA = 1 AND KATALOG = 'B11L'", "UPDATE KASMAT SET KA = '2', KPREIS = 12 WHERE FIRMA = 1 AND KATALOG = 'B11M'")
-                                       waehle(f, "CB_LO", "LOANZ")
-                                       waehle(f, "CB_MA", "MAANZ")
+                                       Waehle(f, "CB_LO", "LOANZ")
+                                       Waehle(f, "CB_MA", "MAANZ")
                                    End Sub)
         Assert.Empty(l.Fehler)
         Dim tl As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, ME FROM KASTL WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = ?", "B11S", "B11S")
@@ -539,6 +532,40 @@ Public Class B11Tests
         Assert.Equal("m2", CStr(tl.Rows(0)("ME")))
         Dim ek = B03Tests.Abfrage(CnnKAIBS, "SELECT EKT, ART, BEZ FROM KASEKT WHERE FIRMA = 1 AND KATALOG = 'B11S' AND NUMMER = 'B11S' ORDER BY EKT")
         Assert.Equal({"1 L Helfer", "2 M Sand"}, ek.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & " " & CStr(r(1)) & " " & CStr(r(2))).ToArray)
+    End Sub
+
+    ''' <summary>KASTL030: ticks the kind art and double-clicks the first entry of its list, which adds a cost line.</summary>
+    Private Shared Sub Waehle(f As Form, art As String, liste As String)
+        CType(B03Tests.Teil(f, art), CheckBox).Checked = True
+        GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, art), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+        Dim grid = CType(B03Tests.Teil(f, liste), UltraGrid)
+        grid.ActiveRow = grid.Rows(0)
+        GetType(Control).GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, 5, 30, 0)})
+    End Sub
+
+    ' KASTL030 on fresh sample data (catalogue 1): a new sub-item built from the sample's labour
+    ' 100 and material 100 books them to their cost types (KASKOA 1 wage, 2 material, as KASLO024
+    ' and KASMA020 give a new entry) and is saved with both cost lines and their prices.
+    <Fact>
+    Public Sub KASTL030_sub_item_from_the_sample_labour_and_material_is_saved()
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASTL030"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASTL030"), "H_NUMMER").Value = "B11P"
+                   Taste(B03Tests.Teil(l.Offen("KASTL030"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Waehle(l.Offen("KASTL030"), "CB_LO", "LOANZ")
+                   Waehle(l.Offen("KASTL030"), "CB_MA", "MAANZ")
+                   B03Tests.Teil(l.Offen("KASTL030"), "BEZ").Value = "Betonwand"
+                   Klick(l.Offen("KASTL030"), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASTL030").Close())
+        l.Starte("KABPR111")
+        Dim ek = B03Tests.Abfrage(CnnKAIBS, "SELECT EKT, ART, BEZ, KA, STD, KOS FROM KASEKT WHERE FIRMA = 1 AND NUMMER = 'B11P' ORDER BY EKT")
+        Assert.Empty(l.Fehler)
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("Kostenart"))
+        Assert.Equal({"1 L Facharbeiter KA 1 1 h", "2 M Beton KA 2 95"}, ek.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r("EKT"), r("ART"), r("BEZ"), "KA", r("KA"), If(CStr(r("ART")) = "L", CDec(r("STD")).ToString("0.##") & " h", CDec(r("KOS")).ToString("0.##")))).ToArray)
     End Sub
 
     ' KASMA020 after the sub-item above (labour line L A, material line M A): a changed price of
