@@ -253,14 +253,18 @@ Public Class B05Tests
         Dim texte As New List(Of String)
         Dim fertig As Boolean = False
         Dim l As New B03Tests.Lauf
-        Dim oeffne As Action = Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KAL113"))
-        Dim drucke As Action = Sub()
+        Dim oeffne As Action = Sub()
                                    fertig = False
-                                   B03Tests.Teil(l.Offen("KAL113"), "CB_PDF").Checked = True
-                                   B03Tests.Teil(l.Offen("KAL113"), "CB_KT").Checked = True
-                                   Klick(B03Tests.Teil(l.Offen("KAL113"), "F8"))
-                                   fertig = True
+                                   Klick(B03Tests.Teil(l.Haupt, "tsm_KAL113"))
                                End Sub
+        Dim drucke As Action = Nothing
+        drucke = Sub()
+                     If l.Offen("KAL113") Is Nothing OrElse Not l.Offen("KAL113").Visible Then l.Dann(drucke) : Exit Sub
+                     B03Tests.Teil(l.Offen("KAL113"), "CB_PDF").Checked = True
+                     B03Tests.Teil(l.Offen("KAL113"), "CB_KT").Checked = True
+                     Klick(B03Tests.Teil(l.Offen("KAL113"), "F8"))
+                     fertig = True
+                 End Sub
         Dim lies As Action = Nothing
         lies = Sub()
                    If Not fertig Then l.Dann(lies) : Exit Sub
