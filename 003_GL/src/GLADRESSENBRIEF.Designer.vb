@@ -419,6 +419,8 @@ Partial Class GLADRESSENBRIEF
         Me.Controls.Add(Me.statusstripBottom)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "GLADRESSENBRIEF"
+        ' Placed by Load (at the menu's start position), not centred on the menu as the base form's CenterParent would have Mono do after Load.
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "Briefe schreiben"
         Me.Controls.SetChildIndex(Me.statusstripBottom, 0)
         Me.Controls.SetChildIndex(Me.mnuPGM, 0)

@@ -124,6 +124,19 @@ namespace Infragistics.Win.UltraWinGrid
 				EditingControlShowing += (s, e) => { e.Control.KeyDown -= EditorKeyDown; e.Control.KeyDown += EditorKeyDown; };
 			}
 
+			/// <summary>
+			/// Mono ends the edit as the grid is left, before the focus moves on: the cell's editor went with the window's
+			/// focus, and the control being entered (clicked or tabbed to) got none. The grid holds it until then.
+			/// </summary>
+			protected override void OnLeave(EventArgs e)
+			{
+				if (EditingControl != null && EditingControl.Focused && SetFocus != null) SetFocus.Invoke(null, new object[] { Handle });
+				base.OnLeave(e);
+			}
+
+			private static readonly System.Reflection.MethodInfo SetFocus = typeof(Control).Assembly.GetType("System.Windows.Forms.XplatUI")
+				?.GetMethod("SetFocus", System.Reflection.BindingFlags.Static | System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Public);
+
 			protected override bool ProcessDataGridViewKey(KeyEventArgs e)
 			{
 				KeyDownFirst(e);
@@ -307,9 +320,10 @@ namespace Infragistics.Win.UltraWinGrid
 		internal void SetActiveCore(UltraGridRow row, UltraGridCell cell)
 		{
 			if (cell != activeCell && activeCell != null && !OnBeforeCellDeactivate()) return;
-			// The edit of the cell being left ends while it is still the active cell.
-			if (cell != activeCell && !syncing && View.IsCurrentCellInEditMode) View.EndEdit();
+			// The edit of the cell being left ends while it is still the active cell; a cell that a handler activates
+			// as the edit ends (KABEN220's cost type activates the amount) is the one that stays active.
 			UltraGridCell oldCell = activeCell;
+			if (cell != activeCell && !syncing && View.IsCurrentCellInEditMode && View.EndEdit() && activeCell != oldCell) return;
 			if (row != activeRow)
 			{
 				if (row != null && !OnBeforeRowActivate(row)) return;

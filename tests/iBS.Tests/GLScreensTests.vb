@@ -1287,4 +1287,63 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    ' GLADRESSENBRIEF from GLADRESSEN's menu (Programme > Serienbriefe und Aufkleber), as the program
+    ' starts it from KABPR111: the window opens on the screen; "Neuer Text", a name typed into the text
+    ' list's new row, a click into the text editor, the letter typed there and "Text speichern" store a
+    ' text, and two texts made so are listed again.
+    <Fact>
+    Public Sub GLADRESSENBRIEF_aus_GLADRESSEN_speichert_zwei_getippte_neue_Texte()
+        Dim leer = Sub() B03Tests.Abfrage(B03Tests.CnnDBIBS, "DELETE FROM GLRTFTEXT WHERE PROGRAMM = 'GLADRESSENBRIEF'")
+        leer()
+        Dim l As New B03Tests.Lauf
+        Dim sichtbar As Boolean, liste As String = ""
+        l.Dann(Sub()
+                   ' The program tables BAR's start makes (iBSStartSettings), through which GL's menus start their screens.
+                   Dim ds As DataSet = New BAR.AppVariable().dsiBS
+                   ds.Tables.Add("PGM").Columns.Add("NAME") : ds.Tables("PGM").Columns.Add("BEZ")
+                   ds.Tables.Add("AKTIVEPGM").Columns.Add("NAME") : ds.Tables("AKTIVEPGM").Columns.Add("FORM", GetType(Object)) : ds.Tables("AKTIVEPGM").Columns.Add("MENUITEM", GetType(Object))
+                   CType(B03Tests.Teil(l.Haupt, "tsm_GLADRESSEN"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("GLADRESSEN"), "tsmiGLAdressenBriefe"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("GLADRESSENBRIEF")
+                   sichtbar = Screen.FromControl(f).WorkingArea.Contains(f.Location)
+                   Dim reiter As Object = Finde(Of Control)(f, "utcPGM")
+                   reiter.SelectedTab = reiter.Tabs(1)
+                   For Each name In {"Serienbrief 1", "Serienbrief 2"}
+                       Klick(f, "btnNeu")
+                       Schreibe(f, name)
+                       MausKlick(Finde(Of Control)(f, "LLRTFCTexte"))
+                       Schreibe(f, "Sehr geehrte Damen und Herren")
+                       Klick(f, "btnTextSpeichern")
+                   Next
+                   liste = String.Join(",", Finde(Of UltraGrid)(f, "ugTexte").Rows.Cast(Of UltraGridRow)().Select(Function(r) CStr(r.Cells("BEZ").Value)))
+                   f.Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("GLADRESSEN").Close())
+        l.Starte("KABPR111")
+        Dim gespeichert As String = String.Join(",", B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT BEZ, RTFTEXT FROM GLRTFTEXT WHERE PROGRAMM = 'GLADRESSENBRIEF' ORDER BY LFDNR").Rows.Cast(Of DataRow).Select(Function(r) r(0) & If(CStr(r(1)).Contains("Sehr geehrte"), "+Text", "")))
+        leer()
+        Assert.Empty(l.Meldungen)
+        Assert.True(sichtbar, "the window opens off the screen")
+        Assert.Equal({"Serienbrief 1,Serienbrief 2", "Serienbrief 1+Text,Serienbrief 2+Text"}, {liste, gespeichert})
+    End Sub
+
+    ''' <summary>Types text as the keyboard does: each character goes to the control of the window that has the focus, if one has.</summary>
+    Private Shared Sub Schreibe(frm As Form, text As String)
+        For Each c As Char In text
+            Dim ziel As Control = ScreenControlsTests.Fokus(frm)
+            If ziel IsNot Nothing Then GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ziel, {Message.Create(ziel.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})      ' WM_CHAR
+        Next
+    End Sub
+
+    ''' <summary>A click of the left mouse button into the middle of a control, as the window system hands it on.</summary>
+    Private Shared Sub MausKlick(ctl As Control)
+        Dim punkt As New IntPtr((ctl.Height \ 2) << 16 Or (ctl.Width \ 2))
+        For Each m In {&H201, &H202}      ' WM_LBUTTONDOWN, WM_LBUTTONUP
+            GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {Message.Create(ctl.Handle, m, New IntPtr(If(m = &H201, 1, 0)), punkt)})
+        Next
+        Application.DoEvents()
+    End Sub
+
 End Class

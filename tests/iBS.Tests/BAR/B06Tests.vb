@@ -728,4 +728,45 @@ Public Class B06Tests
         Assert.Equal({zelle, "True"}, {aktiv, offen.ToString})
     End Sub
 
+    ' KABEN220 on the sample project B0708, in a new cost element row: cost type 2 (material, an
+    ' amount) and Enter lead to the amount KOS, which the screen activates as the cost type's edit
+    ' ends (it disables the hours STD, the next cell by tab); 90 typed there, Enter and F8 store the
+    ' element with 90.
+    <Fact>
+    Public Sub Detail_costing_Enter_on_an_amount_cost_type_goes_to_the_amount()
+        Dim leer = Sub() B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
+        leer()
+        Dim l As New B03Tests.Lauf
+        Dim aktiv As String = ""
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABEN220")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEN220")
+                   Dim grid As UltraGrid = CType(B03Tests.Teil(f, "EKEIN"), UltraGrid)
+                   Dim view As DataGridView = CType(grid.Controls(0), DataGridView)
+                   B07Tests.Klicke(grid, 0, "KA_")
+                   Tippe(view, "2")
+                   B07Tests.Taste(If(view.EditingControl, view), Keys.Enter)
+                   aktiv = grid.ActiveCell.Column.Key
+                   Tippe(view, "90")
+                   B07Tests.Taste(If(view.EditingControl, view), Keys.Enter)
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Starte("KABPR111")
+        Dim ekt As String = String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT KA, KOS FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B0708'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.##")))
+        leer()
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"KOS", "2=90"}, {aktiv, ekt})
+    End Sub
+
+    ''' <summary>Types text as the keyboard does into the grid's view or, while a cell is edited, its editor: each key down, then its character.</summary>
+    Private Shared Sub Tippe(view As DataGridView, text As String)
+        For Each c As Char In text
+            B07Tests.Taste(If(view.EditingControl, view), CType(AscW(Char.ToUpper(c)), Keys))
+            Dim ziel As Control = If(view.EditingControl, view)
+            GetType(Control).GetMethod("WndProc", Alle).Invoke(ziel, {Message.Create(ziel.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})      ' WM_CHAR
+        Next
+    End Sub
+
 End Class
