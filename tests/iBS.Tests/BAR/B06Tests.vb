@@ -734,7 +734,10 @@ Public Class B06Tests
     ' element with 90.
     <Fact>
     Public Sub Detail_costing_Enter_on_an_amount_cost_type_goes_to_the_amount()
-        Dim leer = Sub() B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
+        Dim leer = Sub()
+                       B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
+                       B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
+                   End Sub
         leer()
         Dim l As New B03Tests.Lauf
         Dim aktiv As String = ""
