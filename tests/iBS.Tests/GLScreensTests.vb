@@ -1321,7 +1321,11 @@ Public Class GLScreensTests
                    f.Close()
                End Sub)
         l.Dann(Sub() l.Offen("GLADRESSEN").Close())
+        ' Without the sign-on's menu of an earlier test of the class (StandardMenue 111), whose question on closing KABPR111 the run's end would not answer.
+        Dim menue As Object = B03Tests.Glob("StandardMenue")
+        B03Tests.Glob("StandardMenue") = ""
         l.Starte("KABPR111")
+        B03Tests.Glob("StandardMenue") = menue
         Dim gespeichert As String = String.Join(",", B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT BEZ, RTFTEXT FROM GLRTFTEXT WHERE PROGRAMM = 'GLADRESSENBRIEF' ORDER BY LFDNR").Rows.Cast(Of DataRow).Select(Function(r) r(0) & If(CStr(r(1)).Contains("Sehr geehrte"), "+Text", "")))
         leer()
         Assert.Empty(l.Meldungen)
