@@ -1571,8 +1571,6 @@ Partial Public Class GLADRESSENBRIEF
 
             End If
 
-            ' The saved text is no longer pending: the list takes rows again (the next "Neuer Text").
-            ugTexte.Enabled = True
             ' Reloading by LFDNR reactivates the saved text, and ugTexte_AfterRowActivate reads it
             ' back.
             Lade_ugTexte(LFDNR)

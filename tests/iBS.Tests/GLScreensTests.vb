@@ -1354,8 +1354,8 @@ Public Class GLScreensTests
 
     ' GLADRESSENBRIEF from GLADRESSEN's menu (Programme > Serienbriefe und Aufkleber), as the program
     ' starts it from KABPR111: the window opens on the screen; "Neuer Text", a name typed into the text
-    ' list's new row, a click into the text editor, the letter typed there and "Text speichern" store a
-    ' text, and two texts made so are listed again.
+    ' list's new row, a click into the text editor, the letter typed there, "Text speichern" and "Abbruch"
+    ' store a text, and two texts made so are listed again.
     <Fact>
     Public Sub GLADRESSENBRIEF_aus_GLADRESSEN_speichert_zwei_getippte_neue_Texte()
         Dim leer = Sub() B03Tests.Abfrage(B03Tests.CnnDBIBS, "DELETE FROM GLRTFTEXT WHERE PROGRAMM = 'GLADRESSENBRIEF'")
@@ -1381,6 +1381,7 @@ Public Class GLScreensTests
                        MausKlick(Finde(Of Control)(f, "LLRTFCTexte"))
                        Schreibe(f, "Sehr geehrte Damen und Herren")
                        Klick(f, "btnTextSpeichern")
+                       Klick(f, "btnEnde")      ' It reads "Abbruch" after the typing: the edit ends, the list takes the next new text.
                    Next
                    liste = String.Join(",", Finde(Of UltraGrid)(f, "ugTexte").Rows.Cast(Of UltraGridRow)().Select(Function(r) CStr(r.Cells("BEZ").Value)))
                    f.Close()
