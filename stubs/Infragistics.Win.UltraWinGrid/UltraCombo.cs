@@ -28,6 +28,8 @@ namespace Infragistics.Win.UltraWinGrid
 			Controls.Remove(View);
 			box = new ComboBox { Dock = DockStyle.Fill, DropDownStyle = ComboBoxStyle.DropDown, IntegralHeight = false };
 			Controls.Add(box);
+			// The user types into the box: Tab and the code's Focus reach it, not the control around it.
+			SetStyle(ControlStyles.Selectable, false);
 			Height = box.PreferredHeight;
 			box.SelectedIndexChanged += (s, e) => { if (!filling) SelectRow(box.SelectedIndex >= 0 ? ViewRow(box.SelectedIndex) : null, true); };
 			box.TextChanged += (s, e) => { if (!filling) OnTextChanged(e); };
@@ -43,6 +45,8 @@ namespace Infragistics.Win.UltraWinGrid
 			box.KeyPress += (s, e) => OnKeyPress(e);
 			box.Enter += (s, e) => OnEnter(e);
 		}
+
+		protected override void OnGotFocus(EventArgs e) { base.OnGotFocus(e); box.Focus(); }
 
 		public string ValueMember
 		{

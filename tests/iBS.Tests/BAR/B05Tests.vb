@@ -370,6 +370,26 @@ Public Class B05Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KABPO113 opened from KABPR111's menu for the sample project B0708, on its position 01.0010
+    ' (m3): Enter in the quantity puts the cursor into the unit field, the unit typed there is
+    ' stored with F8, clicked with the mouse.
+    <Fact>
+    Public Sub Positions_F8_saves_the_unit_typed_after_the_quantity()
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABPO113")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPO113")
+                   CType(B03Tests.Teil(f, "LV_MENGE"), Control).Focus()
+                   B07Tests.Taste(ScreenControlsTests.Fokus(f), Keys.Enter)
+                   ScreenControlsTests.Schreibe(f, "m2")
+                   B10Tests.Maus(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABPO113").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("m2", B03Tests.Abfrage(CnnKAIBS, "SELECT DIM FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND OZ = '   :   :   :   :  1:      10:   '").Rows(0)(0))
+    End Sub
+
     Private Shared Sub Verlasse(f As Form, feld As String)
         GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, feld), {EventArgs.Empty})
     End Sub
