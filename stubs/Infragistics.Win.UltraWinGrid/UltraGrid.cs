@@ -153,11 +153,12 @@ namespace Infragistics.Win.UltraWinGrid
 				if (row != null && !Syncing && AfterRowResize != null) AfterRowResize(this, new RowEventArgs(row));
 			};
 			View.SelectionChanged += (s, e) => { if (!Syncing) SelectionFromView(); };
-			View.CellMouseDown += (s, e) =>
+			// A press on a row, its row selector included, may begin dragging the selected rows.
+			View.MouseDown += (s, e) =>
 			{
-				UltraGridRow row = e.Button == MouseButtons.Left ? ViewRow(e.RowIndex) : null;
+				UltraGridRow row = e.Button == MouseButtons.Left ? ViewRow(View.HitTest(e.X, e.Y).RowIndex) : null;
 				Size d = SystemInformation.DragSize;
-				dragBox = row == null ? Rectangle.Empty : new Rectangle(View.PointToClient(Cursor.Position) - new Size(d.Width / 2, d.Height / 2), d);
+				dragBox = row == null ? Rectangle.Empty : new Rectangle(e.Location - new Size(d.Width / 2, d.Height / 2), d);
 			};
 			View.MouseUp += (s, e) => dragBox = Rectangle.Empty;
 			View.MouseMove += (s, e) =>

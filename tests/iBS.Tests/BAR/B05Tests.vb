@@ -707,6 +707,47 @@ Public Class B05Tests
         Assert.Equal("20 Aushub|40 Verfüllen", String.Join("|", pos))
     End Sub
 
+    ' KABDD113 opened from KABPR111's menu: after a click on the title, its second position,
+    ' dragged with the mouse by its row selector onto the first, goes before it; F11 numbers the
+    ' positions in that order and F8, confirmed, stores them.
+    <Fact>
+    Public Sub Renumber_F8_saves_the_order_of_a_position_dragged_by_its_row_selector()
+        Projekt("B05G")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B05G', '   :   :   :   :  1:      20:   ', 'F', 'Verfüllen', 80)")
+        Dim l As New B03Tests.Lauf
+        Dim dd = Function() l.Offen("KABDD113")
+        Dim ansicht = Function() CType(B03Tests.Teil(dd(), "OZANZ"), Control).Controls.OfType(Of DataGridView)().Single()
+        ' A mouse message with the left button down, hoch pixels above the middle of the second row's selector.
+        Dim maus = Sub(m As Integer, hoch As Integer)
+                       Dim r As Drawing.Rectangle = ansicht().GetCellDisplayRectangle(-1, 1, False)
+                       Dim lp As New IntPtr((r.Y + r.Height \ 2 - hoch) << 16 Or (r.X + r.Width \ 2))
+                       GetType(Control).GetMethod("WndProc", Alle).Invoke(ansicht(), {Message.Create(ansicht().Handle, m, New IntPtr(1), lp)})
+                   End Sub
+        B03Tests.Aktuell(l, "B05G")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABDD113")))
+        l.Dann(Sub() B07Tests.Klicke(B03Tests.Teil(dd(), "S1ANZ"), 0, "KT"))
+        l.Dann(Sub()
+                   ' The pointer waits over the first row; pressed on the second row's selector and moved, the drag begins.
+                   Dim r As Drawing.Rectangle = ansicht().GetCellDisplayRectangle(-1, 0, False)
+                   Cursor.Position = ansicht().PointToScreen(New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+                   maus(&H201, 0)      ' WM_LBUTTONDOWN
+                   maus(&H200, 8)      ' WM_MOUSEMOVE
+               End Sub)
+        ' Let go over the first row: the button's release reaches the drag through the message queue.
+        l.Dann(Sub()
+                   Dim nachricht As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg")
+                   GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", Alle, Nothing, {GetType(IntPtr), nachricht, GetType(IntPtr), GetType(IntPtr)}, Nothing).Invoke(Nothing, {ansicht().Handle, [Enum].ToObject(nachricht, &H202), IntPtr.Zero, IntPtr.Zero})
+               End Sub)
+        l.Dann(Sub()
+                   B10Tests.Maus(B03Tests.Teil(dd(), "F11"))
+                   B10Tests.Maus(B03Tests.Teil(dd(), "F8"))
+               End Sub)
+        l.Dann(Sub() If dd() IsNot Nothing Then dd().Close())
+        l.Starte("KABPR111")
+        Dim pos = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ, TEXT FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05G' AND KZ_STUFE = 'F' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim & " " & CStr(r(1)))
+        Assert.Equal("1 Verfüllen|2 Aushub", String.Join("|", pos))
+    End Sub
+
     ' KABGO115's partner entry (tsm_I_Galdavel) hands the partner's address to the shell. Mono 6.8
     ' tries the address as a program first and, that failing, gives up before it runs any opener
     ' (xdg-open, gnome-open) found on PATH, so no opener can record it: the click ends in the
