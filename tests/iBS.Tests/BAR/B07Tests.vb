@@ -1182,7 +1182,8 @@ Public Class B07Tests
                    Dim f As Form = l.Offen("KABPS115")
                    Dim gw As Control = CType(B03Tests.Teil(f, "DD_GW"), Control)
                    imFenster = f.ClientRectangle.Contains(f.RectangleToClient(gw.RectangleToScreen(gw.ClientRectangle)))
-                   aktiv = f.ActiveControl.Name
+                   ' The focus is in the list's box, where the user types.
+                   aktiv = If(f.ActiveControl.Parent Is gw, gw, f.ActiveControl).Name
                    gw.Controls.OfType(Of ComboBox)().Single().SelectedIndex = 0
                End Sub)
         l.Dann(Sub()
