@@ -69,6 +69,7 @@ namespace Infragistics.Win.UltraWinGrid
 			{
 				UltraGridCell cell = ViewCell(e.RowIndex, e.ColumnIndex);
 				if (cell == null) return;
+				ClickFollowed(cell);
 				if (ClickCell != null) ClickCell(this, new ClickCellEventArgs(cell));
 				if (cell.StyleResolved == ColumnStyle.Button && ClickCellButton != null) ClickCellButton(this, new CellEventArgs(cell));
 			};

@@ -20,7 +20,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private IList boundList;
 		private IBindingList hookedList;
 		private RowsCollection rows;
-		private UltraGridRow activeRow;
+		private UltraGridRow activeRow, followedRow;
 		private UltraGridCell activeCell;
 		private Selected selected;
 		private int initializing;
@@ -314,6 +314,8 @@ namespace Infragistics.Win.UltraWinGrid
 		{
 			for (UltraGridRow p = row == null ? null : row.ParentRow; p != null; p = p.ParentRow) p.Expanded = true;
 			EnsureView();
+			// Set by code, the row followed from the start stays active without an AfterRowActivate.
+			followedRow = null;
 			SetActiveCore(row, cell);
 		}
 
@@ -324,9 +326,10 @@ namespace Infragistics.Win.UltraWinGrid
 			// as the edit ends (KABEN220's cost type activates the amount) is the one that stays active.
 			UltraGridCell oldCell = activeCell;
 			if (cell != activeCell && !syncing && View.IsCurrentCellInEditMode && View.EndEdit() && activeCell != oldCell) return;
-			if (row != activeRow)
+			if (row != activeRow || (row != null && row == followedRow))
 			{
 				if (row != null && !OnBeforeRowActivate(row)) return;
+				followedRow = null;
 				UltraGridRow old = activeRow;
 				activeRow = row;
 				if (old != null) InvalidateRow(old);
@@ -362,6 +365,9 @@ namespace Infragistics.Win.UltraWinGrid
 			}
 			finally { inCellActivate = false; }
 		}
+
+		/// <summary>A click on the row followed from the start activates it, also on the view's current cell.</summary>
+		internal void ClickFollowed(UltraGridCell cell) { if (cell.Row == followedRow) RunSynced(() => SetActiveCore(cell.Row, cell)); }
 
 		private void ActivateFromView()
 		{
@@ -500,10 +506,11 @@ namespace Infragistics.Win.UltraWinGrid
 				if (!followFirst || viewDirty) return;
 				followFirst = false;
 				// Set as the code's own start finds it: no AfterRowActivate here, which would reach the
-				// screens' handlers after their start guards (StartMerker) were reset.
+				// screens' handlers after their start guards (StartMerker) were reset; the row's first
+				// activation (a click on it) raises it.
 				if (this is UltraGrid && activeRow == null)
 					foreach (UltraGridRow row in viewRows)
-						if (row.ParentRow == null && row.ListIndex == 0) { activeRow = row; InvalidateRow(row); SyncViewToActive(true); break; }
+						if (row.ParentRow == null && row.ListIndex == 0) { activeRow = followedRow = row; InvalidateRow(row); SyncViewToActive(true); break; }
 			}));
 		}
 

@@ -261,6 +261,17 @@ Public Class B03Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' One click on the first row, active from the start with no project shown, loads it before
+    ' it is made current: the confirmation names it.
+    <Fact>
+    Public Sub KABPR111_KlickAufErstesProjekt_NenntEs()
+        Dim l As New Lauf
+        l.Dann(Sub() Klicke(CType(Teil(l.Haupt, "PRANZ"), UltraGrid), "B03T"))
+        l.Starte("KABPR111")
+        Assert.Equal("B03T", Gespeichert())
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'B03T' ist jetzt das aktuelle Projekt!"))
+    End Sub
+
     ' F6 (Projekt +) shows the project in the list's next row, F5 (Projekt -) the one above.
     <Fact>
     Public Sub KABPR111_F6F5_BlaetternDurchDieProjekte()
