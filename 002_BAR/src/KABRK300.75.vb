@@ -38,7 +38,7 @@ Partial Public Class KABRK300
     ''' text). Entries not named here keep their stored values.
     ''' </summary>
     Private Sub L_SETZE_VG()
-        Dim schalter() As String = {"tsm_AKTBKR", "tsm_ALF_FNR", "tsm_BDBEZ", "tsm_BT1", "tsm_BT1_ANZ", "tsm_BT1_XX", "tsm_F8F2",
+        Dim schalter() As String = {"tsm_AKTBKR", "tsm_ALF_FNR", "tsm_BDBEZ", "tsm_F8F2",
             "tsm_LEKZ", "tsm_OP_BKR", "tsm_PROZ", "tsm_SCHRIST", "tsm_TAB", "tsm_TON", "tsm_TT", "tsm_UST_P13", "tsm_VPREIS",
             "tsm_WIF_ART", "tsm_WIF_BBO", "tsm_WIF_EKO", "tsm_WIF_KST", "tsm_WIF_KUN", "tsm_WIF_P13", "tsm_WIF_P14",
             "tsm_WIF_RNR", "tsm_WIF_TX1", "tsm_WIF_TX3", "tsm_WIF_TX8", "tsm_WIF_UNR", "tsm_WIF_ZNR", "TSM_SA"}
@@ -64,6 +64,10 @@ Partial Public Class KABRK300
                         PutItemID(DRVOR, id, CType(item, ToolStripItem).Text)
                     End If
                 Next
+                ' The single-line option and its items stand under the keys L_HOLE_VG reads.
+                PutItemID(DRVOR, "tsm_BT1", If(tsm_BT1X.Checked, "T", "F"))
+                PutItemID(DRVOR, "tsm_BT1_ANZ", If(tsm_BT1X_ANZ.Checked, "T", "F"))
+                PutItemID(DRVOR, "tsm_BT1_XX", If(tsm_BT1X_01.Checked, "1", If(tsm_BT1X_02.Checked, "2", If(tsm_BT1X_05.Checked, "5", "10"))))
                 If WindowState = FormWindowState.Maximized Then
                     PutItemID(DRVOR, "MERKER_MAX", "")
                 Else

@@ -166,6 +166,77 @@ Public Class B08Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Allgemeinfaktura beenden?"))
     End Sub
 
+    ' The single-line option (Optionen > Betrefftext/Bearbeitung einzeilig) switched off and the
+    ' height "5 Zeilen" chosen are kept on closing (F7, Ja) and come back at the next start.
+    <Fact>
+    Public Sub Invoicing_keeps_the_single_line_option_and_its_height_for_the_next_start()
+        OhneEinstellungen()
+        Dim l As New B03Tests.Lauf
+        Dim gelesen() As Boolean = Nothing
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        For Each schritt As Action In New Action() {
+                Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick(),
+                Sub() CType(B03Tests.Teil(l.Offen("KABRK300"), "tsm_BT1X"), ToolStripMenuItem).PerformClick(),
+                Sub() CType(B03Tests.Teil(l.Offen("KABRK300"), "tsm_BT1X_05"), ToolStripMenuItem).PerformClick(),
+                Sub() Klick(l.Offen("KABRK300"), "F7"),
+                Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick(),
+                Sub()
+                    Dim rk As Form = l.Offen("KABRK300")
+                    gelesen = {"tsm_BT1X", "tsm_BT1X_01", "tsm_BT1X_05"}.Select(Function(n) CType(B03Tests.Teil(rk, n), ToolStripMenuItem).Checked).ToArray
+                    rk.Close()
+                End Sub}
+            l.Dann(schritt)
+        Next
+        l.Starte("KABPR111")
+        Assert.Equal({False, False, True}, gelesen)
+    End Sub
+
+    ' F12 on an invoice, answered OK, deletes it and logs that in ADPROTO beside the rows of two
+    ' projects deleted before in KABPR111 (Funktionen > Projekt löschen); KABRK300 stays open.
+    <Fact>
+    Public Sub Invoicing_F12_logs_the_deleted_invoice_beside_deleted_projects()
+        OhneEinstellungen()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER IN ('0', '908003')")
+            For Each nr As String In {"B08L1", "B08L2"}
+                Sql(cmd, "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = ?", nr)
+                Sql(cmd, "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1) VALUES (1, ?, 'Loeschprobe')", nr)
+            Next
+        End Using
+        Dim vorher As Integer = B03Tests.Abfrage(CnnDBIBS, "SELECT * FROM ADPROTO WHERE FIRMA = 1").Rows.Count
+        Dim l As New B03Tests.Lauf
+        ' The questions of the deletes are answered "JA", "Nein" to archiving first and "OK" (F2).
+        Dim antwort As New Timer With {.Interval = 100}
+        AddHandler antwort.Tick, Sub() l.Antwort = If({"Sind Sie sicher", "Wirklich", "archivieren", "gelöscht werden?"}.Any(Function(t) CStr(B03Tests.Glob("ASKText")).Contains(t)), "F2", "F1")
+        antwort.Start()
+        For Each nr As String In {"B08L1", "B08L2"}
+            l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = nr)
+            l.Dann(Sub() Klick(l.Haupt, "F4"))
+            l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_LOESCHEN"), ToolStripMenuItem).PerformClick())
+        Next
+        Dim offen As Boolean = False
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABRK300"), "H_RNR").Value = "908003"
+                   Klick(l.Offen("KABRK300"), "F8")
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KABRK300"), "F7"))
+        l.Dann(Sub() Klick(l.Offen("KABRK300"), "F12"))
+        l.Dann(Sub()
+                   offen = l.Offen("KABRK300") IsNot Nothing
+                   If offen Then l.Offen("KABRK300").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        antwort.Dispose()
+        Assert.True(offen)
+        Assert.Empty(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908003'").Rows)
+        Dim dt As DataTable = B03Tests.Abfrage(CnnDBIBS, "SELECT PROGRAMM FROM ADPROTO WHERE FIRMA = 1 ORDER BY DATZEIT")
+        Assert.Equal(vorher + 3, dt.Rows.Count)
+        Assert.Equal({"KABPR111", "KABPR111", "KABRK300"}, dt.Rows.Cast(Of DataRow).Skip(vorher).Select(Function(r) r(0).ToString.Trim).ToArray)
+    End Sub
+
     ' Pointing at F7 (Ende) marks it bold in the highlight colour; leaving it sets it back.
     <Fact>
     Public Sub Invoicing_F7_is_marked_while_the_mouse_is_on_it()
