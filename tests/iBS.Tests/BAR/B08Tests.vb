@@ -231,6 +231,7 @@ Public Class B08Tests
         l.Starte("KABPR111")
         antwort.Dispose()
         Assert.True(offen)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Die Rechnung '908003' wurde gelöscht!"))
         Assert.Empty(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908003'").Rows)
         Dim dt As DataTable = B03Tests.Abfrage(CnnDBIBS, "SELECT PROGRAMM FROM ADPROTO WHERE FIRMA = 1 ORDER BY DATZEIT")
         Assert.Equal(vorher + 3, dt.Rows.Count)
