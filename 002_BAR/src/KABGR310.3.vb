@@ -361,6 +361,8 @@ Partial Friend Class KABGR310
     End Sub
 
     Private Sub KABGR310_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        ' Mono paints the opening form fewer times than Windows: the first drawing comes with its next Paint.
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso StartMerker < 2 Then StartMerker = 2 : Invalidate()
     End Sub
 
     Private Sub KABGR310_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize

@@ -392,15 +392,18 @@ Public Class B09Tests
         Assert.Equal(5D, CDec(zeilen.Rows(1)("ERG")))
     End Sub
 
-    ' Formula 22 (cross section from coordinates, KAB21310): the outline (0|0) (0|4) (2|4) (2|0)
-    ' back to (0|0) gives the area 8 with F5; the graphics button opens KABGR310, which names
-    ' that area and, with Optionen > Grafik ausfüllen clicked on, draws the figure filled (beige by
-    ' default, light blue once that colour is chosen in Optionen > Füllfarbe).
+    ' Formula 22 (cross section from coordinates, KAB21310): the outline (0|12) (0|16) (2|16) (2|12)
+    ' back to (0|12) gives the area 8 with F5; the graphics button opens KABGR310, which at once
+    ' draws the figure above the Bezugshöhe 11 (the lowest Y less 1), names that area and, with
+    ' Optionen > Grafik ausfüllen clicked on, draws it filled (beige by default, light blue once
+    ' that colour is chosen in Optionen > Füllfarbe).
     <Fact>
     Public Sub Formula_22_computes_the_cross_section_and_KABGR310_draws_it()
         Aufmass("NK2_RUND=F")
         Dim l As New B03Tests.Lauf
         Dim text As String = ""
+        Dim bhoehe As String = ""
+        Dim gezeichnet As Boolean = False
         Dim farben As New List(Of Boolean())
         l.Dann(Sub()
                    B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
@@ -422,7 +425,7 @@ Public Class B09Tests
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KAB21310")
                    Dim zeilen = CType(B03Tests.Teil(f, "FOEIN"), UltraGrid).Rows
-                   For Each z In {({0, "0", "0", "0", "4"}), ({1, "2", "4", "2", "0"}), ({2, "0", "0", "", ""})}
+                   For Each z In {({0, "0", "12", "0", "16"}), ({1, "2", "16", "2", "12"}), ({2, "0", "12", "", ""})}
                        For w = 1 To 4
                            zeilen(CInt(z(0))).Cells("WE" & (w + 1)).Value = z(w)
                        Next
@@ -433,6 +436,8 @@ Public Class B09Tests
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABGR310")
                    text = CStr(B03Tests.Teil(f, "KOMMENTAR").Value)
+                   bhoehe = CStr(B03Tests.Teil(f, "BHOEHE").Value)
+                   gezeichnet = CType(B03Tests.Teil(f, "PiBo"), PictureBox).Image IsNot Nothing
                    Klick(f, "tsm_FUELL")
                    farben.Add(Flaeche(f))
                    CType(B03Tests.Teil(f, "tsm_OPTIONEN"), ToolStripMenuItem).ShowDropDown()
@@ -452,6 +457,8 @@ Public Class B09Tests
         l.Dann(Sub() l.Offen("KABME310").Close())
         l.Starte("KABPR111")
         Assert.Equal("Fläche = 8,000 Qm", text)
+        Assert.Equal("11", bhoehe)
+        Assert.True(gezeichnet)
         Assert.Equal({True, False}, farben(0))
         Assert.Equal({False, True}, farben(1))
     End Sub
