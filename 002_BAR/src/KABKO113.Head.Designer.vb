@@ -1,6 +1,6 @@
 ' Head of the designer code: creates the controls the parts and the code use.
 ' The designer layout of this form is not in the tree: the controls get their names, stand in
-' their strips and in the containers their names and the screen's code imply.
+' their strips and in the containers their names and the screen's code imply, and carry texts.
 Partial Class KABKO113
 
     <System.Diagnostics.DebuggerStepThrough()>
@@ -245,10 +245,100 @@ Partial Class KABKO113
         Me.B_SUCH.Name = "B_SUCH"
         Me.SUEIN.Name = "SUEIN"
         Me.F4.Name = "F4"
-        Me.mnuPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_AUF, Me.tsm_PRO, Me.tsm_Q, Me.tsm_Z, Me.tsm_EXCEL, Me.tsm_OPTIONEN, Me.tsm_TT, Me.tsm_HILFE, Me.tsm_INFO, Me.tsm_EXART, Me.tsm_EXART_EXCEL, Me.tsm_EXART_PDF, Me.tsm_SW, Me.tsm_GRAD, Me.tsm_08, Me.tsm_09, Me.tsm_10, Me.tsm_11, Me.tsm_12, Me.tsm_QUER, Me.tsm_KOOPT, Me.tsm_KAL, Me.tsm_MAS, Me.tsm_AUS, Me.tsm_IND, Me.tsm_FAVI, Me.tsm_EP, Me.tsm_OZ, Me.tsm_AUST, Me.tsm_SCHRIST, Me.tsm_SOFORT, Me.tsm_ENDE, Me.tsmFernwartung, Me.tsm_FUNKTIONEN, Me.tsm_NORM})
+        ' The texts say what each handler does, in the form the other screens give the same names;
+        ' tsm_EXCEL's and tsb_ZIEL's are those the code itself sets. The menus hold their items as
+        ' the handlers' ShowDropDown calls imply (tsm_OPTIONEN > tsm_GRAD, tsm_EXART; tsm_KOOPT).
+        Me.F2.Text = "F2: Projekte"
+        Me.F3.Text = "F3"
+        Me.F4.Text = "F4"
+        Me.F5.Text = "F5: Markierte -->Ziel"
+        Me.F6.Text = "F6: Quellpositionen"
+        Me.F7.Text = "F7: Ende"
+        Me.F8.Text = "F8: Einlesen"
+        Me.F11.Text = "F11: Nummerierung Aus"
+        Me.F12.Text = "F12: Nummerierung Ein"
+        Me.START_GE.Text = "Gesamt"
+        Me.B_SUCH.Text = "Suchen"
+        Me.B_ALLE.Text = "Alle"
+        Me.tipFTaste.SetToolTip(Me.SCHRITTWEITE, "Um diese Schrittweite wird die Positionsnummer erhöht")
+        Me.tsm_FUNKTIONEN.Text = "Funktionen"
+        Me.tsm_FUNKTIONEN.ToolTipText = "Verschieden Funktionen..."
+        Me.tsm_EXCEL.Text = "Export --> Excel|PDF"
+        Me.tsm_EXCEL.ToolTipText = "Die Zielpositionen werden nach Excel und/oder nach PDF ausgegeben."
+        Me.tsm_NORM.Text = "Maske normieren"
+        Me.tsm_NORM.ToolTipText = "Grundeinstellung der Maske wiederherstellen"
+        Me.tsm_ENDE.Text = "&Beenden (ESC)"
+        Me.tsm_ENDE.ToolTipText = "Programmende"
+        Me.tsm_AUF.Text = "&Aufsetzen mit..."
+        Me.tsm_PRO.Text = "Projektwechsel"
+        Me.tsm_Q.Text = "Quellpositionen"
+        Me.tsm_Z.Text = "Zielpositionen"
+        Me.tsm_KOOPT.Text = "Kopieroptionen"
+        Me.tsm_KAL.Text = "Mit Kalkulationsdaten"
+        Me.tsm_MAS.Text = "Mit Mengenermittlungsdaten"
+        Me.tsm_AUS.Text = "Mit Ausschreibungsdaten"
+        Me.tsm_EP.Text = "EP's nicht übernehmen"
+        Me.tsm_EP.ToolTipText = "Aktiviert: Die EP's der Zielpositionen werden auf 0 gesetzt."
+        Me.tsm_OZ.Text = "Original OZ beibehalten"
+        Me.tsm_AUST.Text = "Automatische Stufennummernübernahme"
+        Me.tsm_IND.Text = "Mit Positionsnummer Index"
+        Me.tsm_OPTIONEN.Text = "Optionen"
+        Me.tsm_SOFORT.Text = "Markierte Quellposition sofort übernehmen"
+        Me.tsm_SOFORT.ToolTipText = "Aktiviert: Eine per Klick markierte Quellposition wird sofort in die Zielpositionen übernommen."
+        Me.tsm_EXART.Text = "Exportart"
+        Me.tsm_EXART_EXCEL.Text = "Excel"
+        Me.tsm_EXART_PDF.Text = "PDF"
+        Me.tsm_QUER.Text = "Querformat [Nur PDF]"
+        Me.tsm_QUER.ToolTipText = "Die Ausgabe erfolgt in DIN A4 Querformat [Achtung: Gilt nur bei PDF!]"
+        Me.tsm_GRAD.Text = "Schriftgrad [Export]"
+        Me.tsm_08.Text = "8 Punkte"
+        Me.tsm_09.Text = "9 Punkte"
+        Me.tsm_10.Text = "10 Punkte"
+        Me.tsm_11.Text = "11 Punkte"
+        Me.tsm_12.Text = "12 Punkte"
+        Me.tsm_SW.Text = "Schwarz/Weiß [Export]"
+        Me.tsm_SCHRIST.Text = "Starke Schriftstärke"
+        Me.tsm_SCHRIST.ToolTipText = "Aktiviert: Alle Schriften werden in 'fett' dargestellt."
+        Me.tsm_TT.Text = "Tooltips anzeigen"
+        Me.tsm_HILFE.Text = "?"
+        Me.tsm_HILFE.ToolTipText = "Unterstützung für dieses Programm"
+        Me.tsm_INFO.Text = "Info"
+        Me.tsm_INFO.ToolTipText = "Information zum gewählten Programm"
+        Me.tsm_FAVI.Text = "Fernwartung"
+        Me.tsmFernwartung.Text = "Fernwartung"
+        Me.tsmiLoeschen.Text = "Satz löschen"
+        Me.cnm218_Rechner.Text = "Rechner"
+        Me.cnm218_Editor.Text = "Editor"
+        Me.cnm_CUT.Text = "Ausschneiden"
+        Me.cnm_COPY.Text = "Kopieren"
+        Me.cnm_PASTE.Text = "Einfügen"
+        Me.tsb_EXCEL.Text = "Excel"
+        Me.tsb_EXCEL.ToolTipText = "Übergabe der Zielpositionen nach Excel."
+        Me.tsb_KOAB_PR.Text = "Kostenabgleich Positionen"
+        Me.tsb_KOAB_PR.ToolTipText = "Kostenabgleich: Zielpositionen mit Quellpositionen."
+        Me.tsb_KOAB_ST.Text = "Kostenabgleich Stufen"
+        Me.tsb_KOAB_ST.ToolTipText = "Kostenabgleich zweier markierter Stufen [Los/Titel]: die erste ist die Quelle."
+        Me.tsb_ZIEL.Text = "Vorhandene Zielpositionen ausblenden"
+        Me.tsb_NORM.Text = "Maske normieren"
+        Me.tsb_NORM.ToolTipText = "Maske normieren"
+        Me.tsb_MARK.Text = "Markieren/Demarkieren"
+        Me.tsb_MARK.ToolTipText = "Alle Quellpositionen markieren oder demarkieren"
+        Me.tstb_NN.Text = "Nachtrag Nr."
+        Me.tstb_NNE.ToolTipText = "Nachtragsnummer (1,2,...,99) der Zielpositionen"
+        Me.tsbHardCopy.Text = "Hardcopy"
+        Me.tsbHardCopy.ToolTipText = "Druck Bildschirminhalt"
+        Me.tsb_CALC.Text = "Rechner"
+        Me.tsm_FUNKTIONEN.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_EXCEL, Me.ToolStripSeparator2, Me.tsm_NORM, Me.ToolStripSeparator3, Me.tsm_ENDE})
+        Me.tsm_AUF.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_PRO, Me.tsm_Q, Me.tsm_Z})
+        Me.tsm_KOOPT.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_KAL, Me.tsm_MAS, Me.tsm_AUS, Me.ToolStripSeparator5, Me.tsm_EP, Me.ToolStripSeparator7, Me.tsm_OZ, Me.tsm_AUST, Me.tsm_IND})
+        Me.tsm_EXART.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_EXART_EXCEL, Me.tsm_EXART_PDF, Me.ToolStripSeparator8, Me.tsm_QUER})
+        Me.tsm_GRAD.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_08, Me.tsm_09, Me.tsm_10, Me.tsm_11, Me.tsm_12})
+        Me.tsm_OPTIONEN.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_SOFORT, Me.ToolStripSeparator10, Me.tsm_EXART, Me.tsm_GRAD, Me.tsm_SW, Me.ToolStripSeparator11, Me.tsm_SCHRIST, Me.tsm_TT})
+        Me.tsm_HILFE.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_INFO, Me.ToolStripSeparator12, Me.tsm_FAVI})
+        Me.mnuPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_FUNKTIONEN, Me.tsm_AUF, Me.tsm_KOOPT, Me.tsm_OPTIONEN, Me.tsm_HILFE})
         Me.toolstripPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsb_EXCEL, Me.tsb_KOAB_PR, Me.tsb_KOAB_ST, Me.tsb_ZIEL, Me.tsb_NORM, Me.tsb_MARK, Me.tstb_NN, Me.tstb_NNE, Me.tsbHardCopy, Me.tsb_CALC})
         Me.cmnAnzeige.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiLoeschen})
-        Me.cnm218.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cnm218_Rechner, Me.cnm218_Editor, Me.cnm_CUT, Me.cnm_COPY, Me.cnm_PASTE})
+        Me.cnm218.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cnm218_Rechner, Me.cnm218_Editor, Me.ToolStripSeparator6, Me.cnm_CUT, Me.cnm_COPY, Me.cnm_PASTE, Me.ToolStripSeparator9, Me.tsmFernwartung})
         ' Panel1 holds the screen's splitters: left the projects (PRANZ) over the position tree
         ' (OZANZ), right the source (QUANZ) beside the target (ZIANZ) over their long texts.
         Me.SPLITTER_VLI.Dock = System.Windows.Forms.DockStyle.Fill
@@ -294,19 +384,23 @@ Partial Class KABKO113
         Me.Panel1.SetBounds(0, 57, 1272, 828)
         Me.Panel1.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.Controls.Add(Me.Panel1)
-        ' The progress bar, the step width and the function keys stand in a row below it.
-        Me.UPB.Width = 250
+        ' The step width and the function keys stand in a row below it; the progress bar, shown
+        ' only while a run lasts, at the right of the menu line.
+        Me.UPB.SetBounds(1014, 2, 250, 20)
+        Me.UPB.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
+        Me.Controls.Add(Me.UPB)
         Me.SCHRITTWEITE.Width = 60
         Dim x As Integer = 8
-        For Each ctl As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me.UPB, Me.SCHRITTWEITE, Me.START_GE, Me.F2, Me.F3, Me.F4, Me.F5, Me.F6, Me.F7, Me.F8, Me.F11, Me.F12}
-            If TypeOf ctl Is CYLARIA.ENTW.iBS.iBSButton Then ctl.Width = 80
+        For Each ctl As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me.SCHRITTWEITE, Me.START_GE, Me.F2, Me.F3, Me.F4, Me.F5, Me.F6, Me.F7, Me.F8, Me.F11, Me.F12}
+            ' Wide enough for the key's text in the bold font it takes under the mouse.
+            If TypeOf ctl Is CYLARIA.ENTW.iBS.iBSButton Then ctl.Width = Math.Max(80, System.Windows.Forms.TextRenderer.MeasureText(ctl.Text, New System.Drawing.Font(ctl.Font, System.Drawing.FontStyle.Bold)).Width + 12)
             ctl.Location = New System.Drawing.Point(x, 890)
             ctl.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left, System.Windows.Forms.AnchorStyles)
             Me.Controls.Add(ctl)
-            x += ctl.Width + 8
+            x += ctl.Width + 4
         Next
-        Me.Controls.Add(Me.mnuPGM)
         Me.Controls.Add(Me.toolstripPGM)
+        Me.Controls.Add(Me.mnuPGM)
         Me.MainMenuStrip = Me.mnuPGM
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(1272, 951)
