@@ -261,6 +261,8 @@ Partial Class KABKO113
         Me.B_SUCH.Text = "Suchen"
         Me.B_ALLE.Text = "Alle"
         Me.tipFTaste.SetToolTip(Me.SCHRITTWEITE, "Um diese Schrittweite wird die Positionsnummer erhöht")
+        ' The step starts at 1: a step of 0 numbers every position 0.
+        Me.SCHRITTWEITE.Minimum = 1
         Me.tsm_FUNKTIONEN.Text = "Funktionen"
         Me.tsm_FUNKTIONEN.ToolTipText = "Verschieden Funktionen..."
         Me.tsm_EXCEL.Text = "Export --> Excel|PDF"
@@ -325,9 +327,16 @@ Partial Class KABKO113
         Me.tsb_MARK.ToolTipText = "Alle Quellpositionen markieren oder demarkieren"
         Me.tstb_NN.Text = "Nachtrag Nr."
         Me.tstb_NNE.ToolTipText = "Nachtragsnummer (1,2,...,99) der Zielpositionen"
+        ' Under Mono an empty tool-strip text box is only as wide as its text: its box keeps 40.
+        Me.tstb_NNE.TextBox.MinimumSize = New System.Drawing.Size(40, 0)
         Me.tsbHardCopy.Text = "Hardcopy"
         Me.tsbHardCopy.ToolTipText = "Druck Bildschirminhalt"
         Me.tsb_CALC.Text = "Rechner"
+        ' The options a click switches, as their handlers and the copy read them from Checked.
+        For Each item As System.Windows.Forms.ToolStripMenuItem In New System.Windows.Forms.ToolStripMenuItem() {Me.tsm_KAL, Me.tsm_MAS, Me.tsm_AUS, Me.tsm_EP, Me.tsm_OZ, Me.tsm_AUST, Me.tsm_IND, Me.tsm_SOFORT, Me.tsm_EXART_EXCEL, Me.tsm_EXART_PDF, Me.tsm_QUER, Me.tsm_08, Me.tsm_09, Me.tsm_10, Me.tsm_11, Me.tsm_12, Me.tsm_SW, Me.tsm_SCHRIST, Me.tsm_TT}
+            item.CheckOnClick = True
+        Next
+        Me.tsb_ZIEL.CheckOnClick = True
         Me.tsm_FUNKTIONEN.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_EXCEL, Me.ToolStripSeparator2, Me.tsm_NORM, Me.ToolStripSeparator3, Me.tsm_ENDE})
         Me.tsm_AUF.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_PRO, Me.tsm_Q, Me.tsm_Z})
         Me.tsm_KOOPT.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_KAL, Me.tsm_MAS, Me.tsm_AUS, Me.ToolStripSeparator5, Me.tsm_EP, Me.ToolStripSeparator7, Me.tsm_OZ, Me.tsm_AUST, Me.tsm_IND})
