@@ -263,7 +263,7 @@ Partial Class KABKO113
         Me.tipFTaste.SetToolTip(Me.SCHRITTWEITE, "Um diese Schrittweite wird die Positionsnummer erhöht")
         ' The step starts at 1: a step of 0 numbers every position 0.
         Me.SCHRITTWEITE.Minimum = 1
-        Me.tsm_FUNKTIONEN.Text = "Funktionen"
+        Me.tsm_FUNKTIONEN.Text = "&Funktionen"
         Me.tsm_FUNKTIONEN.ToolTipText = "Verschieden Funktionen..."
         Me.tsm_EXCEL.Text = "Export --> Excel|PDF"
         Me.tsm_EXCEL.ToolTipText = "Die Zielpositionen werden nach Excel und/oder nach PDF ausgegeben."
@@ -275,7 +275,7 @@ Partial Class KABKO113
         Me.tsm_PRO.Text = "Projektwechsel"
         Me.tsm_Q.Text = "Quellpositionen"
         Me.tsm_Z.Text = "Zielpositionen"
-        Me.tsm_KOOPT.Text = "Kopieroptionen"
+        Me.tsm_KOOPT.Text = "&Kopieroptionen"
         Me.tsm_KAL.Text = "Mit Kalkulationsdaten"
         Me.tsm_MAS.Text = "Mit Mengenermittlungsdaten"
         Me.tsm_AUS.Text = "Mit Ausschreibungsdaten"
@@ -284,7 +284,7 @@ Partial Class KABKO113
         Me.tsm_OZ.Text = "Original OZ beibehalten"
         Me.tsm_AUST.Text = "Automatische Stufennummernübernahme"
         Me.tsm_IND.Text = "Mit Positionsnummer Index"
-        Me.tsm_OPTIONEN.Text = "Optionen"
+        Me.tsm_OPTIONEN.Text = "&Optionen"
         Me.tsm_SOFORT.Text = "Markierte Quellposition sofort übernehmen"
         Me.tsm_SOFORT.ToolTipText = "Aktiviert: Eine per Klick markierte Quellposition wird sofort in die Zielpositionen übernommen."
         Me.tsm_EXART.Text = "Exportart"
