@@ -1,6 +1,6 @@
 ' Head of the designer code: creates the controls the parts and the code use.
 ' The designer layout of this form is not in the tree: the controls get their names, stand in
-' their strips and are placed in rows; the screen's code does the rest.
+' their strips and in the containers their names and the screen's code imply.
 Partial Class KABKA215
 
     <System.Diagnostics.DebuggerStepThrough()>
@@ -140,47 +140,110 @@ Partial Class KABKA215
         Me.tsm_ENDE.Name = "tsm_ENDE"
         Me.tsm_ZEP.Name = "tsm_ZEP"
         Me.ToolStripSeparator7.Name = "ToolStripSeparator7"
-        Me.toolstripPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsbHardCopy, Me.tsb_CALC, Me.tsb_NORM})
-        Me.cmnAnzeige.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiLoeschen})
-        Me.cnm218.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cnm218_Rechner, Me.cnm218_Editor, Me.cnm_CUT, Me.cnm_COPY, Me.cnm_PASTE})
-        Me.mnuPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmFernwartung, Me.tsm_FUNKTIONEN, Me.tsm_NORM, Me.tsm_OPTIONEN, Me.tsm_TT, Me.tsm_HILFE, Me.tsm_INFO, Me.tsm_FAVI, Me.tsm_REF, Me.tsm_SCHRIST, Me.tsm_ENDE, Me.tsm_ZEP})
-        Me.Controls.Add(Me.START_GE)
-        Me.Controls.Add(Me.F8)
-        Me.Controls.Add(Me.F7)
-        Me.Controls.Add(Me.SPLITTER_VLI)
-        Me.Controls.Add(Me.SPLITTER_HRE)
-        Me.Controls.Add(Me.SPLITTER_VR1)
-        Me.Controls.Add(Me.GB_Q)
-        Me.Controls.Add(Me.GB_Z)
-        Me.Controls.Add(Me.SPLITTER_VR2)
-        Me.Controls.Add(Me.LANG_Q)
-        Me.Controls.Add(Me.LANG_Z)
-        Me.Controls.Add(Me.Q_PROJEKT)
-        Me.Controls.Add(Me.Z_PROJEKT)
-        Me.Controls.Add(Me.GB_PROJEKT)
-        Me.Controls.Add(Me.ZPANZ)
-        Me.Controls.Add(Me.QPANZ)
-        Me.Controls.Add(Me.UPB)
-        Me.Controls.Add(Me.Panel1)
-        Me.Controls.Add(Me.PRANZ)
-        Me.Controls.Add(Me.SUEIN)
-        Me.Controls.Add(Me.GB_QP)
-        Me.Controls.Add(Me.GB_ZP)
-        Me.Controls.Add(Me.F11)
-        Me.Controls.Add(Me.GB_PR)
-        Me.Controls.Add(Me.F3)
-        Me.Controls.Add(Me.F12)
-        Me.Controls.Add(Me.mnuPGM)
-        Me.Controls.Add(Me.toolstripPGM)
-        Me.MainMenuStrip = Me.mnuPGM
-        Dim x As Integer = 8, y As Integer = 64, h As Integer = 0
-        For Each ctl As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me.START_GE, Me.F8, Me.F7, Me.SPLITTER_VLI, Me.SPLITTER_HRE, Me.SPLITTER_VR1, Me.GB_Q, Me.GB_Z, Me.SPLITTER_VR2, Me.LANG_Q, Me.LANG_Z, Me.Q_PROJEKT, Me.Z_PROJEKT, Me.GB_PROJEKT, Me.ZPANZ, Me.QPANZ, Me.UPB, Me.Panel1, Me.PRANZ, Me.SUEIN, Me.GB_QP, Me.GB_ZP, Me.F11, Me.GB_PR, Me.F3, Me.F12}
-            If x + ctl.Width > 1200 Then x = 8 : y += h + 8 : h = 0
-            ctl.Location = New System.Drawing.Point(x, y)
-            x += ctl.Width + 8 : h = Math.Max(h, ctl.Height)
+        ' The texts each key, button and menu item has on the other screens, or what its handler does.
+        Me.START_GE.Text = "Gesamt"
+        Me.F3.Text = "F3: Alles Anzeigen"
+        Me.F7.Text = "F7: Ende"
+        Me.F8.Text = "F8: Abgleichen"
+        Me.F11.Text = "F11: Quelle Demarkieren"
+        Me.F12.Text = "F12: Ziel Demarkieren"
+        Me.tsbHardCopy.Text = "Hardcopy"
+        Me.tsbHardCopy.ToolTipText = "Druck Bildschirminhalt"
+        Me.tsb_CALC.Text = "Rechner"
+        Me.tsb_NORM.Text = "Maske normieren"
+        Me.tsb_NORM.ToolTipText = "Maske normieren"
+        Me.tsm_FUNKTIONEN.Text = "&Funktionen"
+        Me.tsm_FUNKTIONEN.ToolTipText = "Verschieden Funktionen..."
+        Me.tsm_NORM.Text = "Maske normieren"
+        Me.tsm_NORM.ToolTipText = "Grundeinstellung der Maske wiederherstellen"
+        Me.tsm_ENDE.Text = "&Beenden (ESC)"
+        Me.tsm_ENDE.ToolTipText = "Programmende"
+        Me.tsm_OPTIONEN.Text = "&Optionen"
+        Me.tsm_REF.Text = "Nur Referenzprojekte anzeigen"
+        Me.tsm_REF.ToolTipText = "Aktiviert: Die Projektliste zeigt nur die Referenzprojekte."
+        Me.tsm_ZEP.Text = "Ziel-EP übernehmen"
+        Me.tsm_ZEP.ToolTipText = "Aktiviert: Der Ziel-EP der Quellposition wird in die Zielposition übernommen."
+        Me.tsm_SCHRIST.Text = "Starke Schriftstärke"
+        Me.tsm_SCHRIST.ToolTipText = "Aktiviert: Alle Schriften werden in 'fett' dargestellt."
+        Me.tsm_TT.Text = "Tooltips anzeigen"
+        Me.tsm_HILFE.Text = "?"
+        Me.tsm_HILFE.ToolTipText = "Unterstützung für dieses Programm"
+        Me.tsm_INFO.Text = "Info"
+        Me.tsm_INFO.ToolTipText = "Information zum gewählten Programm"
+        Me.tsm_FAVI.Text = "Fernwartung"
+        Me.tsmFernwartung.Text = "Fernwartung"
+        Me.tsmiLoeschen.Text = "Satz löschen"
+        Me.cnm218_Rechner.Text = "Rechner"
+        Me.cnm218_Editor.Text = "Editor"
+        Me.cnm_CUT.Text = "Ausschneiden"
+        Me.cnm_COPY.Text = "Kopieren"
+        Me.cnm_PASTE.Text = "Einfügen"
+        ' The options are read as checked states (and the options menu reopens after each one).
+        For Each tsm As System.Windows.Forms.ToolStripMenuItem In New System.Windows.Forms.ToolStripMenuItem() {Me.tsm_REF, Me.tsm_ZEP, Me.tsm_SCHRIST, Me.tsm_TT}
+            tsm.CheckOnClick = True
         Next
+        Me.toolstripPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsbHardCopy, Me.ToolStripSeparator1, Me.tsb_CALC, Me.tsb_NORM})
+        Me.cmnAnzeige.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiLoeschen})
+        Me.cnm218.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cnm218_Rechner, Me.cnm218_Editor, Me.ToolStripSeparator6, Me.cnm_CUT, Me.cnm_COPY, Me.cnm_PASTE, Me.ToolStripSeparator9, Me.tsmFernwartung})
+        Me.tsm_FUNKTIONEN.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_NORM, Me.ToolStripSeparator2, Me.tsm_ENDE})
+        Me.tsm_OPTIONEN.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_REF, Me.tsm_ZEP, Me.ToolStripSeparator3, Me.tsm_SCHRIST, Me.tsm_TT})
+        Me.tsm_HILFE.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_INFO, Me.ToolStripSeparator8, Me.tsm_FAVI})
+        Me.mnuPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_FUNKTIONEN, Me.tsm_OPTIONEN, Me.tsm_HILFE})
+        ' Panel1 holds the screen's splitters: left the projects (PRANZ) under their search (SUEIN
+        ' in GB_PR), right the source (QPANZ in GB_QP) beside the target positions (ZPANZ in GB_ZP)
+        ' under the two projects (GB_PROJEKT), over their long texts (LANG_Q in GB_Q, LANG_Z in GB_Z).
+        Me.SPLITTER_VLI.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SPLITTER_HRE.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SPLITTER_HRE.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.SPLITTER_VR1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SPLITTER_VR2.Dock = System.Windows.Forms.DockStyle.Fill
+        For Each gb As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me.GB_QP, Me.GB_ZP, Me.GB_Q, Me.GB_Z}
+            gb.Dock = System.Windows.Forms.DockStyle.Fill
+        Next
+        Me.GB_PR.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GB_PR.Height = 56
+        Me.GB_PROJEKT.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GB_PROJEKT.Height = 56
+        Me.LANG_Q.Multiline = True
+        Me.LANG_Q.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LANG_Z.Multiline = True
+        Me.LANG_Z.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SUEIN.SetBounds(8, 24, 200, 21)
+        Me.GB_PR.Controls.Add(Me.SUEIN)
+        Me.Q_PROJEKT.SetBounds(8, 24, 432, 21)
+        Me.Z_PROJEKT.SetBounds(460, 24, 432, 21)
+        Me.GB_PROJEKT.Controls.AddRange(New System.Windows.Forms.Control() {Me.Q_PROJEKT, Me.Z_PROJEKT})
+        Me.GB_QP.Controls.Add(Me.QPANZ)
+        Me.GB_ZP.Controls.Add(Me.ZPANZ)
+        Me.GB_Q.Controls.Add(Me.LANG_Q)
+        Me.GB_Z.Controls.Add(Me.LANG_Z)
+        Me.SPLITTER_VLI.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.PRANZ, Me.GB_PR})
+        Me.SPLITTER_VR1.Panel1.Controls.Add(Me.GB_QP)
+        Me.SPLITTER_VR1.Panel2.Controls.Add(Me.GB_ZP)
+        Me.SPLITTER_VR2.Panel1.Controls.Add(Me.GB_Q)
+        Me.SPLITTER_VR2.Panel2.Controls.Add(Me.GB_Z)
+        Me.SPLITTER_HRE.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.SPLITTER_VR1, Me.GB_PROJEKT})
+        Me.SPLITTER_HRE.Panel2.Controls.Add(Me.SPLITTER_VR2)
+        Me.SPLITTER_VLI.Panel2.Controls.Add(Me.SPLITTER_HRE)
+        Me.Panel1.Controls.Add(Me.SPLITTER_VLI)
+        Me.Panel1.SetBounds(0, 57, 1272, 828)
+        Me.Panel1.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
+        Me.Controls.Add(Me.Panel1)
+        ' The progress bar and the function keys stand in a row below it.
+        Me.UPB.Width = 250
+        Dim x As Integer = 8
+        For Each ctl As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me.UPB, Me.START_GE, Me.F3, Me.F7, Me.F8, Me.F11, Me.F12}
+            If TypeOf ctl Is CYLARIA.ENTW.iBS.iBSButton Then ctl.Size = New System.Drawing.Size(150, 25)
+            ctl.Location = New System.Drawing.Point(x, 890)
+            ctl.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left, System.Windows.Forms.AnchorStyles)
+            Me.Controls.Add(ctl)
+            x += ctl.Width + 8
+        Next
+        Me.Controls.Add(Me.toolstripPGM)
+        Me.Controls.Add(Me.mnuPGM)
+        Me.MainMenuStrip = Me.mnuPGM
         Me.AutoScroll = True
-        Me.ClientSize = New System.Drawing.Size(1216, 720)
+        Me.ClientSize = New System.Drawing.Size(1272, 951)
         Me.Name = "KABKA215"
         Me.ResumeLayout(False)
         Me.PerformLayout()
