@@ -621,11 +621,13 @@ Public Class B03Tests
         Assert.Equal("KAL604", CStr(Teil(l.Haupt, "LetztesDruckProgramm")))
     End Sub
 
-    ' KABKA215 (cost reconciliation), opened from the menu for the current project as target:
-    ' Enter on a project of its list answered "Quellprojekt" lists that project's costed
-    ' positions, Space links the active source position to the active uncosted target position,
-    ' and F8 replaces the target's partial services and cost items with copies of the source's
-    ' and writes the protocol naming each project with its own name.
+    ' KABKA215 (cost reconciliation), opened from the menu (113 > Kostenabgleich von Positionen)
+    ' for the current project as target: Enter on a project of its list answered "Quellprojekt"
+    ' lists that project's costed positions beside the target's uncosted ones, each grid showing
+    ' its rows where the window shows it, Space links the active source position to the active
+    ' target position, and the key labelled F8 replaces the target's partial services and cost
+    ' items with copies of the source's and writes the protocol naming each project with its own
+    ' name.
     <Fact>
     Public Sub KABKA215_F8_UebernimmtDieKostenDerQuellposition()
         Const OZ As String = "   :   :   :   :  1:      10:   "
@@ -653,35 +655,44 @@ Public Class B03Tests
         Dim protokoll As String = IO.Path.Combine(tmp, "Protokoll_Kostenabgleich_IBS.txt")
         IO.File.Delete(protokoll)
         Dim l As New Lauf
+        Dim ka = Function() l.Offen("KABKA215")
+        Dim grid = Function(name As String) CType(Teil(ka(), name), UltraGrid)
         Aktuell(l, "B03B")
         l.Dann(Sub()
                    Glob("TMPDIR") = tmp
                    CType(Teil(l.Haupt, "tsm_KABKA215"), ToolStripMenuItem).PerformClick()
                End Sub)
-        Dim taste = Sub(grid As UltraGrid, k As Keys) GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(k)})
+        Dim taste = Sub(g As UltraGrid, k As Keys) GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New KeyEventArgs(k)})
         l.Dann(Sub()
-                   Dim pr = CType(Teil(l.Offen("KABKA215"), "PRANZ"), UltraGrid)
-                   pr.ActiveRow = pr.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B03A")
-                   taste(pr, Keys.Enter)
+                   grid("PRANZ").ActiveRow = grid("PRANZ").Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B03A")
+                   taste(grid("PRANZ"), Keys.Enter)
                End Sub)
+        Dim quelle As String() = Nothing, ziel As String() = Nothing, gezeigt As String() = Nothing
         l.Dann(Sub()
-                   Dim f = l.Offen("KABKA215")
-                   Dim q = CType(Teil(f, "QPANZ"), UltraGrid)
-                   Dim z = CType(Teil(f, "ZPANZ"), UltraGrid)
-                   q.ActiveRow = q.Rows(0)
-                   z.ActiveRow = z.Rows(0)
-                   taste(q, Keys.Space)
+                   ' The grid whose first row the window shows at that row's place (what lies on top there).
+                   gezeigt = {"PRANZ", "QPANZ", "ZPANZ"}.Where(Function(n) ObenBei(ka(), grid(n), 0)).ToArray
+                   grid("QPANZ").ActiveRow = grid("QPANZ").Rows(0)
+                   grid("ZPANZ").ActiveRow = grid("ZPANZ").Rows(0)
+                   taste(grid("QPANZ"), Keys.Space)
+                   quelle = grid("QPANZ").Rows.Cast(Of UltraGridRow).Select(Function(r) CStr(r.Cells("DROZ").Value) & " " & CStr(r.Cells("KURZ").Value)).ToArray
+                   ziel = grid("ZPANZ").Rows.Cast(Of UltraGridRow).Select(Function(r) CStr(r.Cells("KURZ").Value) & " " & CStr(r.Cells("QDOZ").Value)).ToArray
                End Sub)
         ' F8 shows the protocol in Notepad (the stand-in) and opens KABZG220 on the target's cost types.
-        l.Dann(Sub() CType(Teil(l.Offen("KABKA215"), "F8"), Control).GetType().GetMethod("PerformClick").Invoke(Teil(l.Offen("KABKA215"), "F8"), Nothing))
+        l.Dann(Sub()
+                   Dim f8 As Object = AlleTeile(ka()).First(Function(c) TypeOf c Is Button AndAlso c.Text.StartsWith("F8:"))
+                   f8.GetType().GetMethod("PerformClick").Invoke(f8, Nothing)
+               End Sub)
         Dim zeilen As String() = Nothing
         l.Dann(Sub()
                    ' Read before KABPR111 closes: its end deletes the user's files in TMPDIR.
                    zeilen = IO.File.ReadAllLines(protokoll)
                    l.Offen("KABZG220").Close()
                End Sub)
-        l.Dann(Sub() l.Offen("KABKA215").Close())
+        l.Dann(Sub() ka().Close())
         l.Starte("KABPR111")
+        Assert.Equal({"PRANZ", "QPANZ", "ZPANZ"}, gezeigt)
+        Assert.Equal({"10 Mauerwerk KS 24"}, quelle)
+        Assert.Equal({"Mauerwerk KS 24 <--10"}, ziel)
         Dim tl = Abfrage(CnnKAIBS, "SELECT NR, BEZ, RAF, KOS FROM KABTL WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ? ORDER BY NR", 1, "B03B", OZ)
         Assert.Equal({"1 Mauern 0,5*2 60", "2 Steine  20"}, tl.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & " " & CStr(If(r(1), "")).Trim & " " & If(r(2) Is DBNull.Value, "", CStr(r(2))) & " " & CDec(r(3)).ToString("0")))
         Assert.Equal("KS-Stein", CStr(Abfrage(CnnKAIBS, "SELECT BEZ FROM KABEKT WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ? AND TL = 2", 1, "B03B", OZ).Rows(0)(0)).Trim)
@@ -689,6 +700,29 @@ Public Class B03Tests
         Assert.Equal("Zielprojekt : B03B · Neues Projekt", zeilen(2))
         Assert.Contains(l.Meldungen, Function(m) m.Contains("'1' Positionen abgeglichen"))
     End Sub
+
+    ''' <summary>The controls of a window with those they hold.</summary>
+    Friend Shared Function AlleTeile(ctl As Control) As IEnumerable(Of Control)
+        Return ctl.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AlleTeile(c)))
+    End Function
+
+    ''' <summary>
+    ''' Whether the window shows the grid's row at its place: the part of the window that lies on top
+    ''' at the middle of the row's first cell (where a click lands) is the grid.
+    ''' </summary>
+    Friend Shared Function ObenBei(fenster As Form, grid As UltraGrid, zeile As Integer) As Boolean
+        Dim view = grid.Controls.OfType(Of DataGridView)().Single()
+        Dim feld As Drawing.Rectangle = view.GetCellDisplayRectangle(view.FirstDisplayedScrollingColumnIndex, zeile, False)
+        If feld.IsEmpty Then Return False
+        Dim punkt = view.PointToScreen(New Drawing.Point(feld.X + feld.Width \ 2, feld.Y + feld.Height \ 2))
+        Dim ctl As Control = fenster
+        Do
+            Dim kind As Control = ctl.GetChildAtPoint(ctl.PointToClient(punkt), GetChildAtPointSkip.Invisible)
+            If kind Is Nothing Then Exit Do
+            ctl = kind
+        Loop
+        Return ctl Is view OrElse view.Contains(ctl)
+    End Function
 
     ' POSUCH's search in all projects (tsm_U, a word and Enter, answered "OK und Anzeigen") lists
     ' every position and stage of the company whose text holds the word, one line each with its
