@@ -48,3 +48,7 @@ INSERT INTO GLPARAM (FIRMA, IDENT, SO_NR, DATEN) VALUES (0, 'LAND', '#', 'D=Deut
 -- Postcodes the address screens' look-up (GLPLZSuchen) finds: PLZ is text and keeps its leading
 -- zero; ART 1 marks a PO-box postcode, which the look-up leaves out.
 INSERT INTO GLPLZ (LKZ, PLZ, NAME, ART) VALUES ('D', '04109', 'Leipzig', '0'), ('D', '01067', 'Dresden', '0');
+-- The bank list (GLBANKDB, as GLBLZEINLESEN reads it in) that the address screens' bank code look-up
+-- (GLBLZSuchen) finds: banks of the sevDTA stand-in's blz.csv.
+INSERT INTO GLBANKDB (BLZ, LFDNR, VKBEZ, PLZ, ORT, BIC, KZ_BLZ_EIGEN) VALUES ('37040044', '000001', 'Commerzbank', '50667', 'Köln', 'COBADEFFXXX', 1),
+  ('60050101', '000002', 'Landesbank Baden-Württemberg', '70173', 'Stuttgart', 'SOLADEST600', 1);

@@ -98,6 +98,15 @@ namespace Infragistics.Win.UltraWinGrid
 				e.Cancel = c.Cancel;
 				if (!e.Cancel) { inEditMode = true; if (AfterEnterEditMode != null) AfterEnterEditMode(this, EventArgs.Empty); }
 			};
+			// The edit ends (Tab, Enter, a click elsewhere, EndEdit by code) before its text is committed:
+			// BeforeExitEditMode may keep the cell in edit mode.
+			View.CellValidating += (s, e) =>
+			{
+				if (!inEditMode || !View.IsCurrentCellInEditMode || BeforeExitEditMode == null) return;
+				var exit = new BeforeExitEditModeEventArgs(false);
+				BeforeExitEditMode(this, exit);
+				e.Cancel = exit.Cancel;
+			};
 			View.CellEndEdit += (s, e) =>
 			{
 				UltraGridRow row = ViewRow(e.RowIndex);
@@ -384,13 +393,15 @@ namespace Infragistics.Win.UltraWinGrid
 		internal bool ExitEditMode(bool cancel)
 		{
 			if (!View.IsCurrentCellInEditMode) return false;
+			// Committed, the edit ends through CellValidating, which raises BeforeExitEditMode.
+			if (!cancel) return View.EndEdit();
 			if (BeforeExitEditMode != null)
 			{
 				var e = new BeforeExitEditModeEventArgs(cancel);
 				BeforeExitEditMode(this, e);
 				if (e.Cancel) return false;
 			}
-			if (cancel) View.CancelEdit();
+			View.CancelEdit();
 			View.EndEdit();
 			return true;
 		}

@@ -64,11 +64,15 @@ namespace Infragistics.Win.UltraWinGrid
 			set { SetValue(value, false); }
 		}
 
-		/// <summary>The value as the grid shows it: the value list's text, else formatted with the column's Format.</summary>
+		/// <summary>
+		/// The value as the grid shows it: the value list's text, else formatted with the column's Format; while the
+		/// cell is edited, the text in its editor (Value is written when the edit ends).
+		/// </summary>
 		public string Text
 		{
 			get
 			{
+				if (IsInEditMode && ((UltraGrid)row.Grid).View.EditingControl != null) return ((UltraGrid)row.Grid).View.EditingControl.Text;
 				object v = Value;
 				if (v == null || v is DBNull) return "";
 				ValueList vl = ValueList ?? column.ValueList;

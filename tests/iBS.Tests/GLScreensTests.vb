@@ -421,6 +421,35 @@ Public Class GLScreensTests
             End Sub)
     End Sub
 
+    ' GLADRESSEN, tab "Bankverbindungen": a bank code of the sample bank list, typed into the new bank
+    ' row's BLZ cell and left with Tab, is looked up as the edit ends and fills the row's bank.
+    <Fact>
+    Public Sub GLADRESSEN_fuellt_zur_getippten_Bankleitzahl_die_Bank()
+        Anmelden()
+        GL.iBSVariable.GLDLLVar.AufrufAusDienst = False
+        MitAntwort(DialogResult.OK,
+            Sub()
+                Using frm As New GL.GLADRESSEN
+                    frm.Show()
+                    Application.DoEvents()
+                    Klick(frm, "btnNeu")
+                    Dim reiter As Object = Finde(Of Control)(frm, "utcPGM")
+                    reiter.SelectedTab = reiter.Tabs("BANKVERB")
+                    Application.DoEvents()
+                    Dim grid = Finde(Of UltraGrid)(frm, "ugBANKVERB")
+                    Dim view = grid.Controls.OfType(Of DataGridView)().Single()
+                    view.Focus()
+                    view.CurrentCell = view("BLZ", view.RowCount - 1)
+                    view.BeginEdit(True)
+                    view.EditingControl.Text = "37040044"
+                    B07Tests.Taste(view.EditingControl, Keys.Tab)
+                    Application.DoEvents()
+                    Assert.Equal({"37040044", "Commerzbank Köln"}, {grid.Rows(0).Cells("BLZ").Text, grid.Rows(0).Cells("T_BLZ").Text})
+                End Using
+            End Sub)
+        Assert.Empty(meldungen)
+    End Sub
+
     <Fact>
     Public Sub GLADRESSENBRIEF_meldet_die_fehlende_Vorlage_und_schreibt_mit_Vorlage_die_Briefe_der_markierten_Adressen()
         Anmelden()
@@ -1055,7 +1084,8 @@ Public Class GLScreensTests
                             ' The file button beside uteBLZ.
                             Finde(Of Control)(frm, "uteBLZ").Controls.OfType(Of Button)().Single().PerformClick()
                             Application.DoEvents()
-                            Assert.Equal({1, 1}, {CInt(CObj(Finde(Of Control)(frm, "uneBLZinIBS")).Value), CInt(CObj(Finde(Of Control)(frm, "uneBLZinExcel")).Value)})
+                            ' In the database: the sample list's two banks and the test's old one.
+                            Assert.Equal({3, 1}, {CInt(CObj(Finde(Of Control)(frm, "uneBLZinIBS")).Value), CInt(CObj(Finde(Of Control)(frm, "uneBLZinExcel")).Value)})
                             Klick(frm, "btnOK")
                         End Using
                     End Sub)
