@@ -51,6 +51,9 @@ namespace Infragistics.Win.UltraWinGrid
 		public event EventHandler<ErrorEventArgs> Error;
 
 		private bool inEditMode;
+
+		/// <summary>Counts the values that code gave the cell being edited.</summary>
+		internal int ValuesSetInEdit;
 		private Rectangle dragBox = Rectangle.Empty;
 
 		public RowUpdateCancelAction RowUpdateCancelAction { get; set; }
@@ -104,8 +107,11 @@ namespace Infragistics.Win.UltraWinGrid
 			{
 				if (!inEditMode || !View.IsCurrentCellInEditMode || BeforeExitEditMode == null) return;
 				var exit = new BeforeExitEditModeEventArgs(false);
+				int set = ValuesSetInEdit;
 				BeforeExitEditMode(this, exit);
 				e.Cancel = exit.Cancel;
+				// A value that a handler gave the cell stays: the text read before the event is not written over it.
+				KeepEditedValue = !exit.Cancel && ValuesSetInEdit != set;
 			};
 			View.CellEndEdit += (s, e) =>
 			{

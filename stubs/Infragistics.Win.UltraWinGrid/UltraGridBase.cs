@@ -29,6 +29,9 @@ namespace Infragistics.Win.UltraWinGrid
 		private bool templateLine;
 		private bool refreshQueued;
 		private bool followFirst, activationQueued, inCellActivate;
+
+		/// <summary>The edit that ends next keeps the value that code gave its cell as the edit was ending.</summary>
+		internal bool KeepEditedValue;
 		private readonly System.Collections.Generic.List<UltraGridColumn> viewColumns = new System.Collections.Generic.List<UltraGridColumn>();
 		private readonly System.Collections.Generic.List<UltraGridRow> viewRows = new System.Collections.Generic.List<UltraGridRow>();
 		private readonly System.Collections.Generic.Dictionary<UltraGridBand, System.Collections.Generic.List<UltraGridColumn>> bandColumns
@@ -73,7 +76,7 @@ namespace Infragistics.Win.UltraWinGrid
 			View.CellValuePushed += (s, e) =>
 			{
 				var c = ViewCell(e.RowIndex, e.ColumnIndex);
-				if (c == null) return;
+				if (c == null || KeepEditedValue) { KeepEditedValue = false; return; }
 				// A value list's cell is edited in the text it shows: that text stands for its item's value.
 				ValueList vl = c.ValueList ?? c.Column.ValueList;
 				object value = e.Value;

@@ -109,6 +109,7 @@ namespace Infragistics.Win.UltraWinGrid
 			// (a check box is its own editor, without an editing control).
 			if (!fromUser && IsInEditMode)
 			{
+				grid.ValuesSetInEdit++;
 				var box = grid.View.CurrentCell as System.Windows.Forms.IDataGridViewEditingCell;
 				if (grid.View.EditingControl != null) grid.View.RefreshEdit();
 				else if (box != null)

@@ -421,8 +421,8 @@ Public Class GLScreensTests
             End Sub)
     End Sub
 
-    ' GLADRESSEN, tab "Bankverbindungen": a bank code of the sample bank list, typed into the new bank
-    ' row's BLZ cell and left with Tab, is looked up as the edit ends and fills the row's bank.
+    ' GLADRESSEN, tab "Bankverbindungen": the start of a bank code of the sample bank list, typed into the
+    ' new bank row's BLZ cell and left with Tab, is looked up as the edit ends: its one bank fills the row.
     <Fact>
     Public Sub GLADRESSEN_fuellt_zur_getippten_Bankleitzahl_die_Bank()
         Anmelden()
@@ -441,7 +441,7 @@ Public Class GLScreensTests
                     view.Focus()
                     view.CurrentCell = view("BLZ", view.RowCount - 1)
                     view.BeginEdit(True)
-                    view.EditingControl.Text = "37040044"
+                    view.EditingControl.Text = "3704"
                     B07Tests.Taste(view.EditingControl, Keys.Tab)
                     Application.DoEvents()
                     Assert.Equal({"37040044", "Commerzbank Köln"}, {grid.Rows(0).Cells("BLZ").Text, grid.Rows(0).Cells("T_BLZ").Text})
