@@ -427,6 +427,9 @@ Public Class GLScreensTests
     Public Sub GLADRESSEN_fuellt_zur_getippten_Bankleitzahl_die_Bank()
         Anmelden()
         GL.iBSVariable.GLDLLVar.AufrufAusDienst = False
+        ' The bank as the sample list holds it (GLBLZEINLESEN's test replaces the list).
+        Sql("DELETE FROM GLBANKDB WHERE BLZ = ?", "37040044")
+        Sql("INSERT INTO GLBANKDB (BLZ, LFDNR, VKBEZ, PLZ, ORT, BIC, KZ_BLZ_EIGEN) VALUES (?, ?, ?, ?, ?, ?, ?)", "37040044", "000001", "Commerzbank", "50667", "Köln", "COBADEFFXXX", 1)
         MitAntwort(DialogResult.OK,
             Sub()
                 Using frm As New GL.GLADRESSEN
