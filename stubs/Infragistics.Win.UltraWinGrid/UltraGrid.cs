@@ -51,6 +51,9 @@ namespace Infragistics.Win.UltraWinGrid
 		public event EventHandler<ErrorEventArgs> Error;
 
 		private bool inEditMode;
+
+		/// <summary>Counts the values that code gave the cell being edited.</summary>
+		internal int ValuesSetInEdit;
 		private Rectangle dragBox = Rectangle.Empty;
 
 		public RowUpdateCancelAction RowUpdateCancelAction { get; set; }
@@ -97,6 +100,18 @@ namespace Infragistics.Win.UltraWinGrid
 				if (BeforeEnterEditMode != null) BeforeEnterEditMode(this, c);
 				e.Cancel = c.Cancel;
 				if (!e.Cancel) { inEditMode = true; if (AfterEnterEditMode != null) AfterEnterEditMode(this, EventArgs.Empty); }
+			};
+			// The edit ends (Tab, Enter, a click elsewhere, EndEdit by code) before its text is committed:
+			// BeforeExitEditMode may keep the cell in edit mode.
+			View.CellValidating += (s, e) =>
+			{
+				if (!inEditMode || !View.IsCurrentCellInEditMode || BeforeExitEditMode == null) return;
+				var exit = new BeforeExitEditModeEventArgs(false);
+				int set = ValuesSetInEdit;
+				BeforeExitEditMode(this, exit);
+				e.Cancel = exit.Cancel;
+				// A value that a handler gave the cell stays: the text read before the event is not written over it.
+				KeepEditedValue = !exit.Cancel && ValuesSetInEdit != set;
 			};
 			View.CellEndEdit += (s, e) =>
 			{
@@ -384,13 +399,15 @@ namespace Infragistics.Win.UltraWinGrid
 		internal bool ExitEditMode(bool cancel)
 		{
 			if (!View.IsCurrentCellInEditMode) return false;
+			// Committed, the edit ends through CellValidating, which raises BeforeExitEditMode.
+			if (!cancel) return View.EndEdit();
 			if (BeforeExitEditMode != null)
 			{
 				var e = new BeforeExitEditModeEventArgs(cancel);
 				BeforeExitEditMode(this, e);
 				if (e.Cancel) return false;
 			}
-			if (cancel) View.CancelEdit();
+			View.CancelEdit();
 			View.EndEdit();
 			return true;
 		}
