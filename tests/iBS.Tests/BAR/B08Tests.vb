@@ -676,12 +676,19 @@ Public Class B08Tests
                                                         B03Tests.Teil(f, "CB_PDF").Checked = True
                                                         Klick(f, "F8")
                                                     End Sub)
-        l.Dann(Sub()
-                   ' KABPR111 clears the temporary folder when it closes: the files are read before.
-                   pdf = IO.File.Exists(tmp & "KAL250_IBS.PDF")
-                   hinweise = IO.File.ReadAllText(tmp & "KAL250_IBS.txt")
-                   If l.Offen("KAL250") IsNot Nothing Then l.Offen("KAL250").Close()
-               End Sub)
+        ' KABPR111 clears the temporary folder when it closes: the files are read before. A tick may
+        ' come while KAL250 still recalculates (in a dialog of its own): the step then waits for the
+        ' PDF, up to 40 ticks.
+        Dim warten As Integer = 0
+        Dim lesen As Action = Nothing
+        lesen = Sub()
+                    warten += 1
+                    If Not IO.File.Exists(tmp & "KAL250_IBS.PDF") AndAlso warten < 40 Then l.Dann(lesen) : Return
+                    pdf = IO.File.Exists(tmp & "KAL250_IBS.PDF")
+                    hinweise = IO.File.ReadAllText(tmp & "KAL250_IBS.txt")
+                    If l.Offen("KAL250") IsNot Nothing Then l.Offen("KAL250").Close()
+                End Sub
+        l.Dann(lesen)
         l.Starte("KABPR111")
         Dim namen As New List(Of String)
         For i As Integer = 1 To 40
