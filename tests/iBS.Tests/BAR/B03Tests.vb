@@ -116,23 +116,31 @@ Public Class B03Tests
                                        ' dialog the answer opens would never be answered.
                                        Dim taste As Object = Teil(ask, Antwort)
                                        anstoss.BeginInvoke(Sub() taste.GetType().GetMethod("PerformClick").Invoke(taste, Nothing))
+                                   ElseIf New Diagnostics.StackTrace().GetFrames().Select(Function(fr) fr.GetMethod().Name).FirstOrDefault(Function(n) n = "DoEvents" OrElse n = "RunLoop") = "DoEvents" OrElse
+                                          Application.OpenForms.Cast(Of Form).Any(Function(f) f.Visible AndAlso CBool(GetType(Form).GetField("closing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))) Then
+                                       ' A screen still at work: the tick came in its own DoEvents (KAL350's Load, the
+                                       ' screen disabled, F3 hidden), or a dialog closed in its Load (KABNR220) keeps its
+                                       ' modal loop, its caller disabled, until the next message. The step waits for an
+                                       ' idle loop; this empty message ends the closed dialog's.
+                                       anstoss.BeginInvoke(New Action(Sub()
+                                                                      End Sub))
                                    ElseIf schritte.Count > 0 Then
                                        anstoss.BeginInvoke(schritte.Dequeue())
                                    Else
                                        ' A screen that disposes itself while KABPR111 shows it modally
                                        ' (KABDT111, KABNR310) leaves that modal loop running under
-                                       ' Mono, and KABPR111 does not close: the run then ends here.
+                                       ' Mono, and KABPR111 does not close: the run then ends here, each
+                                       ' tick, until Application.Run returns (a modal loop still open
+                                       ' takes the first quit).
                                        ende += 1
                                        If ende = 1 Then
                                            Haupt.Close()
                                        ElseIf ende > 10 Then
-                                           t.Stop()
                                            Application.ExitThread()
                                        End If
                                    End If
                                End Sub
             Haupt = CType(Activator.CreateInstance(Type.GetType("BAR." & programm & ", BAR")), Form)
-            AddHandler Haupt.FormClosed, Sub() t.Stop()
             t.Start()
             Application.Run(Haupt)
             t.Dispose()
