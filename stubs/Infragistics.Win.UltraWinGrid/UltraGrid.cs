@@ -51,9 +51,6 @@ namespace Infragistics.Win.UltraWinGrid
 		public event EventHandler<ErrorEventArgs> Error;
 
 		private bool inEditMode;
-
-		/// <summary>Counts the values that code gave the cell being edited.</summary>
-		internal int ValuesSetInEdit;
 		private Rectangle dragBox = Rectangle.Empty;
 
 		public RowUpdateCancelAction RowUpdateCancelAction { get; set; }
@@ -103,18 +100,18 @@ namespace Infragistics.Win.UltraWinGrid
 			};
 			// The edit ends (Tab, Enter, a click elsewhere, EndEdit by code) before its text is committed:
 			// BeforeExitEditMode may keep the cell in edit mode.
+			// A value that a handler gives the cell here stays: the text read before the event is not written over it.
 			View.CellValidating += (s, e) =>
 			{
+				KeepEditedValue = false;
 				if (!inEditMode || !View.IsCurrentCellInEditMode || BeforeExitEditMode == null) return;
 				var exit = new BeforeExitEditModeEventArgs(false);
-				int set = ValuesSetInEdit;
 				BeforeExitEditMode(this, exit);
 				e.Cancel = exit.Cancel;
-				// A value that a handler gave the cell stays: the text read before the event is not written over it.
-				KeepEditedValue = !exit.Cancel && ValuesSetInEdit != set;
 			};
 			View.CellEndEdit += (s, e) =>
 			{
+				KeepEditedValue = false;
 				UltraGridRow row = ViewRow(e.RowIndex);
 				if (row != null && row.IsAddRow && !row.DataChanged) row.CancelUpdate();
 				if (!inEditMode) return;
@@ -158,10 +155,15 @@ namespace Infragistics.Win.UltraWinGrid
 				col.Band.Columns.MoveInView(col, e.Column.DisplayIndex);
 				if (AfterColPosChanged != null) AfterColPosChanged(this, new AfterColPosChangedEventArgs(new[] { col.Header }));
 			};
+			// Mono raises Scroll many times a cell move and as the view is made again: a region scrolled only where its shown
+			// rows or columns moved. Under ResizeAllColumns the columns fit the grid (Mono's fill rounds each one up by a
+			// pixel, and a move to the last column shifts the view by them).
+			int top = 0, left = 0;
 			View.Scroll += (s, e) =>
 			{
-				if (e.ScrollOrientation == ScrollOrientation.VerticalScroll) { if (AfterRowRegionScroll != null) AfterRowRegionScroll(this, new RowScrollRegionEventArgs()); }
-				else if (AfterColRegionScroll != null) AfterColRegionScroll(this, new ColScrollRegionEventArgs());
+				if (Syncing) return;
+				if (e.ScrollOrientation == ScrollOrientation.VerticalScroll) { if (e.NewValue != top && AfterRowRegionScroll != null) AfterRowRegionScroll(this, new RowScrollRegionEventArgs()); top = e.NewValue; }
+				else { if (e.NewValue != left && DisplayLayout.AutoFitStyle != AutoFitStyle.ResizeAllColumns && AfterColRegionScroll != null) AfterColRegionScroll(this, new ColScrollRegionEventArgs()); left = e.NewValue; }
 			};
 			View.RowHeightChanged += (s, e) =>
 			{

@@ -30,7 +30,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private bool refreshQueued;
 		private bool followFirst, activationQueued, inCellActivate;
 
-		/// <summary>The edit that ends next keeps the value that code gave its cell as the edit was ending.</summary>
+		/// <summary>The edit being ended keeps the value that code gave its cell as it was ending (BeforeExitEditMode).</summary>
 		internal bool KeepEditedValue;
 		private readonly System.Collections.Generic.List<UltraGridColumn> viewColumns = new System.Collections.Generic.List<UltraGridColumn>();
 		private readonly System.Collections.Generic.List<UltraGridRow> viewRows = new System.Collections.Generic.List<UltraGridRow>();
@@ -76,7 +76,7 @@ namespace Infragistics.Win.UltraWinGrid
 			View.CellValuePushed += (s, e) =>
 			{
 				var c = ViewCell(e.RowIndex, e.ColumnIndex);
-				if (c == null || KeepEditedValue) { KeepEditedValue = false; return; }
+				if (c == null || KeepEditedValue) return;
 				// A value list's cell is edited in the text it shows: that text stands for its item's value.
 				ValueList vl = c.ValueList ?? c.Column.ValueList;
 				object value = e.Value;
@@ -326,9 +326,10 @@ namespace Infragistics.Win.UltraWinGrid
 		{
 			if (cell != activeCell && activeCell != null && !OnBeforeCellDeactivate()) return;
 			// The edit of the cell being left ends while it is still the active cell; a cell that a handler activates
-			// as the edit ends (KABEN220's cost type activates the amount) is the one that stays active.
+			// as the edit ends (KABEN220's cost type activates the amount) is the one that stays active, and an edit
+			// that BeforeExitEditMode keeps open keeps its cell.
 			UltraGridCell oldCell = activeCell;
-			if (cell != activeCell && !syncing && View.IsCurrentCellInEditMode && View.EndEdit() && activeCell != oldCell) return;
+			if (cell != activeCell && !syncing && View.IsCurrentCellInEditMode && (!View.EndEdit() || activeCell != oldCell)) return;
 			if (row != activeRow || (row != null && row == followedRow))
 			{
 				if (row != null && !OnBeforeRowActivate(row)) return;

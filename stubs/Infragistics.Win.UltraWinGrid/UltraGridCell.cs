@@ -109,7 +109,7 @@ namespace Infragistics.Win.UltraWinGrid
 			// (a check box is its own editor, without an editing control).
 			if (!fromUser && IsInEditMode)
 			{
-				grid.ValuesSetInEdit++;
+				grid.KeepEditedValue = true;
 				var box = grid.View.CurrentCell as System.Windows.Forms.IDataGridViewEditingCell;
 				if (grid.View.EditingControl != null) grid.View.RefreshEdit();
 				else if (box != null)

@@ -240,15 +240,26 @@ Public Class B09Tests
     ' anew with that line from the start address on.
     <Fact>
     Public Sub Tabular_take_off_writes_the_typed_rows_to_the_sheet()
-        Aufmass("NK2_RUND=F")
         Dim l As New B03Tests.Lauf
+        Tabelle(l)
         l.Dann(Sub()
-                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
-                   Klick(l.Haupt, "F4")
+                   CType(B03Tests.Teil(l.Offen("KABTA315"), "MEEIN"), UltraGrid).Rows(0).Cells("EIN").Value = "2*3,5+1"
+                   Klick(l.Offen("KABTA315"), "F8")
                End Sub)
-        Erfasse(l, "05")
-        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
-        l.Dann(Sub() Klick(l.Offen("KABME310"), "tsm_KABTA315"))
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeilen As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, OZ, ERG, FORMEL, MKZ FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05")
+        Assert.Equal(1, zeilen.Rows.Count)
+        Assert.Equal("0001A1", CStr(zeilen.Rows(0)("ADRESSE")))
+        Assert.Equal(Position, CStr(zeilen.Rows(0)("OZ")))
+        Assert.Equal(8D, CDec(zeilen.Rows(0)("ERG")))
+        Assert.True(GL.GLModule.iBSBool(B03Tests.Abfrage(CnnKAIBS, "SELECT FA_MENGE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05").Rows(0)(0)))
+    End Sub
+
+    ' KABTA315 from KABME310's menu on project B09T: its sheet 05 (made in KABBL310) chosen, the
+    ' start address 0001A1 and the first row's position 01.0010 typed.
+    Private Shared Sub Tabelle(l As B03Tests.Lauf)
+        Menue(l, "tsm_KABTA315", "05")
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABTA315")
                    B03Tests.Teil(f, "BLATT").Value = "05"
@@ -260,17 +271,32 @@ Public Class B09Tests
                    Dim zeile As UltraGridRow = CType(B03Tests.Teil(f, "MEEIN"), UltraGrid).Rows(0)
                    zeile.Cells("ST1").Value = "01"
                    zeile.Cells("POS").Value = "0010"
-                   zeile.Cells("EIN").Value = "2*3,5+1"
-                   Klick(f, "F8")
                End Sub)
+    End Sub
+
+    ' KABTA315 as above: a term that cannot be evaluated ("2*(3"), left with Tab, gets the code's
+    ' message alone and its cell stays in edit with the text; the right term typed there next is
+    ' computed and written by F8.
+    <Fact>
+    Public Sub Tabular_take_off_keeps_a_wrong_term_in_its_cell_until_it_is_corrected()
+        Dim l As New B03Tests.Lauf
+        Dim zelle As String = Nothing
+        Tabelle(l)
+        l.Dann(Sub() Tippe(B03Tests.Teil(l.Offen("KABTA315"), "MEEIN"), 0, "EIN", "2*(3"))
+        l.Dann(Sub()
+                   Dim view = CType(B03Tests.Teil(l.Offen("KABTA315"), "MEEIN"), Control).Controls.OfType(Of DataGridView)().Single()
+                   zelle = l.Meldungen.Last.Split(Chr(27))(0) & " " & view.CurrentCell.RowIndex & " " & view.CurrentCell.OwningColumn.Name & " " & If(view.EditingControl Is Nothing, "", view.EditingControl.Text)
+                   If view.EditingControl Is Nothing Then Exit Sub
+                   view.EditingControl.Text = "2*3,5+1"
+                   B07Tests.Taste(view.EditingControl, Keys.Tab)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KABTA315"), "F8"))
         l.Dann(Sub() l.Offen("KABME310").Close())
         l.Starte("KABPR111")
-        Dim zeilen As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, OZ, ERG, FORMEL, MKZ FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05")
-        Assert.Equal(1, zeilen.Rows.Count)
-        Assert.Equal("0001A1", CStr(zeilen.Rows(0)("ADRESSE")))
-        Assert.Equal(Position, CStr(zeilen.Rows(0)("OZ")))
-        Assert.Equal(8D, CDec(zeilen.Rows(0)("ERG")))
-        Assert.True(GL.GLModule.iBSBool(B03Tests.Abfrage(CnnKAIBS, "SELECT FA_MENGE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05").Rows(0)(0)))
+        Assert.Equal("T0=Fehler bei der Auswertung von: 0 EIN 2*(3", zelle)
+        Assert.Single(l.Meldungen, Function(m) m.Contains("Fehler bei der Auswertung"))
+        Assert.DoesNotContain(l.Fehler, Function(f) f.Contains("NullReferenceException"))
+        Assert.Equal(8D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ? AND ADRESSE = ?", "B09T", "05", "0001A1").Rows(0)(0)))
     End Sub
 
     ' The total quantity invoicing KABGM300 (program menu of KABPR111) lists the positions; a
@@ -481,14 +507,8 @@ Public Class B09Tests
     ' typed in (Funktionen > Aufmaßblatt); a sheet that does not exist yet is made on the way.
     <Fact>
     Public Sub Address_list_moves_the_marked_lines_to_another_sheet()
-        Aufmass("NK2_RUND=F")
         Dim l As New B03Tests.Lauf
-        l.Dann(Sub()
-                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
-                   Klick(l.Haupt, "F4")
-               End Sub)
-        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
-        l.Dann(Sub() Klick(l.Offen("KABME310"), "tsm_KABAD310"))
+        Menue(l, "tsm_KABAD310")
         l.Dann(Sub()
                    Dim f As Form = l.Offen("KABAD310")
                    Dim liste = CType(B03Tests.Teil(f, "ADANZ"), UltraGrid)
@@ -501,6 +521,37 @@ Public Class B09Tests
         l.Starte("KABPR111")
         Assert.Equal("05", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT BLATT FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0002A1").Rows(0)(0)))
         Assert.True(GL.GLModule.iBSBool(B03Tests.Abfrage(CnnKAIBS, "SELECT AKTIV_KZ FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "05").Rows(0)(0)))
+    End Sub
+
+    ' An entry of KABME310's Funktionen menu opened on project B09T, made current (after the sheet
+    ' blatt is made, where one is named).
+    Private Shared Sub Menue(l As B03Tests.Lauf, eintrag As String, Optional blatt As String = Nothing)
+        Aufmass("NK2_RUND=F")
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        If blatt IsNot Nothing Then Erfasse(l, blatt)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub() Klick(l.Offen("KABME310"), eintrag))
+    End Sub
+
+    ' KABME310's address list (KABAD310): a new address typed into a line's column Neu and left
+    ' with Tab is checked as the edit ends: a wrong one ("A1") gets the code's message, and
+    ' "12C" the question whether it replaces the line's address; answered Ja, the line is renamed.
+    <Fact>
+    Public Sub Address_list_renames_a_line_to_the_new_address_typed()
+        Dim l As New B03Tests.Lauf
+        Dim liste = Function() B03Tests.Teil(l.Offen("KABAD310"), "ADANZ")
+        Menue(l, "tsm_KABAD310")
+        l.Dann(Sub() Tippe(liste(), CType(liste(), UltraGrid).Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("ADR").Value).Trim = "0002A1").Index, "NAD", "A1"))
+        l.Dann(Sub() Tippe(liste(), CType(liste(), UltraGrid).Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("ADR").Value).Trim = "0002A1").Index, "NAD", "12C"))
+        l.Dann(Sub() l.Offen("KABAD310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Die eingegebene Adresse 'A1' ist nicht plausibel!"))
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Soll die Adresse '0002A1' durch die Adresse '0012C0' ersetzt werden?"))
+        Assert.Equal(1, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0012C0").Rows.Count)
     End Sub
 
     ' KABME310's formula list (F4, KABFO310): an own formula "L*B" chosen by its number takes the
@@ -656,6 +707,17 @@ Public Class B09Tests
                    End Sub)
         Next
         l.Dann(Sub() l.Offen("KABME310").Close())
+    End Sub
+
+    ' Types a text into a grid's cell as a user does (the cell made current, its editor opened) and
+    ' leaves it with Tab.
+    Private Shared Sub Tippe(grid As Object, zeile As Integer, spalte As String, text As String)
+        Dim view = CType(grid, Control).Controls.OfType(Of DataGridView)().Single()
+        view.Focus()
+        view.CurrentCell = view(spalte, zeile)
+        view.BeginEdit(True)
+        view.EditingControl.Text = text
+        B07Tests.Taste(view.EditingControl, Keys.Tab)
     End Sub
 
     Private Shared Sub Taste(ctl As Object, k As Keys)
