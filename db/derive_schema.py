@@ -265,7 +265,10 @@ BLOB_RE = re.compile(r'^(BILD|LOGO|DOKUMENT|BLOB|.*_BILD|BILD_.*|FOTO|UNTERSCHRI
 # (KASMA020 and the lists beside it) add to their own DataTables, which the tables must not hold.
 HAND_PK = {'GLSL_UST': ['FIRMA', 'GRP', 'SL_UST'], 'BV_BUERG': ['ID_ADRESSE'], 'GLADKLW': ['NR_GLADTEXT'],
            'KABRDA': ['BKR', 'FIRMA', 'JAHR', 'NUMMER', 'TYP', 'ZEILE'], 'KABBIE': ['FIRMA', 'PROJEKT', 'NUMMER', 'BIETER'],
-           'KASEKT': ['FIRMA', 'KATALOG', 'NUMMER', 'EKT'], 'ADPROTO': ['FIRMA', 'VERFAHREN', 'TABNAME', 'DATZEIT', 'LFDNR']}
+           'KASEKT': ['FIRMA', 'KATALOG', 'NUMMER', 'EKT'], 'ADPROTO': ['FIRMA', 'VERFAHREN', 'TABNAME', 'DATZEIT', 'LFDNR'],
+           'GLBANKVERB': ['IDENT', 'LFDNR'], 'XIWERTE': ['IDENT', 'NR'], 'GLBESCHEINIGUNG': ['IDENT', 'LFDNR'],
+           'GLADRESSENVERD': ['VIDENT', 'LFDNR'], 'GLEIBEABFRAGE': ['IDENT', 'LFDNR'],
+           'FIEINMAL_FIRECHBU': ['FIRMA', 'ART', 'KEY_FIEINMAL', 'LFDNR']}
 HAND_TYPES = {'GLSL_UST': {'GRP': 'VARCHAR2(60)'}}
 DISPLAY_ONLY = {'KASGER': {'AFA_ANZ', 'BZ', 'EK', 'EP', 'OZ'}, 'KASLON': {'BZ', 'EK', 'OZ'}, 'KASMAT': {'BZ', 'EK', 'OZ'},
                 'KASTL': {'BZ', 'EK', 'OZ', 'ST'}}
