@@ -207,6 +207,8 @@ namespace Infragistics.Win.UltraWinGrid
 			}
 		}
 
+		internal bool HasRow(object item) { return item != null && byItem.ContainsKey(item); }
+
 		/// <summary>Adds a new item to the bound list (through its IBindingList AddNew) and returns its row.</summary>
 		internal UltraGridRow AddNewRow()
 		{

@@ -254,8 +254,9 @@ namespace Infragistics.Win.UltraWinGrid
 				Bind(false);
 				return;
 			}
-			// The data's current position goes to its first item when the list is reset or gets its first item.
-			if (e.ListChangedType == ListChangedType.Reset || (e.ListChangedType == ListChangedType.ItemAdded && boundList.Count == 1)) followFirst = true;
+			// The data's current position goes to its first item when the list is reset or gets its first item (not an
+			// item it has a row for: Mono's DataView tells a new item written back, the grid's add row, as added again).
+			if (e.ListChangedType == ListChangedType.Reset || (e.ListChangedType == ListChangedType.ItemAdded && boundList.Count == 1 && !rows.HasRow(boundList[0]))) followFirst = true;
 			rows.ListChanged(e);
 		}
 
@@ -387,7 +388,9 @@ namespace Infragistics.Win.UltraWinGrid
 			syncing = true;
 			try
 			{
-				int r = activeRow == null ? -1 : activeRow.IsTemplateAddRow && templateLine ? viewRows.Count : viewRows.IndexOf(activeRow);
+				// A cell of the template add row is active in its line (a click there, before the typing adds the row).
+				UltraGridRow shown = activeRow ?? (activeCell == null ? null : activeCell.Row);
+				int r = shown == null ? -1 : shown.IsTemplateAddRow && templateLine ? viewRows.Count : viewRows.IndexOf(shown);
 				int c = ViewColumnIndexOf(activeCell);
 				if (r < 0 || r >= View.RowCount) { View.CurrentCell = null; return; }
 				if (c < 0) c = View.CurrentCell != null ? View.CurrentCell.ColumnIndex : FirstVisibleViewColumn();
