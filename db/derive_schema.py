@@ -269,7 +269,7 @@ HAND_PK = {'GLSL_UST': ['FIRMA', 'GRP', 'SL_UST'], 'BV_BUERG': ['ID_ADRESSE'], '
            'GLBANKVERB': ['IDENT', 'LFDNR'], 'XIWERTE': ['IDENT', 'NR'], 'GLBESCHEINIGUNG': ['IDENT', 'LFDNR'],
            'GLADRESSENVERD': ['VIDENT', 'LFDNR'], 'GLEIBEABFRAGE': ['IDENT', 'LFDNR'],
            'FIEINMAL_FIRECHBU': ['FIRMA', 'ART', 'KEY_FIEINMAL', 'LFDNR']}
-HAND_TYPES = {'GLSL_UST': {'GRP': 'VARCHAR2(60)'}}
+HAND_TYPES = {'GLSL_UST': {'GRP': 'VARCHAR2(60)'}, 'GLBANKVERB': {'BLZ': 'VARCHAR2(255)', 'BLZ_LFDNR': 'VARCHAR2(255)'}}
 DISPLAY_ONLY = {'KASGER': {'AFA_ANZ', 'BZ', 'EK', 'EP', 'OZ'}, 'KASLON': {'BZ', 'EK', 'OZ'}, 'KASMAT': {'BZ', 'EK', 'OZ'},
                 'KASTL': {'BZ', 'EK', 'OZ', 'ST'}}
 NOKEY_RE = re.compile(r'^(KZ_.*|.*_KZ|DAT.*|STATUS|LOESCH.*|.*_DAT|AKTIV|SL_UST|.*MENGE.*)$')
