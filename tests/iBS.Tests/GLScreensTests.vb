@@ -1395,13 +1395,7 @@ Public Class GLScreensTests
         leer()
         Dim l As New B03Tests.Lauf
         Dim sichtbar As Boolean, liste As String = ""
-        l.Dann(Sub()
-                   ' The program tables BAR's start makes (iBSStartSettings), through which GL's menus start their screens.
-                   Dim ds As DataSet = New BAR.AppVariable().dsiBS
-                   ds.Tables.Add("PGM").Columns.Add("NAME") : ds.Tables("PGM").Columns.Add("BEZ")
-                   ds.Tables.Add("AKTIVEPGM").Columns.Add("NAME") : ds.Tables("AKTIVEPGM").Columns.Add("FORM", GetType(Object)) : ds.Tables("AKTIVEPGM").Columns.Add("MENUITEM", GetType(Object))
-                   CType(B03Tests.Teil(l.Haupt, "tsm_GLADRESSEN"), ToolStripMenuItem).PerformClick()
-               End Sub)
+        Adressen(l)
         l.Dann(Sub() CType(B03Tests.Teil(l.Offen("GLADRESSEN"), "tsmiGLAdressenBriefe"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
                    Dim f As Form = l.Offen("GLADRESSENBRIEF")
@@ -1420,16 +1414,102 @@ Public Class GLScreensTests
                    f.Close()
                End Sub)
         l.Dann(Sub() l.Offen("GLADRESSEN").Close())
-        ' Without the sign-on's menu of an earlier test of the class (StandardMenue 111), whose question on closing KABPR111 the run's end would not answer.
-        Dim menue As Object = B03Tests.Glob("StandardMenue")
-        B03Tests.Glob("StandardMenue") = ""
-        l.Starte("KABPR111")
-        B03Tests.Glob("StandardMenue") = menue
+        Starte(l)
         Dim gespeichert As String = String.Join(",", B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT BEZ, RTFTEXT FROM GLRTFTEXT WHERE PROGRAMM = 'GLADRESSENBRIEF' ORDER BY LFDNR").Rows.Cast(Of DataRow).Select(Function(r) r(0) & If(CStr(r(1)).Contains("Sehr geehrte"), "+Text", "")))
         leer()
         Assert.Empty(l.Meldungen)
         Assert.True(sichtbar, "the window opens off the screen")
         Assert.Equal({"Serienbrief 1,Serienbrief 2", "Serienbrief 1+Text,Serienbrief 2+Text"}, {liste, gespeichert})
+    End Sub
+
+    ''' <summary>Runs l from KABPR111.</summary>
+    Private Shared Sub Starte(l As B03Tests.Lauf)
+        ' Without the sign-on's menu of an earlier test of the class (StandardMenue 111), whose question on closing KABPR111 the run's end would not answer.
+        Dim menue As Object = B03Tests.Glob("StandardMenue")
+        B03Tests.Glob("StandardMenue") = ""
+        l.Starte("KABPR111")
+        B03Tests.Glob("StandardMenue") = menue
+    End Sub
+
+    ''' <summary>Opens GLADRESSEN from KABPR111's menu as the program does.</summary>
+    Private Shared Sub Adressen(l As B03Tests.Lauf)
+        l.Dann(Sub()
+                   ' The program tables BAR's start makes (iBSStartSettings), through which GL's menus start their screens.
+                   Dim ds As DataSet = New BAR.AppVariable().dsiBS
+                   ds.Tables.Add("PGM").Columns.Add("NAME") : ds.Tables("PGM").Columns.Add("BEZ")
+                   ds.Tables.Add("AKTIVEPGM").Columns.Add("NAME") : ds.Tables("AKTIVEPGM").Columns.Add("FORM", GetType(Object)) : ds.Tables("AKTIVEPGM").Columns.Add("MENUITEM", GetType(Object))
+                   CType(B03Tests.Teil(l.Haupt, "tsm_GLADRESSEN"), ToolStripMenuItem).PerformClick()
+               End Sub)
+    End Sub
+
+    ''' <summary>A new address named name in GLADRESSEN (from its menu), its bank tab open; then one step per entry of banken, each typed into the bank grid's add row.</summary>
+    Private Shared Sub NeueAdresseMitBanken(l As B03Tests.Lauf, name As String, spalte As String, banken As String())
+        Adressen(l)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("GLADRESSEN")
+                   Klick(f, "btnNeu")
+                   Finde(Of Control)(f, "uteNAME1").Text = name
+                   CType(Finde(Of Control)(f, "uosKZ_LAND"), Object).Value = "1"
+                   Dim reiter As Object = Finde(Of Control)(f, "utcPGM")
+                   reiter.SelectedTab = reiter.Tabs("BANKVERB")
+               End Sub)
+        For Each b In banken
+            Dim text As String = b
+            l.Dann(Sub()
+                       Dim f As Form = l.Offen("GLADRESSEN")
+                       Dim grid = Finde(Of UltraGrid)(f, "ugBANKVERB")
+                       Dim view = grid.Controls.OfType(Of DataGridView)().Single()
+                       MausKlick(view, view.GetCellDisplayRectangle(view.Columns(spalte).Index, view.RowCount - 1, False))
+                       Schreibe(f, text)
+                       B07Tests.Taste(ScreenControlsTests.Fokus(f), Keys.Tab)
+                   End Sub)
+        Next
+    End Sub
+
+    ''' <summary>The bank rows of the address named name, as stored (number, name and bank code where given, in LFDNR order).</summary>
+    Private Shared Function Banken(name As String) As String()
+        Return B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT B.LFDNR, B.BEZ, B.BLZ FROM GLBANKVERB B JOIN GLADRES A ON A.IDENT = B.IDENT WHERE A.NAME1 = ? ORDER BY B.LFDNR", name).Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(w) CStr(If(IsDBNull(w), "", w)).Trim()).Where(Function(w) w <> ""))).ToArray()
+    End Function
+
+    ' GLADRESSEN from KABPR111's menu: a new address with three bank connections, each named in the
+    ' bank grid's add row, is saved, and shown again after the save (read back) it lists all three.
+    <Fact>
+    Public Sub GLADRESSEN_speichert_eine_Adresse_mit_drei_Bankverbindungen()
+        Dim l As New B03Tests.Lauf
+        Dim zeilen As String() = {}
+        NeueAdresseMitBanken(l, "Drei Banken GmbH", "BEZ", {"Konto A", "Konto B", "Konto C"})
+        l.Dann(Sub() MausKlick(Finde(Of Control)(l.Offen("GLADRESSEN"), "btnSpeichern")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("GLADRESSEN")
+                   zeilen = Finde(Of UltraGrid)(f, "ugBANKVERB").Rows.Cast(Of UltraGridRow).Select(Function(r) r.Cells("LFDNR").Text & " " & r.Cells("BEZ").Text).ToArray()
+                   f.Close()
+               End Sub)
+        Starte(l)
+        Assert.Empty(l.Meldungen)
+        Assert.Equal({"1 Konto A", "2 Konto B", "3 Konto C"}, zeilen)
+        Assert.Equal({"1 Konto A", "2 Konto B", "3 Konto C"}, Banken("Drei Banken GmbH"))
+    End Sub
+
+    ' GLADRESSEN from KABPR111's menu, tab "Bankverbindungen" of a new address: two banks typed one
+    ' after the other, each by the start of its bank code in the grid's add row and Tab (the look-up
+    ' fills it), stand in two rows and are saved with the address.
+    <Fact>
+    Public Sub GLADRESSEN_nimmt_zwei_nacheinander_getippte_Banken_in_zwei_Zeilen_auf()
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "DELETE FROM GLBANKDB WHERE BLZ IN ('37040044', '60050101')")
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "INSERT INTO GLBANKDB (BLZ, LFDNR, VKBEZ, PLZ, ORT, BIC, KZ_BLZ_EIGEN) VALUES ('37040044', '000001', 'Commerzbank', '50667', 'Köln', 'COBADEFFXXX', 1), ('60050101', '000002', 'Landesbank Baden-Württemberg', '70173', 'Stuttgart', 'SOLADEST600', 1)")
+        Dim l As New B03Tests.Lauf
+        Dim zeilen As String() = {}
+        NeueAdresseMitBanken(l, "Zwei Banken GmbH", "BLZ", {"3704", "6005"})
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("GLADRESSEN")
+                   zeilen = Finde(Of UltraGrid)(f, "ugBANKVERB").Rows.Cast(Of UltraGridRow).Select(Function(r) r.Cells("BLZ").Text & " " & r.Cells("T_BLZ").Text).ToArray()
+                   MausKlick(Finde(Of Control)(f, "btnSpeichern"))
+               End Sub)
+        l.Dann(Sub() l.Offen("GLADRESSEN").Close())
+        Starte(l)
+        Assert.Empty(l.Meldungen)
+        Assert.Equal({"37040044 Commerzbank Köln", "60050101 Landesbank Baden-Württemberg Stuttgart"}, zeilen)
+        Assert.Equal({"1 Commerzbank Köln 37040044", "2 Landesbank Baden-Württemberg Stuttgart 60050101"}, Banken("Zwei Banken GmbH"))
     End Sub
 
     ''' <summary>Types text as the keyboard does: each character goes to the control of the window that has the focus, if one has.</summary>
@@ -1440,9 +1520,10 @@ Public Class GLScreensTests
         Next
     End Sub
 
-    ''' <summary>A click of the left mouse button into the middle of a control, as the window system hands it on.</summary>
-    Private Shared Sub MausKlick(ctl As Control)
-        Dim punkt As New IntPtr((ctl.Height \ 2) << 16 Or (ctl.Width \ 2))
+    ''' <summary>A click of the left mouse button into the middle of a control (or of its part feld), as the window system hands it on.</summary>
+    Private Shared Sub MausKlick(ctl As Control, Optional feld As Drawing.Rectangle = Nothing)
+        If feld.IsEmpty Then feld = ctl.ClientRectangle
+        Dim punkt As New IntPtr((feld.Y + feld.Height \ 2) << 16 Or (feld.X + feld.Width \ 2))
         For Each m In {&H201, &H202}      ' WM_LBUTTONDOWN, WM_LBUTTONUP
             GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {Message.Create(ctl.Handle, m, New IntPtr(If(m = &H201, 1, 0)), punkt)})
         Next
