@@ -327,8 +327,6 @@ Partial Class KABKO113
         Me.tsb_MARK.ToolTipText = "Alle Quellpositionen markieren oder demarkieren"
         Me.tstb_NN.Text = "Nachtrag Nr."
         Me.tstb_NNE.ToolTipText = "Nachtragsnummer (1,2,...,99) der Zielpositionen"
-        ' Under Mono an empty tool-strip text box is only as wide as its text: its box keeps 40.
-        Me.tstb_NNE.TextBox.MinimumSize = New System.Drawing.Size(40, 0)
         Me.tsbHardCopy.Text = "Hardcopy"
         Me.tsbHardCopy.ToolTipText = "Druck Bildschirminhalt"
         Me.tsb_CALC.Text = "Rechner"

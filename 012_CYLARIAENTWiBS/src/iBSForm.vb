@@ -320,7 +320,8 @@ Public Class iBSForm
     ''' <summary>
     ''' Mono toggles no CheckOnClick on a menu item with drop-down items of its own, neither on a click
     ''' nor on PerformClick, and raises only Click: a handler put before the form's Click handlers
-    ''' (once, should Load come again) toggles it first, as Windows does.
+    ''' (once, should Load come again) toggles it first, as Windows does. Mono also sizes a tool-strip
+    ''' text box to its text (an empty one to 0): its box is held at the width the designer gave it.
     ''' </summary>
     Private Shared Sub iBS_UntermenuesUmschalten(ByVal ue_Control As Control)
         For Each c As Control In ue_Control.Controls
@@ -331,6 +332,12 @@ Public Class iBSForm
 
     Private Shared Sub iBS_UntermenuesUmschalten(ByVal ue_Items As ToolStripItemCollection)
         For Each item As ToolStripItem In ue_Items
+            Dim feld = TryCast(item, ToolStripTextBox)
+            If feld IsNot Nothing Then
+                feld.AutoSize = False       ' Width then gives the designer's width, not the laid-out one
+                feld.TextBox.MinimumSize = New Drawing.Size(feld.Width, 0)
+                feld.TextBox.MaximumSize = feld.TextBox.MinimumSize
+            End If
             Dim menue = TryCast(item, ToolStripMenuItem)
             If menue Is Nothing OrElse Not menue.HasDropDownItems Then Continue For
             iBS_UntermenuesUmschalten(menue.DropDownItems)

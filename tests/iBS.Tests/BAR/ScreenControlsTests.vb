@@ -325,6 +325,41 @@ Public Class ScreenControlsTests
         Assert.Equal("Kellergeschoss", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT_01 FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B38M' AND BLATT = '07'").Rows(0)(0)))
     End Sub
 
+    ' KABPO113 (positions), opened from KABPR111's menu for project B0708, whose position 10 has a
+    ' note with an LV take-off ("#" lines): the sheet box in Funktionen > LV
+    ' Mengenermittlungsübernahme shows at the width its designer gives it (100), a click into it
+    ' and 002 typed there name the sheet, and a click on the entry copies the take-off into sheet
+    ' 002 (a comment and two formulas).
+    <Fact>
+    Public Sub KABPO113_LV_takeoff_goes_into_the_sheet_typed_into_its_box()
+        Sql("DELETE FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B0708'",
+            "INSERT INTO KABPON (FIRMA, PROJEKT, OZ, NOTIZ) VALUES (1, 'B0708', '   :   :   :   :  1:      10:   ', 'Fundament" & vbCrLf & "#2*3=6" & vbCrLf & "#4*0,5')")
+        Dim l As New B03Tests.Lauf
+        Dim breite As Integer
+        Dim po = Function() l.Offen("KABPO113")
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABPO113")))
+        l.Dann(Sub()
+                   B03Tests.Teil(po(), "tsm_FUNKTIONEN").ShowDropDown()
+                   B03Tests.Teil(po(), "tsm_MAS").ShowDropDown()
+               End Sub)
+        l.Dann(Sub()
+                   Dim feld As ToolStripTextBox = B03Tests.Teil(po(), "tst_BNR")
+                   breite = feld.TextBox.Width
+                   B10Tests.Maus(feld.TextBox)
+                   Schreibe(feld.GetCurrentParent(), "002")
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(po(), "tsm_FUNKTIONEN").HideDropDown()
+                   Klick(B03Tests.Teil(po(), "tsm_MAS"))
+               End Sub)
+        l.Dann(Sub() po().Close())
+        l.Starte("KABPR111")
+        Assert.Empty(Ausnahmen)
+        Assert.Equal(100, breite)
+        Assert.Equal({"002 Fundament 0", "002 2*3 6", "002 4*0,5 2"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BLATT, NVL(KOM, TERM), ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B0708' ORDER BY ADRESSE").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1) & " " & CDbl(r(2))).ToArray)
+    End Sub
+
     ''' <summary>The innermost control that has the keyboard focus.</summary>
     Friend Shared Function Fokus(ctl As Control) As Control
         For Each k As Control In ctl.Controls
@@ -335,7 +370,7 @@ Public Class ScreenControlsTests
     End Function
 
     ''' <summary>Types text into the control that has the focus, as the keyboard does.</summary>
-    Friend Shared Sub Schreibe(frm As Form, text As String)
+    Friend Shared Sub Schreibe(frm As Control, text As String)
         Dim ziel As Control = Fokus(frm)
         For Each c As Char In text
             GetType(Control).GetMethod("WndProc", Alle).Invoke(ziel, {Message.Create(ziel.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})      ' WM_CHAR
