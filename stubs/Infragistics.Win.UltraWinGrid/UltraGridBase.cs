@@ -30,7 +30,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private bool refreshQueued;
 		private bool followFirst, activationQueued, inCellActivate;
 
-		/// <summary>The edit that ends next keeps the value that code gave its cell as the edit was ending.</summary>
+		/// <summary>The edit being ended keeps the value that code gave its cell as it was ending (BeforeExitEditMode).</summary>
 		internal bool KeepEditedValue;
 		private readonly System.Collections.Generic.List<UltraGridColumn> viewColumns = new System.Collections.Generic.List<UltraGridColumn>();
 		private readonly System.Collections.Generic.List<UltraGridRow> viewRows = new System.Collections.Generic.List<UltraGridRow>();
@@ -76,7 +76,7 @@ namespace Infragistics.Win.UltraWinGrid
 			View.CellValuePushed += (s, e) =>
 			{
 				var c = ViewCell(e.RowIndex, e.ColumnIndex);
-				if (c == null || KeepEditedValue) { KeepEditedValue = false; return; }
+				if (c == null || KeepEditedValue) return;
 				// A value list's cell is edited in the text it shows: that text stands for its item's value.
 				ValueList vl = c.ValueList ?? c.Column.ValueList;
 				object value = e.Value;
@@ -254,8 +254,9 @@ namespace Infragistics.Win.UltraWinGrid
 				Bind(false);
 				return;
 			}
-			// The data's current position goes to its first item when the list is reset or gets its first item.
-			if (e.ListChangedType == ListChangedType.Reset || (e.ListChangedType == ListChangedType.ItemAdded && boundList.Count == 1)) followFirst = true;
+			// The data's current position goes to its first item when the list is reset or gets its first item (not an
+			// item it has a row for: Mono's DataView tells a new item written back, the grid's add row, as added again).
+			if (e.ListChangedType == ListChangedType.Reset || (e.ListChangedType == ListChangedType.ItemAdded && boundList.Count == 1 && !rows.HasRow(boundList[0]))) followFirst = true;
 			rows.ListChanged(e);
 		}
 
@@ -326,9 +327,10 @@ namespace Infragistics.Win.UltraWinGrid
 		{
 			if (cell != activeCell && activeCell != null && !OnBeforeCellDeactivate()) return;
 			// The edit of the cell being left ends while it is still the active cell; a cell that a handler activates
-			// as the edit ends (KABEN220's cost type activates the amount) is the one that stays active.
+			// as the edit ends (KABEN220's cost type activates the amount) is the one that stays active, and an edit
+			// that BeforeExitEditMode keeps open keeps its cell.
 			UltraGridCell oldCell = activeCell;
-			if (cell != activeCell && !syncing && View.IsCurrentCellInEditMode && View.EndEdit() && activeCell != oldCell) return;
+			if (cell != activeCell && !syncing && View.IsCurrentCellInEditMode && (!View.EndEdit() || activeCell != oldCell)) return;
 			if (row != activeRow || (row != null && row == followedRow))
 			{
 				if (row != null && !OnBeforeRowActivate(row)) return;
@@ -387,7 +389,9 @@ namespace Infragistics.Win.UltraWinGrid
 			syncing = true;
 			try
 			{
-				int r = activeRow == null ? -1 : activeRow.IsTemplateAddRow && templateLine ? viewRows.Count : viewRows.IndexOf(activeRow);
+				// A cell of the template add row is active in its line (a click there, before the typing adds the row).
+				UltraGridRow shown = activeRow ?? (activeCell == null ? null : activeCell.Row);
+				int r = shown == null ? -1 : shown.IsTemplateAddRow && templateLine ? viewRows.Count : viewRows.IndexOf(shown);
 				int c = ViewColumnIndexOf(activeCell);
 				if (r < 0 || r >= View.RowCount) { View.CurrentCell = null; return; }
 				if (c < 0) c = View.CurrentCell != null ? View.CurrentCell.ColumnIndex : FirstVisibleViewColumn();
