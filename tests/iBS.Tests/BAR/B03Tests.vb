@@ -100,8 +100,11 @@ Public Class B03Tests
             Dim anstoss As New Control
             anstoss.CreateControl()
             Dim t As New Timer With {.Interval = 700}
-            Dim ende As Integer = 0
+            Dim ende As Integer = 0, warten As Integer = 0
             AddHandler t.Tick, Sub()
+                                   ' The context of the innermost message loop (Mono's Application.MWFThread).
+                                   Dim mwf As Type = GetType(Application).GetNestedType("MWFThread", Reflection.BindingFlags.NonPublic)
+                                   Dim innen = CType(mwf.GetProperty("Context").GetValue(mwf.GetProperty("Current").GetValue(Nothing)), ApplicationContext)
                                    Masken.UnionWith(Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name))
                                    ' Only a shown dialog waits for an answer (under Mono a disposed one can stay listed).
                                    Dim ask As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = "ASKMESS" AndAlso f.Visible)
@@ -116,15 +119,18 @@ Public Class B03Tests
                                        ' dialog the answer opens would never be answered.
                                        Dim taste As Object = Teil(ask, Antwort)
                                        anstoss.BeginInvoke(Sub() taste.GetType().GetMethod("PerformClick").Invoke(taste, Nothing))
-                                   ElseIf New Diagnostics.StackTrace().GetFrames().Select(Function(fr) fr.GetMethod().Name).FirstOrDefault(Function(n) n = "DoEvents" OrElse n = "RunLoop") = "DoEvents" OrElse
-                                          Application.OpenForms.Cast(Of Form).Any(Function(f) f.Visible AndAlso CBool(GetType(Form).GetField("closing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))) Then
+                                   ElseIf schritte.Count > 0 AndAlso warten < 10 AndAlso (New Diagnostics.StackTrace().GetFrames().Select(Function(fr) fr.GetMethod().Name).FirstOrDefault(Function(n) n = "DoEvents" OrElse n = "RunLoop") = "DoEvents" OrElse
+                                          (innen.MainForm IsNot Nothing AndAlso (innen.MainForm.IsDisposed OrElse Not innen.MainForm.Visible OrElse CBool(GetType(Form).GetField("closing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(innen.MainForm))))) Then
                                        ' A screen still at work: the tick came in its own DoEvents (KAL350's Load, the
-                                       ' screen disabled, F3 hidden), or a dialog closed in its Load (KABNR220) keeps its
-                                       ' modal loop, its caller disabled, until the next message. The step waits for an
-                                       ' idle loop; this empty message ends the closed dialog's.
+                                       ' screen disabled, F3 hidden), or the innermost modal loop's dialog is closed
+                                       ' (KABNR220 in its Load, KABLE220 disposed) while its caller stays disabled until
+                                       ' that loop ends. The step waits for an idle loop, up to 10 ticks; this empty
+                                       ' message lets the closed dialog's loop end.
+                                       warten += 1
                                        anstoss.BeginInvoke(New Action(Sub()
                                                                       End Sub))
                                    ElseIf schritte.Count > 0 Then
+                                       warten = 0
                                        anstoss.BeginInvoke(schritte.Dequeue())
                                    Else
                                        ' A screen that disposes itself while KABPR111 shows it modally
