@@ -100,12 +100,16 @@ Public Class B03Tests
             Dim anstoss As New Control
             anstoss.CreateControl()
             Dim t As New Timer With {.Interval = 700}
-            Dim ende As Integer = 0, warten As Integer = 0
+            Dim ende As Integer = 0, warten As Integer = 0, gezeigt As String = ""
             AddHandler t.Tick, Sub()
                                    ' The context of the innermost message loop (Mono's Application.MWFThread).
                                    Dim mwf As Type = GetType(Application).GetNestedType("MWFThread", Reflection.BindingFlags.NonPublic)
                                    Dim innen = CType(mwf.GetProperty("Context").GetValue(mwf.GetProperty("Current").GetValue(Nothing)), ApplicationContext)
                                    Masken.UnionWith(Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name))
+                                   ' The screens shown now; a change since the last tick means a screen whose first Paint is still to come.
+                                   Dim jetzt As String = String.Join("|", Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).Select(Function(f) f.Name))
+                                   Dim neu As Boolean = jetzt <> gezeigt
+                                   gezeigt = jetzt
                                    ' Only a shown dialog waits for an answer (under Mono a disposed one can stay listed).
                                    Dim ask As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = "ASKMESS" AndAlso f.Visible)
                                    Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
@@ -119,9 +123,9 @@ Public Class B03Tests
                                        ' dialog the answer opens would never be answered.
                                        Dim taste As Object = Teil(ask, Antwort)
                                        anstoss.BeginInvoke(Sub() taste.GetType().GetMethod("PerformClick").Invoke(taste, Nothing))
-                                   ElseIf schritte.Count > 0 AndAlso warten < 10 AndAlso (New Diagnostics.StackTrace().GetFrames().Select(Function(fr) fr.GetMethod().Name).FirstOrDefault(Function(n) n = "DoEvents" OrElse n = "RunLoop") = "DoEvents" OrElse
+                                   ElseIf schritte.Count > 0 AndAlso warten < 10 AndAlso (neu OrElse New Diagnostics.StackTrace().GetFrames().Select(Function(fr) fr.GetMethod().Name).FirstOrDefault(Function(n) n = "DoEvents" OrElse n = "RunLoop") = "DoEvents" OrElse
                                           (innen.MainForm IsNot Nothing AndAlso (innen.MainForm.IsDisposed OrElse Not innen.MainForm.Visible OrElse CBool(GetType(Form).GetField("closing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(innen.MainForm))))) Then
-                                       ' A screen still at work: the tick came in its own DoEvents (KAL350's Load, the
+                                       ' A screen still at work: just shown (KAL280 ends its start in its first Paint), the tick came in its own DoEvents (KAL350's Load, the
                                        ' screen disabled, F3 hidden), or the innermost modal loop's dialog is closed
                                        ' (KABNR220 in its Load, KABLE220 disposed) while its caller stays disabled until
                                        ' that loop ends. The step waits for an idle loop, up to 10 ticks; this empty
