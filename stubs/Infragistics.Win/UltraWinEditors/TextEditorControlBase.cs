@@ -14,10 +14,20 @@ namespace Infragistics.Win.UltraWinEditors
             Host(textBox);
             textBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             textBox.TextChanged += (s, e) => OnValueChanged(EventArgs.Empty);
+            textBox.KeyPress += (s, e) => TypeLineBreak(e);
             Size = new System.Drawing.Size(100, textBox.PreferredHeight);
         }
 
         protected TextBox TextBox { get { return textBox; } }
+
+        /// <summary>Enter typed into a multi-line editor starts the new line with CR LF, as on Windows (Mono's TextBox puts a bare LF).</summary>
+        private void TypeLineBreak(KeyPressEventArgs e)
+        {
+            if (e.KeyChar != '\r' || e.Handled || !textBox.Multiline || textBox.ReadOnly)
+                return;
+            textBox.SelectedText = "\r\n";
+            e.Handled = true;
+        }
 
         /// <summary>The text: a value set (a number, say) is shown and read back as its text; empty is an empty string.</summary>
         public override object Value

@@ -793,4 +793,36 @@ Public Class B03Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("wurde in '2' Position(en) gefunden!"))
     End Sub
 
+    ' KABPO113 (positions), opened from KABPR111's menu for project B0708: a note typed with three
+    ' lines (Enter between them) into the note box and saved with F8 is taken over by Funktionen >
+    ' LV Mengenermittlungsübernahme into sheet 002 line by line: two formulas and a comment.
+    <Fact>
+    Public Sub KABPO113_LV_takeoff_takes_every_line_of_a_typed_note()
+        Dim l As New Lauf
+        Dim po = Function() l.Offen("KABPO113")
+        Aktuell(l, "B0708")
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsm_KABPO113"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   CType(Teil(po(), "NOTIZ"), Control).Focus()
+                   ScreenControlsTests.Schreibe(po(), "#4,0*2,5*0,6=" & vbCr & "Fundament Achse A" & vbCr & "#3,2*1,5*0,5=")
+                   B10Tests.Maus(Teil(po(), "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   CType(Teil(po(), "tsm_FUNKTIONEN"), ToolStripMenuItem).ShowDropDown()
+                   CType(Teil(po(), "tsm_MAS"), ToolStripMenuItem).ShowDropDown()
+               End Sub)
+        l.Dann(Sub()
+                   Dim feld As ToolStripTextBox = Teil(po(), "tst_BNR")
+                   B10Tests.Maus(feld.TextBox)
+                   ScreenControlsTests.Schreibe(feld.GetCurrentParent(), "002")
+               End Sub)
+        l.Dann(Sub()
+                   CType(Teil(po(), "tsm_FUNKTIONEN"), ToolStripMenuItem).HideDropDown()
+                   CType(Teil(po(), "tsm_MAS"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub() po().Close())
+        l.Starte("KABPR111")
+        Assert.Equal({"002 4,0*2,5*0,6 6", "002 Fundament Achse A 0", "002 3,2*1,5*0,5 2,4"}, Abfrage(CnnKAIBS, "SELECT BLATT, NVL(KOM, TERM), ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B0708' ORDER BY ADRESSE").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1) & " " & CDbl(r(2))).ToArray)
+    End Sub
+
 End Class
