@@ -33,20 +33,26 @@ namespace Infragistics.Win.UltraWinGrid
 			Height = box.PreferredHeight;
 			box.SelectedIndexChanged += (s, e) => { if (!filling) SelectRow(box.SelectedIndex >= 0 ? ViewRow(box.SelectedIndex) : null, true); };
 			box.TextChanged += (s, e) => { if (!filling) OnTextChanged(e); };
-			box.Validated += (s, e) =>
-			{
-				if (filling || dropDownStyle == UltraComboStyle.DropDownList || box.SelectedIndex >= 0) return;
-				UltraGridRow typed = FindRow(displayMember.Length > 0 ? displayMember : valueMember, box.Text);
-				if (typed != null) SelectRow(typed, true);
-				else if (LimitToList && box.Text.Length > 0) SetValue(value, selectedRow, true);
-				else SetValue(box.Text.Length == 0 ? null : box.Text, null);
-			};
+			box.Validated += (s, e) => TakeTypedText();
 			box.KeyDown += (s, e) => OnKeyDown(e);
 			box.KeyPress += (s, e) => OnKeyPress(e);
 			box.Enter += (s, e) => OnEnter(e);
 		}
 
 		protected override void OnGotFocus(EventArgs e) { base.OnGotFocus(e); box.Focus(); }
+
+		/// <summary>The text typed is the value as the control is left, before the screen's Leave handler reads it.</summary>
+		protected override void OnLeave(EventArgs e) { TakeTypedText(); base.OnLeave(e); }
+
+		/// <summary>Typed text selects the row it names, or else (unless limited to the list) is the value itself.</summary>
+		private void TakeTypedText()
+		{
+			if (filling || box.DropDownStyle == ComboBoxStyle.DropDownList || box.SelectedIndex >= 0) return;
+			UltraGridRow typed = FindRow(displayMember.Length > 0 ? displayMember : valueMember, box.Text);
+			if (typed != null) SelectRow(typed, true);
+			else if (LimitToList && box.Text.Length > 0) SetValue(value, selectedRow, true);
+			else SetValue(box.Text.Length == 0 ? null : box.Text, null);
+		}
 
 		public string ValueMember
 		{

@@ -417,14 +417,20 @@ Public Class B11Tests
     End Sub
 
     ' KASMA020 (material), opened from KABPR111's menu on the user's material catalogue: a new
-    ' number makes the article, F8 stores its name and price.
+    ' number makes the article, F8 stores its name, price and the unit typed into ME and left with Tab.
     <Fact>
     Public Sub KASMA020_new_article_is_saved()
-        NeuerEintrag("KASMA020", "B11A", New Dictionary(Of String, Object) From {{"KBEZ", "Kies B11"}, {"KPREIS", 18.4D}})
-        Dim ma As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT KBEZ, KPREIS FROM KASMAT WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = ?", "B11M", "B11A")
+        NeuerEintrag("KASMA020", "B11A", New Dictionary(Of String, Object) From {{"KBEZ", "Kies B11"}, {"KPREIS", 18.4D}},
+                     nach:=Sub(f)
+                               CType(B03Tests.Teil(f, "H_ME"), Control).Focus()
+                               ScreenControlsTests.Schreibe(f, "m2")
+                               B07Tests.Taste(ScreenControlsTests.Fokus(f), Keys.Tab)
+                           End Sub)
+        Dim ma As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT KBEZ, KPREIS, ME FROM KASMAT WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = ?", "B11M", "B11A")
         Assert.Equal(1, ma.Rows.Count)
         Assert.Equal("Kies B11", CStr(ma.Rows(0)("KBEZ")))
         Assert.Equal(18.4D, CDec(ma.Rows(0)("KPREIS")))
+        Assert.Equal("m2", ma.Rows(0)("ME"))
     End Sub
 
     ' KASGE022, KASLO024 and KASMA020 on the user's catalogue, as KASSA012: a new number typed into
