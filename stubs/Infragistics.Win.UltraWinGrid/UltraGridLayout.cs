@@ -18,6 +18,7 @@ namespace Infragistics.Win.UltraWinGrid
 		private GroupByBox groupByBox;
 		private EmptyRowSettings emptyRowSettings;
 		private AutoFitStyle autoFitStyle;
+		private bool fitsColumns;
 
 		internal UltraGridLayout(UltraGridBase grid)
 		{
@@ -93,9 +94,32 @@ namespace Infragistics.Win.UltraWinGrid
 			if (appearance != null && !appearance.BackColor.IsEmpty) grid.View.BackgroundColor = appearance.BackColor;
 		}
 
+		/// <summary>Under ResizeAllColumns the columns are fitted again as the view changes its size, columns or vertical scroll bar.</summary>
 		internal void ApplyAutoFit()
 		{
-			grid.View.AutoSizeColumnsMode = autoFitStyle == AutoFitStyle.ResizeAllColumns ? DataGridViewAutoSizeColumnsMode.Fill : DataGridViewAutoSizeColumnsMode.None;
+			DataGridView view = grid.View;
+			if (autoFitStyle != AutoFitStyle.ResizeAllColumns || fitsColumns) return;
+			fitsColumns = true;
+			view.Resize += (s, e) => FitColumns();
+			view.ColumnAdded += (s, e) => FitColumns();
+			foreach (Control bar in view.Controls) if (bar is VScrollBar) bar.VisibleChanged += (s, e) => FitColumns();
+			FitColumns();
+		}
+
+		/// <summary>
+		/// The shown columns share the view's width inside its border, in equal parts, and never take more: Mono's own fill
+		/// rounds each part up, and the view then scrolled a whole column sideways as its last column was entered.
+		/// </summary>
+		private void FitColumns()
+		{
+			DataGridView view = grid.View;
+			if (autoFitStyle != AutoFitStyle.ResizeAllColumns) return;
+			var shown = new System.Collections.Generic.List<DataGridViewColumn>();
+			foreach (DataGridViewColumn c in view.Columns) if (c.Visible) shown.Add(c);
+			int width = view.ClientSize.Width - (view.RowHeadersVisible ? view.RowHeadersWidth : 0) - (view.BorderStyle == System.Windows.Forms.BorderStyle.None ? 0 : 2);
+			foreach (Control bar in view.Controls) if (bar is VScrollBar && bar.Visible) width -= bar.Width;
+			for (int i = 0; i < shown.Count; i++)
+				shown[i].Width = Math.Max(width * (i + 1) / shown.Count - width * i / shown.Count, shown[i].MinimumWidth);
 		}
 	}
 }

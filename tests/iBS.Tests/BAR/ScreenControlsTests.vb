@@ -360,6 +360,47 @@ Public Class ScreenControlsTests
         Assert.Equal({"002 Fundament 0", "002 2*3 6", "002 4*0,5 2"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BLATT, NVL(KOM, TERM), ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B0708' ORDER BY ADRESSE").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1) & " " & CDbl(r(2))).ToArray)
     End Sub
 
+    ' KABAD310 (address list), opened from KABME310's menu for project B38A: its grid fits its
+    ' columns to its width (ResizeAllColumns), so a click into the last column, Neu, and Tab on to
+    ' the next line leave every column where it was shown.
+    <Fact>
+    Public Sub KABAD310_columns_stay_in_place_when_the_last_one_is_entered()
+        Dim lagen As New List(Of String)
+        Sql("DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM = 'KABME310'",
+            "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B38A'", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B38A'",
+            "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B38A'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B38A'",
+            "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1) VALUES (1, 'B38A', 'Aufmass B38')",
+            "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, DRUCK_OZ, TEXT, DIM) VALUES (1, 'B38A', '010010', '01.0010', 'Mauerwerk', 'm2')",
+            "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01) VALUES (1, 'B38A', '07', 'Erdgeschoss')",
+            "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, TERM, ERG, MKZ) VALUES (1, 'B38A', '0001A1', '010010', '07', '2*2,5', 5, 3), (1, 'B38A', '0002A1', '010010', '07', '3*2,5', 7.5, 3)")
+        Dim l As New B03Tests.Lauf
+        Dim ad = Function() CType(B03Tests.Teil(l.Offen("KABAD310"), "ADANZ"), UltraGrid)
+        Dim lage = Sub()
+                       Dim view As DataGridView = ad().Controls.OfType(Of DataGridView)().Single()
+                       lagen.Add(String.Join(" ", view.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.Name & "=" & view.GetColumnDisplayRectangle(c.Index, False).X)))
+                   End Sub
+        B03Tests.Aktuell(l, "B38A")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABME310")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABME310"), "tsm_KABAD310")))
+        l.Dann(Sub()
+                   lage()
+                   Klicke(ad(), 0, "NAD")
+               End Sub)
+        l.Dann(Sub()
+                   lage()
+                   Taste(ad().Controls.OfType(Of DataGridView)().Single(), Keys.Tab)
+               End Sub)
+        l.Dann(Sub()
+                   lage()
+                   l.Offen("KABAD310").Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Empty(Ausnahmen)
+        Assert.Equal(lagen(0), lagen(1))
+        Assert.Equal(lagen(0), lagen(2))
+    End Sub
+
     ''' <summary>The innermost control that has the keyboard focus.</summary>
     Friend Shared Function Fokus(ctl As Control) As Control
         For Each k As Control In ctl.Controls
