@@ -46,6 +46,7 @@ namespace Infragistics.Win.UltraWinGrid
 			View = new GridView
 			{
 				KeyDownFirst = e => OnKeyDown(e),
+				TabStep = this is UltraGrid ? back => ((UltraGrid)this).PerformAction(back ? UltraGridAction.PrevCellByTab : UltraGridAction.NextCellByTab) : (Func<bool, bool>)null,
 				Dock = DockStyle.Fill, VirtualMode = true, AutoGenerateColumns = false,
 				AllowUserToAddRows = false, AllowUserToDeleteRows = false, AllowUserToResizeRows = false,
 				RowHeadersWidth = 24, BackgroundColor = SystemColors.Window,
@@ -120,6 +121,8 @@ namespace Infragistics.Win.UltraWinGrid
 		private sealed class GridView : DataGridView
 		{
 			internal Action<KeyEventArgs> KeyDownFirst;
+			/// <summary>A Tab or Shift+Tab that no handler took steps as NextCellByTab / PrevCellByTab; past the last cell it leaves the grid.</summary>
+			internal Func<bool, bool> TabStep;
 			private Keys passed = Keys.None;
 
 			internal GridView()
@@ -143,7 +146,7 @@ namespace Infragistics.Win.UltraWinGrid
 			protected override bool ProcessDataGridViewKey(KeyEventArgs e)
 			{
 				KeyDownFirst(e);
-				bool done = e.Handled || base.ProcessDataGridViewKey(e);
+				bool done = e.Handled || ((e.KeyData & ~Keys.Shift) == Keys.Tab && TabStep != null ? TabStep(e.Shift) : base.ProcessDataGridViewKey(e));
 				// A key left to the editor reaches its KeyDown next: the grid's KeyDown was raised for it already.
 				passed = done ? Keys.None : e.KeyData;
 				return done;

@@ -1512,6 +1512,29 @@ Public Class GLScreensTests
         Assert.Equal({"1 Commerzbank Köln 37040044", "2 Landesbank Baden-Württemberg Stuttgart 60050101"}, Banken("Zwei Banken GmbH"))
     End Sub
 
+    ' GLADRESSEN from KABPR111's menu, tab "Bankverbindungen" of a new address: Tab after the bank code
+    ' typed into the add row (the look-up fills the bank) passes over the bank's name, which the code
+    ' disables, to Konto-Nr.: the account number typed next is saved with the bank.
+    <Fact>
+    Public Sub GLADRESSEN_nimmt_die_nach_Bankleitzahl_und_Tab_getippte_Kontonummer_auf()
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "DELETE FROM GLBANKDB WHERE BLZ = '37040044'")
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "INSERT INTO GLBANKDB (BLZ, LFDNR, VKBEZ, PLZ, ORT, BIC, KZ_BLZ_EIGEN) VALUES ('37040044', '000001', 'Commerzbank', '50667', 'Köln', 'COBADEFFXXX', 1)")
+        Dim l As New B03Tests.Lauf
+        NeueAdresseMitBanken(l, "Konto Tab GmbH", "BLZ", {"37040044"})
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("GLADRESSEN")
+                   For Each c As Char In "1234567890"
+                       B07Tests.Taste(ScreenControlsTests.Fokus(f), CType(AscW(c), Keys))
+                       Schreibe(f, c)
+                   Next
+                   MausKlick(Finde(Of Control)(f, "btnSpeichern"))
+               End Sub)
+        l.Dann(Sub() l.Offen("GLADRESSEN").Close())
+        Starte(l)
+        Assert.Empty(l.Meldungen)
+        Assert.Equal("37040044 1234567890", String.Join(" ", B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT B.BLZ, B.KONTO FROM GLBANKVERB B JOIN GLADRES A ON A.IDENT = B.IDENT WHERE A.NAME1 = ?", "Konto Tab GmbH").Rows.Cast(Of DataRow).SelectMany(Function(r) r.ItemArray).Select(Function(w) CStr(If(IsDBNull(w), "", w)).Trim())))
+    End Sub
+
     ''' <summary>Types text as the keyboard does: each character goes to the control of the window that has the focus, if one has.</summary>
     Private Shared Sub Schreibe(frm As Form, text As String)
         For Each c As Char In text
