@@ -554,6 +554,36 @@ Public Class B09Tests
         Assert.Equal(1, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0012C0").Rows.Count)
     End Sub
 
+    ' KABME310's address list (KABAD310): a next address typed into a line's column ADN and left with
+    ' Tab (after a look at another line's term) gets the question whether it replaces the line's one;
+    ' answered Nein, every window stays, Tab goes on to the next column (Neu), and the line keeps its
+    ' next address.
+    <Fact>
+    Public Sub Address_list_keeps_the_next_address_when_its_replacement_is_refused()
+        Dim l As New B03Tests.Lauf
+        Dim liste = Function() CType(B03Tests.Teil(l.Offen("KABAD310"), "ADANZ"), UltraGrid)
+        Dim spalte As String = Nothing
+        Menue(l, "tsm_KABAD310")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B09T', '0001A1', '   :   :   :   :  1:      10:   ', '02', 91, '4', 0, 3)")
+        l.Dann(Sub()
+                   l.Antwort = "F2"
+                   Dim view = liste().Controls.OfType(Of DataGridView)().Single()
+                   view.CurrentCell = view("TEX", liste().Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("ADR").Value).Trim = "0001A1").Index)
+                   Tippe(liste(), liste().Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("ADR").Value).Trim = "0002A1").Index, "ADN", "0003A1")
+               End Sub)
+        l.Dann(Sub()
+                   l.Antwort = "F1"
+                   spalte = liste().ActiveCell.Column.Key
+               End Sub)
+        l.Dann(Sub() l.Offen("KABAD310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("durch die Adresse '0003A1' ersetzt werden?"))
+        Assert.Equal("NAD", spalte)
+        Assert.Empty(l.Fehler)
+        Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRNAE = ?", "B09T", "0003A1").Rows.Count)
+    End Sub
+
     ' KABME310's formula list (F4, KABFO310): an own formula "L*B" chosen by its number takes the
     ' values typed for its variables, and the term built from them goes back to KABME310, which
     ' writes the line with its result.
