@@ -156,8 +156,7 @@ namespace Infragistics.Win.UltraWinGrid
 				if (AfterColPosChanged != null) AfterColPosChanged(this, new AfterColPosChangedEventArgs(new[] { col.Header }));
 			};
 			// Mono raises Scroll many times a cell move and as the view is made again: a region scrolled only where its shown
-			// rows or columns moved. Under ResizeAllColumns the columns fit the grid (Mono's fill rounds each one up by a
-			// pixel, and a move to the last column shifts the view by them).
+			// rows or columns moved. Under ResizeAllColumns the columns fit the grid and do not scroll sideways.
 			int top = 0, left = 0;
 			View.Scroll += (s, e) =>
 			{
