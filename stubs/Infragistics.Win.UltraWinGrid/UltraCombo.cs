@@ -18,6 +18,8 @@ namespace Infragistics.Win.UltraWinGrid
 		private UltraComboStyle dropDownStyle;
 		private AppearanceBase appearance;
 		private bool filling;
+		// Text the user typed since its value was last taken: only that becomes the value as the control is left.
+		private bool textTyped;
 		private AutoCompleteMode autoCompleteMode;
 
 		public event EventHandler ValueChanged;
@@ -35,7 +37,7 @@ namespace Infragistics.Win.UltraWinGrid
 			box.TextChanged += (s, e) => { if (!filling) OnTextChanged(e); };
 			box.Validated += (s, e) => TakeTypedText();
 			box.KeyDown += (s, e) => OnKeyDown(e);
-			box.KeyPress += (s, e) => OnKeyPress(e);
+			box.KeyPress += (s, e) => { textTyped = true; OnKeyPress(e); };
 			box.Enter += (s, e) => OnEnter(e);
 		}
 
@@ -47,7 +49,9 @@ namespace Infragistics.Win.UltraWinGrid
 		/// <summary>Typed text selects the row it names, or else (unless limited to the list) is the value itself.</summary>
 		private void TakeTypedText()
 		{
-			if (filling || box.DropDownStyle == ComboBoxStyle.DropDownList || box.SelectedIndex >= 0) return;
+			if (filling || !textTyped) return;
+			textTyped = false;
+			if (box.DropDownStyle == ComboBoxStyle.DropDownList || box.SelectedIndex >= 0) return;
 			UltraGridRow typed = FindRow(displayMember.Length > 0 ? displayMember : valueMember, box.Text);
 			if (typed != null) SelectRow(typed, true);
 			else if (LimitToList && box.Text.Length > 0) SetValue(value, selectedRow, true);
