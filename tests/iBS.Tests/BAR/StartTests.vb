@@ -106,6 +106,7 @@ Public Class StartTests
         Dim ende = Now.AddSeconds(60)
         Dim anstoss As New Control
         anstoss.CreateControl()
+        Dim warten As Integer = 0
         Using t As New Takt(300,
                 Sub()
                     ' ASKMESS last: a MessageBox its answer opened (L_SETZE_VG's error) lies over it.
@@ -131,6 +132,18 @@ Public Class StartTests
                         ' A dialog counts from its start on: one still loading is not yet visible.
                         Return
                     End If
+                    ' The dialog of the innermost modal loop (Mono's Application.MWFThread) answered and closed, an
+                    ' ASKMESS, while that loop has not yet returned: a step posted now would run inside it. It waits,
+                    ' up to 10 ticks; this empty message lets the loop end.
+                    Dim mwf As Type = GetType(Application).GetNestedType("MWFThread", BindingFlags.NonPublic)
+                    Dim dialog As Form = CType(mwf.GetProperty("Context").GetValue(mwf.GetProperty("Current").GetValue(Nothing)), ApplicationContext).MainForm
+                    If warten < 10 AndAlso dialog IsNot Nothing AndAlso (dialog.IsDisposed OrElse Not dialog.Visible OrElse CBool(GetType(Form).GetField("closing", F).GetValue(dialog))) Then
+                        warten += 1
+                        anstoss.BeginInvoke(New Action(Sub()
+                                                       End Sub))
+                        Return
+                    End If
+                    warten = 0
                     ' The end is asked for on every tick until the loop ends: a screen that disposed
                     ' itself inside its dialog (Mono) can leave a loop that takes the first request.
                     If offen.Count > 0 Then
