@@ -300,6 +300,37 @@ Public Class B01Tests
         Assert.Equal(1, CInt(B03Tests.Glob("DollarStatus")))
     End Sub
 
+    ' ASKMESS keeps the question sound and the error sound chosen in a box's menu each under its
+    ' own key (TON_F, TON_E), and the next box shows both ticked; here KADGL920's question
+    ' (Vorgabe ... erzeugen?), answered Abbruch, with sound on as the sample user's sign-on sets it.
+    <Fact>
+    Public Sub ASKMESS_speichert_Frage_und_Fehlerton_je_unter_ihrem_Schluessel()
+        Dim getickt As New List(Of Boolean)
+        Dim l As New B03Tests.Lauf With {.Antwort = "F2"}
+        B03Tests.Glob("SoundOnOff") = True
+        Try
+            ' Posted before the click: the box's own modal loop runs it once the box is open.
+            l.Dann(Sub()
+                       l.Haupt.BeginInvoke(Sub()
+                                               Klick(l.Offen("ASKMESS"), "tsmi_F_03")
+                                               Klick(l.Offen("ASKMESS"), "tsmi_E_04")
+                                           End Sub)
+                       Klick(l.Haupt, "tssi_I_NEU")
+                   End Sub)
+            l.Dann(Sub()
+                       l.Haupt.BeginInvoke(Sub() getickt.AddRange({B03Tests.Teil(l.Offen("ASKMESS"), "tsmi_F_03").Checked, B03Tests.Teil(l.Offen("ASKMESS"), "tsmi_E_04").Checked}))
+                       Klick(l.Haupt, "tssi_I_NEU")
+                   End Sub)
+            l.Starte("KADGL920")
+        Finally
+            B03Tests.Glob("SoundOnOff") = False
+        End Try
+        Dim drvor As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'ASKMESS' AND BENUTZER = 'IBS'").Rows(0)(0))
+        Assert.Contains("TON_F=plop" & Chr(27), drvor)
+        Assert.Contains("TON_E=Blop" & Chr(27), drvor)
+        Assert.Equal({True, True}, getickt.ToArray)
+    End Sub
+
     ' KADPP995 (check programs) Adressen lists the addresses no project, contract or price list
     ' names; F12 deletes the marked ones.
     <Fact>
