@@ -723,7 +723,7 @@ Partial Public Class ASKMESS
             tsmi_W_05.Checked = False
             tsmi_W_06.Checked = False
             tsmi_W_07.Checked = False
-            tsmi_W_09.Checked = False
+            tsmi_W_08.Checked = False
             tsmi_W_09.Checked = False
             tsmi_W_10.Checked = False
         Else
@@ -741,7 +741,7 @@ Partial Public Class ASKMESS
             tsmi_W_05.Checked = False
             tsmi_W_06.Checked = False
             tsmi_W_07.Checked = False
-            tsmi_W_09.Checked = False
+            tsmi_W_08.Checked = False
             tsmi_W_09.Checked = False
             tsmi_W_10.Checked = False
             KASOUT.SOUND("pfft", 0)
@@ -760,7 +760,7 @@ Partial Public Class ASKMESS
             tsmi_W_05.Checked = False
             tsmi_W_06.Checked = False
             tsmi_W_07.Checked = False
-            tsmi_W_09.Checked = False
+            tsmi_W_08.Checked = False
             tsmi_W_09.Checked = False
             tsmi_W_10.Checked = False
             KASOUT.SOUND("Big_door_closed", 0)

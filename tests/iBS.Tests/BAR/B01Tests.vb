@@ -301,7 +301,8 @@ Public Class B01Tests
     End Sub
 
     ' ASKMESS keeps the question sound and the error sound chosen in a box's menu each under its
-    ' own key (TON_F, TON_E), and the next box shows both ticked; here KADGL920's question
+    ' own key (TON_F, TON_E), and the next box shows both ticked; Kein Ton chosen after a warning
+    ' sound unticks it; here KADGL920's question
     ' (Vorgabe ... erzeugen?), answered Abbruch, with sound on as the sample user's sign-on sets it.
     <Fact>
     Public Sub ASKMESS_speichert_Frage_und_Fehlerton_je_unter_ihrem_Schluessel()
@@ -314,6 +315,8 @@ Public Class B01Tests
                        l.Haupt.BeginInvoke(Sub()
                                                Klick(l.Offen("ASKMESS"), "tsmi_F_03")
                                                Klick(l.Offen("ASKMESS"), "tsmi_E_04")
+                                               Klick(l.Offen("ASKMESS"), "tsmi_W_08")
+                                               Klick(l.Offen("ASKMESS"), "tsmi_W_00")
                                            End Sub)
                        Klick(l.Haupt, "tssi_I_NEU")
                    End Sub)
@@ -328,6 +331,7 @@ Public Class B01Tests
         Dim drvor As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'ASKMESS' AND BENUTZER = 'IBS'").Rows(0)(0))
         Assert.Contains("TON_F=plop" & Chr(27), drvor)
         Assert.Contains("TON_E=Blop" & Chr(27), drvor)
+        Assert.Contains("TON_W=Kein Ton" & Chr(27), drvor)
         Assert.Equal({True, True}, getickt.ToArray)
     End Sub
 
