@@ -647,7 +647,8 @@ Partial Friend Class KABAD310
         End If
 
 
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
 
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()

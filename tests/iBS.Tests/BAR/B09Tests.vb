@@ -584,6 +584,39 @@ Public Class B09Tests
         Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRNAE = ?", "B09T", "0003A1").Rows.Count)
     End Sub
 
+    ' A second position (01.0020 Putz) with a line 0003A1 on sheet 02, for the address list's
+    ' hand-back to KABME310.
+    Private Shared Sub Putz()
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, DRUCK_OZ, TEXT, DIM, PROZENT) VALUES (1, 'B09T', '   :   :   :   :  1:      20:   ', 'F', '01.0020', 'Putz', 'm2', 0)")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B09T', '0003A1', '   :   :   :   :  1:      20:   ', '02', 91, '4', 0, 3)")
+    End Sub
+
+    ' KABME310's address list (KABAD310): a double-click on a line closes the list and hands the
+    ' line's position back, which KABME310 then shows; every other window stays open.
+    <Fact>
+    Public Sub Address_list_double_click_shows_the_lines_position_in_KABME310()
+        Const F As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim l As New B03Tests.Lauf
+        Dim kurz As String = Nothing, fehler As String = ""
+        Menue(l, "tsm_KABAD310")
+        Putz()
+        l.Dann(Sub()
+                   Dim liste = CType(B03Tests.Teil(l.Offen("KABAD310"), "ADANZ"), UltraGrid)
+                   liste.ActiveRow = liste.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("ADR").Value).Trim = "0003A1")
+                   ' Double-clicked in the grid's view, where the mouse's double-click arrives.
+                   Try
+                       GetType(Control).GetMethod("OnDoubleClick", F).Invoke(GetType(UltraGridBase).GetField("View", F).GetValue(liste), {EventArgs.Empty})
+                   Catch ex As TargetInvocationException
+                       fehler = ex.InnerException.Message
+                   End Try
+               End Sub)
+        l.Dann(Sub() kurz = CStr(B03Tests.Teil(l.Offen("KABME310"), "KURZ").Value))
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("", fehler)
+        Assert.Equal("Putz", kurz)
+    End Sub
+
     ' KABME310's formula list (F4, KABFO310): an own formula "L*B" chosen by its number takes the
     ' values typed for its variables, and the term built from them goes back to KABME310, which
     ' writes the line with its result.
