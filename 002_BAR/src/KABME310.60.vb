@@ -365,6 +365,7 @@ Partial Class KABME310
         Dim _merker_blatt As String = iBSStr(BLATT.Value).Trim
 
         Cursor.Current = Cursors.WaitCursor
+        POSUCH_OZ = OZAktuell
 
         Dim XKABAD310 As New KABAD310 : XKABAD310.ShowInTaskbar = False
 

@@ -617,6 +617,25 @@ Public Class B09Tests
         Assert.Equal("Putz", kurz)
     End Sub
 
+    ' KABME310's address list (KABAD310) left with F7 hands nothing back: KABME310 keeps the
+    ' position it showed, and F6 moves on to the next one.
+    <Fact>
+    Public Sub Address_list_left_with_F7_keeps_the_position_and_F6_moves_on()
+        Dim l As New B03Tests.Lauf
+        Dim kurz As New List(Of String)
+        Menue(l, "tsm_KABAD310")
+        Putz()
+        l.Dann(Sub() Klick(l.Offen("KABAD310"), "F7"))
+        l.Dann(Sub()
+                   kurz.Add(CStr(B03Tests.Teil(l.Offen("KABME310"), "KURZ").Value))
+                   Klick(l.Offen("KABME310"), "F6")
+               End Sub)
+        l.Dann(Sub() kurz.Add(CStr(B03Tests.Teil(l.Offen("KABME310"), "KURZ").Value)))
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal({"Mauerwerk", "Putz"}, kurz)
+    End Sub
+
     ' KABME310's formula list (F4, KABFO310): an own formula "L*B" chosen by its number takes the
     ' values typed for its variables, and the term built from them goes back to KABME310, which
     ' writes the line with its result.
