@@ -1,6 +1,6 @@
 ' Head of the designer code: creates the controls the parts and the code use.
 ' The designer layout of this form is not in the tree: the controls get their names, stand in
-' their strips and are placed in rows; the screen's code does the rest.
+' their strips and in the containers their names and the screen's code imply, and carry texts.
 Partial Class KABFO310
 
     <System.Diagnostics.DebuggerStepThrough()>
@@ -199,75 +199,122 @@ Partial Class KABFO310
         Me.SPLITTER_HOU.Name = "SPLITTER_HOU"
         Me.tsm_ENDE.Name = "tsm_ENDE"
         Me.ToolStripSeparator14.Name = "ToolStripSeparator14"
-        Me.mnuPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_PROGRAMME, Me.tsm_KASFO080, Me.tsm_Fernwartung, Me.tsmFunktion, Me.tsm_OPTIONEN, Me.tsm_NORM, Me.tsm_TT, Me.tsm_HILFE, Me.tsm_INFO, Me.tsm_FAVI, Me.tsm_NFE, Me.tsm_SCHRIST, Me.tsm_ENDE})
-        Me.toolstripPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsbHardCopy, Me.tsb_CALC, Me.tsb_EDITOR, Me.tsb_NORM})
-        Me.cmnAnzeige.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiLoeschen})
-        Me.cnm218.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cnm218_Rechner, Me.cnm218_Editor, Me.cnm_CUT, Me.cnm_COPY, Me.cnm_PASTE})
-        Me.Controls.Add(Me.E02)
-        Me.Controls.Add(Me.V01)
-        Me.Controls.Add(Me.E01)
-        Me.Controls.Add(Me.SPLITTER_VER)
-        Me.Controls.Add(Me.RBANZ)
-        Me.Controls.Add(Me.R01)
-        Me.Controls.Add(Me.R07)
-        Me.Controls.Add(Me.V07)
-        Me.Controls.Add(Me.E07)
-        Me.Controls.Add(Me.R06)
-        Me.Controls.Add(Me.R05)
-        Me.Controls.Add(Me.R02)
-        Me.Controls.Add(Me.R03)
-        Me.Controls.Add(Me.R04)
-        Me.Controls.Add(Me.R08)
-        Me.Controls.Add(Me.V08)
-        Me.Controls.Add(Me.E08)
-        Me.Controls.Add(Me.CB_REB)
-        Me.Controls.Add(Me.FNR)
-        Me.Controls.Add(Me.KZ)
-        Me.Controls.Add(Me.FAKTOR)
-        Me.Controls.Add(Me.KOM_9)
-        Me.Controls.Add(Me.GroupBox3)
-        Me.Controls.Add(Me.GroupBox4)
-        Me.Controls.Add(Me.B_FNR)
-        Me.Controls.Add(Me.B_KZ)
-        Me.Controls.Add(Me.B_REB)
-        Me.Controls.Add(Me.B_KOM_9)
-        Me.Controls.Add(Me.B_FAKTOR)
-        Me.Controls.Add(Me.B_ADRESSE)
-        Me.Controls.Add(Me.ADRESSE)
-        Me.Controls.Add(Me.START_GE)
-        Me.Controls.Add(Me.F8)
-        Me.Controls.Add(Me.F7)
-        Me.Controls.Add(Me.F4)
-        Me.Controls.Add(Me.PANEL_FOR)
-        Me.Controls.Add(Me.GB_FOR)
-        Me.Controls.Add(Me.SPLITTER_FOR)
-        Me.Controls.Add(Me.FOANZ)
-        Me.Controls.Add(Me.PB_FOR)
-        Me.Controls.Add(Me.V06)
-        Me.Controls.Add(Me.E06)
-        Me.Controls.Add(Me.V05)
-        Me.Controls.Add(Me.E05)
-        Me.Controls.Add(Me.V04)
-        Me.Controls.Add(Me.E04)
-        Me.Controls.Add(Me.V03)
-        Me.Controls.Add(Me.E03)
-        Me.Controls.Add(Me.FOR_AUF)
-        Me.Controls.Add(Me.V02)
-        Me.Controls.Add(Me.F11)
-        Me.Controls.Add(Me.B_BLATT)
-        Me.Controls.Add(Me.BLATT)
-        Me.Controls.Add(Me.SPLITTER_HOU)
-        Me.Controls.Add(Me.mnuPGM)
-        Me.Controls.Add(Me.toolstripPGM)
-        Me.MainMenuStrip = Me.mnuPGM
-        Dim x As Integer = 8, y As Integer = 64, h As Integer = 0
-        For Each ctl As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me.E02, Me.V01, Me.E01, Me.SPLITTER_VER, Me.RBANZ, Me.R01, Me.R07, Me.V07, Me.E07, Me.R06, Me.R05, Me.R02, Me.R03, Me.R04, Me.R08, Me.V08, Me.E08, Me.CB_REB, Me.FNR, Me.KZ, Me.FAKTOR, Me.KOM_9, Me.GroupBox3, Me.GroupBox4, Me.B_FNR, Me.B_KZ, Me.B_REB, Me.B_KOM_9, Me.B_FAKTOR, Me.B_ADRESSE, Me.ADRESSE, Me.START_GE, Me.F8, Me.F7, Me.F4, Me.PANEL_FOR, Me.GB_FOR, Me.SPLITTER_FOR, Me.FOANZ, Me.PB_FOR, Me.V06, Me.E06, Me.V05, Me.E05, Me.V04, Me.E04, Me.V03, Me.E03, Me.FOR_AUF, Me.V02, Me.F11, Me.B_BLATT, Me.BLATT, Me.SPLITTER_HOU}
-            If x + ctl.Width > 1200 Then x = 8 : y += h + 8 : h = 0
-            ctl.Location = New System.Drawing.Point(x, y)
-            x += ctl.Width + 8 : h = Math.Max(h, ctl.Height)
+        ' The texts each key, button and menu item has on the other screens, or what its handler does;
+        ' F7's is the one its handler compares and sets back.
+        Me.START_GE.Text = "Gesamt"
+        Me.F4.Text = "F4: Ausblenden"
+        Me.F7.Text = "F7: Ende"
+        Me.F8.Text = "F8: OK"
+        Me.F11.Text = "F11: Adr.+1"
+        Me.B_BLATT.Text = "Blatt"
+        Me.B_ADRESSE.Text = "Adresse"
+        Me.B_REB.Text = "REB"
+        Me.CB_REB.Text = "REB Formeln"
+        Me.B_FNR.Text = "Fnr."
+        Me.B_KZ.Text = "Kz"
+        Me.B_KOM_9.Text = "Kommentar"
+        Me.B_FAKTOR.Text = "Faktor"
+        Me.tsbHardCopy.Text = "Hardcopy"
+        Me.tsb_CALC.Text = "Rechner"
+        Me.tsb_EDITOR.Text = "Editor"
+        Me.tsb_NORM.Text = "Maske normieren"
+        Me.tsm_PROGRAMME.Text = "&Programme"
+        Me.tsm_KASFO080.Text = "080 &Formeln"
+        Me.tsmFunktion.Text = "&Funktionen"
+        Me.tsm_NORM.Text = "Maske normieren"
+        Me.tsm_ENDE.Text = "&Beenden (ESC)"
+        Me.tsm_OPTIONEN.Text = "&Optionen"
+        Me.tsm_NFE.Text = "Nach der Auswahl: Ausblenden"
+        Me.tsm_SCHRIST.Text = "Starke Schriftstärke"
+        Me.tsm_TT.Text = "Tooltips anzeigen"
+        Me.tsm_HILFE.Text = "?"
+        Me.tsm_INFO.Text = "Info"
+        Me.tsm_FAVI.Text = "Fernwartung"
+        Me.cnm218_Rechner.Text = "Rechner"
+        Me.cnm218_Editor.Text = "Editor"
+        Me.cnm_CUT.Text = "Ausschneiden"
+        Me.cnm_COPY.Text = "Kopieren"
+        Me.cnm_PASTE.Text = "Einfügen"
+        Me.tsm_Fernwartung.Text = "Fernwartung"
+        Me.tsmiLoeschen.Text = "Satz löschen"
+        ' tsm_NFE, tsm_SCHRIST and tsm_TT are options: F8, L_SCHRIST and tsm_TT_Click read them as checked.
+        For Each tsm As System.Windows.Forms.ToolStripMenuItem In New System.Windows.Forms.ToolStripMenuItem() {Me.tsm_NFE, Me.tsm_SCHRIST, Me.tsm_TT}
+            tsm.CheckOnClick = True
         Next
+        Me.toolstripPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsbHardCopy, Me.ToolStripSeparator1, Me.tsb_CALC, Me.tsb_EDITOR, Me.ToolStripSeparator2, Me.tsb_NORM})
+        Me.cmnAnzeige.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiLoeschen})
+        Me.cnm218.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cnm218_Rechner, Me.cnm218_Editor, Me.ToolStripSeparator6, Me.cnm_CUT, Me.cnm_COPY, Me.cnm_PASTE, Me.ToolStripSeparator9, Me.tsm_Fernwartung})
+        Me.tsm_PROGRAMME.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_KASFO080})
+        Me.tsmFunktion.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_NORM, Me.ToolStripSeparator5, Me.tsm_ENDE})
+        Me.tsm_OPTIONEN.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_NFE, Me.ToolStripSeparator7, Me.tsm_SCHRIST, Me.tsm_TT})
+        Me.tsm_HILFE.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_INFO, Me.ToolStripSeparator8, Me.tsm_FAVI})
+        Me.mnuPGM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsm_PROGRAMME, Me.tsmFunktion, Me.tsm_OPTIONEN, Me.tsm_HILFE})
+        ' PANEL_FOR holds the splitters: left the REB formulas (RBANZ) over the own ones (FOANZ),
+        ' right the entry line, each field under its caption button, over the formula's variables
+        ' (V name, E value, R operator) with the formula text (FOR_AUF) and its picture in GB_FOR.
+        Me.PANEL_FOR.SetBounds(0, 57, 732, 727)
+        Me.PANEL_FOR.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
+        ' The splitters get here the frame L_HOLE_VG gives them: given first there, once the windows
+        ' exist, Mono makes their panels anew and leaves the old windows standing behind the fields.
+        For Each splitter As System.Windows.Forms.SplitContainer In New System.Windows.Forms.SplitContainer() {Me.SPLITTER_VER, Me.SPLITTER_FOR, Me.SPLITTER_HOU}
+            splitter.Dock = System.Windows.Forms.DockStyle.Fill
+            splitter.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Next
+        Me.SPLITTER_FOR.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.SPLITTER_HOU.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.PANEL_FOR.Controls.Add(Me.SPLITTER_VER)
+        Me.SPLITTER_VER.Panel1.Controls.Add(Me.SPLITTER_FOR)
+        Me.SPLITTER_VER.Panel2.Controls.Add(Me.SPLITTER_HOU)
+        Me.RBANZ.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SPLITTER_FOR.Panel1.Controls.Add(Me.RBANZ)
+        Me.FOANZ.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SPLITTER_FOR.Panel2.Controls.Add(Me.FOANZ)
+        Me.B_BLATT.SetBounds(8, 3, 80, 25)
+        Me.BLATT.SetBounds(8, 28, 80, 25)
+        Me.B_ADRESSE.SetBounds(88, 3, 80, 25)
+        Me.ADRESSE.SetBounds(88, 28, 80, 25)
+        Me.B_REB.SetBounds(168, 3, 120, 25)
+        Me.CB_REB.SetBounds(168, 28, 120, 25)
+        Me.B_FNR.SetBounds(288, 3, 40, 25)
+        Me.FNR.SetBounds(288, 28, 40, 25)
+        Me.B_KZ.SetBounds(8, 56, 40, 25)
+        Me.KZ.SetBounds(8, 81, 40, 25)
+        Me.B_KOM_9.SetBounds(48, 56, 120, 25)
+        Me.KOM_9.SetBounds(48, 81, 120, 25)
+        Me.B_FAKTOR.SetBounds(168, 56, 80, 25)
+        Me.FAKTOR.SetBounds(168, 81, 80, 25)
+        Me.GroupBox3.SetBounds(8, 116, 352, 2)
+        Me.SPLITTER_HOU.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.B_BLATT, Me.BLATT, Me.B_ADRESSE, Me.ADRESSE, Me.B_REB, Me.CB_REB, Me.B_FNR, Me.FNR, Me.B_KZ, Me.KZ, Me.B_KOM_9, Me.KOM_9, Me.B_FAKTOR, Me.FAKTOR, Me.GroupBox3})
+        Me.GB_FOR.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SPLITTER_HOU.Panel2.Controls.Add(Me.GB_FOR)
+        Me.FOR_AUF.SetBounds(8, 20, 352, 25)
+        Me.GB_FOR.Controls.Add(Me.FOR_AUF)
+        Dim zeile As Integer = 0
+        For Each variable As System.Windows.Forms.Control() In New System.Windows.Forms.Control()() {New System.Windows.Forms.Control() {Me.V01, Me.E01, Me.R01}, New System.Windows.Forms.Control() {Me.V02, Me.E02, Me.R02}, New System.Windows.Forms.Control() {Me.V03, Me.E03, Me.R03}, New System.Windows.Forms.Control() {Me.V04, Me.E04, Me.R04}, New System.Windows.Forms.Control() {Me.V05, Me.E05, Me.R05}, New System.Windows.Forms.Control() {Me.V06, Me.E06, Me.R06}, New System.Windows.Forms.Control() {Me.V07, Me.E07, Me.R07}, New System.Windows.Forms.Control() {Me.V08, Me.E08, Me.R08}}
+            variable(0).SetBounds(8, 50 + zeile * 27, 120, 25)
+            variable(1).SetBounds(132, 50 + zeile * 27, 120, 25)
+            variable(2).SetBounds(256, 50 + zeile * 27, 40, 25)
+            Me.GB_FOR.Controls.AddRange(variable)
+            zeile += 1
+        Next
+        Me.GroupBox4.SetBounds(8, 268, 352, 2)
+        Me.PB_FOR.SetBounds(8, 276, 352, 280)
+        Me.PB_FOR.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.GB_FOR.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox4, Me.PB_FOR})
+        Me.Controls.Add(Me.PANEL_FOR)
+        ' The function keys stand in a row below it.
+        Dim x As Integer = 4
+        For Each ctl As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me.START_GE, Me.F4, Me.F7, Me.F8, Me.F11}
+            ctl.SetBounds(x, 790, 140, 25)
+            ctl.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left, System.Windows.Forms.AnchorStyles)
+            Me.Controls.Add(ctl)
+            x += 144
+        Next
+        Me.Controls.Add(Me.toolstripPGM)
+        Me.Controls.Add(Me.mnuPGM)
+        Me.MainMenuStrip = Me.mnuPGM
         Me.AutoScroll = True
-        Me.ClientSize = New System.Drawing.Size(1216, 720)
+        Me.ClientSize = New System.Drawing.Size(732, 853)
         Me.Name = "KABFO310"
         Me.ResumeLayout(False)
         Me.PerformLayout()
