@@ -302,6 +302,22 @@ Public Class B08Tests
         Assert.Contains(nummern(0) & "/N/True", liste)
     End Sub
 
+    ' KAL380's options (menu Optionen) switch with a click and are kept for the user as the screen
+    ' closes (KAVOR KAL380): here "Zahlungsziele nur mit Werktagen berechnen" (tsm_ZB).
+    <Fact>
+    Public Sub Invoice_print_keeps_an_option_clicked_in_its_menu()
+        OhneEinstellungen()
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABRK300"), "tsm_KAL380"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KAL380"), "tsm_ZB"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() l.Offen("KAL380").Close())
+        l.Dann(Sub() l.Offen("KABRK300").Close())
+        l.Starte("KABPR111")
+        Assert.Contains("tsm_ZB=T", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KAL380' AND BENUTZER = 'IBS'").Rows(0)(0)))
+    End Sub
+
     ' KABBU300 (booking), opened from KABRK300's menu, lists the printed invoices (KZ D); F8 books
     ' the marked ones ("OK"): each becomes a one-off booking in FIEINMAL in the firm's booking
     ' month, at the net, VAT and gross of its lines as KAL380 prints them (2 x 100 + 3 x 45 at
