@@ -433,6 +433,52 @@ Public Class B11Tests
         Assert.Equal("m2", ma.Rows(0)("ME"))
     End Sub
 
+    ' KASMA020 on the user's material catalogue: the unit box shows the unit the material holds.
+    ' A unit number that no unit has ("9") is refused and the box emptied, so F8 stores no unit; a
+    ' new material copied from that one starts with an empty box; a unit outside the list ("sack",
+    ' as A's "t") is saved and shown when the material is opened again.
+    <Fact>
+    Public Sub KASMA020_unit_box_shows_the_unit_of_the_material()
+        Kataloge()
+        Dim l As New B03Tests.Lauf
+        Dim gezeigt As New List(Of String)
+        Dim nummer = Sub(n As String)
+                         B03Tests.Teil(l.Offen("KASMA020"), "H_NUMMER").Value = n
+                         Taste(B03Tests.Teil(l.Offen("KASMA020"), "H_NUMMER"), Keys.Return)
+                     End Sub
+        Dim einheit = Sub(text As String)
+                          CType(B03Tests.Teil(l.Offen("KASMA020"), "H_ME"), Control).Focus()
+                          ScreenControlsTests.Schreibe(l.Offen("KASMA020"), text)
+                          B07Tests.Taste(ScreenControlsTests.Fokus(l.Offen("KASMA020")), Keys.Tab)
+                      End Sub
+        Dim zeige = Sub() gezeigt.Add(CType(B03Tests.Teil(l.Offen("KASMA020"), "H_ME"), Control).Text)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASMA020"))
+        l.Dann(Sub() nummer("B11U"))
+        l.Dann(Sub() einheit("9"))
+        l.Dann(Sub()
+                   zeige()
+                   Klick(l.Offen("KASMA020"), "F8")
+               End Sub)
+        l.Dann(Sub() nummer("B11V"))
+        l.Dann(Sub()
+                   zeige()
+                   einheit("sack")
+                   Klick(l.Offen("KASMA020"), "F8")
+               End Sub)
+        l.Dann(Sub()
+                   nummer("A")
+                   zeige()
+                   nummer("B11V")
+                   zeige()
+                   l.Offen("KASMA020").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Mengeneinheit ist nicht vorhanden"))
+        Assert.Equal({"", "", "t", "sack"}, gezeigt.ToArray)
+        Assert.Equal({"B11U ", "B11V sack"}, B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER, ME FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B11M' AND NUMMER LIKE 'B11%' ORDER BY NUMMER").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)).ToArray)
+    End Sub
+
     ' KASGE022, KASLO024 and KASMA020 on the user's catalogue, as KASSA012: a new number typed into
     ' Nummer and Enter lock the number field and put the cursor into the name; the name typed next
     ' goes there (not to the group box's "Neuer Satz" button, which its space would press), and F8 stores it.
