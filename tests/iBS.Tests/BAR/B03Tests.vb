@@ -51,6 +51,14 @@ Public Class B03Tests
         Return obj.GetType().GetField(name, F).GetValue(obj)
     End Function
 
+    ''' <summary>The dialog of the innermost message loop (Mono's Application.MWFThread) is closed,
+    ''' hidden or disposed while that loop has not yet returned.</summary>
+    Friend Shared Function DialogZu() As Boolean
+        Dim mwf As Type = GetType(Application).GetNestedType("MWFThread", Reflection.BindingFlags.NonPublic)
+        Dim dialog As Form = CType(mwf.GetProperty("Context").GetValue(mwf.GetProperty("Current").GetValue(Nothing)), ApplicationContext).MainForm
+        Return dialog IsNot Nothing AndAlso (dialog.IsDisposed OrElse Not dialog.Visible OrElse CBool(GetType(Form).GetField("closing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)))
+    End Function
+
     Friend Shared Function Abfrage(cnn As String, sql As String, ParamArray werte() As Object) As DataTable
         Dim dt As New DataTable
         Using da As New OdbcDataAdapter(sql, cnn)
@@ -102,9 +110,6 @@ Public Class B03Tests
             Dim t As New Timer With {.Interval = 700}
             Dim ende As Integer = 0, warten As Integer = 0, gezeigt As String = ""
             AddHandler t.Tick, Sub()
-                                   ' The context of the innermost message loop (Mono's Application.MWFThread).
-                                   Dim mwf As Type = GetType(Application).GetNestedType("MWFThread", Reflection.BindingFlags.NonPublic)
-                                   Dim innen = CType(mwf.GetProperty("Context").GetValue(mwf.GetProperty("Current").GetValue(Nothing)), ApplicationContext)
                                    Masken.UnionWith(Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name))
                                    ' The screens shown now; a change since the last tick means a screen whose first Paint is still to come.
                                    Dim jetzt As String = String.Join("|", Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).Select(Function(f) f.Name))
@@ -124,7 +129,7 @@ Public Class B03Tests
                                        Dim taste As Object = Teil(ask, Antwort)
                                        anstoss.BeginInvoke(Sub() taste.GetType().GetMethod("PerformClick").Invoke(taste, Nothing))
                                    ElseIf schritte.Count > 0 AndAlso warten < 10 AndAlso (neu OrElse New Diagnostics.StackTrace().GetFrames().Select(Function(fr) fr.GetMethod().Name).FirstOrDefault(Function(n) n = "DoEvents" OrElse n = "RunLoop") = "DoEvents" OrElse
-                                          (innen.MainForm IsNot Nothing AndAlso (innen.MainForm.IsDisposed OrElse Not innen.MainForm.Visible OrElse CBool(GetType(Form).GetField("closing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(innen.MainForm))))) Then
+                                          DialogZu()) Then
                                        ' A screen still at work: just shown (KAL280 ends its start in its first Paint), the tick came in its own DoEvents (KAL350's Load, the
                                        ' screen disabled, F3 hidden), or the innermost modal loop's dialog is closed
                                        ' (KABNR220 in its Load, KABLE220 disposed) while its caller stays disabled until

@@ -132,12 +132,10 @@ Public Class StartTests
                         ' A dialog counts from its start on: one still loading is not yet visible.
                         Return
                     End If
-                    ' The dialog of the innermost modal loop (Mono's Application.MWFThread) answered and closed, an
-                    ' ASKMESS, while that loop has not yet returned: a step posted now would run inside it. It waits,
-                    ' up to 10 ticks; this empty message lets the loop end.
-                    Dim mwf As Type = GetType(Application).GetNestedType("MWFThread", BindingFlags.NonPublic)
-                    Dim dialog As Form = CType(mwf.GetProperty("Context").GetValue(mwf.GetProperty("Current").GetValue(Nothing)), ApplicationContext).MainForm
-                    If warten < 10 AndAlso dialog IsNot Nothing AndAlso (dialog.IsDisposed OrElse Not dialog.Visible OrElse CBool(GetType(Form).GetField("closing", F).GetValue(dialog))) Then
+                    ' The innermost modal loop's dialog answered and closed (an ASKMESS) while that loop has not yet
+                    ' returned: a step posted now would run inside it. It waits, up to 10 ticks; this empty message
+                    ' lets the loop end.
+                    If warten < 10 AndAlso B03Tests.DialogZu() Then
                         warten += 1
                         anstoss.BeginInvoke(New Action(Sub()
                                                        End Sub))
