@@ -426,7 +426,14 @@ namespace Infragistics.Documents.Reports.Report.Table
                                     switch (cell.Measure(composition, graphics, MeasureMode.Normal))
                                     {
                                         case MeasureResult.BreakBefore:
-                                            nested = true;
+                                            if (_freshBreak)
+                                            {
+                                                cell.Measure(composition, graphics, MeasureMode.MasterFlush);
+                                            }
+                                            else
+                                            {
+                                                nested = true;
+                                            }
                                             break;
                                         case MeasureResult.ContentBreak:
                                             broken = true;
@@ -476,8 +483,8 @@ namespace Infragistics.Documents.Reports.Report.Table
                                 nested = true;
                             }
                             // Undo everything: the cell state, the areas added by this pass and
-                            // the scene. If the row was already on a fresh region, it is flushed
-                            // there instead of breaking again.
+                            // the scene. If the row was already on a fresh region, the cell that
+                            // asked to break is flushed in place instead of breaking again.
                             if (nested)
                             {
                                 //объект выходит за пределы контейнера
