@@ -536,13 +536,21 @@ namespace Infragistics.Win.UltraWinGrid.WordWriter
 		{
 			// Verify our parameters
 			if ( null == grid )
+			{
+				if ( wordDocumentWriterWasCreatedByExporter && null != wordDocumentWriter )
+					wordDocumentWriter.Dispose();
 				throw new ArgumentNullException( "grid" );
+			}
 
 			if ( null == wordDocumentWriter )
 				throw new ArgumentNullException( "wordDocumentWriter" );
 
 			if ( null != this.wordDocumentWriter)
+			{
+				if ( wordDocumentWriterWasCreatedByExporter )
+					wordDocumentWriter.Dispose();
 				throw new System.InvalidOperationException( "An export operation is currently in progress. A new export operation cannot begin until the current operation completes.");
+			}
 
 			// Save the printDocument for this printing operation
 			this.wordDocumentWriter = wordDocumentWriter;
@@ -1297,7 +1305,7 @@ namespace Infragistics.Win.UltraWinGrid.WordWriter
 			}
 			else
 			{
-				text = exportValue.ToString();
+				text = exportValue != null ? exportValue.ToString() : string.Empty;
 			}
 
 			this.ExportTableCell( text, wordTableCellSettings );
@@ -1360,7 +1368,7 @@ namespace Infragistics.Win.UltraWinGrid.WordWriter
 
 					UltraGridColumn gridColumn = documentHeaderInfo.Column;
 
-					switch ( documentHeaderInfo.DocumentHeaderInfoType )
+					switch ( docmentSectionCellType )
 					{
 						case GridExportCache.DocumentHeaderInfoType.Summary:
 							continue;
