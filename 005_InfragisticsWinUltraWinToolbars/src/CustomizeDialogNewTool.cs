@@ -352,6 +352,9 @@ namespace Infragistics.Win.UltraWinToolbars
 			}
 
 			IToolBaseDesignerInfo tool = this.CreateTool( );
+			if ( tool == null )
+				return;
+
 			tool.SharedProps.Caption = this.txtToolCaption.Text;
 			tool.SharedProps.CustomizerCaption = this.txtToolCustomizerCaption.Text;
 			// The empty-category literal is display text only and is never stored as a category.
