@@ -61,9 +61,9 @@ namespace Infragistics.Documents.Word
 		/// <seealso cref="AddAnchoredPicture(Image)"/>
 		public void AddAnchoredPicture(AnchoredPicture anchoredPicture)
 		{
-			// The exception names "image" even though the argument is the picture.
+			// The exception names the picture argument.
 			if (anchoredPicture == null)
-				throw new ArgumentNullException("image");
+				throw new ArgumentNullException("anchoredPicture");
 
 			this.Add(anchoredPicture);
 		}
