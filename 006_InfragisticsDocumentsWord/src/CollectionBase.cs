@@ -388,9 +388,9 @@ namespace Infragistics.Documents.Word
 
 				for (int i = 0; i < count; i++)
 				{
-					// Dictionary.Add throws on a duplicate item, so a collection holding the same
-					// item twice breaks IndexOf once it reaches the threshold.
-					this.indexTable.Add(this.list[i], i);
+					// Only the first position of an item is kept, matching a linear search.
+					if (!this.indexTable.ContainsKey(this.list[i]))
+						this.indexTable.Add(this.list[i], i);
 				}
 			}
 		}
