@@ -130,15 +130,13 @@ namespace Infragistics.Win.UltraWinTabControl.Design
 			ISite site = tabControl.Site;
 			ccs = site.GetService( typeof( IComponentChangeService ) ) as IComponentChangeService;
 
-			// Changing and Changed notifications are raised up front for both controls so the
-			// designer records undo and marks them dirty before anything is changed.
+			// Changing notifications are raised up front for both controls so the designer
+			// records undo before anything is changed; Changed is raised once the changes are made.
 			if ( null != ccs )
 			{
 				ccs.OnComponentChanging( tabControl, null );
-				ccs.OnComponentChanged( tabControl, null, null, null );
 
 				ccs.OnComponentChanging( inboxTabControl, null );
-				ccs.OnComponentChanged( inboxTabControl, null, null, null );
 			}
 
 			// The existing tabs are captured before any tabs are added, so ConvertTabPage matches
@@ -244,12 +242,12 @@ namespace Infragistics.Win.UltraWinTabControl.Design
 				foreach ( TabPage tabPage in inboxTabControl.TabPages )
 				{
 					if ( null != ccs )
-					{
 						ccs.OnComponentChanging( tabPage, null );
-						ccs.OnComponentChanged( tabPage, null, null, null );
-					}
 
 					ConvertTabPage( inboxTabControl, tabPage, existingTabs, setKeyValues, reparentChildControls );
+
+					if ( null != ccs )
+						ccs.OnComponentChanged( tabPage, null, null, null );
 					// Each page is destroyed right after its children have been moved. When
 					// reparenting is off, the dialog forces deleting off, so child controls are
 					// not destroyed along with their page.
@@ -257,6 +255,9 @@ namespace Infragistics.Win.UltraWinTabControl.Design
 						this.designerHost.DestroyComponent( tabPage );
 				}
 			}
+
+			if ( null != ccs )
+				ccs.OnComponentChanged( inboxTabControl, null, null, null );
 
 			// Now that the UltraTabs have been added to the TabControl replace the old TabControl with the new one
 			if ( true == deleteInbox )
@@ -271,6 +272,9 @@ namespace Infragistics.Win.UltraWinTabControl.Design
 
 				this.designerHost.DestroyComponent( inboxTabControl );
 			}
+
+			if ( null != ccs )
+				ccs.OnComponentChanged( tabControl, null, null, null );
 		}
 
 		#endregion	// ITabControlConvertTabControlDesignerInfo Members
