@@ -68,7 +68,7 @@ namespace Infragistics.Win.UltraWinTabControl
 			// When the arrow's image is disabled, the whole button is drawn at half alpha with
 			// transparent back color and border, so it looks greyed out while the image stays
 			// fully opaque.
-			if ( ! this.imageElement.Enabled )
+			if ( ! this.ImageElement.Enabled )
 			{
 				appearance.AlphaLevel = 128;
 				appearance.ImageAlpha = Alpha.Opaque;
