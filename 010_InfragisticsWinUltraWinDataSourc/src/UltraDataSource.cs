@@ -994,7 +994,7 @@ namespace Infragistics.Win.UltraWinDataSource
 		/// <returns></returns>
 		public UltraDataBand GetBandByKey( string key )
 		{
-			return this.GetBandByKey( this.band, key );
+			return this.GetBandByKey( this.Band, key );
 		}
 		#endregion // GetBandByKey
 		
