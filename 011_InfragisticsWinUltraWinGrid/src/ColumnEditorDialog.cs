@@ -436,7 +436,7 @@ namespace Infragistics.Win.UltraWinGrid
 
 		private void ColumnEditorDialog_Closing(object sender, CancelEventArgs e)
 		{
-			ColumnPropertyGrid.PropertyValueChanged += new System.Windows.Forms.PropertyValueChangedEventHandler( this.ColumnPropertyGrid_PropertyValueChanged );
+			ColumnPropertyGrid.PropertyValueChanged -= new System.Windows.Forms.PropertyValueChangedEventHandler( this.ColumnPropertyGrid_PropertyValueChanged );
 		}
 
 		private void ColumnPropertyGrid_PropertyValueChanged( object s, System.Windows.Forms.PropertyValueChangedEventArgs e )
