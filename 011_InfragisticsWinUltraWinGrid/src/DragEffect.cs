@@ -291,7 +291,7 @@ namespace Infragistics.Win.UltraWinGrid
                                     this.HideDropGuides();
                                 }
                             }
-                            else if (empty.IsEmpty)
+                            else
                             {
                                 this.HideDropGuides();
                             }
