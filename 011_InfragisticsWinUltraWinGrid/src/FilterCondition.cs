@@ -478,7 +478,7 @@ namespace Infragistics.Win.UltraWinGrid
 
                     // The raw cell value is compared as its ToString text, so string operators
                     // such as StartsWith test the value's text and never its formatted form.
-                    string valStr = val.ToString();
+                    string valStr = FilterCondition.ConvertToString( val );
 
                     meetsCriteria = this.Evaluate( valStr, compareVal );
                 }
@@ -1017,7 +1017,7 @@ namespace Infragistics.Win.UltraWinGrid
 				}
 				case FilterComparisionOperator.NotIn:
 				{
-					result = this.Evaluate(FilterComparisionOperator.In, val1, val2);
+					result = !this.Evaluate(FilterComparisionOperator.In, val1, val2);
 					break;
 				}
             }
