@@ -222,11 +222,12 @@ namespace Infragistics.Win.UltraWinGrid
 					displayMode = Infragistics.Win.UltraWinMaskedEdit.MaskMode.IncludeLiterals;
 			}
 
-			// A DateTime column with Raw data mode also displays literals, whatever editor is
+			// A DateTime column with Raw data mode keeps and displays literals, whatever editor is
 			// used.
 			if (dataMode == Infragistics.Win.UltraWinMaskedEdit.MaskMode.Raw &&
 				typeof(DateTime) == this.Column.DataType)
 			{
+				dataMode = Infragistics.Win.UltraWinMaskedEdit.MaskMode.IncludeLiterals;
 				displayMode = Infragistics.Win.UltraWinMaskedEdit.MaskMode.IncludeLiterals;
 			}
 
