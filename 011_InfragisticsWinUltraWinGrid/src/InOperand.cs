@@ -53,9 +53,9 @@ namespace Infragistics.Win.UltraWinGrid
                 if (obj == null)
                     return 0;
 
-                // The hash uses ToLower of the current culture while Equals compares ordinally
-                // ignoring case; the hash must stay equal for values that Equals matches.
-                return obj.ToString().ToLower().GetHashCode();
+                // The hash uses the same ordinal case folding as Equals, so values that Equals
+                // matches hash alike.
+                return StringComparer.OrdinalIgnoreCase.GetHashCode(obj.ToString());
             }
 
             #endregion
@@ -100,8 +100,8 @@ namespace Infragistics.Win.UltraWinGrid
                     if (text.Length > 0)
                         text.Append(", ");
 
-                    // An item that is null would throw here.
-                    text.Append(item.ToString());
+                    // An item that is null appends nothing.
+                    text.Append(item);
                 }
                 this.displayText = text.ToString();
             }
@@ -150,9 +150,9 @@ namespace Infragistics.Win.UltraWinGrid
                 foreach (object value in this.items)
                 {
                     object convertedValue;
-                    // Items already of the column type, or aimed at a string target, are stored as
-                    // is; a null item would throw on GetType.
-                    if (stringTarget || value.GetType() == columnDataType)
+                    // Null items, items already of the column type, or items aimed at a string
+                    // target are stored as is.
+                    if (value == null || stringTarget || value.GetType() == columnDataType)
                         convertedValue = value;
                     else
                     {
@@ -208,12 +208,12 @@ namespace Infragistics.Win.UltraWinGrid
         [SecurityPermission(SecurityAction.LinkDemand, Flags = SecurityPermissionFlag.SerializationFormatter)]
         void ISerializable.GetObjectData(SerializationInfo info, StreamingContext context)
         {
-            // Only the converted cache is saved; an operand never matched or queried serializes as
-            // empty and loads back with no values.
-            if (this.cachedValues != null)
+            // The converted cache is saved when it exists; otherwise the original items are
+            // saved.
+            if (this.cachedValues != null || this.items != null)
             {
                 int i = 0;
-                foreach (object value in this.cachedValues)
+                foreach (object value in (this.cachedValues != null ? (IEnumerable)this.cachedValues : this.items))
                 {
                     string name = string.Format("Value_{0}", i.ToString());
                     Utils.SerializeObjectProperty(info, name, value);
