@@ -158,6 +158,7 @@ namespace Infragistics.Win.UltraWinGrid
                         ControlPaint.DrawFocusRectangle(e.Graphics, bounds, e.ForeColor, e.BackColor);
                     }
                 }
+                format.Dispose();
             }
         }
 
