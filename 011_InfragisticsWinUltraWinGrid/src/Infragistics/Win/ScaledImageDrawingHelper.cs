@@ -204,7 +204,7 @@ namespace Infragistics.Win
             // the glyph. For example, width 16 with diameter 11 leaves 5, so x = 2 + 1 = 3.
             int x = xRemainder / 2 + xRemainder % 2;
             int y = yRemainder / 2 + yRemainder % 2;
-            Point center = new Point(x + circleRadiusHeightRadius, y + circleDiameterRadius);
+            Point center = new Point(x + circleDiameterRadius, y + circleRadiusHeightRadius);
 
             int right = x + circleDiameter - 1;
             int bottom = y + circleRadiusHeight - 1;
@@ -375,7 +375,7 @@ namespace Infragistics.Win
             for (int i = 1; i < 3; ++i)
             {
                 int bulletSquareX = pencilPoint4.X - i * squareSpacing;
-                Rectangle bulletRect = new Rectangle(bulletSquareX, bottom, squareWidth, bottom);
+                Rectangle bulletRect = new Rectangle(bulletSquareX, bottom - squareWidth, squareWidth, squareWidth);
 
                 g.DrawRectangle(pen, bulletRect);
             }
