@@ -552,9 +552,10 @@ namespace Infragistics.Win.UltraWinGrid
                 this.filterCellChangeTimer.Tick += new EventHandler(this.FilterCellChangeTimer_Tick);
             }
 
-            // Restarting an already running WinForms timer resets its countdown, so the filter
+            // Stopping and then starting the WinForms timer resets its countdown, so the filter
             // applies only after 500 ms with no further value changes, however many keystrokes
             // came before.
+            this.filterCellChangeTimer.Stop();
             this.filterCellChangeTimer.Start();
         }
 
