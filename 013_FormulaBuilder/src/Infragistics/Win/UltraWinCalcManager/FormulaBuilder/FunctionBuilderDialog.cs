@@ -121,6 +121,18 @@ namespace Infragistics.Win.UltraWinCalcManager.FormulaBuilder
 				{
 					components.Dispose();
 				}
+
+				if (this.arrowBitmap != null)
+				{
+					this.arrowBitmap.Dispose();
+					this.arrowBitmap = null;
+				}
+
+				if (this.blankBitmap != null)
+				{
+					this.blankBitmap.Dispose();
+					this.blankBitmap = null;
+				}
 			}
 			base.Dispose( disposing );
 		}
@@ -532,18 +544,16 @@ namespace Infragistics.Win.UltraWinCalcManager.FormulaBuilder
 							// 12 stays 12, and SUM(1) stays unquoted.
 							value = Infragistics.Win.CalcEngine.RefParser.EscapeString(value, true);
 
-							// Need to escape all of the braces because the text is passed in to a format string.
-							value = value.Replace("{", "{{");
-							value = value.Replace("}", "}}");
-
 							value = "\"" + value + "\"";
 						}
 					}
 
-					// The value is passed as a format string, so braces in quoted text are doubled
-					// above; unquoted values such as references or function calls reach
-					// AppendFormat unescaped, and a stray brace in them will throw a
-					// FormatException.
+					// Need to escape all of the braces because the text is passed in to a format string.
+					value = value.Replace("{", "{{");
+					value = value.Replace("}", "}}");
+
+					// The value is passed as a format string, so braces in every value, quoted or
+					// not, are doubled above.
 					formula.AppendFormat( value );
 
 					formula.Append( " " );
@@ -1266,7 +1276,7 @@ namespace Infragistics.Win.UltraWinCalcManager.FormulaBuilder
 
 
 			// The scan stops at the minimum arg count, so required rows are never skipped. If
-			// every row from there up is empty, lastRow is returned unchanged.
+			// every row from there up is empty, only the required rows are kept.
 			for (int i = lastRow; i >= this.FunctionMinArgs; i--)
 			{
 				string argValue = (this.functionArgsGrid.Rows[i].Cells["Value"].Value).ToString().Trim();
@@ -1275,7 +1285,7 @@ namespace Infragistics.Win.UltraWinCalcManager.FormulaBuilder
 					return i;
 			}
 
-			return lastRow;
+			return Math.Min(lastRow, this.FunctionMinArgs - 1);
 		}
 
 		private string ValidateArgs()
