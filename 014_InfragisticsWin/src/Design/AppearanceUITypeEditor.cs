@@ -658,6 +658,8 @@ namespace Infragistics.Win.Design
 					{
 						value = appearanceImageEditorForm.SelectedImage;
 					}
+
+					appearanceImageEditorForm.Dispose();
 				}
 			}
 
@@ -708,11 +710,12 @@ namespace Infragistics.Win.Design
 			colorMap.OldColor = Color.Magenta;
 			attributes.SetRemapTable(new ColorMap[]{ colorMap});
 
-			// The glyph is drawn at its natural size from the origin, not scaled to e.Bounds. A
-			// null glyph, from a missing resource, would throw here.
-			Rectangle rect = new Rectangle(0,0,image.Size.Width, image.Size.Height);
+			// The glyph is drawn at its natural size from the top-left of e.Bounds, not scaled to
+			// e.Bounds. A null glyph, from a missing resource, would throw here.
+			Rectangle rect = new Rectangle(e.Bounds.X, e.Bounds.Y, image.Size.Width, image.Size.Height);
 
 			e.Graphics.DrawImage( image, rect, 0,0, rect.Width, rect.Height, GraphicsUnit.Pixel, attributes);
+			attributes.Dispose();
 		}
 		#endregion // UITypeEditor Overrides
 
