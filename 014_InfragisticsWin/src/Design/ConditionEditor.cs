@@ -693,6 +693,7 @@ namespace Infragistics.Win.Design
 				attr);
 
 				img.Dispose();
+				attr.Dispose();
 			}
             // Need to check to make sure the stream isn't null before calling Close on it
             if (stream != null)
@@ -1125,6 +1126,8 @@ namespace Infragistics.Win.Design
 					// string.
 					if(svc.ShowDialog(editorForm) == DialogResult.OK)
 						value = editorForm.Regex;
+
+					editorForm.Dispose();
 				}
 			}
 			return value;
