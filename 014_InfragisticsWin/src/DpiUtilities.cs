@@ -224,7 +224,7 @@ namespace Infragistics.Win
         /// </summary>
         static int GetDpiFromRect(ref Rectangle rect)
         {
-            IntPtr monitor = NativeWindowMethods.MonitorFromRectApi(ref rect, 0u);
+            IntPtr monitor = NativeWindowMethods.MonitorFromRectApi(ref rect, 2u);
 
             uint dpix, dpiy;
             NativeWindowMethods.GetDpiForMonitorApi(monitor, NativeWindowMethods.DpiType.MDT_Effective_DPI, out dpix, out dpiy);
