@@ -481,6 +481,8 @@ namespace Infragistics.Win.FormattedLinkLabel
 						dlg.Initialize(ht, null/*Owner set at ShowDialog below*/);
 
 						DialogResult dialogResult = dlg.ShowDialog(owner);
+						if (DialogResult.OK != dialogResult)
+							dlg.Dispose();
 
 						if (DialogResult.OK == dialogResult)
 						{
@@ -537,6 +539,8 @@ namespace Infragistics.Win.FormattedLinkLabel
 						dlg.Initialize(ht, null/*Owner set at ShowDialog below*/);
 
 						DialogResult dialogResult = dlg.ShowDialog(owner);
+						if (DialogResult.OK != dialogResult)
+							dlg.Dispose();
 
 						if (DialogResult.OK == dialogResult)
 						{
@@ -581,6 +585,8 @@ namespace Infragistics.Win.FormattedLinkLabel
 						dlg.Initialize(ht, null/*Owner set at ShowDialog below*/);
 
 						DialogResult dialogResult = dlg.ShowDialog(owner);
+						if (DialogResult.OK != dialogResult)
+							dlg.Dispose();
 
 						if (DialogResult.OK == dialogResult)
 						{
@@ -642,6 +648,8 @@ namespace Infragistics.Win.FormattedLinkLabel
 						dlg.Initialize(ht, null/*Owner set at ShowDialog below*/);
 
 						DialogResult dialogResult = dlg.ShowDialog(owner);
+						if (DialogResult.OK != dialogResult)
+							dlg.Dispose();
 
 						if (DialogResult.OK == dialogResult)
 						{
@@ -700,6 +708,8 @@ namespace Infragistics.Win.FormattedLinkLabel
 						dlg.Initialize(ht, null/*Owner set at ShowDialog below*/);
 
 						DialogResult dialogResult = dlg.ShowDialog(owner);
+						if (DialogResult.OK != dialogResult)
+							dlg.Dispose();
 
 						if (DialogResult.OK == dialogResult)
 						{
@@ -745,6 +755,8 @@ namespace Infragistics.Win.FormattedLinkLabel
 						dlg.Initialize(ht, null/*Owner set at ShowDialog below*/);
 
 						DialogResult dialogResult = dlg.ShowDialog(owner);
+						if (DialogResult.OK != dialogResult)
+							dlg.Dispose();
 
 						if (DialogResult.OK == dialogResult)
 						{
@@ -807,6 +819,8 @@ namespace Infragistics.Win.FormattedLinkLabel
 						dlg.Initialize(ht, null/*Owner set at ShowDialog below*/);
 
 						DialogResult dialogResult = dlg.ShowDialog(owner);
+						if (DialogResult.OK != dialogResult)
+							dlg.Dispose();
 
 						if (DialogResult.OK == dialogResult)
 						{
