@@ -847,6 +847,7 @@ namespace Infragistics.Win
 			{
 				if (bmp != null)
 					bmp.Dispose();
+				throw;
 			}
 			return bmp;
         }
