@@ -685,9 +685,8 @@ namespace Infragistics.Win.IGControls {
 		public ContextMenuManager()
         {
 			this.contextMenu = new IGContextMenu();
-			// Collapse and Popup are hooked unconditionally at construction, so the add accessors
-			// of those events hook a second time when the first handler is added; OnDispose
-			// unhooks once.
+			// Collapse and Popup are hooked unconditionally at construction; the hook methods never
+			// attach the same handler twice, and OnDispose unhooks.
 			this.HookCollapseEvent(true);
 			this.HookPopupEvent(true);
         }
@@ -1129,11 +1128,10 @@ namespace Infragistics.Win.IGControls {
         internal AppearanceData FireResolveOwnerStyledMenuItemAppearanceEvent(DrawItemEventArgs args, MenuItem item, ref UIElementBorderStyle borderStyle)
 		{
             IGMenuItemResolveAppearanceEventArgs e = new IGMenuItemResolveAppearanceEventArgs(args, item);
-			this.OnResolveOwnerStyledMenuItemAppearance(this, e);
-            // The same args object is passed to both the item and the menu appearance handlers, so
-            // a menu-level handler can overwrite what the item-level handler set. The order
-            // decides which values win.
+            // The same args object is passed to both the menu and the item appearance handlers; the
+            // item-level handler runs last, so its values win over the menu-level ones.
             this.OnResolveOwnerStyledMenuAppearance(this, e);
+			this.OnResolveOwnerStyledMenuItemAppearance(this, e);
             // The border style chosen by the handlers is handed back through the ref parameter; if
             // no handler changes it, the default value of the args property is returned.
             borderStyle = e.BorderStyle;
@@ -1269,6 +1267,7 @@ namespace Infragistics.Win.IGControls {
         {
             if (hook)
             {
+                this.contextMenu.Collapse -= this.OnCollapse;
                 this.contextMenu.Collapse += this.OnCollapse;
             }
             else
@@ -1284,6 +1283,7 @@ namespace Infragistics.Win.IGControls {
         {
             if (hook)
             {
+                this.contextMenu.Popup -= this.OnPopup;
                 this.contextMenu.Popup += this.OnPopup;
             }
             else
@@ -1349,6 +1349,7 @@ namespace Infragistics.Win.IGControls {
             // Undoes the hooks made in the constructor before the base disposal runs.
             this.HookCollapseEvent(false);
             this.HookPopupEvent(false);
+            this.contextMenu.Dispose();
 
             base.OnDispose();
         }
@@ -1655,17 +1656,12 @@ namespace Infragistics.Win.IGControls {
 		public void Show(Control control, Point position)
 		{
 			this.Show(control, position, LeftRightAlignment.Right);
-			// Raises Collapse after the three-argument Show has already raised it once, so a
-			// caller using this overload sees Collapse twice for one display.
-			this.OnCollapse();
 		}
 
         public void Show(Control control, Point position, System.Windows.Forms.LeftRightAlignment leftRightAlignment)
         {
             this.contextMenu.Show(control, position, leftRightAlignment);
-			// Collapse is raised here directly after Show returns, in addition to any Collapse
-			// raised by the menu itself through the hooked handler.
-			this.OnCollapse();
+			// Collapse is raised by the menu itself through the hooked handler.
 		}
 
         #endregion Show
