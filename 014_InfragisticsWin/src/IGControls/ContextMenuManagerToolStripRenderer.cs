@@ -458,7 +458,8 @@ namespace Infragistics.Win.IGControls
             // This method handles drawing the text and optionally the shortcut, which is done on the left
             // hand side in case this thread is in a right to left language context
 
-		Font scaledZoomedMenuFont = this.GetScaledZoomedMenuFont();
+		Font scaledZoomedMenuFont = SystemInformation.MenuFont;
+            Font menuFontToDispose = scaledZoomedMenuFont;
             Font scaledZoomedScaledFontToDispose = null;
             try
             {
@@ -499,6 +500,7 @@ namespace Infragistics.Win.IGControls
             {
                 if (scaledZoomedScaledFontToDispose != null)
 				    scaledZoomedScaledFontToDispose.Dispose();
+                menuFontToDispose.Dispose();
             }
 	    }
 
@@ -948,6 +950,9 @@ namespace Infragistics.Win.IGControls
 			{
 				this.DrawText(e.Graphics, e.Item, foreColor, contentRect, stringFormat);
 			}
+
+			if (pen != null)
+				pen.Dispose();
 		}
 
         /// <summary>
@@ -1598,7 +1603,10 @@ namespace Infragistics.Win.IGControls
 
 			UIElementBorderStyle appearanceBorderStyle = UIElementBorderStyle.Default;
 
-			AppearanceData appData = new AppearanceData();
+			ContextMenuItem contextMenuItem = info.ContextMenuItem;
+			AppearanceData appData = contextMenuManager.FireResolveOwnerStyledMenuItemAppearanceEvent(
+				new DrawItemEventArgs(e.Graphics, e.Item.Font, contentRect, ContextMenuManager.GetItemIndex(e.Item), isSelected ? DrawItemState.Selected : DrawItemState.None),
+				contextMenuItem == null ? null : contextMenuItem.View, ref appearanceBorderStyle);
 
 			if (!appData.HasPropertyBeenSet(AppearancePropFlags.BackColor))
 				appData.BackColor = MSColors.MenuDroppedBackColor;
@@ -1819,12 +1827,13 @@ namespace Infragistics.Win.IGControls
                 imgSize = this.contextMenuManager.ImageSize;
 
             Size inflate = this.ImageAreaPadding;
-            Font scaledZoomedMenuFont = this.GetScaledZoomedMenuFont();
-
-            if (imgSize.Height + inflate.Height < scaledZoomedMenuFont.Height)
+            using (Font scaledZoomedMenuFont = this.GetScaledZoomedMenuFont())
             {
-                int delta = scaledZoomedMenuFont.Height - inflate.Height;
-                imgSize = new Size(delta, delta);
+                if (imgSize.Height + inflate.Height < scaledZoomedMenuFont.Height)
+                {
+                    int delta = scaledZoomedMenuFont.Height - inflate.Height;
+                    imgSize = new Size(delta, delta);
+                }
             }
 
             return imgSize;
@@ -2088,7 +2097,7 @@ namespace Infragistics.Win.IGControls
 
 		/// <summary>
 		/// Starts from the system menu font and applies the combined zoom and DPI factor when there
-		/// is one. Text drawing and image sizing use this font, so both follow the same scaling.
+		/// is one. Image sizing uses this font, and text drawing applies the same factor to the menu font.
 		/// </summary>
 		private Font GetScaledZoomedMenuFont()
 		{
@@ -2098,6 +2107,8 @@ namespace Infragistics.Win.IGControls
 			if (combinedZoomFactorAndDpiScalingFactor != null)
 			{
 				Font scaledZoomedScaledFontToShadow = Infragistics.Shared.Utilities.GetFontForZoomFactor(scaledZoomedMenuFont, combinedZoomFactorAndDpiScalingFactor.Value, false);
+				if (!object.ReferenceEquals(scaledZoomedScaledFontToShadow, scaledZoomedMenuFont))
+					scaledZoomedMenuFont.Dispose();
 				scaledZoomedMenuFont = scaledZoomedScaledFontToShadow;
 			}
             return scaledZoomedMenuFont;
