@@ -165,6 +165,7 @@ namespace Infragistics.Win
                     {
                         int translation = 2 * smallDot;
                         Rectangle r0 = smallDotRect;
+                        r0.Offset(translation, 0);
                         Rectangle r1 = r0;
                         r1.Offset(0, translation);
                         Rectangle r2 = r1;
@@ -495,6 +496,7 @@ namespace Infragistics.Win
 
                 g.DrawImage(trimmedImage, xyTranslate);
             }
+            trimmedImage.Dispose();
             return image;
         }
         #endregion //Tooltip tool drawing
