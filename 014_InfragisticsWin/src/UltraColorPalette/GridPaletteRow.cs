@@ -156,9 +156,9 @@ namespace Infragistics.Win.UltraColorPalette
 
 			var sourceRow = sourceItem as GridPaletteRow;
 
-			// The color list is shared with the source row, not copied, so changing one row's
-			// colors also changes the other's. Button color, button text and style are not copied.
-			this.colors = sourceRow.colors;
+			// The color list is copied from the source row, so changing one row's colors does
+			// not change the other's. Button color, button text and style are not copied.
+			this.colors = sourceRow.colors == null ? null : new List<Color>( sourceRow.colors );
 			this.labelText = sourceRow.labelText;
 		}
 
