@@ -823,9 +823,9 @@ namespace Infragistics.Win.UltraImageEditor
                         break;
                     }
                 case "ShowPixelGridTool":
-					// The grid follows the button's checked state as it stands when ItemClicked is
-					// raised.
-					ultraImageEditor1.DrawPixelGrid = ((ToolStripButton)(object)e.ClickedItem).Checked;
+					// CheckOnClick toggles the button only after ItemClicked is raised, so the grid
+					// takes the opposite of the state seen here.
+					ultraImageEditor1.DrawPixelGrid = !((ToolStripButton)(object)e.ClickedItem).Checked;
 					break;
                 case "InvertColorsTool":
 					ultraImageEditor1.InvertColors();
@@ -857,6 +857,7 @@ namespace Infragistics.Win.UltraImageEditor
                         {
                             this.ultraImageEditor1.SetImage(dlg.Image);
                         }
+                        dlg.Dispose();
                         break;
                     }
             }
@@ -1258,7 +1259,7 @@ namespace Infragistics.Win.UltraImageEditor
             {
                 // CreateSubKey creates the key on first run. SaveSettingsToRegistry opens it with
                 // OpenSubKey, which finds nothing unless this has run.
-                Win32.RegistryKey key = Win32.Registry.CurrentUser.CreateSubKey(REG_KEY);
+                using (Win32.RegistryKey key = Win32.Registry.CurrentUser.CreateSubKey(REG_KEY))
                 if (key != null)
                 {
                     Location = new Point(Convert.ToInt32(key.GetValue("DialogX", Location.X)), 
@@ -1344,7 +1345,7 @@ namespace Infragistics.Win.UltraImageEditor
             try
             {
                 // The key is opened writable. If it is missing, nothing is saved.
-                Win32.RegistryKey key = Win32.Registry.CurrentUser.OpenSubKey( REG_KEY, true );
+                using (Win32.RegistryKey key = Win32.Registry.CurrentUser.OpenSubKey( REG_KEY, true ))
                 if (key != null)
                 {
                     key.SetValue("DialogX", Location.X);
