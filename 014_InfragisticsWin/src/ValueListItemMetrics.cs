@@ -109,6 +109,11 @@ namespace Infragistics.Win
         internal void Dispose()
         {
             this.HookPropertyChanged(false);
+
+            this.HookFontChanged(this.cachedValueListOwnerControl, false);
+            IValueListOwner vlo = this.valueList.Owner;
+            if (null != vlo && vlo.Control != this.cachedValueListOwnerControl)
+                this.HookFontChanged(vlo.Control, false);
         }
 
         #endregion Dispose
@@ -541,10 +546,9 @@ namespace Infragistics.Win
             this.VerifyValueListItemSizeCache();
             Graphics owningControlGraphics = ownerControl != null ? DrawUtility.GetCachedGraphics( ownerControl ) : null;
 
-            int firstItemHeight = this.GetItemSize(items[0], 0, false, owningControlGraphics).Height;
-
             try
             {
+                int firstItemHeight = this.GetItemSize(items[0], 0, false, owningControlGraphics).Height;
                 // While MeasureValueListItem has handlers, every item is measured, because a
                 // handler can give any item any height.
                 bool hasMeasureItemEventHooked = this.valueList.IsMeasureValueListItemEventHooked( );
