@@ -32,7 +32,7 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
         public ImageBackgroundDrawing(ref AppearanceData appData, ImageCompressorType imageCompressorType, Color transparentMapColor, bool drawEnabled, bool usePixelTransparencyForImages)
         {
             // set the accessors so the cached Data Changed flags are reset
-            appData.GetImageBackground(this.drawEnabled);
+            appData.GetImageBackground(drawEnabled);
 			this.appData = appData;
             this.drawEnabled = drawEnabled;
             this.imageCompressorType = imageCompressorType;
@@ -64,6 +64,7 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
             // The back colour must be drawn first so the background image is painted over it.
             DrawUtility.DrawBackColor(null, g, ref appData, rect, rect, drawEnabled);
             DrawUtility.DrawImageBackground(g, ref appData, AlphaBlendMode.NoBlend, rect, null, rect, null, drawEnabled);
+            g.Dispose();
             Image img;
             // Either one colour is mapped to transparent, or the bitmap's own alpha channel is
             // kept.
