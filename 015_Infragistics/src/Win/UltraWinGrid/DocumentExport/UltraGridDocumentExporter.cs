@@ -213,12 +213,8 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
                 h = targetPaperSize.Width;
             }
 
-            // The oriented paper size is grown by the section margins. The result includes the
-            // margins, as CalculateIdealPageSize expects when it compares against the band extent
-            // plus margins.
-            Margins margins = helper.Section.PageMargins;
-            w += margins.Left + margins.Right;
-            h += margins.Top + margins.Bottom;
+            // The result is the oriented paper size, which already includes the margins area, as
+            // CalculateIdealPageSize expects when it compares against the band extent plus margins.
             
             return new PageSize(w, h);
         } // GetTargetPaperSizeResolved            
@@ -1311,6 +1307,8 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
             this.OnExportEnding(new ExportEndingEventArgs(canceled));
             this.OnEndExport(new EndExportEventArgs(canceled));
 			bool isExportValid = true;
+            try
+            {
             if (this.currentFileFormat.HasValue &&
                 this.currentReport != null)
             {
@@ -1363,6 +1361,9 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
                 }
             }
 
+            }
+            finally
+            {
             // The per-export targets are cleared before the file buffer closes. This happens
             // whether or not publishing succeeded.
             this.currentFileName = null;
@@ -1385,6 +1386,7 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
             // The GridExportCache getter creates a fresh cache right after disposal. The next
             // export therefore starts from an empty cache.
             this.GridExportCache.ClearGridBagLayoutManagerCache();
+            }
 
 			// ExportEnding and EndExport always fire. ExportEnded fires only when publishing did
 			// not fail asynchronously.
@@ -2893,11 +2895,11 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
                     // Export the left summary.
                     this.ExportFreeFormSummaryCell(borderStyle, font, imageList, leftSummary, freeFormSummaryRow, summaryRow, groupByRow);
 
-                    // Export the right summary.
-                    this.ExportFreeFormSummaryCell(borderStyle, font, imageList, rightSummary, freeFormSummaryRow, summaryRow, groupByRow);
-
                     // Export the center summary.
                     this.ExportFreeFormSummaryCell(borderStyle, font, imageList, centerSummary, freeFormSummaryRow, summaryRow, groupByRow);
+
+                    // Export the right summary.
+                    this.ExportFreeFormSummaryCell(borderStyle, font, imageList, rightSummary, freeFormSummaryRow, summaryRow, groupByRow);
 
                     ++summaryIndex;
 
@@ -3535,7 +3537,7 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
             // An empty or null name leaves the report without a file buffer. Images are then kept
             // in the document stream.
             if (fileBufferFileName != null && fileBufferFileName.Length > 0)
-				report.FileBuffer = new FileBuffer(this.GetFileBufferFileName());
+				report.FileBuffer = new FileBuffer(fileBufferFileName);
 			else
 				report.FileBuffer = null;
 		} // InitializeFileBuffer
@@ -3902,10 +3904,10 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
 
             UltraGridExporterHelper ultraGridExporterHelper = new UltraGridExporterHelper(this, section);
 
-            // This overload sets this.report without the concurrent-export check and without
-            // setting asynch. A previous asynchronous export leaves asynch true, and that value is
-            // then read here.
+            // This overload sets this.report without the concurrent-export check. It clears
+            // asynch, so a previous asynchronous export does not change how this one runs.
             this.report = section.Parent;
+            this.asynch = false;
             grid.Export(ultraGridExporterHelper);
             // The caches are released right after the synchronous grid export returns. By then the
             // grid has already called EndExportInternal.
