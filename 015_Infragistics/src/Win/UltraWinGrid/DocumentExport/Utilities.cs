@@ -118,9 +118,9 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
             StringBuilder attributes = new StringBuilder();
             for (int i = 0; i < parentNode.Attributes.Count; i++)
             {
-                // OuterXml of each attribute carries its name, quotes and escaping, but attributes
-                // are joined with no separator, so two attributes run together in the open tag.
-                attributes.Append(parentNode.Attributes[i].OuterXml);
+                // OuterXml of each attribute carries its name, quotes and escaping, and each
+                // attribute is followed by a space so two attributes stay apart in the open tag.
+                attributes.Append(parentNode.Attributes[i].OuterXml).Append(' ');
             }
 
             // build up opening parent tag with attributes and closing parent tag with no attibutes.
@@ -757,8 +757,8 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
                     //
                     if (splitStrings[i].Contains("<p"))
                     {
-                        // The paragraph's own text object is never measured here, so paragraph
-                        // blocks add no height to textSize.
+                        // The paragraph's own text object is measured once its content has been
+                        // added below.
                         currentText = section.AddText();
                         if (textObj != null)
                             textSize.Height += textObj.Measure().Height;
@@ -784,6 +784,9 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
                     // MD 4/5/07 - BR20995
                     // Use AddRichContent so that the IText knows that the text we are adding is XML and it should treat it correctly.
                     currentText.AddRichContent( text );
+
+                    if (currentText != textObj)
+                        textSize.Height += currentText.Measure().Height;
                 }
             }
 
