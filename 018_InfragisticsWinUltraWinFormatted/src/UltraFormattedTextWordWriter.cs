@@ -372,9 +372,9 @@ namespace Infragistics.Win.UltraWinFormattedText.WordWriter
                         parProps.Alignment = ParagraphAlignment.Justified;
                         break;
                     case LineAlignment.Near:
+                    case LineAlignment.Default:
                         parProps.Alignment = ParagraphAlignment.Left;
                         break;
-                    case LineAlignment.Default:
                     case LineAlignment.Far:
                         parProps.Alignment = ParagraphAlignment.Right;
                         break;
@@ -414,7 +414,7 @@ namespace Infragistics.Win.UltraWinFormattedText.WordWriter
                     }
                     else
                     {
-                        writer.AddNewLine(NewLineType.Page);
+                        writer.AddNewLine(NewLineType.New);
                     }
 
                 }
@@ -450,7 +450,7 @@ namespace Infragistics.Win.UltraWinFormattedText.WordWriter
 
                     if (Utilities.DefaultableBooleanToBool(fontdata.Underline) == true)
                     {
-                        wordfont.Underline = Underline.DottedHeavy;
+                        wordfont.Underline = Underline.Single;
                     }
                     wordfont.Name = fontdata.Name;
                     wordfont.BackColor = apData.BackColor;
@@ -470,7 +470,7 @@ namespace Infragistics.Win.UltraWinFormattedText.WordWriter
                             break;
 
                         case VerticalAlignment.Baseline:
-                            wordfont.Effects.VerticalAlignment = FontVerticalAlignment.SubScript;
+                            wordfont.Effects.VerticalAlignment = FontVerticalAlignment.Baseline;
                             break;
 
                         default:
@@ -787,9 +787,16 @@ namespace Infragistics.Win.UltraWinFormattedText.WordWriter
             // afterwards.
             WordDocumentWriter writer = WordDocumentWriter.Create( fileName );
 
-            writer.StartDocument();
-            Export( formattedText, writer );
-			this.EndFormattedTextExport( writer );
+            try
+            {
+                writer.StartDocument();
+                Export( formattedText, writer );
+                this.EndFormattedTextExport( writer );
+            }
+            finally
+            {
+                writer.Dispose();
+            }
         }
 
         /// <summary>
@@ -867,9 +874,16 @@ namespace Infragistics.Win.UltraWinFormattedText.WordWriter
 			// afterwards.
 			WordDocumentWriter writer = WordDocumentWriter.Create( fileName );
 
-			writer.StartDocument();
-			Export( formattedText, writer );
-            this.EndFormattedTextExport(writer);
+			try
+			{
+				writer.StartDocument();
+				Export( formattedText, writer );
+				this.EndFormattedTextExport(writer);
+			}
+			finally
+			{
+				writer.Dispose();
+			}
 		}
 
 		/// <summary>
@@ -927,6 +941,7 @@ namespace Infragistics.Win.UltraWinFormattedText.WordWriter
             this.OnExportStarted(args);
 
             formattedText = args.FormattedText;
+            this.shouldEndParagraph = false;
 
             try
             {
