@@ -34,11 +34,12 @@ Public Class AMAIL
     Dim absender_passwort As String = ""
     ''' <summary>
     ''' An empty recipient or SMTP server shows a warning and returns without sending. Any exception
-    ''' while building or starting the send is shown to the user and passed to Fehlermeldung.
+    ''' while building or sending the mail is shown to the user and passed to Fehlermeldung.
     ''' </summary>
     Private Sub L_MAIL_SENDEN()
 
         Dim Smtp_Server As System.Net.Mail.SmtpClient = Nothing
+        Dim E_Mail As System.Net.Mail.MailMessage = Nothing
 
         If MAIL_AN.Value = "" Then
             BAR_Global.ASKText = ""
@@ -104,14 +105,14 @@ Public Class AMAIL
                 Smtp_Server.Credentials = System.Net.CredentialCache.DefaultNetworkCredentials
             End If
 
-            Dim E_Mail As New System.Net.Mail.MailMessage()
+            E_Mail = New System.Net.Mail.MailMessage()
 
             Dim From As New System.Net.Mail.MailAddress(absender_adresse, absender_name)
             E_Mail.From = From
 
             ' The MailAddress constructor throws on a malformed recipient, which lands in the
             ' Catch.
-            Dim mcTo As System.Net.Mail.MailAddress = New System.Net.Mail.MailAddress(MAIL_AN.Value, "xxxx")
+            Dim mcTo As System.Net.Mail.MailAddress = New System.Net.Mail.MailAddress(MAIL_AN.Value)
             E_Mail.To.Add(mcTo)
 
             E_Mail.Subject = MAIL_BETREFF.Value
@@ -125,9 +126,9 @@ Public Class AMAIL
                 E_Mail.Attachments.Add(New System.Net.Mail.Attachment(MAIL_ANHANG.Value))
             End If
 
-            ' SendAsync returns once sending has started. Only errors raised before that reach the
-            ' Catch below, such as an invalid address, a missing attachment file or a bad host.
-            Smtp_Server.SendAsync(E_Mail, "")
+            ' Send returns once the mail was handed to the server. Errors such as an invalid
+            ' address, a missing attachment file, a bad host or a rejected login reach the Catch below.
+            Smtp_Server.Send(E_Mail)
 
         Catch ex As Exception
             BAR_Global.ASKText = ""
@@ -150,6 +151,11 @@ Public Class AMAIL
 
             Dim st As New System.Diagnostics.StackTrace(ex, False)
             Dim fm As New GL.Fehlermeldung(st, ex)
+
+        Finally
+
+            If Not E_Mail Is Nothing Then E_Mail.Dispose()
+            If Not Smtp_Server Is Nothing Then Smtp_Server.Dispose()
 
         End Try
 
@@ -233,27 +239,22 @@ Public Class AMAIL
                System.Windows.Forms.Screen.AllScreens
 
 
-            Dim bildAufZweitenSchirm As Boolean = True
+            Dim bildAufZweitenSchirm As Boolean = False
             Dim screenHeight As Integer
             Dim screenWidth As Integer
             Dim displayConfig As String = ""
 
-            ' Each screen's own width and height is compared with the saved position, ignoring
-            ' where that screen sits on the desktop. The first screen that the saved x or y
-            ' exceeds resets the layout. Example: on a 1920x1080 screen, a saved x of 2000
-            ' triggers the reset.
+            ' The saved position is compared with each screen's bounds on the desktop. If no
+            ' screen contains it, the layout is reset. Example: with a second screen right of a
+            ' 1920x1080 primary screen, a saved x of 2000 is kept.
             For Each Screen As System.Windows.Forms.Screen In allScreens
                 displayConfig += Screen.DeviceName
 
                 screenWidth = Screen.Bounds.Width
                 screenHeight = Screen.Bounds.Height
 
-                If x_pos > screenWidth Then
-                    bildAufZweitenSchirm = False
-                    Exit For
-                End If
-                If y_pos > screenHeight Then
-                    bildAufZweitenSchirm = False
+                If Screen.Bounds.Contains(x_pos, y_pos) Then
+                    bildAufZweitenSchirm = True
                     Exit For
                 End If
             Next
@@ -482,8 +483,8 @@ nach1:
     End Sub
 
     ''' <summary>
-    ''' The form closes in every case after L_MAIL_SENDEN returns, even after it warned about a
-    ''' missing recipient or server and sent nothing.
+    ''' The form closes after L_MAIL_SENDEN returns, even after it warned about a missing server
+    ''' and sent nothing. With an empty recipient it stays open for correction.
     ''' </summary>
     Private Sub F8_Click(sender As Object, e As EventArgs) Handles F8.Click
         F8.BackColor = F8Farbe
@@ -493,6 +494,8 @@ nach1:
         Call Refresh()
 
         Call L_MAIL_SENDEN()
+
+        If MAIL_AN.Value = "" Then Exit Sub
 
         Me.Close()
     End Sub
