@@ -12,6 +12,7 @@ Public Class ANZINFO
     Private dtKAVOR As New DataTable
     Private X_POS As Integer = 100
     Private Y_POS As Integer = 100
+    Private FTAfHover As Font
 
     Private Sub L_HOLE_VG()
         Dim SCMD As New OdbcCommand
@@ -75,20 +76,16 @@ Public Class ANZINFO
                 Me.SetDesktopBounds(X_POS, Y_POS, ME_X, ME_Y)
             End If
             Dim allScreens As Screen() = Screen.AllScreens()
-            Dim Bildoffen As Boolean = True
+            Dim Bildoffen As Boolean = False
             Dim STest As String = ""
-            ' Each screen's width and height are compared with the stored position. The first
-            ' screen that is smaller in either direction triggers the reset to defaults.
+            ' Each screen's bounds are compared with the stored position. When no screen contains
+            ' that position, the window is reset to defaults.
             For Each singleScreen As Screen In allScreens
                 STest = STest + singleScreen.DeviceName
                 Dim DW As Integer = singleScreen.Bounds.Width
                 Dim DH As Integer = singleScreen.Bounds.Height
-                If X_POS > DW Then
-                    Bildoffen = False
-                    Exit For
-                End If
-                If Y_POS > DH Then
-                    Bildoffen = False
+                If singleScreen.Bounds.Contains(X_POS, Y_POS) Then
+                    Bildoffen = True
                     Exit For
                 End If
             Next
@@ -145,8 +142,8 @@ Public Class ANZINFO
             Dr = dtKAVOR.Rows(0).Item("DRVOR")
 
             Dim DR_Row As DataRow = dtKAVOR.Rows(0)
-            PutItemID(Dr, "X_POS", CStr(Location.X))
-            PutItemID(Dr, "Y_POS", CStr(Location.Y))
+            PutItemID(Dr, "X_POS", CStr(If(WindowState = FormWindowState.Minimized, RestoreBounds.X, Location.X)))
+            PutItemID(Dr, "Y_POS", CStr(If(WindowState = FormWindowState.Minimized, RestoreBounds.Y, Location.Y)))
             PutItemID(Dr, "ME_X", CStr(Width))
             PutItemID(Dr, "ME_Y", CStr(Height))
             ' The caption names the next size, so the stored size is the one before it. For
@@ -319,7 +316,8 @@ Public Class ANZINFO
 
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = FTAfHover
         F7.Focus()
     End Sub
 
@@ -330,7 +328,8 @@ Public Class ANZINFO
 
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = FTAfHover
         F8.Focus()
     End Sub
 
