@@ -188,12 +188,13 @@ Partial Class ARCHIV
             once("P02") = iBSStr(GetItemID(_satz, "P02")).Trim
 
             ' Update writes every pending row in the table, not only this one. A failure here is
-            ' swallowed without a message.
+            ' reported and the new row is taken out of the table again.
             dtKABPRB.Rows.Add(once)
             Try
                 daKABPRB.Update(dtKABPRB)
             Catch ex As Exception
-
+                dtKABPRB.Rows.Remove(once)
+                Dim meldung As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             End Try
 
 
@@ -307,7 +308,8 @@ Partial Class ARCHIV
             Try
                 daKABPRI.Update(dtKABPRI)
             Catch ex As Exception
-
+                dtKABPRI.Rows.Remove(once)
+                Dim meldung As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             End Try
 
 
@@ -425,7 +427,8 @@ Partial Class ARCHIV
             Try
                 daKABPRN.Update(dtKABPRN)
             Catch ex As Exception
-
+                dtKABPRN.Rows.Remove(once)
+                Dim meldung As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             End Try
 
         Catch ex As Exception
