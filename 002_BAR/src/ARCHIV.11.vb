@@ -103,7 +103,8 @@ Partial Friend Class ARCHIV
                 ' of the table.
                 daKABPRT.Update(dtKABPRT)
             Catch ex As Exception
-
+                drPROLISTE.RejectChanges()
+                Throw
             End Try
 
         Catch ex As Exception
@@ -267,7 +268,8 @@ Partial Friend Class ARCHIV
                 ' of the table.
                 daKABPOA.Update(dtKABPOA)
             Catch ex As Exception
-
+                drPROLISTE.RejectChanges()
+                Throw
             End Try
 
         Catch ex As Exception
