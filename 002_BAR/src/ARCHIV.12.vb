@@ -465,6 +465,8 @@ Partial Friend Class ARCHIV
             Try
                 daKABKOA.Update(dtKABKOA)
             Catch ex As Exception
+                dtKABKOA.Rows.Remove(myrow)
+                Dim fmU As New GL.Fehlermeldung(New StackTrace(True), ex, False)
             End Try
 
         Catch ex As Exception
@@ -559,6 +561,8 @@ Partial Friend Class ARCHIV
             Try
                 daKABKTR.Update(dtKABKTR)
             Catch ex As Exception
+                dtKABKTR.Rows.Remove(myrow)
+                Dim fmU As New GL.Fehlermeldung(New StackTrace(True), ex, False)
             End Try
 
         Catch ex As Exception
