@@ -119,10 +119,12 @@ Partial Friend Class ARCHIV
             dtKABULV.Rows.Add(row)
 
             Try
-                ' Update sends every pending row in dtKABULV. A row that fails stays pending and
-                ' is sent again by the next Update. The error is ignored.
+                ' Update sends every pending row in dtKABULV. A row that fails is removed from
+                ' dtKABULV and the error is reported.
                 daKABULV.Update(dtKABULV)
             Catch ex As Exception
+                row.RejectChanges()
+                Throw
             End Try
 
         Catch ex As Exception
