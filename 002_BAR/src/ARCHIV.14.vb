@@ -254,8 +254,7 @@ Partial Friend Class ARCHIV
 
             End Try
             ' The adapter only inserts rows that are already in the table. A row whose insert
-            ' fails stays in the Added state, so every later Update call on dtKABPOS sends it
-            ' again.
+            ' fails is taken out of the table again after the save below.
             dtKABPOS.Rows.Add(drKABPOS)
 
             ' The check is case-insensitive because of ToLower. Matching text only changes the
@@ -271,14 +270,18 @@ Partial Friend Class ARCHIV
                 daKABPOS.Update(dtKABPOS)
             Catch ex As Exception
                 ' A report entry is written, and AnzahlHinweise counted, only when this key check
-                ' holds. Other failed saves add nothing to the report.
+                ' holds. Other failed saves are handed to GL.Fehlermeldung.
                 If drKABPOS.Item("PROJEKT") = Nothing Or drKABPOS.Item("OZ") = Nothing Or drKABPOS.Item("FIRMA") = Nothing Then
                     drPROTO = dtPROTO.NewRow
                     drPROTO.Item("TEXT") = "In der Position '" & drKABPOS.Item("OZ") & "' fehlt die Projektnummer und/oder Positionsnummer!-->Menge=" & drKABPOS.Item("LV_MENGE") & "-->ME=" & drKABPOS.Item("DIM") & "-->" & Text
                     dtPROTO.Rows.Add(drPROTO)
 
                     Me.AnzahlHinweise = Me.AnzahlHinweise + 1
+                Else
+                    Dim fehler As New GL.Fehlermeldung(New StackTrace(), ex, False, "")
                 End If
+                ' The failed row is taken out of the table so later saves do not send it again.
+                dtKABPOS.Rows.Remove(drKABPOS)
 
             End Try
         Catch ex As Exception
@@ -338,11 +341,13 @@ Partial Friend Class ARCHIV
             drOKABPOS.Item("DATA") = GL.GLModule.iBSStr(GL.UFModule.GetItemID(_satz, "DATA")).Trim.Replace("|", vbCrLf)
             dtOKABPOS.Rows.Add(drOKABPOS)
 
-            ' A failed save here adds no report entry and no count.
+            ' A failed save here adds no report entry and no count. It is handed to
+            ' GL.Fehlermeldung and the row is taken out of the table.
             Try
                 daOKABPOS.Update(dtOKABPOS)
             Catch ex As Exception
-
+                Dim fehler As New GL.Fehlermeldung(New StackTrace(), ex, False, "")
+                dtOKABPOS.Rows.Remove(drOKABPOS)
             End Try
         Catch ex As Exception
             Dim fehler As New GL.Fehlermeldung(New StackTrace(), ex, False, "")
