@@ -69,10 +69,13 @@ Partial Friend Class ARCHIV
             Try
                 ' Update sends only rows in the Added state. After a successful update they become
                 ' Unchanged, so the table can keep collecting rows across records without
-                ' resending them. A row whose update failed stays Added and is sent again on the
-                ' next Update.
+                ' resending them. A row whose update failed is reported and taken out of the
+                ' table, so it is not sent again on the next Update.
                 daKABPON.Update(dtKABPON)
             Catch ex As Exception
+                dtKABPON.Rows.Remove(drKABPON)
+                Dim st As New StackTrace
+                Dim fm As New GL.Fehlermeldung(st, ex, False, "")
             End Try
         Catch ex As Exception
             ' Handles failures while building the row, such as a missing column or a value that
@@ -137,6 +140,9 @@ Partial Friend Class ARCHIV
             Try
                 daKABPOT.Update(dtKABPOT)
             Catch ex As Exception
+                dtKABPOT.Rows.Remove(drKABPOT)
+                Dim st As New StackTrace
+                Dim fm As New GL.Fehlermeldung(st, ex, False, "")
             End Try
         Catch ex As Exception
             Dim st As New StackTrace
@@ -210,6 +216,9 @@ Partial Friend Class ARCHIV
             Try
                 daKABPOV.Update(dtKABPOV)
             Catch ex As Exception
+                dtKABPOV.Rows.Remove(drKABPOV)
+                Dim st As New StackTrace
+                Dim fm As New GL.Fehlermeldung(st, ex, False, "")
             End Try
         Catch ex As Exception
             Dim st As New StackTrace
@@ -330,6 +339,9 @@ Partial Friend Class ARCHIV
             Try
                 daKABTL.Update(dtKABTL)
             Catch ex As Exception
+                dtKABTL.Rows.Remove(drKABTL)
+                Dim st As New StackTrace
+                Dim fm As New GL.Fehlermeldung(st, ex, False, "")
             End Try
         Catch ex As Exception
             Dim st As New StackTrace
@@ -440,6 +452,9 @@ Partial Friend Class ARCHIV
             Try
                 daKABEKT.Update(dtKABEKT)
             Catch ex As Exception
+                dtKABEKT.Rows.Remove(drKABEKT)
+                Dim st As New StackTrace
+                Dim fm As New GL.Fehlermeldung(st, ex, False, "")
             End Try
         Catch ex As Exception
             Dim st As New StackTrace
