@@ -172,10 +172,12 @@ Partial Friend Class ARCHIV
 
             Try
                 ' Update sends every pending row in dtKABMEK, not just this one. A failed insert
-                ' is swallowed, so that row stays pending and the next record's Update sends it
-                ' again.
+                ' is reported and the row is taken out of the table, so the next record's Update
+                ' does not send it again.
                 daKABMEK.Update(dtKABMEK)
             Catch ex As Exception
+                NEWROW_KABMEK.RejectChanges()
+                Dim Fehler As New GL.Fehlermeldung(New StackTrace(), CType(ex, Exception), False)
             End Try
 
         Catch ex As Exception
@@ -260,10 +262,12 @@ Partial Friend Class ARCHIV
             dtKABMET.Rows.Add(NEWROW_KABMET)
 
             Try
-                ' As with KABMEK, a failed insert stays pending in dtKABMET and is sent again on
-                ' the next Update.
+                ' As with KABMEK, a failed insert is reported and taken out of dtKABMET, so it is
+                ' not sent again on the next Update.
                 daKABMET.Update(dtKABMET)
             Catch ex As Exception
+                NEWROW_KABMET.RejectChanges()
+                Dim Fehler As New GL.Fehlermeldung(New StackTrace(), CType(ex, Exception), False)
             End Try
 
         Catch ex As Exception
