@@ -179,7 +179,8 @@ Partial Friend Class ARCHIV
         Try
           daKABMED.Update(dtKABMED)
         Catch ex As Exception
-
+          dtKABMED.Rows.Remove(dr)
+          Throw
         End Try
       Catch ex As Exception
         Dim st As New StackTrace()
@@ -342,7 +343,8 @@ Partial Friend Class ARCHIV
         Try
           daKABME4.Update(dtKABME4)
         Catch ex As Exception
-
+          dtKABME4.Rows.Remove(dr)
+          Throw
         End Try
       Catch ex As Exception
         Dim st As New StackTrace()
@@ -428,7 +430,8 @@ Partial Friend Class ARCHIV
         Try
           daKABKTM.Update(dtKABKTM)
         Catch ex As Exception
-
+          dtKABKTM.Rows.Remove(dr)
+          Throw
         End Try
       Catch ex As Exception
         Dim st As New StackTrace()
