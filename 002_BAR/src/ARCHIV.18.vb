@@ -82,14 +82,15 @@ Partial Class ARCHIV
             dRow.Item("TEXT") = iBSStr(UFModule.GetItemID(_satz, "TEXT")).Trim.Replace("|", vbNewLine)
 
             ' Rows collect in the shared table. Update sends only rows still marked as added, so
-            ' after a successful call earlier records are not sent again. A row that fails stays
-            ' pending and goes out with the next Update.
+            ' after a successful call earlier records are not sent again. A row that fails is
+            ' taken out of the table again and the error is reported.
             dtKABAUS.Rows.Add(dRow)
             Try
                 daKABAUS.Update(dtKABAUS)
                 Exit Sub
             Catch ex As Exception
-
+                dtKABAUS.Rows.Remove(dRow)
+                Throw
             End Try
         Catch ex As Exception
             ' Any error outside the inner Try blocks is passed to Fehlermeldung together with the
@@ -231,7 +232,8 @@ Partial Class ARCHIV
                 daKABGOZ.Update(dtKABGOZ)
                 Exit Sub
             Catch ex As Exception
-
+                dtKABGOZ.Rows.Remove(dRow)
+                Throw
             End Try
         Catch ex As Exception
             Dim st As New StackTrace()
@@ -332,7 +334,8 @@ Partial Class ARCHIV
                 daKABBIE.Update(dtKABBIE)
                 Exit Sub
             Catch ex As Exception
-
+                dtKABBIE.Rows.Remove(dRow)
+                Throw
             End Try
         Catch ex As Exception
             Dim st As New StackTrace()
