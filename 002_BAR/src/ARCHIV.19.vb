@@ -269,6 +269,7 @@ Partial Friend Class ARCHIV
                 ' Exit Sub skips the Update, so no insert is attempted after a failed delete. The
                 ' Finally block still disposes the command.
                 fm = New Fehlermeldung(New StackTrace, ex)
+                dtFIBUCH.Rows.Remove(drw)
                 Exit Sub
             Finally
                 If Not IsNothing(cmd) Then
@@ -284,6 +285,7 @@ Partial Friend Class ARCHIV
                 daFIBUCH.Update(dtFIBUCH)
             Catch ex As Exception
                 fm = New Fehlermeldung(New StackTrace, ex)
+                dtFIBUCH.Rows.Remove(drw)
                 Exit Sub
             End Try
 
