@@ -100,6 +100,7 @@ Partial Friend Class ARCHIV
             Exit Sub
         End Try
 
+        Try
         ' The first line of the file holds the project number and short name, separated by " | ".
         liste = iBSStr(dtKABPRO.Rows(0)("NUMMER")).Trim & " | " & iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim
         sw.WriteLine(liste)
@@ -204,9 +205,6 @@ Partial Friend Class ARCHIV
         If Not CB_AUS Then
             anz_pb -= 3
         End If
-        If Not CB_ADR Then
-            anz_pb -= 1
-        End If
         L_PB_ANZ("EIN", anz_pb)
 
         UPB.PerformStep()
@@ -268,6 +266,10 @@ Partial Friend Class ARCHIV
         End If
         L_ARCHIV_FIBUCH()
 
+        Catch
+            sw.Close()
+            Throw
+        End Try
         ' The writer must be closed before zipping so that all text is flushed and the file is no
         ' longer held open.
         sw.Close()
