@@ -139,8 +139,9 @@ Partial Friend Class ARCHIV
             End If
 
         Catch ex As Exception
-            ' Unlike KABKOA, a failed fill ends this method without an error message and without
-            ' writing lines.
+            ' Unlike KABKOA, a failed fill is reported and ends this method without writing
+            ' lines.
+            Dim fm As New Fehlermeldung(New StackTrace, ex)
             Exit Sub
         Finally
             cmd.Dispose()
@@ -270,6 +271,7 @@ Partial Friend Class ARCHIV
 
         Catch ex As Exception
             Dim fm As New Fehlermeldung(New StackTrace, ex)
+            Exit Sub
         Finally
             cmd.Dispose()
         End Try
@@ -325,11 +327,12 @@ Partial Friend Class ARCHIV
             daKABPRA.SelectCommand = cmd
             daKABPRA.Fill(dtKABPRA)
 
-            ' A failed fill is swallowed here with no message, and the loop runs over whatever
+            ' A failed fill is reported, and the loop runs over whatever
             ' rows were loaded.
             If dtKABPRA.Rows.Count = 0 Then Exit Sub
 
         Catch ex As Exception
+            Dim fm As New Fehlermeldung(New StackTrace, ex)
 
         Finally
             cmd.Dispose()
@@ -418,7 +421,8 @@ Partial Friend Class ARCHIV
             If dtKABPRB.Rows.Count = 0 Then Exit Sub
 
         Catch ex As Exception
-            ' A failed fill ends the method with no message and no lines.
+            ' A failed fill is reported and ends the method with no lines.
+            Dim fm As New Fehlermeldung(New StackTrace, ex)
             Exit Sub
         Finally
             cmd.Dispose()
