@@ -30,8 +30,8 @@ Partial Friend Class ARCHIV
 
     ''' <summary>
     ''' Writes one line per KABPOV row of company PR_FIRMA and project PRO_NR to sw, in OZ order.
-    ''' When kabpov_fehlt is set, a query fails or no rows match, nothing is written and nothing is
-    ''' reported.
+    ''' When kabpov_fehlt is set or no rows match, nothing is written and nothing is reported. A
+    ''' failed query is reported through Fehlermeldung and nothing is written.
     ''' </summary>
     Private Sub L_ARCHIV_KABPOV()
         If kabpov_fehlt Then Exit Sub
@@ -54,6 +54,7 @@ Partial Friend Class ARCHIV
             daKABPOV.Fill(dtKABPOV)
             If dtKABPOV.Rows.Count = 0 Then Exit Sub
         Catch ex As Exception
+            Dim F As New Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub
         Finally
             ' This runs on every exit above as well, including the early Exit Sub, so the command
@@ -278,7 +279,8 @@ Partial Friend Class ARCHIV
             daKABMET.Fill(dtKABMET)
             If dtKABMET.Rows.Count = 0 Then Exit Sub
         Catch ex As Exception
-            ' Unlike KABMEK, a failed KABMET query ends here silently.
+            ' Unlike KABMEK, a failed KABMET query is reported and then ends here.
+            Dim F As New Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub
         Finally
             If Not cmdKABMET Is Nothing Then cmdKABMET.Dispose()
@@ -371,7 +373,7 @@ Partial Friend Class ARCHIV
 
     ''' <summary>
     ''' This handles KABME4 like KABMED, with the same column lists and the tag "IBS_ME4". A failed
-    ''' query exits silently here instead of being reported.
+    ''' query is reported through Fehlermeldung and the method then exits.
     ''' </summary>
     Private Sub L_ARCHIV_KABME4()
         If kabme4_fehlt Then Exit Sub
@@ -390,6 +392,7 @@ Partial Friend Class ARCHIV
             daKABME4.Fill(dtKABME4)
             If dtKABME4.Rows.Count = 0 Then Exit Sub
         Catch ex As Exception
+            Dim F As New Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub
         Finally
             If Not cmdKABME4 Is Nothing Then cmdKABME4.Dispose()
