@@ -46,8 +46,8 @@ Partial Class ARCHIV
             If dtKABKTM.Rows.Count = 0 Then Exit Sub
 
         Catch ex As System.Exception
-            ' A failed query ends this section without any message, and the archive simply has no
-            ' KTM lines.
+            ' A failed query is reported and ends this section, so the archive has no KTM lines.
+            Dim xx As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             Exit Sub
         Finally
             ' Finally also runs on the early Exit Sub for an empty result, so the command is
@@ -317,7 +317,8 @@ Partial Class ARCHIV
             daKABBIE.Fill(dtKABBIE)
             If dtKABBIE.Rows.Count = 0 Then Exit Sub
         Catch ex As System.Exception
-            ' A failed query skips the bidder lines without any message.
+            ' A failed query is reported and skips the bidder lines.
+            Dim xx As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             Exit Sub
         Finally
             If Not Cmd Is Nothing Then Cmd.Dispose()
