@@ -776,7 +776,10 @@ Partial Friend Class ARCHIV
                 dr("FAK_REP") = iBSStr(GetItemID(_satz, "FAK_REP")).Replace(".", ",")
                 dr("FAK_VERSI") = iBSStr(GetItemID(_satz, "FAK_VERSI")).Replace(".", ",")
                 dr("FAK_STEUER") = iBSStr(GetItemID(_satz, "FAK_STEUER")).Replace(".", ",")
-                dr("FAK_EP") = iBSStr(GetItemID(_satz, "FAK_EP")).Replace(".", ",")
+                Try
+                    dr("FAK_EP") = iBSStr(GetItemID(_satz, "FAK_EP")).Replace(".", ",")
+                Catch ex As Exception
+                End Try
                 dr("LGK_FAK") = iBSStr(GetItemID(_satz, "LGK_FAK")).Replace(".", ",")
                 ' Unlike the comma-converted amounts above, this value goes through iBSDec.
                 dr("LGK_SEL") = iBSDec(GetItemID(_satz, "LGK_SEL"))
