@@ -73,7 +73,7 @@ Partial Friend Class ARCHIV
                 If _satz.ToLower.IndexOf("pro_sk=") >= 0 Then
                     Dim ipos As Integer = _satz.ToLower.IndexOf("pro_sk=") + 7
                     Dim cpro_sk As String = ""
-                    While ipos > 0
+                    While ipos < _satz.Length
                         If _satz.Substring(ipos, 1) >= "0" And _satz.Substring(ipos, 1) <= "9" Then
                             If cpro_sk = "" Then
                                 cpro_sk = _satz.Substring(ipos, 1)
@@ -109,16 +109,18 @@ Partial Friend Class ARCHIV
             row("DATEN") = iBSStr(_satz.Trim)
 
             ' The row is added to the table and the whole table is sent through the adapter; a
-            ' failing Update is ignored and not reported.
+            ' failing Update takes the row back out of the table and is reported.
             dtKABPRZ.Rows.Add(row)
             Try
                 daKABPRZ.Update(dtKABPRZ)
             Catch ex As Exception
+                row.RejectChanges()
+                Throw
             End Try
 
         Catch ex As Exception
-            ' Only errors outside the inner Try blocks reach this report; failures in the delete,
-            ' the PRO_SK step and Update never get here.
+            ' Only errors outside the inner Try blocks and failures of Update reach this report;
+            ' failures in the delete and the PRO_SK step never get here.
             Dim stacktrace As New StackTrace()
             Dim fm As New Fehlermeldung(stacktrace, ex, False, "")
         Finally
@@ -390,6 +392,8 @@ Partial Friend Class ARCHIV
             Try
                 daKABPRA.Update(dtKABPRA)
             Catch ex As Exception
+                row.RejectChanges()
+                Throw
             End Try
 
         Catch ex As Exception
