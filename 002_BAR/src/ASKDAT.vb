@@ -12,6 +12,7 @@ Partial Public Class ASKDAT
     Dim x_pos As Int32 = 0
     Dim y_pos As Int32 = 0
     Dim StartMerker As Boolean = True
+    Dim FntHover As Font = Nothing
 
     Private Sub DATUM_VON_Enter(sender As Object, e As EventArgs) Handles DATUM_VON.Enter
         DATUM_VON.ForeColor = FARBE_AKT_V : DATUM_VON.BackColor = FARBE_AKT_H
@@ -157,17 +158,16 @@ Partial Public Class ASKDAT
             End If
 
             Dim amgScreens As Screen() = Screen.AllScreens
-            Dim blnPos As Boolean = True
+            Dim blnPos As Boolean = False
 
             Dim sDA As String = ""
-            ' Screens are compared by size only, not by their desktop position. A stored X of 2000
-            ' with a 1920-wide screen among them resets the window through tsm_NORM.
+            ' Screens are compared by their right and bottom desktop edges. A stored position beyond
+            ' those edges of every screen resets the window through tsm_NORM.
             For Each X As Screen In amgScreens
                 sDA = sDA & X.DeviceName
-                Dim WidthW As Int32 = X.Bounds.Width
-                Dim HeightW As Int32 = X.Bounds.Height
-                If x_pos > WidthW Then blnPos = False : Exit For
-                If y_pos > HeightW Then blnPos = False : Exit For
+                Dim WidthW As Int32 = X.Bounds.Right
+                Dim HeightW As Int32 = X.Bounds.Bottom
+                If x_pos <= WidthW AndAlso y_pos <= HeightW Then blnPos = True : Exit For
             Next
             If blnPos = False Then tsm_NORM.PerformClick()
 
@@ -324,14 +324,18 @@ Partial Public Class ASKDAT
     End Sub
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         ' Hovering takes focus, so a date editor being edited raises Leave.
-        F7.ForeColor = FTAbs : F7.Font = New Font(FTAfx, 8, FontStyle.Bold) : F7.Focus()
+        F7.ForeColor = FTAbs : F7.Font = L_HOVERFONT() : F7.Focus()
     End Sub
     Private Sub F7_MouseLeave(sender As Object, e As EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi : F7.Font = FTAf0
     End Sub
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
-        F8.ForeColor = FTAbs : F8.Font = New Font(FTAfx, 8, FontStyle.Bold) : F8.Focus()
+        F8.ForeColor = FTAbs : F8.Font = L_HOVERFONT() : F8.Focus()
     End Sub
+    Private Function L_HOVERFONT() As Font
+        If FntHover Is Nothing Then FntHover = New Font(FTAfx, 8, FontStyle.Bold)
+        Return FntHover
+    End Function
     Private Sub F8_MouseLeave(sender As Object, e As EventArgs) Handles F8.MouseLeave
         F8.ForeColor = FTAbi : F8.Font = FTAf0
     End Sub
