@@ -201,7 +201,7 @@ Partial Public Class ASKMESS
             ASKMESS_TEXT.Text = tx(0) & vbCrLf & tx(1) & vbCrLf & tx(2)
 
         ElseIf Not tx(1) = "" Then
-            ASKMESS_TEXT.Text = tx(0) & vbCrLf & tx(1) & vbCrLf & tx(2)
+            ASKMESS_TEXT.Text = tx(0) & vbCrLf & tx(1)
         Else
             ASKMESS_TEXT.Text = tx(0)
 
