@@ -2,6 +2,7 @@ Partial Public Class ASKMESS
     Inherits System.Windows.Forms.Form
 
 #Region "Variables"
+    Private FTAfHover As Font
 #End Region
 
 #Region "FORM_ Ereignisse"
@@ -20,7 +21,8 @@ Partial Public Class ASKMESS
         ' by mouse or keyboard.
         B_INI()
         F1.Appearance.ForeColor = FTAbs
-        F1.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, FontStyle.Bold)
+        F1.Font = FTAfHover
         ' Moving focus to the hovered button also raises its Enter handler. This keeps the mouse
         ' and keyboard highlight on the same button.
         F1.Focus()
@@ -59,7 +61,8 @@ Partial Public Class ASKMESS
     Private Sub F2_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F2.MouseEnter
         B_INI()
         F2.Appearance.ForeColor = FTAbs
-        F2.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, FontStyle.Bold)
+        F2.Font = FTAfHover
         F2.Focus()
     End Sub
     Private Sub F2_MouseLeave(sender As System.Object, e As System.EventArgs) Handles F2.MouseLeave
@@ -90,7 +93,8 @@ Partial Public Class ASKMESS
     Private Sub F3_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F3.MouseEnter
         B_INI()
         F3.Appearance.ForeColor = FTAbs
-        F3.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, FontStyle.Bold)
+        F3.Font = FTAfHover
         F3.Focus()
     End Sub
     Private Sub F3_MouseLeave(sender As System.Object, e As System.EventArgs) Handles F3.MouseLeave
@@ -121,7 +125,8 @@ Partial Public Class ASKMESS
     Private Sub F4_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F4.MouseEnter
         B_INI()
         F4.Appearance.ForeColor = FTAbs
-        F4.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, FontStyle.Bold)
+        F4.Font = FTAfHover
         F4.Focus()
     End Sub
     Private Sub F4_MouseLeave(sender As System.Object, e As System.EventArgs) Handles F4.MouseLeave
@@ -153,7 +158,8 @@ Partial Public Class ASKMESS
     Private Sub F5_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F5.MouseEnter
         B_INI()
         F5.Appearance.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = FTAfHover
         F5.Focus()
     End Sub
     Private Sub F5_MouseLeave(sender As System.Object, e As System.EventArgs) Handles F5.MouseLeave
@@ -185,20 +191,21 @@ Partial Public Class ASKMESS
     Private Sub F6_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F6.MouseEnter
         B_INI()
         F6.Appearance.ForeColor = FTAbs
-        F6.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, FontStyle.Bold)
+        F6.Font = FTAfHover
         F6.Focus()
     End Sub
 
     Private Sub F6_MouseLeave(sender As System.Object, e As System.EventArgs) Handles F6.MouseLeave
         F6.Appearance.ForeColor = FTAbi
         F6.Appearance.FontData.Bold = Infragistics.Win.DefaultableBoolean.False
+        F6.Font = FTAf0
     End Sub
 
     Private Sub F6_Enter(sender As System.Object, e As System.EventArgs) Handles F6.Enter
         B_INI()
         F6.Appearance.ForeColor = FTAbs
         F6.Appearance.FontData.Bold = Infragistics.Win.DefaultableBoolean.True
-        F6.Font = FTAf0
 
     End Sub
 
