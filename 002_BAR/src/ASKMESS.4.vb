@@ -22,6 +22,7 @@ Partial Public Class ASKMESS
             cnnPGMDBIBS.Open()
         Catch ex As Exception
             DollarStatus = -999
+            Call MsgBox(ex.Message)
         End Try
 
         Dim cmd As New OdbcCommand
@@ -377,19 +378,22 @@ Partial Public Class ASKMESS
                 tscb_HFARBE.Text = "Rot"
             Else
                 HFarbe = Color.White
-                tscb_HFARBE.Text = "Gelb"
+                tscb_HFARBE.Text = "Weiß"
             End If
 
             tscb_HFARBE.ForeColor = Color.Black
             tscb_HFARBE.BackColor = HFarbe
 
         Catch ex As Exception
-            ' Any exception from the query down to the colours ends here with the missing-table
-            ' message, whatever its real cause. Settings after the failing step keep their
+            ' Any exception from the query down to the colours ends here. While the KAVOR
+            ' connection is open it shows the missing-table message, whatever its real cause;
+            ' a failed open was already reported above. Settings after the failing step keep their
             ' previous values.
-            Call MsgBox("Laden / Speichern der Voreinstellungen " & vbLf &
-                               "wegen nicht vorhandene Tabelle KAVOR " & vbLf &
-                               "nicht möglich.")
+            If cnnPGMKAIBS.State = ConnectionState.Open Then
+                Call MsgBox("Laden / Speichern der Voreinstellungen " & vbLf &
+                                   "wegen nicht vorhandene Tabelle KAVOR " & vbLf &
+                                   "nicht möglich.")
+            End If
 
         Finally
             If Not cmd Is Nothing Then
