@@ -840,9 +840,9 @@ Module iBSFirmenWechsel
 
             Call GL.GLiBSMenu.LadenFavoriten(ue_iBSMENU.tvwFAV)
 
-            ' This line only hides the Administration entry and never shows it again. Once the
-            ' entry is hidden, switching to a company where the user is admin leaves it hidden.
-            If Not AppVar.ADMINISTRATOR Then ue_iBSMENU.tsmiAdministration.Visible = False
+            ' The Administration entry is shown or hidden on every company switch, according to
+            ' the admin flag of the new company.
+            ue_iBSMENU.tsmiAdministration.Visible = AppVar.ADMINISTRATOR
 
             If AppVar.FirmaFarbe <> "" Then
                 ' FirmaFarbe must be a known colour name. Color.FromName does not raise an error
@@ -873,9 +873,9 @@ Public Class iBSFunktionen
         ' Check, ob der angemeldete Benutzer die Daten aus ActView1 drucken darf
         ' -------------------------------------------------------------------------------------------
         Dim ue_nur_eigene As Boolean = False
-        Dim connODBC As OdbcConnection
+        Dim connODBC As OdbcConnection = Nothing
         Dim cmdODBC As New OdbcCommand
-        Dim readODBC As OdbcDataReader
+        Dim readODBC As OdbcDataReader = Nothing
         Dim ue_Eigene As String = Nothing
         '
         Dim DB_Zugriff As DB_Zugriff = New DB_Zugriff
@@ -939,6 +939,9 @@ Public Class iBSFunktionen
 
             Return ue_nur_eigene
         Catch ex As Exception
+            If readODBC IsNot Nothing Then readODBC.Close()
+            cmdODBC.Dispose()
+            If connODBC IsNot Nothing Then connODBC.Dispose()
             MessageBox.Show("Fehler in CheckDruDatNurBenutzer. [" & ex.Message & "]",
                             "iBSFunktionen", MessageBoxButtons.OK, MessageBoxIcon.Error)
             ' Any error returns True, which restricts printing to the user's own records rather
