@@ -628,6 +628,8 @@ Module BAR_Subs
   Finally
 
    ODBC_COMMAND.Dispose()
+   cnODBC_d.Dispose()
+   cnODBC_k.Dispose()
 
   End Try
 
@@ -984,6 +986,8 @@ Module BAR_Subs
    Dim neu_fehler As New Fehlermeldung(New StackTrace, ex)
   Finally
    ODBC_COMMAND.Dispose()
+   cnODBC_d.Dispose()
+   cnODBC_k.Dispose()
   End Try
 
   ' Only the primary screen is used, and Bounds covers its full area, including the taskbar.
@@ -1101,6 +1105,7 @@ Module BAR_Subs
    Return Nothing
   Finally
    ODBC_COMMAND.Dispose()
+   cnODBC_d.Dispose()
   End Try
 
 
@@ -1200,7 +1205,11 @@ Module BAR_Subs
      Try
       Call System.Diagnostics.Process.Start(BAR.PDFVIEWER_USER, _pdf)
      Catch ex As Exception
-      Call System.Diagnostics.Process.Start("Acrobat.exe", _pdf)
+      Try
+       Call System.Diagnostics.Process.Start("Acrobat.exe", _pdf)
+      Catch ex2 As Exception
+       Dim neu_fehler As New Fehlermeldung(New StackTrace, ex2)
+      End Try
      End Try
 
     Else
@@ -1240,7 +1249,11 @@ Module BAR_Subs
       Try
        Call System.Diagnostics.Process.Start(BAR.PDFVIEWER, _pdf)
       Catch ex As Exception
-       Call System.Diagnostics.Process.Start("Acrobat.exe", _pdf)
+       Try
+        Call System.Diagnostics.Process.Start("Acrobat.exe", _pdf)
+       Catch ex2 As Exception
+        Dim neu_fehler As New Fehlermeldung(New StackTrace, ex2)
+       End Try
       End Try
      Else
 
@@ -1325,7 +1338,7 @@ Module BAR_Subs
     For ilauf_back As Integer = BAR.PDFVIEWER_USER.Length - 1 To 0 Step -1
      If BAR.PDFVIEWER_USER.Substring(ilauf_back, 1) = "\" Then
       Dim exit_for As Boolean = False
-      For ilauf As Integer = ilauf_back + 1 To BAR.PDFVIEWER_USER.Length
+      For ilauf As Integer = ilauf_back + 1 To BAR.PDFVIEWER_USER.Length - 1
        Try
         If BAR.PDFVIEWER_USER.Substring(ilauf, 1) = "." Then
          exit_for = True
@@ -1339,6 +1352,7 @@ Module BAR_Subs
         an_P = an_P & BAR.PDFVIEWER_USER.Substring(ilauf, 1)
        End If
       Next
+      exit_for = True
       If exit_for = True Then
        Exit For
       End If
@@ -1367,7 +1381,7 @@ Module BAR_Subs
     For ilauf_back As Integer = BAR.PDFVIEWER.Length - 1 To 0 Step -1
      If BAR.PDFVIEWER.Substring(ilauf_back, 1) = "\" Then
       Dim exit_for As Boolean = False
-      For ilauf As Integer = ilauf_back + 1 To BAR.PDFVIEWER.Length
+      For ilauf As Integer = ilauf_back + 1 To BAR.PDFVIEWER.Length - 1
        Try
         If BAR.PDFVIEWER.Substring(ilauf, 1) = "." Then
          exit_for = True
@@ -1381,6 +1395,7 @@ Module BAR_Subs
         an_P = an_P & BAR.PDFVIEWER.Substring(ilauf, 1)
        End If
       Next
+      exit_for = True
       If exit_for = True Then
        Exit For
       End If
