@@ -19,13 +19,9 @@ Public Module BAR_Translate
         Dim daGLTRANSLATE As New Odbc.OdbcDataAdapter
         Try
 
-            ' Clearing the rows keeps the columns. A reload therefore replaces all texts,
-            ' including program-specific ones, which are fetched again on next use.
-            If IsNothing(dtGLTRANSLATE) = False Then
-                dtGLTRANSLATE.Rows.Clear()
-            Else
-                dtGLTRANSLATE = New DataTable
-            End If
+            ' A successful reload replaces all texts, including program-specific ones,
+            ' which are fetched again on next use. A failed reload keeps the current table.
+            Dim dtNeu As New DataTable
 
 
             If GL.iBSVariable.GLDLLVar.Sprache = "" Then
@@ -40,7 +36,8 @@ Public Module BAR_Translate
             dcmd.Parameters.Clear()
             dcmd.Parameters.Add("SPRACHE", Odbc.OdbcType.VarChar).Value = GL.iBSVariable.GLDLLVar.Sprache
             daGLTRANSLATE.SelectCommand = dcmd
-            daGLTRANSLATE.Fill(dtGLTRANSLATE)
+            daGLTRANSLATE.Fill(dtNeu)
+            dtGLTRANSLATE = dtNeu
 
         Catch ex As Exception
         Finally
