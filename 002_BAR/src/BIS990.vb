@@ -8,6 +8,7 @@ Public Class BIS990
 
     Dim cnnPGMDBIBS As New OdbcConnection
     Dim cnnPGMKAIBS As New OdbcConnection
+    Dim FTAfHover As Font
 
     Sub L_START()
         START_INI()                 ' Allg. Festlegungen
@@ -19,11 +20,13 @@ Public Class BIS990
             cnnPGMKAIBS.Open()
         Catch ex As Exception
             DollarStatus = -999
+            MessageBox.Show("Fehler beim Öffnen der Datenbankverbindung", Me.Text,
+                            MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         L_HOLE_VG()
         Me.Text = Me_Text & ": " & AppVar.BENUTZER
         iBS_SetStatusTextWidth(9999)
-        L_INFO()
+        If cnnPGMKAIBS.State = ConnectionState.Open Then L_INFO()
     End Sub
 
     Private daKAVOR As New OdbcDataAdapter
@@ -106,7 +109,7 @@ Public Class BIS990
             Me.SetDesktopBounds(x_pos, y_pos, me_x, me_y)
             Dim scrn = Screen.AllScreens
 
-            Dim flg As Boolean = True
+            Dim flg As Boolean = False
             Dim boundx As Integer
             Dim boundy As Integer
             Dim zeile As String = ""
@@ -114,12 +117,8 @@ Public Class BIS990
                 zeile = zeile & scr.DeviceName
                 boundx = scr.Bounds.Width
                 boundy = scr.Bounds.Height
-                If x_pos > boundx Then
-                    flg = False
-                    Exit For
-                End If
-                If y_pos > boundy Then
-                    flg = False
+                If scr.Bounds.Contains(x_pos, y_pos) Then
+                    flg = True
                     Exit For
                 End If
             Next
@@ -205,6 +204,8 @@ Public Class BIS990
         F7.BackColor = F7_FARBE_H
 
         L_SETZE_VG()
+        cnnPGMDBIBS.Close()
+        cnnPGMKAIBS.Close()
     End Sub
 
     Public Sub New()
@@ -744,7 +745,8 @@ Public Class BIS990
 
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New System.Drawing.Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New System.Drawing.Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F7.Font = FTAfHover
         F7.Focus()
     End Sub
 
@@ -755,7 +757,8 @@ Public Class BIS990
 
     Private Sub F11_MouseEnter(sender As Object, e As EventArgs) Handles F11.MouseEnter
         F11.ForeColor = FTAbs
-        F11.Font = New System.Drawing.Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New System.Drawing.Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F11.Font = FTAfHover
         F11.Focus()
     End Sub
 
