@@ -267,6 +267,7 @@ Partial Public Class KABUR255
                         uc.Header.Appearance.TextHAlign = HAlign.Center
                         uc.Header.Appearance.BackColor = HeaderFarbe
                         uc.CellAppearance.TextHAlign = HAlign.Right
+                        uc.CellActivation = Activation.NoEdit
                         uc.AllowRowFiltering = DefaultableBoolean.False
 
                         uc.TabStop = True
@@ -311,7 +312,6 @@ Partial Public Class KABUR255
                         uc.AllowRowFiltering = DefaultableBoolean.False
                         uc.TabStop = True
                         uc.Level = 0
-                        uc.Width = 60
                     Case "ka6"
                         uc.Header.Caption = k6_bez & " €"
                         uc.Header.ToolTipText = "Zuschlagsfaktor: " & bf6
