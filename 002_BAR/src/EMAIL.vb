@@ -17,6 +17,8 @@ Public Class EMAIL
 
     Private x_pos As Integer
     Private y_pos As Integer
+    Private vg_gespeichert As Boolean
+    Private FTAfHover As Font
 
     Sub L_START()
         KASOUT.START_INI()
@@ -32,6 +34,9 @@ Public Class EMAIL
             cnnPGMKAIBS.Open()
         Catch ex As Exception
             DollarStatus = -999
+            Dim st As New System.Diagnostics.StackTrace(True)
+            Dim ebox_return As GL.Fehlermeldung = New GL.Fehlermeldung(st, ex, False)
+            Return
         End Try
 
         Call L_HOLE_VG()
@@ -116,7 +121,7 @@ Public Class EMAIL
                 Me.SetDesktopBounds(x_pos, y_pos, Me.Width, Me.Height)
             End If
             Dim screens As Screen() = Screen.AllScreens
-            Dim dsp_anzahl As Boolean = True
+            Dim dsp_anzahl As Boolean = False
             Dim dsp_bez As String = ""
             Dim dsp_width As Integer
             Dim dsp_height As Integer
@@ -126,12 +131,8 @@ Public Class EMAIL
                 dsp_width = scr.Bounds.Width
                 dsp_height = scr.Bounds.Height
 
-                If x_pos > dsp_width Then
-                    dsp_anzahl = False
-                    Exit For
-                End If
-                If y_pos > dsp_height Then
-                    dsp_anzahl = False
+                If x_pos <= scr.Bounds.Right AndAlso y_pos <= scr.Bounds.Bottom Then
+                    dsp_anzahl = True
                     Exit For
                 End If
             Next
@@ -248,6 +249,7 @@ Public Class EMAIL
                 .Item("BENUTZER") = EMAIL_USER
             End With
             daKAVOR.Update(dtKAVOR)
+            vg_gespeichert = True
         Catch ex As Exception
             Dim st As New System.Diagnostics.StackTrace(True)
             Dim ebox_return As GL.Fehlermeldung = New GL.Fehlermeldung(st, ex, False)
@@ -266,6 +268,8 @@ Public Class EMAIL
         Me.Refresh()
         System.Threading.Thread.Sleep(100)
         F7.BackColor = F7_FARBE_H
+        cnnPGMDBIBS.Dispose()
+        cnnPGMKAIBS.Dispose()
     End Sub
 
     Sub New()
@@ -310,16 +314,19 @@ Public Class EMAIL
         F8.BackColor = BAR_Global.F8Farbe
         Me.Refresh()
         System.Threading.Thread.Sleep(100)
+        vg_gespeichert = False
         Call L_SETZE_VG()
         F8.BackColor = BAR_Global.F8_FARBE_H
         Me.Refresh()
+        If Not vg_gespeichert Then Return
         MessageBox.Show("Die Eingaben wurden gespeichert!", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Me.Close()
     End Sub
 
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F7.Font = FTAfHover
         F7.Focus()
     End Sub
 
@@ -330,7 +337,8 @@ Public Class EMAIL
 
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F8.Font = FTAfHover
         F8.Focus()
     End Sub
 
