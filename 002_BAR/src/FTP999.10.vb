@@ -151,6 +151,8 @@ Partial Public Class FTP999
                     ' A failed upload is reported and ends the whole method. The remaining files
                     ' in this folder, all later folders and the summary dialog are skipped.
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -215,6 +217,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -275,6 +279,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -336,6 +342,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -396,6 +404,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -458,6 +468,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -521,6 +533,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -583,6 +597,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -645,6 +661,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -706,6 +724,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -766,6 +786,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -827,6 +849,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -888,6 +912,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -949,6 +975,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -1009,6 +1037,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -1069,6 +1099,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
@@ -1133,6 +1165,8 @@ Partial Public Class FTP999
 
                 Catch ex As Exception
                     Dim ff As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
                     Exit Sub
                 End Try
             Next
