@@ -142,28 +142,22 @@ Partial Public Class FTP999
             '============================================================================
             'Multiscreens abgreifen...
             Dim ess As System.Windows.Forms.Screen() = System.Windows.Forms.Screen.AllScreens()
-            Dim PositionOK As Boolean = True
+            Dim PositionOK As Boolean = False
             Dim s As System.Windows.Forms.Screen
             Dim s1 As String = ""
             Dim maxWidth As Integer
             Dim maxHeight As Integer
 
-            ' Each screen is checked on its own size, not the combined desktop, and the first
-            ' screen the position exceeds ends the loop. With screens 1920 and 1280 wide, an x_pos
-            ' of 1500 fails on the second one.
+            ' The position counts as valid as soon as it lies within the bounds of any screen.
+            ' With screens 1920 and 1280 wide, an x_pos of 1500 is accepted on the first one.
             For Each s In ess
                 Dim ss As System.Windows.Forms.Screen = s
                 s1 = s1 & ss.DeviceName
                 maxWidth = s.Bounds.Width
                 maxHeight = s.Bounds.Height
 
-                If x_pos > maxWidth Then
-                    PositionOK = False
-                    Exit For
-                End If
-
-                If y_pos > maxHeight Then
-                    PositionOK = False
+                If s.Bounds.Contains(x_pos, y_pos) Then
+                    PositionOK = True
                     Exit For
                 End If
             Next
@@ -174,9 +168,8 @@ Partial Public Class FTP999
                 Me.tsm_NORM.PerformClick()
             End If
         Catch ex As Exception
-            ' Any error ends the sub here, so the button colours and the closing reset below are
-            ' skipped.
-            Exit Sub
+            ' Any error is reported here; the button colours below are still set.
+            MessageBox.Show("Fehler beim Lesen der Vorgaben", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If Not objCMD Is Nothing Then
                 objCMD.Dispose()
@@ -187,10 +180,6 @@ Partial Public Class FTP999
 
         F8.ForeColor = F8_FARBE_V
         F8.BackColor = F8_FARBE_H
-
-        ' This runs whenever the read succeeds, so the window ends at 0,0 with 685 by 800,
-        ' replacing the bounds set above.
-        Me.tsm_NORM.PerformClick()
 
     End Sub
 
