@@ -174,12 +174,12 @@ Partial Public Class FTP999
         '   -----------------------------------------------------------------------------------------------
         '   Excel wird beendet.
 
+        Try
         _Pfad = "C:\BAU\MIBEREN\B.XLSX"
 
         ' Excel is force-closed so the two workbooks are not held open while they are read. This
-        ' call and both spreadsheet uploads below sit outside any Try. An exception from them
-        ' leaves the method at once: no source file is sent, the progress display is not switched
-        ' off and no summary appears.
+        ' call and both spreadsheet uploads below share one Try. An exception from them skips the
+        ' remaining spreadsheet, and the backup goes on with the source files.
         Shell("taskkill /F /IM EXCEL.EXE", vbMinimizedFocus)
 
         ' Same order as for the archive: log line first, then status, then upload, so the last log
@@ -190,8 +190,8 @@ Partial Public Class FTP999
         iBS_SetStatusText("FTP Upload: " & _Pfad)
         Me.Refresh()
 
-        ' An exception here is not caught in this method. It goes to the caller with the archive
-        ' result already counted in _Zaehler, but that count is never shown.
+        ' An exception here is caught by the spreadsheet handler below, and the second workbook is
+        ' then not sent.
         My.Computer.Network.UploadFile(_Pfad, "ftp://files.example/www.files.example/B.XLSX", _User, _PW)
         ' Counted only when this upload returned. Both spreadsheets together add 2 to the total.
         _Zaehler += 1
@@ -206,10 +206,12 @@ Partial Public Class FTP999
         iBS_SetStatusText("FTP Upload: " & _Pfad)
         Me.Refresh()
 
-        ' Uncaught like the upload of the first workbook. A failure here ends the method after
-        ' three files at most.
+        ' Caught like the upload of the first workbook.
         My.Computer.Network.UploadFile(_Pfad, "ftp://files.example/www.files.example/P.XLSX", _User, _PW)
         _Zaehler += 1
+        Catch ex As Exception
+            Dim _Fehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+        End Try
 
         '-----------------------DOTNET---------------------
 
@@ -2928,8 +2930,7 @@ Partial Public Class FTP999
             Dim _Fehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
         End Try
 
-        ' This line runs after a complete run and after a failure caught by the handler above. It
-        ' is not reached when a spreadsheet upload throws, because those sit outside any Try.
+        ' This line runs after a complete run and after a failure caught by any handler above.
         L_PB_ANZ("AUS", 0)
 
         ' The end time is taken after the last upload and after the progress display has been
