@@ -91,12 +91,12 @@ Partial Public Class FTP999
         Me.UPB.PerformStep()
 
         Dim myProcess As System.Diagnostics.Process
-        ' The process handle is not waited on; the loop below is the only wait.
+        ' After the countdown below the process handle is waited on until the batch has ended.
         myProcess = System.Diagnostics.Process.Start("C:\DOS\WINRAR\iBSBAR.BAT")
 
         ' The countdown never checks the batch process: 21 passes from 100 down to 0, with a 5 s
-        ' sleep on all but the last, give 100 s in total. The batch must finish within that time,
-        ' or the uploads below find missing or partial files.
+        ' sleep on all but the last, give 100 s in total. If the batch is still running after
+        ' that, the uploads wait until it has ended.
         For i As Integer = 100 To 0 Step -5
             TEXT_ANZ.Value = TEXT_ANZ.Value & vbCrLf & "Warten auf BatchEnde [noch " & i.ToString("000") & """]..."
             Me.Refresh()
@@ -105,6 +105,12 @@ Partial Public Class FTP999
             If (i > 0) Then Thread.Sleep(5000)
             System.Windows.Forms.Application.DoEvents()
         Next
+        If myProcess IsNot Nothing Then
+            Do Until myProcess.WaitForExit(500)
+                System.Windows.Forms.Application.DoEvents()
+            Loop
+            myProcess.Dispose()
+        End If
 
         TEXT_ANZ.Value = TEXT_ANZ.Value & vbCrLf & vbCrLf & "Jetzt geht's los..."
         Me.Refresh()
