@@ -34,9 +34,10 @@ Partial Public Class FTP999
             Dim myProcess As New System.Diagnostics.Process
             Try
                 myProcess.StartInfo.FileName = "C:\dos\FTP_DUMP.BAT"
-                ' Process.Start returns without waiting for the batch file to finish, so the
-                ' upload below begins at once.
+                ' Process.Start returns without waiting for the batch file to finish, so
+                ' WaitForExit holds the upload below until the batch file has ended.
                 myProcess.Start()
+                myProcess.WaitForExit()
             Catch myException As Exception
                 Dim st As New System.Diagnostics.StackTrace()
                 Dim Fehler As New GL.Fehlermeldung(st, myException)
