@@ -86,13 +86,16 @@ Partial Public Class FTP999
 
 #Region "Maus über F7 - F8"
 
+    Private FTAfHover As Font
+
     ''' <summary>
-    ''' Hovering also moves keyboard focus to F7, and a new bold font is built on every enter;
+    ''' Hovering also moves keyboard focus to F7, and a bold font is built once and reused on every enter;
     ''' MouseLeave restores FTAbi and FTAf0.
     ''' </summary>
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = FTAfHover
         F7.Focus()
     End Sub
 
@@ -106,7 +109,8 @@ Partial Public Class FTP999
     ''' </summary>
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = FTAfHover
         F8.Focus()
     End Sub
 
