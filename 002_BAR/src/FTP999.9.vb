@@ -56,9 +56,13 @@ Partial Public Class FTP999
         Dim TXT As String
         Dim SPA() As String
 
-        ' Only files starting with Route-All are taken. FAR(0) is read before any Try, so at least
-        ' one such file must exist.
+        ' Only files starting with Route-All are taken. FAR(0) is read before any Try, so the run
+        ' ends here when no such file exists.
         FAR = Directory.GetFiles(Ordner, DTN)
+        If FAR.Length = 0 Then
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            Exit Sub
+        End If
 
         RLI = 0
         RT = iBSStr(FAR(0)).Trim
@@ -109,7 +113,7 @@ Partial Public Class FTP999
                 Dim C1 = ""
                 C1 = """"
                 TR1 = File1.ReadToEnd
-                Dim Arr() As String = TR1.Split("Keine;" & C1 & C1 & ";0")
+                Dim Arr() As String = TR1.Split(New String() {"Keine;" & C1 & C1 & ";0"}, StringSplitOptions.None)
 
                 ' Sizes the bar at one step per 100 records, which matches the PerformStep every
                 ' 100th row below.
