@@ -52,7 +52,14 @@ Partial Class KAB21310
 
         ' The address is read backwards from the letter. Up to four digits before it and one digit
         ' after it make the address, and _einf ends at its first character.
-        _scha = CInt(_term.Substring(_lauf - 1, 1))
+        Try
+            _scha = CInt(_term.Substring(_lauf - 1, 1))
+        Catch ex As Exception
+            Dim S As New System.Diagnostics.StackTrace
+            Dim F As New GL.Fehlermeldung(S, ex, False, "")
+            DollarStatus = -1
+            Exit Sub
+        End Try
         _einf = _lauf - 1
 
         Try
@@ -270,10 +277,11 @@ AW_2:
             OdbcCommand.Parameters.Add("ADRESSE", Odbc.OdbcType.Char).Value = _aadr
             OdbcCommand.Parameters.Add("ADRESSE", Odbc.OdbcType.Char).Value = _eadr
             OdbcCommand.CommandType = CommandType.Text
-            ' Exceptions are caught without a message. The caller gets no result or row count.
+            ' Exceptions are reported with a message. The caller gets no result or row count.
             OdbcCommand.ExecuteNonQuery()
         Catch ex As Exception
-
+            Dim S As New System.Diagnostics.StackTrace
+            Dim F As New GL.Fehlermeldung(S, ex, False, "")
         Finally
             OdbcCommand.Dispose()
 
