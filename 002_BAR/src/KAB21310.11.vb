@@ -78,6 +78,7 @@ Partial Friend Class KAB21310
 
             Catch ex As Exception
                 Dim FM As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                Exit Sub
             Finally
                 If cmdKABMED IsNot Nothing Then cmdKABMED.Dispose()
             End Try
@@ -87,13 +88,14 @@ Partial Friend Class KAB21310
                 ' the selected address.
                 If iBSStr(dtKABMED.Rows(ie1).Item("ADRESSE")).Trim = KABME310_ADR Then Exit For
             Next
+            If ie1 > dtKABMED.Rows.Count - 1 Then Exit Sub
 
             ' Hier müssen wir zurück spulen, da mehrere Zeilen in der KABMED
             ' mit selber Adresse existieren.
 
             iAnf = iBSStr(dtKABMED.Rows(ie1).Item("ADRESSE")).Trim
 
-            While ie1 > 0
+            While ie1 >= 0
                 If iAnf = iBSStr(dtKABMED.Rows(ie1).Item("ADRESSE")).Trim Then
                 Else
                     ' Rows that share the current start address are taken without checks. A new
@@ -123,10 +125,10 @@ Partial Friend Class KAB21310
             ' block's first row.
             ie1 += 1
             iEnd = iBSStr(dtKABMED.Rows(ie1).Item("ADRESSE")).Trim
-            ' ie1 is at least 1 here, so the loop ends only by Exit Do. A closing row is included
+            ' ie1 is at least 0 here, so the loop ends only by Exit Do. A closing row is included
             ' and its address becomes iEnd. A row of another formula is left out, keeping iEnd at
             ' the row before. Reading past the last row throws and also keeps the last address.
-            Do While ie1 > 0
+            Do While ie1 >= 0
                 Try
                     If iBSInt(dtKABMED.Rows(ie1).Item("FORMEL")) <> KABME310_FNR Then Exit Do
 
@@ -208,7 +210,7 @@ Partial Friend Class KAB21310
                         If FAKTOR.Value = "0,000" Then FAKTOR.Value = ""
 
                         'VZ
-                        If iBSStr(dtKABMED.Rows(ir1).Item("VZ")).Trim = "-" Then FAKTOR.Value *= -1
+                        If iBSStr(dtKABMED.Rows(ir1).Item("VZ")).Trim = "-" AndAlso FAKTOR.Value <> "" Then FAKTOR.Value *= -1
 
                         If KABME310_FNR = 21 Or KABME310_FNR = 22 Then
 
@@ -369,6 +371,9 @@ Partial Friend Class KAB21310
                         End If
 
                         dtADR.Rows.Add(rowADR)
+                        ' iZei counts the rows added to dtADR, so the padding tops the grid up to
+                        ' 199 rows.
+                        iZei += 1
 
                         ' An "=" in RZ3 or RZ5 marks the closing row of the formula. It is added,
                         ' then the scan stops even if later rows fall inside the address range.
@@ -389,11 +394,6 @@ Partial Friend Class KAB21310
                 Catch ex As Exception
                     Exit For
                 End Try
-                ' iZei counts every scanned source row, not the rows added to dtADR, so the
-                ' padding tops up to 199 minus the index where scanning stopped. Example: a block
-                ' on rows 40 to 44 that closes on row 44 leaves iZei at 44, so 155 empty rows are
-                ' added and the grid holds 160.
-                iZei += 1
             Next
 
             ' Formula 23 gets no empty entry rows. All other formulas are padded so lines can be
