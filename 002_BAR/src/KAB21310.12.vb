@@ -52,6 +52,7 @@ Partial Friend Class KAB21310
         Catch ex As Exception
             Dim st = New System.Diagnostics.StackTrace
             Dim ex1 = New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             daAPVOR.Dispose()
         End Try
@@ -105,6 +106,7 @@ Partial Friend Class KAB21310
                 Catch ex As Exception
                     Dim st = New System.Diagnostics.StackTrace
                     Dim ex1 = New GL.Fehlermeldung(st, ex, False, "")
+                    Exit Sub
                 Finally
                     daAPVOR.Dispose()
                 End Try
@@ -191,7 +193,7 @@ Partial Friend Class KAB21310
 
                 ' VZ "-" stores the factor negated. The string is converted to a number for the
                 ' multiplication, so the result no longer carries the three-decimal format.
-                If GL.iBSStr(dtKABMED.Rows(i).Item("VZ")).Trim = "-" Then
+                If GL.iBSStr(dtKABMED.Rows(i).Item("VZ")).Trim = "-" AndAlso FAKTOR.Value <> "" Then
                     FAKTOR.Value = FAKTOR.Value * -1
                 End If
             End If
@@ -204,7 +206,7 @@ Partial Friend Class KAB21310
                 FAKTOR.Value = GL.iBSDec(dtKABMED.Rows(i).Item("FAKTOR")).ToString("####0.000")
                 If FAKTOR.Value = "0,000" Then FAKTOR.Value = ""
 
-                If GL.iBSStr(dtKABMED.Rows(i).Item("VZ")).Trim = "-" Then
+                If GL.iBSStr(dtKABMED.Rows(i).Item("VZ")).Trim = "-" AndAlso FAKTOR.Value <> "" Then
                     FAKTOR.Value = FAKTOR.Value * -1
                 End If
             End If
