@@ -51,12 +51,13 @@ Partial Friend Class KAB21310
             ' PageDown jumps to the first row and PageUp to the last. Neither sets e.Handled, so
             ' the grid may also run its default paging.
             Case Keys.PageDown
+                If FOEIN.Rows.Count = 0 Then Exit Select
                 ' Only KABME310_FNR = 22 edits WE2. The value 23 and every other value edit WE1,
                 ' so both Else branches do the same thing.
                 If KABME310_FNR = 22 Then
                     FOEIN.PerformAction(UltraGridAction.FirstRowInBand)
-                    ' With no rows in the band, ActiveRow is Nothing and this throws outside any
-                    ' Try.
+                    ' With no rows in the band, ActiveRow would be Nothing, so the case exits
+                    ' before reaching this.
                     FOEIN.ActiveRow.Cells("WE2").Activated = True
                     FOEIN.PerformAction(UltraGridAction.EnterEditMode)
                 Else
@@ -71,6 +72,7 @@ Partial Friend Class KAB21310
                     End If
                 End If
             Case Keys.PageUp
+                If FOEIN.Rows.Count = 0 Then Exit Select
                 If KABME310_FNR = 22 Then
                     FOEIN.PerformAction(UltraGridAction.LastRowInBand)
                     FOEIN.ActiveRow.Cells("WE2").Activated = True
