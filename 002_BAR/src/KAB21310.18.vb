@@ -209,9 +209,9 @@ Partial Class KAB21310
         End If
 
 
-        ' The first four characters must read as a non-zero number. Otherwise the address reverts
-        ' to AdresseOrg.
-        If iBSInt(ADRESSE.Value.substring(0, 4)) = 0 Then
+        ' The address must have at least four characters, and the first four must read as a
+        ' non-zero number. Otherwise the address reverts to AdresseOrg.
+        If ADRESSE.TextLength < 4 OrElse iBSInt(ADRESSE.Value.substring(0, 4)) = 0 Then
 
             ASKText = ""
             PutItemID(ASKText, "T0", "Die eingegebene Adresse '" & ADRESSE.Value & "' ist nicht plausibel!")
@@ -245,10 +245,12 @@ Partial Class KAB21310
 
         Call L_ADR_NORM()
 
+        If ADRESSE.Value = "" Then Exit Sub
+
         Dim Wert As String = ADRESSE.Value
 
         Dim OB As Integer = iBSInt(Wert.Substring(0, 4)) 'Obere Ebene
-        Dim ZW As String = iBSStr(Wert.Substring(4, 1)).Trim 'Zwischen-Ebene
+        Dim ZW As String = iBSStr(Wert.Substring(4, 1)).Trim.ToUpper 'Zwischen-Ebene
         Dim UN As Integer = iBSInt(Wert.Substring(5, 1)) 'Untere Ebene
 
         ' KABME310_IX is the step for the lower digit, which may only rise up to 9: step 2 turns
@@ -344,6 +346,8 @@ Partial Class KAB21310
             ZW = "Y"
         ElseIf ZW = "Y" Then
             ZW = "Z"
+        Else
+            ZW = "A"
         End If
 
         ' Letters not listed in KABME310_ADB are skipped by jumping back. KABME310_ADB must hold
