@@ -256,6 +256,9 @@ Partial Friend Class KAB21310
             End If
 
         Catch myError As Exception
+            Dim myST As New StackTrace
+            Dim myFM As New GL.Fehlermeldung(myST, myError, False)
+            Exit Sub
         Finally
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
         End Try
@@ -366,18 +369,16 @@ Partial Friend Class KAB21310
 
 
             Dim allScr As Screen() = Screen.AllScreens
-            Dim xProof As Boolean = True
+            Dim xProof As Boolean = False
             Dim DeviceName As String = ""
             Dim BReite, BHoehe As Integer
             For Each scr As Screen In allScr
                 DeviceName = DeviceName & scr.DeviceName
                 BReite = scr.Bounds.Width
                 BHoehe = scr.Bounds.Height
-                ' Each screen is checked only against its own width and height, not its place on
-                ' the desktop, and the loop stops at the first miss. Example: with two 1920-wide
-                ' screens, an X_POS of 2500 sets xProof False on the first screen.
-                If X_POS > BReite Then xProof = False : Exit For
-                If Y_POS > BHoehe Then xProof = False : Exit For
+                ' The position is kept when it does not exceed the right and bottom edge of at
+                ' least one screen, taking each screen's place on the desktop into account.
+                If X_POS <= scr.Bounds.Right AndAlso Y_POS <= scr.Bounds.Bottom Then xProof = True
             Next
             If xProof = False Then
                 ' StartMerker is False only while this click runs, so code reading it during the
