@@ -281,7 +281,9 @@ Partial Friend Class KAB21310
                         cmd.ExecuteNonQuery()
 
                     Catch ex As Exception
-
+                        Dim st As New StackTrace()
+                        Dim fm As New Fehlermeldung(st, ex, False)
+                        Exit Sub
                     End Try
                 End Using
             End If
