@@ -521,10 +521,13 @@ Falsch:
 
     End Sub
 
+    Private FettFont As Font
+
     Private Sub F5_MouseEnter(sender As Object, e As EventArgs) _
                                 Handles F5.MouseEnter
         F5.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FettFont Is Nothing Then FettFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = FettFont
         ' Hovering takes focus, so the Leave handler of the field being edited runs, for example
         ' the ADRESSE check or the FAKTOR rounding.
         F5.Focus()
@@ -539,7 +542,8 @@ Falsch:
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) _
                                 Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FettFont Is Nothing Then FettFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = FettFont
         ' Hovering takes focus, so the Leave handler of the field being edited runs, for example
         ' the ADRESSE check or the FAKTOR rounding.
         F7.Focus()
