@@ -63,6 +63,9 @@ Partial Friend Class KAB21310
                 PROGRAMM_INFO = iBSStr(GetItemID(KAVOR_DRVOR, "INFO")).Trim + "\" + "310 Mengenermittlung_Formel23"
             End If
         Catch ex As Exception
+            Dim st As New Diagnostics.StackTrace
+            Dim Fehler As New GL.Fehlermeldung(st, ex, False)
+            Exit Sub
         Finally
             If Not Sqlcmd Is Nothing Then Sqlcmd.Dispose()
         End Try
@@ -87,6 +90,7 @@ Partial Friend Class KAB21310
 
     Private Sub L_EINFG()
         Dim Zeile As String
+        If FOEIN.ActiveRow Is Nothing Then Exit Sub
         Zeile = FOEIN.ActiveRow.Cells("ADR").Value
         Dim Ze As Integer = 0
         Dim ZN As Integer = 0
@@ -159,7 +163,13 @@ Partial Friend Class KAB21310
             drNEW("WE3") = dRow("WE3")
             drNEW("WE4") = dRow("WE4")
             drNEW("WE5") = dRow("WE5")
-            If KABME310_FNR = 23 Then
+            If KABME310_FNR = 0 Then
+                drNEW("RZ1") = dRow("RZ1")
+                drNEW("RZ2") = dRow("RZ2")
+                drNEW("RZ3") = dRow("RZ3")
+                drNEW("RZ4") = dRow("RZ4")
+                drNEW("RZ5") = dRow("RZ5")
+            ElseIf KABME310_FNR = 23 Then
                 drNEW("FAK") = dRow("FAK")
                 drNEW("RZ5") = dRow("RZ5")
             End If
