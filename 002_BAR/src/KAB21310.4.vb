@@ -16,7 +16,7 @@ Partial Friend Class KAB21310
     Dim WE3_z As String = ""
     Dim WE4_z As String = ""
 
-    ' Stays set for the whole loop. The Exit Sub paths return without setting it back to False.
+    ' Stays set for the whole loop. The Exit Sub paths set it back to False before returning.
     KeineTrigger = True
 
     ' Rows are saved in grid order. The first row with an empty address, or with WE2 or WE3 empty,
@@ -150,11 +150,13 @@ Partial Friend Class KAB21310
 					daKABMED.Update(dtKABMED)
 				Catch ex As Exception
 					Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
+					KeineTrigger = False
 					Exit Sub
 				End Try
 
 			Catch ex As Exception
         Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
+        KeineTrigger = False
         Exit Sub
       Finally
 
@@ -299,11 +301,13 @@ Partial Friend Class KAB21310
 					daKABMED.Update(dtKABMED)
 				Catch ex As Exception
 					Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
+					KeineTrigger = False
 					Exit Sub
 				End Try
 
 			Catch ex As Exception
         Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
+        KeineTrigger = False
         Exit Sub
       Finally
 
