@@ -234,12 +234,14 @@ Partial Friend Class KAB21310
                     Catch ex As Exception
                         Dim ST As New System.Diagnostics.StackTrace()
                         Dim meldung As New Fehlermeldung(ST, ex, False, "")
+                        KeineTrigger = False
                         Exit Sub
                     End Try
 
                 Catch ex As Exception
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim meldung As New Fehlermeldung(ST, ex, False, "")
+                    KeineTrigger = False
                     Exit Sub
 
                 End Try
