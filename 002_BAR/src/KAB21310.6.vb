@@ -43,6 +43,10 @@ Partial Class KAB21310
 
         Next
 
+        If ZeilenZaehler = 0 Then
+            Return
+        End If
+
         ' Held True for the whole write loop and reset after it.
         KeineTrigger = True
 
@@ -150,11 +154,13 @@ Partial Class KAB21310
                 Catch ex As Exception
                     Dim st As New StackTrace()
                     Dim f As New GL.Fehlermeldung(st, ex, False, "")
+                    KeineTrigger = False
                     Return
                 End Try
             Catch ex As Exception
                 Dim st As New StackTrace()
                 Dim f As New GL.Fehlermeldung(st, ex, False, "")
+                KeineTrigger = False
                 Return
             Finally
             End Try
@@ -312,11 +318,13 @@ Partial Class KAB21310
                 Catch ex As Exception
                     Dim st As New StackTrace()
                     Dim f As New GL.Fehlermeldung(st, ex, False, "")
+                    KeineTrigger = False
                     Return
                 End Try
             Catch ex As Exception
                 Dim st As New StackTrace()
                 Dim f As New GL.Fehlermeldung(st, ex, False, "")
+                KeineTrigger = False
                 Return
             Finally
             End Try
@@ -457,11 +465,13 @@ Partial Class KAB21310
                 Catch ex As Exception
                     Dim st As New StackTrace()
                     Dim f As New GL.Fehlermeldung(st, ex, False, "")
+                    KeineTrigger = False
                     Return
                 End Try
             Catch ex As Exception
                 Dim st As New StackTrace()
                 Dim f As New GL.Fehlermeldung(st, ex, False, "")
+                KeineTrigger = False
                 Return
             Finally
             End Try
