@@ -130,10 +130,12 @@ Partial Friend Class KAB21310
 
                 Catch ex As Exception
                     Dim _F As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    KeineTrigger = False
                     Exit Sub
                 End Try
             Catch ex As Exception
                 Dim _F As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                KeineTrigger = False
                 Exit Sub
             Finally
 
@@ -216,6 +218,7 @@ Partial Friend Class KAB21310
                             _ix1 = _ix1 - 1
                         End If
                     Loop Until _ix1 < 1
+                    Exit Do
                 Loop
 L2:
                 If _term.Length < 38 Then
@@ -350,7 +353,7 @@ L2:
                 Finally
                     If Not command Is Nothing Then command.Dispose()
                 End Try
-                FOEIN.ActiveRow.Delete()
+                row.Delete()
             End If
         Next
     End Sub
