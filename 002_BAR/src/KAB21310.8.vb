@@ -210,7 +210,29 @@ Partial Friend Class KAB21310
                     Z2X = iBSDec(WE2)
                     Z2Y = iBSDec(WE3)
                     Breite = "((" & Z2X.ToString("#####0.000") & "-" & Z1X.ToString("#####0.000") & ")^2+" & "(" & Z2Y.ToString("#####0.000") & "-" & Z1Y.ToString("#####0.000") & ")^2)^0.5"
-                    ERG = ERG + Math.Round(rechner1.Eval(Breite, GRADEINGABEN), 3, MidpointRounding.AwayFromZero)
+                    Try
+                        rechner1 = New rechnen
+                        ERG = ERG + Math.Round(rechner1.Eval(Breite, GRADEINGABEN), KABME310_NAK, MidpointRounding.AwayFromZero)
+                    Catch ex As Exception
+                        ASKText = ""
+                        PutItemID(ASKText, "T0", "Fehler bei der Auswertung von '" & Breite & "'. Bitte überprüfen!")
+                        PutItemID(ASKText, "T1", "")
+                        PutItemID(ASKText, "T2", "")
+                        PutItemID(ASKText, "T3", "")
+                        PutItemID(ASKText, "T4", "")
+                        PutItemID(ASKText, "T5", "")
+                        PutItemID(ASKText, "B0", "OK")
+                        PutItemID(ASKText, "B1", "")
+                        PutItemID(ASKText, "B2", "")
+                        PutItemID(ASKText, "B3", "")
+                        PutItemID(ASKText, "B4", "")
+                        PutItemID(ASKText, "B5", "")
+                        PutItemID(ASKText, "BI", "F")
+                        DollarStatus = 0
+                        ASK()
+                        DollarStatus = -1
+                        Exit Sub
+                    End Try
                     Z1X = Z2X
                     Z1Y = Z2Y
                     EZ1 = EZ1 + 1
