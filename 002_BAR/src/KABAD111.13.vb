@@ -102,7 +102,7 @@ Partial Friend Class KABAD111
 
                 ' Weeks start on Monday, and week 1 is the first week with at least four days in
                 ' the new year.
-                KW = DatePart(DateInterval.WeekOfYear, New DateTime(JJ, MM, TT), FirstDayOfWeek.Monday, FirstWeekOfYear.FirstFourDays)
+                KW = (New DateTime(JJ, MM, TT).AddDays(3 - (CInt(New DateTime(JJ, MM, TT).DayOfWeek) + 6) Mod 7).DayOfYear - 1) \ 7 + 1
                 LB_AUFTRAGVOM_KW.Visible = True
                 ' This label shows "KW 7" for week 7. The two construction labels show " (KW 7)"
                 ' instead.
@@ -164,7 +164,7 @@ Partial Friend Class KABAD111
                 Dim MM As Integer = iBSDate(BAUBEGINN.Value).ToString.Substring(3, 2)
                 Dim TT As Integer = iBSDate(BAUBEGINN.Value).ToString.Substring(0, 2)
 
-                KW = DatePart(DateInterval.WeekOfYear, New DateTime(JJ, MM, TT), FirstDayOfWeek.Monday, FirstWeekOfYear.FirstFourDays)
+                KW = (New DateTime(JJ, MM, TT).AddDays(3 - (CInt(New DateTime(JJ, MM, TT).DayOfWeek) + 6) Mod 7).DayOfYear - 1) \ 7 + 1
                 LB_BAUBEGINN_KW.Visible = True
                 LB_BAUBEGINN_KW.Text = " (KW " & KW & ")"
             Catch ex As Exception
@@ -224,7 +224,7 @@ Partial Friend Class KABAD111
                 Dim MM As Integer = iBSDate(BAUENDE.Value).ToString.Substring(3, 2)
                 Dim TT As Integer = iBSDate(BAUENDE.Value).ToString.Substring(0, 2)
 
-                KW = DatePart(DateInterval.WeekOfYear, New DateTime(JJ, MM, TT), FirstDayOfWeek.Monday, FirstWeekOfYear.FirstFourDays)
+                KW = (New DateTime(JJ, MM, TT).AddDays(3 - (CInt(New DateTime(JJ, MM, TT).DayOfWeek) + 6) Mod 7).DayOfYear - 1) \ 7 + 1
                 LB_BAUENDE_KW.Visible = True
                 LB_BAUENDE_KW.Text = " (KW " & KW & ")"
             Catch ex As Exception
@@ -456,6 +456,8 @@ Partial Friend Class KABAD111
                         ' Focus returns to KDNR whether or not an account was found.
                         KDNR.Focus()
                     Catch ex As Exception
+                        Dim mst As New StackTrace
+                        Dim Fehler As New GL.Fehlermeldung(mst, ex, False, "")
                     Finally
                         If Not MyCmdFIPERS Is Nothing Then
                             MyCmdFIPERS.Dispose()
