@@ -84,7 +84,7 @@ Partial Friend Class KABAD111
         End With
         iBS_SetStatusText("eMail des Ansprechpartner des Auftraggebers für XRechnungen.")
         Refresh()
-        AKT_FELD = "Telefon (AG)"
+        AKT_FELD = "eMail (AG)"
     End Sub
     Private Sub eMail_AG_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles eMail_AG.KeyDown
         Select Case e.KeyValue
