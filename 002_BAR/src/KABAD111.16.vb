@@ -155,12 +155,14 @@ Partial Friend Class KABAD111
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim FEHLER_DB As New Fehlermeldung(New StackTrace, ex)
+            Exit Sub
         Finally
             If Not cmdIBS Is Nothing Then cmdIBS.Dispose()
         End Try
 
         ' Alle Sonderzeichen in der Benennung entfernen
-        Dim BEZEICHNUNG As String = (iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim.Replace("&", "&amp;"))
+        Dim BEZEICHNUNG As String = (iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;"))
         BEZEICHNUNG = BEZEICHNUNG.Replace("ä", "ae")
         BEZEICHNUNG = BEZEICHNUNG.Replace("ö", "oe")
         BEZEICHNUNG = BEZEICHNUNG.Replace("ü", "ue")
@@ -171,8 +173,8 @@ Partial Friend Class KABAD111
         BEZEICHNUNG = BEZEICHNUNG.Replace("m²", "m2")
         BEZEICHNUNG = BEZEICHNUNG.Replace("m³", "m3")
 
-        Dim BAUFUEHRER As String = iBSStr(dtKABPRO.Rows(0)("BAUFUEHRER")).Trim
-        Dim BAUHERR1 As String = (iBSStr(dtGLADRES.Rows(0)("NAME1")).Trim.Replace("&", "&amp;"))
+        Dim BAUFUEHRER As String = iBSStr(dtKABPRO.Rows(0)("BAUFUEHRER")).Trim.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
+        Dim BAUHERR1 As String = (iBSStr(dtGLADRES.Rows(0)("NAME1")).Trim.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;"))
         Dim BREITENGRAD_TEXT As String = CStr(BREITENGRAD.Value)
         BREITENGRAD_TEXT = BREITENGRAD_TEXT.Replace(",", ".")
         Dim LAENGENGRAD_TEXT As String = CStr(LAENGENGRAD.Value)
@@ -292,9 +294,11 @@ Partial Friend Class KABAD111
             iBS_SetStatusText("FTP Upload: " & Filename)
             Me.Refresh()
 
-            BPO_Server = "ftp://maps.bpo-asphalt.de"
-            BPO_Benutzer = "ftpuser1"
-            BPO_Passwort = "<FTP_PASSWORD>"
+            If BPO_Server = "" Then
+                BPO_Server = "ftp://maps.bpo-asphalt.de"
+                BPO_Benutzer = "ftpuser1"
+                BPO_Passwort = "<FTP_PASSWORD>"
+            End If
             My.Computer.Network.UploadFile(Filename, BPO_Server & "/BPO_" & PROJEKT_NR & "_" & ZEIT & ".XML", BPO_Benutzer, BPO_Passwort)
             ASKText = ""
             PutItemID(ASKText, "T0", "Die Datei wurde hochgeladen:")
