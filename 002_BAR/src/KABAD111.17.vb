@@ -203,7 +203,8 @@ Partial Class KABAD111
 
             Windows.Forms.Cursor.Current = Cursors.Default
         Catch ex As Exception
-
+            Windows.Forms.Cursor.Current = Cursors.Default
+            Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
         End Try
     End Sub
 
