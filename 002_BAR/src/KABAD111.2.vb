@@ -174,7 +174,6 @@ Partial Friend Class KABAD111
             Else
                 PutItemID(Daten, "CB_BRUNAL", "F")
             End If
-            PutItemID(Daten, "CB_BRUNAL", "F")
             PutItemID(Daten, "Leitlinien_ID", Leitlinien_ID.Value)
             PutItemID(Daten, "Bestellnummer", Bestellnummer.Value)
             PutItemID(Daten, "Vertragsnummer", Vertragsnummer.Value)
