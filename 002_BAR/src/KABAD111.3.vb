@@ -38,9 +38,10 @@ Partial Class KABAD111
 			' at index 0.
 			dtKABPRO = New DataTable
 			daKABPRO.Fill(dtKABPRO)
+			If dtKABPRO.Rows.Count = 0 Then Throw New InvalidOperationException()
 
 		Catch ex As Exception
-			' When the query fails, a message with a single OK button is shown and the method ends
+			' When the query fails or finds no row, a message with a single OK button is shown and the method ends
 			' before any field is touched. DollarStatus is reset before ASK.
 			ASKText = ""
 			PutItemID(ASKText, "T0", "Projekt '" & PROJEKT_AKT & "' nicht gefunden!")
@@ -66,8 +67,8 @@ Partial Class KABAD111
 		End Try
 
 #Region " --- Überschrift um Klammerinhalte ergänzen (dazu gehören nicht die wiederholt in der Maske angezeigten Texte! Die einzigen Ausnahmen:'Name' wird nicht hinzugefügt, aber dafür (sofern vorhanden) der Inhalt von CODE und Nummer wird hinzugefügt ---"
-		' Needs at least one KABPRO row, since the catch above only covers failures of the query
-		' itself. The title gains " · number · short name", for example "… · 1001 · Halle".
+		' Needs at least one KABPRO row, which the check above ensures. The title gains
+		' " · number · short name", for example "… · 1001 · Halle".
 		Text &= " · " & iBSStr(dtKABPRO.Rows(0).Item("NUMMER")).Trim & " · " & iBSStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim
 #End Region
 
@@ -150,7 +151,7 @@ Partial Class KABAD111
 				' Weeks start on Monday, and week 1 is the first week with at least four days in
 				' the new year. For example, 24.03.2025 gives KW 13, because week 1 starts on
 				' 30.12.2024.
-				myWOY = DatePart(DateInterval.WeekOfYear, New Date(jahr, monat, tag), FirstDayOfWeek.Monday, FirstWeekOfYear.FirstFourDays)
+				myWOY = (New Date(jahr, monat, tag).AddDays(3 - (CInt(New Date(jahr, monat, tag).DayOfWeek) + 6) Mod 7).DayOfYear - 1) \ 7 + 1
 				LB_AUFTRAGVOM_KW.Visible = True
 				LB_AUFTRAGVOM_KW.Text = " (KW " & myWOY & ")"
 			Catch ex As Exception
@@ -176,7 +177,7 @@ Partial Class KABAD111
 				Dim jahr As Integer = iBSDate(BAUBEGINN.Value).ToString.Substring(6, 4)
 				Dim monat As Integer = iBSDate(BAUBEGINN.Value).ToString.Substring(3, 2)
 				Dim tag As Integer = iBSDate(BAUBEGINN.Value).ToString.Substring(0, 2)
-				myWOY = DatePart(DateInterval.WeekOfYear, New Date(jahr, monat, tag), FirstDayOfWeek.Monday, FirstWeekOfYear.FirstFourDays)
+				myWOY = (New Date(jahr, monat, tag).AddDays(3 - (CInt(New Date(jahr, monat, tag).DayOfWeek) + 6) Mod 7).DayOfYear - 1) \ 7 + 1
 				LB_BAUBEGINN_KW.Visible = True
 				LB_BAUBEGINN_KW.Text = " (KW " & myWOY & ")"
 			Catch ex As Exception
@@ -202,7 +203,7 @@ Partial Class KABAD111
 				Dim jahr As Integer = iBSDate(BAUENDE.Value).ToString.Substring(6, 4)
 				Dim monat As Integer = iBSDate(BAUENDE.Value).ToString.Substring(3, 2)
 				Dim tag As Integer = iBSDate(BAUENDE.Value).ToString.Substring(0, 2)
-				myWOY = DatePart(DateInterval.WeekOfYear, New Date(jahr, monat, tag), FirstDayOfWeek.Monday, FirstWeekOfYear.FirstFourDays)
+				myWOY = (New Date(jahr, monat, tag).AddDays(3 - (CInt(New Date(jahr, monat, tag).DayOfWeek) + 6) Mod 7).DayOfYear - 1) \ 7 + 1
 				LB_BAUENDE_KW.Visible = True
 				LB_BAUENDE_KW.Text = " (KW " & myWOY & ")"
 			Catch ex As Exception
