@@ -132,10 +132,17 @@ Partial Friend Class KABAD111
                 MWANZ.PerformAction(UltraGridAction.LastCellInRow)
                 e.Handled = True
             Case Keys.Enter
-                ' Enter always fills USTNR, whatever AKT_FELD holds, and then moves focus to it.
-                USTNR.Value = iBSInt(MWANZ.ActiveRow.Cells("SL_UST").Value)
+                ' Enter fills USTNR_SR when that field is the current one, otherwise USTNR, and
+                ' then moves focus to the field it filled.
+                If MWANZ.ActiveRow Is Nothing Then Exit Sub
+                If AKT_FELD = "USTNR_SR" Then
+                    USTNR_SR.Value = iBSInt(MWANZ.ActiveRow.Cells("SL_UST").Value)
+                    USTNR_SR.Focus()
+                Else
+                    USTNR.Value = iBSInt(MWANZ.ActiveRow.Cells("SL_UST").Value)
+                    USTNR.Focus()
+                End If
                 e.Handled = True
-                USTNR.Focus()
         End Select
     End Sub
 
@@ -393,13 +400,15 @@ Partial Friend Class KABAD111
             Case Keys.Enter
                 ' The number goes to ZB_SR only when that field is the current one; otherwise it
                 ' goes to ZB.
+                If ZBANZ.ActiveRow Is Nothing Then Exit Sub
                 If AKT_FELD = "ZB_SR" Then
                     ZB_SR.Value = iBSInt(ZBANZ.ActiveRow.Cells("ZB").Value)
+                    ZB_SR.Focus()
                 Else
                     ZB.Value = iBSInt(ZBANZ.ActiveRow.Cells("ZB").Value)
+                    ZB.Focus()
                 End If
                 e.Handled = True
-                ZB.Focus()
         End Select
     End Sub
 
