@@ -261,7 +261,9 @@ Partial Friend Class KABAD111
 
 
         Catch ex As Exception
-
+            Dim st As New StackTrace(True)
+            Dim Fehler As New Fehlermeldung(st, ex)
+            Exit Sub
         Finally
             If cmdPGMDBIBS IsNot Nothing Then cmdPGMDBIBS.Dispose()
         End Try
