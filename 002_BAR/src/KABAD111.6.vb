@@ -135,6 +135,9 @@ Partial Friend Class KABAD111
             ' never shown. The Finally block still disposes the command.
             If dtFIPERS.Rows.Count = 0 Then Return
         Catch ex As Exception
+            Dim ST As New StackTrace(True)
+            Dim er As New Fehlermeldung(ST, ex, False)
+            Return
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
@@ -443,6 +446,9 @@ Partial Friend Class KABAD111
             ' stays hidden and empty.
             If dtFISACH.Rows.Count = 0 Then Return
         Catch ex As Exception
+            Cursor.Current = Cursors.Default
+            Dim ST As New StackTrace(True)
+            Dim er As New Fehlermeldung(ST, ex, False)
             Return
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
