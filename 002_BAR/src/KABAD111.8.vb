@@ -29,8 +29,7 @@ Partial Friend Class KABAD111
 
         Try
 
-            ' An open failure is not reported here. It only sets DollarStatus to -999, and later
-            ' steps that use the connection fail inside their own handlers.
+            ' An open failure is reported, sets DollarStatus to -999 and ends this method early.
             cnnPGMDBIBS.ConnectionString = AppVar.cnnStrgDBIBS
             cnnPGMDBIBS.Open()
 
@@ -40,6 +39,12 @@ Partial Friend Class KABAD111
         Catch ex As Exception
 
             DollarStatus = -999
+
+            Dim SF As New Diagnostics.StackTrace(True)
+
+            Dim neu As New Fehlermeldung(SF, ex, False, "")
+
+            Exit Sub
 
         End Try
 
