@@ -279,24 +279,19 @@ Partial Class KABAD111
             'Kontrolle ob Koordinaten im sichtbaren Bereich liegen, wenn Rechner runtergefahren oder Auflösung sich ändert...
             Dim allScreens As Screen()
             allScreens = Screen.AllScreens
-            Dim bInScreen As Boolean = True
+            Dim bInScreen As Boolean = False
             Dim sMonitor As String = ""
             Dim iMonWi As Integer
             Dim iMonHe As Integer
 
-            ' Only the stored top-left corner is compared with each monitor's resolution, not with
-            ' its origin. The first monitor whose width or height is smaller than that corner
-            ' marks the window as off-screen.
+            ' Only the stored top-left corner is checked. It has to lie within the bounds of at
+            ' least one monitor; otherwise the window is marked as off-screen.
             For Each aktScreen As Screen In allScreens
                 sMonitor = sMonitor & aktScreen.DeviceName
                 iMonWi = aktScreen.Bounds.Width 'Auflösung des Monitors
                 iMonHe = aktScreen.Bounds.Height
-                If X_POS > iMonWi Then       'linke obere Ecke des Fensters nicht sichtbar
-                    bInScreen = False    'Nachricht Window in den sichtbaren Bereich holen...
-                    Exit For
-                End If
-                If Y_POS > iMonHe Then       'linke obere Ecke des Fensters nicht sichtbar
-                    bInScreen = False       'Nachricht Window in den sichtbaren Bereich holen...
+                If aktScreen.Bounds.Contains(X_POS, Y_POS) Then       'linke obere Ecke des Fensters sichtbar
+                    bInScreen = True
                     Exit For
                 End If
             Next
@@ -313,9 +308,8 @@ Partial Class KABAD111
                 SPLITTER_VER.SplitterDistance = xVER
             Catch ex As Exception
                 SPLITTER_VER.SplitterDistance = 360
-                ' A failure here leaves the whole method, so the menu settings, the project number
-                ' and the F7/F8 colours are not applied.
-                Exit Sub
+                ' A failure here falls back to 360; the menu settings, the project number and the
+                ' F7/F8 colours are still applied.
             End Try
             SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
 
@@ -346,9 +340,10 @@ Partial Class KABAD111
             End If
 
         Catch ex As Exception
-            ' Any error while reading the settings also skips the project number lookup and the
-            ' F7/F8 colours. No message is shown.
-            Exit Sub
+            ' Any error while reading the settings is reported; the project number lookup and the
+            ' F7/F8 colours still follow.
+            Dim myST As New System.Diagnostics.StackTrace()
+            Dim bResult As New Fehlermeldung(myST, ex)
         Finally
             If cmdKAVOR IsNot Nothing Then
                 cmdKAVOR.Dispose()
