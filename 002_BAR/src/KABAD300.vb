@@ -208,30 +208,25 @@ Public Class KABAD300
             y_pos = GL.GLModule.iBSInt((GL.UFModule.GetItemID(zeile, "Y_POS")))
 
             Dim AllScreens() As System.Windows.Forms.Screen = System.Windows.Forms.Screen.AllScreens
-            Dim ok As Boolean = True
+            Dim ok As Boolean = False
             Dim fname As String = ""
             Dim X As Integer
             Dim Y As Integer
-            ' Each screen is checked on its own, against its own width and height, not against the
-            ' combined desktop. Example: screens 1920 and 1280 wide with a stored X of 1500 pass
-            ' the first screen, fail the second, and trigger the reset.
+            ' The stored point must lie within the bounds of at least one screen, in desktop
+            ' coordinates; otherwise the reset is triggered.
             For Each screen As System.Windows.Forms.Screen In AllScreens
                 fname &= screen.DeviceName
                 X = screen.Bounds.Width
                 Y = screen.Bounds.Height
-                If x_pos > X Then
-                    ok = False
-                    Exit For
-                End If
-                If y_pos > Y Then
-                    ok = False
+                If screen.Bounds.Contains(x_pos, y_pos) Then
+                    ok = True
                     Exit For
                 End If
             Next
             If ok = False Then
                 ' Goes through B_NORM_Click, which sets x_pos and y_pos to 0 and the size to 1000
                 ' x 400. It does not write to KAVOR.
-                Call B_NORM.PerformClick()
+                Call B_NORM_Click(B_NORM, EventArgs.Empty)
             End If
 
             ' Only X is tested. A stored position of 0/300 is centered and Y is ignored.
