@@ -136,6 +136,23 @@ Partial Friend Class KABAD310
             End If
 
         Catch ErrMld
+            ASKText = ""
+            PutItemID(ASKText, "T0", "Fehler beim Lesen der KABKTR")
+            PutItemID(ASKText, "T1", ErrMld.Message)
+            PutItemID(ASKText, "T2", "")
+            PutItemID(ASKText, "T3", "")
+            PutItemID(ASKText, "T4", "")
+            PutItemID(ASKText, "T5", "")
+            PutItemID(ASKText, "B0", "OK")
+            PutItemID(ASKText, "B1", "")
+            PutItemID(ASKText, "B2", "")
+            PutItemID(ASKText, "B3", "")
+            PutItemID(ASKText, "B4", "")
+            PutItemID(ASKText, "B5", "")
+            PutItemID(ASKText, "BI", "F")
+            DollarStatus = 0
+            ASK()
+            Exit Sub
 
         Finally
             cmd.Dispose()
@@ -244,27 +261,22 @@ Partial Friend Class KABAD310
 
             MONITORE = Screen.AllScreens
             Dim bOK As Boolean
-            bOK = True
+            bOK = False
 
             Dim MON_X As Integer
             Dim MON_Y As Integer
             Dim MONITOR As String = ""
 
-            ' The saved position is compared with each screen's width and height on its own, and
-            ' the first screen it exceeds triggers a reset. Example: screens 1920 and 1280 wide
-            ' with X_POS 1500 reset the window, because 1500 > 1280.
+            ' The saved position is checked against each screen's bounds, origin included. A reset
+            ' is forced only when no screen contains the position.
             For Each s As Screen In MONITORE
                 MONITOR = MONITOR & s.DeviceName
 
                 MON_X = s.Bounds.Width
                 MON_Y = s.Bounds.Height
 
-                If X_POS > MON_X Then
-                    bOK = False
-                    Exit For
-                End If
-                If Y_POS > MON_Y Then
-                    bOK = False
+                If s.Bounds.Contains(X_POS, Y_POS) Then
+                    bOK = True
                     Exit For
                 End If
 
@@ -459,11 +471,12 @@ Partial Friend Class KABAD310
             End If
 
             ' The position and size are saved even when maximized. On loading, MERKER_MAX T
-            ' maximizes the window and skips them.
-            PutItemID(aeterm, "X_POS", CStr(Me.Location.X))
-            PutItemID(aeterm, "Y_POS", CStr(Me.Location.Y))
-            PutItemID(aeterm, "ME_X", CStr(Me.Width))
-            PutItemID(aeterm, "ME_Y", CStr(Me.Height))
+            ' maximizes the window and skips them. When minimized, the restore bounds are saved.
+            Dim bnd As System.Drawing.Rectangle = If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds, Me.Bounds)
+            PutItemID(aeterm, "X_POS", CStr(bnd.X))
+            PutItemID(aeterm, "Y_POS", CStr(bnd.Y))
+            PutItemID(aeterm, "ME_X", CStr(bnd.Width))
+            PutItemID(aeterm, "ME_Y", CStr(bnd.Height))
 
             ' 19.10.2021
             If CB_BLA.Checked = True Then
