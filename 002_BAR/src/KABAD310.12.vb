@@ -181,6 +181,7 @@ Partial Class KABAD310
             Dim errtxt As String = ""
             CL_ERR = New Fehlermeldung(New StackTrace, EX, False, errtxt)
 
+            Exit Sub
         Finally
             ' Finally also runs on the Exit Sub paths above, so the command is disposed on every
             ' way out.
@@ -299,7 +300,7 @@ Partial Class KABAD310
                         ' BLATT, FIRMA, PROJEKT, ADRESSE. The update changes every KABMED row of
                         ' that address in this firm and project, not just the one grid row.
                         .CommandText = "UPDATE KABMED SET BLATT = ? WHERE FIRMA = ? AND PROJEKT = ? AND ADRESSE = ?"
-                        .Parameters.Add("BLATT", OdbcType.Char).Value = tstb_BNR.Text
+                        .Parameters.Add("BLATT", OdbcType.Char).Value = iBSStr(tstb_BNR.Text).Trim
                         .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                         .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
                         .Parameters.Add("ADRESSE", OdbcType.Char).Value = iBSStr(linkrow.Cells("ADR").Value).Trim
