@@ -129,6 +129,25 @@ Partial Class KABAD310
             End If
 
         Catch myException As Exception
+            ASKText = ""
+            UFModule.PutItemID(ASKText, "T0", "Die Aufmaßblätter konnten nicht geladen werden!")
+            UFModule.PutItemID(ASKText, "T1", myException.Message)
+            UFModule.PutItemID(ASKText, "T2", "")
+            UFModule.PutItemID(ASKText, "T3", "")
+            UFModule.PutItemID(ASKText, "T4", "")
+            UFModule.PutItemID(ASKText, "T5", "")
+
+            UFModule.PutItemID(ASKText, "B0", "OK")
+            UFModule.PutItemID(ASKText, "B1", "")
+            UFModule.PutItemID(ASKText, "B2", "")
+            UFModule.PutItemID(ASKText, "B3", "")
+            UFModule.PutItemID(ASKText, "B4", "")
+            UFModule.PutItemID(ASKText, "B5", "")
+            UFModule.PutItemID(ASKText, "BI", "F")
+
+            DollarStatus = 0
+            ASK()
+            Exit Sub
         Finally
             If Not (cmdDB Is Nothing) Then
                 cmdDB.Dispose()
