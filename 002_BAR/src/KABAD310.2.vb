@@ -191,8 +191,8 @@ Partial Class KABAD310
             iBS_SetStatusText("Löschen der Adressen aktiv...")
             Refresh()
             F7.Text = "F7: Abbrechen"
-            ' From here i counts the marked rows reached by the loop. A row whose delete fails is
-            ' still counted, because i is raised before the command runs.
+            ' From here i counts the marked rows deleted by the loop. A row whose delete fails is
+            ' taken off the count again in the Catch block.
             i = 0
             For Each dRow As UltraGridRow In ADANZ.Rows
                 ' Handles pending input before each row, so LoeschenAktiv can turn False between
@@ -237,9 +237,10 @@ Partial Class KABAD310
 
                         cmbLOE_AD.ExecuteNonQuery()
                     Catch ex As Exception
+                        i = i - 1
                         'Fehlermeldung in die PROTOKOLLdatei
                         drPROTO = dtPROTO.NewRow
-                        drPROTO.Item("TEXT") = "Löschen der Adresse '" & iBSStr(dRow.Cells("ADR").Value).Trim & "' fehlgeschlagen !"""
+                        drPROTO.Item("TEXT") = "Löschen der Adresse '" & iBSStr(dRow.Cells("ADR").Value).Trim & "' fehlgeschlagen !"
                         dtPROTO.Rows.Add(drPROTO)
                         ' Fehlermeldung in der ASK
                         ASKText = ""
