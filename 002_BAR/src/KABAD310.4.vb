@@ -130,7 +130,7 @@ Partial Class KABAD310
             F7.Text = "F7: Abbrechen"
 
 
-            ' z now counts only the rows actually processed. After an abort this can be less than
+            ' z now counts only the rows updated successfully. After an abort this can be less than
             ' the number confirmed.
             z = 0
 
@@ -203,10 +203,11 @@ Partial Class KABAD310
 
                         Catch ex As Exception
 
-                            ' A failure only logs and reports this address. The loop then goes on
-                            ' with the next marked row.
+                            ' A failure logs and reports this address and is not counted. The loop
+                            ' then goes on with the next marked row.
+                            z = z - 1
                             drPROTO = dtPROTO.NewRow
-                            drPROTO("TEXT") = "Normieren der Adresse '" & iBSStr(udrRow.Cells("ADR").Value).Trim & "' fehlgeschlagen !"""
+                            drPROTO("TEXT") = "Normieren der Adresse '" & iBSStr(udrRow.Cells("ADR").Value).Trim & "' fehlgeschlagen !"
                             dtPROTO.Rows.Add(drPROTO)
                             BAR_Global.ASKText = ""
                             PutItemID(BAR_Global.ASKText, "T0", "Normieren der Adresse '" & iBSStr(udrRow.Cells("ADR").Value).Trim & "' fehlgeschlagen !")
