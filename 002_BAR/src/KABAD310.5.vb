@@ -108,6 +108,7 @@ Partial Friend Class KABAD310
             End If
         Catch ex As Exception
             Dim fm As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
@@ -286,12 +287,11 @@ Partial Friend Class KABAD310
                 Dim IB_WERT_3 As String = iBSDec(dtADR.Rows(J)("WERT3")).ToString("###,###,##0.000")
                 ' Feld 4
                 Dim IB_WERT_4 As String = iBSDec(dtADR.Rows(J)("WERT4")).ToString("###,###,##0.000")
-                ' Fields 4 and 5 are blanked on zero here for every formula, before the 22/23
-                ' exception below is checked.
-                If IB_WERT_4 = "0,000" Then IB_WERT_4 = ""
+                ' Fields 4 and 5 are blanked on zero here, except in formulas 22 and 23.
+                If IB_WERT_4 = "0,000" And FRALT <> "22" And FRALT <> "23" Then IB_WERT_4 = ""
                 ' Feld 5
                 Dim IB_WERT_5 As String = iBSDec(dtADR.Rows(J)("WERT5")).ToString("###,###,##0.000")
-                If IB_WERT_5 = "0,000" Then IB_WERT_5 = ""
+                If IB_WERT_5 = "0,000" And FRALT <> "22" And FRALT <> "23" Then IB_WERT_5 = ""
 
                 Dim IB_VH_1 As String = iBSStr(dtADR.Rows(J)("RZ1")).Trim
                 Dim IB_VH_2 As String = iBSStr(dtADR.Rows(J)("RZ2")).Trim
@@ -415,7 +415,7 @@ Partial Friend Class KABAD310
                     Call KAS113_LSHIFT(IB_BASIS, G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4,
                                 G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
 
-                    dtAUS.Rows.Add(False, ADALT, BLALT, G_DROZ, KZ_ERG, FRALT, OZ_TEXT, iBSDec(IB_ERG), IB_DMENGE, IB_WM, IB_BASIS, SAVE_AKZ, "", V_ADRVOR,
+                    dtAUS.Rows.Add(False, ADALT, BLALT, G_DROZ, KZ_ERG, FRALT, OZ_TEXT, IB_ERG, IB_DMENGE, IB_WM, IB_BASIS, SAVE_AKZ, "", V_ADRVOR,
                            V_ADRNAE, V_ERFASSER)
                 Catch ex As Exception
 
