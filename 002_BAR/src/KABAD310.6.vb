@@ -245,6 +245,9 @@ Partial Class KABAD310
 										PutItemID(ASKText, "BI", "F")
 										DollarStatus = 0
 										ASK()
+										ADANZ.ActiveRow.Cells("NAD").Value = ""
+										e.Cancel = True
+										Exit Sub
 
 									Finally
 										If ODBCcmd IsNot Nothing Then
