@@ -98,14 +98,16 @@ Partial Friend Class KABAD310
             Exit Sub
         End If
         'alle Datensätze die nicht "markiert" sind herausnehmen
-        For iindex As Integer = ADANZ.Rows.Count - 1 To 0 Step -1
-            ' Walks from the last row to the first so that deleting a row does not shift the rows
-            ' still to be checked. Unmarked rows are removed from the grid without a prompt, so
-            ' only marked rows reach the export.
-            If ADANZ.Rows(iindex).Cells("MAR").Value = False Then
-                ADANZ.Rows(iindex).Delete(False)
-            End If
-        Next
+        If TMPDIR <> "" Then
+            For iindex As Integer = ADANZ.Rows.Count - 1 To 0 Step -1
+                ' Walks from the last row to the first so that deleting a row does not shift the rows
+                ' still to be checked. Unmarked rows are removed from the grid without a prompt, so
+                ' only marked rows reach the export.
+                If ADANZ.Rows(iindex).Cells("MAR").Value = False Then
+                    ADANZ.Rows(iindex).Delete(False)
+                End If
+            Next
+        End If
 
 
         '-------------------------------------------------------------
@@ -174,7 +176,7 @@ Partial Friend Class KABAD310
             ' Fehler abfangen
             Try
                 ' The old file is removed first. If that fails, the message is shown and the
-                ' export still goes on.
+                ' export stops.
                 If File.Exists(FILPDF) = True Then
                     File.Delete(FILPDF)
                 End If
@@ -195,6 +197,16 @@ Partial Friend Class KABAD310
                 PutItemID(ASKText, "BI", "F") ' Icon   I=Info ?=Fragezeichen F=Fehler W=Warnung
                 DollarStatus = 0
                 Call ASK()
+                StartMerker = False
+                Cursor.Current = Cursors.Arrow
+                If CB_ADR.Checked Then
+                    Call L_HOLE_AD("A")
+                ElseIf CB_BLA.Checked Then
+                    Call L_HOLE_AD("B")
+                ElseIf CB_POS.Checked Then
+                    Call L_HOLE_AD("P")
+                End If
+                Exit Sub
             End Try
 
             iBS_SetStatusText("Export-->PDF aktiv...[-->" & FILPDF & "]")
@@ -307,8 +319,8 @@ Partial Friend Class KABAD310
                 Call ASK()
             End Try
 
-            ' Export and start share one Try, so a failed export also skips starting Excel, and no
-            ' message is shown.
+            ' Export and start share one Try, so a failed export also skips starting Excel, and the
+            ' error is reported.
             Try
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & FILXLS & "]")
                 Me.Refresh()
@@ -320,7 +332,8 @@ Partial Friend Class KABAD310
                 System.Diagnostics.Process.Start("excel.exe", """" & FILXLS & """")
 
             Catch ex As Exception
-
+                Dim stTrace As StackTrace = New StackTrace
+                Dim Fehler As New Fehlermeldung(stTrace, ex, False)
             End Try
         End If
         iBS_SetStatusText("")
