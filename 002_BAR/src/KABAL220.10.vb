@@ -9,10 +9,13 @@ Partial Friend Class KABAL220
         F7.Font = BAR_Global.FTAf0
     End Sub
 
+    Private F8HoverFont As Drawing.Font
+
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
 
         F8.ForeColor = BAR_Global.FTAbs
-        F8.Font = New Drawing.Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+        If F8HoverFont Is Nothing Then F8HoverFont = New Drawing.Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+        F8.Font = F8HoverFont
         ' Hovering also moves input focus to F8, away from whichever control held it.
         F8.Focus()
     End Sub
@@ -22,6 +25,10 @@ Partial Friend Class KABAL220
         ' Same colour and font as F7_MouseLeave, so both keys match when not hovered.
         F8.ForeColor = BAR_Global.FTAbi
         F8.Font = BAR_Global.FTAf0
+        If F8HoverFont IsNot Nothing Then
+            F8HoverFont.Dispose()
+            F8HoverFont = Nothing
+        End If
     End Sub
 
 End Class
