@@ -74,6 +74,7 @@ Partial Friend Class KABAL220
                 H_LANG.Value = RichTextBox.Text
             Catch ex As Exception
                 RichTextBox.Text = iBSStr(dtKABPO1.Rows(0)("LANG")).Trim
+                H_LANG.Value = RichTextBox.Text
             End Try
 
         Catch ex As Exception
@@ -181,6 +182,7 @@ Partial Friend Class KABAL220
         Catch ex As Exception
             Dim myST As New StackTrace(True)
             Dim Fehler As New Fehlermeldung(myST, ex, False, "")
+            DollarStatus = -1
             Exit Sub
         Finally
             If Not sqlCommand1 Is Nothing Then
@@ -428,6 +430,7 @@ Partial Friend Class KABAL220
         Catch ex As Exception
             Dim myST As New StackTrace(True)
             Dim Fehler As New Fehlermeldung(myST, ex, False, "")
+            Exit Sub
         Finally
             If Not sqlCommand1 Is Nothing Then
                 sqlCommand1.Dispose()
