@@ -188,6 +188,11 @@ Partial Class KABAL220
 
                 ElseIf G_ST1 <> "" Then
                     ' A Stufe 1 directly after a Stufe 3 header still needs a Stufe 2 parent.
+                    ' Directly after a Stufe 4 header it needs Stufe 3 and Stufe 2 parents.
+                    If ii = 3 Then
+                        dt3.Rows.Add(G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                        dt2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
+                    End If
                     If ii = 2 Then
                         dt2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
                     End If
