@@ -186,7 +186,7 @@ Partial Class KABAL220
                 If G_POS <> "" Then
                     'Position
                     If itreffer = 4 Then
-                        dtSt4.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                        dtSt4.Rows.Add(G_ST5, G_ST4, G_ST4, "Fehlstufe")
                         dtSt3.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
                         dtSt2.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
                         dtSt1.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
@@ -248,7 +248,7 @@ Partial Class KABAL220
                 Else
                     'Indexfehler
                     If G_POS = "" And G_IND <> "" Then
-                        dtSt4.Rows.Add(G_IND, G_IND & " " & dstr_text, dstr_OZ)
+                        dtSt5.Rows.Add(G_IND, G_IND & " " & dstr_text, dstr_OZ)
                     End If
                 End If
                 ' Preselects the first non-heading row, unless OZAktuell already has a value.
