@@ -100,19 +100,16 @@ Partial Friend Class KABAL220
                 End If
             End If
             Dim screens() As Screen = Screen.AllScreens
-            Dim Merker As Boolean = True
+            Dim Merker As Boolean = False
             Dim tmptext As String = ""
             For Each dessen As Screen In screens
                 tmptext = tmptext & dessen.DeviceName
                 Dim gr_X As Integer = dessen.Bounds.Width
                 Dim gr_Y As Integer = dessen.Bounds.Height
-                ' The stored position is compared with each screen's width and height, not its
-                ' origin. One screen smaller than the position is enough to force a reset.
-                If X_POS > gr_X Then
-                    Merker = False
-                    Exit For
-                ElseIf Y_POS > gr_Y Then
-                    Merker = False
+                ' The stored position is checked against each screen's bounds, origin included.
+                ' A reset is forced only when no screen contains the position.
+                If dessen.Bounds.Contains(X_POS, Y_POS) Then
+                    Merker = True
                     Exit For
                 End If
             Next
@@ -145,6 +142,7 @@ Partial Friend Class KABAL220
                     tsm_TT.Checked = False
                 End If
             End If
+            UTOOLTIP.Enabled = tsm_TT.Checked
             If iBSStr(UFModule.GetItemID(DRVOR, "tsm_TEXT")) = "" Then
                 tsm_TEXT.Checked = False
             Else
@@ -438,7 +436,7 @@ Partial Friend Class KABAL220
     End Sub
 
     Private Sub tsm_TT_Click(sender As Object, e As EventArgs) Handles tsm_TT.Click
-        ' Only the click changes UTOOLTIP.Enabled. Setting Checked in code does not raise Click.
+        ' Besides loading, only the click changes UTOOLTIP.Enabled. Setting Checked in code does not raise Click.
         If tsm_TT.Checked = True Then
             UTOOLTIP.Enabled = True
         Else
