@@ -26,34 +26,34 @@ Partial Class KABAN111
 
 
             RTEext.Append(RichTextBox.Rtf)
-            RTEext.Replace("$AD_Firmenbezeichnung", AppVar.BEZ_FIRMA)
+            RTEext.Replace("$AD_Firmenbezeichnung", RtfText(AppVar.BEZ_FIRMA))
             ' Uses the short date format of the current culture.
             RTEext.Replace("$AD_Datum", iBSDate(DateTime.Now).ToShortDateString)
 
 
-            ' Values go into the RTF source as they are, so a backslash or brace in them is read
-            ' as RTF markup. A field that is Nothing removes its placeholder.
-            RTEext.Replace("$AG_Adresse", AG_Adresse)
-            RTEext.Replace("$AG_Name1", AG_Name1)
-            RTEext.Replace("$AG_Name2", AG_Name2)
-            RTEext.Replace("$AG_Name3", AG_Name3)
-            RTEext.Replace("$AG_Name4", AG_Name4)
+            ' Backslashes and braces in the values are escaped before they go into the RTF
+            ' source. A field that is Nothing removes its placeholder.
+            RTEext.Replace("$AG_Adresse", RtfText(AG_Adresse))
+            RTEext.Replace("$AG_Name1", RtfText(AG_Name1))
+            RTEext.Replace("$AG_Name2", RtfText(AG_Name2))
+            RTEext.Replace("$AG_Name3", RtfText(AG_Name3))
+            RTEext.Replace("$AG_Name4", RtfText(AG_Name4))
 
-            RTEext.Replace("$AG_Name1", AG_Name1)
-            RTEext.Replace("$AG_Strasse", AG_STR)
-            RTEext.Replace("$AG_LKZ", AG_LKZ)
+            RTEext.Replace("$AG_Name1", RtfText(AG_Name1))
+            RTEext.Replace("$AG_Strasse", RtfText(AG_STR))
+            RTEext.Replace("$AG_LKZ", RtfText(AG_LKZ))
             ' $AG_PLZ_PF and $AG_ORT_PF must be replaced before $AG_PLZ and $AG_ORT. These shorter
             ' names are prefixes of the longer ones, so swapping the order would leave "_PF" after
             ' the value.
-            RTEext.Replace("$AG_PLZ_PF", AG_PLZ_PF)
-            RTEext.Replace("$AG_ORT_PF", AG_ORT_PF)
-            RTEext.Replace("$AG_PLZ", AG_PLZ)
-            RTEext.Replace("$AG_ORT", AG_ORT)
+            RTEext.Replace("$AG_PLZ_PF", RtfText(AG_PLZ_PF))
+            RTEext.Replace("$AG_ORT_PF", RtfText(AG_ORT_PF))
+            RTEext.Replace("$AG_PLZ", RtfText(AG_PLZ))
+            RTEext.Replace("$AG_ORT", RtfText(AG_ORT))
 
-            RTEext.Replace("$PR_Projektnummer", PR_Projektnummer)
-            RTEext.Replace("$PR_Kurzbezeichnung_1", PR_Kurzbezeichnung_1)
-            RTEext.Replace("$PR_Kurzbezeichnung_2", PR_Kurzbezeichnung_2)
-            RTEext.Replace("$PR_Kurzbezeichnung_3", PR_Kurzbezeichnung_3)
+            RTEext.Replace("$PR_Projektnummer", RtfText(PR_Projektnummer))
+            RTEext.Replace("$PR_Kurzbezeichnung_1", RtfText(PR_Kurzbezeichnung_1))
+            RTEext.Replace("$PR_Kurzbezeichnung_2", RtfText(PR_Kurzbezeichnung_2))
+            RTEext.Replace("$PR_Kurzbezeichnung_3", RtfText(PR_Kurzbezeichnung_3))
 
         Catch ex As Exception
             Dim m As New Fehlermeldung(New StackTrace, ex, False, "")
@@ -64,4 +64,9 @@ Partial Class KABAN111
         RichTextBox.Rtf = RTEext.ToString
 
     End Sub
+
+    Private Function RtfText(ByVal Wert As String) As String
+        If Wert Is Nothing Then Return Nothing
+        Return Wert.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}")
+    End Function
 End Class
