@@ -57,6 +57,30 @@ Public Class InfragisticsDocumentsTests
     End Sub
 
     <Fact>
+    Public Sub TableRowTallerThanAPageIsPlacedOnTheNextPage()
+        Dim pdf As String = Path.Combine(Path.GetTempPath(), "ibs_tallrow_" & Guid.NewGuid().ToString("N") & ".pdf")
+        Dim report As New Report()
+        Dim section As ISection = report.AddSection()
+        section.AddText().AddContent("Leistungsverzeichnis")
+        Dim table As ITable = section.AddTable()
+        Dim langtext As IText = table.AddRow().AddCell().AddText()
+        For i As Integer = 1 To 100
+            langtext.AddContent("Langtext " & i)
+            langtext.AddLineBreak()
+        Next
+        table.AddRow().AddCell().AddText().AddContent("Summe")
+        report.Publish(pdf, FileFormat.PDF)
+
+        Using doc As PdfDocument = PdfReader.Open(pdf, PdfDocumentOpenMode.Import)
+            Assert.Equal(3, doc.PageCount)
+            Assert.Contains("Leistungsverzeichnis", PageText(doc.Pages(0)))
+            Assert.Contains("Langtext 1", PageText(doc.Pages(1)))
+            Assert.Contains("Summe", PageText(doc.Pages(2)))
+        End Using
+        File.Delete(pdf)
+    End Sub
+
+    <Fact>
     Public Sub BandHeaderRepeatsAboveTreeTableRowsOnEachPage()
         ' The grid document export builds a band whose header repeats, with a tree whose node
         ' captions hold the row tables.
