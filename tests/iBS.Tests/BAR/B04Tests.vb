@@ -66,6 +66,43 @@ Public Class B04Tests
         Assert.Equal(vertrag, CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT VERTRAG_NR FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", 1, "B03T").Rows(0)(0)).Trim)
     End Sub
 
+    ' KABAD111: the ticked box "brutto/netto" (CB_BRUNAL) is stored with F8 in the project's extra
+    ' settings (KABPRZ DATEN).
+    <Fact>
+    Public Sub KABAD111_F8_SpeichertDenHakenBruttoNetto()
+        Dim l = ImProjekt("KABAD111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABAD111")
+                   B03Tests.Teil(f, "CB_BRUNAL").Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABAD111") IsNot Nothing Then l.Offen("KABAD111").Close())
+        l.Starte("KABPR111")
+        Assert.Contains("CB_BRUNAL=T", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DATEN FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03T").Rows(0)(0)))
+    End Sub
+
+    ' KABAD111: an order date in a week with four days in the new year (Monday 29.12.2025) is in
+    ' week 1, as typed and when the screen shows the stored date again.
+    <Fact>
+    Public Sub KABAD111_AuftragVomEndeDezember_ZeigtKW1()
+        Dim kw As New List(Of String)
+        Dim l = ImProjekt("KABAD111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABAD111")
+                   B03Tests.Teil(f, "AUFTRAGVOM").Value = New Date(2025, 12, 29)
+                   kw.Add(B03Tests.Teil(f, "LB_AUFTRAGVOM_KW").Text)
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABAD111") IsNot Nothing Then l.Offen("KABAD111").Close())
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABAD111")))
+        l.Dann(Sub()
+                   kw.Add(B03Tests.Teil(l.Offen("KABAD111"), "LB_AUFTRAGVOM_KW").Text)
+                   l.Offen("KABAD111").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal({"KW 1", " (KW 1)"}, kw)
+    End Sub
+
     ' KABKA111 (cost types) on a project without any: answered "Jetzt Anlegen", it copies the
     ' company's cost types (KASKOA) into the project as group A.
     <Fact>
