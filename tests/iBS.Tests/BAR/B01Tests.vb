@@ -438,8 +438,8 @@ Public Class B01Tests
     End Sub
 
     ' A one-message mail server on this machine: it answers the SMTP dialogue and hands back
-    ' what the client sent after DATA.
-    Private Shared Function Postfach(ByRef port As Integer) As Threading.Tasks.Task(Of String)
+    ' what the client sent after DATA; with ablehnen it refuses the recipient.
+    Private Shared Function Postfach(ByRef port As Integer, Optional ablehnen As Boolean = False) As Threading.Tasks.Task(Of String)
         Dim server As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         server.Start()
         port = CType(server.LocalEndpoint, Net.IPEndPoint).Port
@@ -459,6 +459,8 @@ Public Class B01Tests
                                                                 zeile = r.ReadLine()
                                                             End While
                                                             w.WriteLine("250 ok")
+                                                        ElseIf ablehnen AndAlso zeile.ToUpper.StartsWith("RCPT") Then
+                                                            w.WriteLine("550 unbekannt")
                                                         ElseIf zeile.ToUpper.StartsWith("QUIT") Then
                                                             w.WriteLine("221 tschuess")
                                                             Exit Do
@@ -505,6 +507,49 @@ Public Class B01Tests
             Assert.Contains("Gruss vom Bau", mail)
             Assert.Contains("B01 Anhang.txt", mail)
             Assert.Empty(l.Meldungen)
+        Finally
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
+        End Try
+    End Sub
+
+    ' AMAIL's F8 reports a mail that the server refuses.
+    <Fact>
+    Public Sub AMAIL_meldet_die_abgelehnte_Mail()
+        Dim port As Integer
+        Dim post = Postfach(port, True)
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('EMAIL', 'IBS', ?)",
+            "ABSENDER_ADRESSE=bau@firma.example" & Chr(27) & "ABSENDER_SMTP=127.0.0.1" & Chr(27) & "ABSENDER_PORT=" & port & Chr(27) & "ABSENDER_AUTH=F" & Chr(27))
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub()
+                       B03Tests.Teil(l.Haupt, "MAIL_AN").Value = "weg@kunde.example"
+                       B03Tests.Teil(l.Haupt, "MAIL_BETREFF").Value = "Rechnung B01"
+                       Klick(l.Haupt, "F8")
+                   End Sub)
+            l.Starte("AMAIL")
+            Assert.Contains(l.Meldungen, Function(m) m.Contains("Fehler beim Senden der eMail!"))
+        Finally
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
+        End Try
+    End Sub
+
+    ' AMAIL's F8 without a recipient says so and keeps the mail typed so far open.
+    <Fact>
+    Public Sub AMAIL_bleibt_ohne_Empfaenger_offen()
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('EMAIL', 'IBS', ?)", "ABSENDER_SMTP=127.0.0.1" & Chr(27))
+        Dim betreff As String = Nothing
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub()
+                       B03Tests.Teil(l.Haupt, "MAIL_BETREFF").Value = "Rechnung B01"
+                       Klick(l.Haupt, "F8")
+                   End Sub)
+            l.Dann(Sub() betreff = CStr(B03Tests.Teil(l.Haupt, "MAIL_BETREFF").Value))
+            l.Starte("AMAIL")
+            Assert.Contains(l.Meldungen, Function(m) m.Contains("keine Empfängeradresse"))
+            Assert.Equal("Rechnung B01", betreff)
         Finally
             Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'EMAIL' AND BENUTZER = 'IBS'")
         End Try
