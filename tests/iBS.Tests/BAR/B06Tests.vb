@@ -648,6 +648,34 @@ Public Class B06Tests
         Assert.Equal("Pumpe bestellt", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT NOTIZ FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = ?", oz).Rows(0)(0)))
     End Sub
 
+    ' KABAL220 switched to plain text (Optionen > Nur Text anzeigen) shows the long text of the
+    ' position KABEN220 stands on, one without an RTF long text too.
+    <Fact>
+    Public Sub Long_text_window_in_plain_text_shows_the_positions_long_text()
+        Dim l = ImProjekt("KABEN220")
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABPOS SET LANG = 'Beton C25/30 liefern und einbauen' WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = '   :   :   :   :  1:      10:   '")
+        Dim vor As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KABEN220' AND BENUTZER = 'IBS'")
+        Dim drvor As String = If(vor.Rows.Count = 0, "", CStr(vor.Rows(0)(0)))
+        GL.UFModule.PutItemID(drvor, "tsm_ANZ_LT", "T")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'KABEN220' AND BENUTZER = 'IBS'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABEN220', 'IBS', ?)", drvor)
+        Dim gezeigt As String = Nothing
+        ZurErstenPosition(l)
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABAL220"), "tsm_TEXT"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABAL220")
+                   gezeigt = CStr(B03Tests.Teil(f, "H_LANG").Value)
+                   CType(B03Tests.Teil(f, "tsm_TEXT"), ToolStripMenuItem).PerformClick()
+                   f.Dispose()
+               End Sub)
+        l.Dann(Sub()
+                   CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_ANZ_LT"), ToolStripMenuItem).Checked = False
+                   l.Offen("KABEN220").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("Beton C25/30 liefern und einbauen", gezeigt)
+    End Sub
+
     ' KABLT113 (long text editor) opened from KABEN220's long text entry (tsm_LANG, RTF mode) on
     ' position 01.0010: the text confirmed with F8 comes back to KABEN220, which saves it as the
     ' position's RTF long text.

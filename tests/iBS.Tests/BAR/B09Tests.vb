@@ -584,6 +584,26 @@ Public Class B09Tests
         Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRNAE = ?", "B09T", "0003A1").Rows.Count)
     End Sub
 
+    ' KABME310's address list (KABAD310) shows each line's result with three decimals, as
+    ' KABME310 writes it (1234,5 as "1.234,500"), and a result of 0 blank.
+    <Fact>
+    Public Sub Address_list_shows_the_lines_results_with_three_decimals()
+        Dim l As New B03Tests.Lauf
+        Dim erg As New List(Of String)
+        Menue(l, "tsm_KABAD310")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B09T', '0001A1', '   :   :   :   :  1:      10:   ', '02', 91, '1234,5', 1234.5, 3)")
+        l.Dann(Sub()
+                   Dim liste = CType(B03Tests.Teil(l.Offen("KABAD310"), "ADANZ"), UltraGrid)
+                   For Each adresse In {"0001A1", "0002A1"}
+                       erg.Add(CStr(liste.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("ADR").Value).Trim = adresse).Cells("ERG").Value))
+                   Next
+               End Sub)
+        l.Dann(Sub() l.Offen("KABAD310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal({"1.234,500", ""}, erg)
+    End Sub
+
     ' A second position (01.0020 Putz) with a line 0003A1 on sheet 02, for the address list's
     ' hand-back to KABME310.
     Private Shared Sub Putz()
