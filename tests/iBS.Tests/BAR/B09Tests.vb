@@ -418,6 +418,53 @@ Public Class B09Tests
         Assert.Equal(5D, CDec(zeilen.Rows(1)("ERG")))
     End Sub
 
+    ' KAB21310's address column: a one-digit address typed into a line ("5") is not plausible; the
+    ' code's message comes and the line keeps its address.
+    <Fact>
+    Public Sub Formula_entry_refuses_a_one_digit_address_and_keeps_the_lines_address()
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        Dim vorher As String = "", nachher As String = "", fehler As String = ""
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value) = Position)
+                   B03Tests.Teil(f, "TERM").Value = "#21"
+                   Taste(B03Tests.Teil(f, "TERM"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim foein = CType(B03Tests.Teil(l.Offen("KAB21310"), "FOEIN"), UltraGrid)
+                   foein.ActiveRow = foein.Rows(0)
+                   foein.ActiveCell = foein.Rows(0).Cells("ADR")
+                   vorher = CStr(foein.Rows(0).Cells("ADR").Value)
+                   foein.PerformAction(UltraGridAction.EnterEditMode)
+                   foein.Controls.OfType(Of DataGridView).First.EditingControl.Text = "5"
+                   Try
+                       foein.PerformAction(UltraGridAction.ExitEditMode)
+                   Catch ex As Exception
+                       fehler = ex.Message
+                   End Try
+                   nachher = CStr(foein.Rows(0).Cells("ADR").Value)
+               End Sub)
+        l.Dann(Sub() l.Offen("KAB21310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("", fehler)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Die eingegebene Adresse '5' ist nicht plausibel!"))
+        Assert.NotEqual("", vorher)
+        Assert.Equal(vorher, nachher)
+    End Sub
+
     ' Formula 22 (cross section from coordinates, KAB21310): the outline (0|12) (0|16) (2|16) (2|12)
     ' back to (0|12) gives the area 8 with F5; the graphics button opens KABGR310, which at once
     ' draws the figure above the Bezugshöhe 11 (the lowest Y less 1), names that area and, with
