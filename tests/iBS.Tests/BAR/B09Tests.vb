@@ -418,6 +418,48 @@ Public Class B09Tests
         Assert.Equal(5D, CDec(zeilen.Rows(1)("ERG")))
     End Sub
 
+    ' Formula 21 with two decimals set for the project (NK2_RUND): each leg of the polyline (0|0)
+    ' (1|1) (2|2) (3|3) is rounded to two places, so the length written with the closing line is
+    ' 3 * 1,41.
+    <Fact>
+    Public Sub Formula_21_rounds_each_leg_of_a_polyline_to_the_projects_decimals()
+        Aufmass("NK2_RUND=T")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value) = Position)
+                   B03Tests.Teil(f, "TERM").Value = "#21"
+                   Taste(B03Tests.Teil(f, "TERM"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAB21310")
+                   Dim zeilen = CType(B03Tests.Teil(f, "FOEIN"), UltraGrid).Rows
+                   For Each z In {({0, "0", "0", "1", "1"}), ({1, "2", "2", "3", "3"}), ({2, "3", "3", "", ""})}
+                       For w = 1 To 4
+                           zeilen(CInt(z(0))).Cells("WE" & (w + 1)).Value = z(w)
+                       Next
+                   Next
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim satz As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT ERG, RZ3 FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND FORMEL = 21 ORDER BY ADRESSE", "B09T")
+        Assert.Equal(3, satz.Rows.Count)
+        Assert.Equal("=", CStr(satz.Rows(2)("RZ3")))
+        Assert.Equal(4.23D, CDec(satz.Rows(2)("ERG")))
+    End Sub
+
     ' KAB21310's address column: a one-digit address typed into a line ("5") is not plausible; the
     ' code's message comes and the line keeps its address.
     <Fact>
