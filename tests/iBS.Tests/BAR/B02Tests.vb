@@ -539,6 +539,35 @@ Public Class B02Tests
         Assert.Single(Positionen().Rows.Cast(Of DataRow))
     End Sub
 
+    ' KABRA710 with "Projektdaten" unticked and a new project number that exists with one of the
+    ' archived positions: the positions are read into it, the one it already holds is refused
+    ' and those after it are still written.
+    <Fact>
+    Public Sub KABRA710_NurPositionen_InVorhandenesProjekt_SchreibtDieFehlenden()
+        Projekt()
+        Projekt("B02N")
+        Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT) VALUES (1, 'B02T', '   :   :   :   :  1:      10:   ', 'F', 'Beton')")
+        Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT) VALUES (1, 'B02T', '   :   :   :   :  1:      20:   ', 'F', 'Stahl')")
+        Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT) VALUES (1, 'B02N', '   :   :   :   :  1:      10:   ', 'F', 'alt')")
+        For Each z In If(IO.Directory.Exists("/tmp/ibs-archiv"), IO.Directory.GetFiles("/tmp/ibs-archiv", "B02?_*.zip"), {})
+            IO.File.Delete(z)
+        Next
+        Dim a As New Sitzung(Function(t) "F1")
+        a.Dann(Sub(f) KlickeMarke(f, "PRANZ", "NUMMER", "B02T", "MARK"))
+        a.Dann(Sub(f) Klick(B03Tests.Teil(f, "F8")))
+        a.Starte("KABAR700")
+        Dim r2 As New Sitzung(Function(t) "F1")
+        r2.Dann(Sub(f) KlickeMarke(f, "ARANZ", "BEZ", "B02T_", "MAR"))
+        r2.Dann(Sub(f)
+                    B03Tests.Teil(f, "PROJEKT").Value = "B02N"
+                    CType(B03Tests.Teil(f, "CB_PRO"), CheckBox).Checked = False
+                    f.ActiveControl = CType(B03Tests.Teil(f, "F8"), Control)
+                    Klick(B03Tests.Teil(f, "F8"))
+                End Sub)
+        r2.Starte("KABRA710")
+        Assert.Equal({"alt", "Stahl"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02N' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray)
+    End Sub
+
     ' KABAR700 with "Löschstatus" (tsb_LOE): the projects whose status is the company's deletable
     ' one (KASPST LOESCHEN = T) are marked and "delete after archiving" is ticked; F8 archives
     ' them and deletes those without a delete lock (LOESCHSPERRE).
