@@ -102,7 +102,7 @@ Partial Friend Class KABAD111
 
                 ' Weeks start on Monday, and week 1 is the first week with at least four days in
                 ' the new year.
-                KW = (New DateTime(JJ, MM, TT).AddDays(3 - (CInt(New DateTime(JJ, MM, TT).DayOfWeek) + 6) Mod 7).DayOfYear - 1) \ 7 + 1
+                KW = KalenderWoche(New DateTime(JJ, MM, TT))
                 LB_AUFTRAGVOM_KW.Visible = True
                 ' This label shows "KW 7" for week 7. The two construction labels show " (KW 7)"
                 ' instead.
@@ -164,7 +164,7 @@ Partial Friend Class KABAD111
                 Dim MM As Integer = iBSDate(BAUBEGINN.Value).ToString.Substring(3, 2)
                 Dim TT As Integer = iBSDate(BAUBEGINN.Value).ToString.Substring(0, 2)
 
-                KW = (New DateTime(JJ, MM, TT).AddDays(3 - (CInt(New DateTime(JJ, MM, TT).DayOfWeek) + 6) Mod 7).DayOfYear - 1) \ 7 + 1
+                KW = KalenderWoche(New DateTime(JJ, MM, TT))
                 LB_BAUBEGINN_KW.Visible = True
                 LB_BAUBEGINN_KW.Text = " (KW " & KW & ")"
             Catch ex As Exception
@@ -224,7 +224,7 @@ Partial Friend Class KABAD111
                 Dim MM As Integer = iBSDate(BAUENDE.Value).ToString.Substring(3, 2)
                 Dim TT As Integer = iBSDate(BAUENDE.Value).ToString.Substring(0, 2)
 
-                KW = (New DateTime(JJ, MM, TT).AddDays(3 - (CInt(New DateTime(JJ, MM, TT).DayOfWeek) + 6) Mod 7).DayOfYear - 1) \ 7 + 1
+                KW = KalenderWoche(New DateTime(JJ, MM, TT))
                 LB_BAUENDE_KW.Visible = True
                 LB_BAUENDE_KW.Text = " (KW " & KW & ")"
             Catch ex As Exception
@@ -479,5 +479,10 @@ Partial Friend Class KABAD111
         End If
 
     End Sub
+
+    ''' <summary>Week of the year: weeks start on Monday, week 1 is the first with at least four days in the new year.</summary>
+    Private Shared Function KalenderWoche(ByVal Tag As Date) As Integer
+        Return (Tag.AddDays(3 - (CInt(Tag.DayOfWeek) + 6) Mod 7).DayOfYear - 1) \ 7 + 1
+    End Function
 
 End Class

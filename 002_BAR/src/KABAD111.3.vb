@@ -151,7 +151,7 @@ Partial Class KABAD111
 				' Weeks start on Monday, and week 1 is the first week with at least four days in
 				' the new year. For example, 24.03.2025 gives KW 13, because week 1 starts on
 				' 30.12.2024.
-				myWOY = (New Date(jahr, monat, tag).AddDays(3 - (CInt(New Date(jahr, monat, tag).DayOfWeek) + 6) Mod 7).DayOfYear - 1) \ 7 + 1
+				myWOY = KalenderWoche(New Date(jahr, monat, tag))
 				LB_AUFTRAGVOM_KW.Visible = True
 				LB_AUFTRAGVOM_KW.Text = " (KW " & myWOY & ")"
 			Catch ex As Exception
@@ -177,7 +177,7 @@ Partial Class KABAD111
 				Dim jahr As Integer = iBSDate(BAUBEGINN.Value).ToString.Substring(6, 4)
 				Dim monat As Integer = iBSDate(BAUBEGINN.Value).ToString.Substring(3, 2)
 				Dim tag As Integer = iBSDate(BAUBEGINN.Value).ToString.Substring(0, 2)
-				myWOY = (New Date(jahr, monat, tag).AddDays(3 - (CInt(New Date(jahr, monat, tag).DayOfWeek) + 6) Mod 7).DayOfYear - 1) \ 7 + 1
+				myWOY = KalenderWoche(New Date(jahr, monat, tag))
 				LB_BAUBEGINN_KW.Visible = True
 				LB_BAUBEGINN_KW.Text = " (KW " & myWOY & ")"
 			Catch ex As Exception
@@ -203,7 +203,7 @@ Partial Class KABAD111
 				Dim jahr As Integer = iBSDate(BAUENDE.Value).ToString.Substring(6, 4)
 				Dim monat As Integer = iBSDate(BAUENDE.Value).ToString.Substring(3, 2)
 				Dim tag As Integer = iBSDate(BAUENDE.Value).ToString.Substring(0, 2)
-				myWOY = (New Date(jahr, monat, tag).AddDays(3 - (CInt(New Date(jahr, monat, tag).DayOfWeek) + 6) Mod 7).DayOfYear - 1) \ 7 + 1
+				myWOY = KalenderWoche(New Date(jahr, monat, tag))
 				LB_BAUENDE_KW.Visible = True
 				LB_BAUENDE_KW.Text = " (KW " & myWOY & ")"
 			Catch ex As Exception
