@@ -51,6 +51,7 @@ Partial Public Class KAL268
 
     Select Case e.KeyValue
       Case Keys.Space
+        If EKANZ.ActiveRow Is Nothing Then Exit Sub
         ' The mark is inverted directly, so each press of Space flips the active row once.
         If EKANZ.ActiveRow.Cells("MAR").Value = True Then
           EKANZ.ActiveRow.Cells("MAR").Value = False
@@ -288,10 +289,17 @@ Partial Public Class KAL268
 
 #Region "Mouse Enter/Leave"
 
+    Private _FTAfett As Font
+
+    Private Function FettFont() As Font
+      If _FTAfett Is Nothing Then _FTAfett = New Font(FTAfx, 8, FontStyle.Bold)
+      Return _FTAfett
+    End Function
+
     Private Sub F2_MouseEnter(sender As Object, e As EventArgs) Handles F2.MouseEnter
       F2.ForeColor = FTAbs
       ' Hovering also moves the focus to the button, besides showing it in bold 8 pt.
-      F2.Font = New Font(FTAfx, 8, FontStyle.Bold)
+      F2.Font = FettFont()
       F2.Focus()
     End Sub
 
@@ -302,7 +310,7 @@ Partial Public Class KAL268
 
     Private Sub F5_MouseEnter(sender As Object, e As EventArgs) Handles F5.MouseEnter
       F5.ForeColor = FTAbs
-      F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+      F5.Font = FettFont()
       F5.Focus()
     End Sub
 
@@ -313,7 +321,7 @@ Partial Public Class KAL268
 
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
       F7.ForeColor = FTAbs
-      F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+      F7.Font = FettFont()
       F7.Focus()
     End Sub
 
@@ -324,7 +332,7 @@ Partial Public Class KAL268
 
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
       F8.ForeColor = FTAbs
-      F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+      F8.Font = FettFont()
       F8.Focus()
     End Sub
 
