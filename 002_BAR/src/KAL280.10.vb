@@ -421,8 +421,12 @@ Partial Public Class KAL280
                         If BIANZ.ActiveRow.Cells("DRU").Value = True Then
                             BIANZ.ActiveRow.Cells("DRU").Value = False
                             BIANZ.ActiveRow.Cells("BCC").Value = False
+                            BIANZ.ActiveRow.Selected = False
+                            BIANZ.ActiveRow.Appearance.BackColor = BAR_Global.POANZ_FARBE_H1
                         Else
                             BIANZ.ActiveRow.Cells("DRU").Value = True
+                            BIANZ.ActiveRow.Selected = True
+                            BIANZ.ActiveRow.Appearance.BackColor = Color.Aqua
                         End If
                     End If
 
@@ -430,7 +434,7 @@ Partial Public Class KAL280
                         'Nur in der Spalte umschalten
                         If BIANZ.ActiveRow.Cells("BCC").Value = True Then
                             BIANZ.ActiveRow.Cells("BCC").Value = False
-                        Else
+                        ElseIf BIANZ.ActiveRow.Cells("mai").Value <> "" Then
                             BIANZ.ActiveRow.Cells("BCC").Value = True
                         End If
                     End If

@@ -391,12 +391,13 @@ PFAD_START:
             Case Keys.Space
                 If GOANZ.ActiveRow.Cells("MAR").Value = True Then
                     GOANZ.ActiveRow.Cells("MAR").Value = False
+                    GOANZ.ActiveRow.Appearance.BackColor = POANZ_FARBE_H1
                 Else
                     GOANZ.ActiveRow.Cells("MAR").Value = True
+                    GOANZ.ActiveRow.Appearance.BackColor = Color.Aqua
                 End If
-                ' Toggles the row selection together with the mark. Handled stops the grid from
-                ' acting on the space key itself. Unlike a click, this path leaves the back colour
-                ' as it is.
+                ' Toggles the row selection together with the mark, as a click does. Handled stops
+                ' the grid from acting on the space key itself.
                 GOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ToggleRowSel, False, False)
                 e.Handled = True
         End Select

@@ -144,16 +144,20 @@ Partial Public Class KAL280
                 Me.GWANZ.PerformAction(UltraGridAction.NextCellByTab, True, True)
                 e.Handled = True
             Case Keys.End
-            ' Space only flips DRU and moves on to the next cell. Unlike a click, it leaves
-            ' selection, row colour and bidder loading unchanged.
+            ' Space flips DRU with selection and row colour, as a click does, and moves on to the
+            ' next cell. Unlike a click, it leaves the bidders unloaded.
             Case Keys.Space
                 If GWANZ.ActiveRow IsNot Nothing Then
                     ' DRU always holds a Boolean here, because every row is added with a value for
                     ' it.
                     If GWANZ.ActiveRow.Cells("DRU").Value = True Then
                         GWANZ.ActiveRow.Cells("DRU").Value = False
+                        GWANZ.ActiveRow.Selected = False
+                        GWANZ.ActiveRow.Appearance.BackColor = POANZ_FARBE_H1
                     Else
                         GWANZ.ActiveRow.Cells("DRU").Value = True
+                        GWANZ.ActiveRow.Selected = True
+                        GWANZ.ActiveRow.Appearance.BackColor = Color.Aqua
                     End If
                 End If
                 Me.GWANZ.PerformAction(UltraGridAction.NextCellByTab, False, False)
