@@ -357,13 +357,13 @@ Partial Public Class KAL280
                 e.Layout.Override.ActiveCellRowSelectorAppearance.ForeColor = Color.Blue
                 e.Layout.Override.CellClickAction = Infragistics.Win.UltraWinGrid.CellClickAction.CellSelect
 
-                GWANZ.DisplayLayout.SelectionOverlayBorderColor = Color.DarkBlue
-                GWANZ.DisplayLayout.SelectionOverlayBorderThickness = ActiveCellBorderThickness
-                GWANZ.DisplayLayout.SelectionOverlayColor = SystemColors.Highlight
+                UGANZ.DisplayLayout.SelectionOverlayBorderColor = Color.DarkBlue
+                UGANZ.DisplayLayout.SelectionOverlayBorderThickness = ActiveCellBorderThickness
+                UGANZ.DisplayLayout.SelectionOverlayColor = SystemColors.Highlight
 
-                GWANZ.DisplayLayout.Override.HotTrackCellAppearance.ForeColor = Color.DarkBlue
-                GWANZ.DisplayLayout.Override.HotTrackCellAppearance.BackColor = Color.LightBlue
-                GWANZ.DisplayLayout.Override.DefaultRowHeight = 25
+                UGANZ.DisplayLayout.Override.HotTrackCellAppearance.ForeColor = Color.DarkBlue
+                UGANZ.DisplayLayout.Override.HotTrackCellAppearance.BackColor = Color.LightBlue
+                UGANZ.DisplayLayout.Override.DefaultRowHeight = 25
 
                 ' Gruppiere Spalten
                 '===================
@@ -458,7 +458,7 @@ Partial Public Class KAL280
             Dim Band As UltraGridBand
             Dim Override As UltraGridOverride
 
-            For Each Band In Me.GWANZ.DisplayLayout.Bands
+            For Each Band In Me.UGANZ.DisplayLayout.Bands
 
                 Override = Band.Override
 
