@@ -244,6 +244,7 @@ Partial Public Class KAL280
             Dim st As New StackTrace()
             Dim einMerker As New Fehlermeldung(st, ex, False, "")
             L_ENDE()
+            Exit Sub
         Finally
             objCommand.Dispose()
         End Try
