@@ -89,8 +89,10 @@ Partial Class KAL280
 
             If tsm_HSTU.Checked = True Then
                 Call PutItemID(VG, "NeueSeite", "T")
+                Call PutItemID(VG, "Mit_SWJ", "F")
             ElseIf tsm_JSTU.Checked = True Then
                 Call PutItemID(VG, "Mit_SWJ", "T")
+                Call PutItemID(VG, "NeueSeite", "F")
             Else
                 Call PutItemID(VG, "NeueSeite", "F")
                 Call PutItemID(VG, "Mit_SWJ", "F")
