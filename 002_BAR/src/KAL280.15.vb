@@ -495,6 +495,7 @@ Partial Public Class KAL280
             Dim iSR As StreamReader = New StreamReader(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST")
 
             Dim STXTVOR As String = iSR.ReadToEnd
+            iSR.Close()
             If STXTVOR.ToLower.IndexOf("table:anschreiben") >= 0 Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Sie haben als Druckoption 'Mit Anschreiben' deaktiviert.")
@@ -606,6 +607,29 @@ Partial Public Class KAL280
 
                     End If
                 Next
+                If anzdru = 0 Then
+                    ASKText = ""
+                    PutItemID(ASKText, "T0", "Sie haben kein Gewerk markiert.")
+                    PutItemID(ASKText, "T1", "")
+                    PutItemID(ASKText, "T2", "")
+                    PutItemID(ASKText, "T3", "")
+                    PutItemID(ASKText, "T4", "")
+                    PutItemID(ASKText, "T5", "")
+
+                    PutItemID(ASKText, "B0", "OK")
+                    PutItemID(ASKText, "B1", "")
+                    PutItemID(ASKText, "B2", "")
+                    PutItemID(ASKText, "B3", "")
+                    PutItemID(ASKText, "B4", "")
+                    PutItemID(ASKText, "B5", "")
+
+                    PutItemID(ASKText, "BI", "I")
+                    DollarStatus = 0
+                    ASK()
+
+                    GWANZ.Focus()
+                    Exit Sub
+                End If
                 ' With exactly one package the rows are left as they are and printed in one run.
                 If anzdru = 1 Then
                     L_ABLAUF()
@@ -643,7 +667,7 @@ Partial Public Class KAL280
                 L_ABLAUF()
             End If
         Catch ex As Exception
-
+            Dim Fehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
         End Try
 
     End Sub
