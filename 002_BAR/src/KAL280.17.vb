@@ -345,6 +345,7 @@ Partial Public Class KAL280
             Catch ex As Exception
 
                 Dim FM As New Fehlermeldung(New StackTrace(), ex, False, "")
+                Exit Sub
 
             Finally
 
@@ -497,6 +498,7 @@ Partial Public Class KAL280
             Catch ex As Exception
 
                 Dim FM As New Fehlermeldung(New StackTrace(), ex, False, "")
+                Exit Sub
 
             Finally
 
@@ -885,6 +887,9 @@ Partial Public Class KAL280
             PROGRAMM_INFO = iBSStr(GetItemID(DRVOR, "INFO")).Trim() & "\" & iBSStr(PGM(0)).Trim()
 
         Catch ex As Exception
+
+            Dim FM As New Fehlermeldung(New StackTrace(), ex, False, "")
+            Exit Sub
 
         Finally
 
