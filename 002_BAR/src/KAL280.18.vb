@@ -368,14 +368,14 @@ Partial Public Class KAL280
                     End If
 
 
-                    ' Starts at 0, which the query never returns, so the first row is always
-                    ' taken. Only adjacent repeats are skipped because rows are sorted by SUMME,
-                    ' not SUB: 12,12,7 gives 12,7, but 12,7,12 keeps all three.
+                    ' Each subcontractor is taken once, at its lowest bid, because rows are
+                    ' sorted by SUMME: 12,7,12 gives 12,7.
                     Dim SUB_ALT = 0
+                    Dim SUB_GES As New System.Collections.Generic.HashSet(Of Integer)
 
                     For t = 0 To dtKABGOZ.Rows.Count - 1
 
-                        If SUB_ALT = iBSInt(dtKABGOZ.Rows(t).Item("SUB")) Then
+                        If Not SUB_GES.Add(iBSInt(dtKABGOZ.Rows(t).Item("SUB"))) Then
                             Continue For
                         End If
 
@@ -666,6 +666,13 @@ Partial Public Class KAL280
         End If
     End Sub
 
+    Private _FTAfett As Font
+
+    Private Function FettFont() As Font
+        If _FTAfett Is Nothing Then _FTAfett = New Font(FTAfx, 8, FontStyle.Bold)
+        Return _FTAfett
+    End Function
+
     ''' <summary>
     ''' Hover highlight in bold with FTAbs; entering also moves focus to the button. MouseLeave
     ''' restores FTAbi and FTAf0.
@@ -673,7 +680,7 @@ Partial Public Class KAL280
     Private Sub F5_MouseEnter(sender As Object, e As EventArgs) Handles F5.MouseEnter
 
         F5.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = FettFont()
 
         F5.Focus()
 
@@ -689,7 +696,7 @@ Partial Public Class KAL280
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
 
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = FettFont()
 
         F7.Focus()
 
@@ -705,7 +712,7 @@ Partial Public Class KAL280
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
 
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = FettFont()
 
         F8.Focus()
 
