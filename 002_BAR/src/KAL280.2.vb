@@ -76,6 +76,7 @@ Partial Public Class KAL280
                 GWANZ.Focus()
                 Exit Sub
             End If
+            If BIETER.Value = "·" Or BIETER.Value = " " Then BIETER.Value = ""
             Try
                 ' One bidder row with BCC set switches to a single run per marked trade with
                 ' address 0. The dot only makes BIETER non-empty, so the count below is fixed at
@@ -146,6 +147,12 @@ Partial Public Class KAL280
                 L_DEF_TAB()
                 GOANZ.Hide()
                 BIANZ.Show()
+                L_PB_ANZ("AUS", 0)
+                Cursor.Current = Cursors.Default
+                drucken_aktiv = False
+                F7.Text = "F7: Ende"
+                F8.Text = "F8: OK"
+                iBS_SetStatusText("")
                 Exit Sub
             End If
 
@@ -206,10 +213,9 @@ Partial Public Class KAL280
             Next
 
             For Each zeile As UltraGridRow In BIANZ.Rows
-                ' Steps once per row, whether marked or not. The bar was sized with the marked
-                ' count, e.g. 10 rows with 3 marked give 10 steps against a count of 3.
-                UPB.PerformStep()
+                ' Steps once per marked row, matching the marked count the bar was sized with.
                 If zeile.Cells("DRU").Value = True Then
+                    UPB.PerformStep()
                     DollarStatus = 0
                     L_LESE_AD(zeile.Cells("BNR").Value, "BI")
                     Me.Refresh()
@@ -220,6 +226,10 @@ Partial Public Class KAL280
                     For Each zeile2 As UltraGridRow In GWANZ.Rows
                         If zeile2.Cells("DRU").Value = True Then
                             L_DRUCKEN(zeile2.Cells("GNR").Value, zeile2.Cells("BEZ").Value, iBSInt(zeile.Cells("BNR").Value))
+                            If DollarStatus < 0 Then
+                                DollarStatus = 0
+                                Exit Sub
+                            End If
                             ' L_BILI follows each trade only in this bidder loop. The extra
                             ' address loop above does not call it.
                             L_BILI(zeile2.Cells("GNR").Value, zeile2.Cells("BEZ").Value)

@@ -196,6 +196,7 @@ Startpos:
                         L_PB_ANZ("AUS", 0)
                         Cursor.Current = Cursors.Default
                         L_ENDE()
+                        DollarStatus = -1
                         Exit Sub
                     End If
                 End If
