@@ -147,6 +147,10 @@ Startpos:
             DollarStatus = 0
 
             ASK()
+
+            DollarStatus = -1
+
+            Exit Sub
         Finally
             CMD.Dispose()
         End Try
@@ -198,6 +202,8 @@ Startpos:
                         L_ENDE()
                         DollarStatus = -1
                         Exit Sub
+                    Else
+                        drucken_aktiv = True
                     End If
                 End If
 
