@@ -368,7 +368,7 @@ Partial Public Class KAL280
                 ' unreadable template file does not stop the remaining settings from loading.
                 Try
                     Dim gew2 As String()
-                    gew2 = DD_DV.Value.split("-->")
+                    gew2 = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
                     ' Only the first part of the selected value names the file, read as
                     ' DRUCKVORLAGEN\<name>.LST. For example, the default "KAL280_STD" reads
                     ' DRUCKVORLAGEN\KAL280_STD.LST.

@@ -342,7 +342,7 @@ Partial Public Class KAL280
         Try
             ' The first part of the selected template value names the .LST file that receives the
             ' comment.
-            Dim DVArray() As String = DD_DV.Value.split("-->")
+            Dim DVArray() As String = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
             Dim LLKom As New GL.LLKommentar
             Dim dummy As String = ""
             ' Assigning Now to a String formats it with the current culture. The substrings assume

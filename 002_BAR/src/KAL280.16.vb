@@ -73,7 +73,7 @@ Partial Public Class KAL280
     Dim DV() As String
     ' DV(0) is used both in the question and as the .LST file name, so the user confirms the same
     ' template that gets written.
-    DV = DD_DV.Value.split("-->")
+    DV = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
     ' The fixed position 337 and width 160 must match the designer layout of DRUVOR_KOM. If the
     ' form layout changes, these numbers must change with it.
     DRUVOR_KOM.Location = New Point(337, DRUVOR_KOM.Location.Y)

@@ -24,7 +24,7 @@ Partial Public Class KAL280
 
         Dim ss() As String, Pfad As String, Rückmeldung As Integer, F As Integer, Anzahl As Integer, Status_Beendet_Druck As Boolean
         ' The first part of the selected entry gives the .LST file name in DRUCKVORLAGEN.
-        ss = DD_DV.Value.split("-->")
+        ss = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
         Pfad = DRUCKVORLAGEN & "\" & ss(0) & ".LST"
         ' If the template file is missing, only a warning is shown and nothing is printed.
         If Not IO.File.Exists(Pfad) Then
@@ -300,7 +300,7 @@ Partial Public Class KAL280
 
         ' Only dtGW's rows are removed; its columns stay.
         dtGW.Clear()
-        ausgewählte_Vorlage = DD_DV.Value.split("-->")
+        ausgewählte_Vorlage = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
 
         Try
 

@@ -107,7 +107,7 @@ Partial Public Class KAL280
                 prozessart = GL.LLAufruf.CLSAusgabeFormat.Drucker
             End If
             GL.iBSVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN
-            Dim innenbez() As String = DD_DV.Value.split("-->")
+            Dim innenbez() As String = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
             ' The first piece of the split selection names the .LST template in DRUCKVORLAGEN.
             Dim strVorlage As String = DRUCKVORLAGEN & "\" & innenbez(0) & ".LST"
 
@@ -195,23 +195,24 @@ Partial Public Class KAL280
                 ' Builds a timestamp of the form yyyy_MM_dd__HH_mm_ss by zero-padding single-digit
                 ' parts, so archive files sort by time.
                 Dim n As Integer = 0
+                Dim jetzt As DateTime = DateTime.Now
 
-                Dim mstr As String = DateTime.Now.Month
+                Dim mstr As String = jetzt.Month
                 n = mstr.Length
                 If n = 1 Then mstr = 0 & mstr
-                Dim dstr As String = DateTime.Now.Day
+                Dim dstr As String = jetzt.Day
                 n = dstr.Length
                 If n = 1 Then dstr = 0 & dstr
-                Dim hstr As String = DateTime.Now.Hour
+                Dim hstr As String = jetzt.Hour
                 n = hstr.Length
                 If n = 1 Then hstr = 0 & hstr
-                Dim minstr As String = DateTime.Now.Minute
+                Dim minstr As String = jetzt.Minute
                 n = minstr.Length
                 If n = 1 Then minstr = 0 & minstr
-                Dim sstr As String = DateTime.Now.Second
+                Dim sstr As String = jetzt.Second
                 n = sstr.Length
                 If n = 1 Then sstr = 0 & sstr
-                Dim strZeitStempel As String = DateTime.Now.Year & "_" & mstr & "_" & dstr & "__" & hstr & "_" & minstr & "_" & sstr
+                Dim strZeitStempel As String = jetzt.Year & "_" & mstr & "_" & dstr & "__" & hstr & "_" & minstr & "_" & sstr
                 If tsm_BIEBA.Checked = True Then
                     ' Dots are removed from the bidder name before it goes into the file name.
                     Dim gcn = bi_name1.Replace(".", "")
@@ -295,7 +296,6 @@ Partial Public Class KAL280
                         strEmailBetreff = "Preisanfrage: " & GLModule.iBSStr(PROJEKT_NR).Trim() & " - " & GLModule.iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim()
                         Emailversand.EmailBetreff = strEmailBetreff
 
-                        Emailversand.EmailText = System.IO.File.ReadAllText(PfadnameMail)
                         ' If the cover letter text cannot be read, a warning is shown and the mail
                         ' is sent without body text.
                         Try

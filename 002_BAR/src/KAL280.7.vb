@@ -481,9 +481,8 @@ Partial Public Class KAL280
             End If
 
             Try
-                ' aVon_im(0) is the text before the first '-'. A template name containing '-'
-                ' builds a shorter path.
-                Dim aVon_im As String() = DD_DV.Value.split("-->")
+                ' aVon_im(0) is the template name, the text before "-->".
+                Dim aVon_im As String() = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
                 Call LLKOMMENTAR.LeseKommentar(BAR_Global.DRUCKVORLAGEN & "\" & aVon_im(0) & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
             Catch ex As Exception
 
@@ -506,7 +505,7 @@ Partial Public Class KAL280
         DRUVOR_KOM.Text = ""
         Dim LLKOMMENTAR As New LLKommentar
         Try
-            Dim aVon_im As String() = DD_DV.Value.split("-->")
+            Dim aVon_im As String() = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
 
             Call LLKOMMENTAR.LeseKommentar(BAR_Global.DRUCKVORLAGEN & "\" & aVon_im(0) & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
 
