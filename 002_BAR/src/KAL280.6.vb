@@ -44,6 +44,8 @@ Partial Public Class KAL280 ' aus katalog
                 End If
             End With
         Catch ex As Exception
+            Dim objHF1 As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
         End Try
@@ -197,6 +199,7 @@ Partial Public Class KAL280 ' aus katalog
                 Startrow = LLDRUCK.Tables("POSITION").NewRow
                 Startrow("GRUPPE") = "330"
                 '==============================================
+            ElseIf idx = 6 Then
             ElseIf idx = 7 Then
                 '==============================================
                 Startrow = LLDRUCK.Tables("POSITION").NewRow
@@ -647,7 +650,7 @@ Partial Public Class KAL280 ' aus katalog
             start_s3 = start_s4 & "." & start_s3
         End If
         '-----------------------------------------------------------------------------------------------------------------------------
-        Startrow("GRUPPE") = "130"
+        Startrow("GRUPPE") = "230"
         Startrow("OZ") = start_s3
         Startrow("KURZTEXT") = start_t3
         '-----------------------------------------------------------------------------------------------------------------------------
