@@ -63,9 +63,10 @@ Partial Public Class KAL280
                 daKABPRI.SelectCommand = cmdKABPRI
                 dtKABPRI = New DataTable
                 daKABPRI.Fill(dtKABPRI)
-                ' The new NUMMER is the number of bidders already on the project plus one. With
-                ' three rows it becomes 4.
-                Dim _nr As Integer = dtKABPRI.Rows.Count + 1
+                ' The new NUMMER is one above the highest NUMMER already on the project. With
+                ' rows numbered 1, 2 and 5 it becomes 6.
+                Dim _nr As Integer = 1
+                If dtKABPRI.Rows.Count > 0 Then _nr = iBSInt(dtKABPRI.Rows(dtKABPRI.Rows.Count - 1)("NUMMER")) + 1
                 Dim NewRow As DataRow = dtKABPRI.NewRow()
                 NewRow("FIRMA") = PR_FIRMA
                 NewRow("PROJEKT") = PROJEKT_NR
@@ -117,6 +118,7 @@ Partial Public Class KAL280
             End If
         Catch ex As Exception
             Dim objHF1 As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdKABPOA Is Nothing Then cmdKABPOA.Dispose()
         End Try
