@@ -394,6 +394,13 @@ Partial Public Class KAL280
                 row.Cells("DRU").Value = False
             End If
         Next
+        If tsm_GW_VOR.Checked Then
+            B_GW.Image = My.Resources.del_16
+            B_GWMerker = "-"
+        Else
+            B_GW.Image = My.Resources.opts_16
+            B_GWMerker = "+"
+        End If
         ' Reopens the options menu, so the user can keep choosing without opening it again.
         tsm_OPTIONEN.ShowDropDown()
     End Sub
