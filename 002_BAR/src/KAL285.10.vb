@@ -108,7 +108,7 @@ Partial Public Class KAL285
             Case 13
                 CB_PDF.Focus()
             Case 38
-                CB_EP_MA.Focus()
+                CB_EP0.Focus()
             Case 39
 
             Case 40
@@ -457,8 +457,8 @@ Partial Public Class KAL285
     ''' </summary>
     Private Sub L_LESE_TL(ByVal _oz As String, ByVal _tl As Integer, ByRef _tlf As Decimal, ByRef _tll As Decimal)
         _tlf = 1 : _tll = 1
+        Dim OdbcCmd As New Odbc.OdbcCommand
         Try
-            Dim OdbcCmd As New Odbc.OdbcCommand
             OdbcCmd.Connection = Me.cnnPGMKAIBS
             ' ODBC matches the ? markers by position, not by name, so the four parameters below
             ' must stay in this order.
@@ -475,6 +475,9 @@ Partial Public Class KAL285
             Me.daKABTL.Fill(Me.dtKABTL)
             If Me.dtKABTL.Rows.Count = 0 Then Exit Sub
         Catch ex As Exception
+            Exit Sub
+        Finally
+            If Not OdbcCmd Is Nothing Then OdbcCmd.Dispose()
         End Try
         ' Only the first matching row is read. FAK goes to _tlf and LEI goes to _tll.
         _tlf = CDec(dtKABTL.Rows(0).Item("FAK"))
