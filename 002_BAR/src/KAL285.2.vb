@@ -30,9 +30,6 @@ Partial Public Class KAL285
 
 #Disable Warning BC42105 ' Funktionsergebnis wird nie zurückgegeben.
 #Disable Warning BC42105 ' Funktionsergebnis wird nie zurückgegeben.
-        ' The position loop checks this flag after DoEvents. When it turns False, the user is
-        ' asked whether to abort.
-        drucken_aktiv = True
 
         ' ### LL Topic ##########################################################################################
         If System.IO.File.Exists(Vorlage) = False Then
@@ -102,6 +99,9 @@ Partial Public Class KAL285
             Exit Sub
         End If
 
+        ' The position loop checks this flag after DoEvents. When it turns False, the user is
+        ' asked whether to abort.
+        drucken_aktiv = True
         F8.Text = "F8: OK" & " [" & AnzahlMarkiert & "]"
         Me.iBS_SetStatusText("Drucken der Daten aktiv...")
         F7.Text = "F7: Abbrechen"
@@ -216,6 +216,12 @@ Partial Public Class KAL285
                         ASK()
                         '
                         DollarStatus = -1
+                        LLDRUCK.Tables("POSITION").Rows.Remove(R100)
+                        drucken_aktiv = False
+                        Cursor.Current = Cursors.Default
+                        F7.Text = "F7: Ende"
+                        F8.Text = "F8: OK"
+                        Me.iBS_SetStatusText("")
                         Exit Sub
                     End If
                 Catch ex As Exception
@@ -235,6 +241,12 @@ Partial Public Class KAL285
                     DollarStatus = 0
                     ASK()
                     '
+                    LLDRUCK.Tables("POSITION").Rows.Remove(R100)
+                    drucken_aktiv = False
+                    Cursor.Current = Cursors.Default
+                    F7.Text = "F7: Ende"
+                    F8.Text = "F8: OK"
+                    Me.iBS_SetStatusText("")
                     Exit Sub
                 Finally
                     If Not (COM100 Is Nothing) Then
@@ -377,6 +389,8 @@ Partial Public Class KAL285
                                 '
                                 L_ENDE()
                                 Exit Sub
+                            Else
+                                drucken_aktiv = True
                             End If
                         End If
                         '
