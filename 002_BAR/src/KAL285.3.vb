@@ -76,6 +76,9 @@ Abfrage_mep:
                 End If
 
             Catch ex As Exception
+                Dim StackTrace1 As New Diagnostics.StackTrace
+                Dim ex1 As New Fehlermeldung(StackTrace1, ex, False, "")
+                Exit Sub
             End Try
         End Using
 
@@ -355,6 +358,8 @@ Abfrage_mep:
                     End If
 
                 Catch ex As Exception
+                    GP_Fehler = "***Preis fehlt"
+                    dtKABGO1 = New DataTable
                     ASKText = ""
                     PutItemID(ASKText, "T0", "Execption im SQL Script [KABGOZ] [Zeile ~505]!")
                     PutItemID(ASKText, "T1", "")
@@ -494,7 +499,7 @@ Uebergabe:
                 DRUCK_ROW.Item("Bieter_Prozent") = "0 %"
             Else
                 'Das ander Angebote
-                If ep_min > 0 Then
+                If ep_min > 0 And ep_min <> 14100654.07D Then
                     ' This is the deviation from the discounted minimum, e.g. ep_min 95.00 and
                     ' ep_sub_nl 104.50 give 10 %. With ep_min zero or negative the column stays
                     ' empty.
@@ -509,7 +514,7 @@ Uebergabe:
         If CB_EXL.Checked Then
             ' The export row ends with the discounted minimum after one EP column per bidder, in
             ' SUB order.
-            dtEX.Rows.Add(roEX & ";" & iBSDec(ep_min).ToString("###,###,##0.00"))
+            dtEX.Rows.Add(roEX & ";" & iBSDec(If(ep_min = 14100654.07D, 0D, ep_min)).ToString("###,###,##0.00"))
         End If
 
         Exit Sub
