@@ -75,6 +75,7 @@ Partial Public Class KAL285
             '
         Catch ex As Exception
             Dim neu As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             rcCMD.Dispose()
         End Try
