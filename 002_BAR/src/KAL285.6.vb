@@ -12,7 +12,7 @@ Partial Public Class KAL285
 
     Private Sub L_HOLE_PG()
 
-        ' DollarStatus stays 0 on success; -1 marks an empty trade list or a failed binding.
+        ' DollarStatus stays 0 on success; -1 marks an empty trade list, a failed query or a failed binding.
         DollarStatus = 0
 
         Dim dtGEWERKE As New DataTable
@@ -125,6 +125,8 @@ Partial Public Class KAL285
         Catch ex As Exception
 
             Dim MER As New Fehlermeldung(New StackTrace, ex)
+            DollarStatus = -1
+            Exit Sub
 
         Finally
 
@@ -209,6 +211,7 @@ Partial Public Class KAL285
             ' Space toggles the print mark. Focus moves to H_DATUM and e.Handled is set so the
             ' grid does not handle the space a second time.
             Case 32
+                If GWANZ.ActiveRow Is Nothing Then Exit Sub
                 If GWANZ.ActiveRow.Cells("DRU").Value = True Then
                     GWANZ.ActiveRow.Cells("DRU").Value = False
                 Else
@@ -447,6 +450,7 @@ Partial Public Class KAL285
 
             Dim MER As New Fehlermeldung(New StackTrace, ex)
             L_ENDE()
+            Exit Sub
 
         Finally
 
