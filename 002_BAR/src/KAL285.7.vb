@@ -42,6 +42,10 @@ Partial Public Class KAL285
 
             _kt = GLModule.iBSStr(dtKABPOS_1.Rows(0).Item("TEXT")).Trim
         Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim fm As New Fehlermeldung(st, ex, False, "")
+            DollarStatus = -1
+            _kt = "????"
         Finally
             If cmd IsNot Nothing Then
                 cmd.Dispose()
