@@ -281,6 +281,10 @@ Partial Public Class KAL285
             BAR_Global.PROGRAMM_INFO = GL.GLModule.iBSStr(GL.UFModule.GetItemID(Vorlage, "INFO")).Trim & "\" & GL.GLModule.iBSStr(Pfad(0)).Trim
 
         Catch ex As Exception
+            Dim MyTrace = New StackTrace
+            Dim Fehler As Object
+            Fehler = New GL.Fehlermeldung(MyTrace, ex)
+            Exit Sub
         Finally
             ' Only the command is disposed. The connection cnnPGMKAIBS stays open for other uses.
             If Cmd IsNot Nothing Then
@@ -802,7 +806,7 @@ Partial Public Class KAL285
 
     ''' <summary>
     ''' An empty cost type falls back to CB_EP_OH (no own price). Choosing a cost type unchecks
-    ''' EP_LO, EP_EP and EP_OH. Because Checked is set in code, none of the Click handlers run.
+    ''' EP_LO, EP_EP, EP_MA and EP_OH. Because Checked is set in code, none of the Click handlers run.
     ''' </summary>
     Private Sub DD_KA_Leave(sender As Object, e As EventArgs) Handles DD_KA.Leave
 
@@ -813,6 +817,7 @@ Partial Public Class KAL285
 
         Else
             CB_EP_LO.Checked = False
+            CB_EP_MA.Checked = False
             CB_EP_EP.Checked = False
             CB_EP_OH.Checked = False
 
