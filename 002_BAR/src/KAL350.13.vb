@@ -60,7 +60,7 @@ Partial Public Class KAL350
 			Dim GesamtSumme As Decimal = gpn - Summe_16 - Summe_19
 
 			If GesamtSumme > 0 Then
-				Summe_19 = Summe_19 - GesamtSumme
+				Summe_19 = Summe_19 + GesamtSumme
 			End If
 			If GesamtSumme < 0 Then
 				Summe_19 = Summe_19 + GesamtSumme
