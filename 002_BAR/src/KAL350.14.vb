@@ -106,7 +106,7 @@ Partial Public Class KAL350
                     End If
 
                 Catch ex As Exception
-
+                    Dim fm As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                 Finally
                     If (Not cmd Is Nothing) Then
                         cmd.Dispose()
@@ -271,7 +271,7 @@ Partial Public Class KAL350
                         End If
 
                         ' Cash discount is summed over all six slots of this invoice. It is added
-                        ' to the totals only at j = 1, so each invoice counts once.
+                        ' to the totals at the first paid slot, so each invoice counts once.
                         brutto_Skonto_erhaltene_Zahlungen = iBSDec(dtKABPRA.Rows(i).Item("SSUM_E")) + iBSDec(dtKABPRA.Rows(i).Item("SSUM_1")) + iBSDec(dtKABPRA.Rows(i).Item("SSUM_2")) + iBSDec(dtKABPRA.Rows(i).Item("SSUM_3")) + iBSDec(dtKABPRA.Rows(i).Item("SSUM_4")) + iBSDec(dtKABPRA.Rows(i).Item("SSUM_5"))
 
                         '*** erste Einzahlung
@@ -334,9 +334,8 @@ Partial Public Class KAL350
                                         BAR_EZ_NE_16 -= nettoEZ
                                         BAR_EZ_MW_16 -= mwst_aus_EZ
                                         BAR_EZ_BR_16 -= ZSumme
-                                        If j = 1 Then
-                                            BAR_SK_BR_16 -= brutto_Skonto_erhaltene_Zahlungen
-                                        End If
+                                        BAR_SK_BR_16 -= brutto_Skonto_erhaltene_Zahlungen
+                                        brutto_Skonto_erhaltene_Zahlungen = 0
                                         ' The discount net is rebuilt from the running gross after
                                         ' each payment. Example: gross -116.00 gives net -100.00
                                         ' and VAT -16.00.
@@ -348,9 +347,8 @@ Partial Public Class KAL350
                                         BAR_EZ_NE_19 -= nettoEZ
                                         BAR_EZ_MW_19 -= mwst_aus_EZ
                                         BAR_EZ_BR_19 -= ZSumme
-                                        If j = 1 Then
-                                            BAR_SK_BR_19 -= brutto_Skonto_erhaltene_Zahlungen
-                                        End If
+                                        BAR_SK_BR_19 -= brutto_Skonto_erhaltene_Zahlungen
+                                        brutto_Skonto_erhaltene_Zahlungen = 0
                                         ' Uses the row's own rate rather than a fixed 1.19
                                         ' divisor.
                                         BAR_SK_NE_19 = System.Math.Round(BAR_SK_BR_19 / (1 + (mwst / 100)), 2, MidpointRounding.AwayFromZero)
