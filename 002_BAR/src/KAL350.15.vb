@@ -63,7 +63,7 @@ Partial Public Class KAL350
 
         Dim OZvorhanden As Boolean = False
         Try
-            ' Stops at the first row whose payments differ from RSUM_E. If there is no such row,
+            ' Stops at the first row whose payments plus SSUM_E differ from RSUM_E. If there is no such row,
             ' no header, detail or total lines are written.
             For i As Integer = 0 To dtKABPRA.Rows.Count - 1 'Teste ob OZ überhaupt oder zur Gänze gezahlt sind
 
@@ -77,7 +77,8 @@ Partial Public Class KAL350
                             iBSDec(dtKABPRA.Rows(i).Item("ZSUM_2")) +
                             iBSDec(dtKABPRA.Rows(i).Item("ZSUM_3")) +
                             iBSDec(dtKABPRA.Rows(i).Item("ZSUM_4")) +
-                            iBSDec(dtKABPRA.Rows(i).Item("ZSUM_5"))
+                            iBSDec(dtKABPRA.Rows(i).Item("ZSUM_5")) +
+                            iBSDec(dtKABPRA.Rows(i).Item("SSUM_E"))
                 If bar_betrag <> iBSDec(dtKABPRA.Rows(i).Item("RSUM_E")) Then
                     OZvorhanden = True
                     Exit For
