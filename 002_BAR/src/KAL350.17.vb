@@ -77,8 +77,8 @@ Partial Public Class KAL350
 
         Try
             cmd.Connection = cnnPGMDBIBS
-            ' KZ_S_H DESC sorts "S" rows ahead of "H" rows, so debit rows come first.
-            cmd.CommandText = "SELECT KZ_S_H,ANF_NR,ANZ_NR,DATUM,GEWERK,KTO,BETRAG_EU,UST_BETRAG_EU,SKONTO_EU,SL_UST,BELEG,DAT_BELEG,KZ_STORNO FROM FIBUCH WHERE FIRMA = ? AND KOSTENSTELLE = ? AND KTO = ? AND ANF_NR > ? AND ANF_NR < ?  AND SA IN ('D','DA') AND KZ_ANZV_E != 'T' ORDER BY KZ_S_H DESC, ANF_NR ASC, ANZ_NR ASC"
+            ' KZ_S_H DESC sorts "S" rows ahead of "H" rows within each ANF_NR, so each request's debit rows come first.
+            cmd.CommandText = "SELECT KZ_S_H,ANF_NR,ANZ_NR,DATUM,GEWERK,KTO,BETRAG_EU,UST_BETRAG_EU,SKONTO_EU,SL_UST,BELEG,DAT_BELEG,KZ_STORNO FROM FIBUCH WHERE FIRMA = ? AND KOSTENSTELLE = ? AND KTO = ? AND ANF_NR > ? AND ANF_NR < ?  AND SA IN ('D','DA') AND KZ_ANZV_E != 'T' ORDER BY ANF_NR ASC, KZ_S_H DESC, ANZ_NR ASC"
             ' ODBC binds the ? placeholders by position, not by parameter name, so the Add calls
             ' must follow the placeholder order.
             cmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
@@ -98,6 +98,7 @@ Partial Public Class KAL350
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim er As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If cmd IsNot Nothing Then
                 cmd.Dispose()
@@ -128,6 +129,14 @@ Partial Public Class KAL350
                 Else
                     If Rechnungssumme <> Zahlungen Then                                             'bis zur nächsten Anfrage alles ok?
                         PB = True : Exit Try                                                        'Projektbuchung nicht in Ordnung
+                    End If
+                    Vergleich_ANF_NR = GL.GLModule.iBSInt(dtFIBUCH.Rows(i).Item("ANF_NR"))
+                    If GL.GLModule.iBSStr(dtFIBUCH.Rows(i).Item("KZ_S_H")).Trim = "S" Then
+                        Rechnungssumme = GL.GLModule.iBSDec(dtFIBUCH.Rows(i).Item("BETRAG_EU"))
+                        Zahlungen = 0
+                    Else
+                        Rechnungssumme = 0
+                        Zahlungen = GL.GLModule.iBSDec(dtFIBUCH.Rows(i).Item("BETRAG_EU"))
                     End If
                 End If
             Next
@@ -197,11 +206,11 @@ Partial Public Class KAL350
         Try
             For i = 0 To dtFIBUCH.Rows.Count - 1
 
-                ' Rows whose BETRAG_EU equals Rechnungssumme are skipped. Every other row is
+                ' Debit rows and rows whose BETRAG_EU equals Rechnungssumme are skipped. Every other row is
                 ' printed as a 552 text row followed by a 554 amount row.
                 ZahlungEin = GL.GLModule.iBSDec(dtFIBUCH.Rows(i).Item("BETRAG_EU")) - Rechnungssumme
 
-                If ZahlungEin <> 0 Then
+                If ZahlungEin <> 0 And GL.GLModule.iBSStr(dtFIBUCH.Rows(i).Item("KZ_S_H")).Trim <> "S" Then
                     ne = LLDRUCK.Tables("POSITION").NewRow
                     ne.Item("Verbindung") = Verbindung
                     ne.Item("Verteiler") = verteiler_nr
