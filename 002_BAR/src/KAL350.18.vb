@@ -148,14 +148,12 @@ Partial Public Class KAL350
                 ' Runs only inside the first tier and changes gpn itself. Tiers 2 and 3, the
                 ' wage/material split and the KOPF totals all use the reduced amount, and with
                 ' glzb_tag1 = 0 no Nachlass is taken. The percentage is applied to the net amount
-                ' and taken off the gross: gpn 1190.00 at 19 % gives net 1000.00, and 5 % Nachlass
-                ' gives 1190.00 - 50.00 = 1140.00.
+                ' and taken off the gross together with its VAT: gpn 1190.00 at 19 % gives net
+                ' 1000.00, and 5 % Nachlass gives 1190.00 - 50.00 - 9.50 = 1130.50.
                 If GL.iBSStr(LLDRUCK.Tables("KOPF").Rows(0)("Nachlaß_09_BEZ")).Trim <> "" Then
                     Dim Nachlass_Prozent As Decimal
                     Nachlass_Prozent = (-1) * GL.iBSDec(LLDRUCK.Tables("KOPF").Rows(0)("Nachlaß_09_PRO"))
-                    Dim Nachlass_Basis_Netto As Decimal
-                    Nachlass_Basis_Netto = Math.Round(gpn / (1 + (mwst_satz / 100)), 2, MidpointRounding.AwayFromZero)
-                    gpn = Math.Round(gpn + (Nachlass_Basis_Netto * Nachlass_Prozent) / 100, 2, MidpointRounding.AwayFromZero)
+                    gpn = Math.Round(gpn + (gpn * Nachlass_Prozent) / 100, 2, MidpointRounding.AwayFromZero)
                 End If
             Catch ex As Exception
 
