@@ -236,6 +236,7 @@ Partial Public Class KAL350
                     ' Each invoice holds up to six payments. Slot 1 comes from ZSUM_E, ZVOM and
                     ' SSUM_E, and slots 2 to 6 from the _1 to _5 columns. WertKZAlt holds the
                     ' gross payment and WertZeitpunkt1 the cash discount taken with it.
+                    Dim AnlageSummiert As Boolean = False
                     For iWert = 1 To 6
 
                         If iWert = 1 Then
@@ -281,8 +282,8 @@ Partial Public Class KAL350
                                 Netto = Math.Round((WertKZAlt - WertZeitpunkt1) / (1 + iBSDec(dtKABPRA.Rows(nrow).Item("MWST")) / 100), 2, MidpointRounding.AwayFromZero)
                                 MWST = WertKZAlt - Netto - WertZeitpunkt1
                                 SummeBetragGesamt = SummeBetragGesamt + WertKZAlt
-                                ' SummeBetragNetto grows only in this branch. Otherwise it stays 0
-                                ' unless tsm_P13 sets it at the total row.
+                                ' SummeBetragNetto grows in both branches. With tsm_P13 it is set
+                                ' to the gross total at the total row.
                                 SummeBetragNetto = SummeBetragNetto + Netto
                             Else
                                 If tsm_P13.Checked = True Then
@@ -293,6 +294,7 @@ Partial Public Class KAL350
                                 End If
                                 MWST = WertKZAlt - Netto - WertZeitpunkt1
                                 SummeBetragGesamt = SummeBetragGesamt + WertKZAlt
+                                SummeBetragNetto = SummeBetragNetto + Netto
                             End If
 
                             drKroGr = LLDRUCK.Tables("POSITION").NewRow
@@ -403,21 +405,22 @@ Partial Public Class KAL350
                             If Anlage_1 = True Then
                                 LLDRUCK.Tables("KOPF").Rows(0).Item("AR_00") = "Aufstellung der Abschlagszahlungen:"
 
-                                Dim OffenerBetrag As String = (iBSDec(dtKABPRA.Rows(nrow).Item("RSUM_E")) - WertKZAlt).ToString("###,###,##0.00")
+                                Dim OffenerBetrag As String = (iBSDec(dtKABPRA.Rows(nrow).Item("RSUM_E")) - iBSDec(dtKABPRA.Rows(nrow).Item("ZSUM_E")) - iBSDec(dtKABPRA.Rows(nrow).Item("ZSUM_1")) - iBSDec(dtKABPRA.Rows(nrow).Item("ZSUM_2")) - iBSDec(dtKABPRA.Rows(nrow).Item("ZSUM_3")) - iBSDec(dtKABPRA.Rows(nrow).Item("ZSUM_4")) - iBSDec(dtKABPRA.Rows(nrow).Item("ZSUM_5"))).ToString("###,###,##0.00")
                                 Dim ZAZ As String = iBSStr(drKroGr("XGruppe624_AZ_Datum")).PadRight(12)
                                 Dim Belegnummer As String = iBSStr(drKroGr("XGruppe624_Belegnummer")).PadRight(12)
                                 Dim ARNr As String = iBSStr(drKroGr("XGruppe624_Abschlagnummer")).PadLeft(4)
                                 Dim RSumme As String = iBSStr(iBSDec(dtKABPRA.Rows(nrow).Item("RSUM_E")).ToString("###,###,##0.00")).PadLeft(12)
-                                X_Gesamt_Brutto_2 = X_Gesamt_Brutto_2 + iBSDec(dtKABPRA.Rows(nrow).Item("RSUM_E"))
+                                If Not AnlageSummiert Then X_Gesamt_Brutto_2 = X_Gesamt_Brutto_2 + iBSDec(dtKABPRA.Rows(nrow).Item("RSUM_E"))
                                 Dim Zahlung As String = (iBSDec(dtKABPRA.Rows(nrow).Item("ZSUM_E")) + iBSDec(dtKABPRA.Rows(nrow).Item("ZSUM_1")) + iBSDec(dtKABPRA.Rows(nrow).Item("ZSUM_2")) + iBSDec(dtKABPRA.Rows(nrow).Item("ZSUM_3")) + iBSDec(dtKABPRA.Rows(nrow).Item("ZSUM_4")) + iBSDec(dtKABPRA.Rows(nrow).Item("ZSUM_5"))).ToString("###,###,##0.00")
-                                X_Gesamt_Zahlung = X_Gesamt_Zahlung + iBSDec(Zahlung)
+                                If Not AnlageSummiert Then X_Gesamt_Zahlung = X_Gesamt_Zahlung + iBSDec(Zahlung)
                                 Zahlung = iBSStr(Zahlung).PadLeft(12)
                                 Dim Skonto As String = (iBSDec(dtKABPRA.Rows(nrow).Item("SSUM_E")) + iBSDec(dtKABPRA.Rows(nrow).Item("SSUM_1")) + iBSDec(dtKABPRA.Rows(nrow).Item("SSUM_2")) + iBSDec(dtKABPRA.Rows(nrow).Item("SSUM_3")) + iBSDec(dtKABPRA.Rows(nrow).Item("SSUM_4")) + iBSDec(dtKABPRA.Rows(nrow).Item("SSUM_5"))).ToString("###,###,##0.00")
-                                X_Gesamt_Skonto = X_Gesamt_Skonto + iBSDec(Skonto)
+                                If Not AnlageSummiert Then X_Gesamt_Skonto = X_Gesamt_Skonto + iBSDec(Skonto)
                                 Skonto = iBSStr(Skonto).PadLeft(12)
                                 Dim MWP As String = iBSStr(iBSDec(dtKABPRA.Rows(nrow).Item("MWST")).ToString("##0.00")).PadLeft(6)
                                 Dim OffenesBrutto As String = OffenerBetrag.PadLeft(12)
-                                X_Gesamt_Differenz = X_Gesamt_Differenz + iBSDec(OffenerBetrag)
+                                If Not AnlageSummiert Then X_Gesamt_Differenz = X_Gesamt_Differenz + iBSDec(OffenerBetrag)
+                                AnlageSummiert = True
 
                                 Dim ZeileAR As String
                                 ' These are fixed-width columns of 12, 12, 4, 12, 12, 12, 6 and 12
