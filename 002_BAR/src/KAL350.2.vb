@@ -40,7 +40,7 @@ Partial Public Class KAL350
 
     ' Only the text before the separator names the template file. The message shows the full
     ' value.
-    Temp_DV = DD_DV.Value.split("-->")
+    Temp_DV = DD_DV.Value.ToString().Split(New String() {"-->"}, StringSplitOptions.None)
 
     Dim DruckVorlage As String = BAR_Global.DRUCKVORLAGEN + "\" + Temp_DV(0) + ".LST"
 
@@ -118,6 +118,7 @@ Partial Public Class KAL350
       End If
     Catch ex As Exception
       Dim FehlerMeld As New Fehlermeldung(New StackTrace(), ex,,)
+      Exit Sub
     Finally
       ' This also runs when the empty-range path leaves the method.
       L_cmd_kabmek.Dispose()
@@ -279,7 +280,7 @@ Partial Public Class KAL350
                       neuedatum = neuedatum.AddDays(1)
                       neuerwochentag = neuedatum.DayOfWeek
                       If neuerwochentag.ToString = "Saturday" Or neuerwochentag.ToString = "Sunday" Then
-                        neuedatum = neuedatum.AddDays(1)
+                        If neuerwochentag.ToString = "Saturday" Then neuedatum = neuedatum.AddDays(1)
                       Else
                         j = j + 1
                       End If
@@ -327,7 +328,7 @@ Partial Public Class KAL350
                       neuedatum = neuedatum.AddDays(1)
                       neuerwochentag = neuedatum.DayOfWeek
                       If neuerwochentag.ToString = "Saturday" Or neuerwochentag.ToString = "Sunday" Then
-                        neuedatum = neuedatum.AddDays(1)
+                        If neuerwochentag.ToString = "Saturday" Then neuedatum = neuedatum.AddDays(1)
                       Else
                         j = j + 1
                       End If
@@ -370,7 +371,7 @@ Partial Public Class KAL350
                       neuedatum = neuedatum.AddDays(1)
                       neuerwochentag = neuedatum.DayOfWeek
                       If neuerwochentag.ToString = "Saturday" Or neuerwochentag.ToString = "Sunday" Then
-                        neuedatum = neuedatum.AddDays(1)
+                        If neuerwochentag.ToString = "Saturday" Then neuedatum = neuedatum.AddDays(1)
                       Else
                         j = j + 1
                       End If
@@ -466,7 +467,7 @@ Partial Public Class KAL350
           Call L_AUSGABE()
 
           ' Reaching the recipient count in SB_VT ends the run here. If fewer rows are flagged,
-          ' the output after the loop handles the last batch.
+          ' the run ends after the loop once the last batch is output.
           If verteiler_nr = SB_VT.Value Then
             If tsm_ENDE.Checked = False Then
               Call L_ENDE()
@@ -547,10 +548,10 @@ Partial Public Class KAL350
       End If
     Next
 
-    ' The output after the loop covers the case where SB_VT was never reached.
+    ' The output after the loop covers the case where no recipient was output in the loop.
     Call L_PB_ANZ("AUS", 0)
 
-    Call L_AUSGABE()
+    If verteiler_nr = 1 Then Call L_AUSGABE()
 
     If tsm_ENDE.Checked = False Then Call L_ENDE()
 
