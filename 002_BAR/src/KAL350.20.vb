@@ -45,6 +45,7 @@ Partial Public Class KAL350
                 dtKABMEK.Clear()
                 daKABMEK.Fill(dtKABMEK)
             Catch ex As Exception
+                Dim Fehler As New Fehlermeldung(New StackTrace, ex, False, "")
             Finally
                 If Not cmd Is Nothing Then cmd.Dispose()
             End Try
