@@ -233,6 +233,9 @@ Partial Public Class KAL350
                 If BAR_Global.DollarStatus = 1 Then Exit Sub
             End If
         Catch exP As Exception
+            Dim ST As New StackTrace()
+            Dim Fehler As New Fehlermeldung(ST, exP, False, "")
+            Exit Sub
         Finally
             If Not OdbcCommand1 Is Nothing Then OdbcCommand1.Dispose()
         End Try
@@ -576,32 +579,32 @@ Partial Public Class KAL350
                 ' amount field below.
                 Dim DUMMYBET99999999999999 As String = Math.Round(iBSDec(drNEU!BETRAG) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
 
-                If iBSDec(drNEU!BETRAG) < 0 Then DUMMYBET99999999999999 = Math.Round(iBSDec(drNEU!BETRAG) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
+                If iBSDec(drNEU!BETRAG) < 0 Then DUMMYBET99999999999999 = Math.Round(Math.Abs(iBSDec(drNEU!BETRAG)) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
 
                 Dim DUMMYBETEU99999999999999 As String = Math.Round(iBSDec(drNEU!BETRAG_EU) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
 
-                If iBSDec(drNEU!BETRAG_EU) < 0 Then DUMMYBETEU99999999999999 = Math.Round(iBSDec(drNEU!BETRAG_EU) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
+                If iBSDec(drNEU!BETRAG_EU) < 0 Then DUMMYBETEU99999999999999 = Math.Round(Math.Abs(iBSDec(drNEU!BETRAG_EU)) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
 
                 Dim DUMMYBETFW99999999999999 As String = Math.Round(iBSDec(drNEU!BETRAG_FW) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
 
-                If iBSDec(drNEU!BETRAG_FW) < 0 Then DUMMYBETFW99999999999999 = Math.Round(iBSDec(drNEU!BETRAG_FW) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
+                If iBSDec(drNEU!BETRAG_FW) < 0 Then DUMMYBETFW99999999999999 = Math.Round(Math.Abs(iBSDec(drNEU!BETRAG_FW)) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
 
                 Dim DUMMYUSTBET99999999999999 As String = Math.Round(iBSDec(drNEU!UST_BETRAG) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
 
-                If iBSDec(drNEU!UST_BETRAG) < 0 Then DUMMYUSTBET99999999999999 = Math.Round(iBSDec(drNEU!UST_BETRAG) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
+                If iBSDec(drNEU!UST_BETRAG) < 0 Then DUMMYUSTBET99999999999999 = Math.Round(Math.Abs(iBSDec(drNEU!UST_BETRAG)) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
 
                 Dim DUMMYUSTBETEU99999999999999 As String = Math.Round(iBSDec(drNEU!UST_BETRAG_EU) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
 
-                If iBSDec(drNEU!UST_BETRAG_EU) < 0 Then DUMMYUSTBETEU99999999999999 = Math.Round(iBSDec(drNEU!UST_BETRAG_EU) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
+                If iBSDec(drNEU!UST_BETRAG_EU) < 0 Then DUMMYUSTBETEU99999999999999 = Math.Round(Math.Abs(iBSDec(drNEU!UST_BETRAG_EU)) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
 
                 Dim DUMMYUSTBETFW99999999999999 As String = Math.Round(iBSDec(drNEU!UST_BETRAG_FW) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
 
-                If iBSDec(drNEU!UST_BETRAG_FW) < 0 Then DUMMYUSTBETFW99999999999999 = Math.Round(iBSDec(drNEU!UST_BETRAG_FW) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
+                If iBSDec(drNEU!UST_BETRAG_FW) < 0 Then DUMMYUSTBETFW99999999999999 = Math.Round(Math.Abs(iBSDec(drNEU!UST_BETRAG_FW)) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
 
                 ' The quantity is written in thousandths, as 14 digits followed by a sign.
                 Dim DUMMYmenge999999999999999 As String = Math.Round(iBSDec(drNEU!MENGE) * 1000, 3, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
 
-                If iBSDec(drNEU!MENGE) < 0 Then DUMMYmenge999999999999999 = Math.Round(iBSDec(drNEU!MENGE) * 1000, 3, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
+                If iBSDec(drNEU!MENGE) < 0 Then DUMMYmenge999999999999999 = Math.Round(Math.Abs(iBSDec(drNEU!MENGE)) * 1000, 3, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
 
                 ' The discount percentage is written in hundredths with 4 digits. For example, 2.5
                 ' becomes "0250".
@@ -611,27 +614,27 @@ Partial Public Class KAL350
 
                 Dim dummyzb_betrag99999999999999 As String = Math.Round(iBSDec(drNEU!ZB_BETRAG) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
 
-                If iBSDec(drNEU!ZB_BETRAG) < 0 Then dummyzb_betrag99999999999999 = Math.Round(iBSDec(drNEU!ZB_BETRAG) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
+                If iBSDec(drNEU!ZB_BETRAG) < 0 Then dummyzb_betrag99999999999999 = Math.Round(Math.Abs(iBSDec(drNEU!ZB_BETRAG)) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
 
                 Dim DUMMYzb_betragEU99999999999999 As String = Math.Round(iBSDec(drNEU!ZB_BETRAG_EU) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
 
-                If iBSDec(drNEU!ZB_BETRAG_EU) < 0 Then DUMMYzb_betragEU99999999999999 = Math.Round(iBSDec(drNEU!ZB_BETRAG_EU) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
+                If iBSDec(drNEU!ZB_BETRAG_EU) < 0 Then DUMMYzb_betragEU99999999999999 = Math.Round(Math.Abs(iBSDec(drNEU!ZB_BETRAG_EU)) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
 
                 Dim DUMMYzb_betragFW99999999999999 As String = Math.Round(iBSDec(drNEU!ZB_BETRAG_FW) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
 
-                If iBSDec(drNEU!ZB_BETRAG_FW) < 0 Then DUMMYzb_betragFW99999999999999 = Math.Round(iBSDec(drNEU!ZB_BETRAG_FW) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
+                If iBSDec(drNEU!ZB_BETRAG_FW) < 0 Then DUMMYzb_betragFW99999999999999 = Math.Round(Math.Abs(iBSDec(drNEU!ZB_BETRAG_FW)) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
 
                 Dim DUMMYskontof99999999999999 As String = Math.Round(iBSDec(drNEU!SKONTOF) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
 
-                If iBSDec(drNEU!SKONTOF) < 0 Then DUMMYskontof99999999999999 = Math.Round(iBSDec(drNEU!SKONTOF) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
+                If iBSDec(drNEU!SKONTOF) < 0 Then DUMMYskontof99999999999999 = Math.Round(Math.Abs(iBSDec(drNEU!SKONTOF)) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
 
                 Dim DUMMY_SKONTOFEU99999999999999 As String = Math.Round(iBSDec(drNEU!SKONTOF_EU) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
 
-                If iBSDec(drNEU!SKONTOF_EU) < 0 Then DUMMY_SKONTOFEU99999999999999 = Math.Round(iBSDec(drNEU!SKONTOF_EU) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
+                If iBSDec(drNEU!SKONTOF_EU) < 0 Then DUMMY_SKONTOFEU99999999999999 = Math.Round(Math.Abs(iBSDec(drNEU!SKONTOF_EU)) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
 
                 Dim DUMMY_SKONTOFFW99999999999999 As String = Math.Round(iBSDec(drNEU!SKONTOF_FW) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
 
-                If iBSDec(drNEU!SKONTOF_FW) < 0 Then DUMMY_SKONTOFFW99999999999999 = Math.Round(iBSDec(drNEU!SKONTOF_FW) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
+                If iBSDec(drNEU!SKONTOF_FW) < 0 Then DUMMY_SKONTOFFW99999999999999 = Math.Round(Math.Abs(iBSDec(drNEU!SKONTOF_FW)) * 100, 2, MidpointRounding.AwayFromZero).ToString("00000000000000") & "-"
                 ' The exchange rate is written in units of 1/100000, as 14 digits followed by a
                 ' sign.
                 Dim DUMMY_FW_KURS As String = Math.Round(iBSDec(drNEU!FW_KURS) * 100000, 5, MidpointRounding.AwayFromZero).ToString("00000000000000") & "+"
