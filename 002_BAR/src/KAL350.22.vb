@@ -76,7 +76,9 @@ Partial Public Class KAL350
             End If
 
         Catch ex As Exception
-
+            DollarStatus = -1
+            _kt = "????"
+            Dim _Fehler As New GL.Fehlermeldung(New StackTrace, ex, False, "")
         Finally
 
             lokKABPOS.Dispose()
