@@ -252,6 +252,7 @@ Partial Public Class KAL350
                 PutItemID(ASKText, "BI", "W")
                 DollarStatus = 0
                 ASK()
+                Exit Sub
             End If
 
             Try
