@@ -87,6 +87,7 @@ Partial Public Class KAL350
                 DollarStatus = -1
             End If
         Catch ex As Exception
+            DollarStatus = -1
             Return
         Finally
             If mycmd IsNot Nothing Then mycmd.Dispose()
@@ -314,6 +315,7 @@ Partial Public Class KAL350
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim af As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If mycmd IsNot Nothing Then mycmd.Dispose()
         End Try
