@@ -110,6 +110,8 @@ Partial Public Class KAL350
         Catch ex As Exception
             Dim st As StackTrace = New StackTrace()
             Dim Meld As New Fehlermeldung(st, ex, False)
+            DollarStatus = -1
+            Exit Sub
         Finally
             If AccessCBKR IsNot Nothing Then
                 AccessCBKR.Dispose()
@@ -157,11 +159,18 @@ Partial Public Class KAL350
             daKASBKR.Fill(dtKASBKR)
 
             If dtKASBKR.Rows.Count > 0 Then
-                If iBSInt(dtKASBKR.Rows(0).Item("RNR")) > _hrnr Then
-                    Exit Sub
-                End If
+                If iBSLng(dtKASBKR.Rows(0).Item("RNR15")) <> 0 Then
+                    If iBSLng(dtKASBKR.Rows(0).Item("RNR15")) > _hrnr Then
+                        Exit Sub
+                    End If
+                    dtKASBKR.Rows(0).Item("RNR15") = _hrnr
+                Else
+                    If iBSInt(dtKASBKR.Rows(0).Item("RNR")) > _hrnr Then
+                        Exit Sub
+                    End If
 
-                dtKASBKR.Rows(0).Item("RNR") = _hrnr
+                    dtKASBKR.Rows(0).Item("RNR") = _hrnr
+                End If
                 ' BENUTZER is cleared in the same update as the number.
                 dtKASBKR.Rows(0).Item("BENUTZER") = ""
                 Try
@@ -365,7 +374,7 @@ Partial Public Class KAL350
 
         Catch ex As Exception
             ' Reached only by errors outside the inner Try blocks, such as reading GEW_NR from
-            ' dtKABPRZ. Afterwards the method goes on to build the grids.
+            ' dtKABPRZ. Afterwards the method stops without building the grids.
             ASKText = "Fehler beim Lesen aus 'FIBUCH' der Gewerkenummer!"
             PutItemID(ASKText, "T0", "Fehler beim Lesen aus 'FIBUCH' der Gewerkenummer!")
             PutItemID(ASKText, "T1", "")
@@ -382,6 +391,7 @@ Partial Public Class KAL350
             PutItemID(ASKText, "BI", "I")
             DollarStatus = 0
             ASK()
+            Exit Sub
         End Try
 
         'Datentabelle für Anforderung erzeugen
