@@ -235,11 +235,14 @@ Partial Public Class KAL350
             dtKABPRA = New DataTable
             daKABPRA.Fill(dtKABPRA)
             If dtKABPRA.Rows.Count = 0 Then
+                cmdKABPRA.Dispose()
                 Exit Sub
             End If
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim frage As Fehlermeldung = New Fehlermeldung(st, ex, False, "")
+            cmdKABPRA.Dispose()
+            Exit Sub
         Finally
         End Try
 
@@ -304,8 +307,8 @@ Partial Public Class KAL350
                             ' Once the user picks "Nicht mehr Warnen" (status 2) or sync (status
                             ' 3), later zero-number rows in this run are not asked about again.
                             ' With sync chosen, they are only synced while DollarStatus still
-                            ' holds 3. The 999 warning below resets DollarStatus, so it can end
-                            ' the automatic sync.
+                            ' holds 3. The 999 warning below keeps a chosen sync status, so it
+                            ' does not end the automatic sync.
                             If FIBUCHMerkerZ = True Then
                                 If DollarStatus = 3 Then
                                     ' The instalment number is set to the running number and the
@@ -347,6 +350,7 @@ Partial Public Class KAL350
                     ' so it sees the new ABNR.
                     If iBSStr(dtKABPRA.Rows(i)("ART")).Trim = "A" And iBSInt(dtKABPRA.Rows(i)("ABNR")) = 999 Then
                         ASKText = ""
+                        Dim SyncAktiv As Boolean = (DollarStatus = 3)
                         PutItemID(ASKText, "T0", "In der 'Abschlagsrechnung' mit der Belegnummer '" & IdxBNR & "' ist die Abschlagsnummer = 999 [999=Schlußrechnungen]!")
                         PutItemID(ASKText, "T1", "")
                         PutItemID(ASKText, "T2", "")
@@ -362,6 +366,7 @@ Partial Public Class KAL350
                         PutItemID(ASKText, "BI", "W")
                         DollarStatus = 0
                         ASK()
+                        If SyncAktiv Then DollarStatus = 3
                     End If
 
                     ' The running number is stored as text here because every display column is a
@@ -376,6 +381,7 @@ Partial Public Class KAL350
             Dim frage As Fehlermeldung = New Fehlermeldung(st, ex, False, "")
             ' Any failure in the loop leaves the grid unbound, even if some rows were already
             ' synced and saved.
+            cmdKABPRA.Dispose()
             Exit Sub
         End Try
 
