@@ -51,6 +51,7 @@ Partial Public Class KAL350
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim f As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             cmdDB.Dispose()
         End Try
@@ -150,6 +151,7 @@ Partial Public Class KAL350
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim f As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             cmdDB.Dispose()
         End Try
