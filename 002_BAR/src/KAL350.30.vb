@@ -46,6 +46,10 @@ Partial Public Class KAL350
 
         Catch ex As Exception
 
+            Dim st As New System.Diagnostics.StackTrace()
+            Dim FM As New GL.Fehlermeldung(st, CType(ex, System.Exception), False, "")
+            DD_KTR.Enabled = False
+            Exit Sub
         Finally
             cmdSel.Dispose()
         End Try
