@@ -310,6 +310,7 @@ Partial Public Class KAL350
                     Catch ex As Exception
                         Dim st As New StackTrace
                         Dim fm As New GL.Fehlermeldung(st, ex, False, "")
+                        Exit Sub
                     End Try
 
                 End Using
