@@ -42,15 +42,15 @@ Partial Public Class KAL350
                 PutItemID(DRVOR, "BA_AR_SK", "110")
                 PutItemID(DRVOR, "BA_SR_PK", "110")
                 PutItemID(DRVOR, "BA_SR_SK", "110")
-                PutItemID(DRVOR, "BA_TS_PK", "110")
-                PutItemID(DRVOR, "BA_TS_SK", "110")
+                PutItemID(DRVOR, "BA_TR_PK", "110")
+                PutItemID(DRVOR, "BA_TR_SK", "110")
                 PutItemID(DRVOR, "BA_GT_PK", "115")
                 PutItemID(DRVOR, "BA_GT_SK", "974")
 
                 PutItemID(DRVOR, "BK_NR", "10")
                 PutItemID(DRVOR, "BK_AR", "10")
                 PutItemID(DRVOR, "BK_SR", "10")
-                PutItemID(DRVOR, "BK_TS", "10")
+                PutItemID(DRVOR, "BK_TR", "10")
                 PutItemID(DRVOR, "BK_GT", "10")
                 PutItemID(DRVOR, "BD_FA", "1")
 
