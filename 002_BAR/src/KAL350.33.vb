@@ -154,8 +154,10 @@ Partial Public Class KAL350
 
         Catch EX2 As Exception
 
-            ' Errors are reported, and the method goes on to read the e-invoice fields below.
+            ' Errors are reported, and the method goes on to read the e-invoice fields below
+            ' when the record can be read.
             Dim Fehler As New Fehlermeldung(New StackTrace, EX2, False, "")
+            If dtKABPRZ Is Nothing OrElse dtKABPRZ.Rows.Count = 0 OrElse IsDBNull(dtKABPRZ.Rows(0).Item("DATEN")) Then Exit Sub
 
         Finally
             If icmPGMKAbl IsNot Nothing Then icmPGMKAbl.Dispose()
