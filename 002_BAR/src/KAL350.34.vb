@@ -107,6 +107,7 @@ Partial Public Class KAL350
 				Dim myStackTrace As New StackTrace()
 				Dim neu As New Fehlermeldung(myStackTrace, ex, False, "")
 				L_ENDE()
+				Exit Sub
 			End Try
 		End Using
 		Dim INDEXform As String = ""
