@@ -232,7 +232,7 @@ Partial Public Class KAL250
 
         ' The template is read from DRUCKVORLAGEN\<DD_DV.Text>.LST. This read is outside any Try,
         ' so a missing file throws out of the handler before anything is printed.
-        Dim DVDaten As String = New StreamReader(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST").ReadToEnd()
+        Dim DVDaten As String = File.ReadAllText(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST")
         If EPiWo = True Then
             If DVDaten.ToLower.IndexOf("text=position.ep_in_worten") >= 0 Then
             Else
@@ -260,7 +260,7 @@ Partial Public Class KAL250
         ' CB_ANSCH is made to match the template. It is checked exactly when the .LST contains
         ' "table:anschreiben", whatever the user had chosen. The search is case-insensitive
         ' because of ToLower.
-        DVDaten = New StreamReader(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST").ReadToEnd()
+        DVDaten = File.ReadAllText(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST")
         If CB_ANSCH.Checked = True Then
             If DVDaten.ToLower.IndexOf("table:anschreiben") >= 0 Then
             Else

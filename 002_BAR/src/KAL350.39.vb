@@ -169,7 +169,7 @@ Partial Public Class KAL350
             End If
             Try
                 ' Any read failure, not only a missing file, shows this message and aborts.
-                LST_Komplett = (New System.IO.StreamReader(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST")).ReadToEnd
+                LST_Komplett = System.IO.File.ReadAllText(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST")
             Catch ex As Exception
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Die Druckvorlagendatei '" & DD_DV.Value & "' ist nicht vorhanden!")

@@ -1607,7 +1607,7 @@ Gehe_Zu_Zahlungsbedingung:
         Try
             ' The template is read only to look for "druckgruppe 620". If it cannot be read, the
             ' text stays empty and the report list is left out.
-            druckvorlage_string = New StreamReader(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST").ReadToEnd
+            druckvorlage_string = File.ReadAllText(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST")
         Catch ex As Exception
             Dim st As New StackTrace
             Dim Fehler As New GL.Fehlermeldung(st, ex)
