@@ -475,7 +475,7 @@ Partial Public Class KAL350
             Try
                 ' Any read failure, not only a missing file, ends in the "not present" message.
                 ' The whole template text is kept in LST_Komplett for the print-group check below.
-                LST_Komplett = New System.IO.StreamReader(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST").ReadToEnd
+                LST_Komplett = System.IO.File.ReadAllText(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST")
             Catch ex As Exception
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Die Druckvorlagendatei '" & DD_DV.Value & "' ist nicht vorhanden!")
