@@ -394,9 +394,9 @@ Partial Public Class KAL350
             Case Keys.Up
                 H_BNR.Focus()
             Case Keys.Down
-                ' Only types "A" and "T" pass through the instalment number. DD_MKZ uses the same
-                ' rule when moving up.
-                If DD_ART.Value = "A" Or DD_ART.Value = "T" Then
+                ' Only types "A" and "T" pass through the instalment number, and only while it is
+                ' enabled. DD_MKZ uses the same rule when moving up.
+                If (DD_ART.Value = "A" Or DD_ART.Value = "T") And SB_ARNR.Enabled Then
                     SB_ARNR.Focus()
                 Else
                     DD_MKZ.Focus()
@@ -406,7 +406,7 @@ Partial Public Class KAL350
             Case Keys.PageDown
             Case Keys.Home
             Case Keys.Enter
-                If DD_ART.Value = "A" Or DD_ART.Value = "T" Then
+                If (DD_ART.Value = "A" Or DD_ART.Value = "T") And SB_ARNR.Enabled Then
                     SB_ARNR.Focus()
                 Else
                     DD_MKZ.Focus()
@@ -490,7 +490,7 @@ Partial Public Class KAL350
     Private Sub DD_MKZ_KeyDown(sender As Object, e As KeyEventArgs) Handles DD_MKZ.KeyDown
         Select Case e.KeyValue
             Case Keys.Up
-                If DD_ART.Value = "A" Or DD_ART.Value = "T" Then
+                If (DD_ART.Value = "A" Or DD_ART.Value = "T") And SB_ARNR.Enabled Then
                     SB_ARNR.Focus()
                 Else
                     DD_ART.Focus()
