@@ -280,9 +280,7 @@ Partial Public Class KAL350
     Private Sub H_KOM2_KeyDown(sender As Object, e As KeyEventArgs) Handles H_KOM2.KeyDown
         Select Case e.KeyValue
             Case Keys.Up
-                ' Up goes to H_BLBIS, not H_TEXT, so from here it skips H_TEXT, H_UZEI and H_KOM1,
-                ' even though Down from H_TEXT leads to this field.
-                H_BLBIS.Focus()
+                H_TEXT.Focus()
             Case Keys.Down
                 DD_KTR.Focus()
             Case Keys.Right
@@ -423,10 +421,8 @@ Partial Public Class KAL350
         End Select
     End Sub
     Private Sub BUMO_Leave(sender As Object, e As EventArgs) Handles BUMO.Leave
-        ' Leave sets the WIF colour pair instead of the FARBE_ANZ_V/H pair the other fields use,
-        ' so BUMO does not return to the plain display colours.
-        BUMO.Appearance.ForeColor = FARBE_WIF_V
-        BUMO.Appearance.BackColor = FARBE_WIF_H
+        BUMO.Appearance.ForeColor = FARBE_ANZ_V
+        BUMO.Appearance.BackColor = FARBE_ANZ_H
         Me.iBS_SetStatusText("")
         Me.Refresh()
 
