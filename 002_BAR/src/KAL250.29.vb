@@ -667,12 +667,12 @@ Partial Public Class KAL250
     Private Sub CB_BA_Enter(sender As Object, e As EventArgs) Handles CB_BA.Enter
         L_SCHALTEN()
 
+        iBS_SetStatusText("Aktiviert: Die PDF Datei wird in der Bauakte: " & BAUAKTE & "gespeichert.")
         If tsm_WIF_MBA.Checked Then
             CB_BA.BackColor = WIFFarbe
+        Else
+            CB_BA.BackColor = FARBE_AKT_H
         End If
-
-        iBS_SetStatusText("Aktiviert: Die PDF Datei wird in der Bauakte: " & BAUAKTE & "gespeichert.")
-        CB_BA.BackColor = FARBE_AKT_H
 
     End Sub
 
@@ -686,12 +686,12 @@ Partial Public Class KAL250
     End Sub
 
     Private Sub CB_BA_Leave(sender As Object, e As EventArgs) Handles CB_BA.Leave
+        iBS_SetStatusText("")
         If tsm_WIF_MBA.Checked Then
             CB_BA.BackColor = WIFFarbe
+        Else
+            CB_BA.BackColor = Color.FromArgb(255, 240, 240, 240)
         End If
-
-        iBS_SetStatusText("")
-        CB_BA.BackColor = Color.FromArgb(255, 240, 240, 240)
     End Sub
 #End Region
 

@@ -96,7 +96,7 @@ Partial Public Class KAL350
         Select Case e.KeyValue
 
             Case 38
-                CB_AUF.Focus()
+                CB_BLASU.Focus()
 
             ' Down and Enter skip the two percentage fields when CB_AUF is unchecked.
             Case 40
@@ -666,11 +666,12 @@ Partial Public Class KAL350
 
         L_SCHALTEN()
 
+        iBS_SetStatusText("Aktiviert: Die PDF Datei wird in der Bauakte: " & BAUAKTE & "gespeichert.")
         If tsm_WIF_MBA.Checked = True Then
             CB_BA.BackColor = WIFFarbe
+        Else
+            CB_BA.BackColor = FARBE_AKT_H
         End If
-        iBS_SetStatusText("Aktiviert: Die PDF Datei wird in der Bauakte: " & BAUAKTE & "gespeichert.")
-        CB_BA.BackColor = FARBE_AKT_H
 
     End Sub
     Private Sub CB_BA_KeyDown(sender As Object, e As KeyEventArgs) Handles CB_BA.KeyDown
@@ -704,8 +705,9 @@ Partial Public Class KAL350
 
         If tsm_WIF_MBA.Checked = True Then
             CB_BA.BackColor = WIFFarbe
+        Else
+            CB_BA.BackColor = Color.FromArgb(255, 240, 240, 240)
         End If
-        CB_BA.BackColor = Color.FromArgb(255, 240, 240, 240)
 
     End Sub
 
