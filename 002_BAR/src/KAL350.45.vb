@@ -67,7 +67,8 @@ Partial Public Class KAL350
             End If
             L_PB_ANZ("EIN", dtKABPOS.Rows.Count)
 
-            If DD_KTR.Text <> "" Then ProjektExcel = "[" & DD_KTR.Text & "] " & ProjektExcel
+            If DD_KTR.Text <> "" AndAlso Not ProjektExcel.StartsWith("[" & DD_KTR.Text & "] ") Then ProjektExcel = "[" & DD_KTR.Text & "] " & ProjektExcel
+            dtEX.Rows.Clear()
             dtEX.Columns.Clear()
             dtEX.Columns.Add("SATZ", GetType(System.String))
             dtEX.Rows.Add(";;" & "Mengen Soll/Istvergleich vom " & Today & " für: " & ProjektExcel)
@@ -122,7 +123,7 @@ Partial Public Class KAL350
                 L_HOLE_PR()
             End Try
             '------------------------------
-            If DD_KTR.Text <> "" Then ProjektExcel = "[" & DD_KTR.Text & "] " & ProjektExcel
+            If DD_KTR.Text <> "" AndAlso Not ProjektExcel.StartsWith("[" & DD_KTR.Text & "] ") Then ProjektExcel = "[" & DD_KTR.Text & "] " & ProjektExcel
             '----------------------------
             Dim ROW As System.Data.DataRow = DATBL.NewRow
             ' The first grid row is a title line with no quantities. It is deleted for PDF output
@@ -418,10 +419,12 @@ Partial Public Class KAL350
                 UltraGridDocumentExporter.TargetPaperOrientation = Infragistics.Documents.Reports.Report.PageOrientation.Portrait
 
                 UltraGridDocumentExporter.Export(DRANZ, DSection)
+                Dim PDF_Erstellt As Boolean = False
                 Try
                     iBS_SetStatusText("Starten von PDF aktiv...[-->" & Ziel & "]")
                     Refresh()
                     Report.Publish(Ziel, Infragistics.Documents.Reports.Report.FileFormat.PDF)
+                    PDF_Erstellt = True
                     System.Threading.Thread.Sleep(100)
                     PDF_Anzeige("A", Ziel)
                     If WORD_Aufruf Then
@@ -460,6 +463,9 @@ Partial Public Class KAL350
                         End If
                     End If
                 Catch ex As Exception
+                    If Not PDF_Erstellt Then
+                        Dim FM As GL.Fehlermeldung = New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                    Else
                     Try
                         PDF_Anzeige("A", Ziel)
                         If WORD_Aufruf Then
@@ -530,6 +536,7 @@ Partial Public Class KAL350
                         ASK()
 
                     End Try
+                    End If
                 End Try
                 Cursor.Current = Cursors.Arrow
                 L_PB_ANZ("AUS", 0)
@@ -586,7 +593,7 @@ Partial Public Class KAL350
             Dim Zeile As String = ""
             ' File.CreateText writes UTF-8. The replacements below turn umlauts, ß, m² and m³ into
             ' ASCII; any other non-ASCII character is written unchanged.
-            Dim ausgabe As StreamWriter = System.IO.File.CreateText(MAKRO)
+            Using ausgabe As StreamWriter = System.IO.File.CreateText(MAKRO)
             For Each rowE In dtEX.Rows
                 Zeile = rowE.Item("SATZ")
                 Zeile = Zeile.Replace("ä", "ae")
@@ -602,6 +609,7 @@ Partial Public Class KAL350
                 ausgabe.Write(Zeile & vbCrLf)
             Next
             ausgabe.Close()
+            End Using
             '----------------------------------------
             ' Starten und Ausgabe aufrufen 
             Dim MAKRO1, SPEICHERE As String
