@@ -62,7 +62,7 @@ Partial Public Class KAL350
                     Else
                         ' Sheet numbers are compared as strings, so "10" sorts before "9".
                         If iBSStr(dtKABMED.Rows(ii)("BLATT")).Trim < iBSStr(tsb_BVON.Text).Trim Then _BLATTOK = False
-                        If iBSStr(dtKABMED.Rows(ii)("BLATT")).Trim > iBSStr(tsb_BBIS.Text).Trim Then _BLATTOK = False
+                        If iBSStr(tsb_BBIS.Text).Trim <> "" AndAlso iBSStr(dtKABMED.Rows(ii)("BLATT")).Trim > iBSStr(tsb_BBIS.Text).Trim Then _BLATTOK = False
                     End If
 
                     If _BLATTOK Then
@@ -86,14 +86,15 @@ Partial Public Class KAL350
             End If
 
         Catch ex As Exception
-
+            Dim st As New StackTrace()
+            Dim FM As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdVMD Is Nothing Then cmdVMD.Dispose()
         End Try
 
 
-        ' Reached when the survey query returned no rows or failed, since its exception is
-        ' swallowed.
+        ' Reached when the survey query returned no rows.
         _BLATTOK = True
         ' A cost-unit filter ends the lookup here, because partial invoicing is only read for cost
         ' unit "0".
