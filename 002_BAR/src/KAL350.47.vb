@@ -540,7 +540,7 @@ Partial Public Class KAL350
                 ' The eight columns of the chosen set take positions 3 to 10. HER takes position
                 ' 11 only when tsm_HER is checked, so it always ends up last among the positioned
                 ' columns.
-                If tsm_PDF.Checked And Not tsm_MAKRO.Checked Then
+                If tsm_PDF.Checked Or tsm_MAKRO.Checked Then
                     .Columns("SOL").Header.VisiblePosition = index : index += 1
                     .Columns("IST").Header.VisiblePosition = index : index += 1
                     .Columns("DIF").Header.VisiblePosition = index : index += 1
@@ -612,13 +612,12 @@ Partial Public Class KAL350
                     summary_MinusBetrag = .Summaries(0)
                     summary_MehrBetrag = .Summaries(0)
                 End If
-                ' Not A Or Not B is true in every case except both tsm_PDF and tsm_MAKRO being
-                ' checked.
-                If Not tsm_PDF.Checked Or Not tsm_MAKRO.Checked Then
+                ' True only when neither tsm_PDF nor tsm_MAKRO is checked.
+                If Not (tsm_PDF.Checked Or tsm_MAKRO.Checked) Then
                     Dim summary_MinusBetrag_neu, summary_MehrBetrag_neu As SummarySettings
                     summary_MinusBetrag_neu = Nothing
                     summary_MehrBetrag_neu = Nothing
-                    If .Summaries.Count = 0 Then
+                    If .Summaries.Count = 2 Then
                         '************** Minderumsatz €****************
                         summary_MinusBetrag_neu = .Summaries.Add(SummaryType.Sum, e.Layout.Bands(0).Columns("NIN"))
                         summary_MinusBetrag_neu.DisplayFormat = "{0:###,###,##0.00}"
