@@ -556,7 +556,7 @@ Partial Public Class KAL350
             Case Keys.Home
             Case Keys.End
             Case Keys.Return
-                ST5_VON.Focus()
+                ST4_VON.Focus()
             Case Keys.F16
                 ' F16 acts as the F7 button.
                 F7.PerformClick()
