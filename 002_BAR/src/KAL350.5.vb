@@ -946,7 +946,7 @@ Partial Public Class KAL350
                     iBS_SetStatusText("Starten von Excel aktiv...[-->" & pExcel & "]")
                     Refresh()
                     UltraGridExcelExporter.Export(ExAus, pExcel)
-                    System.Diagnostics.Process.Start("excel.exe", pExcel)
+                    System.Diagnostics.Process.Start("excel.exe", Chr(34) & pExcel & Chr(34))
                 Catch ex As Exception
 
                     ASKText = ""
