@@ -167,6 +167,7 @@ Partial Public Class KAL350
 
                     Catch ex As Exception
                         Dim SF As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                        Exit Sub
                     Finally
                         If Not cmd Is Nothing Then
                             cmd.Dispose()
@@ -348,8 +349,7 @@ Partial Public Class KAL350
         DollarStatus = 0
 
         Dim cmd As New Odbc.OdbcCommand
-        ' Query errors are ignored here. dtKABPRA then holds an earlier result, or is Nothing if
-        ' it was never filled.
+        ' A query error is reported and leaves DollarStatus at 2, the same as a cancel by the user.
         Try
             cmd.Parameters.Clear()
             cmd.Connection = cnnPGMKAIBS
@@ -364,7 +364,9 @@ Partial Public Class KAL350
             dtKABPRA = New DataTable
             daKABPRA.Fill(dtKABPRA)
         Catch ex As Exception
-
+            Dim SF As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            DollarStatus = 2
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then
                 cmd.Dispose()
@@ -424,45 +426,60 @@ Partial Public Class KAL350
     ''' </summary>
     Private Sub F3_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F3.MouseEnter
         F3.ForeColor = FTAbs
-        F3.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F3.Font = HoverFont
         F3.Focus()
     End Sub
 
     Private Sub F3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F3.MouseLeave
         F3.ForeColor = FTAbi
-        F3.Font = FTAf0
+        L_HoverEnde(F3)
+    End Sub
+
+    Private HoverFont As Font
+
+    Private Sub L_HoverEnde(ByVal ctl As Control)
+        Dim alt As Font = ctl.Font
+        ctl.Font = FTAf0
+        If alt IsNot Nothing AndAlso alt Is HoverFont Then
+            HoverFont = Nothing
+            alt.Dispose()
+        End If
     End Sub
 
     Private Sub F5_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseEnter
         F5.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = HoverFont
         F5.Focus()
     End Sub
 
     Private Sub F5_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseLeave
         F5.ForeColor = FTAbi
-        F5.Font = FTAf0
+        L_HoverEnde(F5)
     End Sub
 
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = HoverFont
         F7.Focus()
     End Sub
 
     Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi
-        F7.Font = FTAf0
+        L_HoverEnde(F7)
     End Sub
 
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = HoverFont
         F8.Focus()
     End Sub
 
     Private Sub F8_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseLeave
         F8.ForeColor = FTAbi
-        F8.Font = FTAf0
+        L_HoverEnde(F8)
     End Sub
 End Class
