@@ -347,6 +347,7 @@ Partial Public Class KAL350
                 e.Handled = True
 
             Case Keys.Enter
+                If REANZ.ActiveRow Is Nothing Then Exit Sub
                 ASKText = ""
                 ' A blank KTR or "0" counts as no KTR. The prompt then names only AZNR · BNR,
                 ' otherwise AZNR · BNR · KTR.
@@ -381,17 +382,15 @@ Partial Public Class KAL350
                                   iBSStr(REANZ.ActiveRow.Cells("KTR").Value).Trim)
 
                     Catch ex As System.Exception
-                        ' On failure with a collapsed row, the cursor moves to the next row and
-                        ' the cell below, and the restore is retried once for that row. On failure
-                        ' with an expanded row, it only steps back and does not retry. A second
-                        ' failure is not caught here and leaves this handler.
+                        ' On failure the error is reported. With a collapsed row, the cursor then
+                        ' moves to the next row and the cell below. With an expanded row, it only
+                        ' steps back. The restore is not retried.
+                        Dim _fehler As New Fehlermeldung(New StackTrace, ex, False, "")
                         If REANZ.ActiveRow.Expanded Then
                             REANZ.PerformAction(UltraGridAction.PrevRow, False, False)
                         Else
                             REANZ.PerformAction(UltraGridAction.NextRow, False, False)
                             REANZ.PerformAction(UltraGridAction.BelowCell, False, False)
-                            L_LESE_RN(iBSInt(REANZ.ActiveRow.Cells("AZNR").Value),
-                                      iBSStr(REANZ.ActiveRow.Cells("KTR").Value).Trim)
                         End If
                     End Try
                 End If
