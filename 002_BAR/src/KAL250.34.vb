@@ -389,7 +389,7 @@ Partial Public Class KAL250
             Else
                 CB_PFAD.Checked = False
                 L_HOLE_BA()
-                BA_ANZ.ReadOnly = False
+                BA_ANZ.ReadOnly = True
             End If
 
         Else

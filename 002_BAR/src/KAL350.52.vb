@@ -278,7 +278,7 @@ Partial Public Class KAL350
 
             L_HOLE_BA()
 
-            Me.BA_ANZ.ReadOnly = False
+            Me.BA_ANZ.ReadOnly = True
 
         Else
 
