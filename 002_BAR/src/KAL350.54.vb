@@ -187,9 +187,9 @@ Partial Public Class KAL350
                 If CB_BA.Checked = True Then
                     x_aufruf = "Die Rechnungsdaten 'PDF' und 'XML' wurden in der Bauakte '" & BAUAKTE_PROJEKT & "' erzeugt!"
                     xPDF_FILE_ZUGFERD = _bauakte & ".XML"
-                    ' File.Copy without the overwrite flag throws if the target already exists.
+                    ' An existing target from an earlier run is overwritten.
                     ' This call is not inside a Try.
-                    System.IO.File.Copy(xPDF_FILE_MERGE, xPDF_FILE_ZUGFERD)
+                    System.IO.File.Copy(xPDF_FILE_MERGE, xPDF_FILE_ZUGFERD, True)
                 End If
                 ASKText = "" : PutItemID(ASKText, "T0", x_aufruf) : PutItemID(ASKText, "T1", _bauakte) : PutItemID(ASKText, "T2", xPDF_FILE_ZUGFERD) : PutItemID(ASKText, "T3", "") : PutItemID(ASKText, "T4", "IBAN=" & empfängerbank_iban_) : PutItemID(ASKText, "T5", "Anforderungsbetrag (Brutto) = " & iBSDec(LLDRUCK.Tables("KOPF").Rows(0).Item("Anforderungs_Summe_Brutto")).ToString("###,###,##0.00") & " €") : PutItemID(ASKText, "B0", "OK") : PutItemID(ASKText, "B1", "Verzeichnis öffnen") : PutItemID(ASKText, "B2", "") : PutItemID(ASKText, "B3", "") : PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "") : PutItemID(ASKText, "BI", "!") : DollarStatus = 0
                 ASK()
@@ -257,7 +257,7 @@ Partial Public Class KAL350
                                 ' alte Datei löschen, damit kein Kopieren notwendig wird
                                 ' ist auch einmalig (zur Show) wenn wiedermal eine andere ZUGFeRD Version rauskommt 
                                 ' bzw. der Bewerber etwas anderes will !
-                                System.IO.File.Delete(_bauakte)
+                                Dim x_bauakte_orig As String = _bauakte
                                 ' Both branches do the same thing. String.Replace throws for an
                                 ' empty Verteiler_Name, which lands in the catch. If the name is
                                 ' not in the path, the path stays unchanged and the copy goes to
@@ -271,6 +271,7 @@ Partial Public Class KAL350
                                 ' The target is deleted just before this, because Copy without
                                 ' overwrite would throw if it still existed.
                                 System.IO.File.Copy(xPDF_FILE_2, _bauakte)
+                                If x_bauakte_orig <> _bauakte Then System.IO.File.Delete(x_bauakte_orig)
                             Catch ex As Exception
                                 ASKText = "" : PutItemID(ASKText, "T0", "Die ZUGFeRD PDF konnte nicht erzeugt werden!") : PutItemID(ASKText, "T1", "(Die Datei '" & _bauakte & "' ist bereits vorhanden bzw. in Bearbeitung.") : PutItemID(ASKText, "T2", "") : PutItemID(ASKText, "T3", "") : PutItemID(ASKText, "T4", "") : PutItemID(ASKText, "T5", "") : PutItemID(ASKText, "B0", "OK") : PutItemID(ASKText, "B1", "Verzeichnis anzeigen") : PutItemID(ASKText, "B2", "") : PutItemID(ASKText, "B3", "") : PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "") : PutItemID(ASKText, "BI", "!") : DollarStatus = 0 : ASK()
                             End Try
