@@ -220,6 +220,7 @@ Partial Public Class KAL350
                 End If
                 Try
                     Dim ilx As Integer = 0
+                    Dim refOffen As Boolean = False
                     Using sr As TextReader = New StreamReader(dateiName)
                         ' The first line is read before the loop and never tested, because each
                         ' pass reads the next line before checking it. The same holds for the item
@@ -230,7 +231,16 @@ Partial Public Class KAL350
                             iBS_SetStatusText("Suchen der Dateianlage (" & XR_PDF_ohneL & ")(" & ilx & ")")
                             Me.Refresh()
                             zeile = sr.ReadLine()
+                            If zeile Is Nothing Then
+                                If refOffen Then
+                                    drXRechnung_K = dtXRechnung_K.NewRow
+                                    drXRechnung_K("TEXT") = "   </cac:AdditionalDocumentReference>"
+                                    dtXRechnung_K.Rows.Add(drXRechnung_K)
+                                End If
+                                Exit Do
+                            End If
                             If zeile.ToLower.IndexOf("<ram:additionalreferenceddocument>") >= 0 Then
+                                refOffen = True
                                 drXRechnung_K = dtXRechnung_K.NewRow
                                 drXRechnung_K("TEXT") = "   <cac:AdditionalDocumentReference>"
                                 dtXRechnung_K.Rows.Add(drXRechnung_K)
@@ -720,8 +730,8 @@ Partial Public Class KAL350
             drXRechnung_K("TEXT") = "   </cac:PaymentMeans>"
             dtXRechnung_K.Rows.Add(drXRechnung_K)
 
-            ' Bruttosumme_Netto is used as the taxable amount, TaxExclusiveAmount and
-            ' TaxInclusiveAmount.
+            ' Bruttosumme_Netto is used as the taxable amount and TaxExclusiveAmount, and with the
+            ' tax added as TaxInclusiveAmount.
             Dim zw_Nettosumme As Decimal = iBSDec(LLDRUCK.Tables("KOPF").Rows(0).Item("Bruttosumme_Netto"))
 
             ' The four received and open payment fields are summed first and only the sign of the
@@ -1008,7 +1018,7 @@ Partial Public Class KAL350
             dtXRechnung_K.Rows.Add(drXRechnung_K)
 
             drXRechnung_K = dtXRechnung_K.NewRow
-            drXRechnung_K("TEXT") = "      <cbc:TaxInclusiveAmount currencyID=" & TG & "EUR" & TG & ">" & zw_Nettosumme.ToString("########0.00").Replace(",", ".") & "</cbc:TaxInclusiveAmount>"
+            drXRechnung_K("TEXT") = "      <cbc:TaxInclusiveAmount currencyID=" & TG & "EUR" & TG & ">" & (zw_Nettosumme + zw_ust_betrag).ToString("########0.00").Replace(",", ".") & "</cbc:TaxInclusiveAmount>"
             dtXRechnung_K.Rows.Add(drXRechnung_K)
 
             drXRechnung_K = dtXRechnung_K.NewRow
@@ -1029,8 +1039,9 @@ Partial Public Class KAL350
             dtXRechnung_K.Rows.Add(drXRechnung_K)
 
             drXRechnung_K = dtXRechnung_K.NewRow
-            ' zw_Zahlbetrag is the net total minus the positive prepaid sum computed above.
-            drXRechnung_K("TEXT") = "      <cbc:PayableAmount currencyID=" & TG & "EUR" & TG & ">" & zw_Zahlbetrag.ToString("########0.00").Replace(",", ".") & "</cbc:PayableAmount>"
+            ' zw_Zahlbetrag is the net total minus the positive prepaid sum computed above; the
+            ' tax is added to it.
+            drXRechnung_K("TEXT") = "      <cbc:PayableAmount currencyID=" & TG & "EUR" & TG & ">" & (zw_Zahlbetrag + zw_ust_betrag).ToString("########0.00").Replace(",", ".") & "</cbc:PayableAmount>"
             dtXRechnung_K.Rows.Add(drXRechnung_K)
 
             drXRechnung_K = dtXRechnung_K.NewRow
@@ -1125,20 +1136,20 @@ Partial Public Class KAL350
                                                 ii = zeile.IndexOf("</")
                                                 ' When the closing tag is not on the opening line,
                                                 ' the description is collected from the following
-                                                ' lines and joined with CRLF. Each middle line loses
-                                                ' its last character, and the final line keeps only
-                                                ' the text before the character preceding "</". For
-                                                ' example, "text </ram:Description>" adds "text".
+                                                ' lines and joined with CRLF. Each middle line is
+                                                ' kept whole, and the final line keeps the text
+                                                ' before "</". For example,
+                                                ' "text</ram:Description>" adds "text".
                                                 If ii < 0 Then
                                                     ID_textbezeichnung = zeile.Substring(i + 1, zeile.Length - i - 1)
                                                     Do While Not zeile Is Nothing
                                                         zeile = sr.ReadLine()
                                                         ii = zeile.IndexOf("</")
                                                         If ii >= 0 Then
-                                                            ID_textbezeichnung &= vbCrLf & zeile.Substring(0, ii - 1)
+                                                            ID_textbezeichnung &= vbCrLf & zeile.Substring(0, ii)
                                                             Exit Do
                                                         Else
-                                                            ID_textbezeichnung &= vbCrLf & zeile.Substring(0, zeile.Length - 1)
+                                                            ID_textbezeichnung &= vbCrLf & zeile
                                                         End If
                                                     Loop
                                                 Else
@@ -1167,12 +1178,14 @@ Partial Public Class KAL350
                                                     drXRechnung_K("TEXT") = "      <cbc:ID>" & ART_QTY & "</cbc:ID>"
                                                     dtXRechnung_K.Rows.Add(drXRechnung_K)
 
-                                                    ' The unit is always H87, whatever unitCode the
-                                                    ' source line carries.
+                                                    ' The unit is taken from the unitCode the source
+                                                    ' line carries, with H87 as the default.
                                                     ART_Einheit = "H87"
                                                     drXRechnung_K = dtXRechnung_K.NewRow
-                                                    If zeile.IndexOf("H87") >= 0 Then
-                                                        ART_Einheit = "H87"
+                                                    Dim u As Integer = zeile.ToLower.IndexOf("unitcode=") + 10
+                                                    Dim ue As Integer = zeile.IndexOfAny({Chr(34), "'"c}, u)
+                                                    If ue > u Then
+                                                        ART_Einheit = zeile.Substring(u, ue - u)
                                                     End If
 
                                                     drXRechnung_K("TEXT") = "      <cbc:InvoicedQuantity unitCode=" & TG & ART_Einheit & TG & ">" & ID_Menge & "</cbc:InvoicedQuantity>"
@@ -1366,7 +1379,7 @@ Partial Public Class KAL350
                 If BAR_Global.DollarStatus = 2 Then
                     Dim p As New System.Diagnostics.Process
                     Try
-                        p.StartInfo.FileName = TextDatei
+                        p.StartInfo.FileName = Path.GetDirectoryName(CStr(TextDatei))
                         p.Start()
                     Catch ex2 As Exception
                     End Try
