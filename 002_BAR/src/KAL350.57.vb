@@ -168,22 +168,6 @@ Partial Public Class KAL350
             drXRechnung_K("TEXT") = "   <cbc:BuyerReference>" & XR_Leitweg_ID & "</cbc:BuyerReference>"          ' XR Leitweg-ID
             dtXRechnung_K.Rows.Add(drXRechnung_K)
             '
-            ' Hier beginnt die Definition der Seite(n)-Struktur
-            ' =================================================
-            drXRechnung_K = dtXRechnung_K.NewRow
-            drXRechnung_K("TEXT") = "   <cac:Delivery>"
-            dtXRechnung_K.Rows.Add(drXRechnung_K)
-            '
-            drXRechnung_K = dtXRechnung_K.NewRow
-            ' H_KOM1.Text goes in without the conversion used for the invoice date, so it must
-            ' already be in YYYY-MM-DD form.
-            drXRechnung_K("TEXT") = "      <cbc:ActualDeliveryDate>" & H_KOM1.Text & "</cbc:ActualDeliveryDate>" ' Leistungsdatum
-            dtXRechnung_K.Rows.Add(drXRechnung_K)
-            '
-            drXRechnung_K = dtXRechnung_K.NewRow
-            drXRechnung_K("TEXT") = "   </cac:Delivery>"
-            dtXRechnung_K.Rows.Add(drXRechnung_K)
-            '
             ' BUSINESS_TERM=BT-13
             ' Die vereinbarte Bestellnummer zwischen Verkäufer und Käufer.
             ' Erklärung: Bestellnummer bedeutet hier eine schriftlich, textliche Bestellung eines Käufers (Abrufbestellung?)
@@ -755,6 +739,22 @@ Partial Public Class KAL350
             '
             drXRechnung_K = dtXRechnung_K.NewRow
             drXRechnung_K("TEXT") = "   </cac:AccountingCustomerParty>"
+            dtXRechnung_K.Rows.Add(drXRechnung_K)
+            '
+            ' Hier beginnt die Definition der Seite(n)-Struktur
+            ' =================================================
+            drXRechnung_K = dtXRechnung_K.NewRow
+            drXRechnung_K("TEXT") = "   <cac:Delivery>"
+            dtXRechnung_K.Rows.Add(drXRechnung_K)
+            '
+            drXRechnung_K = dtXRechnung_K.NewRow
+            ' H_KOM1.Text goes in without the conversion used for the invoice date, so it must
+            ' already be in YYYY-MM-DD form.
+            drXRechnung_K("TEXT") = "      <cbc:ActualDeliveryDate>" & H_KOM1.Text & "</cbc:ActualDeliveryDate>" ' Leistungsdatum
+            dtXRechnung_K.Rows.Add(drXRechnung_K)
+            '
+            drXRechnung_K = dtXRechnung_K.NewRow
+            drXRechnung_K("TEXT") = "   </cac:Delivery>"
             dtXRechnung_K.Rows.Add(drXRechnung_K)
             '
             drXRechnung_K = dtXRechnung_K.NewRow
