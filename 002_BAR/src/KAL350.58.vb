@@ -44,7 +44,7 @@ Partial Public Class KAL350
         dtXRechnung_D.Rows.Add(drXRechnung_D)
         '++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
         drXRechnung_D = dtXRechnung_D.NewRow
-        drXRechnung_D("TEXT") = "         <cbc:Description>" & _kurztext & "</cbc:Description>"
+        drXRechnung_D("TEXT") = "         <cbc:Description>" & System.Security.SecurityElement.Escape(_kurztext) & "</cbc:Description>"
         dtXRechnung_D.Rows.Add(drXRechnung_D)
         '++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
         drXRechnung_D = dtXRechnung_D.NewRow
