@@ -46,6 +46,7 @@ Partial Public Class KAL350
         Catch ex As Exception
             Dim st As New StackTrace
             Dim Fehler As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
@@ -108,6 +109,7 @@ Partial Public Class KAL350
         Catch ex As Exception
             Dim st As New StackTrace
             Dim Fehler As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
