@@ -153,6 +153,9 @@ Partial Public Class KAL350
                 AZ_nr = dtKABPRA.Rows(0).Item("AZNR")
             End If
         Catch ex As Exception
+            Dim neu99 As New Fehlermeldung(New StackTrace, ex, False, "")
+            Cmd.Dispose()
+            Return
         Finally
 
         End Try
@@ -160,7 +163,7 @@ Partial Public Class KAL350
         ' row is first written with the number it was given and then updated to 0.
         If DD_ART.Value = "V" Then AZ_nr = 0
 
-        ' Errors from the lookup and insert above are dropped. If no row exists, Rows(0) throws
+        ' Errors from the lookup and insert above are reported and end the procedure. If no row exists, Rows(0) throws
         ' here and the error goes to Fehlermeldung.
         Try
             dtKABPRA.Rows(0).Item("FIRMA") = PR_FIRMA
