@@ -74,6 +74,7 @@ Partial Public Class KAL350
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim MyFehler = New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
