@@ -131,10 +131,10 @@ Partial Public Class KAL350
 				End Try
 				LLDRUCK.Tables("POSITION").Rows.Add(drTMP)
 
-				' Netto_A1_EU is a running total over all marked payments so far. Netto_EU and
-				' MWST_EU below are therefore derived from that cumulative gross, minus only the
+				' Netto_A1_EU holds the gross of the current payment. Netto_EU and
+				' MWST_EU below are derived from that gross, minus the
 				' current row's discount.
-				Netto_A1_EU = Netto_A1_EU + iBSDec(dtFIA.Rows(i).Item("ANZ_EU"))
+				Netto_A1_EU = iBSDec(dtFIA.Rows(i).Item("ANZ_EU"))
                 Dim tmpa1date As Date = iBSDate(dtFIA.Rows(i).Item("BEL_DA"))
                 Skonto_EU = iBSDec(dtFIA.Rows(i).Item("SKO_EU"))
                 ' Net from gross at the project rate, rounded half away from zero to cents.
@@ -149,6 +149,7 @@ Partial Public Class KAL350
                 ' discount at 19 % gives 500.00.
                 Netto_EU_ABS = Math.Round((Brutto_EU_ABS - Skonto_EU) / (1 + (mwst_satz_projekt / 100)), 2, MidpointRounding.AwayFromZero)
                 Brutto_Summe = Brutto_Summe + Brutto_EU_ABS
+                Netto_Summe = Netto_Summe + Netto_EU_ABS
 
                 drTMP = LLDRUCK.Tables("POSITION").NewRow
                 drTMP.Item("Verbindung") = Verbindung
@@ -183,13 +184,12 @@ Partial Public Class KAL350
                 drTMP.Item("XGruppe624_Netto") = Netto_EU
                 drTMP.Item("XGruppe624_MWST") = MWST_EU
                 drTMP.Item("XGruppe624_Skonto") = Skonto_EU
-                Skonto_EU_Summe = Skonto_EU_Summe + Skonto_EU
                 ' Because of how MWST_EU is computed, this sum always equals Netto_A1_EU.
                 drTMP.Item("XGruppe624_Brutto") = Netto_EU + MWST_EU + Skonto_EU
 
                 ' This runs after the 624 net and VAT fields are set, so those fields keep the
                 ' computed values. Only the fields written below see zero VAT and a net equal to
-                ' the cumulative gross.
+                ' the payment's gross.
                 If tsm_P13.Checked = True Then
                     MWST_EU = 0
                     Netto_EU = Netto_A1_EU
@@ -206,8 +206,8 @@ Partial Public Class KAL350
                     drTMP.Item("XAnlage_Netto") = Netto_EU.ToString("###,###,##0.00")
                     drTMP.Item("XAnlage_Mwst") = MWST_EU.ToString("###,###,##0.00")
                     drTMP.Item("XAnlage_Brutto_ohne_Skonto") = (Netto_A1_EU - Skonto_EU).ToString("###,###,##0.00")
-                    ' Uses the fixed factor 1.19, not mwst_satz_projekt.
-                    drTMP.Item("XAnlage_Netto_ohne_Skonto") = Math.Round(Convert.ToDouble(Netto_A1_EU - Skonto_EU) / 1.19, 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00")
+                    ' Uses the project rate mwst_satz_projekt.
+                    drTMP.Item("XAnlage_Netto_ohne_Skonto") = Math.Round((Netto_A1_EU - Skonto_EU) / (1 + (mwst_satz_projekt / 100)), 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00")
                     drTMP.Item("XAnlage_Mwst_ohne_Skonto") = (MWST_EU - iBSDec(drTMP.Item("XAnlage_Skonto_Mwst"))).ToString("###,###,##0.00")
                     LLDRUCK.Tables("POSITION").Rows.Add(drTMP)
 
@@ -220,7 +220,7 @@ Partial Public Class KAL350
                         drTMP.Item("Verteiler") = verteiler_nr
                         drTMP.Item("GRUPPE") = "625"
                         drTMP.Item("XAnlage_Skonto_Brutto") = Skonto_EU.ToString("###,###,##0.00")
-                        drTMP.Item("XAnlage_Skonto_Netto") = Math.Round(Convert.ToDouble(Skonto_EU / 1.19), 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00")
+                        drTMP.Item("XAnlage_Skonto_Netto") = Math.Round(Skonto_EU / (1 + (mwst_satz_projekt / 100)), 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00")
                         ' Discount VAT is the discount minus its rounded net. Example: 11.90 gives
                         ' a net of 10.00 and VAT of 1.90.
                         drTMP.Item("XAnlage_Skonto_Mwst") = (Skonto_EU - iBSDec(drTMP.Item("XAnlage_Skonto_Netto"))).ToString("###,###,##0.00")
@@ -326,6 +326,8 @@ Partial Public Class KAL350
 			Try
 				daKABPRO.Update(dtKABPRO)		' ...dann Tabelle schreiben
 			Catch ex As Exception
+				Dim errstack As New StackTrace
+				Dim Fehler As Fehlermeldung = New Fehlermeldung(errstack, ex, False)
 			End Try
 			Try
 				ad_text4 = iBSStr(ZTANZ.Rows(3).Cells("TX").Value).Trim
