@@ -46,7 +46,7 @@ Partial Public Class KAL350
 
 
         ' *** Prüfen ob Druckvorlage vorhanden ist (ansonsten Abbruch)
-        Dim AktDruckText() As String = DD_DV.Value.split("-->")
+        Dim AktDruckText() As String = DD_DV.Value.split(New String() {"-->"}, StringSplitOptions.None)
         Dim Druckvorlage_Pfad As String = BAR_Global.DRUCKVORLAGEN + "\" + AktDruckText(0) + ".LST"
 
         ' This is checked before any item is read or any block number is written by L_NR_UP, so a

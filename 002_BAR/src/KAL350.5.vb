@@ -484,7 +484,7 @@ Partial Public Class KAL350
 
             ' The part before the separator names the template file, e.g. "RECH01-->Rechnung"
             ' gives DRUCKVORLAGEN\RECH01.LST.
-            ss = DD_DV.Value.split("-->")
+            ss = DD_DV.Value.split(New String() {"-->"}, StringSplitOptions.None)
             DMPfad = DRUCKVORLAGEN & "\" & ss(0) & ".LST"
 
             Dim ExcelOutput As String = ""

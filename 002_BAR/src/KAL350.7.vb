@@ -18,7 +18,7 @@ Partial Public Class KAL350
         ' This runs outside the Try, so an exception here goes to the caller, not to the handler
         ' below. String.Split always returns at least one element, so Auswahlliste(0) exists even
         ' when the separator is absent. In that case it is the whole value.
-        Dim Auswahlliste() As String = DD_DV.Value.split("-->")
+        Dim Auswahlliste() As String = DD_DV.Value.split(New String() {"-->"}, StringSplitOptions.None)
 
         ' One Try covers the DataSet and all column setup for KOPF, POSITION and STUS. Any
         ' failure, such as a duplicate column name (DuplicateNameException), skips everything
