@@ -253,21 +253,17 @@ Partial Public Class KAL350VT
             Dim vwidth As Integer
             Dim vN As String
 
-            vIstAllerorts = True
+            vIstAllerorts = False
             vN = ""
-            ' Each screen's own width and height are compared with the saved position, not the
-            ' screen's offset. With a single 1920-pixel-wide screen, an x_pos of 2000 counts as
+            ' The saved position counts as on-screen if it is not past the right or bottom edge of some screen,
+            ' offset included. With a single 1920-pixel-wide screen, an x_pos of 2000 counts as
             ' off-screen.
             For Each S As Screen In Screen.AllScreens
                 vN &= S.DeviceName
                 vwidth = S.Bounds.Width
                 vheight = S.Bounds.Height
-                If x_pos > vwidth Then
-                    vIstAllerorts = False
-                    Exit For
-                End If
-                If y_pos > vheight Then
-                    vIstAllerorts = False
+                If x_pos <= S.Bounds.Left + vwidth AndAlso y_pos <= S.Bounds.Top + vheight Then
+                    vIstAllerorts = True
                     Exit For
                 End If
             Next S
