@@ -255,6 +255,7 @@ Partial Public Class KAL350VT
 
 #Region "KAL350VT_Paint"
     Private Sub KAL350VT_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
+        RemoveHandler Me.Paint, AddressOf KAL350VT_Paint
         VT01.Focus()
     End Sub
 #End Region 'KAL350VT_Paint
@@ -605,7 +606,9 @@ Partial Public Class KAL350VT
     Private Sub VT01_DRA_KeyDown(sender As Object, e As KeyEventArgs) Handles VT01_DRA.KeyDown
         Select Case e.KeyValue
             Case Keys.Up            'Pfeil hoch
+                VT01.Focus()
             Case Keys.Down          'Pfeil runter
+                VT01_NDB.Focus()
             Case Keys.Right         'Pfeil rechts
             Case Keys.Left          'Pfeil links
             Case Keys.PageDown      'Bildl runter
