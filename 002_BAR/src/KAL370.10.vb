@@ -519,8 +519,12 @@ Partial Public Class KAL370
                 DD_KTR.Enabled = False
                 Exit Sub
             End If
+            DD_KTR.Enabled = True
 
         Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim Fehler As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdDB Is Nothing Then
                 cmdDB.Dispose()
