@@ -227,6 +227,7 @@ Partial Public Class KAL370
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim errmld As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdSELECT Is Nothing Then
                 cmdSELECT.Dispose()
@@ -267,8 +268,7 @@ Partial Public Class KAL370
             cmdUPDATE.Connection = cnnPGMKAIBS
             cmdUPDATE.Parameters.Clear()
             ' Every KABMED row of the sheet gets the same MKZ. This runs before the KABMEK header
-            ' is saved, and errors here are not reported, so the header can be saved even when the
-            ' quantities were not marked.
+            ' is saved. An error here is reported and the header is then not saved.
             cmdUPDATE.CommandText = "UPDATE KABMED SET MKZ = ?" &
                 " WHERE FIRMA = ? AND PROJEKT = ? AND BLATT = ?"
             cmdUPDATE.Parameters.Add("MKZ", OdbcType.Int).Value = mkz
@@ -278,6 +278,9 @@ Partial Public Class KAL370
             cmdUPDATE.CommandType = CommandType.Text
             cmdUPDATE.ExecuteNonQuery()
         Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim errmld As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdUPDATE Is Nothing Then
                 cmdUPDATE.Dispose()
@@ -424,6 +427,9 @@ Partial Public Class KAL370
                     End If
                 End If
             Catch ex As Exception
+                arn = ""
+                Dim st As New StackTrace()
+                Dim errmld As New GL.Fehlermeldung(st, ex, False, "")
             Finally
                 If Not cmdSELECTME1 Is Nothing Then
                     cmdSELECTME1.Dispose()
