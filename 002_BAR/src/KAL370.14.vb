@@ -345,6 +345,10 @@ Partial Public Class KAL370
                 Else
                     'BEREICH 1 GÜLTIG NUR POS NICHT
                     If G_ST1 <> "" Then
+                        If fehlOZ = 3 Then
+                            dtTree_st3.Rows.Add(G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe") 'Tabelle füllen
+                            dtTree_st2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe") 'Tabelle füllen
+                        End If
                         If fehlOZ = 2 Then
                             dtTree_st2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe") 'Tabelle füllen
                         End If
