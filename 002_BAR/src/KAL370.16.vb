@@ -74,6 +74,8 @@ Partial Public Class KAL370
                     ' replaced.
                     If dtGLRTFTEXT.Rows.Count = 0 Then
                         TXANZ.Hide()
+                        iBS_SetStatusText("")
+                        Refresh()
                         Exit Sub
                     End If
 
@@ -106,9 +108,14 @@ Partial Public Class KAL370
                     TXANZ.DataSource = dtTEX
 
                 Catch ex As Exception
-                    ' Any exception in this read is answered by trying to create GLRTFTEXT. If the
-                    ' table already exists, the CREATE fails and that error is reported instead.
-                    L_GLRTFTEXT()
+                    ' When GLRTFTEXT does not exist yet, it is created. Any other exception in this
+                    ' read is reported as it is.
+                    If GLRTFTEXT_Vorhanden() Then
+                        Dim st As StackTrace = New StackTrace()
+                        Dim fm As New Fehlermeldung(st, ex)
+                    Else
+                        L_GLRTFTEXT()
+                    End If
                 End Try
             End Using
 
@@ -175,6 +182,17 @@ Partial Public Class KAL370
         Refresh()
 
     End Sub
+
+    Private Function GLRTFTEXT_Vorhanden() As Boolean
+        Using OdbcCommand As New Odbc.OdbcCommand("SELECT COUNT(*) FROM GLRTFTEXT", cnnPGMDBIBS)
+            Try
+                OdbcCommand.ExecuteScalar()
+                Return True
+            Catch
+                Return False
+            End Try
+        End Using
+    End Function
 
     ''' <summary>
     ''' Creates GLRTFTEXT and tells the user it was created. PROGRAMM is CHAR(20), so after the
@@ -295,6 +313,7 @@ Partial Public Class KAL370
 
         If StartMerker = True Then Exit Sub
 
+        Dim TBNummerAlt As String = TBNummer
         TBNummer = iBSStr(TXANZ.ActiveRow.Cells("TNR").Value).Trim
 
         If RTF_AKTIV = True Then
@@ -328,6 +347,10 @@ Partial Public Class KAL370
             Try
                 H_TB.Rtf = dtGLRTFTEXT.Rows(0)("RTFTEXT")
             Catch ex As Exception
+                TBNummer = TBNummerAlt
+                Dim st As StackTrace = New StackTrace()
+                Dim fm As New Fehlermeldung(st, ex)
+                Exit Sub
             End Try
         Else
             ' Plain-text mode uses the TEX value loaded with the list and does not query again.
