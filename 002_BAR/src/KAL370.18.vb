@@ -54,7 +54,7 @@ Partial Public Class KAL370
 
                     Dim i As Integer = 0
                     For Each r As DataRow In dtVT.Rows
-                        If r.Item("DRU") = "T" Then
+                        If iBSStr(r.Item("DRU")).Trim = "T" Then
                             i += 1
                         End If
                     Next
