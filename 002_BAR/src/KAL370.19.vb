@@ -115,24 +115,18 @@ Partial Public Class KAL370
                 SetDesktopBounds(x_pos, y_pos, Width, Height)
             End If
 
-            ' Each monitor is compared by its own width and height, not by its place on the
-            ' desktop. The loop stops at the first monitor the saved position exceeds. Example:
-            ' with a 1920x1080 monitor first, x_pos 2500 resets the position.
+            ' Each monitor is compared by its right and bottom edge on the desktop. The saved
+            ' position is kept if it lies within those edges of at least one monitor.
             Dim Screens() As Screen
             Screens = Screen.AllScreens
-            Dim SPOS = True
+            Dim SPOS = False
             Dim devname As String = ""
             For Each Monitor In Screens
                 devname = devname & Monitor.DeviceName
                 Dim monitorWidth As Integer = Monitor.Bounds.Width
                 Dim monitorHeight As Integer = Monitor.Bounds.Height
-                If x_pos > monitorWidth Then
-                    SPOS = False
-                    Exit For
-                End If
-                If y_pos > monitorHeight Then
-                    SPOS = False
-                    Exit For
+                If x_pos <= Monitor.Bounds.Left + monitorWidth AndAlso y_pos <= Monitor.Bounds.Top + monitorHeight Then
+                    SPOS = True
                 End If
             Next
             If SPOS = False Then
