@@ -161,6 +161,7 @@ Partial Public Class KAL370
             DollarStatus = 0
             BAR_Subs.ASK()
             L_ENDE()
+            Exit Sub
 
         Finally
             CMDASOUB.Dispose()
@@ -336,6 +337,8 @@ MB_OK:
                             Exit Sub
 
                         End If
+
+                        drucken_aktiv = True
 
                     End If
 
@@ -559,6 +562,9 @@ MB_OK:
 
                     DollarStatus = 0
                     BAR_Subs.ASK()
+                    F7.Text = "F7: Ende"
+                    drucken_aktiv = False
+                    Cursor.Current = Cursors.Default
                     Exit Sub
 
                 End If
