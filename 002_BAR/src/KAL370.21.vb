@@ -184,6 +184,7 @@ Partial Public Class KAL370
             ' the printer list, colours and default ranges below are not set.
             Dim st As New StackTrace(True)
             Dim fm As New Fehlermeldung(st, ex)
+            L_PB_ANZ("AUS", 0) : Me.Cursor = Cursors.Default : Me.Enabled = True
             Exit Sub
         Finally
         End Try
@@ -200,6 +201,7 @@ Partial Public Class KAL370
         Catch ex As Exception
             Dim st As New StackTrace(True)
             Dim fm As New Fehlermeldung(st, ex)
+            L_PB_ANZ("AUS", 0) : Me.Cursor = Cursors.Default : Me.Enabled = True
             Exit Sub
         Finally
         End Try
@@ -217,6 +219,7 @@ Partial Public Class KAL370
         Catch ex As Exception
             Dim st As New StackTrace(True)
             Dim fm As New Fehlermeldung(st, ex)
+            L_PB_ANZ("AUS", 0) : Me.Cursor = Cursors.Default : Me.Enabled = True
             Exit Sub
         Finally
         End Try
@@ -231,6 +234,7 @@ Partial Public Class KAL370
         Catch ex As Exception
             Dim st As New StackTrace(True)
             Dim fm As New Fehlermeldung(st, ex)
+            L_PB_ANZ("AUS", 0) : Me.Cursor = Cursors.Default : Me.Enabled = True
             Exit Sub
         Finally
         End Try
