@@ -62,7 +62,7 @@ Partial Class KAL370
         Me.Refresh()
         ' tmp(0), the leading part of the selected entry, names the template both in the question
         ' and in the file path written below.
-        Dim tmp() As String = DD_DV.Value.split("-->")
+        Dim tmp() As String = DD_DV.Value.ToString().Split(New String() {"-->"}, System.StringSplitOptions.None)
         ' This restores the fixed position and width. Enter widens the box by DD_DV.Width starting
         ' from whatever width it has, so without this reset it would grow on every visit.
         DRUVOR_KOM.Location = New System.Drawing.Point(437, DRUVOR_KOM.Location.Y)
