@@ -262,6 +262,7 @@ Partial Public Class KAL370
             Case Keys.Enter
                 IND_BIS.Focus()
             Case Keys.F16
+                F7.PerformClick()
         End Select
     End Sub
     Private Sub POS_BIS_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles POS_BIS.Leave
@@ -399,7 +400,7 @@ Partial Public Class KAL370
     Private Sub H_BLVON_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles H_BLVON.KeyDown
         Select Case e.KeyValue
             Case Keys.Up
-                POS_BIS.Focus()
+                ADR_BIS.Focus()
             Case Keys.Down
                 H_BLBIS.Focus()
             Case Keys.Right
