@@ -573,6 +573,9 @@ Partial Public Class KAL370
                     PROGRAMM_INFO = iBSStr(GetItemID(strINFO_Verzeichnis, "INFO")).Trim + "\370 Druck Mengenermittlung"
                 End If
             Catch ex As Exception
+                Dim st As New StackTrace()
+                Dim ErrorMessage As New GL.Fehlermeldung(st, ex, False)
+                Exit Sub
             Finally
                 ' Runs on every path, including the early exit and a caught query error.
                 If Not cmd Is Nothing Then cmd.Dispose()
