@@ -275,11 +275,11 @@ Partial Public Class KAL370
             ' with the same pattern as the quantities, while the grid shows it with two decimals.
             ' Other columns keep the exporter's default format.
             If e.Column.Key.ToUpper = "EP_" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper = "ERG" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper = "HER" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             End If
         Catch ex As Exception
             ' The error goes to GL.Fehlermeldung with the current stack trace, and the handler
@@ -357,7 +357,7 @@ Partial Public Class KAL370
             If DollarStatus <> 1 Then
                 CB_PFAD.Checked = False
                 L_HOLE_BA()
-                BA_ANZ.ReadOnly = False
+                BA_ANZ.ReadOnly = True
             Else
                 BA_ANZ.Focus()
             End If
