@@ -185,9 +185,11 @@ Partial Public Class KAL370
                     dtKABMEK = New DataTable
                     daKABMEK.Fill(dtKABMEK)
 
-                    ' With no sheets found, the grid and the sheet range keep their previous
-                    ' contents.
+                    ' With no sheets found, the grid and the sheet range are cleared.
                     If dtKABMEK.Rows.Count = 0 Then
+                        BLANZ.DataSource = Nothing
+                        H_BLVON.Value = ""
+                        H_BLBIS.Value = ""
                         Exit Sub
                     End If
 
@@ -215,8 +217,7 @@ Partial Public Class KAL370
                     Dim BKZ_Akt As String
                     Dim ANR_Int As String = ""
 
-                    ' BKZ_Akt is not reset for each row. A row with none of the four flags keeps
-                    ' the code of the row before it, and the first such row gets "".
+                    ' A row with none of the four flags gets "".
                     BKZ_Akt = ""
                     For x As Integer = 0 To dtKABMEK.Rows.Count - 1
 
@@ -245,6 +246,8 @@ Partial Public Class KAL370
                             BKZ_Akt = "VA"
                         ElseIf GL.iBSBool(dtKABMEK.Rows(x).Item("GS_MENGE")) Then
                             BKZ_Akt = "GS"
+                        Else
+                            BKZ_Akt = ""
                         End If
                         dtGRID.Rows.Add(BNR_Int, TEX_Int, AKT_Int, T02_Int, T03_Int, BKZ_Akt, ANR_Int)
                     Next
@@ -253,6 +256,8 @@ Partial Public Class KAL370
                     BLANZ.DataSource = dtGRID
 
                 Catch ex As Exception
+                    Dim objST As New Diagnostics.StackTrace
+                    Dim objFM As New GL.Fehlermeldung(objST, ex)
                 End Try
             End Using
         End If
