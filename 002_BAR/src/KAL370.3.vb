@@ -73,6 +73,9 @@ Partial Public Class KAL370
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim fm As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdKABPOS Is Nothing Then
                 cmdKABPOS.Dispose()
@@ -166,6 +169,8 @@ Partial Public Class KAL370
                     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                     L_ENDE()
                     Exit Sub
+                Else
+                    drucken_aktiv = True
                 End If
             End If
         Next
