@@ -76,7 +76,7 @@ Partial Public Class KAL370
 
         ' The first part of the selected template value names both the DataSet and the template to
         ' load.
-        Dim T = CType(DD_DV.Value, String).split("-->")
+        Dim T = CType(DD_DV.Value, String).Split(New String() {"-->"}, StringSplitOptions.None)
         Try
             LLDRUCK = New DataSet(T(0) & ".Druck")
             ' These extended properties are read by the List & Label print layer. T(0) selects the
