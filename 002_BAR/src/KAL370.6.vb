@@ -158,6 +158,7 @@ Partial Public Class KAL370
             LANGTEXT = RTB.Rtf
         End If
         [DIM] = iBSStr(_drpos.Item("DIM")).Trim
+        LV_ME = iBSDec(_drpos.Item("LV_MENGE"))
         EP = iBSDec(_drpos.Item("EP_FAK"))
         If iBSDec(_drpos.Item("PROZENT")) = 0 Then
 
