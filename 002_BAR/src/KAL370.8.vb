@@ -635,7 +635,7 @@ Partial Public Class KAL370
                         .ExecuteNonQuery()
 
                         ' The log row is added only after the UPDATE succeeded. Any exception in
-                        ' this block is swallowed, leaving neither a log entry nor a message, and
+                        ' this block is reported through Fehlermeldung, leaving no log entry, and
                         ' printing continues.
                         drPROT = dtPROT.NewRow
                         Call KAS113.KAS113_LSHIFT(_oz, G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
@@ -656,6 +656,8 @@ Partial Public Class KAL370
                     End With
 
                 Catch ex As Exception
+                    Dim st As New StackTrace()
+                    Dim e As New Fehlermeldung(st, ex, False)
                 Finally
                     If Not mycmd Is Nothing Then
                         mycmd.Dispose()
