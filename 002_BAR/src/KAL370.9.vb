@@ -189,6 +189,7 @@ Partial Public Class KAL370
                     cmdADR.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = OZ_Von
                     cmdADR.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = OZ_Bis
                     'QuickScan verwenden:
+                    If FILTER.Value <> "" Then cmdADR.CommandText = cmdADR.CommandText.Replace(" ORDER BY", " AND EXISTS (SELECT 1 FROM KABMEK WHERE KABMEK.FIRMA = KABMED.FIRMA AND KABMEK.PROJEKT = KABMED.PROJEKT AND KABMEK.BLATT = KABMED.BLATT AND KABMEK.TEXT_01 LIKE ?) ORDER BY")
                     If FILTER.Value <> "" Then cmdADR.Parameters.Add("TEXT_01", Odbc.OdbcType.Char).Value = "%" & FILTER.Value & "%"
                     cmdADR.CommandType = CommandType.Text
 
@@ -206,6 +207,7 @@ Partial Public Class KAL370
                     cmdADR.Parameters.Add("ADRESSE", Odbc.OdbcType.Char).Value = ADR_VON.Value
                     cmdADR.Parameters.Add("ADRESSE", Odbc.OdbcType.Char).Value = ADR_BIS.Value
                     'QuickScan verwenden:
+                    If FILTER.Value <> "" Then cmdADR.CommandText = cmdADR.CommandText.Replace(" ORDER BY", " AND EXISTS (SELECT 1 FROM KABMEK WHERE KABMEK.FIRMA = KABMED.FIRMA AND KABMEK.PROJEKT = KABMED.PROJEKT AND KABMEK.BLATT = KABMED.BLATT AND KABMEK.TEXT_01 LIKE ?) ORDER BY")
                     If FILTER.Value <> "" Then cmdADR.Parameters.Add("TEXT_01", Odbc.OdbcType.Char).Value = "%" & FILTER.Value & "%"
                     cmdADR.CommandType = CommandType.Text
 
@@ -367,7 +369,6 @@ Partial Public Class KAL370
                                     ' × 3.01 = 7.525 gives 7.53, where banker's rounding would
                                     ' give 7.52.
                                     drPOS("GP_Optional") = (Math.Round((PosMenge * EPOptional), 2, MidpointRounding.AwayFromZero)).ToString("###,###,##0.00") & " €"
-                                    GSOptional = GSOptional + iBSDec(drPOS("GP_Optional"))
                                     GSOptional = GSOptional + Math.Round((PosMenge * EPOptional), 2, MidpointRounding.AwayFromZero)
                                 Else
                                     drPOS("GP_Optional") = ""
@@ -376,7 +377,7 @@ Partial Public Class KAL370
                                 LLDRUCK.Tables("POSITION").Rows.Add(drPOS)
 
                                 Try
-                                    Dim cmdPOS As New OdbcCommand
+                                    Using cmdPOS As New OdbcCommand
                                     cmdPOS.Parameters.Clear()
 
                                     cmdPOS.Connection = cnnPGMKAIBS
@@ -454,6 +455,7 @@ Partial Public Class KAL370
                                         dtZUSA.Rows.Add(drZUSA)
 
                                     End If
+                                    End Using
 
                                 Catch ex As Exception
 
@@ -613,7 +615,7 @@ Partial Public Class KAL370
 
                         Try
                             ' Summierung über alle Posten, von OZ's, eines Aufmaßblattes für einen bestimmten Verteiler.
-                            Gesamtsumme = Gesamtsumme + (PosMenge * iBSDec(dtKABPOS.Rows(0)("EP_FAK")))
+                            Gesamtsumme = Gesamtsumme + Math.Round((PosMenge * iBSDec(dtKABPOS.Rows(0)("EP_FAK"))), 2, MidpointRounding.AwayFromZero)
                         Catch ex As Exception
 
                         End Try
@@ -720,6 +722,10 @@ Partial Public Class KAL370
             Catch ex As Exception
                 Dim st As New StackTrace
                 Dim fm As New Fehlermeldung(st, ex, False, "")
+                F7.Text = "F7: Ende"
+                drucken_aktiv = False
+                L_PB_ANZ("AUS", 0)
+                Cursor.Current = Cursors.Default
                 Exit Sub
             Finally
                 ' The Finally block also runs on Exit Sub, so the command is disposed on every
