@@ -48,6 +48,7 @@ Partial Public Class KAL370
         If tsm_ADRINF.Checked = True Then
             fr = New System.IO.StreamReader(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST")                       'Druckvorlage
             ADAT_STR = fr.ReadToEnd                                                                          'zuweisen
+            fr.Close()
             ' ToLower makes the search for "druckgruppe 270" case-insensitive.
             If ADAT_STR.ToLower.IndexOf("druckgruppe 270") >= 0 Then
                 Druckgruppe_270 = True
@@ -162,6 +163,9 @@ Partial Public Class KAL370
                     dtKABPOS = New DataTable
                     daKABPOS.Fill(dtKABPOS)
                 Catch ex As Exception
+                    Dim mystacktrace As New StackTrace()
+                    Dim meldung As New Fehlermeldung(mystacktrace, ex)
+                    Exit Sub
                 Finally
                     odbc_cmd.Dispose()
                 End Try
@@ -306,6 +310,9 @@ Partial Public Class KAL370
             End If
 
         Catch ex As Exception
+            Dim mystacktrace As New StackTrace()
+            Dim meldung As New Fehlermeldung(mystacktrace, ex)
+            Exit Sub
         Finally
             odbc_cmd.Dispose()
         End Try
@@ -342,6 +349,9 @@ Partial Public Class KAL370
             End If
 
         Catch ex As Exception
+            Dim mystacktrace As New StackTrace()
+            Dim meldung As New Fehlermeldung(mystacktrace, ex)
+            Exit Sub
         Finally
             odbc_cmd.Dispose()
         End Try
@@ -390,6 +400,7 @@ Partial Public Class KAL370
             ' Graphic output needs print group 265 in the template.
             fr = New System.IO.StreamReader(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST")                       'Druckvorlage
             ADAT_STR = fr.ReadToEnd                                                                          'zuweisen
+            fr.Close()
             If ADAT_STR.ToLower.IndexOf("druckgruppe 265") < 0 Then
                 'NICHT INABOX FONT, FRAGEN
                 ADAT_STR = Nothing
@@ -565,12 +576,14 @@ Partial Public Class KAL370
                 ' Refresh paints the status text before the export blocks the UI thread.
                 MyBase.iBS_SetStatusText("Starten von Excel aktiv...[-->" & dnamen & "]")
                 Me.Refresh()
-                ' Errors from the export or from starting Excel are swallowed. The status text is
+                ' Errors from the export or from starting Excel are reported. The status text is
                 ' still cleared below.
                 UltraGridExcelExporter.Export(DRANZ, dnamen)
                 'Neue shellfunktion
                 Process.Start("excel.exe", dnamen)
             Catch ex As Exception
+                Dim mystacktrace As New StackTrace()
+                Dim meldung As New Fehlermeldung(mystacktrace, ex)
             End Try
 
             MyBase.iBS_SetStatusText("")
