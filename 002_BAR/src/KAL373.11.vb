@@ -94,10 +94,12 @@ Partial Public Class KAL373
         Select Case e.KeyValue
             Case 32                             'LEER PRESSING
                 'SELEKTIEREN
-                If UPANZ.ActiveRow.Cells("MARK").Value = True Then
-                    UPANZ.ActiveRow.Cells("MARK").Value = False
-                Else
-                    UPANZ.ActiveRow.Cells("MARK").Value = True
+                If UPANZ.ActiveRow IsNot Nothing AndAlso Not UPANZ.ActiveRow.IsFilterRow Then
+                    If iBSStr(UPANZ.ActiveRow.Cells("MARK").Value) = "True" Then
+                        UPANZ.ActiveRow.Cells("MARK").Value = False
+                    Else
+                        UPANZ.ActiveRow.Cells("MARK").Value = True
+                    End If
                 End If
 
                 ' Space toggles the mark and moves on to the next row, so a list can be worked
