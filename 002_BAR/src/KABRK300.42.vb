@@ -743,26 +743,20 @@ Partial Class KABRK300
             ' When the window is maximized, x_pos and y_pos are not read above, so this check uses
             ' the values they already held.
             Dim screens() As Screen = Screen.AllScreens
-            Dim monitor_ok As Boolean = True
+            Dim monitor_ok As Boolean = False
             Dim devicename As String = ""
             Dim width As Integer
 
 
             Dim height As Integer
-            ' A position counts as off-screen when x_pos exceeds the width, or y_pos the height,
-            ' of any single screen in the list. The first such screen ends the loop. For example,
-            ' x_pos 1500 fails as soon as a 1280-wide screen is checked, even if another screen is
-            ' wider.
+            ' The position counts as on-screen when one screen of the list contains it; only when
+            ' none does is the window reset.
             For Each myscreen As Screen In screens
                 devicename = devicename & myscreen.DeviceName
                 width = myscreen.Bounds.Width
                 height = myscreen.Bounds.Height
-                If x_pos > width Then
-                    monitor_ok = False
-                    Exit For
-                End If
-                If y_pos > height Then
-                    monitor_ok = False
+                If myscreen.Bounds.Contains(x_pos, y_pos) Then
+                    monitor_ok = True
                     Exit For
                 End If
             Next

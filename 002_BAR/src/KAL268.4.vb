@@ -367,20 +367,14 @@ Partial Public Class KAL268
             '
             ' Anschließend checken ob der Fensterpunkt X,Y außerhalb des Monitors ist.
             '
-            Dim X As Boolean = True
+            Dim X As Boolean = False
             Dim MonitorName As String = ""
             For Each monitor As Screen In screens
                 MonitorName = MonitorName & monitor.DeviceName
-                ' Bounds width and height are compared as sizes. A position counts as off-screen
-                ' as soon as it is larger than those of any one monitor in the list.
                 Dim w As Integer = monitor.Bounds.Width
                 Dim h As Integer = monitor.Bounds.Height
-                If x_pos > w Then ' außerhalb des Monitors
-                    X = False
-                    Exit For
-                End If
-                If y_pos > h Then ' außerhalb des Monitors
-                    X = False
+                If monitor.Bounds.Contains(x_pos, y_pos) Then
+                    X = True
                     Exit For
                 End If
             Next

@@ -94,26 +94,20 @@ Partial Public Class KAL373
             End If
 
             Dim allScreens As Screen() = Screen.AllScreens
-            Dim ok As Boolean = True
+            Dim ok As Boolean = False
             Dim screens As String = ""
 
-            ' Each screen is tested on its own, and the first one narrower or lower than the saved
-            ' point resets the layout. For example, screens 1920 and 1280 wide with x_pos 1500
-            ' fail on the second.
+            ' The saved point is valid when it lies on any one of the screens; only when no
+            ' screen contains it is the layout reset.
             For Each aScreen As Screen In allScreens
                 screens = screens & aScreen.DeviceName
                 Dim w = aScreen.Bounds.Width
                 Dim h = aScreen.Bounds.Height
 
 
-                If x_pos > w Then
+                If aScreen.Bounds.Contains(x_pos, y_pos) Then
                     ' Ok and ok are the same variable, because Visual Basic names ignore case.
-                    Ok = False
-                    Exit For
-                End If
-                If y_pos > h Then
-                    Ok = False
-                    Exit For
+                    Ok = True
                 End If
 
             Next aScreen
@@ -280,6 +274,11 @@ Partial Public Class KAL373
                     tsm_SCHRIST.Checked = False
                 End If
             End If
+            If iBSStr(GetItemID(item, "tsm_Meldung")) = "T" Then
+                tsm_Meldung.Checked = True
+            ElseIf iBSStr(GetItemID(item, "tsm_Meldung")) = "F" Then
+                tsm_Meldung.Checked = False
+            End If
             ' A blank value falls back to the template KAL373.
             If iBSStr(GetItemID(item, "Vorlage")).Trim = "" Then
                 DD_DV.Value = "KAL373"
@@ -290,7 +289,7 @@ Partial Public Class KAL373
                     ' The text before the separator names the template file, and its .LST under
                     ' DRUCKVORLAGEN supplies the comment shown in DRUVOR_KOM. A missing or
                     ' unreadable template is ignored so the remaining preferences still load.
-                    Dim Vorlage() As String = DD_DV.Value.split("-->")
+                    Dim Vorlage() As String = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
                     kom.LeseKommentar(DRUCKVORLAGEN & "\" & Vorlage(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
 
                 Catch ex As Exception

@@ -364,6 +364,11 @@ Partial Public Class KAL374
                 Else
                     tsm_SCHRIST.Checked = False
                 End If
+                If iBSStr(GetItemID(aKtDRVOR, "tsm_Meldung")) = "T" Then
+                    tsm_Meldung.Checked = True
+                ElseIf iBSStr(GetItemID(aKtDRVOR, "tsm_Meldung")) = "F" Then
+                    tsm_Meldung.Checked = False
+                End If
 
                 ' Druckvorlage holen und wenn da, auswählen
                 If iBSStr(GetItemID(aKtDRVOR, "Vorlage")).Trim() = "" Then

@@ -73,20 +73,16 @@ Partial Public Class KAL600
             End If
 
             ' The position is compared with the bounds of each screen, and the loop stops at the
-            ' first screen the position lies outside.
+            ' first screen that contains it.
             Dim MyScreens As Screen() = Screen.AllScreens
-            Dim InScreen As Boolean = True
+            Dim InScreen As Boolean = False
             Dim MyScr As String = ""
             For Each Scr As Screen In MyScreens
                 MyScr = MyScr & Scr.DeviceName
                 Dim w As Integer = Scr.Bounds.Width
                 Dim h As Integer = Scr.Bounds.Height
-                If x_pos > w Then
-                    InScreen = False
-                    Exit For
-                End If
-                If y_pos > h Then
-                    InScreen = False
+                If Scr.Bounds.Contains(x_pos, y_pos) Then
+                    InScreen = True
                     Exit For
                 End If
             Next

@@ -127,6 +127,11 @@ Partial Public Class KAL603
             Else
                 tsm_SCHRIST.Checked = False
             End If
+            If iBSStr(GetItemID(Vorgaben, "tsm_Meldung")) = "T" Then
+                tsm_Meldung.Checked = True
+            ElseIf iBSStr(GetItemID(Vorgaben, "tsm_Meldung")) = "F" Then
+                tsm_Meldung.Checked = False
+            End If
 
             ' Ausgabeart
             If iBSStr(GetItemID(Vorgaben, "AUSGABE")).Trim = "" Then

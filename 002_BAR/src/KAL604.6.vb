@@ -124,25 +124,20 @@ Partial Public Class KAL604
 
             Dim screens As Screen() = System.Windows.Forms.Screen.AllScreens
 
-            Dim x_ok As Boolean = True
+            Dim x_ok As Boolean = False
             Dim h_screen As Integer
             Dim w_screen As Integer
             Dim screen_name As String = ""
 
-            ' Each screen's own width and height are tested, not the combined desktop. The loop
-            ' stops at the first screen the stored position lies outside of.
+            ' Each screen's own bounds are tested, not the combined desktop. The loop stops at the
+            ' first screen that contains the stored position.
             For Each scr As Screen In screens
                 screen_name = screen_name & scr.DeviceName
                 w_screen = scr.Bounds.Width
                 h_screen = scr.Bounds.Height
 
-                If x_pos > w_screen Then
-                    x_ok = False
-                    Exit For
-                End If
-
-                If y_pos > h_screen Then
-                    x_ok = False
+                If scr.Bounds.Contains(x_pos, y_pos) Then
+                    x_ok = True
                     Exit For
                 End If
             Next
@@ -186,6 +181,11 @@ Partial Public Class KAL604
                 Else
                     tsm_SCHRIST.Checked = False
                 End If
+            End If
+            If iBSStr(UFModule.GetItemID(drvor, "tsm_Meldung")) = "T" Then
+                tsm_Meldung.Checked = True
+            ElseIf iBSStr(UFModule.GetItemID(drvor, "tsm_Meldung")) = "F" Then
+                tsm_Meldung.Checked = False
             End If
 
             H_LEISTUNG.Value = iBSInt(UFModule.GetItemID(drvor, "Leistung"))

@@ -238,17 +238,19 @@ Partial Public Class KASSM025
             End If
 
             Dim screens = Screen.AllScreens
-            Dim screenOk As Boolean = True
+            Dim screenOk As Boolean = False
             Dim screenbeschreibung As String = ""
 
-            ' The saved position is accepted only if it lies within the width and the height of
-            ' every screen. The loop stops at the first screen it exceeds.
+            ' The saved position is accepted if it lies within the bounds of one of the screens.
+            ' The loop stops at the first screen that contains it.
             For Each scr As Screen In screens
                 screenbeschreibung = screenbeschreibung & scr.DeviceName
                 Dim w As Integer = scr.Bounds.Width
                 Dim h As Integer = scr.Bounds.Height
-                If x_pos > w Then screenOk = False : Exit For
-                If y_pos > h Then screenOk = False : Exit For
+                If scr.Bounds.Contains(x_pos, y_pos) Then
+                    screenOk = True
+                    Exit For
+                End If
             Next
 
             If screenOk = False Then

@@ -709,25 +709,20 @@ Public Class PASUCH
             End If
 
             Dim screens() As System.Windows.Forms.Screen = System.Windows.Forms.Screen.AllScreens
-            Dim koor_ok As Boolean = True
+            Dim koor_ok As Boolean = False
 
             Dim txt_final As String = ""
             Dim w As Integer
             Dim h As Integer
 
-            ' The stored position is checked against each screen's own width and height, counted
-            ' from 0. For example, X_POS 2000 on a screen 1920 wide sets koor_ok to False and
-            ' resets the window.
+            ' The stored position is checked against each screen's bounds. When no screen contains
+            ' it, koor_ok stays False and the window is reset.
             For Each scr As System.Windows.Forms.Screen In screens
                 txt_final &= scr.DeviceName
                 w = scr.Bounds.Width
                 h = scr.Bounds.Height
-                If x_pos > w Then
-                    koor_ok = False
-                    Exit For
-                End If
-                If y_pos > h Then
-                    koor_ok = False
+                If scr.Bounds.Contains(x_pos, y_pos) Then
+                    koor_ok = True
                     Exit For
                 End If
             Next

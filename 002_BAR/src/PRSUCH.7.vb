@@ -279,24 +279,21 @@ Partial Public Class PRSUCH
             End If
 
             Dim list As Screen() = Screen.AllScreens
-            Dim max_x_pos As Boolean = True
+            Dim max_x_pos As Boolean = False
             Dim DeviceName As String = ""
             Dim w As Integer
             Dim h As Integer
 
-            ' Checks the saved position against each screen's width and height. If the position is
-            ' larger on any screen, the loop stops and the normal position is restored below.
+            ' Checks the saved position against each screen's bounds. If no screen contains it, the
+            ' normal position is restored below.
             For Each scr As Screen In list
                 DeviceName = DeviceName & scr.DeviceName
 
                 w = scr.Bounds.Width
                 h = scr.Bounds.Height
 
-                If x_pos > w Then
-                    max_x_pos = False
-                    Exit For
-                ElseIf y_pos > h Then
-                    max_x_pos = False
+                If scr.Bounds.Contains(x_pos, y_pos) Then
+                    max_x_pos = True
                     Exit For
                 End If
 
