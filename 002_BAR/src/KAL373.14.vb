@@ -242,7 +242,7 @@ Partial Public Class KAL373
 				' Letzte Text / Letzte Zelle innerhalb des Feldes
 
 			Case Keys.Enter
-				ST5_VON.Focus()
+				ST4_VON.Focus()
 
 			' F16 triggers the F7 button's click handler.
 			Case Keys.F16
@@ -720,7 +720,7 @@ Partial Public Class KAL373
 				' Letzte Text / Letzte Zelle innerhalb des Feldes
 
 			Case Keys.Enter
-				ST5_BIS.Focus()
+				ST4_BIS.Focus()
 
 			Case Keys.F16
 				F7.PerformClick()
