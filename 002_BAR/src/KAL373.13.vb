@@ -553,7 +553,7 @@ Partial Public Class KAL373
         Try
             ' datei(0), the part before the separator, names the .LST template. If the selection
             ' is empty, the empty Catch skips the comment and printing still runs.
-            Dim datei As String() = DD_DV.Value.split("-->")
+            Dim datei As String() = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
             Dim lst As New GL.LLKommentar
             Dim fehler As String = ""
 

@@ -375,7 +375,7 @@ Partial Public Class KAL373
         Refresh()
         ' Element 0 of the split selection is used both in the question and as the template file
         ' name.
-        Dim DV_KO() As String = DD_DV.Value.split("-->")
+        Dim DV_KO() As String = Microsoft.VisualBasic.Strings.Split(Convert.ToString(DD_DV.Value), "-->")
         ' These fixed values must match the designer layout. The Enter handler widens from the
         ' current width, so any other restore value would make the box drift with each enter/leave
         ' cycle.
@@ -422,7 +422,7 @@ Partial Public Class KAL373
 #Region "F5"
     Private Sub F5_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F5.MouseEnter
         Me.F5.ForeColor = BAR_Global.FTAbs
-        Me.F5.Font = New Drawing.Font(BAR_Global.FTAfx, 8, Drawing.FontStyle.Bold)
+        Me.F5.Font = HOVER_FONT()
         ' Hovering moves focus here, so the Leave handler of the focused control runs on
         ' mouse-over. In the comment box, that raises the save question.
         Me.F5.Focus()
@@ -440,7 +440,7 @@ Partial Public Class KAL373
 #Region "F7"
     Private Sub F7_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F7.MouseEnter
         Me.F7.ForeColor = BAR_Global.FTAbs
-        Me.F7.Font = New Drawing.Font(BAR_Global.FTAfx, 8, Drawing.FontStyle.Bold)
+        Me.F7.Font = HOVER_FONT()
         Me.F7.Focus()
     End Sub
     Private Sub F7_MouseLeave(sender As System.Object, e As System.EventArgs) Handles F7.MouseLeave
@@ -452,7 +452,7 @@ Partial Public Class KAL373
 #Region "F8"
     Private Sub F8_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F8.MouseEnter
         Me.F8.ForeColor = BAR_Global.FTAbs
-        Me.F8.Font = New Drawing.Font(BAR_Global.FTAfx, 8, Drawing.FontStyle.Bold)
+        Me.F8.Font = HOVER_FONT()
         Me.F8.Focus()
     End Sub
     Private Sub F8_MouseLeave(sender As System.Object, e As System.EventArgs) Handles F8.MouseLeave
@@ -460,5 +460,21 @@ Partial Public Class KAL373
         Me.F8.Font = BAR_Global.FTAf0
     End Sub
 #End Region
+
+    Private F_HOVER As Drawing.Font
+
+    Private Function HOVER_FONT() As Drawing.Font
+        If F_HOVER Is Nothing Then
+            F_HOVER = New Drawing.Font(BAR_Global.FTAfx, 8, Drawing.FontStyle.Bold)
+        End If
+        Return F_HOVER
+    End Function
+
+    Private Sub KAL373_HoverFontDisposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
+        If F_HOVER IsNot Nothing Then
+            F_HOVER.Dispose()
+            F_HOVER = Nothing
+        End If
+    End Sub
 
 End Class
