@@ -266,7 +266,7 @@ Partial Friend Class KABME310
                 Case "ME"
 
                 Case Else
-                    e.ExcelFormatStr = "###.###.##0,000"
+                    e.ExcelFormatStr = "###,###,##0.000"
 
             End Select
 

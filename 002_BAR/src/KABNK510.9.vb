@@ -386,30 +386,30 @@ Partial Class KABNK510
         Try
             If e.Column.Key.ToUpper.Equals("LVME") = True Then
                 ' Quantity columns get three decimals, STDV gets four, and the price and amount
-                ' columns get two. The patterns use "." for thousands and "," before the decimals.
-                e.ExcelFormatStr = "###.###.##0,000"
+                ' columns get two. The patterns use "," for thousands and "." before the decimals.
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper.Equals("REME") = True Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper.Equals("LEME") = True Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper.Equals("GSME") = True Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper.Equals("STDV") = True Then
-                e.ExcelFormatStr = "###.###.##0,0000"
+                e.ExcelFormatStr = "###,###,##0.0000"
             ElseIf e.Column.Key.ToUpper.Equals("LVST") = True Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper.Equals("GSST") = True Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper.Equals("DIST") = True Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper.Equals("EP__") = True Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper.Equals("LVEP") = True Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper.Equals("GSEP") = True Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper.Equals("DIEP") = True Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             End If
         Catch ex As Exception
 

@@ -20,17 +20,17 @@ Partial Friend Class KABPA218
 
         Try
             If e.Column.Key.ToUpper = "MEN" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper = "EKO" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper = "SKO" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "LVM" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "FAK" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "KOS" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             End If
 
         Catch ex As Exception

@@ -404,11 +404,11 @@ Partial Friend Class KABVA220
       ' match regardless of how the data source spells them.
       If e.Column.Key.ToUpper = "LVME" Then
         ' LVME is exported with three decimal places, matching its three-decimal on-screen Format.
-        e.ExcelFormatStr = "###.###.##0,000"
+        e.ExcelFormatStr = "###,###,##0.000"
       ElseIf e.Column.Key.ToUpper = "VAME" Then
         ' VAME is exported with two decimal places. Columns other than LVME and VAME keep the
         ' exporter's default format.
-        e.ExcelFormatStr = "###.###.##0,00"
+        e.ExcelFormatStr = "###,###,##0.00"
       End If
     Catch ex As Exception
       ' An error while setting an export format is reported but does not stop the export of the

@@ -321,17 +321,17 @@ Partial Public Class KAL113
         Try
             If e.Column.Key.ToUpper = "LVM" Then
                 ' Excel export formats are set apart from the grid's Col.Format. These strings use
-                ' '.' for grouping and ',' for the decimal mark. Quantities and hours get three
+                ' ',' for grouping and '.' for the decimal mark. Quantities and hours get three
                 ' decimals and prices get two.
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper = "EP_" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "GP_" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "EH_" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper = "GH_" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             End If
         Catch ex As Exception
             ' The exception is handled here and does not leave the exporter event. A column whose

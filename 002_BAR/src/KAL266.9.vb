@@ -424,9 +424,9 @@ Partial Public Class KAL266
                 Case "OZ"
                 Case "KT"
                 Case "EP"
-                    e.ExcelFormatStr = "###.###.##0,00"
+                    e.ExcelFormatStr = "###,###,##0.00"
                 Case Else
-                    e.ExcelFormatStr = "###.###.##0,00"
+                    e.ExcelFormatStr = "###,###,##0.00"
             End Select
         Catch ex As Exception
             Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")

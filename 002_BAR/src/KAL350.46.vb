@@ -136,21 +136,21 @@ Partial Public Class KAL350
         Try
             ' The first four columns get three decimals, the other four get two.
             If e.Column.Key.ToUpper = "SON" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper = "ISN" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper = "DIN" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper = "PRN" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper = "EPN" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "GPN" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "NIN" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "MEN" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             End If
 
         Catch ex As Exception

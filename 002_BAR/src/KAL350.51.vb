@@ -277,11 +277,11 @@ Partial Public Class KAL350
             If e.Column.Key.ToUpper = "LVM" Then
                 ' Three decimals for LVM and two for EP_/GP_, the same precision as the grid
                 ' formats set for those columns. Change both together.
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper = "EP_" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "GP_" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             End If
         Catch ex As Exception
             ' Errors are reported but not rethrown, so the export continues with default formats.

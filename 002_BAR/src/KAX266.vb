@@ -401,10 +401,10 @@ Partial Friend Class KAX266
     Private Sub xlsAusgabe_InitializeColumn(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.ExcelExport.InitializeColumnEventArgs) Handles UltraGridExcelExporter.InitializeColumn
         Try
             If e.Column.Key.ToUpper = "T04" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
                 e.Column.AutoSizeEdit = Infragistics.Win.DefaultableBoolean.True
             ElseIf e.Column.Key.ToUpper = "T05" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
                 e.Column.AutoSizeEdit = Infragistics.Win.DefaultableBoolean.True
             End If
         Catch ex As Exception

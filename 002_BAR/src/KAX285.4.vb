@@ -19,38 +19,38 @@ Partial Public Class KAX285
             ' three decimal places, T06 to T15 get two, and every other column keeps the
             ' exporter's default format.
             If e.Column.Key.ToUpper = "T03" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             End If
 
             If e.Column.Key.ToUpper = "T06" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
 
             ElseIf e.Column.Key.ToUpper = "T07" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
 
             ElseIf e.Column.Key.ToUpper = "T08" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
 
             ElseIf e.Column.Key.ToUpper = "T09" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
 
             ElseIf e.Column.Key.ToUpper = "T10" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
 
             ElseIf e.Column.Key.ToUpper = "T11" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
 
             ElseIf e.Column.Key.ToUpper = "T12" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
 
             ElseIf e.Column.Key.ToUpper = "T13" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
 
             ElseIf e.Column.Key.ToUpper = "T14" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
 
             ElseIf e.Column.Key.ToUpper = "T15" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             End If
 
         Catch ex As Exception

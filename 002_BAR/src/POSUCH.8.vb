@@ -14,39 +14,39 @@ Partial Public Class POSUCH
             If e.Column.Key.ToUpper = "LVME" Then
                 ' Quantity columns LVME and VAME get three decimals. Price columns mostly get two,
                 ' EIN_ and FAK_ four, and BFAK six.
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper = "VAME" Then
-                e.ExcelFormatStr = "###.###.##0,000"
+                e.ExcelFormatStr = "###,###,##0.000"
             ElseIf e.Column.Key.ToUpper = "EPKA" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "EPZI" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "GPLV" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
                 ' GPLV is the only column that also has AutoSizeEdit set during export.
                 e.Column.AutoSizeEdit = Infragistics.Win.DefaultableBoolean.True
             ElseIf e.Column.Key.ToUpper = "GPVA" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "PROZ" Then
                 e.ExcelFormatStr = "##0.00"
             ElseIf e.Column.Key.ToUpper = "EIN_" Then
-                e.ExcelFormatStr = "###.###.##0,0000"
+                e.ExcelFormatStr = "###,###,##0.0000"
             ElseIf e.Column.Key.ToUpper = "FAK_" Then
-                e.ExcelFormatStr = "###.###.##0,0000"
+                e.ExcelFormatStr = "###,###,##0.0000"
             ElseIf e.Column.Key.ToUpper = "KOS_" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "KOSX" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "BFAK" Then
-                e.ExcelFormatStr = "###.###.##0,000000"
+                e.ExcelFormatStr = "###,###,##0.000000"
             ElseIf e.Column.Key.ToUpper = "EP__" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "GP__" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "EPOZ" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             ElseIf e.Column.Key.ToUpper = "PREP" Then
-                e.ExcelFormatStr = "###.###.##0,00"
+                e.ExcelFormatStr = "###,###,##0.00"
             End If
         Catch ex As Exception
             Dim x As New GL.Fehlermeldung(New StackTrace, ex, False, "")
