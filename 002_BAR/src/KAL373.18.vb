@@ -137,6 +137,7 @@ Partial Public Class KAL373
             daKABPOA.Fill(dtKABPOA)
             If dtKABPOA.Rows.Count = 0 Then Exit Sub
         Catch ex As Exception
+            Exit Sub
         Finally
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
         End Try
