@@ -284,6 +284,8 @@ Partial Friend Class KABEU111
                             ' Exit Sub inside the Try still runs the Finally below, so Excel is
                             ' quit. It skips F7 and the log.
                             Exit Sub
+                        Else
+                            Import_aktiv = True
                         End If
                     End If
                     'Zu Beginn checken wir, ob in der Spalte EP etwas vorhanden ist - 
@@ -551,6 +553,8 @@ Partial Friend Class KABEU111
                         Windows.Forms.Cursor.Current = Cursors.Default
                         NEU_EIN.Focus()
                         Exit Sub
+                    Else
+                        Import_aktiv = True
                     End If
                 End If
 

@@ -206,6 +206,8 @@ Partial Friend Class KABKO111
                         KopierenAktiv = False
                         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         Exit Sub
+                    Else
+                        KopierenAktiv = True
                     End If
                     '
                 End If

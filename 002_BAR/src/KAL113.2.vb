@@ -267,6 +267,8 @@ Partial Public Class KAL113
                             Cursor.Current = Cursors.Default
                             L_ENDE()
                             Return
+                        Else
+                            DruckenAktiv = True
                         End If
                     End If
 

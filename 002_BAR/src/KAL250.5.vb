@@ -572,8 +572,8 @@ Partial Public Class KAL250
 
 
                 ' DoEvents lets pending input run inside the loop, and this is the only place
-                ' where a cancel request takes effect. After 'Nicht abbrechen', DruckenAktiv stays
-                ' False, so the question comes again on the next row.
+                ' where a cancel request takes effect. After 'Nicht abbrechen', DruckenAktiv is set
+                ' back to True and the run goes on.
                 Application.DoEvents()
                 If DruckenAktiv = False Then
                     ASKText = ""
@@ -602,6 +602,8 @@ Partial Public Class KAL250
                         Cursor.Current = Cursors.Default
                         Me.Close()
                         Exit Sub
+                    Else
+                        DruckenAktiv = True
                     End If
                 End If
 

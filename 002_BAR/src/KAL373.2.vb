@@ -285,8 +285,8 @@ Partial Public Class KAL373
         '*************************************************************************
         If UPANZ.Rows.Count > 0 Then
 
-            ' Every marked row is read with "T". An exception ends the loop, so marked rows after
-            ' it are not read.
+            ' Every marked row is read with "T". An exception is reported and the loop goes on
+            ' with the next marked row.
             For I As Integer = 0 To UPANZ.Rows.Count - 1
 
                 Try
@@ -300,7 +300,8 @@ Partial Public Class KAL373
                     End If
 
                 Catch ex As Exception
-                    Exit For
+                    Dim st As New StackTrace()
+                    Dim Errmsg As New Fehlermeldung(st, ex, False, "")
                 End Try
 
             Next I
@@ -396,6 +397,8 @@ Partial Public Class KAL373
                         System.Windows.Forms.Cursor.Current = Cursors.Default
                         Me.Close()
                         Exit Sub
+                    Else
+                        DruckenAktiv = True
                     End If
                 End If
 
@@ -647,11 +650,12 @@ Partial Public Class KAL373
                 Dim zaehl As Integer = 0
                 ' Single-digit parts get a leading zero so the file names sort by time. Example:
                 ' month 3, day 7, 9:05:02 gives "_03_07__09_05_02" after the year.
-                Dim monat As String = System.DateTime.Now.Month.ToString
-                Dim tag As String = System.DateTime.Now.Day.ToString
-                Dim stunde As String = System.DateTime.Now.Hour.ToString
-                Dim minute As String = System.DateTime.Now.Minute.ToString
-                Dim sekunde As String = System.DateTime.Now.Second.ToString
+                Dim jetzt As System.DateTime = System.DateTime.Now
+                Dim monat As String = jetzt.Month.ToString
+                Dim tag As String = jetzt.Day.ToString
+                Dim stunde As String = jetzt.Hour.ToString
+                Dim minute As String = jetzt.Minute.ToString
+                Dim sekunde As String = jetzt.Second.ToString
 
                 zaehl = monat.Length
                 If zaehl = 1 Then monat = 0 & monat
@@ -668,7 +672,7 @@ Partial Public Class KAL373
                 zaehl = sekunde.Length
                 If zaehl = 1 Then sekunde = 0 & sekunde
 
-                Dim dat_zeit As String = System.DateTime.Now.Year & "_" & monat & "_" & tag & "__" & stunde & "_" & minute & "_" & sekunde
+                Dim dat_zeit As String = jetzt.Year & "_" & monat & "_" & tag & "__" & stunde & "_" & minute & "_" & sekunde
 
                 ' This name has no extension, unlike the TMPDIR name, which ends in .PDF.
                 FILEDATEI = BAUAKTE_PROJEKT & "\" & dat_zeit & "_Zuschlagsfaktoren_[" & AppVar.BENUTZER & "]"
@@ -990,7 +994,7 @@ Partial Public Class KAL373
                     Me.Refresh()
                     UltraGridExcelExporter.Export(DRANZ, XLSDateiname)
 
-                    System.Diagnostics.Process.Start("excel.exe", XLSDateiname)
+                    System.Diagnostics.Process.Start("excel.exe", """" & XLSDateiname & """")
 
                 Catch ex As Exception
 

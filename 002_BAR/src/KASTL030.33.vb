@@ -173,6 +173,8 @@ Partial Class KASTL030
                         L_PB_ANZ("AUS", 0)
                         Cursor.Current = Cursors.Default
                         Return
+                    Else
+                        DruckenAktiv = True
                     End If
                 End If
             Next
