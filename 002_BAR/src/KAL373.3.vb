@@ -176,6 +176,10 @@ Partial Public Class KAL373
                 DSOLL_MGRENZE_NIEDRIG = Convert.ToDouble(DOZ_M_SOL) * 0.9
 
                 If DOZ_M_IST >= DSOLL_MGRENZE_NIEDRIG And DOZ_M_IST <= DSOLL_MGRENZE_HOCH Then
+                    DOZ_M_SOL = 0
+                    DOZ_M_IST = 0
+                    DOZ_B_SOL = 0
+                    DOZ_B_IST = 0
                     Exit Sub
                 End If
 
