@@ -125,7 +125,7 @@ Partial Public Class KAL373
 
     ''' <summary>
     ''' DollarStatus is -1 when no position matches and 0 otherwise. An exception is swallowed and
-    ''' still leaves 0, with the ByRef values unchanged, so 0 does not prove a row was read. Only
+    ''' also leaves -1. Only
     ''' _kt and _doz are assigned here.
     ''' </summary>
     Private Sub L_OZEIN(ByRef _oz As String, ByRef _kt As String, ByRef _lt As String, ByRef _doz As String)
@@ -163,6 +163,7 @@ Partial Public Class KAL373
                 _doz = iBSStr(dtKABPO1.Rows(0).Item("DRUCK_OZ")).Trim
             End If
         Catch ex As Exception
+            DollarStatus = -1
         Finally
             If cmdKABPOS IsNot Nothing Then cmdKABPOS.Dispose()
         End Try
@@ -245,7 +246,7 @@ Partial Public Class KAL373
             ' A failure to read the template comment is ignored, so the form still opens.
             Try
                 Dim Vorsp() As String
-                Vorsp = DD_DV.Value.split("-->")
+                Vorsp = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
                 locLLKommentar.LeseKommentar(DRUCKVORLAGEN & "\" & Vorsp(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)
             Catch ex As Exception
 
@@ -267,7 +268,7 @@ Partial Public Class KAL373
         Dim locLLKommentar As New LLKommentar
         Try
             Dim Vorsp() As String
-            Vorsp = DD_DV.Value.split("-->")
+            Vorsp = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
             locLLKommentar.LeseKommentar(DRUCKVORLAGEN & "\" & Vorsp(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)
         Catch ex As Exception
 
