@@ -97,6 +97,9 @@ Partial Public Class KAL373
                         Exit Sub
                     End If
                 Catch ex As Exception
+                    Dim st As New System.Diagnostics.StackTrace()
+                    Dim _Error As New Fehlermeldung(st, ex, False)
+                    Exit Sub
                 End Try
             End With
         End Using
@@ -158,8 +161,7 @@ Partial Public Class KAL373
                         DollarStatus = 0
                         ASK()
                         ' Only result 1 ends the run and closes the form. Otherwise the loop
-                        ' continues with DruckenAktiv still False, so the question comes back at
-                        ' the next step point.
+                        ' continues with DruckenAktiv set back to True.
                         If DollarStatus = 1 Then
                             F7.Text = "F7: Ende"
                             DruckenAktiv = False
@@ -167,6 +169,8 @@ Partial Public Class KAL373
                             Windows.Forms.Cursor.Current = Cursors.Default
                             Me.Close()
                             Exit Sub
+                        Else
+                            DruckenAktiv = True
                         End If
                     End If
                 End If
@@ -194,8 +198,9 @@ Partial Public Class KAL373
                         If CB_IST_MAS.Checked = False And CB_SOL.Checked = False Then _weiter = False
                     End If
                 Catch ex As Exception
-                    ' If no position type row exists, Rows(0) throws and the position is kept.
-                    _weiter = True
+                    ' If no position type row exists, Rows(0) throws and the position is kept
+                    ' unless it has a NACH_NR above 0 while supplements are excluded.
+                    _weiter = Not (CB_MIT_NA.Checked = False And iBSInt(dtKABPOS.Rows(i)("NACH_NR")) > 0)
                 End Try
 
                 If _weiter = True Then
