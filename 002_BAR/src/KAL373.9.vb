@@ -329,6 +329,10 @@ Partial Public Class KAL373
 
                     merker = 0
                 ElseIf G_ST1 <> "" Then
+                    If merker = 3 Then
+                        st3_DataTable.Rows.Add(G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                        st2_DataTable.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
+                    End If
                     If merker = 2 Then
                         st2_DataTable.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
                     End If
