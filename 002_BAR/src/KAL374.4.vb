@@ -426,6 +426,7 @@ Partial Class KAL374
 
 
         L_PB_ANZ("AUS", 0)
+        If DruckenAktiv = False Then Exit Sub
 
         L_GR330()
 
