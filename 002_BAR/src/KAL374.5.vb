@@ -41,7 +41,7 @@ Partial Public Class KAL374
         DrDRUCK.Item("Gruppe_100_OZ") = _doz
         DrDRUCK.Item("Gruppe_100_Kurztext") = _text
         If _text.Length > 30 Then
-            DrDRUCK.Item("Gruppe_100_Kurztext_30") = _text.Substring(0, 29)
+            DrDRUCK.Item("Gruppe_100_Kurztext_30") = _text.Substring(0, 30)
         Else
             DrDRUCK.Item("Gruppe_100_Kurztext_30") = _text
         End If
@@ -202,7 +202,9 @@ Partial Public Class KAL374
         DrDRUCK.Item("GRUPPE") = "320"
         ' AGK is stored as a factor, so 1.15 becomes 15.00 %. The reimbursement is only added when
         ' KAEFB is set; otherwise the percentage cell stays empty and the sum is 0.
-        ERB_PRO = (100 * (iBSDec(dtKABKA1.Rows(0).Item("AGK")) - 1))
+        If dtKABKA1.Rows.Count > 0 Then
+            ERB_PRO = (100 * (iBSDec(dtKABKA1.Rows(0).Item("AGK")) - 1))
+        End If
         If KAEFB = True Then
             DrDRUCK.Item("Gruppe_320_Erstattungsbetrag_PROZ") = (ERB_PRO.ToString("##0.00"))
             ERB_SUM = Math.Round(DSUM_KA * ERB_PRO / 100, 2, MidpointRounding.AwayFromZero)
@@ -244,7 +246,6 @@ Partial Public Class KAL374
         Dim _sqlt As OdbcCommand
         Dim _sqle As OdbcCommand
         _sqle = New OdbcCommand
-        _sqlt = New OdbcCommand
         Try
             _sqle.Parameters.Clear()
             _sqle.Connection = cnnPGMKAIBS
@@ -269,6 +270,7 @@ Partial Public Class KAL374
             End If
         End Try
 
+        _sqlt = New OdbcCommand
         Dim _sqln As Integer
         For _sqln = 0 To dtKABEKT.Rows.Count - 1
 
