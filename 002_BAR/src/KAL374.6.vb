@@ -92,7 +92,7 @@ Partial Public Class KAL374
             Try
                 ' DD_DV.Value holds the KEY_ column, the file name without extension, so the first
                 ' split part rebuilds the template path.
-                Dim TT() As String = DD_DV.Value.split("-->")
+                Dim TT() As String = DD_DV.Value.ToString().Split(New String() {"-->"}, StringSplitOptions.None)
                 LLK.LeseKommentar(DRUCKVORLAGEN & "\" & TT(0) & ".LST",
                                          GLDLLVar.LL_LicensingInfo, Me.DRUVOR_KOM.Text, "")
 
@@ -111,7 +111,7 @@ Partial Public Class KAL374
         DRUVOR_KOM.Text = ""
         Dim LLK As New GL.LLKommentar
         Try
-            Dim TT() As String = DD_DV.Value.split("-->")
+            Dim TT() As String = DD_DV.Value.ToString().Split(New String() {"-->"}, StringSplitOptions.None)
             LLK.LeseKommentar(DRUCKVORLAGEN & "\" & TT(0) & ".LST",
                                      GLDLLVar.LL_LicensingInfo, Me.DRUVOR_KOM.Text, "")
 
