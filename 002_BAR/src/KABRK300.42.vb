@@ -749,13 +749,13 @@ Partial Class KABRK300
 
 
             Dim height As Integer
-            ' The position counts as on-screen when one screen of the list contains it; only when
-            ' none does is the window reset.
+            ' The position counts as on-screen when it is not past the right or bottom edge of one
+            ' screen of the list; only when it is past those of every screen is the window reset.
             For Each myscreen As Screen In screens
                 devicename = devicename & myscreen.DeviceName
                 width = myscreen.Bounds.Width
                 height = myscreen.Bounds.Height
-                If myscreen.Bounds.Contains(x_pos, y_pos) Then
+                If x_pos <= myscreen.Bounds.Right AndAlso y_pos <= myscreen.Bounds.Bottom Then
                     monitor_ok = True
                     Exit For
                 End If

@@ -373,7 +373,7 @@ Partial Public Class KAL268
                 MonitorName = MonitorName & monitor.DeviceName
                 Dim w As Integer = monitor.Bounds.Width
                 Dim h As Integer = monitor.Bounds.Height
-                If monitor.Bounds.Contains(x_pos, y_pos) Then
+                If x_pos <= monitor.Bounds.Right AndAlso y_pos <= monitor.Bounds.Bottom Then
                     X = True
                     Exit For
                 End If

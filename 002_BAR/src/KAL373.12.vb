@@ -97,15 +97,15 @@ Partial Public Class KAL373
             Dim ok As Boolean = False
             Dim screens As String = ""
 
-            ' The saved point is valid when it lies on any one of the screens; only when no
-            ' screen contains it is the layout reset.
+            ' The saved point is valid when it is not past the right or bottom edge of one of the
+            ' screens; only when it is past those of every screen is the layout reset.
             For Each aScreen As Screen In allScreens
                 screens = screens & aScreen.DeviceName
                 Dim w = aScreen.Bounds.Width
                 Dim h = aScreen.Bounds.Height
 
 
-                If aScreen.Bounds.Contains(x_pos, y_pos) Then
+                If x_pos <= aScreen.Bounds.Right AndAlso y_pos <= aScreen.Bounds.Bottom Then
                     ' Ok and ok are the same variable, because Visual Basic names ignore case.
                     Ok = True
                 End If

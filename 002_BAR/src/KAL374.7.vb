@@ -56,6 +56,7 @@ Partial Public Class KAL374
                     ASK()
 
                     L_ENDE()
+                    Exit Sub
 
                 End If
 
@@ -310,21 +311,17 @@ Partial Public Class KAL374
 
                 Dim allScreens() As Screen = Screen.AllScreens
                 Dim x, y As Integer
-                Dim gefunden As Boolean = True
+                Dim gefunden As Boolean = False
                 Dim st As String = ""
 
-                ' Compares the stored position with each screen's width and height, not its
-                ' location. The position counts as off-screen if it lies beyond the size of any
-                ' one screen, and the loop stops at the first such screen.
+                ' Checks whether the stored position lies left of the right and above the bottom edge of
+                ' any screen. It counts as off-screen only when it is past those of every screen.
                 For Each sc As Screen In allScreens
                     st += sc.DeviceName
                     x = sc.Bounds.Width
                     y = sc.Bounds.Height
-                    If x_pos > x Then
-                        gefunden = False
-                        Exit For
-                    ElseIf y_pos > y Then
-                        gefunden = False
+                    If x_pos <= sc.Bounds.Right AndAlso y_pos <= sc.Bounds.Bottom Then
+                        gefunden = True
                         Exit For
                     End If
 
@@ -383,7 +380,7 @@ Partial Public Class KAL374
                         ' The text before the first separator names the template. Its comment is
                         ' read from that name plus .LST in DRUCKVORLAGEN. A failure leaves the
                         ' comment label unchanged.
-                        Dim d_vg_aktiv() As String = DD_DV.Value.split("-->")
+                        Dim d_vg_aktiv() As String = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
                         LLKommentar.LeseKommentar(DRUCKVORLAGEN & "\" & d_vg_aktiv(0) & ".LST", iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
                     Catch ex As Exception
                     End Try

@@ -72,8 +72,8 @@ Partial Public Class KAL600
                 Me.SetDesktopBounds(x_pos, y_pos, Me.Width, Me.Height)
             End If
 
-            ' The position is compared with the bounds of each screen, and the loop stops at the
-            ' first screen that contains it.
+            ' The position is compared with the right and bottom edge of each screen, and the loop
+            ' stops at the first screen whose edges it does not pass.
             Dim MyScreens As Screen() = Screen.AllScreens
             Dim InScreen As Boolean = False
             Dim MyScr As String = ""
@@ -81,7 +81,7 @@ Partial Public Class KAL600
                 MyScr = MyScr & Scr.DeviceName
                 Dim w As Integer = Scr.Bounds.Width
                 Dim h As Integer = Scr.Bounds.Height
-                If Scr.Bounds.Contains(x_pos, y_pos) Then
+                If x_pos <= Scr.Bounds.Right AndAlso y_pos <= Scr.Bounds.Bottom Then
                     InScreen = True
                     Exit For
                 End If

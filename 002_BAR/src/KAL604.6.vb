@@ -130,13 +130,13 @@ Partial Public Class KAL604
             Dim screen_name As String = ""
 
             ' Each screen's own bounds are tested, not the combined desktop. The loop stops at the
-            ' first screen that contains the stored position.
+            ' first screen whose right and bottom edge the stored position does not pass.
             For Each scr As Screen In screens
                 screen_name = screen_name & scr.DeviceName
                 w_screen = scr.Bounds.Width
                 h_screen = scr.Bounds.Height
 
-                If scr.Bounds.Contains(x_pos, y_pos) Then
+                If x_pos <= scr.Bounds.Right AndAlso y_pos <= scr.Bounds.Bottom Then
                     x_ok = True
                     Exit For
                 End If

@@ -241,13 +241,13 @@ Partial Public Class KASSM025
             Dim screenOk As Boolean = False
             Dim screenbeschreibung As String = ""
 
-            ' The saved position is accepted if it lies within the bounds of one of the screens.
-            ' The loop stops at the first screen that contains it.
+            ' The saved position is accepted if it is not past the right or bottom edge of one of the
+            ' screens. The loop stops at the first such screen.
             For Each scr As Screen In screens
                 screenbeschreibung = screenbeschreibung & scr.DeviceName
                 Dim w As Integer = scr.Bounds.Width
                 Dim h As Integer = scr.Bounds.Height
-                If scr.Bounds.Contains(x_pos, y_pos) Then
+                If x_pos <= scr.Bounds.Right AndAlso y_pos <= scr.Bounds.Bottom Then
                     screenOk = True
                     Exit For
                 End If

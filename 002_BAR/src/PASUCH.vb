@@ -715,13 +715,13 @@ Public Class PASUCH
             Dim w As Integer
             Dim h As Integer
 
-            ' The stored position is checked against each screen's bounds. When no screen contains
-            ' it, koor_ok stays False and the window is reset.
+            ' The stored position is checked against each screen's right and bottom edge. When it is
+            ' past those of every screen, koor_ok stays False and the window is reset.
             For Each scr As System.Windows.Forms.Screen In screens
                 txt_final &= scr.DeviceName
                 w = scr.Bounds.Width
                 h = scr.Bounds.Height
-                If scr.Bounds.Contains(x_pos, y_pos) Then
+                If x_pos <= scr.Bounds.Right AndAlso y_pos <= scr.Bounds.Bottom Then
                     koor_ok = True
                     Exit For
                 End If

@@ -284,15 +284,15 @@ Partial Public Class PRSUCH
             Dim w As Integer
             Dim h As Integer
 
-            ' Checks the saved position against each screen's bounds. If no screen contains it, the
-            ' normal position is restored below.
+            ' Checks the saved position against each screen's right and bottom edge. If it is past
+            ' those of every screen, the normal position is restored below.
             For Each scr As Screen In list
                 DeviceName = DeviceName & scr.DeviceName
 
                 w = scr.Bounds.Width
                 h = scr.Bounds.Height
 
-                If scr.Bounds.Contains(x_pos, y_pos) Then
+                If x_pos <= scr.Bounds.Right AndAlso y_pos <= scr.Bounds.Bottom Then
                     max_x_pos = True
                     Exit For
                 End If
