@@ -135,14 +135,14 @@ Partial Public Class KAL374
 
         For Each drPrinter As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(drPrinter)
-            If strStdDrucker = "" Then strStdDrucker = drPrinter
+            If strStdDrucker = "" OrElse drPrinter = pr.PrinterSettings.PrinterName Then strStdDrucker = drPrinter
         Next
 
         DD_DRU.ForeColor = FARBE_ANZ_V
         DD_DRU.BackColor = FARBE_ANZ_H
 
-        ' The first installed printer is only a fallback for when nothing set DD_DRU above. With
-        ' no printers installed, the text stays empty.
+        ' The default printer, else the first installed one, is only a fallback for when nothing
+        ' set DD_DRU above. With no printers installed, the text stays empty.
         If DD_DRU.Text = "" Then
             DD_DRU.Text = strStdDrucker
         End If
@@ -401,7 +401,7 @@ Partial Public Class KAL374
         Try
             ' Element 0, the text before the first separator, is taken as the template file name
             ' under DRUCKVORLAGEN, and the .LST extension is appended.
-            Dim DruckGruppen As String() = DD_DV.Value.split("-->")
+            Dim DruckGruppen As String() = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
             Dim SP As New GL.LLKommentar
             Dim DKEY As String = ""
             Dim actDat As String = Date.Now
