@@ -51,6 +51,8 @@ Partial Public Class KAL374
             PROGRAMM_INFO = GL.GLModule.iBSStr(GL.UFModule.GetItemID(XVorgabe, "INFO")).Trim + "\" + "602 Anlage 4.2 DB Angaben zur Preisermittlung "
 
         Catch ex As Exception
+            Dim neu = New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+            Exit Sub
         Finally
             If CMDO_SELECT IsNot Nothing Then
                 CMDO_SELECT.Dispose()
@@ -173,7 +175,7 @@ Partial Public Class KAL374
 
         ' ARY(0) is the part before the "-->" separator and names the template file. If the value
         ' has no separator, ARY(0) is the whole value.
-        Dim ARY As String() = DD_DV.Value.split("-->")   'XXXX-->YYYYYYY
+        Dim ARY As String() = CStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)   'XXXX-->YYYYYYY
         'ARY(0) Druckvorlage
         'ARY(1) Bezeichnung
         ASKText = ""
