@@ -143,6 +143,9 @@ Partial Public Class KAL374K
         Catch ex As Exception
             Dim STMETH As New System.Diagnostics.StackTrace
             Dim FMELD As New Fehlermeldung(STMETH, ex, False, "")
+            Call L_PB_ANZ("AUS", 0)
+            Me.Cursor = Cursors.Default
+            Me.Enabled = True
             Exit Sub
 
         Finally
@@ -160,6 +163,9 @@ Partial Public Class KAL374K
         Catch ex As Exception
             Dim STMETH As New System.Diagnostics.StackTrace
             Dim FMELD As New Fehlermeldung(STMETH, ex, False, "")
+            Call L_PB_ANZ("AUS", 0)
+            Me.Cursor = Cursors.Default
+            Me.Enabled = True
             Exit Sub
 
         End Try
@@ -183,6 +189,9 @@ Partial Public Class KAL374K
         Catch ex As Exception
             Dim STMETH As New System.Diagnostics.StackTrace
             Dim FMELD As New Fehlermeldung(STMETH, ex, False, "")
+            Call L_PB_ANZ("AUS", 0)
+            Me.Cursor = Cursors.Default
+            Me.Enabled = True
             Exit Sub
 
         Finally
@@ -199,6 +208,9 @@ Partial Public Class KAL374K
         Catch ex As Exception
             Dim STMETH As New System.Diagnostics.StackTrace
             Dim FMELD As New Fehlermeldung(STMETH, ex, False, "")
+            Call L_PB_ANZ("AUS", 0)
+            Me.Cursor = Cursors.Default
+            Me.Enabled = True
             Exit Sub
 
         End Try
@@ -328,6 +340,7 @@ Partial Public Class KAL374K
         EPA2.ForeColor = FARBE_ANZ_V
         EPA2.BackColor = FARBE_ANZ_H
 
+        EPA3.ForeColor = FARBE_ANZ_V
         EPA3.BackColor = FARBE_ANZ_H
 
         EPA4.ForeColor = FARBE_ANZ_V
