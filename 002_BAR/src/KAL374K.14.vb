@@ -380,7 +380,9 @@ Partial Public Class KAL374K
             PROGRAMM_INFO = GLModule.iBSStr(UFModule.GetItemID(xINFO, "INFO")).Trim & "\" & Me_Text
 
         Catch ex As Exception
-
+            Dim st As New StackTrace(New StackFrame(True))
+            Dim f As New GL.Fehlermeldung(st, ex, False)
+            Exit Sub
         Finally
 
             If Not sCommand Is Nothing Then
