@@ -407,6 +407,7 @@ Partial Public Class KAL374K
             Case Windows.Forms.Keys.Enter
                 IND_BIS.Focus()
             Case Windows.Forms.Keys.F16
+                F7.PerformClick()
         End Select
 
     End Sub
