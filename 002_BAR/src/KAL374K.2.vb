@@ -160,6 +160,10 @@ Partial Public Class KAL374K
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim st As Diagnostics.StackTrace = New Diagnostics.StackTrace()
+            Dim FM As New Fehlermeldung(st, ex)
+            L_ENDE()
+            Exit Sub
         Finally
             If Not objKABPOSBefehl Is Nothing Then objKABPOSBefehl.Dispose()
         End Try
@@ -322,6 +326,8 @@ Partial Public Class KAL374K
                         Windows.Forms.Cursor.Current = Cursors.Default
                         F7.PerformClick()
                         Exit Sub
+                    Else
+                        DruckenAktiv = True
                     End If
                 End If
 
