@@ -31,6 +31,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             BPA1.Value = Nothing
             BPA1.Focus()
+            Exit Sub
         End If
 
         ' Only the first matching row is activated and selected. Exit Sub acts as Exit For here
@@ -112,6 +113,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             BPA2.Value = Nothing
             BPA2.Focus()
+            Exit Sub
         End If
 
         For Each zeile In PAANZ.Rows
@@ -183,6 +185,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             BPA3.Value = Nothing
             BPA3.Focus()
+            Exit Sub
         End If
 
         For Each zeile In PAANZ.Rows
@@ -254,6 +257,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             BPA4.Value = Nothing
             BPA4.Focus()
+            Exit Sub
         End If
 
         For Each zeile In PAANZ.Rows
@@ -325,6 +329,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             BPA5.Value = Nothing
             BPA5.Focus()
+            Exit Sub
         End If
 
         For Each zeile In PAANZ.Rows
@@ -397,6 +402,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             APA1.Value = Nothing
             APA1.Focus()
+            Exit Sub
         End If
 
         For Each zeile In PAANZ.Rows

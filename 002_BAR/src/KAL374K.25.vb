@@ -67,6 +67,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             APA2.Value = Nothing
             APA2.Focus()
+            Exit Sub
         End If
 
         Dim I As UltraGridRow
@@ -154,6 +155,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             APA3.Value = Nothing
             APA3.Focus()
+            Exit Sub
         End If
 
         Dim I As UltraGridRow
@@ -236,6 +238,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             APA4.Value = Nothing
             APA4.Focus()
+            Exit Sub
         End If
 
         Dim I As UltraGridRow
@@ -318,6 +321,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             APA5.Value = Nothing
             APA5.Focus()
+            Exit Sub
         End If
 
         Dim I As UltraGridRow
@@ -402,6 +406,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             NPA1.Value = Nothing
             NPA1.Focus()
+            Exit Sub
         End If
 
         Dim I As UltraGridRow

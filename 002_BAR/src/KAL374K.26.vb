@@ -32,6 +32,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             Me.NPA2.Value = Nothing
             Me.NPA2.Focus()
+            Exit Sub
         End If
         Dim oRow As Infragistics.Win.UltraWinGrid.UltraGridRow
 
@@ -118,12 +119,12 @@ Partial Public Class KAL374K
             Exit Sub
         End Try
 
-        ' A rejected code is cleared before the row search below, so the search then runs against
-        ' the emptied value.
+        ' A rejected code is cleared and the row search below is skipped.
         L_LESE_PA(iBSInt(Me.NPA3.Value), Me.NPA3.Value, "N")
         If DollarStatus < 0 Then
             Me.NPA3.Value = Nothing
             Me.NPA3.Focus()
+            Exit Sub
         End If
         Dim oRow As Infragistics.Win.UltraWinGrid.UltraGridRow
 
@@ -208,6 +209,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             Me.NPA4.Value = Nothing
             Me.NPA4.Focus()
+            Exit Sub
         End If
         Dim oRow As Infragistics.Win.UltraWinGrid.UltraGridRow
 
@@ -292,6 +294,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             Me.NPA5.Value = Nothing
             Me.NPA5.Focus()
+            Exit Sub
         End If
         Dim oRow As Infragistics.Win.UltraWinGrid.UltraGridRow
 
@@ -377,6 +380,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             Me.EPA1.Value = Nothing
             Me.EPA1.Focus()
+            Exit Sub
         End If
         Dim oRow As Infragistics.Win.UltraWinGrid.UltraGridRow
 
@@ -461,6 +465,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             Me.EPA2.Value = Nothing
             Me.EPA2.Focus()
+            Exit Sub
         End If
         Dim oRow As Infragistics.Win.UltraWinGrid.UltraGridRow
 

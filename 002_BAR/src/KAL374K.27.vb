@@ -105,9 +105,9 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             EPA3.Value = Nothing
             EPA3.Focus()
+            Exit Sub
         End If
 
-        ' This search still runs after a rejected entry, now with the cleared value.
         Dim dlg2 As UltraWinGrid.RowEnumerator = PAANZ.Rows.GetEnumerator
         Do While dlg2.MoveNext = True
             Dim oRow As UltraWinGrid.UltraGridRow = CType(dlg2.Current, UltraWinGrid.UltraGridRow)
@@ -191,6 +191,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             EPA4.Value = Nothing
             EPA4.Focus()
+            Exit Sub
         End If
 
         Dim dlg2 As UltraWinGrid.RowEnumerator = PAANZ.Rows.GetEnumerator
@@ -276,6 +277,7 @@ Partial Public Class KAL374K
         If DollarStatus < 0 Then
             EPA5.Value = Nothing
             EPA5.Focus()
+            Exit Sub
         End If
 
         Dim dlg2 As UltraWinGrid.RowEnumerator = PAANZ.Rows.GetEnumerator
