@@ -338,9 +338,12 @@ Partial Public Class KAL374K
         If OFD.ShowDialog() = DialogResult.OK Then DNAME.Value = OFD.FileName
     End Sub
 
+    Private FTAfHover As Font
+
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = FTAfHover
         ' Hovering moves focus to the button, so the Leave handler of the current field runs
         ' first.
         F7.Focus()
@@ -354,7 +357,8 @@ Partial Public Class KAL374K
 
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = FTAfHover
         ' Hovering moves focus to the button, so the Leave handler of the current field runs
         ' first.
         F8.Focus()
