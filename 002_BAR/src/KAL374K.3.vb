@@ -34,7 +34,7 @@ Partial Public Class KAL374K
             D2 = D2 & ";"
         End Try
         ' Line breaks become spaces so one position stays on one line of the export.
-        D2 = D2 & gr & iBSStr(_r.Item("TEXT")).Trim.Replace(vbNewLine, " ") & gr & ";"
+        D2 = D2 & gr & iBSStr(_r.Item("TEXT")).Trim.Replace(vbNewLine, " ").Replace(gr, gr & gr) & gr & ";"
 
         ' The checkbox chooses the planned quantity: LV_MENGE when checked, VA_MENGE otherwise.
         If CB_SOLL_LV.Checked = True Then
@@ -415,31 +415,35 @@ Partial Public Class KAL374K
         ' Total of group W.
         D2 = D2 & Summe1.ToString("#######0.00") & ";"
 
+        If dtKABPOA.Rows.Count = 0 Then
+            dtEX.Rows.Add(D2 & ";;;")
+            Exit Sub
+        End If
         ' Each flag compares its five fields with the position type number in dtKABPOA. The first
         ' match decides, so a number that appears in several fields of one kind is flagged once.
         If iBSInt(BPA1.Value) = iBSInt(dtKABPOA.Rows(0).Item("NUMMER")) Then
-            D2 = D2 & "B;;;"
+            D2 = D2 & "B;"
         ElseIf iBSInt(BPA2.Value) = iBSInt(dtKABPOA.Rows(0).Item("NUMMER")) Then
-            D2 = D2 & "B;;;"
+            D2 = D2 & "B;"
         ElseIf iBSInt(BPA3.Value) = iBSInt(dtKABPOA.Rows(0).Item("NUMMER")) Then
-            D2 = D2 & "B;;;"
+            D2 = D2 & "B;"
         ElseIf iBSInt(BPA4.Value) = iBSInt(dtKABPOA.Rows(0).Item("NUMMER")) Then
-            D2 = D2 & "B;;;"
+            D2 = D2 & "B;"
         ElseIf iBSInt(BPA5.Value) = iBSInt(dtKABPOA.Rows(0).Item("NUMMER")) Then
-            D2 = D2 & "B;;;"
+            D2 = D2 & "B;"
         Else
             D2 = D2 & ";"
         End If
         If iBSInt(APA1.Value) = iBSInt(dtKABPOA.Rows(0).Item("NUMMER")) Then
-            D2 = D2 & "A;;"
+            D2 = D2 & "A;"
         ElseIf iBSInt(APA2.Value) = iBSInt(dtKABPOA.Rows(0).Item("NUMMER")) Then
-            D2 = D2 & "A;;"
+            D2 = D2 & "A;"
         ElseIf iBSInt(APA3.Value) = iBSInt(dtKABPOA.Rows(0).Item("NUMMER")) Then
-            D2 = D2 & "A;;"
+            D2 = D2 & "A;"
         ElseIf iBSInt(APA4.Value) = iBSInt(dtKABPOA.Rows(0).Item("NUMMER")) Then
-            D2 = D2 & "A;;"
+            D2 = D2 & "A;"
         ElseIf iBSInt(APA5.Value) = iBSInt(dtKABPOA.Rows(0).Item("NUMMER")) Then
-            D2 = D2 & "A;;"
+            D2 = D2 & "A;"
         Else
             D2 = D2 & ";"
         End If
