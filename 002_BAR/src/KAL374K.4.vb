@@ -51,9 +51,9 @@ Partial Public Class KAL374K
                 dtKABEKT = New DataTable
                 daKABEKT.Fill(dtKABEKT)
 
-                ' An item with no KABEKT rows ends the whole pass. Later items and their sub-cost
-                ' types are not added.
-                If Not dtKABEKT.Rows.Count > 0 Then Exit For
+                ' An item with no KABEKT rows is skipped. Later items and their sub-cost
+                ' types are still added.
+                If Not dtKABEKT.Rows.Count > 0 Then Continue For
             Catch myex As Exception
                 Dim ST As New StackTrace
                 Dim MM As New Fehlermeldung(ST, myex, False, "")
