@@ -45,6 +45,7 @@ Partial Public Class KAL374K
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 ASK()
+                cmdKABKOA.Dispose()
                 Exit Sub
             End If
         Catch ex As Exception
@@ -141,13 +142,15 @@ Partial Public Class KAL374K
         Catch ex As Exception
             Dim _st As New StackTrace(True)
             Dim F As New Fehlermeldung(_st, ex, False)
+            DollarStatus = -1
+            Exit Sub
         Finally
             If Not cmdPOA Is Nothing Then cmdPOA.Dispose()
         End Try
 
         ' Only the first matching row is checked. The number or the short code may match different
         ' rows.
-        If iBSBool(dtKABPOA.Rows(0).Item("NEP")) = True And _art = "A" Then
+        If iBSBool(dtKABPOA.Rows(0).Item("NEP")) = False And _art = "A" Then
             ASKText = ""
             PutItemID(ASKText, "T0", "Die eingegebene Positionsart ist keine Alternativpositionsart!")
             PutItemID(ASKText, "T1", "")
@@ -191,7 +194,7 @@ Partial Public Class KAL374K
             Exit Sub
         End If
 
-        ' Here the E case is refused when ENTFAELLT is false. For A the test is reversed: NEP true
+        ' Here the E case is refused when ENTFAELLT is false. For A the test is the same: NEP false
         ' refuses it.
         If iBSBool(dtKABPOA.Rows(0).Item("ENTFAELLT")) = False And _art = "E" Then
             ASKText = ""
