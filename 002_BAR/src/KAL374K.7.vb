@@ -392,6 +392,11 @@ Partial Public Class KAL374K
                 ElseIf G_ST1 <> "" Then
                     ' A level-1 heading directly under a level-3 heading gets a level-2 filler, so
                     ' the S2_S1 relation finds its parent.
+                    ' Directly under a level-4 heading it gets level-3 and level-2 fillers.
+                    If StufeStand = 3 Then
+                        tableB.Rows.Add(G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                        tableC.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
+                    End If
                     If StufeStand = 2 Then
                         tableC.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
                     End If
