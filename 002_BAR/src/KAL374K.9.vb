@@ -213,23 +213,18 @@ Partial Public Class KAL374K
             Dim AllString As String
             Dim screens() As Screen = Screen.AllScreens
 
-            AllBool = True
+            AllBool = False
             AllString = ""
 
             ' Each screen is checked on its own bounds, not the combined desktop. A position
-            ' beyond the width or height of any one screen is treated as off-screen.
+            ' beyond the right or bottom edge of every screen is treated as off-screen.
             For Each scr As Screen In screens
                 AllString = AllString + scr.DeviceName
                 ScreenWidth = scr.Bounds.Width
                 ScreenHeight = scr.Bounds.Height
 
-                If x_pos > ScreenWidth Then
-                    AllBool = False
-                    Exit For
-                End If
-
-                If y_pos > ScreenHeight Then
-                    AllBool = False
+                If x_pos <= scr.Bounds.Left + ScreenWidth AndAlso y_pos <= scr.Bounds.Top + ScreenHeight Then
+                    AllBool = True
                     Exit For
                 End If
 
