@@ -309,12 +309,14 @@ Partial Public Class KAL380
                 drPROTO = dtPROTO.NewRow
                 drPROTO("TEXT") = "Kopiere: '" & _qrn & "'-->'" & _zrn & "' Achtung: Quellrechnung '" & _qrn & "' ist nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
+                CBL.Dispose()
                 Exit Sub
             End If
 
         Catch ex As Exception
             Dim st As New StackTrace(True)
             Dim Fm As New GL.Fehlermeldung(st, ex, False)
+            CBL.Dispose()
             Exit Sub
         Finally
         End Try
@@ -375,9 +377,11 @@ Partial Public Class KAL380
             dtKABRKO.Rows.Add(dr_kabrko)
 
             Try
-                ' A failed update leaves without a message or log entry, and L_KOMO_DA is not run.
+                ' A failed update reports the error and leaves, and L_KOMO_DA is not run.
                 daKABRKO.Update(dtKABRKO)
             Catch ex As Exception
+                Dim st As New StackTrace(True)
+                Dim Fm As New GL.Fehlermeldung(st, ex, False)
                 Exit Sub
             End Try
 
