@@ -94,10 +94,12 @@ Partial Public Class KAL380
         drNew("NUMMER") = _zrn
         dtKABRDA.Rows.Add(drNew)
         Try
-          ' Each row is saved as soon as it is added. If a save fails, copying stops without a
+          ' Each row is saved as soon as it is added. If a save fails, copying stops with an error
           ' message, and rows saved before stay in the database.
           daKABRDA.Update(dtKABRDA)
         Catch ex As Exception
+          Dim st As New System.Diagnostics.StackTrace(ex, True)
+          Dim fm As New Fehlermeldung(st, ex)
           Exit For
         End Try
       Catch ex As Exception
@@ -133,14 +135,18 @@ Partial Public Class KAL380
       Dim fm As New Fehlermeldung(st, ex)
       Exit Sub
     Finally
+      If cmdIntern IsNot Nothing Then
+        cmdIntern.Dispose()
+      End If
     End Try
 
-    ' Only the first matching KABRKO row is changed. Errors from Update are not reported.
+    ' Only the first matching KABRKO row is changed. Errors from Update are reported.
     dtKABRKO.Rows(0).Item("KZ_SAMMEL") = ""
     Try
       daKABRKO.Update(dtKABRKO)
     Catch ex As Exception
-
+      Dim st As New System.Diagnostics.StackTrace(ex, True)
+      Dim fm As New Fehlermeldung(st, ex)
     End Try
   End Sub
   Public Sub L_HOLE_RN(ByRef _rnr As Integer, ByRef _jahr As Integer, ByRef _bkr As Integer)
@@ -183,6 +189,8 @@ Partial Public Class KAL380
     Catch ex As Exception
       Dim st As New System.Diagnostics.StackTrace(ex, True)
       Dim fm As New Fehlermeldung(st, ex)
+      DollarStatus = -1
+      Exit Sub
     Finally
       If cmdIntern IsNot Nothing Then
         cmdIntern.Dispose()
@@ -281,9 +289,9 @@ Partial Public Class KAL380
       End If
     End Try
 
-    ' Both combos share one table, so they offer the same ranges, newest year first.
+    ' Both combos offer the same ranges, newest year first, each from its own copy of the table.
     DD_BKR.DataSource = dtHBKR
-    Z_BKR.DataSource = dtHBKR
+    Z_BKR.DataSource = dtHBKR.Copy()
 
     DD_BKR.DisplayMember = "BEZ"
     Z_BKR.DisplayMember = "BEZ"
@@ -341,7 +349,7 @@ Partial Public Class KAL380
         PutItemID(_drVOR, "Laenge_RNR", "")
 
         drVOR("DRVOR") = _drVOR
-        drVOR("PROGRAMM") = Name
+        drVOR("PROGRAMM") = "KABRK300"
         drVOR("BENUTZER") = "ALLE"
         dtKAVOR.Rows.Add(drVOR)
         daKAVOR.Update(dtKAVOR)
