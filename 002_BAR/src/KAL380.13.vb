@@ -100,7 +100,7 @@ Partial Public Class KAL380
             End If
 
             Dim arrScreens As Screen() = Screen.AllScreens
-            Dim positionOkay As Boolean = True
+            Dim positionOkay As Boolean = False
 
             Dim s As String = ""
             Dim w, h As Integer
@@ -110,12 +110,8 @@ Partial Public Class KAL380
                 s = s & scrAkt.DeviceName
                 w = scrAkt.Bounds.Width
                 h = scrAkt.Bounds.Height
-                If x_pos > w Then
-                    positionOkay = False
-                    Exit For
-                End If
-                If y_pos > h Then
-                    positionOkay = False
+                If scrAkt.Bounds.IntersectsWith(New System.Drawing.Rectangle(x_pos, y_pos, Me.Width, Me.Height)) Then
+                    positionOkay = True
                     Exit For
                 End If
             Next
@@ -431,10 +427,9 @@ Partial Public Class KAL380
             End If
 
             ' This block runs only when CB_EMAIL is checked and BEZ_FIRMA contains one of the two
-            ' names, compared in lower case. ReadAllText throws if PfadnameMail is empty or the
-            ' file is missing. The outer Catch then skips every setting loaded after this point,
-            ' including copies, subject, bank and the Outlook options.
-            If CB_EMAIL.Checked And (AppVar.BEZ_FIRMA.ToLower.IndexOf("nordhaus") >= 0 Or AppVar.BEZ_FIRMA.ToLower.IndexOf("musterbau") >= 0) Then
+            ' names, compared in lower case. An empty PfadnameMail or a missing file skips the
+            ' block, so the settings loaded after this point are still read.
+            If CB_EMAIL.Checked And (AppVar.BEZ_FIRMA.ToLower.IndexOf("nordhaus") >= 0 Or AppVar.BEZ_FIRMA.ToLower.IndexOf("musterbau") >= 0) AndAlso File.Exists(PfadnameMail) Then
                 Dim c1 As New System.Text.StringBuilder()
 
                 Dim FILNAM As String
