@@ -50,7 +50,7 @@ Partial Public Class KAL380
         ' anchor so it keeps its height instead of shrinking with the form.
         If SCREEN_VER < 850 Then
             Panel1.Anchor = AnchorStyles.Left Or AnchorStyles.Top Or AnchorStyles.Right
-            Me.Height = SCREEN_VER + 50
+            Me.Height = SCREEN_VER - 50
         End If
 
         Dim dtMOM As New DataTable
