@@ -5,8 +5,8 @@ Partial Public Class KAL380
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
-    ''' On leaving the comment editor the layout is restored, then the user is asked whether the
-    ''' text should be written into the chosen print template.
+    ''' On leaving the comment editor the layout is restored, then, unless focus moves to the write
+    ''' button, the user is asked whether the text should be written into the chosen print template.
     ''' </summary>
     Private Sub DRUVOR_KOM_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles DRUVOR_KOM.Leave
 
@@ -18,7 +18,7 @@ Partial Public Class KAL380
         Dim Nvar() As String
         ' Nvar(0), the text before the separator, is the template name; it appears in the question
         ' and names the .LST file below.
-        Nvar = DD_DV.Value.split("-->")
+        Nvar = Split(CStr(DD_DV.Value), "-->")
 
         ' Puts the editor back to its narrow place beside DD_DV and shows DD_DV again before the
         ' question appears.
@@ -26,6 +26,7 @@ Partial Public Class KAL380
         DRUVOR_KOM.Width = 100
         DD_DV.Show()
         LB_Druckvorlagen.Text = "Druckvorlagen"
+        If B_DRUVOR.Focused Then Exit Sub
 
         ASKText = ""
         PutItemID(ASKText, "T0", "Soll der eingegebene Kommentar")
@@ -66,7 +67,7 @@ Partial Public Class KAL380
     Private Sub B_KOMMENTAR_Click(sender As Object, e As EventArgs) Handles B_DRUVOR.Click
 
         Dim Nvar() As String
-        Nvar = DD_DV.Value.split("-->")
+        Nvar = Split(CStr(DD_DV.Value), "-->")
 
         ASKText = ""
         PutItemID(ASKText, "T0", "Soll der eingegebene Kommentar")
