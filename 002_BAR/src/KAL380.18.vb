@@ -614,6 +614,9 @@ Partial Public Class KAL380
 
         Catch ex As Exception
 
+            Dim FF As New Fehlermeldung(New Diagnostics.StackTrace, ex, False, String.Empty)
+            Exit Sub
+
         Finally
             If cmdKAVOR IsNot Nothing Then
                 cmdKAVOR.Dispose()
@@ -622,8 +625,7 @@ Partial Public Class KAL380
         End Try
 
 
-        ' The info form is shown even when the lookup above threw, and PROGRAMM_INFO then keeps
-        ' its previous value.
+        ' The info form is shown only when the lookup above succeeded.
         Dim FR5 As New ANZINFO
         AddOwnedForm(FR5)
         FR5.ShowInTaskbar = True
