@@ -459,7 +459,7 @@ Partial Public Class KAL380
                     DollarStatus = 0
                     ASK()
                     If DollarStatus = 2 Then
-                        System.Diagnostics.Process.Start("notepad.exe", PfadnameMail)
+                        System.Diagnostics.Process.Start("notepad.exe", """" & PfadnameMail & """")
                     End If
                 End If
             End If

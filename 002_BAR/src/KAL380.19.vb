@@ -96,6 +96,7 @@ Partial Public Class KAL380
             ' counts as the field being present.
             Dim reader1 As System.IO.StreamReader = New System.IO.StreamReader(DRUCKVORLAGEN & "\" & DD_DV.Text & ".LST")
             Dim Inhalt As String = reader1.ReadToEnd
+            reader1.Close()
 
             If Inhalt.ToLower.IndexOf("absender_komplett") >= 0 Then
             Else
@@ -268,11 +269,11 @@ Partial Public Class KAL380
 
             If H_TYP.Value = "A" Then
                 PfadnameMail_Angebot = OFD.FileName
-                System.Diagnostics.Process.Start("wordpad.exe", PfadnameMail_Angebot)
+                System.Diagnostics.Process.Start("wordpad.exe", """" & PfadnameMail_Angebot & """")
 
             Else
                 PfadnameMail = OFD.FileName
-                System.Diagnostics.Process.Start("wordpad.exe", PfadnameMail)
+                System.Diagnostics.Process.Start("wordpad.exe", """" & PfadnameMail & """")
             End If
         End If
 
@@ -427,6 +428,7 @@ Partial Public Class KAL380
 
         Catch ex As Exception
 
+            MessageBox.Show("Die Bankverbindungen konnten nicht gelesen werden!" & vbCrLf & ex.Message)
             ' On a failed query the list keeps only the entries added so far, and the colours
             ' below are not applied.
             Exit Sub
@@ -492,6 +494,7 @@ Partial Public Class KAL380
 
             Catch ex As Exception
 
+                MessageBox.Show("Die Bankdaten konnten nicht gelesen werden!" & vbCrLf & ex.Message)
                 Exit Sub
             Finally
 
