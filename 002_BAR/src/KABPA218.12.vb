@@ -90,7 +90,7 @@ Partial Class KABPA218
             Try
                 ' Only the part before the separator is used as the template file name. Any
                 ' failure here leaves DRUVOR_KOM unchanged without a message.
-                Dim _svor As String() = DD_DV.Value.split("-->")
+                Dim _svor As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                 LLKommentar.LeseKommentar(DRUCKVORLAGEN & "\" & _svor(0) & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
             Catch ex As Exception
 
@@ -383,7 +383,7 @@ Partial Class KABPA218
         DRUVOR_KOM.Appearance.BackColor = FARBE_ANZ_H
         iBS_SetStatusText("")
         Refresh()
-        Dim _svor As String() = DD_DV.Value.split("-->")
+        Dim _svor As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
         ' These fixed position and width values undo the widening done in Enter.
         DRUVOR_KOM.Location = New System.Drawing.Point(392, DRUVOR_KOM.Location.Y)

@@ -96,7 +96,7 @@ Partial Friend Class KABSP111
     Try
       ' S(0) is used as a bare file name: the folder and the .LST extension are added below. Any
       ' read error is ignored and the list stays usable.
-      Dim S As String() = DD_DV.Value.split("-->")
+      Dim S As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
       ' S(0) = Pfad, S(1) = Komm.
 
       LL_KOM.LeseKommentar(DRUCKVORLAGEN & "\" & S(0) & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
@@ -119,7 +119,7 @@ Partial Friend Class KABSP111
     Dim LL_KOM As New GL.LLKommentar
 
     Try
-      Dim S As String() = DD_DV.Value.split("-->")
+      Dim S As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
       ' S(0) = Pfad, S(1) = Komm.
 
       LL_KOM.LeseKommentar(DRUCKVORLAGEN & "\" & S(0) & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
@@ -430,7 +430,7 @@ Partial Friend Class KABSP111
     iBS_SetStatusText("")
     Refresh()
 
-    Dim S As String() = DD_DV.Value.split("-->")
+    Dim S As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
     ' These fixed values undo the widening done in DRUVOR_KOM_Enter. Enter adds DD_DV.Width to the
     ' current width each time, so without this reset the editor would grow on every visit. They

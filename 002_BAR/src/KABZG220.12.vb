@@ -196,7 +196,7 @@ Partial Friend Class KABZG220
                     ' The text before the "-->" separator is taken as the template name. ".LST" is
                     ' appended in the DRUCKVORLAGEN folder to read its comment. Errors while
                     ' reading that comment are ignored, and the chosen template stays selected.
-                    Dim strSplitter() As String = DD_DV.Value.split("-->")
+                    Dim strSplitter() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                     cLLKommentar.LeseKommentar(DRUCKVORLAGEN & "\" & strSplitter(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
                 Catch ex As Exception
 

@@ -123,7 +123,7 @@ Partial Class KABZG220
       ' If the comment cannot be read, the error is swallowed and DRUVOR_KOM keeps its current
       ' text.
       Try
-        Dim tmppath As String() = DD_DV.Value.split("-->")
+        Dim tmppath As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         VLZ.LeseKommentar(DRUCKVORLAGEN & "\" & tmppath(0) & ".LST", GL.iBSVariable.gldllvar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
       Catch ex As Exception
 
@@ -143,7 +143,7 @@ Partial Class KABZG220
         DRUVOR_KOM.Text = ""
         Dim VLZ As New GL.LLKommentar
         Try
-            Dim tmppath As String() = DD_DV.Value.Split("-->")
+            Dim tmppath As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             VLZ.LeseKommentar(DRUCKVORLAGEN & "\" & tmppath(0) & ".LST", GL.iBSVariable.gldllvar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
         Catch ex As Exception
 

@@ -178,7 +178,7 @@ Partial Friend Class KABZG220
 
         ' Only the first element of the split selection is used as the template name, both in the
         ' question and in the file path.
-        Dim DD As String() = DD_DV.Value.split("-->")
+        Dim DD As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
         ' The layout is restored before the question, so it is reset whether or not the comment is
         ' saved.

@@ -463,7 +463,7 @@ Partial Public Class KAL113
         Try
             ' s2(0) is the part before the separator. It names the .LST template file in
             ' DRUCKVORLAGEN.
-            s2 = DD_DV.Value.split("-->")
+            s2 = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             Dim llk As New LLKommentar()
             ' The date is turned into text using the current culture. With a layout like
             ' "dd.MM.yyyy HH:mm:ss", chars 0-9 give the date and chars 11-15 give "HH:mm". Any

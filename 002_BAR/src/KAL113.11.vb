@@ -26,7 +26,7 @@ Partial Public Class KAL113
         Dim DVS() As String
         ' DVS(0), the text before the separator, is the template name. It becomes the file name
         ' DRUCKVORLAGEN\<name>.LST that the comment is written into.
-        DVS = DD_DV.Value.split("-->")
+        DVS = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
         ASKText = ""
         PutItemID(ASKText, "T0", "Soll der eingegebene Kommentar")
@@ -61,7 +61,7 @@ Partial Public Class KAL113
     End Sub
     Private Sub B_KOMMENTAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim DVS() As String
-        DVS = DD_DV.Value.split("-->")
+        DVS = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
         ASKText = ""
         PutItemID(ASKText, "T0", "Soll der eingegebene Kommentar")

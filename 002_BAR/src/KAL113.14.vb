@@ -51,7 +51,7 @@ Partial Public Class KAL113
             DD_DV.DisplayMember = "KOMM"
             If iBSStr(DD_DV.Value) = "" Then DD_DV.Value = STX1
             Try
-                Dim StrArr As String() = DD_DV.Value.split("-->")
+                Dim StrArr As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                 vo.LeseKommentar(DRUCKVORLAGEN & "\" & StrArr(0) & ".LST", AppVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
             Catch ex As Exception
             End Try
@@ -63,7 +63,7 @@ Partial Public Class KAL113
         DRUVOR_KOM.Text = ""
         Dim vo As New LLKommentar
         Try
-            Dim StrArr As String() = DD_DV.Value.split("-->")
+            Dim StrArr As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             vo.LeseKommentar(DRUCKVORLAGEN & "\" & StrArr(0) & ".LST", AppVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
         Catch ex As Exception
         End Try

@@ -15,7 +15,7 @@ Partial Public Class KAL113
 
         Dim Anteil_Gesamtpreis, Anteil_Gesamtaufwand As Decimal
 
-        dim fileparts as string() = CType(DD_DV.Value, Object).split("-->")     'Trennen der Dateinamen (und SQL Verbindung)
+        dim fileparts as string() = CType(DD_DV.Value, Object).Split(New String() {"-->"}, StringSplitOptions.None)     'Trennen der Dateinamen (und SQL Verbindung)
         ' The template is checked before anything is read, so no data is collected for a missing
         ' template. Only the part before the separator is used as the template name.
         Dim file As String = DRUCKVORLAGEN & "\" & fileparts(0) & ".LST" 'Test auf vorhandensein der Druckvorlage (sonst Fehlermeldung...)
@@ -593,7 +593,7 @@ Partial Public Class KAL113
                 GL.iBSVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN
 
                 ' Vorlagendatei (...LST-Datei) erneut ableiten...
-                Dim fileparts2 As String() = CType(DD_DV.Value, Object).split("-->")                                         'Trennen der Dateinamen (und SQL Verbindung)
+                Dim fileparts2 As String() = CType(DD_DV.Value, Object).Split(New String() {"-->"}, StringSplitOptions.None)                                         'Trennen der Dateinamen (und SQL Verbindung)
                 Dim Dateiname As String = DRUCKVORLAGEN & "\" & fileparts2(0) & ".LST" 'Test auf vorhandensein der Druckvorlage (sonst Fehlermeldung...)
 
                 Dim res As String = ""

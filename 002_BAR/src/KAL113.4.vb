@@ -136,7 +136,7 @@ Partial Public Class KAL113
 #Region " Druck "
     Private Sub L_DEF_KOP()
         Dim _vorlage() As String
-        _vorlage = DD_DV.Value.split("-->")
+        _vorlage = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
         '--- Schablone LLDRUCK anlegen
         Try

@@ -413,7 +413,7 @@ Partial Public Class KAL250
                     Try
                         ' The first element of the split value is the template file name. ".LST"
                         ' is appended, and its description is read into DRUVOR_KOM.
-                        Dim Dru() As String = DD_DV.Value.split("-->")
+                        Dim Dru() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                         komment.LeseKommentar(DRUCKVORLAGEN & "\" & Dru(0) & ".LST", iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
                     Catch ex As Exception
                     End Try

@@ -492,7 +492,7 @@ Partial Public Class KAL250
         F5.BackColor = BE
 
         Try
-            Dim tempArray() As String = DD_DV.Value.split("-->")
+            Dim tempArray() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             Dim LLK As New GL.LLKommentar
             Dim p2 As String = ""
             ' The stamp slices the date text by position: 10 characters of date, then 5 characters
@@ -509,7 +509,7 @@ Partial Public Class KAL250
 
         End Try
         Try
-            DruckVorlage(0) = DD_DV.Value.split("-->")
+            DruckVorlage(0) = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         Catch ex As Exception
             DruckVorlage(0) = DD_DV.Value
         End Try

@@ -484,7 +484,7 @@ Partial Public Class KAL250
 
         Try
             ' If the split fails, the unsplit value is stored instead.
-            DruckVorlage(0) = DD_DV.Value.split("-->")
+            DruckVorlage(0) = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         Catch ex As Exception
             DruckVorlage(0) = DD_DV.Value
         End Try

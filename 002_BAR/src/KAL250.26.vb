@@ -62,10 +62,8 @@ Partial Public Class KAL250
         Me.iBS_SetStatusText("")
         Me.Refresh()
         Dim aktDV() As String
-        ' On .NET Framework 4.5, String.Split has no String overload, so "-->" becomes its first
-        ' character '-' as the only separator. aktDV(0) is the text before the first hyphen, and
-        ' that text is used as the template file name below.
-        aktDV = DD_DV.Value.split("-->")
+        ' aktDV(0), the text before "-->", is used as the template file name below.
+        aktDV = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         ' These fixed values undo the widening done in DRUVOR_KOM_Enter. They must match the
         ' designer layout of DRUVOR_KOM, or the box ends up elsewhere after every edit. The layout
         ' is restored before the prompt, so a "Nein" still leaves the form in its normal state.
@@ -103,7 +101,7 @@ Partial Public Class KAL250
 
     Private Sub B_KOMMENTAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim aktDV() As String
-        aktDV = DD_DV.Value.split("-->")
+        aktDV = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         ASKText = ""
         PutItemID(ASKText, "T0", "Soll der eingegebene Kommentar")
         PutItemID(ASKText, "T1", "'" & DRUVOR_KOM.Text & "'")

@@ -196,7 +196,7 @@ Partial Class KAL265
         Dim clip As String()
         ' clip(0), the text before the separator, is used as the template file name without the
         ' .LST extension.
-        clip = DD_DV.Value.split("-->")
+        clip = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
         ' These fixed position and width values undo the widening done in DRUVOR_KOM_Enter and
         ' must match the form layout.

@@ -17,7 +17,7 @@ Partial Friend Class KAL265
         dtKOPF = New DataTable("KOPF")
         ' Value is bound late at run time. This line runs before the Try, so an error here (for
         ' example an empty selection) goes to the caller instead of the handler below.
-        Dim varTemp() As String = DD_DV.Value.split("-->")
+        Dim varTemp() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         Try
             ' The text before the first separator names both the data set and the template passed
             ' to List & Label.

@@ -16,7 +16,7 @@ Partial Friend Class KAL265
     Private Sub L_DRUCKEN_AUF()
         ' The leading part of the drop-down value, DV(0), names the .LST template in the template
         ' folder.
-        Dim DV() As String = DD_DV.Value.split("-->")
+        Dim DV() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         Dim LautDatei As String = BAR_Global.DRUCKVORLAGEN & "\" & DV(0) & ".LST"
 
         ' A missing template stops the run before any table is built.

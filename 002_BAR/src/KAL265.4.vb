@@ -37,7 +37,7 @@ Partial Class KAL265
 
             ' Only the part before the "-->" separator names the template file. The display text
             ' may carry a comment after it.
-            Dim _dvs() As String = DD_DV.Value.split("-->")
+            Dim _dvs() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             Dim _vorlage As String = DRUCKVORLAGEN & "\" & _dvs(0) & ".LST"
 
             Dim _outputdatei As String = ""
@@ -466,7 +466,7 @@ Partial Class KAL265
             ' A template whose comment cannot be read still stays selectable. The error is
             ' ignored.
             Try
-                Dim _dvs() As String = DD_DV.Value.split("-->")
+                Dim _dvs() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
                 LLK.LeseKommentar(DRUCKVORLAGEN & "\" & _dvs(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
             Catch ex As Exception

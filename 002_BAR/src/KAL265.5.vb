@@ -26,7 +26,7 @@ Partial Friend Class KAL265
             Dim Fle() As String
             ' Only the text before the first "-->" is used, as the name of the .LST template in
             ' DRUCKVORLAGEN.
-            Fle = DD_DV.Value.split("-->")
+            Fle = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             LLK.LeseKommentar(DRUCKVORLAGEN & "\" & Fle(0) & ".LST", iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
         Catch ex As Exception
         End Try

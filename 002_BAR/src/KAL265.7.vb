@@ -206,7 +206,7 @@ Partial Friend Class KAL265
                 Try
                     ' Element 0 of the split value is used as the .LST file name in DRUCKVORLAGEN.
                     ' Any failure reading the comment is ignored and loading goes on.
-                    Dim LL_Druckvorlage As String() = DD_DV.Value.split("-->")
+                    Dim LL_Druckvorlage As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                     LL_Kommentar.LeseKommentar(DRUCKVORLAGEN & "\" & LL_Druckvorlage(0) & ".LST", iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
                 Catch ex As Exception
                 End Try

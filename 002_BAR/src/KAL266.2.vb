@@ -23,7 +23,7 @@ Partial Public Class KAL266
 
         Dim D_VORLAGE_ANWENDER As String()
         ' Only the part before the separator names the template file.
-        D_VORLAGE_ANWENDER = DD_DV.Value.split("-->")
+        D_VORLAGE_ANWENDER = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
         Dim ComboVorlage As String = DRUCKVORLAGEN & "\" & D_VORLAGE_ANWENDER(0) & ".LST"
         If File.Exists(ComboVorlage) = False Then
@@ -436,7 +436,7 @@ Partial Public Class KAL266
                 iBSVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN
 
                 Dim B_VORLAGE_ANWENDER As String()
-                B_VORLAGE_ANWENDER = DD_DV.Value.split("-->")
+                B_VORLAGE_ANWENDER = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
                 Dim cFile As String = DRUCKVORLAGEN & "\" & B_VORLAGE_ANWENDER(0) & ".LST"
                 Dim ErstellteAusgabeDatei As String = ""

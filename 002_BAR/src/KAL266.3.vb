@@ -368,7 +368,7 @@ Partial Public Class KAL266
         dtKOPF = New DataTable("KOPF")
         dtPOSITION = New DataTable("Position")
         ' The first element of the split selection names both the dataset and the template.
-        Dim _vh() As String = DD_DV.Value.split("-->")
+        Dim _vh() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         ' Dateitabelle anlegen mit Spalten
         Try
             LLDRUCK = New DataSet(_vh(0) & ".Druck")

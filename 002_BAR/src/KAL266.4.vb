@@ -265,7 +265,7 @@ Partial Public Class KAL266
 
             Try
                 ' Kommentar lesen
-                Dim aufspliten() As String = DD_DV.Value.split("-->")
+                Dim aufspliten() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                 LESEN.LeseKommentar(DRUCKVORLAGEN & "\" & aufspliten(0) & ".LST", iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
 
             Catch
@@ -280,7 +280,7 @@ Partial Public Class KAL266
         DRUVOR_KOM.Text = ""
         Dim LESEN As New GL.LLKommentar
         Try
-            Dim aufspliten() As String = DD_DV.Value.split("-->")
+            Dim aufspliten() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             LESEN.LeseKommentar(DRUCKVORLAGEN & "\" & aufspliten(0) & ".LST", iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
         Catch
         End Try

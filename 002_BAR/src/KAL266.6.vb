@@ -187,7 +187,7 @@ Partial Public Class KAL266
                         ' Only the text before the separator names the .LST file in DRUCKVORLAGEN.
                         ' If reading the comment fails, the error is ignored and DRUVOR_KOM keeps
                         ' its current text.
-                        strFelder = DD_DV.Value.split("-->")
+                        strFelder = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                         clsKommentar.LeseKommentar(DRUCKVORLAGEN & "\" & strFelder(0) & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)
                     Catch ex As Exception
 

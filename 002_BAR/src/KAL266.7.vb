@@ -139,7 +139,7 @@ Partial Public Class KAL266
 
             Dim DVorlagenName() As String
             ' Only element 0 of the split value is used, as the template file name without ".LST".
-            DVorlagenName = DD_DV.Value.split("-->")
+            DVorlagenName = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
             Dim LLKOM As New GL.LLKommentar
             Dim kommentar As String = ""
@@ -252,7 +252,7 @@ Partial Public Class KAL266
         iBS_SetStatusText("")
         Me.Refresh()
         Dim DVorlagenName() As String
-        DVorlagenName = DD_DV.Value.split("-->")
+        DVorlagenName = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
         ' 337 and 160 are hard-coded restore values. They must match the designer position and
         ' width of DRUVOR_KOM, or the field stays misplaced.
@@ -301,7 +301,7 @@ Partial Public Class KAL266
 
     Private Sub B_KOMMENTAR_Click(sender As Object, e As EventArgs)
         Dim DVorlagenName() As String
-        DVorlagenName = DD_DV.Value.split("-->")
+        DVorlagenName = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
 
         BAR_Global.ASKText = ""

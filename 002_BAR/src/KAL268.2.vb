@@ -15,7 +15,7 @@ Partial Public Class KAL268
 
         ' The part before the separator is the template name; the file is looked up in
         ' DRUCKVORLAGEN with extension .LST.
-        Dim strDruckVorlage() As String = DD_DV.Value.split("-->")
+        Dim strDruckVorlage() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         Dim strDruckvorlagenDatei As String = DRUCKVORLAGEN & "\" & strDruckVorlage(0) & ".LST"
         If Not System.IO.File.Exists(strDruckvorlagenDatei) Then
             ' A missing template aborts before any data is read or state is changed.
@@ -321,7 +321,7 @@ Partial Public Class KAL268
                 End If
             End If
             iBSVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN
-            Dim strVorlage() As String = DD_DV.Value.split("-->")
+            Dim strVorlage() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             Dim strVorlagenDatei As String = DRUCKVORLAGEN & "\" & strVorlage(0) & ".LST"
             Dim strTarget As String = ""
             'F9-Ausgabe

@@ -70,7 +70,7 @@ Partial Public Class KAL268
 
         Dim _V() As String
         ' Only the first element of the split is used as the template name.
-        _V = DD_DV.Value.split("-->")
+        _V = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         Try
             ' These extended properties carry the same settings that L_LLDESIGNER sets on the
             ' ListLabel object: data member KOPF, list project, master mode AsVariables.
@@ -333,7 +333,7 @@ Partial Public Class KAL268
             ' Errors while reading the template comment are ignored, and the comment box keeps its
             ' text.
             Try
-                Dim V() As String = DD_DV.Value.split("-->")
+                Dim V() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
                 sKomm.LeseKommentar(DRUCKVORLAGEN & "\" & V(0) & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
             Catch ex As Exception
@@ -351,7 +351,7 @@ Partial Public Class KAL268
         Dim sKomm As New GL.LLKommentar
 
         Try
-            Dim V() As String = DD_DV.Value.split("-->")
+            Dim V() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
             sKomm.LeseKommentar(DRUCKVORLAGEN & "\" & V(0) & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
         Catch ex As Exception

@@ -442,7 +442,7 @@ Partial Public Class KAL268
                 ' Errors reading the template comment are ignored, so a missing .LST file does not
                 ' stop the saved settings from loading.
                 Try
-                    LL_KOMMENTAR.LeseKommentar(DRUCKVORLAGEN & "\" & DD_DV.Value.split("-->")(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)
+                    LL_KOMMENTAR.LeseKommentar(DRUCKVORLAGEN & "\" & DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)
                 Catch ex As Exception
 
                 End Try

@@ -381,7 +381,7 @@ Partial Public Class KAL268
         '----------------  LL-Designer  ------------------------------------------------
         Try
             ' VStr(0) is used as the template file name, without ".LST", under DRUCKVORLAGEN.
-            Dim VStr As String() = DD_DV.Value.split("-->")
+            Dim VStr As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             Dim LL_Kommentar As New LLKommentar
             Dim LLMeldung As String = ""
             ' The Substring calls assume CStr(Date.Now) has the form "dd.MM.yyyy HH:mm:ss".
@@ -508,7 +508,7 @@ Partial Public Class KAL268
         DRUVOR_KOM.Appearance.BackColor = FARBE_ANZ_H
         iBS_SetStatusText("")
         Me.Refresh()
-        Dim VStr As String() = DD_DV.Value.split("-->")
+        Dim VStr As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         ' Fixed position and width restore the layout from before Enter. They must match the
         ' designer values for DRUVOR_KOM.
         DRUVOR_KOM.Location = New Point(339, DRUVOR_KOM.Location.Y)
@@ -543,7 +543,7 @@ Partial Public Class KAL268
                         GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, LLMeldung)
     End Sub
     Private Sub B_KOMMENTAR_Click(sender As Object, e As EventArgs)
-        Dim VStr As String() = DD_DV.Value.split("-->")
+        Dim VStr As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         ASKText = ""
         PutItemID(ASKText, "T0", "Soll der eingegebene Kommentar")
         PutItemID(ASKText, "T1", "'" + DRUVOR_KOM.Text + "'")

@@ -24,7 +24,7 @@ Partial Public Class KAL285
         Dim POSIT As Integer
         Dim i As Integer
         '  
-        Dim STR() As String = DD_DV.Value.split("-->")
+        Dim STR() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         Dim Vorlage As String = DRUCKVORLAGEN & "\" & STR(0) & ".LST"
         '
 
@@ -565,7 +565,7 @@ WEITER_C:
 
                 GL.iBSVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN
 
-                Dim STR_LL() As String = DD_DV.Value.split("-->")
+                Dim STR_LL() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                 Dim VorlageLL As String = DRUCKVORLAGEN & "\" & STR_LL(0) & ".LST"
 
                 ' Without BAUAKTE_PROJEKT, a fixed per-user PDF in TMPDIR is reused, so the old

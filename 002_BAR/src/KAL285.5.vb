@@ -138,7 +138,7 @@ Partial Public Class KAL285
         Dim VOR As String()
         ' Only the first element of the split is used as the template name. Everything after the
         ' separator is display text.
-        VOR = DD_DV.Value.split("-->")
+        VOR = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         '
         Try
             '
@@ -360,7 +360,7 @@ Partial Public Class KAL285
             ' and the comment box keeps whatever it held.
             Try
                 Dim VOR As String()
-                VOR = DD_DV.Value.split("-->")
+                VOR = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                 KOMM.LeseKommentar(DRUCKVORLAGEN & "\" & VOR(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
             Catch ex As Exception
             End Try
@@ -378,7 +378,7 @@ Partial Public Class KAL285
         Dim KOMM As New GL.LLKommentar
         Try
             Dim VOR As String()
-            VOR = DD_DV.Value.split("-->")
+            VOR = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             KOMM.LeseKommentar(DRUCKVORLAGEN & "\" & VOR(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
         Catch ex As Exception
         End Try

@@ -331,7 +331,7 @@ Partial Public Class KAL285
                     ' Only the first piece of the split template name is used as the .LST file
                     ' name in DRUCKVORLAGEN. If the file cannot be read, DRUVOR_KOM is left as it
                     ' was.
-                    LLKM.LeseKommentar(DRUCKVORLAGEN & "\" & CType(DD_DV.Value.split("-->"), String())(0) & ".LST", iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
+                    LLKM.LeseKommentar(DRUCKVORLAGEN & "\" & CType(DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None), String())(0) & ".LST", iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
                 Catch ex As Exception
                 End Try
 

@@ -508,7 +508,7 @@ Partial Public Class KAL285
 
         ' The first part of the selected template value is the template file name, opened as
         ' DRUCKVORLAGEN\<name>.LST.
-        Dim koerb() As String = DD_DV.Value.split("-->")
+        Dim koerb() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         Dim kommts As GL.LLKommentar = New GL.LLKommentar
         ' Before the designer opens, the user name and the current time are written into the
         ' template as its comment.
@@ -645,7 +645,7 @@ Partial Public Class KAL285
         iBS_SetStatusText("")
         Me.Refresh()
 
-        Dim koerb() As String = DD_DV.Value.split("-->")
+        Dim koerb() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
         DRUVOR_KOM.Location = New Point(337, DRUVOR_KOM.Location.Y)
         DRUVOR_KOM.Width = 140

@@ -10,7 +10,7 @@ Partial Public Class KAL285
 
     Private Sub B_KOMMENTAR_Click(sender As Object, e As EventArgs)
         Dim Werte() As String
-        Werte = DD_DV.Value.split("-->")
+        Werte = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
         ' ASKText is emptied and then every text slot (T0 to T5), button slot (B0 to B5) and the
         ' icon slot (BI) are set, so nothing from an earlier prompt carries over into this one.

@@ -188,7 +188,7 @@ Partial Public Class KAL350
             Try
                 ' Any error while reading the template comment is swallowed, and the comment box
                 ' keeps whatever it had.
-                Dim _DV() As String = DD_DV.Value.split("-->")
+                Dim _DV() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                 _auslesemodul.LeseKommentar(DRUCKVORLAGEN & "\" & _DV(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
             Catch ex As Exception
 
@@ -208,7 +208,7 @@ Partial Public Class KAL350
         DRUVOR_KOM.Text = ""    'Kommentar löschen
 
         Try
-            Dim _DV() As String = DD_DV.Value.split("-->")
+            Dim _DV() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             _auslesemodul.LeseKommentar(DRUCKVORLAGEN & "\" & _DV(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
         Catch ex As Exception
 

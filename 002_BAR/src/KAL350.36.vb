@@ -915,7 +915,7 @@ Partial Public Class KAL350
                 Try
                     ' The part before the separator names the template file. ".LST" is appended
                     ' and the file is looked up under DRUCKVORLAGEN.
-                    Dim l() As String = DD_DV.Value.split("-->")
+                    Dim l() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                     ' Any failure reading the template comment is ignored, so the remaining
                     ' settings still load.
                     LLKom.LeseKommentar(DRUCKVORLAGEN & "\" & l(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")

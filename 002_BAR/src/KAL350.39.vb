@@ -126,7 +126,7 @@ Partial Public Class KAL350
 
         LLDesignerAufrufen = True
         Try
-            Dim UmsatzListe() As String = DD_DV.Value.split("-->")
+            Dim UmsatzListe() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             Dim cKommentar As New LLKommentar()
             Dim cPasswort As String = ""
             ' The stamp takes characters 0-9 of the date text as the date and 11-15 as hour and

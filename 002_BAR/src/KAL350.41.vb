@@ -63,7 +63,7 @@ Partial Public Class KAL350
     ''' This asks for confirmation every time the field is left, even when the text is unchanged.
     ''' </summary>
     Private Sub DRUVOR_KOM_Leave(sender As Object, e As EventArgs) Handles DRUVOR_KOM.Leave
-        Dim Retvalue As String() = DD_DV.Value.split("-->")
+        Dim Retvalue As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         DRUVOR_KOM.Appearance.ForeColor = FARBE_ANZ_V
         DRUVOR_KOM.Appearance.BackColor = FARBE_ANZ_H
         iBS_SetStatusText("")

@@ -243,7 +243,7 @@ Partial Public Class KAL370
 
             ' A failed comment read is ignored and leaves DRUVOR_KOM as it was.
             Try
-                Dim StrArr As String() = DD_DV.Value.split("-->")
+                Dim StrArr As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                 Call vo.LeseKommentar(DRUCKVORLAGEN & "\" & StrArr(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
             Catch ex As Exception
             End Try
@@ -263,7 +263,7 @@ Partial Public Class KAL370
         Dim vo As New LLKommentar
 
         Try
-            Dim StrArr As String() = DD_DV.Value.split("-->")
+            Dim StrArr As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             Call vo.LeseKommentar(DRUCKVORLAGEN & "\" & StrArr(0) & ".LST", GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
         Catch ex As Exception
         End Try

@@ -331,7 +331,7 @@ Partial Public Class KAL370
                 Try
                     ' The stored template value may carry text after a separator. Only the first
                     ' split element is used as the .LST file name under DRUCKVORLAGEN.
-                    Dim VorlageTXT As String() = DD_DV.Value.split("-->")
+                    Dim VorlageTXT As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                     ' If the template file cannot be read, the error is ignored. DRUVOR_KOM then
                     ' keeps its previous text and loading continues.
                     KOMM.LeseKommentar(DRUCKVORLAGEN & "\" & VorlageTXT(0) & ".LST", iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")

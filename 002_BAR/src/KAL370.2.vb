@@ -19,7 +19,7 @@ Partial Public Class KAL370
 
         ' Only the part of the dropdown value before the first separator names the layout file.
         ' ".LST" is appended under DRUCKVORLAGEN.
-        Dim DRUCKVORLAGE() As String = DD_DV.Value.split("-->")
+        Dim DRUCKVORLAGE() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
         Dim dv As String
         dv = DRUCKVORLAGEN & "\" & DRUCKVORLAGE(0) & ".LST"

@@ -353,7 +353,7 @@ Partial Public Class KAL370
             Try
                 ' Only the first element of the split selection is used, as the template file name
                 ' with ".LST" appended.
-                Dim lpath() As String = DD_DV.Value.split("-->")
+                Dim lpath() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                 Dim xx As New GL.LLKommentar
 
                 Dim Text As String = ""

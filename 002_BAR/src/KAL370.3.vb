@@ -13,7 +13,7 @@ Partial Public Class KAL370
 
     Private Sub L_DRUCKEN_HVAB()
         '# Inputparameter
-        Dim TR As String() = DD_DV.Value.split("-->")
+        Dim TR As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         Dim DRUCKVORLAGEN_ITEM As String = DRUCKVORLAGEN & "\" & TR(0) & ".LST"
         If Not File.Exists(DRUCKVORLAGEN_ITEM) Then
             ASKText = ""

@@ -212,7 +212,7 @@ Partial Public Class KAL370
 			GL.iBSVariable.GLDLLVar.PfadLLVorlagen = DRUCKVORLAGEN
 			Dim LLTabelle() As String
 			' The part before the first separator names the template file.
-			LLTabelle = DD_DV.Value.split("-->")
+			LLTabelle = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
 			Dim Dateiname As String
 			Dateiname = DRUCKVORLAGEN & "\" & LLTabelle(0) & ".LST"

@@ -69,7 +69,7 @@ Partial Public Class KAL370
 
         ' Element 0, the text before the separator, is taken as the template file name. ".LST" is
         ' appended under DRUCKVORLAGEN.
-        Dim DruckvorlagenBlattNr() As String = DD_DV.Value.split("-->")
+        Dim DruckvorlagenBlattNr() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         Dim DruckPfadundDateiname As String = DRUCKVORLAGEN & "\" & DruckvorlagenBlattNr(0) & ".LST"
 
         Dim OZ_Von As String = ""

@@ -402,7 +402,7 @@ Partial Public Class KAL380
                     Dim DvWerte() As String
                     ' Only the first part of the template value names the layout file. For
                     ' example, "KAL380_STD" reads DRUCKVORLAGEN\KAL380_STD.LST.
-                    DvWerte = DD_DV.Value.split("-->")
+                    DvWerte = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
                     objLL.LeseKommentar(DRUCKVORLAGEN & "\" & DvWerte(0) & ".LST", iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text, "")
                 Catch ex As System.Exception
                 End Try

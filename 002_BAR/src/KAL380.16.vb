@@ -334,7 +334,7 @@ Partial Public Class KAL380
     F5.BackColor = ucBF5
     Try
       ' The first part of the selected template entry names the .LST file in DRUCKVORLAGEN.
-      Dim sA() As String = DD_DV.Value.split("-->")
+      Dim sA() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
       Dim neueLLDatei As New GL.LLKommentar
       Dim neuerString As String = ""
       ' Date.Now becomes a string in the current culture. The substrings assume a "dd.MM.yyyy

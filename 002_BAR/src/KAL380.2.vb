@@ -24,7 +24,7 @@ Partial Public Class KAL380
         Try
             ' Only the part before the first separator names the .LST file in DRUCKVORLAGEN. Any
             ' failure here, such as no entry selected, returns without a message.
-            dvTeile = DD_DV.Value.split("-->")
+            dvTeile = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             DRUCKVORLAGE = DRUCKVORLAGEN & "\" & dvTeile(0) & ".LST"
         Catch ex As Exception
             Return
@@ -47,7 +47,8 @@ Partial Public Class KAL380
             DollarStatus = 0
             ASK()
         Else
-            ' Set back to False only in the closing block of the printing path below.
+            ' Set back to False in the closing block of the printing path below and when a
+            ' database update fails.
             ichbinzugange = True
             Dim unterdrueck_bebucht As Boolean = False
             Dim DRUKInd As Integer = 0
@@ -122,6 +123,7 @@ Partial Public Class KAL380
                 If tsm_ORG.Checked Then
                     For durchlauf = 1 To SB_VT.Value
                         verteiler_nr = durchlauf
+                        Dim restInd As Integer = DRUKInd
                         For Each rkorig As UltraGridRow In RKANZ.Rows
                             If rkorig.Cells("DRUK").Value = True Then
                                 If rkorig.Cells("KZ__").Value = "B" And Not unterdrueck_bebucht Then
@@ -165,7 +167,8 @@ Partial Public Class KAL380
                                     DollarStatus = 0
                                     Exit For
                                 End If
-                                F8.Text = "F8: OK [" & CStr(DRUKInd - 1) & "]"
+                                restInd = restInd - 1
+                                F8.Text = "F8: OK [" & CStr(restInd) & "]"
                                 ' The record fields, KZ, the totals and the database update are
                                 ' handled only in the first copy pass, so later copies neither
                                 ' count an invoice twice nor write it again.
@@ -211,13 +214,19 @@ Partial Public Class KAL380
 
                                     End Try
                                     Try
-                                        ' A failed update logs the error and leaves the method at
-                                        ' once. None of the resetting at the end of this method
-                                        ' runs.
+                                        ' A failed update logs the error, resets the print state
+                                        ' and leaves the method at once.
                                         daKABRKO.Update(dtKABRKO)
                                     Catch ex As Exception
                                         Dim ST As New StackTrace(True)
                                         Dim errmld As New Fehlermeldung(ST, ex, False, "")
+                                        L_PB_ANZ("AUS", 0)
+                                        drucken_aktiv = False
+                                        ichbinzugange = False
+                                        Cursor.Current = Cursors.Default
+                                        F8.Text = "F8: OK"
+                                        F7.Text = "F7: Beenden"
+                                        iBS_SetStatusText("")
                                         Exit Sub
                                     End Try
                                     If kabrk300_anzeige = True Then
@@ -317,16 +326,20 @@ Partial Public Class KAL380
                                         Thread.Sleep(1000)
                                         PDF_Anzeige("K", "")
                                         Thread.Sleep(1000)
-                                        ' Retries the delete every second with no upper limit, so
-                                        ' the UI thread waits here for as long as anything keeps
-                                        ' the temporary PDF open. The pauses around PDF_Anzeige
-                                        ' run before the first attempt.
+                                        ' Retries the delete every second until it succeeds or
+                                        ' printing is cancelled, so the UI thread waits here while
+                                        ' anything keeps the temporary PDF open. The pauses around
+                                        ' PDF_Anzeige run before the first attempt.
                                         Do While True
                                             Try
                                                 System.IO.File.Delete(TMPDIR & "\KAL380_" & AppVar.BENUTZER & ".PDF")
                                                 Exit Do
                                             Catch ex As Exception
                                                 Thread.Sleep(1000)
+                                                Application.DoEvents()
+                                                If Not drucken_aktiv Then
+                                                    Exit Do
+                                                End If
                                             End Try
                                         Loop
                                         If iBSStr(dtKABRKO.Rows(0).Item("ANLAGE")).Trim <> "" Then
@@ -453,7 +466,8 @@ Partial Public Class KAL380
                                 End If
                             End While
                             verteiler_nr = 0
-                            F8.Text = "F8: OK [" & CStr(DRUKInd - 1) & "]"
+                            DRUKInd = DRUKInd - 1
+                            F8.Text = "F8: OK [" & CStr(DRUKInd) & "]"
                             ' Unlike the distribution-copy branch, this path sets neither BARCODE
                             ' nor KUERZEL nor the totals, and a record flagged "M" is set to "D".
                             dtKABRKO.Rows(0).Item("RDATUM") = iBSDate(H_DATUM.Value)
@@ -468,6 +482,13 @@ Partial Public Class KAL380
                             Catch ex As Exception
                                 Dim ST As New StackTrace(True)
                                 Dim errmld As New Fehlermeldung(ST, ex, False, "")
+                                L_PB_ANZ("AUS", 0)
+                                drucken_aktiv = False
+                                ichbinzugange = False
+                                Cursor.Current = Cursors.Default
+                                F8.Text = "F8: OK"
+                                F7.Text = "F7: Beenden"
+                                iBS_SetStatusText("")
                                 Exit Sub
                             End Try
                             If kabrk300_anzeige = True Then

@@ -56,7 +56,7 @@ Partial Public Class KAL380
 
             ' The text before the separator names the .LST project. For example,
             ' "RECHNUNG-->Rechnung" becomes DRUCKVORLAGEN\RECHNUNG.LST.
-            us = DD_DV.Value.split("-->")
+            us = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             LogoPath = DRUCKVORLAGEN & "\" & us(0) & ".LST"
 
 

@@ -49,7 +49,7 @@ Partial Public Class KAL380
         ' tmp(0) is the part of the selected entry before the first separator. It names both the
         ' DataSet and the template in LLAuswahlVorlage. This line runs before the Try, so an empty
         ' selection in DD_DV is not handled by the Catch below.
-        Dim tmp() As String = Me.DD_DV.Value.split("-->")
+        Dim tmp() As String = Me.DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         Try
             LLDRUCK = New DataSet(tmp(0) & ".Druck")
             LLDRUCK.ExtendedProperties.Add("LLAuswahlVorlage", tmp(0))

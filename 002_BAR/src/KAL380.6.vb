@@ -1772,7 +1772,7 @@ Gehe_Zu_Zahlungsbedingung:
             End Try
         End If
 
-        Dim ELE() As String = DD_DV.Value.split("-->")
+        Dim ELE() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
         Dim DUVO As String = DRUCKVORLAGEN & "\" & ELE(0) & ".LST"
 

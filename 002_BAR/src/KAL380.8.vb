@@ -390,7 +390,7 @@ Partial Public Class KAL380
                 Try
                     ' If the comment cannot be read, the error is swallowed and DRUVOR_KOM keeps
                     ' its current text.
-                    vCMD = DD_DV.Value.split("-->")(0)
+                    vCMD = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)(0)
 
                     ListLabel.LeseKommentar(DRUCKVORLAGEN & "\" & vCMD & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)
                 Catch ex As Exception
@@ -464,7 +464,7 @@ Partial Public Class KAL380
         Try
             ' The value is cut at its first split part and used as the .LST file name inside
             ' DRUCKVORLAGEN.
-            vCMD = DD_DV.Value.split("-->")(0)
+            vCMD = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)(0)
 
             ' If reading fails, the comment box stays empty because it was cleared above.
             ListLabel.LeseKommentar(DRUCKVORLAGEN & "\" & vCMD & ".LST", GL.iBSVariable.GLDLLVar.LL_LicensingInfo, DRUVOR_KOM.Text)

@@ -456,7 +456,7 @@ Partial Public Class KAL600
 
         Try
             'Merken des letzten Laufes
-            Dim found() As String = DD_DV.Value.split("-->")
+            Dim found() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             Dim LL_Vorlage As New GL.LLKommentar
             Dim LL_DruckKommentar As String = ""
             Dim Zeitstempel As String = Date.Now

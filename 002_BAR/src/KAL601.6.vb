@@ -194,7 +194,7 @@ Partial Public Class KAL601
             Dim Bestandteile As String()
             ' The first part of the selected entry is the template file name, which is completed
             ' with ".LST" under DRUCKVORLAGEN.
-            Bestandteile = DD_DV.Value.split("-->")
+            Bestandteile = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
             Dim kommentar As New GL.LLKommentar
             Dim sMetaDaten As String = ""

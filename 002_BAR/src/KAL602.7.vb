@@ -571,7 +571,7 @@ Partial Public Class KAL602
             ' Only the text before the first separator is used, as the template name
             ' DRUCKVORLAGEN\<name>.LST. Any error while writing the comment is swallowed, so
             ' printing still runs.
-            Dim teile() As String = DD_DV.Value.split("-->")
+            Dim teile() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
             Dim kommentar As New GL.LLKommentar
             Dim rueckgabe As String = ""

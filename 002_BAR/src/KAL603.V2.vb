@@ -603,7 +603,7 @@ Partial Public Class KAL603
 
             ' Vorlage(0), the first piece of the split value, names the .LST file in
             ' DRUCKVORLAGEN.
-            Vorlage = DD_DV.Value.split("-->")
+            Vorlage = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
 
             Dim tmpLL As New LLKommentar
 

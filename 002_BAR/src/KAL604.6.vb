@@ -609,7 +609,7 @@ Partial Public Class KAL604
         Try
             ' Vorlage(0) names the .LST file under DRUCKVORLAGEN that receives the user and time
             ' comment.
-            Dim Vorlage As String() = DD_DV.Value.split("-->")
+            Dim Vorlage As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
             Dim LLKom As New GL.LLKommentar
             Dim Fehlertext As String = ""
             ' The substrings assume Now formats as a 10-character date, a space and then hh:mm.
