@@ -59,6 +59,9 @@ Partial Public Class KAL380
                         End If
                     End If
                 Catch ex As Exception
+                    Dim st As StackTrace = New StackTrace
+                    Dim fm As New Fehlermeldung(st, ex, False)
+                    Exit Sub
                 End Try
             End With
         End Using
@@ -210,18 +213,19 @@ Partial Public Class KAL380
         If verteiler_nr <> 1 Then Exit Sub
         Try
             ' Every reference and contact field comes from the DATEN of the first row of dtKABRKO.
-            ' If that table has no row, the outer handler swallows the error and the XR fields
-            ' keep their previous values.
-            XR_Leitweg_ID = iBSStr(GetItemID(dtKABRKO.Rows(0).Item("DATEN"), "Leitlinien_ID")).Trim
-            XR_Bestellnummer = iBSStr(GetItemID(dtKABRKO.Rows(0).Item("DATEN"), "Bestellnummer")).Trim
-            XR_Vertragsnummer = iBSStr(GetItemID(dtKABRKO.Rows(0).Item("DATEN"), "Vertragsnummer")).Trim
-            XR_Ansprechpartner = iBSStr(GetItemID(dtKABRKO.Rows(0).Item("DATEN"), "Ansprechpartner")).Trim
-            XR_Telefon = iBSStr(GetItemID(dtKABRKO.Rows(0).Item("DATEN"), "Telefon")).Trim
-            XR_eMail = iBSStr(GetItemID(dtKABRKO.Rows(0).Item("DATEN"), "eMail")).Trim
-            XR_Ansprechpartner_AG = iBSStr(GetItemID(dtKABRKO.Rows(0).Item("DATEN"), "Ansprechpartner_AG")).Trim
-            XR_Telefon_AG = iBSStr(GetItemID(dtKABRKO.Rows(0).Item("DATEN"), "Telefon_AG")).Trim
-            XR_eMail_AG = iBSStr(GetItemID(dtKABRKO.Rows(0).Item("DATEN"), "eMail_AG")).Trim
-            Dim _vertragvom As String = iBSStr(GetItemID(dtKABRKO.Rows(0).Item("DATEN"), "Vertragvom")).Trim
+            ' If that table has no row, the outer handler reports the error and no invoice is
+            ' built.
+            Dim _daten As String = iBSStr(dtKABRKO.Rows(0).Item("DATEN"))
+            XR_Leitweg_ID = iBSStr(GetItemID(_daten, "Leitlinien_ID")).Trim
+            XR_Bestellnummer = iBSStr(GetItemID(_daten, "Bestellnummer")).Trim
+            XR_Vertragsnummer = iBSStr(GetItemID(_daten, "Vertragsnummer")).Trim
+            XR_Ansprechpartner = iBSStr(GetItemID(_daten, "Ansprechpartner")).Trim
+            XR_Telefon = iBSStr(GetItemID(_daten, "Telefon")).Trim
+            XR_eMail = iBSStr(GetItemID(_daten, "eMail")).Trim
+            XR_Ansprechpartner_AG = iBSStr(GetItemID(_daten, "Ansprechpartner_AG")).Trim
+            XR_Telefon_AG = iBSStr(GetItemID(_daten, "Telefon_AG")).Trim
+            XR_eMail_AG = iBSStr(GetItemID(_daten, "eMail_AG")).Trim
+            Dim _vertragvom As String = iBSStr(GetItemID(_daten, "Vertragvom")).Trim
             Try
                 ' This expects a date laid out as DD.MM.YYYY and rebuilds it as YYYYMMDD by
                 ' position. Any value shorter than ten characters throws, and the contract date is
@@ -232,6 +236,9 @@ Partial Public Class KAL380
             End Try
 
         Catch ex As Exception
+            Dim st As StackTrace = New StackTrace
+            Dim fm As New Fehlermeldung(st, ex, False)
+            Exit Sub
         End Try
         ''' Rechnungsaussteller
         L_LESE_FI()
