@@ -222,12 +222,13 @@ Partial Public Class KAL380
                         If CB_BA.Checked Then
                             _text = "Die 'ZUGFeRD PDF' wurde in der Bauakte '" & BAUAKTE & "' erzeugt!"
                             ' This replaces the project copy. The printed file is deleted, and the
-                            ' ZUGFeRD name is built by replacing the text of verteiler_nr (always
-                            ' 1 here) in the path. File.Copy without overwrite throws if the
-                            ' target exists, hence the delete first.
+                            ' ZUGFeRD name is built by replacing the last occurrence of the text of
+                            ' verteiler_nr (always 1 here) in the path. File.Copy without overwrite
+                            ' throws if the target exists, hence the delete first.
                             Try
                                 IO.File.Delete(_bauakte)
-                                _bauakte = _bauakte.Replace(verteiler_nr, "ZUGFeRD")
+                                Dim _vnPos As Integer = _bauakte.LastIndexOf(CStr(verteiler_nr))
+                                If _vnPos >= 0 Then _bauakte = _bauakte.Substring(0, _vnPos) & "ZUGFeRD" & _bauakte.Substring(_vnPos + CStr(verteiler_nr).Length)
                                 IO.File.Delete(_bauakte)
                                 IO.File.Copy(_PDFZ, _bauakte)
                             Catch ex As Exception
@@ -373,7 +374,7 @@ Partial Public Class KAL380
                 Exit Sub
             End Try
             If CB_ZUG.Checked Then
-                Dim _ZUGFeRDDatei As String = TMPDIR & "380_Rechnung_ZUGFeRD_" & AppVar.BENUTZER & ".PDF"
+                Dim _ZUGFeRDDatei As String = TMPDIR & "380_Rechnung_ZUGFeRD_" & RKANZ_AG01 & ".PDF"
                 Try
                     If IO.File.Exists(_ZUGFeRDDatei) Then IO.File.Delete(_ZUGFeRDDatei)
                 Catch ex As Exception
@@ -401,10 +402,11 @@ Partial Public Class KAL380
                         Catch ex3 As Exception
                         End Try
                     End If
-                    ' Unlike the XML case, the remaining checks still run after this. ZUGFeRD_OK
+                    ' As in the XML case, the remaining checks are skipped after this. ZUGFeRD_OK
                     ' stays False, because nothing sets it back to True.
                     ZUGFeRD_OK = False
                     L_ENDE()
+                    Exit Sub
                 End Try
             End If
             L_LESE_FI() 'KUNDE & RECHNUNGSADRESSE holen
