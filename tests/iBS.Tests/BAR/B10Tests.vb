@@ -542,6 +542,26 @@ Public Class B10Tests
         Assert.Equal("T", CStr(liste.Rows(0)("DRU")))
     End Sub
 
+    ' KAL350VT (distribution list), opened with B_VT from KAL370: the field the user went to
+    ' keeps the focus when the screen paints itself again.
+    <Fact>
+    Public Sub KAL350VT_keeps_the_focus_in_the_chosen_field_when_it_paints_again()
+        Dim l As New B03Tests.Lauf
+        Projekt()
+        Dim imFeld As Boolean
+        l.Dann(Sub() Klick(l.Haupt, "B_VT"))
+        l.Dann(Sub()
+                   CType(B03Tests.Teil(l.Offen("KAL350VT"), "VT02"), Control).Focus()
+                   l.Offen("KAL350VT").Refresh()
+               End Sub)
+        l.Dann(Sub()
+                   imFeld = CType(B03Tests.Teil(l.Offen("KAL350VT"), "VT02"), Control).ContainsFocus
+                   l.Offen("KAL350VT").Close()
+               End Sub)
+        l.Starte("KAL370")
+        Assert.True(imFeld)
+    End Sub
+
     Private Shared Sub Klick(frm As Object, name As String)
         Dim b As Object = B03Tests.Teil(frm, name)
         b.GetType().GetMethod("PerformClick").Invoke(b, Nothing)
