@@ -267,6 +267,54 @@ Public Class B10Tests
         Assert.Equal({"01.0010", "7,000", "80,00", "560,00"}, {pos("OZ"), pos("MENGE"), pos("EP"), pos("GP")})
     End Sub
 
+    ' KAL370 (take-off print), opened from KABPR111's menu, prints single sheets (CB_EINBLA) chosen
+    ' by the sheet text typed in FILTER: of B0708's sheets 03 and 04 only 04, named "Keller" in KABBL310,
+    ' hands its line (0004A1, 2*3,5) with its result to the report.
+    <Fact>
+    Public Sub KAL370_F8_prints_the_single_sheets_found_by_their_text()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10F_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim l As New B03Tests.Lauf
+        Dim f As Form = Nothing
+        Dim druck As DataSet = Nothing
+        Dim taste = Sub(c As Object) GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New KeyEventArgs(Keys.Return)})
+        B03Tests.Aktuell(l, "B0708")
+        B09Tests.Erfasse(l, "03", "01.0010 0003A1 4*1,25")
+        B09Tests.Erfasse(l, "04", "01.0010 0004A1 2*3,5")
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "F3"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT").Value = "04"
+                   taste(B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT"))
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABBL310"), "TEXT_01").Value = "Keller"
+                   Klick(l.Offen("KABBL310"), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABBL310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Klick(l.Haupt, "tsm_KAL370")
+               End Sub)
+        l.Dann(Sub()
+                   f = l.Offen("KAL370")
+                   B03Tests.Teil(f, "CB_PDF").Checked = True
+                   B03Tests.Teil(f, "CB_1OZ").Checked = False
+                   B03Tests.Teil(f, "CB_EINBLA").Checked = True
+                   B03Tests.Teil(f, "FILTER").Value = "Keller"
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub()
+                   druck = CType(B03Tests.Teil(f, "LLDRUCK"), DataSet)
+                   If l.Offen("KAL370") IsNot Nothing Then l.Offen("KAL370").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Dim zeile As DataRow = druck.Tables("POSITION").Select("GRUPPE = '210'").Single
+        Assert.Equal({"04", "0004A1", "7,000"}, {zeile("BLATT"), zeile("ADRESSE"), zeile("Ergebnis")})
+    End Sub
+
     ' KAL350 (invoice print), opened from KABPR111's menu for project B10T, reads the project at
     ' its start and offers the e-invoice formats (ZUGFeRD, XRechnung, UBL) only to the companies
     ' entitled to them by name; the sample company is not, so all three are off and locked.
