@@ -171,9 +171,16 @@ Public Class B10Tests
     ' chooses PDF and the given options and prints with F8; asserts that
     ' <screen>_..._<user>.PDF was written to TMPDIR, that the screen then closed and gave KABPR111
     ' back to the user, and returns the data the screen handed to the report (its LLDRUCK) and the
-    ' messages answered with OK on the way; a take-off line given is typed in KABME310 first.
-    Private Shared Function DruckeProjekt(maske As String, Optional meldungen As List(Of String) = Nothing, Optional optionen() As String = Nothing, Optional aufmass As String = Nothing) As DataSet
+    ' messages answered with OK on the way; a take-off line given is typed in KABME310 first, and
+    ' SQL given (more starting data) runs after the sample project is written.
+    Private Shared Function DruckeProjekt(maske As String, Optional meldungen As List(Of String) = Nothing, Optional optionen() As String = Nothing, Optional aufmass As String = Nothing, Optional daten() As String = Nothing) As DataSet
         Projekt()
+        For Each befehl In If(daten, {})
+            Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand(befehl, cnn)
+                cnn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+        Next
         Dim vorher As Object = AktuellesProjekt("B10T")
         Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10L_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(tmp)
@@ -233,6 +240,15 @@ Public Class B10Tests
         Dim pos As DataRow = daten.Select("GRUPPE = '100'").Single
         Assert.Equal({"01.0010", "100,000", "120,000", "-10,000", "25,00", "-250,00"}, {pos("Gruppe_100_OZ"), pos("Gruppe_100_Sollmenge"), pos("Gruppe_100_Istmenge"), pos("Gruppe_100_Differenzmenge"), pos("Gruppe_100_Position_Kostenansatz"), CStr(pos("Gruppe_100_Position_Summe_Kostenansatz"))})
         Assert.Equal("-250,00", daten.Select("GRUPPE = '300'").Single()("Gruppe_300_KA_Summe"))
+    End Sub
+
+    ' KAL374 with a position text longer than 30 characters: the report's short text holds its
+    ' first 30 characters.
+    <Fact>
+    Public Sub KAL374_hands_the_first_30_characters_of_a_long_position_text()
+        Dim text As String = "Mauerwerk KS 24 cm, Kalkzementmoertel IIa"
+        Dim daten As DataTable = DruckeProjekt("KAL374", optionen:={"CB_IST_SFA"}, daten:={"UPDATE KABPOS SET TEXT = '" & text & "' WHERE FIRMA = 1 AND PROJEKT = 'B10T'"}).Tables("DATEN")
+        Assert.Equal(text.Substring(0, 30), daten.Select("GRUPPE = '100'").Single()("Gruppe_100_Kurztext_30"))
     End Sub
 
     ' KAL373 (tender against invoiced quantities), opened from KABPR111's menu: F8 with the
