@@ -572,6 +572,64 @@ Public Class B10Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KAL374K with the cost type typed into KA11 and the project's alternative type (NEP) typed
+    ' into APA1, both left as a user does: the type is taken, the position's wage sums every
+    ' sub-item, also one after a sub-item without cost elements, and the position is marked in
+    ' the A column of a row as wide as the header.
+    <Fact>
+    Public Sub KAL374K_list_sums_every_sub_item_and_marks_an_alternative_position()
+        Projekt()
+        Dim oz As String = "   :   :   :   :  1:      10:   "
+        For Each befehl In {"DELETE FROM KAVOR WHERE PROGRAMM = 'KASEX373'", "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B10T'",
+                            "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP) VALUES (1, 'B10T', 2, 'A', 'Alternativposition', 'T')",
+                            "UPDATE KABPOS SET POSART = '2' WHERE FIRMA = 1 AND PROJEKT = 'B10T'", "UPDATE KABKOA SET KFAK = 1, ZFAK = 1 WHERE FIRMA = 1 AND PROJEKT = 'B10T'",
+                            "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, FAK, LEI) VALUES (1, 'B10T', '" & oz & "', 1, 1, 1), (1, 'B10T', '" & oz & "', 2, 1, 1)",
+                            "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, FAK, LEI, KOS) VALUES (1, 'B10T', '" & oz & "', 2, 1, '1', 1, 1, 10)"}
+            B03Tests.Abfrage(CnnKAIBS, befehl)
+        Next
+        Dim vorher As Object = AktuellesProjekt("B10T")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10K_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        IO.File.WriteAllText(tmp & "KAPELLMANN.XLS", "")
+        IO.File.WriteAllText(tmp & "KAL374.LST", "")
+        Dim liste As String = Nothing
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B10T"
+                   Klick(l.Haupt, "tsm_KAL374")
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KAL374"), "B_KAPELLMANN"))
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Glob("ExcelVerzeichnis") = tmp
+                   For Each feld In {"KA11=1", "APA1=2"}
+                       B03Tests.Teil(l.Offen("KAL374K"), feld.Split("="c)(0)).Value = feld.Split("="c)(1)
+                       GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(l.Offen("KAL374K"), feld.Split("="c)(0)), {EventArgs.Empty})
+                   Next
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KAL374K"), "DNAME").Value = tmp & "KAPELLMANN.XLS"
+                   Klick(l.Offen("KAL374K"), "F8")
+               End Sub)
+        l.Dann(Sub()
+                   liste = IO.File.ReadAllText(tmp & "Cyrovexliste_Projekt_B10T_IBS")
+                   If l.Offen("KAL374K") IsNot Nothing Then l.Offen("KAL374K").Close()
+               End Sub)
+        l.Dann(Sub() If l.Offen("KAL374") IsNot Nothing Then l.Offen("KAL374").Close())
+        l.Starte("KABPR111")
+        AktuellesProjekt(vorher)
+        IO.Directory.Delete(tmp, True)
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'KASEX373'")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B10T'")
+        Dim zeilen() As String = liste.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+        Dim felder() As String = zeilen(3).Split(";"c)
+        Assert.Empty(l.Meldungen)
+        Assert.Equal("10,00", felder(11))
+        Assert.Equal("A", felder(felder.Length - 3))
+        Assert.Equal(zeilen(2).Split(";"c).Length, felder.Length)
+    End Sub
+
     ' KAL350VT (distribution list), opened with B_VT from KAL370: F8 refuses a name that cannot
     ' be part of a file name, stores the list under KAL370VT and closes, and KAL370 reads back
     ' the entries marked for printing.
