@@ -433,6 +433,33 @@ Public Class B10Tests
         Assert.Contains("149,15", text)
     End Sub
 
+    ' KAL350's quantity comparison (Funktionen, Mengen Soll/Istvergleich, Ausgabe PDF), opened from
+    ' KABPR111's menu for the sample project B0708 with take-off sheet 05 (line 0005A1, 2*3,5):
+    ' with only a first sheet given and no last one, the sheets from it on count, so the PDF shows
+    ' 7,000 as the actual quantity of 01.0010.
+    <Fact>
+    Public Sub KAL350_quantity_comparison_counts_the_sheets_from_the_first_one_given()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10S_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim l As New B03Tests.Lauf
+        Dim text As String = ""
+        B03Tests.Aktuell(l, "B0708")
+        B09Tests.Erfasse(l, "05", "01.0010 0005A1 2*3,5")
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Klick(l.Haupt, "tsm_KAL350")
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KAL350"), "tsm_PDF").Checked = True
+                   B03Tests.Teil(l.Offen("KAL350"), "tsb_BVON").Text = "05"
+                   Klick(l.Offen("KAL350"), "tsm_SOLLIST")
+               End Sub)
+        l.Dann(Sub() If IO.File.Exists(tmp & "IBS.pdf") Then text = B08Tests.PdfText(tmp & "IBS.pdf"))
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Contains("7,000", text)
+    End Sub
+
     ' KABUB795 (target costs to cost accounting), opened from KABPR111's menu: it lists only the
     ' projects flagged for the transfer (KZ_SOLL_BEBU), and F8 with none of them marked transfers
     ' nothing and says so.
