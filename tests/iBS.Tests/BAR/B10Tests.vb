@@ -460,6 +460,53 @@ Public Class B10Tests
         Assert.Contains("7,000", text)
     End Sub
 
+    ' KAL350 on the sample's document range set to count in 15 digits (RNR15 500): F3 gives 501,
+    ' and F8, which prints the invoice, stores 501 in RNR15, so the next F3 does not hand out 501
+    ' again.
+    <Fact>
+    Public Sub KAL350_F8_moves_on_a_document_range_that_counts_in_RNR15()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10N_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim bkr As String = "UPDATE KASBKR SET RNR = 0, RNR15 = ? WHERE FIRMA = 1 AND JAHR = 0 AND BKR = 0"
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand(bkr, cnn)
+            cnn.Open()
+            cmd.Parameters.Add("RNR15", OdbcType.Char).Value = "500"
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim nummer As String = ""
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Klick(l.Haupt, "tsm_KAL350")
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KAL350"), "F3"))
+        l.Dann(Sub()
+                   nummer = CStr(B03Tests.Teil(l.Offen("KAL350"), "H_BNR").Value).Trim
+                   B03Tests.Teil(l.Offen("KAL350"), "CB_PDF").Checked = True
+                   Maus(B03Tests.Teil(l.Offen("KAL350"), "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   If l.Offen("KAL350") IsNot Nothing Then l.Offen("KAL350").Close()
+               End Sub)
+        Dim stand As DataRow
+        Try
+            l.Starte("KABPR111")
+            stand = B03Tests.Abfrage(CnnKAIBS, "SELECT RNR, RNR15 FROM KASBKR WHERE FIRMA = 1 AND JAHR = 0 AND BKR = 0").Rows(0)
+        Finally
+            IO.Directory.Delete(tmp, True)
+            Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand(bkr, cnn)
+                cnn.Open()
+                cmd.Parameters.Add("RNR15", OdbcType.Char).Value = DBNull.Value
+                cmd.ExecuteNonQuery()
+                cmd.CommandText = "DELETE FROM KABPRA WHERE FIRMA = 1 AND PROJEKT = 'B0708'"
+                cmd.Parameters.Clear()
+                cmd.ExecuteNonQuery()
+            End Using
+        End Try
+        Assert.Equal({"501", "501", "0"}, {nummer, CStr(stand("RNR15")).Trim, CStr(stand("RNR"))})
+    End Sub
+
     ' KABUB795 (target costs to cost accounting), opened from KABPR111's menu: it lists only the
     ' projects flagged for the transfer (KZ_SOLL_BEBU), and F8 with none of them marked transfers
     ' nothing and says so.
