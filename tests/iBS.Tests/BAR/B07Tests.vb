@@ -1205,6 +1205,49 @@ Public Class B07Tests
         Assert.Equal("7001=Bau Eins 7002=Bau Zwei", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, BIETER FROM KABPRI WHERE FIRMA = 1 AND PROJEKT = 'B0708' ORDER BY ADRESSE").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "=" & CStr(r(1)).Trim)))
     End Sub
 
+    ' KAL280 as above, for project B0708 whose bidders list holds number 2 only (number 1 was
+    ' deleted): the chosen bidders are recorded under the next free numbers, 3 and 4.
+    <Fact>
+    Public Sub Tender_print_records_new_bidders_above_the_highest_number()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
+            Sql(cmd, "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB) VALUES (1, 'B0708', '   :   :   :   :  1:      10:   ', '01', 0)")
+            Sql(cmd, "DELETE FROM KABPRI WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
+            Sql(cmd, "INSERT INTO KABPRI (FIRMA, PROJEKT, NUMMER, ADRESSE, BIETER) VALUES (1, 'B0708', 2, 7003, 'Bau Drei')")
+        End Using
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT IN (7001, 7002)")
+        B03Tests.Abfrage(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1, STATUS) VALUES (7001, 1, 'Bau Eins', 'A'), (7002, 1, 'Bau Zwei', 'A')")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07N_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL280_STD.LST", "")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+               End Sub)
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KAL280"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() B03Tests.Teil(l.Offen("KAL280"), "B_BIETER").PerformClick())
+        l.Dann(Sub() B03Tests.Teil(l.Offen("GLADRESSEN"), "btnSpeichern").PerformClick())
+        l.Dann(Sub()
+                   Dim adressen As Form = l.Offen("GLADRESSEN")
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(adressen, "ugAnzeige"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       r.Selected = {7001L, 7002L}.Contains(CLng(r.Cells("IDENT").Value))
+                   Next
+                   B03Tests.Teil(adressen, "btnAdresseZuruek").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KAL280"), "CB_PDF").Checked = True
+                   B03Tests.Teil(l.Offen("KAL280"), "F8").PerformClick()
+               End Sub)
+        l.Dann(Sub() If l.Offen("KAL280") IsNot Nothing Then l.Offen("KAL280").Close())
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal("2=Bau Drei 3=Bau Eins 4=Bau Zwei", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER, BIETER FROM KABPRI WHERE FIRMA = 1 AND PROJEKT = 'B0708' ORDER BY NUMMER").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "=" & CStr(r(1)).Trim)))
+    End Sub
+
     ' KABPS115 (price comparison), opened from KABPR111's menu for project B0708 with trade 01 on
     ' its positions: the trade list DD_GW, which has the focus at the start, lies within the window
     ' (the panel that holds it is sized to the screen once the window has its size), and the trade
