@@ -118,6 +118,41 @@ Public Class B05Tests
                       "01 Erdbau|||||1.000,00||900,00||1.100,00"}, blatt)
     End Sub
 
+    ' KAL285's export of a position that both bidders left at 0: the lowest bidder's column is
+    ' 0,00, as no bid was counted.
+    <Fact>
+    Public Sub Price_comparison_F8_exports_no_lowest_price_for_a_position_without_bids()
+        Angebote("B05N")
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABGOZ SET EP = 0 WHERE FIRMA = 1 AND PROJEKT = 'B05N' AND SUB > 0")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05N_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL285.LST", "")
+        Dim datei As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Glob("GEWERK_NR") = ""
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05N"
+                   Klick(B03Tests.Teil(l.Haupt, "F4"))
+               End Sub)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KAL285")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL285")
+                   CType(B03Tests.Teil(f, "GWANZ"), UltraGrid).Rows(0).Cells("DRU").Value = True
+                   B03Tests.Teil(f, "CB_EXL").Checked = True
+                   B03Tests.Teil(f, "CB_KAX285").Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   datei.AddRange(IO.File.ReadAllLines(tmp & "KAL285IBS").Skip(4))
+                   l.Offen("KAX285").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal("P;01.0010;""Aushub"";10,000;m3;;100,00;0,00;0,00;0,00", datei(0))
+    End Sub
+
     ' KABPS115 (Preisspiegel) opened from KABPR111's menu for a project with one trade and two
     ' bidders: choosing the trade lists each position with the own price and each bidder's unit
     ' price, total and share of the lowest price, the sums and the bidders' ranks; the Excel entry
