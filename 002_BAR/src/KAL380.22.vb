@@ -50,6 +50,7 @@ Partial Public Class KAL380
         Dim eto As String
         Dim existUser As Boolean = False
         Dim Smtp_Account As SmtpClient = Nothing
+        Dim AsyncGestartet As Boolean = False
         Dim Message As MailMessage = Nothing
         Dim Absender As String = "M.Muster"
         Dim AbsenderEMail As String = "kontakt@firma.example"
@@ -78,7 +79,7 @@ Partial Public Class KAL380
 
             Message = New MailMessage
 
-            objMail = New MailAddress(AbsenderEMail, Absender)
+            objMail = New MailAddress(_AbsenderEmail, _AbsenderName)
             Message.From = objMail
 
             ' An address that cannot be parsed throws here, and the catch below then fails the
@@ -93,12 +94,16 @@ Partial Public Class KAL380
                 Next ecc
             End If
 
+            If _BCC IsNot Nothing Then
+                For Each ebcc In _BCC
+                    Message.Bcc.Add(ebcc)
+                Next ebcc
+            End If
+
             Message.Subject = _Betreff
 
             Message.Body = _Text
             Message.IsBodyHtml = False ' set to true if want to sent html format email
-
-            _Anhaenge = Nothing
 
             If _Anhaenge IsNot Nothing Then
 
@@ -126,7 +131,13 @@ Partial Public Class KAL380
                 Smtp_Account.Timeout = _Timeout_in_MilliSekunden
                 Smtp_Account.Send(Message)
             Else
+                AddHandler Smtp_Account.SendCompleted,
+                    Sub(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+                        Message.Dispose()
+                        Smtp_Account.Dispose()
+                    End Sub
                 Smtp_Account.SendAsync(Message, "")
+                AsyncGestartet = True
             End If
 
             Return True
@@ -138,8 +149,9 @@ Partial Public Class KAL380
             Return False
         Finally
             ' After SendAsync the client and message are still in use once this method returns, so
-            ' they are only disposed here when sending synchronously.
-            If _SendeSynchron = True Then
+            ' the SendCompleted handler disposes them; here they are disposed when sending
+            ' synchronously or when SendAsync was never started.
+            If _SendeSynchron = True OrElse Not AsyncGestartet Then
                 If Message IsNot Nothing Then
                     ' Disposing the attachments first releases their open file handles before the
                     ' message itself is disposed.
@@ -216,8 +228,8 @@ Partial Public Class KAL380
             BSPruefenDLG.EinKTOA = ue_KTOA
             BSPruefenDLG.EinKTO = ue_KTO
             BSPruefenDLG.EinPruefDatum = ue_PRUEFDATUM
-            BSPruefenDLG.EinAuchFehlerfreiAnzeigen = True
-            BSPruefenDLG.EinSilent = False
+            BSPruefenDLG.EinAuchFehlerfreiAnzeigen = ue_AuchFehlerfreiAnzeigen
+            BSPruefenDLG.EinSilent = ue_SilentModus
 
             BSPruefenDLG.ShowDialog()
 
