@@ -224,7 +224,7 @@ Partial Public Class KAL380
             ' The user's EMAIL template in KAVOR overrides each contact field it sets to a
             ' non-blank value. Any failure keeps the values set above.
             Try
-                Dim cmdKAVOR As New Odbc.OdbcCommand()
+                Using cmdKAVOR As New Odbc.OdbcCommand()
                 cmdKAVOR.Parameters.Clear()
                 cmdKAVOR.Connection = cnnPGMKAIBS
                 cmdKAVOR.CommandText = "SELECT * FROM KAVOR WHERE PROGRAMM = ? and BENUTZER = ?"
@@ -246,6 +246,7 @@ Partial Public Class KAL380
                     If iBSStr(GetItemID(_vorl, "ABSENDER_TELEFON")).Trim <> "" Then lrow("Ansprechpartner_Telefon") = iBSStr(GetItemID(_vorl, "ABSENDER_TELEFON")).Trim
                     If iBSStr(GetItemID(_vorl, "ABSENDER_TELEFAX")).Trim <> "" Then lrow("Ansprechpartner_Telefax") = iBSStr(GetItemID(_vorl, "ABSENDER_TELEFAX")).Trim
                 End If
+                End Using
 
             Catch ex As Exception
 
