@@ -88,7 +88,7 @@ Partial Public Class KAL380
             Dim BKR As Integer = 0
 
             ' Only type "R" takes year and period from DD_BKR, in the form "year.period". A value
-            ' without a dot throws here, and the outer empty Catch ends the listing without a
+            ' without a dot throws here, and the outer Catch ends the listing with an error
             ' message. For every other type, year and period stay 0.
             If H_TYP.Value = "R" Then
                 Dim _jahr_bkr() As String = DD_BKR.Value.split("."c)
@@ -143,11 +143,11 @@ Partial Public Class KAL380
                     cmn.Parameters.Add("JAHR", OdbcType.Int).Value = JAHR
                     cmn.Parameters.Add("BKR", OdbcType.Int).Value = BKR
                     cmn.Parameters.Add("NUMMER", OdbcType.Char).Value = "0"
-                    cmn.Parameters.Add("NUMMER", OdbcType.Char).Value = "%" & SUEIN.Value & "%"
-                    cmn.Parameters.Add("AG_NAME1", OdbcType.Char).Value = "%" & SUEIN.Value & "%"
-                    cmn.Parameters.Add("AG_NAME2", OdbcType.Char).Value = "%" & SUEIN.Value & "%"
-                    cmn.Parameters.Add("TEXT_01", OdbcType.Char).Value = "%" & SUEIN.Value & "%"
-                    cmn.Parameters.Add("TEXT_02", OdbcType.Char).Value = "%" & SUEIN.Value & "%"
+                    cmn.Parameters.Add("NUMMER", OdbcType.Char).Value = "%" & LCase(iBSStr(SUEIN.Value)) & "%"
+                    cmn.Parameters.Add("AG_NAME1", OdbcType.Char).Value = "%" & LCase(iBSStr(SUEIN.Value)) & "%"
+                    cmn.Parameters.Add("AG_NAME2", OdbcType.Char).Value = "%" & LCase(iBSStr(SUEIN.Value)) & "%"
+                    cmn.Parameters.Add("TEXT_01", OdbcType.Char).Value = "%" & LCase(iBSStr(SUEIN.Value)) & "%"
+                    cmn.Parameters.Add("TEXT_02", OdbcType.Char).Value = "%" & LCase(iBSStr(SUEIN.Value)) & "%"
                 End If
             Else
                 ' A preset invoice number overrides SUEIN and matches exactly one NUMMER.
@@ -315,10 +315,11 @@ Partial Public Class KAL380
                                 cmn_f.Parameters.Add("KTO", OdbcType.Int).Value = iBSInt(dtKABRKO.Rows(av_z)("KD"))
                                 cmn_f.CommandType = CommandType.Text
                                 daFIPERS.SelectCommand = cmn_f
+                                dtFIPERS = New DataTable
                                 daFIPERS.Fill(dtFIPERS)
                                 If dtFIPERS.Rows.Count > 0 Then
-                                    ' Takes the last row of dtFIPERS. The table is filled again
-                                    ' for each invoice without being cleared.
+                                    ' Takes the last row of dtFIPERS. The table is created anew
+                                    ' for each invoice.
                                     MAIL = iBSStr(dtFIPERS.Rows(dtFIPERS.Rows.Count - 1)("FAKT_E_MAIL")).Trim
                                 End If
                             End If
@@ -366,7 +367,8 @@ Partial Public Class KAL380
             cmn.Dispose()
 
         Catch ex As Exception
-
+            Dim stack As New StackTrace()
+            Dim f As New GL.Fehlermeldung(stack, ex, False, "")
         End Try
 
         Cursor.Current = Cursors.Arrow
@@ -395,6 +397,7 @@ Partial Public Class KAL380
                 e.Handled = True
             ' Space toggles the print tick and moves to the next row.
             Case 32
+                If Me.RKANZ.ActiveRow Is Nothing Then Exit Sub
                 If Me.RKANZ.ActiveRow.Cells("DRUK").Value = True Then
                     Me.RKANZ.ActiveRow.Cells("DRUK").Value = False
                 Else
