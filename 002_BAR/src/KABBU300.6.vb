@@ -526,6 +526,7 @@ Partial Public Class KABBU300
         For Each Zeile As Infragistics.Win.UltraWinGrid.UltraGridRow In Me.RKANZ.Rows
             Zeile.Cells("DRUK").Value = Not CBool(Zeile.Cells("DRUK").Value)
         Next
+        e.Cancel = True
     End Sub
 
 End Class

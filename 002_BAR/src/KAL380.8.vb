@@ -38,6 +38,7 @@ Partial Public Class KAL380
                             Zeile.Cells("DRUK").Value = True
                         End If
                     Next
+                    e.Cancel = True
                 Else
                     Sortierung &= e.SortedColumns(0).Key.ToUpper
                     If e.SortedColumns(0).SortIndicator = Infragistics.Win.UltraWinGrid.SortIndicator.Descending Then
