@@ -54,10 +54,9 @@ Partial Public Class KAL380
         ag_fax = iBSStr(dtGLADRES.Rows(0)("FAX")).Trim
         ag_mail = iBSStr(dtGLADRES.Rows(0)("E_MAIL1")).Trim
         ' This reads dtKABRKO, so L_LESE_RK must have loaded a row first. When KD is 0 the method
-        ' returns here, before ag_mandatsreferenz is reset, so the value from the previous call
-        ' stays.
-        If iBSInt(dtKABRKO.Rows(0)("KD")) = 0 Then Return
+        ' returns here with ag_mandatsreferenz cleared.
         ag_mandatsreferenz = ""
+        If iBSInt(dtKABRKO.Rows(0)("KD")) = 0 Then Return
         Dim cmdValue1 As New Odbc.OdbcCommand()
         Try
             cmdValue1.Parameters.Clear()
@@ -81,7 +80,8 @@ Partial Public Class KAL380
                 ag_mandatsreferenz = iBSStr(dtFIPERSLAST.Rows(0)("MANDATSREFERENZ")).Trim
             End If
         Catch ex As Exception
-
+            Dim _stackTrace = New StackTrace()
+            Dim F_obj As New Fehlermeldung(_stackTrace, ex, False, "")
         Finally
             If Not IsNothing(cmdValue1) Then cmdValue1.Dispose()
         End Try
@@ -302,7 +302,9 @@ Partial Public Class KAL380
                 Return
             End If
         Catch ex1 As Exception
-
+            Dim _stackTrace = New StackTrace()
+            Dim F_obj As New Fehlermeldung(_stackTrace, ex1, False, "")
+            Return
         Finally
             If Not IsNothing(cmdValue) Then cmdValue.Dispose()
         End Try
@@ -349,7 +351,9 @@ Partial Public Class KAL380
                 Return
             End If
         Catch ex1 As Exception
-
+            Dim _stackTrace = New StackTrace()
+            Dim F_obj As New Fehlermeldung(_stackTrace, ex1, False, "")
+            Return
         Finally
             If Not IsNothing(cmdValuebb) Then cmdValuebb.Dispose()
         End Try
