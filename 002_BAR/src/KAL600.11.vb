@@ -5,6 +5,7 @@ Imports Microsoft.VisualBasic.FileIO
 Imports GL
 Partial Public Class KAL600
     Inherits CYLARIA.ENTW.iBS.iBSForm
+    Private fntF5, fntF7, fntF8 As Font
 
     Private Sub tsm_INFO_Click(sender As Object, e As EventArgs) _
     Handles tsm_INFO.Click
@@ -53,6 +54,9 @@ Partial Public Class KAL600
                 drvor = dtKAVOR.Rows(0).Item("DRVOR")
                 PROGRAMM_INFO = iBSStr(GetItemID(drvor, "INFO")).Trim & "\600 Anlage 4.4 DB Kalkulationsmittellohn"
             Catch ex As Exception
+                Dim st As StackTrace = New StackTrace()
+                Dim ffff As New Fehlermeldung(st, ex, False, "")
+                Exit Sub
             End Try
         End Using
 
@@ -105,7 +109,8 @@ Partial Public Class KAL600
 
     Private Sub F5_MouseEnter(sender As Object, e As EventArgs) Handles F5.MouseEnter
         F5.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        fntF5 = New Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = fntF5
         ' Hovering also moves input focus onto the button.
         F5.Focus()
     End Sub
@@ -114,23 +119,29 @@ Partial Public Class KAL600
     Private Sub F5_MouseLeave(sender As Object, e As EventArgs) Handles F5.MouseLeave
         F5.ForeColor = FTAbi
         F5.Font = FTAf0
+        If fntF5 IsNot Nothing Then fntF5.Dispose()
+        fntF5 = Nothing
     End Sub
 
 
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        fntF7 = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = fntF7
         F7.Focus()
     End Sub
 
     Private Sub F7_MouseLeave(sender As Object, e As EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        If fntF7 IsNot Nothing Then fntF7.Dispose()
+        fntF7 = Nothing
     End Sub
 
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        fntF8 = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = fntF8
         F8.Focus()
     End Sub
 
@@ -138,6 +149,8 @@ Partial Public Class KAL600
     Private Sub F8_MouseLeave(sender As Object, e As EventArgs) Handles F8.MouseLeave
         F8.ForeColor = FTAbi
         F8.Font = FTAf0
+        If fntF8 IsNot Nothing Then fntF8.Dispose()
+        fntF8 = Nothing
     End Sub
 
 End Class
