@@ -80,6 +80,8 @@ Partial Public Class KAL600
         If iBSInt(B5_STD.Value) = 0 Then
             B5_STD.Value = ""
             B5_NKO.Value = ""
+        ElseIf iBSInt(B5_AUS_ANZ.Value) = 0 Then
+            B5_NKO.Value = ""
         Else
             ' The overhead is spread over hours × persons. For example, 1200.00 / (160 × 5) = 1.50
             ' per hour.
@@ -118,6 +120,7 @@ Partial Public Class KAL600
         Catch ex As Exception
             Dim MyST As New StackTrace()
             Dim Fehler As New Fehlermeldung(MyST, ex, False, "")
+            Exit Sub
         Finally
             If Not (cm Is Nothing) Then cm.Dispose()
         End Try
