@@ -208,6 +208,7 @@ Partial Public Class KAL600
             Dim st As New StackTrace
             Dim bReturn As New Fehlermeldung(st, ex)
             L_ENDE()
+            Exit Sub
         Finally
             If Not cmdKABPRO Is Nothing Then cmdKABPRO.Dispose()
         End Try
@@ -384,7 +385,7 @@ Partial Public Class KAL600
             ' incomplete fields.
             Exit Sub
         Finally
-
+            If Not cmdKABPRZ Is Nothing Then cmdKABPRZ.Dispose()
         End Try
 
         ' This is reached only when the settings and figures loaded without error and the project
