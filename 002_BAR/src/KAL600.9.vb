@@ -200,7 +200,9 @@ Partial Public Class KAL600
             Dim f As New GL.Fehlermeldung(st, ex, False, free)
             Exit Sub
         Finally
-
+            If cmdKABPRZ IsNot Nothing Then
+                cmdKABPRZ.Dispose()
+            End If
         End Try
 
     End Sub
