@@ -922,7 +922,7 @@ Partial Public Class KAL601
             dtKABPOS = New DataTable()
             daKABPOS.Fill(dtKABPOS)
             ' With no hour positions, B4_Summe_Stundenlohn stays empty. An exception in this block
-            ' is swallowed and printing continues.
+            ' is reported and printing continues.
             If dtKABPOS.Rows.Count > 0 Then
                 'Initialisierung Summenfeld
                 KALK_ST_1 = 0
@@ -938,6 +938,8 @@ Partial Public Class KAL601
                 rowKOPF("B4_Summe_Stundenlohn") = KALK_ST_1.ToString("###,###,##0.00")
             End If
         Catch ex As Exception
+            Dim myST As New StackTrace
+            Dim myFehler As New Fehlermeldung(myST, ex, False, "")
         Finally
             If Not myCommand_LH Is Nothing Then
                 myCommand_LH.Dispose()
