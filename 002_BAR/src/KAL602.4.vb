@@ -223,6 +223,7 @@ Partial Public Class KAL602
     Catch ex As Exception
       Dim st As StackTrace = New StackTrace()
       Dim fm = New Fehlermeldung(st, ex, False)
+      Exit Sub
     Finally
       If cmdKAB02 IsNot Nothing Then
         cmdKAB02.Dispose()
@@ -543,17 +544,23 @@ Partial Public Class KAL602
           ' =================================================================================================================================
           ' nicht belegte Kostenarten kennzeichnen
           '
-          If L_ZahlRS < 8 Then
-            If L_ZahlRS = 7 Then
+          If L_ZahlRS < 9 Then
+            If L_ZahlRS = 8 Then
+              dr_Data01.Item("Position_10_Kostenart_8") = "·"
+            ElseIf L_ZahlRS = 7 Then
+              dr_Data01.Item("Position_09_Kostenart_7") = "·"
               dr_Data01.Item("Position_10_Kostenart_8") = "·"
             ElseIf L_ZahlRS = 6 Then
+              dr_Data01.Item("Position_08_Kostenart_6") = "·"
               dr_Data01.Item("Position_09_Kostenart_7") = "·"
               dr_Data01.Item("Position_10_Kostenart_8") = "·"
             ElseIf L_ZahlRS = 5 Then
+              dr_Data01.Item("Position_07_Kostenart_5") = "·"
               dr_Data01.Item("Position_08_Kostenart_6") = "·"
               dr_Data01.Item("Position_09_Kostenart_7") = "·"
               dr_Data01.Item("Position_10_Kostenart_8") = "·"
             ElseIf L_ZahlRS = 4 Then
+              dr_Data01.Item("Position_06_Kostenart_4") = "·"
               dr_Data01.Item("Position_07_Kostenart_5") = "·"
               dr_Data01.Item("Position_08_Kostenart_6") = "·"
               dr_Data01.Item("Position_09_Kostenart_7") = "·"
