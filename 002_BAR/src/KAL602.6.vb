@@ -151,6 +151,7 @@ Partial Public Class KAL602
             Exit Sub
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
+            cnnPGMKAIBS.Dispose()
         End Try
 
     End Sub
