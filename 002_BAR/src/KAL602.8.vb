@@ -228,6 +228,9 @@ Partial Public Class KAL602
                 BAR_Global.PROGRAMM_INFO = iBSStr((GetItemID(MERKER, "INFO"))).Trim & "\" & "602 Anlage 4.2 DB Angaben zur Preisermittlung "
             End With
         Catch ex As Exception
+            Dim trace As New StackTrace
+            Dim Fehler As New Fehlermeldung(trace, ex, False, "")
+            Exit Sub
         Finally
             OdbcCmdOpen.Dispose()
         End Try
@@ -283,10 +286,17 @@ Partial Public Class KAL602
         tsm_OPTIONEN.ShowDropDown()
     End Sub
 
+    Private _FTAfett As Font
+
+    Private Function FettFont() As Font
+        If _FTAfett Is Nothing Then _FTAfett = New Font(FTAfx, 8, FontStyle.Bold)
+        Return _FTAfett
+    End Function
+
     Private Sub F5_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseEnter
         F5.ForeColor = FTAbs
-        ' A new bold 8 pt font is created on every hover. Focus follows the mouse onto the button.
-        F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        ' One bold 8 pt font serves every hover. Focus follows the mouse onto the button.
+        F5.Font = FettFont()
         F5.Focus()
     End Sub
     Private Sub F5_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseLeave
@@ -296,7 +306,7 @@ Partial Public Class KAL602
 
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = FettFont()
         F7.Focus()
     End Sub
     Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
@@ -306,7 +316,7 @@ Partial Public Class KAL602
 
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = FettFont()
         F8.Focus()
     End Sub
     Private Sub F8_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseLeave

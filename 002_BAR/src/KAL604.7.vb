@@ -243,11 +243,18 @@ Partial Public Class KAL604
         ' it.
         tsm_OPTIONEN.ShowDropDown()
     End Sub
+    Private _FTAfett As Font
+
+    Private Function FettFont() As Font
+        If _FTAfett Is Nothing Then _FTAfett = New Font(FTAfx, 8, FontStyle.Bold)
+        Return _FTAfett
+    End Function
+
     Private Sub F5_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F5.MouseEnter
-        ' Hover highlight uses a bold 8-point font and the FTAbs colour. Focus moves to the button
+        ' Hover highlight uses one bold 8-point font and the FTAbs colour. Focus moves to the button
         ' so Enter triggers it. F7 and F8 repeat this pattern.
         F5.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = FettFont()
         F5.Focus()
     End Sub
 
@@ -259,7 +266,7 @@ Partial Public Class KAL604
 
     Private Sub F7_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = FettFont()
         F7.Focus()
     End Sub
 
@@ -270,7 +277,7 @@ Partial Public Class KAL604
 
     Private Sub F8_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = FettFont()
         F8.Focus()
     End Sub
 
