@@ -339,6 +339,7 @@ Partial Public Class KAL603
                 Catch ex As Exception
                     Dim st As New StackTrace()
                     Dim fm As New GL.Fehlermeldung(st, ex, False, "")
+                    Exit Sub
                 Finally
                     'Schließlich wird das Command-Objekt freigegeben.
                     If Not cmd_ALTERNATIV Is Nothing Then
@@ -396,6 +397,14 @@ Partial Public Class KAL603
                         daKABPOS.Fill(dtKABPOS)
 
                     Catch ex As Exception
+                        Dim st As New StackTrace()
+                        Dim fm As New GL.Fehlermeldung(st, ex, False, "")
+                        Exit Sub
+                    Finally
+                        'Schließlich wird das Command-Objekt freigegeben.
+                        If Not cmd_KABPOS Is Nothing Then
+                            cmd_KABPOS.Dispose()
+                        End If
                     End Try
                     '-DataAdapter-------------------------------------------------------------------------
                     '-Command-Objekt erzeugen-------------------------------------------------------------
@@ -419,6 +428,14 @@ Partial Public Class KAL603
                         daKABTL.Fill(dtKABTL)
 
                     Catch ex As Exception
+                        Dim st As New StackTrace()
+                        Dim fm As New GL.Fehlermeldung(st, ex, False, "")
+                        Exit Sub
+                    Finally
+                        'Schließlich wird das Command-Objekt freigegeben.
+                        If Not cmd_KABTL Is Nothing Then
+                            cmd_KABTL.Dispose()
+                        End If
                     End Try
 
                     ' Requires a KABTL row for this OZ and TL. Its FAK and LEI are the
