@@ -407,6 +407,7 @@ Partial Public Class KAL603
                     DollarStatus = 0 'ASK TEXT
                     ASK()
                     L_ENDE()
+                    Exit Sub
                 End If
                 ' The digit counts per level are copied from the *_STELLEN columns into the shared
                 ' G_OZ fields.
