@@ -483,10 +483,9 @@ Partial Friend Class KABPA218
                 L_HOLE_DV()
 
                 Dim pDoc As New Drawing.Printing.PrintDocument
-                Dim DefaultDrucker As String = ""
+                Dim DefaultDrucker As String = pDoc.PrinterSettings.PrinterName
 
-                ' DefaultDrucker is the first printer in the installed list, not the system
-                ' default printer.
+                ' DefaultDrucker is the system default printer, else the first installed one.
                 Dim InstalledPrinters As Drawing.Printing.PrinterSettings.StringCollection = Drawing.Printing.PrinterSettings.InstalledPrinters
                 For Each Printer As String In InstalledPrinters
                     DD_DRU.Items.Add(Printer)

@@ -320,9 +320,9 @@ Partial Friend Class KABSP111
 
         Dim PRINTDOCUMENT As New PrintDocument
 
-        Dim STD_DRUCKER As String = ""
+        Dim STD_DRUCKER As String = PRINTDOCUMENT.PrinterSettings.PrinterName
 
-        ' STD_DRUCKER takes the first name the installed-printer list returns.
+        ' STD_DRUCKER is the system default printer, else the first installed one.
         For Each INSTALLIERTE_DRUCKER As String In PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(INSTALLIERTE_DRUCKER)
             If STD_DRUCKER = "" Then STD_DRUCKER = INSTALLIERTE_DRUCKER

@@ -531,11 +531,10 @@ Partial Friend Class KABZG220
 
 		Dim pd As New Printing.PrintDocument()
 		Dim s_drucker As String
-		Dim default_drucker As String = ""
+		Dim default_drucker As String = pd.PrinterSettings.PrinterName
 		For Each s_drucker In Printing.PrinterSettings.InstalledPrinters
 			DD_DRU.Items.Add(s_drucker)
-			' default_drucker is the first printer in enumeration order, which is not necessarily
-			' the Windows default printer.
+			' default_drucker is the system default printer, else the first one enumerated.
 			If default_drucker = "" Then default_drucker = s_drucker
 		Next s_drucker
 

@@ -224,7 +224,7 @@ Partial Public Class KAL113
 
         '-----Drucker abrufen
         Dim pdPrintDoc As New System.Drawing.Printing.PrintDocument
-        Dim sDfltPrinterName As String = ""
+        Dim sDfltPrinterName As String = pdPrintDoc.PrinterSettings.PrinterName
 
         For Each sPrinterName As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(sPrinterName)

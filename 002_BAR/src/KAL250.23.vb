@@ -377,9 +377,9 @@ Partial Public Class KAL250
         '______________________ Drucker
         Dim Drucker As New PrintDocument()
         Dim PrinterName As String
-        Dim ErsterPrinter As String = ""
-        ' If no printer is preselected, the first installed printer becomes the default; with none
-        ' installed the field stays empty.
+        Dim ErsterPrinter As String = Drucker.PrinterSettings.PrinterName
+        ' If no printer is preselected, the system default printer, else the first installed one, is
+        ' taken; with none installed the field stays empty.
         For Each PrinterName In PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(PrinterName)
             If ErsterPrinter = "" Then ErsterPrinter = PrinterName

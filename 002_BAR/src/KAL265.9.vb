@@ -305,10 +305,10 @@ Partial Friend Class KAL265
     End If
 
     Dim dp As New System.Drawing.Printing.PrintDocument
-    Dim tmp As String = ""
+    Dim tmp As String = dp.PrinterSettings.PrinterName
 
-    ' The first installed printer is remembered as the fallback. With no printers installed, tmp
-    ' stays empty.
+    ' The system default printer, else the first installed one, is remembered as the fallback.
+    ' With no printers installed, tmp stays empty.
     For Each pi As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
       DD_DRU.Items.Add(pi)
       If tmp = "" Then

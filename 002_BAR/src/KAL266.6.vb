@@ -438,7 +438,7 @@ Partial Public Class KAL266
 
         prndoc = New Printing.PrintDocument
 
-        strU = ""
+        strU = prndoc.PrinterSettings.PrinterName
 
         For Each strD In Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(strD)

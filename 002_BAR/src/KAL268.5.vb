@@ -248,11 +248,11 @@ Partial Public Class KAL268
             F5.Enabled = False
         End If
         Dim pd_drucker As New System.Drawing.Printing.PrintDocument
-        Dim STANDARD_DRUCKER As String = ""
+        Dim STANDARD_DRUCKER As String = pd_drucker.PrinterSettings.PrinterName
         For Each drucker In System.Drawing.Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(drucker)
-            ' If no printer has been set by now, the first installed printer is used. That is not
-            ' necessarily the system default printer.
+            ' If no printer has been set by now, the system default printer, else the first installed
+            ' one, is used.
             If STANDARD_DRUCKER = "" Then
                 STANDARD_DRUCKER = drucker
             End If

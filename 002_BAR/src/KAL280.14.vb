@@ -406,9 +406,9 @@ Partial Class KAL280
 
         Dim PrinterQuery As New Printing.PrintDocument
 
-        Dim STD_DRUCKER As String = ""
+        Dim STD_DRUCKER As String = PrinterQuery.PrinterSettings.PrinterName
 
-        ' STD_DRUCKER is the first installed printer listed, not necessarily the system default.
+        ' STD_DRUCKER is the system default printer, else the first installed one listed.
         For Each Drucker As String In Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(Drucker)
             If STD_DRUCKER = "" Then

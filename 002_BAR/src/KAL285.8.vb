@@ -189,7 +189,7 @@ Partial Public Class KAL285
 
         ' Locale Variablen
         Dim i As String
-        Dim s_PrinterName As String = ""
+        Dim s_PrinterName As String = printDoc.PrinterSettings.PrinterName
 
         ' Trage verfügbare SW-Drucker in Combobox ein
         For Each i In PrinterSettings.InstalledPrinters()
@@ -200,7 +200,7 @@ Partial Public Class KAL285
         DD_DRU.ForeColor = FARBE_ANZ_V
         DD_DRU.BackColor = FARBE_ANZ_H
 
-        ' Wird kein Drucker in der Combobox angezeigt, dann hole den erste SW-Drucker der Druckerliste
+        ' Wird kein Drucker in der Combobox angezeigt, dann hole den Standarddrucker, sonst den erste SW-Drucker der Druckerliste
         If DD_DRU.Text = "" Then
             DD_DRU.Text = s_PrinterName
         End If

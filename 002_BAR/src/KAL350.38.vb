@@ -481,9 +481,9 @@ Partial Public Class KAL350
 
 
             Dim DruckerSuche As New PrintDocument
-            Dim Standard_Drucker As String = ""
-            ' The fallback is the first installed printer in enumeration order, not necessarily
-            ' the system default. A printer already in DD_DRU.Text is kept.
+            Dim Standard_Drucker As String = DruckerSuche.PrinterSettings.PrinterName
+            ' The fallback is the system default printer, else the first installed one. A printer
+            ' already in DD_DRU.Text is kept.
             For Each Drucker As String In PrinterSettings.InstalledPrinters
                 DD_DRU.Items.Add(Drucker)
                 If Standard_Drucker = "" Then Standard_Drucker = Drucker

@@ -246,11 +246,11 @@ Partial Public Class KAL370
         '*************************************************************
 
         Dim pD As New Printing.PrintDocument()
-        Dim sDan As String = ""
+        Dim sDan As String = pD.PrinterSettings.PrinterName
         For Each sDru As String In Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(sDru)
-            ' The first installed printer is kept as a fallback. It is used only if DD_DRU has no
-            ' text yet, and with no printers installed the text stays empty.
+            ' The system default printer, else the first installed one, is kept as a fallback. It is
+            ' used only if DD_DRU has no text yet, and with no printers installed the text stays empty.
             If sDan = "" Then
                 sDan = sDru
             End If

@@ -282,7 +282,7 @@ Partial Public Class KAL373
 
         Dim drucke As New Drawing.Printing.PrintDocument
         Dim printer As String
-        Dim ersterdrucker As String = ""
+        Dim ersterdrucker As String = drucke.PrinterSettings.PrinterName
 
         For Each printer In Drawing.Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(printer)

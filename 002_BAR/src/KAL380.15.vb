@@ -192,13 +192,13 @@ Partial Public Class KAL380
 
         Dim PrintDoc As New System.Drawing.Printing.PrintDocument
 
-        Dim VorPrinter As String = ""
+        Dim VorPrinter As String = PrintDoc.PrinterSettings.PrinterName
         Dim Druecker As String
 
         For Each Druecker In System.Drawing.Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(Druecker)
-            ' Only the first installed printer is kept as the fallback. With no printers installed
-            ' it stays "", and DD_DRU stays empty.
+            ' The system default printer, else the first installed one, is kept as the fallback. With
+            ' no printers installed it stays "", and DD_DRU stays empty.
             If VorPrinter = "" Then
                 VorPrinter = Druecker
             End If

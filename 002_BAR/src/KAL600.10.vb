@@ -126,10 +126,10 @@ Partial Public Class KAL600
         L_HOLE_BA()
 
         Dim pd As New System.Drawing.Printing.PrintDocument
-        Dim StandardDrucker As String = ""
+        Dim StandardDrucker As String = pd.PrinterSettings.PrinterName
 
-        ' The first installed printer is the fallback, and it need not be the system default. It
-        ' is used only if DD_DRU has no text yet after L_HOLE_VG.
+        ' The system default printer, else the first installed one, is used only if DD_DRU has no
+        ' text yet after L_HOLE_VG.
         For Each _printer As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(_printer)
             If StandardDrucker = "" Then

@@ -507,11 +507,11 @@ Partial Public Class KAL601
         Call L_HOLE_BA()
 
         Dim objPD As New PrintDocument
-        Dim sDefault As String = ""
+        Dim sDefault As String = objPD.PrinterSettings.PrinterName
         Dim sPrint As String
 
-        ' sDefault holds the first printer enumerated. It is used only when no printer was saved,
-        ' and it need not be the system default printer.
+        ' sDefault holds the system default printer, else the first one enumerated. It is used only
+        ' when no printer was saved.
         For Each sPrint In PrinterSettings.InstalledPrinters
 
             DD_DRU.Items.Add(sPrint)

@@ -136,10 +136,10 @@ Partial Public Class KAL602
         '=====================================================================
         Dim PrtDoc As New Printing.PrintDocument
         Dim Drucker As String
-        Dim StdDrucker As String = ""
+        Dim StdDrucker As String = PrtDoc.PrinterSettings.PrinterName
 
-        ' StdDrucker becomes the first installed printer in the list, not necessarily the system
-        ' default. It is used only if DD_DRU has no text yet.
+        ' StdDrucker is the system default printer, else the first installed one. It is used only
+        ' if DD_DRU has no text yet.
         For Each Drucker In Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(Drucker)
 

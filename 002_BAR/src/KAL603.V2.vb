@@ -319,7 +319,7 @@ Partial Public Class KAL603
         ' Drucker
         Dim Drucker As New PrintDocument
         Dim Str As String
-        Dim DefaultDrucker As String = ""
+        Dim DefaultDrucker As String = Drucker.PrinterSettings.PrinterName
 
         ' Desktopdrucker eintragen
         For Each Str In PrinterSettings.InstalledPrinters

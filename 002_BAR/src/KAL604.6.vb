@@ -361,7 +361,7 @@ Partial Public Class KAL604
 
         Dim myPrtDoc As New PrintDocument
         Dim t_zeile As String
-        Dim std_zeile As String = ""
+        Dim std_zeile As String = myPrtDoc.PrinterSettings.PrinterName
 
         For Each t_zeile In PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(t_zeile)
@@ -373,8 +373,8 @@ Partial Public Class KAL604
         DD_DRU.ForeColor = FARBE_ANZ_V
         DD_DRU.BackColor = FARBE_ANZ_H
 
-        ' Set after the stored printer was loaded, so the first installed printer in the list is
-        ' used only when no printer was saved.
+        ' Set after the stored printer was loaded, so the default printer is used only when no
+        ' printer was saved.
         If DD_DRU.Text = "" Then DD_DRU.Text = std_zeile
 
         Dim OdbcCommand As New Odbc.OdbcCommand

@@ -210,10 +210,10 @@ Partial Friend Class KASLO024
         L_HOLE_DV()
 
         Druckdokument = New System.Drawing.Printing.PrintDocument()
-        DruckerName = ""
+        DruckerName = Druckdokument.PrinterSettings.PrinterName
 
-        ' The first installed printer becomes the default, but only if the drop-down has no text
-        ' yet.
+        ' The system default printer, else the first installed one, becomes the default, but only
+        ' if the drop-down has no text yet.
         For Each Drucker In System.Drawing.Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(Drucker)
 

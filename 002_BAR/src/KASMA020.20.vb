@@ -457,8 +457,9 @@ Partial Friend Class KASMA020
 
     Dim p As New PrintDocument   ' hole Defaultdrucker
     Dim s As String
-    Dim def As String = ""
-    ' The first printer enumerated is used when no printer is already selected.
+    Dim def As String = p.PrinterSettings.PrinterName
+    ' The system default printer, else the first one enumerated, is used when no printer is
+    ' already selected.
     For Each s In PrinterSettings.InstalledPrinters
       DD_DRU.Items.Add(s)
       If def = "" Then def = s ' 1. = default

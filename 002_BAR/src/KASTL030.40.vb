@@ -314,9 +314,8 @@ Partial Friend Class KASTL030
         L_HOLE_DV()
         Dim sPrinter As String
         Dim printdoc As New Printing.PrintDocument
-        Dim sDefault As String = ""
-        ' sDefault ends up as the first installed printer, not necessarily the system default
-        ' printer.
+        Dim sDefault As String = printdoc.PrinterSettings.PrinterName
+        ' sDefault is the system default printer, else the first installed one.
         For Each sPrinter In Printing.PrinterSettings.InstalledPrinters
             DD_DRU.Items.Add(sPrinter)
             If sDefault = "" Then
