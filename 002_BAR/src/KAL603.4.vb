@@ -438,6 +438,26 @@ Partial Public Class KAL603
                         End If
                     End Try
 
+                    If dtKABPOS.Rows.Count = 0 Or dtKABTL.Rows.Count = 0 Then
+                        ASKText = ""
+                        PutItemID(ASKText, "T0", "Zur Position '" & OZ_VORG & "' fehlen Positions- oder Teilleistungsdaten.")
+                        PutItemID(ASKText, "T1", "")
+                        PutItemID(ASKText, "T2", "")
+                        PutItemID(ASKText, "T3", "")
+                        PutItemID(ASKText, "T4", "")
+                        PutItemID(ASKText, "T5", "")
+                        PutItemID(ASKText, "B0", "OK")
+                        PutItemID(ASKText, "B1", "")
+                        PutItemID(ASKText, "B2", "")
+                        PutItemID(ASKText, "B3", "")
+                        PutItemID(ASKText, "B4", "")
+                        PutItemID(ASKText, "B5", "")
+                        PutItemID(ASKText, "BI", "W")
+                        DollarStatus = 0
+                        ASK()
+                        Exit Sub
+                    End If
+
                     ' Requires a KABTL row for this OZ and TL. Its FAK and LEI are the
                     ' position-level factors.
                     fak_rabpo = iBSDec(dtKABTL.Rows(0).Item("FAK"))

@@ -356,6 +356,7 @@ Partial Public Class KAL604
                         Dim bolProtokollMailSenden As Boolean = False
                         Dim strErrMail As String = ""
                         Dim objFM As New Fehlermeldung(objST, objMB, bolProtokollMailSenden, strErrMail)
+                        Exit Sub
                     Finally
                         If Not cmdGeraet Is Nothing Then cmdGeraet.Dispose()
                     End Try
@@ -398,7 +399,14 @@ Partial Public Class KAL604
                             dtKABPOS = New DataTable
                             daKABPOS.Fill(dtKABPOS)
                         Catch ex As Exception
-
+                            Dim objST As New StackTrace
+                            Dim objMB As Exception = ex
+                            Dim bolProtokollMailSenden As Boolean = False
+                            Dim strErrMail As String = ""
+                            Dim objFM As New Fehlermeldung(objST, objMB, bolProtokollMailSenden, strErrMail)
+                            Exit Sub
+                        Finally
+                            If Not cmdPosition Is Nothing Then cmdPosition.Dispose()
                         End Try
                     End With
 
@@ -420,9 +428,36 @@ Partial Public Class KAL604
                             dtKABTL = New DataTable
                             daKABTL.Fill(dtKABTL)
                         Catch ex As Exception
-
+                            Dim objST As New StackTrace
+                            Dim objMB As Exception = ex
+                            Dim bolProtokollMailSenden As Boolean = False
+                            Dim strErrMail As String = ""
+                            Dim objFM As New Fehlermeldung(objST, objMB, bolProtokollMailSenden, strErrMail)
+                            Exit Sub
+                        Finally
+                            If Not cmdAnzahl Is Nothing Then cmdAnzahl.Dispose()
                         End Try
                     End With
+
+                    If dtKABPOS.Rows.Count = 0 Or dtKABTL.Rows.Count = 0 Then
+                        ASKText = ""
+                        PutItemID(ASKText, "T0", "Zur Position '" & decOz & "' fehlen Positions- oder Teilleistungsdaten.")
+                        PutItemID(ASKText, "T1", "")
+                        PutItemID(ASKText, "T2", "")
+                        PutItemID(ASKText, "T3", "")
+                        PutItemID(ASKText, "T4", "")
+                        PutItemID(ASKText, "T5", "")
+                        PutItemID(ASKText, "B0", "OK")
+                        PutItemID(ASKText, "B1", "")
+                        PutItemID(ASKText, "B2", "")
+                        PutItemID(ASKText, "B3", "")
+                        PutItemID(ASKText, "B4", "")
+                        PutItemID(ASKText, "B5", "")
+                        PutItemID(ASKText, "BI", "W")
+                        DollarStatus = 0
+                        ASK()
+                        Exit Sub
+                    End If
 
                     ' Rows(0) assumes KABTL has a row for this OZ and NR, where NR is the TL of
                     ' the equipment row.
