@@ -147,7 +147,7 @@ Private Sub L_HOLE_DV()
             X = X + 1
 
             ' Only the first listed file sets Merker. Later files leave it unchanged.
-            If Merker = "" Then Merker = CStr(drAnzeige.Item("KOMM"))
+            If Merker = "" Then Merker = CStr(drAnzeige.Item("KEY_"))
         Next
     End If
 
