@@ -72,6 +72,8 @@ Partial Public Class KAL602
         End If
 
         L_DRUCKEN()
+        cnnPGMDBIBS.Close()
+        cnnPGMKAIBS.Close()
         ' The form closes only after L_DRUCKEN returns.
         Close()
 

@@ -663,6 +663,8 @@ Partial Public Class KAL603
         ' Settings are stored before printing and closing.
         L_SETZE_VG()
         L_DRUCKEN()
+        cnnPGMDBIBS.Close()
+        cnnPGMKAIBS.Close()
         Me.Close()
 
     End Sub

@@ -323,6 +323,11 @@ Partial Public Class KAL604
             cnnPGMKAIBS.Open()
         Catch ex As Exception
             DollarStatus = -999
+            Dim Fehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex)
+            cnnPGMDBIBS.Close()
+            cnnPGMKAIBS.Close()
+            Me.Close()
+            Exit Sub
         End Try
 
         Me.Text = Me_Text
@@ -652,6 +657,8 @@ Partial Public Class KAL604
         ' The settings are stored before printing starts.
         L_SETZE_VG()
         L_DRUCKEN()
+        cnnPGMDBIBS.Close()
+        cnnPGMKAIBS.Close()
         Me.Close()
     End Sub
 
