@@ -187,12 +187,12 @@ Partial Public Class KAL604
 
             PROGRAMM_INFO = GL.GLModule.iBSStr(GL.UFModule.GetItemID(stengineINFO, "INFO")).Trim & "\602 Anlage 4.2 DB Angaben zur Preisermittlung "
         Catch ex As Exception
-
+            Dim FF As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Exit Sub
         Finally
             dcmd.Dispose()
         End Try
-        ' An exception while reading the settings is discarded, and the help window still opens
-        ' with whatever PROGRAMM_INFO currently holds.
+        ' An exception while reading the settings is reported, and no help window opens.
         Dim fo As New ANZINFO
 
         ' As an owned form, the help window is minimized and closed together with this screen.
