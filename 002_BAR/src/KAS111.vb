@@ -56,6 +56,8 @@ Module KAS111
             BAR.ASK()
         End Try
 
+        FastViewerProzess.Dispose()
+
         FASTVIEWER = FastViewer_Temp
 
     End Sub
@@ -131,6 +133,7 @@ Module KAS111
             BAR.ASK()
         End Try
 
+        FastViewer.Dispose()
 
     End Sub
 
@@ -871,6 +874,8 @@ Module KAS111
                 BAR.ASK()
             End Try
         End Using
+
+        KAIBS.Dispose()
 
     End Sub
 
