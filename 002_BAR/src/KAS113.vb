@@ -571,6 +571,7 @@ Module KAS113
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            Exit Sub
         End Try
 
 #Region "Delete KABTL"
@@ -864,6 +865,7 @@ Module KAS113
             ' and line data. The method then exits, and Finally still disposes the command.
             Dim st As New System.Diagnostics.StackTrace(ex, True)
             Dim myFehler As New GL.Fehlermeldung(st, ex)
+            bsttncnn.Close()
             Exit Sub
         Finally
             If Not cmd_delkabpos Is Nothing Then cmd_delkabpos.Dispose()
