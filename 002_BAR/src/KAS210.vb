@@ -1,5 +1,6 @@
 Imports System.Data.Odbc
 Imports System.Text
+Imports System.Text.RegularExpressions
 Imports GL
 
 Module KAS210
@@ -254,9 +255,12 @@ fovar0:
                             Catch ex As Exception
                                 Dim st As New StackTrace()
                                 Dim fm As New Fehlermeldung(st, ex, False, "")
+                                cnnKABPOV.Close()
                                 Exit Sub
                             Finally
                             End Try
+
+                            cnnKABPOV.Close()
 
                             If DollarStatus = -9 Then Exit Sub
                             If DollarStatus = -123 Then Exit Sub
@@ -267,37 +271,37 @@ fovar0:
                                 ' The value always has three decimals, using the current culture's
                                 ' separator; WERT 2.5 becomes "2,500" under a comma culture.
                                 Var0 = iBSDec(dtKABPOV.Rows(0)("WERT")).ToString("########0.000")
-                                ' String.Replace substitutes every occurrence in the whole of
-                                ' _ein, including text after the first space and the same letters
-                                ' inside longer names.
-                                _ein = _ein.Replace(POSA, Var0)
+                                ' Every occurrence of the whole name in _ein is substituted,
+                                ' including text after the first space; the same letters inside
+                                ' longer names stay.
+                                _ein = KAS210_ERSETZE_NAME(_ein, POSA, Var0)
                             ElseIf Counter = 1 Then
                                 Var1 = iBSDec(dtKABPOV.Rows(0)("WERT")).ToString("########0.000")
-                                _ein = _ein.Replace(POSA, Var1)
+                                _ein = KAS210_ERSETZE_NAME(_ein, POSA, Var1)
                             ElseIf Counter = 2 Then
                                 Var2 = iBSDec(dtKABPOV.Rows(0)("WERT")).ToString("########0.000")
-                                _ein = _ein.Replace(POSA, Var2)
+                                _ein = KAS210_ERSETZE_NAME(_ein, POSA, Var2)
                             ElseIf Counter = 3 Then
                                 Var3 = iBSDec(dtKABPOV.Rows(0)("WERT")).ToString("########0.000")
-                                _ein = _ein.Replace(POSA, Var3)
+                                _ein = KAS210_ERSETZE_NAME(_ein, POSA, Var3)
                             ElseIf Counter = 4 Then
                                 Var4 = iBSDec(dtKABPOV.Rows(0)("WERT")).ToString("########0.000")
-                                _ein = _ein.Replace(POSA, Var4)
+                                _ein = KAS210_ERSETZE_NAME(_ein, POSA, Var4)
                             ElseIf Counter = 5 Then
                                 Var5 = iBSDec(dtKABPOV.Rows(0)("WERT")).ToString("########0.000")
-                                _ein = _ein.Replace(POSA, Var5)
+                                _ein = KAS210_ERSETZE_NAME(_ein, POSA, Var5)
                             ElseIf Counter = 6 Then
                                 Var6 = iBSDec(dtKABPOV.Rows(0)("WERT")).ToString("########0.000")
-                                _ein = _ein.Replace(POSA, Var6)
+                                _ein = KAS210_ERSETZE_NAME(_ein, POSA, Var6)
                             ElseIf Counter = 7 Then
                                 Var7 = iBSDec(dtKABPOV.Rows(0)("WERT")).ToString("########0.000")
-                                _ein = _ein.Replace(POSA, Var7)
+                                _ein = KAS210_ERSETZE_NAME(_ein, POSA, Var7)
                             ElseIf Counter = 8 Then
                                 Var8 = iBSDec(dtKABPOV.Rows(0)("WERT")).ToString("########0.000")
-                                _ein = _ein.Replace(POSA, Var8)
+                                _ein = KAS210_ERSETZE_NAME(_ein, POSA, Var8)
                             ElseIf Counter = 9 Then
                                 Var9 = iBSDec(dtKABPOV.Rows(0)("WERT")).ToString("########0.000")
-                                _ein = _ein.Replace(POSA, Var9)
+                                _ein = KAS210_ERSETZE_NAME(_ein, POSA, Var9)
                             End If
                         End If
                     Catch ex As Exception
@@ -309,7 +313,16 @@ fovar0:
                 End If
             End If
         Next
+        cnnKABPOV.Close()
     End Sub
+
+    ''' <summary>
+    ''' Replaces every occurrence of the whole variable name _name in _text by _wert. An occurrence
+    ''' that is part of a longer name is left alone.
+    ''' </summary>
+    Private Function KAS210_ERSETZE_NAME(_text As String, _name As String, _wert As String) As String
+        Return Regex.Replace(_text, "(?<![A-Za-zÄÖÜäöü][0-9,]*)" & Regex.Escape(_name) & "(?![A-Za-zÄÖÜäöü0-9,])", Function(m As Match) _wert)
+    End Function
 
     ''' <summary>
     ''' Copies the KABPOV rows named in formula _raf from source _qpr/_qoz to target _zpr/_zoz.
@@ -499,6 +512,7 @@ fovar0:
                         Catch ex As Exception
                             Dim st As New StackTrace()
                             Dim fm As New Fehlermeldung(st, ex, False, "")
+                            cnnLSPPOV.Close()
                             Exit Sub
                         Finally
                         End Try
@@ -530,12 +544,14 @@ fovar0:
                 Catch ex As Exception
                     Dim st As New StackTrace()
                     Dim fm As New Fehlermeldung(st, ex, False, "")
+                    cnnLSPPOV.Close()
                     Exit Sub
                 Finally
                 End Try
             End If
 
         Next
+        cnnLSPPOV.Close()
     End Sub
 
     ''' <summary>
@@ -631,6 +647,7 @@ fovar0:
             Exit Sub
         Finally
             cmmKASSDA.Dispose()
+            cnnKASSDA.Close()
         End Try
     End Sub
 
@@ -696,6 +713,7 @@ fovar0:
             Dim fm As New Fehlermeldung(st, ex, False, "")
         Finally
             CmmKABPOA.Dispose()
+            cnnKABPOA.Close()
         End Try
 
     End Sub
@@ -757,6 +775,7 @@ fovar0:
             Exit Sub
         Finally
             CommandD.Dispose()
+            cnnKABEKT.Close()
         End Try
 
     End Sub
@@ -818,11 +837,12 @@ fovar0:
             daDetail.Fill(dtDetail)
 
             ' A position without sub-items returns zero totals and writes nothing.
-            If dtDetail.Rows.Count = 0 Then Exit Sub
+            If dtDetail.Rows.Count = 0 Then cnnKABEKT.Close() : Exit Sub
 
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim fm As New Fehlermeldung(st, ex, False, "")
+            cnnKABEKT.Close()
             Exit Sub
         Finally
         End Try
@@ -845,6 +865,7 @@ fovar0:
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim fm As New Fehlermeldung(st, ex, False, "")
+            cnnKABEKT.Close()
             Exit Sub
         Finally
         End Try
@@ -1002,6 +1023,7 @@ fovar0:
             Catch ex As Exception
                 Dim st As New StackTrace()
                 Dim fm As New Fehlermeldung(st, ex, False, "")
+                cnnKABEKT.Close()
                 Exit Sub
             Finally
                 CommandD.Dispose()
@@ -1010,8 +1032,9 @@ fovar0:
 
         Try
             ' The last sub-item is handled after the loop by the same rule as above.
-            If OZ_FAK = iBSDec(dtDetail.Rows(Counter)("KOS")) Then Exit Sub
+            If OZ_FAK = iBSDec(dtDetail.Rows(Counter)("KOS")) Then cnnKABEKT.Close() : Exit Sub
         Catch ex As Exception
+            cnnKABEKT.Close()
             Exit Sub
         End Try
 
@@ -1024,14 +1047,17 @@ fovar0:
         Catch ex As Exception
         End Try
 
+        cnnKABEKT.Close()
+
 
     End Sub
 
     ''' <summary>
     ''' Next free sub-item number: the highest NR below 999 plus 1, e.g. 1, 2, 5 give 6. Numbers of
-    ''' 999 and above are not counted. With no rows or a query error, the result is 1.
+    ''' 999 and above are not counted. With no rows or a query error, the result is 1. Without
+    ''' _pr the numbers of the current project PROJEKT_NR count.
     ''' </summary>
-    Sub KAS210_TL_HNR(ByRef _oz As String, ByRef TL As Integer)
+    Sub KAS210_TL_HNR(ByRef _oz As String, ByRef TL As Integer, Optional _pr As String = Nothing)
         TL = 1
 
         Dim cnn As New OdbcConnection
@@ -1050,7 +1076,7 @@ fovar0:
                 .CommandText = "SELECT OZ,NR FROM KABTL WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ? AND NR < ? ORDER BY NR DESC"
 
                 .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
-                .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
+                .Parameters.Add("PROJEKT", OdbcType.Char).Value = If(_pr, PROJEKT_NR)
                 .Parameters.Add("OZ", OdbcType.Char).Value = _oz
                 .Parameters.Add("NR", OdbcType.Int).Value = 999
 
@@ -1073,6 +1099,7 @@ fovar0:
             Exit Sub
         Finally
             CommandTipp.Dispose()
+            cnn.Close()
         End Try
 
         TL = iBSInt(dtTipp.Rows(0)("NR")) + 1
@@ -1126,6 +1153,7 @@ fovar0:
             Exit Sub
         Finally
             CommandTipp.Dispose()
+            cnn.Close()
         End Try
 
         EKT = iBSInt(dtTipp.Rows(0)("NR")) + 1
@@ -1218,6 +1246,7 @@ fovar0:
                     Catch ex As Exception
                         Dim st As New StackTrace()
                         Dim fm As New Fehlermeldung(st, ex, False, "")
+                        cnn.Close()
                         Exit Sub
                     Finally
                     End Try
@@ -1238,6 +1267,7 @@ fovar0:
                     Catch ex As Exception
                         Dim st As New StackTrace()
                         Dim fm As New Fehlermeldung(st, ex, False, "")
+                        cnn.Close()
                         Exit Sub
                     Finally
                     End Try
@@ -1258,6 +1288,7 @@ fovar0:
                     Catch ex As Exception
                         Dim st As New StackTrace()
                         Dim fm As New Fehlermeldung(st, ex, False, "")
+                        cnn.Close()
                         Exit Sub
                     Finally
                     End Try
@@ -1268,6 +1299,7 @@ fovar0:
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim fm As New Fehlermeldung(st, ex, False, "")
+            cnn.Close()
             Exit Sub
         Finally
         End Try
@@ -1293,11 +1325,13 @@ fovar0:
             ' done at this point.
             If dtKABTL.Rows.Count = 0 Then
                 DollarStatus = -1
+                cnn.Close()
                 Exit Sub
             End If
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim fm As New Fehlermeldung(st, ex, False, "")
+            cnn.Close()
             Exit Sub
         Finally
         End Try
@@ -1312,6 +1346,7 @@ fovar0:
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim fm As New Fehlermeldung(st, ex, False, "")
+            cnn.Close()
             Exit Sub
         Finally
         End Try
@@ -1332,10 +1367,9 @@ fovar0:
                     drNew("FIRMA") = PR_FIRMA
                     drNew("PROJEKT") = zpr
                     drNew("OZ") = zoz
-                    ' KAS210_TL_HNR looks up the next number under PROJEKT_NR and zoz, not under
-                    ' zpr. Each row is saved before the next call, so consecutive copies get
-                    ' consecutive numbers.
-                    Call KAS210_TL_HNR(zoz, ZPOS)
+                    ' The next number is looked up under zpr and zoz. Each row is saved before the
+                    ' next call, so consecutive copies get consecutive numbers.
+                    Call KAS210_TL_HNR(zoz, ZPOS, zpr)
                     drNew("NR") = ZPOS
                     drNew("ART") = ""
                     drNew("STAMM") = iBSStr(dtKABTL.Rows(Counter)("STAMM").ToString).Trim
@@ -1372,6 +1406,7 @@ fovar0:
                     If iBSDec(fak) = 0 Or iBSDec(fak) = 1 Then
                         drNew("FAK") = iBSDec(dtKABTL.Rows(Counter)("FAK"))
                     Else
+                        If CStr(drNew("RAF")) = "" And iBSDec(dtKABTL.Rows(Counter)("FAK")) <> 0 Then drNew("RAF") = iBSDec(dtKABTL.Rows(Counter)("FAK")).ToString("#####0.000")
                         Dim _drew As String = CStr(drNew("RAF"))
                         '###################################################################################
                         '###    BEGIN    ###################################################################
@@ -1442,15 +1477,19 @@ fovar0:
 
                     Try
                         ' Each sub-item is saved before its elements are copied. An Update failure
-                        ' ends the copy without a message.
+                        ' is reported and ends the copy.
                         daKABTL.Update(dtKABTL)
                     Catch ex As Exception
+                        Dim st As New StackTrace()
+                        Dim fm As New Fehlermeldung(st, ex, False, "")
+                        cnn.Close()
                         Exit Sub
                     End Try
 
                 Catch ex As Exception
                     Dim st As New StackTrace()
                     Dim fm As New Fehlermeldung(st, ex, False, "")
+                    cnn.Close()
                     Exit Sub
                 Finally
                 End Try
@@ -1486,6 +1525,7 @@ fovar0:
                         Catch ex As Exception
                             Dim st As New StackTrace()
                             Dim fm As New Fehlermeldung(st, ex, False, "")
+                            cnn.Close()
                             Exit Sub
                         Finally
                         End Try
@@ -1644,6 +1684,7 @@ fovar0:
                         Catch ex As Exception
                             Dim st As New StackTrace()
                             Dim fm As New Fehlermeldung(st, ex, False, "")
+                            cnn.Close()
                             Exit Sub
                         Finally
                         End Try
@@ -1652,6 +1693,7 @@ fovar0:
                 Catch ex As Exception
                     Dim st As New StackTrace()
                     Dim fm As New Fehlermeldung(st, ex, False, "")
+                    cnn.Close()
                     Exit Sub
                 Finally
                 End Try
@@ -1660,6 +1702,7 @@ fovar0:
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim fm As New Fehlermeldung(st, ex, False, "")
+            cnn.Close()
             Exit Sub
         Finally
             If cmmKABTL IsNot Nothing Then cmmKABTL.Dispose()
@@ -1685,11 +1728,12 @@ fovar0:
             daKABPOV.Fill(dtKABPOV)
 
             ' A source without variables ends the copy here.
-            If dtKABPOV.Rows.Count = 0 Then Exit Sub
+            If dtKABPOV.Rows.Count = 0 Then cnn.Close() : Exit Sub
 
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim fm As New Fehlermeldung(st, ex, False, "")
+            cnn.Close()
             Exit Sub
         Finally
         End Try
@@ -1706,6 +1750,7 @@ fovar0:
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim fm As New Fehlermeldung(st, ex, False, "")
+            cnn.Close()
             Exit Sub
         Finally
         End Try
@@ -1731,15 +1776,18 @@ fovar0:
             dtKABPOV.Rows.Add(_drNew)
 
             Try
-                ' An insert failure stops the copy of all remaining variables.
+                ' A variable whose insert fails, such as one the target already holds, is left
+                ' out, and the remaining variables are still copied.
                 daKABPOV.Update(dtKABPOV)
             Catch ex As Exception
-                Exit For
+                dtKABPOV.Rows.Remove(_drNew)
             Finally
                 cmmKABPOV.Dispose()
             End Try
 
         Next
+
+        cnn.Close()
 
     End Sub
 
