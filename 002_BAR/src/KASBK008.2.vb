@@ -65,6 +65,10 @@ Partial Friend Class KASBK008
                 Exit Sub
             End If
         Catch ex As Exception
+            '"Handle all error that weren't trapped earlier
+            Dim st As StackTrace = New StackTrace()
+            Dim fm As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
 
             If Not pgmcmd2 Is Nothing Then
@@ -72,7 +76,7 @@ Partial Friend Class KASBK008
             End If
         End Try
 
-        ' Reached only when the lookup returned rows or threw, because its Catch is empty. The new
+        ' Reached only when the lookup returned rows. The new
         ' range copies every column of the first row returned, then JAHR, BKR and BEZ are
         ' overwritten.
         Dim rowSATZ As DataRow = dtKASBKR.Rows(0)
@@ -91,7 +95,10 @@ Partial Friend Class KASBK008
             Try
                 daKASBKR.Update(dtKASBKR)
             Catch ex As Exception
-                ' A failed save returns without a message and without refreshing the screen.
+                ' A failed save discards the new row, shows the error and returns without refreshing the screen.
+                dtKASBKR.Rows.Remove(rowSATZ_neu)
+                Dim st As StackTrace = New StackTrace()
+                Dim fm As New Fehlermeldung(st, ex, False, "")
                 Exit Sub
             End Try
 
@@ -179,11 +186,12 @@ Partial Friend Class KASBK008
             pgmcmd.Parameters.Add("BKR", OdbcType.Int).Value = HWert_BKR
             pgmcmd.CommandType = CommandType.Text
             daKABRKO.SelectCommand = pgmcmd
+            dtKABRKO.Clear()
             daKABRKO.Fill(dtKABRKO)
             ' A second confirmation is asked only when receipts were found for this range.
             If dtKABRKO.Rows.Count > 0 Then
                 ASKText = ""
-                PutItemID(ASKText, "T0", "In diesem Belegkreis sind '" & CStr(dtKABRKO.Rows.Count - 1) & "' Rechnungen... vorhanden!")
+                PutItemID(ASKText, "T0", "In diesem Belegkreis sind '" & CStr(dtKABRKO.Rows.Count) & "' Rechnungen... vorhanden!")
                 PutItemID(ASKText, "T1", "")
                 PutItemID(ASKText, "T2", "")
                 PutItemID(ASKText, "T3", "")
@@ -464,12 +472,15 @@ Partial Friend Class KASBK008
                     L_ANZ(iBSInt(H_JAHR.Value), iBSInt(H_BKR.Value))
                 End If
             Catch ex As Exception
+                Dim st As StackTrace = New StackTrace()
+                Dim fm As New Fehlermeldung(st, ex, False, "")
+                Exit Sub
             Finally
                 If Not pgmcmd2 Is Nothing Then pgmcmd2.Dispose()
             End Try
 
-            ' Focus moves to BEZ after the check even when the lookup threw, because the Catch is
-            ' empty.
+            ' Focus moves to BEZ after the check; if the check throws, the error is shown and
+            ' focus stays.
             BEZ.Focus()
         End If
 
@@ -590,8 +601,8 @@ Partial Friend Class KASBK008
         iBS_SetStatusText("Basisrechnungsnummer. Max. Länge = 10 Stellen")
         Me.Refresh()
 
-        ' The entered value is converted with iBSInt when leaving the field.
-        RNR.Value = iBSInt(RNR.Value)
+        ' The entered value is converted with iBSLng when leaving the field.
+        RNR.Value = iBSLng(RNR.Value)
 
     End Sub
 
@@ -644,7 +655,7 @@ Partial Friend Class KASBK008
         iBS_SetStatusText("")
         Me.Refresh()
 
-        ' RNR15 goes through iBSLng rather than iBSInt as on RNR. A 15-digit number exceeds
+        ' RNR15 goes through iBSLng, as RNR does. A 15-digit number exceeds
         ' Integer (max 2,147,483,647, 10 digits) but fits Long (max 9,223,372,036,854,775,807, 19
         ' digits).
         RNR15.Value = iBSLng(RNR15.Value)

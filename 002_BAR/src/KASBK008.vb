@@ -46,7 +46,7 @@ Partial Class KASBK008
 
         Try
             dtKASBKR.Rows(0).Item("BEZ") = iBSStr(BEZ.Value).Trim
-            dtKASBKR.Rows(0).Item("RNR") = iBSInt(RNR.Value)
+            dtKASBKR.Rows(0).Item("RNR") = iBSLng(RNR.Value)
             dtKASBKR.Rows(0).Item("KOM") = iBSStr(KOM.Value).Trim
             dtKASBKR.Rows(0).Item("P01") = iBSStr(DD_ART.Value).Trim
             dtKASBKR.Rows(0).Item("RNR15") = iBSLng(RNR15.Value)
@@ -209,7 +209,7 @@ Partial Class KASBK008
 
         RNR.Appearance.ForeColor = FARBE_WIF_V
         RNR.Appearance.BackColor = FARBE_WIF_H
-        RNR.Value = iBSInt(dtKASBKR.Rows(0).Item("RNR"))
+        RNR.Value = iBSLng(dtKASBKR.Rows(0).Item("RNR"))
 
 
         RNR15.Appearance.ForeColor = FARBE_WIF_V
