@@ -353,6 +353,9 @@ Partial Class KASBK008
 					Exit Sub
 				End If
 			Catch ex As Exception
+				Dim st As New System.Diagnostics.StackTrace
+				Dim ErrMsg As New Fehlermeldung(st, ex)
+				Exit Sub
 			End Try
 		End Using
 
@@ -423,12 +426,11 @@ Partial Class KASBK008
 	''' </summary>
 	Private Sub L_FIRMENWECHSEL()
 		' Combo items are built as "number - name", so "12 - Nord" splits into "12 " and " Nord".
-		' Index 2 exists only when the text holds a second hyphen; otherwise the access throws and
-		' the catch takes the name from index 1.
+		' The name is everything after the first hyphen, so hyphens inside the name are kept.
 		Dim EinzelFirma() As String = tscb_FIRMA.Text.Split("-")
 		Try
 			AppVar.FIRMA = iBSInt(EinzelFirma(0))
-			AppVar.BEZ_FIRMA = iBSStr(EinzelFirma(2)).Trim
+			AppVar.BEZ_FIRMA = iBSStr(String.Join("-", EinzelFirma, 1, EinzelFirma.Length - 1)).Trim
 		Catch ex As Exception
 			AppVar.BEZ_FIRMA = iBSStr(EinzelFirma(1)).Trim
 		End Try
@@ -525,9 +527,11 @@ Partial Class KASBK008
 					L_ANZ(sjahr, sbk)
 				Catch ex As Exception
 
-					Dim sjahr As Integer = iBSInt(BKANZ.ActiveRow.Cells("BKJ").Value)
-					Dim sbk As Integer = iBSInt(BKANZ.ActiveRow.Cells("BKR").Value)
-					L_ANZ(sjahr, sbk)
+					If BKANZ.ActiveRow IsNot Nothing Then
+						Dim sjahr As Integer = iBSInt(BKANZ.ActiveRow.Cells("BKJ").Value)
+						Dim sbk As Integer = iBSInt(BKANZ.ActiveRow.Cells("BKR").Value)
+						L_ANZ(sjahr, sbk)
+					End If
 				End Try
 
 				e.Handled = True
