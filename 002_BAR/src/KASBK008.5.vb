@@ -296,24 +296,19 @@ Partial Class KASBK008
 
       '* Screen holen
       Dim BildschirmArray As Screen() = System.Windows.Forms.Screen.AllScreens
-      Dim OK As Boolean = True
+      Dim OK As Boolean = False
       Dim BildschirmNummer As String = ""
       Dim MaxX As Integer
       Dim MaxY As Integer
-      ' The stored position is compared with each screen's own width and height, not its desktop
-      ' origin. The loop stops at the first screen it exceeds. Example: X_POS 2500 against a
-      ' 1920-wide screen sets OK to False.
+      ' The stored position is compared with each screen's right and bottom edge on the desktop.
+      ' It is kept when at least one screen reaches it. Example: X_POS 2500 with a second
+      ' 1920-wide screen to the right of a 1920-wide primary keeps OK True.
       For Each mscreen As Screen In BildschirmArray
         BildschirmNummer += mscreen.DeviceName
-        MaxX = mscreen.Bounds.Width
-        MaxY = mscreen.Bounds.Height
-        If X_POS > MaxX Then
-          OK = False
-          Exit For
-        End If
-        If Y_POS > MaxY Then
-          OK = False
-          Exit For
+        MaxX = mscreen.Bounds.Right
+        MaxY = mscreen.Bounds.Bottom
+        If X_POS <= MaxX AndAlso Y_POS <= MaxY Then
+          OK = True
         End If
       Next mscreen
       If OK = False Then
