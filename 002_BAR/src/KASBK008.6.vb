@@ -324,7 +324,8 @@ Partial Class KASBK008
                     System.Diagnostics.Process.Start("excel.exe", """" & DruckTitel & """")
 
                 Catch ex As Exception
-
+                    Dim st As New StackTrace
+                    Dim f As New Fehlermeldung(st, ex, False, "")
                 End Try
             End If
             If tsm_EXART_PDF.Checked = True Then
@@ -363,7 +364,7 @@ Partial Class KASBK008
                 Dim Sektion = Report.AddSection()
                 Dim seitenzahlen = Sektion.PageNumbering
                 'Seitenzahl in PDF Ausdruck; "TotalPages" erzeugt die Gesamtanzahl, !!!MUSS groß sein!!!
-                seitenzahlen.Template = "Projektpositionsarten" & " - Seite [Page #] von [TotalPages]" & " - " & Date.Today & " - " & PROJEKT_ANZ
+                seitenzahlen.Template = "Belegkreise" & " - Seite [Page #] von [TotalPages]" & " - " & Date.Today & " - " & PROJEKT_ANZ
 
                 seitenzahlen.SkipFirst = False
                 seitenzahlen.Alignment.Vertical = CType(4, Infragistics.Documents.Reports.Report.Alignment)
@@ -473,6 +474,10 @@ Partial Class KASBK008
                         PutItemID(ASKText, "BI", "F")
                         DollarStatus = 0
                         ASK()
+                        nichts_machen = False
+                        Me.iBS_SetStatusText("")
+                        Cursor.Current = Cursors.Arrow
+                        If tsm_SW.Checked = True Then L_HOLE_BK()
                         Exit Sub
                     End Try
                 End Try
@@ -556,7 +561,9 @@ Partial Class KASBK008
             PROGRAMM_INFO = iBSStr(GetItemID(drvor, "INFO")).Trim & "\008 Belegkreise"
 
         Catch ex As Exception
-
+            Dim st As New StackTrace
+            Dim f As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If Kommando_KAVOR IsNot Nothing Then
                 Kommando_KAVOR.Dispose()
