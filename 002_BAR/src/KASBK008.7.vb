@@ -167,13 +167,29 @@ Partial Class KASBK008
     L_HOLE_BK()
   End Sub
 
+  Private mHoverFont As Font
+
+  Private Function HoverFont() As Font
+    If mHoverFont Is Nothing Then
+      mHoverFont = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+    End If
+    Return mHoverFont
+  End Function
+
+  Private Sub HoverFont_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    If mHoverFont IsNot Nothing Then
+      mHoverFont.Dispose()
+      mHoverFont = Nothing
+    End If
+  End Sub
+
   ''' <summary>
-  ''' Hovering also moves focus to the button, which raises Leave on the field that had focus. Each
-  ''' hover creates a new bold Font.
+  ''' Hovering also moves focus to the button, which raises Leave on the field that had focus. All
+  ''' hovers share one bold Font.
   ''' </summary>
   Private Sub F1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F1.MouseEnter
     F1.ForeColor = BAR_Global.FTAbs
-    F1.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+    F1.Font = HoverFont()
     F1.Focus()
   End Sub
 
@@ -185,7 +201,7 @@ Partial Class KASBK008
 
   Private Sub F5_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseEnter
     F5.ForeColor = BAR_Global.FTAbs
-    F5.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+    F5.Font = HoverFont()
     F5.Focus()
   End Sub
 
@@ -196,7 +212,7 @@ Partial Class KASBK008
 
   Private Sub F6_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F6.MouseEnter
     F6.ForeColor = BAR_Global.FTAbs
-    F6.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+    F6.Font = HoverFont()
     F6.Focus()
   End Sub
 
@@ -207,7 +223,7 @@ Partial Class KASBK008
 
   Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
     F7.ForeColor = BAR_Global.FTAbs
-    F7.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+    F7.Font = HoverFont()
     F7.Focus()
   End Sub
 
@@ -218,7 +234,7 @@ Partial Class KASBK008
 
   Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
     F8.ForeColor = BAR_Global.FTAbs
-    F8.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+    F8.Font = HoverFont()
     F8.Focus()
   End Sub
 
@@ -229,7 +245,7 @@ Partial Class KASBK008
 
   Private Sub F11_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F11.MouseEnter
     F11.ForeColor = BAR_Global.FTAbs
-    F11.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+    F11.Font = HoverFont()
     F11.Focus()
   End Sub
 
@@ -240,7 +256,7 @@ Partial Class KASBK008
 
   Private Sub F12_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F12.MouseEnter
     F12.ForeColor = BAR_Global.FTAbs
-    F12.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+    F12.Font = HoverFont()
     F12.Focus()
   End Sub
 
@@ -265,7 +281,7 @@ Partial Class KASBK008
         .Connection = cnnPGMDBIBS
         ' DISTINCT is needed because the two-table FROM repeats each ADUSER row once per matching
         ' ADFAUSER row. ORDER BY sets the list order below the blank first entry.
-        .CommandText = "SELECT DISTINCT ADUSER.BENUTZER, ADUSER.KZ_ADMIN, ADUSER.NAME FROM ADUSER,ADFAUSER WHERE ADFAUSER.VERFAHREN = ? ORDER BY BENUTZER"
+        .CommandText = "SELECT DISTINCT ADUSER.BENUTZER, ADUSER.KZ_ADMIN, ADUSER.NAME FROM ADUSER,ADFAUSER WHERE ADUSER.BENUTZER = ADFAUSER.BENUTZER AND ADFAUSER.VERFAHREN = ? ORDER BY ADUSER.BENUTZER"
         .Parameters.Add("VERFAHREN", Odbc.OdbcType.Char).Value = "KA"
         .CommandType = CommandType.Text
         daADFAUSER.SelectCommand = lcmdADFAUSER
@@ -312,6 +328,9 @@ Partial Class KASBK008
         Next
 
       Catch ex As Exception
+        Dim objST As New StackTrace(True)
+        Dim objFehler As New Fehlermeldung(objST, ex)
+        Exit Sub
       Finally
         If Not lcmdADFAUSER Is Nothing Then
           lcmdADFAUSER.Dispose()
