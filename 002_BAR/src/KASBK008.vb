@@ -189,6 +189,7 @@ Partial Class KASBK008
             Dim errStack As New StackTrace
             Dim errFehler As Fehlermeldung
             errFehler = New Fehlermeldung(errStack, ex, False, "")
+            Return
         Finally
             If ds_cmd IsNot Nothing Then
                 ds_cmd.Dispose()
