@@ -160,12 +160,13 @@ Partial Class KASEU020
             cmdKASMAT_i.CommandType = System.Data.CommandType.Text
 
             ' Zero affected rows just means the article was new. Errors from the delete are caught
-            ' and the insert is still attempted.
+            ' and the article is skipped.
             If (cmdKASMAT_i.ExecuteNonQuery() = 0) Then
             End If
 
         Catch ex As Exception
-
+            cmdKASMAT_i.Dispose()
+            Exit Sub
         Finally
         End Try
 
@@ -206,11 +207,11 @@ Partial Class KASEU020
             dtKASMAT.Rows.Add(NDR_KASMAT)
             ' Update sends every pending change in dtKASMAT. After a successful call the added row
             ' is accepted, so later calls insert only their own row. A row whose Update threw
-            ' stays Added and is sent again with the next article.
+            ' is discarded again, so it is not sent with the next article.
             daKASMAT.Update(dtKASMAT)
 
         Catch ex As Exception
-
+            dtKASMAT.RejectChanges()
         Finally
             ' Disposing here covers both the delete and the insert path.
             If Not cmdKASMAT_i Is Nothing Then cmdKASMAT_i.Dispose()
@@ -378,6 +379,7 @@ Partial Class KASEU020
             End Try
 
             EXANZ.ActiveRow.Cells("ME").Value = tmp_Text
+            If EXANZ.ActiveRow.Index = EXANZ.Rows.Count - 1 Then Exit For
 
             ' The active row moves down one so the next line lands in the next row.
             EXANZ.PerformAction(UltraGridAction.BelowCell)
@@ -441,6 +443,7 @@ Partial Class KASEU020
             End Try
 
             EXANZ.ActiveRow.Cells("KT").Value = tmp_Text
+            If EXANZ.ActiveRow.Index = EXANZ.Rows.Count - 1 Then Exit For
 
             EXANZ.PerformAction(UltraGridAction.BelowCell)
         Next
@@ -502,6 +505,7 @@ Partial Class KASEU020
             End Try
 
             EXANZ.ActiveRow.Cells("EP").Value = tmp_Text
+            If EXANZ.ActiveRow.Index = EXANZ.Rows.Count - 1 Then Exit For
 
             EXANZ.PerformAction(UltraGridAction.BelowCell)
         Next
@@ -561,6 +565,7 @@ Partial Class KASEU020
             End Try
 
             EXANZ.ActiveRow.Cells("SK").Value = tmp_Text
+            If EXANZ.ActiveRow.Index = EXANZ.Rows.Count - 1 Then Exit For
 
             EXANZ.PerformAction(UltraGridAction.BelowCell)
         Next
@@ -620,6 +625,7 @@ Partial Class KASEU020
             End Try
 
             EXANZ.ActiveRow.Cells("EK").Value = tmp_Text
+            If EXANZ.ActiveRow.Index = EXANZ.Rows.Count - 1 Then Exit For
 
             EXANZ.PerformAction(UltraGridAction.BelowCell)
         Next

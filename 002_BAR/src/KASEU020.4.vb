@@ -62,6 +62,7 @@ Partial Class KASEU020
                     CB_Wert = ""
                 End Try
                 EXANZ.ActiveRow.Cells("KS").Value = CB_Wert
+                If EXANZ.ActiveRow.Index = EXANZ.Rows.Count - 1 Then Exit For
                 EXANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.BelowCell, False, False)
             Next
             EXANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.FirstRowInBand, False, False)
