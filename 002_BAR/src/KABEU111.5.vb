@@ -194,10 +194,9 @@ Partial Friend Class KABEU111
             strOZ = MyContent(I)
 
             Try
-                ' Substring(0) is the whole line. With binary comparison, a line starting with LF
-                ' sorts below "0", and its first character is dropped. A leading space, minus sign
-                ' or other character below "0" is dropped the same way.
-                If strOZ.Substring(0) < "0" Then
+                ' Only the LF left by the CR split is dropped; a leading space or minus sign is
+                ' kept.
+                If strOZ.StartsWith(vbLf) Then
                     strOZ = strOZ.Substring(1)
                 End If
 
@@ -275,7 +274,7 @@ Partial Friend Class KABEU111
 
 
             Try
-                If strLV.Substring(0) < "0" Then
+                If strLV.StartsWith(vbLf) Then
                     strLV = strLV.Substring(1)
                 End If
 
@@ -331,7 +330,7 @@ Partial Friend Class KABEU111
             strME = MyContent(I)
 
             Try
-                If strME.Substring(0) < "0" Then
+                If strME.StartsWith(vbLf) Then
                     strME = strME.Substring(1)
                 End If
 
@@ -386,7 +385,7 @@ Partial Friend Class KABEU111
             strKT = MyContent(I)
 
             Try
-                If strKT.Substring(0) < "0" Then
+                If strKT.StartsWith(vbLf) Then
                     strKT = strKT.Substring(1)
                 End If
 
@@ -442,7 +441,7 @@ Partial Friend Class KABEU111
             Try
 
 
-                If strLT.Substring(0) < "0" Then
+                If strLT.StartsWith(vbLf) Then
                     strLT = strLT.Substring(1)
                 End If
 
@@ -507,7 +506,7 @@ Partial Friend Class KABEU111
             strEP = MyContent(I)
 
             Try
-                If strEP.Substring(0) < "0" Then
+                If strEP.StartsWith(vbLf) Then
                     strEP = strEP.Substring(1)
                 End If
 
@@ -577,7 +576,7 @@ Partial Friend Class KABEU111
                 strDO = MyContent(I)
 
                 Try
-                    If strDO.Substring(0) < "0" Then
+                    If strDO.StartsWith(vbLf) Then
                         strDO = strDO.Substring(1)
                     End If
 
@@ -610,7 +609,7 @@ Partial Friend Class KABEU111
             strDO = MyContent(I)
 
             Try
-                If strDO.Substring(0) < "0" Then
+                If strDO.StartsWith(vbLf) Then
                     strDO = strDO.Substring(1)
                 End If
 

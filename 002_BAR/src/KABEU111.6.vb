@@ -48,10 +48,8 @@ Partial Friend Class KABEU111
             For i = 0 To lines.GetUpperBound(0)
                 zeile = lines(i)
                 Try
-                    ' Any line that sorts before "0" loses its first character, which drops the
-                    ' leading LF. On an empty line Substring(1) throws, and the catch turns it
-                    ' into an empty string.
-                    If zeile.Substring(0) < "0" Then zeile = zeile.Substring(1)
+                    ' A line that starts with the leftover LF loses it; an empty line stays empty.
+                    If zeile.StartsWith(vbLf) Then zeile = zeile.Substring(1)
                 Catch ex As Exception
                     zeile = ""
                 End Try
@@ -78,7 +76,7 @@ Partial Friend Class KABEU111
         For i = 0 To lines.GetUpperBound(0)
             zeile = lines(i)
             Try
-                If zeile.Substring(0) < "0" Then zeile = zeile.Substring(1)
+                If zeile.StartsWith(vbLf) Then zeile = zeile.Substring(1)
             Catch ex As Exception
                 zeile = ""
             End Try

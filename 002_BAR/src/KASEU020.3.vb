@@ -292,10 +292,9 @@ Partial Class KASEU020
         For i = 0 To ADD_TEXT.GetUpperBound(0)
             tmp_Text = ADD_TEXT(i)
             Try
-                ' Substring(0) is the whole line, so the line is compared with "0". A line
-                ' starting with LF, a space or any other character below "0" loses its first
-                ' character. An empty line makes Substring(1) throw and stays empty.
-                If tmp_Text.Substring(0) < "0" Then
+                ' Only the LF left by the CR split is removed; a leading space or minus sign is
+                ' kept. An empty line stays empty.
+                If tmp_Text.StartsWith(vbLf) Then
                     tmp_Text = tmp_Text.Substring(1)
                 End If
             Catch ex As Exception
@@ -369,9 +368,8 @@ Partial Class KASEU020
         For i = 0 To ADD_TEXT.GetUpperBound(0)
             tmp_Text = ADD_TEXT(i)
             Try
-                ' This is the same leading-character rule as in L_AR_EIN, and it strips the LF
-                ' left by the CR split.
-                If tmp_Text.Substring(0) < "0" Then
+                ' This is the same rule as in L_AR_EIN: it strips the LF left by the CR split.
+                If tmp_Text.StartsWith(vbLf) Then
                     tmp_Text = tmp_Text.Substring(1)
                 End If
             Catch ex As Exception
@@ -435,7 +433,7 @@ Partial Class KASEU020
         For i = 0 To ADD_TEXT.GetUpperBound(0)
             tmp_Text = ADD_TEXT(i)
             Try
-                If tmp_Text.Substring(0) < "0" Then
+                If tmp_Text.StartsWith(vbLf) Then
                     tmp_Text = tmp_Text.Substring(1)
                 End If
             Catch ex As Exception
@@ -497,7 +495,7 @@ Partial Class KASEU020
         For i = 0 To ADD_TEXT.GetUpperBound(0)
             tmp_Text = ADD_TEXT(i)
             Try
-                If tmp_Text.Substring(0) < "0" Then
+                If tmp_Text.StartsWith(vbLf) Then
                     tmp_Text = tmp_Text.Substring(1)
                 End If
             Catch ex As Exception
@@ -557,7 +555,7 @@ Partial Class KASEU020
         For i = 0 To ADD_TEXT.GetUpperBound(0)
             tmp_Text = ADD_TEXT(i)
             Try
-                If tmp_Text.Substring(0) < "0" Then
+                If tmp_Text.StartsWith(vbLf) Then
                     tmp_Text = tmp_Text.Substring(1)
                 End If
             Catch ex As Exception
@@ -617,7 +615,7 @@ Partial Class KASEU020
         For i = 0 To ADD_TEXT.GetUpperBound(0)
             tmp_Text = ADD_TEXT(i)
             Try
-                If tmp_Text.Substring(0) < "0" Then
+                If tmp_Text.StartsWith(vbLf) Then
                     tmp_Text = tmp_Text.Substring(1)
                 End If
             Catch ex As Exception

@@ -42,7 +42,8 @@ Partial Class KASEU020
             q = System.Windows.Forms.Clipboard.GetText()
             ' Excel puts CR LF between rows, so splitting on CR alone leaves the LF at the start
             ' of every line after the first. A text that ends with a line break also yields a last
-            ' element holding only that LF.
+            ' element holding only that LF, so that one trailing line break is removed first.
+            If q.EndsWith(vbCrLf) Then q = q.Substring(0, q.Length - 2)
             ZW_ZEILE = q.Split(vbCr)
 
             Dim I As Integer = 0
@@ -51,11 +52,9 @@ Partial Class KASEU020
             For I = 0 To ZW_ZEILE.GetUpperBound(0)
                 CB_Wert = ZW_ZEILE(I)
                 Try
-                    ' The whole string is compared with "0", so any value whose first character
-                    ' sorts below "0" loses exactly one character, whether that is the leftover LF
-                    ' or a leading space or minus sign. An empty element also counts as below "0",
-                    ' and its Substring(1) throws, so the Catch is what turns "" into "".
-                    If CB_Wert.Substring(0) < "0" Then
+                    ' Only the leftover LF at the start of a line is removed; other leading
+                    ' characters such as a space or minus sign are kept. An empty element stays "".
+                    If CB_Wert.StartsWith(vbLf) Then
                         CB_Wert = CB_Wert.Substring(1)
                     End If
                 Catch ex As System.Exception
