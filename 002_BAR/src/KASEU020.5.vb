@@ -407,6 +407,7 @@ Partial Friend Class KASEU020
                 ' source it had before.
                 If dtKASGEW.Rows.Count = 0 Then Exit Sub
             Catch ex As Exception
+                Dim ee As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
             Finally
                 If Not cmd Is Nothing Then
                     cmd.Dispose()
