@@ -128,19 +128,14 @@ Partial Friend Class KASEU020
 
             'Position NV-Monitor setzen
             Dim AS_SCREEN() As Screen = Screen.AllScreens
-            Dim ok As Boolean = True
+            Dim ok As Boolean = False
             Dim bezeichnung As String = ""
             For Each art In AS_SCREEN
                 bezeichnung &= art.DeviceName
-                Dim x As Integer = art.Bounds.Width
-                Dim y As Integer = art.Bounds.Height
-                If X_POS > x Then
-                    ok = False
-                    Exit For
-                End If
-                If Y_POS > y Then
-                    ok = False
-                    Exit For
+                Dim x As Integer = art.Bounds.Right
+                Dim y As Integer = art.Bounds.Bottom
+                If X_POS <= x AndAlso Y_POS <= y Then
+                    ok = True
                 End If
 
             Next
@@ -160,9 +155,8 @@ Partial Friend Class KASEU020
                 SPLITTER_VER.SplitterDistance = D_SPLI
             Catch ex As Exception
                 SPLITTER_VER.SplitterDistance = 680
-                ' An invalid splitter value ends loading here. The options, import file, column
-                ' mapping and F7/F8 styling then stay at their designer defaults.
-                Exit Sub
+                ' An invalid splitter value falls back to 680, and loading continues with the
+                ' remaining settings.
             End Try
             SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
             Dim t1 As String = iBSStr(GetItemID(M_DRVOR, "tsm_SCHRIST"))
@@ -211,8 +205,8 @@ Partial Friend Class KASEU020
             NEU_SP8.Value = iBSStr(GetItemID(M_DRVOR, "NEU_SP8"))
             NEU_SP9.Value = iBSStr(GetItemID(M_DRVOR, "NEU_SP9"))
         Catch ex As Exception
-
-            Exit Sub
+            Dim Fehler As New StackTrace
+            Dim FM As New Fehlermeldung(Fehler, ex, False)
         Finally
             If cmdKAVOR IsNot Nothing Then
                 cmdKAVOR.Dispose()
@@ -451,7 +445,7 @@ Partial Friend Class KASEU020
         OFD.Filter = "Excel(*.xls)|*.xls|Excel1(*.xlsx)|*.xlsx|Alle Dateien(*.*)|*.*"
         OFD.FileName = ""
         If OFD.ShowDialog() = DialogResult.OK Then
-            Process.Start("excel.exe", OFD.FileName)
+            Process.Start("excel.exe", """" & OFD.FileName & """")
         Else
         End If
 
@@ -517,6 +511,9 @@ Partial Friend Class KASEU020
             End If
 
         Catch ex As Exception
+            Dim Fehler As New StackTrace
+            Dim FM As New Fehlermeldung(Fehler, ex, False)
+            Exit Sub
         Finally
             If cmdKAVOR IsNot Nothing Then
                 cmdKAVOR.Dispose()
