@@ -215,7 +215,7 @@ Partial Friend Class KASEU020
 
         Select Case e.KeyValue
             Case 38 'Up
-                NEU_SP1.Focus()
+                NEU_NR.Focus()
             Case 40 'Down
                 NEU_SP2.Focus()
             Case 39 'Right
@@ -340,7 +340,7 @@ Partial Friend Class KASEU020
 
         Select Case e.KeyValue
             Case 38 'Up
-                NEU_SP2.Focus()
+                NEU_SP2L.Focus()
             Case 40 'Down
                 NEU_SP4.Focus()
             Case 39 'Right
