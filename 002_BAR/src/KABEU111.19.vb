@@ -39,9 +39,9 @@ Partial Friend Class KABEU111
             NEU_EIN.Focus()
             Exit Sub
         End If
-        ' The test is case-sensitive and matches "xls" anywhere in the path, so ".xlsx" and
+        ' The test ignores letter case and matches "xls" anywhere in the path, so ".xlsx" and
         ' ".xlsm" pass as well.
-        If NEU_EIN.Text.IndexOf("xls") < 0 Then
+        If NEU_EIN.Text.ToLower.IndexOf("xls") < 0 Then
             ASKText = ""
             PutItemID(ASKText, "T0", "Die Eingabedatei ist keine Exceldatei!")
             PutItemID(ASKText, "T1", "")

@@ -58,9 +58,9 @@ Partial Friend Class KABEU111
             Exit Sub
         End If
 
-        ' This is a case-sensitive substring test on the text, so "xls" anywhere passes, including
-        ' ".xlsx", while "XLS" fails.
-        If Calvavel_PR_EIN.Text.IndexOf("xls") < 0 Then
+        ' This substring test ignores letter case, so "xls" anywhere passes, including ".xlsx" and
+        ' "XLS".
+        If Calvavel_PR_EIN.Text.ToLower.IndexOf("xls") < 0 Then
             ASKText = ""
             PutItemID (ASKText, "T0", "Die Eingabedatei '" & Calvavel_PR_EIN.Value & "'  ist keine Exceldatei!")
             PutItemID (ASKText, "T1", "")
@@ -108,7 +108,7 @@ Partial Friend Class KABEU111
             Exit Sub
         End If
 
-        If Calvavel_OZ_EIN.Text.IndexOf("xls") < 0 Then
+        If Calvavel_OZ_EIN.Text.ToLower.IndexOf("xls") < 0 Then
             ASKText = ""
             PutItemID (ASKText, "T0", "Die Eingabedatei '" & Calvavel_OZ_EIN.Value & "'  ist keine Exceldatei!")
             PutItemID (ASKText, "T1", "")

@@ -59,9 +59,9 @@ Partial Friend Class KABEU111
                 ITM_EIN.Focus()
                 Exit Sub
             Else
-                ' This is a case-sensitive substring test on the whole path text, so ".xls",
+                ' This substring test on the whole path text ignores letter case, so ".xls",
                 ' ".xlsx" and ".xlsm" all pass.
-                If ITM_EIN.Text.IndexOf("xls") < 0 Then
+                If ITM_EIN.Text.ToLower.IndexOf("xls") < 0 Then
                     ASKText = ""
                     GL.PutItemID(ASKText, "T0", "Die Eingabedatei '" & ITM_EIN.Value & "'  ist keine Exceldatei!")
                     GL.PutItemID(ASKText, "T1", "")

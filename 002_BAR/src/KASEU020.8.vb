@@ -74,9 +74,9 @@ Partial Friend Class KASEU020
             Exit Sub
         End If
 
-        ' This only looks for lowercase "xls" anywhere in the path, so both .xls and .xlsx pass.
-        ' The check is case-sensitive.
-        If NEU_EIN.Text.IndexOf("xls") < 0 Then
+        ' This only looks for "xls" anywhere in the path, so both .xls and .xlsx pass.
+        ' The check ignores letter case.
+        If NEU_EIN.Text.ToLower.IndexOf("xls") < 0 Then
 
             '********************************************
             '****************************ASK
@@ -461,8 +461,17 @@ Partial Friend Class KASEU020
 
             ' Done in Finally so that Excel is also quit after an error or an early Exit Sub
             ' inside the Try block.
+            If Not mySheet Is Nothing Then
+                Try
+                    mySheet.Close(False)
+                Catch ex As Exception
+                End Try
+                If System.Runtime.InteropServices.Marshal.IsComObject(mySheet) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(mySheet)
+            End If
+            mySheet = Nothing
             If Not myObjEX Is Nothing Then
                 myObjEX.Quit()
+                If System.Runtime.InteropServices.Marshal.IsComObject(myObjEX) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(myObjEX)
             End If
             myObjEX = Nothing
 
