@@ -289,6 +289,9 @@ Partial Friend Class KASFO080
                 End If
 
             Catch ex As Exception
+                Dim MyST As New StackTrace
+                Dim MyFehlermeldung As New Fehlermeldung(MyST, ex, False, "")
+                Return
             End Try
 
         End Using
@@ -495,9 +498,16 @@ Partial Friend Class KASFO080
 
     End Sub
 
+    Private FTAfxHover As System.Drawing.Font
+
+    Private Function HoverFont() As System.Drawing.Font
+        If FTAfxHover Is Nothing Then FTAfxHover = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        Return FTAfxHover
+    End Function
+
     Private Sub F1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F1.MouseEnter
         F1.ForeColor = FTAbs
-        F1.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F1.Font = HoverFont()
         ' Hovering moves keyboard focus to the key, so Enter then triggers the key under the
         ' mouse.
         F1.Focus()
@@ -511,7 +521,7 @@ Partial Friend Class KASFO080
 
     Private Sub F5_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseEnter
         F5.ForeColor = FTAbs
-        F5.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = HoverFont()
         ' Hovering moves keyboard focus to the key, so Enter then triggers the key under the
         ' mouse.
         F5.Focus()
@@ -524,7 +534,7 @@ Partial Friend Class KASFO080
 
     Private Sub F6_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F6.MouseEnter
         F6.ForeColor = FTAbs
-        F6.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F6.Font = HoverFont()
         ' Hovering moves keyboard focus to the key, so Enter then triggers the key under the
         ' mouse.
         F6.Focus()
@@ -537,7 +547,7 @@ Partial Friend Class KASFO080
 
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = HoverFont()
         ' Hovering moves keyboard focus to the key, so Enter then triggers the key under the
         ' mouse.
         F7.Focus()
@@ -550,7 +560,7 @@ Partial Friend Class KASFO080
 
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = HoverFont()
         ' Hovering moves keyboard focus to the key, so Enter then triggers the key under the
         ' mouse.
         F8.Focus()
@@ -563,7 +573,7 @@ Partial Friend Class KASFO080
 
     Private Sub F11_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F11.MouseEnter
         F11.ForeColor = FTAbs
-        F11.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F11.Font = HoverFont()
         ' Hovering moves keyboard focus to the key, so Enter then triggers the key under the
         ' mouse.
         F11.Focus()
@@ -576,7 +586,7 @@ Partial Friend Class KASFO080
 
     Private Sub F12_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F12.MouseEnter
         F12.ForeColor = FTAbs
-        F12.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F12.Font = HoverFont()
         ' Hovering moves keyboard focus to the key, so Enter then triggers the key under the
         ' mouse.
         F12.Focus()
