@@ -62,7 +62,9 @@ Partial Friend Class KASFO080
 			Try
 				daKASFOR.Update(dtKASFOR)
 			Catch ex1 As Exception
-
+				Dim st1 As New StackTrace(True)
+				Dim ff1 As New Fehlermeldung(st1, ex1, False, "")
+				Exit Sub
 			End Try
 			Exit Try
 		Catch ex As Exception
@@ -128,6 +130,8 @@ Partial Friend Class KASFO080
 			Try
 				daKASFOR.Update(dtKASFOR)
 			Catch ex11 As Exception
+				Dim st11 As New StackTrace(True)
+				Dim ff11 As New Fehlermeldung(st11, ex11, False, "")
 			End Try
 			Exit Try
 		Catch ex As Exception
@@ -195,6 +199,7 @@ Partial Friend Class KASFO080
 			PutItemID(ASKText, "BI", "F")
 			DollarStatus = 0
 			ASK()
+			Exit Sub
 		Finally
 			cmd.Dispose()
 		End Try
