@@ -148,23 +148,18 @@ Partial Class KASFO080
             End If
             Dim screens() As Screen = Screen.AllScreens
 
-            Dim ok As Boolean = True
+            Dim ok As Boolean = False
             Dim zz As String = ""
             Dim bi, ai As Integer
-            ' The saved position is checked against each screen's width and height only, not its
-            ' offset. If X_POS or Y_POS is larger than any single screen, ok becomes False and the
-            ' window is reset to its standard size and place.
+            ' The saved position is checked against each screen's right and bottom edge. If X_POS
+            ' or Y_POS lies beyond them for every screen, ok stays False and the window is reset
+            ' to its standard size and place.
             For Each scr As Screen In screens
                 zz = zz & scr.DeviceName
-                bi = scr.Bounds.Width
-                ai = scr.Bounds.Height
-                If X_POS > bi Then
-                    ok = False
-                    Exit For
-                End If
-
-                If Y_POS > ai Then
-                    ok = False
+                bi = scr.Bounds.Right
+                ai = scr.Bounds.Bottom
+                If X_POS <= bi AndAlso Y_POS <= ai Then
+                    ok = True
                     Exit For
                 End If
 
