@@ -178,7 +178,7 @@ Partial Class KASFO080
 				FO_NR = iBSStr(dtKASFOR.Rows(0)("NUMMER")).Trim
 				FO_NR_BEZ = iBSStr(dtKASFOR.Rows(0)("BEZ")).Trim
 				FO_NR_NEU = iBSStr(dtKASFOR.Rows(0)("HFOR")).Trim
-				FO_NR_ALT = iBSStr(dtKASFOR.Rows(0)("HFOR")).Trim
+				FO_NR_ALT = iBSStr(dtKASFOR.Rows(0)("NFOR")).Trim
 				FO_GRAD = iBSStr(dtKASFOR.Rows(0)("NERG")).Trim
 
 				dtUGRID.Rows.Add(FO_NR, FO_NR_BEZ, FO_NR_NEU, FO_NR_ALT, FO_GRAD)
@@ -187,6 +187,9 @@ Partial Class KASFO080
 		Catch ex As Exception
 			Dim MSGTXT As String = ""
 			Dim FORM As New Fehlermeldung(New StackTrace, ex, False, MSGTXT)
+			H_NUMMER.Value = FORMNR
+			L_ANZ()
+			Cursor.Current = Cursors.Arrow
 			Exit Sub
 		End Try
 
@@ -236,7 +239,7 @@ Partial Class KASFO080
 				DollarStatus = 0
 				ASK()
 			End Try
-			' Errors from the export or from starting Excel are dropped without a message.
+			' Errors from the export or from starting Excel are shown in the error dialog.
 			Try
 
 				iBS_SetStatusText("Starten von Excel aktiv...[-->" + TMPXLS + "]")
@@ -245,6 +248,8 @@ Partial Class KASFO080
 				UltraGridExcelExporter.Export(DRANZ, TMPXLS)
 				Process.Start("excel.exe", TMPXLS)
 			Catch ex As Exception
+				Dim MSGTXT As String = ""
+				Dim FORM As New Fehlermeldung(New StackTrace, ex, False, MSGTXT)
 			End Try
 
 		End If
@@ -307,9 +312,18 @@ Partial Class KASFO080
 			End If
 			UltraGridDocumentExporter.Export(DRANZ, section)
 			Try
-				' If publishing or the viewer call throws, the Catch tries to open the same path
-				' in Acrobat Reader and asks the Word question again.
 				report.Publish(TMPPDF, FileFormat.PDF)
+			Catch ex As Exception
+				Dim MSGTXT As String = ""
+				Dim FORM As New Fehlermeldung(New StackTrace, ex, False, MSGTXT)
+				nichts_machen = False
+				iBS_SetStatusText("")
+				Cursor.Current = Cursors.Arrow
+				Exit Sub
+			End Try
+			Try
+				' If the viewer call throws, the Catch tries to open the same path
+				' in Acrobat Reader and asks the Word question again.
 				PDF_Anzeige("A", TMPPDF)
 				If WORD_Aufruf Then
 					ASKText = ""
@@ -400,6 +414,9 @@ Partial Class KASFO080
 					PutItemID(ASKText, "BI", "F")
 					DollarStatus = 0
 					ASK()
+					nichts_machen = False
+					iBS_SetStatusText("")
+					Cursor.Current = Cursors.Arrow
 					Exit Sub
 				End Try
 			End Try
