@@ -47,7 +47,8 @@ Partial Friend Class KASFT001
                 'C Hier wird die neue Zeile in der Tabelle 'KASFIT' angelegt.
                 daKASFIT.Update(dtKASFIT)
             Catch ex As Exception
-                Exit Sub
+                dtKASFIT.Rows.Remove(drKASFIT)
+                Throw
             End Try
 
         Catch ex As Exception
