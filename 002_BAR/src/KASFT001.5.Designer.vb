@@ -115,22 +115,17 @@ Partial Friend Class KASFT001
 
 			'get all available screens
 			Dim allScreens As Screen() = Screen.AllScreens
-			Dim sichtbar As Boolean = True
+			Dim sichtbar As Boolean = False
 			Dim hoehe As Integer
 			Dim breite As Integer
 			Dim ta As String = ""
 
 			For Each aktScreen As Screen In allScreens
 				ta = ta & aktScreen.DeviceName
-				breite = aktScreen.Bounds.Width
-				hoehe = aktScreen.Bounds.Height
-				If X_POS > breite Then
-					sichtbar = False
-					Exit For
-				End If
-
-				If Y_POS > hoehe Then
-					sichtbar = False
+				breite = aktScreen.Bounds.Right
+				hoehe = aktScreen.Bounds.Bottom
+				If X_POS <= breite AndAlso Y_POS <= hoehe Then
+					sichtbar = True
 					Exit For
 				End If
 			Next
@@ -250,14 +245,11 @@ Partial Friend Class KASFT001
 				SPLITTER_VER.SplitterDistance = intSplitterVer
 			Catch ex As Exception
 				SPLITTER_VER.SplitterDistance = 550
-				Exit Sub
 			End Try
 
 			SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
 
 		Catch ex As Exception
-
-			Exit Sub
 
 		Finally
 
