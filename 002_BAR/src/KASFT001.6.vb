@@ -179,9 +179,11 @@ Partial Friend Class KASFT001
             cnnPGMKAIBS.ConnectionString = AppVar.cnnStrgKAIBS
             cnnPGMKAIBS.Open()
         Catch ex As Exception
-            ' A failed open is not rethrown. It is only recorded as DollarStatus = -999, and
-            ' loading carries on with the remaining steps.
+            ' A failed open is not rethrown. It is recorded as DollarStatus = -999, reported,
+            ' and loading stops.
             DollarStatus = -999
+            Dim S As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         End Try
 
         FAANZ.Hide()
