@@ -88,7 +88,7 @@ Partial Friend Class KASFT001
                 ASK()
             End Try
 
-            ' Any failure while exporting or starting Excel is dropped without a message.
+            ' Any failure while exporting or starting Excel is reported through Fehlermeldung.
             Try
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" + EXCEL + "]")
                 Refresh()
@@ -96,7 +96,8 @@ Partial Friend Class KASFT001
                 UltraGridExcelExporter.Export(FAANZ, EXCEL)
                 Process.Start("excel.exe", EXCEL)
             Catch ex As Exception
-
+                Dim st As New StackTrace()
+                Dim Fehlermeldung As New GL.Fehlermeldung(st, ex, False, "")
             End Try
         End If
 
@@ -150,12 +151,21 @@ Partial Friend Class KASFT001
                 UltraGridDocumentExporter.TargetPaperOrientation = Documents.Reports.Report.PageOrientation.Portrait
             End If
 
-            ' The grid export runs outside the Try below. Only a failure in Publish, PDF_Anzeige
-            ' or the Word question falls back to AcroRd32.
+            ' The grid export runs outside the Try below. A failure in Publish is reported; only a
+            ' failure in PDF_Anzeige or the Word question falls back to AcroRd32.
             UltraGridDocumentExporter.Export(FAANZ, section)
             Try
                 report.Publish(PDF, Documents.Reports.Report.FileFormat.Pdf)
-
+            Catch ex As Exception
+                Dim st As New StackTrace()
+                Dim Fehlermeldung As New GL.Fehlermeldung(st, ex, False, "")
+                nichts_machen = False
+                iBS_SetStatusText("")
+                Cursor.Current = Cursors.Arrow
+                If tsm_SW.Checked = True Then L_HOLE_FA()
+                Exit Sub
+            End Try
+            Try
                 PDF_Anzeige("A", PDF)
 
                 'Frage ob im WORD weiter bearbeitet werden kann
@@ -195,7 +205,7 @@ Partial Friend Class KASFT001
                 End If
 
             Catch ex As Exception
-                ' This is the fallback when publishing or showing the PDF fails. If AcroRd32
+                ' This is the fallback when showing the PDF fails. If AcroRd32
                 ' cannot start either, the user gets the viewer message and the sub exits early.
                 Try
                     'PDF altenativ starten 
@@ -250,6 +260,9 @@ Partial Friend Class KASFT001
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
+                    nichts_machen = False
+                    Cursor.Current = Cursors.Arrow
+                    If tsm_SW.Checked = True Then L_HOLE_FA()
                     Exit Sub
                 End Try
             End Try
@@ -260,8 +273,8 @@ Partial Friend Class KASFT001
         iBS_SetStatusText("")
         Refresh()
 
-        ' The arrow is restored only on paths that reach the end. The early Exit Sub in the viewer
-        ' fallback returns before this line.
+        ' The arrow is restored here on paths that reach the end. The early Exit Sub in the viewer
+        ' fallback restores it before returning.
         Cursor.Current = Cursors.Arrow
 
         If tsm_SW.Checked = True Then L_HOLE_FA()
@@ -336,10 +349,12 @@ Partial Friend Class KASFT001
             End If
 
         Catch ex As Exception
-
+            Dim st As New StackTrace()
+            Dim Fehlermeldung As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
-            ' The command is disposed on every path. On a database error the catch is empty and
-            ' the window below still opens with the previous PROGRAMM_INFO.
+            ' The command is disposed on every path. On a database error the error is reported and
+            ' no info window opens.
             If cmd IsNot Nothing Then
                 cmd.Dispose()
             End If
@@ -478,13 +493,24 @@ Partial Friend Class KASFT001
 
     End Sub
 
+    Private FTAfHover As Font
+
+    Private Function L_HoverFont() As Font
+        If FTAfHover Is Nothing Then FTAfHover = New Font(FTAfx, 8, FontStyle.Bold)
+        Return FTAfHover
+    End Function
+
+    Private Sub KASFT001_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If FTAfHover IsNot Nothing Then FTAfHover.Dispose()
+    End Sub
+
     ''' <summary>
     ''' Hover also moves keyboard focus to the button. F6, F7, F8 and F11 follow the same pattern,
-    ''' with a new bold font of size 8 on each enter.
+    ''' with one shared bold font of size 8 created on the first enter.
     ''' </summary>
     Private Sub F5_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F5.MouseEnter
         F5.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = L_HoverFont()
         F5.Focus()
     End Sub
 
@@ -495,7 +521,7 @@ Partial Friend Class KASFT001
 
     Private Sub F6_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F6.MouseEnter
         F6.ForeColor = FTAbs
-        F6.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F6.Font = L_HoverFont()
         F6.Focus()
     End Sub
 
@@ -506,7 +532,7 @@ Partial Friend Class KASFT001
 
     Private Sub F7_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = L_HoverFont()
         F7.Focus()
     End Sub
 
@@ -517,7 +543,7 @@ Partial Friend Class KASFT001
 
     Private Sub F8_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = L_HoverFont()
         F8.Focus()
     End Sub
 
@@ -528,7 +554,7 @@ Partial Friend Class KASFT001
 
     Private Sub F11_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F11.MouseEnter
         F11.ForeColor = FTAbs
-        F11.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F11.Font = L_HoverFont()
         F11.Focus()
     End Sub
 
