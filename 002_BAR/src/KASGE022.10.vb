@@ -401,12 +401,12 @@ Partial Friend Class KASGE022
 
                     ' This covers a leaf that directly follows a top-level row.
                     If bo = 2 Then
-                        st2.Rows.Add(bs, bsg, bsgp + "." + bsgp, "Fehlstufe")
+                        st2.Rows.Add(bs, bsg, bs + "." + bsg, "Fehlstufe")
                     End If
 
-                    ' This covers a leaf that directly follows a second-level row. The
+                    ' This covers a leaf that directly follows a top-level or second-level row. The
                     ' placeholder's TX shows the two known segments joined by a dot.
-                    If bo = 1 Then
+                    If bo = 1 Or bo = 2 Then
                         st1.Rows.Add(bs, bsg, bsgp, bs + "." + bsg, "Fehlstufe")
                     End If
 
