@@ -453,8 +453,8 @@ Partial Class KASGE022
 
     ''' <summary>
     ''' What a click does depends on the mode. With gegru, the number comes from "TNR". With getre
-    ''' or in the default mode, it comes from "OZ". Any exception is swallowed by the outer Catch,
-    ''' for example when there is no active row.
+    ''' or in the default mode, it comes from "OZ". Any exception is reported through Fehlermeldung
+    ''' by the outer Catch, for example when there is no active row.
     ''' </summary>
     Private Sub XXANZ_ClickCell(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.ClickCellEventArgs) Handles XXANZ.ClickCell
 
@@ -509,7 +509,8 @@ Partial Class KASGE022
                     L_ANZ() 'Colums OZ
                 End If
             Catch ex As Exception
-
+                Dim StackTrace = New System.Diagnostics.StackTrace
+                Dim NeueMeldung = New Fehlermeldung(StackTrace, ex, False, "")
             End Try
 
 
