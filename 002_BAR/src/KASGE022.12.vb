@@ -156,22 +156,24 @@ Partial Class KASGE022
          dtKASGER = New DataTable
          dtKASGER.Clear()
          daKASGER.Fill(dtKASGER)
-         ' With no rows the method returns before the new DataSource is set, so GEANZ keeps the
-         ' previous catalog's rows. F8 and F12 have already been toggled for the new catalog.
-         If dtKASGER.Rows.Count = 0 Then
-            Exit Sub
-         End If
-
-         ' The bar is started with the row count, advanced once per row, and reset with "AUS"
-         ' afterwards. An exception inside the loop skips the reset.
-         Call L_PB_ANZ("EIN", dtKASGER.Rows.Count)
-
          dtGER = New DataTable
 
          dtGER.Columns.Add("GNR", GetType(System.String))
          dtGER.Columns.Add("BEZ", GetType(System.String))
          dtGER.Columns.Add("ME_", GetType(System.String))
          dtGER.Columns.Add("ALL", GetType(System.String))
+
+         ' With no rows the grid shows the empty device list and the method returns. F8 and F12
+         ' have already been toggled for the new catalog.
+         If dtKASGER.Rows.Count = 0 Then
+            dvKASGER = New DataView(dtGER)
+            GEANZ.DataSource = dvKASGER
+            Exit Sub
+         End If
+
+         ' The bar is started with the row count, advanced once per row, and reset with "AUS"
+         ' afterwards. An exception inside the loop skips the reset.
+         Call L_PB_ANZ("EIN", dtKASGER.Rows.Count)
 
          Dim l As Integer = 0
          Dim TGNR, TBEZ, TME, TALL As String
@@ -242,7 +244,8 @@ Partial Class KASGE022
             GEANZ.PerformAction(UltraGridAction.FirstCellInBand, False, False) : e.Handled = True
          Case Keys.Enter
             ' The Catch repeats the same calls once. A second failure propagates out of the
-            ' handler, for example when there is no active row.
+            ' handler. Without an active row the key is consumed and nothing is loaded.
+            If GEANZ.ActiveRow Is Nothing Then e.Handled = True : Exit Sub
             Try
                H_NUMMER.Value = GLModule.iBSStr(GEANZ.ActiveRow.Cells("GNR").Value).Trim()
                Call L_ANZ()
