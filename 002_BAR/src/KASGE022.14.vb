@@ -234,15 +234,15 @@ Partial Friend Class KASGE022
                     ep_ = (iBSDec(dtKASMAT.Rows(i)("KPREIS")) - iBSDec(dtKASMAT.Rows(i)("RAB_DM"))).ToString("###,###,##0.00")
                 End If
                 ' A percentage discount replaces any amount discount, and both are taken from
-                ' KPREIS alone. Example: KPREIS 20, RAB_DM 2, RAB_PRO 15 gives 20 - 20 * 15 / 100
-                ' = 17, not 18. This result is turned into text without the format string used
-                ' above.
+                ' KPREIS alone, as for the price taken into the device (L_ANZ). Example: KPREIS
+                ' 20, RAB_DM 2, RAB_PRO 15 gives 20 - 20 * 15 / 100 = 17,00, not 18. The result
+                ' uses the same format string as above.
                 If iBSDec(dtKASMAT.Rows(i)("RAB_PRO")) <> 0 Then
-                    ep_ = Math.Round(iBSDec(dtKASMAT.Rows(i)("KPREIS")) - ((iBSDec(dtKASMAT.Rows(i)("KPREIS")) * iBSDec(dtKASMAT.Rows(i)("RAB_PRO"))) / 100), 2, MidpointRounding.AwayFromZero)
+                    ep_ = Math.Round(iBSDec(dtKASMAT.Rows(i)("KPREIS")) - ((iBSDec(dtKASMAT.Rows(i)("KPREIS")) * iBSDec(dtKASMAT.Rows(i)("RAB_PRO"))) / 100), 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00")
                 End If
-                ' This text only matches when the current culture writes a comma as the decimal
-                ' separator. A price of zero then shows as an empty cell.
-                If ep_ = "0,00" Then
+                ' The zero text is formatted in the current culture. A price of zero then shows
+                ' as an empty cell.
+                If ep_ = 0D.ToString("###,###,##0.00") Then
                     ep_ = ""
                 End If
                 ' The values are added in column order: MNR, BEZ, EP_, ME_.
