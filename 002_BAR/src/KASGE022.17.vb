@@ -117,23 +117,18 @@ Partial Class KASGE022
             End If
 
             Dim Displ() As System.Windows.Forms.Screen = System.Windows.Forms.Screen.AllScreens
-            Dim ok As Boolean = True
+            Dim ok As Boolean = False
             Dim info As String = ""
             Dim Breite, Hoehe As Integer
 
-            ' A position counts as off-screen if it exceeds the width or height of any single
-            ' screen. Screen offsets are not taken into account, and negative positions never
-            ' fail. Example: X_POS = 2500 with a 1920-wide screen sets ok to False.
+            ' A position counts as on-screen unless it lies past the right or bottom edge of every
+            ' screen, screen offsets included. A window saved at -8,-8 (maximized) stays.
             For Each Screen As System.Windows.Forms.Screen In Displ
                 info &= Screen.DeviceName
                 Breite = Screen.Bounds.Width
                 Hoehe = Screen.Bounds.Height
-                If X_POS > Breite Then
-                    ok = False
-                    Exit For
-                End If
-                If Y_POS > Hoehe Then
-                    ok = False
+                If X_POS <= Screen.Bounds.Right AndAlso Y_POS <= Screen.Bounds.Bottom Then
+                    ok = True
                     Exit For
                 End If
             Next
@@ -268,18 +263,15 @@ Partial Class KASGE022
                 If sv = 0 Then sv = 380
                 SPLITTER_VER.SplitterDistance = sv
             Catch ex As Exception
+                ' An out-of-range splitter distance lands here and falls back to 380.
                 SPLITTER_VER.SplitterDistance = 380
-                ' An out-of-range splitter distance lands here. This Exit Sub leaves the whole
-                ' method, so the catalog lookups, the error message for a missing catalog and the
-                ' F-key colors below are all skipped.
-                Exit Sub
             End Try
             SPLITTER_VER.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
 
         Catch ex As Exception
-            ' Any failure while loading the preferences also ends the method silently. The catalog
-            ' settings below are then never loaded.
-            Exit Sub
+            ' A failure while loading the preferences is reported, and the catalog settings
+            ' below are still loaded.
+            Dim fehlerVG As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
             If Not cmdDB Is Nothing Then
                 cmdDB.Dispose()
