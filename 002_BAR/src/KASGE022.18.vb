@@ -464,8 +464,10 @@ Partial Friend Class KASGE022
             H_NUMMER.Value = iBSStr(GEANZ.ActiveRow.Cells("GNR").Value).Trim
             L_ANZ()
         Catch ex As Exception
-            H_NUMMER.Value = iBSStr(GEANZ.ActiveRow.Cells("GNR").Value).Trim
-            L_ANZ()
+            If GEANZ.ActiveRow IsNot Nothing Then
+                H_NUMMER.Value = iBSStr(GEANZ.ActiveRow.Cells("GNR").Value).Trim
+                L_ANZ()
+            End If
         End Try
     End Sub
 
@@ -476,8 +478,10 @@ Partial Friend Class KASGE022
             H_NUMMER.Value = iBSStr(GEANZ.ActiveRow.Cells("GNR").Value).Trim
             L_ANZ()
         Catch ex As Exception
-            H_NUMMER.Value = iBSStr(GEANZ.ActiveRow.Cells("GNR").Value).Trim
-            L_ANZ()
+            If GEANZ.ActiveRow IsNot Nothing Then
+                H_NUMMER.Value = iBSStr(GEANZ.ActiveRow.Cells("GNR").Value).Trim
+                L_ANZ()
+            End If
         End Try
 
     End Sub
