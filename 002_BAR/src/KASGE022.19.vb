@@ -105,6 +105,9 @@ Partial Class KASGE022
             End While
         Catch ex As System.Exception
             Dim db_Err = New GL.Fehlermeldung(New StackTrace, ex, False)
+            H_NUMMER.Value = iGERnr
+            L_ANZ()
+            Cursor.Current = Cursors.Arrow
             Exit Sub
         Finally
 
@@ -173,6 +176,7 @@ Partial Class KASGE022
                 System.Diagnostics.Process.Start("excel.exe", """" & dateiname_XL & """")
 
             Catch ex As Exception
+                Dim db_Err = New GL.Fehlermeldung(New StackTrace, ex, False)
             End Try
         End If
 
@@ -328,6 +332,7 @@ Partial Class KASGE022
                     BAR_Global.DollarStatus = 0
                     ASK()
                     ' This path leaves the sub before the status text and cursor are reset below.
+                    nichts_machen = False
                     Exit Sub
                 End Try
             End Try
