@@ -179,11 +179,11 @@ Partial Friend Class KASGE022
                 dtKASGER = New DataTable
                 dtKASGER.Clear()
                 daKASGER.Fill(dtKASGER)
-                ' The prompt appears only when more than one row in this company and catalogue
+                ' The prompt appears only when at least one other row in this company and catalogue
                 ' still carries the old material number.
-                If dtKASGER.Rows.Count > 1 Then
+                If dtKASGER.Rows.Count > 0 Then
                     ASKText = ""
-                    PutItemID(ASKText, "T0", "Soll die geänderte Materialnummer in alle '" & dtKASGER.Rows.Count - 1 & "' Geräte übernommen werden?")
+                    PutItemID(ASKText, "T0", "Soll die geänderte Materialnummer in alle '" & dtKASGER.Rows.Count & "' Geräte übernommen werden?")
                     PutItemID(ASKText, "T1", "")
                     PutItemID(ASKText, "T2", "")
                     PutItemID(ASKText, "T3", "")
@@ -212,12 +212,13 @@ Partial Friend Class KASGE022
                             ' gets the new one in a single statement.
                             cmdSql.CommandText = "UPDATE KASGER SET MA_GRU = ? WHERE FIRMA = ? AND KATALOG = ? AND MA_GRU = ?"
                             cmdSql.Parameters.Add("MA_GRU", OdbcType.Char).Value = GL.iBSStr(MA_GRU.Value).Trim
-                            cmdSql.Parameters.Add("FIRMA", OdbcType.Int).Value = BAR_Global.PR_FIRMA
+                            cmdSql.Parameters.Add("FIRMA", OdbcType.Int).Value = BAR_Global.GE_FIRMA
                             cmdSql.Parameters.Add("KATALOG", OdbcType.Char).Value = DD_KAT.Value
                             cmdSql.Parameters.Add("MA_GRU", OdbcType.Char).Value = MA_GRU_ORG
                             cmdSql.CommandType = CommandType.Text
                             cmdSql.ExecuteNonQuery()
                         Catch ex As Exception
+                            Throw
 
                         Finally
                             cmdSql.Dispose()
@@ -264,11 +265,11 @@ Partial Friend Class KASGE022
                 dtKASGER = New DataTable
                 dtKASGER.Clear()
                 daKASGER.Fill(dtKASGER)
-                ' The prompt appears only when more than one row still carries the old labour
+                ' The prompt appears only when at least one other row still carries the old labour
                 ' number.
-                If dtKASGER.Rows.Count > 1 Then
+                If dtKASGER.Rows.Count > 0 Then
                     ASKText = ""
-                    PutItemID(ASKText, "T0", "Soll die geänderte Lohnstammnummer in alle '" & dtKASGER.Rows.Count - 1 & "' Geräte übernommen werden?")
+                    PutItemID(ASKText, "T0", "Soll die geänderte Lohnstammnummer in alle '" & dtKASGER.Rows.Count & "' Geräte übernommen werden?")
                     PutItemID(ASKText, "T1", "")
                     PutItemID(ASKText, "T2", "")
                     PutItemID(ASKText, "T3", "")
@@ -296,12 +297,13 @@ Partial Friend Class KASGE022
                             ' the new one.
                             cmdSql.CommandText = "UPDATE KASGER SET LO_GRU = ? WHERE FIRMA = ? AND KATALOG = ? AND LO_GRU = ?"
                             cmdSql.Parameters.Add("LO_GRU", OdbcType.Char).Value = GL.iBSStr(LO_GRU.Value).Trim
-                            cmdSql.Parameters.Add("FIRMA", OdbcType.Int).Value = BAR_Global.PR_FIRMA
+                            cmdSql.Parameters.Add("FIRMA", OdbcType.Int).Value = BAR_Global.GE_FIRMA
                             cmdSql.Parameters.Add("KATALOG", OdbcType.Char).Value = DD_KAT.Value
                             cmdSql.Parameters.Add("LO_GRU", OdbcType.Char).Value = LO_GRU_ORG
                             cmdSql.CommandType = CommandType.Text
                             cmdSql.ExecuteNonQuery()
                         Catch ex As Exception
+                            Throw
 
                         Finally
                             cmdSql.Dispose()
