@@ -169,7 +169,7 @@ Partial Class KASGE022
                 INFORead_Pfad = dtKAVOR.Rows(0).Item("DRVOR")    'Pfad als Variable
             End If
 
-            ' Any exception in this block is caught without a message and the window still opens.
+            ' Any exception in this block is reported and the window is not opened.
             ' PROGRAMM_INFO then keeps whatever value it had before.
             PROGRAMM_INFO = GL.iBSStr(GL.GetItemID(INFORead_Pfad, "INFO")).Trim  'String nur mit Pfad 
 
@@ -177,7 +177,9 @@ Partial Class KASGE022
             PROGRAMM_INFO = PROGRAMM_INFO & "\" & "022 Geräte" 'längerer String mit Pfad & Unterverzeichnis
 
         Catch ex As System.Exception
-
+            Dim st As New StackTrace(True)
+            Dim Fm As New GL.Fehlermeldung(st, ex, False)
+            Exit Sub
         Finally
             If KAVORRead IsNot Nothing Then KAVORRead.Dispose()
         End Try
@@ -563,6 +565,7 @@ Partial Class KASGE022
         daKASKAT.SelectCommand = KASKATRead
         dtKASKAT = New DataTable
         daKASKAT.Fill(dtKASKAT)
+        KASKATRead.Dispose()
         ' An unknown catalogue shows a message and sends focus back to this field.
         If dtKASKAT.Rows.Count = 0 Then
 
