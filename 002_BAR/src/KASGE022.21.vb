@@ -60,9 +60,9 @@ Partial Class KASGE022
 		End If
 
 		Katalog = CStr(DD_KAT.Value)
-		' A filled target catalog overrides the selected one; the uniqueness check and the
-		' inserted row both use this value.
-		If H_COPY_KAT.Value <> "" Then Katalog = H_COPY_KAT.Value
+		' In copy mode a filled target catalog overrides the selected one; the uniqueness check
+		' and the inserted row both use this value.
+		If H_COPY_KAT.Value <> "" And CB_LOE.Checked = False Then Katalog = H_COPY_KAT.Value
 
 		Dim cmDCH As New Odbc.OdbcCommand
 		cmDCH.Parameters.Clear()
@@ -91,7 +91,7 @@ Partial Class KASGE022
 
 			daKASGER.Fill(dtKASGER)
 
-			' Any existing row with the target number in the target catalog stops both copy and
+			' Any existing row with the target number in Katalog stops both copy and
 			' rename.
 			If dtKASGER.Rows.Count > 0 Then
 				ASKText = ""
@@ -116,6 +116,7 @@ Partial Class KASGE022
 
 		Catch E As Exception
 			Dim FF As New Fehlermeldung(New StackTrace, E, False, "")
+			Exit Sub
 		Finally
 
 		End Try
@@ -142,9 +143,11 @@ Partial Class KASGE022
 				cmDCH.CommandType = CommandType.Text
 
 				If cmDCH.ExecuteNonQuery = 0 Then
+					Throw New Exception("Das Gerät '" & H_NUMMER.Value & "' wurde nicht umbenannt!")
 				End If
 			Catch E As Exception
-
+				Dim FF As New Fehlermeldung(New StackTrace, E, False, "")
+				Exit Sub
 			Finally
 				If Not cmDCH Is Nothing Then cmDCH.Dispose()
 			End Try
@@ -211,6 +214,7 @@ Partial Class KASGE022
 					' Rows from Fill are unchanged, so Update writes only the one added row.
 					daKASGER.Update(dtKASGER)
 				Catch E As Exception
+					Dim FF As New Fehlermeldung(New StackTrace, E, False, "")
 					Exit Sub
 				End Try
 
@@ -333,13 +337,20 @@ Partial Class KASGE022
 
 	End Sub
 
+	Private FTAfxBold As System.Drawing.Font
+
+	Private Function L_FTAFX_BOLD() As System.Drawing.Font
+		If FTAfxBold Is Nothing Then FTAfxBold = New System.Drawing.Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+		Return FTAfxBold
+	End Function
+
 	''' <summary>
 	''' Hovering also moves the focus to the button; the other function buttons follow the same
 	''' pattern, and MouseLeave restores FTAbi and FTAf0.
 	''' </summary>
 	Private Sub F1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F1.MouseEnter
 		F1.ForeColor = FTAbs
-		F1.Font = New System.Drawing.Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+		F1.Font = L_FTAFX_BOLD()
 		F1.Focus()
 	End Sub
 
@@ -351,7 +362,7 @@ Partial Class KASGE022
 
 	Private Sub F2_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F2.MouseEnter
 		F2.ForeColor = FTAbs
-		F2.Font = New System.Drawing.Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+		F2.Font = L_FTAFX_BOLD()
 		F2.Focus()
 	End Sub
 
@@ -364,7 +375,7 @@ Partial Class KASGE022
 
 	Private Sub F5_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseEnter
 		F5.ForeColor = FTAbs
-		F5.Font = New System.Drawing.Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+		F5.Font = L_FTAFX_BOLD()
 		F5.Focus()
 	End Sub
 
@@ -376,7 +387,7 @@ Partial Class KASGE022
 
 	Private Sub F6_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F6.MouseEnter
 		F6.ForeColor = FTAbs
-		F6.Font = New System.Drawing.Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+		F6.Font = L_FTAFX_BOLD()
 		F6.Focus()
 	End Sub
 
@@ -388,7 +399,7 @@ Partial Class KASGE022
 
 	Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
 		F7.ForeColor = FTAbs
-		F7.Font = New System.Drawing.Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+		F7.Font = L_FTAFX_BOLD()
 		F7.Focus()
 	End Sub
 
@@ -400,7 +411,7 @@ Partial Class KASGE022
 
 	Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
 		F8.ForeColor = FTAbs
-		F8.Font = New System.Drawing.Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+		F8.Font = L_FTAFX_BOLD()
 		F8.Focus()
 	End Sub
 
@@ -412,7 +423,7 @@ Partial Class KASGE022
 
 	Private Sub F11_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F11.MouseEnter
 		F11.ForeColor = FTAbs
-		F11.Font = New System.Drawing.Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+		F11.Font = L_FTAFX_BOLD()
 		F11.Focus()
 	End Sub
 
@@ -425,7 +436,7 @@ Partial Class KASGE022
 
 	Private Sub F12_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F12.MouseEnter
 		F12.ForeColor = FTAbs
-		F12.Font = New System.Drawing.Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+		F12.Font = L_FTAFX_BOLD()
 		F12.Focus()
 	End Sub
 
@@ -464,10 +475,11 @@ Partial Class KASGE022
 
 			cmDCH.Parameters.Clear()
 
-			' This resets ADATUM on every row of KASGER, with no FIRMA, KATALOG or NUMMER
-			' condition, so all devices of all catalogs lose their date.
-			cmDCH.CommandText = "UPDATE KASGER SET ADATUM = ?"
+			' This resets ADATUM on every row of KASGER for the current FIRMA, with no KATALOG or
+			' NUMMER condition, so all devices of all its catalogs lose their date.
+			cmDCH.CommandText = "UPDATE KASGER SET ADATUM = ? WHERE FIRMA = ?"
 			cmDCH.Parameters.Add("ADATUM", Odbc.OdbcType.DateTime).Value = DBNull.Value
+			cmDCH.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = GE_FIRMA
 
 			cmDCH.CommandType = CommandType.Text
 			cmDCH.ExecuteNonQuery()
