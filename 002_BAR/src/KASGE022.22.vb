@@ -54,12 +54,12 @@ Partial Friend Class KASGE022
         Dim PD As System.Drawing.Printing.PrintDocument
         PD = New System.Drawing.Printing.PrintDocument
 
-        ' Meinen gewählten Drucker herausfinden (Ist der Erste in der Liste)
+        ' Meinen gewählten Drucker herausfinden (Standarddrucker, sonst der Erste in der Liste)
         Dim IP, S0 As String
-        S0 = ""
+        S0 = PD.PrinterSettings.PrinterName
 
         For Each IP In System.Drawing.Printing.PrinterSettings.InstalledPrinters
-            DD_DRU.Items.Add(IP)
+            If Not DD_DRU.Items.Contains(IP) Then DD_DRU.Items.Add(IP)
             If S0 = "" Then S0 = IP
         Next IP
 
@@ -146,8 +146,8 @@ Partial Friend Class KASGE022
 
         LB_BIS.Text = ""
         ' CInt makes this a numeric comparison. "9" to "10" passes, although as text "9" is
-        ' greater than "10". Text that is not a number makes CInt throw.
-        If CInt(GE_VON.Value) > CInt(GE_BIS.Value) Then
+        ' greater than "10". Text that is not a number skips the comparison.
+        If IsNumeric(GE_VON.Value) AndAlso IsNumeric(GE_BIS.Value) AndAlso CInt(GE_VON.Value) > CInt(GE_BIS.Value) Then
             ASKText = ""
             ' Only T0 and B0 are filled, so the message has one line and a single OK button.
             PutItemID(ASKText, "T0", "Die 'Von' Eingabe ist größer als die 'Bis' Eingabe!")
