@@ -105,6 +105,8 @@ Partial Friend Class KASGE022
                 DollarStatus = 0
                 Call ASK()
                 GE_VON.Focus()
+                B_FONT.Visible = True
+                F1.Visible = True
                 Exit Sub
             End If
 
@@ -231,6 +233,13 @@ Partial Friend Class KASGE022
         Catch ex As Exception
             Dim myST As New StackTrace()
             Dim F As New Fehlermeldung(myST, ex, False)
+            DruckenAktiv = False
+            Call L_PB_ANZ("AUS", 0)
+            Cursor.Current = Cursors.Default
+            PANEL_VOR.Visible = True
+            B_FONT.Visible = True
+            F1.Visible = True
+            Exit Sub
         Finally
             ' This also runs on the early return for an empty range.
             cmd.Dispose()
@@ -305,8 +314,9 @@ Partial Friend Class KASGE022
                                     System.Threading.Thread.Sleep(500)
                                     Exit For
                                 Else
-                                    ' Returning here, as at the other early exits, skips the lines
-                                    ' at the end that show B_FONT and F1 again.
+                                    ' B_FONT and F1 are shown again before returning here.
+                                    B_FONT.Visible = True
+                                    F1.Visible = True
                                     Exit Sub
                                 End If
 
@@ -354,6 +364,8 @@ Partial Friend Class KASGE022
             ' and log are skipped.
             If LLDesignerAufrufen Then 'Designer aufrufen und Vorlage editieren
                 Call L_LLDESIGNER("", _Vorlage)
+                B_FONT.Visible = True
+                F1.Visible = True
                 Exit Sub
             End If
 
@@ -382,6 +394,9 @@ Partial Friend Class KASGE022
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 Call ASK()
+                B_FONT.Visible = True
+                F1.Visible = True
+                Exit Sub
             Else
                 'Frage, ob die Datei weiterverarbeitet werden soll:
                 If CB_PDF.Checked And WORD_Aufruf Then
@@ -422,6 +437,9 @@ Partial Friend Class KASGE022
         Catch ex As Exception
             Dim myST As New StackTrace()
             Dim F As New Fehlermeldung(myST, ex, False)
+            B_FONT.Visible = True
+            F1.Visible = True
+            Exit Sub
         End Try
 
         ' The log is written only when AnzahlHinweise is above zero. It is reset to zero at the
