@@ -174,6 +174,7 @@ Partial Friend Class KASGE022
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim FM As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If sCMD IsNot Nothing Then
                 sCMD.Dispose()
@@ -194,10 +195,13 @@ Partial Friend Class KASGE022
             drNEU.Item("BEZ") = "????" & iBSStr(drNEU.Item("BEZ")).Trim
             dtKASGER.Rows.Add(drNEU)
             Try
-                ' If saving fails, the method ends without a message and without updating the
-                ' device list.
+                ' If saving fails, the error is reported, the new row is removed again and the
+                ' method ends without updating the device list.
                 daKASGER.Update(dtKASGER)
             Catch ex As Exception
+                Dim st As New StackTrace()
+                Dim FM As New Fehlermeldung(st, ex, False, "")
+                dtKASGER.Rows.Remove(drNEU)
                 Exit Sub
             End Try
         Catch ex As Exception
@@ -210,7 +214,7 @@ Partial Friend Class KASGE022
         Dim drNEUGER, drNEUGE As DataRow
         ' dtGER is kept in GNR order. A number greater than the last one is appended, otherwise it
         ' is inserted before the first greater GNR.
-        If dtGER.Rows(dtGER.Rows.Count - 1).Item("GNR") < H_NUMMER.Value Then
+        If dtGER.Rows.Count = 0 OrElse dtGER.Rows(dtGER.Rows.Count - 1).Item("GNR") < H_NUMMER.Value Then
             drNEUGER = dtGER.NewRow
             drNEUGER.Item("GNR") = iBSStr(H_NUMMER.Value).Trim
             drNEUGER.Item("BEZ") = "????"
