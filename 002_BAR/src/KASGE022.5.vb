@@ -70,6 +70,7 @@ Partial Class KASGE022
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 ASK()
+                Exit Sub
             End Try
         End Using
 
