@@ -356,6 +356,7 @@ Partial Friend Class KASGE022
             Dim st = New StackTrace(0)
             Dim fm As New Fehlermeldung(st, ex, False, "")
 
+            DollarStatus = -1
         Finally
             If Not cmdKASKOA Is Nothing Then
                 cmdKASKOA.Dispose()
@@ -424,6 +425,7 @@ Partial Friend Class KASGE022
             Dim st = New StackTrace(0)
             Dim fm As New Fehlermeldung(st, ex, False, "")
 
+            DollarStatus = -1
         Finally
             If Not cmdKASLON Is Nothing Then
                 cmdKASLON.Dispose()
@@ -492,6 +494,7 @@ Partial Friend Class KASGE022
             Dim st = New StackTrace(0)
             Dim fm As New Fehlermeldung(st, ex, False, "")
 
+            DollarStatus = -1
         Finally
             If Not cmdKASMAT Is Nothing Then
                 cmdKASMAT.Dispose()
