@@ -388,6 +388,10 @@ Partial Friend Class KASGE022
 
 		Catch ex As Exception
 
+			Dim st As New StackTrace()
+			Dim Fehler As New GL.Fehlermeldung(st, ex, False, "")
+			Exit Sub
+
 		Finally
 
 			If cmdX IsNot Nothing Then cmdX.Dispose()
