@@ -136,10 +136,10 @@ Partial Class KASGW006
 
             Try
                 cmdKASGEW.Connection = cnnPGMKAIBS
-                ' Materials are read by company TL_FIRMA and by goods group equal to this group
+                ' Materials are read by company MA_FIRMA and by goods group equal to this group
                 ' number.
                 cmdKASGEW.CommandText = "SELECT * FROM KASMAT WHERE FIRMA = ? AND WG = ?"
-                cmdKASGEW.Parameters.Add("FIRMA", OdbcType.Int).Value = BAR_Global.TL_FIRMA
+                cmdKASGEW.Parameters.Add("FIRMA", OdbcType.Int).Value = BAR_Global.MA_FIRMA
                 cmdKASGEW.Parameters.Add("WG", OdbcType.Char).Value = H_NUMMER.Value
                 cmdKASGEW.CommandType = CommandType.Text
 
@@ -203,7 +203,7 @@ Partial Class KASGW006
                 End If
 
             Catch ex As Exception
-
+                Dim MyFehler As New Fehlermeldung(New StackTrace(), ex, False, "")
             Finally
                 cmdKASGEW.Dispose()
             End Try
