@@ -125,7 +125,7 @@ Partial Class KASGW006
         Try
             Command.Connection = cnnPGMKAIBS
             Command.CommandText = "Select * FROM KASGEW WHERE FIRMA = ? And TYP = ? And NUMMER = ?"
-            Command.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = MA_FIRMA
+            Command.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = GW_FIRMA
             Command.Parameters.Add("TYP", Odbc.OdbcType.Char).Value = DD_TYP.Value
             Command.Parameters.Add("NUMMER", Odbc.OdbcType.Char).Value = _aka
             Command.CommandType = CommandType.Text
@@ -159,8 +159,10 @@ Partial Class KASGW006
             Try
                 daKASGEW.Update(dtKASGEW)
             Catch ex As Exception
-                ' If saving fails, the method leaves without a message, and neither the list nor
-                ' the display changes.
+                ' If saving fails, the error is reported and the unsaved row is removed again.
+                ' Neither the list nor the display changes.
+                dtKASGEW.Rows.Remove(row)
+                Dim NeueFehlermeldung As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
                 Exit Sub
             End Try
 
