@@ -70,6 +70,10 @@ Partial Friend Class KASGW006
                         dtKASGER = New DataTable
                         daKASGER.Fill(dtKASGER)
                     Catch Excep As Exception
+                        Dim MyTrace As New StackTrace
+                        Dim ausgabe As String = ""
+                        Dim Fehler As New Fehlermeldung(MyTrace, Excep, False, ausgabe)
+                        Exit Sub
                     End Try
                 End Using
             End With
@@ -150,6 +154,10 @@ Partial Friend Class KASGW006
 
 
                     Catch Excep As Exception
+                        Dim MyTrace As New StackTrace
+                        Dim ausgabe As String = ""
+                        Dim Fehler As New Fehlermeldung(MyTrace, Excep, False, ausgabe)
+                        Exit Sub
                     End Try
                 End Using
             End With
@@ -216,6 +224,10 @@ Partial Friend Class KASGW006
                         dtKASLON = New DataTable
                         daKASLON.Fill(dtKASLON)
                     Catch Excep As Exception
+                        Dim MyTrace As New StackTrace
+                        Dim ausgabe As String = ""
+                        Dim Fehler As New Fehlermeldung(MyTrace, Excep, False, ausgabe)
+                        Exit Sub
                     End Try
                 End Using
             End With
@@ -282,6 +294,10 @@ Partial Friend Class KASGW006
                         dtKASTL = New DataTable
                         daKASTL.Fill(dtKASTL)
                     Catch Excep As Exception
+                        Dim MyTrace As New StackTrace
+                        Dim ausgabe As String = ""
+                        Dim Fehler As New Fehlermeldung(MyTrace, Excep, False, ausgabe)
+                        Exit Sub
                     End Try
                 End Using
             End With
@@ -352,6 +368,7 @@ Partial Friend Class KASGW006
 
                 If ergebnis = 0 Then
                     'Irgendwie geht's nicht, aber sind ja nicht die Chefs.........
+                    Exit Sub
                 End If
             Catch EX4 As Exception
                 ASKText = ""
@@ -370,6 +387,7 @@ Partial Friend Class KASGW006
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 ASK()
+                Exit Sub
             End Try
         End Using
 
@@ -377,8 +395,8 @@ Partial Friend Class KASGW006
 
         F5.PerformClick()
 
-        ' Removes the deleted group from the grid without reloading it. The grid row is removed
-        ' even when ExecuteNonQuery affected no rows or failed.
+        ' Removes the deleted group from the grid without reloading it. The grid row is only
+        ' removed when ExecuteNonQuery succeeded and affected a row.
         Dim ROW As Infragistics.Win.UltraWinGrid.UltraGridRow
         For Each ROW In GWANZ.Rows
             If iBSStr(ROW.Cells("GNR").Value).Trim = SNR Then
@@ -467,9 +485,10 @@ Partial Friend Class KASGW006
 
             Dim SNR As String
             ' SNR is read from the row loaded before the query below replaces dtKASGEW, so it is
-            ' the previously loaded record's number, not the typed one, that goes to L_ANL_NEU.
-            ' Rows(0) throws if dtKASGEW is empty at this point.
-            SNR = CType(dtKASGEW.Rows(0)("NUMMER"), String).Trim
+            ' the previously loaded record, not the typed one, that L_ANL_NEU copies; with none
+            ' loaded (a type without entries) it copies the template "0".
+            SNR = "0"
+            If dtKASGEW.Rows.Count > 0 Then SNR = CType(dtKASGEW.Rows(0)("NUMMER"), String).Trim
 
             'Jetzt Anhand der NUMMER prüfen ob bereits vorhanden....
 

@@ -566,8 +566,9 @@ Partial Class KASGW006
         End If
 
         ' ALT_NR must be read before dtKASGEW is replaced below, because the new query overwrites
-        ' the current record. Rows(0) requires that a record is already loaded when this runs.
-        Dim ALT_NR As String = iBSStr(dtKASGEW.Rows(0).Item("NUMMER")).Trim
+        ' the current record. With no record loaded (a type without entries), template "0" is copied.
+        Dim ALT_NR As String = "0"
+        If dtKASGEW.Rows.Count > 0 Then ALT_NR = iBSStr(dtKASGEW.Rows(0).Item("NUMMER")).Trim
 
         Dim cmd As New OdbcCommand
         cmd.Parameters.Clear()
