@@ -205,7 +205,6 @@ Partial Class KASGW006
                 ' dialog throws.
                 Me.Enabled = False
                 PASUCH.ShowDialog()
-                PASUCH.Dispose()
 
             Catch ex As Exception
                 Dim st As New StackTrace()
@@ -213,6 +212,7 @@ Partial Class KASGW006
                 Exit Sub
             Finally
                 Me.Enabled = True
+                PASUCH.Dispose()
             End Try
             iBieter = DollarStatus
             DollarStatus = 0
