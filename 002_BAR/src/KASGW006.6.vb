@@ -539,9 +539,8 @@ Partial Friend Class KASGW006
             Try
                 H_NUMMER.Value = iBSStr(GWANZ.ActiveRow.Cells("GNR").Value).Trim
                 L_ANZ()
-            Catch
-                H_NUMMER.Value = iBSStr(GWANZ.ActiveRow.Cells("GNR").Value).Trim
-                L_ANZ()
+            Catch ex As Exception
+                Dim objFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
             End Try
 
 
