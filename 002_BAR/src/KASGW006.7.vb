@@ -160,13 +160,13 @@ Partial Class KASGW006
             Dim gr As String = ""
             Dim wi As Integer
             Dim hi As Integer
-            ' A saved position is kept only if it lies inside the width and height of every screen
-            ' checked. For example, with a 1920 wide first screen and X_POS 2000 the loop stops
+            ' A saved position is kept only if it lies inside the combined bounds of all screens.
+            ' For example, with X_POS beyond the right edge of the rightmost screen the loop stops
             ' and the window is reset to the standard size.
             For Each s As Screen In screens
                 gr = gr + s.DeviceName
-                wi = s.Bounds.Width
-                hi = s.Bounds.Height
+                wi = SystemInformation.VirtualScreen.Right
+                hi = SystemInformation.VirtualScreen.Bottom
                 If X_POS > wi Then
                     cs = False
                     Exit For
@@ -292,21 +292,37 @@ Partial Class KASGW006
                 ' which leads to the 550 fallback.
                 SPLITTER_VER.SplitterDistance = rsplitter
             Catch ex As Exception
-                SPLITTER_VER.SplitterDistance = 550
+                Try
+                    SPLITTER_VER.SplitterDistance = 550
+                Catch ex2 As Exception
+                End Try
 
-                ' Exit Sub still runs the Finally, but it skips the border style and the key and
-                ' field colours below. The same happens after the outer Catch.
-                Exit Sub
+                ' The border style and the key and field colours below are still applied.
             End Try
             SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
 
 
         Catch excp As Exception
-            Exit Sub
+            ASKText = ""
+            PutItemID(ASKText, "T0", "Fehler beim Lesen der Vorgaben")
+            PutItemID(ASKText, "T1", "")
+            PutItemID(ASKText, "T2", "")
+            PutItemID(ASKText, "T3", "")
+            PutItemID(ASKText, "T4", "")
+            PutItemID(ASKText, "T5", "")
+            PutItemID(ASKText, "B0", "OK")
+            PutItemID(ASKText, "B1", "")
+            PutItemID(ASKText, "B2", "")
+            PutItemID(ASKText, "B3", "")
+            PutItemID(ASKText, "B4", "")
+            PutItemID(ASKText, "B5", "")
+            PutItemID(ASKText, "BI", "F")
+            DollarStatus = 0
+            Call ASK()
         Finally
             If Not cmd_pgmvo Is Nothing Then cmd_pgmvo.Dispose()
         End Try
-        ' Applied only when the settings were loaded without an early exit.
+        ' Applied also when loading the settings failed.
         F7.ForeColor = F7_FARBE_V
         F7.BackColor = F7_FARBE_H
         F8.ForeColor = F8_FARBE_V
@@ -486,12 +502,12 @@ Partial Class KASGW006
     End Sub
 
     Private Sub L_ENDE()
-        ' Same order as in FormClosed: save first, then release the form and the connections.
+        ' Save first, release the connections, then close and release the form.
         Call L_SETZE_VG()
-        Me.Dispose()
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
         Me.Close()
+        Me.Dispose()
 
     End Sub
 
