@@ -179,7 +179,7 @@ Partial Class KASGW006
                 'Excel Datei öffnen
                 Process.Start("excel.exe", Chr(34) & strDateiExcel & Chr(34))
             Catch ex As Exception
-
+                Dim FEHLER As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             End Try
 
         End If
@@ -350,6 +350,11 @@ Partial Class KASGW006
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
+                    nichts_machen = False
+                    iBS_SetStatusText("")
+                    Refresh()
+                    Cursor.Current = Cursors.Arrow
+                    If tsm_SW.Checked Then L_HOLE_GW()
                     Return
                 End Try
             End Try
