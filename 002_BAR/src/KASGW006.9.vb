@@ -129,7 +129,7 @@ Partial Class KASGW006
     ''' </summary>
     Private Sub F1_MouseEnter(sender As Object, e As EventArgs) Handles F1.MouseEnter
         F1.ForeColor = FTAbs
-        F1.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F1.Font = FTAfett()
         F1.Focus()
     End Sub
     Private Sub F1_MouseLeave(sender As Object, e As EventArgs) Handles F1.MouseLeave
@@ -138,7 +138,7 @@ Partial Class KASGW006
     End Sub
     Private Sub F5_MouseEnter(sender As Object, e As EventArgs) Handles F5.MouseEnter
         F5.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = FTAfett()
         F5.Focus()
     End Sub
     Private Sub F5_MouseLeave(sender As Object, e As EventArgs) Handles F5.MouseLeave
@@ -147,7 +147,7 @@ Partial Class KASGW006
     End Sub
     Private Sub F6_MouseEnter(sender As Object, e As EventArgs) Handles F6.MouseEnter
         F6.ForeColor = FTAbs
-        F6.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F6.Font = FTAfett()
         F6.Focus()
     End Sub
     Private Sub F6_MouseLeave(sender As Object, e As EventArgs) Handles F6.MouseLeave
@@ -156,7 +156,7 @@ Partial Class KASGW006
     End Sub
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = FTAfett()
         F7.Focus()
     End Sub
     Private Sub F7_MouseLeave(sender As Object, e As EventArgs) Handles F7.MouseLeave
@@ -165,7 +165,7 @@ Partial Class KASGW006
     End Sub
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = FTAfett()
         F8.Focus()
     End Sub
     Private Sub F8_MouseLeave(sender As Object, e As EventArgs) Handles F8.MouseLeave
@@ -174,7 +174,7 @@ Partial Class KASGW006
     End Sub
     Private Sub F11_MouseEnter(sender As Object, e As EventArgs) Handles F11.MouseEnter
         F11.ForeColor = FTAbs
-        F11.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F11.Font = FTAfett()
         F11.Focus()
     End Sub
     Private Sub F11_MouseLeave(sender As Object, e As EventArgs) Handles F11.MouseLeave
@@ -183,11 +183,25 @@ Partial Class KASGW006
     End Sub
     Private Sub F12_MouseEnter(sender As Object, e As EventArgs) Handles F12.MouseEnter
         F12.ForeColor = FTAbs
-        F12.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F12.Font = FTAfett()
         F12.Focus()
     End Sub
     Private Sub F12_MouseLeave(sender As Object, e As EventArgs) Handles F12.MouseLeave
         F12.ForeColor = FTAbi
         F12.Font = FTAf0
+    End Sub
+
+    Private FTAfb As Font
+
+    Private Function FTAfett() As Font
+        If FTAfb Is Nothing Then FTAfb = New Font(FTAfx, 8, FontStyle.Bold)
+        Return FTAfb
+    End Function
+
+    Private Sub ME_FTAfb_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If FTAfb IsNot Nothing Then
+            FTAfb.Dispose()
+            FTAfb = Nothing
+        End If
     End Sub
 End Class
