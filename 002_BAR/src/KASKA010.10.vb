@@ -168,6 +168,9 @@ Partial Friend Class KASKA010
 
         Catch ex As Exception
             Dim f As New GL.Fehlermeldung(New Diagnostics.StackTrace, ex)
+            H_NUMMER.Value = s_save_NR
+            L_ANZ()
+            Cursor.Current = Cursors.Arrow
             Exit Sub
         End Try
 
@@ -229,11 +232,12 @@ Partial Friend Class KASKA010
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & s_Datei & "]")
                 ' The refresh paints the status text before the blocking export starts.
                 Me.Refresh()
-                ' Errors from the export or from starting Excel are caught without a message, and
+                ' Errors from the export or from starting Excel are reported, and
                 ' the PDF step still runs.
                 UltraGridExcelExporter.Export(DRANZ, s_Datei)
-                System.Diagnostics.Process.Start("excel.exe", s_Datei)
+                System.Diagnostics.Process.Start("excel.exe", """" & s_Datei & """")
             Catch ex As Exception
+                Dim f As New GL.Fehlermeldung(New Diagnostics.StackTrace, ex)
             End Try
 
         End If
@@ -336,7 +340,7 @@ Partial Friend Class KASKA010
             Catch ex As Exception
 
                 Try
-                    System.Diagnostics.Process.Start("AcroRd32.exe", s_pdf_Datei)
+                    System.Diagnostics.Process.Start("AcroRd32.exe", """" & s_pdf_Datei & """")
                     If WORD_Aufruf = True Then
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")

@@ -81,10 +81,12 @@ Partial Class KASLO024
             Try
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & EXCEL_NAM & "]")
                 Me.Refresh()
-                ' Errors from the export or from starting Excel are caught here without a message.
+                ' Errors from the export or from starting Excel are reported here.
                 UltraGridExcelExporter.Export(LOANZ, EXCEL_NAM)
                 System.Diagnostics.Process.Start("excel.exe", Chr(34) & EXCEL_NAM & Chr(34))
             Catch ex As Exception
+                Dim MyST As New StackTrace
+                Dim MyFE As New Fehlermeldung(MyST, ex, False, "")
             End Try
         End If
         If tsm_EXART_PDF.Checked = True Then
