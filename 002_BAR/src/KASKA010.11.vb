@@ -421,7 +421,8 @@ Partial Class KASKA010
             BAR_Global.PROGRAMM_INFO = Trim(GL.GLModule.iBSStr(GL.UFModule.GetItemID(DRVOR, "INFO"))) & "\010 Kostenarten"
 
         Catch ex As Exception
-
+            Dim fehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False)
+            Exit Sub
         Finally
             ' Runs on every path, including the Exit Sub above, so the command is always disposed.
             If Not cmdPGMKAIBS Is Nothing Then
