@@ -82,12 +82,19 @@ Partial Friend Class KASKA010
         Call L_HOLE_KA()
     End Sub
 
+    Private FTAfHover As System.Drawing.Font
+
+    Private Function HoverFont() As System.Drawing.Font
+        If FTAfHover Is Nothing Then FTAfHover = New System.Drawing.Font(FTAfx, 8.0, FontStyle.Bold)
+        Return FTAfHover
+    End Function
+
     ''' <summary>
     ''' Hover highlights a function button and gives it keyboard focus; MouseLeave restores the
     ''' FTAbi color and FTAf0 font. F5 to F12 follow the same pattern.
     ''' </summary>
     Private Sub F1_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles F1.MouseEnter
-        F1.ForeColor = FTAbs : F1.Font = New System.Drawing.Font(FTAfx, 8.0, FontStyle.Bold) : F1.Focus()
+        F1.ForeColor = FTAbs : F1.Font = HoverFont() : F1.Focus()
     End Sub
 
     Private Sub F1_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles F1.MouseLeave
@@ -95,7 +102,7 @@ Partial Friend Class KASKA010
     End Sub
 
     Private Sub F5_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles F5.MouseEnter
-        F5.ForeColor = FTAbs : F5.Font = New System.Drawing.Font(FTAfx, 8.0, FontStyle.Bold) : F5.Focus()
+        F5.ForeColor = FTAbs : F5.Font = HoverFont() : F5.Focus()
     End Sub
 
     Private Sub F5_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles F5.MouseLeave
@@ -103,7 +110,7 @@ Partial Friend Class KASKA010
     End Sub
 
     Private Sub F6_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles F6.MouseEnter
-        F6.ForeColor = FTAbs : F6.Font = New System.Drawing.Font(FTAfx, 8.0, FontStyle.Bold) : F6.Focus()
+        F6.ForeColor = FTAbs : F6.Font = HoverFont() : F6.Focus()
     End Sub
 
     Private Sub F6_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles F6.MouseLeave
@@ -111,7 +118,7 @@ Partial Friend Class KASKA010
     End Sub
 
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles F7.MouseEnter
-        F7.ForeColor = FTAbs : F7.Font = New System.Drawing.Font(FTAfx, 8.0, FontStyle.Bold) : F7.Focus()
+        F7.ForeColor = FTAbs : F7.Font = HoverFont() : F7.Focus()
     End Sub
 
     Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles F7.MouseLeave
@@ -119,7 +126,7 @@ Partial Friend Class KASKA010
     End Sub
 
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles F8.MouseEnter
-        F8.ForeColor = FTAbs : F8.Font = New System.Drawing.Font(FTAfx, 8.0, FontStyle.Bold) : F8.Focus()
+        F8.ForeColor = FTAbs : F8.Font = HoverFont() : F8.Focus()
     End Sub
 
     Private Sub F8_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles F8.MouseLeave
@@ -127,7 +134,7 @@ Partial Friend Class KASKA010
     End Sub
 
     Private Sub F11_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles F11.MouseEnter
-        F11.ForeColor = FTAbs : F11.Font = New System.Drawing.Font(FTAfx, 8.0, FontStyle.Bold) : F11.Focus()
+        F11.ForeColor = FTAbs : F11.Font = HoverFont() : F11.Focus()
     End Sub
 
     Private Sub F11_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles F11.MouseLeave
@@ -135,7 +142,7 @@ Partial Friend Class KASKA010
     End Sub
 
     Private Sub F12_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles F12.MouseEnter
-        F12.ForeColor = FTAbs : F12.Font = New System.Drawing.Font(FTAfx, 8.0, FontStyle.Bold) : F12.Focus()
+        F12.ForeColor = FTAbs : F12.Font = HoverFont() : F12.Focus()
     End Sub
 
     Private Sub F12_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles F12.MouseLeave
