@@ -168,7 +168,10 @@ Partial Friend Class KASKA010
                 Exit Sub
             End If
         Catch ex As Exception
-            ' After a load error, only the list display is refreshed before leaving.
+            ' After a load error, the error is reported and the list display is refreshed before leaving.
+            Dim st As StackTrace = New StackTrace
+
+            Dim MELDUNG As GL.Fehlermeldung = New GL.Fehlermeldung(st, ex, False)
             L_ANZ()
             Exit Sub
         Finally
