@@ -179,7 +179,7 @@ Partial Friend Class KASKA010
             LB_BGK_PRO.Visible = True
             ' A factor of 1 means no surcharge, so the label stays hidden. Example: BGK 1.10 gives
             ' 10.00 %.
-            LB_BGK_PRO.Text = (System.Math.Round(iBSDec(dtKASKOA.Rows(0)("BGK") - 1) * 100, 2, MidpointRounding.AwayFromZero)).ToString("##0.00") & " %"
+            LB_BGK_PRO.Text = (System.Math.Round((iBSDec(dtKASKOA.Rows(0)("BGK")) - 1) * 100, 2, MidpointRounding.AwayFromZero)).ToString("##0.00") & " %"
         End If
         'AGK%
         If iBSDec(dtKASKOA.Rows(0)("AGK")) - 1 = 0 Then
@@ -279,6 +279,7 @@ Partial Friend Class KASKA010
                 Try
                     daKASKOE.Update(dtKASKOE)
                 Catch ex As Exception
+                    Dim neuFehler1 As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
 
                     ' If the insert or the query fails, the sub ends here and the BEBU fields keep
                     ' their previous values.
@@ -286,6 +287,7 @@ Partial Friend Class KASKA010
                 End Try
             End If
         Catch ex As Exception
+            Dim neuFehler1 As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             Exit Sub
         Finally
             If Command IsNot Nothing Then Command.Dispose()
