@@ -12,6 +12,7 @@ Partial Friend Class KASKA010
     ''' source; otherwise the cost type _aka is copied under the number in H_NUMMER.
     ''' </summary>
     Public Sub L_ANL_NEU(ByVal _aka As String)
+        Dim bStandard As Boolean = (iBSStr(_aka).Trim = "")
         If iBSStr(_aka).Trim = "" Then
             Try
                 Dim cRow As DataRow
@@ -82,31 +83,35 @@ Partial Friend Class KASKA010
             End With
         Catch ex As Exception
             Dim ff As New Fehlermeldung(New StackTrace, ex)
+            Exit Sub
         Finally
             If cmA IsNot Nothing Then cmA.Dispose()
         End Try
-        row = dtKASKOA.Rows(0)
-        rowTMP = dtKASKOA.NewRow
-        ' Every column of the source row is copied and only NUMMER is replaced afterwards.
-        For Each C As DataColumn In dtKASKOA.Columns
-            rowTMP(C.ColumnName) = row(C.ColumnName)
-        Next
-        Try
-            rowTMP("NUMMER") = H_NUMMER.Value
-            dtKASKOA.Rows.Add(rowTMP)
+        If Not bStandard Then
+            row = dtKASKOA.Rows(0)
+            rowTMP = dtKASKOA.NewRow
+            ' Every column of the source row is copied and only NUMMER is replaced afterwards.
+            For Each C As DataColumn In dtKASKOA.Columns
+                rowTMP(C.ColumnName) = row(C.ColumnName)
+            Next
             Try
-                ' An error from this Update is discarded, and the method continues with the
-                ' account assignments.
-                daKASKOA.Update(dtKASKOA)
+                rowTMP("NUMMER") = H_NUMMER.Value
+                dtKASKOA.Rows.Add(rowTMP)
+                Try
+                    ' An error from this Update is reported and the account assignments are not
+                    ' copied.
+                    daKASKOA.Update(dtKASKOA)
+                Catch ex As Exception
+                    Dim ff As New Fehlermeldung(New StackTrace, ex)
+                    Exit Sub
+                End Try
             Catch ex As Exception
+                Dim ff As New Fehlermeldung(New StackTrace, ex)
+                Exit Sub
+            Finally
 
             End Try
-        Catch ex As Exception
-            Dim ff As New Fehlermeldung(New StackTrace, ex)
-            Exit Sub
-        Finally
-
-        End Try
+        End If
 
         Dim cntKASKOE As Integer
         cntKASKOE = 0
@@ -129,6 +134,7 @@ Partial Friend Class KASKA010
         Catch ex As Exception
             ' The cost type row is already saved at this point; if its accounts cannot be read,
             ' the grid is refreshed and no accounts are copied.
+            Dim ff As New Fehlermeldung(New StackTrace, ex)
             L_ANZ()
             Exit Sub
         Finally
@@ -153,7 +159,7 @@ Partial Friend Class KASKA010
                 Try
                     daKASKOE.Update(dtKASKOE)
                 Catch ex As Exception
-
+                    Dim ff As New Fehlermeldung(New StackTrace, ex)
                 End Try
             Catch ex As Exception
                 Dim ff As New Fehlermeldung(New StackTrace, ex)
@@ -212,6 +218,7 @@ Partial Friend Class KASKA010
         If DollarStatus = 1 Then
 
         Else
+            Dim bGeloescht As Boolean = False
             Dim cmd As New Odbc.OdbcCommand
             Try
                 With cmd
@@ -226,6 +233,7 @@ Partial Friend Class KASKA010
                     If LS = 0 Then
 
                     End If
+                    bGeloescht = (LS > 0)
                 End With
             Catch ex As Exception
                 ASKText = ""
@@ -248,8 +256,9 @@ Partial Friend Class KASKA010
                 If cmd IsNot Nothing Then cmd.Dispose()
             End Try
 
-            ' The account rows are deleted even if deleting the cost type failed or removed
-            ' nothing.
+            ' The account rows are deleted only if deleting the cost type removed at least
+            ' one row.
+            If bGeloescht Then
             Dim cmdE As New Odbc.OdbcCommand
             Try
                 With cmdE
@@ -284,6 +293,7 @@ Partial Friend Class KASKA010
             Finally
                 If cmdE IsNot Nothing Then cmdE.Dispose()
             End Try
+            End If
 
             ' After deleting, the list is reloaded and focus goes back to the number field.
             L_HOLE_KA()

@@ -402,10 +402,11 @@ Partial Friend Class KASLO024
 
                     dtKASLON.Rows.Add(drNew)
                     Try
-                        ' A failed write ends the sub without a message, leaving dtLON and the
+                        ' A failed write is reported and ends the sub, leaving dtLON and the
                         ' grid unchanged.
                         Me.daKASLON.Update(dtKASLON)
                     Catch Exeption As Exception
+                        err = New GL.Fehlermeldung(New StackTrace, Exeption, False, "")
                         Exit Sub
                     End Try
 
