@@ -321,8 +321,8 @@ Partial Class KASKA010
 
             Case Keys.Up
 
-                ' Up from here goes to KBEZ, not back to FELD.
-                KBEZ.Focus()
+                ' Up from here goes back to FELD.
+                FELD.Focus()
 
             Case Keys.Right
 
