@@ -578,8 +578,8 @@ Partial Class KASKA010
         Try
             Dim band As Infragistics.Win.UltraWinGrid.UltraGridBand = e.Layout.Bands(0)
 
-            Me.KAANZ.DisplayLayout.Override.HotTrackCellAppearance.ForeColor = Color.DarkBlue
-            Me.KAANZ.DisplayLayout.Override.HotTrackCellAppearance.BackColor = Color.LightBlue
+            Me.KAART.DisplayLayout.Override.HotTrackCellAppearance.ForeColor = Color.DarkBlue
+            Me.KAART.DisplayLayout.Override.HotTrackCellAppearance.BackColor = Color.LightBlue
             band.ColHeadersVisible = True
 
             For Each ug As Infragistics.Win.UltraWinGrid.UltraGridColumn In band.Columns
