@@ -193,10 +193,14 @@ Partial Friend Class KASKA010
             If KAANZ.ActiveRow.Expanded Then
                 KAANZ.PerformAction(UltraGridAction.PrevCellByTab, False, False)
             Else
-                KAANZ.PerformAction(UltraGridAction.NextCellByTab, False, False)
-                KAANZ.PerformAction(UltraGridAction.BelowCell, False, False)
-                H_NUMMER.Value = GL.iBSStr(KAANZ.ActiveRow.Cells("NUMMER").Value).Trim
-                L_ANZ()
+                Try
+                    KAANZ.PerformAction(UltraGridAction.NextCellByTab, False, False)
+                    KAANZ.PerformAction(UltraGridAction.BelowCell, False, False)
+                    H_NUMMER.Value = GL.iBSStr(KAANZ.ActiveRow.Cells("NUMMER").Value).Trim
+                    L_ANZ()
+                Catch ex2 As Exception
+                    Dim Fehler As GL.Fehlermeldung = New GL.Fehlermeldung(New StackTrace(), ex2)
+                End Try
             End If
         End Try
     End Sub
