@@ -151,14 +151,15 @@ Partial Class KASKA010
             L_KASKOE()
         End Try
 
-        ' Errors here are swallowed, so the insert, update and delete commands of daKASKOE can
-        ' stay unset while the form still opens.
+        ' Errors here are reported and the form exits here, as for daKASKOA.
         Try
             cbKASKOE = New System.Data.Odbc.OdbcCommandBuilder(daKASKOE)
             daKASKOE.InsertCommand = cbKASKOE.GetInsertCommand(True)
             daKASKOE.UpdateCommand = cbKASKOE.GetUpdateCommand(True)
             daKASKOE.DeleteCommand = cbKASKOE.GetDeleteCommand(True)
         Catch ex As Exception
+            DB_ERR = New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+            Exit Sub
         End Try
 
         ' A new entry always starts with number "1".
