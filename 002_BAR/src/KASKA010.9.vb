@@ -175,7 +175,7 @@ Partial Class KASKA010
                 Dim bounds As Rectangle
                 Dim allScreens As Screen() = System.Windows.Forms.Screen.AllScreens
 
-                Dim all_in As Boolean = True
+                Dim all_in As Boolean = False
 
                 Dim allen As String = ""
                 Dim hoehe As Integer
@@ -185,19 +185,13 @@ Partial Class KASKA010
 
                     allen = allen & monitor.DeviceName
 
-                    breite = monitor.Bounds.Width
-                    hoehe = monitor.Bounds.Height
+                    breite = monitor.Bounds.Right
+                    hoehe = monitor.Bounds.Bottom
 
-                    ' Each monitor is checked only against its own width and height, not the
-                    ' combined desktop. For example, X_POS 2000 on any 1920-wide screen counts as
-                    ' outside and resets the layout.
-                    If X_POS > breite Then
-                        all_in = False
-                        Exit For
-                    End If
-
-                    If Y_POS > hoehe Then
-                        all_in = False
+                    ' The stored position counts as inside unless it is past the right or bottom
+                    ' edge of every monitor; only then is the layout reset.
+                    If X_POS <= breite AndAlso Y_POS <= hoehe Then
+                        all_in = True
                         Exit For
                     End If
 
