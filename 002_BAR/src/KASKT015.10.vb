@@ -86,6 +86,14 @@ Partial Class KASKT015
 
     End Sub
 
+    ' Bold hover font, created once and shared by all function buttons.
+    Private mHoverFont As Font
+
+    Private Function HoverFont() As Font
+        If mHoverFont Is Nothing Then mHoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        Return mHoverFont
+    End Function
+
     ''' <summary>
     ''' Every function button does the same on hover: bold text in the highlight colour, and
     ''' keyboard focus moves to it. MouseLeave restores the normal colour and font.
@@ -93,7 +101,7 @@ Partial Class KASKT015
     Private Sub F1_MouseEnter(sender As Object, e As EventArgs) Handles F1.MouseEnter
 
         F1.ForeColor = FTAbs
-        F1.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F1.Font = HoverFont()
         F1.Focus()
 
     End Sub
@@ -108,7 +116,7 @@ Partial Class KASKT015
     Private Sub F5_MouseEnter(sender As Object, e As EventArgs) Handles F5.MouseEnter
 
         F5.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = HoverFont()
         F5.Focus()
 
     End Sub
@@ -123,7 +131,7 @@ Partial Class KASKT015
     Private Sub F6_MouseEnter(sender As Object, e As EventArgs) Handles F6.MouseEnter
 
         F6.ForeColor = FTAbs
-        F6.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F6.Font = HoverFont()
         F6.Focus()
 
     End Sub
@@ -138,7 +146,7 @@ Partial Class KASKT015
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
 
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = HoverFont()
         F7.Focus()
 
     End Sub
@@ -153,7 +161,7 @@ Partial Class KASKT015
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
 
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = HoverFont()
         F8.Focus()
 
     End Sub
@@ -168,7 +176,7 @@ Partial Class KASKT015
     Private Sub F11_MouseEnter(sender As Object, e As EventArgs) Handles F11.MouseEnter
 
         F11.ForeColor = FTAbs
-        F11.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F11.Font = HoverFont()
         F11.Focus()
 
     End Sub
@@ -183,7 +191,7 @@ Partial Class KASKT015
     Private Sub F12_MouseEnter(sender As Object, e As EventArgs) Handles F12.MouseEnter
 
         F12.ForeColor = FTAbs
-        F12.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F12.Font = HoverFont()
         F12.Focus()
 
     End Sub
@@ -302,12 +310,15 @@ Partial Class KASKT015
             Exit Sub
         End If
 
+        Dim trnUM As OdbcTransaction = cnnPGMKAIBS.BeginTransaction()
+
         Using sqlITMCommand As New OdbcCommand
 
             Try
 
                 With sqlITMCommand
                     .Connection = cnnPGMKAIBS
+                    .Transaction = trnUM
                     .Parameters.Clear()
                     ' If DD_TYP is none of M, G, L or T, CommandText stays empty and
                     ' ExecuteNonQuery throws. The Catch then exits before KASKAT is touched.
@@ -333,8 +344,9 @@ Partial Class KASKT015
                 Dim myST As New StackTrace(True)
                 Dim myFM As New Fehlermeldung(myST, ex, False, "")
                 ' Each step exits on failure, so KASKAT.NUMMER changes only after the detail rows
-                ' were renamed. The statements run separately, so a failure in a later step leaves
-                ' the earlier updates in place.
+                ' were renamed. The statements share one transaction, so a failure in any step
+                ' rolls back the earlier updates.
+                trnUM.Rollback()
                 Exit Sub
             End Try
 
@@ -348,6 +360,7 @@ Partial Class KASKT015
 
                     With sqlITMCommand
                         .Connection = cnnPGMKAIBS
+                        .Transaction = trnUM
                         .Parameters.Clear()
                         .CommandText = "UPDATE KASEKT SET KATALOG = ? WHERE KATALOG = ?"
                         .Parameters.Add("KATALOG", OdbcType.Char).Value = tsm_UM_NEU.Text
@@ -359,6 +372,7 @@ Partial Class KASKT015
                 Catch ex As Exception
                     Dim myST As New StackTrace(True)
                     Dim myFM As New Fehlermeldung(myST, ex, False, "")
+                    trnUM.Rollback()
                     Exit Sub
                 End Try
 
@@ -371,6 +385,7 @@ Partial Class KASKT015
 
                 With sqlITMCommand
                     .Connection = cnnPGMKAIBS
+                    .Transaction = trnUM
                     .Parameters.Clear()
                     ' Runs last, after the detail tables, so the catalog entry is renamed only
                     ' after its rows were moved.
@@ -384,10 +399,13 @@ Partial Class KASKT015
             Catch ex As Exception
                 Dim myST As New StackTrace(True)
                 Dim myFM As New Fehlermeldung(myST, ex, False, "")
+                trnUM.Rollback()
                 Exit Sub
             End Try
 
         End Using
+
+        trnUM.Commit()
 
         ' The list is reloaded first, then the renamed catalog is shown, with L_ANZ run again for
         ' the new name.
