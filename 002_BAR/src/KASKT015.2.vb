@@ -74,6 +74,7 @@ Partial Friend Class KASKT015
         Catch ex As Exception
             Dim trace As New StackTrace
             Dim Fehler As New Fehlermeldung(trace, ex, False, "")
+            Exit Sub
         Finally
             befSQL.Dispose()
         End Try
