@@ -324,6 +324,9 @@ Partial Friend Class KASKT015
             Try
                 daKASKAT.Update(dtKASKAT)
             Catch ex As Exception
+                Dim st As New StackTrace(True)
+                Dim fm As New Fehlermeldung(st, ex, False)
+                dtKASKAT.Clear()
                 Exit Sub
             End Try
 
@@ -378,7 +381,9 @@ Partial Friend Class KASKT015
             Try
                 daKASKAT.Update(dtKASKAT)
             Catch ex As Exception
-
+                Dim st As New StackTrace(True)
+                Dim fm As New Fehlermeldung(st, ex, False)
+                newRow.AcceptChanges()
             End Try
 
         Catch ex As Exception
