@@ -39,6 +39,7 @@ Partial Class KASKT015
         If iBSStr(dtKASKAT.Rows(0).Item("TYP")).Trim() = "M" Then 'kann MA sein, nach Katalog löschen
 
             L_MA_PRUEF(kataNR)
+            If anz_kat < 0 Then Exit Sub
             If anz_kat > 0 Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "In dem Katalog")
@@ -59,15 +60,17 @@ Partial Class KASKT015
                 ' Cancelling here leaves the linked records and the catalog entry untouched,
                 ' because nothing has been deleted yet.
                 If DollarStatus = 1 Then Exit Sub
-                ' A failure inside this routine only shows a message and is not returned, so the
-                ' catalog entry below is still deleted.
+                ' A failure inside this routine shows a message and sets anz_kat to -1, so the
+                ' catalog entry below is then kept.
                 L_MA_LOESCH()
+                If anz_kat < 0 Then Exit Sub
             End If
         End If
 
         If iBSStr(dtKASKAT.Rows(0).Item("TYP")).Trim() = "G" Then 'kann Gerät sein, nach Katalog löschen
 
             L_GE_PRUEF(kataNR)
+            If anz_kat < 0 Then Exit Sub
             If anz_kat > 0 Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "In dem Katalog")
@@ -87,6 +90,7 @@ Partial Class KASKT015
                 ASK()
                 If DollarStatus = 1 Then Exit Sub
                 L_GE_LOESCH()
+                If anz_kat < 0 Then Exit Sub
             End If
         End If
 
@@ -94,6 +98,7 @@ Partial Class KASKT015
         If iBSStr(dtKASKAT.Rows(0).Item("TYP")).Trim() = "L" Then 'kann Lohn sein, nach Katalog-Nummer löschen
 
             L_LO_PRUEF(iBSStr(dtKASKAT.Rows(0).Item("NUMMER")).Trim())
+            If anz_kat < 0 Then Exit Sub
             If anz_kat > 0 Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "In dem Katalog")
@@ -113,12 +118,14 @@ Partial Class KASKT015
                 ASK()
                 If DollarStatus = 1 Then Exit Sub
                 L_LO_LOESCH()
+                If anz_kat < 0 Then Exit Sub
             End If
         End If
 
         If iBSStr(dtKASKAT.Rows(0).Item("TYP")).Trim() = "T" Then 'kann Teilliste sein, nach Katalog-Nummer löschen
 
             L_TL_PRUEF(iBSStr(dtKASKAT.Rows(0).Item("NUMMER")).Trim())
+            If anz_kat < 0 Then Exit Sub
             If anz_kat > 0 Then
 
                 ASKText = ""
@@ -139,6 +146,7 @@ Partial Class KASKT015
                 ASK()
                 If DollarStatus = 1 Then Exit Sub
                 L_TL_LOESCH()
+                If anz_kat < 0 Then Exit Sub
             End If
         End If
 
@@ -161,8 +169,8 @@ Partial Class KASKT015
 
         Catch ex As Exception
 
-            ' After this message the method carries on, so the grid row is still removed even when
-            ' the database delete failed.
+            ' After this message the method ends, so the grid row is kept when the database delete
+            ' failed.
             ASKText = ""
             PutItemID(ASKText, "T0", "Löschen fehlgeschlagen!")
             PutItemID(ASKText, "T1", "")
@@ -179,6 +187,7 @@ Partial Class KASKT015
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            Exit Sub
 
         Finally
 
@@ -243,9 +252,10 @@ Partial Class KASKT015
 
         Catch ex As Exception
 
-            ' The error goes to Fehlermeldung; anz_kat keeps the 0 set above.
+            ' The error goes to Fehlermeldung; anz_kat is set to -1 so the caller stops.
             Dim st As New StackTrace()
             Dim F As New Fehlermeldung(st, ex, False, "")
+            anz_kat = -1
 
         Finally
 
@@ -257,7 +267,7 @@ Partial Class KASKT015
 
     ''' <summary>
     ''' Deletes every KASMAT row for the catalog in row 0 of dtKASKAT, not for a passed number.
-    ''' Errors are shown to the user and not reported to the caller.
+    ''' Errors are shown to the user and reported to the caller by setting anz_kat to -1.
     ''' </summary>
     Private Sub L_MA_LOESCH()
 
@@ -292,6 +302,7 @@ Partial Class KASKT015
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            anz_kat = -1
 
         Finally
 
@@ -328,6 +339,7 @@ Partial Class KASKT015
 
             Dim st As New StackTrace()
             Dim F As New Fehlermeldung(st, ex, False, "")
+            anz_kat = -1
 
         Finally
 
@@ -373,6 +385,7 @@ Partial Class KASKT015
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            anz_kat = -1
 
         Finally
 
@@ -409,6 +422,7 @@ Partial Class KASKT015
 
             Dim st As New StackTrace()
             Dim F As New Fehlermeldung(st, ex, False, "")
+            anz_kat = -1
 
         Finally
 
@@ -454,6 +468,7 @@ Partial Class KASKT015
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            anz_kat = -1
 
         Finally
 
@@ -489,6 +504,7 @@ Partial Class KASKT015
 
             Dim st As New StackTrace()
             Dim F As New Fehlermeldung(st, ex, False, "")
+            anz_kat = -1
 
         Finally
 

@@ -49,6 +49,7 @@ Partial Friend Class KASKT015
             DollarStatus = 0
 
             ASK()
+            anz_kat = -1
         Finally
             If Not cmm Is Nothing Then
                 cmm.Dispose()
@@ -89,6 +90,7 @@ Partial Friend Class KASKT015
             DollarStatus = 0
 
             ASK()
+            anz_kat = -1
         Finally
             If Not cmm2 Is Nothing Then
                 cmm2.Dispose()
