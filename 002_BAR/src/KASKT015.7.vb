@@ -98,6 +98,8 @@ Partial Class KASKT015
                     DollarStatus = 0
                     ASK()
                     KTANZ.Hide()
+                    iBS_SetStatusText("")
+                    Refresh()
                     Exit Sub
                 End If
             Else
@@ -106,8 +108,8 @@ Partial Class KASKT015
                 ' and wrapped in "%" on both sides.
                 cmd.CommandText = "SELECT * FROM KASKAT WHERE FIRMA = ? AND (LOWER(NUMMER) LIKE ? OR LOWER(BEZ) LIKE ?) ORDER BY NUMMER"
                 cmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = KT_FIRMA
-                cmd.Parameters.Add("NUMMER", Odbc.OdbcType.Char).Value = "%" & SUEIN.Value & "%"
-                cmd.Parameters.Add("BEZ", Odbc.OdbcType.Char).Value = "%" & SUEIN.Value & "%"
+                cmd.Parameters.Add("NUMMER", Odbc.OdbcType.Char).Value = "%" & iBSStr(SUEIN.Value).ToLower & "%"
+                cmd.Parameters.Add("BEZ", Odbc.OdbcType.Char).Value = "%" & iBSStr(SUEIN.Value).ToLower & "%"
                 cmd.CommandType = CommandType.Text
                 daKASKAT.SelectCommand = cmd
                 dtKASKAT = New System.Data.DataTable
@@ -132,6 +134,8 @@ Partial Class KASKT015
                     PutItemID(ASKText, "BI", "I")
                     DollarStatus = 0
                     ASK()
+                    iBS_SetStatusText("")
+                    Refresh()
                     Exit Sub
                 End If
             End If
@@ -282,10 +286,9 @@ Partial Class KASKT015
                 H_NUMMER.Value = iBSStr(KTANZ.ActiveRow.Cells("KNR").Value).Trim
                 L_ANZ()
             Catch ex As Exception
-                ' The catch repeats the same two steps once. A second failure leaves this handler
-                ' unhandled.
-                H_NUMMER.Value = iBSStr(KTANZ.ActiveRow.Cells("KNR").Value).Trim
-                L_ANZ()
+                ' A failure is reported through the shared error message.
+                Dim st As New System.Diagnostics.StackTrace(True)
+                Dim Fehler As New Fehlermeldung(st, ex, False, "")
             End Try
             ' While a search is active, focus returns to SUEIN with the caret at the end, so
             ' typing continues the search term.
