@@ -158,24 +158,20 @@ Partial Friend Class KASKT015
             End If
 
             Dim mainscreen As Screen() = Screen.AllScreens
-            Dim alleInOrdnung As Boolean = True
+            Dim alleInOrdnung As Boolean = False
             Dim _Test As String = ""
             Dim B As Integer
             Dim H As Integer
 
-            ' Each screen's width and height are compared, not its position on the desktop; the
-            ' first screen that X_POS or Y_POS exceeds ends the loop and forces a reset to the
-            ' standard size.
+            ' Each screen's bounds on the desktop are tested; the position is valid unless it lies
+            ' past the right or bottom edge of every screen, which resets the form to the standard
+            ' size.
             For Each s As Screen In mainscreen
                 _Test &= s.DeviceName
                 B = s.Bounds.Width
                 H = s.Bounds.Height
-                If X_POS > B Then
-                    alleInOrdnung = False
-                    Exit For
-                End If
-                If Y_POS > H Then
-                    alleInOrdnung = False
+                If X_POS <= s.Bounds.Right AndAlso Y_POS <= s.Bounds.Bottom Then
+                    alleInOrdnung = True
                     Exit For
                 End If
 
@@ -374,10 +370,12 @@ Partial Friend Class KASKT015
 
             ' The location and size are stored even when maximized; on the next load MERKER_MAX
             ' wins and they are not applied.
-            PutItemID(_drvorKAVOR, "X_POS", Me.Location.X)
-            PutItemID(_drvorKAVOR, "Y_POS", Me.Location.Y)
-            PutItemID(_drvorKAVOR, "ME_X", Me.Width)
-            PutItemID(_drvorKAVOR, "ME_Y", Me.Height)
+            ' When minimized, the restore bounds are stored instead of the minimized position.
+            Dim _bounds As Rectangle = If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds, Me.Bounds)
+            PutItemID(_drvorKAVOR, "X_POS", _bounds.X)
+            PutItemID(_drvorKAVOR, "Y_POS", _bounds.Y)
+            PutItemID(_drvorKAVOR, "ME_X", _bounds.Width)
+            PutItemID(_drvorKAVOR, "ME_Y", _bounds.Height)
 
             Dim sp As Integer = 0
             sp = SPLITTER_VER.SplitterDistance
