@@ -320,6 +320,13 @@ Partial Friend Class KASKT015
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
+                    nichts_machen = False
+                    iBS_SetStatusText("")
+                    Refresh()
+                    Cursor.Current = Cursors.Arrow
+                    If tsm_SW.Checked Then
+                        L_HOLE_KT()
+                    End If
                     Exit Sub
                 End Try
             End Try
@@ -416,6 +423,9 @@ Partial Friend Class KASKT015
             PROGRAMM_INFO = iBSStr(GetItemID(TI, "INFO")).Trim & "\015 Kataloge"
 
         Catch ex As Exception
+            Dim ST As New StackTrace()
+            Dim FNR As New Fehlermeldung(ST, ex, False, "")
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
         End Try
