@@ -405,10 +405,13 @@ Partial Class KASKA010
                     PutItemID(DRVOR, "MERKER_MAX", "F")
                 End If
 
-                PutItemID(DRVOR, "X_POS", Me.Location.X)
-                PutItemID(DRVOR, "Y_POS", Me.Location.Y)
-                PutItemID(DRVOR, "ME_X", Me.Width)
-                PutItemID(DRVOR, "ME_Y", Me.Height)
+                ' A minimized form keeps the previously stored bounds.
+                If Me.WindowState <> FormWindowState.Minimized Then
+                    PutItemID(DRVOR, "X_POS", Me.Location.X)
+                    PutItemID(DRVOR, "Y_POS", Me.Location.Y)
+                    PutItemID(DRVOR, "ME_X", Me.Width)
+                    PutItemID(DRVOR, "ME_Y", Me.Height)
+                End If
 
                 Dim rsplitter As Integer = 0
 

@@ -8,8 +8,8 @@ Partial Friend Class KASLO024
 
     ''' <summary>
     ''' Loads this user's stored settings for the form, creating a defaults row on first use, then
-    ''' loads the user's LKA and KATALOG catalog values. Each failure exits early and leaves the
-    ''' later steps undone.
+    ''' loads the user's LKA and KATALOG catalog values. A failure reading the settings row is
+    ''' reported and loading continues; other failures exit early and leave the later steps undone.
     ''' </summary>
     Private Sub L_HOLE_VG()
 
@@ -123,26 +123,19 @@ Partial Friend Class KASLO024
 
             End If
 
-            ' Each stored coordinate is compared with every screen's own width and height, not
-            ' with where that screen sits. With two 1920-wide screens, X_POS 2500 fails at the
-            ' first screen and the window is normalised.
+            ' Each stored coordinate is compared with every screen's right and bottom edge. The
+            ' position counts as visible if it lies within the edges of any screen.
             Dim screens As Screen() = Screen.AllScreens
-            Dim HScreen As Boolean = True
+            Dim HScreen As Boolean = False
             HName = ""
             For Each screen In screens
                 HName += screen.DeviceName
 
-                I2 = screen.Bounds.Width
-                I1 = screen.Bounds.Height
+                I2 = screen.Bounds.Right
+                I1 = screen.Bounds.Bottom
 
-                If X_POS > I2 Then
-                    HScreen = False
-                    Exit For
-                End If
-
-                If Y_POS > I1 Then
-                    HScreen = False
-                    Exit For
+                If X_POS <= I2 AndAlso Y_POS <= I1 Then
+                    HScreen = True
                 End If
 
             Next screen
@@ -280,9 +273,10 @@ Partial Friend Class KASLO024
             SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
 
         Catch ex As Exception
-            ' Any failure above ends the method here, so KAUSER, the catalog and the field colours
-            ' are never loaded.
-            Exit Sub
+            ' Any failure above is reported and loading continues with KAUSER, the catalog and the
+            ' field colours.
+            Dim errTrace As New StackTrace
+            Dim errMessage As New Fehlermeldung(errTrace, ex, False, "")
         Finally
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
         End Try
@@ -340,11 +334,12 @@ Partial Friend Class KASLO024
         Catch ex As Exception
         End Try
 
-        Dim K_Merker As String
+        Dim K_Merker As String = ""
 
-        ' This line sits outside any Try, so a user without a KAUSER row throws to the caller
-        ' here.
-        K_Merker = iBSStr(dtKAUSER.Rows(0).Item("KATALOG")).Trim
+        ' A user without a KAUSER row falls back to catalog "1" like an empty KATALOG.
+        If dtKAUSER.Rows.Count > 0 Then
+            K_Merker = iBSStr(dtKAUSER.Rows(0).Item("KATALOG")).Trim
+        End If
         If K_Merker = "" Then
             K_Merker = "1"
         End If
@@ -450,11 +445,13 @@ Partial Friend Class KASLO024
             End If
 
             ' These record the current bounds even when maximized. On load they are used only when
-            ' MERKER_MAX is F.
-            PutItemID(DR_KAVOR, "X_POS", CStr(Me.Location.X))
-            PutItemID(DR_KAVOR, "Y_POS", CStr(Me.Location.Y))
-            PutItemID(DR_KAVOR, "ME_X", CStr(Me.Width))
-            PutItemID(DR_KAVOR, "ME_Y", CStr(Me.Height))
+            ' MERKER_MAX is F. A minimized form keeps the previously stored bounds.
+            If Me.WindowState <> FormWindowState.Minimized Then
+                PutItemID(DR_KAVOR, "X_POS", CStr(Me.Location.X))
+                PutItemID(DR_KAVOR, "Y_POS", CStr(Me.Location.Y))
+                PutItemID(DR_KAVOR, "ME_X", CStr(Me.Width))
+                PutItemID(DR_KAVOR, "ME_Y", CStr(Me.Height))
+            End If
 
             Dim Merker_H As Integer = 0
 
