@@ -330,8 +330,10 @@ Partial Class KASLO024
             H_NUMMER.Value = GL.GLModule.iBSStr(LOANZ.ActiveRow.Cells("LNR").Value).Trim
             L_ANZ()
         Catch ex As Exception
-            H_NUMMER.Value = GL.GLModule.iBSStr(LOANZ.ActiveRow.Cells("LNR").Value).Trim
-            L_ANZ()
+            If LOANZ.ActiveRow IsNot Nothing Then
+                H_NUMMER.Value = GL.GLModule.iBSStr(LOANZ.ActiveRow.Cells("LNR").Value).Trim
+                L_ANZ()
+            End If
         End Try
     End Sub
 
@@ -341,8 +343,10 @@ Partial Class KASLO024
             H_NUMMER.Value = GL.GLModule.iBSStr(LOANZ.ActiveRow.Cells("LNR").Value).Trim
             L_ANZ()
         Catch ex As Exception
-            H_NUMMER.Value = GL.GLModule.iBSStr(LOANZ.ActiveRow.Cells("LNR").Value).Trim
-            L_ANZ()
+            If LOANZ.ActiveRow IsNot Nothing Then
+                H_NUMMER.Value = GL.GLModule.iBSStr(LOANZ.ActiveRow.Cells("LNR").Value).Trim
+                L_ANZ()
+            End If
         End Try
     End Sub
 
