@@ -76,6 +76,9 @@ Partial Class KASLO024
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 ASK()
+                If tsm_SW.Checked = True Then
+                    L_HOLE_LO()
+                End If
                 Exit Sub
             End Try
             Try
@@ -112,6 +115,9 @@ Partial Class KASLO024
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 ASK()
+                If tsm_SW.Checked = True Then
+                    L_HOLE_LO()
+                End If
                 Exit Sub
             End Try
 
@@ -228,8 +234,12 @@ Partial Class KASLO024
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    ' Leaving here skips the cursor, status and reload steps at the end of the
+                    ' Leaving here skips the cursor and status steps at the end of the
                     ' method.
+                    nichts_machen = False
+                    If tsm_SW.Checked = True Then
+                        L_HOLE_LO()
+                    End If
                     Exit Sub
                 End Try
             End Try
@@ -366,6 +376,9 @@ Partial Class KASLO024
                 PROGRAMM_INFO = iBSStr(GetItemID(DRVOR, "INFO")).Trim & "\" & "024 Lohngruppen"
             End If
         Catch ex As Exception
+            Dim MyST As New StackTrace
+            Dim MyFE As New Fehlermeldung(MyST, ex, False, "")
+            Exit Sub
         Finally
             If Not CMD_SEL Is Nothing Then CMD_SEL.Dispose()
         End Try
