@@ -229,6 +229,12 @@ Partial Class KASLO024
 
         Catch ex As Exception
             Dim FM As New Fehlermeldung(New StackTrace, ex, False)
+            DruckenAktiv = False
+            L_PB_ANZ("AUS", 0)
+            Me.PANEL_VOR.Visible = True
+            System.Windows.Forms.Cursor.Current = Cursors.Default
+            Me.iBS_SetStatusText("")
+            Exit Sub
         Finally
             If Not (cmdLO Is Nothing) Then cmdLO.Dispose()
         End Try
