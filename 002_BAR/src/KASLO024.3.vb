@@ -64,8 +64,8 @@ Partial Friend Class KASLO024
                 Dim myPerson As Integer = CMD.ExecuteNonQuery()
 
             Catch ex As Exception
-                ' Execution continues after this message, so the grid steps below run whether or
-                ' not the DELETE succeeded.
+                ' The method ends after this message, so the grid steps below run only when the
+                ' DELETE succeeded.
                 ASKText = ""
 
                 PutItemID(ASKText, "T0", "Löschen fehlgeschlagen !")
@@ -86,6 +86,7 @@ Partial Friend Class KASLO024
 
                 DollarStatus = 0
                 ASK()
+                Exit Sub
             End Try
         End Using
         '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
