@@ -107,6 +107,8 @@ Partial Friend Class KASLO024
             End If
 
         Catch ex As Exception
+            Dim FMeld As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Exit Sub
         Finally
             cmd011.Dispose()
         End Try
