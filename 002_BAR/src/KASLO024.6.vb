@@ -100,7 +100,8 @@ Partial Class KASLO024
 				' skipped level. This relies on the rows arriving in number order.
 				If S0 <> "" Then
 					If irowold = 2 Then
-						Table2.Rows.Add(S3, S2, S1 & "." & S1, "Fehlstufe")
+						Table2.Rows.Add(S3, S2, S3 & "." & S2, "Fehlstufe")
+						Table1.Rows.Add(S3, S2, S1, S3 & "." & S2, "Fehlstufe")
 					End If
 					If irowold = 1 Then
 						Table1.Rows.Add(S3, S2, S1, S3 & "." & S2, "Fehlstufe")
