@@ -262,8 +262,8 @@ Partial Friend Class KASLO024
         ' on.
         StartMerker = True
         L_HOLE_LO()
-        ' L_HOLE_LO leaves dtLON and the grid from the previous catalogue when the new one has no
-        ' items. In that case nothing else is updated here.
+        ' L_HOLE_LO empties dtLON and the grid when the new catalogue has no items. In that case
+        ' nothing else is updated here.
         If dtKASLON.Rows.Count = 0 Then
             StartMerker = False
             H_NUMMER.Focus()
@@ -380,9 +380,10 @@ Partial Friend Class KASLO024
             dtKASLON.Clear()
             daKASLON.Fill(dtKASLON)
 
-            ' Returns before ma_1, dtLON and the grid are touched, so callers must check
+            ' Empties dtLON and the grid, then returns before ma_1 is touched, so callers must check
             ' dtKASLON.Rows.Count themselves.
             If dtKASLON.Rows.Count = 0 Then
+                If dtLON IsNot Nothing Then dtLON.Clear()
                 Exit Sub
             End If
 
@@ -476,14 +477,14 @@ Partial Friend Class KASLO024
                 LOANZ.PerformAction(CType(33, UltraGridAction), False, False)
                 e.Handled = True
             Case Keys.Enter
-                ' The catch repeats the same two steps once. An exception raised there is not
-                ' caught inside this handler.
+                ' Without an active row nothing is loaded. Errors are reported by the catch.
                 Try
-                    H_NUMMER.Value = iBSStr(LOANZ.ActiveRow.Cells("LNR").Value).Trim
-                    L_ANZ()
+                    If LOANZ.ActiveRow IsNot Nothing Then
+                        H_NUMMER.Value = iBSStr(LOANZ.ActiveRow.Cells("LNR").Value).Trim
+                        L_ANZ()
+                    End If
                 Catch exx As Exception
-                    H_NUMMER.Value = iBSStr(LOANZ.ActiveRow.Cells("LNR").Value).Trim
-                    L_ANZ()
+                    Dim neuerFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, exx, False)
                 End Try
                 e.Handled = True
             Case Keys.End
