@@ -384,6 +384,8 @@ Partial Friend Class KASLO024
             End If
 
         Catch ex As Exception
+            Dim neu As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdGEW Is Nothing Then cmdGEW.Dispose()
         End Try
