@@ -437,7 +437,10 @@ Partial Friend Class KASMA020
 
             End If
         Catch ex As Exception
-
+            If Not magru AndAlso Not matre Then
+                Dim st As New StackTrace(True)
+                Dim fm As New GL.Fehlermeldung(st, ex, False)
+            End If
         Finally
 
         End Try
