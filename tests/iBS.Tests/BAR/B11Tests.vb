@@ -214,6 +214,34 @@ Public Class B11Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '1' Artikel eingelesen."))
     End Sub
 
+    ' KASEU020: a column copied from a spreadsheet ends with a line break, and its text may begin
+    ' with a bracket; pasted into the one row, the text stays whole and is imported so.
+    <Fact>
+    Public Sub KASEU020_pasted_spreadsheet_text_keeps_its_first_character_and_its_row()
+        Ausfuehren("DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B11E'", "DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER = 'B11E'",
+                   "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11E', 'M', 'Importkatalog')",
+                   "UPDATE KAUSER SET KATALOG = 'B11E' WHERE BENUTZER = 'IBS'")
+        Dim l As New B03Tests.Lauf
+        Dim kopf = Sub(spalte As String, werte As String)
+                       Clipboard.SetText(werte)
+                       Dim grid As UltraGrid = CType(B03Tests.Teil(l.Offen("KASEU020"), "EXANZ"), UltraGrid)
+                       GetType(UltraGridColumn).GetMethod("ToggleSortFromHeader", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid.DisplayLayout.Bands(0).Columns(spalte), {False})
+                   End Sub
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASMA020"))
+        l.Dann(Sub() Klick(l.Offen("KASMA020"), "tsm_KASEU020"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASEU020"), "DD_KT").Value = "B11E"
+                   kopf("NR", "A-200")
+               End Sub)
+        l.Dann(Sub() kopf("KT", "(Sonder) Mörtel" & vbCrLf))
+        l.Dann(Sub() Klick(l.Offen("KASEU020"), "F8"))
+        l.Dann(Sub() l.Offen("KASEU020").Close())
+        l.Dann(Sub() l.Offen("KASMA020").Close())
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Assert.Equal("(Sonder) Mörtel", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT KBEZ FROM KASMAT WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = 'A-200'", "B11E").Rows(0)(0)))
+    End Sub
+
     ' KASSM025 (structure of the master data numbers), opened from KABPR111's menu: F8 refuses a
     ' material number whose upper levels have digits while the lowest has none, and otherwise
     ' stores the levels in the company-wide setting STAUF and closes.
@@ -524,6 +552,28 @@ Public Class B11Tests
         Assert.Equal(1, bk.Rows.Count)
         Assert.Equal("Rechnungen B11", CStr(bk.Rows(0)("BEZ")))
         Assert.Equal(1000, CInt(bk.Rows(0)("RNR")))
+    End Sub
+
+    ' KASBK008: a base number of ten digits, as the field allows, stays when Enter leaves the
+    ' field, and F8 stores it.
+    <Fact>
+    Public Sub KASBK008_ten_digit_base_number_is_saved()
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASBK008"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASBK008"), "H_JAHR").Value = "2026"
+                   B03Tests.Teil(l.Offen("KASBK008"), "H_BKR").Value = "8"
+                   Taste(B03Tests.Teil(l.Offen("KASBK008"), "H_BKR"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KASBK008"), "RNR"), Control).Focus())
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASBK008"), "RNR").Value = "3000000000"
+                   Taste(B03Tests.Teil(l.Offen("KASBK008"), "RNR"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KASBK008"), "F8"))
+        l.Dann(Sub() l.Offen("KASBK008").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(3000000000L, CLng(B03Tests.Abfrage(CnnKAIBS, "SELECT RNR FROM KASBKR WHERE FIRMA = 1 AND JAHR = ? AND BKR = ?", 2026, 8).Rows(0)(0)))
     End Sub
 
     ' KASGW006 (trades), opened from KABPR111's menu: a new number makes the trade, F8 stores
