@@ -576,6 +576,31 @@ Public Class B11Tests
         Assert.Equal(3000000000L, CLng(B03Tests.Abfrage(CnnKAIBS, "SELECT RNR FROM KASBKR WHERE FIRMA = 1 AND JAHR = ? AND BKR = ?", 2026, 8).Rows(0)(0)))
     End Sub
 
+    ' KASBK008: F12 on a range that holds one receipt names that one receipt in its second
+    ' question; "Trotzdem löschen" then removes the range.
+    <Fact>
+    Public Sub KASBK008_deleting_a_range_names_its_receipts()
+        Ausfuehren("DELETE FROM KASBKR WHERE FIRMA = 1 AND JAHR = 2026 AND BKR = 9", "DELETE FROM KABRKO WHERE FIRMA = 1 AND JAHR = 2026 AND BKR = 9",
+                   "INSERT INTO KASBKR (FIRMA, JAHR, BKR, RNR, BEZ, BEREICH) VALUES (1, 2026, 9, 0, 'Storno B11', 'B')",
+                   "INSERT INTO KABRKO (FIRMA, TYP, NUMMER, JAHR, BKR) VALUES (1, 'R', '1', 2026, 9)")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASBK008"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASBK008"), "H_JAHR").Value = "2026"
+                   B03Tests.Teil(l.Offen("KASBK008"), "H_BKR").Value = "9"
+                   Taste(B03Tests.Teil(l.Offen("KASBK008"), "H_BKR"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KASBK008"), "F8"))
+        l.Dann(Sub()
+                   l.Antwort = "F2"
+                   Klick(l.Offen("KASBK008"), "F12")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASBK008").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("In diesem Belegkreis sind '1' Rechnungen"))
+        Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ FROM KASBKR WHERE FIRMA = 1 AND JAHR = ? AND BKR = ?", 2026, 9).Rows.Count)
+    End Sub
+
     ' KASGW006 (trades), opened from KABPR111's menu: a new number makes the trade, F8 stores
     ' its name.
     <Fact>
