@@ -812,7 +812,7 @@ Public Class B02Tests
     End Sub
 
     ''' <summary>Eine Excel-Datei (xlsx) mit einem Blatt, jede Zeile aus Textzellen A, B, C ...</summary>
-    Private Shared Sub Mappe(datei As String, zeilen As String()())
+    Friend Shared Sub Mappe(datei As String, zeilen As String()())
         Dim blatt As New Text.StringBuilder("<?xml version=""1.0"" encoding=""UTF-8""?><worksheet xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><sheetData>")
         For z = 0 To zeilen.Length - 1
             blatt.Append("<row r=""" & (z + 1) & """>")

@@ -214,6 +214,33 @@ Public Class B11Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '1' Artikel eingelesen."))
     End Sub
 
+    ' KASEU020: the direct import (NEU_DIREKT) takes a workbook whose name ends in capitals and
+    ' writes its rows into the catalogue.
+    <Fact>
+    Public Sub KASEU020_imports_a_workbook_named_in_capitals()
+        Ausfuehren("DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B11E'", "DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER = 'B11E'",
+                   "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11E', 'M', 'Importkatalog')",
+                   "UPDATE KAUSER SET KATALOG = 'B11E' WHERE BENUTZER = 'IBS'")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "B11_IMPORT.XLSX")
+        B02Tests.Mappe(datei, New String()() {New String() {"X-1", "Kies"}})
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASMA020"))
+        l.Dann(Sub() Klick(l.Offen("KASMA020"), "tsm_KASEU020"))
+        l.Dann(Sub() Klick(l.Offen("KASEU020"), "NEU_DIREKT"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KASEU020")
+                   For Each w In {({"DD_KT", "B11E"}), ({"NEU_EIN", datei}), ({"NEU_SP1", "A"}), ({"NEU_SP2", "B"}), ({"NEU_ZVON", "1"}), ({"NEU_ZBIS", "1"})}
+                       B03Tests.Teil(f, w(0)).Value = w(1)
+                   Next
+                   Klick(f, "NEU_OK")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASEU020").Close())
+        l.Dann(Sub() l.Offen("KASMA020").Close())
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Assert.Equal("Kies", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT KBEZ FROM KASMAT WHERE FIRMA = 1 AND KATALOG = ? AND NUMMER = 'X-1'", "B11E").Rows(0)(0)))
+    End Sub
+
     ' KASEU020: a column copied from a spreadsheet ends with a line break, and its text may begin
     ' with a bracket; pasted into the one row, the text stays whole and is imported so.
     <Fact>
