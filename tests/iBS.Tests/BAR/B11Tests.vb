@@ -656,6 +656,24 @@ Public Class B11Tests
         Assert.Equal("A", CStr(fo.Rows(0)("VAR01")))
     End Sub
 
+    ' KASFO080's export (F11) lists each module with its main formula (HFO) and its second
+    ' formula (NFO).
+    <Fact>
+    Public Sub KASFO080_export_lists_the_second_formula()
+        Ausfuehren("DELETE FROM KASFOR", "INSERT INTO KASFOR (NUMMER, BEZ, HFOR, NFOR) VALUES ('1', 'Rechteck', 'A*B', 'A*B*H')")
+        Dim nfo As String = Nothing
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASFO080"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KASFO080")
+                   Klick(f, "F11")
+                   nfo = CStr(CType(B03Tests.Teil(f, "DRANZ"), UltraGrid).Rows(0).Cells("NFO").Value)
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("A*B*H", nfo)
+    End Sub
+
     ' KASSA012 (master data types), opened from KABPR111's menu: a new number makes the type,
     ' F8 stores its name.
     <Fact>
