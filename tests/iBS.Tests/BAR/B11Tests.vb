@@ -458,6 +458,60 @@ Public Class B11Tests
         Assert.Equal({"A"}, B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER FROM KASGER WHERE FIRMA = 1 AND KATALOG = 'B11G'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray)
     End Sub
 
+    ' KASGE022 on the user's catalogue B11G (entry A), switched by "Katalogwechsel" to the empty
+    ' catalogue B11E: the list empties, and a new number entered with Enter is then all it shows.
+    <Fact>
+    Public Sub KASGE022_first_equipment_of_an_empty_catalogue_is_listed_alone()
+        Kataloge()
+        Ausfuehren("DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER = 'B11E'", "DELETE FROM KASGER WHERE FIRMA = 1 AND KATALOG = 'B11E'",
+                   "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11E', 'G', 'Leer B11')")
+        Dim l As New B03Tests.Lauf
+        Dim gezeigt As New List(Of String)
+        Dim liste = Function() String.Join(" ", CType(B03Tests.Teil(l.Offen("KASGE022"), "GEANZ"), UltraGrid).Rows.Cast(Of UltraGridRow).Select(Function(r) CStr(r.Cells("GNR").Value)))
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASGE022"))
+        l.Dann(Sub()
+                   CType(B03Tests.Teil(l.Offen("KASGE022"), "tscb_KAT"), ToolStripComboBox).Text = "B11E-Leer B11"
+                   gezeigt.Add(liste())
+                   B03Tests.Teil(l.Offen("KASGE022"), "H_NUMMER").Value = "N"
+                   Taste(B03Tests.Teil(l.Offen("KASGE022"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   gezeigt.Add(liste())
+                   l.Offen("KASGE022").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Assert.Equal({"", "N"}, gezeigt.ToArray)
+    End Sub
+
+    ' KASGE022 on the user's catalogue, entries A and B both on material A: A's material changed to
+    ' B and saved with F8, the question answered "Ja", carries B over to the one other entry.
+    <Fact>
+    Public Sub KASGE022_changed_material_is_carried_over_to_the_one_other_equipment()
+        Kataloge()
+        Ausfuehren("INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, ME) VALUES (1, 'B11M', 'B', 'Kies', 't')",
+                   "INSERT INTO KASGER (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11G', 'B', 'Walze', 'Std')",
+                   "UPDATE KASGER SET MA_KAT = 'B11M', MA_GRU = 'A' WHERE FIRMA = 1 AND KATALOG = 'B11G'")
+        Dim l As New B03Tests.Lauf
+        Dim antwort As New Timer With {.Interval = 100}
+        AddHandler antwort.Tick, Sub() l.Antwort = If(CStr(B03Tests.Glob("ASKText")).Contains("übernommen werden?"), "F2", "F1")
+        antwort.Start()
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASGE022"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASGE022"), "H_NUMMER").Value = "A"
+                   Taste(B03Tests.Teil(l.Offen("KASGE022"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASGE022"), "MA_GRU").Value = "B"
+                   Klick(l.Offen("KASGE022"), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASGE022").Close())
+        l.Starte("KABPR111")
+        antwort.Dispose()
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Assert.Equal({"A B", "B B"}, B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER, MA_GRU FROM KASGER WHERE FIRMA = 1 AND KATALOG = 'B11G' ORDER BY NUMMER").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & " " & CStr(r(1)).Trim).ToArray)
+    End Sub
+
     ' KASLO024 (labour), opened from KABPR111's menu on the user's labour catalogue: a new number
     ' makes the entry, F8 stores its name, hours, cost type and unit.
     <Fact>
