@@ -512,6 +512,30 @@ Public Class B11Tests
         Assert.Equal({"A B", "B B"}, B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER, MA_GRU FROM KASGER WHERE FIRMA = 1 AND KATALOG = 'B11G' ORDER BY NUMMER").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & " " & CStr(r(1)).Trim).ToArray)
     End Sub
 
+    ' KASGE022 on the user's catalogue with the entries A and B: F11 opens the print panel on the
+    ' range A to B, and Enter in "Bis" moves on to the output options without an error.
+    <Fact>
+    Public Sub KASGE022_print_range_of_letter_numbers_is_taken()
+        Kataloge()
+        Ausfuehren("INSERT INTO KASGER (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11G', 'B', 'Walze', 'Std')")
+        Dim l As New B03Tests.Lauf
+        Dim fehler As String = Nothing
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASGE022"))
+        l.Dann(Sub() Klick(l.Offen("KASGE022"), "F11"))
+        l.Dann(Sub()
+                   Try
+                       CType(B03Tests.Teil(l.Offen("KASGE022"), "GE_BIS"), Control).Focus()
+                       Taste(B03Tests.Teil(l.Offen("KASGE022"), "GE_BIS"), Keys.Enter)
+                   Catch ex As Exception
+                       fehler = ex.GetBaseException.Message
+                   End Try
+                   l.Offen("KASGE022").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Assert.Null(fehler)
+    End Sub
+
     ' KASLO024 (labour), opened from KABPR111's menu on the user's labour catalogue: a new number
     ' makes the entry, F8 stores its name, hours, cost type and unit.
     <Fact>
