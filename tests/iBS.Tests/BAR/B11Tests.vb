@@ -716,6 +716,44 @@ Public Class B11Tests
         Assert.Equal("Dachdecker B11", CStr(gw.Rows(0)("BEZ1")))
     End Sub
 
+    ' KASGW006, the first goods group (type W, none in the sample), for a company whose part lists
+    ' come from another one (KASFIT TL_FIRMA, read at sign-on): its new rate, saved with F8 and
+    ' confirmed, goes to its materials (MA_FIRMA).
+    <Fact>
+    Public Sub KASGW006_new_rate_of_a_goods_group_goes_to_its_materials()
+        Ausfuehren("DELETE FROM KASGEW WHERE FIRMA = 1 AND TYP = 'W'", "DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B11W'",
+                   "INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, WG, RAB_PRO) VALUES (1, 'B11W', 'B11W', 'B11W', 0)")
+        Try
+            NeuerEintrag("KASGW006", "B11W", New Dictionary(Of String, Object) From {{"RAB_PRO", 7.5D}}, kopf:=New Dictionary(Of String, Object) From {{"DD_TYP", "W"}},
+                         nach:=Sub(f) B03Tests.Glob("TL_FIRMA") = 2)
+        Finally
+            ' The screen keeps the type last shown (KAVOR GRUPPE); the other tests start on P.
+            B03Tests.Glob("TL_FIRMA") = 1
+            Ausfuehren("DELETE FROM KAVOR WHERE PROGRAMM = 'KASGW006'")
+        End Try
+        Assert.Equal(7.5, CDbl(B03Tests.Abfrage(CnnKAIBS, "SELECT RAB_PRO FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B11W'").Rows(0)(0)))
+    End Sub
+
+    ' KASKT015 renaming a material catalogue (Funktionen, Umbenennen) to a name another one has:
+    ' the catalogue entry cannot take it, and its articles stay under the old name.
+    <Fact>
+    Public Sub KASKT015_renaming_to_a_taken_name_leaves_the_articles_in_place()
+        Kataloge()
+        Ausfuehren("DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER = 'B11R'", "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11R', 'M', 'Material 2')")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASKT015"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASKT015"), "tsm_UM_ALT").Text = "B11M"
+                   B03Tests.Teil(l.Offen("KASKT015"), "tsm_UM_NEU").Text = "B11R"
+                   Klick(l.Offen("KASKT015"), "tsm_UM")
+               End Sub)
+        l.Dann(Sub() l.Offen("KASKT015").Close())
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Assert.NotEmpty(l.Fehler)
+        Assert.Equal({"B11M"}, B03Tests.Abfrage(CnnKAIBS, "SELECT KATALOG FROM KASMAT WHERE FIRMA = 1 AND KATALOG IN ('B11M', 'B11R')").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
+    End Sub
+
     ' KASFO080 (formula modules), opened from KABPR111's menu on an empty formula table, as the
     ' sample has it: the first number entered with Enter makes the module (as a copy of the
     ' placeholder "0"), the cursor stands in its name, and F8 stores its name, formula and variable.
