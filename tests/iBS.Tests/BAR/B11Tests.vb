@@ -549,6 +549,29 @@ Public Class B11Tests
         Assert.Equal("m2", CStr(lo.Rows(0)("ME")))
     End Sub
 
+    ' KASLO024 switched in the toolbar's catalogue box to a labour catalogue without items: the
+    ' list empties instead of keeping the first catalogue's items.
+    <Fact>
+    Public Sub KASLO024_catalogue_without_items_shows_an_empty_list()
+        Kataloge()
+        Ausfuehren("DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER = 'B11E'", "DELETE FROM KASLON WHERE FIRMA = 1 AND KATALOG = 'B11E'",
+                   "INSERT INTO KASKAT (FIRMA, NUMMER, TYP, BEZ) VALUES (1, 'B11E', 'L', 'Leer B11')")
+        Dim l As New B03Tests.Lauf
+        Dim zeilen As New List(Of Integer)
+        Dim liste = Function() CType(B03Tests.Teil(l.Offen("KASLO024"), "LOANZ"), UltraGrid).Rows.Count
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASLO024"))
+        l.Dann(Sub()
+                   zeilen.Add(liste())
+                   Dim kat = CType(B03Tests.Teil(l.Offen("KASLO024"), "tscb_KAT"), ToolStripComboBox)
+                   kat.SelectedItem = kat.Items.Cast(Of Object).First(Function(i) CStr(i).StartsWith("B11E-"))
+               End Sub)
+        l.Dann(Sub() zeilen.Add(liste()))
+        l.Dann(Sub() l.Offen("KASLO024").Close())
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'", "DELETE FROM KASKAT WHERE FIRMA = 1 AND NUMMER = 'B11E'")
+        Assert.Equal({1, 0}, zeilen.ToArray)
+    End Sub
+
     ' KASMA020 (material), opened from KABPR111's menu on the user's material catalogue: a new
     ' number makes the article, F8 stores its name, price and the unit typed into ME and left with Tab.
     <Fact>
