@@ -572,6 +572,43 @@ Public Class B11Tests
         Assert.Equal({1, 0}, zeilen.ToArray)
     End Sub
 
+    ' KASLO024's tree (F2) on a three-level labour number structure (STAUF LO_ST3/2/1 = 1): a
+    ' position right after a top-level number ("1", "1234") hangs under stand-ins for both skipped
+    ' levels, the middle one labelled "1.2", and the tree is shown.
+    <Fact>
+    Public Sub KASLO024_tree_fills_both_levels_skipped_after_a_top_level_number()
+        Kataloge()
+        Dim vorher As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = ?", "STAUF", "ALLE")
+        Dim drvor As String = ""
+        For Each st In {"LO_ST3", "LO_ST2", "LO_ST1"}
+            GL.UFModule.PutItemID(drvor, st, "1")
+        Next
+        Dim stauf = Sub(wert As Object)
+                        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KAVOR WHERE PROGRAMM = 'STAUF' AND BENUTZER = 'ALLE'", cnn)
+                            cnn.Open()
+                            cmd.ExecuteNonQuery()
+                            cmd.CommandText = "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('STAUF', 'ALLE', ?)"
+                            cmd.Parameters.Add("DRVOR", OdbcType.VarChar).Value = wert
+                            If wert IsNot Nothing Then cmd.ExecuteNonQuery()
+                        End Using
+                    End Sub
+        stauf(drvor)
+        Ausfuehren("INSERT INTO KASLON (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11L', '1', 'Rohbau', ''), (1, 'B11L', '1234', 'Maurer', 'Std')")
+        Dim l As New B03Tests.Lauf
+        Dim baum As DataSet = Nothing
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASLO024"))
+        l.Dann(Sub() Klick(l.Offen("KASLO024"), "F2"))
+        l.Dann(Sub()
+                   baum = TryCast(CType(B03Tests.Teil(l.Offen("KASLO024"), "XXANZ"), UltraGrid).DataSource, DataSet)
+                   l.Offen("KASLO024").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        stauf(If(vorher.Rows.Count > 0, vorher.Rows(0)(0), Nothing))
+        Assert.Empty(l.Meldungen)
+        Assert.Equal("1.2", CStr(baum.Tables("st2").Rows(0)("TX")))
+    End Sub
+
     ' KASMA020 (material), opened from KABPR111's menu on the user's material catalogue: a new
     ' number makes the article, F8 stores its name, price and the unit typed into ME and left with Tab.
     <Fact>
