@@ -123,6 +123,52 @@ Public Class B07Tests
         End Using
     End Sub
 
+    ' KABKR215 copies the current project's sub-items into a position of another project: the
+    ' copies are numbered after the sub-items that the target position already holds.
+    <Fact>
+    Public Sub Copying_sub_items_into_another_project_numbers_them_after_the_targets()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT IN ('B07Q', 'B07R')")
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ) VALUES (1, 'B07Q', '01.0010', 1, 'Schalung')")
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ) VALUES (1, 'B07R', '02.0020', 1, 'Beton')")
+        End Using
+        Dim teil As Assembly = GetType(BAR.KABRK300).Assembly
+        BAR.AppVariable.cnnStrgKAIBS = CnnKAIBS
+        Dim glob As Type = teil.GetType("BAR.BAR_Global")
+        glob.GetField("PR_FIRMA", Alle).SetValue(Nothing, 1)
+        glob.GetField("PROJEKT_NR", Alle).SetValue(Nothing, "B07Q")
+        GL.iBSVariable.GLDLLVar.AufrufAusDienst = True ' a failed save goes to the log, not to a dialog
+
+        teil.GetType("BAR.KAS210").GetMethod("KAS210_KOPIERE_TL", Alle).Invoke(Nothing, New Object() {"B07Q", "01.0010", "B07R", "02.0020", "", True, False})
+
+        Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT NR, BEZ FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B07R' ORDER BY NR")
+        Assert.Equal({"1 Beton", "2 Schalung"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("NR")) & " " & CStr(r("BEZ"))).ToArray)
+    End Sub
+
+    ' KABNR220's recalculation resolves a formula's variables through KAS210.FOVAR: each name takes
+    ' its own value, also where it begins a longer name ("L*L1" with L 2 and L1 3 gives 6).
+    <Fact>
+    Public Sub Recalculation_replaces_each_variable_by_its_whole_name()
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABPOV WHERE FIRMA = 1 AND PROJEKT = 'B07F'")
+            Sql(cmd, "INSERT INTO KABPOV (FIRMA, PROJEKT, OZ, NUMMER, WERT) VALUES (1, 'B07F', '01.0010', 'L', 2), (1, 'B07F', '01.0010', 'L1', 3)")
+        End Using
+        Dim teil As Assembly = GetType(BAR.KABRK300).Assembly
+        BAR.AppVariable.cnnStrgKAIBS = CnnKAIBS
+        Dim glob As Type = teil.GetType("BAR.BAR_Global")
+        glob.GetField("PR_FIRMA", Alle).SetValue(Nothing, 1)
+        glob.GetField("PROJEKT_NR", Alle).SetValue(Nothing, "B07F")
+
+        Dim kabnr220 As Type = teil.GetType("BAR.KABNR220")
+        Using frm As Form = CType(Activator.CreateInstance(kabnr220), Form)
+            Dim args() As Object = {"01.0010", "L*L1", 0D}
+            kabnr220.GetMethod("L_FOVAR", Alle).Invoke(frm, args)
+            Assert.Equal(6D, CDec(args(2)))
+        End Using
+    End Sub
+
     ' A project of its own for the screens opened from KABPR111: a title and two positions of the
     ' project's position type 1, as KAS113 writes them (SCHUETTELN 0) (without positions the costing screens close
     ' at once).
