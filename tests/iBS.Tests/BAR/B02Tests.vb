@@ -917,4 +917,20 @@ Public Class B02Tests
         Assert.EndsWith("= 604", variante)
     End Sub
 
+    ' KAL600 loads the project's stored figures and calculates them before its company check. Figures
+    ' with hours but no crew (no head count, so no persons to spread the overhead over) leave the
+    ' overhead rate empty instead of dividing by zero, and the screen goes on to its refusal.
+    <Fact>
+    Public Sub KAL600_StundenOhneKolonne_RechnetOhneFehler()
+        Projekt()
+        Sql("DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B02T'")
+        Sql("INSERT INTO KABPRZ (FIRMA, PROJEKT, DATEN) VALUES (1, 'B02T', 'DB_B5_STD=160')")
+        Dim seit = CInt(B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT NVL(MAX(LFDNR), 0) FROM ADLOGBUCH").Rows(0)(0))
+        Dim s As New Sitzung(Function(t) "F1")
+        s.Starte("KAL600")
+        Sql("DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B02T'")
+        Assert.Empty(B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT LTEXT FROM ADLOGBUCH WHERE SPEZIAL_FUNKTION = 'FEHLER' AND LFDNR > ?", seit).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        Assert.Equal(1, s.Meldungen.Where(Function(m) m.Contains("keine Berechtigung oder die Berechtigung ist abgelaufen")).Count)
+    End Sub
+
 End Class
