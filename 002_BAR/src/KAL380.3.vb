@@ -149,6 +149,7 @@ Partial Public Class KAL380
                 DollarStatus = 0
 
                 ASK()
+                Exit Try
 
 
             Else
