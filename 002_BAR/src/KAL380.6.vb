@@ -1150,6 +1150,7 @@ Partial Public Class KAL380
                     vv_ms = vv_gp - vv_ep
 
                     vv_gs += vv_gp
+                    vv_ns += vv_ms
 
                     row = LLDRUCK.Tables("POSITION").NewRow()
                     row("Rechnungsnummer.Verteiler") = _renr & "." & verteiler_nr
@@ -1200,7 +1201,7 @@ Partial Public Class KAL380
                     row("Rechnungsnummer") = _renr
                     row("Verteiler") = verteiler_nr
                     row("GRUPPE") = "353"
-                    row("Bruttoabzug_Brutto") = vv_gp.ToString("###,###,##0.00")
+                    row("Bruttoabzug_Brutto") = vv_gs.ToString("###,###,##0.00")
                     row("Bruttoabzug_Anforderung") = gpb.ToString("###,###,##0.00")
                     row("Bruttoabzug_Anforderung_Dez") = gpb
                     LLDRUCK.Tables("POSITION").Rows.Add(row)
@@ -1577,25 +1578,30 @@ Gehe_Zu_Zahlungsbedingung:
 
         Next
 
-        ' The summary values are copied into the first RKOPF row so the layout can print them from
-        ' the header. A later row of the same group overwrites an earlier one, and errors are
-        ' ignored.
+        ' The summary values are copied into the RKOPF row of this number and copy so the layout
+        ' can print them from the header. A later row of the same group overwrites an earlier one,
+        ' and errors are ignored.
         Try
+            Dim kopf As DataRow = LLDRUCK.Tables("RKOPF").Rows(0)
+            For Each dr As DataRow In LLDRUCK.Tables("RKOPF").Rows
+                If iBSStr(dr.Item("Rechnungsnummer.Verteiler")) = _renr & "." & verteiler_nr Then kopf = dr : Exit For
+            Next
             For intPOS As Integer = 0 To LLDRUCK.Tables("POSITION").Rows.Count - 1
+                If iBSStr(LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Rechnungsnummer.Verteiler")) <> _renr & "." & verteiler_nr Then Continue For
                 If LLDRUCK.Tables("POSITION").Rows(intPOS).Item("GRUPPE") = "350" Then
-                    LLDRUCK.Tables("RKOPF").Rows(0).Item("399_Leistungsbeschreibung") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Leistungsbeschreibung")
-                    LLDRUCK.Tables("RKOPF").Rows(0).Item("399_Bruttoabzug_Vorhanden") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Bruttoabzug_Vorhanden")
-                    LLDRUCK.Tables("RKOPF").Rows(0).Item("399_Anforderung_Netto") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Anforderung_Netto")
+                    kopf.Item("399_Leistungsbeschreibung") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Leistungsbeschreibung")
+                    kopf.Item("399_Bruttoabzug_Vorhanden") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Bruttoabzug_Vorhanden")
+                    kopf.Item("399_Anforderung_Netto") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Anforderung_Netto")
                 ElseIf LLDRUCK.Tables("POSITION").Rows(intPOS).Item("GRUPPE") = "350M" Then
-                    LLDRUCK.Tables("RKOPF").Rows(0).Item("399_Anforderung_Mwst") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Anforderung_Mwst")
+                    kopf.Item("399_Anforderung_Mwst") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Anforderung_Mwst")
                 ElseIf LLDRUCK.Tables("POSITION").Rows(intPOS).Item("GRUPPE") = "350B" Then
-                    LLDRUCK.Tables("RKOPF").Rows(0).Item("399_Anforderung_Brutto") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Anforderung_Brutto")
+                    kopf.Item("399_Anforderung_Brutto") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Anforderung_Brutto")
                 ElseIf LLDRUCK.Tables("POSITION").Rows(intPOS).Item("GRUPPE") = "356" Then
-                    LLDRUCK.Tables("RKOPF").Rows(0).Item("399_Leistungsbeschreibung_P13") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Leistungsbeschreibung_P13")
+                    kopf.Item("399_Leistungsbeschreibung_P13") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Leistungsbeschreibung_P13")
                 ElseIf LLDRUCK.Tables("POSITION").Rows(intPOS).Item("GRUPPE") = "358" Then
-                    LLDRUCK.Tables("RKOPF").Rows(0).Item("399_Leistungsbeschreibung_P14") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Leistungsbeschreibung_P14")
+                    kopf.Item("399_Leistungsbeschreibung_P14") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Leistungsbeschreibung_P14")
                 ElseIf LLDRUCK.Tables("POSITION").Rows(intPOS).Item("GRUPPE") = "390" Then
-                    LLDRUCK.Tables("RKOPF").Rows(0).Item("399_Leistungsbeschreibung_Ende") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Leistungsbeschreibung")
+                    kopf.Item("399_Leistungsbeschreibung_Ende") = LLDRUCK.Tables("POSITION").Rows(intPOS).Item("Leistungsbeschreibung")
                 End If
             Next
         Catch ex As Exception
@@ -1692,9 +1698,11 @@ Gehe_Zu_Zahlungsbedingung:
                 dtKAVOR.Clear()
                 daKAVOR.Fill(dtKAVOR)
             Catch ex As Exception
-
+                Dim st As New StackTrace
+                Dim Fehler As New GL.Fehlermeldung(st, ex)
             End Try
 
+            If dtKAVOR.Rows.Count > 0 Then
 
             ' The builder needs the select command set just above; the update writes the raised
             ' counter back.
@@ -1759,6 +1767,8 @@ Gehe_Zu_Zahlungsbedingung:
                 End If
 
             Next
+
+            End If
 
         End If
 
@@ -2031,6 +2041,7 @@ Gehe_Zu_Zahlungsbedingung:
                                     PfadnameAnhang = iBSStr(dtKABRKO.Rows(0).Item("ANLAGE")).Trim
                                 End If
 
+                                Try
                                 If iBSStr(H_TYP.Value).Trim = "A" Then
                                     File.WriteAllText(PfadnameMail_Angebot, hini_muster.ToString, Encoding.UTF8)
                                     KASOUT.OUTMAIL(mail_adr, BAühAKÜTE, PfadnameMail_Angebot, PfadnameAnhang, BT_OUTLOOK.Text & " " & _renr, muSIK_LIED)
@@ -2038,12 +2049,14 @@ Gehe_Zu_Zahlungsbedingung:
                                     File.WriteAllText(PfadnameMail, hini_muster.ToString, Encoding.UTF8)
                                     KASOUT.OUTMAIL(mail_adr, BAühAKÜTE, PfadnameMail, PfadnameAnhang, BT_OUTLOOK.Text & " " & _renr, muSIK_LIED)
                                 End If
+                                Finally
                                 Threading.Thread.Sleep(123)
                                 If iBSStr(H_TYP.Value).Trim = "A" Then
                                     File.WriteAllText(PfadnameMail_Angebot, shinetext, Encoding.UTF8)
                                 Else
                                     File.WriteAllText(PfadnameMail, shinetext, Encoding.UTF8)
                                 End If
+                                End Try
 
                                 ' After OUTMAIL, the messages below show that 0 means success, -1
                                 ' a missing letter file, -2 a missing PDF and -3 a missing extra
@@ -2052,7 +2065,7 @@ Gehe_Zu_Zahlungsbedingung:
 
                                     drPROTO = dtPROTO.NewRow
                                     drPROTO.Item("TEXT") = "Übergabe nach Outlook: Rechnung|Angebot '" & _renr & "'-->" &
-                                                           "Konto '" & CStr(iBSInt(dtFIPERS.Rows(dtFIPERS.Rows.Count - 1).Item("KTO"))) & "'-->" &
+                                                           "Konto '" & CStr(iBSInt(ag_kundennummer)) & "'-->" &
                                                            "eMailadresse: '" & mail_adr
                                     dtPROTO.Rows.Add(drPROTO)
 
@@ -2326,9 +2339,10 @@ Gehe_Zu_Zahlungsbedingung:
             End If
 
 
+            Dim sWriter As StreamWriter = Nothing
+
             Try
 
-                Dim sWriter As StreamWriter
                 Dim str_Name As String = ""
 
                 str_Name = BAühAKÜTE & ".txt"
@@ -2388,6 +2402,8 @@ Gehe_Zu_Zahlungsbedingung:
                 Dim st As New StackTrace
                 Dim Fehler As New GL.Fehlermeldung(st, ex)
 
+            Finally
+                If sWriter IsNot Nothing Then sWriter.Close()
             End Try
 
 
