@@ -419,6 +419,47 @@ Public Class B08Tests
         Assert.Equal({nummern(0) & "/D", nummern(1) & "/N"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "/" & CStr(r(1)).Trim).ToArray)
     End Sub
 
+    ' KAL380 with "eMail" clicked lists each invoice's billing address from its customer (FIPERS
+    ' FAKT_E_MAIL): a customer without a FIPERS row gets none, not the address of the customer
+    ' listed before.
+    <Fact>
+    Public Sub Invoice_print_lists_no_mail_address_for_a_customer_without_one()
+        OhneEinstellungen()
+        Dim mail As New Dictionary(Of String, String), nummern As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        Rechnung(l, nummern, 908101, "1 St Mauerwerk 100")
+        Rechnung(l, nummern, 908102, "1 St Putz 300")
+        ' The customer's row is written once KABRK300 runs: its customer list takes no FIPERS row (KNR).
+        l.Dann(Sub() Kunde("INSERT INTO FIPERS (FIRMA, KTOA, KTO, FAKT_E_MAIL) VALUES (1, 'D', 908101, 'rechnung@kunde.example')"))
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABRK300"), "tsm_KAL380"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL380")
+                   If B03Tests.Teil(f, "CB_EMAIL").Checked Then B10Tests.Maus(B03Tests.Teil(f, "CB_EMAIL"))
+                   B10Tests.Maus(B03Tests.Teil(f, "CB_EMAIL"))
+               End Sub)
+        l.Dann(Sub()
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(l.Offen("KAL380"), "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       mail(CStr(r.Cells("RENR").Value).Trim) = CStr(r.Cells("MAIL").Value).Trim
+                   Next
+                   ' "eMail" off again: KAL380 keeps it for the user's next start.
+                   B10Tests.Maus(B03Tests.Teil(l.Offen("KAL380"), "CB_EMAIL"))
+                   l.Offen("KAL380").Close()
+               End Sub)
+        l.Dann(Sub() Kunde("DELETE FROM FIPERS WHERE FIRMA = 1 AND KTO = 908101"))
+        l.Dann(Sub() l.Offen("KABRK300").Close())
+        l.Starte("KABPR111")
+        Assert.Equal({"rechnung@kunde.example", ""}, {mail(nummern(0)), mail(nummern(1))})
+    End Sub
+
+    Private Shared Sub Kunde(ByVal text As String)
+        Using cnn As New OdbcConnection(CnnDBIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, text)
+        End Using
+    End Sub
+
     ' Prints the invoice nummern(i) as a user does in the open KABRK300: KAL380 from its menu,
     ' with neu first "Alle Neuen" (its caption goes to neu), then only that invoice's row marked
     ' and selected (a selected row is printed too), PDF chosen and F8 clicked with the mouse (pressed and let go).
@@ -517,10 +558,16 @@ Public Class B08Tests
     ' where quantity, unit and price ("2 St Mauerwerk 100") are typed in the grid and the text
     ' through the text box below it, and F8 saves them. The number goes to nummern.
     Private Shared Sub Rechnung(ByVal l As B03Tests.Lauf, ByVal nummern As List(Of String), ByVal ParamArray zeilen() As String)
+        Rechnung(l, nummern, 0, zeilen)
+    End Sub
+
+    ' The same for the customer number kd, typed first.
+    Private Shared Sub Rechnung(ByVal l As B03Tests.Lauf, ByVal nummern As List(Of String), ByVal kd As Integer, ByVal ParamArray zeilen() As String)
         l.Dann(Sub() Klick(l.Offen("KABRK300"), "F3"))
         l.Dann(Sub()
                    Dim rk As Form = l.Offen("KABRK300")
                    nummern.Add(CStr(B03Tests.Teil(rk, "H_RNR").Text).Trim)
+                   If kd > 0 Then B03Tests.Teil(rk, "KD").Value = kd
                    B03Tests.Teil(rk, "AG_NAME1").Value = "Kunde GmbH"
                    B03Tests.Teil(rk, "AG_ORT").Value = "Bonn"
                    B03Tests.Teil(rk, "USTNR").Value = "1"
