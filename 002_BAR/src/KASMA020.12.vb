@@ -41,8 +41,12 @@ Partial Friend Class KASMA020
             dtKASMAT.Clear()
             daKASMAT.Fill(dtKASMAT)
             ' An empty result leaves the grid unbound, because DataSource was cleared above. The
-            ' Finally block still disposes the command, but the menu dropdown below stays open.
-            If dtKASMAT.Rows.Count = 0 Then Exit Sub
+            ' Finally block still disposes the command, and the menu dropdown is closed here.
+            If dtKASMAT.Rows.Count = 0 Then
+                iBS_SetStatusText("")
+                tsm_KW.DropDown.Close()
+                Exit Sub
+            End If
             L_PB_ANZ("EIN", dtKASMAT.Rows.Count)
 
             Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
@@ -153,7 +157,7 @@ Partial Friend Class KASMA020
         Finally
             If Not oCMD Is Nothing Then oCMD.Dispose()
         End Try
-        ' This is reached after an error too, but not after the early exit on an empty result.
+        ' This is reached after an error too; the early exit on an empty result closes it itself.
         tsm_KW.DropDown.Close()
 
     End Sub
@@ -203,6 +207,10 @@ Partial Friend Class KASMA020
                 e.Handled = True
 
             Case Keys.Enter
+                If MAANZ.ActiveRow Is Nothing Then
+                    e.Handled = True
+                    Exit Sub
+                End If
                 ' A failure is retried once with the same steps. A second failure is not caught
                 ' here.
                 Try
