@@ -85,6 +85,10 @@ Partial Friend Class KASMA020
             End If
 
         Catch ex As Exception
+            Dim st As StackTrace = New StackTrace
+            Dim f As Fehlermeldung = New Fehlermeldung(st, ex, False, "")
+
+            Exit Sub
 
         Finally
             If Not daCMD Is Nothing Then
@@ -586,6 +590,10 @@ Partial Friend Class KASMA020
             End If
 
         Catch ex As Exception
+            Dim st As StackTrace = New StackTrace
+            Dim f As Fehlermeldung = New Fehlermeldung(st, ex, False, "")
+
+            Exit Sub
         Finally
             If Not daCMD Is Nothing Then
                 daCMD.Dispose()
