@@ -152,21 +152,15 @@ Partial Class KASMA020
                 End If
             End If
             Dim allScreens As Screen() = Screen.AllScreens
-            Dim exists As Boolean = True
+            Dim exists As Boolean = False
             Dim DName As String = ""
-            ' The saved position is compared with each screen's width and height in turn. The
-            ' first screen narrower than X_POS, or shorter than Y_POS, marks it as not visible.
-            ' For example, X_POS 2000 against a 1920-wide screen counts as off-screen.
+            ' The saved position counts as visible unless it lies past the right or bottom edge
+            ' of every screen. For example, X_POS 2000 with only one 1920-wide screen counts as
+            ' off-screen; a maximized window saved at -8,-8 stays.
             For Each screen As Screen In allScreens
                 DName = DName & screen.DeviceName
-                Dim boundsWidth As Integer = screen.Bounds.Width
-                Dim boundsHeight As Integer = screen.Bounds.Height
-                If X_POS > boundsWidth Then
-                    exists = False
-                    Exit For
-                End If
-                If Y_POS > boundsHeight Then
-                    exists = False
+                If X_POS <= screen.Bounds.Right AndAlso Y_POS <= screen.Bounds.Bottom Then
+                    exists = True
                     Exit For
                 End If
             Next
@@ -300,11 +294,12 @@ Partial Class KASMA020
                 Me.SPLITTER_VER.SplitterDistance = SPLITTER_VER
             Catch ex As Exception
                 Me.SPLITTER_VER.SplitterDistance = 550
-                Exit Sub
             End Try
             Me.SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
 
         Catch ex As Exception
+            Dim stacktrace = New StackTrace()
+            Dim fehler As New Fehlermeldung(stacktrace, ex, False, "")
             Exit Sub
         Finally
             If Not command Is Nothing Then
@@ -362,13 +357,16 @@ Partial Class KASMA020
                 Catch ex As Exception
 
                 Finally
-
+                    If Not command7 Is Nothing Then
+                        command7.Dispose()
+                    End If
                 End Try
             End If
         Catch ex As Exception
 
         End Try
-        Dim Katalog As String = iBSStr(dtKAUSER.Rows(0).Item("KATALOG")).Trim
+        Dim Katalog As String = ""
+        If dtKAUSER.Rows.Count > 0 Then Katalog = iBSStr(dtKAUSER.Rows(0).Item("KATALOG")).Trim
         ' A user without a catalogue code uses catalogue "1".
         If Katalog = "" Then Katalog = "1"
         Dim command13 As Odbc.OdbcCommand = New Odbc.OdbcCommand
@@ -415,7 +413,9 @@ Partial Class KASMA020
             Dim fehler As New Fehlermeldung(stacktrace, ex, False, "")
             Exit Sub
         Finally
-
+            If Not command13 Is Nothing Then
+                command13.Dispose()
+            End If
         End Try
         ' These colours are applied only after every lookup above has succeeded, because each
         ' failure path ends the method earlier.
