@@ -107,6 +107,8 @@ Partial Class KASMA020
             Dim ST As New StackTrace()
             Dim E As New Fehlermeldung(ST, ex, False, "")
 
+            H_NUMMER.Value = CStr(SuchMatNR)
+            L_ANZ()
             Exit Sub
 
         End Try
@@ -365,6 +367,8 @@ Partial Class KASMA020
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
+                    nichts_machen = False
+                    iBS_SetStatusText("")
                     Exit Sub
                 End Try
 
