@@ -58,6 +58,8 @@ Partial Friend Class KASMA020
             PROGRAMM_INFO = iBSStr(GetItemID(sDrVor, "INFO")).Trim & "\020 Material"
 
         Catch ex As Exception
+            Dim a As New Fehlermeldung(New System.Diagnostics.StackTrace, ex)
+            Exit Sub
         Finally
             cmdDB.Dispose()
             cmdDB = Nothing
@@ -101,7 +103,7 @@ Partial Friend Class KASMA020
 
     Private Sub BGW_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BGW.DoWork
         StartBatch = True
-        MAANZ.DataSource = Nothing
+        Me.Invoke(New System.Windows.Forms.MethodInvoker(Sub() MAANZ.DataSource = Nothing))
 
         Dim cmdDB As New Odbc.OdbcCommand
         cmdDB.Parameters.Clear()
@@ -112,7 +114,7 @@ Partial Friend Class KASMA020
             cmdDB.CommandText = "SELECT * FROM KASMAT WHERE FIRMA = ? AND KATALOG = ? AND NUMMER > ? ORDER BY NUMMER"
 
             cmdDB.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = MA_FIRMA
-            cmdDB.Parameters.Add("KATALOG", Odbc.OdbcType.Char).Value = DD_KAT.Value
+            cmdDB.Parameters.Add("KATALOG", Odbc.OdbcType.Char).Value = Me.Invoke(New Func(Of Object)(Function() DD_KAT.Value))
             ' NUMMER is compared as text, so only numbers sorting above "0" are listed, in text
             ' order rather than numeric order.
             cmdDB.Parameters.Add("NUMMER", Odbc.OdbcType.Char).Value = "0"
@@ -120,18 +122,6 @@ Partial Friend Class KASMA020
             cmdDB.CommandType = CommandType.Text
 
             daKASMAT.SelectCommand = cmdDB
-
-            dtKASMAT = New DataTable
-            dtKASMAT.Clear()
-            daKASMAT.Fill(dtKASMAT)
-
-            ' With no items, dtMAT is not rebuilt, so RunWorkerCompleted binds the table from the
-            ' previous run (Nothing on the first run).
-            If dtKASMAT.Rows.Count = 0 Then
-                Exit Sub
-            End If
-
-            Dim DRKASMAT As DataRow
 
             dtMAT = New DataTable
             dtMAT.Columns.Add("MNR", GetType(String))
@@ -144,6 +134,17 @@ Partial Friend Class KASMA020
             dtMAT.Columns.Add("ALL", GetType(String))
             dtMAT.Columns.Add("WG_", GetType(String))
             dtMAT.Columns.Add("KA_", GetType(String))
+
+            dtKASMAT = New DataTable
+            dtKASMAT.Clear()
+            daKASMAT.Fill(dtKASMAT)
+
+            ' With no items, dtMAT stays empty, so RunWorkerCompleted binds an empty table.
+            If dtKASMAT.Rows.Count = 0 Then
+                Exit Sub
+            End If
+
+            Dim DRKASMAT As DataRow
 
             Dim zlr As Integer = 0
             Dim mMNR As String
