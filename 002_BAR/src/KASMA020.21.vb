@@ -85,8 +85,6 @@ Partial Class KASMA020
         DD_KA.Appearance.ForeColor = FARBE_ANZ_V
         DD_KA.Appearance.BackColor = FARBE_ANZ_H
 
-        CB_PDF.Focus()
-
     End Sub
 
     Private Sub CB_PDF_Enter(sender As Object, e As System.EventArgs) Handles CB_PDF.Enter
