@@ -105,8 +105,9 @@ Partial Friend Class KASMA020
 					Return
 				End If
 			Catch ex As Exception
-				' Any query error ends the print without a message. The Finally block still
+				' Any query error is reported and ends the print. The Finally block still
 				' disposes cmd.
+				Dim _Fehler As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
 				Return
 			Finally
 				If Not cmd Is Nothing Then
@@ -152,6 +153,7 @@ Partial Friend Class KASMA020
 				End If
 
 			Catch ex As Exception
+				Dim _Fehler As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
 				Return
 			Finally
 				If Not cmd Is Nothing Then
