@@ -130,18 +130,18 @@ Partial Friend Class KASMA020
         RB_100.Checked = False
         RB_1000.Checked = False
 
-        ' For MEI 1, 2 or 3 the net price is recomputed from the undiscounted KPREIS divided by
-        ' 10, 100 or 1000, replacing the value above. Example: 125.50 with MEI 2 gives 1.255,
+        ' For MEI 1, 2 or 3 the discounted net price above is divided by
+        ' 10, 100 or 1000. Example: 125.50 with MEI 2 gives 1.255,
         ' rounded away from zero to 1.26. Any other MEI keeps price unit 1.
         If GL.iBSInt(dtKASMAT.Rows(0).Item("MEI")) = 1 Then
             RB_10.Checked = True
-            KPREIS_NEU.Value = System.Math.Round((KPREIS.Value) / 10, 2, MidpointRounding.AwayFromZero)
+            KPREIS_NEU.Value = System.Math.Round((KPREIS_ORG) / 10, 2, MidpointRounding.AwayFromZero)
         ElseIf GL.iBSInt(dtKASMAT.Rows(0).Item("MEI")) = 2 Then
             RB_100.Checked = True
-            KPREIS_NEU.Value = System.Math.Round((KPREIS.Value) / 100, 2, MidpointRounding.AwayFromZero)
+            KPREIS_NEU.Value = System.Math.Round((KPREIS_ORG) / 100, 2, MidpointRounding.AwayFromZero)
         ElseIf GL.iBSInt(dtKASMAT.Rows(0).Item("MEI")) = 3 Then
             RB_1000.Checked = True
-            KPREIS_NEU.Value = System.Math.Round((KPREIS.Value) / 1000, 2, MidpointRounding.AwayFromZero)
+            KPREIS_NEU.Value = System.Math.Round((KPREIS_ORG) / 1000, 2, MidpointRounding.AwayFromZero)
         Else
             RB_1.Checked = True
         End If
