@@ -132,6 +132,7 @@ Partial Class KASMA020
             End If
         Catch ex As Exception
             Dim ex1 As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
         End Try
@@ -168,6 +169,7 @@ Partial Class KASMA020
                 daKASMAT.Update(dtKASMAT)
             Catch ex As Exception
                 ' If the save fails, the method ends here before the list is changed.
+                Dim ex2 As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
                 Exit Sub
             End Try
         Catch ex As Exception
@@ -181,7 +183,9 @@ Partial Class KASMA020
 
         Dim aRow2 As DataRow
         Try
-            If dtMAT.Rows.Count > 0 Then
+            ' Appended when the list is empty or the new number sorts after its last row, else
+            ' inserted before the first greater number.
+            If dtMAT.Rows.Count = 0 OrElse dtMAT.Rows(dtMAT.Rows.Count - 1).Item("MNR") <= H_NUMMER.Value Then
                 aRow2 = dtMAT.NewRow
                 aRow2("MNR") = iBSStr(H_NUMMER.Value).Trim
                 aRow2("BEZ") = "????"
@@ -260,6 +264,7 @@ Partial Class KASMA020
             Try
                 daKASMAT.Update(dtKASMAT)
             Catch ex As Exception
+                aRow.AcceptChanges()
             End Try
         Catch ex As Exception
             Dim ex1 As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
