@@ -47,6 +47,9 @@ Partial Friend Class KASMA020
 
             Catch ex As Exception
 
+                Dim blubb As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                Exit Sub
+
 
             Finally
                 If Not myCommand Is Nothing Then myCommand.Dispose()
@@ -138,6 +141,9 @@ Partial Friend Class KASMA020
                 daKASEKT.Fill(dtKASEKT)
 
             Catch ex As Exception
+
+                Dim blubb As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                Exit Sub
 
 
             Finally
@@ -256,6 +262,7 @@ Partial Friend Class KASMA020
 
             DollarStatus = 0
             ASK()
+            Exit Sub
 
 
         Finally
