@@ -368,6 +368,7 @@ Partial Friend Class KASMA020
         MAANZ.Hide()
         XXANZ.Hide()
         WGANZ.Hide()
+        MWANZ.Hide()
         If iBSStr(Me.KA.Value) <> "" Then
             For Each KARow As UltraGridRow In KAANZ.Rows
                 ' Only the grid cell is trimmed; the field value is compared as it stands. The
