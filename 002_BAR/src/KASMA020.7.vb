@@ -183,6 +183,7 @@ Partial Friend Class KASMA020
 
         MAANZ.Show()
 
+        MWANZ.Hide()
         KAANZ.Hide()
         WGANZ.Hide()
 
