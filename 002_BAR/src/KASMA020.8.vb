@@ -338,6 +338,10 @@ Partial Class KASMA020
 
         Catch ex As Exception
 
+            Dim st As New StackTrace()
+            Dim meldung As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
+
         Finally
 
             If Not cmdKASGEW Is Nothing Then cmdKASGEW.Dispose()
@@ -406,8 +410,8 @@ Partial Class KASMA020
                     dim1 = iBSStr(dtKASMAT_ALL.Rows(i)("ME")).Trim
 
                     Dim ekpvom As Decimal
-                    ' The price stays 0 unless a discount is set, so the label then shows 0.00.
-                    ekpvom = 0
+                    ' Without a discount the label shows the list price.
+                    ekpvom = iBSDec(dtKASMAT_ALL.Rows(i)("KPREIS"))
 
                     If iBSDec(dtKASMAT_ALL.Rows(i)("RAB_DM")) <> 0 Then
                         ' The amount discount is subtracted from the price. Example: KPREIS 120.00
