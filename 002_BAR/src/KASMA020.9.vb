@@ -372,7 +372,8 @@ Partial Friend Class KASMA020
                         ' it was a second-level row. These are the levels a following position
                         ' would lack a parent at.
                         If zz = 2 Then
-                            MADT2.Rows.Add(st1, st2, st3 + "." + st3, "Fehlstufe")
+                            MADT2.Rows.Add(st1, st2, st1 + "." + st2, "Fehlstufe")
+                            MADT1.Rows.Add(st1, st2, st3, st1 + "." + st2, "Fehlstufe")
                         End If
                         If zz = 1 Then
                             MADT1.Rows.Add(st1, st2, st3, st1 + "." + st2, "Fehlstufe")
