@@ -404,9 +404,8 @@ Partial Public Class KAL280
                 If CB_EM.Checked = True And tsm_OUTLOOK.Checked = True Then
                     Dim verzz_z As Integer = 0
                     Dim pdffile As String = ""
-                    ' Only the exact forms ".pdf" and ".PDF" are recognised. Any other name gets
-                    ' ".pdf" appended.
-                    If strDruckname.IndexOf(".pdf") >= 0 Or strDruckname.IndexOf(".PDF") >= 0 Then
+                    ' ".pdf" in any case is recognised. Any other name gets ".pdf" appended.
+                    If strDruckname.ToLower.IndexOf(".pdf") >= 0 Then
                         pdffile = strDruckname
                     Else
                         pdffile = strDruckname & ".pdf"

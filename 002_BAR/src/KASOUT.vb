@@ -189,7 +189,7 @@ Module KASOUT
             Anhang = ""
             ' Names with a known extension are attached as given; any other name gets ".PDF"
             ' appended, e.g. "X123" becomes "X123.PDF" while the display name stays "X123".
-            If _bauakte.IndexOf(".pdf") >= 0 Or _bauakte.IndexOf(".PDF") >= 0 Then
+            If _bauakte.ToLower.IndexOf(".pdf") >= 0 Then
                 Anhang = _bauakte
             ElseIf _bauakte.ToLower.IndexOf(".rtf") >= 0 Then
                 Anhang = _bauakte
@@ -349,6 +349,7 @@ Module KASOUT
 
         End Try
 
+        If _excel Is Nothing Then Exit Sub
         _excel.Visible = True
         _workbook = _excel.Workbooks
         Dim ofoo3 = _workbook
