@@ -43,6 +43,8 @@ Partial Friend Class KASPA004
             If Not cmdKASPOA Is Nothing Then cmdKASPOA.Dispose()
         End Try
 
+        If dtKASPOA.Rows.Count = 0 Then Exit Sub
+
         H_NUMMER.Appearance.ForeColor = FARBE_WIF_V
         H_NUMMER.Appearance.BackColor = FARBE_WIF_H
 
@@ -233,6 +235,9 @@ Partial Friend Class KASPA004
             Try
                 daKASPOA.Update(dtKASPOA)
             Catch Exc As Exception
+                Dim st As New StackTrace(True)
+
+                Dim F As New Fehlermeldung(st, Exc)
                 Exit Sub
             End Try
         Catch Exc As Exception
@@ -439,9 +444,6 @@ Partial Friend Class KASPA004
 
             Else
 
-
-                Dim akt_pa As Integer
-                akt_pa = iBSInt(dtKASPOA.Rows(0).Item("NUMMER"))
 
                 Dim cmdKASPOA As New Odbc.OdbcCommand
                 Try
