@@ -404,8 +404,8 @@ Partial Friend Class KASPA004
         If KURZ.Text <> "" Then
             Dim dbCommand As New OdbcCommand()
             dbCommand.Parameters.Clear()
-            ' Any exception raised during the lookup is caught and dropped. In that case no
-            ' message appears, KURZ keeps its text, and the colours below are still reset.
+            ' Any exception raised during the lookup is caught and reported. In that case KURZ
+            ' keeps its text, and the colours below are still reset.
             Try
                 dbCommand.Connection = cnnPGMKAIBS
                 dbCommand.CommandText = "SELECT NUMMER, BEZEICHNUNG, KURZ FROM KASPOA WHERE FIRMA = ? AND KURZ = ?"
@@ -447,6 +447,7 @@ Partial Friend Class KASPA004
                 End If
 
             Catch e1 As Exception
+                Dim f As New Fehlermeldung(New StackTrace, e1, False, "")
 
             Finally
                 If Not dbCommand Is Nothing Then dbCommand.Dispose()
