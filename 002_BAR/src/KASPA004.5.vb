@@ -274,11 +274,11 @@ Partial Friend Class KASPA004
             Loop
 
             Dim Spalte As Int32 = 0
-            ' Hidden columns still receive a visible position here.
+            ' Only the visible columns receive a position here.
             e.Layout.Bands(0).Columns.Item("NUMMER").Header.VisiblePosition = Spalte : Spalte += 1
             e.Layout.Bands(0).Columns.Item("KURZ").Header.VisiblePosition = Spalte : Spalte += 1
             e.Layout.Bands(0).Columns.Item("BEZEICHNUNG").Header.VisiblePosition = Spalte : Spalte += 1
-            e.Layout.Bands(0).Columns.Item("NEP").Header.VisiblePosition = Spalte : Spalte += 1
+            e.Layout.Bands(0).Columns.Item("NEPA").Header.VisiblePosition = Spalte : Spalte += 1
 
         Catch ex As Exception
             Dim st As New StackTrace()
