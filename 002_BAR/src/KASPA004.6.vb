@@ -233,18 +233,17 @@ Partial Class KASPA004
                 End If
                 Dim ALLSCREENS() As Screen
                 ALLSCREENS = Screen.AllScreens
-                Dim V_ok = True
+                Dim V_ok = False
                 Dim bildname As String = ""
                 Dim me_y_scr As Integer
                 Dim me_x_scr As Integer
-                ' Each screen is checked by its own width and height. For example, X_POS 2100 on a
-                ' screen 1920 wide stops the loop and resets the window through tsm_NORM.
+                ' Each screen is checked by where it ends on the desktop. A position past the right
+                ' or bottom edge of every screen resets the window through tsm_NORM.
                 For Each scr As Screen In ALLSCREENS
                     bildname &= scr.DeviceName
-                    me_x_scr = scr.Bounds.Width
-                    me_y_scr = scr.Bounds.Height
-                    If X_POS > me_x_scr Then V_ok = False : Exit For
-                    If Y_POS > me_y_scr Then V_ok = False : Exit For
+                    me_x_scr = scr.Bounds.Right
+                    me_y_scr = scr.Bounds.Bottom
+                    If X_POS <= me_x_scr AndAlso Y_POS <= me_y_scr Then V_ok = True
                 Next
                 If V_ok = False Then
                     ' StartMerker is False only for the duration of this click.
@@ -336,9 +335,9 @@ Partial Class KASPA004
             'Rahmen um Hintergrund
             SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
         Catch ex As Exception
-            ' Any failure while loading leaves the form with designer defaults, and the F7/F8/F12
-            ' colours are not applied.
-            Exit Sub
+            ' Any failure while loading leaves the form with designer defaults and is reported; the
+            ' F7/F8/F12 colours below are still applied.
+            Dim f As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
             If cmd IsNot Nothing Then
                 cmd.Dispose()
