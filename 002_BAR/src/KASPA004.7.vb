@@ -71,6 +71,9 @@ Partial Friend Class KASPA004
             End If
 
         Catch ex As Exception
+            Dim Fehler As Fehlermeldung
+            Fehler = New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+            Exit Sub
         Finally
 
             If Not cmdKAVOR Is Nothing Then
