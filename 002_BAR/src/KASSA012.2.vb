@@ -43,9 +43,10 @@ Partial Class KASSA012
 
         Catch ex As Exception
             Dim myST As New StackTrace
-            ' This catch does not leave the method, so the edit below still runs against whatever
-            ' the table holds.
+            ' This catch leaves the method, so the edit below never runs against whatever the
+            ' table holds.
             Dim fm As New Fehlermeldung(myST, ex, False, "")
+            Exit Sub
         Finally
             objcmd.Dispose()
         End Try
