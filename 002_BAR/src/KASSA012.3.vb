@@ -26,6 +26,7 @@ Partial Friend Class KASSA012
         Catch ex As Exception
             Dim objSTACK As New StackTrace
             Dim objFehler As New GL.Fehlermeldung(objSTACK, ex, False, "")
+            Exit Sub
         Finally
             If Not IsNothing(objODBCCOMMAND) Then
                 objODBCCOMMAND.Dispose()
@@ -35,6 +36,7 @@ Partial Friend Class KASSA012
 
         H_NUMMER.Appearance.ForeColor = FARBE_WIF_V
         H_NUMMER.Appearance.BackColor = FARBE_WIF_H
+        If dtKASSDA.Rows.Count = 0 Then Exit Sub
         ' The number is read back from the loaded row, which holds the new record when L_ANL_NEU
         ' just created it. It is stored in letzte_sa as the template for the next new number.
         H_NUMMER.Value = iBSStr(dtKASSDA.Rows(0).Item("NUMMER")).Trim
@@ -152,6 +154,7 @@ Partial Friend Class KASSA012
         End Try
         ' If L_ANL_0 ran, this is the "0" row it just added, which has only FIRMA, NUMMER and BEZ
         ' set. Otherwise every column of the last shown record is copied, including FIRMA.
+        If dtKASSDA.Rows.Count = 0 Then Exit Sub
         Dim objROW As DataRow = dtKASSDA.Rows(0)
         Dim objNEWROW As DataRow = dtKASSDA.NewRow
         For Each objCOLUMN As DataColumn In dtKASSDA.Columns
@@ -170,8 +173,11 @@ Partial Friend Class KASSA012
             Try
                 daKASSDA.Update(dtKASSDA)
             Catch ex As Exception
-                ' A failed save leaves without a message, before dtSDA and the grid are changed,
+                ' A failed save is reported and leaves before dtSDA and the grid are changed,
                 ' so the grid list only gains numbers whose insert went through.
+                Dim objSTACK As New StackTrace
+                Dim objFehler As New GL.Fehlermeldung(objSTACK, ex, False, "")
+                dtKASSDA.Clear()
                 Exit Sub
             End Try
 
@@ -216,10 +222,13 @@ Partial Friend Class KASSA012
 
             'Datensatz in der DBase aktualisieren
             Try
-                ' Save errors are ignored here. Only failures while building the row reach the
-                ' error message.
+                ' Save errors are reported and the unsaved row is dropped, so the caller finds no
+                ' template.
                 daKASSDA.Update(dtKASSDA)
             Catch ex As Exception
+                Dim objSTACK As New StackTrace
+                Dim objFehler As New GL.Fehlermeldung(objSTACK, ex, False, "")
+                dtKASSDA.Clear()
             End Try
 
         Catch ex As Exception
@@ -284,6 +293,7 @@ Partial Friend Class KASSA012
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            Exit Sub
         Finally
             If Not IsNothing(objODBCCOMMAND) Then
                 objODBCCOMMAND.Dispose()
