@@ -94,7 +94,7 @@ Partial Class KASSA012
                 ' Down and Return only check DD_TAB.Value against "G" here. Any other value,
                 ' including no selection, is treated as not "G".
                 If DD_TAB.Value = "G" Then
-                    DD_KA_LOHN.Focus()
+                    DD_GER_LOHN.Focus()
                 Else
                     F8.Focus()
                 End If
