@@ -151,7 +151,8 @@ Partial Friend Class KASSA012
                 ' Case-insensitive substring search. Both sides are lowercased and the word is
                 ' wrapped in %, so "Lohn" becomes "%lohn%". A % or _ typed in the search word acts
                 ' as a LIKE wildcard.
-                cmd.CommandText = "SELECT * FROM KASSDA WHERE LOWER(BEZ) LIKE ? ORDER BY NUMMER"
+                cmd.CommandText = "SELECT * FROM KASSDA WHERE FIRMA = ? AND LOWER(BEZ) LIKE ? ORDER BY NUMMER"
+                cmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = SD_FIRMA
                 cmd.Parameters.Add("BEZ", Odbc.OdbcType.Char).Value = "%" & LCase(CStr(SUEIN.Value)) & "%"
                 cmd.CommandType = CommandType.Text
 
@@ -263,8 +264,7 @@ Partial Friend Class KASSA012
             H_NUMMER.Value = iBSStr(SAANZ.ActiveRow.Cells("SNR").Value).Trim
             L_ANZ()
         Catch ex As Exception
-            H_NUMMER.Value = iBSStr(SAANZ.ActiveRow.Cells("TNR").Value).Trim
-            L_ANZ()
+            Dim FM As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
         End Try
     End Sub
 
