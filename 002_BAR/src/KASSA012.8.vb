@@ -144,24 +144,19 @@ Partial Friend Class KASSA012
             Dim Screens() As Screen
             Screens = Screen.AllScreens
 
-            Dim X_MEG As Boolean = True
+            Dim X_MEG As Boolean = False
             Dim DevStr As String = ""
             Dim w As Integer = 0
             Dim h As Integer = 0
             For Each scr As Screen In Screens
                 DevStr += scr.DeviceName
-                w = scr.Bounds.Width
-                h = scr.Bounds.Height
-                ' The saved position is checked against each screen's own width and height, not
-                ' against where that screen sits on the desktop. The first screen smaller than the
-                ' position resets the window. For example, with two 1920-wide screens, X_POS 2500
-                ' fails on the first screen.
-                If X_POS > w Then
-                    X_MEG = False
-                    Exit For
-                End If
-                If Y_POS > h Then
-                    X_MEG = False
+                w = scr.Bounds.Right
+                h = scr.Bounds.Bottom
+                ' The saved position is checked against where each screen ends on the desktop. It
+                ' is kept when at least one screen reaches that far right and down. For example,
+                ' with two 1920-wide screens side by side, X_POS 2500 passes on the second screen.
+                If X_POS <= w And Y_POS <= h Then
+                    X_MEG = True
                     Exit For
                 End If
             Next
