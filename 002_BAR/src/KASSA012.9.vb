@@ -78,15 +78,16 @@ Partial Friend Class KASSA012
                 ASK()
             End Try
             ' A failed delete above does not stop the export. If Export or the Excel start fails
-            ' here, nothing is reported and the PDF branch still runs.
+            ' here, the error is reported and the PDF branch still runs.
             Try
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & DateiName_EXCEL & "]")
                 ' Exceltabelle erzeugen und Use der verwendeten Datei ermöglichen
                 Me.Refresh()
                 UltraGridExcelExporter.Export(SAANZ, DateiName_EXCEL)
-                System.Diagnostics.Process.Start("excel.exe", DateiName_EXCEL)
+                System.Diagnostics.Process.Start("excel.exe", ControlChars.Quote & DateiName_EXCEL & ControlChars.Quote)
             Catch ex As Exception
                 ' Exceltabelle nicht erzeugt
+                Dim nixx As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
                 Exit Try
             End Try
         End If
@@ -150,8 +151,8 @@ Partial Friend Class KASSA012
             ' Save report to disk
             Try
                 ' If publishing or PDF_Anzeige throws, the catch below tries AcroRd32.exe on the
-                ' same path. The viewer message is shown and the method left only if that call
-                ' fails as well.
+                ' same path. The viewer message is shown only if that call fails as well; the
+                ' export then ends as usual.
                 pdfReport.Publish(DateiName_PDF, Infragistics.Documents.Reports.Report.FileFormat.PDF)
                 PDF_Anzeige("A", DateiName_PDF)
                 If WORD_Aufruf Then
@@ -192,7 +193,7 @@ Partial Friend Class KASSA012
             Catch ex As Exception
                 Try
                     ' AcroRd32.exe -> als PROCESS funktioniert es nur mit dem Viewer /t
-                    System.Diagnostics.Process.Start("AcroRd32.exe", DateiName_PDF)
+                    System.Diagnostics.Process.Start("AcroRd32.exe", ControlChars.Quote & DateiName_PDF & ControlChars.Quote)
                     If WORD_Aufruf Then
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -241,7 +242,6 @@ Partial Friend Class KASSA012
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    Exit Sub
                 End Try
             End Try
             nichts_machen = False
