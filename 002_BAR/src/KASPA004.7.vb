@@ -272,11 +272,18 @@ Partial Friend Class KASPA004
         tsm_OPTIONEN.ShowDropDown()
     End Sub
 
+    Private _FTAfett As Font
+
+    Private Function FettFont() As Font
+        If _FTAfett Is Nothing Then _FTAfett = New Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        Return _FTAfett
+    End Function
+
     Private Sub F1_MouseEnter(sender As Object, e As EventArgs) Handles F1.MouseEnter
         F1.ForeColor = FTAbs
         ' Hovering also moves the focus to the button, so Enter then triggers the button under the
         ' mouse; MouseLeave restores FTAbi and FTAf0.
-        F1.Font = New Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F1.Font = FettFont()
         F1.Focus()
     End Sub
 
@@ -287,7 +294,7 @@ Partial Friend Class KASPA004
 
     Private Sub F5_MouseEnter(sender As Object, e As EventArgs) Handles F5.MouseEnter
         F5.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F5.Font = FettFont()
         F5.Focus()
     End Sub
 
@@ -298,7 +305,7 @@ Partial Friend Class KASPA004
 
     Private Sub F6_MouseEnter(sender As Object, e As EventArgs) Handles F6.MouseEnter
         F6.ForeColor = FTAbs
-        F6.Font = New Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F6.Font = FettFont()
         F6.Focus()
     End Sub
 
@@ -309,7 +316,7 @@ Partial Friend Class KASPA004
 
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F7.Font = FettFont()
         F7.Focus()
     End Sub
 
@@ -320,7 +327,7 @@ Partial Friend Class KASPA004
 
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F8.Font = FettFont()
         F8.Focus()
     End Sub
 
@@ -331,7 +338,7 @@ Partial Friend Class KASPA004
 
     Private Sub F11_MouseEnter(sender As Object, e As EventArgs) Handles F11.MouseEnter
         F11.ForeColor = FTAbs
-        F11.Font = New Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F11.Font = FettFont()
         F11.Focus()
     End Sub
 
@@ -342,7 +349,7 @@ Partial Friend Class KASPA004
 
     Private Sub F12_MouseEnter(sender As Object, e As EventArgs) Handles F12.MouseEnter
         F12.ForeColor = FTAbs
-        F12.Font = New Font(FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F12.Font = FettFont()
         F12.Focus()
     End Sub
 

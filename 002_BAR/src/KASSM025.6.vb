@@ -8,6 +8,13 @@ Partial Public Class KASSM025
 
     ' Common Typed OdbcConnections, OdbcCommands, OdbcDataAdapters and DataTables
 
+    Private _FTAfett As Font
+
+    Private Function FettFont() As Font
+        If _FTAfett Is Nothing Then _FTAfett = New Font(FTAfx, 8, FontStyle.Bold)
+        Return _FTAfett
+    End Function
+
 
     ''' <summary>
     ''' Looks up the info-file folder in the global KAVOR settings, then opens the info window owned
@@ -109,7 +116,7 @@ Partial Public Class KASSM025
     ''' </summary>
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = FettFont()
         F7.Focus()
     End Sub
 
@@ -120,7 +127,7 @@ Partial Public Class KASSM025
 
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = FettFont()
         F8.Focus()
     End Sub
 
