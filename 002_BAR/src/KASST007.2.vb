@@ -117,6 +117,7 @@ Partial Class KASST007
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim err As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             cmdANL.Dispose()
         End Try
@@ -171,7 +172,7 @@ Partial Class KASST007
 
         ' Every row is set, so exactly the matching row ends up active and selected.
         For Each rowSNR As UltraGridRow In STANZ.Rows
-            If iBSStr(rowSNR.Cells("SNR").Value) = iBSStr(H_NUMMER.Value).Trim Then
+            If iBSStr(rowSNR.Cells("SNR").Value).Trim = iBSStr(H_NUMMER.Value).Trim Then
                 rowSNR.Activated = True
                 rowSNR.Selected = True
             Else
