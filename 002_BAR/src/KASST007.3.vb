@@ -252,6 +252,7 @@ Partial Friend Class KASST007
                 PutItemID(ASKText, "BI", "W")
                 DollarStatus = 0
                 ASK()
+                Exit Sub
             Finally
                 If Not dbCommandPL Is Nothing Then
                     dbCommandPL.Dispose()
