@@ -193,23 +193,18 @@ Partial Class KASST007
 
             ''Check wegen Bildschirm
             Dim screens() As Screen = Screen.AllScreens
-            Dim y As Boolean = True
+            Dim y As Boolean = False
             Dim xscreen As Integer
             Dim yscreen As Integer
             Dim screenbez As String = ""
-            ' Each screen's width and height are compared with the saved position, not with the
-            ' screen's offset among screens. A saved X_POS of 2000 against a 1920-wide screen
-            ' resets the window, even if a second screen lies there.
+            ' Each screen's right and bottom edge, including its offset among screens, is compared
+            ' with the saved position. The position is kept if any screen reaches it.
             For Each screen2 As Screen In screens
                 screenbez = screenbez & screen2.DeviceName
-                xscreen = screen2.Bounds.Width
-                yscreen = screen2.Bounds.Height
-                If X_POS > xscreen Then
-                    y = False
-                    Exit For
-                End If
-                If Y_POS > yscreen Then
-                    y = False
+                xscreen = screen2.Bounds.Right
+                yscreen = screen2.Bounds.Bottom
+                If X_POS <= xscreen AndAlso Y_POS <= yscreen Then
+                    y = True
                     Exit For
                 End If
             Next
@@ -401,8 +396,10 @@ Partial Class KASST007
                 PutItemID(drvor, "MERKER_MAX", "F")
             End If
 
-            PutItemID(drvor, "X_POS", CStr(MyBase.Location.X))
-            PutItemID(drvor, "Y_POS", CStr(MyBase.Location.Y))
+            Dim pos As Point = MyBase.Location
+            If MyBase.WindowState = FormWindowState.Minimized Then pos = MyBase.RestoreBounds.Location
+            PutItemID(drvor, "X_POS", CStr(pos.X))
+            PutItemID(drvor, "Y_POS", CStr(pos.Y))
             PutItemID(drvor, "ME_X", CStr(MyBase.Width))
             PutItemID(drvor, "ME_Y", CStr(MyBase.Height))
 

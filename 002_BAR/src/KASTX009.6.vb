@@ -421,8 +421,8 @@ Partial Class KASTX009
                 UFModule.PutItemID(STX, "MERKER_MAX", "T")
             Else
                 UFModule.PutItemID(STX, "MERKER_MAX", "F")
-                UFModule.PutItemID(STX, "X_POS", Location.X)
-                UFModule.PutItemID(STX, "Y_POS", Location.Y)
+                UFModule.PutItemID(STX, "X_POS", If(WindowState = FormWindowState.Minimized, RestoreBounds.X, Location.X))
+                UFModule.PutItemID(STX, "Y_POS", If(WindowState = FormWindowState.Minimized, RestoreBounds.Y, Location.Y))
 
                 UFModule.PutItemID(STX, "ME_X", Width)
                 UFModule.PutItemID(STX, "ME_Y", Height)
