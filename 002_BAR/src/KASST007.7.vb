@@ -141,17 +141,19 @@ Partial Friend Class KASST007
 
             End Try
 
-            ' Any failure while exporting or starting Excel is caught without a message.
+            ' Any failure while exporting or starting Excel is caught and reported.
             Try
                 ' Refresh paints the status text before the export blocks the UI thread.
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & EXPFILENAM & "]")
                 Me.Refresh()
 
                 UltraGridExcelExporter.Export(STANZ, EXPFILENAM)
-                Process.Start("excel.exe", EXPFILENAM)
+                Process.Start("excel.exe", Chr(34) & EXPFILENAM & Chr(34))
 
             Catch ex As Exception
 
+                Dim DebugStackTrace As New System.Diagnostics.StackTrace
+                Dim neuerFehler As New Fehlermeldung(DebugStackTrace, ex, False)
 
             End Try
 
@@ -268,8 +270,8 @@ Partial Friend Class KASST007
 
                 'Anzeige mit Acrobat Reader
                 Try
-                    ' A failure here leads to a message naming PDFVIEWER and leaves the method.
-                    Process.Start("AcroRd32.exe", exportPDF)
+                    ' A failure here leads to a message naming PDFVIEWER; the end steps still run.
+                    Process.Start("AcroRd32.exe", Chr(34) & exportPDF & Chr(34))
                     If WORD_Aufruf = True Then
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -320,7 +322,6 @@ Partial Friend Class KASST007
 
                     DollarStatus = 0
                     ASK()
-                    Exit Sub
 
                 End Try
 
@@ -437,10 +438,13 @@ Partial Friend Class KASST007
 
         Catch ex As Exception
 
+            Dim DebugStackTrace As New System.Diagnostics.StackTrace
+            Dim neuerFehler As New Fehlermeldung(DebugStackTrace, ex, False)
+            Exit Sub
+
         Finally
             ' This Finally block also runs on the Exit Sub at 387, so the command is disposed on
-            ' every path. If the query throws, the error is dropped and the window still opens
-            ' with whatever PROGRAMM_INFO held before.
+            ' every path. If the query throws, the error is reported and the window is not opened.
             If Not cmdINFO Is Nothing Then cmdINFO.Dispose()
         End Try
 

@@ -446,7 +446,7 @@ Partial Class KASTX009
                 Me.Refresh()
 
                 UltraGridExcelExporter.Export(DRANZ, xls_string)
-                System.Diagnostics.Process.Start("excel.exe", xls_string)
+                System.Diagnostics.Process.Start("excel.exe", """" & xls_string & """")
             Catch ex As Exception
             End Try
         End If
@@ -559,7 +559,7 @@ Partial Class KASTX009
                 ' Fallback viewer. If it cannot start, the message names the configured PDFVIEWER,
                 ' and the method returns here without clearing the status text or the cursor.
                 Try
-                    System.Diagnostics.Process.Start("AcroRd32.exe", pdf_string)
+                    System.Diagnostics.Process.Start("AcroRd32.exe", """" & pdf_string & """")
 
                     If WORD_Aufruf Then
                         ASKText = ""
