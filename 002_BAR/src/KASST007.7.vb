@@ -658,10 +658,10 @@ Partial Friend Class KASST007
                     ByVal e As System.EventArgs) _
             Handles F1.MouseEnter
 
-        ' Hover builds a new bold font on each entry, and Focus moves keyboard focus to the
+        ' Hover reuses one bold font on each entry, and Focus moves keyboard focus to the
         ' button.
         F1.ForeColor = FTAbs
-        F1.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F1.Font = L_HOVERFONT()
 
         F1.Focus()
 
@@ -681,7 +681,7 @@ Partial Friend Class KASST007
                 Handles F5.MouseEnter
 
         F5.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = L_HOVERFONT()
 
         F5.Focus()
 
@@ -702,7 +702,7 @@ Partial Friend Class KASST007
                 Handles F6.MouseEnter
 
         F6.ForeColor = FTAbs
-        F6.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F6.Font = L_HOVERFONT()
 
         F6.Focus()
 
@@ -723,7 +723,7 @@ Partial Friend Class KASST007
 
 
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = L_HOVERFONT()
 
         F7.Focus()
 
@@ -743,7 +743,7 @@ Partial Friend Class KASST007
                  Handles F8.MouseEnter
 
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = L_HOVERFONT()
 
         F8.Focus()
 
@@ -762,7 +762,7 @@ Partial Friend Class KASST007
                             Handles F11.MouseEnter
 
         F11.ForeColor = FTAbs
-        F11.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F11.Font = L_HOVERFONT()
 
         F11.Focus()
 

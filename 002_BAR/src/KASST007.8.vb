@@ -10,8 +10,8 @@ Partial Class KASST007
     Private Sub F12_MouseEnter(sender As Object, e As EventArgs) Handles F12.MouseEnter
 
         F12.ForeColor = FTAbs
-        ' A new bold 8-point font is built on every entry.
-        F12.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        ' One bold 8-point font is built once and reused on each entry.
+        F12.Font = L_HOVERFONT()
         ' Keyboard focus follows the pointer, so key presses go to the highlighted button.
         F12.Focus()
     End Sub
@@ -23,4 +23,13 @@ Partial Class KASST007
     End Sub
 
     ' ReSharper restore UnusedParameter.Local
+
+    Private HoverFont As Font
+
+    Private Function L_HOVERFONT() As Font
+
+        If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        Return HoverFont
+
+    End Function
 End Class
