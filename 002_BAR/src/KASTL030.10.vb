@@ -146,6 +146,7 @@ Partial Class KASTL030
         Catch ex As Exception
             Dim st As New StackTrace(True)
             Dim FM As New Fehlermeldung(st, ex, False)
+            BAR_Global.DollarStatus = -1
         Finally
             cmd.Dispose()
         End Try
@@ -173,6 +174,7 @@ Partial Class KASTL030
         Catch ex As Exception
             Dim st As New StackTrace(True)
             Dim FM As New Fehlermeldung(st, ex, False)
+            Exit Sub
         Finally
             cmd.Dispose()
         End Try
