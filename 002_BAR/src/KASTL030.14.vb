@@ -320,7 +320,8 @@ Partial Friend Class KASTL030
             End If
 
         Catch ex As Exception
-
+            Dim objError As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not ODBC_cmd Is Nothing Then ODBC_cmd.Dispose()
         End Try
@@ -439,7 +440,7 @@ Partial Friend Class KASTL030
             DataSet.Relations.Add(myRelation)
 
         Catch ex As Exception
-            MessageBox.Show("Die Struktur der Stammteilleistungsgruppen ist fehlerhaft!", "", MessageBoxButtons.OK, MessageBoxIcon.Question)
+            MessageBox.Show("Die Struktur der Stammteilleistungsgruppen ist fehlerhaft!", "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
         'Grid zu dem Dataset zuweisen
