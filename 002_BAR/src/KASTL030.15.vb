@@ -208,6 +208,7 @@ Partial Class KASTL030
                     ' i = 2 means the previous row was a top-level item only.
                     If i = 2 Then
                         DTst2.Rows.Add(st, st1, st & "." & st1, "Fehlstufe")
+                        DTst1.Rows.Add(st, st1, st2, st & "." & st1, "Fehlstufe")
                     End If
                     ' i = 1 means the previous row was a second-level item with no third-level row
                     ' after it.
