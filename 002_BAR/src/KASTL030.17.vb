@@ -228,8 +228,8 @@ Partial Friend Class KASTL030
 
         L_HOLE_TL()
 
-        ' An empty catalogue leaves TLANZ bound to the previous catalogue's rows, because
-        ' L_HOLE_TL returns before rebinding.
+        ' An empty catalogue leaves TLANZ empty, because L_HOLE_TL clears the previous
+        ' catalogue's rows before returning.
         If dtKASTL.Rows.Count = 0 Then
             StartMerker = False
             H_NUMMER.Focus()
@@ -371,6 +371,7 @@ Partial Friend Class KASTL030
 
             If dtKASTL.Rows.Count = 0 Then
 
+                If dtTL IsNot Nothing Then dtTL.Rows.Clear()
                 Exit Sub
 
             End If
@@ -467,13 +468,19 @@ Partial Friend Class KASTL030
                 e.Handled = True
             ' Enter copies the active item number into H_NUMMER and shows it, just like a click.
             Case Keys.Enter
-                Try
-                    H_NUMMER.Value = iBSStr(TLANZ.ActiveRow.Cells("TNR").Value).Trim
-                    L_ANZ()
-                Catch ex As Exception
-                    H_NUMMER.Value = iBSStr(TLANZ.ActiveRow.Cells("TNR").Value).Trim
-                    L_ANZ()
-                End Try
+                If TLANZ.ActiveRow IsNot Nothing Then
+                    Try
+                        H_NUMMER.Value = iBSStr(TLANZ.ActiveRow.Cells("TNR").Value).Trim
+                        L_ANZ()
+                    Catch ex As Exception
+                        Try
+                            H_NUMMER.Value = iBSStr(TLANZ.ActiveRow.Cells("TNR").Value).Trim
+                            L_ANZ()
+                        Catch ex2 As Exception
+                            Dim neuError As New Fehlermeldung(New StackTrace, ex2, False, "")
+                        End Try
+                    End Try
+                End If
                 e.Handled = True
             Case Keys.End
                 TLANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.LastRowInGrid, False, False)
