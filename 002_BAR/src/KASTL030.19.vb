@@ -102,7 +102,9 @@ Partial Friend Class KASTL030
       End If
 
     Catch ex As Exception
-
+      Dim fm As Fehlermeldung
+      fm = New Fehlermeldung(New StackTrace, ex, False)
+      Exit Sub
     Finally
 
       cmdKASGEW.Dispose()
@@ -203,15 +205,19 @@ Partial Friend Class KASTL030
             'Gruppennummer
             'Bezeichnung Warengruppe aus Katalog Warengruppen
             For CntGroup = 0 To dtKASGEW.Rows.Count - 1
-              ' Group rows come only from KASGEW. A WG missing from KASGEW, or a NUMMER listed
-              ' twice there, makes adding the relation below fail.
+              ' Group rows come from KASGEW; a WG missing there gets a row with its number only.
+              ' A NUMMER listed twice in KASGEW makes adding the relation below fail.
               If GRUNE = iBSStr(dtKASGEW.Rows(CntGroup)("NUMMER")).Trim Then
                 GRUNE = iBSStr(dtKASGEW.Rows(CntGroup)("NUMMER")).Trim
                 TMNE = iBSStr(dtKASGEW.Rows(CntGroup)("BEZ1")).Trim
                 TMNE = GRUNE & " " & TMNE
                 dtGRU.Rows.Add(GRUNE, TMNE)
+                duplicate = True
               End If
             Next
+            If duplicate = False Then
+              dtGRU.Rows.Add(GRUNE, GRUNE)
+            End If
           End If
 
         End If
