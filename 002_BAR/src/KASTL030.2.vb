@@ -86,6 +86,7 @@ Partial Class KASTL030
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim f As New GL.Fehlermeldung(st, ex, False, "")
+            cmdKASTL.Dispose()
             Exit Sub
         End Try
 
