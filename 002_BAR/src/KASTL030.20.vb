@@ -118,7 +118,8 @@ Partial Friend Class KASTL030
                 If dos <> "" Then
                     'Fehlererkennung Strukturstufe = 3
                     If lSTFL = 2 Then
-                        dtst2.Rows.Add(dst1, dst2, dst3 & "." & dst3, "Fehlstufe")
+                        dtst2.Rows.Add(dst1, dst2, dst1 & "." & dst2, "Fehlstufe")
+                        dtst1.Rows.Add(dst1, dst2, dst3, dst1 & "." & dst2, "Fehlstufe")
                     End If
 
                     'Fehlererkennung Strukturstufe = 2
