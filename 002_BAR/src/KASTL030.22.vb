@@ -10,6 +10,8 @@ Imports GL.UFModule
 Partial Friend Class KASTL030
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
+    Private KlickGeladen As Boolean
+
     Private Sub MAANZ_AfterRowRegionScroll(sender As Object, e As RowScrollRegionEventArgs) Handles MAANZ.AfterRowRegionScroll
         KeineEvents = True
 
@@ -28,7 +30,9 @@ Partial Friend Class KASTL030
     Private Sub MAANZ_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles MAANZ.MouseDoubleClick
         Dim snr As String
 
-        KeineEvents = True
+        ' The first click of a double-click is already handled by MouseClick unless it was
+        ' consumed there.
+        If KlickGeladen Then KlickGeladen = False : Exit Sub
         snr = ""
         Try
             If magru Then
@@ -67,7 +71,7 @@ Partial Friend Class KASTL030
             End If
         Catch ex As Exception
         Finally
-
+            KeineEvents = False
         End Try
 
     End Sub
@@ -75,9 +79,10 @@ Partial Friend Class KASTL030
     Private Sub MAANZ_MouseClick(sender As Object, e As MouseEventArgs) Handles MAANZ.MouseClick
         Dim snr As String
 
-        ' A scroll, expand, collapse or double-click sets this flag, so the next single click is
+        ' A scroll, expand or collapse sets this flag, so the next single click is
         ' consumed once and does nothing. This stops the click belonging to those actions from
         ' also adding a material.
+        KlickGeladen = Not KeineEvents
         If KeineEvents Then
             KeineEvents = False
             Exit Sub
@@ -104,8 +109,10 @@ Partial Friend Class KASTL030
                 End If
                 If MAANZ.ActiveRow.Expanded Then
                     MAANZ.PerformAction(UltraGridAction.CollapseRow, False, False)
+                    KeineEvents = False
                 Else
                     MAANZ.PerformAction(UltraGridAction.ExpandRow, False, False)
+                    KeineEvents = False
                     Exit Sub
                 End If
             Else

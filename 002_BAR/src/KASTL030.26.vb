@@ -8,12 +8,12 @@ Partial Friend Class KASTL030
 #Region "LOANZ Grid"
 
     ''' <summary>
-    ''' A double-click loads like a single click but also sets KeineEvents, so the next MouseClick
-    ''' is skipped once and does not load the row a second time.
+    ''' A double-click loads like a single click, unless its first click was already loaded by
+    ''' MouseClick.
     ''' </summary>
     Private Sub LOANZ_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LOANZ.MouseDoubleClick
         Dim snr As String
-        KeineEvents = True
+        If KlickGeladen Then KlickGeladen = False : Exit Sub
         snr = ""
         Try
             ' In grouped mode the key comes from TNR. Any exception in the lookup, including one
@@ -54,16 +54,16 @@ Partial Friend Class KASTL030
             End If
         Catch ex As Exception
         Finally
-
+            KeineEvents = False
         End Try
     End Sub
 
     ''' <summary>
-    ''' Skips exactly one click after a double-click, scroll, expand or collapse, then clears the
-    ''' flag.
+    ''' Skips exactly one click after a scroll, expand or collapse, then clears the flag.
     ''' </summary>
     Private Sub LOANZ_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LOANZ.MouseClick
         Dim snr As String
+        KlickGeladen = Not KeineEvents
         If KeineEvents = True Then
             KeineEvents = False
             Exit Sub
@@ -91,8 +91,10 @@ Partial Friend Class KASTL030
                 End If
                 If Me.LOANZ.ActiveRow.Expanded Then
                     Me.LOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.CollapseRow, False, False)
+                    KeineEvents = False
                 Else
                     Me.LOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExpandRow, False, False)
+                    KeineEvents = False
                     Exit Sub
                 End If
             Else
