@@ -70,6 +70,9 @@ Partial Friend Class KASTL030
                 Return
             End If
         Catch ee As Exception
+            Dim st As New StackTrace()
+            Dim ef As New Fehlermeldung(st, ee, False, "")
+            Return
         Finally
             ' The Finally block also runs on the early Return, so the command is disposed on every
             ' path.
