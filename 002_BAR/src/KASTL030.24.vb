@@ -127,11 +127,11 @@ Partial Class KASTL030
                     ' depends on the row order of dtKASLON_ALL.
                     If merk = 2 Then
 
-                        st2Tab.Rows.Add(st3, st2, st1 & "." & st1, "Fehlstufe")
+                        st2Tab.Rows.Add(st3, st2, st3 & "." & st2, "Fehlstufe")
 
                     End If
 
-                    If merk = 1 Then
+                    If merk >= 1 Then
                         st1Tab.Rows.Add(st3, st2, st1, st3 & "." & st2, "Fehlstufe")
                     End If
 
