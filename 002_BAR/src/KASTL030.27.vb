@@ -88,6 +88,9 @@ Partial Friend Class KASTL030
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim st = New StackTrace()
+            Dim FMELD As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If Not comPgmLN Is Nothing Then
                 comPgmLN.Dispose()
@@ -504,7 +507,7 @@ Partial Friend Class KASTL030
             DollarStatus = 0
             ASK()
 
-            lotre = False
+            getre = False
             L_GE_EIN()
 
         Finally
