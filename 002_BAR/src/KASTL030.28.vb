@@ -87,10 +87,10 @@ Partial Friend Class KASTL030
                 ' --------------- Fehlstufen erkennen
                 If S0 <> "" Then
                     'auch die Positionen der anderen Ebenen hinzufügen
-                    If FSTF = 2 Then dtT2.Rows.Add(S3, S2, S1 & "." & S1, "Fehlstufe")
-                    ' A position that directly follows a second-level row gets a placeholder
+                    If FSTF = 2 Then dtT2.Rows.Add(S3, S2, S3 & "." & S2, "Fehlstufe")
+                    ' A position that directly follows a second-level or top-level row gets a placeholder
                     ' third-level row, so the position relation finds a parent.
-                    If FSTF = 1 Then dtT3.Rows.Add(S3, S2, S1, S3 & "." & S2, "Fehlstufe")
+                    If FSTF >= 1 Then dtT3.Rows.Add(S3, S2, S1, S3 & "." & S2, "Fehlstufe")
                     dtT4.Rows.Add(S3, S2, S1, S0, NummerBez, Nummer)
                     FSTF = 0
                 ElseIf S1 <> "" Then
