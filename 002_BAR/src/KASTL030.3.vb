@@ -34,6 +34,9 @@ Partial Friend Class KASTL030
 			ODBCCMD.ExecuteNonQuery()
 
 		Catch ex As Exception
+			Dim ErrorString As String = ""
+			Dim SH As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, ErrorString)
+			Exit Sub
 		Finally
 		End Try
 
@@ -189,7 +192,6 @@ Partial Friend Class KASTL030
 					daKASEKT.SelectCommand = ODBCCMD
 					dtKASEKT = New DataTable
 					If daKASEKT.Fill(dtKASEKT) > 0 Then
-						ANZEKT += dtKASEKT.Rows.Count
 						For dtKASEKT_I As Integer = 0 To dtKASEKT.Rows.Count - 1
 							dtKASEKT.Rows(dtKASEKT_I).Item("BEZ") = iBSStr(dtPROVAR.Rows(dtPROVAR_I).Item("BEZ")).Trim
 							dtKASEKT.Rows(dtKASEKT_I).Item("ME") = iBSStr(dtPROVAR.Rows(dtPROVAR_I).Item("ME_")).Trim
@@ -210,7 +212,9 @@ Partial Friend Class KASTL030
 
 						Try
 							daKASEKT.Update(dtKASEKT)
+							ANZEKT += dtKASEKT.Rows.Count
 						Catch ex As Exception
+							Throw
 						Finally
 						End Try
 
