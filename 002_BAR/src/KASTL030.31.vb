@@ -162,17 +162,16 @@ Partial Friend Class KASTL030
             Dim PosOK As Boolean
             Dim xScreen, yScreen As Integer
             Dim DeviceNameTxt As String
-            PosOK = True
+            PosOK = False
             DeviceNameTxt = ""
-            ' Each screen is checked only against its own width and height, not its offset; a
-            ' saved position beyond any one screen's size marks the position as bad and stops the
-            ' loop.
+            ' Each screen is checked against its right and bottom edge, including its offset; a
+            ' saved position within these edges of any one screen marks the position as good and
+            ' stops the loop.
             For Each scrn As Screen In screens
                 DeviceNameTxt = DeviceNameTxt & scrn.DeviceName
-                xScreen = scrn.Bounds.Width
-                yScreen = scrn.Bounds.Height
-                If X_POS > xScreen Then PosOK = False : Exit For
-                If Y_POS > yScreen Then PosOK = False : Exit For
+                xScreen = scrn.Bounds.Right
+                yScreen = scrn.Bounds.Bottom
+                If X_POS <= xScreen AndAlso Y_POS <= yScreen Then PosOK = True : Exit For
             Next
             ' StartMerker is False only while the simulated click runs, and it is True afterwards
             ' whatever it was before.
@@ -342,6 +341,8 @@ Partial Friend Class KASTL030
             SPLITTER_HRE.BorderStyle = BorderStyle.FixedSingle
 
         Catch ex As Exception
+            Dim fehler As Fehlermeldung
+            fehler = New Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub
         Finally
             If cmdOdbc IsNot Nothing Then
@@ -404,6 +405,9 @@ Partial Friend Class KASTL030
                     End If
                 Catch ex As Exception
                 Finally
+                    If cmdOdbcLKAKAT IsNot Nothing Then
+                        cmdOdbcLKAKAT.Dispose()
+                    End If
                 End Try
             End If
         Catch ex As Exception
@@ -411,9 +415,10 @@ Partial Friend Class KASTL030
 
 
         '----- dann auswerten -----
-        Dim KAT As String = iBSStr(dtKAUSER.Rows(0).Item("KATALOG")).Trim
-        ' An empty KATALOG falls back to catalogue "1". The KAUSER row is read outside any Try, so
-        ' a user with no KAUSER row raises an error to the caller of this method.
+        Dim KAT As String = ""
+        If dtKAUSER.Rows.Count > 0 Then KAT = iBSStr(dtKAUSER.Rows(0).Item("KATALOG")).Trim
+        ' An empty KATALOG falls back to catalogue "1". A user with no KAUSER row is treated as
+        ' having an empty KATALOG.
         If KAT = "" Then KAT = "1"
 
         ' daKASKAT and dtKASKAT were also used for the personal catalogue above, so the lka_
@@ -465,6 +470,9 @@ Partial Friend Class KASTL030
             fehler = New Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub
         Finally
+            If cmdOdbcKASKAT IsNot Nothing Then
+                cmdOdbcKASKAT.Dispose()
+            End If
         End Try
 
 
