@@ -645,7 +645,7 @@ Partial Class KASTL030
     Me.Refresh()
     ' If there is no row above or below, ActiveRow or its TNR cell can fail; the catch still calls
     ' L_ANZ with H_NUMMER unchanged.
-    TLANZ.PerformAction(UltraGridAction.AboveCell, False, False)
+    TLANZ.PerformAction(UltraGridAction.AboveRow, False, False)
     Try
       H_NUMMER.Value = iBSStr(TLANZ.ActiveRow.Cells("TNR").Value).Trim()
       L_ANZ()
