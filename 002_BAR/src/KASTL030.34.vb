@@ -291,6 +291,9 @@ Partial Class KASTL030
             BAR_Global.PROGRAMM_INFO = GL.GLModule.iBSStr(GetItemID(drvor, "INFO")).Trim & "\030 Stammteilleistungen"
 
         Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim f As New Fehlermeldung(st, ex)
+            Exit Sub
         Finally
             ' Finally also runs on the Exit Sub above, so the command is disposed on every path.
             Dim pufferReset = ODBC_CMD
@@ -298,8 +301,7 @@ Partial Class KASTL030
         End Try
 
 
-        ' Exceptions in the query are swallowed, so the window still opens, using whatever
-        ' PROGRAMM_INFO held before.
+        ' Exceptions in the query are reported and the window is not opened.
         Dim frm = New BAR.ANZINFO()
         ' As an owned form, the help window is minimized and closed together with this screen and
         ' stays in front of it.
