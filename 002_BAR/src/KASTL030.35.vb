@@ -34,6 +34,8 @@ Partial Class KASTL030
 
         ' Re-entering the same type leaves the row alone, so its item cells are not cleared again.
         If EKANZ.ActiveCell.Value = ArtOrg Then 'wird vielleicht nicht gebraucht???
+          Call L_LESE_KASSDA(ArtOrg)
+          DollarStatus = 0
           Exit Sub
         End If
         '
@@ -451,6 +453,7 @@ Partial Class KASTL030
 
           End Try
         End If
+        EKANZ.ActiveRow.Cells("LEI").Value = faktor
 
     End Select
 
