@@ -196,6 +196,7 @@ Partial Class KASTL030
             TargetRow = Currentrow.Index
             ' Get the datasource of the UltraGrid
             Dim SelectedRows As UltraWinGrid.SelectedRowsCollection = CType(e.Data.GetData(GetType(UltraWinGrid.SelectedRowsCollection)), SelectedRowsCollection)
+            If SelectedRows Is Nothing Then Exit Sub
             Dim sraenum As RowEnumerator = SelectedRows.GetEnumerator()
             Dim SelectedDataRow As UltraGridRow
             While sraenum.MoveNext()
@@ -228,6 +229,8 @@ Partial Class KASTL030
         Select Case (e.Button)
             Case Windows.Forms.MouseButtons.Right               ' rechte Maustaste
             Case Windows.Forms.MouseButtons.Left                ' linke Maustaste
+                Exit Sub
+            Case Else
                 Exit Sub
         End Select
         Anzahl = 0
@@ -279,7 +282,8 @@ Partial Class KASTL030
                 Case Windows.Forms.MouseButtons.Right               ' rechte Maustaste
                     ' vorher via For each die Anzahl bzw ID merken, fuer Frage ob sicher
                     'Löschen der markierten Zeile
-                    For Each ROW As UltraGridRow In EKANZ.Rows
+                    For I As Integer = EKANZ.Rows.Count - 1 To 0 Step -1
+                        Dim ROW As UltraGridRow = EKANZ.Rows(I)
                         If ROW.Selected = True Then
                             ' False suppresses the grid's own delete prompt, because the user has
                             ' already confirmed above.
@@ -290,6 +294,7 @@ Partial Class KASTL030
 
             End Select
         Catch ex As Exception
+            Dim f As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
         End Try
 
