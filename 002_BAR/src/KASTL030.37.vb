@@ -19,8 +19,8 @@ Partial Friend Class KASTL030
         farbe_spaltentitel = System.Drawing.Color.FromArgb(255, 255, 255, 210)
         farbe_Werte = System.Drawing.Color.FromArgb(255, 255, 255, 210)
 
-        ' KeineEvents stays True while the grid is set up and is only cleared again at the end of
-        ' this method.
+        ' KeineEvents stays True while the grid is set up and is cleared again at the end of
+        ' this method or when the setup fails.
         KeineEvents = True
 
         EKANZ.DisplayLayout.Override.BorderStyleCell = UIElementBorderStyle.None
@@ -433,6 +433,7 @@ Partial Friend Class KASTL030
             ' colour, the saved-layout load and the translation below.
             Dim ErrTrace As New StackTrace(ex, True)
             Dim ErrMsg As GL.Fehlermeldung = New GL.Fehlermeldung(ErrTrace, ex)
+            KeineEvents = False
             Exit Sub
         End Try
 
@@ -480,7 +481,7 @@ Partial Friend Class KASTL030
                 zz = zz + z
             End If
 
-            z = _yy.IndexOf("-")
+            z = _yy.IndexOf("-", 1)
             If z > 0 Then
                 zz = zz + z
             End If
