@@ -180,7 +180,15 @@ Partial Friend Class KASTL030
     Private Sub BGW_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BGW.DoWork
         StartBatch = True
 
-        TLANZ.DataSource = Nothing
+        Me.Invoke(New MethodInvoker(Sub() TLANZ.DataSource = Nothing))
+
+        dtTL = New DataTable
+        dtTL.Columns.Add("TNR", GetType(System.String))
+        dtTL.Columns.Add("BEZ", GetType(System.String))
+        dtTL.Columns.Add("ME_", GetType(System.String))
+        dtTL.Columns.Add("STD", GetType(System.String))
+        dtTL.Columns.Add("KOS", GetType(System.String))
+        dtTL.Columns.Add("ALL", GetType(System.String))
 
         Dim cmdSELECT As New OdbcCommand
         cmdSELECT.Parameters.Clear()
@@ -191,7 +199,7 @@ Partial Friend Class KASTL030
             ' sorts at or below "0" are left out, and ORDER BY NUMMER sorts as text.
             cmdSELECT.CommandText = System.Convert.ToString("SELECT * FROM KASTL WHERE FIRMA = ? AND KATALOG = ? AND NUMMER > ? ORDER BY NUMMER")
             cmdSELECT.Parameters.Add("FIRMA", odbcType:=OdbcType.Int).Value = TL_FIRMA
-            cmdSELECT.Parameters.Add("KATALOG", odbcType:=OdbcType.Char).Value = DD_KAT.Value
+            cmdSELECT.Parameters.Add("KATALOG", odbcType:=OdbcType.Char).Value = Me.Invoke(New Func(Of Object)(Function() DD_KAT.Value))
             cmdSELECT.Parameters.Add("NUMMER", odbcType:=OdbcType.Char).Value = "0"
             cmdSELECT.CommandType = CommandType.Text
             daKASTL.SelectCommand = cmdSELECT
@@ -200,17 +208,8 @@ Partial Friend Class KASTL030
             dtKASTL.Clear()
             daKASTL.Fill(dtKASTL)
 
-            ' On an empty result dtTL is not rebuilt, so RunWorkerCompleted binds whatever dtTL
-            ' held before.
+            ' On an empty result dtTL stays empty, so RunWorkerCompleted binds an empty list.
             If dtKASTL.Rows.Count = 0 Then Exit Sub
-
-            dtTL = New DataTable
-            dtTL.Columns.Add("TNR", GetType(System.String))
-            dtTL.Columns.Add("BEZ", GetType(System.String))
-            dtTL.Columns.Add("ME_", GetType(System.String))
-            dtTL.Columns.Add("STD", GetType(System.String))
-            dtTL.Columns.Add("KOS", GetType(System.String))
-            dtTL.Columns.Add("ALL", GetType(System.String))
 
             Dim Anz_TL As Integer = 0
 
@@ -317,9 +316,10 @@ Partial Friend Class KASTL030
             H_NUMMER.Value = iINT.ToString("000000000000000")
         End If
 
-        ' This must be read before dtKASTL is refilled below. It needs dtKASTL to hold at least
-        ' one row, and it runs outside the Try.
-        Dim strKATALOG As String = iBSStr(dtKASTL.Rows(0).Item("NUMMER")).Trim
+        ' This must be read before dtKASTL is refilled below. If dtKASTL holds no row it stays
+        ' empty, and it runs outside the Try.
+        Dim strKATALOG As String = ""
+        If dtKASTL.Rows.Count > 0 Then strKATALOG = iBSStr(dtKASTL.Rows(0).Item("NUMMER")).Trim
 
 
         Dim cmdSELECT As New OdbcCommand
