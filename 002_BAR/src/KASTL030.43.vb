@@ -288,6 +288,7 @@ Partial Class KASTL030
             ssst As System.Exception = ex,
             booMsg As Boolean = False,
             zMeld As New Fehlermeldung(st, ssst, booMsg, "")
+            Exit Sub
         Finally
         End Try
         dtPROTO = New DataTable("PROTO")
