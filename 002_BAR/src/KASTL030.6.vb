@@ -318,7 +318,7 @@ Partial Class KASTL030
         EKANZ.Rows(_i).Cells("EIN").Value = kaeinh.ToString("###,###,##0.00")
         ' New entries start with neutral factors (FAK and LEI 1, KOF blank) and an EP_ of 0.
         EKANZ.Rows(_i).Cells("KOF").Value = ""
-        EKANZ.Rows(_i).Cells("RAL").Value = ""
+        EKANZ.Rows(_i).Cells("RAF").Value = ""
         EKANZ.Rows(_i).Cells("FAK").Value = 1
         EKANZ.Rows(_i).Cells("RAL").Value = ""
         EKANZ.Rows(_i).Cells("LEI").Value = 1
