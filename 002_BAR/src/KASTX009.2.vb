@@ -168,6 +168,7 @@ Partial Friend Class KASTX009
                     End If
                 Catch ex As Exception
                     Dim objFehler As New Fehlermeldung(New StackTrace, ex, False)
+                    Exit Sub
                 Finally
                     If Not MyOleDbCommand Is Nothing Then
                         MyOleDbCommand.Dispose()
@@ -223,6 +224,7 @@ Partial Friend Class KASTX009
                 End If
             Catch ex As Exception
                 Dim objFehler As New Fehlermeldung(New StackTrace, ex, False)
+                Exit Sub
             Finally
                 If Not MyOleDbCommand Is Nothing Then
                     MyOleDbCommand.Dispose()
