@@ -54,6 +54,7 @@ Partial Friend Class KASTX009
 
                     Catch ex As Exception
                         Dim objFehler As New Fehlermeldung(New StackTrace, ex, False, "")
+                        Exit Sub
 
                     End Try
                 End Using
@@ -93,6 +94,7 @@ Partial Friend Class KASTX009
                         Call PutItemID(ASKText, "BI", "I")
                         DollarStatus = 0
                         Call ASK()
+                        Exit Sub
 
                     End Try
                 End Using
@@ -100,10 +102,9 @@ Partial Friend Class KASTX009
 
             F5.PerformClick()
 
-            ' TNR is trimmed but W_NUM is not, so a number typed with spaces leaves the row in
-            ' place. Only the first matching row is removed.
+            ' TNR and W_NUM are both compared trimmed. Only the first matching row is removed.
             For Each row As UltraGridRow In TXANZ.Rows
-                If iBSStr(row.Cells("TNR").Value).Trim = W_NUM Then
+                If iBSStr(row.Cells("TNR").Value).Trim = iBSStr(W_NUM).Trim Then
                     ' False removes the row without the grid's own confirmation prompt.
                     row.Delete(False)
                     Exit For
