@@ -640,8 +640,7 @@ Partial Class KASST007
 
         Try
 
-            ' A failed connection does not stop the start. It only sets DollarStatus to -999, and
-            ' the steps below still run.
+            ' A failed connection sets DollarStatus to -999, is reported and ends the start.
             cnnPGMDBIBS.ConnectionString = AppVar.cnnStrgDBIBS
             cnnPGMDBIBS.Open()
 
@@ -649,6 +648,8 @@ Partial Class KASST007
             cnnPGMKAIBS.Open()
         Catch ex As Exception
             DollarStatus = -999
+            Dim neuer_Fehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False)
+            Exit Sub
         End Try
 
         STANZ.Hide()

@@ -49,6 +49,8 @@ Partial Friend Class KASTX009
 
         Catch ex As Exception
             BAR_Global.DollarStatus = -999
+            Dim neuer_Fehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False)
+            Exit Sub
         End Try
 
 
@@ -64,6 +66,35 @@ Partial Friend Class KASTX009
 
 
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
+
+        '-- ...Texteditor verwenden?
+        If BAR_Global.RTF_AKTIV = False Then
+            Using Daten1 As New Odbc.OdbcCommand
+                Try
+                    Daten1.Parameters.Clear()
+                    '-- Vorgaben mit Programm auf Anwendung holen
+                    Daten1.Connection = cnnPGMKAIBS
+                    Daten1.CommandText = "SELECT * FROM KAVOR WHERE PROGRAMM = ? and BENUTZER = ?"
+                    Daten1.Parameters.Add("PROGRAMM", Odbc.OdbcType.Char).Value = "GLOBAL"
+                    Daten1.Parameters.Add("BENUTZER", Odbc.OdbcType.Char).Value = "ALLE"
+                    Daten1.CommandType = CommandType.Text
+                    daKAVOR.SelectCommand = Daten1
+                    dtKAVOR.Clear()
+                    daKAVOR.Fill(dtKAVOR)
+                    Dim DRVOR = ""
+                    ' Only the first matching row's DRVOR is read, and only an RTF item of "T"
+                    ' (after trimming) switches the flag. Any error is swallowed and leaves the
+                    ' flag unchanged.
+                    If dtKAVOR.Rows.Count > 0 Then
+                        DRVOR = dtKAVOR.Rows(0)("DRVOR")
+                        If GL.iBSStr(GL.GetItemID(DRVOR, "RTF")).Trim = "T" Then
+                            BAR_Global.RTF_AKTIV = True
+                        End If
+                    End If
+                Catch ex As Exception
+                End Try
+            End Using
+        End If
 
         If BAR_Global.RTF_AKTIV Then
             TEBAU.Hide()
@@ -165,35 +196,6 @@ Partial Friend Class KASTX009
             ' so it applies to one opening only.
             H_NUMMER.Value = BAR_Global.VerbindungsOffizier
             BAR_Global.VerbindungsOffizier = ""
-        End If
-
-        '-- ...Texteditor verwenden?
-        If BAR_Global.RTF_AKTIV = False Then
-            Using Daten1 As New Odbc.OdbcCommand
-                Try
-                    Daten1.Parameters.Clear()
-                    '-- Vorgaben mit Programm auf Anwendung holen
-                    Daten1.Connection = cnnPGMKAIBS
-                    Daten1.CommandText = "SELECT * FROM KAVOR WHERE PROGRAMM = ? and BENUTZER = ?"
-                    Daten1.Parameters.Add("PROGRAMM", Odbc.OdbcType.Char).Value = "GLOBAL"
-                    Daten1.Parameters.Add("BENUTZER", Odbc.OdbcType.Char).Value = "ALLE"
-                    Daten1.CommandType = CommandType.Text
-                    daKAVOR.SelectCommand = Daten1
-                    dtKAVOR.Clear()
-                    daKAVOR.Fill(dtKAVOR)
-                    Dim DRVOR = ""
-                    ' Only the first matching row's DRVOR is read, and only an RTF item of "T"
-                    ' (after trimming) switches the flag. Any error is swallowed and leaves the
-                    ' flag unchanged.
-                    If dtKAVOR.Rows.Count > 0 Then
-                        DRVOR = dtKAVOR.Rows(0)("DRVOR")
-                        If GL.iBSStr(GL.GetItemID(DRVOR, "RTF")).Trim = "T" Then
-                            BAR_Global.RTF_AKTIV = True
-                        End If
-                    End If
-                Catch ex As Exception
-                End Try
-            End Using
         End If
 
         Call L_ANZ()
