@@ -357,9 +357,9 @@ Partial Class KASST007
                 ' can appear in search results.
                 CMD.CommandText = "SELECT * FROM KASPST WHERE FIRMA = ? AND LOWER(BEZEICHNUNG) LIKE ? ORDER BY STATUS"
                 CMD.Parameters.Add("FIRMA", OdbcType.Int).Value = BAR_Global.ST_FIRMA
-                ' The search text goes into LIKE unchanged, so % and _ typed by the user act as
+                ' The search text goes into LIKE lower-cased, so % and _ typed by the user act as
                 ' wildcards.
-                CMD.Parameters.Add("BEZEICHNUNG", OdbcType.Char).Value = "%" & SUEIN.Value & "%"
+                CMD.Parameters.Add("BEZEICHNUNG", OdbcType.Char).Value = "%" & iBSStr(SUEIN.Value).ToLower & "%"
                 CMD.CommandType = CommandType.Text
 
                 'Datenadapter

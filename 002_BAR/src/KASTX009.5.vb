@@ -84,8 +84,8 @@ Partial Friend Class KASTX009
                         cmdHOLE_TEX.CommandText = "SELECT * FROM KASTEX WHERE LOWER(NUMMER) LIKE ? OR LOWER(STICH) LIKE ? ORDER BY NUMMER"
                         ' Example: the term "mahn" becomes "%mahn%". Any % or _ typed into SUEIN
                         ' act as wildcards as well.
-                        cmdHOLE_TEX.Parameters.Add("NUMMER", OdbcType.Char).Value = "%" & SUEIN.Value & "%"
-                        cmdHOLE_TEX.Parameters.Add("STICH", OdbcType.Char).Value = "%" & SUEIN.Value & "%"
+                        cmdHOLE_TEX.Parameters.Add("NUMMER", OdbcType.Char).Value = "%" & iBSStr(SUEIN.Value).ToLower & "%"
+                        cmdHOLE_TEX.Parameters.Add("STICH", OdbcType.Char).Value = "%" & iBSStr(SUEIN.Value).ToLower & "%"
                         cmdHOLE_TEX.CommandType = CommandType.Text
                         daKASTEX.SelectCommand = cmdHOLE_TEX
                         'Daten holen
@@ -111,6 +111,7 @@ Partial Friend Class KASTX009
                             DollarStatus = 0
                             ASK()
                             Me.Close()
+                            Exit Sub
                         End If
 
                     End If
@@ -169,6 +170,7 @@ Partial Friend Class KASTX009
             Using cmdHOLE_TEX As New OdbcCommand
                 'Variabeln leeren
                 cmdHOLE_TEX.Parameters.Clear()
+                Dim bGelesen As Boolean = False
                 Try
                     'Anbindung zu GLRTFTEXT
                     cmdHOLE_TEX.Connection = cnnPGMDBIBS
@@ -188,6 +190,7 @@ Partial Friend Class KASTX009
                     dtGLRTFTEXT = New DataTable
                     dtGLRTFTEXT.Clear()
                     daGLRTFTEXT.Fill(dtGLRTFTEXT)
+                    bGelesen = True
                     'Kein Textbaustein vorhanden
                     If dtGLRTFTEXT.Rows.Count = 0 Then
                         ASKText = ""
@@ -243,9 +246,15 @@ Partial Friend Class KASTX009
                     TXANZ.Show()
 
                 Catch ex As Exception
-                    ' Any exception in this branch ends up here, not only a missing table. If the
-                    ' table already exists, the CREATE fails and L_GLRTFTEXT reports that error
-                    ' instead. The grid is not reloaded after the table is created.
+                    ' Any exception while reading the table ends up in L_GLRTFTEXT, not only a
+                    ' missing table. If the table already exists, the CREATE fails and L_GLRTFTEXT
+                    ' reports that error instead. Errors after the table was read are reported
+                    ' directly. The grid is not reloaded after the table is created.
+                    If bGelesen Then
+                        Dim st = New StackTrace
+                        Dim Me_Fehler = New GL.Fehlermeldung(st, ex, False, "")
+                        Exit Sub
+                    End If
                     L_GLRTFTEXT()
                     Exit Sub
                 End Try
