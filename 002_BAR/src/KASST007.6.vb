@@ -311,15 +311,13 @@ Partial Class KASST007
             End If
 
             Dim p_splitter_I As Integer = 0
-            ' A stored distance the splitter rejects falls back to 550. Exit Sub then also skips
-            ' the border style and the key colours below.
+            ' A stored distance the splitter rejects falls back to 550.
             Try
                 p_splitter_I = iBSInt(GetItemID(drvor, "SPLITTER_VER"))
                 If p_splitter_I = 0 Then p_splitter_I = 550
                 SPLITTER_VER.SplitterDistance = p_splitter_I
             Catch ex As Exception
                 SPLITTER_VER.SplitterDistance = 550
-                Exit Sub
             End Try
 
             SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle

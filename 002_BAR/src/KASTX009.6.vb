@@ -188,27 +188,21 @@ Partial Class KASTX009
 
             'Test ob Fenster außerhalb des Screen -----------------
             Dim allScreens As Screen() = Screen.AllScreens
-            Dim bl_screen As Boolean = True
+            Dim bl_screen As Boolean = False
 
             Dim dv_name As String = ""
 
-            ' The layout is reset if the stored position is beyond the width or height of any
-            ' screen. For example, X_POS 2000 with a screen 1920 wide triggers a reset.
+            ' The layout is reset if the stored position is beyond the right or bottom edge of every
+            ' screen. For example, X_POS 2000 with a single screen 1920 wide triggers a reset.
             For Each aktScreen As Screen In allScreens
 
                 dv_name = dv_name & aktScreen.DeviceName
 
-                Dim breite As Integer = aktScreen.Bounds.Width
-                Dim hoehe As Integer = aktScreen.Bounds.Height
+                Dim breite As Integer = aktScreen.Bounds.Right
+                Dim hoehe As Integer = aktScreen.Bounds.Bottom
 
-                If X_POS > breite Then
-                    bl_screen = False
-                    Exit For
-                End If
-
-                If Y_POS > hoehe Then
-                    bl_screen = False
-                    Exit For
+                If X_POS <= breite And Y_POS <= hoehe Then
+                    bl_screen = True
                 End If
 
             Next
@@ -354,7 +348,6 @@ Partial Class KASTX009
                 SPLITTER_VER.SplitterDistance = v_splitter
             Catch ex As Exception
                 SPLITTER_VER.SplitterDistance = 400
-                Exit Sub
             End Try
 
             ' A distance of exactly 550 is replaced by 400.
