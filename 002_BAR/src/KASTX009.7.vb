@@ -36,10 +36,11 @@ Partial Class KASTX009
         ' just leaves the form as it was.
         Try
             cmdGLRTFTEXT.Connection = cnnPGMDBIBS
-            cmdGLRTFTEXT.CommandText = "SELECT * FROM GLRTFTEXT WHERE PROGRAMM < ?" & " AND LFDNR = ?"
+            cmdGLRTFTEXT.CommandText = "SELECT * FROM GLRTFTEXT WHERE PROGRAMM < ?" & " AND LFDNR = ?" & " AND PROGRAMM LIKE ? ORDER BY PROGRAMM"
             cmdGLRTFTEXT.Parameters.Add("PROGRAMM", OdbcType.Char).Value = "BAR-" & Trim(iBSStr(H_NUMMER.Value))
             ' Only rows with LFDNR 0 are stepped over.
             cmdGLRTFTEXT.Parameters.Add("LFDNR", OdbcType.Int).Value = 0
+            cmdGLRTFTEXT.Parameters.Add("PROGRAMM", OdbcType.Char).Value = "BAR-%"
             cmdGLRTFTEXT.CommandType = CommandType.Text
 
             ' The shared adapter gets a new select command on every step.
@@ -112,9 +113,10 @@ Partial Class KASTX009
         Dim cmdGLRTFTEXT As OdbcCommand = New OdbcCommand
         Try
             cmdGLRTFTEXT.Connection = cnnPGMDBIBS
-            cmdGLRTFTEXT.CommandText = "SELECT * FROM GLRTFTEXT WHERE PROGRAMM > ?" & " AND LFDNR = ?"
+            cmdGLRTFTEXT.CommandText = "SELECT * FROM GLRTFTEXT WHERE PROGRAMM > ?" & " AND LFDNR = ?" & " AND PROGRAMM LIKE ? ORDER BY PROGRAMM"
             cmdGLRTFTEXT.Parameters.Add("PROGRAMM", OdbcType.Char).Value = "BAR-" & Trim(iBSStr(H_NUMMER.Value))
             cmdGLRTFTEXT.Parameters.Add("LFDNR", OdbcType.Int).Value = 0
+            cmdGLRTFTEXT.Parameters.Add("PROGRAMM", OdbcType.Char).Value = "BAR-%"
             cmdGLRTFTEXT.CommandType = CommandType.Text
 
             daGLRTFTEXT.SelectCommand = cmdGLRTFTEXT
@@ -376,7 +378,10 @@ Partial Class KASTX009
         Catch ex As Exception
             Dim st As New System.Diagnostics.StackTrace()
             Dim ierror As New Fehlermeldung(st, ex, False, "")
-            ' On an error the method returns here, before H_NUMMER and the cursor are restored.
+            ' On an error H_NUMMER and the cursor are restored and the method returns here.
+            H_NUMMER.Value = wo
+            L_ANZ()
+            Cursor.Current = Cursors.Arrow
             Exit Sub
         Finally
         End Try
@@ -609,6 +614,7 @@ Partial Class KASTX009
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = Nothing
                     BAR.ASK()
+                    nichts_machen = False
                     Exit Sub
                 End Try
             End Try
