@@ -269,7 +269,7 @@ Partial Friend Class KASTX009
             End If
 
             ' Only the first row is read. A null DRVOR makes CStr throw, and that lands in the
-            ' empty Catch below.
+            ' Catch below, which reports it.
             DRVOR = CStr(dtKAVOR.Rows(0)("DRVOR"))
 
             ' Takes the INFO entry from the item-ID string in DRVOR. For example, " D:\Info " is
@@ -277,6 +277,11 @@ Partial Friend Class KASTX009
             PROGRAMM_INFO = GLModule.iBSStr(GetItemID(DRVOR, "INFO")).Trim & "\009 Textbausteine"
 
         Catch ex As Exception
+
+            Dim st As New StackTrace()
+            Dim ex1 As New Fehlermeldung(st, ex, False, "")
+
+            Exit Sub
 
         Finally
 
@@ -288,8 +293,7 @@ Partial Friend Class KASTX009
 
         End Try
 
-        ' This line is also reached after a read error, because that Catch is empty. PROGRAMM_INFO
-        ' then keeps whatever value it held before.
+        ' This line is only reached when the settings were read without error.
         Dim FRMANZINFO As New ANZINFO
         ' As an owned form the window stays above this screen and closes with it.
         AddOwnedForm(FRMANZINFO)
@@ -633,10 +637,10 @@ Partial Friend Class KASTX009
     End Sub
     Private Sub F1_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F1.MouseEnter
 
-        ' Hovering highlights the function-key label and gives it focus. A new bold font is made
-        ' on each entry, and leaving restores the shared FTAf0.
+        ' Hovering highlights the function-key label and gives it focus. One bold font is made
+        ' once and reused on each entry, and leaving restores the shared FTAf0.
         F1.ForeColor = FTAbs
-        F1.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F1.Font = L_HOVERFONT()
         F1.Focus()
 
     End Sub
@@ -651,7 +655,7 @@ Partial Friend Class KASTX009
     Private Sub F5_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F5.MouseEnter
 
         F5.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = L_HOVERFONT()
         F5.Focus()
 
     End Sub
@@ -666,7 +670,7 @@ Partial Friend Class KASTX009
     Private Sub F6_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F6.MouseEnter
 
         F6.ForeColor = FTAbs
-        F6.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F6.Font = L_HOVERFONT()
         F6.Focus()
 
     End Sub
@@ -681,7 +685,7 @@ Partial Friend Class KASTX009
     Private Sub F7_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F7.MouseEnter
 
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = L_HOVERFONT()
         F7.Focus()
 
     End Sub
@@ -696,7 +700,7 @@ Partial Friend Class KASTX009
     Private Sub F8_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F8.MouseEnter
 
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = L_HOVERFONT()
         F8.Focus()
 
     End Sub
@@ -707,5 +711,14 @@ Partial Friend Class KASTX009
         F8.Font = FTAf0
 
     End Sub
+
+    Private HoverFont As Font
+
+    Private Function L_HOVERFONT() As Font
+
+        If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        Return HoverFont
+
+    End Function
 
 End Class
