@@ -37,9 +37,9 @@ Partial Friend Class KASTX009
     Private Sub tsb_ZWAB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsb_ZWAB.Click
 
         ' Assigning the RTF to a RichTextBox and reading Text back drops all formatting, so only
-        ' plain text goes to the clipboard. An empty result makes Clipboard.SetText throw.
+        ' plain text goes to the clipboard. An empty result is not set, as SetText refuses it.
         RichTextBox.Rtf = RTF_TEXT.Content
-        Clipboard.SetText(RichTextBox.Text)
+        If RichTextBox.Text <> "" Then Clipboard.SetText(RichTextBox.Text)
 
         ' The message starts empty, and every text and button slot is set, with unused ones left
         ' blank.
