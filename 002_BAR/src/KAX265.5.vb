@@ -78,7 +78,7 @@ Partial Public Class KAX265
                 ' Mehrfachselektionen möglich
                 e.Layout.Override.MaxSelectedRows = 0
                 ' Inkbutton nicht anzeigen
-                e.Layout.Override.ShowInkButton = Infragistics.Win.ShowInkButton.WhenInkAvailable
+                e.Layout.Override.ShowInkButton = Infragistics.Win.ShowInkButton.Never
 
                 ' das Aussehen der einzelnen Spalten festlegen
                 Dim aColEXANZ As UltraGridColumn
