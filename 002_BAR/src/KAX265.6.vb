@@ -103,7 +103,7 @@ Partial Public Class KAX265
 
                         x = 0
 
-                        Do While x < 11
+                        Do While x <= SP.Length
                             Try
                                 ' Empty fields are skipped, so values pack left into E1..E10 and
                                 ' shift a column whenever an earlier field is blank. A field of
@@ -140,9 +140,7 @@ Partial Public Class KAX265
                             Catch ex As Exception
 
                                 ' A row is written only here: reading SP past its last field
-                                ' throws, so each line with fewer than 11 fields lands in this
-                                ' Catch once. A line with 11 or more fields ends the loop without
-                                ' an exception, adds no row and still advances Z6.
+                                ' throws, so each line lands in this Catch once.
                                 If Z6 = 17 And ZA = False Then
                                     dtEX.Rows(Z6 - 2)("T02") = E1
                                     dtEX.Rows(Z6 - 2)("T03") = E2
@@ -705,10 +703,13 @@ Partial Public Class KAX265
             UltraGridExcelExporter.Export(EXANZ, D)
 
             ' Quoting keeps a path with spaces as one argument. Export or start failures are
-            ' swallowed, and the form closes with DollarStatus 0 either way.
+            ' reported, and the form stays open.
             System.Diagnostics.Process.Start("excel.exe", """" & D & """")
 
         Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim FM As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         End Try
 
         DollarStatus = 0
