@@ -5,6 +5,8 @@ Partial Public Class KAX265
 
 #Region " Dim "
 
+    Private _FTAfett As Font
+
 #End Region
 
 
@@ -39,7 +41,7 @@ Partial Public Class KAX265
 
             Dim KAVOR As String = ""
 
-            If dtKAVOR.Rows.Count = 0 Then
+            If dtKAVOR.Rows.Count = 0 OrElse IsDBNull(dtKAVOR.Rows(0)("DRVOR")) OrElse CStr(dtKAVOR.Rows(0)("DRVOR")).Trim = "" Then
 
                 ASKText = ""
                 PutItemID(ASKText, "T0", "In den Globalen Einstellungen fehlt das Verzeichnis der INFO Dateien!")
@@ -74,13 +76,16 @@ Partial Public Class KAX265
 
         Catch ex As Exception
 
+            Dim st As New StackTrace()
+            Dim fm As New Fehlermeldung(st, ex, False)
+            Exit Sub
         Finally
             cm.Dispose()
         End Try
 
 
-        ' Errors in the lookup above are caught, so this window still opens with whatever
-        ' PROGRAMM_INFO held before.
+        ' Errors in the lookup above are reported and end the handler, so this window only
+        ' opens with a freshly read PROGRAMM_INFO.
         Dim frm As New ANZINFO
         AddOwnedForm(frm)
 
@@ -191,13 +196,18 @@ Partial Public Class KAX265
 
 #Region " F7+F8 enter and leave "
 
+    Private Function FettFont() As Font
+        If _FTAfett Is Nothing Then _FTAfett = New Font(FTAfx, 8, FontStyle.Bold)
+        Return _FTAfett
+    End Function
+
     ''' <summary>
     ''' The hover style set here is undone in MouseLeave, and F8 repeats the same pair.
     ''' </summary>
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
 
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = FettFont()
         F7.Focus()
 
     End Sub
@@ -212,7 +222,7 @@ Partial Public Class KAX265
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
 
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = FettFont()
         F8.Focus()
 
     End Sub

@@ -1133,7 +1133,7 @@ Partial Friend Class KAX266
             daKAVOR.Fill(dtKAVOR)
 
             Dim S_DRVOR As String = ""
-            If dtKAVOR.Rows.Count = 0 Then
+            If dtKAVOR.Rows.Count = 0 OrElse iBSStr(dtKAVOR.Rows(0).Item("DRVOR")).Trim = "" Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "In den Globalen Einstellungen fehlt das Verzeichnis der INFO Dateien!")
                 PutItemID(ASKText, "T1", "")
@@ -1156,8 +1156,7 @@ Partial Friend Class KAX266
             S_DRVOR = dtKAVOR.Rows(0).Item("DRVOR")
             PROGRAMM_INFO = iBSStr(GetItemID(S_DRVOR, "INFO")).Trim & "\" & Me_Text
         Catch ex As Exception
-
-            ' A query error ends the handler without a message.
+            Dim fp As New GL.Fehlermeldung(New StackTrace(), ex, False, "")
             Exit Sub
         Finally
             If (cmdKAVOR IsNot Nothing) Then
@@ -1229,9 +1228,16 @@ Partial Friend Class KAX266
     End Sub
 
 
+    Private _FTAfett As Font
+
+    Private Function FettFont() As Font
+        If _FTAfett Is Nothing Then _FTAfett = New Font(FTAfx, 8, FontStyle.Bold)
+        Return _FTAfett
+    End Function
+
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter         'FTASTEN Mouse
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = FettFont()
         ' Hovering also moves focus to the button.
         F7.Focus()
     End Sub
@@ -1243,7 +1249,7 @@ Partial Friend Class KAX266
 
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter         'FTASTEN Mouse
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = FettFont()
         F8.Focus()
     End Sub
 

@@ -251,7 +251,7 @@ Partial Public Class KAX285
             daKAVOR.Fill(dtKAVOR)
             Dim dsVOR As String = ""
 
-            If dtKAVOR.Rows.Count = 0 Then
+            If dtKAVOR.Rows.Count = 0 OrElse iBSStr(dtKAVOR.Rows(0).Item("DRVOR")).Trim = "" Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "In den Globalen Einstellungen fehlt das Verzeichnis der INFO Dateien!")
                 PutItemID(ASKText, "T1", "")
@@ -274,11 +274,14 @@ Partial Public Class KAX285
 
             ' Only the first row is read. The INFO entry from DRVOR, trimmed, gets the form name
             ' appended, for example "D:\Info" becomes "D:\Info\285 Preisspiegel [Excel]". If the
-            ' query throws, the info window still opens with the previous PROGRAMM_INFO.
+            ' query throws, the error is reported and the info window does not open.
             dsVOR = dtKAVOR.Rows(0).Item("DRVOR")
             PROGRAMM_INFO = iBSStr(GetItemID(dsVOR, "INFO")).Trim & "\285 Preisspiegel [Excel]"
 
         Catch ex As Exception
+            Dim st As New System.Diagnostics.StackTrace(CType(ex, System.Exception), True)
+            Dim MyErg As New Fehlermeldung(st, ex, False)
+            Exit Sub
         Finally
             If Not cmdDB Is Nothing Then
                 cmdDB.Dispose()
@@ -363,10 +366,17 @@ Partial Public Class KAX285
 
     End Sub
 
+    Private _FTAfett As Font
+
+    Private Function FettFont() As Font
+        If _FTAfett Is Nothing Then _FTAfett = New Font(FTAfx, 8, FontStyle.Bold)
+        Return _FTAfett
+    End Function
+
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
 
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = FettFont()
         F7.Focus()
 
     End Sub
@@ -381,7 +391,7 @@ Partial Public Class KAX285
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
 
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = FettFont()
         F8.Focus()
 
     End Sub
