@@ -418,9 +418,11 @@ Partial Public Class KAX265
             Dim nRow As DataRow = dtKAVOR.Rows(0)
 
             ' Location is saved, not the bounds. L_HOLE_VG restores it with the current Width and
-            ' Height.
-            PutItemID(DR, "X_POS", CStr(Me.Location.X))
-            PutItemID(DR, "Y_POS", CStr(Me.Location.Y))
+            ' Height. A minimized form keeps the previously stored position.
+            If Me.WindowState <> FormWindowState.Minimized Then
+                PutItemID(DR, "X_POS", CStr(Me.Location.X))
+                PutItemID(DR, "Y_POS", CStr(Me.Location.Y))
+            End If
 
             If tsm_CENTER.Checked Then
                 PutItemID(DR, "ZENTRIERT", "T")

@@ -549,10 +549,9 @@ Partial Friend Class KAX266
 
                         INT = 0
 
-                        ' Up to 14 fields are read per line. A row reaches dtEX only through the
-                        ' Catch below, which runs when INT passes the last field of the split. A
-                        ' line with 14 or more fields therefore adds no row.
-                        For INT = 0 To 13
+                        ' All fields of the line are read. A row reaches dtEX only through the
+                        ' Catch below, which runs when INT passes the last field of the split.
+                        For INT = 0 To Bereich.Length
                             Try
 
                                 ' Empty fields are skipped and the rest are packed to the left
@@ -824,9 +823,12 @@ Partial Friend Class KAX266
             With dtKAVOR.Rows(0)
 
 
-                ' The form's location is stored; a window left at X 0 reopens centred.
-                PutItemID(S_DRVOR1, "X_POS", Me.Location.X)
-                PutItemID(S_DRVOR1, "Y_POS", Me.Location.Y)
+                ' The form's location is stored; a window left at X 0 reopens centred. A minimized
+                ' form keeps the previously stored position.
+                If Me.WindowState <> FormWindowState.Minimized Then
+                    PutItemID(S_DRVOR1, "X_POS", Me.Location.X)
+                    PutItemID(S_DRVOR1, "Y_POS", Me.Location.Y)
+                End If
 
                 If tsm_CENTER.Checked Then
                     PutItemID(S_DRVOR1, "ZENTRIERT", "T")
@@ -1091,11 +1093,12 @@ Partial Friend Class KAX266
             iBS_SetStatusText("Starten von Excel aktiv...[-->" & Datei & "]")
             Refresh()
 
-            ' Errors from the export or from starting Excel are not shown; the form closes with
-            ' DollarStatus 0 either way.
+            ' Errors from the export or from starting Excel are reported and the form stays open.
             UltraGridExcelExporter.Export(EXANZ, Datei)
             Process.Start("excel.exe", Datei)
-        Catch
+        Catch ex As Exception
+            Dim fp As New GL.Fehlermeldung(New StackTrace(), ex, False, "")
+            Exit Sub
         End Try
 
         DollarStatus = 0

@@ -419,9 +419,12 @@ Partial Public Class KAX285
             End If
 
             ' The position is stored even when the window is maximized. On load, MERKER_MAX "T"
-            ' skips X_POS and Y_POS entirely.
-            PutItemID(DrVorgabe, "X_POS", Me.Location.X)
-            PutItemID(DrVorgabe, "Y_POS", Me.Location.Y)
+            ' skips X_POS and Y_POS entirely. A minimized form keeps the previously stored
+            ' position.
+            If Me.WindowState <> FormWindowState.Minimized Then
+                PutItemID(DrVorgabe, "X_POS", Me.Location.X)
+                PutItemID(DrVorgabe, "Y_POS", Me.Location.Y)
+            End If
 
             If Me.tsm_CENTER.Checked = True Then
                 PutItemID(DrVorgabe, "ZENTRIERT", "T")
