@@ -217,6 +217,7 @@ Partial Public Class KAX285
         ' This block runs after every key, not only the four navigation keys. A non-P row is
         ' skipped by exactly one step down, so two non-P rows in a row leave the cursor on a non-P
         ' row.
+        If EXANZ.ActiveRow Is Nothing Then Exit Sub
         If EXANZ.ActiveRow.Cells("ART").Value <> "P" Then
             EXANZ.PerformAction(UltraGridAction.BelowCell, False, False)
         Else
