@@ -195,11 +195,13 @@ Partial Public Class KAX285
 
             Me.Refresh()
             ' The export must finish before Excel starts so that Excel opens the complete file.
-            ' Errors from the export or the Excel start are swallowed, and the form closes either
+            ' Errors from the export or the Excel start are reported, and the form closes either
             ' way.
             UltraGridExcelExporter.Export(Me.EXANZ, STRDA)
             System.Diagnostics.Process.Start("excel.exe", STRDA)
         Catch ex As Exception
+            Dim st As New System.Diagnostics.StackTrace(CType(ex, System.Exception), True)
+            Dim MyErg As New Fehlermeldung(st, ex, False)
         End Try
 
         DollarStatus = 0
