@@ -62,11 +62,12 @@ Partial Friend Class KABIE790
             dtKASSDA.Rows.Add(MyNEWROW)
 
             Try
-                ' Update sends every pending row in dtKASSDA, not just the one added above. A row
-                ' that failed stays pending in the table, so later calls send it again.
+                ' Update sends every pending row in dtKASSDA. A row that failed is taken out again
+                ' below, so later calls do not send it again.
                 daKASSDA.Update(dtKASSDA)
                 KASSDA_OK += 1
             Catch ex As Exception
+                dtKASSDA.Rows.Remove(MyNEWROW)
                 ' The log entry names the record key so the user can find the rejected record.
                 ' KASSDA_NO counts only records that reached Update and failed there.
                 drPROTO = dtPROTO.NewRow
@@ -132,6 +133,7 @@ Partial Friend Class KABIE790
                 daKASPST.Update(dtKASPST)
                 KASPST_OK += 1
             Catch ex As Exception
+                dtKASPST.Rows.Remove(MyNEWROW)
                 drPROTO = dtPROTO.NewRow
                 drPROTO.Item("TEXT") = "Der Projektstatus mit der Nummer '" & MySTATUS & "' wurde nicht überschrieben!"
                 dtPROTO.Rows.Add(drPROTO)
@@ -239,6 +241,7 @@ Partial Friend Class KABIE790
                 daKASKAT.Update(dtKASKAT)
                 KASKAT_OK += 1
             Catch ex As Exception
+                dtKASKAT.Rows.Remove(MyNEWROW)
                 drPROTO = dtPROTO.NewRow
                 drPROTO.Item("TEXT") = "Der Katalog mit der Nummer '" & MyNUMMER & "' wurde nicht überschrieben!"
                 dtPROTO.Rows.Add(drPROTO)
@@ -314,6 +317,7 @@ Partial Friend Class KABIE790
                 daKASBKR.Update(dtKASBKR)
                 KASBKR_OK += 1
             Catch ex As Exception
+                dtKASBKR.Rows.Remove(MyNEWROW)
                 drPROTO = dtPROTO.NewRow
                 ' The key is shown as year and range number, for example "2020 - 3".
                 drPROTO.Item("TEXT") = "Der Belegkreis '" & MyJAHR & " - " & MyBKR & "' wurde nicht überschrieben!"

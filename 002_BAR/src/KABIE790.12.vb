@@ -148,6 +148,7 @@ Partial Friend Class KABIE790
 				Me.daGLADRES.Update(dtGLADRES)
 				GLADRES_OK += 1
 			Catch ex As Exception
+				dtGLADRES.Rows.Remove(NEW_ROW)
 				drPROTO = dtPROTO.NewRow
 				drPROTO.Item("TEXT") = "Die Adresse mit der Identnummer '" & CID & "' wurde nicht überschrieben!"
 				dtPROTO.Rows.Add(drPROTO)
@@ -240,6 +241,7 @@ Partial Friend Class KABIE790
 				Me.daGLME.Update(dtGLME)
 				GLME_OK += 1
 			Catch ex As Exception
+				dtGLME.Rows.Remove(NEW_ROW)
 				drPROTO = dtPROTO.NewRow
 				' The protocol text names only ME, so failures for the same unit under different
 				' FIRMA values read alike.

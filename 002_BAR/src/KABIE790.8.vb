@@ -174,6 +174,7 @@ Partial Class KABIE790
                 ' Counted only after the database accepted the row.
                 KASMAT_OK += 1
             Catch ex As Exception
+                dtKASMAT.Rows.Remove(drKASMAT)
                 ' A rejected row is logged by its NUMMER and counted as a failure. The record is
                 ' not retried.
                 drPROTO = dtPROTO.NewRow
@@ -241,6 +242,7 @@ Partial Class KABIE790
                 daKASLON.Update(dtKASLON)
                 KASLON_OK += 1
             Catch ex As Exception
+                dtKASLON.Rows.Remove(drKASLON)
                 ' A rejected row is logged by its NUMMER and counted in KASLON_NO.
                 drPROTO = dtPROTO.NewRow
                 drPROTO("TEXT") = "Der Lohnansatz mit der Nummer '" & sNUMMER & "' wurde nicht überschrieben!"

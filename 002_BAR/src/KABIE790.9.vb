@@ -143,6 +143,7 @@ Partial Friend Class KABIE790
                 daKASGER.Update(dtKASGER)
                 KASGER_OK += 1
             Catch ex As Exception
+                dtKASGER.Rows.Remove(drKASGER)
                 drPROTO = dtPROTO.NewRow
                 drPROTO("TEXT") = "Das Gerät mit der Nummer '" & NUMMER & "' wurde nicht überschrieben!"
                 dtPROTO.Rows.Add(drPROTO)
@@ -266,6 +267,7 @@ Partial Friend Class KABIE790
                 daKASKOA.Update(dtKASKOA)
                 KASKOA_OK += 1
             Catch ex As Exception
+                dtKASKOA.Rows.Remove(drKASKOA)
                 drPROTO = dtPROTO.NewRow
                 drPROTO("TEXT") = "Die Kostenart mit der Nummer '" & NUMMER & "' wurde nicht überschrieben!"
                 dtPROTO.Rows.Add(drPROTO)
@@ -340,6 +342,7 @@ Partial Friend Class KABIE790
                 daKASKOE.Update(dtKASKOE)
                 KASKOE_OK += 1
             Catch ex As Exception
+                dtKASKOE.Rows.Remove(drKASKOE)
                 drPROTO = dtPROTO.NewRow
                 drPROTO("TEXT") = "Die Kostenart [E] mit der Nummer " & "'" & NUMMER & "' wurde nicht überschrieben!"
                 dtPROTO.Rows.Add(drPROTO)
@@ -429,6 +432,7 @@ Partial Friend Class KABIE790
                 daKASPOA.Update(dtKASPOA)
                 KASPOA_OK += 1
             Catch ex As Exception
+                dtKASPOA.Rows.Remove(drKASPOA)
                 drPROTO = dtPROTO.NewRow
                 drPROTO("TEXT") = "Die Positionsart mit der Nummer " & "'" & NUMMER & "' wurde nicht überschrieben!"
                 dtPROTO.Rows.Add(drPROTO)

@@ -105,6 +105,7 @@ Partial Friend Class KABIE790
                 KASTL_OK += 1
 
             Catch ex As Exception
+                dtKASTL.Rows.Remove(NEWROW)
                 drPROTO = dtPROTO.NewRow
 
                 drPROTO("TEXT") = "Die Stammteilleistung mit der Nummer '" & NUMMER & "' wurde nicht überschrieben!"
@@ -184,6 +185,7 @@ Partial Friend Class KABIE790
                 KASEKT_OK += 1
 
             Catch ex As Exception
+                dtKASEKT.Rows.Remove(NEWROW)
                 drPROTO = dtPROTO.NewRow
 
                 ' The key in the log is NUMMER and EKT joined by a slash, so NUMMER 100 with EKT 3
@@ -306,6 +308,7 @@ Partial Friend Class KABIE790
                 KASFOR_OK += 1
 
             Catch ex As Exception
+                dtKASFOR.Rows.Remove(NEWROW)
                 drPROTO = dtPROTO.NewRow
 
                 drPROTO("TEXT") = "Der Formelbaustein [KASFOR] mit der Nummer '" & NUMMER & "' wurde nicht überschrieben!"
@@ -385,6 +388,7 @@ Partial Friend Class KABIE790
                 KASGEW_OK += 1
 
             Catch ex As Exception
+                dtKASGEW.Rows.Remove(NEWROW)
                 drPROTO = dtPROTO.NewRow
 
                 ' The log text depends on TYP. For any TYP other than W, P, G, L or S, the log row
