@@ -74,10 +74,11 @@ Public Class rechenFunctionen
 
 #Region "winkel-funktionen"
     Public Function sin(ByRef v As Double) As Double
-        ' rad converts v in place. Because v is ByRef here, the caller's variable is left holding
-        ' the radian value.
-        rad(v)
-        Return System.Math.Sin(v)
+        ' rad converts its argument in place, so a local copy is converted and the caller's
+        ' variable keeps its value.
+        Dim w As Double = v
+        rad(w)
+        Return System.Math.Sin(w)
     End Function
     Public Function asin(ByRef v As Double) As Double
         v = System.Math.Asin(v)
@@ -88,6 +89,7 @@ Public Class rechenFunctionen
         Return asin(v)
     End Function
     Public Function csc(ByVal v As Double) As Double
+        rad(v)
         Return 1 / System.Math.Sin(v)
     End Function
 
@@ -96,6 +98,7 @@ Public Class rechenFunctionen
         Return System.Math.Cos(v)
     End Function
     Public Function sec(ByVal v As Double) As Double
+        rad(v)
         Return 1 / System.Math.Cos(v)
     End Function
 
