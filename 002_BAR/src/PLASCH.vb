@@ -109,9 +109,10 @@ Public Class PLASCH
             End If
 
             ' On the first call, Show below raises Load after this check has run with x_pos still
-            ' 0, and L_HOLE_VG then places the window. CB_CENTER is not checked here.
-            If x_pos = 0 Then
+            ' 0, and L_HOLE_VG then places the window. CB_CENTER is checked here as well.
+            If x_pos = 0 Or CB_CENTER.Checked = True Then
                 Me.StartPosition = CType(FormStartPosition.CenterScreen, FormStartPosition)
+                Me.CenterToScreen()
             Else
                 Me.SetDesktopBounds(x_pos, y_pos, Me.Width, Me.Height)
             End If
@@ -177,6 +178,10 @@ Public Class PLASCH
 
     Private Sub PLASCH_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         L_SETZE_VG()
+    End Sub
+
+    Private Sub PLASCH_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        cnnPGMKAIBS.Close()
     End Sub
 
     Private Sub L_HOLE_VG()
