@@ -115,22 +115,18 @@ Partial Public Class POSUCH
 				End If
 			End If
 			Dim screens() = Screen.AllScreens
-			Dim ok As Boolean = True
+			Dim ok As Boolean = False
 			Dim w As String = ""
 			Dim cc As Integer
 			Dim ch As Integer
-			' Each screen is checked on its own bounds, not the whole desktop. For example, X_POS
-			' 2500 with screens 1920 and 1920 wide counts as off-screen.
+			' The position counts as on-screen when it is not beyond the right and bottom edge of
+			' at least one screen, so screens placed beside the primary one are included.
 			For Each scr As Screen In screens
 				w = w & scr.DeviceName
-				cc = CType(scr.Bounds.Width, Integer)
-				ch = CType(scr.Bounds.Height, Integer)
-				If x_pos > cc Then
-					ok = False
-					Exit For
-				End If
-				If y_pos > ch Then
-					ok = False
+				cc = CType(scr.Bounds.Right, Integer)
+				ch = CType(scr.Bounds.Bottom, Integer)
+				If x_pos <= cc AndAlso y_pos <= ch Then
+					ok = True
 					Exit For
 				End If
 			Next
@@ -289,6 +285,7 @@ Partial Public Class POSUCH
 			Try
 				sv = iBSInt(GetItemID(vorgabe, "SPLITTER_VER"))
 				If sv = 0 Then sv = 630
+				SPLITTER_VER.SplitterDistance = sv
 			Catch ex As Exception
 				' A failed splitter read ends the method here, so the filter list and colors below
 				' are not set up.
@@ -339,6 +336,7 @@ Partial Public Class POSUCH
 			F12.ForeColor = F12_FARBE_V
 			F12.BackColor = F12_FARBE_H
 		Catch ex As Exception
+			Dim f As New Fehlermeldung(New StackTrace, ex, False, "")
 		Finally
 			If Not cmdDB Is Nothing Then
 				cmdDB.Dispose()
@@ -558,7 +556,7 @@ Partial Public Class POSUCH
 			End If
 			' Enter picks a position only when the grid OZANZ is the active field. The active
 			' row's OZ__ value is put into POSUCH_OZ before the form closes.
-			If AKFE = "OZANZ" Then
+			If AKFE = "OZANZ" AndAlso OZANZ.ActiveRow IsNot Nothing Then
 				POSUCH_OZ = OZANZ.ActiveRow.Cells("OZ__").Value
 				Me.Close()
 				Return True
