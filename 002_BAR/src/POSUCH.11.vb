@@ -251,7 +251,7 @@ Partial Public Class POSUCH
 
     ''' <summary>
     ''' Both connections are opened before InitPGM, which queries through cnnPGMKAIBS. If opening
-    ''' fails, the exception is caught here, the InitPGM query then fails, and the form closes.
+    ''' fails, the exception is reported here and the form closes.
     ''' </summary>
     Private Sub POSUCH_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Text = "[01.08.2011] Suchen Positionen"
@@ -267,6 +267,10 @@ Partial Public Class POSUCH
 
         Catch ex As Exception
             Dim xMsg = -999
+            Dim myStackTrace As New StackTrace()
+            Dim err As Fehlermeldung = New Fehlermeldung(myStackTrace, ex, False, "")
+            Me.Close()
+            Exit Sub
         End Try
         ' L_START and the translation run only after the project data has loaded; otherwise the
         ' form closes right away.
