@@ -158,7 +158,7 @@ Partial Public Class POSUCH
                 ' The line-break removal and the cut to 40 characters change KURZ in the grid
                 ' itself. When the CSV is also built, it gets the shortened text. The Try covers
                 ' cells without Length.
-                l.Cells("KURZ").Value = l.Cells("KURZ").Value.replace(vbCrLf, " ")
+                l.Cells("KURZ").Value = iBSStr(l.Cells("KURZ").Value).Replace(vbCrLf, " ")
                 Try
                     If l.Cells("KURZ").Value.Length > 40 Then l.Cells("KURZ").Value = l.Cells("KURZ").Value.Substring(0, 40)
                 Catch ex As Exception
@@ -620,10 +620,12 @@ weiter_s5:
                     Me.iBS_SetStatusText("Starten von Excel aktiv...[-->" & pdfnamexls & "]")
                     Me.Refresh()
                     ' Exports the rows still in the grid and opens the file in Excel. Any failure
-                    ' here is swallowed without a message.
+                    ' here is reported by Fehlermeldung.
                     UltraGridExcelExporter.Export(Me.OZANZ, pdfnamexls)
                     Diagnostics.Process.Start("excel.exe", """" & pdfnamexls & """")
                 Catch ex As Exception
+                    Dim st1 As New StackTrace()
+                    Dim f As New Fehlermeldung(st1, ex, False, "")
                 End Try
 
             End If
