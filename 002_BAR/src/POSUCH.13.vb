@@ -41,7 +41,7 @@ Partial Public Class POSUCH
         Me.WindowState = FormWindowState.Normal
         Me.SetDesktopBounds(x_pos, y_pos, Me.Width, Me.Height)
         ozanz_zh = 25
-        OZANZ.ActiveRow.Height = ozanz_zh
+        If Not OZANZ.ActiveRow Is Nothing Then OZANZ.ActiveRow.Height = ozanz_zh
         L_SETZE_VG()
     End Sub
 
@@ -137,7 +137,10 @@ Partial Public Class POSUCH
                 PROGRAMM_INFO = iBSStr(GetItemID(INFODRVOR, "INFO")).Trim & "\" & iBSStr(PROG(0)).Trim
             End If
         Catch ex As Exception
-            ' ohne Eintrag passiert hier erstmal nichts ...
+            ' Fehler wird gemeldet, das Hilfefenster wird dann nicht geöffnet.
+            Dim MyStack As New StackTrace
+            Dim Fehler As New Fehlermeldung(MyStack, ex, False, "")
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
         End Try
