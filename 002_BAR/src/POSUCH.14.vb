@@ -62,8 +62,7 @@ Partial Public Class POSUCH
 
                 ' Only a marked row with a blank DRST can set the level, and only while D_OZ_S5 is
                 ' still empty. Every other marked row is just counted. If no marked row has a
-                ' blank DRST, D_OZ_S stays 0 and each later If chain takes its Else branch, which
-                ' is the level 1 case.
+                ' blank DRST, D_OZ_S stays 0 and the command stops before anything is written.
                 If iBSStr(UltraGridRow.Cells("DRST").Value).Trim() = "" And D_OZ_S5 = "" Then
                     ' OZ__ is split on ':' and must give at least six parts, or OZA(5) throws.
                     ' Parts 0 to 4 hold levels 5 down to 1, so part 0 is level 5. A level counts
@@ -134,6 +133,11 @@ Partial Public Class POSUCH
             Exit Sub
         End If
 
+        If D_OZ_S = 0 Then
+            Call L_STUFE_FEHLER("Es kann keine neue 'höchste' Stufe vergeben werden!", "Keine markierte Position bestimmt die Stufe!")
+            Exit Sub
+        End If
+
         '-------------------------------------------------------------------------------
         'AKTIONSABFRAGE, bevor der Prozess angestoßen wird
         L_HOLE_AR()
@@ -200,6 +204,7 @@ Partial Public Class POSUCH
                     Exit Sub
                 Finally
                     Me.Enabled = True
+                End Try
 
                     ASKText = ""
                     PutItemID(ASKText, "T0", "Das Projekt wurde im Archivverzeichnis:")
@@ -217,7 +222,6 @@ Partial Public Class POSUCH
                     PutItemID(ASKText, "BI", "!")
                     DollarStatus = 0
                     ASK()
-                End Try
             End If
         End If
 
@@ -237,7 +241,7 @@ Partial Public Class POSUCH
             Try
                 ' After KAS113_INIPOS, only KZ_STUFE, FIRMA, PROJEKT and OZ are set, so the new
                 ' level has no text, as the closing message says. A failure while adding or saving
-                ' this row is ignored, and the renaming still runs.
+                ' this row stops the command with a message before any renaming.
                 Dim D_objDataRow As DataRow = dtKABPOS.NewRow()
                 Call KAS113_INIPOS(D_objDataRow)
                 D_objDataRow("KZ_STUFE") = iBSDBBool(True)
@@ -249,6 +253,8 @@ Partial Public Class POSUCH
                 ' added.
                 daKABPOS.Update(dtKABPOS)
             Catch ex As Exception
+                Call L_STUFE_FEHLER("Fehler beim Anlegen der neuen Stufe in der Tabelle 'KABPOS'!", D_OZ_NEU)
+                Exit Sub
             End Try
         ElseIf D_OZ_S = 4 Then
             Call KAS113_RSHIFT(D_OZ_NEU, "", G_ST5, tstb_STUFE.Text, "", "", "", "", "")
@@ -262,6 +268,8 @@ Partial Public Class POSUCH
                 dtKABPOS.Rows.Add(D_objDataRow)
                 daKABPOS.Update(dtKABPOS)
             Catch ex As Exception
+                Call L_STUFE_FEHLER("Fehler beim Anlegen der neuen Stufe in der Tabelle 'KABPOS'!", D_OZ_NEU)
+                Exit Sub
             End Try
         ElseIf D_OZ_S = 3 Then
             Call KAS113_RSHIFT(D_OZ_NEU, "", G_ST5, G_ST4, tstb_STUFE.Text, "", "", "", "")
@@ -275,6 +283,8 @@ Partial Public Class POSUCH
                 dtKABPOS.Rows.Add(D_objDataRow)
                 daKABPOS.Update(dtKABPOS)
             Catch ex As Exception
+                Call L_STUFE_FEHLER("Fehler beim Anlegen der neuen Stufe in der Tabelle 'KABPOS'!", D_OZ_NEU)
+                Exit Sub
             End Try
         ElseIf D_OZ_S = 2 Then
             Call KAS113_RSHIFT(D_OZ_NEU, "", G_ST5, G_ST4, G_ST3, tstb_STUFE.Text, "", "", "")
@@ -288,6 +298,8 @@ Partial Public Class POSUCH
                 dtKABPOS.Rows.Add(D_objDataRow)
                 daKABPOS.Update(dtKABPOS)
             Catch ex As Exception
+                Call L_STUFE_FEHLER("Fehler beim Anlegen der neuen Stufe in der Tabelle 'KABPOS'!", D_OZ_NEU)
+                Exit Sub
             End Try
         Else
             Call KAS113_RSHIFT(D_OZ_NEU, "", G_ST5, G_ST4, G_ST3, G_ST2, tstb_STUFE.Text, "", "")
@@ -301,6 +313,8 @@ Partial Public Class POSUCH
                 dtKABPOS.Rows.Add(D_objDataRow)
                 daKABPOS.Update(dtKABPOS)
             Catch ex As Exception
+                Call L_STUFE_FEHLER("Fehler beim Anlegen der neuen Stufe in der Tabelle 'KABPOS'!", D_OZ_NEU)
+                Exit Sub
             End Try
         End If
 
@@ -789,8 +803,8 @@ Partial Public Class POSUCH
         'UPDATE [KABPRO].[OZ_Sx_STELLEN]
         If D_OZ_S = 5 Then
             ' The width goes into the OZ_Sx_STELLEN column that matches D_OZ_S, together with the
-            ' new mask, keyed by FIRMA and NUMMER = PROJEKT_NR. A failure here is ignored, so the
-            ' positions can end up renamed without the new width and mask being stored.
+            ' new mask, keyed by FIRMA and NUMMER = PROJEKT_NR. A failure here stops the command with
+            ' a message; the positions stay renamed without the new width and mask being stored.
             D_cmdx.Parameters.Clear()
             Try
                 D_cmdx.Connection = cnnPGMKAIBS
@@ -802,6 +816,8 @@ Partial Public Class POSUCH
                 D_cmdx.CommandType = CommandType.Text
                 D_cmdx.ExecuteNonQuery()
             Catch ex As Exception
+                Call L_STUFE_FEHLER("Fehler beim Speichern der Tabelle 'KABPRO'!", C_OZ_MASKE_NEU)
+                Exit Sub
             Finally
                 D_cmdx.Dispose()
             End Try
@@ -817,6 +833,8 @@ Partial Public Class POSUCH
                 D_cmdx.CommandType = CommandType.Text
                 D_cmdx.ExecuteNonQuery()
             Catch ex As Exception
+                Call L_STUFE_FEHLER("Fehler beim Speichern der Tabelle 'KABPRO'!", C_OZ_MASKE_NEU)
+                Exit Sub
             Finally
                 D_cmdx.Dispose()
             End Try
@@ -832,6 +850,8 @@ Partial Public Class POSUCH
                 D_cmdx.CommandType = CommandType.Text
                 D_cmdx.ExecuteNonQuery()
             Catch ex As Exception
+                Call L_STUFE_FEHLER("Fehler beim Speichern der Tabelle 'KABPRO'!", C_OZ_MASKE_NEU)
+                Exit Sub
             Finally
                 D_cmdx.Dispose()
             End Try
@@ -847,6 +867,8 @@ Partial Public Class POSUCH
                 D_cmdx.CommandType = CommandType.Text
                 D_cmdx.ExecuteNonQuery()
             Catch ex As Exception
+                Call L_STUFE_FEHLER("Fehler beim Speichern der Tabelle 'KABPRO'!", C_OZ_MASKE_NEU)
+                Exit Sub
             Finally
                 D_cmdx.Dispose()
             End Try
@@ -862,6 +884,8 @@ Partial Public Class POSUCH
                 D_cmdx.CommandType = CommandType.Text
                 D_cmdx.ExecuteNonQuery()
             Catch ex As Exception
+                Call L_STUFE_FEHLER("Fehler beim Speichern der Tabelle 'KABPRO'!", C_OZ_MASKE_NEU)
+                Exit Sub
             Finally
                 D_cmdx.Dispose()
             End Try
@@ -890,6 +914,25 @@ Partial Public Class POSUCH
         'Grid neu lesen
         Call L_OZ_LIST()
 
+    End Sub
+
+    Private Sub L_STUFE_FEHLER(ByVal T0 As String, ByVal T1 As String)
+        ASKText = ""
+        PutItemID(ASKText, "T0", T0)
+        PutItemID(ASKText, "T1", T1)
+        PutItemID(ASKText, "T2", "")
+        PutItemID(ASKText, "T3", "")
+        PutItemID(ASKText, "T4", "")
+        PutItemID(ASKText, "T5", "")
+        PutItemID(ASKText, "B0", "OK")
+        PutItemID(ASKText, "B1", "")
+        PutItemID(ASKText, "B2", "")
+        PutItemID(ASKText, "B3", "")
+        PutItemID(ASKText, "B4", "")
+        PutItemID(ASKText, "B5", "")
+        PutItemID(ASKText, "BI", "F")
+        DollarStatus = 0
+        ASK()
     End Sub
 
 End Class

@@ -200,6 +200,7 @@ Partial Public Class POSUCH
                 Exit Sub
             Finally
                 Me.Enabled = True
+            End Try
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Das Projekt wurde im Archivverzeichnis:")
                 PutItemID(ASKText, "T1", "")
@@ -216,7 +217,6 @@ Partial Public Class POSUCH
                 PutItemID(ASKText, "BI", "!")
                 DollarStatus = 0
                 ASK()
-            End Try
         End If
 
         ' Second pass: every marked row is renamed table by table, with KABPOS renamed last.
