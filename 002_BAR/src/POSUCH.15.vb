@@ -123,7 +123,7 @@ Partial Public Class POSUCH
         Next
         ' WEG is counted here only to detect an empty selection. It is reset and counted again
         ' during renumbering.
-        If WEG = 0 Then
+        If WEG = 0 OrElse STUFE = 0 Then
             ASKText = ""
             PutItemID(ASKText, "T0", "Sie haben keine Positionen für das Entfernen der 'höchsten' Stufe markiert!")
             PutItemID(ASKText, "T1", "")
@@ -544,7 +544,7 @@ Partial Public Class POSUCH
                 End Try
                 ' A row whose only filled level is the removed one, the heading itself, maps to
                 ' the all-blank number. Its KABPOS row gets no UPDATE. The DELETE here is keyed on
-                ' the blank number OZ_N, and the heading G_OZ is deleted after the loop.
+                ' the heading's own number OZ, and the heading G_OZ is deleted after the loop.
                 If OZ_N = "   :   :   :   :   :        :   " Then
                     CMD.Parameters.Clear()
                     Try
@@ -552,7 +552,7 @@ Partial Public Class POSUCH
                         CMD.CommandText = "DELETE KABPOS WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
                         CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
                         CMD.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
-                        CMD.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = OZ_N
+                        CMD.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = OZ
                         CMD.CommandType = CommandType.Text
                         CMD.ExecuteNonQuery()
                     Catch ex As Exception
@@ -602,8 +602,8 @@ Partial Public Class POSUCH
         Try
             CMD.Connection = cnnPGMKAIBS
             ' Deletes only the heading taken from the first qualifying row. If the marked rows
-            ' span several headings of the removed level, the other headings stay. Errors are
-            ' ignored.
+            ' span several headings of the removed level, the other marked headings were deleted
+            ' in the loop above. Errors are ignored.
             CMD.CommandText = "DELETE KABPOS WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
             CMD.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
