@@ -86,6 +86,25 @@ Partial Public Class POSUCH
         End Try
     End Sub
 
+    Private Function L_HOLE_OZMASKE(ByVal sPRJ As String) As DataRow
+        Dim dtMASKE As New DataTable
+        Try
+            Using cmdDB As New System.Data.Odbc.OdbcCommand("SELECT * FROM KABPRO WHERE FIRMA = ? AND NUMMER = ?", cnnPGMKAIBS)
+                cmdDB.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
+                cmdDB.Parameters.Add("NUMMER", OdbcType.Char).Value = sPRJ
+                Using daMASKE As New OdbcDataAdapter(cmdDB)
+                    daMASKE.Fill(dtMASKE)
+                End Using
+            End Using
+        Catch ex As Exception
+            Dim x As Fehlermeldung
+            x = New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False)
+            Return Nothing
+        End Try
+        If dtMASKE.Rows.Count = 0 Then Return Nothing
+        Return dtMASKE.Rows(0)
+    End Function
+
     Private Sub F2_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F2.MouseEnter
         F2.ForeColor = FTAbs
         F2.Font = New Font(FTAfx, 8, FontStyle.Bold)
@@ -209,12 +228,14 @@ Partial Public Class POSUCH
                     cmdDB.Parameters.Add("TEXT", OdbcType.Char).Value = "%" & iBSStr(UEBERALL.Value).Trim().ToLower() & "%"
                     cmdDB.CommandType = CommandType.Text
                     daKABPOS.SelectCommand = cmdDB
-                    ' A fresh table is created before Fill. If Fill fails, the error is caught
-                    ' without a message and the empty table makes the next check report no hits.
+                    ' A fresh table is created before Fill. If Fill fails, the error is reported
+                    ' and the search ends.
                     dtKABPOS = New DataTable
                     daKABPOS.Fill(dtKABPOS)
                 Catch ex As Exception
-
+                    Dim x As Fehlermeldung
+                    x = New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False)
+                    Exit Select
                 Finally
                     If Not cmdDB Is Nothing Then cmdDB.Dispose()
                 End Try
@@ -261,12 +282,26 @@ Partial Public Class POSUCH
                 dtPROTO = New DataTable("PROTO")
                 dtPROTO.Columns.Add("TEXT", GetType(System.String))
                 Dim sDTEXT As String = ""
+                Dim dicMASKE As New System.Collections.Generic.Dictionary(Of String, DataRow)
+                Dim drMASKE As DataRow = Nothing
                 For i As Integer = 0 To dtKABPOS.Rows.Count - 1
-                    ' G_DROZ is built with the stage widths in G_OZST5 to G_OZIND. This file sets
-                    ' those widths from the project chosen in tsm_PRO_Click, so hits from every
-                    ' project are laid out with that one project's mask.
-                    KAS113_LSHIFT(dtKABPOS.Rows(i)("OZ"), G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND,
-                                 G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
+                    ' G_DROZ is built with the stage widths of the project each hit belongs to.
+                    ' The widths in G_OZST5 to G_OZIND are used only when that project is not
+                    ' found.
+                    Dim sPRJ As String = iBSStr(dtKABPOS.Rows(i)("PROJEKT"))
+                    If Not dicMASKE.TryGetValue(sPRJ, drMASKE) Then
+                        drMASKE = L_HOLE_OZMASKE(sPRJ)
+                        dicMASKE.Add(sPRJ, drMASKE)
+                    End If
+                    If drMASKE Is Nothing Then
+                        KAS113_LSHIFT(dtKABPOS.Rows(i)("OZ"), G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND,
+                                     G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
+                    Else
+                        KAS113_LSHIFT(dtKABPOS.Rows(i)("OZ"), iBSInt(drMASKE("OZ_S5_STELLEN")), iBSInt(drMASKE("OZ_S4_STELLEN")),
+                                     iBSInt(drMASKE("OZ_S3_STELLEN")), iBSInt(drMASKE("OZ_S2_STELLEN")), iBSInt(drMASKE("OZ_S1_STELLEN")),
+                                     iBSInt(drMASKE("OZ_PO_STELLEN")), iBSInt(drMASKE("OZ_IX_STELLEN")),
+                                     G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
+                    End If
                     drPROTO = dtPROTO.NewRow
                     ' Line breaks become spaces so each hit stays on one line of the file. The
                     ' text is then cut to 40 characters, so a 55-character text keeps only its
@@ -373,7 +408,7 @@ Partial Public Class POSUCH
                 daKABPRO.Fill(dtKABPRO)
                 If dtKABPRO.Rows.Count = 0 Then
                     ASKText = ""
-                    PutItemID(ASKText, "T0", "Projekt " & iBSStr(dtKAUSER.Rows(0)("PROJEKT")) & " nicht gefunden!")
+                    PutItemID(ASKText, "T0", "Projekt " & PROZUF_NR & " nicht gefunden!")
                     PutItemID(ASKText, "T1", "")
                     PutItemID(ASKText, "T2", "")
                     PutItemID(ASKText, "T3", "")
@@ -388,6 +423,7 @@ Partial Public Class POSUCH
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
+                    Exit Sub
                 End If
                 Dim NR As String = iBSStr(dtKABPRO.Rows(0)("NUMMER")).Trim
                 Dim KUBEZ1 As String = iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim
