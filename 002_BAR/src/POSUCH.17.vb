@@ -158,8 +158,8 @@ Partial Public Class POSUCH
                             daKABTL.Fill(dtKABTL)
 
                             ' The log line is added as soon as a TL 99 row is found, before the
-                            ' deletes run. Exceptions from both deletes are caught without a
-                            ' message, so dzPROTO counts positions where TL 99 existed.
+                            ' deletes run. A failed KABTL delete is reported and its log line is
+                            ' taken back, so dzPROTO counts positions where TL 99 was deleted.
                             If dtKABTL.Rows.Count > 0 Then
 
                                 drPROTO = dtPROTO.NewRow
@@ -209,6 +209,10 @@ Partial Public Class POSUCH
                                         .ExecuteNonQuery()
                                     End With
                                 Catch ex As Exception
+                                    dtPROTO.Rows.Remove(drPROTO)
+                                    dzPROTO = dzPROTO - 1
+                                    Dim st As New StackTrace
+                                    Dim ErrFehlermeldung As New Fehlermeldung(st, ex, False)
                                 Finally
                                     If Not oCommand2 Is Nothing Then
                                         oCommand2.Dispose()
@@ -217,6 +221,8 @@ Partial Public Class POSUCH
 
                             End If
                         Catch ex As Exception
+                            Dim st As New StackTrace
+                            Dim ErrFehlermeldung As New Fehlermeldung(st, ex, False)
                         Finally
                             If Not oCommand Is Nothing Then
                                 oCommand.Dispose()
