@@ -146,6 +146,7 @@ Partial Public Class POSUCH
                     CmdOZP.CommandType = CommandType.Text
                     CmdOZP.ExecuteNonQuery()
                 Catch ex As Exception
+                    MerkNR -= 1
                 Finally
                     If CmdOZP IsNot Nothing Then CmdOZP.Dispose()
                 End Try
