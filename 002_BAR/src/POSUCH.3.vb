@@ -77,7 +77,7 @@ Partial Public Class POSUCH
 				dtSTUSU.Rows(dz).Item("GH") = gh3.ToString("###,###,##0.00")
 				gh3 = Decimal.Zero
 				gh2 = Decimal.Zero
-				gp1 = Decimal.Zero
+				gh1 = Decimal.Zero
 				Exit For
 			End If
 		Next dz
@@ -106,7 +106,7 @@ Partial Public Class POSUCH
 				gh4 = Decimal.Zero
 				gh3 = Decimal.Zero
 				gh2 = Decimal.Zero
-				gp1 = Decimal.Zero
+				gh1 = Decimal.Zero
 				Exit For
 			End If
 		Next dz
@@ -276,7 +276,7 @@ Partial Public Class POSUCH
 		End If
 		start_s4 = G_ST4
 		start_t4 = _kurz
-		gp3 = Decimal.Zero
+		gp4 = Decimal.Zero
 	End Sub
 	Private Sub L_EX240()
 		Dim Hochkommata As String = Chr(34)
@@ -315,7 +315,7 @@ Partial Public Class POSUCH
 		End If
 		start_s5 = G_ST5
 		start_t5 = _kurz
-		gp3 = Decimal.Zero
+		gp5 = Decimal.Zero
 	End Sub
 	Private Sub L_EX250()
 		Dim Hochkommata As String = Chr(34)
@@ -369,6 +369,7 @@ Partial Public Class POSUCH
 			End If
 		Catch ex As Exception
 			Dim objFehler As New Fehlermeldung(New StackTrace, ex, False, "")
+			Exit Sub
 		Finally
 			If (ODBC_cmd IsNot Nothing) Then
 				ODBC_cmd.Dispose()
