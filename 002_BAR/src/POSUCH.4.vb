@@ -80,7 +80,12 @@ Partial Public Class POSUCH
 
         ' With no positions, HITS is 0 and the method returns before anything is bound to the
         ' grid.
-        If dtKABPOS.Rows.Count = 0 Then Exit Sub
+        If dtKABPOS.Rows.Count = 0 Then
+            iBS_SetStatusText("")
+            Cursor.Current = Cursors.Arrow
+            Call L_PB_ANZ("AUS", 0)
+            Exit Sub
+        End If
 
         FORINT = 0
 
@@ -231,6 +236,10 @@ Partial Public Class POSUCH
             If KOF = 0 Then
                 KOF = 1
             End If
+            If iBSStr(dtKABKOA_ALLE.Rows(AO)("MIT_FAK")).Trim = "F" Then FAK1 = 1
+            If iBSStr(dtKABKOA_ALLE.Rows(AO)("MIT_FAK")).Trim = "F" Then FAK = 1
+            If iBSStr(dtKABKOA_ALLE.Rows(AO)("MIT_LEI")).Trim = "F" Then LEI1 = 1
+            If iBSStr(dtKABKOA_ALLE.Rows(AO)("MIT_LEI")).Trim = "F" Then LEI = 1
             If iBSStr(dtKABKOA_ALLE.Rows(AO)("ART")).Trim = "S" Then
                 MENGE = iBSDec(dtKABPOS.Rows(ii)("STD")).ToString("###,###,##0.0000")
                 ' For cost types of kind "S", the quantity is hours and GP also includes ML and
@@ -244,10 +253,6 @@ Partial Public Class POSUCH
             ' GPGES is BFAK/ZFAK kept as text with 6 decimals. It is parsed again for EPOZ and
             ' GP_EURO.
             GPGES = Math.Round(iBSDec(dtKABKOA_ALLE.Rows(AO)("BFAK")) / iBSDec(dtKABKOA_ALLE.Rows(AO)("ZFAK")), 6, MidpointRounding.AwayFromZero).ToString("##0.000000")
-            If iBSStr(dtKABKOA_ALLE.Rows(AO)("MIT_FAK")).Trim = "F" Then FAK1 = 1
-            If iBSStr(dtKABKOA_ALLE.Rows(AO)("MIT_FAK")).Trim = "F" Then FAK = 1
-            If iBSStr(dtKABKOA_ALLE.Rows(AO)("MIT_LEI")).Trim = "F" Then LEI1 = 1
-            If iBSStr(dtKABKOA_ALLE.Rows(AO)("MIT_LEI")).Trim = "F" Then LEI = 1
 
             ' MENGE and LVME are formatted strings read back with iBSDec, so the products use the
             ' displayed precision: LVME 3 decimals, MENGE 4 or 2. Example: MENGE 2.50, GP 0.55,
@@ -456,7 +461,9 @@ Partial Public Class POSUCH
                         ' PREP is recomputed from the summed EP__ and the EPOZ column of the
                         ' current row, which holds the target price. Example: 1.65 + 1.35 = 3.00
                         ' against 6.00 gives 50.00.
-                        pos2.Rows(VIND)("PREP") = Math.Round((iBSDec(pos2.Rows(VIND)("EP__"))) / iBSDec(dtTemp.Rows(ii)("EPOZ")) * 100, 2, MidpointRounding.AwayFromZero)
+                        If iBSDec(dtTemp.Rows(ii)("EPOZ")) <> 0 Then
+                            pos2.Rows(VIND)("PREP") = Math.Round((iBSDec(pos2.Rows(VIND)("EP__"))) / iBSDec(dtTemp.Rows(ii)("EPOZ")) * 100, 2, MidpointRounding.AwayFromZero)
+                        End If
                         pos2.Rows(VIND)("FAK_") = iBSDec(pos2.Rows(VIND)("FAK_")) + iBSDec(dtTemp.Rows(ii)("FAK_"))
                     End If
 
@@ -512,7 +519,7 @@ Partial Public Class POSUCH
                                     End If
                                 Catch ex As Exception
                                 Finally
-                                    cmd.Dispose()
+                                    cmdFM.Dispose()
                                 End Try
 
                             End If
