@@ -79,8 +79,8 @@ Partial Public Class POSUCH
                         End If
 
                     End While
-                    ' The button caption follows only the first row's new mark.
-                    If OZANZ.Rows(0).Cells("MARK").Value = False Then
+                    ' The button caption follows only the first row's new mark; with no rows it offers marking.
+                    If OZANZ.Rows.Count = 0 OrElse OZANZ.Rows(0).Cells("MARK").Value = False Then
                         B_MARK.Text = "Alle Markieren"
                     Else
                         B_MARK.Text = "Alle Demarkieren"
