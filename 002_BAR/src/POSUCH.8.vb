@@ -293,6 +293,9 @@ Partial Public Class POSUCH
                             .ExecuteNonQuery()
                         End With
                     Catch ex As Exception
+                        Dim x As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+                        RKN = RKN - 1
+                        Continue For
                     Finally
                         If Not cmdKABEKT Is Nothing Then
                             cmdKABEKT.Dispose()
@@ -314,6 +317,8 @@ Partial Public Class POSUCH
                             .ExecuteNonQuery()
                         End With
                     Catch ex As Exception
+                        Dim x As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+                        RKN = RKN - 1
                     Finally
                         If Not cmdKABTL Is Nothing Then
                             cmdKABTL.Dispose()
@@ -333,6 +338,9 @@ Partial Public Class POSUCH
                             .ExecuteNonQuery()
                         End With
                     Catch ex As Exception
+                        Dim x As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+                        RKN = RKN - 1
+                        Continue For
                     Finally
                         If Not cmdKABEKT Is Nothing Then
                             cmdKABEKT.Dispose()
@@ -351,6 +359,8 @@ Partial Public Class POSUCH
                             .ExecuteNonQuery()
                         End With
                     Catch ex As Exception
+                        Dim x As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+                        RKN = RKN - 1
                     Finally
                         If Not cmdKABTL Is Nothing Then
                             cmdKABTL.Dispose()
