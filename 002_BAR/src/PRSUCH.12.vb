@@ -373,11 +373,12 @@ Partial Public Class PRSUCH
             PROGRAMM_INFO = iBSStr(GetItemID(GlobalVorbelegung, "INFO")).Trim & "\" & iBSStr(NameGross(0)).Trim
 
         Catch ex As Exception
-
+            Dim st As New StackTrace()
+            Dim ErrFehler As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         End Try
 
-        ' If reading the settings failed above, PROGRAMM_INFO keeps its earlier value and the
-        ' window opens anyway.
+        ' If reading the settings failed above, the error is shown and the window is not opened.
         NEU_FORM = New ANZINFO
         Me.AddOwnedForm(NEU_FORM)
 
@@ -610,8 +611,7 @@ Partial Public Class PRSUCH
             cmd.Connection = cnnPGMKAIBS
             cmd.CommandText = "SELECT * FROM KAVOR WHERE PROGRAMM = ? and BENUTZER = ?"
             ' The row for this program and user must already exist: if none exists, Rows(0)
-            ' throws, the error is swallowed, nothing is saved, and the list is still reloaded
-            ' below.
+            ' throws, the error is shown, nothing is saved, and the tick is reset.
             cmd.Parameters.Add("PROGRAMM", OdbcType.Char).Value = "KABPR111"
             cmd.Parameters.Add("BENUTZER", OdbcType.Char).Value = AppVar.BENUTZER
             cmd.CommandType = CommandType.Text
@@ -649,12 +649,15 @@ Partial Public Class PRSUCH
 
             End With
 
-            ' Writes back only the one modified row; a failure here is swallowed, so the stored
-            ' setting and the menu tick can disagree.
+            ' Writes back only the one modified row; a failure here is shown and the menu tick is
+            ' reset to the stored setting.
             daKAVOR.Update(dtKAVOR)
 
         Catch ex As Exception
-
+            Dim st As New StackTrace()
+            Dim ErrFehler As New Fehlermeldung(st, ex, False, "")
+            tsm_GRUPPE.Checked = Not tsm_GRUPPE.Checked
+            Exit Sub
         Finally
 
             If cmd IsNot Nothing Then
@@ -663,7 +666,7 @@ Partial Public Class PRSUCH
 
         End Try
 
-        ' Runs whether or not the save succeeded, so the list follows the ticked state for this
+        ' Runs only when the save succeeded, so the list follows the ticked state for this
         ' session.
         L_PR_LIST()
 
