@@ -17,6 +17,7 @@ Partial Public Class PRSUCH
 
 		Dim zkey As Int32
 		Dim zkey1 As String
+		Dim selStatus As Object = DD_STATUS.Value
 
 		Try
 			cmdx.Connection = cnnPGMKAIBS
@@ -103,8 +104,8 @@ Partial Public Class PRSUCH
 
 				Dim R As DataRow = dtKABPRO.Rows(Z)
 
-				' The combo turns the stored status code into its display text. Afterwards
-				' DD_STATUS holds the last row's status, and L_STA_UEB reads that selection.
+				' The combo turns the stored status code into its display text. The user's
+				' selection is put back in the Finally block.
 				Psp = Trim(iBSStr(dtKABPRO.Rows(Z).Item("STATUS")))
 				DD_STATUS.Value = Trim(iBSStr(dtKABPRO.Rows(Z).Item("STATUS")))
 				If Trim(iBSStr(dtKABPRO.Rows(Z).Item("STATUS"))) <> "" Then
@@ -159,6 +160,7 @@ Partial Public Class PRSUCH
 			Exit Sub
 		Finally
 			cmdx.Dispose()
+			DD_STATUS.Value = selStatus
 			Cursor.Current = Cursors.Arrow
 			Call L_PB_ANZ("AUS", 0)
 		End Try
@@ -293,16 +295,15 @@ Partial Public Class PRSUCH
 					iBS_SetStatusText("Projektstatusübernahme aktiv...")
 					Refresh()
 
-					' From here the counter counts every marked row attempted, so failed updates
-					' are included in the final message.
+					' From here the counter counts only marked rows whose update succeeded.
 					MARK_ZAEHLER = 0
+					Me.Enabled = False
 					For Each Zeile As Infragistics.Win.UltraWinGrid.UltraGridRow In PRANZ.Rows
 						' Keeps the form repainting and the progress bar moving during the per-row
 						' database updates.
 						Application.DoEvents()
 						If Zeile.Cells("MARK").Value = True Then
 							UPB.PerformStep()
-							MARK_ZAEHLER = MARK_ZAEHLER + 1
 							Dim cmdx As New Odbc.OdbcCommand()
 							Try
 								cmdx.Connection = cnnPGMKAIBS
@@ -315,6 +316,7 @@ Partial Public Class PRSUCH
 								cmdx.Parameters.Add("NUMMER", Odbc.OdbcType.Char).Value = Trim(iBSStr(Zeile.Cells("NUMMER").Value))
 								cmdx.CommandType = CommandType.Text
 								cmdx.ExecuteNonQuery()
+								MARK_ZAEHLER = MARK_ZAEHLER + 1
 							Catch ex As Exception
 								ASKText = ""
 								PutItemID(ASKText, "T0", "Übernahme von '" & Trim(iBSStr(Zeile.Cells("NUMMER").Value)) & "' fehlgeschlagen!")
@@ -339,6 +341,7 @@ Partial Public Class PRSUCH
 							End Try
 						End If
 					Next
+					Me.Enabled = True
 					Call L_PB_ANZ("AUS", 0)
 					ASKText = ""
 					PutItemID(ASKText, "T0", "Der Projektstatus wurde in '" & CStr(MARK_ZAEHLER) & "' Projekte übernommen!")
@@ -364,12 +367,21 @@ Partial Public Class PRSUCH
 		End If
 	End Sub
 
+	Private m_HoverFont As Font
+
+	Private Function L_HoverFont() As Font
+		If m_HoverFont Is Nothing Then
+			m_HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+		End If
+		Return m_HoverFont
+	End Function
+
 	''' <summary>
 	''' Hovering both highlights the button and moves focus to it.
 	''' </summary>
 	Private Sub B_MARK_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles B_MARK.MouseEnter
 		B_MARK.ForeColor = FTAbs
-		B_MARK.Font = New Font(FTAfx, 8, FontStyle.Bold)
+		B_MARK.Font = L_HoverFont()
 		B_MARK.Focus()
 	End Sub
 
@@ -380,7 +392,7 @@ Partial Public Class PRSUCH
 
 	Private Sub F2_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles F2.MouseEnter
 		F2.ForeColor = FTAbs
-		F2.Font = New Font(FTAfx, 8, FontStyle.Bold)
+		F2.Font = L_HoverFont()
 		F2.Focus()
 	End Sub
 
@@ -391,7 +403,7 @@ Partial Public Class PRSUCH
 
 	Private Sub F3_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles F3.MouseEnter
 		F3.ForeColor = FTAbs
-		F3.Font = New Font(FTAfx, 8, FontStyle.Bold)
+		F3.Font = L_HoverFont()
 		F3.Focus()
 	End Sub
 
@@ -402,7 +414,7 @@ Partial Public Class PRSUCH
 
 	Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles F7.MouseEnter
 		F7.ForeColor = FTAbs
-		F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+		F7.Font = L_HoverFont()
 		F7.Focus()
 	End Sub
 

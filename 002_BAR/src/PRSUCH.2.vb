@@ -16,6 +16,7 @@ Partial Public Class PRSUCH
         If StartMerker = True Then Exit Sub
 
         Dim comPGMKAIBS As New OdbcCommand()
+        Dim selStatus As Object = DD_STATUS.Value
 
         If (tsm_GRUPPE.Checked = True) And (pr_gruppe <> "") Then
 
@@ -230,6 +231,7 @@ Partial Public Class PRSUCH
             End With
 
         Next
+        DD_STATUS.Value = selStatus
 
         dvKABPRO = New DataView(dtKABPRO)
         dvKABPRO.RowFilter = ""

@@ -33,6 +33,7 @@ Partial Public Class PRSUCH
         PRANZ.Hide()
 
         Dim odb_cmd As New OdbcCommand
+        Dim selStatus As Object = DD_STATUS.Value
 
         ' ODBC binds parameters by position, not by name, so each Add must follow the order of the
         ' ? marks in the command text; the names only label them.
@@ -348,6 +349,7 @@ Partial Public Class PRSUCH
             Exit Sub
         Finally
             odb_cmd.Dispose()
+            DD_STATUS.Value = selStatus
             Cursor.Current = Cursors.Arrow
             Call L_PB_ANZ("AUS", 0)
         End Try
