@@ -376,6 +376,8 @@ Partial Public Class PRSUCH
         Catch ex As Exception
             'Die Funktion im Modul "GLModule.VB" ermittelt automatisch den Funktionsnamen und die Parameter   
             Dim SF As New Fehlermeldung(New StackTrace(), ex, False, "")
+        Finally
+            If cmdSelect IsNot Nothing Then cmdSelect.Dispose()
         End Try
     End Sub
 
@@ -424,6 +426,7 @@ Partial Public Class PRSUCH
             Dim SF As New Fehlermeldung(New StackTrace(), ex, False, "")
             Exit Sub
         Finally
+            cmdInsert.Dispose()
         End Try
 
         ' Tooltips stay on only when TOOLTIP_EIN is set and tsm_TT is checked. If TOOLTIP_EIN is
@@ -525,11 +528,14 @@ Partial Public Class PRSUCH
                 Call L_ENDE()
             Case Keys.End
             Case Keys.Space
-                If PRANZ.ActiveRow.Cells("MARK").Value = True Then
-                    PRANZ.ActiveRow.Cells("MARK").Value = False
-                Else
-                    PRANZ.ActiveRow.Cells("MARK").Value = True
-                End If
+                Try
+                    If PRANZ.ActiveRow.Cells("MARK").Value = True Then
+                        PRANZ.ActiveRow.Cells("MARK").Value = False
+                    Else
+                        PRANZ.ActiveRow.Cells("MARK").Value = True
+                    End If
+                Catch
+                End Try
                 PRANZ.PerformAction(UltraWinGrid.UltraGridAction.ExitEditMode, False, False)
                 e.Handled = True
 
