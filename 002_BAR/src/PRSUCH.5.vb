@@ -63,6 +63,7 @@ Partial Public Class PRSUCH
                     End If
                 ElseIf e.SortedColumns(0).Key.ToUpper = "MARK" Then
                     ' A MARK header click flips each row's mark instead of sorting.
+                    e.Cancel = True
                     For Each r As UltraGridRow In PRANZ.Rows
                         If r.Cells("MARK").Value = True Then
                             r.Cells("MARK").Value = False
@@ -72,6 +73,7 @@ Partial Public Class PRSUCH
 
 
                     Next
+                    If PRANZ.Rows.Count = 0 Then Exit Sub
                     ' The button caption follows the first row's new mark.
                     If PRANZ.Rows(0).Cells("MARK").Value = False Then
                         B_MARK.Text = "Alle Markieren"
