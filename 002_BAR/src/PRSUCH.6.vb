@@ -307,7 +307,7 @@ Partial Public Class PRSUCH
                            ocol.Hidden = True
                         End If
                      Case "planer"
-                        If tsm_BAUHERR.Checked = True Then
+                        If tsm_PLANER.Checked = True Then
                            ocol.Header.Caption = "Planung"
                            ocol.Width = 100
                            ocol.Header.Appearance.TextHAlign = Infragistics.Win.HAlign.Left
@@ -411,18 +411,19 @@ Partial Public Class PRSUCH
                e.Layout.Bands(0).Columns("BAUFUEHRER").Header.VisiblePosition = cI
                cI = cI + 1
             End If
-            If Me.tsm_PLANER.Checked Then
-               e.Layout.Bands(0).Columns("BAUHERR2").Header.VisiblePosition = cI
-               cI = cI + 1
-            End If
-            ' One Try covers all three columns. If the first key is missing, none of them is
-            ' placed. If a later key is missing, the ones before it keep their positions.
+            ' One Try covers the planner and the three text columns, which the short column list
+            ' without the client does not load. If a key is missing, the ones after it are not
+            ' placed, and the ones before it keep their positions.
             Try
-               e.Layout.Bands(0).Columns("ZUTX1").Header.VisiblePosition = cI
+               If Me.tsm_PLANER.Checked Then
+                  e.Layout.Bands(0).Columns("PLANER").Header.VisiblePosition = cI
+                  cI = cI + 1
+               End If
+               e.Layout.Bands(0).Columns("AD_TEXT1").Header.VisiblePosition = cI
                cI = cI + 1
-               e.Layout.Bands(0).Columns("ZUTX2").Header.VisiblePosition = cI
+               e.Layout.Bands(0).Columns("AD_TEXT2").Header.VisiblePosition = cI
                cI = cI + 1
-               e.Layout.Bands(0).Columns("ZUTX3").Header.VisiblePosition = cI
+               e.Layout.Bands(0).Columns("AD_TEXT3").Header.VisiblePosition = cI
                cI = cI + 1
             Catch ex As Exception
 
