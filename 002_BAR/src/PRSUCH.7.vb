@@ -105,6 +105,7 @@ Partial Public Class PRSUCH
             Dim FM As New Fehlermeldung(ST, ex, False, "")
         Finally
             cmd.Dispose()
+            cnn.Dispose()
         End Try
 
         ' UltraCombo aufbauen
