@@ -154,7 +154,7 @@ Partial Public Class PRSUCH
                     UltraGridExcelExporter.Export(PRANZ, EXCEL_FILENAME)
                     ' Needs excel.exe to be resolvable by Windows, for example through its App
                     ' Paths registration.
-                    Diagnostics.Process.Start("excel.exe", EXCEL_FILENAME)
+                    Diagnostics.Process.Start("excel.exe", Chr(34) + EXCEL_FILENAME + Chr(34))
                 Catch ex As Exception
                 End Try
 
@@ -215,10 +215,13 @@ Partial Public Class PRSUCH
                 ' exported page.
                 UltraGridDocumentExporter.Export(PRANZ, s1)
 
+                Dim PDF_PUBLIZIERT As Boolean = False
                 Try
                     ' Any exception from publishing, from PDF_Anzeige or from the Word prompt
-                    ' falls through to the Catch below. That Catch starts AcroRd32.exe directly.
+                    ' falls through to the Catch below. That Catch starts AcroRd32.exe directly
+                    ' once the PDF has been published.
                     rpt.Publish(PDF_FILENAME, Infragistics.Documents.Reports.Report.FileFormat.PDF)
+                    PDF_PUBLIZIERT = True
                     PDF_Anzeige("A", PDF_FILENAME)
 
                     ' The Word prompt is only offered when WORD_Aufruf is set.
@@ -257,10 +260,14 @@ Partial Public Class PRSUCH
                     End If
 
                 Catch ex As Exception
-                    ' Fallback viewer. It takes the same PDF_FILENAME, so if Publish itself
-                    ' failed, the file may not exist here.
+                    ' Fallback viewer. It takes the same PDF_FILENAME and is only tried once
+                    ' Publish has written the file.
+                    If Not PDF_PUBLIZIERT Then
+                        Dim skP As New Diagnostics.StackTrace
+                        Dim fmP As New Fehlermeldung(skP, ex, False, "")
+                    Else
                     Try
-                        Diagnostics.Process.Start("AcroRd32.exe", PDF_FILENAME)
+                        Diagnostics.Process.Start("AcroRd32.exe", Chr(34) + PDF_FILENAME + Chr(34))
                         If WORD_Aufruf = True Then
                             BAR_Global.ASKText = ""
                             PutItemID(BAR_Global.ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -313,9 +320,9 @@ Partial Public Class PRSUCH
                         PutItemID(BAR_Global.ASKText, "BI", "F")
                         BAR_Global.DollarStatus = 0
                         BAR_Subs.ASK()
-                        ' Leaves the method before the status text and cursor reset below.
-                        Exit Sub
+                        ' Goes on to the status text, cursor and list reset below.
                     End Try
+                    End If
                 End Try
             End If
 
