@@ -55,6 +55,7 @@ Partial Public Class QUICKY
     Dim PMANZ_PVANZ As Integer = 0
     Dim PFANZAktuell As Integer = 0
     Dim NichtsMachen As Boolean = False
+    Dim F8MausGedrueckt As Boolean = False
 
     Dim FM_KAL As Boolean = True
     Dim FM_AUS As Boolean = True
@@ -276,7 +277,7 @@ Partial Public Class QUICKY
         End If
 
         PVANZ.Focus()
-        PVANZ.Rows(0).Selected = True
+        If PVANZ.Rows.Count > 0 Then PVANZ.Rows(0).Selected = True
 
 
     End Sub
@@ -305,6 +306,15 @@ Partial Public Class QUICKY
     Private Sub F8_MouseDown(sender As Object, e As MouseEventArgs) Handles F8.MouseDown
 
         F8.PerformClick()
+        ' The button raises its own Click on release only while it still holds the mouse; a
+        ' dialog opened by the click above takes it, and then no second Click comes.
+        F8MausGedrueckt = F8.Capture
+
+    End Sub
+
+    Private Sub F8_MouseUp(sender As Object, e As MouseEventArgs) Handles F8.MouseUp
+
+        F8MausGedrueckt = False
 
 
     End Sub
@@ -314,6 +324,11 @@ Partial Public Class QUICKY
     ''' Without it the flash would not be visible.
     ''' </summary>
     Private Sub F8_Click(sender As Object, e As EventArgs) Handles F8.Click
+
+        If F8MausGedrueckt Then
+            F8MausGedrueckt = False
+            Exit Sub
+        End If
 
         F8.BackColor = F8Farbe
         Me.Refresh()
