@@ -497,7 +497,7 @@ Partial Friend Class KABEN220
         PRSUCH.ShowInTaskbar = False
 
         ' "????" is the value this handler sets before PRSUCH opens. The project switch below runs
-        ' whenever PROZUF_NR differs from PROJEKT_NR afterwards.
+        ' when PRSUCH returns a project other than PROJEKT_NR, not when it is closed without one.
         PROZUF_NR = "????"
 
 
@@ -513,7 +513,7 @@ Partial Friend Class KABEN220
         End Try
 
         ' Choosing the project that is already open changes nothing, so no reload is done.
-        If PROZUF_NR = PROJEKT_NR Then Exit Sub
+        If PROZUF_NR = PROJEKT_NR Or PROZUF_NR = "????" Then Exit Sub
 
         ' StartMerker stays True for the whole project switch, until it is reset at the end of
         ' this method.

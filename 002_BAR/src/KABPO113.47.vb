@@ -529,8 +529,8 @@ Partial Class KABPO113
         Dim ff As New PRSUCH
         ff.ShowInTaskbar = False
 
-        ' Preset before the dialog. The reload below runs only if PROZUF_NR differs from
-        ' PROJEKT_NR afterwards.
+        ' Preset before the dialog. The reload below runs only if the dialog returns a project
+        ' other than PROJEKT_NR; closed without a choice, PROZUF_NR keeps "????".
         PROZUF_NR = "????"
 
         Try
@@ -548,7 +548,7 @@ Partial Class KABPO113
         End Try
 
         ' Choosing the project that is already open skips the whole reload.
-        If PROZUF_NR = PROJEKT_NR Then Exit Sub
+        If PROZUF_NR = PROJEKT_NR Or PROZUF_NR = "????" Then Exit Sub
 
         ' Set before the L_ calls so that changes to tscb_POLI while loading do not trigger its
         ' TextChanged handling.

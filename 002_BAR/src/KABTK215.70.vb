@@ -290,8 +290,8 @@ Partial Public Class KABTK215
 
     fo.ShowInTaskbar = False
 
-    ' Preset before the dialog; if the dialog returns the project already loaded, nothing is
-    ' reloaded.
+    ' Preset before the dialog; if the dialog returns the project already loaded, or is closed
+    ' without a choice, nothing is reloaded.
     PROZUF_NR = "????"
 
     Try
@@ -305,7 +305,7 @@ Partial Public Class KABTK215
       Me.Enabled = True
     End Try
 
-    If PROZUF_NR = PROJEKT_NR Then Exit Sub
+    If PROZUF_NR = PROJEKT_NR Or PROZUF_NR = "????" Then Exit Sub
 
     ' While the project reloads, SUEIN_KeyDown ignores keys so Enter cannot start a search on
     ' half-loaded data.

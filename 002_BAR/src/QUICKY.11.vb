@@ -23,7 +23,7 @@ Partial Public Class QUICKY
             Dim FM As GL.Fehlermeldung = New GL.Fehlermeldung(ST, ex, False, "")
         Finally
         End Try
-        If PROZUF_NR = "" Or PROZUF_NR = "PROZUF_NR" Then Exit Sub
+        If PROZUF_NR = "" Or PROZUF_NR = "PROZUF_NR" Or PROZUF_NR = "????" Then Exit Sub
         ' The chosen number becomes both the project number and the current project before the
         ' display is refreshed.
         PROJEKT_NR = PROZUF_NR
@@ -263,15 +263,18 @@ Partial Public Class QUICKY
 
             End If
         Catch ex As Exception
+            Dim ST As New StackTrace()
+            Dim FM As GL.Fehlermeldung = New GL.Fehlermeldung(ST, ex, False, "")
+            PROGRAMM_INFO = PI
+            Exit Sub
         Finally
             If Not cmdKAVOR Is Nothing Then
                 cmdKAVOR.Dispose()
             End If
         End Try
 
-        ' This is also reached when the KAVOR query throws; AMT then stays empty and the window
-        ' gets no title. It is not reached when the GLOBAL row is missing, because that branch
-        ' leaves through Exit Sub.
+        ' This is not reached when the KAVOR query throws or the GLOBAL row is missing, because
+        ' those branches leave through Exit Sub.
         Dim ANZINFO0001 As New ANZINFO()
         AddOwnedForm(ANZINFO0001)
         ANZINFO0001.ShowInTaskbar = True
@@ -414,6 +417,8 @@ Partial Public Class QUICKY
                 DD_AKTIV.Text = BEISPIEL
             End If
         Catch ex As Exception
+            Dim ST As New StackTrace()
+            Dim FM As GL.Fehlermeldung = New GL.Fehlermeldung(ST, ex, False, "")
         Finally
             If Not cmdKAVOR Is Nothing Then
                 cmdKAVOR.Dispose()
