@@ -95,6 +95,7 @@ Partial Public Class QUICKY
             ' Process.Start throws when the file cannot be started. The catch then shows a warning
             ' dialog that includes the fixed path.
             myProcess.Start()
+            myProcess.Dispose()
         Catch ex As Exception
             BAR_Global.ASKText = ""
             PutItemID(BAR_Global.ASKText, "T0", "Fehler beim Aufrufen des Windows Explorers!")
@@ -123,6 +124,7 @@ Partial Public Class QUICKY
         Try
             myProcess.StartInfo.FileName = "C:\Program Files\Internet Explorer\iexplore.exe"
             myProcess.Start()
+            myProcess.Dispose()
         Catch ex As Exception
             BAR_Global.ASKText = ""
             PutItemID(BAR_Global.ASKText, "T0", "Fehler beim Aufrufen des InternetExplorers!")
@@ -293,6 +295,13 @@ Partial Public Class QUICKY
 
 #Region "F-Tasten 3,4,5,7,8 <-> 9"
 
+    Private FTAfHover As Font
+
+    Private Function L_FTA_HOVER() As Font
+        If FTAfHover Is Nothing Then FTAfHover = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+        Return FTAfHover
+    End Function
+
     ''' <summary>
     ''' Hovering shows a bold 8 pt font in the FTAfx family with colour FTAbs. Hovering also moves
     ''' focus to the button, so keyboard input goes to the hovered button. The same pattern applies
@@ -300,7 +309,7 @@ Partial Public Class QUICKY
     ''' </summary>
     Private Sub F3_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F3.MouseEnter
         F3.ForeColor = BAR_Global.FTAbs
-        F3.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+        F3.Font = L_FTA_HOVER()
         F3.Focus()
     End Sub
 
@@ -314,7 +323,7 @@ Partial Public Class QUICKY
 
     Private Sub F4_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F4.MouseEnter
         F4.ForeColor = BAR_Global.FTAbs
-        F4.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+        F4.Font = L_FTA_HOVER()
         F4.Focus()
     End Sub
 
@@ -325,7 +334,7 @@ Partial Public Class QUICKY
 
     Private Sub F5_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseEnter
         F5.ForeColor = BAR_Global.FTAbs
-        F5.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+        F5.Font = L_FTA_HOVER()
         F5.Focus()
     End Sub
 
@@ -336,7 +345,7 @@ Partial Public Class QUICKY
 
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = BAR_Global.FTAbs
-        F7.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+        F7.Font = L_FTA_HOVER()
         F7.Focus()
     End Sub
 
@@ -347,7 +356,7 @@ Partial Public Class QUICKY
 
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = BAR_Global.FTAbs
-        F8.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+        F8.Font = L_FTA_HOVER()
         F8.Focus()
     End Sub
 
@@ -358,7 +367,7 @@ Partial Public Class QUICKY
 
     Private Sub F9_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F9.MouseEnter
         F9.ForeColor = BAR_Global.FTAbs
-        F9.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold)
+        F9.Font = L_FTA_HOVER()
         F9.Focus()
     End Sub
 
