@@ -299,10 +299,10 @@ Partial Public Class QUICKY
 
 
         If Not currentRow Is Nothing Then
-            ' An empty target slot together with an empty DRAG_NAM is handled as moving rows
-            ' within PFANZ, and nothing else is written. The Exit Sub skips the reset at the end,
-            ' so DRAG_BEZ keeps its value.
-            If currentRow.Cells("PRN").Value = "" And DRAG_NAM = "" Then
+            ' An empty DRAG_NAM is handled as moving rows within PFANZ, whether the target slot
+            ' is empty or not, and nothing else is written. The Exit Sub skips the reset at the
+            ' end, so DRAG_BEZ keeps its value.
+            If DRAG_NAM = "" Then
                 DropZielIndex = currentRow.Index
                 DraggedRows = e.Data.GetData(GetType(SelectedRowsCollection))
                 Dim WandertRow As UltraGridRow
@@ -316,8 +316,8 @@ Partial Public Class QUICKY
 
         End If
 
-        ' Only the row at DropZielIndex is written. In every other case, including an occupied
-        ' target with an empty DRAG_NAM, that row takes DRAG_NAM and DRAG_BEZ as they are.
+        ' Only the row at DropZielIndex is written. In every other case that row takes DRAG_NAM
+        ' and DRAG_BEZ as they are.
         For ZZ = 0 To PFANZ.Rows.Count - 1
             If ZZ = DropZielIndex Then
 
