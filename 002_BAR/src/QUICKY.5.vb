@@ -221,6 +221,7 @@ Partial Public Class QUICKY
             ' F8.
             FOLGE.Value = iBSInt(PMANZ.ActiveRow.Cells("VNR").Value)
         Catch ex As Exception
+            If PMANZ.ActiveRow Is Nothing Then Exit Sub
             If Not PMANZ.ActiveRow.Expanded Then
                 PMANZ.PerformAction(UltraGridAction.ExpandRow, False, False)
             Else
@@ -260,6 +261,7 @@ Partial Public Class QUICKY
                     ' F8; a group row only toggles, and Exit Select leaves without launching.
                     FOLGE.Value = iBSInt(PMANZ.ActiveRow.Cells("VNR").Value)
                 Catch ex As Exception
+                    If PMANZ.ActiveRow Is Nothing Then Exit Select
                     If Not PMANZ.ActiveRow.Expanded Then
                         PMANZ.PerformAction(UltraGridAction.ExpandRow, False, False)
                     Else
