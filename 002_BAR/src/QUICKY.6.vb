@@ -252,9 +252,9 @@ Partial Public Class QUICKY
         'HighLight 
         For i As Int32 = 0 To PVANZ.Rows.Count - 1
             Try
-                ' IndexOf is a substring test, so the first row whose label contains PROJEKT_NR is
-                ' marked; 12 would also match 3/123 if that row comes first.
-                If iBSStr(PVANZ.Rows(i).Cells("PRO").Value).Trim.IndexOf(PROJEKT_NR) >= 0 Then
+                ' The project part between "/" and the dot must equal PROJEKT_NR; an empty slot
+                ' has no "/" and is skipped by the catch.
+                If iBSStr(PVANZ.Rows(i).Cells("PRO").Value).Split("·"c)(0).Split("/"c)(1).Trim = PROJEKT_NR Then
                     PVANZ.Rows(i).Activated = True
                     PVANZ.Rows(i).Selected = True
                     Exit For
