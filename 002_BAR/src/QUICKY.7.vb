@@ -149,7 +149,9 @@ Partial Public Class QUICKY
             End If
 
         Catch ex As Exception
-
+            Dim st As New StackTrace(True)
+            Dim objError As New GL.Fehlermeldung(st, ex)
+            Exit Sub
         Finally
             If Not cmdKABPRO Is Nothing Then
                 cmdKABPRO.Dispose()
@@ -216,6 +218,12 @@ Partial Public Class QUICKY
             End If
 
         Catch ex As Exception
+            Dim st As New StackTrace(True)
+            Dim objError As New GL.Fehlermeldung(st, ex)
+        Finally
+            If Not cmdKABPRO_AKT Is Nothing Then
+                cmdKABPRO_AKT.Dispose()
+            End If
         End Try
         '##################################
         '###################################
@@ -354,6 +362,9 @@ Partial Public Class QUICKY
             daKAVOR.DeleteCommand = cmdKAVORbu.GetDeleteCommand(True)
 
             'Funktionsmenü
+            If dtKAVOR.Rows.Count = 0 Then
+                Exit Sub
+            End If
             Dim _FMbez As String = dtKAVOR.Rows(0).Item("DRVOR")
             ' Second pass: the user's own MENUE row can only switch off an entry the company row
             ' left on; an entry the company disabled stays off whatever the user row holds.
