@@ -95,7 +95,7 @@ Partial Public Class QUICKY
                     DollarStatus = 0
                     Call ASK()
                     x_pos = 0
-                    x_pos = 0
+                    y_pos = 0
                 End If
                 ' Only x_pos decides centring. With x_pos 0 the form is centred and the stored
                 ' size is not applied.
