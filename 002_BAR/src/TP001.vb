@@ -59,6 +59,11 @@ Public Class TP001
 
     End Sub
 
+    Private Sub TP001_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        cnnPGMDBIBS.Close()
+        cnnPGMKAIBS.Close()
+    End Sub
+
 
 
     Public Sub New()
@@ -105,16 +110,20 @@ Public Class TP001
             Dim bytes = Convert.FromBase64String(Me.RichTextBox1.Text)
             ' Image.FromStream keeps reading from this stream, so it must stay open while DesImage
             ' is used.
-            Dim Str As New System.IO.MemoryStream(bytes)
+            Using Str As New System.IO.MemoryStream(bytes)
 
-            ' Bytes in no format GDI+ can read throw ArgumentException; bild1.jpg is overwritten
-            ' on every run.
-            Dim DesImage As System.Drawing.Image = System.Drawing.Image.FromStream(Str)
-            ' Image zurückwandeln und als JPEG abspeichern.
-            DesImage.Save(TMPDIR & "\bild1.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                ' Bytes in no format GDI+ can read throw ArgumentException; bild1.jpg is overwritten
+                ' on every run.
+                Using DesImage As System.Drawing.Image = System.Drawing.Image.FromStream(Str)
+                    ' Image zurückwandeln und als JPEG abspeichern.
+                    DesImage.Save(TMPDIR & "\bild1.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
 
-            'Datei als richtige Image laden
-            RichTextBox1.LoadFile(TMPDIR & "\bild1.jpg")
+                    'Image in die RichTextBox einfügen
+                    Clipboard.SetImage(DesImage)
+                    RichTextBox1.Clear()
+                    RichTextBox1.Paste()
+                End Using
+            End Using
 
         Catch ex As Exception
 
