@@ -15,7 +15,7 @@ Public Class XLS_Aufrufe
 
     ''' <summary>
     ''' GetObject only finds an Excel that is already running. If none is running, the outer Catch
-    ''' ends the constructor silently.
+    ''' reports the error (Fehlermeldung), and the caller goes on.
     ''' </summary>
     Sub New(ByVal ue_XLSPfad As String, ByVal ue_SEQPfad As String)
 
@@ -45,7 +45,7 @@ Public Class XLS_Aufrufe
             XLS.Run("VERARBEITUNG", SEQPfad)
 
         Catch ex As Exception
-
+            Dim FM As New GL.Fehlermeldung(New StackTrace, ex, False, "")
         End Try
 
     End Sub

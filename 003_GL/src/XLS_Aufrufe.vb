@@ -35,14 +35,15 @@ Public Class XLS_Aufrufe
       XLS = GetObject("", "Excel.Application")
       XLS.Visible = True
       XLS.Application.Workbooks.Open(Filename:=ue_XLSPfad, ReadOnly:=True)
-      ' The macro receives the delete flag as the text "JA" or "NEIN". Any failure is swallowed,
-      ' so callers cannot tell whether it ran.
+      ' The macro receives the delete flag as the text "JA" or "NEIN". Any failure is reported
+      ' (Fehlermeldung).
       If ue_SEQLoeschen = True Then
         XLS.Run("TELLERIO_START", ue_SEQPfad, "JA")
       Else
         XLS.Run("TELLERIO_START", ue_SEQPfad, "NEIN")
       End If
     Catch ex As Exception
+      Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
     End Try
   End Sub
 
@@ -91,6 +92,7 @@ Public Class XLS_Aufrufe
 
       XLS.Run("START")
     Catch ex As Exception
+      Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
     End Try
   End Sub
 
@@ -129,6 +131,7 @@ Public Class XLS_Aufrufe
       End If
 
     Catch ex As Exception
+      Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
     End Try
   End Sub
 
