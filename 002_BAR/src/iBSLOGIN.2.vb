@@ -155,6 +155,7 @@ Partial Public Class iBSLOGIN
 
             daGLPARAM.SelectCommand = cmd
 
+            dtGLPARAM.Rows.Clear()
             daGLPARAM.Fill(dtGLPARAM)
 
             If Not dtGLPARAM Is Nothing Then
