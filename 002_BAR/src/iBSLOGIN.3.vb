@@ -526,6 +526,7 @@ Partial Public Class iBSLOGIN
             ' The ElseIf chain leaves exactly one module checked, with priority 111, then HOE,
             ' then ALF, then PFO.
             If CB_111.Checked = True Then
+                BAR_Global.StandardMenue = "111"
                 CB_ALF.Checked = False
                 Me.CB_HOE.Checked = False
                 Me.CB_PFO.Checked = False
@@ -533,6 +534,7 @@ Partial Public Class iBSLOGIN
                 Me.tipFTaste.SetToolTip(Me.B_AUFZU, "Hauptauswahl: Projektverwaltung.")
 
             ElseIf CB_HOE.Checked = True Then
+                BAR_Global.StandardMenue = "HOE"
                 CB_ALF.Checked = False
                 Me.CB_111.Checked = False
                 Me.CB_PFO.Checked = False
@@ -540,6 +542,7 @@ Partial Public Class iBSLOGIN
                 Me.tipFTaste.SetToolTip(Me.B_AUFZU, "Hauptauswahl: Standardmenü.")
 
             ElseIf CB_ALF.Checked = True Then
+                BAR_Global.StandardMenue = "ALF"
                 CB_111.Checked = False
                 Me.CB_HOE.Checked = False
                 Me.CB_PFO.Checked = False
@@ -547,6 +550,7 @@ Partial Public Class iBSLOGIN
                 Me.tipFTaste.SetToolTip(Me.B_AUFZU, "Hauptauswahl: Allgemeinfaktura.")
 
             ElseIf CB_PFO.Checked = True Then
+                BAR_Global.StandardMenue = "PFO"
                 CB_111.Checked = False
                 Me.CB_HOE.Checked = False
                 Me.CB_ALF.Checked = False
