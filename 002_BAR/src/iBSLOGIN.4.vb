@@ -307,7 +307,7 @@ Partial Public Class iBSLOGIN
             CB_ALF.BackColor = Color.FromArgb(255, 240, 240, 240)
 
             CB_PFO.BackColor = HeaderFarbe
-            LB_PFO.Appearance.BackColor = Color.Gold
+            LB_SRG.Appearance.BackColor = Color.Gold
             Me.Refresh()
 
             StandardMenue = "PFO"
