@@ -171,10 +171,10 @@ Partial Public Class iBSLOGIN
 
             ElseIf AppVar.LOGIN_STATUS = "FIRMA" Then
 
-                AppVar.LOGIN_STATUS = "OK"
                 ' ActiveRow must be set; if no row is chosen, the exception goes to the outer
                 ' Catch and is logged.
                 AppVar.FIRMA = CInt(ucboFirma.ActiveRow.Cells("FIRMA").Value)
+                AppVar.LOGIN_STATUS = "OK"
                 ' The last company is written only when it differs from LetzteEinlogFirma, which
                 ' avoids a redundant save.
                 If AppVar.FIRMA <> LetzteEinlogFirma Then
