@@ -1127,7 +1127,7 @@ Partial Public Class iBSLOGIN
         sqlmssCom.Parameters.Clear()
         Try
             With sqlmssCom
-                .Connection = cnnDBIBS
+                .Connection = cnnKAIBS
                 .CommandText = "ALTER TABLE KABRKO ADD BARCODE VARCHAR(15)"
                 .CommandType = CommandType.Text
                 .ExecuteNonQuery()
@@ -2366,7 +2366,7 @@ Partial Public Class iBSLOGIN
         Try
             With sqlmssCom
                 .Connection = cnnKAIBS
-                .CommandText = "ALTER TABLE KABRKO ALTER COLUMN (TEXT_01 VARCHAR(4000))"
+                .CommandText = "ALTER TABLE KABRKO ALTER COLUMN TEXT_01 VARCHAR(4000)"
                 .CommandType = CommandType.Text
                 .ExecuteNonQuery()
             End With
