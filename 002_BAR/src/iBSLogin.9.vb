@@ -3,6 +3,13 @@ Imports Infragistics.Win
 Partial Public Class iBSLOGIN
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
+    Private _FTAfett As Font
+
+    Private Function FettFont() As Font
+        If _FTAfett Is Nothing Then _FTAfett = New Font(FTAfx, 8, FontStyle.Bold)
+        Return _FTAfett
+    End Function
+
     Private Sub L_PB_ANZ(ByVal ART As String, ByVal V_MAX As Integer)
         ' Only "AUS" hides the bar; any other ART shows it and V_MAX becomes its Maximum.
         If ART = "AUS" Then
@@ -48,7 +55,7 @@ Partial Public Class iBSLOGIN
 
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = FettFont()
         ' Keyboard focus follows the mouse onto the button.
         F7.Focus()
 
@@ -61,7 +68,7 @@ Partial Public Class iBSLOGIN
 
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = FettFont()
         F8.Focus()
 
     End Sub
@@ -138,7 +145,8 @@ Partial Public Class iBSLOGIN
 
                     End With
                 Catch ex As Exception
-
+                    Dim st As New StackTrace(True)
+                    Dim ver As New GL.Fehlermeldung(st, ex)
                 End Try
             End Using
         End If
