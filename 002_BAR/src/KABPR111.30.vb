@@ -149,9 +149,8 @@ Partial Class KABPR111
 
                     ' The first line of the PRO cell holds company and project separated by "/".
                     ' For example, "12/ A-7" gives the company from "12" and the project "A-7"
-                    ' after Trim. A null cell value throws here, outside the inner Try. That ends
-                    ' the whole method at the outer Catch, so nothing is saved.
-                    sPROArray = dRow.Cells("PRO").Value.split(vbNewLine)
+                    ' after Trim. An emptied cell gives no second part and is skipped below.
+                    sPROArray = iBSStr(dRow.Cells("PRO").Value).Split(vbNewLine)
                     sPRO = sPROArray(0).Split("/")
                     Try
 
@@ -267,7 +266,7 @@ Partial Class KABPR111
                 ' Same slot rules as for PVANZ_alt, applied to the current grid.
                 For Each dRow As UltraWinGrid.UltraGridRow In PVANZ.Rows
 
-                    sPROArray = dRow.Cells("PRO").Value.split(vbNewLine)
+                    sPROArray = iBSStr(dRow.Cells("PRO").Value).Split(vbNewLine)
                     sPRO = sPROArray(0).Split("/")
                     Try
 

@@ -163,7 +163,7 @@ Partial Class KABPR111
             For I1 = 0 To PVANZ.Rows.Count - 1
                 ' Each PRO cell holds text split into lines; the first line is split at "/" and
                 ' its second part is compared with the project number.
-                SPLITTER = PVANZ.Rows(I1).Cells("PRO").Value.split(vbCrLf)
+                SPLITTER = iBSStr(PVANZ.Rows(I1).Cells("PRO").Value).Split(vbCrLf)
                 SPLITTER12 = SPLITTER(0).Split("/")
                 ' Cells with too few lines or parts raise an index error here; it is swallowed so
                 ' the loop moves on to the next row.

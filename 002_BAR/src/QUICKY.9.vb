@@ -83,7 +83,7 @@ Partial Public Class QUICKY
             For Each PV_ROW As UltraGridRow In PVANZ.Rows
                 ' A cell "3/0815·Neubau" splits into P = {"3/0815", "Neubau"} and then PPF = {"3",
                 ' "0815"}, which gives firm 3 and project "0815".
-                P = PV_ROW.Cells("PRO").Value.split("·")
+                P = iBSStr(PV_ROW.Cells("PRO").Value).Split("·")
                 PPF = P(0).Split("/")
 
                 Try

@@ -26,6 +26,7 @@ Partial Public Class iBSMENU
         Catch ex As Exception
             Dim stack1 As New StackTrace()
             Dim _Fehler As New GL.Fehlermeldung(stack1, ex, False, "")
+            cmd.Dispose()
             Exit Sub
         Finally
         End Try
@@ -66,7 +67,7 @@ Partial Public Class iBSMENU
             For Each _row As UltraGridRow In PVANZ.Rows
                 ' The first line of a cell holds "firma/projekt" and the following text is the
                 ' description, e.g. "1/4711" then "Neubau" gives firma 1 and project 4711.
-                PRO = _row.Cells("PRO").Value.split(vbCrLf)
+                PRO = GL.GLModule.iBSStr(_row.Cells("PRO").Value).Split(vbCrLf)
                 PRONR = PRO(0).Split("/")
                 Try
                     ' Only rows with a description after the first line are saved; a row without a
@@ -122,11 +123,15 @@ Partial Public Class iBSMENU
         Catch ex As Exception
             ' A cell whose value cannot be split ends the method here, and nothing is written back
             ' to the database.
+            cb.Dispose()
+            cmd.Dispose()
             Exit Sub
         End Try
         Try
             daKAUSERZ.Update(dtKAUSERZ)
         Catch ex As Exception
+            Dim stack1 As New StackTrace()
+            Dim _Fehler As New GL.Fehlermeldung(stack1, ex, False, "")
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
         End Try
@@ -155,6 +160,9 @@ Partial Public Class iBSMENU
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim stack1 As New StackTrace()
+            Dim _Fehler As New GL.Fehlermeldung(stack1, ex, False, "")
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
         End Try
@@ -200,6 +208,9 @@ Partial Public Class iBSMENU
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim stack1 As New StackTrace()
+            Dim _Fehler As New GL.Fehlermeldung(stack1, ex, False, "")
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
         End Try
@@ -214,7 +225,7 @@ Partial Public Class iBSMENU
     Private Sub PVANZ_AfterCellActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles PVANZ.AfterCellActivate
         Dim PRO() As String, PRONR() As String
         Dim FNR As Integer = AppVar.FIRMA
-        Dim PNR As String = GL.GLModule.iBSStr(PRANZ.ActiveRow.Cells("NUMMER").Value).Trim
+        Dim PNR As String = If(PRANZ.ActiveRow Is Nothing, "", GL.GLModule.iBSStr(PRANZ.ActiveRow.Cells("NUMMER").Value).Trim)
         Try
             PRO = PVANZ.ActiveRow.Cells("PRO").Value.split(vbCrLf)
             PRONR = PRO(0).Split("/")
@@ -258,7 +269,7 @@ Partial Public Class iBSMENU
         End Try
 
         For Each _row As UltraGridRow In PRANZ.Rows
-            If GL.GLModule.iBSStr(_row.Cells("NUMMER").Value) = PRONR(1) Then
+            If GL.GLModule.iBSStr(_row.Cells("NUMMER").Value).Trim = GL.GLModule.iBSStr(PRONR(1)).Trim Then
                 _row.Activated = True
                 _row.Selected = True
                 PRANZ.ActiveRowScrollRegion.ScrollRowIntoView(PRANZ.ActiveRow)
@@ -281,9 +292,9 @@ Partial Public Class iBSMENU
         Next
         For i As Integer = 0 To PVANZ.Rows.Count - 1
             Try
-                ' This is a substring match and the first row containing the number wins, so
-                ' project "47" would also match a cell starting "1/4711".
-                If GL.GLModule.iBSStr(PVANZ.Rows(i).Cells("PRO").Value).Trim.IndexOf(BAR_Global.PROJEKT_NR) >= 0 Then
+                ' The project part of each cell's first line is compared exactly, and the first
+                ' matching row wins.
+                If GL.GLModule.iBSStr(PVANZ.Rows(i).Cells("PRO").Value).Split(vbCrLf)(0).Split("/")(1).Trim = GL.GLModule.iBSStr(BAR_Global.PROJEKT_NR).Trim Then
                     PVANZ.Rows(i).Activated = True
                     PVANZ.Rows(i).Selected = True
                     Exit For
@@ -357,6 +368,7 @@ Partial Public Class iBSMENU
         If targetRow IsNot Nothing Then
             targetRowIndex = targetRow.Index
             Dim selectedRows As Infragistics.Win.UltraWinGrid.SelectedRowsCollection = DirectCast(e.Data.GetData(GetType(Infragistics.Win.UltraWinGrid.SelectedRowsCollection)), Infragistics.Win.UltraWinGrid.SelectedRowsCollection)
+            If selectedRows Is Nothing Then Exit Sub
             For Each row As UltraGridRow In selectedRows
                 'Moving the row from the selected rows collection to its new index.
                 PVANZ.Rows.Move(row, targetRowIndex)
