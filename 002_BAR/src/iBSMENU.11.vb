@@ -241,7 +241,7 @@ Partial Public Class iBSMENU
             ' The dispatch goes by lower-cased control names through the split containers, so
             ' renaming these controls silently disables F8 and Return. Returning True marks the
             ' key as handled, so the base class does not process it.
-            If Me.ActiveControl.Name.ToLower = "spllinks" AndAlso splLinks.ActiveControl.Name.ToLower = "spllinksoben" Then
+            If Me.ActiveControl IsNot Nothing AndAlso Me.ActiveControl.Name.ToLower = "spllinks" AndAlso splLinks.ActiveControl IsNot Nothing AndAlso splLinks.ActiveControl.Name.ToLower = "spllinksoben" Then
                 If splLinksOben.ActiveControl.Name.ToLower = "tvwmenu" Then
                     Menu_DoubleClick(tvwMenu)
                     Return True
@@ -249,7 +249,7 @@ Partial Public Class iBSMENU
                     Menu_DoubleClick(tvwFAV)
                     Return True
                 End If
-            ElseIf splLinks.ActiveControl.Name.ToLower = "tvwaktivepgm" Then
+            ElseIf splLinks.ActiveControl IsNot Nothing AndAlso splLinks.ActiveControl.Name.ToLower = "tvwaktivepgm" Then
                 Menu_DoubleClick(tvwAktivePGM)
                 Return True
             End If
@@ -376,6 +376,8 @@ Partial Public Class iBSMENU
                     ' A form that disposed itself while being shown is not registered as active.
                     ' Finally still restores the cursor.
                     If ifo.IsDisposed Then Exit Sub
+                Else
+                    Throw New TypeLoadException(fns)
                 End If
                 ' Menu item, tree node and AKTIVEPGM row are the three pieces that PGMEnde removes
                 ' again. The item's Tag holds the upper-case name for PGMName_Click.
@@ -509,6 +511,7 @@ Partial Public Class iBSMENU
     End Sub
 
     Private Sub Menu_DoubleClick(ByVal ue_TVW As TreeView)
+        If ue_TVW.SelectedNode Is Nothing OrElse ue_TVW.SelectedNode.Tag Is Nothing Then Exit Sub
         If ue_TVW.SelectedNode.Tag.ToString = "PGMENDE" Then
             ApplicationEnde()
         ElseIf Mid(ue_TVW.SelectedNode.Tag.ToString, 1, 2) = "P_" Then
@@ -540,20 +543,23 @@ Partial Public Class iBSMENU
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub toolsPGM_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles toolsPGM.Paint
-        Dim Schrift As New Font("Arial", 12)
-        e.Graphics.DrawString("Programme", Schrift, Brushes.Blue, 5, 3)
+        Using Schrift As New Font("Arial", 12)
+            e.Graphics.DrawString("Programme", Schrift, Brushes.Blue, 5, 3)
+        End Using
     End Sub
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub toolsFAV_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles toolsFAV.Paint
-        Dim Schrift As New Font("Arial", 12)
-        e.Graphics.DrawString("Favoriten", Schrift, Brushes.Blue, 5, 3)
+        Using Schrift As New Font("Arial", 12)
+            e.Graphics.DrawString("Favoriten", Schrift, Brushes.Blue, 5, 3)
+        End Using
     End Sub
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub toolsAktivePGM_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles toolsAktivePGM.Paint
-        Dim Schrift As New Font("Arial", 12)
-        e.Graphics.DrawString("Aktive Programme", Schrift, Brushes.Blue, 5, 3)
+        Using Schrift As New Font("Arial", 12)
+            e.Graphics.DrawString("Aktive Programme", Schrift, Brushes.Blue, 5, 3)
+        End Using
     End Sub
 
     Private Sub toolsPGMEnde_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolsPGMEnde.Click
