@@ -28,11 +28,13 @@ Partial Public Class iBSMENU
         ' While the pointer is over toolsPGMEnde the caption is drawn bold; otherwise it is drawn
         ' in the regular style.
         If PGMEnde_MouseEnter = True Then
-            Dim Schrift1 As Font = New Font("Arial", 12, FontStyle.Bold)
-            e.Graphics.DrawString("Programmende", Schrift1, Brushes.Blue, 5, 3)
+            Using Schrift1 As Font = New Font("Arial", 12, FontStyle.Bold)
+                e.Graphics.DrawString("Programmende", Schrift1, Brushes.Blue, 5, 3)
+            End Using
         Else
-            Dim Schrift1 As Font = New Font("Arial", 12)
-            e.Graphics.DrawString("Programmende", Schrift1, Brushes.Blue, 5, 3)
+            Using Schrift1 As Font = New Font("Arial", 12)
+                e.Graphics.DrawString("Programmende", Schrift1, Brushes.Blue, 5, 3)
+            End Using
         End If
 
     End Sub
@@ -268,6 +270,7 @@ Partial Public Class iBSMENU
 
                 DollarStatus = 0
                 ASK()
+                Exit Sub
 
             End If
 
@@ -306,7 +309,7 @@ Partial Public Class iBSMENU
 
         End Try
 
-        ' Runs whether or not the company parameters were loaded.
+        ' Runs after the company parameters were loaded, and also after a failed read.
         Call L_PR_LIST()   ' Liste der Programme in den Bereichen NEUAUFTRAG, ARTIKELEINSATZ, ZEITEINSATZ, BAUSTELLENEINSATZ, MASCHINENEINSATZ, AUFTRAGSBEARBEITUNG
 
     End Sub
@@ -567,6 +570,7 @@ Partial Public Class iBSMENU
     Private Sub L_ANMELDEN()
 
         Dim cmdDB As New OdbcCommand
+        Dim cmdBuilder As OdbcCommandBuilder = Nothing
 
         cmdDB.Parameters.Clear()
 
@@ -587,7 +591,7 @@ Partial Public Class iBSMENU
             ' The command builder derives its commands from SelectCommand, so it must be created
             ' after SelectCommand is set. Update and delete commands also need a primary key or
             ' unique column in KAVOR.
-            Dim cmdBuilder As OdbcCommandBuilder = New OdbcCommandBuilder(daKAVOR)
+            cmdBuilder = New OdbcCommandBuilder(daKAVOR)
             daKAVOR.InsertCommand = cmdBuilder.GetInsertCommand(True)
             daKAVOR.UpdateCommand = cmdBuilder.GetUpdateCommand(True)
             daKAVOR.DeleteCommand = cmdBuilder.GetDeleteCommand(True)
@@ -626,6 +630,11 @@ Partial Public Class iBSMENU
             ASK()
 
         Finally
+
+            If cmdBuilder IsNot Nothing Then
+                cmdBuilder.Dispose()
+            End If
+            cmdDB.Dispose()
 
         End Try
 
