@@ -249,6 +249,7 @@ Partial Public Class iBSMENU : Inherits CYLARIA.ENTW.iBS.iBSForm
                 Catch ex As Exception
                     ' If the delete fails, there is no confirmation and the user list is not
                     ' reloaded.
+                    Dim _Fehler As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                     Exit Sub
                 Finally
                     If cmd IsNot Nothing Then cmd.Dispose()
