@@ -337,6 +337,10 @@ Partial Public Class iBSMENU
             PRANZ.Focus()
 
         Catch ex As Exception
+            System.Windows.Forms.Cursor.Current = Cursors.Arrow
+            L_PB_ANZ("AUS", 0)
+            Me.iBS_SetStatusText("")
+            PRANZ.Show()
             Dim FE As New Fehlermeldung(New StackTrace, ex, False)
             Exit Sub
         Finally
@@ -347,8 +351,8 @@ Partial Public Class iBSMENU
                 cmdKABPRO.Dispose()
             End If
         End Try
-        ' Cursor and progress bar are reset only when the method reaches the end without an early
-        ' exit.
+        ' Cursor and progress bar are reset here when the method reaches the end without an early
+        ' exit, and in the outer Catch on an error.
         System.Windows.Forms.Cursor.Current = Cursors.Arrow
         L_PB_ANZ("AUS", 0)
     End Sub 'L_PR_LIST
