@@ -707,6 +707,24 @@ Public Class B11Tests
         Assert.Equal("Bauwerksabdichtung nach DIN 18533", CStr(tx.Rows(0)("TEXT")))
     End Sub
 
+    ' KASTX009 on the sample's empty text table: the clipboard button on a module without text
+    ' gives its message and no error (the clipboard refuses an empty text).
+    <Fact>
+    Public Sub KASTX009_clipboard_button_on_a_module_without_text()
+        Dim fehler As String = ""
+        Dim l = NeuerEintrag("KASTX009", "B11Z", New Dictionary(Of String, Object),
+                             nach:=Sub(f)
+                                       Try
+                                           CType(B03Tests.Teil(f, "tsb_ZWAB"), ToolStripItem).PerformClick()
+                                       Catch ex As Exception
+                                           fehler = ex.Message
+                                       End Try
+                                   End Sub)
+        Assert.Equal("", fehler)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Zwischenablage"))
+        Assert.Empty(l.Fehler)
+    End Sub
+
     ' KASBK008 (document number ranges), opened from KABPR111's menu: a new year and range
     ' entered with Enter make the range, F8 stores its name and next number.
     <Fact>
