@@ -168,6 +168,8 @@ Partial Class KASTL030
                     ' Status 1 is the first button ("OK"), which confirms the cancel and ends the
                     ' export without writing any file.
                     If DollarStatus = 1 Then
+                        H_NUMMER.Value = tnralt
+                        L_ANZ()
                         F7.Text = "F7: Ende"
                         DruckenAktiv = False
                         L_PB_ANZ("AUS", 0)
@@ -180,6 +182,11 @@ Partial Class KASTL030
             Next
         Catch ex As Exception
             Dim neu As New Fehlermeldung(New StackTrace, ex, False, "")
+            H_NUMMER.Value = tnralt
+            L_ANZ()
+            F7.Text = "F7: Ende"
+            DruckenAktiv = False
+            Cursor.Current = Cursors.Default
             Return
         Finally
 
@@ -383,6 +390,11 @@ Partial Class KASTL030
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
+                    KeineEvents = False
+                    iBS_SetStatusText("")
+                    F7.Text = "F7: Ende"
+                    DruckenAktiv = False
+                    Cursor.Current = Cursors.Arrow
                     Return
                 End Try
             End Try
