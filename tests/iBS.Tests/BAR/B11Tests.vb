@@ -900,12 +900,14 @@ Public Class B11Tests
         Assert.Equal({"1 L Helfer", "2 M Sand"}, ek.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & " " & CStr(r(1)) & " " & CStr(r(2))).ToArray)
     End Sub
 
-    ''' <summary>KASTL030: ticks the kind art and double-clicks the first entry of its list, which adds a cost line.</summary>
-    Private Shared Sub Waehle(f As Form, art As String, liste As String)
+    ''' <summary>KASTL030: ticks the kind art and double-clicks the first entry of its list, which adds a cost line;
+    ''' with klick the double-click comes, as from a mouse, after the click of its first press.</summary>
+    Private Shared Sub Waehle(f As Form, art As String, liste As String, Optional klick As Boolean = False)
         CType(B03Tests.Teil(f, art), CheckBox).Checked = True
         GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, art), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
         Dim grid = CType(B03Tests.Teil(f, liste), UltraGrid)
         grid.ActiveRow = grid.Rows(0)
+        If klick Then GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, 5, 30, 0)})
         GetType(Control).GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, 5, 30, 0)})
     End Sub
 
@@ -932,6 +934,59 @@ Public Class B11Tests
         Assert.Empty(l.Fehler)
         Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("Kostenart"))
         Assert.Equal({"1 L Facharbeiter KA 1 1 h", "2 M Beton KA 2 95"}, ek.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r("EKT"), r("ART"), r("BEZ"), "KA", r("KA"), If(CStr(r("ART")) = "L", CDec(r("STD")).ToString("0.##") & " h", CDec(r("KOS")).ToString("0.##")))).ToArray)
+    End Sub
+
+    ' KASTL030: a mouse double-click on a list entry (its first press already a click) adds the
+    ' entry once, in the labour and in the material list alike.
+    <Fact>
+    Public Sub KASTL030_double_click_adds_the_entry_once()
+        Ausfuehren("DELETE FROM KASEKT WHERE FIRMA = 1 AND KATALOG = 'B11S'")
+        Dim l = NeuerEintrag("KASTL030", "B11D", New Dictionary(Of String, Object) From {{"BEZ", "Putz B11"}},
+                             nach:=Sub(f)
+                                       Ausfuehren("UPDATE KASLON SET KA = '1' WHERE FIRMA = 1 AND KATALOG = 'B11L'", "UPDATE KASMAT SET KA = '2' WHERE FIRMA = 1 AND KATALOG = 'B11M'")
+                                       Waehle(f, "CB_LO", "LOANZ", klick:=True)
+                                       Waehle(f, "CB_MA", "MAANZ", klick:=True)
+                                   End Sub)
+        Assert.Empty(l.Fehler)
+        Dim ek = B03Tests.Abfrage(CnnKAIBS, "SELECT EKT, ART, BEZ FROM KASEKT WHERE FIRMA = 1 AND KATALOG = 'B11S' AND NUMMER = 'B11D' ORDER BY EKT")
+        Assert.Equal({"1 L Helfer", "2 M Sand"}, ek.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & " " & CStr(r(1)) & " " & CStr(r(2))).ToArray)
+    End Sub
+
+    ' KASTL030's tree (F2) on a three-level sub-item number structure (STAUF TL_ST3/2/1 = 1): a
+    ' position right after a top-level number ("1", "1234") hangs under stand-ins for both skipped
+    ' levels, and the tree is shown.
+    <Fact>
+    Public Sub KASTL030_tree_fills_both_levels_skipped_after_a_top_level_number()
+        Kataloge()
+        Dim vorher As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = ?", "STAUF", "ALLE")
+        Dim drvor As String = ""
+        For Each st In {"TL_ST3", "TL_ST2", "TL_ST1"}
+            GL.UFModule.PutItemID(drvor, st, "1")
+        Next
+        Dim stauf = Sub(wert As Object)
+                        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KAVOR WHERE PROGRAMM = 'STAUF' AND BENUTZER = 'ALLE'", cnn)
+                            cnn.Open()
+                            cmd.ExecuteNonQuery()
+                            cmd.CommandText = "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('STAUF', 'ALLE', ?)"
+                            cmd.Parameters.Add("DRVOR", OdbcType.VarChar).Value = wert
+                            If wert IsNot Nothing Then cmd.ExecuteNonQuery()
+                        End Using
+                    End Sub
+        stauf(drvor)
+        Ausfuehren("INSERT INTO KASTL (FIRMA, KATALOG, NUMMER, BEZ, ME) VALUES (1, 'B11S', '1', 'Rohbau', ''), (1, 'B11S', '1234', 'Mauern', 'm2')")
+        Dim l As New B03Tests.Lauf
+        Dim baum As DataSet = Nothing
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASTL030"))
+        l.Dann(Sub() Klick(l.Offen("KASTL030"), "F2"))
+        l.Dann(Sub()
+                   baum = TryCast(CType(B03Tests.Teil(l.Offen("KASTL030"), "XXANZ"), UltraGrid).DataSource, DataSet)
+                   l.Offen("KASTL030").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        stauf(If(vorher.Rows.Count > 0, vorher.Rows(0)(0), Nothing))
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("Struktur"))
+        Assert.Equal("1.2", CStr(baum.Tables("pos").Rows(0).GetParentRow("S1_S0")("TX")))
     End Sub
 
     ' KASMA020 after the sub-item above (labour line L A, material line M A): a changed price of
