@@ -879,6 +879,52 @@ Public Class B11Tests
         Assert.Equal("Nachunternehmer", CStr(sa.Rows(0)("BEZ")))
     End Sub
 
+    ' KASSA012's search (a word in the search field, then the search button) lists the company's
+    ' master data types whose name holds the word, and none of another company's.
+    <Fact>
+    Public Sub KASSA012_search_lists_only_the_company_s_types()
+        Ausfuehren("DELETE FROM KASSDA WHERE FIRMA = 2 AND NUMMER = 'X'", "INSERT INTO KASSDA (FIRMA, NUMMER, BEZ) VALUES (2, 'X', 'Lohn Fremdfirma')")
+        Dim l As New B03Tests.Lauf
+        Dim gefunden As String() = Nothing
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASSA012"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASSA012"), "SUEIN").Value = "lohn"
+                   Klick(l.Offen("KASSA012"), "B_SUCH")
+               End Sub)
+        l.Dann(Sub()
+                   gefunden = CType(B03Tests.Teil(l.Offen("KASSA012"), "SAANZ"), UltraGrid).Rows.Cast(Of UltraGridRow).Select(Function(r) CStr(r.Cells("SNR").Value)).ToArray
+                   l.Offen("KASSA012").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Ausfuehren("DELETE FROM KASSDA WHERE FIRMA = 2 AND NUMMER = 'X'")
+        Assert.Equal({"L"}, gefunden)
+    End Sub
+
+    ' KASPA004 for a company without position type 1, the number it shows first (no type shown
+    ' before to copy from): it opens without an error and shows the type whose number is entered.
+    <Fact>
+    Public Sub KASPA004_opens_without_type_1_and_shows_the_type_entered()
+        Ausfuehren("UPDATE KASPOA SET FIRMA = 9 WHERE FIRMA = 1 AND NUMMER = 1")
+        Dim l As New B03Tests.Lauf
+        Dim bez As String = ""
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASPA004"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASPA004"), "H_NUMMER").Value = "2"
+                   Taste(B03Tests.Teil(l.Offen("KASPA004"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   bez = CStr(B03Tests.Teil(l.Offen("KASPA004"), "BEZEICHNUNG").Value)
+                   l.Offen("KASPA004").Close()
+               End Sub)
+        Try
+            l.Starte("KABPR111")
+        Finally
+            Ausfuehren("UPDATE KASPOA SET FIRMA = 1 WHERE FIRMA = 9 AND NUMMER = 1")
+        End Try
+        Assert.Empty(l.Fehler)
+        Assert.Equal("Bedarfsposition", bez)
+    End Sub
+
     ' KASTL030 (sub-items), opened from KABPR111's menu on the user's sub-item catalogue: a new
     ' number makes the sub-item; a double click on the labour entry, then (with "Material" ticked)
     ' on the material entry adds a cost line each, and F8 stores its name and unit with both lines.
