@@ -439,4 +439,27 @@ Public Class ScreenControlsTests
         Assert.Equal({"Nachunternehmer"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BEZ FROM KASSDA WHERE FIRMA = 1 AND NUMMER = 7").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
     End Sub
 
+    ' KASSA012 on a device type (table G): Down in Berechnungsgrundlage goes on to the device's
+    ' wage field, as Enter does.
+    <Fact>
+    Public Sub KASSA012_down_from_the_calculation_basis_of_a_device_type_reaches_its_wage_field()
+        Dim l As New B03Tests.Lauf
+        Dim sa = Function() l.Offen("KASSA012")
+        Dim erreicht As Boolean
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KASSA012")))
+        l.Dann(Sub()
+                   CType(B03Tests.Teil(sa(), "H_NUMMER"), Control).Focus()
+                   Schreibe(sa(), "G")
+                   Taste(Fokus(sa()), Keys.Enter)
+               End Sub)
+        l.Dann(Sub() CType(B03Tests.Teil(sa(), "DD_RART"), Control).Focus())
+        l.Dann(Sub() Taste(Fokus(sa()), Keys.Down))
+        l.Dann(Sub()
+                   erreicht = CType(B03Tests.Teil(sa(), "DD_GER_LOHN"), Control).ContainsFocus
+                   sa().Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.True(erreicht)
+    End Sub
+
 End Class
