@@ -925,6 +925,40 @@ Public Class B11Tests
         Assert.Equal("Bedarfsposition", bez)
     End Sub
 
+    ' KASSA012's export (Excel ticked, as on a first start) writes TMPDIR\<user>.xls and hands
+    ' that file to Excel as one argument, also where TMPDIR has a space (here Excel is one in the
+    ' working folder that notes its arguments).
+    <Fact>
+    Public Sub KASSA012_export_hands_Excel_the_file_in_a_folder_with_a_space()
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b11 sa")
+        IO.Directory.CreateDirectory(ordner)
+        IO.File.Delete(ordner & "/excel.txt")
+        IO.File.WriteAllText(ordner & "/excel.exe", "#!/bin/sh" & vbLf & "printf '%s|%s' ""$1"" ""$#"" > '" & ordner & "/excel.txt'" & vbLf)
+        Process.Start("chmod", "+x '" & ordner & "/excel.exe'").WaitForExit()
+        Dim tmp As Object = B03Tests.Glob("TMPDIR"), bin As String = Environment.CurrentDirectory
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASSA012"))
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = ordner & "\"
+                   Environment.CurrentDirectory = ordner
+                   Klick(l.Offen("KASSA012"), "B_EXCEL")
+                   Environment.CurrentDirectory = bin
+                   l.Offen("KASSA012").Close()
+               End Sub)
+        Try
+            l.Starte("KABPR111")
+        Finally
+            Environment.CurrentDirectory = bin
+            B03Tests.Glob("TMPDIR") = tmp
+        End Try
+        For i As Integer = 1 To 50
+            If IO.File.Exists(ordner & "/excel.txt") Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.Empty(l.Fehler)
+        Assert.Equal(ordner & "/IBS.xls|1", IO.File.ReadAllText(ordner & "/excel.txt").Replace("\", "/"))
+    End Sub
+
     ' KASTL030 (sub-items), opened from KABPR111's menu on the user's sub-item catalogue: a new
     ' number makes the sub-item; a double click on the labour entry, then (with "Material" ticked)
     ' on the material entry adds a cost line each, and F8 stores its name and unit with both lines.
