@@ -413,6 +413,7 @@ Public Class B01Tests
         Dim r As New BAR.rechnen
         Assert.Equal(1.0, r.Eval("sin(30)*2", "0"), 9)
         Assert.Equal(1.0, r.Eval("sin(100)", "1"), 9)
+        Assert.Equal(2.0, r.Eval("csc(30)", "0"), 9)
         Assert.Equal(2.0, r.Eval("Round(2,5)", "0"), 9)
     End Sub
 

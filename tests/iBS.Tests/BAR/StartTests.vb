@@ -564,6 +564,22 @@ Public Class StartTests
         Assert.Equal("Abrechnung", CStr(menu.AppVar.dsiBS.Tables("PGM").Select("NAME = 'KABRK300'")(0)("BEZ")))
     End Sub
 
+    ' iBSMENU writes its project favourites (PVANZ) back to the KAUSERZ slots when it closes, in
+    ' grid order: a slot that the favourite dialog's "remove" answer emptied is left out and the
+    ' others are kept.
+    <Fact>
+    Public Sub Main_menu_keeps_the_project_favourites_when_one_was_removed()
+        Sql(CnnKAIBS, "UPDATE KAUSERZ SET P1_FIRMA = 1, P1_PROJEKT = 'B0708', P2_FIRMA = 1, P2_PROJEKT = 'B03T' WHERE BENUTZER = 'IBS'")
+        Dim menu = Hauptmenue("STANDARD")
+        Schritte(New List(Of String),
+                 Sub() menu.Show(),
+                 Sub() CType(Teil(menu, "PVANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows(0).Cells("PRO").Value = Nothing,
+                 Sub() menu.Close())
+        Dim zeile = Abfrage(CnnKAIBS, "SELECT P1_PROJEKT, P2_PROJEKT FROM KAUSERZ WHERE BENUTZER = 'IBS'").Rows(0)
+        Assert.Equal("B03T", CStr(zeile(0)).Trim)
+        Assert.True(IsDBNull(zeile(1)))
+    End Sub
+
     ' KABPR111 signing the user off a program's stored settings: with "Programmauswahl" on, the
     ' program menu asks before it opens the screen, and "Ja (Löschen)" removes the user's KAVOR row
     ' of that program with the code's DELETE KAVOR WHERE (no FROM), which the database front takes.
