@@ -548,6 +548,23 @@ Public Class B03Tests
         Assert.Equal("B0708", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = 'IBS'").Rows(0)(0)).Trim)
     End Sub
 
+    ' QUICKY's project search (PRSUCH) closed without a choice leaves the current project as it is.
+    <Fact>
+    Public Sub QUICKY_ProjektsucheOhneWahl_BehaeltDasProjekt()
+        Dim l As New Lauf
+        Dim vorher As String = Nothing, nachher As String = Nothing
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsb_QUICKY"), ToolStripItem).PerformClick())
+        l.Dann(Sub()
+                   vorher = CStr(Glob("PROJEKT_NR"))
+                   CType(Teil(l.Offen("QUICKY"), "tsb_PRSUCH"), ToolStripItem).PerformClick()
+               End Sub)
+        l.Dann(Sub() l.Offen("PRSUCH").Close())
+        l.Dann(Sub() nachher = CStr(Glob("PROJEKT_NR")))
+        l.Dann(Sub() l.Offen("QUICKY").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(vorher, nachher)
+    End Sub
+
     ' KABPO113 (positions), opened from the menu for the project, offers the project's own
     ' position types (KABPOA) for a new position, numbered and with their short code.
     <Fact>
