@@ -548,6 +548,30 @@ Public Class B03Tests
         Assert.Equal("B0708", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = 'IBS'").Rows(0)(0)).Trim)
     End Sub
 
+    ' PRSUCH's column menu: the planner column follows its own item, not the client's; with the
+    ' client off (the short column list, no planner column) the list still comes up.
+    <Fact>
+    Public Sub PRSUCH_Planerspalte_FolgtIhremMenuepunkt()
+        Dim l As New Lauf
+        Dim versteckt As Boolean = False, sichtbar As Boolean = False
+        Dim menue = Function(name As String) CType(Teil(l.Offen("PRSUCH"), name), ToolStripMenuItem)
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsb_PRSUCH"), ToolStripItem).PerformClick())
+        l.Dann(Sub()
+                   menue("tsm_PLANER").Checked = False
+                   menue("tsm_BAUHERR").Checked = False
+                   menue("tsm_BAUHERR").Checked = True
+                   versteckt = CType(Teil(l.Offen("PRSUCH"), "PRANZ"), UltraGrid).DisplayLayout.Bands(0).Columns("PLANER").Hidden
+                   menue("tsm_PLANER").Checked = True
+                   menue("tsm_BAUHERR").Checked = False
+                   sichtbar = CType(Teil(l.Offen("PRSUCH"), "PRANZ"), Control).Visible
+               End Sub)
+        l.Dann(Sub() l.Offen("PRSUCH").Close())
+        l.Starte("KABPR111")
+        Assert.True(versteckt)
+        Assert.True(sichtbar)
+        Assert.Empty(l.Fehler)
+    End Sub
+
     ' QUICKY's project search (PRSUCH) closed without a choice leaves the current project as it is.
     <Fact>
     Public Sub QUICKY_ProjektsucheOhneWahl_BehaeltDasProjekt()
