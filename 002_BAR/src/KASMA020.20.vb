@@ -83,6 +83,7 @@ Partial Friend Class KASMA020
     Catch ex As Exception
       Dim FM As Fehlermeldung
       FM = New Fehlermeldung(New StackTrace, ex, False)
+      Exit Sub
     Finally
 
     End Try
@@ -104,9 +105,13 @@ Partial Friend Class KASMA020
         OdbcCom.CommandType = CommandType.Text
         If OdbcCom.ExecuteNonQuery = 0 Then
           ' nichts geändert
+          Exit Sub
         End If
 
       Catch ex As Exception
+        Dim FM As Fehlermeldung
+        FM = New Fehlermeldung(New StackTrace, ex, False)
+        Exit Sub
       Finally
         If OdbcCom IsNot Nothing Then OdbcCom.Dispose()
       End Try
@@ -176,8 +181,10 @@ Partial Friend Class KASMA020
           ' Fill left the fetched row Unchanged, so Update sends only the added row as an insert.
           daKASMAT.Update(dtKASMAT)
         Catch ex As Exception
-          ' A failed insert leaves the display and the entry fields as they were and shows no
-          ' message.
+          ' A failed insert leaves the display and the entry fields as they were and reports the
+          ' error.
+          Dim FM As Fehlermeldung
+          FM = New Fehlermeldung(New StackTrace, ex, False)
           Exit Sub
         End Try
 
@@ -446,12 +453,14 @@ Partial Friend Class KASMA020
     LB_BIS.ForeColor = FARBE_ANZ_V
     MA_BIS.Appearance.BackColor = FARBE_ANZ_H
 
-    ' Defaults the range to the first and last grid rows; an empty grid throws here.
-    MA_VON.Value = MAANZ.Rows.Item(0).Cells("MNR").Value
-    LB_VON.Text = MAANZ.Rows.Item(0).Cells("BEZ").Value
+    ' Defaults the range to the first and last grid rows; an empty grid leaves the range as it is.
+    If MAANZ.Rows.Count > 0 Then
+      MA_VON.Value = MAANZ.Rows.Item(0).Cells("MNR").Value
+      LB_VON.Text = MAANZ.Rows.Item(0).Cells("BEZ").Value
 
-    MA_BIS.Value = MAANZ.Rows.Item(MAANZ.Rows.Count - 1).Cells("MNR").Value
-    LB_BIS.Text = MAANZ.Rows.Item(MAANZ.Rows.Count - 1).Cells("BEZ").Value
+      MA_BIS.Value = MAANZ.Rows.Item(MAANZ.Rows.Count - 1).Cells("MNR").Value
+      LB_BIS.Text = MAANZ.Rows.Item(MAANZ.Rows.Count - 1).Cells("BEZ").Value
+    End If
 
     L_HOLE_DV()
 
