@@ -1082,4 +1082,85 @@ Public Class B11Tests
         Assert.Equal(vorher.Split("|"c)(0) & "|M 20", kosten())
     End Sub
 
+    ' KASMA020 on the user's material catalogue: the end price of a material priced per 100 with
+    ' a 10 % discount is the discounted price per unit (125.50 - 12.55 = 112.95, per 100 1.13).
+    <Fact>
+    Public Sub KASMA020_end_price_per_100_keeps_the_discount()
+        Kataloge()
+        Dim l As New B03Tests.Lauf
+        Dim endpreis As Object = Nothing
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASMA020"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASMA020"), "H_NUMMER").Value = "A"
+                   Taste(B03Tests.Teil(l.Offen("KASMA020"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASMA020"), "RB_100").Checked = True
+                   B03Tests.Teil(l.Offen("KASMA020"), "KPREIS").Value = 125.5D
+                   B03Tests.Teil(l.Offen("KASMA020"), "RAB_PRO").Value = 10D
+                   Klick(l.Offen("KASMA020"), "F8")
+               End Sub)
+        l.Dann(Sub()
+                   endpreis = B03Tests.Teil(l.Offen("KASMA020"), "KPREIS_NEU").Value
+                   l.Offen("KASMA020").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Assert.Empty(l.Fehler)
+        Assert.Equal(1.13D, CDec(endpreis))
+    End Sub
+
+    ' KASMA020's structure views (F2) on the user's material catalogue. On a three-level number
+    ' structure (STAUF MA_ST3/2/1 = 1) a position right after a top-level number ("1", "1234")
+    ' hangs under stand-ins for both skipped levels, the middle one labelled "1.2", and the tree
+    ' is shown; grouped by goods group (MA_GRU = T) a material without a discount is labelled
+    ' with its list price.
+    <Fact>
+    Public Sub KASMA020_structure_views_show_skipped_levels_and_list_prices()
+        Kataloge()
+        Dim vorher As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = ?", "STAUF", "ALLE")
+        Dim stauf = Sub(wert As Object)
+                        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KAVOR WHERE PROGRAMM = 'STAUF' AND BENUTZER = 'ALLE'", cnn)
+                            cnn.Open()
+                            cmd.ExecuteNonQuery()
+                            cmd.CommandText = "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('STAUF', 'ALLE', ?)"
+                            cmd.Parameters.Add("DRVOR", OdbcType.VarChar).Value = wert
+                            If wert IsNot Nothing Then cmd.ExecuteNonQuery()
+                        End Using
+                    End Sub
+        Dim stufen As String = ""
+        For Each st In {"MA_ST3", "MA_ST2", "MA_ST1"}
+            GL.UFModule.PutItemID(stufen, st, "1")
+        Next
+        Dim gruppen As String = ""
+        GL.UFModule.PutItemID(gruppen, "MA_GRU", "T")
+        stauf(stufen)
+        Ausfuehren("INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ, ME, KPREIS, WG) VALUES (1, 'B11M', '1', 'Rohbau', '', 0, NULL), (1, 'B11M', '1234', 'Kies', 't', 12.5, 'B11')",
+                   "DELETE FROM KASGEW WHERE FIRMA = 1 AND TYP = 'W' AND NUMMER = 'B11'",
+                   "INSERT INTO KASGEW (FIRMA, TYP, NUMMER, BEZ1) VALUES (1, 'W', 'B11', 'Schüttgut')")
+        Dim l As New B03Tests.Lauf
+        Dim baum As DataSet = Nothing
+        Dim liste As DataSet = Nothing
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASMA020"))
+        l.Dann(Sub() Klick(l.Offen("KASMA020"), "F2"))
+        l.Dann(Sub()
+                   baum = TryCast(CType(B03Tests.Teil(l.Offen("KASMA020"), "MAANZ"), UltraGrid).DataSource, DataSet)
+                   Klick(l.Offen("KASMA020"), "F2")
+               End Sub)
+        l.Dann(Sub()
+                   stauf(gruppen)
+                   Klick(l.Offen("KASMA020"), "F2")
+               End Sub)
+        l.Dann(Sub()
+                   liste = TryCast(CType(B03Tests.Teil(l.Offen("KASMA020"), "XXANZ"), UltraGrid).DataSource, DataSet)
+                   l.Offen("KASMA020").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'", "DELETE FROM KASGEW WHERE FIRMA = 1 AND TYP = 'W' AND NUMMER = 'B11'")
+        stauf(If(vorher.Rows.Count > 0, vorher.Rows(0)(0), Nothing))
+        Assert.Empty(l.Meldungen)
+        Assert.Equal("1.2", CStr(baum.Tables("st2").Rows(0)("TX")))
+        Assert.StartsWith("1234 [" & 12.5D.ToString("###,###,##0.00") & " €", liste.Tables("TL").Select("TNR = '1234'").Single()("BEZ").ToString)
+    End Sub
+
 End Class
