@@ -1110,6 +1110,28 @@ Public Class B11Tests
         Assert.Equal(1.13D, CDec(endpreis))
     End Sub
 
+    ' KASMA020 on an empty material catalogue: Enter in the empty list does nothing, and print
+    ' (F11) opens its panel with the range left empty.
+    <Fact>
+    Public Sub KASMA020_empty_catalogue_takes_Enter_and_opens_print()
+        Kataloge()
+        Ausfuehren("DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B11M'")
+        Dim l As New B03Tests.Lauf
+        Dim druck As Boolean = False
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASMA020"))
+        l.Dann(Sub()
+                   Taste(B03Tests.Teil(l.Offen("KASMA020"), "MAANZ"), Keys.Enter)
+                   Klick(l.Offen("KASMA020"), "F11")
+                   druck = CType(B03Tests.Teil(l.Offen("KASMA020"), "PANEL_VOR"), Control).Visible
+               End Sub)
+        l.Dann(Sub() l.Offen("KASMA020").Close())
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Assert.Empty(l.Meldungen)
+        Assert.Empty(l.Fehler)
+        Assert.True(druck)
+    End Sub
+
     ' KASMA020's structure views (F2) on the user's material catalogue. On a three-level number
     ' structure (STAUF MA_ST3/2/1 = 1) a position right after a top-level number ("1", "1234")
     ' hangs under stand-ins for both skipped levels, the middle one labelled "1.2", and the tree
