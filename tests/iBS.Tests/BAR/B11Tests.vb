@@ -1110,6 +1110,33 @@ Public Class B11Tests
         Assert.Equal(1.13D, CDec(endpreis))
     End Sub
 
+    ' KASMA020 on the user's material catalogue (entry A): new numbers entered with Enter join the
+    ' list in number order, "B11A" after A and "1" before it.
+    <Fact>
+    Public Sub KASMA020_new_numbers_join_the_list_in_order()
+        Kataloge()
+        Dim l As New B03Tests.Lauf
+        Dim info As New List(Of String)
+        Dim liste = Sub() info.Add(String.Join(",", CType(B03Tests.Teil(l.Offen("KASMA020"), "MAANZ"), UltraGrid).Rows.Cast(Of UltraGridRow).Select(Function(r) CStr(r.Cells("MNR").Value))))
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KASMA020"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KASMA020"), "H_NUMMER").Value = "B11A"
+                   Taste(B03Tests.Teil(l.Offen("KASMA020"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   liste()
+                   B03Tests.Teil(l.Offen("KASMA020"), "H_NUMMER").Value = "1"
+                   Taste(B03Tests.Teil(l.Offen("KASMA020"), "H_NUMMER"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   liste()
+                   l.Offen("KASMA020").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Ausfuehren("UPDATE KAUSER SET KATALOG = NULL WHERE BENUTZER = 'IBS'")
+        Assert.Equal({"A,B11A", "1,A,B11A"}, info.ToArray)
+    End Sub
+
     ' KASMA020 on an empty material catalogue: Enter in the empty list does nothing, and print
     ' (F11) opens its panel with the range left empty.
     <Fact>
