@@ -811,6 +811,44 @@ Public Class B02Tests
         Assert.Equal("A|M", zeile("SELECT PROJEKT_VON, PROJEKT_BIS FROM KAUSERE WHERE BENUTZER = 'B02U'"))
     End Sub
 
+    ' KABIE790 import into a company that already holds the first of two standard item services,
+    ' without "delete first": the first is refused and logged, the second is still written.
+    <Fact>
+    Public Sub KABIE790_Import_SchreibtNachEinemAbgewiesenenSatzDieFolgendenWeiter()
+        Projekt()
+        Sql("DELETE FROM KASTL WHERE FIRMA IN (1, 98) AND KATALOG = 'B02W'")
+        Sql("INSERT INTO KASTL (FIRMA, KATALOG, NUMMER, BEZ) VALUES (1, 'B02W', 'T1', 'Erste B02')")
+        Sql("INSERT INTO KASTL (FIRMA, KATALOG, NUMMER, BEZ) VALUES (1, 'B02W', 'T2', 'Zweite B02')")
+        Sql("INSERT INTO KASTL (FIRMA, KATALOG, NUMMER, BEZ) VALUES (98, 'B02W', 'T1', 'Schon da')")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_stammdaten3.txt")
+        IO.File.Delete(datei)
+        Dim s As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
+        s.Dann(Sub(f)
+                   B03Tests.Teil(f, "EXPORT").Value = datei
+                   B03Tests.Teil(f, "IMPORT").Value = ""
+                   For Each cb In {"CB_KASMAT", "CB_KASLON", "CB_KASGER", "CB_KASKOA", "CB_KASPOA", "CB_KASPST", "CB_GLME", "CB_KASSDA", "CB_KASKAT", "CB_KASBKR", "CB_KASGEW", "CB_KASFOR", "CB_GLADRES", "CB_FIBUCH", "CB_KAUSER"}
+                       CType(B03Tests.Teil(f, cb), CheckBox).Checked = False
+                   Next
+                   CType(B03Tests.Teil(f, "CB_KASTL"), CheckBox).Checked = True
+                   CType(B03Tests.Teil(f, "CB_FNR"), CheckBox).Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABIE790")
+        Dim i As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
+        i.Dann(Sub(f)
+                   B03Tests.Teil(f, "EXPORT").Value = ""
+                   B03Tests.Teil(f, "IMPORT").Value = datei
+                   B03Tests.Teil(f, "FIRMA_Q").Value = "1"
+                   B03Tests.Teil(f, "FIRMA_Z").Value = "98"
+                   CType(B03Tests.Teil(f, "CB_DEL"), CheckBox).Checked = False
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        i.Starte("KABIE790")
+        Dim neu = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER, BEZ FROM KASTL WHERE FIRMA = 98 AND KATALOG = 'B02W' ORDER BY NUMMER")
+        Sql("DELETE FROM KASTL WHERE FIRMA IN (1, 98) AND KATALOG = 'B02W'")
+        Assert.Equal({"T1 Schon da", "T2 Zweite B02"}, neu.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & " " & CStr(r(1)).Trim).ToArray)
+    End Sub
+
     ''' <summary>Eine Excel-Datei (xlsx) mit einem Blatt, jede Zeile aus Textzellen A, B, C ...</summary>
     Friend Shared Sub Mappe(datei As String, zeilen As String()())
         Dim blatt As New Text.StringBuilder("<?xml version=""1.0"" encoding=""UTF-8""?><worksheet xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><sheetData>")
