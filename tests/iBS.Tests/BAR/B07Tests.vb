@@ -675,6 +675,26 @@ Public Class B07Tests
         Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
+    ' KAX265 reads the sheet's lines into its grid, a line with eleven or more fields (padded with
+    ' empty ones) as well as a short one.
+    <Fact>
+    Public Sub Costing_sheet_view_reads_a_line_padded_with_empty_fields()
+        Dim datei As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(datei, "Kalkulationsblatt;B07X" & vbCrLf & "Lohn;10,00;;;;;;;;;;" & vbCrLf)
+        Dim vorher As Object = B03Tests.Glob("VerbindungsOffizier")
+        B03Tests.Glob("VerbindungsOffizier") = datei
+        Try
+            Using frm As New BAR.KAX265
+                GetType(BAR.KAX265).GetMethod("L_LESE_SE", Alle).Invoke(frm, Nothing)
+                Dim dt As DataTable = CType(GetType(BAR.KAX265).GetField("dtEX", Alle).GetValue(frm), DataTable)
+                Assert.Equal({"01 Kalkulationsblatt | B07X ", "02 Lohn 10,00"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r("LNR") & " " & r("T01") & " " & r("T02")).ToArray)
+            End Using
+        Finally
+            B03Tests.Glob("VerbindungsOffizier") = vorher
+            IO.File.Delete(datei)
+        End Try
+    End Sub
+
     ' KAL266 (EFB price sheets), opened from KABPR111's menu: F8 prints the positions marked for
     ' the sheets (KZ_WIEVOR) to PDF.
     <Fact>
