@@ -320,6 +320,7 @@ Public Class PASUCH
         End If
 
         If ADANZ.ActiveRow Is Nothing Then Exit Sub
+        Call L_SETZE_VG()
 
         ' The chosen IDENT is handed back to the caller through DollarStatus.
         DollarStatus = iBSInt(ADANZ.ActiveRow.Cells.Item("IDENT").Value)
@@ -877,12 +878,14 @@ Public Class PASUCH
                 PutItemID(drvor, "MERKER_MAX", "F")
             End If
             '--> Format
-            PutItemID(drvor, "X_POS", Me.Location.X)
             ' Position and size are saved even when the window is maximised. MERKER_MAX decides on
-            ' the next start whether they are used.
-            PutItemID(drvor, "Y_POS", Me.Location.Y)
-            PutItemID(drvor, "ME_X", Me.Width)
-            PutItemID(drvor, "ME_Y", Me.Height)
+            ' the next start whether they are used. A minimised window keeps the saved ones.
+            If Me.WindowState <> FormWindowState.Minimized Then
+                PutItemID(drvor, "X_POS", Me.Location.X)
+                PutItemID(drvor, "Y_POS", Me.Location.Y)
+                PutItemID(drvor, "ME_X", Me.Width)
+                PutItemID(drvor, "ME_Y", Me.Height)
+            End If
 
             If tsm_SCHRIST.Checked = True Then
                 PutItemID(drvor, "tsm_SCHRIST", "T")
@@ -1057,6 +1060,7 @@ Public Class PASUCH
         Me.Refresh()
         ' With no active row the dialog stays open and nothing is returned.
         If ADANZ.ActiveRow Is Nothing Then Exit Sub
+        Call L_SETZE_VG()
         DollarStatus = iBSInt(ADANZ.ActiveRow.Cells.Item("IDENT").Value)
         If Me.Modal = False Then
             If AppVar.MENU IsNot Nothing Then

@@ -391,11 +391,14 @@ Partial Public Class POSUCH
 			Else
 				PutItemID(vorgabe, "MERKER_MAX", "F")
 			End If
-			' A saved X of 0 makes the next opening centered.
-			PutItemID(vorgabe, "X_POS", Me.Location.X)
-			PutItemID(vorgabe, "Y_POS", Me.Location.Y)
-			PutItemID(vorgabe, "ME_X", Me.Width)
-			PutItemID(vorgabe, "ME_Y", Me.Height)
+			' A saved X of 0 makes the next opening centered. A minimized window keeps the saved
+			' position and size.
+			If Me.WindowState <> FormWindowState.Minimized Then
+				PutItemID(vorgabe, "X_POS", Me.Location.X)
+				PutItemID(vorgabe, "Y_POS", Me.Location.Y)
+				PutItemID(vorgabe, "ME_X", Me.Width)
+				PutItemID(vorgabe, "ME_Y", Me.Height)
+			End If
 			PutItemID(vorgabe, "SUNA_TYP", DD_SUNA.Value)
 			If tsm_SCHRIST.Checked Then
 				PutItemID(vorgabe, "tsm_SCHRIST", "T")

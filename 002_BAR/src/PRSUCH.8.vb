@@ -174,11 +174,13 @@ Partial Public Class PRSUCH
                     PutItemID(KAVOR, "MERKER_MAX", "F")
                 End If
                 ' When the form is maximized, Location, Width and Height are the maximized bounds,
-                ' so those are what gets stored.
-                PutItemID(KAVOR, "X_POS", Me.Location.X)
-                PutItemID(KAVOR, "Y_POS", Me.Location.Y)
-                PutItemID(KAVOR, "ME_X", Me.Width)
-                PutItemID(KAVOR, "ME_Y", Me.Height)
+                ' so those are what gets stored. A minimized window keeps the saved position and size.
+                If Me.WindowState <> FormWindowState.Minimized Then
+                    PutItemID(KAVOR, "X_POS", Me.Location.X)
+                    PutItemID(KAVOR, "Y_POS", Me.Location.Y)
+                    PutItemID(KAVOR, "ME_X", Me.Width)
+                    PutItemID(KAVOR, "ME_Y", Me.Height)
+                End If
 
                 If tsm_SCHRIST.Checked = True Then
                     PutItemID(KAVOR, "tsm_SCHRIST", "T")
