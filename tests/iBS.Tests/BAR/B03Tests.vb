@@ -839,6 +839,43 @@ Public Class B03Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("wurde in '2' Position(en) gefunden!"))
     End Sub
 
+    ' POSUCH's "remove the highest stage" (tsm_STWEG) on all rows, marked, of the current project
+    ' (F4) with two level-2 headings renumbers the positions without that level and deletes both
+    ' headings, not only the first.
+    <Fact>
+    Public Sub POSUCH_StufeEntfernen_LoeschtJedeUeberschriftDerStufe()
+        Using cnn As New OdbcConnection(CnnKAIBS)
+            cnn.Open()
+            For Each befehl As String In {"DELETE FROM KAVOR WHERE PROGRAMM = 'POSUCH' AND BENUTZER = 'IBS'",
+                                          "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B03S'",
+                                          "INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1, OZ_MASKE, OZ_S2_STELLEN, OZ_S1_STELLEN, OZ_PO_STELLEN, OZ_IX_STELLEN) VALUES (1, 'B03S', 'STUFEN', 'AN', 'Stufen B03', '12PPPP', 1, 1, 4, 0)",
+                                          "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B03S'",
+                                          "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT) VALUES (1, 'B03S', '   :   :   :  1:   :        :   ', 'T', 'Los 1')",
+                                          "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, POSART, LV_MENGE, EP_KAL) VALUES (1, 'B03S', '   :   :   :  1:  1:      10:   ', 'F', 'Aushub', 'm3', '1', 10, 20)",
+                                          "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT) VALUES (1, 'B03S', '   :   :   :  2:   :        :   ', 'T', 'Los 2')",
+                                          "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, POSART, LV_MENGE, EP_KAL) VALUES (1, 'B03S', '   :   :   :  2:  2:      10:   ', 'F', 'Beton', 'm3', '1', 5, 100)"}
+                Using cmd As New OdbcCommand(befehl, cnn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim l As New Lauf
+        Aktuell(l, "B03S")
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsb_POSUCH"), ToolStripItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f = l.Offen("POSUCH")
+                   For Each r As UltraGridRow In CType(Teil(f, "OZANZ"), UltraGrid).Rows
+                       r.Cells("MARK").Value = True
+                   Next
+                   CType(Teil(f, "tsm_STWEG"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub() l.Offen("POSUCH").Close())
+        l.Starte("KABPR111")
+        Dim oz = Abfrage(CnnKAIBS, "SELECT OZ FROM KABPOS WHERE FIRMA = ? AND PROJEKT = ? ORDER BY OZ", 1, "B03S").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).TrimEnd).ToArray
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Soll die Stufe '2'  entfernt werden?"))
+        Assert.Equal({"   :   :   :   :  1:      10:", "   :   :   :   :  2:      10:"}, oz)
+    End Sub
+
     ' KABPO113 (positions), opened from KABPR111's menu for project B0708: a note typed with three
     ' lines (Enter between them) into the note box and saved with F8 is taken over by Funktionen >
     ' LV Mengenermittlungsübernahme into sheet 002 line by line: two formulas and a comment.
