@@ -164,9 +164,9 @@ Partial Friend Class KABPR111
 
         For i As Integer = 0 To PVANZ.Rows.Count - 1
             Try
-                ' Substring match on the project number, so the first row whose text contains it
-                ' is highlighted and the loop stops there.
-                If GL.GLModule.iBSStr(PVANZ.Rows(i).Cells("PRO").Value).Trim.IndexOf(BAR_Global.PROJEKT_NR) >= 0 Then
+                ' The project part of the cell's first line must equal the project number; the
+                ' first such row is highlighted and the loop stops there.
+                If GL.GLModule.iBSStr(PVANZ.Rows(i).Cells("PRO").Value).Split(vbCrLf)(0).Split("/")(1).Trim = BAR_Global.PROJEKT_NR Then
                     PVANZ.Rows(i).Activated = True
                     PVANZ.Rows(i).Selected = True
                     Exit For
@@ -496,7 +496,7 @@ Partial Friend Class KABPR111
 
         For i As Integer = 0 To PVANZ_alt.Rows.Count - 1
             Try
-                If GL.GLModule.iBSStr(PVANZ_alt.Rows(i).Cells("PRO").Value).Trim.IndexOf(BAR_Global.PROJEKT_NR) >= 0 Then
+                If GL.GLModule.iBSStr(PVANZ_alt.Rows(i).Cells("PRO").Value).Split(vbCrLf)(0).Split("/")(1).Trim = BAR_Global.PROJEKT_NR Then
                     PVANZ_alt.Rows(i).Activated = True
                     PVANZ_alt.Rows(i).Selected = True
                     Exit For

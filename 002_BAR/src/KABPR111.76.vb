@@ -138,10 +138,9 @@ Partial Friend Class KABPR111
                 For row As Int32 = 0 To PVANZ_alt.Rows.Count - 1
 
                     Try
-                        ' Matches PROJEKT_NR anywhere in the trimmed PRO text, and the first hit
-                        ' wins. A number contained in an earlier row's text is marked instead of
-                        ' an exact match further down.
-                        If iBSStr(PVANZ_alt.Rows(row).Cells("PRO").Value).Trim.IndexOf(PROJEKT_NR) >= 0 Then
+                        ' The project part of the PRO text's first line must equal PROJEKT_NR,
+                        ' and the first hit wins.
+                        If iBSStr(PVANZ_alt.Rows(row).Cells("PRO").Value).Split(vbCrLf)(0).Split("/")(1).Trim = PROJEKT_NR Then
                             PVANZ_alt.Rows(row).Activated = True
                             PVANZ_alt.Rows(row).Selected = True
                             Exit For
@@ -283,7 +282,7 @@ Partial Friend Class KABPR111
                 For row As Int32 = 0 To PVANZ.Rows.Count - 1
 
                     Try
-                        If iBSStr(PVANZ.Rows(row).Cells("PRO").Value).Trim.IndexOf(PROJEKT_NR) >= 0 Then
+                        If iBSStr(PVANZ.Rows(row).Cells("PRO").Value).Split(vbCrLf)(0).Split("/")(1).Trim = PROJEKT_NR Then
                             PVANZ.Rows(row).Activated = True
                             PVANZ.Rows(row).Selected = True
                             Exit For

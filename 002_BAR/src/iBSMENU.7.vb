@@ -191,9 +191,9 @@ Partial Public Class iBSMENU
 
         For i = 0 To PVANZ.Rows.Count - 1
             Try
-                ' This is a substring match and the first hit wins. For example, PROJEKT_NR "12"
-                ' also matches a PRO of "112". An empty PROJEKT_NR matches the first row.
-                If [iS].iBSStr(PVANZ.Rows(i).Cells("PRO").Value).Trim.IndexOf(BAR_Global.PROJEKT_NR) >= 0 Then
+                ' The project part of each cell's first line must equal PROJEKT_NR, and the first
+                ' hit wins.
+                If [iS].iBSStr(PVANZ.Rows(i).Cells("PRO").Value).Split(vbCrLf)(0).Split("/")(1).Trim = BAR_Global.PROJEKT_NR Then
                     PVANZ.Rows(i).Activated = True
                     PVANZ.Rows(i).Selected = True
                     Exit For
@@ -211,11 +211,11 @@ Partial Public Class iBSMENU
 
     ''' <summary>
     ''' Expects dtKAUSER to hold the user's row and the update commands, as set up by L_PR_AKT. The
-    ''' next line runs outside the Try.
+    ''' first row is read inside the Try.
     ''' </summary>
     Private Sub PRANZ_DoubleClickCell(sender As Object, e As Infragistics.Win.UltraWinGrid.DoubleClickCellEventArgs) Handles PRANZ.DoubleClickCell
-        Dim row As DataRow = dtKAUSER.Rows(0)
         Try
+            Dim row As DataRow = dtKAUSER.Rows(0)
             With dtKAUSER
                 dtKAUSER.Rows(0).Item("FIRMA") = AppVar.FIRMA
                 dtKAUSER.Rows(0).Item("PROJEKT") = [iS].iBSStr(PRANZ.ActiveRow.Cells("NUMMER").Value).Trim
@@ -238,7 +238,7 @@ Partial Public Class iBSMENU
             uF.PutItemID(BAR_Global.ASKText, "B3", "")
             uF.PutItemID(BAR_Global.ASKText, "B4", "")
             uF.PutItemID(BAR_Global.ASKText, "B5", "")
-            uF.PutItemID(BAR_Global.ASKText, "BI", "F")
+            uF.PutItemID(BAR_Global.ASKText, "BI", "!")
             BAR_Global.DollarStatus = 0
             iB.ASK()
         Catch ex As Exception
