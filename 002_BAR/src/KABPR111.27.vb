@@ -319,7 +319,7 @@ Partial Friend Class KABPR111
                 pr_von3 = iBSStr(GetItemID(DrVor, "PR_VO3"))
                 pr_bis3 = iBSStr(GetItemID(DrVor, "PR_BI3"))
                 pr_von4 = iBSStr(GetItemID(DrVor, "PR_VO4"))
-                pr_bis5 = iBSStr(GetItemID(DrVor, "PR_BI4"))
+                pr_bis4 = iBSStr(GetItemID(DrVor, "PR_BI4"))
                 pr_von5 = iBSStr(GetItemID(DrVor, "PR_VO5"))
                 pr_bis5 = iBSStr(GetItemID(DrVor, "PR_BI5"))
                 pr_sta1 = iBSStr(GetItemID(DrVor, "STAT01"))

@@ -144,6 +144,7 @@ Partial Public Class iBSMENU
             Dim MyFM As Fehlermeldung = New Fehlermeldung(myST, myEx)
         Finally
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
+            cnnPGMAIBS.Dispose()
         End Try
     End Sub
 
@@ -207,7 +208,7 @@ Partial Public Class iBSMENU
             pr_von3 = iBSStr(GetItemID(DRVOR, "PR_VO3"))
             pr_bis3 = iBSStr(GetItemID(DRVOR, "PR_BI3"))
             pr_von4 = iBSStr(GetItemID(DRVOR, "PR_VO4"))
-            pr_bis5 = iBSStr(GetItemID(DRVOR, "PR_BI4"))
+            pr_bis4 = iBSStr(GetItemID(DRVOR, "PR_BI4"))
             pr_von5 = iBSStr(GetItemID(DRVOR, "PR_VO5"))
             pr_bis5 = iBSStr(GetItemID(DRVOR, "PR_BI5"))
             pr_sta1 = iBSStr(GetItemID(DRVOR, "STAT01"))
