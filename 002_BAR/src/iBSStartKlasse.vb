@@ -114,7 +114,7 @@ Public Class iBSStartKlasse
                         SQLAnweisungEinzel = Mid(SQLAnweisung, 1, pos - 1).Trim
                         SQLAnweisung = Mid(SQLAnweisung, pos + 1)
                     Else
-                        SQLAnweisungEinzel = SQLAnweisung
+                        SQLAnweisungEinzel = SQLAnweisung.Trim
                         SQLAnweisung = ""
                     End If
 
@@ -206,7 +206,7 @@ Public Class iBSStartKlasse
                         SQLAnweisungEinzel = Mid(SQLAnweisung, 1, pos - 1).Trim
                         SQLAnweisung = Mid(SQLAnweisung, pos + 1)
                     Else
-                        SQLAnweisungEinzel = SQLAnweisung
+                        SQLAnweisungEinzel = SQLAnweisung.Trim
                         SQLAnweisung = ""
                     End If
 
