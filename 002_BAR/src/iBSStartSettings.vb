@@ -54,7 +54,7 @@ Public MustInherit Class iBSStartSettings
         ElseIf App.DBIBS_DSN = "" Or App.DBIBS_USER = "" Or App.DBIBS_PWD = "" Then
             MessageBox.Show("Parameter: <XML-Parameterdatei>. [DBIBS-USER/PWD]", "Fehler", MessageBoxButtons.OK)
             Exit Sub
-        ElseIf App.PROGRAMM = "LOGIN" Then
+        ElseIf App.PROGRAMM.ToUpper = "LOGIN" Then
         ElseIf App.FIRMA < 1 Or App.FIRMA > 999 Then
             MessageBox.Show("Parameter: <XML-Parameterdatei>. [FIRMA]", "Fehler", MessageBoxButtons.OK)
             Exit Sub
@@ -232,7 +232,7 @@ Public MustInherit Class iBSStartSettings
 
         ' In LOGIN mode, a cancelled dialog ends startup before any database connection is opened.
         ' A successful login returns the sign-in ID that is used for sign-off at the end.
-        If App.PROGRAMM = "LOGIN" Then
+        If App.PROGRAMM.ToUpper = "LOGIN" Then
             Dim DLG As New iBSLOGIN
             If LoginUnsichtbar = True Then
                 DLG.ShowInTaskbar = False
