@@ -57,9 +57,9 @@ Module iBSSubs
 
         Dim DruDatnurBenutzer As Boolean = False
 
-        Dim cn As OdbcConnection
+        Dim cn As OdbcConnection = Nothing
         Dim cmd As New OdbcCommand
-        Dim dr As OdbcDataReader
+        Dim dr As OdbcDataReader = Nothing
 
         Dim ItemID As String = ""
 
@@ -112,6 +112,9 @@ Module iBSSubs
 
 
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
             MessageBox.Show("Fehler in CheckDruDatNurBenutzer. [" & ex.Message & "]", "iBSFunktionen", MessageBoxButtons.OK, MessageBoxIcon.Error)
             ' On any error the caller is told to show only the user's own print data.
             Return True
