@@ -68,7 +68,7 @@ Partial Public Class iBSLOGIN
 
         ' Reached only when ExecuteNonQuery succeeded, because the Exit Sub in the Catch skips
         ' this message on failure.
-        MessageBox.Show("Die Tabelle 'KABKOE' wurde neu angelegt!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        MessageBox.Show("Die Tabelle 'KABKOE' wurde neu angelegt!", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
     Private Sub L_KABPOT()
         ASKText = "" ' am Stack merken
@@ -101,7 +101,7 @@ Partial Public Class iBSLOGIN
         Finally
         End Try
 
-        MessageBox.Show("Die Tabelle 'KABPOT' wurde neu angelegt!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        MessageBox.Show("Die Tabelle 'KABPOT' wurde neu angelegt!", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
     Private Sub L_KABKTM()
         ASKText = "" ' am Stack merken
@@ -133,7 +133,7 @@ Partial Public Class iBSLOGIN
             Exit Sub
         Finally
         End Try
-        MessageBox.Show("Die Tabelle 'KABKTM' wurde neu angelegt!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        MessageBox.Show("Die Tabelle 'KABKTM' wurde neu angelegt!", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
     Private Sub L_KABPOV()
         ASKText = "" ' am Stack merken
@@ -167,7 +167,7 @@ Partial Public Class iBSLOGIN
             Exit Sub
         Finally
         End Try
-        MessageBox.Show("Die Tabelle 'KABPOV' wurde neu angelegt!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        MessageBox.Show("Die Tabelle 'KABPOV' wurde neu angelegt!", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
     Private Sub L_GLFREISTELLUNG()
         Dim cmd As New Odbc.OdbcCommand
@@ -435,6 +435,7 @@ Partial Public Class iBSLOGIN
             Dim st As New StackTrace()
             Dim E1 As New GL.Fehlermeldung(st, ex)
         Finally
+            FTPDLG2.Dispose()
         End Try
         ' The login form closes after the transfer dialog returns, whatever its result and even
         ' after an exception from it.
@@ -449,6 +450,7 @@ Partial Public Class iBSLOGIN
             Dim st As New StackTrace()
             Dim E1 As New GL.Fehlermeldung(st, ex)
         Finally
+            BIS99.Dispose()
         End Try
         ' As with the transfer dialog, the login form closes whatever the information dialog
         ' returned.
@@ -487,6 +489,7 @@ Partial Public Class iBSLOGIN
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 Call ASK()
+                Exit Try
             End If
 
             ' Only the first row matching FIRMA is read. Each column goes through iBSInt before it
@@ -525,6 +528,7 @@ Partial Public Class iBSLOGIN
             Dim st As New StackTrace()
             Dim E1 As New GL.Fehlermeldung(st, ex)
         Finally
+            KABRK300ab.Dispose()
         End Try
         Me.Close()
     End Sub
