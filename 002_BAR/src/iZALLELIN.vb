@@ -160,6 +160,7 @@ Public Class iZALLELIN
                 GL.GLModule.Download_Moorhuhn( True )
 
             Catch ex As Exception
+                Dim FEMldung As GL.Fehlermeldung = New GL.Fehlermeldung( New System.Diagnostics.StackTrace(), ex, False, "" )
 
             Finally
                 Me.Cursor = Cursors.Default
@@ -202,8 +203,8 @@ Public Class iZALLELIN
             'Spalten
             For Each col As UltraGridColumn In .Bands(0).Columns
 
-                ' Disabled cells block editing and selection, so the grid stays display-only.
-                col.CellActivation = Activation.Disabled
+                ' NoEdit cells block editing but still raise double-click, so the grid stays display-only.
+                col.CellActivation = Activation.NoEdit
 
                 Select Case col.Key.ToString.ToLower
 
