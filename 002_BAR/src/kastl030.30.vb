@@ -157,8 +157,8 @@ Partial Friend Class KASTL030
                     PutItemID(BAR_Global.ASKText, "BI", "F")
                     BAR_Global.DollarStatus = 0
                     BAR_Subs.ASK()
-                    Exit Sub
                 End If
+                Exit Sub
             End If
         Catch ex As Exception
             ' The error goes to Fehlermeldung with the stack trace. Nothing is rethrown, and the
