@@ -84,9 +84,10 @@ Partial Public Class ADORACLEUSER
             dadLESE.Fill(dstDS, "VSESSION")
         Catch ex As Exception
             Dim objSTrace As New StackTrace
-            ' The error is passed to Fehlermeldung and not rethrown, so the method goes on to the
-            ' lock queries.
+            ' The error is passed to Fehlermeldung and not rethrown; without a session table the
+            ' method ends here and the grid stays unbound.
             Dim objFehler As New Fehlermeldung(objSTrace, ex, False)
+            Exit Sub
         Finally
             If dadLESE IsNot Nothing Then
                 dadLESE.Dispose()
@@ -308,7 +309,8 @@ Partial Public Class ADORACLEUSER
 
 
         ' Band 1 is the LOCKED relation from LesenDaten and exists only when that relation was
-        ' added.
+        ' added; without it there are no lock columns to lay out.
+        If e.Layout.Bands.Count < 2 Then Exit Sub
         e.Layout.Bands(1).Groups.Add("LOCKS", "L O C K S")
         e.Layout.Bands(1).GroupHeadersVisible = True
         For Each ugc As UltraGridColumn In e.Layout.Bands(1).Columns
