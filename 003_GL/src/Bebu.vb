@@ -33,6 +33,7 @@ Public Module Bebu
             BauleiterName = ""
             BauleiterEmail = ""
             BauleiterTelefon = ""
+            BauleiterTelefax = ""
         End Sub
 
     End Structure
@@ -53,7 +54,7 @@ Public Module Bebu
 
         Try
 
-            ' Resets the found flag, name, e-mail and phone before any query, so a reused
+            ' Resets the found flag, name, e-mail, phone and fax before any query, so a reused
             ' structure does not report old values.
             ue_KostenstellenDaten.Init()
 
