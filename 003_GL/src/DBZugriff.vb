@@ -431,8 +431,8 @@ Public Module DBZugriff
             End If
 
         Catch ex As Exception
-            ' Every exception ends here as False without a Fehlermeldung. Callers therefore
-            ' cannot tell a database error from a missing link.
+            ' Every exception is reported with a Fehlermeldung and ends here as False.
+            Dim nErr As New Fehlermeldung(New System.Diagnostics.StackTrace, ex)
             Return False
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
@@ -446,8 +446,8 @@ Public Module DBZugriff
     End Function
     ''' <summary>
     ''' Returns the IDENT_ADRESSE of one FIPERS record, the key GetGLADRES_1ROW expects. The
-    ''' ByRef arguments are only read, never changed. Any exception returns 0 without a
-    ''' Fehlermeldung.
+    ''' ByRef arguments are only read, never changed. Any exception is reported with a
+    ''' Fehlermeldung and returns 0.
     ''' </summary>
     Public Function GetFIPERS_IDENT_ADRESSE(ByRef ue_FIRMA As Integer,
                                            ByRef ue_KTOA As String,
@@ -478,6 +478,7 @@ Public Module DBZugriff
             Return iBSLng(cmd.ExecuteScalar())
 
         Catch ex As Exception
+            Dim nErr As New Fehlermeldung(New System.Diagnostics.StackTrace, ex)
             Return 0
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
@@ -491,7 +492,7 @@ Public Module DBZugriff
 
     ''' <summary>
     ''' Returns Nothing both when the company has no entries and on error, never an empty table.
-    ''' Errors are not reported.
+    ''' Errors are reported.
     ''' </summary>
     Public Function GetFIEINMAL_FIRECHBU(ByVal ue_FIRMA As Integer) As DataTable
         Dim vcmd As New Odbc.OdbcCommand
@@ -518,6 +519,7 @@ Public Module DBZugriff
             Return dt
 
         Catch ex As Exception
+            Dim nErr As New Fehlermeldung(New System.Diagnostics.StackTrace, ex)
             Return Nothing
         Finally
             If Not vcmd Is Nothing Then vcmd.Dispose()
@@ -528,7 +530,7 @@ Public Module DBZugriff
 
     ''' <summary>
     ''' Same contract as GetFIEINMAL_FIRECHBU, narrowed to one ART: Nothing for no rows and for
-    ''' errors alike.
+    ''' errors alike; errors are reported.
     ''' </summary>
     Public Function GetFIEINMAL_FIRECHBU_ART(ByVal ue_FIRMA As Integer, ByVal ue_ART As String) As DataTable
         Dim vcmd As New Odbc.OdbcCommand
@@ -559,6 +561,7 @@ Public Module DBZugriff
             Return dt
 
         Catch ex As Exception
+            Dim nErr As New Fehlermeldung(New System.Diagnostics.StackTrace, ex)
             Return Nothing
         Finally
             If Not vcmd Is Nothing Then vcmd.Dispose()
@@ -568,7 +571,8 @@ Public Module DBZugriff
     End Function
     ''' <summary>
     ''' Returns the first KEY_FIRECHBU for a company, ART and KEY_FIEINMAL. Zero or negative
-    ''' keys and any exception all come back as 0, so 0 means "no usable key".
+    ''' keys and any exception all come back as 0, so 0 means "no usable key"; an exception is
+    ''' reported.
     ''' </summary>
     Public Function GetFIEINMAL_FIRECHBU_KEY_FIRECHBU(ByVal ue_FIRMA As Integer, ByVal ue_ART As String, ByVal ue_KEY_FIEINMAL As Long) As Long
         Dim vcmd As New Odbc.OdbcCommand
@@ -600,6 +604,7 @@ Public Module DBZugriff
             End If
 
         Catch ex As Exception
+            Dim nErr As New Fehlermeldung(New System.Diagnostics.StackTrace, ex)
             Return 0
         Finally
             If Not vcmd Is Nothing Then vcmd.Dispose()
