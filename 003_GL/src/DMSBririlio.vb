@@ -31,6 +31,7 @@ Public Module DMSBririlio
             System.Diagnostics.Process.Start(strAufruf)
 
             VerwalteADLOGBUCH.SchreibeADLOGBUCH("", "DMS-BRIRILIO", "Aufruf", strAufruf)
+            Return True
 
         Catch ex As Exception
 

@@ -66,6 +66,7 @@ Public Module DMSDOCUWARE
                     System.Diagnostics.Process.Start(iBSVariable.GLDLLVar.DOCUWARE_AUFRUFEXE, mStr_cmdLine)
                     Call SchreibeADLOGBUCH("", "DMS-DOCUWARE", "Aufrufparameter", mStr_cmdLine)
                 End If
+                DocuWareDokumentAnzeigen = True
 
             End If
 

@@ -41,6 +41,7 @@ Public Module DMSWINDREAM
                 ' WINDREAM_AUFRUFEXE as its argument.
                 Process.Start(iBSVariable.GLDLLVar.WINDREAM_AUFRUFEXE, mStr_cmdLine)
                 Call SchreibeADLOGBUCH("", "DMS-WINDREAM", "Aufrufparameter", mStr_cmdLine)
+                WINDREAMDokumentAnzeigen = True
             End If
         Catch ex As Exception
             ' The error message shows the program and the argument joined by a space, mirroring
