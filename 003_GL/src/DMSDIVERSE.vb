@@ -51,12 +51,13 @@ Public Module DMSDIVERSE
       cmd.Parameters.Add("DAT_ANL", OdbcType.DateTime).Value = l_ZM
       cmd.Parameters.Add("USER_AEND", OdbcType.VarChar).Value = GLDLLVar.Benutzer
       cmd.Parameters.Add("DAT_AEND", OdbcType.DateTime).Value = l_ZM
-      ' A failed insert is only written to the log book, and the method still returns True. False
-      ' comes only from errors outside this insert, such as opening the connection.
+      ' A failed insert is written to the log book with its message, and the method returns False.
+      ' Errors outside this insert, such as opening the connection, also return False.
       Try
         cmd.ExecuteNonQuery()
       Catch ex As Exception
-        VerwalteADLOGBUCH.SchreibeADLOGBUCH("BRIRILIO-MAG", "MAGIMKEZAHLUNG", "ObjectiD=" & ue_ObjectId & "-Fehler bei FUNKTION=" & ue_MAGIMKEZAHLUNG.FUNKTION, "")
+        VerwalteADLOGBUCH.SchreibeADLOGBUCH("BRIRILIO-MAG", "MAGIMKEZAHLUNG", "ObjectiD=" & ue_ObjectId & "-Fehler bei FUNKTION=" & ue_MAGIMKEZAHLUNG.FUNKTION & ": " & ex.Message, "")
+        Return False
       End Try
 
 
