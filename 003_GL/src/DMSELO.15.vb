@@ -274,7 +274,7 @@ Partial Public Module DMSELO
                                                                     "&name=direct_IBSELO" &
                                                                     "&param1=1" &
                                                                     "&param2=createBAstruct" &
-                                                                    "&param3=" & ue_KST.ToString & ";" & iBSStr(BBKSTKrow.Item("TEXT3")).TrimEnd
+                                                                    "&param3=" & ue_KST.ToString & ";" & System.Uri.EscapeDataString(iBSStr(BBKSTKrow.Item("TEXT3")).TrimEnd)
             HTTPrequest = HttpWebRequest.Create(ELORequest)
             HTTPresponse = HTTPrequest.GetResponse()
 
@@ -398,7 +398,7 @@ Partial Public Module DMSELO
             sord_ELO_RG.objKeys(3).data = {WertString}
             'Belegnummern (multi)
             Dim Indis As Integer = 0
-            ReDim sord_ELO_RG.objKeys(4).data(ue_LLdsArchiv.Tables("Mahnbriefposten").Rows.Count)
+            ReDim sord_ELO_RG.objKeys(4).data(ue_LLdsArchiv.Tables("Mahnbriefposten").Rows.Count - 1)
             For Indi As Integer = 0 To ue_LLdsArchiv.Tables("Mahnbriefposten").Rows.Count - 1
                 sord_ELO_RG.objKeys(4).data(Indi) = iBSLng(ue_LLdsArchiv.Tables("Mahnbriefposten").Rows(Indi).Item("Belegnummer")).ToString
 
@@ -412,7 +412,7 @@ Partial Public Module DMSELO
             Dim IndiKey As Integer = 0
             ' If no item carries an ELO id, objKeys(5) is left as createDoc returned it.
             If Indis > 0 Then
-                ReDim sord_ELO_RG.objKeys(5).data(Indis)
+                ReDim sord_ELO_RG.objKeys(5).data(Indis - 1)
                 For Indi As Integer = 0 To ue_LLdsArchiv.Tables("Mahnbriefposten").Rows.Count - 1
                     If iBSLng(ue_LLdsArchiv.Tables("Mahnbriefposten").Rows(Indi).Item("ELO_ObjectId")) > 0 Then
                         sord_ELO_RG.objKeys(5).data(IndiKey) = iBSLng(ue_LLdsArchiv.Tables("Mahnbriefposten").Rows(Indi).Item("ELO_ObjectId")).ToString
