@@ -176,6 +176,8 @@ Partial Public Module DMSELO
             httpResponse = httpRequest.GetResponse()
             sr = New StreamReader(httpResponse.GetResponseStream())
             strErg = sr.ReadToEnd()
+            sr.Close()
+            httpResponse.Close()
 
             ' The whole keywording object read by the GET is sent back with only IBSSTATUS
             ' changed. The GET must therefore stay before the PATCH.
@@ -217,7 +219,12 @@ Partial Public Module DMSELO
             Dim ausgabe As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             Return False
         Finally
-
+            If Not sr Is Nothing Then
+                sr.Close()
+            End If
+            If Not httpResponse Is Nothing Then
+                httpResponse.Close()
+            End If
         End Try
     End Function
 
