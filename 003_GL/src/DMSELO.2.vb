@@ -264,7 +264,7 @@ Partial Public Module DMSELO
 
             ' Only the first returned keyword is used. The result lists its direct children.
             Dim objRet As Keyword = _
-            objConnection.Ix.checkoutKeywords(New String() {ue_Keyword}, KeywordC.mbEdit, 0, LockC.IF_FREE)(0)
+            objConnection.Ix.checkoutKeywords(New String() {ue_Keyword}, KeywordC.mbEdit, 0, LockC.NO)(0)
 
             ' //-----------------------------
             ' // Keywords
