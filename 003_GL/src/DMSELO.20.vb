@@ -63,13 +63,13 @@ Partial Public Module DMSELO
             If httpWebResponse.StatusCode = HttpStatusCode.Unauthorized Then
             End If
 
-            ' The ticket is taken from the Set-Cookie header. Entries are split at ';' and then at
-            ' '=', and the first entry whose key is "ticket" in any case is returned. Attributes
-            ' such as Path do not match.
+            ' The ticket is taken from the Set-Cookie header. Entries are split at ';' and ',',
+            ' trimmed and then split at '=', and the first entry whose key is "ticket" in any case
+            ' is returned. Attributes such as Path do not match.
             Dim cookies = httpWebResponse.Headers.Get("Set-Cookie")
 
-            For Each tmp_item As String In cookies.Split(";"c)
-                Dim tmp_kv() As String = tmp_item.Split("="c)
+            For Each tmp_item As String In cookies.Split(New Char() {";"c, ","c})
+                Dim tmp_kv() As String = tmp_item.Trim().Split("="c)
                 If tmp_kv.Length >= 2 Then
                     If tmp_kv(0).ToLower() = "ticket" Then
                         strELOAPIticket = tmp_kv(1)
@@ -153,8 +153,8 @@ Partial Public Module DMSELO
             Dim cookies = httpWebResponse.Headers.Get("Set-Cookie")
             Dim strStatus As String = ""
 
-            For Each tmp_item As String In cookies.Split(";"c)
-                Dim tmp_kv() As String = tmp_item.Split("="c)
+            For Each tmp_item As String In cookies.Split(New Char() {";"c, ","c})
+                Dim tmp_kv() As String = tmp_item.Trim().Split("="c)
                 If tmp_kv.Length >= 2 Then
                     If tmp_kv(0).ToLower() = "ticket" Then
                         Return tmp_kv(1)
@@ -703,6 +703,7 @@ Partial Public Module DMSELO
         Dim strRequestBody As String = ""
         Dim strReturn As String = ""
         Dim TELLERIO_DMS_ObjId As String = ""
+        Dim ELOAPItiicket As String = ""
 
         Try
 
@@ -727,7 +728,7 @@ Partial Public Module DMSELO
 
             ' This method logs in and out with its own ticket and never touches a caller's
             ' session.
-            Dim ELOAPItiicket As String = ELOAPI_LOGIN()
+            ELOAPItiicket = ELOAPI_LOGIN()
             If ELOAPItiicket.Trim() = "" Then
                 Return False
             End If
@@ -781,6 +782,7 @@ Partial Public Module DMSELO
         Catch ex As Exception
             Dim ST As New System.Diagnostics.StackTrace()
             Dim FM As New Fehlermeldung(ST, ex)
+            If ELOAPItiicket.Trim() <> "" Then ELOAPI_LOGOUT(ELOAPItiicket)
             Return False
         Finally
             If Not httpWebResponse Is Nothing Then
