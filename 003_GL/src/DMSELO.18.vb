@@ -225,6 +225,7 @@ Partial Public Module DMSELO
             If Not httpResponse Is Nothing Then
                 httpResponse.Close()
             End If
+            If strZahlStatus <> "" Then ELOAPI_LOGOUT(strZahlStatus)
         End Try
     End Function
 

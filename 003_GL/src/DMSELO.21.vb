@@ -66,9 +66,9 @@ Partial Public Module DMSELO
         Dim RestInfo_guid As String = ""
         Dim RestInfo_nodeId As String = ""
 
-        Try
-            Dim ELOTicket As String
+        Dim ELOTicket As String = ""
 
+        Try
             ' A new ticket is fetched for every call and sent as a cookie. An empty ticket ends
             ' the call with False before any request is built.
             ELOTicket = ELOAPI_LOGIN(True)
@@ -127,6 +127,10 @@ Partial Public Module DMSELO
         Catch exp As Exception
             Dim MeinFehler As New Fehlermeldung(New StackTrace, exp)
 
+            If ELOTicket <> "" Then
+                ELOAPI_LOGOUT(ELOTicket)
+            End If
+
             ELOAPI_SetInvoicePaid = False
         Finally
             If GLHttpWebResponse IsNot Nothing Then
@@ -151,9 +155,9 @@ Partial Public Module DMSELO
         Dim RestInfo_guid As String = ""
         Dim RestInfo_nodeId As String = ""
 
-        Try
-            Dim ELOTicket As String
+        Dim ELOTicket As String = ""
 
+        Try
             ELOTicket = ELOAPI_LOGIN(True)
 
             If ELOTicket.Trim = "" Then
@@ -200,6 +204,10 @@ Partial Public Module DMSELO
         Catch exp As Exception
             Dim MeinFehler As New Fehlermeldung(New StackTrace, exp)
 
+            If ELOTicket <> "" Then
+                ELOAPI_LOGOUT(ELOTicket)
+            End If
+
             ELOAPI_SetStorno = False
         Finally
             If GLHttpWebResponse IsNot Nothing Then
@@ -232,6 +240,7 @@ Partial Public Module DMSELO
         Dim CurrentRESTcall As String = ""
         Dim RestInfo_guid As String = ""
         Dim RestInfo_nodeId As String = ""
+        Dim ELOTicket As String = ""
 
         Try
 
@@ -337,8 +346,6 @@ Partial Public Module DMSELO
             ' Mid is 1-based, so starting at 5 skips the four characters "DMS-". For example,
             ' "DMS-4711   " gives the object id "4711".
             RestInfo_nodeId = Mid(GLModule.iBSStr(FibuchTable.Rows(0)("TEXT2")), 5).TrimEnd()
-
-            Dim ELOTicket As String
 
             ELOTicket = ELOAPI_LOGIN(True)
 
@@ -491,6 +498,10 @@ Partial Public Module DMSELO
 
         Catch exp As Exception
             Dim MeinFehler As New Fehlermeldung(New StackTrace, exp)
+
+            If ELOTicket <> "" Then
+                ELOAPI_LOGOUT(ELOTicket)
+            End If
 
             ELOAPI_Update_IBS_INVOICE = False
         Finally

@@ -30,6 +30,7 @@ Partial Module DMSELO
         Dim objResponse As System.Net.HttpWebResponse = Nothing
         Dim objReader As System.IO.StreamReader = Nothing
         Dim strJsonResponseFromRequest As String = ""
+        Dim strTicket As String = ""
 
         Dim strHaupt_ID_Ident As String = ""
         Dim CopyBuKoListe As String = ""
@@ -58,7 +59,7 @@ Partial Module DMSELO
             strHaupt_ID_Ident = Mid(strElektrArchivID, 5).TrimEnd
             ' Prüfen ob Dokument einem EIngang entspricht
             If GLDLLVar.ELO_NWBC = True AndAlso GLDLLVar.ELO_HTTPrequest <> "" Then
-                Dim strTicket As String = ELOAPI_LOGIN(True)
+                strTicket = ELOAPI_LOGIN(True)
                 ' Without a ticket no request can be authorised, so this path reports failure.
                 If strTicket.Trim = "" Then
                     Return False
@@ -277,8 +278,6 @@ Partial Module DMSELO
                 streamOut.Write(strByte, 0, strByte.Length)
                 streamOut.Close()
                 objResponse = DirectCast(objRequest.GetResponse(), System.Net.HttpWebResponse)
-
-                ELOAPI_LOGOUT(strTicket)
             Else
                 ' Without an index server URL there is no target, and this is not treated as an
                 ' error.
@@ -469,6 +468,7 @@ Partial Module DMSELO
             If myIXConnFactory IsNot Nothing Then
                 myIXConnFactory = Nothing
             End If
+            If strTicket <> "" Then ELOAPI_LOGOUT(strTicket)
         End Try
     End Function
 
