@@ -258,9 +258,9 @@ Partial Public Module DMSELO
                         sValue = iBSLng(dtbLFDNRUSER.Rows(0).Item("KOSTENSTELLE")).ToString
                         sord.objKeys(6).data = {sValue}
                     ElseIf dtbLFDNRUSER.Rows.Count > 1 Then
-                        ' (Count + 1) - 1 is Count elements. For example, 3 cost centres fill
+                        ' Count - 1 is the upper bound, so Count elements. For example, 3 cost centres fill
                         ' indices 0 to 2 as one multi-value key.
-                        sord.objKeys(6).data = New String((dtbLFDNRUSER.Rows.Count + 1) - 1) {}
+                        sord.objKeys(6).data = New String(dtbLFDNRUSER.Rows.Count - 1) {}
                         For i As Integer = 0 To (dtbLFDNRUSER.Rows.Count - 1)
                             '------------------------
                             sord.objKeys(6).data(i) = iBSLng(dtbLFDNRUSER.Rows(i).Item("KOSTENSTELLE")).ToString
@@ -308,7 +308,7 @@ Partial Public Module DMSELO
                                 sValue = sLieferscheinNummern(0)
                                 sord.objKeys(14).data = {sValue}
                             ElseIf sLieferscheinNummern.Length > 1 Then 'Lieferscheine
-                                sord.objKeys(14).data = New String((sLieferscheinNummern.Length + 1) - 1) {}
+                                sord.objKeys(14).data = New String(sLieferscheinNummern.Length - 1) {}
                                 For iLSNR As Integer = 0 To (sLieferscheinNummern.Length - 1)
                                     '------------------------
                                     sord.objKeys(14).data(iLSNR) = sLieferscheinNummern(iLSNR)
