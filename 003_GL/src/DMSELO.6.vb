@@ -272,7 +272,7 @@ Partial Public Module DMSELO
             ElseIf inWert1 > 1 Then
                 ' Multi-value keys hold one entry per stage, percentages in key 12 and days in key
                 ' 13 at matching positions.
-                ReDim OBJ_SORD.objKeys(12).data(inWert1)
+                ReDim OBJ_SORD.objKeys(12).data(inWert1 - 1)
                 ' Zahlungsbedingung (Prozent 1, 2, 3)
                 OBJ_SORD.objKeys(12).data(0) = iBSDbl(OdbcDr_Fibuch.Item("GLZB_PROZ1")).ToString("N2").Replace(".", "")
                 If inWert1 >= 2 Then
@@ -282,7 +282,7 @@ Partial Public Module DMSELO
                     OBJ_SORD.objKeys(12).data(2) = iBSDbl(OdbcDr_Fibuch.Item("GLZB_PROZ3")).ToString("N2").Replace(".", "")
                 End If
                 ' Zahlungsbedingung (Tage 1, 2, 3)
-                ReDim OBJ_SORD.objKeys(13).data(inWert1)
+                ReDim OBJ_SORD.objKeys(13).data(inWert1 - 1)
                 OBJ_SORD.objKeys(13).data(0) = iBSInt(OdbcDr_Fibuch.Item("GLZB_TAGE1"))
                 If inWert1 >= 2 Then
                     OBJ_SORD.objKeys(13).data(1) = iBSInt(OdbcDr_Fibuch.Item("GLZB_TAGE2"))
@@ -351,7 +351,7 @@ Partial Public Module DMSELO
 
                 ElseIf OdbcDt_FibuKost.Rows.Count > 1 Then
                     ' Kostenstelle
-                    ReDim OBJ_SORD.objKeys(15).data(OdbcDt_FibuKost.Rows.Count)
+                    ReDim OBJ_SORD.objKeys(15).data(OdbcDt_FibuKost.Rows.Count - 1)
                     For i As Integer = 0 To OdbcDt_FibuKost.Rows.Count - 1
                         OBJ_SORD.objKeys(15).data(i) = iBSLng(OdbcDt_FibuKost.Rows(i).Item("KOSTENSTELLE")).ToString
                     Next
@@ -376,7 +376,7 @@ Partial Public Module DMSELO
                 OBJ_SORD.objKeys(18).data = New String() {strBetrag}
 
             ElseIf inWert1 > 1 Then
-                ReDim OBJ_SORD.objKeys(18).data(inWert1)
+                ReDim OBJ_SORD.objKeys(18).data(inWert1 - 1)
                 OBJ_SORD.objKeys(18).data(0) = iBSDate(OdbcDr_Fibuch.Item("SKONTO_TERMIN1")).ToString("dd.MM.yyyy")
                 If inWert1 = 2 Then
                     OBJ_SORD.objKeys(18).data(1) = iBSDate(OdbcDr_Fibuch.Item("FAELLIG_TERMIN")).ToString("dd.MM.yyyy")
@@ -439,7 +439,7 @@ Partial Public Module DMSELO
                             strBetrag = strLSNRn(0)
                             OBJ_SORD.objKeys(16).data = New String() {strBetrag}
                         ElseIf strLSNRn.Length > 1 Then
-                            ReDim OBJ_SORD.objKeys(16).data(strLSNRn.Length)
+                            ReDim OBJ_SORD.objKeys(16).data(strLSNRn.Length - 1)
                             For ii As Integer = 0 To strLSNRn.Length - 1
                                 OBJ_SORD.objKeys(16).data(ii) = strLSNRn(ii)
                             Next

@@ -341,7 +341,7 @@ Partial Module DMSELO
                         strKostenst = teilen(0)
                         sordZ.objKeys(15).data = {strKostenst}
                     ElseIf teilen.Length > 1 Then
-                        ReDim sordZ.objKeys(15).data(teilen.Length)
+                        ReDim sordZ.objKeys(15).data(teilen.Length - 1)
                         For i As Integer = 0 To teilen.Length - 1
                             sordZ.objKeys(15).data(i) = teilen(i)
                         Next i
@@ -372,7 +372,7 @@ Partial Module DMSELO
                         strKostenst = teilen(0)
                         sordZ.objKeys(35).data = {strKostenst}
                     ElseIf teilen.Length > 1 Then
-                        ReDim sordZ.objKeys(35).data(teilen.Length)
+                        ReDim sordZ.objKeys(35).data(teilen.Length - 1)
                         For i As Integer = 0 To teilen.Length - 1
                             sordZ.objKeys(35).data(i) = teilen(i)
                         Next i
