@@ -76,11 +76,9 @@ Partial Public Module DMSELO
                 GLDLLVar.ELO_Client = enumELOClient.Java
                 GLDLLVar.ELO_Client_ProcessId = fs_iClientPrrocessID
 
-                GLDLLVar.ELO_DMS = GLDLLVar.ELO_JavaClient
-
                 ' Unlike the Windows branch, no login check is made here, so success only means
                 ' the object could be created.
-                GLDLLVar.ELO_Server = CreateObject(GLDLLVar.ELO_DMS)
+                GLDLLVar.ELO_Server = CreateObject(GLDLLVar.ELO_JavaClient)
             Else
                 ' ELO ist noch nicht gestartet
                 If ue_OhneMeldung = False Then
