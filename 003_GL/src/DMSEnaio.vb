@@ -33,6 +33,7 @@ Public Module DMSENAIO
             System.Diagnostics.Process.Start(strAufruf)
 
             VerwalteADLOGBUCH.SchreibeADLOGBUCH("", "DMS-enaio", "Aufruf", strAufruf)
+            Return True
 
         Catch ex As Exception
 
@@ -99,11 +100,12 @@ Public Module DMSENAIO
             objCommand.Parameters.Add("USER_ANL", Odbc.OdbcType.VarChar).Value = iBSVariable.GLDLLVar.Benutzer
             objCommand.Parameters.Add("DAT_ANL", Odbc.OdbcType.DateTime).Value = ZeitMarke()
 
-            ' An insert error is only logged. The function still returns True.
+            ' An insert error is logged and the function returns False.
             Try
                 objCommand.ExecuteNonQuery()
             Catch ex As Exception
                 SchreibeADLOGBUCH("enaio-Brabeno", "enaioWelberenZAHLUNG", "ObjectiD=" & ue_EnaioId & "-Fehler beim Schreiben.", strKommentar)
+                Return False
             End Try
 
             Return True
