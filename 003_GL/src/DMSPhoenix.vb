@@ -28,6 +28,7 @@ Public Module DMSPHOENIX
             System.Diagnostics.Process.Start(strAufruf)
 
             VerwalteADLOGBUCH.SchreibeADLOGBUCH("", "DMS-PHOENIX", "Aufruf", strAufruf)
+            Return True
 
         Catch ex As Exception
 
