@@ -291,6 +291,7 @@ Partial Public Class DRA00001LOESCHEN
     Private Sub btnEnde_Click(sender As Object, e As EventArgs) Handles btnEnde.Click
         ' When the form is shown modally, setting DialogResult closes it.
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        If Not Me.Modal Then Me.Close()
     End Sub
 #End Region
 
@@ -306,6 +307,7 @@ Partial Public Class DRA00001LOESCHEN
 
         Dim strOrdner As String = ""
         Dim strDatei As String = ""
+        Dim intFehler As Integer = 0
 
         Try
             If Not Pruefen() Then Exit Sub
@@ -390,6 +392,7 @@ Partial Public Class DRA00001LOESCHEN
                     ' database.
                     dtDB.Rows(intY).Delete()
                 Catch ex As Exception
+                    intFehler += 1
                 End Try
             Next
 
@@ -401,7 +404,11 @@ Partial Public Class DRA00001LOESCHEN
             InitDaten()
 
             Me.Cursor = Cursors.Default
-            MessageBox.Show("Funktion beendet.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+            If intFehler > 0 Then
+                MessageBox.Show(intFehler & " Drucklisten konnten nicht gelöscht werden.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Else
+                MessageBox.Show("Funktion beendet.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+            End If
         Catch ex As Exception
             Dim neuerFehler As New Fehlermeldung(New StackTrace, ex)
         Finally

@@ -268,6 +268,7 @@ Partial Public Class DRA00001SONDER
 
     Private Sub btnEnde_Click(sender As Object, e As System.EventArgs) Handles btnEnde.Click
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        If Not Me.Modal Then Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As System.EventArgs) Handles btnOK.Click

@@ -201,6 +201,7 @@ Partial Public Class DRPREVIEWCONTROL
 
     ' When the form is shown modally, setting DialogResult closes it with Cancel.
     DialogResult = System.Windows.Forms.DialogResult.Cancel
+    If Not Me.Modal Then Me.Close()
 
   End Sub
 

@@ -143,6 +143,7 @@ Partial Public Class GLSDSADRESSEN
 	End Sub
 	Private Sub btnEnde_Click(sender As Object, e As EventArgs) Handles btnEnde.Click
 		Me.DialogResult = DialogResult.Cancel
+		If Not Me.Modal Then Me.Close()
 	End Sub
 
 	''' <summary>
