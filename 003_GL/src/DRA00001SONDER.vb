@@ -147,6 +147,7 @@ Partial Public Class DRA00001SONDER
     Private Function VerschiebenSPNR(ue_SPNRalt As Integer, ue_SPNRneu As Integer) _
                         As Boolean
         Dim dbcom As Odbc.OdbcCommand = Nothing
+        Dim lstVerschoben As New System.Collections.Generic.List(Of String())
 
         Try
             iBS_SetStatusText(ue_SPNRalt.ToString & " --> " & ue_SPNRneu.ToString)
@@ -220,6 +221,7 @@ Partial Public Class DRA00001SONDER
                 ' Logged before the move, so the log also shows the move that failed.
                 srVERSCHIEBEN.WriteLine(strFileName & " --> " & strFileNameNew)
                 My.Computer.FileSystem.MoveFile(strFileName, strFileNameNew)
+                lstVerschoben.Add(New String() {strFileName, strFileNameNew})
             Next
 
             With daDRKOPF
@@ -233,6 +235,15 @@ Partial Public Class DRA00001SONDER
             Dim ff As New Fehlermeldung(New StackTrace, ex)
             ' The error text goes into the log that is opened afterwards.
             srVERSCHIEBEN.WriteLine(ex.Message)
+            ' Moves the files of this list back, so they match the rows that the caller rolls back.
+            For i As Integer = lstVerschoben.Count - 1 To 0 Step -1
+                Try
+                    srVERSCHIEBEN.WriteLine(lstVerschoben(i)(1) & " --> " & lstVerschoben(i)(0))
+                    My.Computer.FileSystem.MoveFile(lstVerschoben(i)(1), lstVerschoben(i)(0))
+                Catch exZurueck As Exception
+                    srVERSCHIEBEN.WriteLine(exZurueck.Message)
+                End Try
+            Next
             Return False
         End Try
     End Function
