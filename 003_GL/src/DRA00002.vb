@@ -150,6 +150,7 @@ Partial Public Class DRA00002
 
         Dim my_Font As Font = New Font("Courier New", W_FontGroesse, FontStyle.Regular)
         Dim my_FontZeilenhoehe As Single = my_Font.GetHeight(ue_e.Graphics)
+        my_Font.Dispose()
         ' The number of lines allowed is rounded down, so a partly visible last line does not
         ' count.
         If AnzahlZeilen > Fix(ue_e.MarginBounds.Height / my_FontZeilenhoehe) Then
@@ -403,6 +404,14 @@ Partial Public Class DRA00002
                 FontGroesse = FontGroesse6K0 : ZBreite = ZBreite6K0
             End If
 
+            If my_Font IsNot Nothing Then my_Font.Dispose()
+            If my_FontF IsNot Nothing Then my_FontF.Dispose()
+            If my_FontU IsNot Nothing Then my_FontU.Dispose()
+            If my_FontK IsNot Nothing Then my_FontK.Dispose()
+            If my_FontUF IsNot Nothing Then my_FontUF.Dispose()
+            If my_FontUK IsNot Nothing Then my_FontUK.Dispose()
+            If my_FontFK IsNot Nothing Then my_FontFK.Dispose()
+            If my_FontUFK IsNot Nothing Then my_FontUFK.Dispose()
             my_Font = New Font("Courier New", CSng(FontGroesse), FontStyle.Regular)
             my_FontF = New Font("Courier New", CSng(FontGroesse), FontStyle.Bold)
             my_FontU = New Font("Courier New", CSng(FontGroesse), FontStyle.Underline)
@@ -489,7 +498,7 @@ Partial Public Class DRA00002
             If InStr(w_Zeile(Frm_ZEILEN), Frm_Chr25, CompareMethod.Binary) > 0 Then
                 my_FontNext = my_Font   ' Fontwechsel möglich
                 For w_Position1 = 0 To w_Zeile(Frm_ZEILEN).Length - 1
-                    If w_Zeile(Frm_ZEILEN)(w_Position1).ToString = Frm_Chr25 Then
+                    Do While w_Position1 < w_Zeile(Frm_ZEILEN).Length - 1 AndAlso w_Zeile(Frm_ZEILEN)(w_Position1).ToString = Frm_Chr25
                         w_Position1 += 1
                         Select Case w_Zeile(Frm_ZEILEN)(w_Position1).ToString
                             Case Frm_F
@@ -510,7 +519,8 @@ Partial Public Class DRA00002
                                 my_FontNext = my_Font
                         End Select
                         w_Position1 += 1
-                    End If
+                    Loop
+                    If w_Position1 > w_Zeile(Frm_ZEILEN).Length - 1 Then Exit For
                     e.Graphics.DrawString(w_Zeile(Frm_ZEILEN)(w_Position1).ToString, my_FontNext, Brushes.Black, CSng(Frm_X), CSng(Frm_Y))
                     ' Every character moves on by the fixed ZBreite whatever the font style, so
                     ' bold or underlined text keeps the same columns as plain text and as the
@@ -528,7 +538,8 @@ Partial Public Class DRA00002
         ' dtSEITEN.
         If AktDrucken AndAlso
            Me.ppcSPNR.Document.PrinterSettings.PrintRange = Drawing.Printing.PrintRange.SomePages AndAlso
-           AktDruckenSeite < Me.ppcSPNR.Document.PrinterSettings.ToPage Then
+           AktDruckenSeite < Me.ppcSPNR.Document.PrinterSettings.ToPage AndAlso
+           AktDruckenSeite < dtSEITEN.Rows.Count Then
             e.HasMorePages = True
         ElseIf AktDrucken AndAlso
            Me.ppcSPNR.Document.PrinterSettings.PrintRange = Drawing.Printing.PrintRange.CurrentPage Then
@@ -638,6 +649,7 @@ Partial Public Class DRA00002
             AktDrucken = True
             AktDruckenSeite = 0
             ppcSPNR.Document.PrinterSettings.PrinterName = PGM_StandardDrucker
+            ppcSPNR.Document.PrinterSettings.PrintRange = Drawing.Printing.PrintRange.AllPages
             ppcSPNR.Print(True)
         Else
             btnDrucken.PerformClick()
