@@ -803,7 +803,7 @@ Public Class DRLLVorlage
                     Me.DialogResult = System.Windows.Forms.DialogResult.OK
                     Me.Close()
                 Catch ex As Exception
-
+                    Dim objFehler As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                 End Try
 
             Case PGMFunktion.DesignerAufrufen

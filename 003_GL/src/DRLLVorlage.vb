@@ -425,7 +425,7 @@ nurWeiter:
             ' -------------------------------------------------- Muss in bestehende Struktur passen ------------------------------------------------
 
             If Mid(IO.Path.GetFileName(LLPfad).ToUpper, 1, 2) = "FA" AndAlso _
-                        Integer.TryParse(Mid(IO.Path.GetFileName(LLPfad), 3, 3), WertNummerisch) = False AndAlso _
+                        Integer.TryParse(Mid(IO.Path.GetFileName(LLPfad), 3, 3), WertNummerisch) = True AndAlso _
                         IO.Path.GetFileName(LLPfad).Length = 5 Then
                 ' hier liegen wir schon richtig
             Else
@@ -488,7 +488,7 @@ nurWeiter:
                 LL.DataSource = EinDataSourceDataView
             End If
 
-            LL.AutoMasterMode = combit.Reporting.LlAutoMasterMode.AsFields
+            LL.AutoMasterMode = EinAutoMasterMode
 
             LL.AutoDialogTitle = "Vorlagen-Name: " & EinVorlagenName & "..."
             LL.AutoProjectType = EinProjektArt
@@ -1156,7 +1156,8 @@ nurWeiter:
 
                         Me.Close()
                     Catch ex As Exception
-                        ' ??? alles ok
+                        Dim st As New StackTrace
+                        Dim CFehler As New Fehlermeldung(st, ex)
                     End Try
 
                 Case PGMFunktion.DesignerAufrufen
