@@ -227,7 +227,7 @@ Partial Public Class DRPREVIEWCONTROL
           LL.AutoMasterMode = EinAutoMasterMode
           ' Output goes into the embedded pane instead of a separate preview window.
           LL.PreviewControl = llpcPGM
-          If iBSStr(ucboVorlagenName.ValueMember) <> "" Then
+          If ucboVorlagenName.ActiveRow IsNot Nothing AndAlso iBSStr(ucboVorlagenName.ValueMember) <> "" Then
             ' The preview file is written to the user's temp folder, given as the last argument.
             LL.Print(EinProjektArt, iBSStr(ucboVorlagenName.ActiveRow.Cells("PFAD").Value), False, combit.Reporting.LlPrintMode.Preview Or combit.Reporting.LlPrintMode.DisplayModalDialog, combit.Reporting.LlBoxType.EmptyWait, "Druckaufbereitung läuft ...", False, System.IO.Path.GetTempPath)
           End If
@@ -238,6 +238,10 @@ Partial Public Class DRPREVIEWCONTROL
     Catch ex As Exception
       Dim stacktrace As New StackTrace
       Dim HW As New Fehlermeldung(stacktrace, ex, False, "")
+    Finally
+      If LL IsNot Nothing Then
+        LL.Dispose()
+      End If
     End Try
   End Sub
 
