@@ -154,7 +154,7 @@ Partial Public Class DRXLSVorlage
 
             If My.Computer.FileSystem.DirectoryExists(PfadVorlagen) Then
                 ' XLSX-Dateien
-                For Each ausgabedatei In My.Computer.FileSystem.GetFiles(PfadVorlagen, FileIO.SearchOption.SearchTopLevelOnly, EinVorlagenName & "*.XLSM")
+                For Each ausgabedatei In My.Computer.FileSystem.GetFiles(PfadVorlagen, FileIO.SearchOption.SearchTopLevelOnly, EinVorlagenName & "*.XLSX")
                     ' The path is upper-cased before NAME, PFAD and VERZEICHNIS are filled, so the
                     ' filter comparisons all use one casing.
                     ausgabedatei = ausgabedatei.ToUpper()
@@ -199,8 +199,8 @@ Partial Public Class DRXLSVorlage
                     ausgabedatei = ausgabedatei.ToUpper()
                     dtAnzeige.DefaultView.RowFilter = "NAME='" & Path.GetFileNameWithoutExtension(ausgabedatei).Replace("'", "''") & "' AND VERZEICHNIS='" & Path.GetDirectoryName(ausgabedatei).Replace("'", "''") & "'"
                     ' This pass only adds a row when no row of the same name exists in the same
-                    ' directory, so an XLSM template replaces an XLS template of the same name.
-                    ' This depends on the XLSM pass running first.
+                    ' directory, so an XLSX template replaces an XLS template of the same name.
+                    ' This depends on the XLSX pass running first.
                     If dtAnzeige.DefaultView.Count = 0 Then
                         drAnzeige = dtAnzeige.NewRow()
                         drAnzeige.Item("NAME") = Path.GetFileNameWithoutExtension(ausgabedatei)
