@@ -13,6 +13,7 @@ Partial Public Class EINST_ADRESSEN
   '###Weitere allgemeine Deklarationen für das Formular (per Hand):
   Private bNoEvents As Boolean
   Private strModus As String
+  Private bSpeichernOK As Boolean
 
 #End Region
 
@@ -147,6 +148,7 @@ Partial Public Class EINST_ADRESSEN
   ''' </summary>
   Public Sub L_SPEICH_PARAM()
     '###Parameter in Objekt übertragen und von dort in Datenbank speichern:
+    bSpeichernOK = False
     Try
       '++. Adressen
       m_EinstAdressen.SortAdressen = iBSStr(uosSortAdressen.Value)
@@ -166,7 +168,7 @@ Partial Public Class EINST_ADRESSEN
       m_EinstAdressen.PostanschriftOhneLand = iBSStr(ucboLKZ.Value)
 
       '++.
-      m_EinstAdressen.Speichern()
+      bSpeichernOK = m_EinstAdressen.Speichern()
 
     Catch ex As Exception
       MessageBox.Show("Fehler beim Speichern:" & vbNewLine & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -282,6 +284,7 @@ Partial Public Class EINST_ADRESSEN
 
     Catch ex As Exception
       MessageBox.Show("Fehler in EINST_ADRESSEN_Load:" & vbNewLine & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+      strModus = "ANZEIGEN"
       Me.Close()
     End Try
   End Sub
@@ -338,9 +341,14 @@ Partial Public Class EINST_ADRESSEN
   Private Sub btnSpeichern_Click(sender As Object, e As EventArgs) Handles btnSpeichern.Click
     '###gleich speichern:
     L_SPEICH_PARAM()
-    ' The mode returns to ANZEIGEN after every save attempt, so FormClosing no longer asks.
-    strModus = "ANZEIGEN"
-    L_MODUS()
+    ' The mode returns to ANZEIGEN only after a successful save, so FormClosing no longer asks.
+    If bSpeichernOK Then
+      strModus = "ANZEIGEN"
+      L_MODUS()
+    Else
+      ' Reads the stored values back into the object; Laden reports its own errors.
+      m_EinstAdressen.Laden()
+    End If
   End Sub
 
   Private Sub Alle_ValueChanged(sender As Object, e As EventArgs) Handles uosSortUntergruppen.ValueChanged, uosSortGruppen.ValueChanged, uosSortAdressen.ValueChanged,
