@@ -498,6 +498,7 @@ Partial Public Class FIAWSACHKTO
                 objWords = u_Suchtext.Split(CType(" ", Char))
 
                 For sw = 0 To CInt(objWords.Length - 1)
+                    objWords(sw) = System.Text.RegularExpressions.Regex.Replace(objWords(sw), "[\*%\[\]]", "[$0]")
                     If sw = 0 Then
                         ' Every word must occur somewhere in XALLES, in any order, compared
                         ' without case under the DataSet's default. Example: "bank 12" becomes
@@ -529,6 +530,7 @@ Partial Public Class FIAWSACHKTO
             Me.Cursor = Cursors.WaitCursor
 
             Call Me.INIT()
+            cnnPGMDBIBS.Close()
 
             ' AppendText raises TextChanged, so a preset search text filters the grid and updates
             ' the count on opening. This must follow INIT, because dvFISACH is Nothing before it.
