@@ -23,8 +23,8 @@ Partial Public Class FIBANKEN
       daFIBANK.SelectCommand = cmdCommand
       daFIBANK.Fill(dtFIBANK)
 
-      ' Marks the control writes below as programmatic. The flag is cleared again only after the
-      ' account names have been looked up.
+      ' Marks the control writes below as programmatic. The flag is cleared again after the
+      ' account names have been looked up, and in Finally whatever the outcome.
       KeineEvents = True
 
       ' A bank counts as found only when exactly one row comes back. Any other count blanks every
@@ -134,6 +134,9 @@ Partial Public Class FIBANKEN
         uneVERRECHKTO_LAST.Value = Nothing
         uneVERRECHKTO_FW.Value = Nothing
         uteROHDEDMS_BANKVERB_INDEX.Text = ""
+        uteBEGINN_PFAD_DATENTRAEGER.Text = ""
+        ucboSEPA_UEBERWEISUNG.Value = Nothing
+        ucboSEPA_LASTSCHRIFT.Value = Nothing
       End If
 
       ' This runs after both branches so the name fields are refreshed for a missing bank too.
@@ -155,6 +158,7 @@ Partial Public Class FIBANKEN
     Finally
       ' This runs whatever the outcome, so the table's default view is left without a row filter.
       dtFIBANK.DefaultView.RowFilter = ""
+      KeineEvents = False
       If cmdCommand IsNot Nothing Then cmdCommand.Dispose()
     End Try
   End Function
@@ -182,8 +186,8 @@ Partial Public Class FIBANKEN
         Windows.Forms.MessageBox.Show("Um SEPA-Lastschriften ausführen zu können, muss ein Eintrag bei 'Angaben bei SEPA für Lastschriften' gemacht werden.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
       End If
 
-      ' Only Nothing is tested here, and saving goes ahead after the warning.
-      If ucboKZ_VERARB.Value Is Nothing Then
+      ' Nothing and DBNull are tested here, and saving goes ahead after the warning.
+      If ucboKZ_VERARB.Value Is Nothing OrElse IsDBNull(ucboKZ_VERARB.Value) Then
         Windows.Forms.MessageBox.Show("Bei dieser Bank kann kein Kontoauszug eingelesen werden. Eventuell 'Verarbeitungsmethode Kontoauszug' prüfen.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
       End If
 
