@@ -152,7 +152,7 @@ Partial Public Class FIBANKEN
                     ' delete leaves the list unchanged. Only the first row with that BANKNR is
                     ' removed.
                     For i As Integer = 0 To dtHIBANK.Rows.Count - 1
-                        If iBSInt(dtHIBANK.Rows(i)("BANKNR")) = iBSInt(uneBANKNR.Value) Then
+                        If dtHIBANK.Rows(i).RowState <> System.Data.DataRowState.Deleted AndAlso iBSInt(dtHIBANK.Rows(i)("BANKNR")) = iBSInt(uneBANKNR.Value) Then
                             dtHIBANK.Rows(i).Delete()
                             Exit For
                         End If
@@ -186,7 +186,7 @@ Partial Public Class FIBANKEN
             ElseIf intActiveRow > 0 Then
                 ugAnzeige.Rows(intActiveRow).Activated = True
                 iBANKNR = CInt(ugAnzeige.ActiveRow.Cells("BANKNR").Value)
-            ElseIf intActiveRow = 0 And dtHIBANK.Rows.Count > 0 Then
+            ElseIf intActiveRow = 0 And ugAnzeige.Rows.Count > 0 Then
                 ugAnzeige.Rows(intActiveRow).Activated = True
                 iBANKNR = CInt(ugAnzeige.ActiveRow.Cells("BANKNR").Value)
             Else
