@@ -37,6 +37,7 @@ Partial Public Class FISTEUERSCHLUESSEL
                     Else
                         tsbLoeschen.Enabled = False
                     End If
+                    tsmiMaskeLoeschen.Enabled = tsbLoeschen.Enabled
                     uneSL_UST.ReadOnly = True
                     btnEnde.Text = "Ende"
                     btnSpeichern.Text = "OK"
@@ -119,6 +120,7 @@ Partial Public Class FISTEUERSCHLUESSEL
             cmd.CommandType = CommandType.Text
             cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = iBSVariable.GLDLLVar.Firma
             Dim cPARAG As String = iBSStr(cmd.ExecuteScalar)
+            cmd.Dispose()
             ' The group ID is read only when the global parameter is "T" and the key mode is "G".
             ' Otherwise FIGRP_SL_UST keeps its previous value.
             If GetItemID(cPARAG, "GLOBAL") = "T" Then 'iBS Parameter
