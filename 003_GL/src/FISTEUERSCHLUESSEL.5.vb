@@ -231,6 +231,7 @@ Partial Public Class FISTEUERSCHLUESSEL
       Dim objFehler As New Fehlermeldung(New StackTrace, ex, False, "")
       Return False
     Finally
+      KeineEvents = False
       dtGLSL_UST.DefaultView.RowFilter = ""
       If cmd IsNot Nothing Then cmd.Dispose()
     End Try
