@@ -54,6 +54,7 @@ Partial Public Class FISTEUERSCHLUESSEL : Inherits iBSForm
             If uchkNeuKopieren.Checked = True Then
                 ' Felder nicht löschen
             Else ' alle Felder löschen
+                Me.KeineEvents = True
                 uneSL_UST.Value = vbNullString
                 uteBEZ.Value = vbNullString
                 uneKTO_STEUER.Value = vbNullString
@@ -106,6 +107,8 @@ Partial Public Class FISTEUERSCHLUESSEL : Inherits iBSForm
                 ' Clearing the stored old value means a change to uosNUM6 on a new key asks for no
                 ' password.
                 uosNUM6.iBSMerkmal01 = ""
+                uosNUM3.iBSMerkmal01 = ""
+                Me.KeineEvents = False
             End If
             Me.iBSEbene = 2
             Me.Ebene()
@@ -113,6 +116,8 @@ Partial Public Class FISTEUERSCHLUESSEL : Inherits iBSForm
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim fehler As New Fehlermeldung(st, ex, False, "")
+        Finally
+            Me.KeineEvents = False
         End Try
     End Sub
 #End Region
