@@ -170,17 +170,19 @@ Partial Public Class FISTEUERSCHLUESSEL
                     ' deletion from dtGLSL_UST before Update removes it.
                     drGLSL_UST.Delete()
 
+                    Dim blnCommitted As Boolean = False
                     Try
 
                         SchreibeGLTABCHANGE(GLDLLVar.Firma, GLDLLVar.Benutzer, Me.Name, "GLSL_UST", dtGLSL_UST, transPGM)
 
                         daGLSL_UST.Update(dtGLSL_UST)
                         transPGM.Commit()
+                        blnCommitted = True
 
                         ' The grid list is updated only after Commit, and only the first row with
                         ' the matching key is removed.
                         For Index As Integer = 0 To dtHISL_UST.Rows.Count - 1
-                            If iBSInt(dtHISL_UST.Rows(Index)("SL_UST")) = iBSInt(uneSL_UST.Value) Then
+                            If dtHISL_UST.Rows(Index).RowState <> System.Data.DataRowState.Deleted AndAlso iBSInt(dtHISL_UST.Rows(Index)("SL_UST")) = iBSInt(uneSL_UST.Value) Then
                                 dtHISL_UST.Rows(Index).Delete()
                                 Exit For
                             End If
@@ -189,8 +191,10 @@ Partial Public Class FISTEUERSCHLUESSEL
                     Catch ex As Exception
                         ' RejectChanges restores the row marked deleted, so the loaded record
                         ' stays consistent with the database.
-                        transPGM.Rollback()
-                        dtGLSL_UST.RejectChanges()
+                        If Not blnCommitted Then
+                            transPGM.Rollback()
+                            dtGLSL_UST.RejectChanges()
+                        End If
                         MessageBox.Show("Satz kann nicht gelöscht werden [" & ex.Message.ToString & "]", Me.Text, MessageBoxButtons.OK)
                     End Try
                 End If
@@ -209,7 +213,7 @@ Partial Public Class FISTEUERSCHLUESSEL
                 ElseIf lngIndex > 0 Then
                     ugAnzeige.Rows(lngIndex).Activated = True
                     myWert = iBSInt(ugAnzeige.ActiveRow.Cells.Item("SL_UST").Value)
-                ElseIf lngIndex = 0 And dtHISL_UST.Rows.Count > 0 Then
+                ElseIf lngIndex = 0 And ugAnzeige.Rows.Count > 0 Then
                     ugAnzeige.Rows(lngIndex).Activated = True
                     myWert = iBSInt(ugAnzeige.ActiveRow.Cells.Item("SL_UST").Value)
                 Else
