@@ -19,7 +19,7 @@ Partial Public Class FibuPasswort
     Private PW_Level2 As String = "was"
     Private PW_Level3 As String = "web"
     Private PW_Level4 As String = "bew"
-    Private PW_LevelIntern As String = (-99).ToString
+    Private PW_LevelIntern As String = Guid.NewGuid().ToString("N")
     Private CLS_TELLERIOCrypt As New iBSCrypt
 
     Private Function ErzeugePW(ByVal ue_PWLEVEL As String, ByVal ue_DefaultPW As String) As String
@@ -60,7 +60,7 @@ Partial Public Class FibuPasswort
                 Case enumLevel.LevelBANKVERB
                     PruefPasswort = ""
                 Case Else
-                    PruefPasswort = ZeitMarke.ToString("dd.MM.yyyy")
+                    PruefPasswort = Guid.NewGuid().ToString("N")
             End Select
 
 
