@@ -151,7 +151,7 @@ Partial Public Class GLADM001
         '---------------------------------------------------------------------------
         ' Menü neu laden
         '---------------------------------------------------------------------------
-        MenuLaden(False, Aufbau_UMEN_STUFE, ue_lfdnr)
+        MenuLaden(False, ue_men_stufe, ue_lfdnr)
         Me.iBSEbene = 2
         Me.Ebene()
 
@@ -566,6 +566,7 @@ Partial Public Class GLADM001
                 dt.Rows.Add(dr)
 
             Loop
+            reader.Close()
 
             ' Setting ActiveRow can raise ValueChanged. Callers set KeineEvents so it does not
             ' load the menu a second time.
@@ -648,6 +649,7 @@ Partial Public Class GLADM001
                 Me.dvHIADMEN = New DataView(Me.dtHIADMEN)
 
             Catch ex As Exception
+                MessageBox.Show("Fehler beim Lesen des Menüs. [" & ex.Message & "]", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         End If
@@ -807,9 +809,9 @@ Partial Public Class GLADM001
             For i As Integer = 0 To SuchBegriff.Length - 1
 
                 If i = 0 Then
-                    SqlStr = "XALLES like '%" & SuchBegriff(i).Replace("'", "''") & "%'"
+                    SqlStr = "XALLES like '%" & LikeMaskieren(SuchBegriff(i)) & "%'"
                 Else
-                    SqlStr &= " and XALLES like '%" & SuchBegriff(i).Replace("'", "''") & "%'"
+                    SqlStr &= " and XALLES like '%" & LikeMaskieren(SuchBegriff(i)) & "%'"
                 End If
 
             Next
@@ -820,6 +822,21 @@ Partial Public Class GLADM001
         Me.Cursor = Cursors.Default
 
     End Sub
+
+    Private Function LikeMaskieren(ByVal ue_Text As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In ue_Text
+            Select Case c
+                Case "*"c, "%"c, "["c, "]"c
+                    sb.Append("[").Append(c).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString
+    End Function
 
 #End Region
 
@@ -1039,7 +1056,7 @@ Partial Public Class GLADM001
             Try
                 If Mid(Me.tvwMenu.SelectedNode.Tag.ToString, 1, 2) = "P_" Then
                     For Each EinzelneRow As Windows.Forms.DataGridViewRow In dgvPGM.Rows
-                        If EinzelneRow.Cells("PROGRAMM").Value.ToString = Me.dvADMEN(0).Item("PROGRAMM").ToString.Trim Then
+                        If EinzelneRow.Cells("PROGRAMM").Value.ToString = Mid(Me.tvwMenu.SelectedNode.Tag.ToString, 7) Then
 
                             EinzelneRow.Selected = True
                             Me.dgvPGM.FirstDisplayedCell = EinzelneRow.Cells("PROGRAMM")
@@ -1079,7 +1096,7 @@ Partial Public Class GLADM001
                 Try
                     If Mid(Me.tvwMenu.SelectedNode.Tag.ToString, 1, 2) = "P_" Then
                         For Each EinzelneRow As Windows.Forms.DataGridViewRow In dgvPGM.Rows
-                            If EinzelneRow.Cells("PROGRAMM").Value.ToString = Me.dvADMEN(0).Item("PROGRAMM").ToString.Trim Then
+                            If EinzelneRow.Cells("PROGRAMM").Value.ToString = Mid(Me.tvwMenu.SelectedNode.Tag.ToString, 7) Then
 
                                 EinzelneRow.Selected = True
                                 Me.dgvPGM.FirstDisplayedCell = EinzelneRow.Cells("PROGRAMM")
@@ -1480,18 +1497,21 @@ Partial Public Class GLADM001
             Me.daADMEN.DeleteCommand.Transaction = Me.transPGM
             Me.daADMEN.InsertCommand.Transaction = Me.transPGM
 
+            Me.daADMEN.AcceptChangesDuringUpdate = False
             Me.daADMEN.Update(dsPGM, "ADMEN")
 
             '---------------------------------------------------------------------------
             ' Transaktion beenden
             '---------------------------------------------------------------------------
             Me.transPGM.Commit()
+            Me.dtADMEN.AcceptChanges()
 
             Me.iBSEbene = 1
             Me.Ebene()
 
         Catch ex As Exception
             ' The rollback leaves the database rows as they were. The level stays at 2.
+            Me.dtADMEN.RejectChanges()
             Me.transPGM.Rollback()
             MessageBox.Show("Fehler beim Speichern der ADMEN. Es wurde nichts übernommen. [" & ex.Message.ToString & "]", Me.Text, MessageBoxButtons.OK)
         End Try
