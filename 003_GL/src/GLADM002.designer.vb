@@ -213,6 +213,7 @@ Partial Class GLADM002
         '
         'statusstripBottom
         '
+        Me.statusstripBottom.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsslHinweis, Me.ToolStripStatusLabel1, Me.tspbFortschritt})
         Me.statusstripBottom.Location = New System.Drawing.Point(0, 565)
         Me.statusstripBottom.Name = "statusstripBottom"
         Me.statusstripBottom.Size = New System.Drawing.Size(544, 22)
