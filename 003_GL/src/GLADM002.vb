@@ -117,6 +117,7 @@ Partial Public Class GLADM002
             ugPGM.DisplayLayout.Bands(0).Columns("PROGRAMM").Header.VisiblePosition = 0
             ugPGM.DisplayLayout.Bands(0).Columns("BEZ").Header.VisiblePosition = 1
         Catch ex As Exception
+            MessageBox.Show("Fehler beim Laden der Programme !" & vbCrLf & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -190,6 +191,9 @@ Partial Public Class GLADM002
                 Catch ex As Exception
                     MessageBox.Show("Fehler beim Löschen !", Me.Text, MessageBoxButtons.OK)
                     transPGM.Rollback()
+                    For Each drDel As DataRow In dsPGM.Tables("ADPG").Select("", "", DataViewRowState.Deleted)
+                        drDel.RejectChanges()
+                    Next
                 End Try
                 ' If the last row was deleted, the count now equals the old index, so the previous
                 ' row is activated. For example, with 5 rows and index 4 deleted, the count is 4
@@ -279,7 +283,11 @@ Partial Public Class GLADM002
     Private Sub ugPGM_AfterRowUpdate(sender As Object, e As RowEventArgs) Handles ugPGM.AfterRowUpdate
         ' Each committed row is written to the database at once, outside any transaction, together
         ' with any other pending changes in the table.
-        daADPG.Update(dsPGM, "ADPG")
+        Try
+            daADPG.Update(dsPGM, "ADPG")
+        Catch ex As Exception
+            MessageBox.Show("Fehler beim Speichern !" & vbCrLf & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
     Private Sub ugPGM_BeforeRowUpdate(sender As Object, e As CancelableRowEventArgs) Handles ugPGM.BeforeRowUpdate
