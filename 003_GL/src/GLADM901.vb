@@ -83,6 +83,12 @@ Partial Public Class GLADM901
             Return
         End If
 
+        If ucboMEN_STUFE.ActiveRow Is Nothing Then
+            MessageBox.Show("Bitte einen Menüeintrag auswählen.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ucboMEN_STUFE.Select()
+            Return
+        End If
+
         Dim owner = CType(Me.Owner, GLADM001)
 
         ' Requires Owner to be a GLADM001 and a combo row to be active. If the move returns False,
