@@ -11,6 +11,7 @@ Partial Public Class GLADRESSEN
         Dim drNew As DataRow = Nothing
         Dim GesamtOK As Boolean = True
         Dim iSelectRow As Integer = 0
+        Dim TransOffen As Boolean = False
 
         Try
             Cursor = Cursors.WaitCursor
@@ -28,6 +29,7 @@ Partial Public Class GLADRESSEN
                     ' while GesamtOK is still true, so the first failure skips the rest and leads
                     ' to the rollback further down.
                     transPGM = cnnPGMDBIBS.BeginTransaction
+                    TransOffen = True
 
                     '#### GLADRES #################################################################################
                     GesamtOK = SchreibeGLADRES(CType(uneIDENT.Value, Long))
@@ -71,9 +73,11 @@ Partial Public Class GLADRESSEN
 
                     If GesamtOK Then
                         transPGM.Commit()
+                        TransOffen = False
                     Else
                         ' After a rollback the form stays on level 2 with the user's input intact,
                         ' so saving can be retried. Finally still restores the cursor.
+                        TransOffen = False
                         transPGM.Rollback()
                         ucboANREDE.Focus()
                         Exit Sub
@@ -161,6 +165,13 @@ Partial Public Class GLADRESSEN
             End If
 
         Catch ex As Exception
+            If TransOffen Then
+                TransOffen = False
+                Try
+                    transPGM.Rollback()
+                Catch
+                End Try
+            End If
             ' Errors are reported through Fehlermeldung and are not rethrown.
             Dim objFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
         Finally
@@ -222,6 +233,9 @@ Partial Public Class GLADRESSEN
                     utePLZ_STR.Text = ""
                 End If
             End If
+            If iBSEbene = 2 Then
+                Adresse2SDS = True
+            End If
             ' Any change to the postcode clears the town. The now-empty town makes the Validated
             ' handler open the postcode lookup when the field is left.
             uteORT.Text = ""
@@ -275,6 +289,9 @@ Partial Public Class GLADRESSEN
                 Else
                     utePLZ_PF.Text = ""
                 End If
+            End If
+            If iBSEbene = 2 Then
+                Adresse2SDS = True
             End If
             uteORT_PF.Text = ""
         Catch ex As Exception
@@ -516,6 +533,9 @@ Partial Public Class GLADRESSEN
                 Else
                     ucboLKZ.Value = Nothing
                 End If
+            End If
+            If iBSEbene = 2 Then
+                Adresse2SDS = True
             End If
 
             ' The country row sets the defaults: KZ_LAND only when it is above 0, FW_CODE and SPR
