@@ -39,7 +39,7 @@ Partial Public Class GLADRESSEN
             .EmptyRowSettings.ShowEmptyRows = True
             ' Vertical scrolling stops once the last row is visible, rather than scrolling it up
             ' to the top.
-            .ScrollBounds = ScrollBounds.ScrollToLastItem
+            .ScrollBounds = ScrollBounds.ScrollToFill
             ' Must stay True, otherwise the Fixed flags set on XADAP and IDENT further down have
             ' no effect.
             .UseFixedHeaders = True
