@@ -402,7 +402,6 @@ Partial Public Class GLADRESSEN
                 End If
             Case Windows.Forms.MouseButtons.Left
                 LLDesignerAufrufen = False
-                tsbDrucken.PerformClick()
         End Select
     End Sub
 #End Region
@@ -472,6 +471,11 @@ Partial Public Class GLADRESSEN
         Catch ex As Exception
             Dim myST As New StackTrace
             Dim myF As New Fehlermeldung(myST, ex, False, "")
+        Finally
+            If PasswortFenster IsNot Nothing Then
+                PasswortFenster.Close()
+                PasswortFenster.Dispose()
+            End If
         End Try
     End Sub
 #End Region
