@@ -390,7 +390,7 @@ Partial Public Class GLADRESSEN
         e.Layout.Bands(0).Columns("BLZ").Header.VisiblePosition = intColPos : intColPos += 1
         e.Layout.Bands(0).Columns("T_BLZ").Header.VisiblePosition = intColPos : intColPos += 1
         e.Layout.Bands(0).Columns("KONTO").Header.VisiblePosition = intColPos : intColPos += 1
-        e.Layout.Bands(0).Columns("XT1_LEVEL1").Header.VisiblePosition = intColPos : intColPos += 1
+        e.Layout.Bands(0).Columns("X2BICIBAN").Header.VisiblePosition = intColPos : intColPos += 1
         e.Layout.Bands(0).Columns("BIC").Header.VisiblePosition = intColPos : intColPos += 1
         e.Layout.Bands(0).Columns("IBAN").Header.VisiblePosition = intColPos : intColPos += 1
 
