@@ -488,6 +488,11 @@ Partial Public Class GLADRESSEN
             objGLADRESSENLOESCHENMULTI.ShowDialog()
         Catch ex As Exception
             Dim objFehler As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+        Finally
+            If objGLADRESSENLOESCHENMULTI IsNot Nothing Then
+                objGLADRESSENLOESCHENMULTI.Close()
+                objGLADRESSENLOESCHENMULTI.Dispose()
+            End If
         End Try
 
     End Sub
