@@ -42,7 +42,7 @@ Partial Public Class GLADRESSEN
                 nrRow("INHALT_NR") = CInt(objCurrentRow("LFDNR"))
                 nrRow("INHALT_BEZ") = objCurrentRow("BEZ").ToString.TrimEnd
                 If dtGLADKLW.Columns.Contains("ANZAHL") = True Then
-                    nrRow("ANZAHL") = iBSInt(objCurrentRow("LFDNR"))
+                    nrRow("ANZAHL") = iBSInt(objCurrentRow("ANZAHL"))
                 End If
                 dtGruppenInhalt.Rows.Add(nrRow)
             Next
@@ -50,6 +50,9 @@ Partial Public Class GLADRESSEN
         Catch ex As Exception
             Dim Fm As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
 
+        Finally
+            If objOdbcDataAdapter IsNot Nothing Then objOdbcDataAdapter.Dispose()
+            If objOdbcCommand IsNot Nothing Then objOdbcCommand.Dispose()
         End Try
 
     End Sub
@@ -120,7 +123,7 @@ Partial Public Class GLADRESSEN
             Dim Fm As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
 
         Finally
-            dtGLPARAM.Dispose()
+            If dtGLPARAM IsNot Nothing Then dtGLPARAM.Dispose()
         End Try
 
     End Sub
