@@ -90,8 +90,8 @@ Partial Public Class GLADRESSEN
             Me.daGLADRES.SelectCommand = cmdX
             Me.daGLADRES.Fill(Me.dtGLADRES)
 
-            ' Controls are filled while KeineEvents is True. It is set back to False only just
-            ' before the successful return.
+            ' Controls are filled while KeineEvents is True. It is set back to False before the
+            ' function returns, also after an error.
             Me.KeineEvents = True
 
 
@@ -141,6 +141,7 @@ Partial Public Class GLADRESSEN
                         Me.uchkSDS_ADRESSE.Checked = True
                     Else
                         Me.uchkSDS_ADRESSE.Checked = False
+                        Me.uchkSDS_ADRESSE.Enabled = True
                     End If
                 End If
 
@@ -499,6 +500,7 @@ Partial Public Class GLADRESSEN
             Me.dtTaetig.DefaultView.RowFilter = ""
             Me.dtHIXIWerte.DefaultView.RowFilter = ""
             If cmdX IsNot Nothing Then cmdX.Dispose()
+            Me.KeineEvents = False
 
         End Try
 
