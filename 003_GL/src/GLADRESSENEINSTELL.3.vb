@@ -616,6 +616,7 @@ Partial Public Class GLADRESSENEINSTELL : Inherits iBSForm
             ' Numbers are taken once and counted up in memory. With a highest LFDNR of 7, three
             ' new groups get 8, 9 and 10.
             Dim lngLFDNR As Integer = NextNR_GLADTEXT(1)
+            If lngLFDNR = 0 Then Return False
 
             'GRUPPE GRUPPE 
             For i As Integer = 0 To dtGruppe.Rows.Count - 1
@@ -642,6 +643,7 @@ Partial Public Class GLADRESSENEINSTELL : Inherits iBSForm
                         DR("U_VERSION") = "!"
 
                         dtGLADTEXT.Rows.Add(DR)
+                        drGruppe("DATAROW") = DR
 
                     Else
 
@@ -677,6 +679,11 @@ Partial Public Class GLADRESSENEINSTELL : Inherits iBSForm
             ' edited row states, so a retry sees the same changes.
             dtGLADTEXT.RejectChanges()
 
+            ' Rows removed from dtGLADTEXT are unlinked again; written rows stay linked.
+            For Each drG As DataRow In dtGruppe.Rows
+                If drG("DATAROW") IsNot DBNull.Value AndAlso DirectCast(drG("DATAROW"), DataRow).RowState = DataRowState.Detached Then drG("DATAROW") = DBNull.Value
+            Next
+
             Dim st = New StackTrace()
             Dim Fehler As New Fehlermeldung(st, ex, False, "")
 
@@ -694,6 +701,7 @@ Partial Public Class GLADRESSENEINSTELL : Inherits iBSForm
             ' Needs an active group row. Its GRUPPE value becomes NR_GLADTEXT of every new
             ' subgroup.
             Dim lngLFDNR As Integer = NextLFDNR_GLADKLW(CInt(ugGruppen.ActiveRow.Cells("GRUPPE").Value))
+            If lngLFDNR = 0 Then Return False
 
             'UNTERGRUPPE
             For i As Integer = 0 To dtUntergruppe.Rows.Count - 1
@@ -714,6 +722,7 @@ Partial Public Class GLADRESSENEINSTELL : Inherits iBSForm
                         DR("U_VERSION") = "!"
 
                         dtGLADKLW.Rows.Add(DR)
+                        drUntergruppe("DATAROW") = DR
 
                     Else
 
@@ -744,6 +753,10 @@ Partial Public Class GLADRESSENEINSTELL : Inherits iBSForm
         Catch ex As Exception
 
             dtGLADKLW.RejectChanges()
+
+            For Each drU As DataRow In dtUntergruppe.Rows
+                If drU("DATAROW") IsNot DBNull.Value AndAlso DirectCast(drU("DATAROW"), DataRow).RowState = DataRowState.Detached Then drU("DATAROW") = DBNull.Value
+            Next
 
             Dim st = New StackTrace()
             Dim Fehler As New Fehlermeldung(st, ex, False, "")
