@@ -467,6 +467,7 @@ Partial Public Class GLADRESSENEINSTELL
         ElseIf iBSEbene = 2 Then
             Select Case utcPGM.ActiveTab.Key.ToUpper
                 Case "ADR_STATUS" : AnzeigenADR_STATUS()
+                Case "ADR_GRUPPEN" : AnzeigenADR_GRUPPEN_GRUPPE()
                 Case "LAND" : AnzeigenLAND()
                 Case "SPRACHE" : AnzeigenSPRACHE()
                 Case "ANREDE" : AnzeigenANREDE()
