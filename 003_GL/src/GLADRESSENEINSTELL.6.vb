@@ -143,6 +143,9 @@ Partial Public Class GLADRESSENEINSTELL
                                 e.Cell.Row.Cells("XLOE").Value = System.DBNull.Value
                                 e.Cell.Row.Cells("XLOE").ButtonAppearance.Image = My.Resources.trash_16
                                 e.Cell.Row.Activation = Infragistics.Win.UltraWinGrid.Activation.AllowEdit
+                                HilfADR_GRUPPEN = "UNTERGRUPPE"
+                                iBSEbene = 2
+                                Ebene()
                             End If
                         End If
                 End Select
