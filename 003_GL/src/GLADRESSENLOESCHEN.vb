@@ -39,6 +39,10 @@ Partial Public Class GLADRESSENLOESCHEN
     ''' happen while this field points at the process being checked.
     ''' </summary>
     Private drVerfahren As DataRow = Nothing
+    'Verfahren konnten nicht gelesen werden
+    Private VerfahrenFehler As Boolean = False
+    'SDS-Verknüpfung nach dem Löschen aller Tabellen entfernen
+    Private SDSLoeschen As Boolean = False
 
     Private KeineEvents As Boolean = True
 
@@ -113,7 +117,7 @@ Partial Public Class GLADRESSENLOESCHEN
             LeseVerfahren()
             ' True means at least one reference was found or a check failed. In that case the
             ' delete button stays off and the tab with the checked tables is shown.
-            If PruefeVerfahren() Then
+            If PruefeVerfahren() OrElse VerfahrenFehler Then
                 btnLoeschen.Enabled = False
                 utcPGM.Tabs("PRUEFEN").Active = True
             Else
@@ -181,6 +185,7 @@ Partial Public Class GLADRESSENLOESCHEN
 
         Catch ex As Exception
             MessageBox.Show("Tabelle " & ue_TabellenName & " kann nicht gelesen werden [" & ex.Message & "]", MyBase.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            btnLoeschen.Enabled = False
             Anzahl = -1
             Return Anzahl
         Finally
@@ -267,6 +272,7 @@ Partial Public Class GLADRESSENLOESCHEN
                 End If
             Next
         Catch ex As Exception
+            VerfahrenFehler = True
             Dim neuFehler As New Fehlermeldung(New StackTrace, ex)
         Finally
             If sqlAdapter IsNot Nothing Then sqlAdapter.Dispose()
@@ -303,17 +309,14 @@ Partial Public Class GLADRESSENLOESCHEN
             sqlAdapter.Fill(sqlDatable)
 
             For ZS As Integer = sqlDatable.Rows.Count - 1 To 0 Step -1
-                ' For GLADRES rows the external SDS link is removed first. If that fails, an
-                ' exception is thrown, so this table is reported as failed and the whole
+                ' For GLADRES rows the external SDS link is only marked here. btnLoeschen_Click
+                ' removes it after all tables were deleted; if that fails, the whole
                 ' transaction is rolled back.
                 If iBSVariable.GLDLLVar.SDSAdresse = "JA" Then
                     Select Case ue_Tabelle
                         Case "GLADRES"
                             'GLADRES nur zu einer Adresse in GL angelegt
-                            Dim objSDS As New SDSModule
-                            If objSDS.SDS_LoescheAdresse(EinIDENT) = False Then
-                                Throw New Exception("Fehler beim Löschen der Verknüpfung der Adresse bei SDS")
-                            End If
+                            SDSLoeschen = True
                         Case Else
                     End Select
                 End If
@@ -609,12 +612,20 @@ Partial Public Class GLADRESSENLOESCHEN
     Private Sub btnLoeschen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoeschen.Click
         Try
             Dim drSatz As DataRow
+            SDSLoeschen = False
             transPGM = cnnPGMDBIBS.BeginTransaction()
 
             ' The rows are processed in the order LeseLOESCHEN added them, starting with GLADRES.
             For Each drSatz In dtLOESCHEN.Rows
                 If Not LoescheSaetze(drSatz("TABELLE").ToString, drSatz("FELD").ToString) Then Throw New Exception("Fehler beim Löschen der Sätze von Tabelle " & drSatz("TABELLE").ToString)
             Next
+
+            If SDSLoeschen Then
+                Dim objSDS As New SDSModule
+                If objSDS.SDS_LoescheAdresse(EinIDENT) = False Then
+                    Throw New Exception("Fehler beim Löschen der Verknüpfung der Adresse bei SDS")
+                End If
+            End If
 
             transPGM.Commit()
 
