@@ -86,6 +86,9 @@ Partial Public Class GLADRESSENLOESCHENMULTI
 
     Private Sub btnEnde_Click(sender As System.Object, e As System.EventArgs) Handles btnEnde.Click
         DialogResult = Windows.Forms.DialogResult.Cancel
+        If Not Modal Then
+            Close()
+        End If
     End Sub
 
     Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
