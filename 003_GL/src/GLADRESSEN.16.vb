@@ -428,9 +428,9 @@ Partial Public Class GLADRESSEN
             CType(xlsBook.Worksheets(0), Worksheet).Name = "Adressen"
 
             exportedFile = My.Computer.FileSystem.GetTempFileName
-            ' GetTempFileName creates an empty .tmp file, and only its name is reused with an .XLS
-            ' extension, e.g. "C:\Temp\tmp1A2B.tmp" becomes "C:\Temp\tmp1A2B.XLS". The .tmp file
-            ' itself stays in the temp folder.
+            System.IO.File.Delete(exportedFile)
+            ' GetTempFileName creates an empty .tmp file, which is deleted again; only its name is
+            ' reused with an .XLS extension, e.g. "C:\Temp\tmp1A2B.tmp" becomes "C:\Temp\tmp1A2B.XLS".
             exportedFile = System.IO.Path.GetDirectoryName(exportedFile) & "\" & System.IO.Path.GetFileNameWithoutExtension(exportedFile) & ".XLS"
 
             xlsBook.Save(exportedFile)
@@ -464,6 +464,7 @@ Partial Public Class GLADRESSEN
             CType(xlsBook.Worksheets(0), Worksheet).Name = "Adressen"
 
             exportedFile = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(exportedFile)
             exportedFile = System.IO.Path.GetDirectoryName(exportedFile) & "\" & System.IO.Path.GetFileNameWithoutExtension(exportedFile) & ".XLS"
 
             xlsBook.Save(exportedFile)

@@ -262,7 +262,7 @@ Partial Public Class GLADRESSENMAIL
             ' do not see each other. Repeated e-mails are not removed.
             For Each uGridRow As UltraGridRow In ugMail.Rows
 
-                If iBSStr(uGridRow.Cells("EMAIL").Value).Trim <> "" Then
+                If Not uGridRow.IsFilteredOut AndAlso iBSStr(uGridRow.Cells("EMAIL").Value).Trim <> "" Then
                     If strBCC <> "" Then strBCC += ";"
                     strBCC += iBSStr(uGridRow.Cells("EMAIL").Value).Trim
                 End If
@@ -413,7 +413,7 @@ Partial Public Class GLADRESSENMAIL
                 For Each drow As DataRow In dtDB.Rows
 
                     dtHilf.DefaultView.RowFilter = _
-                        "IDENT=" & iBSLng(drow.Item("IDENT"))
+                        "IDENT=" & iBSLng(drow.Item("IDENT")) & " AND AP_LFDNR=0"
                     If dtHilf.DefaultView.Count = 0 Then
                         ' AP_LFDNR 0 marks the address itself rather than a contact person.
                         ' btnOK_Click relies on this to read GLADRES instead of GLADAP.
@@ -425,6 +425,7 @@ Partial Public Class GLADRESSENMAIL
 
             If uchkGruppenGLADAP.Checked Then
 
+                If Not cmdDB Is Nothing Then cmdDB.Dispose()
                 cmdDB = New OdbcCommand
                 cmdDB.Connection = cnnPGMDBIBS
                 cmdDB.CommandText = "SELECT IDENT, AP_LFDNR" & _
@@ -555,6 +556,7 @@ Partial Public Class GLADRESSENMAIL
 
         ' Setting DialogResult to Cancel closes the form when it was shown modally.
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        If Not Me.Modal Then Me.Close()
 
     End Sub
 #End Region
@@ -876,6 +878,7 @@ Partial Public Class GLADRESSENMAIL
             ' Temporärer Name für das Excel-Sheet bilden
             '
             sfilename = My.Computer.FileSystem.GetTempFileName
+            IO.File.Delete(sfilename)
             ' The temp name is reused with an .XLSX extension. Process.Start opens the file with
             ' whatever program is registered for that extension.
             sfilename = IO.Path.GetDirectoryName(sfilename) & "\" & IO.Path.GetFileNameWithoutExtension(sfilename) & ".XLSX"
