@@ -949,7 +949,7 @@ Partial Public Class GLADRESSENPRUEFEN
             ' Only rows left visible by the ART filter are returned, so the caller receives just
             ' the addresses of the check whose link was clicked.
             For Each row As Infragistics.Win.UltraWinGrid.UltraGridRow In ugHinweise.Rows
-                If Not row.IsFilteredOut Then
+                If Not row.IsFilteredOut AndAlso Not IsDBNull(row.Cells("IDENT").Value) Then
 
                     ' Rueck_dtIDENT is never cleared here, so repeated clicks append. An address
                     ' with several hints of the kind shown appears once per hint.
