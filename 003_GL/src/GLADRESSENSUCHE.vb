@@ -742,7 +742,7 @@ Partial Public Class GLADRESSENSUCHE
                                           & " LEFT JOIN GLADRES ON GLADRES.IDENT = GLADBEM.IDENT" _
                                           & " WHERE GLADBEM.VERFAHREN = '**'" _
                                           & "   AND GLADBEM.BENUTZER = 'GLUSER'" _
-                                          & "   AND GLADBEM.DATEN LIKE ?" _
+                                          & "   AND UPPER(GLADBEM.DATEN) LIKE ?" _
                                           & " ORDER BY GLADBEM.IDENT"
                 OdbcCommand_1.Parameters.Add("DATEN", OdbcType.Char).Value = LikeWert(iBSStr(uteWORT.Value).ToUpper.TrimEnd)
 
