@@ -613,6 +613,14 @@ Partial Public Class GLADRESSENVERDICHTEN
 
             Return False
 
+        Finally
+
+            If Not Cmd Is Nothing Then
+
+                Cmd.Dispose()
+
+            End If
+
         End Try
 
     End Function
@@ -684,6 +692,14 @@ Partial Public Class GLADRESSENVERDICHTEN
 
             Return False
 
+        Finally
+
+            If Not Cmd Is Nothing Then
+
+                Cmd.Dispose()
+
+            End If
+
         End Try
 
     End Function
@@ -754,6 +770,14 @@ Partial Public Class GLADRESSENVERDICHTEN
             Dim BS_Fehler As New Fehlermeldung(ST, ex, False, "")
 
             Return False
+
+        Finally
+
+            If Not Cmd Is Nothing Then
+
+                Cmd.Dispose()
+
+            End If
 
         End Try
 
