@@ -727,6 +727,14 @@ Partial Public Class GLANALYSE
             Next
         Catch ex As Exception
             Dim objFehler As New Fehlermeldung(New StackTrace, ex, False, "")
+        Finally
+            dt.Dispose()
+            If objDS IsNot Nothing Then
+                objDS.Dispose()
+            End If
+            If objCMD IsNot Nothing Then
+                objCMD.Dispose()
+            End If
         End Try
     End Sub
     Private Sub ugAnalyse_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles ugAnalyse.InitializeLayout
