@@ -422,7 +422,7 @@ Partial Public Class GLANSPRECHPARTNER
             End If
 
             ' The change log is written while the row still carries its pending insert or update.
-            ' Update below accepts the changes, so once it has run the log could no longer see
+            ' Update below may accept the changes, so once it has run the log could no longer see
             ' what changed. Both writes use transPGM, so they commit or roll back together.
             VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, iBSVariable.GLDLLVar.Benutzer, Me.Name, "GLADAP", drGLADAP, transPGM)
 
@@ -736,6 +736,12 @@ Partial Public Class GLANSPRECHPARTNER
                 cnnPGMDBIBS.Open()
             Catch ex As Exception
                 Dim intErrorCode As Integer = -999
+                Dim objFehlerCnn As New Fehlermeldung(New StackTrace, ex)
+
+                Me.Close()
+                If Not Me.Modal Then Me.Dispose()
+
+                Exit Sub
             End Try
 
             ' For one AV function the dialog is display-only. Save and delete exit at once, and
@@ -749,6 +755,7 @@ Partial Public Class GLANSPRECHPARTNER
             If Not InitPGM() Then
                 ' KeineEvents is still True at this point, so FormClosing returns early and
                 ' MenuPGMEnde is not raised.
+                cnnPGMDBIBS.Close()
                 Me.Close()
                 If Not Me.Modal Then Me.Dispose()
 
@@ -844,6 +851,8 @@ Partial Public Class GLANSPRECHPARTNER
             ' Everything from here to the commit runs in one transaction: the contact row, the
             ' group links and, when enabled, the copy to the second system. If any step returns
             ' False, all of it is rolled back and the dialog stays open.
+            daGLADAP.AcceptChangesDuringUpdate = False
+            daGLADGRPZUORD.AcceptChangesDuringUpdate = False
             transPGM = cnnPGMDBIBS.BeginTransaction
 
             ' The order matters. SchreibeGLADAP fixes the LFDNR of a new contact, and the next two
@@ -860,8 +869,14 @@ Partial Public Class GLANSPRECHPARTNER
 
             If blnOK Then
                 transPGM.Commit()
+                dtGLADAP.AcceptChanges()
+                dtGLADGRPZUORD.AcceptChanges()
             Else
                 transPGM.Rollback()
+                dtGLADAP.RejectChanges()
+                dtGLADGRPZUORD.RejectChanges()
+                daGLADAP.AcceptChangesDuringUpdate = True
+                daGLADGRPZUORD.AcceptChangesDuringUpdate = True
 
                 ucboANREDE.Focus()
                 Exit Sub
