@@ -147,7 +147,7 @@ Partial Public Class GLAWFIAMT
             commandDB_ZL.CommandType = CommandType.Text
 
             daFIFIAMT.SelectCommand = commandDB_ZL
-            Me.Cursor = Cursors.Cross
+            Me.Cursor = Cursors.WaitCursor
             ' The adapter appends to the "FIFIAMT" table. InitPGM is only called once, from Load.
             daFIFIAMT.Fill(dsPGM, "FIFIAMT")
             dvFIFIAMT = New DataView(dsPGM.Tables("FIFIAMT"))
