@@ -577,6 +577,7 @@ Partial Public Class GLAbfrageEIBE
 
             Dim XMLdoc As New System.Xml.XmlDocument
             XMLdoc.LoadXml(e.Row.Cells("DATEN").Value.ToString)
+            dtEIBE.Rows.Clear()
             Analyse(XMLdoc)
             ' Reopening a logged response fills the same fields and grid as a live query, then
             ' switches to the data tab.
