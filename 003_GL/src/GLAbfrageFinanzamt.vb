@@ -152,6 +152,10 @@ Partial Public Class GLABFRAGEFINANZAMT
             Dim t As Integer
 
             t = EricFinanzamtsdatenLesen(EinBUFA_NR, Strtemp)
+            If t <> 0 Then
+                MessageBox.Show("Die Finanzamtsdaten konnten nicht gelesen werden (Fehlercode " & t.ToString & ")", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
 
             Finanzamtsdaten.F01_BUFA_NR = Mid(Strtemp, 1, 4).TrimEnd
             ' Each field is followed by one separator character, so a field starts at the previous
