@@ -580,6 +580,7 @@ Partial Public Class GLADRESSENVERDICHTEN
         Finally
             'Suchstring initialisieren
             dtGLBANKVERB.DefaultView.RowFilter = ""
+            If Odb_Cmd IsNot Nothing Then Odb_Cmd.Dispose()
         End Try
 
     End Function
