@@ -412,6 +412,7 @@ Partial Public Class GLBARCODE
             uteLetzterBarcode.Text = utePraefix.Text & LfdNrLetzte.ToString(LfdNrFormat) & uteSuffix.Text
         Catch ex As Exception
             Dim HilfeFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            ClearMuster()
         End Try
     End Sub
 
@@ -435,6 +436,7 @@ Partial Public Class GLBARCODE
             ' Recomputes first, last and format from the current fields. Edits only clear the
             ' preview text, so the stored numbers could otherwise be stale.
             btnMuster.PerformClick()
+            If uteLetzterBarcode.Text = "" Then Exit Sub
 
             Dim boolOK As Boolean = CheckGLBARCODE()
 
@@ -457,7 +459,18 @@ Partial Public Class GLBARCODE
     Private Sub btnOK_MouseDown(sender As Object, e As MouseEventArgs) Handles btnOK.MouseDown
         Select Case e.Button
             Case Windows.Forms.MouseButtons.Right
+                If uosFirma.Value Is Nothing Then
+                    MessageBox.Show("Bitte geben Sie an, ob die Barcodes firmenbezogen oder firmenunabhängig sind.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    uosFirma.Focus()
+                    Exit Sub
+                End If
                 btnMuster.PerformClick()
+                If uteLetzterBarcode.Text = "" Then Exit Sub
+                dtGLBARCODE.Rows.Clear()
+                Dim varLfdNr As Integer
+                For varLfdNr = LfdNrErste To LfdNrLetzte
+                    CheckGLBARCODELesen(utePraefix.Text & varLfdNr.ToString(LfdNrFormat) & uteSuffix.Text)
+                Next
                 Drucken("DESIGNER")
                 Me.Cursor = Cursors.Default
         End Select
