@@ -68,9 +68,9 @@ Partial Public Class GLBENUTZER
 				btnEnde.Text = "Abbruch"
 				btnSpeichern.Text = "OK"
 
-				' Only in variant AUSNAHME is the user key editable and delete switched off. In
+				' Only in variant NEUANLAGE is the user key editable and delete switched off. In
 				' every other variant the key stays locked.
-				If iBSVariante = CYLARIA.ENTW.iBS.iBSForm.iBSEnumVariante.AUSNAHME Then
+				If iBSVariante = CYLARIA.ENTW.iBS.iBSForm.iBSEnumVariante.NEUANLAGE Then
 					tsbLoeschen.Enabled = False
 					tsmiMaskeLoeschen.Enabled = False
 
