@@ -126,6 +126,7 @@ Partial Public Class GLBENUTZER
             Dim myFehlermeldung As New Fehlermeldung(myStackTrace, ex)
             Return False
         Finally
+            KeineEvents = False
             If Not cmdSelectADADUSER Is Nothing Then
                 cmdSelectADADUSER.Dispose()
             End If
