@@ -197,6 +197,7 @@ EndeSub:
                 Else                 ' bei allen anderen Verfahren Firmenzuordnung prüfen
                     ' Somit gehe in die Firmenliste des jeweiligen Verfahren
                     For Each ldd_VerfListeFirma As DataRow In dtZuFIRMA.Rows
+                        If iBSStr(ldd_VerfListeFirma("VERFAHREN")) <> iBSStr(ldd_VerfListe("VERFAHREN")) Then Continue For
 
                         If iBSBool(ldd_VerfListeFirma("XZU")) _
                                 AndAlso ldd_VerfListeFirma("DATAROW") Is DBNull.Value Then
@@ -231,10 +232,9 @@ EndeSub:
         lvb_Variable = True
 
         Try
-            ' With ContinueUpdateOnError set, a row the database rejects does not raise an
-            ' exception. The adapter records the error on that row, carries on with the rest, and
-            ' this method still returns True.
-            daADFAUSER.ContinueUpdateOnError = True
+            ' With ContinueUpdateOnError cleared, a row the database rejects raises an
+            ' exception, which the catch below reports, and this method returns False.
+            daADFAUSER.ContinueUpdateOnError = False
             daADFAUSER.Update(dtADFAUSER)
             lvb_ret = True
 
