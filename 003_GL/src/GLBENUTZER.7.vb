@@ -486,6 +486,8 @@ Partial Public Class GLBENUTZER
             Dim myST As New StackTrace()
             Dim myEX As Exception = ex
             Dim myError As New Fehlermeldung(myST, myEX, False)
+        Finally
+            If odbcCommandVorhanden1 IsNot Nothing Then odbcCommandVorhanden1.Dispose()
         End Try
     End Sub
 
