@@ -102,6 +102,8 @@ Partial Public Class GLBENUTZER
                         transPGM.Rollback()
                         dtADUSER.RejectChanges()
                         MessageBox.Show("Satz kann nicht gelöscht werden [" & ex.Message.ToString & "]", Text, MessageBoxButtons.OK)
+                    Finally
+                        If cmdPGMDBIBS IsNot Nothing Then cmdPGMDBIBS.Dispose()
                     End Try
                 End If
 
