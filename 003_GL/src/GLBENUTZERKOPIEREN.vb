@@ -198,12 +198,18 @@ Partial Public Class GLBENUTZERKOPIEREN
         Try
             dtADUSER.Rows.Clear()
             dtADFAUSER.Rows.Clear()
+            dtGLCFG_GRID.Rows.Clear()
+            dtGLEINSTELL.Rows.Clear()
+            dtGLPARAM.Rows.Clear()
+            dtBBPARAM.Rows.Clear()
+            dtCTPARAM.Rows.Clear()
+            dtFISTAMM.Rows.Clear()
 
             cmdDB = New Odbc.OdbcCommand
             cmdDB.Connection = cnnPGM
             cmdDB.CommandText = "SELECT * FROM ADUSER WHERE BENUTZER = ?"
             cmdDB.CommandType = CommandType.Text
-            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.ActiveRow.Cells("BENUTZER").Value)
+            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.Selected.Rows(0).Cells("BENUTZER").Value)
             daADUSER.SelectCommand = cmdDB
             daADUSER.Fill(dtADUSER)
 
@@ -213,7 +219,7 @@ Partial Public Class GLBENUTZERKOPIEREN
             cmdDB.Connection = cnnPGM
             cmdDB.CommandText = "SELECT * FROM ADFAUSER WHERE BENUTZER = ?"
             cmdDB.CommandType = CommandType.Text
-            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.ActiveRow.Cells("BENUTZER").Value)
+            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.Selected.Rows(0).Cells("BENUTZER").Value)
             daADFAUSER.SelectCommand = cmdDB
             daADFAUSER.Fill(dtADFAUSER)
 
@@ -223,7 +229,7 @@ Partial Public Class GLBENUTZERKOPIEREN
             cmdDB.Connection = cnnPGM
             cmdDB.CommandText = "SELECT * FROM GLCFG_GRID WHERE BENUTZER = ?"
             cmdDB.CommandType = CommandType.Text
-            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.ActiveRow.Cells("BENUTZER").Value).ToUpper
+            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.Selected.Rows(0).Cells("BENUTZER").Value).ToUpper
             daGLCFG_GRID.SelectCommand = cmdDB
             daGLCFG_GRID.Fill(dtGLCFG_GRID)
 
@@ -233,7 +239,7 @@ Partial Public Class GLBENUTZERKOPIEREN
             cmdDB.Connection = cnnPGM
             cmdDB.CommandText = "SELECT * FROM GLEINSTELL WHERE BENUTZER = ?"
             cmdDB.CommandType = CommandType.Text
-            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.ActiveRow.Cells("BENUTZER").Value)
+            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.Selected.Rows(0).Cells("BENUTZER").Value)
             daGLEINSTELL.SelectCommand = cmdDB
             daGLEINSTELL.Fill(dtGLEINSTELL)
 
@@ -243,7 +249,7 @@ Partial Public Class GLBENUTZERKOPIEREN
             cmdDB.Connection = cnnPGM
             cmdDB.CommandText = "SELECT * FROM GLPARAM WHERE SO_NR = ?"
             cmdDB.CommandType = CommandType.Text
-            cmdDB.Parameters.Add("SO_NR", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.ActiveRow.Cells("BENUTZER").Value)
+            cmdDB.Parameters.Add("SO_NR", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.Selected.Rows(0).Cells("BENUTZER").Value)
             daGLPARAM.SelectCommand = cmdDB
             daGLPARAM.Fill(dtGLPARAM)
 
@@ -253,7 +259,7 @@ Partial Public Class GLBENUTZERKOPIEREN
             cmdDB.Connection = cnnPGM
             cmdDB.CommandText = "SELECT * FROM BBPARAM WHERE BENUTZER = ?"
             cmdDB.CommandType = CommandType.Text
-            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.ActiveRow.Cells("BENUTZER").Value)
+            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.Selected.Rows(0).Cells("BENUTZER").Value)
             daBBPARAM.SelectCommand = cmdDB
             daBBPARAM.Fill(dtBBPARAM)
 
@@ -263,7 +269,7 @@ Partial Public Class GLBENUTZERKOPIEREN
             cmdDB.Connection = cnnPGM
             cmdDB.CommandText = "SELECT * FROM CTPARAM WHERE BENUTZER = ?"
             cmdDB.CommandType = CommandType.Text
-            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.ActiveRow.Cells("BENUTZER").Value)
+            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.Selected.Rows(0).Cells("BENUTZER").Value)
             daCTPARAM.SelectCommand = cmdDB
             daCTPARAM.Fill(dtCTPARAM)
 
@@ -273,7 +279,7 @@ Partial Public Class GLBENUTZERKOPIEREN
             cmdDB.Connection = cnnPGM
             cmdDB.CommandText = "SELECT * FROM FISTAMM WHERE BENUTZER = ?"
             cmdDB.CommandType = CommandType.Text
-            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.ActiveRow.Cells("BENUTZER").Value)
+            cmdDB.Parameters.Add("BENUTZER", Data.Odbc.OdbcType.Char).Value = iBSStr(ugBenutzer.Selected.Rows(0).Cells("BENUTZER").Value)
             daFISTAMM.SelectCommand = cmdDB
             daFISTAMM.Fill(dtFISTAMM)
 
@@ -459,6 +465,7 @@ Partial Public Class GLBENUTZERKOPIEREN
 
     Private Sub btnEnde_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnde.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        If Not Modal Then Me.Close()
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
