@@ -17,8 +17,8 @@ Partial Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.iBS.iBSForm
             Call New telleRioGlobal().HilfeAufrufen(iBSVariable.GLDLLVar.Verfahren_HOME, Me.Name)
             Return True
         ElseIf keyData = (Keys.F7) OrElse (keyData = Keys.Escape) Then
-            ' F7 and Escape act like the Ende button. Setting DialogResult there closes the form
-            ' only when it was shown modally.
+            ' F7 and Escape act like the Ende button. It sets DialogResult and, when the form is
+            ' shown modelessly, also closes it.
             btnEnde.PerformClick()
             Return True
         ElseIf keyData = (Keys.F8) Then
@@ -85,6 +85,7 @@ Partial Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.iBS.iBSForm
 
             cmd.Parameters.Add("VERFAHREN", Odbc.OdbcType.Char).Value = iBSStr(ucboVERFAHREN.Value)
 
+            If daADFAUSER.SelectCommand IsNot Nothing Then daADFAUSER.SelectCommand.Dispose()
             daADFAUSER.SelectCommand = cmd
             daADFAUSER.Fill(dtADFAUSER)
 
@@ -346,6 +347,7 @@ Partial Public Class GLBENUTZERZUORDNEN : Inherits CYLARIA.ENTW.iBS.iBSForm
                               ByVal e As System.EventArgs) Handles btnEnde.Click
 
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        If Not Me.Modal Then Me.Close()
 
     End Sub
 
