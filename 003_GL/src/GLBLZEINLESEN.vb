@@ -221,6 +221,7 @@ Partial Public Class GLBLZEINLESEN
             ' carry it, or the ODBC provider rejects the call.
             daGLBANKDB.DeleteCommand.Transaction = transPGM
             daGLBANKDB.InsertCommand.Transaction = transPGM
+            daGLBANKDB.AcceptChangesDuringUpdate = False
             ' Fetched rows come before added ones in the table, so their DELETEs run before the
             ' INSERTs. Re-inserting a BLZ that is already stored therefore does not meet the old
             ' row.
@@ -290,6 +291,7 @@ Partial Public Class GLBLZEINLESEN
     Private Sub btnEnde_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnde.Click
 
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.Close()
 
     End Sub
 
@@ -312,6 +314,7 @@ Partial Public Class GLBLZEINLESEN
                 ' Transaktion committen
                 '---------------------------------------------------------------------
                 transPGM.Commit()
+                dtGLBANKDB.AcceptChanges()
                 MessageBox.Show("Bankleitzahlen vollständig abgestellt.", MyBase.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 '---------------------------------------------------------------------
