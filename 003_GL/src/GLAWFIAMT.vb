@@ -482,6 +482,8 @@ Partial Public Class GLAWFIAMT
                 Loop While InStr(Suche, "  ") <> 0
                 Dim Worte As String() = Suche.Split(CChar(" "))
                 For i = 0 To Worte.Length - 1
+                    ' *, %, [ and ] are put in brackets so they match as themselves.
+                    Worte(i) = System.Text.RegularExpressions.Regex.Replace(Worte(i), "[\*%\[\]]", "[$0]")
                     If i = 0 Then
                         Filter = "XALLES like '%" & Worte(i).Replace("'", "''") & "%'"
                     Else

@@ -276,9 +276,10 @@ Partial Public Class GLBLZSuchen
                 strSuchenArr = strSuchen.Split(" "c)
 
                 For i = 0 To strSuchenArr.Length - 1
-                    ' Every word must occur somewhere in XALLES. Single quotes are doubled to keep
-                    ' the filter literal valid.
-                    strRowFilter = strRowFilter & " and XALLES like '%" & strSuchenArr(i).Replace("'", "''") & "%'"
+                    ' Every word must occur somewhere in XALLES. *, %, [ and ] are put in brackets so
+                    ' they match as themselves, and single quotes are doubled to keep the filter
+                    ' literal valid.
+                    strRowFilter = strRowFilter & " and XALLES like '%" & System.Text.RegularExpressions.Regex.Replace(strSuchenArr(i), "[\*%\[\]]", "[$0]").Replace("'", "''") & "%'"
                 Next
             End If
 

@@ -280,9 +280,9 @@ Partial Public Class GLPLZSuchen
                 ' "XALLES like '%berlin%' and XALLES like '%10%'".
                 Dim sSuchA As String() = sSuche.Split(" "c)
                 For ix As Integer = 0 To sSuchA.Length - 1
-                    ' Single quotes are doubled so that the word stays inside the RowFilter string
-                    ' literal.
-                    sNeu &= " and XALLES like '%" & sSuchA(ix).Replace("'", "''") & "%'"
+                    ' *, %, [ and ] are put in brackets so they match as themselves. Single quotes
+                    ' are doubled so that the word stays inside the RowFilter string literal.
+                    sNeu &= " and XALLES like '%" & System.Text.RegularExpressions.Regex.Replace(sSuchA(ix), "[\*%\[\]]", "[$0]").Replace("'", "''") & "%'"
                 Next
             End If
 
