@@ -197,8 +197,10 @@ Partial Public Class GLDOKUMENTVORLAGE
             ' Initialisierungen des aktuellen Programms 
             Abbruch = Not InitPGM()
             ' Closing here runs FormClosing while KeineEvents is still True, so the end callback
-            ' and the connection close are skipped. Finally then still sets KeineEvents to False.
+            ' and the connection close there are skipped; the connection is closed here instead.
+            ' Finally then still sets KeineEvents to False.
             If Abbruch Then
+                cnnPGMDBIBS.Close()
                 Me.Close() : Me.Dispose()
                 Return
             End If
@@ -363,9 +365,9 @@ Partial Public Class GLDOKUMENTVORLAGE
                 Exit Sub
             End If
 
-            ' The add row has no stored record yet, so a new row is created with program, number
-            ' and both creation and change stamps.
-            If LStZeile.IsAddRow Then
+            ' The add row, or a committed row without a loaded record, has no stored record yet,
+            ' so a new row is created with program, number and both creation and change stamps.
+            If LStZeile.IsAddRow OrElse dtGLRTFTEXT.Rows.Count = 0 Then
                 drGLRTFTEXT = dtGLRTFTEXT.NewRow
                 drGLRTFTEXT.Item("PROGRAMM") = EinProgramm
                 ' The key comes from the database maximum, not from the grid.
