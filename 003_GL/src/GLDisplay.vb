@@ -31,8 +31,9 @@ Partial Public Class GLDisplay
     End Sub
 
     Private Sub GLDisplay_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Cancels every close, including Close calls, so this window can only be hidden or
-        ' disposed.
+        ' Cancels every other close, including Close calls, so this window can only be hidden or
+        ' disposed; application exit and system shutdown or logoff are let through.
+        If e.CloseReason = CloseReason.ApplicationExitCall OrElse e.CloseReason = CloseReason.WindowsShutDown Then Return
         e.Cancel = True
     End Sub
 
