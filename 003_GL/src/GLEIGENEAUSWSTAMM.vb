@@ -523,6 +523,7 @@ Partial Public Class GLEIGENEAUSWSTAMM
             ' Speichern
             If iBSVariante = iBSEnumVariante.Neu_eintragen Then
                 ' Neuer Satz
+                dtGLAUSW.RejectChanges()
                 dr = dtGLAUSW.NewRow
                 ' PK
                 dr.Item("VERFAHREN") = iBSVariable.GLDLLVar.VERFAHREN
@@ -620,6 +621,10 @@ Partial Public Class GLEIGENEAUSWSTAMM
             iBSEbene = 2
             Ebene()
         End If
+    End Sub
+
+    Private Sub ucboAPP_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ucboAPP.ValueChanged
+        ucboAPP_InitializeLayout(sender, Nothing)
     End Sub
 
     Private Sub ucboAPP_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles ucboAPP.InitializeLayout
