@@ -78,6 +78,7 @@ Partial Public Class GLEINSONDERBELEG
 
             For Each dr As DataRow In dtDaten.Rows
                 dr("KTEXT") = DBNull.Value
+                dr("DEFAULT") = False
                 dr("DATAROW") = DBNull.Value
             Next
             ' Accepting changes here means the cleared cells don't count as user edits.
@@ -361,6 +362,7 @@ Partial Public Class GLEINSONDERBELEG
             Return True
 
         Catch ex As Exception
+            dtGLSONDERBELEG.RejectChanges()
             MessageBox.Show("Einstellungen können nicht erfasst/geändert werden", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             Return False
