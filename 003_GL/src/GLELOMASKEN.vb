@@ -736,12 +736,12 @@ Partial Public Class GLELOMASKEN
 
 				Case 99
 					Init_Suchen("ABBRUCH")
-					Me.iBSEbene = 1
-					Ebene()
 
 					'Kurzfristige Loesung
 					If Me.ugAnzeige.ActiveRow IsNot Nothing Then strID = GLModule.iBSStr(Me.ugAnzeige.ActiveRow.Cells("ID").Value)
 					LeseGLELOMASKEN(strID)
+					Me.iBSEbene = 1
+					Ebene()
 			End Select
 
 		Catch ex As Exception
@@ -873,6 +873,7 @@ Partial Public Class GLELOMASKEN
 						Me.transPGM.Commit()
 					Else
 						Me.transPGM.Rollback()
+						Me.dtGLELOMASKEN.RejectChanges()
 						Me.uteID.Focus()
 						Exit Sub
 					End If
@@ -1026,7 +1027,7 @@ Partial Public Class GLELOMASKEN
 				' The grid row is removed only after the commit succeeded.
 				For IndexSatz As Integer = 0 To dtHIELOMASKEN.Rows.Count - 1
 					If GLModule.iBSStr(dtHIELOMASKEN.Rows(IndexSatz)("ID")) = Me.uteID.Text.TrimEnd Then
-						dtHIELOMASKEN.Rows(IndexSatz).Delete()
+						dtHIELOMASKEN.Rows.RemoveAt(IndexSatz)
 						Exit For
 					End If
 				Next IndexSatz
@@ -1039,7 +1040,7 @@ Partial Public Class GLELOMASKEN
 			End Try
 
 		Else
-
+			Exit Sub
 		End If
 		' Set before rows are reactivated below so AfterRowActivate loads the record.
 		Me.iBSEbene = 1
@@ -1054,7 +1055,7 @@ Partial Public Class GLELOMASKEN
 		ElseIf ColSpeicher > 0 Then
 			Me.ugAnzeige.Rows(ColSpeicher).Activated = True
 			strSchluessel = GLModule.iBSStr(Me.ugAnzeige.ActiveRow.Cells("ID").Value)
-		ElseIf ColSpeicher = 0 And dtHIELOMASKEN.Rows.Count > 0 Then
+		ElseIf ColSpeicher = 0 And Me.ugAnzeige.Rows.Count > 0 Then
 			Me.ugAnzeige.Rows(ColSpeicher).Activated = True
 			strSchluessel = GLModule.iBSStr(Me.ugAnzeige.ActiveRow.Cells("ID").Value)
 		Else
