@@ -179,6 +179,7 @@ Partial Public Class GLELOSUCHE
     ''' </summary>
     Private Sub tsmiMaskeSpeichern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiMaskeSpeichern.Click
 
+        Me.btnSuchen.Focus()
         Me.btnSuchen.PerformClick()
 
     End Sub
@@ -221,6 +222,7 @@ Partial Public Class GLELOSUCHE
 
     Private Sub tsbSpeichern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSpeichern.Click
 
+        Me.btnSuchen.Focus()
         Me.btnSuchen.PerformClick()
 
     End Sub
