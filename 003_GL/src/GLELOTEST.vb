@@ -243,7 +243,8 @@ Partial Public Class GLELOTEST
         Catch ex As Exception
             Dim myFehler As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
-
+            If sr IsNot Nothing Then sr.Close()
+            If HttpWResp IsNot Nothing Then HttpWResp.Close()
         End Try
     End Sub
 
@@ -292,7 +293,8 @@ Partial Public Class GLELOTEST
         Catch ex As Exception
             Dim myFehler As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
-
+            If sr IsNot Nothing Then sr.Close()
+            If HttpWResp IsNot Nothing Then HttpWResp.Close()
         End Try
     End Sub
 
@@ -340,7 +342,7 @@ Partial Public Class GLELOTEST
         Dim strBoundary As String = "-------------------------" + DateTime.Now.Ticks.ToString("x")
 
         Try
-            System.Diagnostics.Debugger.Break()
+            If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
 
             ' Das Ticket für die Anmeldung an Elo holen
             Dim strTicket As String = ELOAPI_LOGIN(uteHTTP_HTTPrequest.Text, uteHTTP_Benutzer.Text, uteHTTP_Passwort.Text, True)
@@ -403,10 +405,11 @@ Partial Public Class GLELOTEST
             binPart2.CopyTo(binRequestBody, binPart1.Length + binStream.Length)
 
             'Byte Array in reuesdaten schreiben
-            Dim binRequestStream As IO.Stream = HttpWReq.GetRequestStream
-            binRequestStream.Write(binRequestBody, 0, binRequestBody.Length)
-            ' Closing the request stream completes the body before GetResponse sends the request.
-            binRequestStream.Close()
+            Using binRequestStream As IO.Stream = HttpWReq.GetRequestStream
+                binRequestStream.Write(binRequestBody, 0, binRequestBody.Length)
+                ' Closing the request stream completes the body before GetResponse sends the request.
+                binRequestStream.Close()
+            End Using
 
             HttpWResp = CType(HttpWReq.GetResponse(), HttpWebResponse) 'muss mit Close geschlossen werden
             sr = New StreamReader(HttpWResp.GetResponseStream)         'muss mit Close geschlossen werden
@@ -414,6 +417,9 @@ Partial Public Class GLELOTEST
 
         Catch ex As Exception
             Dim myFehler As New Fehlermeldung(New StackTrace, ex, False, "")
+        Finally
+            If sr IsNot Nothing Then sr.Close()
+            If HttpWResp IsNot Nothing Then HttpWResp.Close()
         End Try
 
 
