@@ -65,6 +65,7 @@ Partial Public Class GLEinBellefenDMS
             LeseGLPARAM(iBSVariable.GLDLLVar.Firma, "ROHDEDMS", "*", True)
 
 
+            uteAbwNrIndex.Text = ""
             uteAuszugMaske.Text = ""
             uteFirmaNrIndex.Text = ""
             uteAuszugNrIndex.Text = ""
