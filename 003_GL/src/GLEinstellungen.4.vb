@@ -167,6 +167,13 @@ Partial Public Class GLEinstellungen
                 Case "OAT"
                     uteEloOATAusgabeVerzeichnis.Text = ""
                     uteEloOATFirmen.Text = ""
+                    uteEloOATEINRNG_Ordner_Id.Text = ""
+                    uteEloOATEINRNG_Mask_Id.Text = ""
+                    uteEloOATAUSRNG_Ordner_Id.Text = ""
+                    uteEloOATAUSRNG_Mask_Id.Text = ""
+                    uteEloOATANGEBOT_Ordner_Id.Text = ""
+                    uteEloOATANGEBOT_Mask_Id.Text = ""
+                    uteEloOATSonderBenutzerLoesen.Text = ""
                     ' The entries read here go to the OAT controls only. None of them is shared
                     ' with another customer's branch.
                     If Not dtGLPARAM Is Nothing AndAlso dtGLPARAM.Rows.Count = 1 Then
