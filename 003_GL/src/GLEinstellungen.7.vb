@@ -39,7 +39,7 @@ Partial Public Class GLEinstellungen
             If uchkELO_NWBC.Checked Then
                 sParam += "ELO_NWBC=NEU" + ChrW(&H1B)
             Else
-                sParam += "ELO_DMS=" + ChrW(&H1B)
+                sParam += "ELO_NWBC=" + ChrW(&H1B)
             End If
             sParam += "ELO_JAVACLIENT=" + iBSStr(uosELO_JavaClient.Value) + ChrW(&H1B)
             sParam += "ELO_INDEXSERVERURL=" + uteELO_IndexserverURL.Text.Trim + ChrW(&H1B)
