@@ -330,13 +330,13 @@ Partial Public Class GLFIRMA
          dr("PLZ") = Me.utePLZ.Text.TrimEnd
          dr("ORT") = Me.uteORT.Text.TrimEnd
          dr("KUERZEL") = Me.uteKUERZEL.Text.TrimEnd
-         dr("RECHTSFORM") = Me.uosRECHTSFORM.Value.ToString
+         dr("RECHTSFORM") = Convert.ToString(Me.uosRECHTSFORM.Value)
          dr("ARGE") = DBMacheTF(Me.uchkARGE.Checked)
          dr("UST_IDENT") = Me.uteUST_IDENT.Text.TrimEnd
          dr("GLAEUBIGER_ID") = Me.uteGLAEUBIGER_ID.Text.TrimEnd
          dr("UST_IDENT") = Me.uteUST_IDENT.Text.TrimEnd
-         dr("KZ_FIBU") = Me.uosKZ_FIBU.Value.ToString
-         dr("KZ_BEBU") = Me.uosKZ_BEBU.Value.ToString
+         dr("KZ_FIBU") = Convert.ToString(Me.uosKZ_FIBU.Value)
+         dr("KZ_BEBU") = Convert.ToString(Me.uosKZ_BEBU.Value)
          UNE2DBInteger(dr, "FA_BEBU", Me.uneFA_BEBU, False, CInt(Me.uneFIRMA.Value))
          If Me.btnFarbe.Tag.ToString <> "" Then
             dr("FARBE") = Me.btnFarbe.Tag.ToString
