@@ -38,7 +38,12 @@ Partial Public Class GLFIRMA
                         ' transaction is rolled back and the method leaves at edit level 2, so the
                         ' input stays on screen for correction.
                         transPGM = cnnPGMDBIBS.BeginTransaction
-                        ret = SchreibeGLFIRMA(uneFIRMA.Value)
+                        Try
+                            ret = SchreibeGLFIRMA(uneFIRMA.Value)
+                        Catch
+                            transPGM.Rollback()
+                            Throw
+                        End Try
 
                         If ret = True Then
                             transPGM.Commit()
