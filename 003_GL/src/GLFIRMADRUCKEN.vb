@@ -233,7 +233,7 @@ Partial Public Class GLFIRMADRUCKEN
                 If iBSInt(ugRow.Cells("FA_BEBU").Value) > 0 Then
                     drusersystem("FA_BEBU") = iBSStr(ugRow.Cells("FA_BEBU").Value)
                 Else
-                    drusersystem("FA_BEBU") = " "
+                    drusersystem("FA_BEBU") = DBNull.Value
                 End If
 
                 drusersystem("DAT_ANL") = iBSDate(ugRow.Cells("DAT_ANL").Value)
@@ -529,9 +529,10 @@ Partial Public Class GLFIRMADRUCKEN
     End Sub
 
     Private Sub btnEnde_Click(sender As Object, e As EventArgs) Handles btnEnde.Click
-        ' This closes the form only when it was opened with ShowDialog. F7 and Escape also end up
+        ' This closes the form whether it was opened with ShowDialog or not. F7 and Escape also end up
         ' here.
         Me.DialogResult = DialogResult.Cancel
+        If Not Me.Modal Then Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
