@@ -133,7 +133,7 @@ Partial Class GLFTP
         Me.uteBenutzer.iBSSMOD_ok = False
         Me.uteBenutzer.Location = New System.Drawing.Point(74, 19)
         Me.uteBenutzer.Name = "uteBenutzer"
-        Me.uteBenutzer.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+        Me.uteBenutzer.PasswordChar = Global.Microsoft.VisualBasic.ChrW(0)
         Me.uteBenutzer.Size = New System.Drawing.Size(120, 21)
         Me.uteBenutzer.TabIndex = 0
         '
