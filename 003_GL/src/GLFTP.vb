@@ -155,13 +155,13 @@ Partial Public Class GLFTP
                         Dim SEP(0) As Char
                         SEP(0) = " "
                         Dim DirInfo As String() = Zeile.Split(SEP, StringSplitOptions.RemoveEmptyEntries)
-                        If DirInfo.Length < 8 Then Continue While
+                        If DirInfo.Length < 9 Then Continue While
                         Dim fileName As String = ""
                         Dim position As Integer = 0
                         For i As Integer = 0 To 7
-                            position += DirInfo(i).Length
+                            position = InStr(position + 1, Zeile, DirInfo(i)) + DirInfo(i).Length - 1
                         Next
-                        position = InStr(position, Zeile, DirInfo(8))
+                        position = InStr(position + 1, Zeile, DirInfo(8))
                         fileName = Mid(Zeile, position)
                         If Mid(Zeile, 1, 1) = "-" Then
                             Dim TreeNodeDatei As New UltraTreeNode
