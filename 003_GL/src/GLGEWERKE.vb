@@ -269,6 +269,11 @@ Partial Public Class GLGEWERKE
             For Zi As Integer = 0 To dtGewerke.Rows.Count - 1
                 drDAT = dtGewerke.Rows(Zi)
 
+                ' Rows removed in the grid are already handled by LoescheGewerke.
+                If drDAT.RowState = DataRowState.Deleted Then
+                    Continue For
+                End If
+
                 ' Rows with trade number 0, such as an empty add-row, are skipped and never saved.
                 If iBSLng(drDAT.Item("NR")) = 0 Then
                     Continue For
@@ -293,6 +298,10 @@ Partial Public Class GLGEWERKE
             Return True
 
         Catch ex As Exception
+            ' Rows added for this attempt are removed so the next save builds them again from the grid.
+            For Each drAdded As DataRow In dtFIGEW.Select("", "", Data.DataViewRowState.Added)
+                dtFIGEW.Rows.Remove(drAdded)
+            Next
             Dim myTrace As New StackTrace
             Dim myFehler As New Fehlermeldung(myTrace, ex, False, "")
             Return False
