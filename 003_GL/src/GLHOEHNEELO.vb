@@ -535,12 +535,12 @@ Partial Public Class GLHOEHNEELO
                         ' The purpose text is always passed empty.
                         sVerwendungsZweck = ""
                         EloPrivito_OrdnerAnlegen(sKontoArt, lKontoNummer, sName1, sVerwendungsZweck)
-
-                        MessageBox.Show("Funktion durchgeführt.",
-                       Me.Text,
-                       MessageBoxButtons.OK,
-                       MessageBoxIcon.Error)
                     Next
+
+                    MessageBox.Show("Funktion durchgeführt.",
+                                    Me.Text,
+                                    MessageBoxButtons.OK,
+                                    MessageBoxIcon.Error)
 
             End Select
 
