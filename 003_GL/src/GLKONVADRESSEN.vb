@@ -103,10 +103,11 @@ Partial Public Class GLKONVADRESSEN
             cmdMaster.CommandType = CommandType.Text
             daMaster = New OdbcDataAdapter(cmdMaster)
             daMaster.Fill(dtMaster)
+            Enabled = False
             For Each drMaster In dtMaster.Rows
                 iCount += 1
-                ' DoEvents keeps the status text painted, and user input is handled during the
-                ' loop as well.
+                ' DoEvents keeps the status text painted. The form stays disabled during the
+                ' loop, so no user input is handled.
                 iBS_SetStatusText(iCount.ToString & " von " & dtMaster.Rows.Count.ToString)
                 Application.DoEvents()
                 ' A row is kept when the address is above 0 and it carries bank data or an IBAN. A
@@ -190,7 +191,7 @@ Partial Public Class GLKONVADRESSEN
             Next
             Return True
         Catch ex As Exception
-            Stop
+            If Debugger.IsAttached Then Stop
             Dim myStackTrace As New StackTrace()
             Dim objFehler As New Fehlermeldung(myStackTrace, ex, False, "")
             Return False
@@ -198,6 +199,7 @@ Partial Public Class GLKONVADRESSEN
             iBS_SetStatusText("")
             ' Runs on error too, so the grid shows all rows again.
             dtGLBANKVERB.DefaultView.RowFilter = ""
+            Enabled = True
             dtMaster.Dispose()
             If Not daMaster Is Nothing Then daMaster.Dispose()
             If Not cmdMaster Is Nothing Then cmdMaster.Dispose()
@@ -228,6 +230,7 @@ Partial Public Class GLKONVADRESSEN
             cmdMaster.CommandType = CommandType.Text
             daMaster = New OdbcDataAdapter(cmdMaster)
             daMaster.Fill(dtMaster)
+            Enabled = False
             For Each drMaster In dtMaster.Rows
                 iCount += 1
                 iBS_SetStatusText(iCount.ToString & " von " & dtMaster.Rows.Count.ToString)
@@ -325,6 +328,7 @@ Partial Public Class GLKONVADRESSEN
         Finally
             iBS_SetStatusText("")
             dtGLFREISTELLUNG.DefaultView.RowFilter = ""
+            Enabled = True
             dtMaster.Dispose()
             If Not daMaster Is Nothing Then daMaster.Dispose()
             If Not cmdMaster Is Nothing Then cmdMaster.Dispose()
@@ -469,7 +473,7 @@ Partial Public Class GLKONVADRESSEN
 
     ''' <summary>
     ''' Numbers bank rows per address within one run. The first call for an IDENT starts one above
-    ''' the LFDNR of the first row the view lists for that IDENT, or at 1 if there is none. Later
+    ''' the highest LFDNR held for that IDENT, or at 1 if there is none. Later
     ''' calls count on in dtIDENT. Example: no stored rows for an address gives 1, then 2, then 3.
     ''' On an error the result is 0.
     ''' </summary>
@@ -484,7 +488,7 @@ Partial Public Class GLKONVADRESSEN
             End If
 
             dtGLBANKVERB.DefaultView.RowFilter = "IDENT=" & ue_IDENT
-            If dtGLBANKVERB.DefaultView.Count = 0 Then iLfdNr = 1 Else iLfdNr = CInt(dtGLBANKVERB.DefaultView.Item(0)("LFDNR")) + 1
+            If dtGLBANKVERB.DefaultView.Count = 0 Then iLfdNr = 1 Else iLfdNr = CInt(dtGLBANKVERB.Compute("MAX(LFDNR)", "IDENT=" & ue_IDENT)) + 1
             dtIDENT.Rows.Add(ue_IDENT, iLfdNr)
             Return iLfdNr
         Catch ex As Exception
@@ -504,7 +508,7 @@ Partial Public Class GLKONVADRESSEN
             End If
 
             dtGLFREISTELLUNG.DefaultView.RowFilter = "IDENT=" & ue_IDENT
-            If dtGLFREISTELLUNG.DefaultView.Count = 0 Then iLfdNr = 1 Else iLfdNr = CInt(dtGLFREISTELLUNG.DefaultView.Item(0)("LFDNR")) + 1
+            If dtGLFREISTELLUNG.DefaultView.Count = 0 Then iLfdNr = 1 Else iLfdNr = CInt(dtGLFREISTELLUNG.Compute("MAX(LFDNR)", "IDENT=" & ue_IDENT)) + 1
             dtIDENT.Rows.Add(ue_IDENT, iLfdNr)
             Return iLfdNr
         Catch ex As Exception
@@ -983,11 +987,19 @@ Partial Public Class GLKONVADRESSEN
                 Case Is = "BANKVERB"
                     daGLBANKVERB.ContinueUpdateOnError = True
                     daGLBANKVERB.Update(dtGLBANKVERB)
-                    MessageBox.Show("Banken fehlerfrei geschrieben.", Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    If dtGLBANKVERB.HasErrors Then
+                        MessageBox.Show("Banken nicht fehlerfrei geschrieben.", Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Else
+                        MessageBox.Show("Banken fehlerfrei geschrieben.", Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    End If
                 Case Is = "FREISTELLUNG"
                     daGLFREISTELLUNG.ContinueUpdateOnError = True
                     daGLFREISTELLUNG.Update(dtGLFREISTELLUNG)
-                    MessageBox.Show("Freistellungen fehlerfrei geschrieben.", Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    If dtGLFREISTELLUNG.HasErrors Then
+                        MessageBox.Show("Freistellungen nicht fehlerfrei geschrieben.", Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Else
+                        MessageBox.Show("Freistellungen fehlerfrei geschrieben.", Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    End If
             End Select
         Catch ex As Exception
             Dim myStackTrace As New StackTrace()
