@@ -166,13 +166,15 @@ Partial Public Class GLKUNDENKUERZEL
       trans = cnnPGMDBIBS.BeginTransaction
       daGLEINSTELL.InsertCommand.Transaction = trans
       daGLEINSTELL.UpdateCommand.Transaction = trans
-      ' The log is written before Update, while the rows are still Added or Modified; Update
-      ' accepts the changes once they are saved.
+      ' The log is written before Update, while the rows are still Added or Modified; the changes
+      ' are accepted only after the commit.
       SchreibeGLTABCHANGE(0, GLDLLVar.Benutzer, Me.Name, "KUNDENKUERZEL", drKundenKuerzel, trans)
       SchreibeGLTABCHANGE(0, GLDLLVar.Benutzer, Me.Name, "VERFLIZKUERZEL", drVERFLIZKuerzel, trans)
+      daGLEINSTELL.AcceptChangesDuringUpdate = False
       daGLEINSTELL.Update(dtGLEINSTELL)
 
       trans.Commit()
+      dtGLEINSTELL.AcceptChanges()
 
       ' The session values change only after a successful commit; on failure they keep their old
       ' values.
