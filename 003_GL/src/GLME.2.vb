@@ -330,6 +330,7 @@ Partial Public Class GLME
 
             ucboGRUND_ME_Text.DisplayMember = "TEXT"
             ucboGRUND_ME_Text.ValueMember = "ME"
+            Return True
 
         Catch ex As Exception
             Dim fMeldung As New Fehlermeldung(New StackTrace, ex, False, "")
@@ -358,6 +359,7 @@ Partial Public Class GLME
 
             dtGLMEZO = New DataTable
             daZO.Fill(dtGLMEZO)
+            Return True
 
         Catch ex As Exception
             Dim fMeldung As New Fehlermeldung(New StackTrace, ex, False, "")
