@@ -263,7 +263,7 @@ Partial Public Class GLME
             ' A category is required only for base units, and a base unit only for synonyms,
             ' matching the fields Einstellen_ART enables.
             If iBSStr(uosArt.Value) = "G" Then
-                If ucboKATEGORIE.Value Is Nothing Then
+                If ucboKATEGORIE.Value Is Nothing OrElse IsDBNull(ucboKATEGORIE.Value) Then
                     MessageBox.Show("Bitte Kategorie auswählen.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     ucboKATEGORIE.Focus()
                     Return False
