@@ -204,10 +204,11 @@ Partial Public Class GLME
 			uneKZ_ME.Select()
 			
 			' Handlers react to user input only from here on. If an earlier step throws, the
-			' flag stays True.
+			' handler below clears the flag.
 			KeineEvents = False
 			
 		Catch Ex As Exception
+			KeineEvents = False
 			Dim st As New StackTrace()
 			Dim e As New Fehlermeldung(st, Ex, False, "")
 			
@@ -483,6 +484,9 @@ Partial Public Class GLME
 		Catch Ex As Exception
 			Dim st As New StackTrace()
 			Dim e As New Fehlermeldung(st, Ex, False, "")
+			If transPGM IsNot Nothing AndAlso transPGM.Connection IsNot Nothing Then
+				transPGM.Rollback()
+			End If
 		Finally
 			Me.Cursor = Cursors.Default
 		End Try
