@@ -119,7 +119,7 @@ Partial Public Class GLME
 
             Else
                 ' Gleicher Zeilen-Index
-                icounter = udgAnzeige.ActiveRow.Index + 1
+                icounter = udgAnzeige.ActiveRow.Index
             End If
             ' Ebene 1
             iBSEbene = 1
