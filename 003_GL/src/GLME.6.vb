@@ -266,9 +266,10 @@ Partial Public Class GLME
                 Dim dv1 As DataView = DirectCast(udgAnzeige.DataSource, DataView)
 
                 Dim iBSFiltersave As String = iBSStr(dv1.RowFilter)
+                dv1.RowFilter = ""
                 Dim iBSuTextEditor As CYLARIA.ENTW.iBS.iBSuTextEditor = DirectCast(sender, CYLARIA.ENTW.iBS.iBSuTextEditor)
 
-                ' Only the rows that pass the grid view's current RowFilter are compared.
+                ' All rows of the grid view are compared; its RowFilter is set aside meanwhile.
                 For i = 0 To dv1.Count - 1 Step 1
                     Dim drv1 As DataRowView = dv1.Item(i)
                     ' Both sides are trimmed, so " KG" and "KG" count as the same unit.
@@ -279,9 +280,11 @@ Partial Public Class GLME
                         ' enter a different unit before leaving.
                         iBSuTextEditor.Text = ""
                         e.Cancel = True
+                        dv1.RowFilter = iBSFiltersave
                         Exit Sub
                     End If
                 Next
+                dv1.RowFilter = iBSFiltersave
 
             End If
 
