@@ -643,7 +643,7 @@ Partial Public Class GLMEZO
     ''' Writes the forward rule from the upper input line and the reverse rule from the lower one,
     ''' then sends both in one Update under transPGM. Only iBSVariante 2 (new) and 3 (change) write;
     ''' any other value returns with ue_rcode untouched. ue_rcode becomes -999 on a duplicate and -1
-    ''' on any other ODBC error.
+    ''' on any other error.
     ''' </summary>
     Private Sub Schreibe_GLMEZO(ByRef ue_rcode As Integer)
         Try
@@ -748,6 +748,7 @@ Partial Public Class GLMEZO
                 End Try
             Loop Until boFertig = True
         Catch ex As Exception
+            ue_rcode = -1
             Dim MyStack As New StackTrace()
             Dim MyFehlermeldung As New Fehlermeldung(MyStack, ex, False, "")
         End Try
