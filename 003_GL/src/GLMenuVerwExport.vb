@@ -99,6 +99,9 @@ Partial Public Class GLMenuVerwExport
             If Not daADMEN Is Nothing Then
                 daADMEN.Dispose()
             End If
+            If Not daADPG Is Nothing Then
+                daADPG.Dispose()
+            End If
             If Not cmdSpeicher Is Nothing Then
                 cmdSpeicher.Dispose()
             End If
