@@ -159,6 +159,8 @@ Partial Public Class GLMenuVerwKopieren
 
         Dim cmdDBIBS As Odbc.OdbcCommand = Nothing
         Dim ue_dsADMEN As New DataSet
+        Dim bErsetzen As Boolean = False
+        Dim trDBIBS As Odbc.OdbcTransaction = Nothing
 
         Try
 
@@ -172,23 +174,15 @@ Partial Public Class GLMenuVerwKopieren
             cmdDBIBS.CommandType = CommandType.Text
             cmdDBIBS.Parameters.Add("VERFAHREN", Odbc.OdbcType.Char).Value = EinVERFAHREN
             cmdDBIBS.Parameters.Add("NAME", Odbc.OdbcType.Char).Value = uteNAME.Text.TrimEnd
-            ' The existing menu is deleted here, before the new rows are built and written.
+            ' An existing menu is deleted only when the new rows are saved, in one transaction with them.
             If GLModule.iBSInt(cmdDBIBS.ExecuteScalar) > 0 Then
                 ' Meldung für die Anwwender
 
                 If MessageBox.Show("Das Menü ist bereits vorhanden. Soll es ersetzt werden?", Me.Text, _
                                    MessageBoxButtons.YesNo, MessageBoxIcon.Question, _
                                    MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
-                    ' vorhandenes Menü löschen
-                    cmdDBIBS.Dispose()
-                    cmdDBIBS = New Odbc.OdbcCommand
-                    cmdDBIBS.Connection = cnnDBIBS
-                    cmdDBIBS.CommandText = "DELETE FROM ADMEN WHERE VERFAHREN = ? " & _
-                                           "  AND NAME = ?"
-                    cmdDBIBS.CommandType = CommandType.Text
-                    cmdDBIBS.Parameters.Add("VERFAHREN", Odbc.OdbcType.Char).Value = EinVERFAHREN
-                    cmdDBIBS.Parameters.Add("NAME", Odbc.OdbcType.Char).Value = uteNAME.Text.TrimEnd
-                    cmdDBIBS.ExecuteNonQuery()
+                    ' vorhandenes Menü beim Speichern löschen
+                    bErsetzen = True
                 Else
                     ' The user declined to replace the menu. The caller then reports that the menu
                     ' was not created and returns Cancel.
@@ -221,6 +215,7 @@ Partial Public Class GLMenuVerwKopieren
                     If Not dsDATEI.Tables.Contains("ADMEN") Then
                         ' keine Verfahrenszeile in der Datei vorhanden
                         MessageBox.Show("Die Datei enthält kein Menü", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Return False
                     Else
                         ue_dsADMEN.Tables.Add(dsDATEI.Tables("ADMEN").Copy)
                         If dsDATEI.Tables.Contains("ADPG") Then
@@ -269,21 +264,39 @@ Partial Public Class GLMenuVerwKopieren
             ' ----------------------------------------------------------------
             If (GLModule.iBSStr(uosDATEI_ADPG.Value) = "NEU" OrElse GLModule.iBSStr(uosDATEI_ADPG.Value) = "UPD") AndAlso _
                 ue_dsADMEN.Tables.Contains("ADPG") Then
-                KopiereADPG(ue_dsADMEN)
+                If Not KopiereADPG(ue_dsADMEN) Then Return False
             End If
 
             ' --------------------------------------------------------------------
             '   ADMEN speichern
             ' --------------------------------------------------------------------
+            trDBIBS = cnnDBIBS.BeginTransaction
+            If bErsetzen Then
+                ' vorhandenes Menü löschen
+                cmdDBIBS.Dispose()
+                cmdDBIBS = New Odbc.OdbcCommand
+                cmdDBIBS.Connection = cnnDBIBS
+                cmdDBIBS.Transaction = trDBIBS
+                cmdDBIBS.CommandText = "DELETE FROM ADMEN WHERE VERFAHREN = ? " & _
+                                       "  AND NAME = ?"
+                cmdDBIBS.CommandType = CommandType.Text
+                cmdDBIBS.Parameters.Add("VERFAHREN", Odbc.OdbcType.Char).Value = EinVERFAHREN
+                cmdDBIBS.Parameters.Add("NAME", Odbc.OdbcType.Char).Value = uteNAME.Text.TrimEnd
+                cmdDBIBS.ExecuteNonQuery()
+            End If
+            daADMEN.InsertCommand.Transaction = trDBIBS
             daADMEN.Update(dtADMEN)
+            trDBIBS.Commit()
 
             Kopieren = True
 
         Catch ex As Exception
             Dim neuerfehler As New Fehlermeldung(New StackTrace, ex, False, "")
             Kopieren = False
+            If trDBIBS IsNot Nothing AndAlso trDBIBS.Connection IsNot Nothing Then trDBIBS.Rollback()
 
         Finally
+            If trDBIBS IsNot Nothing Then trDBIBS.Dispose()
             ue_dsADMEN.Dispose()
             If cmdDBIBS IsNot Nothing Then cmdDBIBS.Dispose()
         End Try
