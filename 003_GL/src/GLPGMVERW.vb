@@ -43,7 +43,7 @@ Partial Public Class GLPGMVERW
                 Return True
             End If
             If keyData = Keys.F8 Then
-                If ugDaten.ActiveCell.IsInEditMode Then
+                If Not ugDaten.ActiveCell Is Nothing AndAlso ugDaten.ActiveCell.IsInEditMode Then
                     ugDaten.PerformAction(UltraGridAction.ExitEditMode)
                     ' Datenfehler is set by BeforeRowUpdate when it cancels the save. Checking it
                     ' after each step keeps the cursor on the faulty row instead of moving it to
@@ -164,6 +164,7 @@ Partial Public Class GLPGMVERW
                     rowADPG("XBATCH") = DBIstTF(rowADPG("BATCH"), False)
                 End If
             Next
+            dtADPG.AcceptChanges()
         Catch ex As Exception
             Dim st As New StackTrace
             Dim fm As New Fehlermeldung(st, ex, False, "")
@@ -529,6 +530,9 @@ Partial Public Class GLPGMVERW
                     Catch ex As Exception
                         MessageBox.Show("Fehler beim Löschen ! [" & ex.Message & "]", Me.Text, MessageBoxButtons.OK)
                         transPGM.Rollback()
+                        For Each rowFehler As DataRow In dtADPG.Select("", "", DataViewRowState.Deleted)
+                            rowFehler.RejectChanges()
+                        Next
                     End Try
                     ' Example with rows 0 to 4: deleting row 4 leaves a count of 4, which equals
                     ' rowIndex, so row 3 is activated. Deleting row 2 activates the row that has
