@@ -165,6 +165,8 @@ Partial Public Class GLPLZSuchen
 
         Catch ex As Exception
             Dim objFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            DialogResult = DialogResult.OK
+            Me.Close()
         Finally
             Cursor = System.Windows.Forms.Cursors.Default
         End Try
