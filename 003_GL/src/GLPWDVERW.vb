@@ -84,10 +84,12 @@ Partial Public Class GLPWDVERW
 
       Catch ex As Exception
         ' If the history table cannot be read, a CHECK call counts as passed and no dialog is
-        ' shown.
+        ' shown. Otherwise the error is reported and the password can still be changed.
         If EinAufrufart = "CHECK" Then
           RueckRCode = "OK"
           Return False
+        Else
+          Dim neuFehler As New Fehlermeldung(New StackTrace, ex, False, "")
         End If
       End Try
 
@@ -185,7 +187,7 @@ Partial Public Class GLPWDVERW
         daADPWDHIST.Update(dtADPWDHIST)
 
       Catch ex As Exception
-        'nicht protokolliert
+        Dim neuFehler As New Fehlermeldung(New StackTrace, ex, False, "")
       End Try
 
       MessageBox.Show("Passwort wurde erfolgreich geändert.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
