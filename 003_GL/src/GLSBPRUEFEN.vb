@@ -409,6 +409,9 @@ Partial Public Class GLSBPRUEFEN
 
     Catch ex As Exception
       Dim Fehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex)
+      Me.DialogResult = DialogResult.Cancel
+      Me.Close()
+      If Not Me.Modal Then Me.Dispose()
     Finally
       Cursor = Cursors.Default
     End Try
@@ -448,6 +451,11 @@ Partial Public Class GLSBPRUEFEN
     '--------------------------------------------------------------------------------
     'Zweck   : Schließen des Formulars auch wenn die Daten nicht OK ist.
     '--------------------------------------------------------------------------------
+    If KeineFehler Then
+      Me.RausResult = enumResult.OK
+    Else
+      Me.RausResult = enumResult.Fehler
+    End If
     Me.DialogResult = DialogResult.OK
     Me.Close()
   End Sub
