@@ -254,7 +254,7 @@ Partial Public Class GLSDSADRESSEN
 	End Sub
 
 
-	Private Sub uteSuchen_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub uteSuchen_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uteSuchen.TextChanged
 		Try
 			Dim strRowFilter As String = ""
 			Dim sarray As String()
