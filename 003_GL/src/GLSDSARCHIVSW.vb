@@ -218,14 +218,17 @@ Partial Public Class GLSDSARCHIVSW
             For Each dr As DataRow In dtAnzeige.Rows
                 If iBSInt(dr("NR_KOMMENTAR")) > 0 OrElse
                     iBSInt(dr("NR_SCHLAGWORT")) > 0 Then
-                    If dr("DATAROW") IsNot DBNull.Value Then
+                    If dr("DATAROW") IsNot DBNull.Value AndAlso
+                        CType(dr("DATAROW"), DataRow).RowState <> DataRowState.Detached Then
                         drGLARCHIVSW = dr("DATAROW")
+                        If drGLARCHIVSW.RowState = DataRowState.Deleted Then drGLARCHIVSW.RejectChanges()
                     Else
                         ' A new row takes LFDNR and BEZ from the attribute row.
                         drGLARCHIVSW = dtGLARCHIVSW.NewRow()
                         drGLARCHIVSW("LFDNR") = CType(dr("LFDNR"), Integer)
                         drGLARCHIVSW("BEZ") = dr("BEZ").ToString
                         dtGLARCHIVSW.Rows.Add(drGLARCHIVSW)
+                        dr("DATAROW") = drGLARCHIVSW
                     End If
                     If iBSInt(dr("NR_KOMMENTAR")) > 0 Then
                         drGLARCHIVSW("NR_KOMMENTAR") = CType(dr("NR_KOMMENTAR"), Integer)
@@ -239,7 +242,8 @@ Partial Public Class GLSDSARCHIVSW
                     End If
                 ElseIf dr("DATAROW") IsNot DBNull.Value Then
                     drGLARCHIVSW = dr("DATAROW")
-                    drGLARCHIVSW.Delete()
+                    If drGLARCHIVSW.RowState <> DataRowState.Deleted AndAlso
+                        drGLARCHIVSW.RowState <> DataRowState.Detached Then drGLARCHIVSW.Delete()
                 End If
             Next
             ' Sends all inserts, updates and deletes in one call. If it throws, the reload is
