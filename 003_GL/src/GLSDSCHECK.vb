@@ -125,11 +125,13 @@ Partial Public Class GLSDSCHECK
             dtALLZUSR.Rows(0).Delete()
             daALLZUSR.Update(dtALLZUSR)
 
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
+
         Catch ex As Exception
             Dim objCError As New Fehlermeldung(New StackTrace, ex, False, "")
+            Me.DialogResult = System.Windows.Forms.DialogResult.Abort
         End Try
 
-        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 End Class
