@@ -664,6 +664,10 @@ Partial Public Class GLSDSDIVERS
 
         Catch ex As Exception
             Dim objFehler As New Fehlermeldung(New StackTrace, ex)
+        Finally
+            dt.Dispose()
+            If da IsNot Nothing Then da.Dispose()
+            If cmd IsNot Nothing Then cmd.Dispose()
         End Try
     End Sub
 
@@ -931,10 +935,13 @@ Partial Public Class GLSDSDIVERS
 
     Private Sub tsmiFilter01Cell_Click(sender As Object, e As EventArgs) Handles tsmiFilter01Cell.Click
         Try
-            ' All band 0 filters are removed first, so only one equality filter on the clicked
-            ' value is active at a time.
+            ' All filters of band 0 and of the filtered band are removed first, so only one
+            ' equality filter on the clicked value is active at a time.
+            Dim fBand As UltraGridBand = ugZuordnung.DisplayLayout.Bands(0)
+            If Not fBand.Columns.Exists(ugZuordnung.ActiveCell.Column.Key) Then fBand = ugZuordnung.ActiveCell.Band
             ugZuordnung.DisplayLayout.Bands(0).ColumnFilters.ClearAllFilters()
-            ugZuordnung.DisplayLayout.Bands(0).ColumnFilters(ugZuordnung.ActiveCell.Column.Key).FilterConditions.Add(FilterComparisionOperator.Equals, ugZuordnung.ActiveCell.Value.ToString)
+            fBand.ColumnFilters.ClearAllFilters()
+            fBand.ColumnFilters(ugZuordnung.ActiveCell.Column.Key).FilterConditions.Add(FilterComparisionOperator.Equals, ugZuordnung.ActiveCell.Value.ToString)
 
         Catch ex As Exception
             Dim objFehler As New Fehlermeldung(New StackTrace, ex)
@@ -998,9 +1005,9 @@ Partial Public Class GLSDSDIVERS
                     Me.Text & " (" & SDSIdent_Archiv & ")")
 
             ElseIf e.Cell.Column.Key.ToUpper = "XANZ_VERWEISE" Then
-                If e.Cell.Row.Cells("ORNOGR_API_SDS_IDENT_OHNE_I").Value.ToString.StartsWith("IBS-BV-") Then
+                If e.Cell.Row.Cells("ORNOGR_API_SDS_IDENT_OHNE_I").Value.ToString.StartsWith("IBS-BV-") AndAlso MitBV_BUERG Then
                     SuchenBV_BUERG(e.Cell.Row.Cells("ORNOGR_API_SDS_IDENT_OHNE_I").Value.ToString)
-                ElseIf e.Cell.Row.Cells("ORNOGR_API_SDS_IDENT_OHNE_I").Value.ToString.StartsWith("IBS-RNG-") Then
+                ElseIf e.Cell.Row.Cells("ORNOGR_API_SDS_IDENT_OHNE_I").Value.ToString.StartsWith("IBS-RNG-") AndAlso MitFIRECHBU Then
                     SuchenRNG(e.Cell.Row.Cells("ORNOGR_API_SDS_IDENT_OHNE_I").Value.ToString)
                 End If
             End If
