@@ -51,14 +51,14 @@ Partial Public Class GLSONDERBELEGBISHER
     End Sub
 
     ''' <summary>
-    ''' Returns False only when LeseDaten lets an exception escape.
+    ''' Returns False when LeseDaten fails to read the data or lets an exception escape.
     ''' </summary>
     Private Function InitPGM() As Boolean
         Try
             ' lesen der Daten und füllen des Grid
             LeseDaten()
 
-            InitPGM = True
+            InitPGM = LeseDatenOK
         Catch ex As Exception
             Dim myStackTrace As New StackTrace()
             Dim myfehlermeldung As New Fehlermeldung(myStackTrace, ex, False)
@@ -73,6 +73,7 @@ Partial Public Class GLSONDERBELEGBISHER
 
         Try
             Me.Cursor = Cursors.WaitCursor
+            LeseDatenOK = False
             ' Lets the wait cursor appear before the query blocks the UI thread.
             Application.DoEvents()
 
@@ -115,6 +116,7 @@ Partial Public Class GLSONDERBELEGBISHER
                 ' row in that order.
                 ugBisher.Rows(ugBisher.Rows.Count - 1).Activated = True
             End If
+            LeseDatenOK = True
 
         Catch ex As Exception
             Dim myStackTrace As New StackTrace()
@@ -179,6 +181,7 @@ Partial Public Class GLSONDERBELEGBISHER
     End Function
 
     Private NurAnzeigen As Boolean = False
+    Private LeseDatenOK As Boolean = False
 
     Private cnnPGMDBIBS As New Odbc.OdbcConnection
     Private KeineEvents As Boolean = True
@@ -441,6 +444,8 @@ Partial Public Class GLSONDERBELEGBISHER
         Catch ex As Exception
             Dim myStackTrace As New StackTrace()
             Dim myfehlermeldung As New Fehlermeldung(myStackTrace, ex, False)
+        Finally
+            If Not (oSonderBeleg Is Nothing) Then oSonderBeleg.Dispose()
         End Try
     End Sub
 
