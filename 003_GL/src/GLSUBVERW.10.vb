@@ -82,8 +82,12 @@ Partial Public Class GLSUBVERW
 
             x = New XLS_Aufrufe(Me.XLSPfad, Me.SEQPfad, lb_Winword97)
             x.Dispose()
+            Return True
 
         Catch ex As Exception
+            If Not sw Is Nothing Then
+                sw.Close()
+            End If
             Dim st As StackTrace = New StackTrace()
             Dim FM As Fehlermeldung
             FM = New Fehlermeldung(st, ex)
