@@ -37,7 +37,7 @@ Partial Public Class GLSUBVERW
             With e.Layout
                 .EmptyRowSettings.ShowEmptyRows = True
                 ' Scrolling stops once the last row is in view, so no blank space follows it.
-                .ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToLastItem
+                .ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
                 .UseFixedHeaders = True
                 .AutoFitStyle = Infragistics.Win.UltraWinGrid.AutoFitStyle.None
 
