@@ -216,9 +216,6 @@ Partial Public Class GLSUBVERW
         e.Layout.Bands(0).Columns("GUELTIG_BIS").Header.VisiblePosition = iNr
         iNr = iNr + 1
 
-        e.Layout.Bands(0).Columns("ART").Header.VisiblePosition = iNr
-        iNr = iNr + 1
-
         e.Layout.Bands(0).Columns("FIN_NR").Header.VisiblePosition = iNr
         iNr = iNr + 1
 
