@@ -294,8 +294,6 @@ Partial Public Class GLSUBVERW
                 i += 1
                 .Columns("GUELTIG_BIS").Header.VisiblePosition = i
                 i += 1
-                .Columns("ART").Header.VisiblePosition = i
-                i += 1
                 .Columns("KTEXT").Header.VisiblePosition = i
                 i += 1
                 .Columns("DAT_WIEDERVORLAGE").Header.VisiblePosition = i
