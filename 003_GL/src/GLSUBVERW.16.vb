@@ -61,7 +61,7 @@ Partial Public Class GLSUBVERW
                 e.Row.Cells("XIDENT_ARCHIV").Value = "ja"
 
             ElseIf GLDLLVar.Archivsystem = enumArchivsystem.Starke AndAlso iBSStr(e.Row.Cells("IDENT_ARCHIV").Value).StartsWith("IBS") Then
-                e.Row.Cells("IDENT_ARCHIV").Value = DBNull.Value
+                e.Row.Cells("XIDENT_ARCHIV").Value = DBNull.Value
 
             Else
                 e.Row.Cells("XIDENT_ARCHIV").Value = DBNull.Value

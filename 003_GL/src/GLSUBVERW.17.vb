@@ -171,7 +171,7 @@ Partial Public Class GLSUBVERW
                 ElseIf iBSVariable.GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.Starke AndAlso Not iBSStr(e.Row.Cells("IDENT_ARCHIV").Value).StartsWith("IBS") Then
                     e.Row.Cells("XIDENT_ARCHIV").Value = "ja"
                 ElseIf iBSVariable.GLDLLVar.Archivsystem = iBSVariable.enumArchivsystem.Starke AndAlso iBSStr(e.Row.Cells("IDENT_ARCHIV").Value).StartsWith("IBS") Then
-                    e.Row.Cells("IDENT_ARCHIV").Value = DBNull.Value
+                    e.Row.Cells("XIDENT_ARCHIV").Value = DBNull.Value
                 Else
                     e.Row.Cells("XIDENT_ARCHIV").Value = DBNull.Value
                 End If
