@@ -34,7 +34,7 @@ Partial Public Class GLSUBVERW
         e.Layout.Override.SelectTypeCol = SelectType.None
         e.Layout.Override.SelectTypeRow = SelectType.Single
 
-        iBSuGrid_InitializeFilterRow(ugFS)
+        iBSuGrid_InitializeFilterRow(ugUST1TG)
 
         ' Sorted ascending by validity start, since False means not descending.
         e.Layout.Bands(0).SortedColumns.Add("GUELTIG_VON", False)
@@ -376,6 +376,9 @@ Partial Public Class GLSUBVERW
             If Not frmLLMDI Is Nothing Then
                 frmLLMDI.Close()
                 frmLLMDI.Dispose()
+            End If
+            If Not frmXLSMDI Is Nothing Then
+                frmXLSMDI.Dispose()
             End If
         End Try
     End Sub
