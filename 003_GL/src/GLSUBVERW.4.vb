@@ -123,7 +123,7 @@ Partial Public Class GLSUBVERW
                 drw.Item("BEZ1") = " ohne Firmenzuordnung"
                 dt.Rows.Add(drw)
             Else
-                dt.Rows(0).Item("BEZ1") = " ohne Firmenzuordnung"
+                dt.DefaultView(0).Row.Item("BEZ1") = " ohne Firmenzuordnung"
             End If
             ' The filter is reset so that the combo lists all companies, not just FIRMA 0.
             dt.DefaultView.RowFilter = ""
