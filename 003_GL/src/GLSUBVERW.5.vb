@@ -398,6 +398,13 @@ Partial Public Class GLSUBVERW
         Catch Exp As Exception
             Dim ST As New StackTrace()
             Dim Fehler As New Fehlermeldung(ST, Exp, , )
+        Finally
+            If Not daDB Is Nothing Then
+                daDB.Dispose()
+            End If
+            If Not cmdDB Is Nothing Then
+                cmdDB.Dispose()
+            End If
         End Try
     End Sub
 
