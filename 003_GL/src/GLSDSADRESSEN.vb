@@ -272,7 +272,7 @@ Partial Public Class GLSDSADRESSEN
 				For i As Integer = 0 To sarray.Length - 1
 					' Every word must appear somewhere in XALLES, in any order. Quotes are doubled
 					' so the word stays inside the filter literal.
-					strRowFilter &= " and XALLES like '%" & sarray(i).Replace("'", "''") & "%'"
+					strRowFilter &= " and XALLES like '%" & System.Text.RegularExpressions.Regex.Replace(sarray(i), "[\*%\[\]]", "[$0]").Replace("'", "''") & "%'"
 				Next
 			End If
 

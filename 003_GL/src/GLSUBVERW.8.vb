@@ -11,6 +11,7 @@ Imports sev.DTA
 Imports Infragistics.Win.UltraWinEditors
 Imports Infragistics.Win.UltraWinStatusBar
 Imports System.DirectoryServices.AccountManagement
+Imports System.Text.RegularExpressions
 Partial Public Class GLSUBVERW
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
@@ -392,7 +393,7 @@ Partial Public Class GLSUBVERW
                 For lauf As Integer = 0 To aSearch.Length - 1 Step 1
                     ' Doubling single quotes keeps a word such as O'Neil from ending the string
                     ' literal in the RowFilter expression.
-                    Dim strWort As String = aSearch(lauf).Replace("'", "''")
+                    Dim strWort As String = Regex.Replace(aSearch(lauf).Replace("'", "''"), "[\[\]\*%]", "[$0]")
                     If lauf = 0 Then
                         strFilter = "XALLES like '%" & strWort & "%'"
                     Else

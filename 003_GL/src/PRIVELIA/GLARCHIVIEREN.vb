@@ -1188,7 +1188,7 @@ Partial Public Class GLARCHIVIEREN
                 Dim strSuchBegriff() As String = strSuchStrg.Split(" "c)
 
                 For MyCount As Integer = 0 To strSuchBegriff.Length - 1
-                    strDVR = strDVR & " and XALLES like '%" & strSuchBegriff(MyCount).Replace("'", "''") & "%'"
+                    strDVR = strDVR & " and XALLES like '%" & System.Text.RegularExpressions.Regex.Replace(strSuchBegriff(MyCount), "[\*%\[\]]", "[$0]").Replace("'", "''") & "%'"
                 Next
             End If
             ' Mid from position 6 drops the leading " and ", which is 5 characters. Empty input
