@@ -319,9 +319,9 @@ Partial Public Class GLSUBVERW
                 End If
             End If
 
-            ' The Excel check box takes precedence over both the designer and the preview or PDF
-            ' output.
-            If uchkFSExcel.Checked Then
+            ' On the exemptions tab the Excel check box takes precedence over both the designer and
+            ' the preview or PDF output.
+            If uchkFSExcel.Checked AndAlso utcPGM.ActiveTab.Key.ToUpper = "FSDRUCKEN" Then
                 EndeDruckenXLS_FS(DatName)
             Else
                 If LLDesignerAufrufen Then
