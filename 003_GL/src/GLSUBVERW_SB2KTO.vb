@@ -92,7 +92,7 @@ Partial Public Class GLSUBVERW_SB2KTO
             dtZuordnung.Columns.Add("FIRMA", GetType(Integer))
             dtZuordnung.Columns.Add("KTOA", GetType(String))
             dtZuordnung.Columns.Add("KTO", GetType(Long))
-            ' Holds the state as loaded (1 assigned, 0 not) so btnOK can compare it with the
+            ' Holds the state as loaded or last written (1 assigned, 0 not) so btnOK can compare it with the
             ' edited XAW value.
             dtZuordnung.Columns.Add("ANZAHL_FIPERS_BESCHANBEN", GetType(Integer))
 
@@ -165,9 +165,10 @@ Partial Public Class GLSUBVERW_SB2KTO
             Next
 
         Catch ex As Exception
-            ' Errors are reported but not rethrown, so InitPGM still binds the grid with whatever
-            ' rows were loaded up to that point.
+            ' Errors are reported but not rethrown, so InitPGM still binds the grid, which is left
+            ' empty because partly loaded rows carry no valid state.
             Dim objFehler As New Fehlermeldung(New StackTrace, ex, False, "")
+            dtZuordnung.Rows.Clear()
 
         Finally
             If daTemp IsNot Nothing Then daTemp.Dispose()
@@ -357,6 +358,7 @@ Partial Public Class GLSUBVERW_SB2KTO
                 VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(iBSInt(ugrTemp.Cells("FIRMA").Value), iBSVariable.GLDLLVar.Benutzer, _
                                  Me.Name, "FIPERS_BESCHANBEN", dtFIPERS_BESCHANBEN, Nothing)
                 daFIPERS_BESCHANBEN.Update(dtFIPERS_BESCHANBEN)
+                CType(ugrTemp.ListObject, DataRowView)("ANZAHL_FIPERS_BESCHANBEN") = IIf(iBSBool(ugrTemp.Cells("XAW").Value), 0, 1)
             Next
 
             Me.Close()
