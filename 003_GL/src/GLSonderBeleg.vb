@@ -149,6 +149,7 @@ Partial Public Class GLSonderBeleg
 
                         CMD = New OdbcCommand
                         CMD.Connection = cnnDBIBS
+                        CMD.Transaction = EinTransaction
                         CMD.CommandText = "SELECT VVOR_BEG, LFDJ_END FROM BBFIRMA WHERE FIRMA = ?"
 
                         CMD.CommandType = CommandType.Text
@@ -177,6 +178,7 @@ Partial Public Class GLSonderBeleg
 
                         CMD = New OdbcCommand
                         CMD.Connection = cnnDBIBS
+                        CMD.Transaction = EinTransaction
                         CMD.CommandText = "SELECT BEG_VVJAHR, END_JAHR FROM FIFIRMA WHERE FIRMA = ?"
 
                         CMD.CommandType = CommandType.Text
@@ -195,6 +197,9 @@ Partial Public Class GLSonderBeleg
                             MessageBox.Show("Kein Firmenstammsatz vorhanden!", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Stop)
                             Return False
                         End If
+                    Case Else
+                        MessageBox.Show("Für dieses Verfahren sind keine Sonderbelege möglich!", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        Return False
                 End Select
 
                 ' Manual mode presets the year of LFDJ_END/END_JAHR and ignores the date passed
@@ -226,6 +231,7 @@ Partial Public Class GLSonderBeleg
                     'BELKR aus FISTAMM lesen
                     CMD = New OdbcCommand
                     CMD.Connection = cnnDBIBS
+                    CMD.Transaction = EinTransaction
 
                     CMD.CommandText = "SELECT DATEN FROM FISTAMM WHERE FIRMA = ? " & _
                                                                    "  AND IDENT = 'VWERTE' " & _
@@ -240,6 +246,7 @@ Partial Public Class GLSonderBeleg
 
                     CMD = New OdbcCommand
                     CMD.Connection = cnnDBIBS
+                    CMD.Transaction = EinTransaction
 
                     CMD.CommandText = "SELECT DATEN FROM FISTAMM WHERE FIRMA = ? " & _
                                                                    "  AND IDENT = 'BELKR' " & _
@@ -468,12 +475,18 @@ Partial Public Class GLSonderBeleg
 
             ' The outcome of the insert decides the result. Commit or rollback is left to the
             ' caller that owns EinTransaction.
-            Return SchreibeGLSONDERBELEG()
+            If SchreibeGLSONDERBELEG() = False Then
+                RausBELEG = 0
+                dtGLSONDERBELEG.RejectChanges()
+                Return False
+            End If
+            Return True
 
         Catch ex As Exception
             ' Clears the number on an exception so the caller does not use a number that was never
             ' stored.
             RausBELEG = 0
+            dtGLSONDERBELEG.RejectChanges()
             Dim Fehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             Return False
         End Try
