@@ -157,6 +157,7 @@ Partial Public Class GLTRANSLATE
                 End Try
             Loop Until Antwort = True
         Catch ex As Exception
+            ue_rcode = -1
             Dim neuError As New Fehlermeldung(New StackTrace, ex, False, "")
         End Try
     End Sub
@@ -482,6 +483,7 @@ Partial Public Class GLTRANSLATE
                         If iBSVariante = iBSEnumVariante.Aendern_speichern Then
                             ' The loop runs over the list count but indexes grid rows, so the grid
                             ' must show one row per list entry in the same order.
+                            AktID = AktID.ToLower
                             For zCounter = 0 To dvHIGLTRANSLATE.Count - 1
                                 If udgAnzeige.Rows(zCounter).Cells("ART").Value.ToString = AktArt AndAlso _
                                    udgAnzeige.Rows(zCounter).Cells("PROGRAMM").Value.ToString = AktProgramm AndAlso _
