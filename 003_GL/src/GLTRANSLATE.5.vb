@@ -367,6 +367,7 @@ Partial Public Class GLTRANSLATE
             dTabZeile = dsPGM.Tables("HIGLTRANSLATE").Copy
 
             For Each TabZeileRow In dTabZeile.Rows
+                If TabZeileRow.RowState = DataRowState.Deleted Then Continue For
                 For Each uRow In udgAnzeige.Rows
 
                     If uRow.Cells("ART").Value.ToString = TabZeileRow("ART").ToString AndAlso _
@@ -495,10 +496,10 @@ Partial Public Class GLTRANSLATE
                 udgAnzeige.Rows(intI + 1).Activated = True
             End If
             If (letzteCursorPos2 Is Nothing) = False Then
-                If TypeOf letzteCursorPos2 Is CYLARIA.ENTW.iBS.iBSTextBox Then
+                If TypeOf letzteCursorPos2 Is CYLARIA.ENTW.iBS.iBSuTextEditor Then
                     Dim ibst As CYLARIA.ENTW.iBS.iBSuTextEditor = DirectCast(letzteCursorPos2, CYLARIA.ENTW.iBS.iBSuTextEditor)
                     ibst.Select()
-                ElseIf TypeOf letzteCursorPos2 Is CYLARIA.ENTW.iBS.iBSComboBox Then
+                ElseIf TypeOf letzteCursorPos2 Is CYLARIA.ENTW.iBS.iBSuCombo Then
                     Dim ibsc As CYLARIA.ENTW.iBS.iBSuCombo = DirectCast(letzteCursorPos2, CYLARIA.ENTW.iBS.iBSuCombo)
                     ibsc.Select()
                 End If
