@@ -34,9 +34,10 @@ Partial Public Class GLTRANSLATE
                 Else
                     ' Code page 1252 matches the export, so an exported file can be read back
                     ' without changing its characters.
-                    Dim EXTEinSR As New StreamReader(Datei, System.Text.Encoding.GetEncoding(1252))
-                    dsEin = New DataSet
-                    dsEin.ReadXml(EXTEinSR)
+                    Using EXTEinSR As New StreamReader(Datei, System.Text.Encoding.GetEncoding(1252))
+                        dsEin = New DataSet
+                        dsEin.ReadXml(EXTEinSR)
+                    End Using
                 End If
 
 
@@ -60,10 +61,6 @@ Partial Public Class GLTRANSLATE
                     ' and the rows committed before it stay in the database.
                     For Each rowDT As DataRow In dsEin.Tables(0).Rows
                         'Einfügen
-                        transPGM = cnnPGMDBIBS.BeginTransaction()
-                        ' The insert command has to be bound to the transaction just opened,
-                        ' because every row opens a new one.
-                        daGLTRANSLATE.InsertCommand.Transaction = transPGM
 
                         ' Meldung is only filled in the UF branch, and only the UF error message
                         ' shows it.
@@ -138,6 +135,10 @@ Partial Public Class GLTRANSLATE
                         rowGTE_N.Item("DAT_AEND") = ZeitMarke()
                         dtGLTRANSLATE_EIN.Rows.Add(rowGTE_N)
 
+                        transPGM = cnnPGMDBIBS.BeginTransaction()
+                        ' The insert command has to be bound to the transaction just opened,
+                        ' because every row opens a new one.
+                        daGLTRANSLATE.InsertCommand.Transaction = transPGM
 
                         Try
                             daGLTRANSLATE.Update(dtGLTRANSLATE_EIN)
