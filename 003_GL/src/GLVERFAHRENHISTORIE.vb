@@ -219,6 +219,7 @@ Partial Public Class GLVERFAHRENHISTORIE
             ' Keeps the temp file's folder and base name and only swaps the extension, e.g.
             ' "tmp1A2B.tmp" becomes "tmp1A2B.XLS", so the file association opens it.
             NeuerName = System.IO.Path.GetDirectoryName(tmpDatei) & "\" & System.IO.Path.GetFileNameWithoutExtension(tmpDatei) & ".XLS"
+            System.IO.File.Delete(tmpDatei)
             xlsAusgabe.Export(ugAnzeige, NeuerName)
             Process.Start(NeuerName)
         Catch ex As Exception
