@@ -338,8 +338,9 @@ Partial Public Class ADEREIGNISPROTOKOLL
 
             ' richtigen XLS/XLSX-Filename erstellen
             Dim pFileName As String = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(pFileName)
             ' Same folder and base name as the temp file, but with a new .XLS extension. The file
-            ' created by GetTempFileName remains as it is.
+            ' created by GetTempFileName is deleted.
             pFileName = IO.Path.GetDirectoryName(pFileName) & "\" & IO.Path.GetFileNameWithoutExtension(pFileName) & ".XLS"
 
             ' XLS-Datei exportieren und öffnen

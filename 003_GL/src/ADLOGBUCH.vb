@@ -597,6 +597,7 @@ Partial Public Class ADLOGBUCH
 
             Cursor = Cursors.WaitCursor
             Dim myFileName As String = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(myFileName)
             ' The export uses the temp name's base with .XLS, so the extension decides which
             ' application Process.Start opens.
             myFileName = System.IO.Path.GetDirectoryName(myFileName) & "\" & System.IO.Path.GetFileNameWithoutExtension(myFileName) & ".XLS"

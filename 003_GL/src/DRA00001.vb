@@ -446,6 +446,7 @@ Partial Public Class DRA00001
                 ' Only the unique name of the temporary file is used. The template is written
                 ' under that name with a .LST extension in the temp folder.
                 LLPfadName = My.Computer.FileSystem.GetTempFileName
+                System.IO.File.Delete(LLPfadName)
                 LLPfadName = My.Computer.FileSystem.SpecialDirectories.Temp & "\" & Path.GetFileNameWithoutExtension(LLPfadName) & ".LST"
 
                 ' The template is written with the system ANSI code page and overwrites any

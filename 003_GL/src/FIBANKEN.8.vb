@@ -95,10 +95,11 @@ Partial Public Class FIBANKEN
         Try
             Try
                 Me.Cursor = Cursors.WaitCursor
-                ' GetTempFileName creates an empty .tmp file. The export goes to a second file
+                ' GetTempFileName creates an empty .tmp file, which is deleted again. The export goes to a second file
                 ' with the same base name and the extension .XLS. For example, tmp1A2B.tmp leads
                 ' to tmp1A2B.XLS.
                 Dim strDatei As String = My.Computer.FileSystem.GetTempFileName
+                System.IO.File.Delete(strDatei)
                 strDatei = System.IO.Path.GetDirectoryName(strDatei) & "\" & System.IO.Path.GetFileNameWithoutExtension(strDatei) & ".XLS"
                 Me.xlsAusgabe.Export(ugAnzeige, strDatei)
                 ' The file is opened with whatever program the system associates with .XLS.

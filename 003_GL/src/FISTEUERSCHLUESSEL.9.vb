@@ -86,6 +86,7 @@ Partial Public Class FISTEUERSCHLUESSEL
             Me.Cursor = Cursors.WaitCursor
 
             Dim sXLSDatei As String = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(sXLSDatei)
             ' The temp name is kept but its extension is swapped for .XLS, because Process.Start
             ' opens the file through its shell association. For example, "tmp4F2A.tmp" in the temp
             ' folder becomes "tmp4F2A.XLS" in the same folder.

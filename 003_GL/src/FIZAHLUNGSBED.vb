@@ -1195,6 +1195,7 @@ Partial Public Class FIZAHLUNGSBED
             ' The temp name only supplies a unique stem; the export is written under the same name
             ' with .XLS, and Process.Start opens it with the associated program.
             Dim SpeicherOrt As String = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(SpeicherOrt)
             SpeicherOrt = System.IO.Path.GetDirectoryName(SpeicherOrt) & "\" & System.IO.Path.GetFileNameWithoutExtension(SpeicherOrt) & ".XLS"
             xlsAusgabe.Export(Me.ugAnzeige, SpeicherOrt)
             System.Diagnostics.Process.Start(SpeicherOrt)

@@ -545,10 +545,11 @@ Partial Public Class GLADRESSENFUSSL
 
             ugDaten.DisplayLayout.Bands(0).ColumnFilters.ClearAllFilters()
 
-            ' GetTempFileName creates an empty .tmp file. The workbook is written beside it with
+            ' GetTempFileName creates an empty .tmp file, which is deleted again. The workbook is written beside it with
             ' the same name and an .XLS extension, so tmp1234.tmp becomes tmp1234.XLS in the same
             ' folder.
             strDatei = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(strDatei)
             strDatei = System.IO.Path.GetDirectoryName(strDatei) & "\" & System.IO.Path.GetFileNameWithoutExtension(strDatei) & ".XLS"
             xlsWorkbook.Save(strDatei, Nothing)
             ' This opens the file with whatever program Windows associates with .XLS.

@@ -582,9 +582,10 @@ Partial Public Class GLADRESSENHOEHNESL
             Next
             ugDaten.DisplayLayout.Bands(0).ColumnFilters.ClearAllFilters()
 
-            ' GetTempFileName creates an empty .tmp file. The workbook is saved next to it under
+            ' GetTempFileName creates an empty .tmp file, which is deleted again. The workbook is saved next to it under
             ' the same base name, for example tmp1A2B.tmp becomes tmp1A2B.XLSX.
             Dim strDateiname As String = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(strDateiname)
             strDateiname = System.IO.Path.GetDirectoryName(strDateiname) & "\" & System.IO.Path.GetFileNameWithoutExtension(strDateiname) & ".XLSX"
             workbook.Save(strDateiname)
 

@@ -161,7 +161,8 @@ Partial Public Class GLBGWAKTI
         Try
             Cursor = Cursors.WaitCursor
             Dim Source As String = My.Computer.FileSystem.GetTempFileName
-            ' GetTempFileName creates an empty .tmp file. The export goes to a sibling name with
+            System.IO.File.Delete(Source)
+            ' GetTempFileName creates an empty .tmp file, which is deleted again. The export goes to a sibling name with
             ' .XLS instead, e.g. tmpA1.tmp becomes tmpA1.XLS.
             Source = Path.GetDirectoryName(Source) + "\" + Path.GetFileNameWithoutExtension(Source) + ".XLS"
             xlsAusgabe.Export(ugAnzeige, Source)

@@ -986,6 +986,7 @@ Partial Public Class GLELOMASKEN
 		Try
 			Me.Cursor = Cursors.WaitCursor
 			Dim strFile As String = My.Computer.FileSystem.GetTempFileName
+			System.IO.File.Delete(strFile)
 			' Only the name of the temp file is reused. The export is written to a sibling .XLS
 			' file so Process.Start opens it with the program registered for that extension.
 			strFile = GetDirectoryName(strFile) & "\" & GetFileNameWithoutExtension(strFile) & ".XLS"

@@ -689,6 +689,7 @@ Partial Public Class GLGEWERKE
             MyBook.Worksheets.Item(0).Name = "Gewerke"
 
             ExcelPath = My.Computer.FileSystem.GetTempFileName()
+            System.IO.File.Delete(ExcelPath)
             ' The temp file's name is reused with an .XLS extension in the same folder, and
             ' Process.Start opens it with the program registered for that extension.
             ExcelPath = IO.Path.GetDirectoryName(ExcelPath) & "\" & IO.Path.GetFileNameWithoutExtension(ExcelPath) & ".XLS"

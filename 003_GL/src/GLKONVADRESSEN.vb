@@ -1212,6 +1212,7 @@ Partial Public Class GLKONVADRESSEN
             '--- Datei-Name besorgen und versuchen diese Datei zu löschen
             '--- ist sie noch vorhanden, dann wird diese von Excel reserviert
             strGRIDDEF = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(strGRIDDEF)
             ' Keeps the temp name but swaps the extension. Example: tmpAB12.tmp becomes
             ' tmpAB12.XLS.
             strGRIDDEF = System.IO.Path.GetDirectoryName(strGRIDDEF) & "\" & System.IO.Path.GetFileNameWithoutExtension(strGRIDDEF) & ".XLS"

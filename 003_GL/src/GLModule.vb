@@ -2714,6 +2714,7 @@ Public Module GLModule
 
     Try
       Dim fileName As String = My.Computer.FileSystem.GetTempFileName()
+      System.IO.File.Delete(fileName)
       fileName = System.IO.Path.GetDirectoryName(fileName) & "\" & System.IO.Path.GetFileNameWithoutExtension(fileName) & ".PNG"
 
       Dim g As Graphics = ue_Me.CreateGraphics()

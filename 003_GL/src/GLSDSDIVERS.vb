@@ -966,8 +966,9 @@ Partial Public Class GLSDSDIVERS
             Me.xlsAusgabe.Export(Me.ugZuordnung, currentWorksheet)
 
             ' GetTempFileName creates an empty .tmp file. Only its directory and base name are
-            ' reused, with the extension .XLS, and the .tmp file is left in place.
+            ' reused, with the extension .XLS, and the .tmp file is deleted.
             strZIP_Datei = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(strZIP_Datei)
             strZIP_Datei = IO.Path.GetDirectoryName(strZIP_Datei) & "\" & IO.Path.GetFileNameWithoutExtension(strZIP_Datei) & ".XLS"
 
             currentWorkbook.Save(strZIP_Datei)

@@ -381,6 +381,7 @@ Partial Public Class GLSONDERBELEGBISHER
             xlsAusgabe.Export(ugBisher, wkstArbeitsliste)
 
             tmpfilename = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(tmpfilename)
             ' Keeps the temp folder and base name but swaps the extension, so Process.Start opens
             ' the file with the application registered for XLSExportDateiEndung.
             tmpfilename = Path.GetDirectoryName(tmpfilename) & "\" _

@@ -1016,6 +1016,7 @@ Partial Public Class GLTABCHANGE
             Me.xlsAusgabe.Export(Me.ugDaten, myWS)
 
             Dim myFile As String = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(myFile)
             ' Example: "tmp1A2B.tmp" becomes "tmp1A2B.XLS" in the same temporary folder. The file
             ' is then opened with the program associated with .XLS.
             myFile = IO.Path.GetDirectoryName(myFile) & "\" & IO.Path.GetFileNameWithoutExtension(myFile) & ".XLS"

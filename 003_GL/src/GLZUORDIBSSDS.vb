@@ -886,6 +886,8 @@ Partial Public Class GLZUORDIBSSDS
 
     Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
 
+        Dim transSDS As OdbcTransaction = Nothing
+
         Try
 
             ' Both grids need a real, visible data row. A filter row or a row hidden by the filter
@@ -935,10 +937,19 @@ Partial Public Class GLZUORDIBSSDS
             End If
 
             ' The writes run in this order: the lock in GLADRES, then the link, then the keyword.
-            ' An exception in a later step is only reported, and the earlier writes stay in place.
+            ' An exception in a later step rolls back the earlier writes and is reported.
+            transPGM = cnnPGM.BeginTransaction
+            transSDS = cnnSDS.BeginTransaction
+            daGLADRES.UpdateCommand.Transaction = transPGM
+            daORADGR_API.InsertCommand.Transaction = transSDS
+            daORADKW.InsertCommand.Transaction = transSDS
             daGLADRES.Update(dtGLADRES)
             daORADGR_API.Update(dtORADGR_API)
             daORADKW.Update(dtORADKW)
+            transSDS.Commit()
+            transSDS = Nothing
+            transPGM.Commit()
+            transPGM = Nothing
 
             ' The assigned pair is only hidden rather than reloaded, so both grids keep their
             ' filters and sort order.
@@ -949,6 +960,11 @@ Partial Public Class GLZUORDIBSSDS
 
         Catch ex As Exception
 
+            If transSDS IsNot Nothing Then transSDS.Rollback()
+            If transPGM IsNot Nothing Then transPGM.Rollback()
+            transSDS = Nothing
+            transPGM = Nothing
+            dtGLADRES.RejectChanges()
             Dim myError As New Fehlermeldung(New StackTrace, ex)
 
         End Try
@@ -1198,6 +1214,7 @@ Partial Public Class GLZUORDIBSSDS
             xlsAusgabe.Export(ugListe, sheet1)
 
             FileOutputName = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(FileOutputName)
             ' Keeps the temporary file name but gives it the extension .XLS, so that Process.Start
             ' opens it with the program registered for that type.
             FileOutputName = System.IO.Path.GetDirectoryName(FileOutputName) & "\" & System.IO.Path.GetFileNameWithoutExtension(FileOutputName) & ".XLS"

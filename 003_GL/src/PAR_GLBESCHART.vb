@@ -1171,9 +1171,10 @@ Partial Public Class PAR_GLBESCHART
         ' **** Ausgabe nach Excel
         Try
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
-            ' GetTempFileName creates an empty .tmp file. Only the extension is replaced, for
+            ' GetTempFileName creates an empty .tmp file, which is deleted again. Only the extension is replaced, for
             ' example tmpA1B2.tmp becomes tmpA1B2.XLS in the same folder.
             Dim XlsFile As String = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(XlsFile)
             XlsFile = System.IO.Path.GetDirectoryName(XlsFile) & "\" & System.IO.Path.GetFileNameWithoutExtension(XlsFile) & ".XLS"
             xlsAusgabe.Export(ugAnzeige, XlsFile)
             ' Opens the file with the program associated with .XLS.

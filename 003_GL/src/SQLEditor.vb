@@ -320,6 +320,7 @@ Partial Public Class SQLEditor
 
             'Save Workbook
             Dim strFTempXLS As String = My.Computer.FileSystem.GetTempFileName
+            System.IO.File.Delete(strFTempXLS)
             ' The workbook goes next to the temp file under the same name with .XLS, so
             ' Process.Start opens it with the program registered for .XLS.
             strFTempXLS = System.IO.Path.GetDirectoryName(strFTempXLS) + "\" + System.IO.Path.GetFileNameWithoutExtension(strFTempXLS) + ".XLS"
