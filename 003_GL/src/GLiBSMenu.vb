@@ -694,7 +694,8 @@ Public Module GLiBSMenu
             End If
 
         Catch ex As Exception
-
+            Dim st As New StackTrace()
+            Dim f As New Fehlermeldung(st, ex, False, "")
         Finally
             If res_cnn IsNot Nothing Then
                 If res_cnn.State = ConnectionState.Open Then res_cnn.Close()
@@ -1374,6 +1375,7 @@ Public Module GLiBSMenu
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim f As New Fehlermeldung(st, ex, False, "")
+        Finally
             If fvpgm IsNot Nothing Then
                 fvpgm.Close()
                 fvpgm.Dispose()
