@@ -13,8 +13,8 @@ Public Class HTTP_Request
         ' Neither the request nor the response has exception handling here, so network errors and
         ' invalid XML reach the caller.
         Dim request As HttpWebRequest
-        Dim response As HttpWebResponse
-        Dim reader As StreamReader
+        Dim response As HttpWebResponse = Nothing
+        Dim reader As StreamReader = Nothing
         Dim SteuerNr As String = ""
         Dim cnntxt As String
         Dim strError As String
@@ -81,13 +81,21 @@ Public Class HTTP_Request
         If iBSVariable.GLDLLVar.Proxy IsNot Nothing Then
             request.Proxy = iBSVariable.GLDLLVar.Proxy
         End If
-        response = CType(request.GetResponse, System.Net.HttpWebResponse)
-        reader = New StreamReader(response.GetResponseStream)
-        strError = reader.ReadToEnd
-        ' Bare ampersands in the response would make LoadXml throw, so they are escaped first.
-        strError = strError.Replace("&", "&amp;")
-        xmlDoc = New XmlDocument
-        xmlDoc.LoadXml(strError)
+        Try
+            response = CType(request.GetResponse, System.Net.HttpWebResponse)
+            reader = New StreamReader(response.GetResponseStream)
+            strError = reader.ReadToEnd
+            ' Bare ampersands in the response would make LoadXml throw, so they are escaped first.
+            strError = strError.Replace("&", "&amp;")
+            xmlDoc = New XmlDocument
+            xmlDoc.LoadXml(strError)
+        Finally
+            If response IsNot Nothing Then response.Close()
+            If reader IsNot Nothing Then
+                reader.Close()
+                reader.Dispose()
+            End If
+        End Try
 
         Return xmlDoc
 
