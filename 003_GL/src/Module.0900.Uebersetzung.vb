@@ -111,11 +111,10 @@ Public Module iBSTranslate
             ' Empty or blank texts give "" and are never looked up or recorded.
             If iBSStr(ue_ID).Trim = "" Then Return ""
             If dvGLTRANSLATE Is Nothing Then Return ue_ID
-            ' Builds the lookup key: lower case, ampersand mnemonics removed, single quotes
-            ' doubled for the filter literal, then trimmed. "&Speichern " becomes "speichern".
-            Dim luId As String = ue_ID.ToLower.Replace("&", "")
-            luId = luId.Replace("'", "''")
-            dvGLTRANSLATE.RowFilter = "ART='TEXT' AND ID='" & Trim(luId) & "'"
+            ' Builds the lookup key: lower case, ampersand mnemonics removed, then trimmed. Single
+            ' quotes are doubled only in the filter literal. "&Speichern " becomes "speichern".
+            Dim luId As String = Trim(ue_ID.ToLower.Replace("&", ""))
+            dvGLTRANSLATE.RowFilter = "ART='TEXT' AND ID='" & luId.Replace("'", "''") & "'"
             If dvGLTRANSLATE.Count > 0 Then
                 Return dvGLTRANSLATE(0).Item("WERT").ToString
             ElseIf GLDLLVar.InitUebersetzung Then
@@ -248,7 +247,8 @@ Public Module iBSTranslate
     End Sub
     Public Sub iBSTranslateToolStripItem(ue_ToolStripDropDownItem As ToolStripDropDownItem)
         Try
-            ue_ToolStripDropDownItem.Text = iBSTranslateTEXT(ue_ToolStripDropDownItem.Text)
+            ' The item's own text was already translated by the caller's loop; only its children
+            ' are translated here.
             For Each luMenuItem As ToolStripItem In ue_ToolStripDropDownItem.DropDownItems
                 luMenuItem.Text = iBSTranslateTEXT(luMenuItem.Text)
                 luMenuItem.ToolTipText = iBSTranslateTEXT(luMenuItem.ToolTipText)
