@@ -412,7 +412,7 @@ Partial Public Class GLARCHIVIEREN
             For Each dr As DataRow In dtAdressen.Rows
                 dr("XAW") = False
             Next
-            dt.AcceptChanges()
+            dtAdressen.AcceptChanges()
 
             ' The address grid is bound through this view so the full-text search can filter it
             ' with RowFilter.
