@@ -1073,13 +1073,13 @@ ByVal HWND_SDS As Integer) As Integer
                             ' follows the workstation setting.
                             dtArchiv_Tabelle.Rows.Add(enumSDS_ARCHIV.ZUSATZ, enumTELLERIO_SW.BETRAG_BRUTTO, iBSDbl(dtTable_FIBUCH.Rows(0)("BETRAG_EU")).ToString)
 
-                            SDS_Verschlagwortung(GLDLLVar.SDSHandle, dtTable_FIBUCH.Rows(0)("TEXT2").ToString, dtArchiv_Tabelle, False)
-
-                            ' "V" marks the booking as tagged. This method acts only on a blank
-                            ' KZ2, and Verschlagwortung_FIBUCH_NurAdresse only on blank or "A", so
-                            ' a "V" booking is not processed again by either.
-                            dtTable_FIBUCH.Rows(0)("KZ2") = "V"
-                            daxAdapter.Update(dtTable_FIBUCH)
+                            If SDS_Verschlagwortung(GLDLLVar.SDSHandle, dtTable_FIBUCH.Rows(0)("TEXT2").ToString, dtArchiv_Tabelle, False) Then
+                                ' "V" marks the booking as tagged. This method acts only on a blank
+                                ' KZ2, and Verschlagwortung_FIBUCH_NurAdresse only on blank or "A",
+                                ' so a "V" booking is not processed again by either.
+                                dtTable_FIBUCH.Rows(0)("KZ2") = "V"
+                                daxAdapter.Update(dtTable_FIBUCH)
+                            End If
                         End If
                         Return True
                     End If
