@@ -136,6 +136,7 @@ fehler:
         Dim MAbsender As MailAddress = Nothing
         Dim Anhang As Attachment = Nothing
         Dim lo_ContentDisp As ContentDisposition
+        Dim lb_AsyncGestartet As Boolean = False
 
         Try
 
@@ -266,7 +267,15 @@ fehler:
             Else
                 ' Timeout is not applied to SendAsync, and True below only means the send was
                 ' started; later delivery errors never reach this function or ue_FText.
+                Dim lo_Msg As MailMessage = msg
+                Dim lo_Client As SmtpClient = mailClient
+                AddHandler mailClient.SendCompleted,
+                    Sub(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+                        lo_Msg.Dispose()
+                        lo_Client.Dispose()
+                    End Sub
                 mailClient.SendAsync(msg, "")
+                lb_AsyncGestartet = True
             End If
 
             Return True
@@ -277,9 +286,10 @@ fehler:
             Dim lo_FM As New Fehlermeldung(ST, ex, ue_Silent, "")
             Return False
         Finally
-            ' Only a synchronous send is cleaned up here; after SendAsync the message and its
-            ' attachment files must stay open until the background send is done.
-            If ue_SendeSynchron Then
+            ' A synchronous send, or one whose SendAsync never started, is cleaned up here; after
+            ' SendAsync the message and its attachment files stay open until the background send
+            ' is done and are released in SendCompleted.
+            If ue_SendeSynchron OrElse Not lb_AsyncGestartet Then
                 If Not msg Is Nothing Then
                     For i As Integer = msg.Attachments.Count - 1 To 0 Step -1
                         msg.Attachments(i).Dispose()
