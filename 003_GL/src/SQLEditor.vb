@@ -16,6 +16,8 @@ Partial Public Class SQLEditor
 
     Dim AnzahlTabPages As Integer = 0
 
+    Dim bLaufAktiv As Boolean = False ' true while btnStart_Click is executing statements
+
     Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
 
         ' F5 starts the run like the button and is not passed on to base key handling.
@@ -180,14 +182,18 @@ Partial Public Class SQLEditor
         Try
 
             Dim enu As IEnumerator
+            Dim pages As New System.Collections.Generic.List(Of TabPage)
 
             enu = tabPGM.TabPages.GetEnumerator
             Do While enu.MoveNext
                 Dim page As TabPage = enu.Current
-                page.Controls.Clear()
+                pages.Add(page)
             Loop
 
             Me.tabPGM.TabPages.Clear()
+            For Each page As TabPage In pages
+                page.Dispose()
+            Next
             AnzahlTabPages = 0
 
         Catch ex As Exception
@@ -218,6 +224,11 @@ Partial Public Class SQLEditor
         Dim ug As iBSuGrid = Nothing
 
         Dim Index As Integer = 0
+
+        If bLaufAktiv Then
+            Return
+        End If
+        bLaufAktiv = True
 
         Try
 
@@ -297,6 +308,7 @@ Partial Public Class SQLEditor
         Catch ex As Exception
             Dim fm As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
+            bLaufAktiv = False
             Cursor = Cursors.Default
             Me.rtfSelect.Focus()
         End Try
