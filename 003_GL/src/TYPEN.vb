@@ -128,7 +128,7 @@ Public Class UebersetzeInfragistics
     Public Sub New()
         With Infragistics.Win.UltraWinGrid.Resources.Customizer
             .SetCustomizedString("ColumnChooserAllBandsItem", "Alle Ebenen")
-            .SetCustomizedString("ColumnChooserButtonToolTip", "Alle Filter löschen")
+            .SetCustomizedString("ColumnChooserButtonToolTip", "Feldauswahl öffnen")
             .SetCustomizedString("ColumnChooserDialogCaption", "Feldauswahl")
 
             ' The grid fills [caption], [value] and [count] for group-by rows, and
