@@ -187,8 +187,8 @@ Public Module VerwalteADANMELD
             End Try
             Try
                 Dim myIP As String
-                myIP = System.Net.Dns.GetHostAddresses(My.Computer.Name)(0).ToString
-                Command.Parameters.Add("IPNR", OdbcType.VarChar).Value = Mid(System.Net.Dns.GetHostAddresses(My.Computer.Name)(0).ToString, 1, 15)
+                myIP = Array.Find(System.Net.Dns.GetHostAddresses(My.Computer.Name), Function(a As System.Net.IPAddress) a.AddressFamily = System.Net.Sockets.AddressFamily.InterNetwork).ToString
+                Command.Parameters.Add("IPNR", OdbcType.VarChar).Value = Mid(myIP, 1, 15)
             Catch ex As Exception
                 Command.Parameters.Add("IPNR", OdbcType.VarChar).Value = "fehlt"
             End Try
