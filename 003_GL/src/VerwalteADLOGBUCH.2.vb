@@ -265,16 +265,19 @@ Public Module VerwalteGLTABCHANGE
                               , ByVal ue_TABELLE As String _
                               , ByVal ue_DataTable As DataTable _
                               , ByVal ue_Transaction As Odbc.OdbcTransaction) As Boolean
+        Dim ok As Boolean = True
         Try
             For Each row As DataRow In ue_DataTable.Rows
-                SchreibeGLTABCHANGE(ue_FIRMA, ue_BENUTZER, ue_PROGRAMM, ue_TABELLE, row, ue_Transaction)
+                If Not SchreibeGLTABCHANGE(ue_FIRMA, ue_BENUTZER, ue_PROGRAMM, ue_TABELLE, row, ue_Transaction) Then ok = False
             Next
+            Return ok
         Catch ex As Exception
             Dim sw As New Diagnostics.StackTrace
             '--> 07.09.09
             Dim myFehlertext As String
             myFehlertext = ""
             Dim myFehler As New Fehlermeldung(sw, ex, False, myFehlertext)
+            Return False
         End Try
     End Function
 End Module
