@@ -19,13 +19,16 @@ Public Module VerwalteADLOGBUCH
         Dim Command As OdbcCommand = Nothing
 
         Dim H_LFDNR As Long = 0
+        Dim Transaction As OdbcTransaction = Nothing
 
         Try
             'Vergabe der laufenden Nummer ------------------------------------------------
             Connection = New OdbcConnection(iBSVariable.GLDLLVar.cnnStrgDBIBS)
             Connection.Open()
+            Transaction = Connection.BeginTransaction(IsolationLevel.Serializable)
             Command = New OdbcCommand
             Command.Connection = Connection
+            Command.Transaction = Transaction
             Command.CommandText = "SELECT MAX(LFDNR) FROM ADLOGBUCH"
             Command.CommandType = CommandType.Text
             ' The number is MAX(LFDNR) plus one, read on the same connection just before the
@@ -37,6 +40,7 @@ Public Module VerwalteADLOGBUCH
                 Command.Dispose()
                 Command = New OdbcCommand
                 Command.Connection = Connection
+                Command.Transaction = Transaction
                 Command.CommandText = "INSERT INTO ADLOGBUCH " & _
                                     "(LFDNR," & _
                                     " FIRMA," & _
@@ -89,6 +93,7 @@ Public Module VerwalteADLOGBUCH
                 End If
                 Command.ExecuteNonQuery()
             End If
+            Transaction.Commit()
             SchreibeADLOGBUCH = True
         Catch x As Exception
             SchreibeADLOGBUCH = False
