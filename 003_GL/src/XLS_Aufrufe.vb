@@ -144,8 +144,10 @@ Public Class XLS_Aufrufe
   ''' </remarks>
   Public Function XLS_Kommentare(ue_PfadXLS As String) As String
     Dim _comments As String = ""
+    Dim _xlsNeu As Object = Nothing
     Try
-      XLS = GetObject("", "Excel.Application")
+      _xlsNeu = GetObject("", "Excel.Application")
+      XLS = _xlsNeu
       XLS.Visible = False
       XLS.Application.Workbooks.Open(Filename:=ue_PfadXLS, ReadOnly:=True)
       _comments = XLS.Application.ActiveWorkbook.BuiltinDocumentProperties("Comments").Value
@@ -154,6 +156,13 @@ Public Class XLS_Aufrufe
       XLS_Kommentare = _comments
     Catch ex As Exception
       XLS_Kommentare = ""
+    Finally
+      If _xlsNeu IsNot Nothing Then
+        Try
+          _xlsNeu.Quit()
+        Catch
+        End Try
+      End If
     End Try
 
   End Function
