@@ -44,7 +44,7 @@ Friend Class clsDruckAdrFibuKonten
   ''' EndeDrucken are handled there, so output failures still return True.
   ''' </summary>
   Friend Function Starten(ByVal ue_EinDaten As structEinDaten) As Boolean
-    Dim DrLLAuswahl As New DRLLVorlage
+    Dim DrLLAuswahl As DRLLVorlage = Nothing
     Try
 
 
@@ -82,7 +82,9 @@ Friend Class clsDruckAdrFibuKonten
       Mache_LLdsDRUCK()
       InitDrucken()
 
-      Drucken(ue_EinDaten)
+      If Drucken(ue_EinDaten) = False Then
+        Return False
+      End If
 
       EndeDrucken()
 
@@ -93,6 +95,9 @@ Friend Class clsDruckAdrFibuKonten
       Return False
     Finally
       ' Runs on every exit, including a cancelled dialog, so the connection is always released.
+      If DrLLAuswahl IsNot Nothing Then
+        DrLLAuswahl.Dispose()
+      End If
       If cnnCLS IsNot Nothing Then
         If cnnCLS.State <> ConnectionState.Closed Then
           cnnCLS.Close()
