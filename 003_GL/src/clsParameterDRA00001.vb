@@ -50,6 +50,7 @@ Public Class clsParameterDRA00001
     Public Function Lesen() As Boolean
         Try
             Groesse = True
+            MitSekunden = False
             Linien = True
             Rahmen = True
 
