@@ -101,8 +101,8 @@ Public Module dratenex
             ue_FText = ex.Message
             Return ""
         Finally
-            If reader IsNot Nothing Then reader = Nothing
-            If response IsNot Nothing Then response = Nothing
+            If reader IsNot Nothing Then reader.Close()
+            If response IsNot Nothing Then response.Close()
             If request IsNot Nothing Then request = Nothing
         End Try
 
@@ -174,8 +174,8 @@ Public Module dratenex
             ue_FText = ex.Message
             Return ""
         Finally
-            If reader IsNot Nothing Then reader = Nothing
-            If response IsNot Nothing Then response = Nothing
+            If reader IsNot Nothing Then reader.Close()
+            If response IsNot Nothing Then response.Close()
             If request IsNot Nothing Then request = Nothing
         End Try
 
@@ -277,6 +277,8 @@ Public Module dratenex
         Catch ex As Exception
             ue_FText = ex.Message
             Return Nothing
+        Finally
+            If response IsNot Nothing Then response.Close()
         End Try
 
     End Function
@@ -460,6 +462,7 @@ Public Module dratenex
                     str.Write(byteArray, 0, byteArray.Length)
                     str.Close()
 
+                    response.Close()
                     response = DirectCast(request.GetResponse(), HttpWebResponse)
 
                     If response.StatusCode = Net.HttpStatusCode.Unauthorized Then
@@ -480,6 +483,7 @@ Public Module dratenex
             ue_FText = ex.Message & " [" & address & "]"
             Return False
         Finally
+            If response IsNot Nothing Then response.Close()
             dt.Dispose()
             If da IsNot Nothing Then da.Dispose()
             If cnn IsNot Nothing Then
@@ -632,6 +636,7 @@ Public Module dratenex
                     str.Write(byteArray, 0, byteArray.Length)
                     str.Close()
 
+                    response.Close()
                     response = DirectCast(request.GetResponse(), HttpWebResponse)
 
                     If response.StatusCode = Net.HttpStatusCode.Unauthorized Then
@@ -650,6 +655,7 @@ Public Module dratenex
             ue_FText = ex.Message & " [" & address & "]"
             Return False
         Finally
+            If response IsNot Nothing Then response.Close()
             dt.Dispose()
             If da IsNot Nothing Then da.Dispose()
             If cnn IsNot Nothing Then
@@ -846,6 +852,7 @@ Public Module dratenex
             ue_FText = ex.Message & " [" & address & "]"
             Return False
         Finally
+            If response IsNot Nothing Then response.Close()
             dt.Dispose()
             dtBewegung.Dispose()
             If da IsNot Nothing Then da.Dispose()
@@ -1016,6 +1023,7 @@ Public Module dratenex
             ue_FText = ex.Message & " [" & address & "]"
             Return False
         Finally
+            If response IsNot Nothing Then response.Close()
             dt.Dispose()
             dtBewegung.Dispose()
             If da IsNot Nothing Then da.Dispose()
@@ -1103,6 +1111,8 @@ Public Module dratenex
         Catch ex As Exception
             ue_FText = ex.Message
             Return Nothing
+        Finally
+            If response IsNot Nothing Then response.Close()
         End Try
 
     End Function
@@ -1256,6 +1266,7 @@ Public Module dratenex
             ue_FText = ex.Message & " [" & address & "]"
             Return False
         Finally
+            If response IsNot Nothing Then response.Close()
             dt.Dispose()
             dtGerDratenex.Dispose()
             dt2.Dispose()
@@ -1364,6 +1375,7 @@ Public Module dratenex
             ue_Fehler.FText = ex.Message & " [" & address & "]"
             Return False
         Finally
+            If response IsNot Nothing Then response.Close()
             dt.Dispose()
             dt1.Dispose()
             dt2.Dispose()
@@ -1442,6 +1454,8 @@ Public Module dratenex
         Catch ex As Exception
             ue_FText = ex.Message & " [" & address & "]"
             Return False
+        Finally
+            If response IsNot Nothing Then response.Close()
         End Try
 
     End Function
@@ -1496,7 +1510,6 @@ Public Module dratenex
                 Return True
             End If
 
-            da.Dispose()
             cmd.Dispose()
 
             cmd = New OdbcCommand
@@ -1525,7 +1538,7 @@ Public Module dratenex
 
             address = iBSVariable.GLDLLVar.dratenex_kontrool & "/rest/geraet/" & GLModule.iBSStr(dt.Rows(0)("DRATENEX_ID"))
             request = DirectCast(WebRequest.Create(address), HttpWebRequest)
-            request.Headers.Add("X-Authorization", "Bearer " & token)
+            request.Headers.Add("Authorization", "Bearer " & token)
             request.Method = "PUT"
             request.ContentType = "application/json"
             request.Accept = "application/json"
@@ -1601,6 +1614,9 @@ Public Module dratenex
         Catch ex As Exception
             ue_FText = ex.Message & " [" & address & "]"
             Return False
+        Finally
+            If response IsNot Nothing Then response.Close()
+            If da IsNot Nothing Then da.Dispose()
         End Try
 
     End Function
@@ -1698,6 +1714,7 @@ Public Module dratenex
             ue_FText = ex.Message & " [" & address & "]"
             Return False
         Finally
+            If response IsNot Nothing Then response.Close()
             dt.Dispose()
             If da IsNot Nothing Then da.Dispose()
             If cnn IsNot Nothing Then
@@ -1842,6 +1859,7 @@ Public Module dratenex
             ue_FText = ex.Message & " [" & address & "]"
             Return False
         Finally
+            If response IsNot Nothing Then response.Close()
             dt.Dispose()
             If da IsNot Nothing Then da.Dispose()
             If cnn IsNot Nothing Then
