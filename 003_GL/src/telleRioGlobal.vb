@@ -78,7 +78,7 @@ Public Class telleRioGlobal
             End If
             Return True
         Catch ex As Exception
-            MessageBox.Show("Fehler beim Prüfen von NLS_LANG bei " & Verbindung & "." & vbCrLf & "CommandText=" & myOdbc_CMD.CommandText, "NLS_LANG_ok", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Fehler beim Prüfen von NLS_LANG bei " & Verbindung & "." & vbCrLf & "CommandText=" & If(myOdbc_CMD Is Nothing, "", myOdbc_CMD.CommandText), "NLS_LANG_ok", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Dim sw As New Diagnostics.StackTrace
             '--> 07.09.09
             Dim myFehlertext As String
@@ -90,8 +90,11 @@ Public Class telleRioGlobal
             ' created, are ignored.
             Try
                 If Not myOdbc_CMD Is Nothing Then
-                    myOdbc_CMD.CommandText = "DROP TABLE " & myTMP_TABLENAME
-                    myOdbc_CMD.ExecuteNonQuery()
+                    Try
+                        myOdbc_CMD.CommandText = "DROP TABLE " & myTMP_TABLENAME
+                        myOdbc_CMD.ExecuteNonQuery()
+                    Catch
+                    End Try
                     myOdbc_CNN.Close()
                     myOdbc_CNN.Dispose()
                 End If
