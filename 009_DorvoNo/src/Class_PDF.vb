@@ -152,7 +152,7 @@ Partial Public Class pdf
 #End Region
 
 #Region "CheckPDFBytes"
-    Private Function CheckPDFBytes(ByVal PDF_bytes() As Byte) As Boolean
+    Private Function CheckPDFBytes(ByRef PDF_bytes() As Byte) As Boolean
         On Error Resume Next
 
         Dim TempPushed As Integer = 0
