@@ -16,12 +16,15 @@ Module FileIO
                     Dim FLEN As Long 'gröse der File ermitteln und in Variable schreiben
                     FLEN = FI.Length 'as long und FI. welches das accessor des dekalariten objecktes ist muss mann ebend auslesen und hier kriegen wir dann die länge der datei
                     FS = New IO.FileStream(FilePath, IO.FileMode.Open, IO.FileAccess.Read) 'jetzt eröffnen wir ein New stream und öffnen und zugriff per read
-                    Dim BR As IO.BinaryReader = New IO.BinaryReader(FS) 'wir lesen wie binär
-                    ' A file longer than Integer.MaxValue bytes makes CInt throw, and the Catch
-                    ' then returns Nothing.
-                    RDAT = BR.ReadBytes(CInt(FLEN)) 'jetzt wird gelsen, und hier über readbyte inhalt und lenge und dann jetzt kommen daten in byte-array
-                    BR.Close() 'wieder schliesen
-                    FS.Close() 'wieder schliesen
+                    Try
+                        Dim BR As IO.BinaryReader = New IO.BinaryReader(FS) 'wir lesen wie binär
+                        ' A file longer than Integer.MaxValue bytes makes CInt throw, and the Catch
+                        ' then returns Nothing.
+                        RDAT = BR.ReadBytes(CInt(FLEN)) 'jetzt wird gelsen, und hier über readbyte inhalt und lenge und dann jetzt kommen daten in byte-array
+                        BR.Close() 'wieder schliesen
+                    Finally
+                        FS.Close() 'wieder schliesen
+                    End Try
                     retData = RDAT 'jetzt geben wir die gefundene binäre information der funktion zurück
                 End If
             Catch ex As Exception
@@ -39,9 +42,18 @@ Module FileIO
             Try
                 If Not IO.File.Exists(FilePath) Then
                     Dim fs As IO.FileStream = New IO.FileStream(FilePath, IO.FileMode.Create) 'hier erstellen wir mit streamwriter und als binär und schliesen dann weider
-                    fs.Write(value, 0, value.Length)
-                    fs.Flush()
-                    fs.Close()
+                    Try
+                        fs.Write(value, 0, value.Length)
+                        fs.Flush()
+                    Catch
+                        Try
+                            fs.Close()
+                        Catch
+                        End Try
+                        IO.File.Delete(FilePath)
+                    Finally
+                        fs.Close()
+                    End Try
                 End If
             Catch ex As Exception
             End Try
