@@ -77,14 +77,14 @@ ByVal ifile As Integer, ByVal fname As System.Text.StringBuilder, ByVal fnsize A
         On Error Resume Next
         ' Only WM_DROPFILES is consumed by returning True. Every other message passes on
         ' unchanged.
-        If m.Msg = WM_DROPFILES Then    'Windows Message für Dragdrop? Jupp  
+        If m.Msg = WM_DROPFILES AndAlso m.HWnd = Me.Handle Then    'Windows Message für Dragdrop? Jupp  
             Dim numFiles As Integer
 
             ' Index -1 makes DragQueryFile return the number of dropped files instead of a name.
             numFiles = DragQueryFile(m.WParam, -1, Nothing, 0)
 
             Dim i As Integer
-            For i = 0 To numFiles ' Loop through each file 
+            For i = 0 To numFiles - 1 ' Loop through each file 
                 ' The buffer holds 256 characters including the terminator, so longer names are
                 ' cut.
                 Dim filename As New System.Text.StringBuilder(256)
