@@ -110,6 +110,7 @@ Public Class PDFBookMarks
 
         ' Setting PDFObject again replaces the whole tree, never appends to it.
         TreeView1.Nodes.Clear()
+        Bookmarks = 0
 
         ' When OutlineCount raises, Resume Next carries on inside this block, so the Err.Number
         ' check below is what stops the walk from starting.
@@ -117,8 +118,8 @@ Public Class PDFBookMarks
 
             If Err.Number = 0 Then
 
-                ' This count is only updated when the document has outlines, so PDFBookmarks keeps
-                ' its old value otherwise.
+                ' This count is reset to 0 above, so PDFBookmarks reports 0 when the document has
+                ' no outlines.
                 Bookmarks = PDF.OutlineCount
                 Titulo_Nr = PDF.GetFirstOutline
 
