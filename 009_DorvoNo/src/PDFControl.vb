@@ -179,11 +179,11 @@ Partial Public Class PDFControl
             Me.VScrollBar1.Height = Me.Height
             Me.Panel1.Width = Me.Width - Me.VScrollBar1.Width
         ElseIf ShowXScroll = True And ShowYScroll = False Then
-            Me.VScrollBar1.Visible = True
+            Me.VScrollBar1.Visible = False
             Me.HScrollBar1.Width = Me.Width
             Me.Panel1.Width = Me.Width
         ElseIf ShowXScroll = False And ShowYScroll = False Then
-            Me.VScrollBar1.Visible = True
+            Me.VScrollBar1.Visible = False
             Me.HScrollBar1.Visible = False
             Me.Panel1.Width = Me.Width
         End If
@@ -264,7 +264,7 @@ Partial Public Class PDFControl
 
                 ' A document with no pages is discarded and PDFPath stays empty, so CurrentFile
                 ' reports "" for it.
-                If Me.pdf.Pages > 0 Then
+                If Not Me.pdf Is Nothing AndAlso Me.pdf.Pages > 0 Then
                     PDFPath = value
                 Else
                     pdf = Nothing
@@ -727,7 +727,7 @@ Partial Public Class PDFControl
                 If Me.StartYMove > 0 And Me.StartXMove > 0 And ScrollMoveNumber < 30 Then
                     OldPos = Me.StartYMove - e.Y
                     Me.StartYMove = 0
-                    If OldPos > 3L Or OldPos < 3L Then
+                    If OldPos > 3L Or OldPos < -3L Then
                         PercentageMove = OldPos / Me.Panel1.Height
                         ScrollMoveNumber = Me.VScrollBar1.Value + CInt(Me.VScrollBar1.Maximum * PercentageMove)
                         If ScrollMoveNumber > Me.VScrollBar1.Maximum Then
@@ -1123,19 +1123,22 @@ Partial Public Class PDFControl
     Public Function SaveTo(ByVal NewFileName As String, Optional ByVal Overwrite As Boolean = False, Optional ByVal DoEncryptIfPossibe As Boolean = True) As Boolean Implements iPDFControl.SaveTo
         On Error Resume Next
         Dim tReturn As Boolean = False
+        Dim BackupName As String = ""
         If NewFileName = "" Then
             Return False
         Else
             If InStr(NewFileName, "\") > 0 Then
                 If File.Exists(NewFileName) = True Then
                     If Overwrite = True Then
-                        File.Delete(NewFileName)
+                        BackupName = Path.GetTempFileName()
+                        File.Delete(BackupName)
+                        File.Move(NewFileName, BackupName)
                     Else
                         Return False
                     End If
                 End If
-                ' Any existing file was deleted above, so the file being present after the call is
-                ' taken as success.
+                ' Any existing file was moved aside above, so the file being present after the call
+                ' is taken as success.
                 If Not File.Exists(NewFileName) = True Or Overwrite = True Then
                     tReturn = Me.pdf.SaveTo(NewFileName, Overwrite, DoEncryptIfPossibe)
                     If File.Exists(NewFileName) Then
@@ -1147,6 +1150,13 @@ Partial Public Class PDFControl
 
                         End If
                         tReturn = True
+                    End If
+                End If
+                If BackupName <> "" Then
+                    If File.Exists(NewFileName) Then
+                        File.Delete(BackupName)
+                    Else
+                        File.Move(BackupName, NewFileName)
                     End If
                 End If
             Else
@@ -1334,9 +1344,15 @@ Partial Public Class PDFControl
         End If
         Dim tReturn As Boolean
         ' After a deletion the same page number is drawn again, so the view shows the page that
-        ' followed the deleted one.
+        ' followed the deleted one, or the new last page.
         If Me.pdf.DeletePage(Page) Then
             tReturn = True
+            If Page > Me.pdf.Pages Then
+                Page = Me.pdf.Pages
+            End If
+            If Me.pdf.Pages > 0 Then
+                HScrollBar1.Maximum = Me.pdf.Pages
+            End If
             Me.Current_Page = Page
             Me.pdf.DrawOnControl(Me.Panel1, Page)
             Me.Current_Page = Page
@@ -1774,7 +1790,7 @@ Partial Public Class PDFControl
         On Error Resume Next
         If (DragRect.X > 0 Or DragRect.Y > 0) And DragRect.Width > 0 And DragRect.Height > 0 Then
             If RectExists = True And PDFPath <> "" Then
-                Dim g As Graphics = sender.CreateGraphics
+                Dim g As Graphics = e.Graphics
                 If MouseInRect = False Then
                     g.DrawRectangle(Me.LinePen(0), DragRect.X, DragRect.Y, DragRect.Width, DragRect.Height)
                 Else
@@ -1972,8 +1988,8 @@ Partial Public Class PDFControl
         RTB.Visible = False
         RemoveHandler RTB.RenderPDF, AddressOf Render_PDF
         Me.Panel1.Controls.Remove(RTB)
-        RTB = Nothing
         RTB.Dispose()
+        RTB = Nothing
         Err.Clear()
     End Sub
     ' <summary>
