@@ -721,6 +721,22 @@ Public Class GLScreensTests
     End Sub
 
     <Fact>
+    Public Sub GLBARCODE_verlangt_vor_dem_Designer_die_Firmenwahl()
+        Anmelden()
+        MitAntwort(DialogResult.OK,
+            Sub()
+                Using frm As New GL.GLBARCODE
+                    frm.Show()
+                    Application.DoEvents()
+                    CType(Finde(Of Control)(frm, "uneAnzahl"), Object).Value = 1
+                    ' A right click on OK opens the label designer.
+                    GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Finde(Of Control)(frm, "btnOK"), {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+                End Using
+            End Sub)
+        Assert.Contains("Bitte geben Sie an, ob die Barcodes firmenbezogen oder firmenunabhängig sind.", meldungen)
+    End Sub
+
+    <Fact>
     Public Sub DRA00001BEZEICHNUNG_setzt_die_Bezeichnung_der_Druckdatei_mit_Kennung()
         Anmelden()
         Sql("DELETE FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9901)
