@@ -737,6 +737,26 @@ Public Class GLScreensTests
     End Sub
 
     <Fact>
+    Public Sub SQLEditor_fuehrt_bei_einem_zweiten_Start_waehrend_des_Laufs_nichts_doppelt_aus()
+        Anmelden()
+        Sql("DELETE FROM GLME WHERE ME = ?", "TSQ")
+        Sql("INSERT INTO GLME (FIRMA, ME, TEXT, ART) VALUES (?, ?, ?, ?)", 0, "TSQ", "x", "L")
+        Try
+            Using frm As New GL.SQLEditor
+                frm.Show()
+                Application.DoEvents()
+                Finde(Of RichTextBox)(frm, "rtfSelect").Text = "UPDATE GLME SET TEXT = TEXT || 'x' WHERE ME = 'TSQ'"
+                ' A second click on Start arrives while the first run is busy.
+                frm.BeginInvoke(New Action(Sub() Klick(frm, "btnStart")))
+                Klick(frm, "btnStart")
+            End Using
+            Assert.Equal("xx", CStr(Sql("SELECT TEXT FROM GLME WHERE ME = ?", "TSQ").Rows(0)(0)).Trim())
+        Finally
+            Sql("DELETE FROM GLME WHERE ME = ?", "TSQ")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DRA00001BEZEICHNUNG_setzt_die_Bezeichnung_der_Druckdatei_mit_Kennung()
         Anmelden()
         Sql("DELETE FROM DRKOPF WHERE FIRMA = ? AND VERFAHREN = ? AND SPNR = ?", 1, "KA", 9901)
