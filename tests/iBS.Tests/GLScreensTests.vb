@@ -810,6 +810,47 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    ' GLELOMASKEN (masks of the ELO stand-in's archive): the first of two masks is deleted, then the
+    ' one that takes its place; both are gone and the empty screen shows no mask.
+    <Fact>
+    Public Sub GLELOMASKEN_loescht_zwei_Masken_nacheinander()
+        Anmelden()
+        Dim ablage = Path.Combine(Path.GetTempPath(), "gleloix" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("ELO_IX_STORE", ablage)
+        With GL.iBSVariable.GLDLLVar
+            .ELO_Erweitert = True
+            .ELO_IndexserverURL = "http://localhost:9090/ix-Archiv/ix"
+            .ELO_Benutzer = "IBS"
+            .ELO_Passwort = "ibs"
+        End With
+        Dim archiv = Path.Combine(ablage, Path.GetInvalidFileNameChars().Aggregate(GL.iBSVariable.GLDLLVar.ELO_IndexserverURL, Function(n, c) n.Replace(c, "_"c)))
+        Directory.CreateDirectory(archiv)
+        File.WriteAllText(Path.Combine(archiv, "masks.txt"), "1;Eingangsrechnung;;KTO" & Environment.NewLine)
+        Sql("DELETE FROM GLELOMASKEN")
+        Sql("INSERT INTO GLELOMASKEN (ID, BEZ1, ELO_MASKID) VALUES (?, ?, ?)", "ER1", "Rechnung eins", 1)
+        Sql("INSERT INTO GLELOMASKEN (ID, BEZ1, ELO_MASKID) VALUES (?, ?, ?)", "ER2", "Rechnung zwei", 1)
+        Try
+            MitAntwort(DialogResult.Yes,
+                Sub()
+                    Using frm As New GL.GLELOMASKEN
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim loeschen = Finde(Of ToolStrip)(frm, "toolstripPGM").Items("tsbLoeschen")
+                        For Each id In {"ER1", "ER2"}
+                            Assert.Equal(id, Finde(Of Control)(frm, "uteID").Text.Trim())
+                            loeschen.PerformClick()
+                            Application.DoEvents()
+                        Next
+                        Assert.Equal("", Finde(Of Control)(frm, "uteID").Text)
+                    End Using
+                End Sub)
+            Assert.Equal(0, Sql("SELECT ID FROM GLELOMASKEN").Rows.Count)
+        Finally
+            Environment.SetEnvironmentVariable("ELO_IX_STORE", Nothing)
+            Directory.Delete(ablage, True)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub GLBENUTZERKOPIEREN_legt_den_neuen_Benutzer_mit_Name_Passwort_und_Firmen_an()
         Anmelden()
