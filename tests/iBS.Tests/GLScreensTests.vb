@@ -288,6 +288,71 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    ' GLFIRMA: a new company saved without a legal form or bookkeeping choice is written.
+    <Fact>
+    Public Sub GLFIRMA_speichert_eine_neue_Firma_ohne_Rechtsform()
+        Anmelden()
+        Sql("DELETE FROM GLFIRMA WHERE FIRMA = ?", 97)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLFIRMA
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        CType(Finde(Of Control)(frm, "uneFIRMA"), Object).Value = 97
+                        For Each feld In {({"uteKBEZ", "OHNE"}), ({"uteBEZ1", "Ohne Rechtsform"}), ({"uteSTRASSE", "Weg 3"}), ({"utePLZ", "10115"}), ({"uteORT", "Berlin"})}
+                            Finde(Of Control)(frm, feld(0)).Focus()
+                            Finde(Of Control)(frm, feld(0)).Text = feld(1)
+                            Application.DoEvents()
+                        Next
+                        CType(Finde(Of Control)(frm, "ucboLKZ"), Object).Value = "D"
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Equal(1, Sql("SELECT KBEZ FROM GLFIRMA WHERE FIRMA = ?", 97).Rows.Count)
+        Finally
+            Sql("DELETE FROM GLFIRMA WHERE FIRMA = ?", 97)
+        End Try
+    End Sub
+
+    ' GLFIRMADRUCKEN, as GLFIRMA's print button opens it: the sample company, which has no
+    ' cost-accounting company, goes into the company list.
+    <Fact>
+    Public Sub GLFIRMADRUCKEN_druckt_die_Musterfirma_ohne_Kostenrechnungsfirma()
+        Anmelden()
+        Dim vorlagen = Path.Combine(Path.GetTempPath(), "glfirma" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(vorlagen, "STANDARD"))
+        File.WriteAllText(Path.Combine(vorlagen, "STANDARD", "GLFIRMADRUCKEN.LST"), "UserData=Firmenliste")
+        GL.iBSVariable.GLDLLVar.PfadLLVorlagen = vorlagen
+        Dim firmen As DataTable = Nothing
+        Try
+            Using dialog As New Timer With {.Interval = 300}
+                AddHandler dialog.Tick,
+                    Sub()
+                        Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "DRLLVorlage" AndAlso f.Visible)
+                        If dlg Is Nothing Then Return
+                        CType(Finde(Of Control)(dlg, "uosAusgabeFormat"), Object).Value = "PDF"
+                        Klick(dlg, "btnOK")
+                    End Sub
+                dialog.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        Using frm As New GL.GLFIRMADRUCKEN
+                            frm.Show()
+                            Application.DoEvents()
+                            Finde(Of UltraGrid)(frm, "ugFirma").ContextMenuStrip.Items("tsmiCheck").PerformClick()
+                            Klick(frm, "btnOK")
+                            firmen = CType(frm.GetType().GetField("LLdsDRUCK", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), DataSet).Tables("FIRMA")
+                        End Using
+                    End Sub)
+            End Using
+            Assert.Equal({"1"}, firmen.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("FIRMA"))).ToArray())
+        Finally
+            Directory.Delete(vorlagen, True)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub FISTEUERSCHLUESSEL_listet_die_Steuerschluessel_mit_ihren_Konten()
         Anmelden()
