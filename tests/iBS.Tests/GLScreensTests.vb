@@ -1677,6 +1677,32 @@ Public Class GLScreensTests
         Assert.Equal("37040044 1234567890", String.Join(" ", B03Tests.Abfrage(B03Tests.CnnDBIBS, "SELECT B.BLZ, B.KONTO FROM GLBANKVERB B JOIN GLADRES A ON A.IDENT = B.IDENT WHERE A.NAME1 = ?", "Konto Tab GmbH").Rows.Cast(Of DataRow).SelectMany(Function(r) r.ItemArray).Select(Function(w) CStr(If(IsDBNull(w), "", w)).Trim())))
     End Sub
 
+    ' GLADRESSENEINSTELL, tab "Gruppen und Untergruppen": a group typed into the add row, then
+    ' "zurück" instead of "Speichern", leaves the list as it is stored.
+    <Fact>
+    Public Sub GLADRESSENEINSTELL_verwirft_mit_zurueck_die_getippte_Gruppe()
+        Anmelden()
+        Dim knopf = "", gruppen As String() = Nothing
+        MitAntwort(DialogResult.OK,
+            Sub()
+                Using frm As New GL.GLADRESSENEINSTELL
+                    frm.Show()
+                    Application.DoEvents()
+                    Dim reiter As Object = Finde(Of Control)(frm, "utcPGM")
+                    reiter.Tabs("ADR_GRUPPEN").Active = True
+                    reiter.Tabs("ADR_GRUPPEN").Selected = True
+                    Application.DoEvents()
+                    Dim grid = Finde(Of UltraGrid)(frm, "ugGruppen")
+                    Tippe(grid, grid.Rows.Count, "BEZ", "Testgruppe")
+                    knopf = Finde(Of Button)(frm, "btnEnde").Text
+                    Klick(frm, "btnEnde")
+                    gruppen = grid.Rows.Cast(Of UltraGridRow)().Select(Function(r) Convert.ToString(r.Cells("BEZ").Value)).ToArray()
+                End Using
+            End Sub)
+        Assert.Equal("zurück", knopf)
+        Assert.DoesNotContain("Testgruppe", gruppen)
+    End Sub
+
     ''' <summary>Types text as the keyboard does: each character goes to the control of the window that has the focus, if one has.</summary>
     Private Shared Sub Schreibe(frm As Form, text As String)
         For Each c As Char In text
