@@ -988,6 +988,51 @@ Public Class GLScreensTests
     End Sub
 
     <Fact>
+    Public Sub GLGEWERKE_speichert_nach_dem_Loeschen_eines_Gewerks_ein_neues()
+        Anmelden()
+        Sql("DELETE FROM FIGEW WHERE FIRMA = ? AND KST = ?", 1, 4711)
+        Sql("INSERT INTO FIGEW (FIRMA, KST, NR, BEZ) VALUES (?, ?, ?, ?)", 1, 4711, 12, "Maurerarbeiten")
+        Try
+            MitAntwort(DialogResult.Yes,
+                Sub()
+                    Using frm As New GL.GLGEWERKE
+                        frm.Show()
+                        Application.DoEvents()
+                        CType(Finde(Of Control)(frm, "uchkKST_Null"), Object).Checked = False
+                        CType(Finde(Of Control)(frm, "uneKST"), Object).Value = 4711
+                        Klick(frm, "btnSpeichern")
+                        ' The stored trade is deleted in the grid, a new one typed in its place and saved (F8).
+                        Dim grid = Finde(Of UltraGrid)(frm, "ugGewerke")
+                        KlickeZelle(grid, 0, "XLOE")
+                        Tippe(grid, 0, "NR", "13")
+                        Tippe(grid, 0, "BEZ", "Putzarbeiten")
+                        frm.GetType().GetMethod("ProcessDialogKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {Keys.F8})
+                        Application.DoEvents()
+                    End Using
+                End Sub)
+            Dim gewerke = Sql("SELECT NR, BEZ FROM FIGEW WHERE FIRMA = ? AND KST = ?", 1, 4711)
+            Assert.Equal({"13 Putzarbeiten"}, gewerke.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim() & " " & CStr(r(1)).Trim()).ToArray())
+        Finally
+            Sql("DELETE FROM FIGEW WHERE FIRMA = ? AND KST = ?", 1, 4711)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLEIGENEAUSWSTAMM_oeffnet_zum_Direktaufruf_den_Programmpfad()
+        Anmelden()
+        Using frm As New GL.GLEIGENEAUSWSTAMM
+            frm.Show()
+            Application.DoEvents()
+            ' A new entry: only the program "Direktaufruf" takes a program path.
+            Dim pfad = Finde(Of Control)(frm, "uteAPP_PFAD")
+            Assert.False(pfad.Enabled)
+            CType(Finde(Of Control)(frm, "ucboAPP"), Object).Value = "DIREKT"
+            Application.DoEvents()
+            Assert.True(pfad.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GLMEZO_legt_die_Umrechnung_mit_ihrem_Kehrwert_an()
         Anmelden()
         Sql("DELETE FROM GLMEZO WHERE FIRMA = ? AND (QUELL_ME = ? OR ZIEL_ME = ?)", 0, "TSM", "TSM")
