@@ -185,6 +185,28 @@ Public Class GLScreensTests
     End Sub
 
     <Fact>
+    Public Sub GLADM001_findet_ein_Programm_mit_Stern_in_der_Bezeichnung()
+        Anmelden()
+        Sql("DELETE FROM ADPG WHERE PROGRAMM = ?", "GLTESTPGM")
+        Sql("INSERT INTO ADPG (PROGRAMM, BEZ) VALUES (?, ?)", "GLTESTPGM", "Test*Programm")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLADM001
+                        frm.Show()
+                        Application.DoEvents()
+                        Finde(Of Control)(frm, "txtFilter").Text = "t*p"
+                        Application.DoEvents()
+                        Dim liste = Finde(Of DataGridView)(frm, "dgvPGM")
+                        Assert.Equal({"GLTESTPGM"}, liste.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("PROGRAMM").Value).Trim()).ToArray())
+                    End Using
+                End Sub)
+        Finally
+            Sql("DELETE FROM ADPG WHERE PROGRAMM = ?", "GLTESTPGM")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub GLBENUTZER_legt_einen_Benutzer_mit_Firma_1_an_der_sich_anmeldet()
         Anmelden()
         Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "TESTUSR")
@@ -227,6 +249,36 @@ Public Class GLScreensTests
         Finally
             Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "TESTUSR")
             Sql("DELETE FROM ADFAUSER WHERE BENUTZER = ?", "TESTUSR")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLBENUTZER_speichert_die_Firma_bei_zwei_Verfahren_nur_einmal()
+        Anmelden()
+        Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "TESTUSR")
+        Sql("DELETE FROM ADFAUSER WHERE BENUTZER = ?", "TESTUSR")
+        Sql("INSERT INTO GLPARAM (FIRMA, IDENT, SO_NR, DATEN) VALUES (?, ?, ?, ?)", 0, "VERFAHREN", "BB", "Baubuchhaltung")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLBENUTZER
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        Finde(Of Control)(frm, "uteBENUTZER").Text = "TESTUSR"
+                        Finde(Of Control)(frm, "utePASSWORT").Text = "geheim"
+                        Finde(Of Control)(frm, "uteNAME").Text = "Test Benutzer"
+                        Dim ka = Finde(Of UltraGrid)(frm, "ugZuordnung").Rows.Cast(Of UltraGridRow)().Single(Function(r) CStr(r.Cells("VERFAHREN").Value) = "KA")
+                        ka.ChildBands(0).Rows.Cast(Of UltraGridRow)().Single(Function(r) CInt(r.Cells("FIRMA").Value) = 1).Cells("XZU").Value = True
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.DoesNotContain(meldungen, Function(m) m.StartsWith("Fehler beim Speichern"))
+            Assert.Equal(1, Sql("SELECT FIRMA FROM ADFAUSER WHERE BENUTZER = ? AND VERFAHREN = ?", "TESTUSR", "KA").Rows.Count)
+        Finally
+            Sql("DELETE FROM ADUSER WHERE BENUTZER = ?", "TESTUSR")
+            Sql("DELETE FROM ADFAUSER WHERE BENUTZER = ?", "TESTUSR")
+            Sql("DELETE FROM GLPARAM WHERE FIRMA = ? AND IDENT = ? AND SO_NR = ?", 0, "VERFAHREN", "BB")
         End Try
     End Sub
 
@@ -950,6 +1002,41 @@ Public Class GLScreensTests
         Finally
             For Each tabelle In {"ADUSER", "ADFAUSER"}
                 Sql("DELETE FROM " & tabelle & " WHERE BENUTZER IN (?, ?)", "KOPQ", "KOPZ")
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GLBENUTZERKOPIEREN_kopiert_beim_zweiten_Benutzer_nur_dessen_Einstellungen()
+        Anmelden()
+        For Each tabelle In {"ADUSER", "ADFAUSER", "GLEINSTELL"}
+            Sql("DELETE FROM " & tabelle & " WHERE BENUTZER IN (?, ?, ?, ?)", "KOPQ", "KOPR", "KOPZ", "KOPY")
+        Next
+        For Each quelle In {"KOPQ", "KOPR"}
+            Sql("INSERT INTO ADUSER (BENUTZER, NAME, PASSWORT) VALUES (?, ?, ?)", quelle, "Quelle", "X")
+            Sql("INSERT INTO GLEINSTELL (FIRMA, IDENT, PROGRAMM, BENUTZER) VALUES (?, ?, ?, ?)", 1, "IDENT_" & quelle, "GLTEST", quelle)
+        Next
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.GLBENUTZERKOPIEREN
+                        frm.Show()
+                        Application.DoEvents()
+                        For Each paar In {({"KOPQ", "KOPZ"}), ({"KOPR", "KOPY"})}
+                            Dim quelle = Finde(Of UltraGrid)(frm, "ugBenutzer").Rows.Cast(Of UltraGridRow).Single(Function(r) CStr(r.Cells("BENUTZER").Value) = paar(0))
+                            quelle.Activated = True
+                            quelle.Selected = True
+                            Finde(Of Control)(frm, "uteBENUTZER").Text = paar(1)
+                            Finde(Of Control)(frm, "uteNAME").Text = "Ziel " & paar(1)
+                            Klick(frm, "btnOK")
+                        Next
+                    End Using
+                End Sub)
+            Assert.Equal({"Kopieren fehlerfrei durchgeführt.", "Kopieren fehlerfrei durchgeführt."}, meldungen)
+            Assert.Equal({"IDENT_KOPR"}, Sql("SELECT IDENT FROM GLEINSTELL WHERE BENUTZER = ?", "KOPY").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim()).ToArray())
+        Finally
+            For Each tabelle In {"ADUSER", "ADFAUSER", "GLEINSTELL"}
+                Sql("DELETE FROM " & tabelle & " WHERE BENUTZER IN (?, ?, ?, ?)", "KOPQ", "KOPR", "KOPZ", "KOPY")
             Next
         End Try
     End Sub
