@@ -1659,6 +1659,29 @@ Public Class GLScreensTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GLMenuVerwKopieren_behaelt_das_Menue_das_ersetzt_werden_soll_wenn_keine_Datei_geladen_ist()
+        Anmelden()
+        Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME = ?", "KA", "GLTESTZ")
+        Sql("INSERT INTO ADMEN (VERFAHREN, NAME, ART, TEXT, MEN_STUFE, UMEN_STUFE, LFD_NR) VALUES (?, ?, ?, ?, ?, ?, ?)", "KA", "GLTESTZ", "M", "Stammdaten", 1, 2, 1)
+        Try
+            MitAntwort(DialogResult.Yes,
+                Sub()
+                    Using frm As New GL.GLMenuVerwKopieren With {.EincnnstrgDBIBS = GL.iBSVariable.GLDLLVar.cnnStrgDBIBS, .EinVERFAHREN = "KA"}
+                        frm.Show()
+                        Application.DoEvents()
+                        CType(Finde(Of Control)(frm, "uosWoher"), Object).Value = "DATEI"
+                        Finde(Of Control)(frm, "uteNAME").Text = "GLTESTZ"
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Equal({"Das Menü ist bereits vorhanden. Soll es ersetzt werden?", "Die Datei enthält kein Menü", "Menü wurde nicht angelegt"}, meldungen)
+            Assert.Equal(1, Sql("SELECT TEXT FROM ADMEN WHERE VERFAHREN = ? AND NAME = ?", "KA", "GLTESTZ").Rows.Count)
+        Finally
+            Sql("DELETE FROM ADMEN WHERE VERFAHREN = ? AND NAME = ?", "KA", "GLTESTZ")
+        End Try
+    End Sub
+
     ' GLADRESSENBRIEF from GLADRESSEN's menu (Programme > Serienbriefe und Aufkleber), as the program
     ' starts it from KABPR111: the window opens on the screen; "Neuer Text", a name typed into the text
     ' list's new row, a click into the text editor, the letter typed there, "Text speichern" and "Abbruch"
