@@ -88,6 +88,16 @@ Public Class DorvoNoTests
         Assert.Equal(0, control.SelravioHighestLicenseCount)
     End Sub
 
+    <Fact>
+    Public Sub SaveTo_Overwrite_KeepsTheExistingFileWhenTheSaveFails()
+        Dim control = OpenControl(1)
+        Dim target = Dir & "\kept.pdf"
+        File.WriteAllText(target, "alt")
+
+        Assert.False(control.SaveTo(target, True))
+        Assert.Equal("alt", File.ReadAllText(target))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.Delete(Dir, True)
     End Sub
