@@ -423,6 +423,32 @@ Public Class StartTests
         Sql(CnnKAIBS, "DROP TABLE STARTT_G")
     End Sub
 
+    ' The usual line break after a script's last ';' is no statement: nothing is run for it.
+    <Fact>
+    Public Sub Start_runs_nothing_for_the_line_break_after_a_scripts_last_semicolon()
+        Dim home = Path.Combine(Path.GetTempPath(), "STARTT_HOME2")
+        If Directory.Exists(home) Then Directory.Delete(home, True)
+        Directory.CreateDirectory(Path.Combine(home, "SQL"))
+        File.WriteAllText(Path.Combine(home, "SQL", "DBIBS-ORACLE01.SQL"), "SELECT 1 FROM DUAL;" & vbCrLf)
+        File.WriteAllText(Path.Combine(home, "SQL", "GEIBS-ORACLE01.SQL"), "SELECT 2 FROM DUAL;" & vbCrLf)
+        Dim App = Angemeldet("STANDARD")
+        App.KA_HOME = home
+        Dim log = App.dsiBS.Tables.Add("BGWAktion")
+        log.Columns.Add("LFDNR", GetType(Integer)).AutoIncrement = True
+        For Each c In {"DATUMZEIT", "PGM", "AKTIV", "AKTION", "ZUSATZ", "RESULT"}
+            log.Columns.Add(c, If(c = "AKTIV", GetType(Boolean), If(c = "DATUMZEIT", GetType(Date), GetType(String))))
+        Next
+
+        Dim start As New BAR.iBSStartKlasse
+        start.CheckDB()
+        Dim bis = Now.AddSeconds(20)
+        Do While Now < bis AndAlso Not (log.Rows.Count >= 2 AndAlso log.Select("AKTIV = True").Length = 0)
+            Threading.Thread.Sleep(200)
+        Loop
+
+        Assert.Equal({"SELECT 1 FROM DUAL", "SELECT 2 FROM DUAL"}, log.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("AKTION"))).ToArray)
+    End Sub
+
     ' iBSMENU builds its tree from the ADMEN rows of the user's menu (program names from ADPG,
     ' folders without programs dropped, unknown programs left out), lists the favourites kept in
     ' GLEINSTELL that the menu knows, and a double-click starts the entry's program with PGMStart:
@@ -485,6 +511,23 @@ Public Class StartTests
                  Sub() menu.Close())
         Assert.Equal("B0708", CStr(Abfrage(CnnKAIBS, "SELECT PROJEKT FROM KAUSER WHERE BENUTZER = 'IBS'").Rows(0)(0)).Trim)
         Assert.Empty(Abfrage(CnnDBIBS, "SELECT LTEXT FROM ADLOGBUCH WHERE SPEZIAL_FUNKTION = 'FEHLER' AND LFDNR > ?", seit).Rows)
+    End Sub
+
+    ' The project made current is marked among the favourites (PVANZ), not one whose number holds it.
+    <Fact>
+    Public Sub Main_menu_marks_the_favourite_of_the_activated_project()
+        Sql(CnnKAIBS, "UPDATE KAUSERZ SET P1_FIRMA = 1, P1_PROJEKT = 'XB0708', P2_FIRMA = 1, P2_PROJEKT = 'B0708' WHERE BENUTZER = 'IBS'")
+        Dim menu = Hauptmenue("STANDARD")
+        Dim markiert As New List(Of Integer)
+        Schritte(New List(Of String),
+                 Sub() menu.Show(),
+                 Sub()
+                     Dim grid = CType(Teil(menu, "PRANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                     grid.ActiveRow = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B0708")
+                 End Sub,
+                 Sub() markiert.AddRange(CType(Teil(menu, "PVANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Where(Function(r) r.Selected).Select(Function(r) r.Index)),
+                 Sub() menu.Close())
+        Assert.Equal({1}, markiert.ToArray)
     End Sub
 
     ' After the position search (POSUCH, tool bar), on the sample's start with no current
