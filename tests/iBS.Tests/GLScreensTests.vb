@@ -120,6 +120,36 @@ Public Class GLScreensTests
     End Sub
 
     <Fact>
+    Public Sub FIBANKEN_loescht_zwei_Banken_nacheinander()
+        Anmelden()
+        Sql("DELETE FROM FIBANK WHERE FIRMA = ? AND BANKNR IN (?, ?)", 1, 78, 79)
+        Sql("INSERT INTO FIBANK (FIRMA, BANKNR, BEZ1) VALUES (?, ?, ?)", 1, 78, "Testbank A")
+        Sql("INSERT INTO FIBANK (FIRMA, BANKNR, BEZ1) VALUES (?, ?, ?)", 1, 79, "Testbank B")
+        Try
+            MitAntwort(DialogResult.Yes,
+                Sub()
+                    Using frm As New GL.FIBANKEN
+                        frm.Show()
+                        Application.DoEvents()
+                        Dim grid = Finde(Of UltraGrid)(frm, "ugAnzeige")
+                        For Each nr In {78, 79}
+                            ' The screen opens on the first line without loading it; a click on another line loads its bank.
+                            grid.ActiveRow = Nothing
+                            grid.Rows.Cast(Of UltraGridRow).Single(Function(r) CInt(r.Cells("BANKNR").Value) = nr).Activated = True
+                            Application.DoEvents()
+                            Finde(Of ToolStrip)(frm, "toolstripPGM").Items("tsbLoeschen").PerformClick()
+                            Application.DoEvents()
+                        Next
+                        Assert.DoesNotContain(grid.Rows.Cast(Of UltraGridRow), Function(r) CInt(r.Cells("BANKNR").Value) >= 78)
+                    End Using
+                End Sub)
+            Assert.Equal(0, Sql("SELECT BANKNR FROM FIBANK WHERE FIRMA = ? AND BANKNR IN (?, ?)", 1, 78, 79).Rows.Count)
+        Finally
+            Sql("DELETE FROM FIBANK WHERE FIRMA = ? AND BANKNR IN (?, ?)", 1, 78, 79)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub GLEinstellungen_speichert_den_Proxy_in_GLPARAM()
         Anmelden()
         Sql("DELETE FROM GLPARAM WHERE FIRMA = ? AND IDENT = ?", 0, "PROXY")
