@@ -19,9 +19,8 @@ Public Class RTF2PDF
             Dim oPDF() As Byte = Nothing
 
             Dim o As New pdf("")
-            Dim OTx As New System.Windows.Forms.RichTextBox
-            Dim objFont As Font
-            objFont = New Font("Calibri", 12, FontStyle.Regular)
+            Using objFont As New Font("Calibri", 12, FontStyle.Regular)
+            Using OTx As New System.Windows.Forms.RichTextBox
             OtX.Font = objFont
             If WidthPoints <1 Then WidthPoints =595
             If HeightPoints<1 Then HeightPoints=842
@@ -50,6 +49,8 @@ Public Class RTF2PDF
                 Return Nothing
             End If
 
+            End Using
+            End Using
 
         End Get
     End Property
@@ -68,9 +69,9 @@ Public Class RTF2PDF
     Public Shared ReadOnly Property PDF(ByVal RTFObject As System.Windows.Forms.RichTextBox, Optional ByVal WidthPoints As Integer = -1, Optional ByVal HeightPoints As Integer = -1) As Byte()
         Get
 
-            ' Only the plain Text is taken, so unless it is RTF markup itself it goes down the
-            ' plain-text branch of the byte overload.
-            Dim RTF() As Byte = StringHelper.TextStringToByteArray(RTFObject.Text)
+            ' The Rtf markup is taken, so formatting is kept and non-ASCII characters arrive
+            ' as RTF escapes.
+            Dim RTF() As Byte = StringHelper.TextStringToByteArray(RTFObject.Rtf)
 
             If WidthPoints < 1 Then WidthPoints = RTFObject.Width
             If HeightPoints < 1 Then HeightPoints = RTFObject.Height
