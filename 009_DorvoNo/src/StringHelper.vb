@@ -37,8 +37,8 @@ Friend Module StringHelper
     Public ReadOnly Property ClipboardRTF() As String
         Get
             Dim MemoCB As New System.Windows.Forms.RichTextBox
+            Dim objFont As Font = Nothing
             Try
-                Dim objFont As Font
                 objFont = New Font("Calibri", 12, FontStyle.Regular)
                 MemoCB.Font = objFont
 
@@ -47,7 +47,10 @@ Friend Module StringHelper
             Catch ex As Exception
 
             End Try
-            Return MemoCB.Rtf
+            Dim strRtf As String = MemoCB.Rtf
+            MemoCB.Dispose()
+            If objFont IsNot Nothing Then objFont.Dispose()
+            Return strRtf
         End Get
     End Property
 
