@@ -139,6 +139,7 @@ Partial Public Class pdf
             If pos > rtfBox.Text.Length - 1 Then Exit For
             posprecedente = pos
         Next
+        Return True
     End Function
 
 
