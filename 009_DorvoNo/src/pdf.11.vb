@@ -234,8 +234,8 @@ Partial Public Class pdf
                 dcId += 1
 
                 If zoom <> 1 Then
-                    pw = zoom * pw
-                    ph = zoom * ph
+                    pw = rtfBox.Width / zoom
+                    ph = rtfBox.Height / zoom
                 End If
                 hDC = oDoc.GetCanvasDC(pw, ph)
 
