@@ -86,6 +86,15 @@ Partial Public Class pdf
                     ReturnStr = fOCRText
                 Catch ex As Exception
                     Err.Clear()
+                    MODIImage = Nothing
+                    If MODIApp IsNot Nothing Then
+                        Try
+                            MODIApp.close()
+                        Catch
+                        End Try
+                        MODIApp = Nothing
+                        GC.Collect()
+                    End If
                     ReturnStr = ""
                 End Try
 
@@ -190,8 +199,8 @@ Partial Public Class pdf
                     RaiseEvent DocumentIs_NotEncrypted()
                 Else
                     SignDocument = False
-                    ' When signing fails, any existing target file is deleted.
-                    If File.Exists(TargetDocument) Then File.Delete(TargetDocument)
+                    ' When signing fails, any existing target file other than the source is deleted.
+                    If File.Exists(TargetDocument) AndAlso Not String.Equals(TargetDocument, Document2Sign, StringComparison.OrdinalIgnoreCase) Then File.Delete(TargetDocument)
                 End If
             End If
             testPdfEdit = Nothing
