@@ -118,15 +118,20 @@ Partial Public Class pdf
                             newFilePath = Left(InputFile, Len(InputFile) - Len(Extension)) & "pdf"
                             If File.Exists(newFilePath) = False Then
                                 'write to disk
+                                Err.Clear()
                                 Dim FS As New FileStream(newFilePath, FileMode.Create)
                                 FS.Write(PDFData, 0, PDFData.Length)
                                 FS.Flush()
                                 FS.Close()
                                 PDFData = Nothing
-                                RaiseEvent GotNewFileName(newFilePath)
-                                InputFile = newFilePath
-                                PDFPath = newFilePath
-                                TextRendered = True
+                                If Err.Number = 0 Then
+                                    RaiseEvent GotNewFileName(newFilePath)
+                                    InputFile = newFilePath
+                                    PDFPath = newFilePath
+                                    TextRendered = True
+                                Else
+                                    File.Delete(newFilePath)
+                                End If
                             End If
                         End If
                     End If
@@ -190,10 +195,14 @@ Partial Public Class pdf
                                     ' formats stop after the first image.
                                     If (Extension <> "tif") And (Extension <> "tiff") And (Extension <> "fax") Then
                                         TextRendered = True
+                                        QP.ReleaseImage(picturemem)
+                                        picturemem = 0
                                         Exit For
                                     End If
                                     If InLoop = SelectionCount Then
                                         TextRendered = True
+                                        QP.ReleaseImage(picturemem)
+                                        picturemem = 0
                                         Exit For
                                     End If
                                 End If
