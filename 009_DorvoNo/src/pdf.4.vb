@@ -306,6 +306,7 @@ Partial Public Class pdf
         Dim retval As Boolean
         Dim mult As Integer = 0, startpage As Integer = 0, Endpage As Integer = 0
         Dim aaa As Integer = 0
+        Dim removed As New List(Of Integer), shift As Integer = 0
 
         'reset vars
         startpage = 0 : Endpage = 0 : sy = 0
@@ -345,7 +346,14 @@ Partial Public Class pdf
                     End If
 
                     If doDelete = True Then
-                        QP.DeletePages(startpage, mult)
+                        shift = 0
+                        For Each rp As Integer In removed
+                            If rp < startpage Then shift = shift + 1
+                        Next
+                        For p As Integer = startpage To Endpage
+                            removed.Add(p)
+                        Next
+                        startpage = startpage - shift : Endpage = Endpage - shift
                         'os documents - all outlines.
                         If QP.OutlineCount > 0 Then
                             xy = QP.OutlineCount
@@ -363,6 +371,7 @@ Partial Public Class pdf
                                 xy = xy - 1
                             End While
                         End If
+                        QP.DeletePages(startpage, mult)
                     Else
                         RaiseEvent TriggerEvents()
                         ' retval is overwritten for each entry, so the result reflects the last
