@@ -128,7 +128,7 @@ Partial Public Class pdf
                         End If
                     Else
                         If PDFPass <> "" Then
-                            If QP.DecryptFile(DecryptedFilePath, DecryptedFilePath, "") = 1 Then
+                            If QP.DecryptFile(DecryptedFilePath, DecryptedFilePath2, PDFPass) = 1 Then
                                 If File.Exists(DecryptedFilePath2) Then
                                     Dim sFile As New FileInfo(DecryptedFilePath2)
                                     If sFile.Length > 10 Then
