@@ -50,7 +50,7 @@ Partial Public Class pdf
             If QP.ExtractPages(Page, 1) <> 0 Then
                 SC = QP.selectedDocument
                 QP.CompressPage()
-                For x = 1 To QP.EmbeddedFileCount
+                For x = QP.EmbeddedFileCount To 1 Step -1
                     QP.RemoveEmbeddedFile(x)
                 Next
                 Call QP.RemoveGlobalJavaScript()
@@ -117,7 +117,7 @@ Partial Public Class pdf
                 Call QP.RemoveDocument(SC)
             End If
             If Selected_Page > 1 Then
-                Call QP.SelectImage(Selected_Page)
+                Call QP.SelectPage(Selected_Page)
             End If
         End If
         Err.Clear()
@@ -234,14 +234,19 @@ Partial Public Class pdf
             Dim selDoc As Object
             i = 0
             Dim al As Boolean = False
+            Dim loaded As Integer = 0
             If QP Is Nothing Then
                 LoadQPLib()
             End If
-            ' The previously selected document is noted before loading and removed afterwards. A
-            ' value of 0 means there was none to remove.
+            ' The previously selected document is noted before loading and removed once the new
+            ' one has loaded. A value of 0 means there was none to remove.
             i = QP.SelectedDocument
             ppc = QP.PageCount
-            Call QP.LoadFromVariant(value, "")
+            loaded = QP.LoadFromVariant(value, "")
+            If loaded <> 1 Then
+                Err.Clear()
+                Exit Property
+            End If
             ppc = QP.PageCount
             selDoc = QP.SelectedDocument
             NormalisePDFPages(QP)
@@ -275,7 +280,7 @@ Partial Public Class pdf
         oDataObj.SetData(DataFormats.Bitmap, False, img)
         Clipboard.SetDataObject(oDataObj)
         If sp > 0 Then
-            Call QP.SelectImage(sp)
+            Call QP.SelectPage(sp)
         End If
         Err.Clear()
     End Sub
