@@ -76,11 +76,11 @@ Partial Public Class pdf
                                     Current_Page = AfterPage + 1
                                     For Pg = 1 To AddedPages
                                         ' Appended page Pg sits at OldDoc+Pg and is moved to
-                                        ' AfterPage+Pg-1. For example, with OldDoc=10, AfterPage=3
-                                        ' and 2 added pages, page 11 is moved to 3 and page 12 to
-                                        ' 4. The first failure stops the loop.
+                                        ' AfterPage+Pg. For example, with OldDoc=10, AfterPage=3
+                                        ' and 2 added pages, page 11 is moved to 4 and page 12 to
+                                        ' 5. The first failure stops the loop.
                                         If QP.SelectPage(OldDoc + 1 + Pg - 1) = 1 Then
-                                            If QP.MovePage(AfterPage + 1 + Pg - 2) = 1 Then
+                                            If QP.MovePage(AfterPage + Pg) = 1 Then
                                                 InsertDocument = True
                                                 ClearCaches()
                                             Else
@@ -172,7 +172,7 @@ Partial Public Class pdf
             QP.SetTextExtractionOptions(1, 0)
             QP.SetTextExtractionOptions(2, 0)
             QP.SetTextExtractionOptions(3, 0)
-            If Left < 1 And Top < 1 And Width < 1 And Width < 1 Then
+            If Left < 1 And Top < 1 And Width < 1 And Height < 1 Then
                 ' With no area given, the whole page is used.
                 Call QP.SetTextExtractionArea(0, QP.PageHeight, QP.Pagewidth, QP.PageHeight)
             Else

@@ -170,13 +170,12 @@ namespace QuickPDFAX0816
             return D.Pdf.PageCount;
         }
 
-        // Puts the selected page after the page that is NewPosition before the move.
+        // Moves the selected page so that it becomes page NewPosition.
         public int MovePage(int NewPosition)
         {
             if (NewPosition < 1 || NewPosition > D.Pdf.PageCount) return 0;
-            int index = NewPosition > D.Page ? NewPosition - 1 : NewPosition;
-            D.Pdf.Pages.MovePage(D.Page - 1, index);
-            D.Page = index + 1;
+            D.Pdf.Pages.MovePage(D.Page - 1, NewPosition - 1);
+            D.Page = NewPosition;
             return 1;
         }
 
