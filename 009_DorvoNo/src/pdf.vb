@@ -135,7 +135,7 @@ Partial Public Class pdf
                     ' The fingerprint is read before Decrypt. DocumentIs_Encrypted is raised only
                     ' when the fingerprint is non-empty.
                     If PDFLib.EncryptionStatus > 0 Then
-                        FingerPrint = CStr(QP.GetEncryptionFingerprint)
+                        FingerPrint = CStr(PDFLib.GetEncryptionFingerprint)
                         PDFLib.Decrypt()
                         If FingerPrint <> "" Then
                             RaiseEvent DocumentIs_Encrypted()
@@ -154,7 +154,7 @@ Partial Public Class pdf
                 TempFile = regi.TempFolder & regi.RandVal & ".tmp"
                 ' If the engine rejects the temp file, it is reset, and TempFile is cleared so it
                 ' never names a file the engine isn't using.
-                If PDFLib.SetTempFile(regi.TempFolder & regi.RandVal & ".tmp") = 0 Then
+                If PDFLib.SetTempFile(TempFile) = 0 Then
                     PDFLib.SetTempFile("")
                     TempFile = ""
                 End If
