@@ -79,9 +79,10 @@ Partial Public Class pdf
         If TurnOn Then
             If PageNumber > QP.pagecount Then PageNumber = QP.pagecount
             ' DrawCache.DPI and ScaledCache.DPI hold the control width in pixels, not a
-            ' resolution, so both caches are reused only while the control keeps the same width.
+            ' resolution, so both caches are reused only while the control keeps the same width
+            ' and the scaled bitmap matches the control height.
             If DrawCache.PDFPath = PDFFile And DrawCache.DPI = DialogControl.width And
-                DrawCache.Page = PageNumber And DrawCache.DPI <> 0 Then
+                DrawCache.Page = PageNumber And DrawCache.DPI <> 0 And ScaledCache.bmp.Height = DialogControl.Height Then
                 ' A late-bound error in the comparison above leaves Err set, and the page is then
                 ' rendered again rather than taking ScaledCache.bmp.
                 If Err.Number = 0 Then
@@ -141,7 +142,7 @@ Partial Public Class pdf
         On Error Resume Next
         Dim Form As Integer = -1 'not initialized
         If InputImage Is Nothing Then
-            'nothing to scale
+            ScaledBMP = Nothing 'nothing to scale
         ElseIf iWidth > 0 And iHeight > 0 Then
             ScaledBMP = New Bitmap(iWidth, iHeight)
             Dim g As Graphics = Graphics.FromImage(ScaledBMP)
@@ -169,6 +170,7 @@ Partial Public Class pdf
             End If
             ' Draws the BMP field, which DrawOnControl sets just before the call.
             g.DrawImage(BMP, 0, 0, iWidth - 1, iHeight - 1)
+            g.Dispose()
         End If
         Err.Clear()
     End Sub
