@@ -123,6 +123,7 @@ Module regi
             Call key.SetValue(ValueName, value, RegistryValueKind.DWord)
 
             regwrite = True
+            key.Close()
         End If
         Err.Clear()
 
@@ -157,6 +158,7 @@ Module regi
             Call key.SetValue(ValueName, value, RegistryValueKind.String)
 
             regwrite = True
+            key.Close()
         End If
         Err.Clear()
 
@@ -194,7 +196,9 @@ Module regi
                 CreateKey = False
             Else
                 CreateKey = True
+                new_key.Close()
             End If
+            hiveKey.Close()
         End If
         Err.Clear()
 
@@ -216,6 +220,7 @@ Module regi
 
             On Error Resume Next
             Dim retval As Microsoft.Win32.RegistryKey = Nothing
+            Dim rootKey As Microsoft.Win32.RegistryKey = Nothing
 
             HiveName = Trim(LCase(HiveName))
 
@@ -241,52 +246,59 @@ Module regi
                 Case LCase("HKCR"), LCase("HKEY_CLASSES_ROOT")
                     retval = Registry.ClassesRoot.OpenSubKey(Pfad, Write_able)
                     If retval Is Nothing Then
-                        retval = Registry.ClassesRoot.OpenSubKey("", Write_able)
-                        retval = retval.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey = Registry.ClassesRoot.OpenSubKey("", Write_able)
+                        retval = rootKey.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey.Close()
                     End If
 
                 Case LCase("HKCU"), LCase("HKEY_CURRENT_USER")
                     retval = Registry.CurrentUser.OpenSubKey(Pfad, Write_able)
                     If retval Is Nothing Then
-                        retval = Registry.CurrentUser.OpenSubKey("", Write_able)
-                        retval = retval.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey = Registry.CurrentUser.OpenSubKey("", Write_able)
+                        retval = rootKey.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey.Close()
                     End If
 
                 Case LCase("HKLM"), LCase("HKEY_LOCAL_MACHINE")
                     retval = Registry.LocalMachine.OpenSubKey(Pfad, Write_able)
 
                     If retval Is Nothing Then
-                        retval = Registry.LocalMachine.OpenSubKey("", Write_able)
-                        retval = retval.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey = Registry.LocalMachine.OpenSubKey("", Write_able)
+                        retval = rootKey.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey.Close()
                     End If
 
                 Case LCase("HKU"), LCase("HKEY_USERS")
                     retval = Registry.Users.OpenSubKey(Pfad, Write_able)
                     If retval Is Nothing Then
-                        retval = Registry.Users.OpenSubKey("", Write_able)
-                        retval = retval.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey = Registry.Users.OpenSubKey("", Write_able)
+                        retval = rootKey.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey.Close()
                     End If
 
                 Case LCase("HKCCNT_CONFIG")
                     retval = Registry.CurrentConfig.OpenSubKey(Pfad, Write_able)
 
                     If retval Is Nothing Then
-                        retval = Registry.CurrentConfig.OpenSubKey("", Write_able)
-                        retval = retval.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey = Registry.CurrentConfig.OpenSubKey("", Write_able)
+                        retval = rootKey.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey.Close()
                     End If
 
                 Case LCase("HKEY_PERFORMANCE_DATA")
                     retval = Registry.PerformanceData.OpenSubKey(Pfad, Write_able)
                     If retval Is Nothing Then
-                        retval = Registry.PerformanceData.OpenSubKey("", Write_able)
-                        retval = retval.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey = Registry.PerformanceData.OpenSubKey("", Write_able)
+                        retval = rootKey.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey.Close()
                     End If
                 Case Else
                     retval = Registry.LocalMachine.OpenSubKey(Pfad, Write_able)
 
                     If retval Is Nothing Then
-                        retval = Registry.LocalMachine.OpenSubKey("", Write_able)
-                        retval = retval.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey = Registry.LocalMachine.OpenSubKey("", Write_able)
+                        retval = rootKey.CreateSubKey(Pfad, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        rootKey.Close()
                     End If
             End Select
 
@@ -693,6 +705,7 @@ Module regi
             If r Is Nothing Then
             Else
                 Wert = r.GetValue(ValueName)
+                r.Close()
             End If
         End If
         Err.Clear()
@@ -1094,9 +1107,10 @@ Module regi
             If System.IO.File.Exists(EXEPath) = False Then
             Else
                 displaynameset = True
-                regwrite_sz("HKCU\Software\Microsoft\Windows\ShellNoRoam\MUICache\" & EXEPath, dname)
+                Dim muiKey As RegistryKey = RegHive("HKCU\Software\Microsoft\Windows\ShellNoRoam\MUICache", , True)
 
-                regwrite_sz("HKCU\Software\Microsoft\Windows\ShellNoRoam\MUICache", EXEPath)
+                Call muiKey.SetValue(EXEPath, dname, RegistryValueKind.String)
+                muiKey.Close()
             End If
         End If
         Err.Clear()
@@ -1166,6 +1180,8 @@ Module regi
                 retval = web.DownloadData(http_Address)
             Catch ex As Exception
                 retval = URL
+            Finally
+                If web IsNot Nothing Then web.Dispose()
             End Try
             URL = retval
 
@@ -1183,6 +1199,8 @@ Module regi
 
 
             Catch ex As Exception
+            Finally
+                If web IsNot Nothing Then web.Dispose()
             End Try
 
         End Set
@@ -1191,8 +1209,8 @@ Module regi
 
     ''' <summary>
     ''' A lock string makes overlapping calls return at once. The text is spoken asynchronously,
-    ''' then this thread waits in 100 ms steps until other code sets AbortSpeak to True, and the
-    ''' lock stays held until then.
+    ''' then this thread waits in 100 ms steps until the speech ends or other code sets
+    ''' AbortSpeak to True, and the lock stays held until then.
     ''' </summary>
     Public Sub Speak(ByVal Text2Speak As String, Optional ByVal Language As Integer = 409)
         Dim SpeakObj As Object = Nothing
@@ -1216,13 +1234,13 @@ Module regi
                     ' SAPI flags 3 mean asynchronous plus purge-before-speak, so Speak returns
                     ' at once and drops anything still queued.
                     SpeakObj.Speak(Text2Speak, 3)
-                    While AbortSpeak = False
+                    While AbortSpeak = False AndAlso SpeakObj.WaitUntilDone(100) = False
                         Thread.Sleep(100)
                     End While
                     SpeakObj = Nothing
                 Catch ex As Exception
                     ' Flag 2 purges what is still queued by speaking a blank.
-                    SpeakObj.Speak(" ", 2)
+                    If SpeakObj IsNot Nothing Then SpeakObj.Speak(" ", 2)
                     SpeakObj = Nothing
                 End Try
             End If

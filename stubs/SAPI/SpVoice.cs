@@ -7,5 +7,8 @@ namespace SAPI
         public int Volume { get; set; } = 100;
 
         public int Speak(string Text, int Flags) => 0;
+
+        // Nothing is spoken, so the speech is done at once.
+        public bool WaitUntilDone(int msTimeout) => true;
     }
 }
