@@ -77,7 +77,7 @@ Friend Module rtf2dc
             .hdcTarget = hDc
             .rc = OffBorde
             .rcPage = tArea
-            .chrg.cpMax = -1
+            .chrg.cpMax = cR.cpMax
             .chrg.cpMin = FirstChar
         End With
 
