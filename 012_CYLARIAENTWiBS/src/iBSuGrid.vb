@@ -156,6 +156,9 @@ Public Class iBSuGrid
     End Property
     Private m_AusKassenbuchExtern As Boolean = False
 
+    ' The most recently shown context menu, kept until the next one is shown or the grid is disposed.
+    Private m_KontextMenu As ContextMenu = Nothing
+
     ''' <summary>
     ''' Reads the stored layout for this grid and applies the saved position, width and visibility
     ''' to each matching column.
@@ -573,7 +576,7 @@ Public Class iBSuGrid
                     If CInt(tblWarenwirtschaft.Rows(i)("FIRMA")) = 0 Then
                         strMessage = strMessage & "firmenunabhängig"
                     Else
-                        strMessage = strMessage & CStr(tblWarenwirtschaft.Rows(i)("GLFIRMA_BEZ1"))
+                        strMessage = strMessage & tblWarenwirtschaft.Rows(i)("GLFIRMA_BEZ1").ToString()
                     End If
                     strMessage = strMessage & vbCrLf
                 Next
@@ -680,7 +683,11 @@ Public Class iBSuGrid
                 ' cells.
                 If chUIElement IsNot Nothing OrElse rshUIElement IsNot Nothing Then
                     'create a context menu
+                    If m_KontextMenu IsNot Nothing Then
+                        m_KontextMenu.Dispose()
+                    End If
                     Dim cm As New ContextMenu()
+                    m_KontextMenu = cm
 
                     'ÄA 2017-26
                     If m_AusKassenbuchExtern = False Then
@@ -701,6 +708,13 @@ Public Class iBSuGrid
                     cm.Show(Me, e.Location)
                 End If
             End If
+        End If
+    End Sub
+
+    Private Sub iBSuGrid_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If m_KontextMenu IsNot Nothing Then
+            m_KontextMenu.Dispose()
+            m_KontextMenu = Nothing
         End If
     End Sub
 End Class
