@@ -14,7 +14,7 @@ Public Class iBSCheckBox
 
     <System.ComponentModel.Description("Merkmal01 zur freien Verwednung"),
      System.ComponentModel.Category("iBS"),
-     System.ComponentModel.DefaultValue(False)>
+     System.ComponentModel.DefaultValue("")>
     Public Property iBSMerkmal01() As String
         Get
             iBSMerkmal01 = m_Merkmal01
@@ -26,7 +26,7 @@ Public Class iBSCheckBox
 
     <System.ComponentModel.Description("Merkmal02 zur freien Verwednung"),
      System.ComponentModel.Category("iBS"),
-     System.ComponentModel.DefaultValue(False)>
+     System.ComponentModel.DefaultValue("")>
     Public Property iBSMerkmal02() As String
         Get
             iBSMerkmal02 = m_Merkmal02

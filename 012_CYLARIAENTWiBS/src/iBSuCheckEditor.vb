@@ -21,7 +21,7 @@ Partial Public Class iBSuCheckEditor
 
     <System.ComponentModel.Description("Merkmal01 zur freien Verwednung")> _
 <System.ComponentModel.Category("iBS")> _
-<System.ComponentModel.DefaultValue(False)> _
+<System.ComponentModel.DefaultValue("")> _
     Public Property iBSMerkmal01() As String
         Get
             Return m_Merkmal01
@@ -33,7 +33,7 @@ Partial Public Class iBSuCheckEditor
 
     <System.ComponentModel.Description("Merkmal02 zur freien Verwednung")> _
 <System.ComponentModel.Category("iBS")> _
-<System.ComponentModel.DefaultValue(False)> _
+<System.ComponentModel.DefaultValue("")> _
     Public Property iBSMerkmal02() As String
         Get
             Return m_Merkmal02

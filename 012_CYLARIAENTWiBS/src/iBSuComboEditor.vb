@@ -13,7 +13,7 @@ Public Class iBSuComboEditor
 
 
     <Category("iBS")> _
-        <DefaultValue(False)> _
+        <DefaultValue("")> _
         <Description("Merkmal01 zur freien Verwednung")> _
         Public Property iBSMerkmal01() As String
         Get
@@ -27,7 +27,7 @@ Public Class iBSuComboEditor
     Private m_Merkmal01 As String
 
     <Category("iBS")> _
-        <DefaultValue(False)> _
+        <DefaultValue("")> _
         <Description("Merkmal02 zur freien Verwednung")> _
         Public Property iBSMerkmal02() As String
         Get

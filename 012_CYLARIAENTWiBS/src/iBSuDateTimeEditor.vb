@@ -41,7 +41,7 @@ Public Class iBSuDateTimeEditor
     Private m_FNr As Int32
 
     <Category("iBS")> _
-      <DefaultValue(False)> _
+      <DefaultValue("")> _
       <Description("Merkmal01 zur freien Verwednung")> _
       Public Property iBSMerkmal01() As String
         Get
@@ -55,7 +55,7 @@ Public Class iBSuDateTimeEditor
     Private m_Merkmal01 As String
 
     <Category("iBS")> _
-        <DefaultValue(False)> _
+        <DefaultValue("")> _
         <Description("Merkmal02 zur freien Verwednung")> _
         Public Property iBSMerkmal02() As String
         Get

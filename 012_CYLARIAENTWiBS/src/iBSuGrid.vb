@@ -17,7 +17,7 @@ Public Class iBSuGrid
     End Property
     Private m_Hilfe_Einsprung As String
 
-    <Description("Merkmal01 zur freien Verwednung"), Category("iBS"), DefaultValue(False)>
+    <Description("Merkmal01 zur freien Verwednung"), Category("iBS"), DefaultValue("")>
     Public Property iBSMerkmal01() As String
         Get
             Return m_Merkmal01
@@ -28,7 +28,7 @@ Public Class iBSuGrid
     End Property
     Private m_Merkmal01 As String
 
-    <Description("Merkmal02 zur freien Verwendung"), Category("iBS"), DefaultValue(False)>
+    <Description("Merkmal02 zur freien Verwendung"), Category("iBS"), DefaultValue("")>
     Public Property iBSMerkmal02() As String
         Get
             Return m_Merkmal02

@@ -42,7 +42,7 @@ Public Class iBSuNumericEditor
     Private m_FNr As Int32
 
     <Category("iBS")> _
-        <DefaultValue(False)> _
+        <DefaultValue("")> _
         <Description("Merkmal01 zur freien Verwednung")> _
         Public Property iBSMerkmal01() As String
         Get
@@ -56,7 +56,7 @@ Public Class iBSuNumericEditor
     Private m_Merkmal01 As String
 
     <Category("iBS")> _
-        <DefaultValue(False)> _
+        <DefaultValue("")> _
         <Description("Merkmal02 zur freien Verwednung")> _
         Public Property iBSMerkmal02() As String
         Get

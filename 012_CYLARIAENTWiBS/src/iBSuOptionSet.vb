@@ -28,7 +28,7 @@ Public Class iBSuOptionSet
     Private m_Hilfe_Einsprung As String
 
     <Category("iBS")> _
-        <DefaultValue(False)> _
+        <DefaultValue("")> _
         <Description("Merkmal01 zur freien Verwednung")> _
         Public Property iBSMerkmal01() As String
         Get
@@ -42,7 +42,7 @@ Public Class iBSuOptionSet
     Private m_Merkmal01 As String
 
     <Category("iBS")> _
-        <DefaultValue(False)> _
+        <DefaultValue("")> _
         <Description("Merkmal02 zur freien Verwednung")> _
         Public Property iBSMerkmal02() As String
         Get
