@@ -156,7 +156,7 @@ Partial Public Class frm_jalrinex
             Case "LblUPComp6"
                 ep_anteil6 = CStr(wert.ToString)
             Case "LblBoQBkdn"
-                ReDim st_bez(stufen)
+                ReDim Preserve st_bez(stufen)
                 st_bez(stufen) = wert.ToString
             Case "Length"
                 OZ_Length = wert.ToString
@@ -201,7 +201,7 @@ Partial Public Class frm_jalrinex
             Case "image"
                 element_last = element.ToString
             Case "PerfDescr"
-                Stop
+                If System.Diagnostics.Debugger.IsAttached Then Stop
                 hinweis_gefunden = True
             ' A new item resets its text buffers first and then flushes the pending level rows.
             ' Only if that flush succeeds does parsing move to phase 6, and phase_alt keeps phase
@@ -438,9 +438,9 @@ Partial Public Class frm_jalrinex
     Public Function stufeX_laden(ByVal _tiefe As Integer, ByVal _stufe5 As String, ByVal _stufe4 As String, ByVal _stufe3 As String, ByVal _stufe2 As String, ByVal _stufe1 As String, ByRef _position As String, ByRef _index As String, ByVal stufe_bez As String, ByVal stufe_nr As String, ByVal text As Text.StringBuilder) As Boolean
         element_last = "Kurztext"
         grid_laden(text.ToString)
-        ' StringBuilder is a reference type, so this shares the level's builder rather than
-        ' copying it. Clearing sb_kurztext_texte later also empties that level's text.
-        sb_kurztext_texte = text
+        ' StringBuilder is a reference type, so the level's text is copied into a new builder.
+        ' Clearing sb_kurztext_texte later leaves that level's text intact.
+        sb_kurztext_texte = New Text.StringBuilder(text.ToString())
         Return kabpos_write(_stufe5, _stufe4, _stufe3, _stufe2, _stufe1, "", "")
     End Function
 End Class
