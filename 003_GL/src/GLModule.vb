@@ -2724,6 +2724,9 @@ Public Module GLModule
       Dim mygraphics As Graphics = Graphics.FromImage(bm)
       mygraphics.CopyFromScreen(0, 0, 0, 0, sz)
       bm.Save(fileName)
+      mygraphics.Dispose()
+      g.Dispose()
+      bm.Dispose()
 
       Dim psi As New ProcessStartInfo()
       psi.ErrorDialog = True

@@ -155,16 +155,16 @@ Partial Public Class frm_jalrinex
                 End If
                 wert_str = wert.ToString()
                 If element = "Langtext" Or element = "Kurztext" Then
-                    crlf_entfernen(wert_str.ToString())
+                    crlf_entfernen(wert_str)
                 End If
                 ' The ID column always gets XML_ID below, never the passed value.
-                If Not wert_str = "ID" Then
+                If Not element = "ID" And Not element = "MarkupType" Then
                     Stufen_Pos_Grid.Rows(Stufen_Pos_Grid.Rows.Count - 1).Cells(element).Value = wert_str
                 End If
                 Stufen_Pos_Grid.Rows(Stufen_Pos_Grid.Rows.Count - 1).Cells("ID").Value = XML_ID
                 If element = "MarkupType" Then element = "Provis"
                 ' The literal value "NULL" is never written to a cell.
-                If Not wert_str = "NULL" Then
+                If Not wert_str = "NULL" And Not element = "ID" Then
                     Stufen_Pos_Grid.Rows(Stufen_Pos_Grid.Rows.Count - 1).Cells(element).Value = wert_str
                 End If
                 If element = "Provis" Then
@@ -495,14 +495,18 @@ Partial Public Class frm_jalrinex
         gr = Graphics.FromImage(bm)
         ' Copy Screen image into gr
         gr.CopyFromScreen(0, 0, 0, 0, formSize)
+        gr.Dispose()
+        tg.Dispose()
         ' Dialogue to save app screen
         Dim savefile As New SaveFileDialog
         savefile.DefaultExt = "PNG"
         savefile.Filter = "HardCopy-Datei (*.png)|*.png|Alle Dateien (*.*)|*.*"
         If savefile.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             bm.Save(savefile.FileName)
+            bm.Dispose()
             Exit Sub
         End If
+        bm.Dispose()
     End Sub
     ''' <summary>
     ''' Returns the GIF bytes as decimal numbers, each followed by a comma, e.g. bytes 1 and 255
