@@ -91,10 +91,10 @@ Public Class telleRioFunktionen
 
         DL = Split(pListe, Chr(27))
 
-        ' If no earlier entry contains "=", i ends at the last index. An empty list gives one
+        ' If no earlier entry has this id, i ends at the last index. An empty list gives one
         ' element, so the result is "id=value".
         For i = 0 To DL.GetUpperBound(0) - 1
-            If InStr(DL(i), "=") > 0 Then Exit For
+            If DL(i).StartsWith(pIDPart + "=") Then Exit For
         Next i
 
         DL.SetValue(pIDPart + "=" + pValuepart, i)
@@ -119,6 +119,10 @@ Public Class telleRioFunktionen
         If saveFileDialog1.ShowDialog = DialogResult.OK Then
             bm1.Save(saveFileDialog1.FileName)
         End If
+        saveFileDialog1.Dispose()
+        graphics1.Dispose()
+        bm1.Dispose()
+        mgr.Dispose()
     End Sub
 
     Public Function LX_Wert(ByVal ue_Daten As String, ByVal ue_IDPart As String, ByVal ue_Default As String) As String
@@ -126,8 +130,8 @@ Public Class telleRioFunktionen
         Dim ld_tmpWert As String = ""
         Dim ud_Wert As String = ue_Default
 
-        If InStr(ld_tmpDaten, ue_IDPart & "=") > 0 Then
-            ld_tmpWert = Mid(ld_tmpDaten, InStr(ld_tmpDaten, ue_IDPart & "="))
+        If InStr("¿" & ld_tmpDaten, "¿" & ue_IDPart & "=") > 0 Then
+            ld_tmpWert = Mid(ld_tmpDaten, InStr("¿" & ld_tmpDaten, "¿" & ue_IDPart & "="))
             ld_tmpWert = Mid(ld_tmpWert, InStr(ld_tmpWert, "=") + 1)
             ' Here the value ends at "¿" or at the end of the data, not at Chr(27).
             If InStr(ld_tmpWert, "¿") > 0 Then
