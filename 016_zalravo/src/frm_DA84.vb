@@ -214,7 +214,7 @@ Public Class frm_DA84
 
         ' With the position option but no box checked, da84_ep_POS is turned off here, so the
         ' caller skips its position block and the count stays 0.
-        If frm_jalrinex.da84_ep_POS Then
+        If Me.RB_EP_POS.Checked Then
 
             If Me.CB_ZEP.Checked Then
                 frm_jalrinex.da84_ep_ZEP = True
