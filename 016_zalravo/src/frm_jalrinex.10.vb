@@ -282,8 +282,9 @@ Partial Public Class frm_jalrinex
         ' ks was taken before any trimming. The short text is cut to len_kt characters and the
         ' builder emptied.
         If ks > 0 Then
-            leer_am_anfang_entfernen(sb_kurztext_texte.ToString)
-            drkabpos("TEXT") = Mid(sb_kurztext_texte.ToString, 1, len_kt)
+            Dim kurztext As String = sb_kurztext_texte.ToString
+            leer_am_anfang_entfernen(kurztext)
+            drkabpos("TEXT") = Mid(kurztext, 1, len_kt)
             If sb_kurztext_texte.Length > 0 Then
                 sb_kurztext_texte.Remove(0, sb_kurztext_texte.Length)
             End If
@@ -555,7 +556,7 @@ Partial Public Class frm_jalrinex
         ' at 20.
         start = len_lt + len_lt_OFT_ORA * (_SEGM - 1)
         If start + len_lt_OFT_ORA > _len_gesamt Then
-            drokabpos("DATA") = Mid(sb_langtext_texte.ToString, start, _len_gesamt - start)
+            drokabpos("DATA") = Mid(sb_langtext_texte.ToString, start, _len_gesamt - start + 1)
             _len_gesamt = 0
         Else
             drokabpos("DATA") = Mid(sb_langtext_texte.ToString, start, len_lt_OFT_ORA) & _segment
@@ -704,7 +705,7 @@ Partial Public Class frm_jalrinex
         len = text.Length
 
         If Mid(text, len, 1) = Constants.vbLf Then
-            text.Remove(len - 2, 2)
+            text = text.Remove(len - 2, 2)
 
         End If
         Return r
@@ -718,7 +719,7 @@ Partial Public Class frm_jalrinex
                 text = Mid(text, 1, len - 1)
             Catch exception As Exception
             End Try
-            Return crlf_entfernen(text.ToString)
+            Return crlf_entfernen(text)
         End If
 
     End Function
