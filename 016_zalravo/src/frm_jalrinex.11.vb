@@ -24,7 +24,7 @@ Partial Public Class frm_jalrinex
                             frm_posart.ShowDialog()
 
                         End If
-                        ReDim Preserve pos_arten_fehlen(pos_arten_fehlen.Length + 1)
+                        ReDim Preserve pos_arten_fehlen(pos_arten_fehlen.Length)
                         pos_arten_fehlen(pos_arten_fehlen.Length - 1) = _pos_art
                     Catch x As Exception
                         Try
@@ -177,7 +177,7 @@ Partial Public Class frm_jalrinex
         If _position = vbNullString Then
             _position = "        "
         Else
-            RTrim(_position)
+            _position = RTrim(_position)
             _Laenge = _position.Length
             Select Case _Laenge
                 Case Is = 0
@@ -207,7 +207,7 @@ Partial Public Class frm_jalrinex
         If _index = vbNullString Then
             _index = "   "
         Else
-            RTrim(_index)
+            _index = RTrim(_index)
             _Laenge = _index.Length
             Select Case _Laenge
                 Case Is = 0
@@ -370,7 +370,7 @@ Partial Public Class frm_jalrinex
         If _position = vbNullString Then
             _position = "        "
         Else
-            RTrim(_position)
+            _position = RTrim(_position)
             _Laenge = _position.Length
             Select Case _Laenge
                 Case Is = 0
@@ -390,7 +390,7 @@ Partial Public Class frm_jalrinex
         If _index = vbNullString Then
             _index = "   "
         Else
-            RTrim(_index)
+            _index = RTrim(_index)
             _Laenge = _index.Length
             Select Case _Laenge
                 Case Is = 0
@@ -718,7 +718,7 @@ Partial Public Class frm_jalrinex
 
             End Try
             _lno = rtf_befehle.BinarySearch(_eigenschaft.ToString & " = " & _werte.ToString)
-            If _lno = -1 Then
+            If _lno < 0 Then
                 rtf_befehle.Add(_eigenschaft.ToString & " = " & _werte.ToString)
                 If rtf_parameter(_eigenschaft, _werte, _satz) Then
                     rtf_para.Add(_satz.ToString)

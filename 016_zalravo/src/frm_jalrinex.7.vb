@@ -466,8 +466,6 @@ Partial Public Class frm_jalrinex
             Dim i As Integer = 0
             Dim j = 0
             Try
-                ' If pos_arten_fehlen is Nothing, reading Length throws. The empty Catch swallows
-                ' this, j stays 0 and no position-type message is shown.
                 If pos_arten_fehlen.Length = 1 Then
                     art_liste = pos_arten_fehlen(i)
                     Exit Try

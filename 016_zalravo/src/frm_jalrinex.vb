@@ -517,10 +517,10 @@ Partial Public Class frm_jalrinex
 
     Public pos_arten_fehlen_anz As Integer = 0
     ''' <summary>
-    ''' Nothing until sized. pos_arten_fehlen_anz is kept separately and is not derived from this
-    ''' array.
+    ''' Empty until an unknown type is met. pos_arten_fehlen_anz is kept separately and is not
+    ''' derived from this array.
     ''' </summary>
-    Public pos_arten_fehlen As String()
+    Public pos_arten_fehlen As String() = {}
 
     ''' <summary>
     ''' A short text is limited to 255 characters, which matches the 255-byte units in the header
