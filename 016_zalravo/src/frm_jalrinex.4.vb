@@ -152,7 +152,7 @@ Partial Public Class frm_jalrinex
                         Exit Function
                     End Try
                 End If
-                If Not arguments(3) = Nothing Then
+                If arguments.Length > 3 AndAlso Not arguments(3) = Nothing Then
                     Try
                         erg_okstr = para_3_projekt(arguments(3))
                         If Not erg_okstr Then
@@ -163,7 +163,7 @@ Partial Public Class frm_jalrinex
                         Exit Function
                     End Try
                 End If
-                If Not arguments(4) = Nothing Then
+                If arguments.Length > 4 AndAlso Not arguments(4) = Nothing Then
                     Try
                         erg_okstr = para_4_benutzer(arguments(4))
                         If Not erg_okstr Then
@@ -551,7 +551,7 @@ Partial Public Class frm_jalrinex
         rtf_testdaten_ok = False
         If Not File.Exists(_arg_7) Then
             rtf_testdatei = Application.StartupPath & "\rtf_test.rtf"
-            If File.Exists(rtf_testdatei) Then
+            If Not File.Exists(rtf_testdatei) Then
                 Return False
             End If            ' fehlt in den Param
         Else
@@ -655,7 +655,10 @@ Partial Public Class frm_jalrinex
             ibs_db_connect(php)      'ibs-db
             If php Then
                 If jalrinex_Pfad = "" Then
-                    GAEB(jalrinex_Pfad)
+                    php = g2000pfad()
+                    If Not php Then     ' kein g2000pfad
+                        Return False
+                    End If
                 End If
                 If Not File.Exists(jalrinex_Pfad) Then
                     php = g2000pfad()
@@ -727,6 +730,7 @@ Partial Public Class frm_jalrinex
                             bt_ende.Visible = False
                         End If
                         jalrinex_info.Show()
+                        Return True
                     Else
                         Return False
                     End If
