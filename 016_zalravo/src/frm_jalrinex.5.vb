@@ -39,16 +39,17 @@ Code:
             settings.Schemas.Add("http://www.gaeb.de/GAEB_DA_XML/200407", _jalrinex_xsd)
             settings.ValidationType = ValidationType.Schema
 
-            Dim reader As XmlReader = XmlReader.Create(_jalrinex_path, settings)
-
             Dim doc As XmlDocument = New XmlDocument()
-            doc.Load(reader)
+            Using reader As XmlReader = XmlReader.Create(_jalrinex_path, settings)
+                doc.Load(reader)
+            End Using
 
             ' Validate sends each finding to the handler, one dialog per message, instead of
             ' throwing.
             Dim eventHandler As System.Xml.Schema.ValidationEventHandler = AddressOf ValidationEventHandler
 
             doc.Validate(eventHandler)
+            Return True
 
         Catch ex As Exception
             ' Yes lets the import continue despite the failed check (True); No stops it (False).
@@ -480,6 +481,7 @@ E_Code:
             _ok = kabekt_odbc()
             If Not _ok Then Return False
             _ok = kabgoz_odbc()
+            If Not _ok Then Return False
         End If
 
         Return True
