@@ -31,7 +31,7 @@ Partial Public Class frm_jalrinex
 
             ' Number 1 is the plain position. Its short code is kept and shown in tb_posart.
             If CDbl(pa_nr(Zeile)) = 1 Then 'Position
-                pos_pa_kurz = CStr(dr.Item("KURZ"))
+                pos_pa_kurz = pa_kurz(Zeile)
                 tb_posart.Text = pos_pa_kurz
             End If
             ReDim Preserve pa_bez(Zeile)
@@ -203,7 +203,7 @@ Partial Public Class frm_jalrinex
 
         cmdsql_ora = New OracleClient.OracleCommand
         cmdsql_ora.Connection = ibs_ORA
-        cmdsql_ora.CommandText = "Select * from KABPOA where firma = :firma and projekt = :nummer "
+        cmdsql_ora.CommandText = "Select * from KABPOA where firma = :firma and projekt = :nummer order by nummer"
         cmdsql_ora.Parameters.Clear()
         cmdsql_ora.Parameters.Add(":FIRMA", OracleClient.OracleType.Number).Value = firma
         cmdsql_ora.Parameters.Add(":nummer", OracleClient.OracleType.Char).Value = nummer
@@ -380,7 +380,6 @@ Partial Public Class frm_jalrinex
         cmdsql_ora.Parameters.Clear()
         cmdsql_ora.Parameters.Add(":FIRMA", OracleClient.OracleType.Number).Value = firma
         cmdsql_ora.Parameters.Add(":nummer", OracleClient.OracleType.Char).Value = nummer
-        cmdsql_ora.Parameters.Add(":OZ", OracleClient.OracleType.Char).Value = OZ_PK
 
         dakabpos_ora = New OracleClient.OracleDataAdapter
         dakabpos_ora.SelectCommand = cmdsql_ora
@@ -436,6 +435,7 @@ Partial Public Class frm_jalrinex
             daokabpos_ora.Fill(dtokabpos)
             Return True
         Catch ex As Exception
+            msg_style = MsgBoxStyle.YesNo
             ret_dia = MsgBox("okabpos:  J=Stop " & ex.Message, msg_style, msgboxtitle)
             If ret_dia = MsgBoxResult.Yes Then System.Diagnostics.Debugger.Break()
             Return False
@@ -538,6 +538,7 @@ Partial Public Class frm_jalrinex
             dakabpot_ora.Fill(dtkabpot)
             Return True
         Catch ex As Exception
+            msg_style = MsgBoxStyle.YesNo
             ret_dia = MsgBox("kabpot:  J=Stop " & ex.Message, msg_style, msgboxtitle)
             If ret_dia = MsgBoxResult.Yes Then System.Diagnostics.Debugger.Break()
             Return False
