@@ -20,7 +20,7 @@ Partial Public Class frm_jalrinex
     Public Function kabpon_ora() As Boolean
         Dim fehlertext As String
         Dim titel As String
-        Dim Frage As MsgBoxResult, style As MsgBoxStyle
+        Dim Frage As MsgBoxResult, style As MsgBoxStyle = MsgBoxStyle.YesNo
         titel = "ORACLE-Datenzugriff-->Service:" & Me.Service_ibs & " User:" & KA_BENUTZER
         cmdsql_ora = New OracleCommand
         cmdsql_ora.Connection = ibs_ORA
@@ -102,7 +102,7 @@ Partial Public Class frm_jalrinex
     Public Function kabtl_ora() As Boolean
         Dim fehlertext As String
         Dim titel As String
-        Dim Frage As MsgBoxResult, style As MsgBoxStyle
+        Dim Frage As MsgBoxResult, style As MsgBoxStyle = MsgBoxStyle.YesNo
         titel = "ORACLE-Datenzugriff-->Service:" & Me.Service_ibs & " User:" & KA_BENUTZER
         cmdsql_ora = New OracleCommand
         cmdsql_ora.Connection = ibs_ORA
@@ -110,7 +110,7 @@ Partial Public Class frm_jalrinex
                 "and projekt = :nummer"
         cmdsql_ora.Parameters.Clear()
         cmdsql_ora.Parameters.Add(":FIRMA", OracleType.Number).Value = firma
-        cmdsql_ora.Parameters.Add(":PROJEKT", OracleType.Char).Value = nummer
+        cmdsql_ora.Parameters.Add(":nummer", OracleType.Char).Value = nummer
 
         dakabtl_ora = New OracleDataAdapter
         dakabtl_ora.SelectCommand = cmdsql_ora
@@ -173,7 +173,7 @@ Partial Public Class frm_jalrinex
     Public Function kabekt_ora() As Boolean
         Dim fehlertext As String
         Dim titel As String
-        Dim Frage As MsgBoxResult, style As MsgBoxStyle
+        Dim Frage As MsgBoxResult, style As MsgBoxStyle = MsgBoxStyle.YesNo
         titel = "ORACLE-Datenzugriff-->Service:" & Me.Service_ibs & " User:" & KA_BENUTZER
         cmdsql_ora = New OracleCommand
         cmdsql_ora.Connection = ibs_ORA
@@ -181,7 +181,7 @@ Partial Public Class frm_jalrinex
                 "and projekt = :nummer"
         cmdsql_ora.Parameters.Clear()
         cmdsql_ora.Parameters.Add(":FIRMA", OracleType.Number).Value = firma
-        cmdsql_ora.Parameters.Add(":PROJEKT", OracleType.Char).Value = nummer
+        cmdsql_ora.Parameters.Add(":nummer", OracleType.Char).Value = nummer
 
         dakabEKT_ora = New OracleDataAdapter
         dakabEKT_ora.SelectCommand = cmdsql_ora
@@ -244,7 +244,7 @@ Partial Public Class frm_jalrinex
     Public Function kabgoz_ora() As Boolean
         Dim fehlertext As String
         Dim titel As String
-        Dim Frage As MsgBoxResult, style As MsgBoxStyle
+        Dim Frage As MsgBoxResult, style As MsgBoxStyle = MsgBoxStyle.YesNo
         titel = "ORACLE-Datenzugriff-->Service:" & Me.Service_ibs & " User:" & KA_BENUTZER
         cmdsql_ora = New OracleCommand
         cmdsql_ora.Connection = ibs_ORA
@@ -252,7 +252,7 @@ Partial Public Class frm_jalrinex
                 "and projekt = :nummer"
         cmdsql_ora.Parameters.Clear()
         cmdsql_ora.Parameters.Add(":FIRMA", OracleType.Number).Value = firma
-        cmdsql_ora.Parameters.Add(":PROJEKT", OracleType.Char).Value = nummer
+        cmdsql_ora.Parameters.Add(":nummer", OracleType.Char).Value = nummer
 
         dakabgoz_ora = New OracleDataAdapter
         dakabgoz_ora.SelectCommand = cmdsql_ora
@@ -468,6 +468,7 @@ Partial Public Class frm_jalrinex
             Try
                 If pos_arten_fehlen.Length = 1 Then
                     art_liste = pos_arten_fehlen(i)
+                    If pos_arten_fehlen(i) <> Nothing Then j = 1
                     Exit Try
                 End If
                 ' The loop joins the non-empty type names with ";" and counts them in j. The
@@ -523,9 +524,11 @@ Partial Public Class frm_jalrinex
             ' TL_EKT_GOZ_lesen runs once for each flag that is set, so it runs twice when both
             ' flags are set.
             Dim Lesen As Boolean = TL_EKT_GOZ_lesen()
+            da84_einlesen = Lesen
         End If
         If da84_ep_gew Then
             Dim Lesen As Boolean = TL_EKT_GOZ_lesen()
+            If Not da84_ep_ekt OrElse da84_einlesen Then da84_einlesen = Lesen
         End If
     End Function
 
@@ -564,6 +567,7 @@ Partial Public Class frm_jalrinex
         cmdbuilder_ora.DataAdapter = dakabpos_ora
         Try
             dakabpos_ora.Update(dtkabpos)
+            Return True
         Catch ex As Exception
             ' ORA-00001 is Oracle's unique-constraint violation. Here it means a position number
             ' already exists in the project.
