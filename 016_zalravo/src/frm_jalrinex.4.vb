@@ -423,6 +423,7 @@ Partial Public Class frm_jalrinex
         ' file.
         If Mid(_arg_5, 1, 1) = ":" Then
             ODBC = conn_daten(_arg_5)
+            If Not ODBC Then MessageBox.Show("Vorlaufparameter 5: ASN-File fehlt/falsch  bzw. Parameter für Connect fehlen/sind falsch")
             Return ODBC
         End If
         ' The extension check ignores case, and the file must also exist.

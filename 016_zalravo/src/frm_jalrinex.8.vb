@@ -60,6 +60,7 @@ Partial Public Class frm_jalrinex
                 MessageBox.Show(ex.Message & vbNewLine & vbNewLine & _
                 "Das asn-File ist defekt: im Abschnitt -->[Logicals]" & vbNewLine & _
                 vbTab & " fehlt der Eintrag --> ""asn="" oder ist falsch.")
+                FileClose(Number)
                 Return False
             End Try
 
@@ -72,17 +73,23 @@ Partial Public Class frm_jalrinex
 
         End While
 
-        Input(Number, help)
-
-        ' The connection entry is the first field after [PATHS] that starts with "$DATK". The
-        ' database kind is taken from a substring of it, and ODBC is the fallback.
-        While Not (help Like "$DATK*")
-
+        Try
             Input(Number, help)
-            If Mid(help, 1, 1) = ";" Then
-                help = ""
-            End If
-        End While
+
+            ' The connection entry is the first field after [PATHS] that starts with "$DATK". The
+            ' database kind is taken from a substring of it, and ODBC is the fallback.
+            While Not (help Like "$DATK*")
+
+                Input(Number, help)
+                If Mid(help, 1, 1) = ";" Then
+                    help = ""
+                End If
+            End While
+        Catch ex As Exception
+            MessageBox.Show(ex.Message & vbNewLine & vbNewLine & "Im asn-File fehlt im Abschnitt -->[PATHS] der Eintrag --> ""$DATK="".")
+            FileClose(Number)
+            Return False
+        End Try
         If help Like "*ORA*" Then
             len_lt = len_lt_ora
             ora = True
@@ -134,6 +141,9 @@ Partial Public Class frm_jalrinex
         Dim n2 As Integer
         Dim n3 As Integer
         'Connectdaten aus asn holen:
+        If _tmp.IndexOfAny("|") < 0 Then
+            Return False
+        End If
         If MSS Then
             n1 = _tmp.IndexOfAny(":")
             n2 = _tmp.IndexOfAny("|")
@@ -164,7 +174,7 @@ Partial Public Class frm_jalrinex
         n2 = _tmp.IndexOfAny("|")
 
         'end wenn kein ibs
-        If n2 = 0 Then
+        If n2 <= 0 Then
             Return False
         End If
 
@@ -216,7 +226,7 @@ Partial Public Class frm_jalrinex
                     For Each attribute As XmlAttribute In node.Attributes
                         If Not ueberlesen Then
                             retval = chk_wert(phase, attribute.Name, attribute.Value, depth) 'wert von edit aus in liste übernehmen
-                            If attribute.Name = "pan" And hinweis_gefunden Then
+                            If attribute.Name = "pan" And hinweis_gefunden And System.Diagnostics.Debugger.IsAttached Then
                                 Stop
                             End If
                         End If
@@ -286,7 +296,7 @@ Partial Public Class frm_jalrinex
                 kabpos_stufe = 0
 
             Case "Description"
-            Case "BoQCtgy>"
+            Case "BoQCtgy"
                 hinweis_gefunden = False
                 sb_hinweis_texte.Remove(0, sb_hinweis_texte.Length)
                 If phase = 6 And kabpos_stufe = 0 Then
@@ -490,7 +500,7 @@ Partial Public Class frm_jalrinex
         Select Case element
             Case "GAEBInfo"
                 name_phase1 = element.ToString
-            Case "Version", "Date", "Time", "ProgSystem", "Certific"
+            Case "Version", "VersDate", "Date", "Time", "ProgSystem", "Certific"
 
                 element_last = element.ToString
             Case Else
