@@ -300,7 +300,7 @@ Partial Public Class frm_jalrinex
                     Try
                         gruwa_lfdnr(gruwa_lfdnr.Length - 1) = wert
                     Catch ex As Exception
-                        ReDim Preserve gruwa_gruppe(gruwa_lfdnr.Length + 1)
+                        ReDim Preserve gruwa_lfdnr(gruwa_lfdnr.Length + 1)
                         gruwa_lfdnr(gruwa_lfdnr.Length - 1) = wert
                     End Try
                     gruwa_lfdnr_neu = True
@@ -375,7 +375,7 @@ Partial Public Class frm_jalrinex
                 End If
 
             Case "MarkupIt"
-            Case "MarkUpType" '--  <MarkupKind>  Art Zuschlag  --> <MarkupLine>  Zuschlag für umzulegende Position
+            Case "MarkupType" '--  <MarkupKind>  Art Zuschlag  --> <MarkupLine>  Zuschlag für umzulegende Position
                 If wert = "AllInCat" Then
                     'wert="AllInCat"  = Einheitspreis + Zuschlag = gesamt 
                     pos_poa_zusch = True
@@ -523,13 +523,16 @@ Partial Public Class frm_jalrinex
                         ' On failure only a message is shown, and image_buffer_LV and imageNumber
                         ' keep their new values.
                         Try
-                            oimage.picture = System.Drawing.Image.FromStream( _
+                            Dim neues_bild As System.Drawing.Image = System.Drawing.Image.FromStream( _
                             New System.IO.MemoryStream(image_buffer_LV))
+                            If oimage.picture IsNot Nothing Then oimage.picture.Dispose()
+                            oimage.picture = neues_bild
                             Dim m1 As ImageFormat
                             m1 = oimage.picture.RawFormat
 
-                            Dim aMemoryStream As New System.IO.MemoryStream
-                            oimage.picture.Save(aMemoryStream, m1)
+                            Using aMemoryStream As New System.IO.MemoryStream
+                                oimage.picture.Save(aMemoryStream, m1)
+                            End Using
 
                             imageNumber = imageNumber + 1
                             imageNumber = imageNumber - 1
@@ -581,7 +584,7 @@ Partial Public Class frm_jalrinex
             End If
         End If
         wert_tmp = wert_tmp.Substring(0, 1)
-        _wert.Replace(",", ".")
+        _wert = _wert.Replace(",", ".")
 
         ' If the checked character is a separator, the value is divided by ten more than usual.
         ' Otherwise the parsed number is divided by _stellen, so 12345 with _stellen 1000 gives
