@@ -115,7 +115,7 @@ Partial Public Class frm_jalrinex
 
     Public BAR_ASN_Pfad As String = "c:\tellerio\tellerio\ka\bar_nb.asn"
     Private jalrinex_ok As Boolean = False
-    Private zalravo_version_datum As Date = "11.04.2014"
+    Private zalravo_version_datum As Date = New Date(2014, 4, 11)
 
     ''' <summary>
     ''' Element 0 is the program's own path. The actual arguments start at index 1, so an empty
