@@ -99,6 +99,7 @@ Public Class frm_posart
             ' The JALRINEX cell turns red when a mapping was found and cyan when it is empty; "NULL"
             ' gets no colour.
             grid_laden(anz, zeile, "JALRINEX") : grid_farbe(anz, zeile, "JALRINEX")
+            dgv_pos_art.Rows(anz - 1).Tag = anz - 1
             zeile = ""
         Next
     End Function
@@ -157,7 +158,7 @@ Public Class frm_posart
             Return True
         End If
         st = tmp.IndexOfAny("|")
-        tmp = Mid(tmp, 0, i - 1)
+        hilf = Mid(tmp, 1, i)
         tb_x_posart.Text = hilf
     End Function
 
@@ -174,17 +175,16 @@ Public Class frm_posart
         Dim such As String
         If tb_x_posart.Text <> "" Then
             Try
-                ' Only a cell in the first column triggers the mapping.
-                If dgv_pos_art.CurrentCell.ColumnIndex = 0 Then
+                ' Only a cell in the JALRINEX column triggers the mapping.
+                If dgv_pos_art.CurrentCell.ColumnIndex = dgv_pos_art.Columns("JALRINEX").Index Then
                     Me.TopMost = True
                     spalte = dgv_pos_art.CurrentCell.ColumnIndex
-                    zeile = dgv_pos_art.CurrentCell.RowIndex
+                    zeile = dgv_pos_art.CurrentRow.Tag
                     such = dgv_pos_art.CurrentCell.Value
                     If such = "" Then
                         dgv_pos_art.CurrentCell.Value = tb_x_posart.Text
                         Try
-                            ' The grid row index is used as the dtkabpoa row index, so grid rows
-                            ' must stay in the table's order.
+                            ' The row's Tag holds its dtkabpoa row index, also after sorting.
                             Dim hil As String = RTrim(frm_jalrinex.dtkabpoa.Rows(zeile)("KOMMENTAR"))
                             ' Appends the marker "G2000XML:|;<type>;|" on a new line after the
                             ' existing comment; kabpoa_laden reads the type back from this form.
@@ -193,7 +193,7 @@ Public Class frm_posart
                             frm_jalrinex.dtkabpoa.Rows(zeile)("KOMMENTAR") = "G2000XML:|;" & tb_x_posart.Text & ";|"
                         End Try
 
-                        frm_jalrinex.pos_art = frm_jalrinex.dtkabpoa.Rows(zeile)("KURZ")
+                        frm_jalrinex.pos_art = frm_jalrinex.dtkabpoa.Rows(zeile)("KURZ").ToString
                         ' pa_jalrinex is indexed from 1, like the grid numbering anz in kabpoa_laden.
                         frm_jalrinex.pa_jalrinex(zeile + 1) = tb_x_posart.Text
                         ' Must run before the next line clears tb_x_posart, because posart_kavor
@@ -212,10 +212,12 @@ Public Class frm_posart
                     End If
                 End If
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, kopf)
+                Return False
             End Try
         End If
 
-        ' The dialog closes after every call, whether or not a mapping was made.
+        ' The dialog closes after every call without an error, whether or not a mapping was made.
         Me.Close()
         Me.Dispose()
     End Function
