@@ -102,4 +102,28 @@ Public Class DorvoNoTests
         Directory.Delete(Dir, True)
     End Sub
 
+    <Fact>
+    Public Sub SplitDeletePageList_Delete_TakesThePageNumbersOfTheOpenDocument()
+        Dim doc As New PdfDocument
+        For Each w In {100, 200, 300, 400, 500}
+            doc.AddPage().Width = PdfSharp.Drawing.XUnit.FromPoint(w)
+        Next
+        doc.Save(Path.Combine(Dir, "five.pdf"))
+        Dim control As New DorvoNo.PDFControl
+        control.PDFFile = Path.Combine(Dir, "five.pdf")
+
+        control.SplitDeletePageList("1;3-4", "", "", True)
+
+        Assert.Equal({200, 500}, Enumerable.Range(1, control.Pages).Select(Function(p) control.X(p)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub PDFVariant_BytesThatAreNoPdf_KeepTheOpenDocument()
+        Dim control = OpenControl(3)
+
+        control.PDFVariant = System.Text.Encoding.ASCII.GetBytes("no PDF document")
+
+        Assert.Equal(3, control.Pages)
+    End Sub
+
 End Class
