@@ -45,6 +45,26 @@ Public Class DorvoNoTests
     End Sub
 
     <Fact>
+    Public Sub SignDocument_InPlace_KeepsTheDocumentWhenSigningFails()
+        Dim control = OpenControl(2)
+        Dim source = Path.Combine(Dir, "in.pdf")
+
+        ' No certificate is installed here, so signing fails.
+        Assert.False(control.SignDocument(source, ""))
+        Assert.Equal(2, PdfReader.Open(source, PdfDocumentOpenMode.Import).PageCount)
+    End Sub
+
+    <Fact>
+    Public Sub SpeakPage_ReturnsWhenTheSpeechEnds()
+        Dim text = Path.Combine(Dir, "speak.txt")
+        File.WriteAllText(text, "Hallo Welt")
+        Dim control As New DorvoNo.PDFControl
+        control.PDFFile = text
+
+        Assert.True(Threading.Tasks.Task.Run(Sub() control.SpeakPage(1)).Wait(20000))
+    End Sub
+
+    <Fact>
     Public Sub OpenTextFile_ConvertsItToPdf()
         Dim text = Path.Combine(Dir, "note.txt")
         File.WriteAllText(text, "Hallo Welt")
