@@ -166,4 +166,32 @@ Public Class ZalravoTests
         Assert.Equal(":KAIBS|IBS|xxxxxxxxxx", para)
         frm.Dispose()
     End Sub
+
+    ' A DA 84 file asks where its unit prices go: with the position option and no box ticked the
+    ' check asks again; after Retry and one ticked box the dialog lets the import go on.
+    <Fact>
+    Public Sub Da84DialogGoesOnAfterRetryOnceABoxIsTicked()
+        Dim datei = Path.Combine(Path.GetTempPath(), "zalravo_da84.x84")
+        File.WriteAllText(datei, File.ReadAllText(Path.Combine(Daten, "zalravo_lv.x83")).Replace("<DP>83</DP>", "<DP>84</DP>"))
+        Dim begonnen As Boolean = False
+        Using t As New Timer With {.Interval = 300}
+            AddHandler t.Tick,
+                Sub()
+                    Dim da84 = Application.OpenForms.OfType(Of zalravo.frm_DA84)().FirstOrDefault()
+                    If da84 Is Nothing OrElse begonnen Then Return
+                    begonnen = True
+                    Dim knopf = Function(name As String) da84.Controls.Find(name, True)(0)
+                    CType(knopf("RB_EP_POS"), RadioButton).Checked = True
+                    CType(knopf("bt_einlesen"), Button).PerformClick()
+                    CType(knopf("CB_ZEP"), CheckBox).Checked = True
+                    CType(knopf("bt_einlesen"), Button).PerformClick()
+                    If meldungen.FindAll(Function(m) m = "Nichts ausgewählt").Count > 1 Then CType(knopf("bt_abbruch"), Button).PerformClick()
+                End Sub
+            t.Start()
+            Importieren(DialogResult.OK, datei, "1", Projekt, "ZTEST", ":KAIBS|IBS|ibs", "JNJNJN")
+        End Using
+
+        Assert.Equal(1, meldungen.FindAll(Function(m) m = "Nichts ausgewählt").Count)
+        Assert.Contains(meldungen, Function(m) m.StartsWith("Einlesen der GAEB-2000 XML-Datei ist beendet"))
+    End Sub
 End Class
