@@ -190,6 +190,7 @@ Public Class ZalravoTests
             t.Start()
             Importieren(DialogResult.OK, datei, "1", Projekt, "ZTEST", ":KAIBS|IBS|ibs", "JNJNJN")
         End Using
+        Forms.GetType().GetProperty("frm_DA84").SetValue(Forms, Nothing)
 
         Assert.Equal(1, meldungen.FindAll(Function(m) m = "Nichts ausgewählt").Count)
         Assert.Contains(meldungen, Function(m) m.StartsWith("Einlesen der GAEB-2000 XML-Datei ist beendet"))
