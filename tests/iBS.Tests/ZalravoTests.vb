@@ -98,6 +98,22 @@ Public Class ZalravoTests
         End Using
     End Sub
 
+    ' A long text past LANG's 7423 characters goes on in an OKABPOS segment, up to its last
+    ' character; LANG ends with the segment's number.
+    <Fact>
+    Public Sub LongTextPastLangGoesOnInASegmentUpToItsLastCharacter()
+        Dim langtext = String.Concat(Enumerable.Repeat("Beton einbauen, verdichten und nachbehandeln. ", 170)) & "Ende!"
+        Dim datei = Path.Combine(Path.GetTempPath(), "zalravo_langtext.x83")
+        File.WriteAllText(datei, File.ReadAllText(Path.Combine(Daten, "zalravo_lv.x83")).Replace("Streifenfundamente C25/30 einbauen.", langtext))
+
+        Importieren(DialogResult.OK, datei, "1", Projekt, "ZTEST", ":KAIBS|IBS|ibs", "JNJNJN")
+
+        Dim teile = Sql("SELECT k.LANG, o.DATA FROM KABPOS k, OKABPOS o WHERE k.FIRMA = 1 AND k.PROJEKT = ? AND o.FIRMA = 1 AND o.PROJEKT = k.PROJEKT AND o.OZ = k.OZ AND o.SEGM = '0001'", Projekt).Rows(0)
+        Dim lang = CStr(teile(0))
+        Assert.EndsWith("0001", lang)
+        Assert.Equal(langtext & Environment.NewLine, lang.Remove(lang.Length - 4) & CStr(teile(1)))
+    End Sub
+
     ' BAR's KABDT111, opened once, makes the empty position-kind replacement list (KAVOR
     ' KABDT111/PAEL); the import started afterwards reads it and writes the bill of quantities.
     <Fact>
