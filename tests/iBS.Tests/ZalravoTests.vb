@@ -114,6 +114,21 @@ Public Class ZalravoTests
         Assert.Equal(langtext & Environment.NewLine, lang.Remove(lang.Length - 4) & CStr(teile(1)))
     End Sub
 
+    ' With the GAEB schema beside the program, a file that the schema accepts is imported.
+    <Fact>
+    Public Sub FileThatTheSchemaBesideTheProgramAcceptsIsImported()
+        Dim xsd = Path.Combine(Path.GetDirectoryName(Programm), "GAEB_DA_XML.xsd")
+        File.WriteAllText(xsd, "<xs:schema xmlns:xs=""http://www.w3.org/2001/XMLSchema"" targetNamespace=""http://www.gaeb.de/GAEB_DA_XML/200407"" elementFormDefault=""qualified""><xs:element name=""GAEB""><xs:complexType><xs:sequence><xs:any minOccurs=""0"" maxOccurs=""unbounded"" processContents=""skip""/></xs:sequence></xs:complexType></xs:element></xs:schema>")
+        Try
+            Importieren(DialogResult.OK, Path.Combine(Daten, "zalravo_lv.x83"), "1", Projekt, "ZTEST", ":KAIBS|IBS|ibs", "JNJNJN")
+        Finally
+            File.Delete(xsd)
+        End Try
+
+        Assert.Empty(meldungen.Where(Function(m) m.StartsWith("Fehler")))
+        Assert.Equal(5, Positionen().Rows.Count)
+    End Sub
+
     ' BAR's KABDT111, opened once, makes the empty position-kind replacement list (KAVOR
     ' KABDT111/PAEL); the import started afterwards reads it and writes the bill of quantities.
     <Fact>
