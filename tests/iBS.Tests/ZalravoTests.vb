@@ -226,4 +226,31 @@ Public Class ZalravoTests
         Assert.Equal(1, meldungen.FindAll(Function(m) m = "Nichts ausgewählt").Count)
         Assert.Contains(meldungen, Function(m) m.StartsWith("Einlesen der GAEB-2000 XML-Datei ist beendet"))
     End Sub
+
+    ' An item with a position type that the project lacks opens the type dialog; the project's
+    ' type chosen there with a double-click in the row's JALRINEX cell is written to the position.
+    <Fact>
+    Public Sub ItemWithAnUnknownTypeTakesTheTypeChosenInTheTypeDialog()
+        Dim datei = Path.Combine(Path.GetTempPath(), "zalravo_posart.x83")
+        File.WriteAllText(datei, File.ReadAllText(Path.Combine(Daten, "zalravo_lv.x83")).Replace("<QU>m2</QU>", "<QU>m2</QU><Provis>WithoutTotal</Provis>"))
+        Dim gezeigt As Integer = 0
+        Using t As New Timer With {.Interval = 300}
+            AddHandler t.Tick,
+                Sub()
+                    Dim posart = Application.OpenForms.OfType(Of zalravo.frm_posart)().FirstOrDefault()
+                    If posart Is Nothing OrElse Not posart.Visible Then Return
+                    gezeigt += 1
+                    If gezeigt > 1 Then posart.Close() : Return
+                    Dim raster = CType(posart.Controls.Find("dgv_pos_art", True)(0), DataGridView)
+                    raster.CurrentCell = raster.Rows(0).Cells("JALRINEX")
+                    GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(raster, {New DataGridViewCellEventArgs(raster.CurrentCell.ColumnIndex, 0)})
+                End Sub
+            t.Start()
+            Importieren(DialogResult.OK, datei, "1", Projekt, "ZTEST", ":KAIBS|IBS|ibs", "JNJNJN")
+        End Using
+        Forms.GetType().GetProperty("frm_posart").SetValue(Forms, Nothing)
+
+        Assert.Equal(1, gezeigt)
+        Assert.Equal("N", CStr(Positionen().Rows(2)("POSART")))
+    End Sub
 End Class
