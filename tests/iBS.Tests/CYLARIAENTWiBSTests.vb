@@ -115,4 +115,64 @@ Public Class CYLARIAENTWiBSTests
         End Using
     End Sub
 
+    ' Das Kopfmenü des Grids (rechte Maustaste auf den Spaltenkopf) kommt bei jedem Rechtsklick neu:
+    ' in Firma 7, die keine GLFIRMA-Zeile hat, werden die Spalteneinstellungen gespeichert, und
+    ' "In welchen Firmen ...?" nennt sie dann ohne Namen, statt mit einem Fehler abzubrechen.
+    <Fact>
+    Public Sub GridKopfmenue_InWelchenFirmen_NenntFirmaOhneGLFIRMA()
+        Dim alle = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim wahl As New Queue(Of String)({"Spalteneinstellungen speichern (aktuelle Firma)", "In welchen Firmen gibt es Spalteneinstellungen?"})
+        Dim gezeigt As New List(Of Menu), meldungen As New List(Of String)
+        Dim dt As New DataTable
+        dt.Columns.Add("NUMMER")
+        dt.Rows.Add("1")
+        Using frm As New iBSForm, wecker As New System.Windows.Forms.Timer With {.Interval = 100}
+            Dim ug As New iBSuGrid With {.Name = "UGKOPF", .Dock = DockStyle.Fill, .iBSLayoutVerwalten = True, .iBSFirma = 7,
+                                         .iBSProgramm = "CYLTEST", .iBSBenutzer = "IBS", .iBSLayoutName = "STANDARD",
+                                         .iBSConnectionString = B03Tests.CnnDBIBS, .DataSource = dt}
+            frm.Controls.Add(ug)
+            ' Zweimal die rechte Maustaste auf den Spaltenkopf, dann die Maske schließen; Menü und
+            ' Meldungen werden bedient, während sie offen sind, wie ein Benutzer klickt.
+            Dim rechts = Sub()
+                             Dim view = ug.Controls.OfType(Of DataGridView)().Single()
+                             Dim kopf = view.GetCellDisplayRectangle(0, -1, False)
+                             Dim p = ug.PointToClient(view.PointToScreen(New Point(kopf.X + kopf.Width \ 2, kopf.Y + kopf.Height \ 2)))
+                             GetType(Control).GetMethod("OnMouseDown", alle).Invoke(ug, {New MouseEventArgs(MouseButtons.Right, 1, p.X, p.Y, 0)})
+                         End Sub
+            Dim schritte As New Queue(Of Action)({rechts, rechts, Sub() frm.Close()})
+            Dim läuft As Boolean = False, takte As Integer = 0
+            AddHandler wecker.Tick,
+                Sub()
+                    takte += 1
+                    If takte > 300 Then Application.ExitThread()
+                    Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible)
+                    Dim tracker = GetType(Control).GetProperty("ActiveTracker", alle).GetValue(frm)
+                    Dim menu = If(tracker Is Nothing, Nothing, CType(tracker.GetType.GetField("TopMenu", alle).GetValue(tracker), Menu))
+                    If box IsNot Nothing Then
+                        meldungen.Add(CStr(box.GetType.GetField("msgbox_text", alle).GetValue(box)))
+                        box.DialogResult = DialogResult.OK
+                    ElseIf menu IsNot Nothing AndAlso Not gezeigt.Contains(menu) Then
+                        gezeigt.Add(menu)
+                        Dim punkt = menu.MenuItems.Cast(Of MenuItem).First(Function(m) m.Text = wahl.Peek)
+                        wahl.Dequeue()
+                        frm.BeginInvoke(Sub() tracker.GetType.GetMethod("ExecFocusedItem", alle).Invoke(tracker, New Object() {menu, punkt}))
+                    ElseIf Not läuft AndAlso schritte.Count > 0 Then
+                        Dim s = schritte.Dequeue()
+                        läuft = True
+                        frm.BeginInvoke(Sub()
+                                            Try
+                                                s()
+                                            Finally
+                                                läuft = False
+                                            End Try
+                                        End Sub)
+                    End If
+                End Sub
+            wecker.Start()
+            Application.Run(frm)
+        End Using
+        Assert.Equal(2, gezeigt.Count)
+        Assert.Equal({"Es gibt Spalteneinstellungen für die folgende Firma:" & vbCrLf & "007 - " & vbCrLf}, meldungen)
+    End Sub
+
 End Class
