@@ -4,6 +4,8 @@ Imports GL.iBSVariable
 Partial Friend Class KABAN111
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
+    Private L_PdfErzeugt As Boolean
+
     Private Sub L_Erzeuge_Pfad(_art As String)
         Dim g_alt As String
         Dim monat, tag, stunde, minute, sekunde, g_append As String
@@ -15,6 +17,8 @@ Partial Friend Class KABAN111
             Try
                 System.IO.File.Delete(Pfadname)
             Catch ex As Exception
+                Dim fm As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                Exit Sub
             End Try
         End If
         ' With ".PDF" this writes RTF into the .PDF path. L_Erzeuge_PDF later writes the real PDF
@@ -48,7 +52,7 @@ Partial Friend Class KABAN111
         g_append = CStr(Date.Now.Year) + "." + monat + "." + tag + "_" + stunde + "." + minute
         g_alt = BA_ANZ.Text + "\" + g_append + "_" + tstb_NUMMER.Text + "_[" + AppVar.BENUTZER + "]" + _art
         Try
-            ' A failure here is reported, but the copy below is still attempted.
+            ' A failure here is reported, and the copy below is not attempted.
             If System.IO.Directory.Exists(BA_ANZ.Text) = False Then
                 System.IO.Directory.CreateDirectory(BA_ANZ.Text)
             End If
@@ -91,6 +95,7 @@ Partial Friend Class KABAN111
             DollarStatus = 0
             ASK()
             Dim fm As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Exit Sub
         End Try
         ' From here on Pfadname is the filed copy, so the PDF export and viewer (or Word) work on
         ' the copy in the project folder. When filing is off, the early exit above leaves it on
@@ -100,6 +105,7 @@ Partial Friend Class KABAN111
 
     Private Sub L_Erzeuge_PDF()
         Dim VORLAGENAME As String
+        L_PdfErzeugt = False
         Try
             ' The extended properties repeat the settings passed to Starten and the designer, so
             ' the template sees the same project type, master mode and data member.
@@ -165,6 +171,8 @@ Partial Friend Class KABAN111
             PutItemID(ASKText, "BI", "W")
             DollarStatus = 0
             ASK()
+        Else
+            L_PdfErzeugt = True
         End If
     End Sub
 
@@ -223,7 +231,7 @@ Partial Friend Class KABAN111
             ' shown from it.
             L_Erzeuge_Pfad(".PDF")
             L_Erzeuge_PDF()
-            PDF_Anzeige("A", Pfadname)
+            If L_PdfErzeugt Then PDF_Anzeige("A", Pfadname)
         End If
     End Sub
 
