@@ -46,8 +46,8 @@ Partial Friend Class KABAN111
             ' Only one row can be selected at a time.
             e.Layout.Override.MaxSelectedRows = 1
             e.Layout.Override.ShowInkButton = Infragistics.Win.ShowInkButton.OnActiveRowOnly
-            AGANZ.DisplayLayout.Override.HotTrackCellAppearance.ForeColor = Color.DarkBlue
-            AGANZ.DisplayLayout.Override.HotTrackCellAppearance.BackColor = Color.LightBlue
+            WBANZ.DisplayLayout.Override.HotTrackCellAppearance.ForeColor = Color.DarkBlue
+            WBANZ.DisplayLayout.Override.HotTrackCellAppearance.BackColor = Color.LightBlue
             tmpcol = Band.Columns.GetEnumerator()
             While tmpcol.MoveNext
                 Col = tmpcol.Current
