@@ -38,6 +38,7 @@ Partial Class KABAN111
             End If
         Catch ex As Exception
             Dim ex1 As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If cmd_GLRTFTEXT IsNot Nothing Then cmd_GLRTFTEXT.Dispose()
         End Try
@@ -82,7 +83,8 @@ Partial Class KABAN111
                 End If
             End If
         Catch ex As Exception
-
+            Dim ex1 As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Exit Sub
         End Try
         ' Deactivates the row once the block has been loaded or the user has chosen replace or
         ' append.
