@@ -8,6 +8,8 @@ Imports Infragistics.Win.UltraWinGrid
 Partial Friend Class KABAN111
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
+    Private mVorgabenGelesen As Boolean = False
+
 
     'Fenstergröße
 
@@ -460,27 +462,20 @@ Partial Friend Class KABAN111
 
             'Sichtbarkeit ueberpruefen
             ScreenArray = Screen.AllScreens()
-            X_Position_Gueltig = True 'Zunaechst davon ausgehen, dass sichtbar ist
+            X_Position_Gueltig = False 'Zunaechst davon ausgehen, dass nicht sichtbar ist
             DeviceSumme = ""
 
-            ' The position is checked against each monitor's own width and height, not the whole
-            ' desktop. With two 1920-wide monitors side by side, X_POS 2500 exceeds the first
-            ' monitor's 1920 and counts as off-screen.
+            ' The position counts as visible when it lies no further right and no further down
+            ' than the right and bottom edges of at least one monitor.
             For Each ScreenElement As Screen In ScreenArray
                 'Bei mehreren Monitoren die Namen aller Geraete zusammenziehen
                 DeviceSumme = DeviceSumme + ScreenElement.DeviceName
 
-                ScreenWidth = ScreenElement.Bounds.Width
-                ScreenHight = ScreenElement.Bounds.Height
+                ScreenWidth = ScreenElement.Bounds.Right
+                ScreenHight = ScreenElement.Bounds.Bottom
 
-                If X_POS > ScreenWidth Then
-                    X_Position_Gueltig = False
-                    Exit For
-                End If
-
-                If Y_POS > ScreenHight Then
-                    X_Position_Gueltig = False
-                    Exit For
+                If X_POS <= ScreenWidth AndAlso Y_POS <= ScreenHight Then
+                    X_Position_Gueltig = True
                 End If
             Next
 
@@ -507,9 +502,7 @@ Partial Friend Class KABAN111
             Catch ex As Exception
                 Me.SPLITTER_VER.SplitterDistance = 350
                 Me.SPLITTER_LHO.SplitterDistance = 585
-                ' If a distance is rejected, both splitters are reset. Leaving here also skips the
-                ' menu options, mail paths, project load and button colours.
-                Exit Sub
+                ' If a distance is rejected, both splitters are reset and loading goes on.
             End Try
 
 
@@ -541,10 +534,11 @@ Partial Friend Class KABAN111
             Me.SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
             PfadnameMail = GLModule.iBSStr(UFModule.GetItemID(DRVOR, "PfadnameMail")).Trim
             PfadnameAnhang = GLModule.iBSStr(UFModule.GetItemID(DRVOR, "PfadnameAnhang")).Trim
+            mVorgabenGelesen = True
         Catch ex As Exception
-            ' Any other failure here silently skips the rest of the load, including the project
-            ' and button colours.
-            Exit Sub
+            ' Any other failure here is reported. The project and button colours are still loaded,
+            ' and the settings are not written back on close.
+            Dim Meldung As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
             If tmpCommand IsNot Nothing Then
                 tmpCommand.Dispose()
@@ -596,6 +590,8 @@ Partial Friend Class KABAN111
     ''' user's KAVOR row.
     ''' </summary>
     Private Sub L_SETZE_VG()
+
+        If Not mVorgabenGelesen Then Exit Sub
 
         Dim Command4 As New Odbc.OdbcCommand
 
