@@ -115,6 +115,8 @@ Partial Friend Class KABAN111
 
     Private BAUAKTE_PROJEKT As String = ""
 
+    Private F7_HoverFont As System.Drawing.Font = Nothing
+
 #Region "Formular Operatives"
 
     ''' <summary>
@@ -284,8 +286,8 @@ Partial Friend Class KABAN111
         Dim cmmKAIBS As New OdbcCommand
         cmmKAIBS.Parameters.Clear()
 
-        ' The Catch is empty, so a failed query or a missing DRVOR value still falls through and
-        ' opens ANZINFO with PROGRAMM_INFO unchanged.
+        ' A failed query or a missing DRVOR value is reported in the Catch, and ANZINFO is not
+        ' opened.
         Try '6.11.2023
 
             cmmKAIBS.Connection = cnnPGMKAIBS
@@ -334,6 +336,10 @@ Partial Friend Class KABAN111
             PROGRAMM_INFO = GLModule.iBSStr(GetItemID(hverz, "INFO")).Trim & "\Angebotstexte"
 
         Catch ex As Exception
+
+            Dim objST As New StackTrace
+            Dim objEM As New Fehlermeldung(objST, ex, False, "")
+            Exit Sub
 
         Finally
             ' The Finally also runs after the Exit Sub above, so the command is disposed on every
@@ -450,6 +456,7 @@ Partial Friend Class KABAN111
 
             Dim objST As New StackTrace
             Dim objEM As New Fehlermeldung(objST, ex, False, "")
+            Exit Sub
 
         Finally
             If Not cmmKAIBS Is Nothing Then cmmKAIBS.Dispose()
@@ -492,7 +499,8 @@ Partial Friend Class KABAN111
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
 
         F7.ForeColor = FTAbs
-        F7.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        If F7_HoverFont Is Nothing Then F7_HoverFont = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = F7_HoverFont
         ' Hovering also takes keyboard focus, pulling it out of the rich-text editor. Leaving does
         ' not give it back.
         F7.Focus()
@@ -503,6 +511,10 @@ Partial Friend Class KABAN111
 
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        If F7_HoverFont IsNot Nothing Then
+            F7_HoverFont.Dispose()
+            F7_HoverFont = Nothing
+        End If
 
     End Sub
 
@@ -733,7 +745,7 @@ Partial Friend Class KABAN111
         If OFD.ShowDialog() = Windows.Forms.DialogResult.OK Then
             PfadnameMail = OFD.FileName      'Name des ausgewählten Dokumentes abholen
             ' The filter allows any file type, and whatever was picked is handed to wordpad.exe.
-            Process.Start("wordpad.exe", PfadnameMail) 'oder Textpad
+            Process.Start("wordpad.exe", """" & PfadnameMail & """") 'oder Textpad
         End If
 
 
