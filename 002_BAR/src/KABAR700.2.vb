@@ -248,24 +248,29 @@ Partial Friend Class KABAR700
                 Try
                     L_HOLE_BA(PROJEKTNR)
                     ' VerbindungsOffizier holds the last archive path without ".zip". The file
-                    ' name starts at the first occurrence of the project number, e.g.
-                    ' "D:\Arch\4711_A" with "4711" gives "4711_A.zip".
+                    ' name starts at the first occurrence of the project number after the last
+                    ' backslash, e.g. "D:\Arch\4711\4711_A" with "4711" gives "4711_A.zip".
                     If BAUAKTE_PROJEKT <> "" And VerbindungsOffizier.IndexOf(PROJEKTNR) >= 0 Then
                         ' The building-file folder is created if it does not exist yet.
                         If System.IO.Directory.Exists(BAUAKTE_PROJEKT) = False Then System.IO.Directory.CreateDirectory(BAUAKTE_PROJEKT)
                         Dim ZIPDATEI As String
-                        Dim my_IX As Integer = VerbindungsOffizier.IndexOf(PROJEKTNR)
+                        Dim my_IX As Integer = VerbindungsOffizier.IndexOf(PROJEKTNR, VerbindungsOffizier.LastIndexOf("\") + 1)
                         Dim my_Laenge As Integer = VerbindungsOffizier.Length - my_IX
                         ZIPDATEI = VerbindungsOffizier.Substring(my_IX, my_Laenge) & ".zip"
-                        ' Copy does not overwrite. If the target file already exists it throws,
-                        ' the empty Catch swallows it, and no log line is written for the building
-                        ' file.
-                        System.IO.File.Copy(VerbindungsOffizier & ".zip", BAUAKTE_PROJEKT & "\" & ZIPDATEI)
+                        ' An existing zip in the building file is replaced. Any failure is
+                        ' reported and written to the log.
+                        System.IO.File.Copy(VerbindungsOffizier & ".zip", BAUAKTE_PROJEKT & "\" & ZIPDATEI, True)
                         drPROTO = dtPROTO.NewRow
                         drPROTO("TEXT") = "Das Projekt '" & PROJEKTNR & "' wurde in die Projektbauakte '" & BAUAKTE_PROJEKT & "' archiviert."
                         dtPROTO.Rows.Add(drPROTO)
                     End If
                 Catch ex As Exception
+                    drPROTO = dtPROTO.NewRow
+                    drPROTO("TEXT") = "Das Projekt '" & PROJEKTNR & "' wurde 'nicht' in die Projektbauakte '" & BAUAKTE_PROJEKT & "' archiviert."
+                    dtPROTO.Rows.Add(drPROTO)
+                    Dim st As New StackTrace()
+                    Dim EMText As String = ""
+                    Dim objFehlerMeldung As New Fehlermeldung(st, ex, False, EMText)
                 End Try
             End If
 
@@ -317,7 +322,7 @@ Partial Friend Class KABAR700
 
                             ' Only a LOESCHSPERRE of "F" or blank (after Trim) allows deletion.
                             ' Every other value is counted and logged as locked.
-                            If dtKABPRO.Rows.Count > 0 And (iBSStr(dtKABPRO.Rows(0).Item("LOESCHSPERRE")).Trim = "F" Or iBSStr(dtKABPRO.Rows(0).Item("LOESCHSPERRE")).Trim = "") Then
+                            If dtKABPRO.Rows.Count > 0 AndAlso (iBSStr(dtKABPRO.Rows(0).Item("LOESCHSPERRE")).Trim = "F" Or iBSStr(dtKABPRO.Rows(0).Item("LOESCHSPERRE")).Trim = "") Then
 
                                 'Projekt löschen:
                                 iBS_SetStatusText("Das Projekt '" & PROJEKTNR & "' wird gelöscht...")
