@@ -279,6 +279,9 @@ Partial Class KABAR700
 
             ' Space toggles the mark and moves down, so holding Space marks a run of rows.
             Case Is = 32
+                If PRANZ.ActiveRow Is Nothing Then
+                    Exit Select
+                End If
                 If PRANZ.ActiveRow.Cells("MARK").Value = True Then
                     PRANZ.ActiveRow.Cells("MARK").Value = False
                 Else
