@@ -103,21 +103,19 @@ Partial Class KABAR700
                 Me.SetDesktopBounds(X_POS, Y_POS, ta, tb)
 
             End If
-            ' The position is checked against each screen's own width and height, not its place on
-            ' the virtual desktop. The first screen that the stored position exceeds is enough to
-            ' reset the window.
+            ' The position is checked against each screen's right and bottom edge on the virtual
+            ' desktop. The window is reset only if the stored position lies past them on every screen.
             Dim screens() As Screen = Screen.AllScreens
-            Dim crit As Boolean = True
+            Dim crit As Boolean = False
             Dim erg As String = ""
             Dim maxX, maxY As Integer
 
             For Each dasScreen As Screen In screens
                 erg &= dasScreen.DeviceName
 
-                maxX = dasScreen.Bounds.Width
-                maxY = dasScreen.Bounds.Height
-                If X_POS > maxX Then crit = False : Exit For
-                If Y_POS > maxY Then crit = False : Exit For
+                maxX = dasScreen.Bounds.Right
+                maxY = dasScreen.Bounds.Bottom
+                If X_POS <= maxX AndAlso Y_POS <= maxY Then crit = True : Exit For
 
             Next
             ' StartMerker is false while tsm_NORM's click runs and is set true again afterwards,
@@ -184,7 +182,8 @@ Partial Class KABAR700
                 End If
             End If
         Catch ex As Exception
-            Exit Sub
+            Dim st = New StackTrace(ex, True)
+            Dim myFehler As New GL.Fehlermeldung(st, ex)
         Finally
             If cmdGB IsNot Nothing Then cmdGB.Dispose()
         End Try
