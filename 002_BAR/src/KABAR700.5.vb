@@ -206,6 +206,8 @@ Partial Friend Class KABAR700
                 PROGRAMM_INFO = iBSStr(GetItemID(html_dir, "INFO")).Trim & "\" & iBSStr(edv_programm(0)).Trim
             End If
         Catch ex As Exception
+            Dim FM As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+            Exit Sub
         Finally
             If cmdSel IsNot Nothing Then cmdSel.Dispose()
         End Try
@@ -299,6 +301,7 @@ Partial Friend Class KABAR700
             End If
         Catch ex As Exception
             Dim FM As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+            Exit Sub
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
