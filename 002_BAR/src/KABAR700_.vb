@@ -386,6 +386,7 @@ Partial Friend Class KABAR700
             If Not cmdDB Is Nothing Then
                 cmdDB.Dispose()
             End If
+            cnnKAIBS.Dispose()
         End Try
 
     End Sub
