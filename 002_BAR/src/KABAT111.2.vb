@@ -8,8 +8,8 @@ Partial Friend Class KABAT111
 
     ''' <summary>
     ''' Saves the edited text into the KABPRN row selected by PR_FIRMA, PROJEKT_AKT and the number
-    ''' chosen by CB_A250, then closes the form. Every failure exits early, so the dispose,
-    ''' L_SETZE_VG and Close at the end run only when reading and saving both succeed, and the form
+    ''' chosen by CB_A250, then closes the form. Every failure disposes the command and exits early,
+    ''' so L_SETZE_VG and Close at the end run only when reading and saving both succeed, and the form
     ''' stays open after an error.
     ''' </summary>
     Public Sub L_SPEICHERN()
@@ -42,6 +42,7 @@ Partial Friend Class KABAT111
         Catch ex As Exception
             Dim stacktrace As New StackTrace
             Dim a As New Fehlermeldung(stacktrace, ex, False, "")
+            oCmd.Dispose()
             Exit Sub
         Finally
         End Try
@@ -128,9 +129,8 @@ Partial Friend Class KABAT111
             Dim a As New Fehlermeldung(stacktrace, ex, False, "")
             Exit Sub
         Finally
+            oCmd.Dispose()
         End Try
-
-        oCmd.Dispose()
 
         ' L_SETZE_VG runs before Close.
         L_SETZE_VG()
