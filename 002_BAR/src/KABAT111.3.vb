@@ -93,7 +93,7 @@ Partial Class KABAT111
                 RTF_TEXT.Content = dtKABPRN.Rows(0).Item("RTF_TEXT")
             Catch ex As Exception
                 Try
-                    RichTextBox.Text = dtKABPRN.Rows(0).Item("TEXT")
+                    RichTextBox.Text = iBSStr(dtKABPRN.Rows(0).Item("TEXT"))
                     RTF_TEXT.Content = RichTextBox.Rtf
                 Catch
                 End Try
@@ -120,7 +120,7 @@ Partial Class KABAT111
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs18")
                     ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs18")
-                    ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                    ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs18")
                     End If
                 ElseIf tsm_RTF_ARIAL_10.Checked = True Then
@@ -144,7 +144,7 @@ Partial Class KABAT111
                     End If
                     If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs22")
-                    ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                    ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs22")
                     ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs22")
@@ -155,9 +155,9 @@ Partial Class KABAT111
                     ElseIf RTF_TEXT.Content.IndexOf("Courier New") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("Courier New", "Arial")
                     End If
-                    If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
+                    If RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
-                    ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                    ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs24")
                     ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs24")
@@ -185,8 +185,8 @@ Partial Class KABAT111
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs20")
                     ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs20")
-                    ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
-                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs20")
+                    ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs20")
                     End If
                 ElseIf tsm_RTF_COURIER_11.Checked = True Then
                     If RTF_TEXT.Content.IndexOf("Microsoft Sans Serif") >= 0 Then
@@ -196,9 +196,9 @@ Partial Class KABAT111
                     End If
                     If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs22")
-                    ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
-                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs22")
                     ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
+                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs22")
+                    ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs22")
                     End If
                 ElseIf tsm_RTF_COURIER_12.Checked = True Then
@@ -207,11 +207,11 @@ Partial Class KABAT111
                     ElseIf RTF_TEXT.Content.IndexOf("Arial") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("Arial", "Courier New")
                     End If
-                    If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
-                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
-                    ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                    If RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
                     ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
+                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs24")
+                    ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs24")
                     End If
                 End If
@@ -271,7 +271,7 @@ Partial Class KABAT111
         ' A result of 1 leaves the text untouched. Any other value goes on to delete.
         If DollarStatus = 1 Then Exit Sub
 
-        ' Database errors are dropped here. L_SETZE_VG runs and the form closes either way.
+        ' Database errors are reported here and the form stays open. Otherwise L_SETZE_VG runs and the form closes.
         Dim DeleteCMD As New OdbcCommand
         Try
             DeleteCMD.Parameters.Clear()
@@ -286,6 +286,9 @@ Partial Class KABAT111
             DeleteCMD.CommandType = CommandType.Text
             DeleteCMD.ExecuteNonQuery()
         Catch aUserException As Exception
+            Dim ErrorText As String = ""
+            Dim ErrorFile As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, aUserException, False, ErrorText)
+            Exit Sub
         Finally
         End Try
         L_SETZE_VG()
