@@ -96,6 +96,8 @@ Partial Friend Class KABAT111
                     End If
                 End If
             Catch ex As Exception
+                Dim st As StackTrace = New StackTrace()
+                Dim eMelden As Fehlermeldung = New Fehlermeldung(st, ex, False)
             End Try
         Else
             ' Plain-text mode replaces the old text with the TEX cell instead of appending.
@@ -394,8 +396,8 @@ Partial Friend Class KABAT111
         tscb_DADI.Items.Add("$Summe__MWST_Prozent=Prozentsatz Mehrwertsteuer")
         tscb_DADI.Items.Add("$Summe_Anzahl_Positionen=Anzahl der Positionen")
 
-        ' The editor shown above was already chosen, so if this check sets RTF_AKTIV, that change
-        ' only shows up where RTF_AKTIV is read later, such as in TXANZ_Click.
+        ' If this check sets RTF_AKTIV, the editor chosen above is switched to the rich-text
+        ' editor and the text blocks are read again, so TXANZ_Click matches what is shown.
         If RTF_AKTIV = False Then
             Dim ODCO3 As Odbc.OdbcCommand = New Odbc.OdbcCommand
 
@@ -421,6 +423,12 @@ Partial Friend Class KABAT111
                     ' mode on; any error in this block leaves RTF_AKTIV unchanged.
                     If iBSStr(GetItemID(VOR, "RTF")).Trim = "T" Then
                         BAR_Global.RTF_AKTIV = True
+                        TEXT_ALT.Hide()
+                        RTF_TEXT.Show()
+                        RTF_TEXT.Height = TEXT_ALT.Height
+                        RTF_TEXT.Width = TEXT_ALT.Width
+                        B_FONT.Hide()
+                        L_HOLE_TX()
                     End If
                 End If
 
