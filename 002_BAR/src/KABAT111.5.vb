@@ -229,22 +229,16 @@ Partial Class KABAT111
                 Dim mydevice As String = ""
                 Dim MyScreenbreite As Integer
                 Dim MyScreenhoehe As Integer
-                ' Each screen is checked on its own, and the first one whose width or height the
-                ' stored position exceeds triggers a reset. For example, X_POS 2500 with a first
-                ' screen 1920 wide resets the window, even if a second screen would contain it.
+                ' The stored position is checked against the right and bottom edges of all
+                ' screens together. A position beyond every screen triggers a reset.
                 For Each Screen In Screens
                     mydevice = mydevice & Screen.DeviceName
-                    MyScreenbreite = Screen.Bounds.Width
-                    MyScreenhoehe = Screen.Bounds.Height
-                    If X_POS > MyScreenbreite Then
-                        berech = False
-                        Exit For
-                    End If
-                    If Y_POS > MyScreenhoehe Then
-                        berech = False
-                        Exit For
-                    End If
+                    MyScreenbreite = Math.Max(MyScreenbreite, Screen.Bounds.Right)
+                    MyScreenhoehe = Math.Max(MyScreenhoehe, Screen.Bounds.Bottom)
                 Next
+                If X_POS > MyScreenbreite OrElse Y_POS > MyScreenhoehe Then
+                    berech = False
+                End If
                 If berech = False Then
                     ' tsm_NORM_Click does nothing while StartMerker is True. The flag is cleared
                     ' so the reset runs, then set again so the first Paint still sets the focus.
@@ -339,8 +333,10 @@ Partial Class KABAT111
                 End If
                 SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
             Catch ex As Exception
-                ' Any failure while reading the settings ends the load silently. KAUSER and the
-                ' key colours are then not set.
+                ' Any failure while reading the settings is reported and ends the load. KAUSER
+                ' and the key colours are then not set.
+                Dim trace As New StackTrace(ex, True)
+                Dim Fehlermeldung As New GL.Fehlermeldung(trace, ex, False)
                 Exit Sub
             End Try
         End Using
@@ -413,12 +409,14 @@ Partial Class KABAT111
                     GL.UFModule.PutItemID(mydrvor, "MERKER_MAX", "F")
                 End If
 
-                GL.UFModule.PutItemID(mydrvor, "X_POS", Location.X)
-                GL.UFModule.PutItemID(mydrvor, "Y_POS", Location.Y)
+                If WindowState <> FormWindowState.Minimized Then
+                    GL.UFModule.PutItemID(mydrvor, "X_POS", Location.X)
+                    GL.UFModule.PutItemID(mydrvor, "Y_POS", Location.Y)
 
-                'Sichern Position
-                GL.UFModule.PutItemID(mydrvor, "ME_X", Width)
-                GL.UFModule.PutItemID(mydrvor, "ME_Y", Height)
+                    'Sichern Position
+                    GL.UFModule.PutItemID(mydrvor, "ME_X", Width)
+                    GL.UFModule.PutItemID(mydrvor, "ME_Y", Height)
+                End If
 
                 If CB_A250.Checked = True Then
                     GL.UFModule.PutItemID(mydrvor, "ANFANG_ENDE", "A")
