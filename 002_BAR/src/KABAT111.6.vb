@@ -128,7 +128,9 @@ Partial Friend Class KABAT111
                     PROGRAMM_INFO = iBSStr(GetItemID(PCI_Path, "INFO")).Trim + "\Angebotstexte"
                 End If
             Catch ex As Exception
-
+                Dim ST As New StackTrace
+                Dim FM As New GL.Fehlermeldung(ST, ex, False)
+                Exit Sub
             Finally
                 If Not cmdVOR Is Nothing Then cmdVOR.Dispose()
             End Try
@@ -219,7 +221,7 @@ Partial Friend Class KABAT111
         End If
 
         ' One fixed file name per user, so each run overwrites that user's previous file.
-        Dim TMPFILE As String = TMPDIR + "\" + "AT111_" + AppVar.BENUTZER + ".PDF"
+        Dim TMPFILE As String = TMPDIR + "\" + "AT111_" + AppVar.BENUTZER + ".RTF"
 
         RichTextBox.RTF = RTF_TEXT.Content
         ' Must run before the placeholders are replaced, because it fills dtKABPRO and
@@ -294,7 +296,7 @@ Partial Friend Class KABAT111
                     Exit Sub
                 End If
 
-                Me.Text = Me.Text + " · " + iBSStr(dtKABPRO.Rows(0).Item("NUMMER")).Trim + " · " + iBSStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim
+                Me.Text = Me_Text + " · " + iBSStr(dtKABPRO.Rows(0).Item("NUMMER")).Trim + " · " + iBSStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim
 
             Catch ex As Exception
                 Dim ST As New StackTrace
