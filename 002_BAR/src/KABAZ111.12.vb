@@ -160,12 +160,12 @@ Partial Friend Class KABAZ111
 
             Dim AllScreen As System.Windows.Forms.Screen() = System.Windows.Forms.Screen.AllScreens
 
-            Versetzt = True
+            Versetzt = False
             V_Screen = ""
 
-            ' Each screen is checked on its own bounds, not on the combined desktop. If the stored
-            ' X or Y exceeds the width or height of any one screen, the window is reset through
-            ' tsm_NORM.
+            ' Each screen is checked on its own bounds, including its offset on the desktop. If
+            ' the stored position lies past the right or bottom edge of every screen, the window
+            ' is reset through tsm_NORM.
             For Each DS As System.Windows.Forms.Screen In AllScreen
 
                 V_Screen += DS.DeviceName
@@ -173,12 +173,8 @@ Partial Friend Class KABAZ111
                 S_Breite = DS.Bounds.Width
                 S_Hoehe = DS.Bounds.Height
 
-                If X_POS > S_Breite Then
-                    Versetzt = False
-                    Exit For
-                End If
-                If Y_POS > S_Hoehe Then
-                    Versetzt = False
+                If X_POS <= DS.Bounds.Right AndAlso Y_POS <= DS.Bounds.Bottom Then
+                    Versetzt = True
                     Exit For
                 End If
             Next
@@ -332,8 +328,7 @@ Partial Friend Class KABAZ111
             End If
 
             ' A missing value gives 530, while a newly written defaults row stores 305. If
-            ' SplitterDistance rejects the value, 530 is used and the method ends here, so the
-            ' project, VAT and payment reads below do not run.
+            ' SplitterDistance rejects the value, 530 is used and the method carries on.
             SPLITTER_VER = 0
 
             Try
@@ -342,16 +337,16 @@ Partial Friend Class KABAZ111
                 Me.SPLITTER_VER.SplitterDistance = SPLITTER_VER
             Catch ex As Exception
                 Me.SPLITTER_VER.SplitterDistance = 530
-                Exit Sub
             End Try
 
             Me.SPLITTER_VER.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
 
 
         Catch ex As Exception
-            ' On any error in the settings part the method ends. The Finally still disposes the
-            ' command.
-            Exit Sub
+            ' On any error in the settings part the error is reported and the data is still read.
+            ' The Finally still disposes the command.
+            Dim stStack As New StackTrace
+            Dim Meldung As GL.Fehlermeldung = New GL.Fehlermeldung(stStack, ex, False, "")
         Finally
             If Not comKAVOR Is Nothing Then
                 comKAVOR.Dispose()
@@ -385,8 +380,12 @@ Partial Friend Class KABAZ111
 
             daKABPRO.Fill(dtKABPRO)
 
+            If dtKABPRO.Rows.Count = 0 Then
+                Throw New InvalidOperationException(PROJEKT_AKT)
+            End If
+
         Catch ex As Exception
-            ' After this message the method carries on with the next step.
+            ' After this message the method ends with -1, which closes the form.
             ASKText = ""
 
             PutItemID(ASKText, "T0", "Projekt '" & PROJEKT_AKT & "' nicht gefunden!")
@@ -406,6 +405,8 @@ Partial Friend Class KABAZ111
             DollarStatus = 0
 
             ASK()
+            DollarStatus = -1
+            Exit Sub
 
         Finally
             If Not comKABPRO Is Nothing Then
@@ -561,13 +562,15 @@ Partial Friend Class KABAZ111
                 PutItemID(DRVOR, "MERKER_MAX", "F")
             End If
 
-            ' While maximized, these are the maximized bounds, not the restored ones. They are
-            ' only applied on the next start when MERKER_MAX is "F".
-            PutItemID(DRVOR, "X_POS", Me.Location.X)
-            PutItemID(DRVOR, "Y_POS", Me.Location.Y)
+            ' While maximized, these are the maximized bounds, not the restored ones; while
+            ' minimized, the restored ones. They are only applied on the next start when
+            ' MERKER_MAX is "F".
+            Dim _bounds As System.Drawing.Rectangle = If(Me.WindowState = System.Windows.Forms.FormWindowState.Minimized, Me.RestoreBounds, Me.Bounds)
+            PutItemID(DRVOR, "X_POS", _bounds.X)
+            PutItemID(DRVOR, "Y_POS", _bounds.Y)
 
-            PutItemID(DRVOR, "ME_X", Me.Width)
-            PutItemID(DRVOR, "ME_Y", Me.Height)
+            PutItemID(DRVOR, "ME_X", _bounds.Width)
+            PutItemID(DRVOR, "ME_Y", _bounds.Height)
 
             Dim MERK_1 As Int32 = 0
 
@@ -694,7 +697,8 @@ Partial Friend Class KABAZ111
         ' lines below.
         L_SETZE_VG()
 
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+        If Not Me.Modal Then Me.Dispose()
 
         cnnPGMDBIBS.Close()
         cnnPGMKAIBS.Close()
