@@ -362,16 +362,16 @@ Partial Friend Class KABAZ111
                 DollarStatus = 0
                 ASK()
             End Try
-            ' Any error from the export or from starting excel.exe ends here without a message,
+            ' Any error from the export or from starting excel.exe is reported here,
             ' and a PDF export still follows.
             Try
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & EXCEL_NAME & "]")
                 Me.Refresh()
                 UltraGridExcelExporter.Export(AZANZ, EXCEL_NAME)
-                System.Diagnostics.Process.Start("excel.exe", EXCEL_NAME)
+                System.Diagnostics.Process.Start("excel.exe", "" & ControlChars.Quote & EXCEL_NAME & ControlChars.Quote)
 
             Catch ex As Exception
-
+                Dim FEHLER As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex)
             End Try
         End If
         If tsm_EXART_PDF.Checked = True Then
@@ -421,8 +421,10 @@ Partial Friend Class KABAZ111
                 UltraGridDocumentExporter.TargetPaperOrientation = Infragistics.Documents.Reports.Report.PageOrientation.Portrait
             End If
             UltraGridDocumentExporter.Export(AZANZ, dokSection)
+            Dim PDF_OK As Boolean = False
             Try
                 report.Publish(PDF_NAME, Infragistics.Documents.Reports.Report.FileFormat.PDF)
+                PDF_OK = True
                 PDF_Anzeige("A", PDF_NAME)
                 If WORD_Aufruf Then
                     ASKText = ""
@@ -461,10 +463,14 @@ Partial Friend Class KABAZ111
                 End If
 
             Catch ex As Exception
-                ' Reached when publishing or showing the PDF fails. Acrobat Reader is then started
-                ' directly with the same path before giving up.
+                ' Reached when publishing or showing the PDF fails. A failed publish is reported;
+                ' after a failed display Acrobat Reader is started directly with the same path
+                ' before giving up.
+                If PDF_OK = False Then
+                    Dim FEHLER As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex)
+                Else
                 Try
-                    System.Diagnostics.Process.Start("AcroRd32.exe", PDF_NAME)
+                    System.Diagnostics.Process.Start("AcroRd32.exe", "" & ControlChars.Quote & PDF_NAME & ControlChars.Quote)
                     If WORD_Aufruf Then
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -518,8 +524,8 @@ Partial Friend Class KABAZ111
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    Exit Sub
                 End Try
+                End If
             End Try
             nichts_machen = False
         End If
