@@ -107,7 +107,7 @@ Partial Class KABAZ111
         Catch ex As Exception
             Dim MyST As StackTrace = New StackTrace
             Dim z As Fehlermeldung = New Fehlermeldung(MyST, ex, False, "")
-
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then
                 cmd.Dispose()
