@@ -284,11 +284,13 @@ Partial Class KABAZ111
             Try
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & EXCELDATEI & "]")
                 Me.Refresh()
-                ' Any failure while exporting or starting Excel is caught here without a message.
+                ' Any failure while exporting or starting Excel is caught here and reported.
                 ' The path is quoted so that spaces in it survive as one argument.
                 UltraGridExcelExporter.Export(UMANZ, EXCELDATEI)
                 Process.Start("excel.exe", """" & EXCELDATEI & """")
             Catch ex As Exception
+                Dim st As New StackTrace()
+                Dim fm As New Fehlermeldung(st, ex)
             End Try
         End If
 
@@ -344,13 +346,19 @@ Partial Class KABAZ111
 
             ' The grid is written into section1 first; Publish then writes the whole report to the
             ' PDF file.
-            UltraGridDocumentExporter.Export(UMANZ, section1)
+            Dim pdfOk As Boolean = True
             Try
+                UltraGridDocumentExporter.Export(UMANZ, section1)
                 report.Publish(PDFDATEI, Infragistics.Documents.Reports.Report.FileFormat.PDF)
-                ' If publishing or the configured display fails, AcroRd32.exe is tried directly.
-                ' Only if that also fails is a message naming PDFVIEWER shown, and the handler
-                ' ends.
-                PDF_Anzeige("A", PDFDATEI)
+            Catch ex2 As Exception
+                pdfOk = False
+                Dim st As New StackTrace()
+                Dim fm As New Fehlermeldung(st, ex2)
+            End Try
+            Try
+                ' If the configured display fails, AcroRd32.exe is tried directly.
+                ' Only if that also fails is a message naming PDFVIEWER shown.
+                If pdfOk = True Then PDF_Anzeige("A", PDFDATEI)
             Catch ex1 As Exception
                 Try
                     System.Diagnostics.Process.Start("AcroRd32.exe", """" & PDFDATEI & """")
@@ -370,7 +378,7 @@ Partial Class KABAZ111
                     PutItemID(ASKText, "B5", "")
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = False : ASK()
-                    Exit Sub
+                    Exit Try
                 End Try
             End Try
             nichts_machen = False
