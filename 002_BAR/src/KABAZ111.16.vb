@@ -101,6 +101,7 @@ Partial Friend Class KABAZ111
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim fm As New Fehlermeldung(st, ex, False)
+            Exit Sub
 
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
@@ -202,6 +203,7 @@ Partial Friend Class KABAZ111
             OPANZ.Hide()
 
             DollarStatus = -1
+            L_PB_ANZ("AUS")
             Exit Sub
         End If
 
