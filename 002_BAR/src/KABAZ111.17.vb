@@ -322,6 +322,10 @@ Partial Class KABAZ111
                 ' single argument.
                 System.Diagnostics.Process.Start("excel.exe", """" & XLDatei & """")
             Catch ex As Exception
+                iBS_SetStatusText("")
+                Me.Refresh()
+                Dim st As New StackTrace()
+                Dim err As New GL.Fehlermeldung(st, ex, False, "")
             End Try
         End If
 
@@ -380,13 +384,19 @@ Partial Class KABAZ111
             ' out into the section. Publish then writes the finished section.
             UltraGridDocumentExporter.Export(Me.OPANZ, section)
 
-            ' If either publishing or the configured viewer fails, the PDF is tried in
-            ' AcroRd32.exe. The final message covers both cases, a missing file or a wrong viewer
-            ' setting.
+            ' If publishing fails, the error is reported and no viewer is started. If the
+            ' configured viewer fails, the PDF is tried in AcroRd32.exe. The final message covers
+            ' a missing file or a wrong viewer setting.
+            Dim pdfErstellt As Boolean = False
             Try
                 report.Publish(PDFDatei, Infragistics.Documents.Reports.Report.FileFormat.PDF)
+                pdfErstellt = True
                 PDF_Anzeige("A", PDFDatei)
             Catch ex As Exception
+                If pdfErstellt = False Then
+                    Dim st As New StackTrace()
+                    Dim err As New GL.Fehlermeldung(st, ex, False, "")
+                Else
                 Try
                     System.Diagnostics.Process.Start("AcroRd32.exe", """" & PDFDatei & """")
                 Catch ex1 As Exception
@@ -406,8 +416,8 @@ Partial Class KABAZ111
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    Exit Sub
                 End Try
+                End If
             End Try
 
             nichts_machen = False
