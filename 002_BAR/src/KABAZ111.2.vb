@@ -25,6 +25,7 @@ Partial Friend Class KABAZ111
             daKABPRA.Fill(dtKABPRA)
         Catch ex As Exception
             Dim FM As New GL.Fehlermeldung(New StackTrace, ex)
+            cmmODBC.Dispose()
             Exit Sub
         End Try
         Try
@@ -70,13 +71,25 @@ Partial Friend Class KABAZ111
             dtKABPRA.Rows(0).Item("SSUM_3") = SSUM_3.Value
             dtKABPRA.Rows(0).Item("SSUM_4") = SSUM_4.Value
             dtKABPRA.Rows(0).Item("SSUM_5") = SSUM_5.Value
-            ' One failing line here skips the rest of the block, so the later ZVOM_n columns keep
-            ' their loaded values.
+            ' Each line has its own catch, so a failing line leaves only its own ZVOM_n column at
+            ' its loaded value.
             Try
                 If GL.iBSDate(ZVOM_1.Value) = "#12:00:00 AM#" Then dtKABPRA.Rows(0).Item("ZVOM_1") = DBNull.Value Else dtKABPRA.Rows(0).Item("ZVOM_1") = GL.iBSDate(ZVOM_1.Value)
+            Catch ex As Exception
+            End Try
+            Try
                 If GL.iBSDate(ZVOM_2.Value) = "#12:00:00 AM#" Then dtKABPRA.Rows(0).Item("ZVOM_2") = DBNull.Value Else dtKABPRA.Rows(0).Item("ZVOM_2") = GL.iBSDate(ZVOM_2.Value)
+            Catch ex As Exception
+            End Try
+            Try
                 If GL.iBSDate(ZVOM_3.Value) = "#12:00:00 AM#" Then dtKABPRA.Rows(0).Item("ZVOM_3") = DBNull.Value Else dtKABPRA.Rows(0).Item("ZVOM_3") = GL.iBSDate(ZVOM_3.Value)
+            Catch ex As Exception
+            End Try
+            Try
                 If GL.iBSDate(ZVOM_4.Value) = "#12:00:00 AM#" Then dtKABPRA.Rows(0).Item("ZVOM_4") = DBNull.Value Else dtKABPRA.Rows(0).Item("ZVOM_4") = GL.iBSDate(ZVOM_4.Value)
+            Catch ex As Exception
+            End Try
+            Try
                 If GL.iBSDate(ZVOM_5.Value) = "#12:00:00 AM#" Then dtKABPRA.Rows(0).Item("ZVOM_5") = DBNull.Value Else dtKABPRA.Rows(0).Item("ZVOM_5") = GL.iBSDate(ZVOM_5.Value)
             Catch ex As Exception
 
@@ -101,6 +114,10 @@ Partial Friend Class KABAZ111
             ' unchanged.
             daKABPRA.Update(dtKABPRA)
         Catch ex As Exception
+            If dtKABPRA.Rows.Count > 0 Then
+                Dim FM As New GL.Fehlermeldung(New StackTrace, ex)
+                Exit Sub
+            End If
             ' ASKText is cleared so keys from an earlier dialog do not carry over. Exit Sub then
             ' skips the reload, so the grid keeps its old state.
             ASKText = ""
