@@ -4,6 +4,9 @@ Imports GL
 Partial Friend Class KABAZ111
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
+    ' Set by L_ANL_NEU when the new invoice could not be stored.
+    Private AnlageFehler As Boolean
+
     Sub L_ANL_NEU()
 
         Dim DtZeile As DataRow
@@ -12,6 +15,7 @@ Partial Friend Class KABAZ111
         ' A new invoice row gets the entered key (firm, project, cost unit, number) and neutral
         ' defaults for every other column, so the insert does not depend on database defaults.
         DtZeile = dtKABPRA.NewRow
+        AnlageFehler = False
 
         Try
             DtZeile.Item("FIRMA") = PR_FIRMA
@@ -73,12 +77,14 @@ Partial Friend Class KABAZ111
             Catch ex As Exception
                 Dim ST As New Diagnostics.StackTrace
                 Dim FM As New GL.Fehlermeldung(ST, ex, False, "")
+                AnlageFehler = True
                 Return
             End Try
 
         Catch ex As Exception
             Dim ST As New Diagnostics.StackTrace
             Dim FM As New GL.Fehlermeldung(ST, ex, False, "")
+            AnlageFehler = True
             Return
         Finally
         End Try
@@ -439,16 +445,21 @@ Partial Friend Class KABAZ111
                     Exit Sub
                 Else
                     L_ANL_NEU() '     Rechnung anlegen
+                    If AnlageFehler Then
+                        NUMMER.Focus()
+                        Exit Sub
+                    End If
                 End If
             Else
                 L_ANZ(iBSInt(NUMMER.Value)) ' Schon vorhanden
             End If
 
         Catch AlleExc As Exception
-            ' Errors from the lookup or from creation are reported here and do not stop the move
-            ' to BNR.
+            ' Errors from the lookup or from creation are reported here and keep focus on NUMMER.
             Dim ST As New Diagnostics.StackTrace
             Dim FM As New GL.Fehlermeldung(ST, AlleExc, False, "")
+            NUMMER.Focus()
+            Exit Sub
 
         Finally
 
@@ -458,8 +469,8 @@ Partial Friend Class KABAZ111
 
         End Try
 
-        ' This runs after a found lookup, after a newly created invoice and after a caught error,
-        ' so focus always ends on BNR, overriding the NUMMER.Focus() at the end of L_ANL_NEU;
+        ' This runs after a found lookup and after a newly created invoice, so focus then ends on
+        ' BNR, overriding the NUMMER.Focus() at the end of L_ANL_NEU;
         ' entering BNR switches to level 2.
         BNR.Focus()
 
