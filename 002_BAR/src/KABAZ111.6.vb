@@ -193,9 +193,9 @@ Partial Class KABAZ111
             Case Windows.Forms.Keys.End
             Case Windows.Forms.Keys.F16
                 F7.PerformClick()
-            ' Enter goes back to SB_ARNR, while Down moves on to MWST.
+            ' Enter and Down both move on to MWST.
             Case Windows.Forms.Keys.Enter
-                SB_ARNR.Focus()
+                MWST.Focus()
             Case Windows.Forms.Keys.Down
                 MWST.Focus()
             Case Windows.Forms.Keys.Up
@@ -458,6 +458,9 @@ Partial Class KABAZ111
             dtKABKTR = New DataTable
             daKABKTR.Fill(dtKABKTR)
         Catch ex As Exception
+            dtKABKTR = New DataTable
+            Dim st As New StackTrace(True)
+            Dim fm As New Fehlermeldung(st, ex)
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
