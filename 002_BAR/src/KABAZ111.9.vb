@@ -122,6 +122,7 @@ Partial Class KABAZ111
         Catch exq As Exception
             Dim sF As New StackTrace
             Dim F As New Fehlermeldung(sF, exq, False, "")
+            Exit Sub
         Finally
             If Not cmdDBA Is Nothing Then cmdDBA.Dispose()
         End Try
