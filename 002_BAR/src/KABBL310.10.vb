@@ -442,8 +442,13 @@ Partial Friend Class KABBL310
                 Call UFModule.PutItemID(VOR, "MERKER_MAX", "F")
             End If
 
-            Call UFModule.PutItemID(VOR, "X_POS", CStr(Me.Location.X))
-            Call UFModule.PutItemID(VOR, "Y_POS", CStr(Me.Location.Y))
+            If Me.WindowState = FormWindowState.Minimized Then
+                Call UFModule.PutItemID(VOR, "X_POS", CStr(Me.RestoreBounds.X))
+                Call UFModule.PutItemID(VOR, "Y_POS", CStr(Me.RestoreBounds.Y))
+            Else
+                Call UFModule.PutItemID(VOR, "X_POS", CStr(Me.Location.X))
+                Call UFModule.PutItemID(VOR, "Y_POS", CStr(Me.Location.Y))
+            End If
             Call UFModule.PutItemID(VOR, "ME_X", CStr(Me.Width))
             Call UFModule.PutItemID(VOR, "ME_Y", CStr(Me.Height))
 
