@@ -270,7 +270,6 @@ Partial Friend Class KABBL310
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    Exit Sub
                 End Try
             End Try
             nichts_machen = False
