@@ -70,6 +70,7 @@ Partial Friend Class KABBL310
             Dim ST As New StackTrace()
             Dim lcHinw As String = ""
             Dim myFehler As New Fehlermeldung(ST, ex, False, lcHinw)
+            Return
         Finally
             If Not myCmd Is Nothing Then
                 myCmd.Dispose()
@@ -345,8 +346,7 @@ Partial Friend Class KABBL310
                 Try
                     lnAnzQPos = myCmd2.ExecuteNonQuery
 
-                    ' The summary appears only when at least one entry was changed. No message is
-                    ' shown if the statement throws.
+                    ' The summary appears only when at least one entry was changed.
                     If lnAnzQPos > 0 Then
 
                         ASKText = ""
@@ -371,7 +371,11 @@ Partial Friend Class KABBL310
 
                     End If
                 Catch ex As Exception
+                    Dim ST As New StackTrace()
+                    Dim lcHinw As String = ""
+                    Dim myFehler As New Fehlermeldung(ST, ex, False, lcHinw)
                 End Try
+                myCmd2.Dispose()
 
             End If
 
@@ -448,7 +452,11 @@ Partial Friend Class KABBL310
 
                     End If
                 Catch ex As Exception
+                    Dim ST As New StackTrace()
+                    Dim lcHinw As String = ""
+                    Dim myFehler As New Fehlermeldung(ST, ex, False, lcHinw)
                 End Try
+                myCmdARNR.Dispose()
 
             ElseIf DollarStatus = 2 Then
 
@@ -498,7 +506,11 @@ Partial Friend Class KABBL310
                     End If
 
                 Catch ex As Exception
+                    Dim ST As New StackTrace()
+                    Dim lcHinw As String = ""
+                    Dim myFehler As New Fehlermeldung(ST, ex, False, lcHinw)
                 End Try
+                myCmdARNR.Dispose()
             End If
 
         End If
