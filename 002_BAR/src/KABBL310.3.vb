@@ -79,6 +79,7 @@ Partial Class KABBL310
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim ST_Fehler As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If Not KAB_USRCMD Is Nothing Then KAB_USRCMD.Dispose()
         End Try
