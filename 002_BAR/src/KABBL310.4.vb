@@ -35,6 +35,9 @@ Partial Friend Class KABBL310
             dtKABMED = New DataTable
             daKABMED.Fill(dtKABMED)
         Catch ex As Exception
+            Dim st As New System.Diagnostics.StackTrace()
+            Dim fehler As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             cmdVerbucheZahlung.Dispose()
         End Try
@@ -125,6 +128,8 @@ Partial Friend Class KABBL310
                                 .ExecuteNonQuery()
                             End With
                         Catch ex As Exception
+                            I = I - 1
+                            Continue For
                         Finally
                             cmdDELETEKABMED.Dispose()
                         End Try
@@ -145,6 +150,7 @@ Partial Friend Class KABBL310
                                 .ExecuteNonQuery()
                             End With
                         Catch ex As Exception
+                            I = I - 1
                         Finally
                             cmdDELETEKABMEK.Dispose()
                         End Try
@@ -200,6 +206,7 @@ Partial Friend Class KABBL310
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
+                    Exit Sub
                 Finally
                     cmdDELETEKABMED.Dispose()
                 End Try
