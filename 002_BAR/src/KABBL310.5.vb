@@ -437,10 +437,10 @@ Partial Friend Class KABBL310
 
     Private Sub DD_KTR_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DD_KTR.KeyDown
         Select Case e.KeyValue
-            ' Up from here skips H_DATUM and goes back to TEXT_08, while Down from H_DATUM lands
+            ' Up from here goes back to H_DATUM, while Down from H_DATUM lands
             ' here.
             Case 38
-                TEXT_08.Focus()
+                H_DATUM.Focus()
             Case 40
                 DD_VON.Focus()
             Case 39
