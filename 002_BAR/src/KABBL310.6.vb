@@ -427,6 +427,7 @@ Partial Friend Class KABBL310
             End If
         Catch ex As Exception
             Dim ue As New Fehlermeldung(New StackTrace, ex)
+            Exit Sub
         Finally
             If Not dtCMD Is Nothing Then dtCMD.Dispose()
         End Try
@@ -477,7 +478,7 @@ Partial Friend Class KABBL310
 
 
         Catch ex As Exception
-
+            Dim ue As New Fehlermeldung(New StackTrace, ex)
         Finally
             If Not dbCMD Is Nothing Then dbCMD.Dispose()
         End Try
