@@ -185,6 +185,7 @@ Partial Friend Class KABBL310
             ' formats as "1.234,50" and 0 as "0,00".
             If SUM = "0,00" Then SUM = ""
             ' The first true quantity flag wins, in the order FA, LV, VA, GS.
+            BKZ = ""
             If iBSBool(dtKABMEK.Rows(ix).Item("FA_MENGE")) = True Then
                 BKZ = "FA"
             ElseIf iBSBool(dtKABMEK.Rows(ix).Item("LV_MENGE")) = True Then
@@ -311,6 +312,8 @@ Partial Friend Class KABBL310
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim STrace As StackTrace = New StackTrace(True)
+            Dim Fehler As Fehlermeldung = New Fehlermeldung(STrace, ex, False, "")
             Exit Sub
         Finally
             If DbComm IsNot Nothing Then
