@@ -7,6 +7,9 @@ Partial Friend Class KABBL310
 	Inherits CYLARIA.ENTW.iBS.iBSForm
 
 	Private Sub BLANZ_KeyDown(sender As Object, e As KeyEventArgs) Handles BLANZ.KeyDown
+		If BLANZ.ActiveRow Is Nothing Then
+			Exit Sub
+		End If
 		Select Case e.KeyValue
 			Case Keys.Space
 				' Space toggles the active sheet like a click on its checkbox: it updates the grid
