@@ -43,6 +43,10 @@ Partial Class KABBL310
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim st As New StackTrace(True)
+            Dim fm As New Fehlermeldung(st, ex)
+            DD_KTR.Enabled = False
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
         End Try
