@@ -111,10 +111,9 @@ Partial Class KABBP310
                 For Each rowBand As Infragistics.Win.UltraWinGrid.UltraGridRow In OZANZ.Rows
                     If rowBand.Cells("MAR").Value = True Then
                         UPB.PerformStep()
-                        ' The counter rises before the DELETE runs. A row whose delete throws is
-                        ' logged and still counted, so the total in the closing message counts
-                        ' attempts.
-                        ANZ_MAR = ANZ_MAR + 1
+                        ' The counter rises only after the DELETE has run. A row whose delete throws
+                        ' is logged and not counted, so the total in the closing message counts
+                        ' deleted positions.
                         Dim daCmd As New Odbc.OdbcCommand
                         Try
                             With daCmd
@@ -134,6 +133,7 @@ Partial Class KABBP310
                                 .Parameters.Add("BLATT", Odbc.OdbcType.Char).Value = BLATT_NR
                                 .CommandType = CommandType.Text
                                 .ExecuteNonQuery()
+                                ANZ_MAR = ANZ_MAR + 1
                             End With
                         Catch ex As Exception
                             Dim st As New StackTrace()
@@ -223,6 +223,7 @@ Partial Class KABBP310
             Catch ex As Exception
                 Dim st As New StackTrace()
                 Dim FEM As New Fehlermeldung(st, ex, False)
+                Exit Sub
             Finally
                 daCmd.Dispose()
             End Try
@@ -252,6 +253,7 @@ Partial Class KABBP310
             If dtKABMED.Rows(z).Item("OZ") = l_oz_ Then
             Else
                 l_oz_ = dtKABMED.Rows(z).Item("OZ")
+                l_doz = ""
                 L_LESE_OZ(l_oz_, l_doz, l_tex)
                 drOZ = dtOZ.NewRow
                 l_oz_ = dtKABMED.Rows(z).Item("OZ")
@@ -863,22 +865,18 @@ Partial Class KABBP310
 
                 ' Test, ob mehrere unterschiedliche Bildschirme an sind??
                 Dim Screens() As Screen = Screen.AllScreens
-                Dim Test As Boolean = True
+                Dim Test As Boolean = False
                 Dim Bildschirm As String = ""
                 Dim ix, iy As Integer
                 For Each scr As Screen In Screens
                     Bildschirm = Bildschirm + scr.DeviceName
-                    ix = scr.Bounds.Width
-                    iy = scr.Bounds.Height
-                    ' Each screen is compared with its own width and height, not with its offset
-                    ' in the virtual desktop. For example, with two screens 1920 wide, a stored X
-                    ' of 2500 fails on the first screen and leads to a normalize.
-                    If X_POS > ix Then
-                        Test = False
-                        Exit For
-                    End If
-                    If Y_POS > iy Then
-                        Test = False
+                    ix = scr.Bounds.Right
+                    iy = scr.Bounds.Bottom
+                    ' Each screen is compared with its right and bottom edge in the virtual
+                    ' desktop, and one fitting screen is enough. For example, with two screens
+                    ' 1920 wide side by side, a stored X of 2500 fits the second screen.
+                    If X_POS <= ix AndAlso Y_POS <= iy Then
+                        Test = True
                         Exit For
                     End If
                 Next
@@ -925,7 +923,7 @@ Partial Class KABBP310
 
 
     ''' <summary>
-    ''' Writes size, position, the maximized flag and the tooltip option back into the existing
+    ''' Writes size, position, the maximized flag, the tooltip and bold-font options back into the existing
     ''' KAVOR row. This expects the row that L_HOLE_VG creates. If the row is missing or the update
     ''' fails, the user sees an error box and nothing is saved.
     ''' </summary>
@@ -971,6 +969,12 @@ Partial Class KABBP310
                     PutItemID(l_DRVOR, "tsm_TT", "T")
                 Else
                     PutItemID(l_DRVOR, "tsm_TT", "F")
+                End If
+
+                If tsm_SCHRIST.Checked Then
+                    PutItemID(l_DRVOR, "tsm_SCHRIST", "T")
+                Else
+                    PutItemID(l_DRVOR, "tsm_SCHRIST", "F")
                 End If
 
                 drVOR("DRVOR") = l_DRVOR
