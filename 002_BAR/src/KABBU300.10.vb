@@ -151,9 +151,11 @@ Partial Public Class KABBU300
 				cnnPGMKAIBS.ConnectionString = cnnStrgKAIBS
 				cnnPGMKAIBS.Open()
 			Catch ex As Exception
-				' A failed connection is recorded only in DollarStatus; startup goes on, and the
-				' queries below then fail into their own error branches.
+				' A failed connection is recorded in DollarStatus, reported, and ends startup.
 				DollarStatus = -999
+				Dim st As New StackTrace()
+				Dim f As New Fehlermeldung(st, ex, False)
+				Exit Sub
 			End Try
 			Me.Text = Me_Text & " [" & AppVar.FIRMA & " " & BEZ_FIRMA & "]"
 			iBS_SetStatusTextWidth(9999)
