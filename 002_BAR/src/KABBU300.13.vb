@@ -477,7 +477,7 @@ Partial Public Class KABBU300
             ASKText = ""
             PutItemID(ASKText, "T0", "Unter der Rechnungsnummer '" & iBSStr(NUR_RNR.Value).Trim() & "' existieren mehrere Rechnungen?!")
             PutItemID(ASKText, "T1", "")
-            PutItemID(ASKText, "T2", "Anzahl = " & ((dtKABRKO.Rows.Count) - 1))
+            PutItemID(ASKText, "T2", "Anzahl = " & dtKABRKO.Rows.Count)
             PutItemID(ASKText, "T3", "")
             PutItemID(ASKText, "T4", "")
             PutItemID(ASKText, "T5", "")
