@@ -63,8 +63,8 @@ Partial Public Class KABBU300
             Dim bkr As Integer = 0
 
             ' bkr2 is replaced by the highest period of any key, not the last key's period. Year
-            ' and period are bounded separately: keys 2023.11, 2023.12 and 2024.01 give JAHR 2023
-            ' to 2024 and BKR 11 to 12.
+            ' and period are bounded together: keys 2023.11, 2023.12 and 2024.01 give 2023.11
+            ' to 2024.12.
             For counter = 0 To dtBKR.Rows.Count - 1
 
                 Dim test2() As String
@@ -93,10 +93,8 @@ Partial Public Class KABBU300
                   "WHERE " & _
                   "FIRMA = ? AND " & _
                   "TYP = ? AND " & _
-                  "JAHR >= ? AND " & _
-                  "JAHR <= ? AND " & _
-                  "BKR >= ? AND " & _
-                  "BKR <= ? AND " & _
+                  "(JAHR > ? OR (JAHR = ? AND BKR >= ?)) AND " & _
+                  "(JAHR < ? OR (JAHR = ? AND BKR <= ?)) AND " & _
                   "NUMMER <> ? AND " & _
                   "KZ = ? " & _
                   "ORDER BY NUMMER DESC"
@@ -107,8 +105,10 @@ Partial Public Class KABBU300
         ' ODBC binds parameters by position, not by name, so these Adds must follow the order of
         ' the ? marks. The repeated names JAHR and BKR do no harm.
         cmdDBI.Parameters.Add("JAHR", Odbc.OdbcType.Int).Value = jahr1
-        cmdDBI.Parameters.Add("JAHR", Odbc.OdbcType.Int).Value = jahr2
+        cmdDBI.Parameters.Add("JAHR", Odbc.OdbcType.Int).Value = jahr1
         cmdDBI.Parameters.Add("BKR", Odbc.OdbcType.Int).Value = bkr1
+        cmdDBI.Parameters.Add("JAHR", Odbc.OdbcType.Int).Value = jahr2
+        cmdDBI.Parameters.Add("JAHR", Odbc.OdbcType.Int).Value = jahr2
         cmdDBI.Parameters.Add("BKR", Odbc.OdbcType.Int).Value = bkr2
         cmdDBI.Parameters.Add("NUMMER", Odbc.OdbcType.Char).Value = "0"
         cmdDBI.Parameters.Add("KZ", Odbc.OdbcType.Char).Value = Status
@@ -255,6 +255,7 @@ Partial Public Class KABBU300
             Me.UPB.Width = Me.B_ALL.Width + Me.B_DEM.Width + Me.F7.Width + Me.F8.Width
 
             Dim x_zahl As Integer = 0
+            Dim KZ_RUECKZAHLUNG As Boolean = False
 
 
             For zeile = 0 To dtKABRKO.Rows.Count - 1
@@ -305,12 +306,11 @@ Partial Public Class KABBU300
                 End Try
 
                 Dim KZ As String = iBS.iBSStr(dtKABRKO.Rows(zeile).Item("KZ")).Trim
-                Dim KZ_RUECKZAHLUNG As Boolean = False
                 Dim BuchNichtErlaubt As Boolean = False
 
-                ' The cost-centre lock checks run before the period filter below, so a warning can
-                ' appear for an invoice that is then not listed.
-                If iBS.iBSInt(dtKABRKO.Rows(zeile).Item("KOST")) > 0 And KZ_RUECKZAHLUNG = False Then
+                ' The cost-centre lock checks run only for invoices of the selected period, so no
+                ' warning appears for an invoice that the period filter below leaves out.
+                If i_jahr & "." & i_bkr = Me.DD_BKR.Value And iBS.iBSInt(dtKABRKO.Rows(zeile).Item("KOST")) > 0 And KZ_RUECKZAHLUNG = False Then
                     Dim cmdKST As New System.Data.Odbc.OdbcCommand
                     cmdKST.Parameters.Clear()
                     cmdKST.Connection = Me.cnnPGMDBIBS
@@ -444,7 +444,10 @@ Partial Public Class KABBU300
 
         Catch ex As Exception
             Dim neuerfehler1 As New GL.Fehlermeldung(New StackTrace, ex, False, "")
-            Exit Sub
+            Me.B_ALL.Visible = True
+            Me.B_DEM.Visible = True
+            Me.F7.Visible = True
+            Me.F8.Visible = True
         Finally
             If cmdDBI IsNot Nothing Then cmdDBI.Dispose()
         End Try
@@ -492,6 +495,7 @@ Partial Public Class KABBU300
             Case 32 ' Space
                 ' Space flips the print mark and moves to the next row, so repeated presses mark
                 ' consecutive rows.
+                If Me.RKANZ.ActiveRow Is Nothing Then Exit Sub
                 If Me.RKANZ.ActiveRow.Cells("DRUK").Value = True Then
                     Me.RKANZ.ActiveRow.Cells("DRUK").Value = False
                 Else
