@@ -71,6 +71,7 @@ Partial Public Class KABBU300
                         dt_SORT.Rows.Add(GL.GLModule.iBSInt(r("JAHR")) & "." & GL.GLModule.iBSInt(r("BKR")),
                                          GL.GLModule.iBSStr(r("BEZ")).Trim,
                                          GL.GLModule.iBSInt(r("BKR_FIBU_R")),
+                                         DBNull.Value,
                                          GL.GLModule.iBSInt(r("BKR_FIBU_A")),
                                          GL.GLModule.iBSInt(r("BKR_FIBU_S")),
                                          GL.GLModule.iBSInt(r("BKR_FIBU_T")))
