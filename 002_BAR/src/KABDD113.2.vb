@@ -322,8 +322,7 @@ Partial Friend Class KABDD113
 
 
                 ' For this table and for KABAOP, KABPOT, KABPON, KABPOV and KABME4, a failed
-                ' update is neither logged nor counted in AnzFeh, so the closing message does not
-                ' include it.
+                ' update is logged and counted in AnzFeh like the tables above.
                 cmdValue.Parameters.Clear()
                 Try
 
@@ -337,6 +336,7 @@ Partial Friend Class KABDD113
                     cmdValue.ExecuteNonQuery()
 
                 Catch Fehler As Exception
+                    KABDD113_PROTO("KABKTM", GLModule.iBSStr(drOZANZ.Cells("OZ").Value), OZANZNEU)
 
                 Finally
                     If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -356,6 +356,7 @@ Partial Friend Class KABDD113
                     cmdValue.ExecuteNonQuery()
 
                 Catch Fehler As Exception
+                    KABDD113_PROTO("KABAOP", GLModule.iBSStr(drOZANZ.Cells("OZ").Value), OZANZNEU)
 
                 Finally
                     If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -413,6 +414,7 @@ Partial Friend Class KABDD113
                     cmdValue.ExecuteNonQuery()
 
                 Catch Fehler As Exception
+                    KABDD113_PROTO("KABPOT", GLModule.iBSStr(drOZANZ.Cells("OZ").Value), OZANZNEU)
 
                 Finally
                     If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -432,6 +434,7 @@ Partial Friend Class KABDD113
                     cmdValue.ExecuteNonQuery()
 
                 Catch Fehler As Exception
+                    KABDD113_PROTO("KABPON", GLModule.iBSStr(drOZANZ.Cells("OZ").Value), OZANZNEU)
 
                 Finally
                     If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -451,6 +454,7 @@ Partial Friend Class KABDD113
                     cmdValue.ExecuteNonQuery()
 
                 Catch Fehler As Exception
+                    KABDD113_PROTO("KABPOV", GLModule.iBSStr(drOZANZ.Cells("OZ").Value), OZANZNEU)
 
                 Finally
                     If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -470,6 +474,7 @@ Partial Friend Class KABDD113
                     cmdValue.ExecuteNonQuery()
 
                 Catch Fehler As Exception
+                    KABDD113_PROTO("KABME4", GLModule.iBSStr(drOZANZ.Cells("OZ").Value), OZANZNEU)
 
                 Finally
                     If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -490,8 +495,8 @@ Partial Friend Class KABDD113
 
 
         ' Every row of the project still on 268 goes back to the real company key, in each of the
-        ' twelve tables renumbered above. Errors in this phase are swallowed and do not count
-        ' toward AnzFeh.
+        ' twelve tables renumbered above. Errors in this phase are logged and counted in
+        ' AnzFeh.
         cmdValue.Parameters.Clear()
         Try
 
@@ -503,6 +508,7 @@ Partial Friend Class KABDD113
             cmdValue.ExecuteNonQuery()
 
         Catch Fehler As Exception
+            KABDD113_PROTO("[KABPOS] Fehler bei der Wiederherstellung der Daten: " & Fehler.Message)
 
         Finally
             If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -520,6 +526,7 @@ Partial Friend Class KABDD113
             cmdValue.ExecuteNonQuery()
 
         Catch Fehler As Exception
+            KABDD113_PROTO("[OKABPOS] Fehler bei der Wiederherstellung der Daten: " & Fehler.Message)
 
         Finally
             If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -537,6 +544,7 @@ Partial Friend Class KABDD113
             cmdValue.ExecuteNonQuery()
 
         Catch Fehler As Exception
+            KABDD113_PROTO("[KABTL] Fehler bei der Wiederherstellung der Daten: " & Fehler.Message)
 
         Finally
             If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -554,6 +562,7 @@ Partial Friend Class KABDD113
             cmdValue.ExecuteNonQuery()
 
         Catch Fehler As Exception
+            KABDD113_PROTO("[KABEKT] Fehler bei der Wiederherstellung der Daten: " & Fehler.Message)
 
         Finally
             If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -571,6 +580,7 @@ Partial Friend Class KABDD113
             cmdValue.ExecuteNonQuery()
 
         Catch Fehler As Exception
+            KABDD113_PROTO("[KABMED] Fehler bei der Wiederherstellung der Daten: " & Fehler.Message)
 
         Finally
             If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -588,6 +598,7 @@ Partial Friend Class KABDD113
             cmdValue.ExecuteNonQuery()
 
         Catch Fehler As Exception
+            KABDD113_PROTO("[KABKTM] Fehler bei der Wiederherstellung der Daten: " & Fehler.Message)
 
         Finally
             If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -605,6 +616,7 @@ Partial Friend Class KABDD113
             cmdValue.ExecuteNonQuery()
 
         Catch Fehler As Exception
+            KABDD113_PROTO("[KABAOP] Fehler bei der Wiederherstellung der Daten: " & Fehler.Message)
 
         Finally
             If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -622,6 +634,7 @@ Partial Friend Class KABDD113
             cmdValue.ExecuteNonQuery()
 
         Catch Fehler As Exception
+            KABDD113_PROTO("[KABGOZ] Fehler bei der Wiederherstellung der Daten: " & Fehler.Message)
 
         Finally
             If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -639,6 +652,7 @@ Partial Friend Class KABDD113
             cmdValue.ExecuteNonQuery()
 
         Catch Fehler As Exception
+            KABDD113_PROTO("[KABPOT] Fehler bei der Wiederherstellung der Daten: " & Fehler.Message)
 
         Finally
             If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -656,6 +670,7 @@ Partial Friend Class KABDD113
             cmdValue.ExecuteNonQuery()
 
         Catch Fehler As Exception
+            KABDD113_PROTO("[KABPON] Fehler bei der Wiederherstellung der Daten: " & Fehler.Message)
 
         Finally
             If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -673,6 +688,7 @@ Partial Friend Class KABDD113
             cmdValue.ExecuteNonQuery()
 
         Catch Fehler As Exception
+            KABDD113_PROTO("[KABPOV] Fehler bei der Wiederherstellung der Daten: " & Fehler.Message)
 
         Finally
             If cmdValue IsNot Nothing Then cmdValue.Dispose()
@@ -690,14 +706,17 @@ Partial Friend Class KABDD113
             cmdValue.ExecuteNonQuery()
 
         Catch Fehler As Exception
+            KABDD113_PROTO("[KABME4] Fehler bei der Wiederherstellung der Daten: " & Fehler.Message)
 
         Finally
             If cmdValue IsNot Nothing Then cmdValue.Dispose()
 
         End Try
 
-        Me.OZANZ.Rows(0).Activated = True
-        Me.OZANZ.Rows(0).Selected = True
+        If Me.OZANZ.Rows.Count > 0 Then
+            Me.OZANZ.Rows(0).Activated = True
+            Me.OZANZ.Rows(0).Selected = True
+        End If
 
         MyBase.iBS_SetStatusText("Fertig.")
         Me.Refresh()
@@ -769,6 +788,30 @@ Partial Friend Class KABDD113
 
         End If
 
+    End Sub
+
+    Private Sub KABDD113_PROTO(ByVal Tabelle As String, ByVal OZ As String, ByVal OZNEU As String)
+        Dim ALT_OZ As String = ""
+        Dim NEU_OZ As String = ""
+
+        KAS113.KAS113_LSHIFT(OZ,
+                             BAR_Global.G_OZST5, BAR_Global.G_OZST4, BAR_Global.G_OZST3, BAR_Global.G_OZST2, BAR_Global.G_OZST1, BAR_Global.G_OZPOS, BAR_Global.G_OZIND,
+                             BAR_Global.G_ST5, BAR_Global.G_ST4, BAR_Global.G_ST3, BAR_Global.G_ST2, BAR_Global.G_ST1, BAR_Global.G_POS, BAR_Global.G_IND,
+                             ALT_OZ)
+
+        KAS113.KAS113_LSHIFT(OZNEU,
+                             BAR_Global.G_OZST5, BAR_Global.G_OZST4, BAR_Global.G_OZST3, BAR_Global.G_OZST2, BAR_Global.G_OZST1, BAR_Global.G_OZPOS, BAR_Global.G_OZIND,
+                             BAR_Global.G_ST5, BAR_Global.G_ST4, BAR_Global.G_ST3, BAR_Global.G_ST2, BAR_Global.G_ST1, BAR_Global.G_POS, BAR_Global.G_IND,
+                             NEU_OZ)
+
+        KABDD113_PROTO("[" & Tabelle & "] Fehler beim Übertragen in die neue Positionsnummer [" & ALT_OZ & "-->" & NEU_OZ & "].")
+    End Sub
+
+    Private Sub KABDD113_PROTO(ByVal Text As String)
+        drPROTO = dtPROTO.NewRow
+        drPROTO.Item("TEXT") = Text
+        dtPROTO.Rows.Add(drPROTO)
+        AnzFeh = AnzFeh + 1
     End Sub
 
 
