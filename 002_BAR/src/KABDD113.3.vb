@@ -111,9 +111,10 @@ Partial Friend Class KABDD113
             dtKABPOS = New DataTable
             daKABPOS.Fill(dtKABPOS)
 
-            ' With no rows the method returns before dtPOS is cleared, so the grid keeps the
-            ' positions of the previous title.
+            ' With no rows dtPOS is emptied and the method returns, so the grid shows no
+            ' positions.
             If dtKABPOS.Rows.Count = 0 Then
+                dtPOS.Clear()
                 Exit Sub
             End If
 
