@@ -40,8 +40,9 @@ Partial Friend Class KABDD113
             daKABPRO.SelectCommand = dtCmd
             dtKABPRO = New DataTable
             daKABPRO.Fill(dtKABPRO)
+            If dtKABPRO.Rows.Count = 0 Then Throw New Exception("KABPRO")
         Catch ex As Exception
-            ' This message is shown only when the query throws. Only text T0 and button B0 carry
+            ' This message is shown when the query throws or finds no row. Only text T0 and button B0 carry
             ' content; the other slots are cleared so no old dialog text remains in ASKText.
             ASKText = ""
             PutItemID(ASKText, "T0", "Projekt '" & PROJEKT_NR & "' nicht gefunden!")
@@ -60,9 +61,10 @@ Partial Friend Class KABDD113
             DollarStatus = 0
 
             Call ASK()
+            Exit Sub
         Finally
         End Try
-        ' These lines read the first row without checking it, so the project must exist in KABPRO.
+        ' These lines read the first row, which the check above ensures exists in KABPRO.
         ' Each value is the number of digits for one level of the position number (S5 down to S1,
         ' then position and index).
         G_OZST5 = iBSInt(dtKABPRO.Rows(0).Item("OZ_S5_STELLEN"))
