@@ -520,7 +520,7 @@ Partial Friend Class KABDD113
 			' size stay stored and are used again once the window is no longer maximised.
 			If Me.WindowState = System.Windows.Forms.FormWindowState.Maximized Then
 				PutItemID(VOR, "MERKER_MAX", "T")
-			Else
+			ElseIf Me.WindowState = System.Windows.Forms.FormWindowState.Normal Then
 				PutItemID(VOR, "MERKER_MAX", "F")
 				PutItemID(VOR, "X_POS", Me.Location.X)
 				PutItemID(VOR, "Y_POS", Me.Location.Y)
@@ -528,6 +528,11 @@ Partial Friend Class KABDD113
 				PutItemID(VOR, "ME_Y", Me.Height)
 			End If
 
+			If tsm_SCHRIST.Checked Then
+				PutItemID(VOR, "tsm_SCHRIST", "T")
+			Else
+				PutItemID(VOR, "tsm_SCHRIST", "F")
+			End If
 			If tsm_TT.Checked Then
 				PutItemID(VOR, "tsm_TT", "T")
 			Else
