@@ -72,10 +72,11 @@ Partial Class KABDD113
             PROGRAMM_INFO = iBSStr(GetItemID(DRVOR, "INFO")).Trim + "\Neustrukturierung von Positionen"
 
         Catch xx As Exception
-
+            Dim X = New GL.Fehlermeldung(New StackTrace, xx)
+            Exit Sub
         End Try
 
-        ' Also reached after an error in the lookup above, since that Catch is empty.
+        ' Only reached when the lookup above succeeded.
         Dim INFO As New ANZINFO ' Neue Instanzierung des Formulars
         ' As an owned form, the help window stays above this form and closes with it.
         AddOwnedForm(INFO)
@@ -109,9 +110,16 @@ Partial Class KABDD113
     End Sub
 
 
+    Private fntMausFett As Font
+
+    Private Function MausFett() As Font
+        If fntMausFett Is Nothing Then fntMausFett = New Font(FTAfx, 8, FontStyle.Bold)
+        Return fntMausFett
+    End Function
+
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = MausFett()
         ' Hovering also moves keyboard focus to the button.
         F7.Focus()
     End Sub
@@ -122,7 +130,7 @@ Partial Class KABDD113
     End Sub
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = MausFett()
         F8.Focus()
     End Sub
     Private Sub F8_MouseLeave(sender As Object, e As EventArgs) Handles F8.MouseLeave
@@ -132,7 +140,7 @@ Partial Class KABDD113
 
     Private Sub F11_MouseEnter(sender As Object, e As EventArgs) Handles F11.MouseEnter
         F11.ForeColor = FTAbs
-        F11.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F11.Font = MausFett()
         F11.Focus()
     End Sub
     Private Sub F11_MouseLeave(sender As Object, e As EventArgs) Handles F11.MouseLeave
