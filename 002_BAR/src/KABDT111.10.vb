@@ -356,12 +356,16 @@ Partial Friend Class KABDT111
         End While
         ' suche nach RTF Befehl im Kurztext (statt in Lautext)
 
-        If aus_kt_.IndexOf("{\rtf") >= 0 Then
+        Try
+            If aus_kt_.IndexOf("{\rtf") >= 0 Then
 
-            IntEnde = aus_kt_.Length
-            Me.RTF_BOX.Rtf = aus_kt_.Substring(IntPos, IntEnde)
-            aus_kt_ = Me.RTF_BOX.Text.Trim
-        End If
+                IntEnde = aus_kt_.Length
+                Me.RTF_BOX.Rtf = aus_kt_.Substring(IntPos, IntEnde)
+                aus_kt_ = Me.RTF_BOX.Text.Trim
+            End If
+        Catch ex As Exception
+            'nur falls substring Fehler verursacht!
+        End Try
 
         ' aus_rtf is only set when the long text holds RTF. It then keeps the RTF markup, while
         ' aus_lt_ gets the plain text.
@@ -699,6 +703,8 @@ Partial Friend Class KABDT111
 
             Dim ErrorMessage As New Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub
+        Finally
+            p.Dispose()
         End Try
 
 
