@@ -268,8 +268,8 @@ Partial Friend Class KABDT111
                 End If
                 Call KAS113_RSHIFT(ozneu, "", v_st5, v_st4, v_st3, v_st2, v_st1, v_pos, v_ind)
 
+                Dim ur As DataRow = Nothing
                 Try
-                    Dim ur As DataRow
                     ur = dtKABPOS.NewRow()
                     ' The fields below are assigned after this call, so they override whatever it
                     ' sets in the new row.
@@ -287,7 +287,17 @@ Partial Friend Class KABDT111
                     ' The meta stage row is written to the database before L_SPEICHERN runs for
                     ' the marked entries.
                     daKABPOS.Update(dtKABPOS)
+                Catch ex As OdbcException When ex.Errors.Count > 0 AndAlso ex.Errors(0).SQLState = "23000"
+                    ' The meta stage is there already from an earlier import, so the import goes on.
+                    dtKABPOS.Rows.Remove(ur)
                 Catch ex As Exception
+                    If ur IsNot Nothing AndAlso ur.RowState = DataRowState.Added Then dtKABPOS.Rows.Remove(ur)
+                    Dim st As StackTrace = New StackTrace()
+                    Dim CreateMsg As Boolean = False
+                    Dim mymsg As String = ""
+                    Dim fm As New GL.Fehlermeldung(st, ex, CreateMsg, mymsg)
+                    F8.BackColor = F8_FARBE_H
+                    Return
                 Finally
                 End Try
             End If
@@ -365,7 +375,7 @@ Partial Friend Class KABDT111
             ' If a full ilang slice would reach past the text length, this is the last segment. It
             ' gets no trailer.
             If i + ilang > i_seg Then
-                ur("DATA") = Mid(GL.iBSStr(_ur.Cells("LT").Value).Trim, i, i_seg - i)
+                ur("DATA") = Mid(GL.iBSStr(_ur.Cells("LT").Value).Trim, i, i_seg - i + 1)
                 i_seg = 0
             Else
                 ' A segment that is not the last ends with the next segment's number and a null
