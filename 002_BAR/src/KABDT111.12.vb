@@ -76,8 +76,8 @@ Partial Friend Class KABDT111
         DTANZ.DataSource = Nothing
         Call GL.iBSTranslate.iBSTranslateControl(Me)
 
-        ' If either connection fails to open, only DollarStatus is set to -999 and the start-up
-        ' continues.
+        ' If either connection fails to open, DollarStatus is set to -999, the error is reported
+        ' and the form closes.
         Try
             cnnPGMDBIBS.ConnectionString = cnnStrgDBIBS
             cnnPGMDBIBS.Open()
@@ -87,6 +87,10 @@ Partial Friend Class KABDT111
 
         Catch ex As Exception
             DollarStatus = -999
+            Dim stTrace As New StackTrace()
+            Dim prErr As New Fehlermeldung(stTrace, ex, False, "")
+            Me.Close()
+            Exit Sub
         End Try
 
         Call L_LIZ_PR()
@@ -163,11 +167,20 @@ Partial Friend Class KABDT111
             daKABPRO.Fill(dtKABPRO)
         Catch ex As Exception
             Windows.Forms.MessageBox.Show("Projekt '" & PROJEKT_AKT & "' nicht gefunden!", "", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
+            cmdKALTEXT.Dispose()
+            Me.Close()
+            Exit Sub
         End Try
 
+        If dtKABPRO.Rows.Count = 0 Then
+            Windows.Forms.MessageBox.Show("Projekt '" & PROJEKT_AKT & "' nicht gefunden!", "", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
+            cmdKALTEXT.Dispose()
+            Me.Close()
+            Exit Sub
+        End If
+
         ' The digit counts for each level of the position number (levels 5 to 1, position and
-        ' index) come from the first project row. They are read even after the project lookup has
-        ' shown its error message.
+        ' index) come from the first project row. They are read only when the project was found.
         G_OZST5 = iBSInt(dtKABPRO.Rows(0)("OZ_S5_STELLEN"))
         G_OZST4 = iBSInt(dtKABPRO.Rows(0)("OZ_S4_STELLEN"))
         G_OZST3 = iBSInt(dtKABPRO.Rows(0)("OZ_S3_STELLEN"))
