@@ -9,10 +9,12 @@ Partial Friend Class KABDT111
             ' Space flips the mark in MA. Leaving edit mode stores the new value, and Handled
             ' stops the grid from handling the space itself.
             Case 32
-                If DTANZ.ActiveRow.Cells("MA").Value = True Then
-                    DTANZ.ActiveRow.Cells("MA").Value = False
-                Else
-                    DTANZ.ActiveRow.Cells("MA").Value = True
+                If DTANZ.ActiveRow IsNot Nothing Then
+                    If DTANZ.ActiveRow.Cells("MA").Value = True Then
+                        DTANZ.ActiveRow.Cells("MA").Value = False
+                    Else
+                        DTANZ.ActiveRow.Cells("MA").Value = True
+                    End If
                 End If
                 DTANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
                 e.Handled = True
