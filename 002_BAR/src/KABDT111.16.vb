@@ -124,20 +124,15 @@ Partial Friend Class KABDT111
             screens = Screen.AllScreens
             ok = True
             geraete = ""
-            ' Each screen is compared by its own width and height, not by its origin. With two
-            ' 1920-wide screens, an X_POS of 2500 already fails at the first one and triggers the
-            ' reset.
+            ' The position is valid when it lies left of and above the far edges of any screen.
+            ' With two 1920-wide screens side by side, an X_POS of 2500 lies on the second one.
+            ok = False
             For Each scr As Screen In screens
                 geraete &= scr.DeviceName
                 breite = scr.Bounds.Width
                 hoehe = scr.Bounds.Height
-                If X_POS > breite Then
-                    ok = False
-                    Exit For
-                End If
-                If Y_POS > hoehe Then
-                    ok = False
-                    Exit For
+                If X_POS <= scr.Bounds.Left + breite AndAlso Y_POS <= scr.Bounds.Top + hoehe Then
+                    ok = True
                 End If
             Next
             ' StartMerker is False only while this reset click runs and is True afterwards.
@@ -154,10 +149,8 @@ Partial Friend Class KABDT111
                 SPLITTER_VER.SplitterDistance = splitterPos
             Catch ex As Exception
                 SPLITTER_VER.SplitterDistance = 770
-                ' If the stored splitter distance is rejected, 770 is applied and the method
-                ' returns at once, so none of the later settings are loaded and the F7/F8 colours
-                ' and the F8 caption are never set.
-                Exit Sub
+                ' If the stored splitter distance is rejected, 770 is applied and loading goes on
+                ' with the later settings.
             End Try
             SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
 
@@ -409,9 +402,9 @@ Partial Friend Class KABDT111
                 CB_GR.Checked = False
             End If
         Catch ex As Exception
-            ' Any other exception also ends the load without a message and skips the F7/F8 setup
-            ' below. The Finally block still disposes the command.
-            Exit Sub
+            ' Any other exception is passed to GL.Fehlermeldung, and the F7/F8 setup below still
+            ' runs. The Finally block still disposes the command.
+            Dim fehler As New GL.Fehlermeldung(New StackTrace(), ex, False, "")
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
