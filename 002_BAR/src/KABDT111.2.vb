@@ -109,6 +109,7 @@ Partial Friend Class KABDT111
                 Catch ex As Exception
                     SATZ_ART = ""
                 End Try
+                SATZ_ART = (SATZ_ART & "").PadRight(2)
 
                 ' Dispatch by record type: T and 00 go to L_SPEICHERN_VB (except the
                 ' Eröffnungssatz), 01 to 03 go to L_SPEICHERN_PR, 11 stores a stage and 21 a
@@ -233,6 +234,7 @@ Partial Friend Class KABDT111
                                 Catch ex As Exception
                                 End Try
                                 RichTextBox.Paste()
+                                gpic.Dispose()
                                 RTF_TEXTE.Content = Nothing
                                 RTF_TEXTE.Content = RichTextBox.Rtf
                                 Try
