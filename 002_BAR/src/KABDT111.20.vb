@@ -62,6 +62,7 @@ Partial Friend Class KABDT111
     Private Sub L_XML_VB_HA(ByVal OFD As String)
         Dim sr As IO.StreamReader = New IO.StreamReader(OFD)
         Dim line As String = sr.ReadToEnd()
+        sr.Close()
 
         RTB_VB.Text = ""
         RTB_VB.Visible = True
@@ -134,6 +135,9 @@ Partial Friend Class KABDT111
                 End While
 
             Catch ex As Exception
+                Dim E As New StackTrace
+                Dim F As New Fehlermeldung(E, ex, False, "")
+                Exit Sub
             End Try
         End If
 
@@ -210,7 +214,9 @@ Partial Friend Class KABDT111
                     End With
 
                 Catch ex As Exception
-
+                    Dim E As New StackTrace
+                    Dim F As New Fehlermeldung(E, ex, False, "")
+                    Exit Sub
                 Finally
 
                 End Try
