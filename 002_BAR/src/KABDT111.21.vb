@@ -309,127 +309,127 @@ Partial Class KABDT111
         Try
             If temp(29) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16) & System.Environment.NewLine _
-                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
+                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & System.Environment.NewLine & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
                        & temp(22) & System.Environment.NewLine & temp(23) & System.Environment.NewLine & temp(24) & System.Environment.NewLine _
                        & temp(25) & System.Environment.NewLine & temp(26) & System.Environment.NewLine & temp(27) & System.Environment.NewLine _
                        & temp(28) & System.Environment.NewLine & temp(29)
             ElseIf temp(28) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                        & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                        & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                         & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                         & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16) & System.Environment.NewLine _
-                        & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
+                        & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & System.Environment.NewLine & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
                         & temp(22) & System.Environment.NewLine & temp(23) & System.Environment.NewLine & temp(24) & System.Environment.NewLine _
                         & temp(25) & System.Environment.NewLine & temp(26) & System.Environment.NewLine & temp(27) & System.Environment.NewLine _
                         & temp(28)
             ElseIf temp(27) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16) & System.Environment.NewLine _
-                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
+                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & System.Environment.NewLine & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
                        & temp(22) & System.Environment.NewLine & temp(23) & System.Environment.NewLine & temp(24) & System.Environment.NewLine _
                        & temp(25) & System.Environment.NewLine & temp(26) & System.Environment.NewLine & temp(27)
             ElseIf temp(26) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16) & System.Environment.NewLine _
-                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
+                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & System.Environment.NewLine & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
                        & temp(22) & System.Environment.NewLine & temp(23) & System.Environment.NewLine & temp(24) & System.Environment.NewLine _
                        & temp(25) & System.Environment.NewLine & temp(26)
             ElseIf temp(25) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16) & System.Environment.NewLine _
-                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
+                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & System.Environment.NewLine & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
                        & temp(22) & System.Environment.NewLine & temp(23) & System.Environment.NewLine & temp(24) & System.Environment.NewLine _
                        & temp(25)
             ElseIf temp(24) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16) & System.Environment.NewLine _
-                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
+                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & System.Environment.NewLine & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
                        & temp(22) & System.Environment.NewLine & temp(23) & System.Environment.NewLine & temp(24)
             ElseIf temp(23) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16) & System.Environment.NewLine _
-                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
+                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & System.Environment.NewLine & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
                        & temp(22) & System.Environment.NewLine & temp(23)
             ElseIf temp(22) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16) & System.Environment.NewLine _
-                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
+                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & System.Environment.NewLine & temp(20) & System.Environment.NewLine & temp(21) & System.Environment.NewLine _
                        & temp(22)
             ElseIf temp(21) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16) & System.Environment.NewLine _
-                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & temp(20) & System.Environment.NewLine & temp(21)
+                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & System.Environment.NewLine & temp(20) & System.Environment.NewLine & temp(21)
             ElseIf temp(20) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16) & System.Environment.NewLine _
-                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & temp(20)
+                       & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19) & System.Environment.NewLine & temp(20)
             ElseIf temp(19) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16) & System.Environment.NewLine _
                        & temp(17) & System.Environment.NewLine & temp(18) & System.Environment.NewLine & temp(19)
             ElseIf temp(18) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16) & System.Environment.NewLine _
                        & temp(17) & System.Environment.NewLine & temp(18)
             ElseIf temp(17) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16) & System.Environment.NewLine _
                        & temp(17)
             ElseIf temp(16) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15) & System.Environment.NewLine & temp(16)
             ElseIf temp(15) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14) & System.Environment.NewLine & temp(15)
             ElseIf temp(14) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13) & System.Environment.NewLine _
                        & temp(14)
             ElseIf temp(13) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12) & System.Environment.NewLine & temp(13)
             ElseIf temp(12) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11) & System.Environment.NewLine & temp(12)
             ElseIf temp(11) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10) & System.Environment.NewLine _
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10) & System.Environment.NewLine _
                        & temp(11)
             ElseIf temp(10) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
-                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & temp(10)
+                       & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9) & System.Environment.NewLine & temp(10)
             ElseIf temp(9) <> "" Then
                 aus_lt_ = temp(0) & System.Environment.NewLine & temp(1) & System.Environment.NewLine & temp(2) & System.Environment.NewLine & temp(3) & System.Environment.NewLine _
                        & temp(4) & System.Environment.NewLine & temp(5) & System.Environment.NewLine & temp(6) & System.Environment.NewLine & temp(7) & System.Environment.NewLine & temp(8) & System.Environment.NewLine & temp(9)
