@@ -13,6 +13,7 @@ Partial Friend Class KABDT111
         GAEB_EIN.Clear()
         Dim XML As New IO.StreamReader(OFD)
         Dim XML_STRING As String = XML.ReadToEnd
+        XML.Close()
         RTB_VB.Text = ""
 
 
@@ -23,6 +24,7 @@ Partial Friend Class KABDT111
         Dim START_INDEX As Integer = XML_STRING.ToLower.IndexOf("<addtext>")
         Dim LAENGE As Integer = XML_STRING.ToLower.IndexOf("<boq id")
         Dim LAENGE_REST As Integer = 0
+        Dim VB_ADDED As Boolean = False
         RTB_VB.Clear()
         If START_INDEX > 0 And LAENGE > 0 And LAENGE > START_INDEX Then
             Try
@@ -63,7 +65,7 @@ Partial Friend Class KABDT111
 
             If LAENGE > START_INDEX Then
                 Try
-                    Dim XML_STRING_REM As String = XML_STRING.Substring(START_INDEX, LAENGE)
+                    Dim XML_STRING_REM As String = XML_STRING.Substring(START_INDEX, LAENGE - START_INDEX)
 
                     Do While LAENGE_REST = LAENGE_REST
                         START_INDEX = XML_STRING_REM.ToLower.IndexOf("<span style")
@@ -134,9 +136,10 @@ Partial Friend Class KABDT111
             For I As Integer = 0 To GAEB_EIN.Rows.Count - 1
                 GAEB_EIN.Rows(I).Item("MA") = True
             Next
+            VB_ADDED = True
         End If
 
-        If iBSStr(RTB_VB.Text).Trim <> "" Then
+        If iBSStr(RTB_VB.Text).Trim <> "" And Not VB_ADDED Then
             Try
                 GAEB_EIN.Columns.Add("MA", GetType(Boolean))
             Catch ex As Exception
@@ -424,7 +427,7 @@ Partial Friend Class KABDT111
             If SATZ_EIN.ToLower.IndexOf("<lblprj>") >= 0 Then
                 Start_String = SATZ_EIN.ToLower.IndexOf("<lblprj>")
                 LEN_STRING = SATZ_EIN.ToLower.IndexOf("</lblprj>")
-                LP_Text = SATZ_EIN.Substring(Start_String + 8, LEN_STRING - 8)
+                LP_Text = SATZ_EIN.Substring(Start_String + 8, LEN_STRING - Start_String - 8)
                 LEN_STRING = LP_Text.Length
                 If LEN_STRING > 50 Then LEN_STRING = 50
                 L_GAEB_XML_SZ(LP_Text)
