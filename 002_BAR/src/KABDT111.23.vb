@@ -92,14 +92,15 @@ Partial Class KABDT111
                 Catch ex As Exception
                     Exit Do
                 End Try
+                aus_lt_ = ""
 
 SUCH_LANGTEXT:          'Auswertung des Langtextes mit Textblöcken
                 If SATZ_EIN.IndexOf("<Remark") >= 0 Then
                     Dim LOGl As Boolean
                     LOGl = False
-                    ' The Remark start line is put in front of what aus_lt_ already holds; aus_lt_
-                    ' is a field and is not cleared here.
-                    aus_lt_ = SATZ_EIN + aus_lt_ + vbCrLf
+                    ' The Remark start line is added after what aus_lt_ already holds; aus_lt_
+                    ' is a field and is cleared before the first block.
+                    aus_lt_ = aus_lt_ + SATZ_EIN + vbCrLf
                     Do While WEITER
                         Try
                             SATZ_EIN = reader.ReadLine.Trim
@@ -156,8 +157,9 @@ LANGTEXT_ENDE:
             If SATZ_EIN.IndexOf("<BoQCtgy ID") >= 0 Or SATZ_EIN.ToLower.IndexOf("<item id=") >= 0 Then
                 A = SATZ_EIN.IndexOf("RNoPart=")
                 E = SATZ_EIN.IndexOf(">")
+                X11_RNoPART_TMP = ""
                 Try
-                    X11_RNoPART_TMP = SATZ_EIN.Substring(A + 9, E - A - 10)
+                    If A >= 0 Then X11_RNoPART_TMP = SATZ_EIN.Substring(A + 9, E - A - 10)
                 Catch ex As Exception
                 End Try
 
@@ -170,7 +172,7 @@ LANGTEXT_ENDE:
                 ElseIf STUFE4 = "" Then
                     STUFE4 = X11_RNoPART_TMP
                 End If
-                AnzahlStufen += 1
+                If X11_RNoPART_TMP <> "" Then AnzahlStufen += 1
                 UMERKER = False
             End If
             If SATZ_EIN.IndexOf("<LblTx>") >= 0 Then
@@ -200,12 +202,12 @@ LANGTEXT_ENDE:
                                 ' length of "</span>", are removed. Later pieces are joined with a
                                 ' line break, which is removed again at </LblTx>. If Substring
                                 ' throws, the line adds nothing.
-                                aus_kt_ = GL.GLModule.iBSStr(SATZ_EIN.Substring(A + 6, E - 6)).Trim
+                                aus_kt_ = GL.GLModule.iBSStr(SATZ_EIN.Substring(A + 6, E - A - 6)).Trim
                                 If aus_kt_.IndexOf("</span>") >= 0 Then
                                     aus_kt_ = aus_kt_.Substring(0, aus_kt_.Length - 7)
                                 End If
                             Else
-                                aus_kt_ = aus_kt_ & vbCrLf & SATZ_EIN.Substring(A + 6, E - 6)
+                                aus_kt_ = aus_kt_ & vbCrLf & SATZ_EIN.Substring(A + 6, E - A - 6)
                             End If
                         Catch ex As Exception
                         End Try
@@ -219,12 +221,12 @@ LANGTEXT_ENDE:
                             E = SATZ_EIN.IndexOf("</span>")
 
                             If aus_kt_ = "" Then
-                                aus_kt_ = GL.GLModule.iBSStr(SATZ_EIN.Substring(A + 6, E - 6)).Trim
+                                aus_kt_ = GL.GLModule.iBSStr(SATZ_EIN.Substring(A + 6, E - A - 6)).Trim
                                 If aus_kt_.IndexOf("</span>") >= 0 Then
                                     aus_kt_ = aus_kt_.Substring(0, aus_kt_.Length - 7)
                                 End If
                             Else
-                                aus_kt_ = aus_kt_ & vbCrLf & SATZ_EIN.Substring(A + 6, E - 6)
+                                aus_kt_ = aus_kt_ & vbCrLf & SATZ_EIN.Substring(A + 6, E - A - 6)
                             End If
                         Catch ex As Exception
                         End Try
@@ -453,7 +455,7 @@ LANGTEXTX_ENDE:
             End If
             If X11_LANGTEXT1.Length > 5 Then
                 Try
-                    If X11_LANGTEXT1.Substring(0, 4).ToLower() = "span>" Then
+                    If X11_LANGTEXT1.Substring(0, 5).ToLower() = "span>" Then
                         STUFEX = X11_LANGTEXT1.Substring(5, X11_LANGTEXT1.Length - 5)
                         X11_LANGTEXT1 = STUFEX
                         STUFEX = ""
