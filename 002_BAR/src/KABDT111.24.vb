@@ -193,7 +193,7 @@ Partial Friend Class KABDT111
                             If aus_kt_ = "" Then
                                 aus_kt_ = SATZ_EIN.Substring(anf + 2, ende - anf - 2)
                             Else
-                                aus_kt_ = aus_kt_ & vbCrLf & iBSStr(SATZ_EIN.Substring(anf + 2, ende - 2)).Trim
+                                aus_kt_ = aus_kt_ & vbCrLf & iBSStr(SATZ_EIN.Substring(anf + 2, ende - anf - 2)).Trim
                                 If Not aus_kt_.IndexOf("</span>") < 0 Then
                                     ende = aus_kt_.IndexOf("</span>")
                                     aus_kt_ = aus_kt_.Substring(0, ende)
@@ -209,7 +209,7 @@ Partial Friend Class KABDT111
             ' ends, the loop stops and keeps what it has.
             If SATZ_EIN.IndexOf("<DetailTxt>") >= 0 Or SATZ_EIN.IndexOf("<CompleteText>") >= 0 Then
                 aus_lt_ = SATZ_EIN
-                Do While wGo = True
+                Do While SATZ_EIN.IndexOf("</DetailTxt>") < 0 And SATZ_EIN.IndexOf("</CompleteText>") < 0
                     Try
                         SATZ_EIN = reader.ReadLine.Trim
                         If SATZ_EIN.IndexOf("</DetailTxt>") >= 0 Or SATZ_EIN.IndexOf("</CompleteText>") >= 0 Then
@@ -405,7 +405,7 @@ ML0:                    Do
         SBX.Replace("mÂ³", "m³")
         SBX.Replace("ÃŸ", "ß")
         SBX.Replace("Ãœ", "Ü")
-        SBX.Replace("Ăś", "Ü")
+        SBX.Replace("_ś", "Ü")
         ' "&gt;" is removed entirely, not turned into ">".
         SBX.Replace("&gt;", "")
         bez = SBX.ToString
