@@ -60,6 +60,7 @@ Partial Class KABDT111
                 ' handler and carries on to the confirmation.
                 If DollarStatus = 1 Then Exit Sub
                 B_MARK.PerformClick()
+                cPos = CountMarkedRows()
             End If
             ASKText = ""
             Call PutItemID(ASKText, "T0", "Sollen bei den '" & CStr(cPos) & "' markierten Positionen die Werte der Stufe 2 in die Stufe 1 verschoben werden?")
@@ -85,7 +86,7 @@ Partial Class KABDT111
             For Each tRow As Infragistics.Win.UltraWinGrid.UltraGridRow In DTANZ.Rows
                 ' Rows with an empty S2 are skipped, so an existing S1 is not overwritten with a
                 ' blank. A non-empty S2 replaces S1 outright, and any earlier S1 value is lost.
-                If tRow.Cells("MA").Value = True And tRow.Cells("S2").Value <> "" Then
+                If Not IsDBNull(tRow.Cells("MA").Value) AndAlso tRow.Cells("MA").Value = True AndAlso Not IsDBNull(tRow.Cells("S2").Value) AndAlso tRow.Cells("S2").Value <> "" Then
                     ' Copy before clearing; swapping these two lines would write "" into S1.
                     tRow.Cells("S1").Value = tRow.Cells("S2").Value
                     tRow.Cells("S2").Value = ""
@@ -172,6 +173,7 @@ Partial Class KABDT111
                 ASK()
                 If DollarStatus = 1 Then Exit Sub
                 B_MARK.PerformClick()
+                cPos = CountMarkedRows()
             End If
             ASKText = ""
             ' The wording of this confirmation must match the S3 to S2 move done in the loop
@@ -193,9 +195,8 @@ Partial Class KABDT111
             If DollarStatus > 1 Then Exit Sub
             cPos = 0
             For Each tRow As Infragistics.Win.UltraWinGrid.UltraGridRow In DTANZ.Rows
-                ' Both operands of And are evaluated, so the S3 comparison runs even for unmarked
-                ' rows.
-                If tRow.Cells("MA").Value = True And tRow.Cells("S3").Value <> "" Then
+                ' AndAlso skips the S3 comparison for unmarked rows and null cells.
+                If Not IsDBNull(tRow.Cells("MA").Value) AndAlso tRow.Cells("MA").Value = True AndAlso Not IsDBNull(tRow.Cells("S3").Value) AndAlso tRow.Cells("S3").Value <> "" Then
                     ' Copy before clearing, as in tsb_21.
                     tRow.Cells("S2").Value = tRow.Cells("S3").Value
                     tRow.Cells("S3").Value = ""
@@ -275,6 +276,7 @@ Partial Class KABDT111
                 ASK()
                 If DollarStatus = 1 Then Exit Sub
                 B_MARK.PerformClick()
+                cPos = CountMarkedRows()
             End If
             ASKText = ""
             ' The wording of this confirmation must match the S4 to S3 move done in the loop
@@ -296,7 +298,7 @@ Partial Class KABDT111
             If DollarStatus > 1 Then Exit Sub
             cPos = 0
             For Each tRow As Infragistics.Win.UltraWinGrid.UltraGridRow In DTANZ.Rows
-                If tRow.Cells("MA").Value = True And tRow.Cells("S4").Value <> "" Then
+                If Not IsDBNull(tRow.Cells("MA").Value) AndAlso tRow.Cells("MA").Value = True AndAlso Not IsDBNull(tRow.Cells("S4").Value) AndAlso tRow.Cells("S4").Value <> "" Then
                     ' Copy before clearing, as in tsb_21.
                     tRow.Cells("S3").Value = tRow.Cells("S4").Value
                     tRow.Cells("S4").Value = ""
@@ -327,5 +329,16 @@ Partial Class KABDT111
             ASK()
         End If
     End Sub
+
+    Private Function CountMarkedRows() As Integer
+        Dim n As Integer = 0
+        For Each tRow As Infragistics.Win.UltraWinGrid.UltraGridRow In DTANZ.Rows
+            Try
+                If tRow.Cells("MA").Value = True Then n = n + 1
+            Catch ex As Exception
+            End Try
+        Next
+        Return n
+    End Function
 
 End Class
