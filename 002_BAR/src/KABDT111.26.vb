@@ -70,6 +70,7 @@ Partial Class KABDT111
                 Exit Sub
             End If
             B_MARK.PerformClick()
+            anz = CountMarkedRows()
         End If
         ASKText = ""
         UFModule.PutItemID(ASKText, "T0", "Sollen bei den '" & anz & "' markierten Positionen die Werte der Stufe 5 in die Stufe 4 verschoben werden?")
@@ -95,7 +96,7 @@ Partial Class KABDT111
             ' Marked rows with an empty S5 are skipped and not counted, so the final count can be
             ' lower than the marked count. Because S5 is cleared after the copy, running this
             ' again does not overwrite S4 a second time.
-            If zeile.Cells("MA").Value = True And zeile.Cells("S5").Value <> "" Then
+            If Not IsDBNull(zeile.Cells("MA").Value) AndAlso zeile.Cells("MA").Value = True AndAlso Not IsDBNull(zeile.Cells("S5").Value) AndAlso zeile.Cells("S5").Value <> "" Then
                 zeile.Cells("S4").Value = zeile.Cells("S5").Value
                 zeile.Cells("S5").Value = ""
                 anz += 1
@@ -184,6 +185,7 @@ Partial Class KABDT111
                 Exit Sub
             End If
             B_MARK.PerformClick()
+            anz = CountMarkedRows()
         End If
         ASKText = ""
         UFModule.PutItemID(ASKText, "T0", "Sollen bei den '" & anz & "' markierten Positionen die Werte der Stufe 1 in die Positionsnummer verschoben werden?")
@@ -206,7 +208,7 @@ Partial Class KABDT111
         anz = 0
         For Each zeile As UltraWinGrid.UltraGridRow In DTANZ.Rows
             ' As with S5, rows with an empty S1 are left alone and PO keeps its value.
-            If zeile.Cells("MA").Value = True And zeile.Cells("S1").Value <> "" Then
+            If Not IsDBNull(zeile.Cells("MA").Value) AndAlso zeile.Cells("MA").Value = True AndAlso Not IsDBNull(zeile.Cells("S1").Value) AndAlso zeile.Cells("S1").Value <> "" Then
                 zeile.Cells("PO").Value = zeile.Cells("S1").Value
                 zeile.Cells("S1").Value = ""
                 anz += 1
@@ -374,10 +376,10 @@ Partial Class KABDT111
         _pfadneu = _sfile & "_NEU." & _ext
         ' An existing _NEU file from an earlier run is replaced.
         If System.IO.File.Exists(_pfadneu) Then System.IO.File.Delete(_pfadneu)
-        Dim sw As StreamWriter = System.IO.File.CreateText(_pfadneu)
         Dim sbText As StringBuilder = New StringBuilder
         ' The whole source file is held in memory for the rewrite.
-        sbText.Append(New StreamReader(OFD).ReadToEnd)
+        sbText.Append(System.IO.File.ReadAllText(OFD))
+        Dim sw As StreamWriter = System.IO.File.CreateText(_pfadneu)
         Try
 
             Dim tmp As String = ""
@@ -390,9 +392,11 @@ Partial Class KABDT111
                     imgst = sbText.ToString.ToLower.IndexOf("<image")
                     imgsp = sbText.ToString.ToLower.IndexOf("</image>")
                     If imgsp + 6 > imgst Then
-                        tmp = sbText.ToString.Substring(0, imgst) & sbText.ToString.Substring(imgsp + 8, sbText.Length - imgsp - 10)
+                        tmp = sbText.ToString.Substring(0, imgst) & sbText.ToString.Substring(imgsp + 8, sbText.Length - imgsp - 8)
                         sbText.Clear()
                         sbText.Append(tmp)
+                    Else
+                        Exit While
                     End If
                 End While
             End If
@@ -499,6 +503,9 @@ Partial Class KABDT111
             ' "D:\Hilfe\KABDT111".
             PROGRAMM_INFO = GLModule.iBSStr(UFModule.GetItemID(ANVZ, "INFO")).Trim & "\" & GLModule.iBSStr(splitt(0)).Trim
         Catch ex As Exception
+            Dim stTrace = New StackTrace()
+            Dim fm As New Fehlermeldung(stTrace, ex, False, "")
+            Exit Sub
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
