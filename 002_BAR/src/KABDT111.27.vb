@@ -503,6 +503,7 @@ Partial Friend Class KABDT111
                 Exit Sub
             Else
                 B_MARK.PerformClick()
+                z = CountMarkedRows()
             End If
         End If
         ASKText = ""
@@ -532,7 +533,7 @@ Partial Friend Class KABDT111
 
                 ' Rows with an empty S1 are skipped, so a second run never overwrites S2 with
                 ' an empty value.
-                If aRow.Cells("MA").Value = True And aRow.Cells("S1").Value <> "" Then
+                If Not IsDBNull(aRow.Cells("MA").Value) AndAlso aRow.Cells("MA").Value = True AndAlso Not IsDBNull(aRow.Cells("S1").Value) AndAlso aRow.Cells("S1").Value <> "" Then
                     aRow.Cells("S2").Value = aRow.Cells("S1").Value
                     ' This is a move, not a copy. S1 is emptied once its value is in S2.
                     aRow.Cells("S1").Value = ""
