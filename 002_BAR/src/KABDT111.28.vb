@@ -66,6 +66,7 @@ Partial Class KABDT111
                 Exit Sub
             Else
                 B_MARK.PerformClick()
+                iANZMK = CountMarkedRows()
             End If
         End If
         ASKText = ""
@@ -93,7 +94,7 @@ Partial Class KABDT111
         Dim M2DTZ As UltraWinGrid.RowEnumerator = DTANZ.Rows.GetEnumerator()
         While M2DTZ.MoveNext()
             Dim M2DTZR As UltraWinGrid.UltraGridRow = CType(M2DTZ.Current, UltraWinGrid.UltraGridRow)
-            If M2DTZR.Cells("MA").Value = True And M2DTZR.Cells("S2").Value <> "" Then
+            If Not IsDBNull(M2DTZR.Cells("MA").Value) AndAlso M2DTZR.Cells("MA").Value = True AndAlso Not IsDBNull(M2DTZR.Cells("S2").Value) AndAlso M2DTZR.Cells("S2").Value <> "" Then
                 M2DTZR.Cells("S3").Value = M2DTZR.Cells("S2").Value
                 ' S2 is emptied after the copy, so the values are moved. A second run over the
                 ' same rows changes 0 rows.
