@@ -153,8 +153,9 @@ Partial Friend Class KABDT111
         iBS_SetStatusText("Bestimmung der Art (83, 84...) aktiv...")
         Refresh()
         Try
-            ' Zeile is shared by all passes and never reset. Each While here and below runs only
-            ' if the previous pass stopped on a line rather than at end of file.
+            ' Zeile is shared by all passes and is reset before each of them, so each pass runs
+            ' even when the previous one stopped at end of file.
+            Zeile = ""
             Using red As TextReader = New StreamReader(OFD)
                 While Zeile IsNot Nothing
                     Zeile = red.ReadLine()
@@ -199,6 +200,7 @@ Partial Friend Class KABDT111
             ' ITEM_Status remembers which of BoQLevel/Lot, Item or Index was named last, and each
             ' Length line is booked to that kind. Reading stops after the index length or at the
             ' closing BoQInfo line.
+            Zeile = ""
             Using red As TextReader = New StreamReader(OFD)
                 While Zeile IsNot Nothing
                     Zeile = red.ReadLine()
@@ -398,6 +400,7 @@ Partial Friend Class KABDT111
             q = 0
             q100 = 0
             SFXImage = False
+            Zeile = ""
             Using red As TextReader = New StreamReader(OFD)
                 While Zeile IsNot Nothing
                     Zeile = red.ReadLine()
@@ -713,8 +716,8 @@ Partial Friend Class KABDT111
         ' fields as they were.
         For i As Integer = 0 To G_dt.Rows.Count - 1
             If G_dt.Rows(i).Item("ART_") = "S" Then '== Abschnittsart
-                ' With five levels the depth-1 row sets s5 but writes only ST4_ to ST1_, so its
-                ' own ST5_ stays empty. The output loop patches this for row 0 only.
+                ' With five levels the depth-1 row sets s5 and writes its own ST5_ along with the
+                ' cleared ST4_ to ST1_.
                 If G_OZST5 > 0 Then
                     If iBSInt(G_dt.Rows(i).Item("ASS_")) = 1 Then
                         s5 = G_dt.Rows(i).Item("STNR")
@@ -722,6 +725,7 @@ Partial Friend Class KABDT111
                         s3 = ""
                         s2 = ""
                         s1 = ""
+                        G_dt.Rows(i).Item("ST5_") = s5
                         G_dt.Rows(i).Item("ST4_") = s4
                         G_dt.Rows(i).Item("ST3_") = s3
                         G_dt.Rows(i).Item("ST2_") = s2
@@ -887,9 +891,9 @@ Partial Friend Class KABDT111
             'aufbereiten der OZ STUFEN
             st5 = iBSStr(G_dt.Rows(x).Item("ST5_")).Trim
             Try
-                ' Row 0 is the depth-1 section with the empty ST5_. Row 1, when it lies inside
-                ' that section, carries the same s5, so the value is taken from there. Without a
-                ' row 1 the error is ignored.
+                ' If row 0 still has an empty ST5_, the value is taken from row 1, which carries
+                ' the same s5 when it lies inside the same section. Without a row 1 the error is
+                ' ignored.
                 If G_OZST5 > 0 And st5 = "" And x = 0 Then
                     st5 = iBSStr(G_dt.Rows(1).Item("ST5_")).Trim
                 End If
@@ -1119,6 +1123,8 @@ Partial Friend Class KABDT111
                                 End If
                             End If
                             aus_lt_ = DT1.Substring(DPE + 10, DT1.Length - DPE - 10)
+                        Else
+                            Exit Do
                         End If
                     Catch
                     End Try
@@ -1410,6 +1416,8 @@ Partial Friend Class KABDT111
                             End If
                             aus_lt_ = DT1.Substring(DPE + 10, DT1.Length - DPE - 10)
                             anzDetail = anzDetail + 1
+                        Else
+                            Exit Do
                         End If
                     Catch
                     End Try
