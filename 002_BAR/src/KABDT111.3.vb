@@ -100,7 +100,7 @@ Partial Friend Class KABDT111
                         L_SPEICHERN_EP(ur)
 
                         ' L_SPEICHERN_EP sets DollarStatus to -1 when the position is not in
-                        ' KABPOS, so IX counts only positions that were actually found.
+                        ' KABPOS or its EP could not be saved, so IX counts only stored positions.
                         If DollarStatus < 0 Then
                             IX = IX - 1
                         End If
@@ -258,6 +258,16 @@ Partial Friend Class KABDT111
             ' The progress bar steps for every grid row here, but only for marked rows in the EP
             ' import.
             PB_OZ.PerformStep()
+            Application.DoEvents()
+
+            ' Abbruch
+            If einlesen_aktiv = False Then
+                MessageBox.Show("Der Speichervorgang wurde vom Benutzer abgebrochen!", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                F7.Text = "F7: Ende"
+                Call L_PB_ANZ("AUS", 0)
+                Cursor.Current = Cursors.Default
+                Exit Sub
+            End If
 
         Next
 
@@ -361,7 +371,12 @@ Partial Friend Class KABDT111
 
             End With
         Catch exp As Exception
+            Dim fm As Fehlermeldung
 
+            Dim st As New StackTrace
+            fm = New Fehlermeldung(st, exp, False)
+            cmdmax.Dispose()
+            Exit Sub
         End Try
 
         ' The same command object is reused for the UPDATE, so the four select parameters must go
@@ -476,8 +491,8 @@ Partial Friend Class KABDT111
 
     ''' <summary>
     ''' Stores the EP of one grid row into the KABPOS position built from its parts. Afterwards
-    ''' DollarStatus is -1 if the position is missing, and 0 otherwise. One protocol line is added
-    ''' per call.
+    ''' DollarStatus is -1 if the position is missing or its EP could not be saved, and 0 otherwise.
+    ''' One protocol line is added per call.
     ''' </summary>
     Private Sub L_SPEICHERN_EP(ByVal _ur As UltraGridRow)
         Dim meldung As String = ""
@@ -570,6 +585,7 @@ Partial Friend Class KABDT111
 
                             ' On a failed update the method leaves before the protocol line is
                             ' written.
+                            DollarStatus = -1
                             Exit Sub
                         End Try
 
@@ -592,6 +608,7 @@ Partial Friend Class KABDT111
                                 Dim st As New StackTrace
                                 fm = New Fehlermeldung(st, ex, False)
 
+                                DollarStatus = -1
                                 Exit Sub
                             End Try
 
