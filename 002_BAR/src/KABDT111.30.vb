@@ -17,10 +17,10 @@ Partial Friend Class KABDT111
                 Dim pathString As String = "E:\_Pfadneu.XML"
                 ' The output file is replaced on every run.
                 If System.IO.File.Exists(pathString) = True Then System.IO.File.Delete(pathString)
-                Dim sw As System.IO.StreamWriter = System.IO.File.CreateText(pathString)
+                Using sw As System.IO.StreamWriter = System.IO.File.CreateText(pathString)
 
                 Dim sb As New System.Text.StringBuilder
-                sb.Append(New System.IO.StreamReader(OFD.FileName).ReadToEnd)
+                sb.Append(System.IO.File.ReadAllText(OFD.FileName))
                 Dim laenge As Integer = sb.Length
                 ' Starts each tag on its own line, e.g. "<a><b>" becomes "<a>", line break, "<b>".
                 sb.Replace("><", ">" & vbNewLine & "<", 0, laenge)
@@ -36,6 +36,7 @@ Partial Friend Class KABDT111
 
                 sw.Write(sb.ToString)
                 sw.Close()
+                End Using
             Catch ex As Exception
             End Try
 
@@ -114,7 +115,8 @@ Partial Friend Class KABDT111
 
             Dim Titel As String = ""
             Dim ZF As Integer = 0
-            For I = 0 To GAEB_EIN.Rows.Count - 1
+            Dim I As Integer = 0
+            Do While I < GAEB_EIN.Rows.Count
                 If iBSStr(GAEB_EIN.Rows(I)("PO")).Trim <> "" Then
                     If iBSStr(GAEB_EIN.Rows(I)("S1")).Trim = "" Then
                         GAEB_EIN.Rows(I)("S1") = "-"
@@ -122,21 +124,25 @@ Partial Friend Class KABDT111
                         ' is inserted only while ZF is 0.
                         If ZF = 0 Then
                             drGAEB_EIN = GAEB_EIN.NewRow
-                            drGAEB_EIN("SA") = GAEB_EIN.Rows(I - 1)("SA")
-                            drGAEB_EIN("S5") = GAEB_EIN.Rows(I - 1)("S5")
-                            drGAEB_EIN("S4") = GAEB_EIN.Rows(I - 1)("S4")
-                            drGAEB_EIN("S3") = GAEB_EIN.Rows(I - 1)("S3")
-                            drGAEB_EIN("S2") = GAEB_EIN.Rows(I - 1)("S2")
+                            If I > 0 Then
+                                drGAEB_EIN("SA") = GAEB_EIN.Rows(I - 1)("SA")
+                                drGAEB_EIN("S5") = GAEB_EIN.Rows(I - 1)("S5")
+                                drGAEB_EIN("S4") = GAEB_EIN.Rows(I - 1)("S4")
+                                drGAEB_EIN("S3") = GAEB_EIN.Rows(I - 1)("S3")
+                                drGAEB_EIN("S2") = GAEB_EIN.Rows(I - 1)("S2")
+                            End If
                             drGAEB_EIN("S1") = "-"
                             drGAEB_EIN("KT") = "***Fehlstufe"
                             GAEB_EIN.Rows.InsertAt(drGAEB_EIN, I)
+                            I += 1
                         End If
                         ZF += 1
                     Else
                         ZF = 0
                     End If
                 End If
-            Next
+                I += 1
+            Loop
         End If
     End Sub
 
@@ -162,9 +168,11 @@ Partial Friend Class KABDT111
             vp2 = sc.IndexOf("=")
             sc = sc.Substring(vp1, sc.Length - vp1)
             Dim bc As Byte() = System.Convert.FromBase64String(sc)
-            Dim mi As New System.IO.MemoryStream(bc)
-            Dim ii As System.Drawing.Image = System.Drawing.Image.FromStream(mi)
-            ii.Save(DIR & "\" & DName & ".Image.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+            Using mi As New System.IO.MemoryStream(bc)
+                Using ii As System.Drawing.Image = System.Drawing.Image.FromStream(mi)
+                    ii.Save(DIR & "\" & DName & ".Image.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                End Using
+            End Using
         Catch ex As Exception
             ' Errors are shown to the user, not swallowed.
             MessageBox.Show(ex.Message)
