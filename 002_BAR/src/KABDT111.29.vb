@@ -1605,6 +1605,12 @@ Partial Friend Class KABDT111
             cmd2.Parameters.Add("NUMMER", OdbcType.Char).Value = PROJEKT_AKT
             cmd2.CommandType = CommandType.Text
             cmd2.ExecuteNonQuery()
+            ' The project row read at the start takes the same values, so that F8 (L_SPEICHERN_PR)
+            ' can save the descriptions on it instead of failing as changed by another.
+            For i As Integer = 0 To 7
+                dtKABPRO.Rows(0).Item(cmd2.Parameters(i).ParameterName) = cmd2.Parameters(i).Value
+            Next
+            dtKABPRO.Rows(0).AcceptChanges()
         Catch ex As Exception
             Dim FF As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
         Finally

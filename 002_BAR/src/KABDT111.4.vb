@@ -103,6 +103,7 @@ Partial Friend Class KABDT111
                     dtKABGOZ.Rows(0).Item("EP") = _ep
                     daKABGOZ.Update(dtKABGOZ)
                 Catch ex As Exception
+                    Dim _FM As New GL.Fehlermeldung(New StackTrace, ex)
                     If Not CMD Is Nothing Then
                         CMD.Dispose()
                     End If
@@ -244,14 +245,14 @@ Partial Friend Class KABDT111
 
             daKABPRO.Update(dtKABPRO)
         Catch ex As Exception
-
+            Dim FM As New GL.Fehlermeldung(New StackTrace, ex)
         End Try
     End Sub
     Private Sub L_SPEICHERN_VB(_ur As Infragistics.Win.UltraWinGrid.UltraGridRow)
         If CB_VB.Checked = False Then Exit Sub
 
         ' IX is cut to 3 characters; an empty IX becomes "1".
-        Dim _IX As String = CType(_ur.Cells("IX").Value, String)
+        Dim _IX As String = GL.GLModule.iBSStr(_ur.Cells("IX").Value)
         If _IX.Length > 3 Then _IX = _IX.Substring(0, 3)
         If _IX = "" Then _IX = "1"
 
@@ -298,7 +299,9 @@ Partial Friend Class KABDT111
                     RTB_VB.Clear()
                 End If
             Catch ex As Exception
-
+                Dim _FM As New GL.Fehlermeldung(New StackTrace, ex)
+                CMD.Dispose()
+                Exit Sub
             Finally
 
             End Try
@@ -334,6 +337,7 @@ Partial Friend Class KABDT111
         Catch ex As Exception
             Dim _FM As New GL.Fehlermeldung(New StackTrace, ex)
         End Try
+        CMD.Dispose()
 
     End Sub
 #End Region
