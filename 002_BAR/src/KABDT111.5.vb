@@ -148,6 +148,8 @@ Partial Friend Class KABDT111
             End Try
 
         Catch ex As Exception
+            Dim ermeldung As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Exit Sub
         Finally
         End Try
 
@@ -286,7 +288,7 @@ Partial Friend Class KABDT111
             End If
 
             ' "NNN" leaves POSART at the value set by INIPOS.
-            If _ur.Cells("PA").Value = "NNN" Then
+            If iBSStr(_ur.Cells("PA").Value) = "NNN" Then
             Else
                 If GAEB_TYP = "90" Then
                     ' The first 2 and first 3 characters of PA are looked up, e.g. "NEA" gives
@@ -294,12 +296,12 @@ Partial Friend Class KABDT111
                     Dim GAEB_KZ_I, GAEB_KZ_II As String
                     GAEB_KZ_I = ""
                     GAEB_KZ_II = ""
-                    If _ur.Cells("PA").Value.length > 1 Then
-                        GAEB_KZ_I = _ur.Cells("PA").Value.substring(0, 2)
+                    If iBSStr(_ur.Cells("PA").Value).Length > 1 Then
+                        GAEB_KZ_I = iBSStr(_ur.Cells("PA").Value).Substring(0, 2)
                     End If
 
-                    If _ur.Cells("PA").Value.length > 2 Then
-                        GAEB_KZ_II = _ur.Cells("PA").Value.substring(0, 3)
+                    If iBSStr(_ur.Cells("PA").Value).Length > 2 Then
+                        GAEB_KZ_II = iBSStr(_ur.Cells("PA").Value).Substring(0, 3)
                     End If
 
                     Dim CmdzPOS As New Odbc.OdbcCommand
@@ -397,6 +399,7 @@ Partial Friend Class KABDT111
                 ' The note key uses the same stages and position with the index replaced by "HT".
                 ' Any existing row with that key is deleted first.
                 KAS113_RSHIFT(ozneu, "", v_st5, v_st4, v_st3, v_st2, v_st1, v_pos, "HT")
+                ozneu = ozneu.Replace("_", "")
 
                 Cmdz.Connection = cnnPGMKAIBS
                 Cmdz.Parameters.Clear()
@@ -424,6 +427,7 @@ Partial Friend Class KABDT111
                 drKABPOS("FIRMA") = PR_FIRMA
                 drKABPOS("PROJEKT") = PROJEKT_AKT
                 KAS113_RSHIFT(ozneu, "", v_st5, v_st4, v_st3, v_st2, v_st1, v_pos, "HT")
+                ozneu = ozneu.Replace("_", "")
                 drKABPOS("OZ") = ozneu
                 If RTF_AKTIV = True Then
                     ' LANG always receives the plain note text. Only fs16 is resized here, unlike
