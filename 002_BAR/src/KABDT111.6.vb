@@ -68,6 +68,10 @@ Partial Friend Class KABDT111
                     Else
                         If DollarStatus = 2 Then
                             ueberschreiben = True
+                            drPROTO = dtPROTO.NewRow
+                            drPROTO("TEXT") = "Die Position '" & G_DROZ & "' wurde überschrieben."
+                            dtPROTO.Rows.Add(drPROTO)
+                            nrPROTO = nrPROTO + 1
                         Else
                             If DollarStatus = 3 Then
                                 Exit Sub
