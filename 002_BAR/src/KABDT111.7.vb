@@ -37,7 +37,7 @@ Partial Class KABDT111
 		ElseIf Me.tsm_UTF8.Checked = True Then
 			Code_Page = 65001
 		ElseIf Me.tsm_UTF32.Checked = True Then
-			Code_Page = 65005
+			Code_Page = System.Text.Encoding.UTF32.CodePage
 		Else
 			Code_Page = 858
 		End If
@@ -275,7 +275,7 @@ Partial Class KABDT111
 
 
 								If st62_merker = False Then
-									If ANZAHL = 0 Then
+									If ANZAHL = 1 Then
 										If CB_VB.Checked = True Then
 											GAEB_EIN.Rows.Add("T1", "", "", "", "", "", "", "", "", "", "", "", SATZ_EIN.Substring(2, 72), "", "", "")
 										End If
