@@ -366,27 +366,27 @@ Eln0:
             k_s3 = "333"
             k_s2 = "444"
             k_s1 = "555"
-            dtKABPRO.Rows(0).Item("OZ_MASKE") = k_s5.Substring(1, ox_s5) & k_s4.Substring(1, ox_s4) & k_s3.Substring(1, ox_s3) & k_s2.Substring(1, ox_s2) & k_s1.Substring(1, ox_s1) & k_po.Substring(1, ox_po) & k_ind.Substring(1, ox_ix)
+            dtKABPRO.Rows(0).Item("OZ_MASKE") = k_s5.Substring(0, ox_s5) & k_s4.Substring(0, ox_s4) & k_s3.Substring(0, ox_s3) & k_s2.Substring(0, ox_s2) & k_s1.Substring(0, ox_s1) & k_po.Substring(0, ox_po) & k_ind.Substring(0, ox_ix)
         ElseIf ox_s4 > 0 Then
             k_s4 = "111"
             k_s3 = "222"
             k_s2 = "333"
             k_s1 = "444"
-            dtKABPRO.Rows(0).Item("OZ_MASKE") = k_s4.Substring(1, ox_s4) & k_s3.Substring(1, ox_s3) & k_s2.Substring(1, ox_s2) & k_s1.Substring(1, ox_s1) & k_po.Substring(1, ox_po) & k_ind.Substring(1, ox_ix)
+            dtKABPRO.Rows(0).Item("OZ_MASKE") = k_s4.Substring(0, ox_s4) & k_s3.Substring(0, ox_s3) & k_s2.Substring(0, ox_s2) & k_s1.Substring(0, ox_s1) & k_po.Substring(0, ox_po) & k_ind.Substring(0, ox_ix)
         ElseIf ox_s3 > 0 Then
             k_s3 = "111"
             k_s2 = "222"
             k_s1 = "333"
-            dtKABPRO.Rows(0).Item("OZ_MASKE") = k_s3.Substring(1, ox_s3) & k_s2.Substring(1, ox_s2) & k_s1.Substring(1, ox_s1) & k_po.Substring(1, ox_po) & k_ind.Substring(1, ox_ix)
+            dtKABPRO.Rows(0).Item("OZ_MASKE") = k_s3.Substring(0, ox_s3) & k_s2.Substring(0, ox_s2) & k_s1.Substring(0, ox_s1) & k_po.Substring(0, ox_po) & k_ind.Substring(0, ox_ix)
         ElseIf ox_s2 > 0 Then
             k_s2 = "111"
             k_s1 = "222"
-            dtKABPRO.Rows(0).Item("OZ_MASKE") = k_s2.Substring(1, ox_s2) & k_s1.Substring(1, ox_s1) & k_po.Substring(1, ox_po) & k_ind.Substring(1, ox_ix)
+            dtKABPRO.Rows(0).Item("OZ_MASKE") = k_s2.Substring(0, ox_s2) & k_s1.Substring(0, ox_s1) & k_po.Substring(0, ox_po) & k_ind.Substring(0, ox_ix)
         ElseIf ox_s1 > 0 Then
             k_s1 = "111"
-            dtKABPRO.Rows(0).Item("OZ_MASKE") = k_s1.Substring(1, ox_s1) & k_po.Substring(1, ox_po) & k_ind.Substring(1, ox_ix)
+            dtKABPRO.Rows(0).Item("OZ_MASKE") = k_s1.Substring(0, ox_s1) & k_po.Substring(0, ox_po) & k_ind.Substring(0, ox_ix)
         Else
-            dtKABPRO.Rows(0).Item("OZ_MASKE") = k_po.Substring(1, ox_po) & k_ind.Substring(1, ox_ix)
+            dtKABPRO.Rows(0).Item("OZ_MASKE") = k_po.Substring(0, ox_po) & k_ind.Substring(0, ox_ix)
         End If
 
         Catch ex As Exception
