@@ -47,13 +47,13 @@ Partial Friend Class KABDT111
                     Me.iBS_SetStatusText("Einlesen Projektdaten aktiv...")
                     Me.Refresh()
                     L_GAEB2000_01(FS)
-                ElseIf S.IndexOf("#begin[beschreibung]") > 0 Then
+                ElseIf S.IndexOf("#begin[beschreibung]") >= 0 Then
                     If Me_VB Then
                         Me.iBS_SetStatusText("Einlesen Vorbemerkungen aktiv...")
                         Me.Refresh()
                         L_GAEB2000_VB(FS, Index_LT)
                     End If
-                ElseIf S.IndexOf("[dp]84[end]") > 0 Then
+                ElseIf S.IndexOf("[dp]84[end]") >= 0 Then
                     GAEB_84 = True
                 ElseIf S.IndexOf("#begin[lvglied]") >= 0 Then
                     Me.iBS_SetStatusText("Einlesen OZ Maske aktiv...")
@@ -378,7 +378,8 @@ Partial Friend Class KABDT111
         Dim E As Integer = 0
         Dim L As Integer = 0
         Dim S As String = ""
-        ' Stages are cleared so a heading does not take over the number of the previous one.
+        ' Stages and long text are cleared so a heading does not take over the number or the
+        ' long text of the block before it.
         v_st5 = ""
         v_st4 = ""
         v_st3 = ""
@@ -386,6 +387,7 @@ Partial Friend Class KABDT111
         v_st1 = ""
         v_pos = ""
         v_ind = ""
+        aus_lt_ = ""
 
         While ende
             Try
@@ -401,6 +403,7 @@ Partial Friend Class KABDT111
             ' A further "#begin[lvbereich]" inside the block first writes out the heading
             ' collected so far. The stage values and texts are not reset for the next one.
             If S.IndexOf("#begin[lvbereich]") >= 0 Then
+                aus_rtf = Nothing
                 If Not aus_lt_.IndexOf("{\rtf") < 0 Then
 
                     aus_rtf = aus_lt_
@@ -408,7 +411,7 @@ Partial Friend Class KABDT111
                         RTF_BOX.Rtf = aus_lt_
                         aus_lt_ = RTF_BOX.Text.Trim
                     Catch ex As Exception
-                        RTF_BOX.Rtf = aus_lt_
+                        RTF_BOX.Text = aus_lt_
                         aus_lt_ = RTF_BOX.Text.Trim
                     End Try
                     ' Stores the RTF as the control rewrote it, not the raw input.
@@ -570,7 +573,7 @@ Partial Friend Class KABDT111
                 Else
                     E = S.IndexOf("[bez]")
                     L = S.Length
-                    If L > E + 10 Then aus_kt_ = SATZ_EIN.Substring(E + 5, L - 5).Trim()
+                    If L > E + 5 Then aus_kt_ = SATZ_EIN.Substring(E + 5, L - 5).Trim()
                     SATZ_EIN = reader.ReadLine.Trim
                     S = SATZ_EIN.ToLower
                     While ende
@@ -606,7 +609,7 @@ Partial Friend Class KABDT111
                 Else
                     E = S.IndexOf("[beztx]")
                     L = S.Length
-                    If L > E + 10 Then aus_kt_ = SATZ_EIN.Substring(E + 7, L - 7).Trim()
+                    If L > E + 7 Then aus_kt_ = SATZ_EIN.Substring(E + 7, L - 7).Trim()
                     SATZ_EIN = reader.ReadLine.Trim
                     S = SATZ_EIN.ToLower
                     While ende
