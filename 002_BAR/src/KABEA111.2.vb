@@ -105,6 +105,7 @@ Partial Friend Class KABEA111
 
                 ' Reload after the insert, so Rows(0) is the stored row and the Update at the end
                 ' edits it instead of adding another one.
+                MyCmd2.Parameters.Clear()
                 MyCmd2.Connection = cnnPGMKAIBS
                 MyCmd2.CommandText = "SELECT * FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?"
                 MyCmd2.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
