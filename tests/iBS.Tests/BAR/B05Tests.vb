@@ -823,6 +823,24 @@ Public Class B05Tests
         Assert.Equal("1 Verfüllen|2 Aushub", String.Join("|", pos))
     End Sub
 
+    ' KABDD113 opened from KABPR111's menu: F11 and F8, confirmed, before a title is chosen
+    ' save no position and end with the count of saved positions.
+    <Fact>
+    Public Sub Renumber_F8_before_a_title_is_chosen_reports_no_saved_position()
+        Projekt("B05N")
+        Dim l As New B03Tests.Lauf
+        Dim dd = Function() l.Offen("KABDD113")
+        B03Tests.Aktuell(l, "B05N")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABDD113")))
+        l.Dann(Sub()
+                   Klick(B03Tests.Teil(dd(), "F11"))
+                   Klick(B03Tests.Teil(dd(), "F8"))
+               End Sub)
+        l.Dann(Sub() If dd() IsNot Nothing Then dd().Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '0' Positionen gespeichert"))
+    End Sub
+
     ' KABGO115's partner entry (tsm_I_Galdavel) hands the partner's address to the shell. Mono 6.8
     ' tries the address as a program first and, that failing, gives up before it runs any opener
     ' (xdg-open, gnome-open) found on PATH, so no opener can record it: the click ends in the
