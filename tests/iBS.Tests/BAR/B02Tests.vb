@@ -442,6 +442,21 @@ Public Class B02Tests
         Assert.Equal({3, 2}, {CInt(pos.Rows(1)("POSART")), CInt(pos.Rows(2)("POSART"))})
     End Sub
 
+    ' KABDT111's "Stufe 2-->1" with no row marked offers to mark them all; the confirmation then
+    ' names the rows just marked.
+    <Fact>
+    Public Sub KABDT111_Stufe21_NachJetztAlleMarkieren_NenntDieMarkiertenPositionen()
+        Projekt()
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER IN ('IBS', 'PAEL')")
+        Sql("INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABDT111', 'PAEL', ?)", "PA11=1" & Chr(27) & "PA12=1")
+        Dim s As New Sitzung(Function(t) If(t.Contains("Keine markierten"), "F2", "F1"))
+        s.Dann(Sub(f) Rufe(f, "L_GAEB_EIN", IO.Path.Combine(Daten, "zalravo_lv.x83")))
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "B_MARK")))
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "tsb_21")))
+        s.Starte("KABDT111")
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("Sollen bei den '7' markierten Positionen"))
+    End Sub
+
     ''' <summary>Clicks the mark cell of the grid's line whose column spalte holds text, as the mouse does (the grid takes the focus).</summary>
     Private Shared Sub KlickeMarke(f As Form, grid As String, spalte As String, text As String, marke As String)
         Dim view As DataGridView = CType(B03Tests.Teil(f, grid), Control).Controls.OfType(Of DataGridView).Single
