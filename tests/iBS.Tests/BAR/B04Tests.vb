@@ -600,6 +600,35 @@ Public Class B04Tests
         Assert.Equal({"250A", "Anfangstext B04"}, {CStr(dt.Rows(0)(0)).Trim, CStr(dt.Rows(0)(1)).Trim})
     End Sub
 
+    ' KABAT111 in RTF mode, on a project with an opening text only: switched to the closing text
+    ' (CB_E250), the editor starts empty, and F8 writes only what is typed there into 250E.
+    <Fact>
+    Public Sub KABAT111_Endetext_BeginntOhneDenAnfangstext()
+        Befehle("DELETE FROM KABPRN WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND NUMMER IN ('250A', '250E')",
+                "INSERT INTO KABPRN (FIRMA, PROJEKT, NUMMER, STICH, FORMULAR, TEXT) VALUES (1, 'B03T', '250A', 'Anfangstext der Angebotsschreibung', 'A', 'Anfangstext B04')",
+                "DELETE FROM KAVOR WHERE PROGRAMM = 'KABAT111'")
+        Dim rtf As Object = B03Tests.Glob("RTF_AKTIV")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Glob("RTF_AKTIV") = True)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B03T")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABAT111")))
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABAT111")
+                   B03Tests.Teil(f, "CB_E250").Checked = True
+                   B03Tests.Teil(f, "RTF_TEXT").AppendText("Endetext B04")
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABAT111") IsNot Nothing Then l.Offen("KABAT111").Close())
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Glob("RTF_AKTIV") = rtf
+            Befehle("DELETE FROM KAVOR WHERE PROGRAMM = 'KABAT111'")
+        End Try
+        Assert.Equal("Endetext B04", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT FROM KABPRN WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B03T", "250E").Rows(0)(0)).Trim)
+    End Sub
+
     ' KABSP111 (bidders' price list), on side offers as it starts: F8 rewrites the project's side
     ' offers (KABPRI, from 501) from the grid rows that name a bidder, the net sum as the offer
     ' less its discount.
