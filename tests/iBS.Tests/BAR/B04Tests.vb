@@ -527,6 +527,41 @@ Public Class B04Tests
         Assert.Equal("IBS", CStr(dt.Rows(0)(0)).Trim)
     End Sub
 
+    ' KABAN111 with RTF editing on: F11 pressed with the right mouse button opens the print
+    ' designer, which makes no PDF, so no viewer is started; pressed with the left one, it prints
+    ' the text to PDF and hands that to the user's viewer, once.
+    <Fact>
+    Public Sub KABAN111_F11_ZeigtNurDasGedruckteDokument()
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b04an111")
+        IO.Directory.CreateDirectory(ordner)
+        Dim aufruf As String = IO.Path.Combine(ordner, "aufruf.txt")
+        IO.File.Delete(aufruf)
+        Dim anzeiger As String = IO.Path.Combine(ordner, "pdfviewer.exe")
+        IO.File.WriteAllText(anzeiger, "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & aufruf & "'" & vbLf)
+        Process.Start("chmod", "+x " & anzeiger).WaitForExit()
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("RTF_AKTIV") = True
+                   B03Tests.Glob("PDFVIEWER_USER") = anzeiger
+               End Sub)
+        B03Tests.Aktuell(l, "B03T")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABAN111")))
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABAN111"), "RTF_TEXT"), RichTextBox).Text = "Angebot B03T")
+        For Each knopf In {MouseButtons.Right, MouseButtons.Left}
+            l.Dann(Sub() GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(l.Offen("KABAN111"), "F11"), {New MouseEventArgs(knopf, 1, 5, 5, 0)}))
+        Next
+        l.Dann(Sub() l.Offen("KABAN111").Close())
+        l.Starte("KABPR111")
+        Dim ende As Date = Now.AddSeconds(10)
+        While Not IO.File.Exists(aufruf) AndAlso Now < ende
+            Threading.Thread.Sleep(100)
+        End While
+        Threading.Thread.Sleep(1000)
+        Dim aufrufe = IO.File.ReadAllLines(aufruf)
+        Assert.Single(aufrufe)
+        Assert.EndsWith("AN111_IBS.PDF", aufrufe(0))
+    End Sub
+
     ' KABEA111 (unit-price columns): F8 writes the cost types of the six columns and the version
     ' to the project (KABPRO EPAUF_*) and closes the screen.
     <Fact>
