@@ -325,6 +325,63 @@ Public Class ScreenControlsTests
         Assert.Equal("Kellergeschoss", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT_01 FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B38M' AND BLATT = '07'").Rows(0)(0)))
     End Sub
 
+    ' KABBL310 for project B38M, whose sheet 08 holds invoicing quantities (FA) and sheet 07 none:
+    ' the sheet list shows FA for 08 and no code for 07.
+    <Fact>
+    Public Sub KABBL310_lists_each_sheet_with_its_own_quantity_code()
+        Sql("DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM IN ('KABME310', 'KABBL310')",
+            "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B38M'", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B38M'",
+            "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B38M'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B38M'",
+            "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1) VALUES (1, 'B38M', 'Aufmass B38')",
+            "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, DRUCK_OZ, TEXT, DIM) VALUES (1, 'B38M', '010010', '01.0010', 'Mauerwerk', 'm2')",
+            "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01, FA_MENGE) VALUES (1, 'B38M', '08', 'Dach', 'T')",
+            "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT, TEXT_01) VALUES (1, 'B38M', '07', 'Erdgeschoss')")
+        Dim l As New B03Tests.Lauf
+        Dim kz As New Dictionary(Of String, String)
+        B03Tests.Aktuell(l, "B38M")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABME310")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABME310"), "F3")))
+        l.Dann(Sub()
+                   For Each r As DataRowView In CType(CType(B03Tests.Teil(l.Offen("KABBL310"), "BLANZ"), UltraGrid).DataSource, DataView)
+                       kz(CStr(r("BNR"))) = CStr(r("BKZ"))
+                   Next
+                   l.Offen("KABBL310").Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("FA", kz("08"))
+        Assert.Equal("", kz("07"))
+    End Sub
+
+    ' KABBL310 for project B38M without sheets: Space and Enter in the empty sheet list, where no
+    ' row is active, do nothing.
+    <Fact>
+    Public Sub KABBL310_keys_in_an_empty_sheet_list_do_nothing()
+        Sql("DELETE FROM KAVOR WHERE BENUTZER = 'IBS' AND PROGRAMM IN ('KABME310', 'KABBL310')",
+            "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B38M'", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B38M'",
+            "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B38M'", "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B38M'",
+            "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1) VALUES (1, 'B38M', 'Aufmass B38')",
+            "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, DRUCK_OZ, TEXT, DIM) VALUES (1, 'B38M', '010010', '01.0010', 'Mauerwerk', 'm2')")
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B38M")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABME310")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABME310"), "F3")))
+        l.Dann(Sub()
+                   For Each k In {Keys.Space, Keys.Return}
+                       Try
+                           Taste(CType(B03Tests.Teil(l.Offen("KABBL310"), "BLANZ"), Control), k)
+                       Catch ex As TargetInvocationException
+                           Ausnahmen.Add(ex.InnerException.Message)
+                       End Try
+                   Next
+                   l.Offen("KABBL310").Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Contains("KABBL310", l.Masken)
+        Assert.Empty(Ausnahmen)
+    End Sub
+
     ' KABPO113 (positions), opened from KABPR111's menu for project B0708, whose position 10 has a
     ' note with an LV take-off ("#" lines): the sheet box in Funktionen > LV
     ' Mengenermittlungsübernahme shows at the width its designer gives it (100), a click into it
