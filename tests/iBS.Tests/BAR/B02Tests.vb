@@ -219,6 +219,34 @@ Public Class B02Tests
         Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '5' Stufen | Positionen eingelesen.") And m.Contains("Anzahl Positionen (ohne Textpositionen) = 3"))
     End Sub
 
+    ' KABDT111 with a GAEB 2000 file and "Vorbemerkungen" checked: the preliminary remarks block
+    ' that opens the file is stored as its own text position (index 001), and a long text over
+    ' 7425 characters keeps its rest, to the last character, in OKABPOS.
+    <Fact>
+    Public Sub KABDT111_Gaeb2000_F8_SchreibtVorbemerkungUndGanzenLangtext()
+        Projekt()
+        Sql("DELETE FROM OKABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T'")
+        Sql("DELETE FROM KAVOR WHERE PROGRAMM = 'KABDT111' AND BENUTZER IN ('IBS', 'PAEL')")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_vb.p83")
+        IO.File.WriteAllLines(datei, {"#begin[GAEB]", "#begin[Beschreibung]", "[Kurztext]Baustelleneinrichtung[end]", "[Langtext]Zufahrt frei halten[end]", "#end[Beschreibung]", "#begin[LVInfo]",
+            "#begin[LVGlied]", "[Typ]LVStufe[end]", "[Laenge]2[end]", "#end[LVGlied]",
+            "#begin[LVGlied]", "[Typ]Position[end]", "[Laenge]4[end]", "#end[LVGlied]", "#end[LVInfo]",
+            "#begin[LVBereich]", "[OZ]01[end]", "[Beztx]Erdarbeiten[end]",
+            "#begin[Position]", "[OZ]010010[end]", "[Menge]12.500[end]", "[ME]m3[end]", "[Kurztext]Boden ausheben[end]", "[Langtext]" & New String("x"c, 7999) & "Z[end]", "#end[Position]",
+            "#end[LVBereich]", "#end[GAEB]"}, Text.Encoding.GetEncoding(1250))
+        Dim s As New Sitzung(Function(t) If(t.Contains("Positionen anzeigen"), "F2", "F1"))
+        s.Dann(Sub(f)
+                   B03Tests.Teil(f, "CB_VB").Checked = True
+                   Rufe(f, "L_GAEB_EIN", datei)
+               End Sub)
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "F8")))
+        s.Starte("KABDT111")
+        Dim pos = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T' AND OZ = ?", "   :   :   :   :   :        :001")
+        Assert.Equal("Baustelleneinrichtung", CStr(pos.Rows(0)("TEXT")).Trim)
+        Dim rest = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DATA FROM OKABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T'").Rows(0)("DATA"))
+        Assert.Equal(New String("x"c, 575) & "Z", rest)
+    End Sub
+
     ' KABA8730 (730 Datenexport GAEB) from KABPR111's menu: F8 writes the current project, read
     ' in from a GAEB file by KABDT111, as a GAEB XML file (DA 83), and KABDT111 reads that file
     ' into another project with the same stages, positions, quantities, units and texts.
