@@ -220,7 +220,8 @@ Public Class B02Tests
     End Sub
 
     ' KABDT111 with a GAEB 2000 file and "Vorbemerkungen" checked: the preliminary remarks block
-    ' that opens the file is stored as its own text position (index 001), and a long text over
+    ' that opens the file is stored as its own text position (index 001) whose long text the stage
+    ' after it does not take over, and a long text over
     ' 7425 characters keeps its rest, to the last character, in OKABPOS.
     <Fact>
     Public Sub KABDT111_Gaeb2000_F8_SchreibtVorbemerkungUndGanzenLangtext()
@@ -243,6 +244,8 @@ Public Class B02Tests
         s.Starte("KABDT111")
         Dim pos = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT TEXT FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T' AND OZ = ?", "   :   :   :   :   :        :001")
         Assert.Equal("Baustelleneinrichtung", CStr(pos.Rows(0)("TEXT")).Trim)
+        Dim stufe = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT LANG FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T' AND OZ = ?", "   :   :   :   :  1:        :   ")
+        Assert.Equal("", stufe.Rows(0)("LANG").ToString.Trim)
         Dim rest = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DATA FROM OKABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T'").Rows(0)("DATA"))
         Assert.Equal(New String("x"c, 575) & "Z", rest)
     End Sub
