@@ -217,6 +217,7 @@ Public Class B02Tests
         Assert.Equal("Planum herstellen", CStr(pos.Rows(2)("TEXT")).Trim)
         Assert.Equal({120D, 85.5D, 14.25D}, pos.Select("KZ_STUFE = 'F'").Select(Function(r) CDec(r("LV_MENGE"))).ToArray)
         Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '5' Stufen | Positionen eingelesen.") And m.Contains("Anzahl Positionen (ohne Textpositionen) = 3"))
+        Assert.Equal("Neubau Lagerhalle 7", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KUBEZ1 FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B02T'").Rows(0)(0)).Trim)
     End Sub
 
     ' KABDT111 with a GAEB 2000 file and "Vorbemerkungen" checked: the preliminary remarks block
