@@ -645,6 +645,31 @@ Public Class B02Tests
         Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '1' Projekt(e) gelöscht.") And m.Contains("'1' Projekt(e) haben eine Löschsperre."))
     End Sub
 
+    ' KABAR700 for a project with a building file (Bauakte, KABPRZ): F8 archives it and copies the
+    ' zip into the project's building-file folder, over the zip an earlier archiving left there.
+    <Fact>
+    Public Sub KABAR700_Bauakte_ErsetztDasFruehereArchiv()
+        Projekt()
+        Sql("DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B02T'")
+        Sql("INSERT INTO KABPRZ (FIRMA, PROJEKT, DATEN) VALUES (1, 'B02T', 'BAUAKTE=B02T' || CHR(27))")
+        Sql("UPDATE KASFIT SET BAUAKTE = '/tmp/ibs-bauakte' WHERE FIRMA = 1")
+        For Each z In If(IO.Directory.Exists("/tmp/ibs-archiv"), IO.Directory.GetFiles("/tmp/ibs-archiv", "B02?_*.zip"), {})
+            IO.File.Delete(z)
+        Next
+        IO.Directory.CreateDirectory("/tmp/ibs-bauakte/B02T")
+        IO.File.WriteAllText("/tmp/ibs-bauakte/B02T/B02T_Testprojekt_B02_(IBS).zip", "alt")
+        Try
+            Dim s As New Sitzung(Function(t) "F1")
+            s.Dann(Sub(f) KlickeMarke(f, "PRANZ", "NUMMER", "B02T", "MARK"))
+            s.Dann(Sub(f) Klick(B03Tests.Teil(f, "F8")))
+            s.Starte("KABAR700")
+        Finally
+            Sql("UPDATE KASFIT SET BAUAKTE = NULL WHERE FIRMA = 1")
+            Sql("DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B02T'")
+        End Try
+        Assert.Equal(IO.File.ReadAllBytes("/tmp/ibs-archiv/B02T_Testprojekt_B02_(IBS).zip"), IO.File.ReadAllBytes("/tmp/ibs-bauakte/B02T/B02T_Testprojekt_B02_(IBS).zip"))
+    End Sub
+
     ' KABNL113 (Neustrukturierung LV) from KABPR111's menu: F11 numbers the stages by their step,
     ' F8, confirmed, first archives the project through ARCHIV (mode X) into <archive>\B02T_001.zip,
     ' then writes the stages and, below each, its positions by the position step under their new
