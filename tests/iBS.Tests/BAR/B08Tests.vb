@@ -349,6 +349,40 @@ Public Class B08Tests
         Assert.Equal("B", CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER = ?", nummern(0)).Rows(0)(0)).Trim)
     End Sub
 
+    ' KABBU300 books a plain invoice in the invoice range of its document series (KASBKR), not in
+    ' the range set there for down-payment invoices.
+    <Fact>
+    Public Sub Booking_keeps_the_invoice_out_of_the_down_payment_range()
+        Daten(False)
+        OhneEinstellungen()
+        Using cnn As New OdbcConnection(CnnDBIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM FIEINMAL WHERE FIRMA = 1")
+        End Using
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "UPDATE KASBKR SET BKR_FIBU_A = 7 WHERE FIRMA = 1 AND JAHR = 0 AND BKR = 0")
+        End Using
+        Dim nummern As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        Rechnung(l, nummern, "2 St Mauerwerk 100")
+        Drucke(l, nummern, 0)
+        l.Dann(Sub() l.Offen("KAL380").Close())
+        Buche(l, nummern, 0)
+        l.Dann(Sub() l.Offen("KABRK300").Close())
+        Try
+            l.Starte("KABPR111")
+        Finally
+            Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+                cnn.Open()
+                Sql(cmd, "UPDATE KASBKR SET BKR_FIBU_A = NULL WHERE FIRMA = 1 AND JAHR = 0 AND BKR = 0")
+            End Using
+        End Try
+        Assert.Equal("0", CStr(B03Tests.Abfrage(CnnDBIBS, "SELECT BELKR FROM FIEINMAL WHERE FIRMA = 1").Rows(0)(0)).Trim)
+    End Sub
+
     ' KABAD300 (the invoice's full addresses), opened with B_ERW in KABRK300, shows the client's
     ' address of the invoice on screen (here the series template KABRK300 opens); F8 hands the
     ' edited address back to KABRK300.
