@@ -920,4 +920,31 @@ Public Class B09Tests
         b.GetType().GetMethod("PerformClick").Invoke(b, Nothing)
     End Sub
 
+    ' The position list of a sheet (KABBP310) keeps the bold font ticked in its menu for the next
+    ' start: F7 stores it with the window's settings.
+    <Fact>
+    Public Sub Position_list_of_a_sheet_keeps_the_bold_font_option()
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "F3"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT").Value = "02"
+                   Taste(B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KABBL310"), "tsb_POSUCH"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABBP310")
+                   CType(B03Tests.Teil(f, "tsm_SCHRIST"), ToolStripMenuItem).PerformClick()
+                   Klick(f, "F7")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABBL310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Contains("tsm_SCHRIST=T", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KABBP310' AND BENUTZER = 'IBS'").Rows(0)(0)))
+    End Sub
 End Class
