@@ -411,6 +411,26 @@ Public Class B04Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KABAZ111 opened on a number typed in Kennung that no project has: the screen reports the
+    ' project as not found and closes, with no error in its start.
+    <Fact>
+    Public Sub KABAZ111_UnbekanntesProjekt_MeldetEsUndSchliesst()
+        Dim l As New B03Tests.Lauf
+        Dim fehler As String = ""
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B04X")
+        l.Dann(Sub()
+                   Try
+                       Klick(B03Tests.Teil(l.Haupt, "tsm_KABAZ111"))
+                   Catch ex As Reflection.TargetInvocationException
+                       fehler = ex.InnerException.ToString
+                   End Try
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("", fehler)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Projekt 'B04X' nicht gefunden"))
+        Assert.Empty(l.Fehler)
+    End Sub
+
     ' KABZG111 (surcharges): F8 writes the factors of each cost type of the group back to KABKOA,
     ' the total factor BFAK as their product rounded to six places, and the grid shows them again
     ' as read from there.
