@@ -89,6 +89,9 @@ Partial Class KABEA111
                 End If
 
             Catch ex As Exception
+                Dim STrace As New StackTrace
+                Dim Fehler As New Fehlermeldung(STrace, ex, False, "")
+                Exit Sub
             End Try
         Finally
             If Not cmdInsert Is Nothing Then
@@ -191,23 +194,18 @@ Partial Class KABEA111
                 Dim screens() As Screen
                 screens = Screen.AllScreens
 
-                Dim pos_ok As Boolean = True
+                Dim pos_ok As Boolean = False
                 Dim Displays As String = ""
 
-                ' Every display must be larger than the position. With displays 1920 and 1280
-                ' wide, X_POS 1500 fails on the second one and resets the window.
+                ' The window is reset only when its position lies past the right or bottom edge
+                ' of every display.
                 For Each d As Screen In screens
                     Displays = Displays + d.DeviceName
-                    Dim WI As Integer = d.Bounds.Width
-                    Dim HE As Integer = d.Bounds.Height
+                    Dim WI As Integer = d.Bounds.Right
+                    Dim HE As Integer = d.Bounds.Bottom
 
-                    If X_POS > WI Then
-                        pos_ok = False
-                        Exit For
-                    End If
-
-                    If Y_POS > HE Then
-                        pos_ok = False
+                    If X_POS <= WI AndAlso Y_POS <= HE Then
+                        pos_ok = True
                         Exit For
                     End If
 
@@ -261,8 +259,9 @@ Partial Class KABEA111
                 SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
 
             Catch ex As Exception
-                ' Any error in the settings part also skips the user record and the key colours.
-                Exit Sub
+                ' Any error in the settings part is reported; the user record and the key colours are still read.
+                Dim STrace As New StackTrace
+                Dim Fehler As New Fehlermeldung(STrace, ex, False, "")
             End Try
         Finally
             If Not cmdInsert Is Nothing Then
@@ -353,10 +352,17 @@ Partial Class KABEA111
 
                 ' When the window is maximized, these are the maximized bounds. On the next start
                 ' MERKER_MAX = "T" means they are not read.
-                PutItemID(DRVOR, "X_POS", Me.Location.X)
-                PutItemID(DRVOR, "Y_POS", Me.Location.Y)
-                PutItemID(DRVOR, "ME_X", Me.Width)
-                PutItemID(DRVOR, "ME_Y", Me.Height)
+                If Me.WindowState = FormWindowState.Minimized Then
+                    PutItemID(DRVOR, "X_POS", Me.RestoreBounds.X)
+                    PutItemID(DRVOR, "Y_POS", Me.RestoreBounds.Y)
+                    PutItemID(DRVOR, "ME_X", Me.RestoreBounds.Width)
+                    PutItemID(DRVOR, "ME_Y", Me.RestoreBounds.Height)
+                Else
+                    PutItemID(DRVOR, "X_POS", Me.Location.X)
+                    PutItemID(DRVOR, "Y_POS", Me.Location.Y)
+                    PutItemID(DRVOR, "ME_X", Me.Width)
+                    PutItemID(DRVOR, "ME_Y", Me.Height)
+                End If
 
                 Dim SplitterD As Integer = 0
 
