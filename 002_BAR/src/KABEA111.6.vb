@@ -11,6 +11,8 @@ Partial Friend Class KABEA111
 
 #Region "Definitions"
 
+    Private HoverFont As Font
+
 #End Region
 
     Private Sub EPAUF_VER_KeyDown(sender As Object, e As KeyEventArgs) Handles EPAUF_VER.KeyDown
@@ -358,8 +360,8 @@ Partial Friend Class KABEA111
 
                 Dim DRKAVOR As String = ""
 
-                ' Without a settings row, the help window is never opened.
-                If dtKAVOR.Rows.Count = 0 Then
+                ' Without a settings row or an INFO directory, the help window is never opened.
+                If dtKAVOR.Rows.Count = 0 OrElse iBSStr(GetItemID(iBSStr(dtKAVOR.Rows(0)("DRVOR")), "INFO")).Trim = "" Then
                     ASKText = ""
                     PutItemID(ASKText, "T0", "In den Globalen Einstellungen fehlt das Verzeichnis der INFO Dateien!")
                     PutItemID(ASKText, "T1", "")
@@ -385,12 +387,12 @@ Partial Friend Class KABEA111
                     PROGRAMM_INFO = iBSStr(GetItemID(DRKAVOR, "INFO")).Trim & "\EP Aufteilung"
                 End If
             Catch ex As Exception
-
+                Dim fmld As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                Exit Sub
             End Try
         End Using
 
-        ' If the query above throws, the window still opens with whatever PROGRAMM_INFO already
-        ' held.
+        ' If the query above throws, the window is not opened.
         Dim _ANZINFO As New ANZINFO
         ' As an owned form, the help window stays above this dialog and closes with it.
         AddOwnedForm(_ANZINFO)
@@ -430,7 +432,8 @@ Partial Friend Class KABEA111
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
 
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = HoverFont
         ' Hovering moves focus to the button, so the Leave handler of the field being edited runs.
         ' For EPAUF_VER that means its validation and message boxes.
         F7.Focus()
@@ -440,10 +443,15 @@ Partial Friend Class KABEA111
 
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        If HoverFont IsNot Nothing Then
+            HoverFont.Dispose()
+            HoverFont = Nothing
+        End If
     End Sub
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = HoverFont
         F8.Focus()
     End Sub
 
@@ -451,6 +459,10 @@ Partial Friend Class KABEA111
 
         F8.ForeColor = FTAbi
         F8.Font = FTAf0
+        If HoverFont IsNot Nothing Then
+            HoverFont.Dispose()
+            HoverFont = Nothing
+        End If
     End Sub
 
 End Class
