@@ -63,6 +63,8 @@ Partial Class KABEN220
                 TLEIN.PerformAction(UltraGridAction.CommitRow)
                 FolgeTL = ""
                 DollarStatus = 0
+                speichern_aktiv = False
+                Cursor.Current = Cursors.Default
                 Exit Sub
             End If
         End If
@@ -75,6 +77,8 @@ Partial Class KABEN220
                 TLEIN.PerformAction(UltraGridAction.CommitRow)
                 FolgeTL = ""
                 DollarStatus = 0
+                speichern_aktiv = False
+                Cursor.Current = Cursors.Default
                 Exit Sub
             End If
         End If
@@ -82,12 +86,11 @@ Partial Class KABEN220
         If Not tsm_VNP.Checked Then
 
             Try
-                ' The checks stop at the first row with an empty KA_, so rows after a blank row
-                ' are not checked, although the save loop below still writes them. An exception
+                ' Rows with an empty KA_ are skipped, as in the save loop below. An exception
                 ' ends the checks for the remaining rows and the save goes on.
                 For Each x0 As UltraGridRow In EKEIN.Rows
                     If iBSStr(x0.Cells("KA_").Value).Trim = "" Then
-                        Exit For
+                        Continue For
                     End If
 
                     If iBSStr(x0.Cells("RAF").Value).Trim <> "" Then
@@ -98,6 +101,8 @@ Partial Class KABEN220
                             EKEIN.PerformAction(UltraGridAction.CommitRow)
                             FolgeTL = ""
                             DollarStatus = 0
+                            speichern_aktiv = False
+                            Cursor.Current = Cursors.Default
                             Exit Sub
                         End If
                     End If
@@ -110,6 +115,8 @@ Partial Class KABEN220
                             EKEIN.PerformAction(UltraGridAction.CommitRow)
                             FolgeTL = ""
                             DollarStatus = 0
+                            speichern_aktiv = False
+                            Cursor.Current = Cursors.Default
                             Exit Sub
                         End If
                     End If
@@ -218,10 +225,10 @@ Partial Class KABEN220
                     oZEK_row("KATALOG") = ""
                     oZEK_row("VAR") = ""
                     oZEK_row("BA") = 0
-                    ' A text longer than 80 characters is cut to 79. A text of exactly 80 stays
+                    ' A text longer than 80 characters is cut to 80. A text of exactly 80 stays
                     ' unchanged.
                     If iBSStr(x1.Cells("BEZ").Value).Trim.Length > 80 Then
-                        oZEK_row("BEZ") = iBSStr(x1.Cells("BEZ").Value).Trim.Substring(0, 79)
+                        oZEK_row("BEZ") = iBSStr(x1.Cells("BEZ").Value).Trim.Substring(0, 80)
                     Else
                         oZEK_row("BEZ") = iBSStr(x1.Cells("BEZ").Value).Trim
                     End If
@@ -501,11 +508,16 @@ Partial Class KABEN220
                         Next
 
 
-                        ' A failed update is ignored. The protocol still lists these rows as
-                        ' changed.
+                        ' A failed update is reported, and its rows are neither counted nor
+                        ' listed in the protocol.
                         Try
                             daKABEKT.Update(dtKABEKT)
                         Catch ex As Exception
+                            anz_ekt -= dtKABEKT.Rows.Count
+                            For r As Integer = 1 To dtKABEKT.Rows.Count
+                                dtPROTO.Rows.RemoveAt(dtPROTO.Rows.Count - 1)
+                            Next
+                            Dim Fehler As Fehlermeldung = New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
 
                         Finally
 
