@@ -37,7 +37,7 @@ Partial Friend Class KABEN220
                 dtKABPOS = New DataTable
                 daKABPOS.Fill(dtKABPOS)
 
-                If daKABPOS.Fill(dtKABTL) = 0 Then
+                If dtKABPOS.Rows.Count = 0 Then
                     ASKText = ""
                     PutItemID(ASKText, "T0", "Es ist momentan keine Position eingestellt!")
                     PutItemID(ASKText, "T1", "Wählen Sie jetzt bitte eine vorhandene Position.")
