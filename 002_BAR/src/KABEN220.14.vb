@@ -41,7 +41,10 @@ Partial Friend Class KABEN220
         daKABEKT.SelectCommand = cmdDB
         dt = New DataTable
         ' No rows leaves the total at 0.
-        If daKABEKT.Fill(dt) = 0 Then Exit Sub
+        If daKABEKT.Fill(dt) = 0 Then
+            cmdDB.Dispose()
+            Exit Sub
+        End If
         Dim ERG_KOXP As Decimal = 0.0
         If ka_gruppe = "" Then ka_gruppe = "A"
         If dtKABKOA_ALLE.Rows.Count = 0 Then L_HOLE_KA()
