@@ -31,9 +31,9 @@ Partial Friend Class KABEN220
         Next
 
         ' The variable check only works on marked rows, so with the option set and nothing marked
-        ' the user is told to mark rows. A save run skips this hint and goes on to the unmarked
-        ' branch.
-        If tsm_KABPOV.Checked = True And i = 0 And speichern_aktiv = False Then                     '28.05.2019 keine markierten TL, aber Option Variable prüfen aktiv
+        ' the user is told to mark rows. A save or copy run skips this hint and goes on to the
+        ' unmarked branch.
+        If tsm_KABPOV.Checked = True And i = 0 And speichern_aktiv = False And kopieren_aktiv = False Then '28.05.2019 keine markierten TL, aber Option Variable prüfen aktiv
             PutItemID(ASKText, "T0", "Sie haben keine Teilleistungen zum Löschen markiert,")
             PutItemID(ASKText, "T1", "aber die Option 'Vor dem Löschen (TL) auf Variable prüfen' gesetzt!")
             PutItemID(ASKText, "T2", "")
@@ -82,7 +82,7 @@ Partial Friend Class KABEN220
             ASK()
             If DollarStatus = 1 Then
                 ' The rows are counted again while deleting, so the closing message reports the
-                ' rows that went through the delete loop.
+                ' rows that were deleted.
                 i = 0
 
                 Dim cmdKABEKT As New Odbc.OdbcCommand
@@ -259,8 +259,8 @@ Partial Friend Class KABEN220
                             End If
                         End If
 
-                        ' The cost lines of the TL are deleted before the TL row itself. Errors in
-                        ' this step are not shown, and the TL row is still deleted after it.
+                        ' The cost lines of the TL are deleted before the TL row itself. An error in
+                        ' this step is shown, and the TL row is kept.
                         Try
                             With cmdKABEKT
                                 .Connection = cnnPGMKAIBS
@@ -286,12 +286,16 @@ Partial Friend Class KABEN220
                                 .ExecuteNonQuery()
                             End With
                         Catch ex As Exception
+                            Dim strace As New StackTrace()                                          'Aktuellen Stack ermitteln
+                            Dim fm As New GL.Fehlermeldung(strace, ex, False, "")                   'Instanz generieren und initialisieren
+                            i -= 1
+                            Continue For
                         Finally
                             If Not cmdKABEKT Is Nothing Then cmdKABEKT.Dispose()
                         End Try
 
-                        ' Errors here are not shown either, and the loop goes on with the next
-                        ' marked row.
+                        ' An error here is shown, the row is not counted, and the loop goes on
+                        ' with the next marked row.
                         Try
                             With cmdKABTL
                                 .Connection = cnnPGMKAIBS
@@ -312,6 +316,9 @@ Partial Friend Class KABEN220
                                 .ExecuteNonQuery()
                             End With
                         Catch ex As Exception
+                            Dim strace As New StackTrace()                                          'Aktuellen Stack ermitteln
+                            Dim fm As New GL.Fehlermeldung(strace, ex, False, "")                   'Instanz generieren und initialisieren
+                            i -= 1
                         Finally
                             If Not cmdKABTL Is Nothing Then cmdKABTL.Dispose()
                         End Try
