@@ -118,8 +118,8 @@ Partial Friend Class KABEN220
 
         EKT_ANZ = 0
 
-        ' An exception on any line ends the loop without a message. The totals below are still
-        ' written from the sums gathered up to that point.
+        ' An exception on any line ends the loop with an error message. The totals below are then
+        ' not written.
         Try
             For Each EKT_ROW As UltraWinGrid.UltraGridRow In EKEIN.Rows
 
@@ -248,6 +248,9 @@ Partial Friend Class KABEN220
 
             Next
         Catch ex As Exception
+            Dim st As New StackTrace(True)
+            Dim [Error] As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
         End Try
 
@@ -348,12 +351,15 @@ Partial Friend Class KABEN220
         PVANZ.DataSource = dtPVANZ
     End Sub
     Private Sub tsm_POV_Click(sender As Object, e As EventArgs) Handles tsm_POV.Click
+        ' A position without variables leaves the grid hidden and unbound (L_ANZ_POV).
+        If PVANZ.DataSource Is Nothing Then Exit Sub
         PVANZ.Show()
         MAANZ.Hide()
         TLANZ.Hide()
         GEANZ.Hide()
         LOANZ.Hide()
         ' The menu opens on the value cell, while gaining focus opens on the formula cell.
+        If PVANZ.ActiveRow Is Nothing Then Exit Sub
         PVANZ.ActiveRow.Cells("VWE").Activated = True
         PVANZ.PerformAction(UltraWinGrid.UltraGridAction.EnterEditMode)
     End Sub
@@ -363,6 +369,7 @@ Partial Friend Class KABEN220
         TLANZ.Hide()
         GEANZ.Hide()
         LOANZ.Hide()
+        If PVANZ.ActiveRow Is Nothing Then Exit Sub
         PVANZ.ActiveRow.Cells("FOR").Activated = True
         PVANZ.PerformAction(UltraWinGrid.UltraGridAction.EnterEditMode)
     End Sub
