@@ -93,6 +93,8 @@ Partial Friend Class KABEN220
                                 ' A failed update is only reported. The value already written to
                                 ' VWE stays on screen even if it was not saved.
                                 Dim errT As New Fehlermeldung(New StackTrace, ex, False)
+                            Finally
+                                CommandSQL.Dispose()
                             End Try
                         Catch ex As Exception
                             Dim errT As New Fehlermeldung(New StackTrace, ex, False)
@@ -484,7 +486,7 @@ Partial Friend Class KABEN220
             SPLITTER_VRE.SplitterDistance = 1800
         Else
             mima_stamm = False
-            tsb_MIMA.CheckState = CheckState.Checked
+            tsb_MIMA.CheckState = CheckState.Unchecked
             tsb_MIMA.Image = My.Resources.forwd_16
             SPLITTER_VRE.SplitterDistance = 1100
         End If
