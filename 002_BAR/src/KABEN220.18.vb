@@ -193,7 +193,7 @@ Partial Friend Class KABEN220
                 If iBSDec(dtKABPOS.Rows(Z).Item("GP_KAL")) = 0 Then
                     dSumme = 0.00
                 Else
-                    dSumme = (CDbl(iBSDec(dtKABPOS.Rows(Z).Item("STD_VOR")) * iBSDec(dtKABPOS.Rows(Z).Item("LV_MENGE"))))
+                    dSumme = CDbl(Math.Round(iBSDec(dtKABPOS.Rows(Z).Item("STD_VOR")) * iBSDec(dtKABPOS.Rows(Z).Item("LV_MENGE")), 2, MidpointRounding.AwayFromZero))
                     dSumme = Math.Round(dSumme, 2, MidpointRounding.AwayFromZero)
                 End If
 
