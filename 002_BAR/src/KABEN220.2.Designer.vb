@@ -634,7 +634,7 @@ Partial Class KABEN220
         'tsm_SU
         '
         Me.tsm_SU.Name = "tsm_SU"
-        Me.tsm_SU.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F), System.Windows.Forms.Keys)
+        Me.tsm_SU.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) Or System.Windows.Forms.Keys.F), System.Windows.Forms.Keys)
         Me.tsm_SU.Size = New System.Drawing.Size(286, 22)
         Me.tsm_SU.Text = "Stammdaten &finden"
         '
