@@ -260,6 +260,7 @@ Partial Class KABEN220
             Catch ex As Exception
                 Dim ST As New StackTrace
                 Dim FM As New Fehlermeldung(ST, ex)
+                Exit Sub
             End Try
         End Using
 
