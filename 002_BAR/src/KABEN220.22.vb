@@ -266,10 +266,13 @@ Partial Class KABEN220
                     ' A section row keeps its own text and OZ, and resets iLS to the number of
                     ' levels below it.
                     If G_ST1 <> "" Then
-                        If iLS = 2 Then
+                        If iLS = 3 Then
+                            dtOZySt3.Rows.Add(G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                        End If
+                        If iLS = 2 Or iLS = 3 Then
                             dtOZySt2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
                         End If
-                        ' Only a missing st2 is filled here.
+                        ' Missing st3 and st2 levels are filled here.
                         dtOZySt1.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST1, ozyst3, ozYpos)
                         iLS = 0
                     Else
