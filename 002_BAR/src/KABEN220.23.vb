@@ -264,17 +264,17 @@ Partial Friend Class KABEN220
                 If G_POS <> "" Then
                     ' das Hauptblatt mit Positionen beschreibbar machen und danach füllen
                     If POSZeilenmerker = 4 Then
-                        dODTZ4.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 + "." + G_ST3, "Fehlstufe")
+                        dODTZ4.Rows.Add(G_ST5, G_ST4, G_ST4, "Fehlstufe")
                         dODTZ3.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 + "." + G_ST3, "Fehlstufe")
                         dODTZ2.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 + "." + G_ST3 + "." + G_ST2, "Fehlstufe")
-                        dODTZ1.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST3, G_ST1, G_ST4 + "." + G_ST3 + "." + G_ST2 + "." + G_ST1, "Fehlstufe")
+                        dODTZ1.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 + "." + G_ST3 + "." + G_ST2 + "." + G_ST1, "Fehlstufe")
 
                     End If
 
                     If POSZeilenmerker = 3 Then
                         dODTZ3.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 + "." + G_ST3, "Fehlstufe")
                         dODTZ2.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 + "." + G_ST3 + "." + G_ST2, "Fehlstufe")
-                        dODTZ1.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST3, G_ST1, G_ST4 + "." + G_ST3 + "." + G_ST2 + "." + G_ST1, "Fehlstufe")
+                        dODTZ1.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 + "." + G_ST3 + "." + G_ST2 + "." + G_ST1, "Fehlstufe")
                     End If
                     If POSZeilenmerker = 2 Then
                         dODTZ2.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 + "." + G_ST3 + "." + G_ST2, "Fehlstufe")
@@ -298,7 +298,10 @@ Partial Friend Class KABEN220
                 ElseIf G_ST1 <> "" Then
                     ' die eine 1-er Struktur
                     ' das Hauptblatt
-                    If POSZeilenmerker = 2 Then
+                    If POSZeilenmerker = 3 Then
+                        dODTZ3.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 + "." + G_ST3, "Fehlstufe")
+                    End If
+                    If POSZeilenmerker = 2 Or POSZeilenmerker = 3 Then
                         dODTZ2.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 + "." + G_ST3 + "." + G_ST2, "Fehlstufe")
                     End If
 
@@ -339,7 +342,7 @@ Partial Friend Class KABEN220
 
                     POSZeilenmerker = 4
                 ElseIf G_POS = "" And G_IND <> "" Then
-                    dODTZ4.Rows.Add(G_IND, G_IND & " " & ZuTex, OZPOS)
+                    dODTZ5.Rows.Add(G_IND, G_IND & " " & ZuTex, OZPOS)
                 End If
 
                 ' Merkerfeld ist für die Anzeige der OZ notwendig.
@@ -493,7 +496,7 @@ Partial Friend Class KABEN220
                 Catch ex As Exception
                     ' If reading or splitting the OZ fails, the row is still expanded before it is
                     ' displayed.
-                    If OZANZ.ActiveRow.Expanded = True Then
+                    If OZANZ.ActiveRow Is Nothing OrElse OZANZ.ActiveRow.Expanded = True Then
                     Else
                         OZANZ.PerformAction(UltraGridAction.ExpandRow)
                     End If
@@ -542,6 +545,7 @@ Partial Friend Class KABEN220
     End Sub
 
     Private Sub OZANZ_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles OZANZ.MouseDoubleClick
+        If OZANZ.ActiveRow Is Nothing Then Exit Sub
         If OZANZ.ActiveRow.Expanded = True Then
             OZANZ.PerformAction(UltraGridAction.CollapseRow)
         Else
@@ -578,7 +582,7 @@ Partial Friend Class KABEN220
 
     Private Sub OZANZ_AfterRowResize(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.RowEventArgs) Handles OZANZ.AfterRowResize
         If StartMerker = True Then Exit Sub
-        ozanz_zh = iBSInt(OZANZ.ActiveRow.Height())
+        ozanz_zh = iBSInt(e.Row.Height())
         iBS_SetStatusText(ozanz_zh)
     End Sub
 
