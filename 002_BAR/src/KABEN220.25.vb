@@ -23,6 +23,7 @@ Partial Friend Class KABEN220
 
             udr.Activated = True
             udr.Selected = True
+            L_HOLE_OZ = True
 
         Else
             ' Children are searched depth first. The first matching descendant is activated and
@@ -82,8 +83,8 @@ Partial Friend Class KABEN220
         End If
         L_TL_EIN()
 
-        ' Structures with four or five levels are not built as a tree, and only the message is
-        ' shown.
+        ' Structures with four or five levels are not built as a tree. The message is shown and
+        ' the flat list is bound instead.
         If tltre = True Then
 
             If tlst5 > 0 Then
@@ -103,6 +104,8 @@ Partial Friend Class KABEN220
                 PutItemID(ASKText, "BI", "I")
                 DollarStatus = 0
                 ASK()
+                tltre = False
+                L_TL_EIN()
                 Exit Sub
             End If
 
@@ -123,6 +126,8 @@ Partial Friend Class KABEN220
                 PutItemID(ASKText, "BI", "I")
                 DollarStatus = 0
                 ASK()
+                tltre = False
+                L_TL_EIN()
                 Exit Sub
             End If
 
@@ -225,6 +230,10 @@ Partial Friend Class KABEN220
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim ST As StackTrace = New StackTrace
+
+            Dim FM As Fehlermeldung = New Fehlermeldung(ST, ex, False, "")
+            Exit Sub
         Finally
 
             If CMD IsNot Nothing Then
