@@ -334,11 +334,11 @@ Partial Friend Class KABEN220
                     ' NewGruStuZ = 2 means the last row was a top-level st3 row. A position right
                     ' after it gets a placeholder st2 row marked "Fehlstufe".
                     If NewGruStuZ = 2 Then 'Ohne STUFE 1 ?
-                        tabs2.Rows.Add(s0, s1, s2 & "." & s2, "Fehlstufe")
+                        tabs2.Rows.Add(s0, s1, s0 & "." & s1, "Fehlstufe")
                     End If
                     ' NewGruStuZ = 1 means the last row was an st2 row. A position right after it
                     ' gets a placeholder st1 row marked "Fehlstufe" so S1_S0 has a parent.
-                    If NewGruStuZ = 1 Then
+                    If NewGruStuZ = 1 Or NewGruStuZ = 2 Then
                         tabs1.Rows.Add(s0, s1, s2, s0 & "." & s1, "Fehlstufe")
                     End If
                     tabpos.Rows.Add(s0, s1, s2, s3, newtxst, newposnr)
