@@ -118,15 +118,19 @@ Partial Class KABEN220
                     End Try
                     Exit Sub
                 End If
-                If tltre Then
-                    tmp = iBSStr(TLANZ.ActiveRow.Cells("OZ").Value).Trim
-                    If tmp.Length > tlst1 + tlst2 + tlst3 + tlst4 + tlst5 Then
+                Try
+                    If tltre Then
+                        tmp = iBSStr(TLANZ.ActiveRow.Cells("OZ").Value).Trim
+                        If tmp.Length > tlst1 + tlst2 + tlst3 + tlst4 + tlst5 Then
+                            L_HOLE_TL(tmp)
+                        End If
+                    Else
+                        tmp = iBSStr(TLANZ.ActiveRow.Cells("OZ").Value).Trim
                         L_HOLE_TL(tmp)
                     End If
-                Else
-                    tmp = iBSStr(TLANZ.ActiveRow.Cells("OZ").Value).Trim
-                    L_HOLE_TL(tmp)
-                End If
+                Catch ex As Exception
+                    Dim fm As New Fehlermeldung(New StackTrace, ex, False, "")
+                End Try
 
             ' End and Home are not marked handled, so the grid's default behaviour applies.
             Case 35 'End
