@@ -61,6 +61,7 @@ Partial Class KABEN220
                     ASK()
                     _snr = ""
                     DollarStatus = -1
+                    cmdKASEKT.Dispose()
                     Exit Sub
                 Else
                     'Es sollen alle gLeistungen der Stammteilleistung angezeigt werden
@@ -69,6 +70,7 @@ Partial Class KABEN220
                         If iBSStr(rowg.Cells("NUMMER").Value).Trim >= _snr Then
                             rowg.Activated = True
                             DollarStatus = -1
+                            cmdKASEKT.Dispose()
                             Exit Sub
                         End If
                     Next
@@ -90,6 +92,7 @@ Partial Class KABEN220
                     DollarStatus = 0
                     ASK()
                     DollarStatus = -1
+                    cmdKASEKT.Dispose()
                     Exit Sub
 
                 End If
@@ -118,9 +121,10 @@ Partial Class KABEN220
             'KEIN TL?
             _snr = ""
             DollarStatus = -1
+            cmdKASEKT.Dispose()
             Exit Sub
         Finally
-
+            cmdKASTL.Dispose()
         End Try
 
         ' Reached only with at least one KASTL row, because every not-found path exits above. If
