@@ -259,6 +259,7 @@ Partial Friend Class KABEN220
                                         ' row values.
                                         TEU = iBSDec(Me.dtKABTL.Rows(i_tl)("FAK"))
                                         TEVS = iBSDec(Me.dtKABTL.Rows(i_tl)("LEI"))
+                                        If TEVS = Decimal.Zero Then TEVS = Decimal.One
 
                                         ' Type "S" yields hours and prices them with ADD3.
                                         ' Example: STD 0.5, TEP 0.72 and MENGE 10 give 3.6 h; at
@@ -352,7 +353,11 @@ Partial Friend Class KABEN220
                                                     ASK()
                                                     ' A DollarStatus above 1 after ASK ends the method
                                                     ' without showing any totals.
-                                                    If DollarStatus > 1 Then Exit Sub
+                                                    If DollarStatus > 1 Then
+                                                        Cursor.Current = Cursors.Arrow()
+                                                        L_PB_ANZ("AUS", 0)
+                                                        Exit Sub
+                                                    End If
                                                 Else
                                                     SummePos = SummePos + TEU3
                                                 End If
@@ -366,6 +371,8 @@ Partial Friend Class KABEN220
                         ' An error in any position ends the whole method, and no totals are shown.
                         Dim STrace As New StackTrace()
                         Dim X As New Fehlermeldung(STrace, ex, False, "")
+                        Cursor.Current = Cursors.Arrow()
+                        L_PB_ANZ("AUS", 0)
                         Exit Sub
                     Finally
                         If Not CMD3 Is Nothing Then CMD3.Dispose()
@@ -376,6 +383,8 @@ Partial Friend Class KABEN220
         Catch ex As Exception
             Dim STrace As New StackTrace()
             Dim X As New Fehlermeldung(STrace, ex, False, "")
+            Cursor.Current = Cursors.Arrow()
+            L_PB_ANZ("AUS", 0)
             Exit Sub
         Finally
             If Not cmd2 Is Nothing Then cmd2.Dispose()
