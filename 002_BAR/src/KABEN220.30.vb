@@ -26,8 +26,9 @@ Partial Friend Class KABEN220
         If getre = True Then
             ' Geht nur bis vier Stufen???
             If gest5 > 0 Then
-                ' The deepest configured level is checked first. Four or five levels only show
-                ' this note, since the branches below build trees for one to three levels.
+                ' The deepest configured level is checked first. Four or five levels show this
+                ' note and then the plain list, since the branches below build trees for one to
+                ' three levels.
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Die GE Struktur hat fünf Stufen! Es wird eine Liste erzeugt!")
                 PutItemID(ASKText, "T1", "")
@@ -44,6 +45,8 @@ Partial Friend Class KABEN220
                 PutItemID(ASKText, "BI", "I")
                 DollarStatus = 0
                 ASK()
+                getre = False
+                L_GE_EIN()
                 Exit Sub
             ElseIf gest4 > 0 Then
                 ASKText = ""
@@ -62,6 +65,8 @@ Partial Friend Class KABEN220
                 PutItemID(ASKText, "BI", "I")
                 DollarStatus = 0
                 ASK()
+                getre = False
+                L_GE_EIN()
                 Exit Sub
             ElseIf gest3 > 0 Then
                 L_GE_TREE3(gest1, gest2, gest3)
@@ -146,7 +151,9 @@ Partial Friend Class KABEN220
             End If
 
         Catch ex As Exception
-
+            Dim st As StackTrace = New StackTrace
+            Dim neu_fm As Fehlermeldung = New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If IsNothing(objCOM_KASGEW) = False Then
                 objCOM_KASGEW.Dispose()
