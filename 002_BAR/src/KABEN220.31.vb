@@ -100,10 +100,12 @@ Partial Friend Class KABEN220
                 If GE0 <> "" Then  ' 0 ++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
                     'POS-EBENE
                     If nextlevel = 2 Then
-                        ' A position row that follows a level-3 row directly gets a placeholder
-                        ' level-2 row marked "Fehlstufe", so the relation can find a parent. Only
-                        ' the first such position row gets one, because nextlevel is reset below.
-                        ST2.Rows.Add(GE3, GE2, GE1 & "." & GE1, "Fehlstufe")  ' 1, 3
+                        ' A position row that follows a level-3 row directly gets placeholder
+                        ' level-2 and level-1 rows marked "Fehlstufe", so the relations can find a
+                        ' parent. Only the first such position row gets them, because nextlevel is
+                        ' reset below.
+                        ST2.Rows.Add(GE3, GE2, GE3 & "." & GE2, "Fehlstufe")  ' 1, 3
+                        nextlevel = 1
                     End If
                     If nextlevel = 1 Then
                         ST1.Rows.Add(GE3, GE2, GE1, GE3 & "." & GE2, "Fehlstufe") ' 2
@@ -283,7 +285,7 @@ Partial Friend Class KABEN220
                 Call GEANZ.PerformAction(UltraGridAction.AboveCell, False, False)
                 e.Handled = True
             Case System.Windows.Forms.Keys.Down ' Pfeil nach unten
-                Call GEANZ.PerformAction(UltraGridAction.BelowCell, True, True)
+                Call GEANZ.PerformAction(UltraGridAction.BelowCell, False, False)
                 e.Handled = True
             Case System.Windows.Forms.Keys.Right ' Pfeil nach rechts
                 Call GEANZ.PerformAction(UltraGridAction.ToggleExpand, False, False)
@@ -291,7 +293,7 @@ Partial Friend Class KABEN220
             Case System.Windows.Forms.Keys.Left ' Pfeil nach links
                 ' Left closes an open row first and only moves to the first cell once the row is
                 ' closed.
-                If GEANZ.ActiveRow.Expanded = True Then
+                If GEANZ.ActiveRow IsNot Nothing AndAlso GEANZ.ActiveRow.Expanded = True Then
                     GEANZ.PerformAction(UltraGridAction.ToggleCollapse, False, False)
                 Else
                     GEANZ.PerformAction(UltraGridAction.FirstCellInRow, False, False)
