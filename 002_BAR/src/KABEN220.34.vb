@@ -247,7 +247,7 @@ Partial Class KABEN220
         nGrtot = System.Math.Round(nKOStr * nBFak, 2, MidpointRounding.AwayFromZero)
 
         ' Unlike the wage line, this always writes to the active row. Any exception ends the
-        ' method with no message, so the row can be left partly filled.
+        ' method with a message and DollarStatus -1, so the row can be left partly filled.
         Try
             ' --> schreiben in Gitter 
             EKEIN.ActiveRow.Cells("ART").Value = art_g
@@ -277,6 +277,8 @@ Partial Class KABEN220
             EKEIN.ActiveRow.Cells("EP_").Value = nGrtot.ToString("###,###,##0.00")
             EKEIN.ActiveRow.Cells("KAT").Value = ge_nr
         Catch ex As Exception
+            Dim oFehler As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            DollarStatus = -1
         Finally
         End Try
 
