@@ -90,6 +90,10 @@ Partial Friend Class KABEN220
             End If
 
         Catch ex As Exception
+            Dim ST As New System.Diagnostics.StackTrace()
+            Dim BM As String = ""
+            Dim FM As New Fehlermeldung(ST, ex, False, BM)
+            Exit Sub
 
         Finally
 
