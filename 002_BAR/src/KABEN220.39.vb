@@ -392,7 +392,8 @@ Partial Class KABEN220
 
                 If zwi3 <> "" Then
                     If letzt = 2 Then
-                        st2.Rows.Add(anfang, zwi1, zwi2 & "." & zwi2, "Fehlstufe")
+                        st2.Rows.Add(anfang, zwi1, anfang & "." & zwi1, "Fehlstufe")
+                        letzt = 1
                     End If
                     ' A position that directly follows a level-2 row gets a placeholder level-1
                     ' parent with TX "S3.S2" and OZ "Fehlstufe", so that S1_S0 finds a parent.
