@@ -74,13 +74,13 @@ Partial Class KABEN220
 				MAANZ.PerformAction(UltraGridAction.AboveRow, False, False)
 				e.Handled = True
 			Case 40 'Pfeil Runter
-				MAANZ.PerformAction(UltraGridAction.BelowRow, True, True)
+				MAANZ.PerformAction(UltraGridAction.BelowRow, False, False)
 				e.Handled = True
 			Case 39 'pfeil rechts
 				MAANZ.PerformAction(UltraGridAction.ToggleRowExpansion, False, False)
 				e.Handled = True
 			Case 37 'pfeil links
-				If MAANZ.ActiveRow.Expanded Then
+				If MAANZ.ActiveRow IsNot Nothing AndAlso MAANZ.ActiveRow.Expanded Then
 					MAANZ.PerformAction(UltraGridAction.CollapseRow, False, False)
 				Else
 					MAANZ.PerformAction(UltraGridAction.ParentRow, False, False)
