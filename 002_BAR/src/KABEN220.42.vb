@@ -270,6 +270,8 @@ Weter:
             DollarStatus = 0
             ASK()
 
+            DollarStatus = -1
+
             Exit Sub
         End If
 
