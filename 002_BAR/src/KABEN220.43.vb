@@ -30,8 +30,8 @@ Partial Friend Class KABEN220
         If lotre = False Then
             Exit Sub
         End If
-        ' Four or five levels only produce a message and return. No tree is built here, and the
-        ' grid is not rebound after the load above.
+        ' Four or five levels produce a message and fall back to the flat list. No tree is built
+        ' here.
         If lost5 > 0 Then
             ASKText = ""
             PutItemID(ASKText, "T0", "Die LO Struktur hat fünf Stufen! Es wird eine Liste erzeugt!")
@@ -49,6 +49,8 @@ Partial Friend Class KABEN220
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            lotre = False
+            L_LO_EIN()
             Exit Sub
         End If
         If lost4 > 0 Then
@@ -68,6 +70,8 @@ Partial Friend Class KABEN220
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            lotre = False
+            L_LO_EIN()
             Exit Sub
         End If
         ' Widths are checked from the deepest level down, so the deepest non-zero width picks the
@@ -164,6 +168,9 @@ Partial Friend Class KABEN220
             End If
 
         Catch ex As Exception
+            Dim st As New StackTrace
+            Dim objError As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
 
         Finally
 
