@@ -84,12 +84,13 @@ Partial Friend Class KABEN220
                 Else
                     d = ""
                 End If
-                ' A position that directly follows a top or second-level row gets a "Fehlstufe"
-                ' filler row at the next level down. This gives the position a parent to hang
-                ' under.
+                ' A position that directly follows a top or second-level row gets "Fehlstufe"
+                ' filler rows at each level down to its own. This gives the position a parent to
+                ' hang under.
                 If d <> "" Then
                     If bef = 2 Then
-                        st2.Rows.Add(a, b, c & "." & c, "Fehlstufe")
+                        st2.Rows.Add(a, b, a & "." & b, "Fehlstufe")
+                        bef = 1
                     End If
                     If bef = 1 Then
                         st1.Rows.Add(a, b, c, a & "." & b, "Fehlstufe")
@@ -252,13 +253,13 @@ Partial Friend Class KABEN220
                 e.Handled = True
             Case 40
 
-                LOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.NextRow, True, True)
+                LOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.NextRow, False, False)
                 e.Handled = True
             Case 39
                 LOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ToggleExpandRow, False, False)
                 e.Handled = True
             Case 37
-                If LOANZ.ActiveRow.Expanded = True Then
+                If LOANZ.ActiveRow IsNot Nothing AndAlso LOANZ.ActiveRow.Expanded = True Then
                     LOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.AllRowsCollapsed, False, False)
 
                 Else
@@ -289,7 +290,7 @@ Partial Friend Class KABEN220
                     Finally
 
                     End Try
-                Else
+                ElseIf LOANZ.ActiveRow IsNot Nothing Then
 
 
                     If lotre = True Then
