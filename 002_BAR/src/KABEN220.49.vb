@@ -29,7 +29,7 @@ Partial Friend Class KABEN220
 			Dim a As String = ""
 			Dim EP As Decimal = 0
 			Dim ep_einzel As Decimal = 0
-			at = NOTIZ.Value.split(vbNewLine)
+			at = NOTIZ.Value.Split(New String() {vbNewLine}, StringSplitOptions.None)
 			Do
 				Try
 					a = iBSStr(at(stelle)).Trim
@@ -91,7 +91,8 @@ Partial Friend Class KABEN220
 			stelle = 0
 			Do
 				Try
-					NOTIZ.Value = NOTIZ.Value & at(stelle) & vbNewLine
+					If stelle >= at.Length - 1 Then Exit Do
+					NOTIZ.Value = NOTIZ.Value & at(stelle) & If(stelle < at.Length - 2, vbNewLine, "")
 				Catch ex As Exception
 					Exit Do
 				End Try
@@ -131,6 +132,22 @@ Partial Friend Class KABEN220
 						.ExecuteNonQuery()
 					End With
 				Catch ex As Exception
+					ASKText = ""
+					PutItemID(ASKText, "T0", "Fehler beim Speichern der Menge der Position!")
+					PutItemID(ASKText, "T1", "Position: " & OZAktuell)
+					PutItemID(ASKText, "T2", "")
+					PutItemID(ASKText, "T3", "")
+					PutItemID(ASKText, "T4", "")
+					PutItemID(ASKText, "T5", "")
+					PutItemID(ASKText, "B0", "OK")
+					PutItemID(ASKText, "B1", "")
+					PutItemID(ASKText, "B2", "")
+					PutItemID(ASKText, "B3", "")
+					PutItemID(ASKText, "B4", "")
+					PutItemID(ASKText, "B5", "")
+					PutItemID(ASKText, "BI", "F")
+					DollarStatus = 0
+					ASK()
 				Finally
 					If Not cmdKABPO_ Is Nothing Then
 						cmdKABPO_.Dispose()
@@ -216,11 +233,27 @@ Partial Friend Class KABEN220
         End Try
 		'und Notiz aktualisieren
         Try
-            ' If no note row exists, Rows(0) throws. The error is ignored and the note is not
+            ' If no note row exists, Rows(0) throws. The error is reported and the note is not
             ' saved.
             dtKABPON.Rows(0).Item("NOTIZ") = NOTIZ.Value
             daKABPON.Update(dtKABPON)
         Catch ex As System.Exception
+            ASKText = ""
+            PutItemID(ASKText, "T0", "Fehler beim Speichern der Positionsnotiz!")
+            PutItemID(ASKText, "T1", "Position: " & OZAktuell)
+            PutItemID(ASKText, "T2", "")
+            PutItemID(ASKText, "T3", "")
+            PutItemID(ASKText, "T4", "")
+            PutItemID(ASKText, "T5", "")
+            PutItemID(ASKText, "B0", "OK")
+            PutItemID(ASKText, "B1", "")
+            PutItemID(ASKText, "B2", "")
+            PutItemID(ASKText, "B3", "")
+            PutItemID(ASKText, "B4", "")
+            PutItemID(ASKText, "B5", "")
+            PutItemID(ASKText, "BI", "F")
+            DollarStatus = 0
+            ASK()
         Finally
         End Try
         H_POS.Focus()
@@ -308,6 +341,22 @@ Partial Friend Class KABEN220
 				Try
 					daKABPO1.Update(dtKABPO1)
 				Catch ex As Exception
+					ASKText = ""
+					PutItemID(ASKText, "T0", "Fehler beim Speichern des Langtextes der Position!")
+					PutItemID(ASKText, "T1", "")
+					PutItemID(ASKText, "T2", "")
+					PutItemID(ASKText, "T3", "")
+					PutItemID(ASKText, "T4", "")
+					PutItemID(ASKText, "T5", "")
+					PutItemID(ASKText, "B0", "OK")
+					PutItemID(ASKText, "B1", "")
+					PutItemID(ASKText, "B2", "")
+					PutItemID(ASKText, "B3", "")
+					PutItemID(ASKText, "B4", "")
+					PutItemID(ASKText, "B5", "")
+					PutItemID(ASKText, "BI", "F")
+					DollarStatus = 0
+					ASK()
 				End Try
 				H_POS.Focus()
 				Exit Sub
@@ -321,6 +370,22 @@ Partial Friend Class KABEN220
 				Try
 					daKABPO1.Update(dtKABPO1)
 				Catch ex As Exception
+					ASKText = ""
+					PutItemID(ASKText, "T0", "Fehler beim Speichern des Gewerkes der Position!")
+					PutItemID(ASKText, "T1", "")
+					PutItemID(ASKText, "T2", "")
+					PutItemID(ASKText, "T3", "")
+					PutItemID(ASKText, "T4", "")
+					PutItemID(ASKText, "T5", "")
+					PutItemID(ASKText, "B0", "OK")
+					PutItemID(ASKText, "B1", "")
+					PutItemID(ASKText, "B2", "")
+					PutItemID(ASKText, "B3", "")
+					PutItemID(ASKText, "B4", "")
+					PutItemID(ASKText, "B5", "")
+					PutItemID(ASKText, "BI", "F")
+					DollarStatus = 0
+					ASK()
 				End Try
 				H_POS.Focus()
 				AKT_FELD = ""
@@ -334,11 +399,13 @@ Partial Friend Class KABEN220
 upd_zyklus:
 
 		Try
+			If AKT_FELD = "KURZ" Then EPKundenzl = iBSDec(dtKABPO1.Rows(0).Item("EP_ZIEL"))
 			dtKABPO1.Rows(0).Item("EP_ZIEL") = EPKundenzl
 		Catch ex As System.Exception
 			' L_ANZ_OZ is called and the write is tried once more. A second failure is not caught
 			' in this method.
 			L_ANZ_OZ()
+			If AKT_FELD = "KURZ" Then EPKundenzl = iBSDec(dtKABPO1.Rows(0).Item("EP_ZIEL"))
 			dtKABPO1.Rows(0).Item("EP_ZIEL") = EPKundenzl
 		End Try
 
