@@ -399,6 +399,7 @@ Partial Friend Class KABEN220
             ' empty.
             If PA <> "" Then
                 Me.GP_ZIEL.Value = ""
+                Me.GP_ZIEL2.Value = ""
                 Me.GP_KALK.Value = "0,00 €"
                 Me.GH_KALK.Value = "0,00 h"
                 Me.H_KURZ.Appearance.ForeColor = Color.RosyBrown
@@ -471,6 +472,8 @@ Partial Friend Class KABEN220
 
             DollarStatus = 0
             ASK()
+            DollarStatus = -1
+            Exit Sub
         Finally
             ' Finally also runs for the Exit Sub statements inside the Try block.
             If Not CMD Is Nothing Then CMD.Dispose()
@@ -503,10 +506,10 @@ Partial Friend Class KABEN220
 
         End Try
 
-        ' This runs for every loaded item, including those with a PA value, and overwrites GP_KALK
+        ' This runs for every loaded item without a PA value, and overwrites GP_KALK
         ' and GH_KALK set above. For example, EP 2.000,00 at quantity 5 % gives 2.000,00 / 100 × 5
         ' = 100,00 €.
-        If iBSStr(Me.dtKABPO1.Rows(0).Item("DIM")).Trim = "%" Or iBSStr(Me.dtKABPO1.Rows(0).Item("DIM")).Trim.ToLower = "pro" Or iBSStr(Me.dtKABPO1.Rows(0).Item("DIM")).Trim.ToLower = "proz" Then
+        If PA = "" And (iBSStr(Me.dtKABPO1.Rows(0).Item("DIM")).Trim = "%" Or iBSStr(Me.dtKABPO1.Rows(0).Item("DIM")).Trim.ToLower = "pro" Or iBSStr(Me.dtKABPO1.Rows(0).Item("DIM")).Trim.ToLower = "proz") Then
             Me.GP_KALK.Value = iBSDec(Math.Round((iBSDec(Me.dtKABPO1.Rows(0).Item("EP_KAL")) / 100) * iBSDec(Me.dtKABPO1.Rows(0).Item("LV_MENGE")), 2, MidpointRounding.AwayFromZero)).ToString("###,###,##0.00") & " €"
             Me.GH_KALK.Value = "0,00 h"
         End If
