@@ -993,7 +993,8 @@ Partial Friend Class KABEN220
             cmdB.Dispose()
         End Try
         ' defaultkatalog
-        Dim kat As String = iBSStr(dtKAUSER.Rows(0)("KATALOG")).Trim
+        Dim kat As String = ""
+        If dtKAUSER.Rows.Count > 0 Then kat = iBSStr(dtKAUSER.Rows(0)("KATALOG")).Trim
         If kat = "" Then kat = "1"
         Dim cmdC As New OdbcCommand
         Try
@@ -1028,6 +1029,7 @@ Partial Friend Class KABEN220
                 DollarStatus = 0
                 BAR_Subs.ASK()
                 DollarStatus = -1 ' nur Rückgabe BVA generell -1 
+                cmdC.Dispose()
                 Exit Sub
             End If
             ' These numbers preselect the entries in the category lists below. The list types map
@@ -1040,6 +1042,7 @@ Partial Friend Class KABEN220
         Catch ex As Exception
             Dim ErrorText As String = ""
             Dim FEHLER As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, ErrorText)
+            cmdC.Dispose()
             Exit Sub
         Finally
         End Try
@@ -1071,7 +1074,8 @@ Partial Friend Class KABEN220
                 End If
             Next
         Catch ex As Exception
-
+            Dim ErrorText As String = ""
+            Dim FEHLER As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, ErrorText)
         Finally
             cmdC.Dispose()
         End Try
@@ -1094,7 +1098,8 @@ Partial Friend Class KABEN220
                 End If
             Next
         Catch ex As Exception
-
+            Dim ErrorText As String = ""
+            Dim FEHLER As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, ErrorText)
         Finally
             cmdC.Dispose()
         End Try
@@ -1117,7 +1122,8 @@ Partial Friend Class KABEN220
                 End If
             Next
         Catch ex As Exception
-
+            Dim ErrorText As String = ""
+            Dim FEHLER As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, ErrorText)
         Finally
             cmdC.Dispose()
         End Try
