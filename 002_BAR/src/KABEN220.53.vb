@@ -143,6 +143,8 @@ Partial Friend Class KABEN220
                 End If
             Catch ex As Exception
                 Dim objError As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Finally
+                If cmddb2 IsNot Nothing Then cmddb2.Dispose()
             End Try
         End If
 
