@@ -404,7 +404,6 @@ Partial Class KABEN220
 
             UTOOLTIP.Enabled = TOOLTIP_EIN
             UTOOLTIP.InitialDelay = TT_DELAY
-            UTOOLTIP.Enabled = True
 
             H_ST5.Appearance.ForeColor = FARBE_ANZ_V
             H_ST5.Appearance.BackColor = FARBE_ANZ_H
