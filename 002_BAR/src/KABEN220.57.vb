@@ -95,8 +95,9 @@ Partial Friend Class KABEN220
 
             Dim l_cmd As New OdbcCommand
             Dim l_KALKULIERT As Decimal
+            Dim l_SummeOK As Boolean = False
 
-            ' If the sum query fails, this 0 stays and is what the update below writes.
+            ' If the sum query fails, this 0 stays and the update below is skipped.
             l_KALKULIERT = 0
             Try
                 l_cmd.Connection = cnnPGMKAIBS
@@ -107,11 +108,13 @@ Partial Friend Class KABEN220
                 l_cmd.Parameters.Add("PROJEKT", OdbcType.Char).Value = BAR_Global.PROJEKT_NR
                 l_cmd.CommandType = CommandType.Text
                 l_KALKULIERT = GL.GLModule.iBSDec(l_cmd.ExecuteScalar())
+                l_SummeOK = True
             Catch ex As Exception
             Finally
                 l_cmd.Dispose()
             End Try
             Try
+                If Not l_SummeOK Then Exit Try
                 l_cmd.Connection = cnnPGMKAIBS
                 ' The command is reused, so the old parameters must go before the UPDATE's three
                 ' are added.
@@ -124,6 +127,7 @@ Partial Friend Class KABEN220
                 l_cmd.ExecuteNonQuery()
             Catch ex As Exception
             Finally
+                l_cmd.Dispose()
             End Try
 
         End If
