@@ -24,7 +24,7 @@ Partial Friend Class KABEN220
         If EK215.Visible Then
             ' On this path input counts as empty only when BEZ is blank and EP_ is zero. Unlike
             ' the main save check further down, KA_ is not tested and BEZ is not trimmed.
-            If TLEIN.Rows(0).Cells("BEZ").Value = "" And iBSDec(TLEIN.Rows(0).Cells("EP_").Value) = 0 Then
+            If iBSStr(TLEIN.Rows(0).Cells("BEZ").Value) = "" And iBSDec(TLEIN.Rows(0).Cells("EP_").Value) = 0 Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Sie haben nichts zum Speichern eingegeben!")
                 PutItemID(ASKText, "T1", "")
@@ -248,6 +248,7 @@ Partial Friend Class KABEN220
             PutItemID(ASKText, "BI", "I")
             DollarStatus = 0
             ASK()
+            FrmObj.Dispose()
             Exit Sub
         Else
             ' The project reference defaults to the project number.
@@ -306,6 +307,7 @@ Partial Friend Class KABEN220
                 PutItemID(ASKText, "BI", "I")
                 DollarStatus = 0
                 ASK()
+                FrmObj.Dispose()
                 Exit Sub
             End Try
             Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
@@ -316,12 +318,12 @@ Partial Friend Class KABEN220
                 Try
                     Me.Enabled = False
                     FrmObj.ShowDialog()
-                    FrmObj.Dispose()
                 Catch ex As Exception
                     Dim fm As New Fehlermeldung(New StackTrace, ex)
                 End Try
             Finally
                 Me.Enabled = True
+                FrmObj.Dispose()
             End Try
         End If
     End Sub
