@@ -19,10 +19,10 @@ Partial Class KABEN220
         ElseIf tlst4 > 0 Then
             u_len = tlst4
         ElseIf tlst3 > 0 Then
-            u_len = mast3
+            u_len = tlst3
         ElseIf tlst2 > 0 Then
             u_len = tlst2
-        ElseIf mast1 > 0 Then
+        ElseIf tlst1 > 0 Then
             u_len = tlst1
         End If
         ' A number of that length is looked for only among the grid's top-level rows. Any other
@@ -33,7 +33,7 @@ Partial Class KABEN220
             aurwe = TLANZ.Rows.GetEnumerator
             While aurwe.MoveNext
                 aurw = aurwe.Current
-                If aurw.Cells("OZ").Value = _snr Then
+                If iBSStr(aurw.Cells("OZ").Value) = _snr Then
                     aurw.Activated = True                   ' activate row
                     ' Activating the row makes it the grid's ActiveRow, so this expands the
                     ' matched row.
