@@ -96,13 +96,13 @@ Partial Friend Class KABEN220
                             row.Selected = True
                             ' This runs only for a single typed character and a positive
                             ' tstb_ZEILE. The loop runs N + 1 times (0 to N), and then the row N +
-                            ' 1 above the active one is activated. For example, N = 3 steps back 4
+                            ' 1 above the active one, or else the first row, is activated. For example, N = 3 steps back 4
                             ' cells and goes 4 rows up.
                             If iBSInt(tstb_ZEILE.Text) > 0 And _string.Length = 1 Then
                                 For i As Integer = 0 To iBSInt(tstb_ZEILE.Text)
                                     MAANZ.PerformAction(UltraGridAction.PrevCell, True, True)
                                 Next
-                                MAANZ.Rows(MAANZ.ActiveRow.Index - iBSInt(tstb_ZEILE.Text) - 1).Activated = True
+                                MAANZ.Rows(Math.Max(0, MAANZ.ActiveRow.Index - iBSInt(tstb_ZEILE.Text) - 1)).Activated = True
                             End If
                             Exit Sub
                         Else
@@ -181,7 +181,7 @@ Partial Friend Class KABEN220
                                 For i As Integer = 0 To iBSInt(tstb_ZEILE.Text)
                                     GEANZ.PerformAction(UltraGridAction.PrevCell, True, True)
                                 Next
-                                GEANZ.Rows(GEANZ.ActiveRow.Index - iBSInt(tstb_ZEILE.Text) - 1).Activated = True
+                                GEANZ.Rows(Math.Max(0, GEANZ.ActiveRow.Index - iBSInt(tstb_ZEILE.Text) - 1)).Activated = True
                             End If
                             Exit Sub
                         Else
@@ -253,7 +253,7 @@ Partial Friend Class KABEN220
                                 For i As Integer = 0 To iBSInt(tstb_ZEILE.Text)
                                     LOANZ.PerformAction(UltraGridAction.PrevCell, True, True)
                                 Next
-                                LOANZ.Rows(LOANZ.ActiveRow.Index - iBSInt(tstb_ZEILE.Text) - 1).Activated = True
+                                LOANZ.Rows(Math.Max(0, LOANZ.ActiveRow.Index - iBSInt(tstb_ZEILE.Text) - 1)).Activated = True
                             End If
                             Exit Sub
                         Else
