@@ -182,12 +182,16 @@ Partial Friend Class KABEN220
                     If EKEIN.ActiveRow.Cells("RAF").Activated And FaktorAktuell <> "" Then EKEIN.ActiveRow.Cells("RAF").Value = FaktorAktuell
                     If EKEIN.ActiveRow.Cells("RAL").Activated And LeistungAktuell <> "" Then EKEIN.ActiveRow.Cells("RAL").Value = LeistungAktuell
                     ' From ART, End moves down row by row and stops at the first row whose KA_ is
-                    ' empty, then reactivates ART there. The test runs only after a move, so the
+                    ' empty, or at the last row, then reactivates ART there. The test runs only after a move, so the
                     ' starting row is skipped even if its KA_ is empty.
                     If EKEIN.ActiveRow.Cells("ART").Activated Then
                         Dim SchleifenEnde As Boolean = True
                         While SchleifenEnde = True
+                            Dim VorherigeZeile As UltraWinGrid.UltraGridRow = EKEIN.ActiveRow
                             EKEIN.PerformAction(UltraWinGrid.UltraGridAction.NextRow)
+                            If EKEIN.ActiveRow Is VorherigeZeile Then
+                                Exit While
+                            End If
                             If EKEIN.ActiveRow.Cells("KA_").Value = "" Then
                                 Exit While
                             End If
