@@ -93,6 +93,7 @@ Partial Friend Class KABEN220
                         End If
                         ' Only numbers longer than one character are looked up. A negative
                         ' DollarStatus means the number was rejected, and the cell is emptied.
+                        DollarStatus = 0
                         If GL.iBSStr(EKEIN.ActiveRow.Cells("SNR").Value).Trim.Length > 1 Then L_PRUEF_SNR(stamm_art, GL.iBSStr(EKEIN.ActiveRow.Cells("SNR").Value).Trim)
                         If DollarStatus < 0 Then
                             EKEIN.ActiveRow.Cells("SNR").Value = ""
