@@ -47,9 +47,11 @@ Partial Friend Class KABEN220
             Dim rows As SelectedRowsCollection = e.Data.GetData(GetType(SelectedRowsCollection))
             ' Every dragged row is moved to the same target index, one after another, in the order
             ' of the selection.
-            For Each r As UltraGridRow In rows
-                EKEIN.Rows.Move(r, row_index)
-            Next
+            If rows IsNot Nothing Then
+                For Each r As UltraGridRow In rows
+                    EKEIN.Rows.Move(r, row_index)
+                Next
+            End If
         End If
     End Sub
 
@@ -252,7 +254,13 @@ Partial Friend Class KABEN220
             ' A leading "#" sends the entry to L_HOLE_PV instead of the table lookup.
             If SNR.Substring(0, 1) = "#" Then
 
-                L_HOLE_PV(SNR)
+                Try
+                    L_HOLE_PV(SNR)
+                Catch exc As Exception
+                    ' Fehlermeldung ausgeben
+                    Dim ErrMsg As GL.Fehlermeldung = New GL.Fehlermeldung(New System.Diagnostics.StackTrace,
+                                                                          exc, False)
+                End Try
 
                 Exit Sub
 
