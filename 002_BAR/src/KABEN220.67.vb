@@ -158,7 +158,7 @@ Partial Class KABEN220
             Else
                 ' GRENZE 9 = G  KOS
                 KOS = iBSDec(dtKABEKT.Rows(0).Item("KOS"))
-                EP_EURO = Math.Round(STD * BFA, 2, MidpointRounding.AwayFromZero)
+                EP_EURO = Math.Round(KOS * BFAK, 2, MidpointRounding.AwayFromZero)
                 ' In this branch ZFA shows the raw factor BFAK with six decimals and no currency
                 ' sign, and STD is blanked.
                 EKEIN.ActiveRow.Cells("ZFA").Value = BFAK.ToString("##0.000000")
@@ -255,7 +255,7 @@ Partial Class KABEN220
                         Else
                             ' GRENZE 9 = G  KOS
                             KOS = iBSDec(dtKABEKT.Rows(0).Item("KOS"))
-                            EP_EURO = Math.Round(STD * BFA, 2, MidpointRounding.AwayFromZero)
+                            EP_EURO = Math.Round(KOS * BFAK, 2, MidpointRounding.AwayFromZero)
                             TR.Cells("ZFA").Value = BFAK.ToString("##0.000000")
                             TR.Cells("STD").Value = ""
                             TR.Cells("KOS").Value = KOS.ToString("###,###,##0.00")
