@@ -70,7 +70,7 @@ Partial Class KABEN220
 
                     cmdDB.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = TL_FIRMA
                     cmdDB.Parameters.Add("KATALOG", Odbc.OdbcType.Char).Value = uk_tl
-                    cmdDB.Parameters.Add("BEZ", Odbc.OdbcType.Char).Value = "%" & suchtext & "%"
+                    cmdDB.Parameters.Add("BEZ", Odbc.OdbcType.Char).Value = "%" & suchtext.ToLower & "%"
 
                     cmdDB.CommandType = CommandType.Text
                     daKASTL.SelectCommand = cmdDB
@@ -134,7 +134,7 @@ Partial Class KABEN220
 
                     cmdDB.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = MA_FIRMA
                     cmdDB.Parameters.Add("KATALOG", Odbc.OdbcType.Char).Value = uk_ma
-                    cmdDB.Parameters.Add("KBEZ", Odbc.OdbcType.Char).Value = "%" & suchtext & "%"
+                    cmdDB.Parameters.Add("KBEZ", Odbc.OdbcType.Char).Value = "%" & suchtext.ToLower & "%"
 
                     cmdDB.CommandType = CommandType.Text
                     daKASMAT.SelectCommand = cmdDB
@@ -192,7 +192,7 @@ Partial Class KABEN220
 
                     cmdDB.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = GE_FIRMA
                     cmdDB.Parameters.Add("KATALOG", Odbc.OdbcType.Char).Value = uk_ge
-                    cmdDB.Parameters.Add("BEZ", Odbc.OdbcType.Char).Value = "%" & suchtext & "%"
+                    cmdDB.Parameters.Add("BEZ", Odbc.OdbcType.Char).Value = "%" & suchtext.ToLower & "%"
 
                     cmdDB.CommandType = CommandType.Text
                     daKASGER.SelectCommand = cmdDB
@@ -250,7 +250,7 @@ Partial Class KABEN220
 
                     cmdDB.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = LO_FIRMA
                     cmdDB.Parameters.Add("KATALOG", Odbc.OdbcType.Char).Value = uk_lo
-                    cmdDB.Parameters.Add("BEZ", Odbc.OdbcType.Char).Value = "%" & suchtext & "%"
+                    cmdDB.Parameters.Add("BEZ", Odbc.OdbcType.Char).Value = "%" & suchtext.ToLower & "%"
 
                     cmdDB.CommandType = CommandType.Text
                     daKASLON.SelectCommand = cmdDB
@@ -494,6 +494,7 @@ Partial Class KABEN220
             ' Enter takes over the trimmed number from the POV column of the active row.
             Case Keys.Enter
 
+                If Me.SUANZ.ActiveRow Is Nothing Then Exit Sub
                 Dim kv As String = iBSStr(Me.SUANZ.ActiveRow.Cells("POV").Value).Trim
                 L_HOLE_PV(kv)
 
