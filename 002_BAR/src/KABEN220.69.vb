@@ -153,7 +153,7 @@ Partial Class KABEN220
                     IBSSUM_Text.Tag = ""
                     IBSSUM_Text.Appearance.BackColor = FARBE_WIF_H
 
-                    IBSSUM_Spalte9 = aktband.Summaries.Add(SummaryType.Count, e.Layout.Bands(0).Columns("ANS"))
+                    IBSSUM_Spalte9 = aktband.Summaries.Add(SummaryType.Sum, e.Layout.Bands(0).Columns("ANS"))
                     ' The format gives two decimals with group separators, e.g. 1234.5 shows as
                     ' 1,234.50 (separators follow the current culture).
                     IBSSUM_Spalte9.DisplayFormat = "{0:###,###,##0.00}"
