@@ -47,10 +47,10 @@ Partial Friend Class KABEN220
             L_ANZ_TL()
 
         Catch ex As Exception
-            ' Any exception ends here, including one raised inside L_ANZ_TL. The message is shown
-            ' and DollarStatus is reset to 0, not -1.
+            ' Any exception ends here, including one raised inside L_ANZ_TL. The error message is
+            ' shown and DollarStatus is set to -1 after ASK, which stores the pressed button.
             ASKText = ""
-            PutItemID(ASKText, "T0", "Keine weitere TL vorhanden")
+            PutItemID(ASKText, "T0", ex.Message)
             PutItemID(ASKText, "T1", "")
             PutItemID(ASKText, "T2", "")
             PutItemID(ASKText, "T3", "")
@@ -65,6 +65,7 @@ Partial Friend Class KABEN220
             PutItemID(ASKText, "BI", "I")
             DollarStatus = 0
             ASK()
+            DollarStatus = -1
             Exit Sub
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
@@ -128,7 +129,7 @@ Partial Friend Class KABEN220
 
         Catch ex As Exception
             ASKText = ""
-            PutItemID(ASKText, "T0", "Keine kleinere TL vorhanden")
+            PutItemID(ASKText, "T0", ex.Message)
             PutItemID(ASKText, "T1", "")
             PutItemID(ASKText, "T2", "")
             PutItemID(ASKText, "T3", "")
@@ -143,6 +144,7 @@ Partial Friend Class KABEN220
             PutItemID(ASKText, "BI", "I")
             DollarStatus = 0
             ASK()
+            DollarStatus = -1
             Exit Sub
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
