@@ -104,7 +104,8 @@ Partial Class KABEN220
             daKABPOS.Fill(dtKABPOS)
 
         Catch ex As Exception
-
+            Dim meldung As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
 
         Finally
             If Not cmd Is Nothing Then
@@ -347,8 +348,8 @@ Partial Class KABEN220
                                         ' With zero hours the item is cost-based: KOS × BFAK × FAK
                                         ' / KOF / LEI, rounded to two places. For example, 100 ×
                                         ' 1.1 × 2 / 1 / 4 = 55.00. A zero KOF or LEI throws here.
-                                        ' The catch below then ends the single costs of this
-                                        ' partial service without a message.
+                                        ' The catch below then reports the error and leaves the
+                                        ' routine.
                                         If iBSDec(dtKABEKT.Rows(s)("STD")) = 0 Then
                                             x_std = ""
                                             z_std = ""
@@ -388,6 +389,10 @@ Partial Class KABEN220
                                 End If
 
                             Catch ex As Exception
+                                Dim meldung As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+                                Exit Sub
+
+                            Finally
                                 If Not cmdEKT Is Nothing Then
                                     cmdEKT.Dispose()
                                 End If
