@@ -57,6 +57,7 @@ Partial Friend Class KABEN220
         X_POSUCH = Nothing
       End Try
       If tsm_POSUCH_PA.Checked Then
+        POSUCH.Dispose()
         If X_POSUCH Is Nothing Then
           X_POSUCH = New BAR.POSUCH()
           AddOwnedForm(X_POSUCH)
@@ -84,12 +85,12 @@ Partial Friend Class KABEN220
           ' ShowDialog throws, and an exception skips the selection below.
           Me.Enabled = False
           POSUCH.ShowDialog()
-          POSUCH.Dispose()
         Catch ex As System.Exception
           Dim ST As New System.Diagnostics.StackTrace()
           Dim Fehler As New Fehlermeldung(ST, CType(ex, System.Exception), False, "")
           Exit Sub
         Finally
+          POSUCH.Dispose()
           Me.Enabled = True
         End Try
 
