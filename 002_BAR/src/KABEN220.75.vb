@@ -348,6 +348,10 @@ Partial Friend Class KABEN220
 
             PROGRAMM_INFO = iBSStr(GetItemID(DRKAVOR, "INFO")).Trim & "\" & iBSStr(arFORMTEXT(0)).Trim
         Catch ex As Exception
+            Dim st As New System.Diagnostics.StackTrace()
+            Dim MyF As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
+        Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
 
