@@ -18,8 +18,9 @@ Partial Friend Class KABEN220
         StartBatch = True
         BatchMeldung = ""
 
-        ' DataSet.Clear removes rows only; tables and relations already in DS_MA stay in place.
+        ' DataSet.Clear removes rows only; Reset also removes the tables and relations of a previous run.
         DS_MA.Clear()
+        DS_MA.Reset()
 
         If magru Then
             Dim pos As Boolean
@@ -66,6 +67,9 @@ Partial Friend Class KABEN220
                 End If
 
             Catch ex As Exception
+                BatchMeldung = "Material: Fehler beim Lesen der Warengruppen"
+                mazae = 0
+                Exit Sub
             Finally
                 If objCMD IsNot Nothing Then objCMD.Dispose()
             End Try
@@ -192,12 +196,13 @@ Partial Friend Class KABEN220
 
                 dtKASMAT_ALL = New DataTable
                 dtKASMAT_ALL.Clear()
-                ' A failing fill ends the job without a message. mazae keeps its previous value
-                ' and DS_TL is not rebuilt.
+                ' A failing fill sets mazae to 0 and is passed to the handler below, which
+                ' reports it and ends the job; DS_TL is not rebuilt.
                 Try
                     daKASMAT_ALL.Fill(dtKASMAT_ALL)
                 Catch ex As Exception
-                    Exit Sub
+                    mazae = 0
+                    Throw
                 End Try
                 If dtKASMAT_ALL.Rows.Count = 0 Then
                     mazae = 0
@@ -331,10 +336,11 @@ Partial Friend Class KABEN220
                             ' last filled level. letzter remembers the previous row: 2 after a
                             ' level-3 header, 1 after a level-2 header, 0 after anything else.
                             If S0 <> "" Then
-                                ' When a position directly follows a header, a placeholder row
-                                ' with "Fehlstufe" in OZ is added one level below that header.
+                                ' When a position directly follows a header, placeholder rows
+                                ' with "Fehlstufe" in OZ are added for each level below that header.
                                 If letzter = 2 Then
-                                    tblST2.Rows.Add({S3, S2, S1 & "." & S1, "Fehlstufe"})
+                                    tblST2.Rows.Add({S3, S2, S3 & "." & S2, "Fehlstufe"})
+                                    letzter = 1
                                 End If
                                 If letzter = 1 Then
                                     tblST1.Rows.Add({S3, S2, S1, S3 & "." & S2, "Fehlstufe"})
@@ -391,6 +397,7 @@ Partial Friend Class KABEN220
 
                     Catch ex As Exception
                         BatchMeldung = "Die Struktur der Materialnummer ist fehlerhaft!."
+                        matre = False
                     Finally
                     End Try
 
@@ -598,6 +605,7 @@ Partial Friend Class KABEN220
 
         ' From here on the service-item catalog is built in DS_TL with the same two layouts.
         DS_TL.Clear()
+        DS_TL.Reset()
 
         If tlgru Then
 
@@ -644,6 +652,9 @@ Partial Friend Class KABEN220
                 End If
 
             Catch ex As Exception
+                BatchMeldung = "Fehler beim Lesen der TL Gruppen!"
+                tlzae = 0
+                Exit Sub
             Finally
                 If objCMD IsNot Nothing Then objCMD.Dispose()
             End Try
@@ -847,10 +858,11 @@ Partial Friend Class KABEN220
                             End If
 
                             If S0 <> "" Then
-                                ' A position directly after a header gets a "Fehlstufe"
-                                ' placeholder row one level below that header.
+                                ' A position directly after a header gets "Fehlstufe"
+                                ' placeholder rows for each level below that header.
                                 If letzter = 2 Then
-                                    tblST2.Rows.Add({S3, S2, S1 & "." & S1, "Fehlstufe"})
+                                    tblST2.Rows.Add({S3, S2, S3 & "." & S2, "Fehlstufe"})
+                                    letzter = 1
                                 End If
                                 If letzter = 1 Then
                                     tblST1.Rows.Add({S3, S2, S1, S3 & "." & S2, "Fehlstufe"})
