@@ -137,6 +137,15 @@ Partial Friend Class KABEN220
         tscb_FXX_10.BackColor = FavoritenFarbe
 
         ' Box 1 is the master list, and boxes 2 to 10 get a copy of its items in the same order.
+        tscb_FXX_02.Items.Clear()
+        tscb_FXX_03.Items.Clear()
+        tscb_FXX_04.Items.Clear()
+        tscb_FXX_05.Items.Clear()
+        tscb_FXX_06.Items.Clear()
+        tscb_FXX_07.Items.Clear()
+        tscb_FXX_08.Items.Clear()
+        tscb_FXX_09.Items.Clear()
+        tscb_FXX_10.Items.Clear()
         For Each Zeile As String In tscb_FXX_01.Items
             tscb_FXX_02.Items.Add(Zeile)
             tscb_FXX_03.Items.Add(Zeile)
@@ -329,6 +338,7 @@ Partial Friend Class KABEN220
             Dim st As New StackTrace()
             Dim Fehler As New Fehlermeldung(st, ex, False, "")
         Finally
+            KAVORcmd.Dispose()
         End Try
     End Sub
 
