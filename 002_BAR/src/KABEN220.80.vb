@@ -148,6 +148,9 @@ Partial Friend Class KABEN220
             ' Platz für Materialverteiler der Vorbeschaffung einrichten ...
             '
             If tsm_VAM.Checked = True Then
+                ' Gives back the 160 that L_VAM_EIN or the other branch took beside the short text. At
+                ' start this runs before L_VAM_EIN, and nothing was taken yet.
+                If Not StartMerker Then H_KURZ.Width = H_KURZ.Width + 160
                 LB_VA.Location = New Point(LB_LV.Location.X, LB_LV.Location.Y + 30)
                 VA_MENGE.Location = New Point(LV_MENGE.Location.X, LV_MENGE.Location.Y + 30)
             Else
@@ -163,7 +166,7 @@ Partial Friend Class KABEN220
                 ' H_PA's right edge and fills the rest of the row.
                 H_PA.Width = H_ST5.Width + H_ST4.Width + H_ST3.Width
                 DD_GW.Location = New Point(H_PA.Location.X + H_PA.Width, H_PA.Location.Y)
-                DD_GW.Width = H_ST2.Width + H_ST1.Width + H_POS.Width + H_IND.Width + B_EFB.Width
+                DD_GW.Width = H_ST2.Width + H_ST1.Width + H_POS.Width + H_IND.Width + B_ROT.Width
                 DD_GW.Visible = True
 
                 ' Only reached when tsm_OZ2_MGW is checked and the dropdown has just been shown.
@@ -407,12 +410,13 @@ Partial Friend Class KABEN220
             daKAVOR.UpdateCommand = cb.GetUpdateCommand(True)
             daKAVOR.DeleteCommand = cb.GetDeleteCommand(True)
 
-            ' A row is added only when none exists. An existing row is left as it is, including
-            ' the PROJEKT_NR in its DRVOR.
+            ' A row is added when none exists. An existing row gets the current PROJEKT_NR
+            ' in its DRVOR.
             If daKAVOR.Fill(dtKAVOR) = 0 Then
                 Dim aRow As DataRow
                 aRow = dtKAVOR.NewRow
 
+                l_string = ""
                 PutItemID(l_string, "PROJEKT_NR", PROJEKT_NR)
                 aRow("DRVOR") = l_string
                 aRow("PROGRAMM") = "210START"
@@ -421,6 +425,13 @@ Partial Friend Class KABEN220
                 dtKAVOR.Rows.Add(aRow)
 
                 ' Writes the new row through the InsertCommand built above.
+                daKAVOR.Update(dtKAVOR)
+            Else
+                Dim eRow As DataRow = dtKAVOR.Rows(0)
+                l_string = iBSStr(eRow("DRVOR"))
+                PutItemID(l_string, "PROJEKT_NR", PROJEKT_NR)
+                eRow("DRVOR") = l_string
+
                 daKAVOR.Update(dtKAVOR)
             End If
 

@@ -463,9 +463,8 @@ Partial Public Class KABKK213
         Catch ex As Exception
         Finally
         End Try
-        ' The second query registers this user only if no "210START" row exists for them. An
-        ' existing row is left as it is, so its PROJEKT_NR keeps the value written when it was
-        ' created.
+        ' The second query registers this user: a missing "210START" row is added, and an
+        ' existing one gets the current PROJEKT_NR.
         cmd.Parameters.Clear()
         Try
             cmd.Connection = cnnPGMKAIBS
@@ -491,6 +490,11 @@ Partial Public Class KABKK213
                 _row("PROGRAMM") = "210START"
                 _row("BENUTZER") = AppVar.BENUTZER
                 dtKAVOR.Rows.Add(_row)
+                daKAVOR.Update(dtKAVOR)
+            Else
+                _DrVo = iBSStr(dtKAVOR.Rows(0).Item("DRVOR"))
+                PutItemID(_DrVo, "PROJEKT_NR", PROJEKT_NR)
+                dtKAVOR.Rows(0).Item("DRVOR") = _DrVo
                 daKAVOR.Update(dtKAVOR)
             End If
         Catch ex As Exception

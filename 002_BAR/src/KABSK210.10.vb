@@ -394,8 +394,8 @@ Partial Public Class KABSK210
             daKAVOR.UpdateCommand = cmr.GetUpdateCommand(True)
             daKAVOR.DeleteCommand = cmr.GetDeleteCommand(True)
 
-            ' A marker is added only when this user has none. An existing row is left as it is,
-            ' and its PROJEKT_NR is not changed.
+            ' A marker is added when this user has none. An existing row gets the current
+            ' PROJEKT_NR.
             If daKAVOR.Fill(dtKAVOR) = 0 Then
 
                 Dim newRow As DataRow = dtKAVOR.NewRow
@@ -406,6 +406,11 @@ Partial Public Class KABSK210
                 newRow.Item("PROGRAMM") = "210START"
                 newRow.Item("BENUTZER") = AppVar.BENUTZER
                 dtKAVOR.Rows.Add(newRow)
+                daKAVOR.Update(dtKAVOR)
+            Else
+                _KAVOR = iBSStr(dtKAVOR.Rows(0).Item("DRVOR"))
+                PutItemID(_KAVOR, "PROJEKT_NR", PROJEKT_NR)
+                dtKAVOR.Rows(0).Item("DRVOR") = _KAVOR
                 daKAVOR.Update(dtKAVOR)
             End If
 

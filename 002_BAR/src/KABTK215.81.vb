@@ -749,8 +749,7 @@ Partial Public Class KABTK215
             daKAVOR.UpdateCommand = cb.GetUpdateCommand(True)
             daKAVOR.DeleteCommand = cb.GetDeleteCommand(True)
 
-            ' An existing registration for this user is left unchanged, even if it names another
-            ' project. Only a missing row is inserted.
+            ' A missing registration is inserted. An existing one gets the current PROJEKT_NR.
             If daKAVOR.Fill(dtKAVOR) = 0 Then
 
 
@@ -765,6 +764,11 @@ Partial Public Class KABTK215
 
                 dtKAVOR.Rows.Add(myRow)
 
+                daKAVOR.Update(dtKAVOR)
+            Else
+                _DRVOR = iBSStr(dtKAVOR.Rows(0).Item("DRVOR"))
+                PutItemID(_DRVOR, "PROJEKT_NR", PROJEKT_NR)
+                dtKAVOR.Rows(0).Item("DRVOR") = _DRVOR
                 daKAVOR.Update(dtKAVOR)
             End If
 

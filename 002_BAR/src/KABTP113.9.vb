@@ -501,8 +501,8 @@ Partial Public Class KABTP113
             daKAVOR.UpdateCommand = sqlCommandBuilder.GetUpdateCommand(True)
             daKAVOR.DeleteCommand = sqlCommandBuilder.GetDeleteCommand(True)
 
-            ' A row is added only when this user has no 210START row yet. An existing row is left
-            ' as it is and is not rewritten with the current project.
+            ' A row is added when this user has no 210START row yet. An existing row gets the
+            ' current project.
             If daKAVOR.Fill(dtKAVOR) = 0 Then
                 Dim newRow As DataRow
                 newRow = dtKAVOR.NewRow()
@@ -516,6 +516,11 @@ Partial Public Class KABTP113
                 newRow("BENUTZER") = AppVar.BENUTZER
                 dtKAVOR.Rows.Add(newRow)
 
+                daKAVOR.Update(dtKAVOR)
+            Else
+                KAVOR_D = iBSStr(dtKAVOR.Rows(0).Item("DRVOR"))
+                PutItemID(KAVOR_D, "PROJEKT_NR", PROJEKT_NR)
+                dtKAVOR.Rows(0).Item("DRVOR") = KAVOR_D
                 daKAVOR.Update(dtKAVOR)
 
             End If
