@@ -229,6 +229,8 @@ Partial Friend Class KABEN220
                 Dim st As New StackTrace()
                 Dim FM As New Fehlermeldung(st, ex, False, "")
 
+                Exit Sub
+
             End Try
 
         End Using
@@ -287,6 +289,11 @@ Partial Friend Class KABEN220
         Catch ex As Exception
 
             cmdTL.Dispose()
+
+            Dim st As New StackTrace()
+            Dim FM As New Fehlermeldung(st, ex, False, "")
+
+            Exit Sub
 
         End Try
 
