@@ -110,7 +110,7 @@ Partial Friend Class KABEN220
                 ' example, "1+2=3 Kommentar" becomes "1+2 Kommentar". Only the first word after
                 ' the space is kept, so "1+2 a b" becomes "1+2 a".
                 Dim rstring As String() = GL.GLModule.iBSStr(TLEIN.Rows(0).Cells("RAF").Value).Trim.Split(Chr(32))
-                If GL.GLModule.iBSStr(TLEIN.Rows(0).Cells("RAF").Value).IndexOf("=") >= 0 Then
+                If rstring(0).IndexOf("=") >= 0 Then
                     Dim istring As String() = GL.GLModule.iBSStr(TLEIN.Rows(0).Cells("RAF").Value).Trim.Split(Chr(61))
                     Try
                         ' With no space, rstring(1) throws, and the Catch keeps only the part
@@ -144,7 +144,7 @@ Partial Friend Class KABEN220
                 ' The same tidy-up as for RAF, applied to the RAL formula.
                 Dim rstring As String() = GL.GLModule.iBSStr(TLEIN.Rows(0).Cells("RAL").Value).Trim.Split(Chr(32))
 
-                If GL.GLModule.iBSStr(TLEIN.Rows(0).Cells("RAL").Value).IndexOf("=") >= 0 Then
+                If rstring(0).IndexOf("=") >= 0 Then
                     Dim istring As String() = GL.GLModule.iBSStr(TLEIN.Rows(0).Cells("RAL").Value).Trim.Split(Chr(61))
                     Try
                         If rstring(1) <> "" Then TLEIN.ActiveRow.Cells("RAL").Value = istring(0) & " " & rstring(1)
