@@ -107,7 +107,7 @@ Partial Friend Class KABEN220
                                     TLANZ.PerformAction(UltraGridAction.AboveRow, True, True)
                                 Next
 
-                                TLANZ.Rows(TLANZ.ActiveRow.Index - iBSInt(tstb_ZEILE.Text) - 1).Activated = True
+                                TLANZ.Rows(Math.Max(0, TLANZ.ActiveRow.Index - iBSInt(tstb_ZEILE.Text) - 1)).Activated = True
                             End If
 
                             Exit Sub
