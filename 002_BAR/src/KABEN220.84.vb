@@ -129,7 +129,7 @@ Partial Friend Class KABEN220
                     Case "BEZ"
                         If TLEIN.Rows(0).Cells("BEZ").Text = "" Then
                             If H_KURZ.Text.Length > 80 Then
-                                TLEIN.Rows(0).Cells("BEZ").Value = H_KURZ.Text.Substring(0, 79)
+                                TLEIN.Rows(0).Cells("BEZ").Value = H_KURZ.Text.Substring(0, 80)
                             Else
                                 TLEIN.Rows(0).Cells("BEZ").Value = H_KURZ.Text
                             End If
