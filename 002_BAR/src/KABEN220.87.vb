@@ -235,7 +235,7 @@ ErrorHandler:
     Private Sub tsm_EK215_Click(sender As Object, e As EventArgs) Handles tsm_EK215.Click
         If EKEIN.Visible = True Then
             ' TLEIN needs at least one row here, otherwise Rows(0) throws.
-            TLEIN.Rows(0).Cells("SNR").Value = ""
+            TLEIN.Rows(0).Cells("SNR").Hidden = True
             EKEIN.Visible = False
             EK215.Dock = DockStyle.Fill
             EK215.DataSource = Nothing
