@@ -103,7 +103,7 @@ Partial Class KABEN220
 
         ' Only KA1 feeds the standard quantity. Example: KA1 = 2, tl_fak = 10, tl_lei = 4 gives
         ' "5.00".
-        TLEIN.Rows(0).Cells("STD").Value = Math.Round((kant1 * tl_fak) / tl_lei, 3, MidpointRounding.AwayFromZero).ToString("###,###,##0.00")
+        TLEIN.Rows(0).Cells("STD").Value = Math.Round((kant1 * tl_fak) / tl_lei, 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00")
 
         ' A zero result is shown as an empty cell, matching the input cells.
         If iBSDec(TLEIN.Rows(0).Cells("STD").Value) = 0 Then
