@@ -36,9 +36,10 @@ Partial Friend Class KABEN220
                 L_SPEICHERN_TL()
             End If
         Catch ex As Exception
-
+            Dim fm As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         End Try
-        ' Cleared even after an exception or a declined prompt, so the question is asked at most
+        ' Cleared even after a declined prompt, so the question is asked at most
         ' once per pending sub-item.
         noch_nicht_gespeichert = ""
 
