@@ -193,6 +193,7 @@ Partial Class KABEN220
                         ' loop carries on with the next item.
                         daKABEKT.Update(dtKABEKT)
                     Catch ex As Exception
+                        dtKABEKT.Rows(k).RejectChanges()
                         Dim objst2 As New StackTrace(True)
 
                         Dim objFehler As New Fehlermeldung(objst2, ex, False)
@@ -202,6 +203,7 @@ Partial Class KABEN220
                     zz = zz + 1
                 Next
             End If
+            iBSDBCommand1.Dispose()
         Next
 
         L_PB_ANZ("AUS", Nothing)
@@ -282,9 +284,16 @@ Partial Class KABEN220
     ''' Hover styling shared by all F buttons: entering makes the text bold and moves keyboard focus
     ''' to the button; leaving restores FTAbi and FTAf0.
     ''' </summary>
+    Private FTAfHover As System.Drawing.Font
+
+    Private Function L_HoverFont() As System.Drawing.Font
+        If FTAfHover Is Nothing Then FTAfHover = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        Return FTAfHover
+    End Function
+
     Private Sub F1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F1.MouseEnter
         F1.ForeColor = FTAbs
-        F1.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F1.Font = L_HoverFont()
         F1.Focus()
     End Sub
     Private Sub F1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F1.MouseLeave
@@ -293,7 +302,7 @@ Partial Class KABEN220
     End Sub
     Private Sub F2_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F2.MouseEnter
         F2.ForeColor = FTAbs
-        F2.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F2.Font = L_HoverFont()
         F2.Focus()
     End Sub
     Private Sub F2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F2.MouseLeave
@@ -303,7 +312,7 @@ Partial Class KABEN220
 
     Private Sub F5_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseEnter
         F5.ForeColor = FTAbs
-        F5.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = L_HoverFont()
         F5.Focus()
     End Sub
     Private Sub F5_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseLeave
@@ -312,7 +321,7 @@ Partial Class KABEN220
     End Sub
     Private Sub F6_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F6.MouseEnter
         F6.ForeColor = FTAbs
-        F6.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F6.Font = L_HoverFont()
         F6.Focus()
     End Sub
     Private Sub F6_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F6.MouseLeave
@@ -322,7 +331,7 @@ Partial Class KABEN220
 
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = L_HoverFont()
         F7.Focus()
     End Sub
     Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
@@ -331,7 +340,7 @@ Partial Class KABEN220
     End Sub
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = L_HoverFont()
         F8.Focus()
     End Sub
     Private Sub F8_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseLeave
@@ -341,7 +350,7 @@ Partial Class KABEN220
 
     Private Sub F10_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F10.MouseEnter
         F10.ForeColor = FTAbs
-        F10.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F10.Font = L_HoverFont()
         F10.Focus()
     End Sub
     Private Sub F10_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F10.MouseLeave
@@ -350,7 +359,7 @@ Partial Class KABEN220
     End Sub
     Private Sub F11_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F11.MouseEnter
         F11.ForeColor = FTAbs
-        F11.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F11.Font = L_HoverFont()
         F11.Focus()
     End Sub
     Private Sub F11_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F11.MouseLeave
@@ -359,7 +368,7 @@ Partial Class KABEN220
     End Sub
     Private Sub F12_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F12.MouseEnter
         F12.ForeColor = FTAbs
-        F12.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F12.Font = L_HoverFont()
         F12.Focus()
     End Sub
     Private Sub F12_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F12.MouseLeave
