@@ -37,7 +37,10 @@ Partial Friend Class KABEN220
                     _numflag = True
                 ElseIf _myarr1(0).Substring(_i, 1) = "+" Or _myarr1(0).Substring(_i, 1) = "-" Or _myarr1(0).Substring(_i, 1) = "*" Or _myarr1(0).Substring(_i, 1) = "/" Then
                     ' An operator with no name before it, as in "-5", runs no query.
-                    If _numflag = True Then
+                    If _numflag = True And _ntext.ToLower = "pi" Then
+                        _ntext = ""
+                        _numflag = False
+                    ElseIf _numflag = True Then
                         Using _cmd As New Odbc.OdbcCommand
                             Try
                                 _cmd.Connection = cnnPGMKAIBS
@@ -73,11 +76,15 @@ Partial Friend Class KABEN220
                                     ASK()
                                     ' The value is set only after ASK returns, so callers see -1
                                     ' for a missing variable. A query that throws is caught here,
-                                    ' and the name then counts as found.
+                                    ' reported, and also gives -1.
                                     DollarStatus = -1
                                     Exit Sub
                                 End If
                             Catch ex As Exception
+                                Dim IV As Fehlermeldung
+                                IV = New Fehlermeldung(New StackTrace, ex, False, "")
+                                DollarStatus = -1
+                                Exit Sub
                             End Try
                         End Using
                         _ntext = ""
@@ -128,6 +135,10 @@ Partial Friend Class KABEN220
                                 Exit Sub
                             End If
                         Catch ex As Exception
+                            Dim IV As Fehlermeldung
+                            IV = New Fehlermeldung(New StackTrace, ex, False, "")
+                            DollarStatus = -1
+                            Exit Sub
                         End Try
                     End Using
                 End If
@@ -267,7 +278,7 @@ Partial Friend Class KABEN220
                 _dr("BEZ") = iBSStr(dtKABEKT.Rows(_i)("BEZ")).Trim
                 _dr("ME_") = iBSStr(dtKABEKT.Rows(_i)("ME")).Trim
                 _dr("KA_") = iBSStr(dtKABEKT.Rows(_i)("KA")).Trim
-                _dr("KAB") = iBSStr(dtKABKOA.Rows(0).Item("BEZ")).Trim
+                If dtKABKOA.Rows.Count > 0 Then _dr("KAB") = iBSStr(dtKABKOA.Rows(0).Item("BEZ")).Trim
                 ' The number formats group thousands, so 1234.5 shows as "1.234,5000" with a
                 ' German culture. The checks below compare against comma decimals, so they only
                 ' match when the current culture uses a comma as decimal separator.
@@ -276,9 +287,11 @@ Partial Friend Class KABEN220
                 _dr("KOF") = iBSDec(dtKABEKT.Rows(_i)("KOF")).ToString("###,###,##0.0000")
                 _dr("RAF") = iBSStr(dtKABEKT.Rows(_i)("RAF")).Trim
                 _dr("RAL") = iBSStr(dtKABEKT.Rows(_i)("RAL")).Trim
+                _dr("FAK") = iBSDec(dtKABEKT.Rows(_i)("FAK"))
+                _dr("LEI") = iBSDec(dtKABEKT.Rows(_i)("LEI"))
 
-                ' Zero values and the factor 1 are shown blank, so only values that differ from
-                ' the default stand out.
+                ' Zero values and the factor 1 are shown blank, except a KOF of zero, which shows
+                ' "0", so only values that differ from the default stand out.
                 If _dr("STD") = "0,0000" Then
                     _dr("STD") = ""
                 End If
@@ -286,7 +299,7 @@ Partial Friend Class KABEN220
                     _dr("KOS") = ""
                 End If
                 If _dr("KOF") = "0,0000" Then
-                    _dr("KOF") = ""
+                    _dr("KOF") = "0"
                 End If
                 If _dr("KOF") = "1,0000" Then
                     _dr("KOF") = ""
@@ -353,12 +366,12 @@ Partial Friend Class KABEN220
                 dtKABEKT.Rows(0).Item("KOS") = iBSDec(EKSAM.Rows(_i).Cells("KOS").Value)
                 dtKABEKT.Rows(0).Item("RAF") = iBSStr(EKSAM.Rows(_i).Cells("RAF").Value).Trim
                 dtKABEKT.Rows(0).Item("RAL") = iBSStr(EKSAM.Rows(_i).Cells("RAL").Value).Trim
-                ' FAK and LEI are not filled from KABEKT when the list is built.
+                ' FAK and LEI are filled from KABEKT when the list is built.
                 dtKABEKT.Rows(0).Item("FAK") = iBSDec(EKSAM.Rows(_i).Cells("FAK").Value)
                 dtKABEKT.Rows(0).Item("LEI") = iBSDec(EKSAM.Rows(_i).Cells("LEI").Value)
 
-                ' A blank KOF cell, shown blank for both 0 and 1, is saved as 1. Only a typed "0"
-                ' stores 0.
+                ' A blank KOF cell, shown blank for 1, is saved as 1. Only a "0", shown for a
+                ' stored zero or typed, stores 0.
                 If iBSStr(EKSAM.Rows(_i).Cells("KOF").Value).Trim = "0" Then
                     dtKABEKT.Rows(0).Item("KOF") = 0
                 ElseIf iBSDec(EKSAM.Rows(_i).Cells("KOF").Value) = 0 Then
