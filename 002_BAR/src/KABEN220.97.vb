@@ -335,7 +335,7 @@ Partial Friend Class KABEN220
                     L_ANZ_OZ()
                     Exit Sub
                 End If
-                If SUPOS.TextLength > 0 Then
+                If SUPOS.TextLength > 0 AndAlso FIANZ.Rows.Count > 0 Then
                     FIANZ.Focus()
 
                     ' Selecting every row, blocking the UI thread for 100 ms and then selecting
