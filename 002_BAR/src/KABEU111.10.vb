@@ -429,6 +429,7 @@ Partial Friend Class KABEU111
                 ElseIf DirectCast(CB_18N, CheckBox).Checked Then
                     PutItemID(VORGABE, "STELLE_18", "N")
                 Else
+                    PutItemID(VORGABE, "STELLE_18", "")
                 End If
 
                 ' Editor values go through CStr, so every item is stored as text. An editor
