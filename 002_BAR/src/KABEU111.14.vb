@@ -568,7 +568,7 @@ Partial Class KABEU111
             CB_17P.Checked = False
             CB_17I.Checked = False
             CB_17N.Checked = False
-            L_PRUEF_PKT("165")
+            L_PRUEF_PKT("175")
 
         End If
 
@@ -584,7 +584,7 @@ Partial Class KABEU111
             CB_17P.Checked = False
             CB_17I.Checked = False
             CB_17N.Checked = False
-            L_PRUEF_PKT("164")
+            L_PRUEF_PKT("174")
 
         End If
 
@@ -599,7 +599,7 @@ Partial Class KABEU111
             CB_17P.Checked = False
             CB_17I.Checked = False
             CB_17N.Checked = False
-            L_PRUEF_PKT("163")
+            L_PRUEF_PKT("173")
 
         End If
 
@@ -615,7 +615,7 @@ Partial Class KABEU111
             CB_17P.Checked = False
             CB_17I.Checked = False
             CB_17N.Checked = False
-            L_PRUEF_PKT("162")
+            L_PRUEF_PKT("172")
 
         End If
 
@@ -631,7 +631,7 @@ Partial Class KABEU111
             CB_17P.Checked = False
             CB_17I.Checked = False
             CB_17N.Checked = False
-            L_PRUEF_PKT("161")
+            L_PRUEF_PKT("171")
 
         End If
 
@@ -646,7 +646,7 @@ Partial Class KABEU111
             CB_175.Checked = False
             CB_17I.Checked = False
             CB_17N.Checked = False
-            L_PRUEF_PKT("16P")
+            L_PRUEF_PKT("17P")
 
         End If
 
@@ -661,7 +661,7 @@ Partial Class KABEU111
             CB_17P.Checked = False
             CB_175.Checked = False
             CB_17N.Checked = False
-            L_PRUEF_PKT("16I")
+            L_PRUEF_PKT("17I")
 
         End If
 
@@ -695,7 +695,7 @@ Partial Class KABEU111
             CB_18P.Checked = False
             CB_18I.Checked = False
             CB_18N.Checked = False
-            L_PRUEF_PKT("165")
+            L_PRUEF_PKT("185")
 
         End If
 
@@ -711,7 +711,7 @@ Partial Class KABEU111
             CB_18P.Checked = False
             CB_18I.Checked = False
             CB_18N.Checked = False
-            L_PRUEF_PKT("164")
+            L_PRUEF_PKT("184")
 
         End If
 
@@ -726,7 +726,7 @@ Partial Class KABEU111
             CB_18P.Checked = False
             CB_18I.Checked = False
             CB_18N.Checked = False
-            L_PRUEF_PKT("163")
+            L_PRUEF_PKT("183")
 
         End If
 
@@ -741,7 +741,7 @@ Partial Class KABEU111
             CB_18P.Checked = False
             CB_18I.Checked = False
             CB_18N.Checked = False
-            L_PRUEF_PKT("162")
+            L_PRUEF_PKT("182")
 
         End If
 
