@@ -18,8 +18,8 @@ Partial Class KABEU111
         cmdKAVOR.Parameters.Clear()
         Dim AB_Info As ANZINFO
         ' Exit Sub inside this Try still runs Finally, so the command is disposed on the warning
-        ' path too. If the query throws, the window below still opens with PROGRAMM_INFO
-        ' unchanged.
+        ' path too. If the query throws, the error is reported and the window below is not
+        ' opened.
         Try
             cmdKAVOR.Connection = cnnPGMKAIBS
             cmdKAVOR.CommandText = "SELECT * FROM KAVOR WHERE PROGRAMM = ? and BENUTZER = ?"
@@ -45,6 +45,9 @@ Partial Class KABEU111
                 PROGRAMM_INFO = iBSStr(GetItemID(drvorSTR, "INFO")).Trim & "\Datenimport Excel"
             End If
         Catch ex As Exception
+            Dim stacktrace As New StackTrace()
+            Dim FM As New Fehlermeldung(stacktrace, ex)
+            Exit Sub
 
         Finally
             If cmdKAVOR IsNot Nothing Then
