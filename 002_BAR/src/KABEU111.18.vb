@@ -243,10 +243,10 @@ Partial Friend Class KABEU111
 
         Select Case e.KeyValue
 
-            ' Up from NEU_LFD goes to NEU_SP1_0, not to NEU_SP1_2 where Down came from. Up from
-            ' NEU_SP2 does the same, so check these targets when inserting fields between them.
+            ' Up from NEU_LFD goes back to NEU_SP1_2, where Down came from. Up from NEU_SP2 goes
+            ' back to NEU_LFD, so check these targets when inserting fields between them.
             Case Keys.Up
-                NEU_SP1_0.Focus()
+                NEU_SP1_2.Focus()
             Case Keys.Down
                 NEU_SP2.Focus()
             Case Keys.Right
@@ -292,7 +292,7 @@ Partial Friend Class KABEU111
 
         Select Case e.KeyValue
             Case Keys.Up
-                NEU_SP1_0.Focus()
+                NEU_LFD.Focus()
             Case Keys.Down
                 NEU_SP3.Focus()
             Case Keys.Right
@@ -556,9 +556,8 @@ Partial Friend Class KABEU111
     Private Sub CB_EP_KeyDown(sender As Object, e As KeyEventArgs) Handles CB_EP.KeyDown
         Select Case e.KeyValue
             Case Keys.Up
-                ' Up from CB_EP goes to NEU_SP7 and passes over NEU_SP8, although Down from
-                ' NEU_SP8 lands here.
-                NEU_SP7.Focus()
+                ' Up from CB_EP goes back to NEU_SP8, since Down from NEU_SP8 lands here.
+                NEU_SP8.Focus()
             Case Keys.Down
                 NEU_OK.Focus()
             Case Keys.Right
