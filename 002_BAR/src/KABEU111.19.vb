@@ -205,8 +205,7 @@ Partial Friend Class KABEU111
         Dim xlNeuApp As Object = Nothing
         Dim xlNeuSheet As Object = Nothing
         Dim NeuIndex As Integer = 1
-        ' ZNR is declared outside both loops because its value after the loop is used for the
-        ' message and for HITS.
+        ' ZNR is declared outside both loops, which share it.
         Dim ZNR As Integer = 1
         'Nun wird der Index für das Excelsheet angelegt:
         If iBSInt(NEU_NR.Value) > 0 Then NeuIndex = iBSInt(NEU_NR.Value)
@@ -366,8 +365,11 @@ Partial Friend Class KABEU111
 
                             End Try
                             ' Only the first matching KABPOS row gets the price. If no row
-                            ' matches, Rows(0) throws, and the outer handler ends the import for
-                            ' all remaining rows without a log.
+                            ' matches, the Excel row is skipped and not counted or logged.
+                            If dtKABPOS.Rows.Count = 0 Then
+                                cmdGO.Dispose()
+                                Continue For
+                            End If
                             dtKABPOS.Rows(0)("EP_ZIEL") = iBSDec(TXTEP)
                             Try
                                 daKABPOS.Update(dtKABPOS)
@@ -675,10 +677,8 @@ Partial Friend Class KABEU111
             If foundOz = True Then
                 ASKText = ""
 
-                ' After the For loop ZNR is one past the Bis row, so ZNR - 1 is the Bis row
-                ' number, not a row count. For rows 5 to 10 the message says 10 while dtPOS holds
-                ' 6 rows.
-                PutItemID(ASKText, "T0", "Es wurden '" & ZNR - 1 & "' Excelzeilen eingelesen.")
+                ' The message shows the number of rows in dtPOS, e.g. 6 for rows 5 to 10.
+                PutItemID(ASKText, "T0", "Es wurden '" & dtPOS.Rows.Count & "' Excelzeilen eingelesen.")
                 PutItemID(ASKText, "T1", "")
                 PutItemID(ASKText, "T2", "Tipp: Aktivieren Sie jetzt eine beliebige Positionszeile und wählen Sie")
                 PutItemID(ASKText, "T3", "dann 'F2: Mustererzeugung aus gewählter Ordnungszahl'!")
@@ -720,8 +720,8 @@ Partial Friend Class KABEU111
             EXANZ.DataSource = dtPOS
 
             GB_EIN.Visible = True
-            ' HITS takes the same Bis row number, so EIN_BIS becomes 10 for rows 5 to 10.
-            HITS = ZNR - 1
+            ' HITS takes the same number of rows, so EIN_BIS becomes 6 for rows 5 to 10.
+            HITS = dtPOS.Rows.Count
             EIN_VON.Value = 1
             EIN_BIS.Value = HITS
 
