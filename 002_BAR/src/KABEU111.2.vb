@@ -112,7 +112,10 @@ Partial Friend Class KABEU111
             ASK()
 
             ' Cancel ends the click before any meta level is stored or any import runs.
-            If DollarStatus = 2 Then Exit Sub
+            If DollarStatus = 2 Then
+                F8.BackColor = F8_FARBE_H
+                Exit Sub
+            End If
             ' Only the first checked level, from 1 up to 5, gets the text. The other v_st fields
             ' are not cleared, so values from earlier runs are still passed on.
             If CB_META_1.Checked Then v_st1 = CStr(META_ST.Value) Else If CB_META_2.Checked Then v_st2 = CStr(META_ST.Value) Else If CB_META_3.Checked Then v_st3 = CStr(META_ST.Value) Else If CB_META_4.Checked Then v_st4 = CStr(META_ST.Value) Else If CB_META_5.Checked Then v_st5 = CStr(META_ST.Value)
