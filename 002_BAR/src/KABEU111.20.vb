@@ -469,10 +469,10 @@ Partial Class KABEU111
     End Sub
 
     'Positionsersetzungen Part of EB PGONAME
-    Private Sub DD_PA_Leave(sender As Object, e As EventArgs) Handles DD_PA.TextChanged
+    Private Sub DD_PA_Leave(sender As Object, e As EventArgs) Handles DD_PA.Leave
 
-        ' This runs on every text change of DD_PA, not only on leaving it, so the question is
-        ' asked for each change.
+        ' This runs when DD_PA is left, so the question is asked once per visit of the
+        ' field.
         ASKText = ""
         PutItemID(ASKText, "T0", "In welche Felder soll die gewählte Ersetzungspositionsart übertragen werden?")
         PutItemID(ASKText, "T1", "")
