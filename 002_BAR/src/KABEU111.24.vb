@@ -14,6 +14,7 @@ Partial Class KABEU111
         Me.Refresh()
 
         excel = CreateObject("Excel.Application")
+        Try
         ' The third argument opens the workbook read-only.
         DocNUach = excel.WorkBooks.Open(Calvavel_OZ_EIN.Value,,True)
 
@@ -94,7 +95,7 @@ Partial Class KABEU111
                 'Projekt suchen
                 Dim PR As String = ""
                 ' The first dtREF row whose KV matches wins. If none matches, PR stays empty and
-                ' is still used for the delete and the insert.
+                ' the row gets no delete or insert.
                 For i As Integer = 0 To dtREF.Rows.Count - 1
                     If GL.GLModule.iBSStr(dtREF.Rows(i).Item("KV")).Trim = ZLNr Then
                         PR = GL.GLModule.iBSStr(dtREF.Rows(i).Item("PR")).Trim
@@ -111,7 +112,7 @@ Partial Class KABEU111
                 ZLOZ = GL.GLModule.iBSStr(DocNUach.worksheets(GL.GLModule.iBSStr(Calvavel_OZ_WS.Value).Trim).range("B" & ZL).value).Trim
                 ' Rows whose column B is not a positive integer get no delete or insert, but ZL
                 ' still advances.
-                If GL.GLModule.iBSInt(ZLOZ) > 0 Then
+                If GL.GLModule.iBSInt(ZLOZ) > 0 AndAlso PR <> "" Then
 
                     'ALT-AK auflösen
                     Dim ALT_AK As String = ""
@@ -158,9 +159,8 @@ Partial Class KABEU111
                         drKABPOS.Item("PROJEKT") = PR
                         drKABPOS.Item("OZ") = alt_OZ
                         drKABPOS.Item("DRUCK_OZ") = GL.GLModule.iBSStr(DocNUach.worksheets(GL.GLModule.iBSStr(Calvavel_OZ_WS.Value).Trim).range("C" & ZL).value).Trim 'Optische OZ, Druck-OZ, heißt nun Abteilung = Saison/Modellabhängige Info
-                        ' D is tested without Trim, so a cell of only spaces still replaces the C
-                        ' value with an empty string.
-                        If GL.GLModule.iBSStr(DocNUach.worksheets(GL.GLModule.iBSStr(Calvavel_OZ_WS.Value).Trim).range("D" & ZL).value) <> "" Then
+                        ' D is tested after Trim, so a cell of only spaces keeps the C value.
+                        If GL.GLModule.iBSStr(DocNUach.worksheets(GL.GLModule.iBSStr(Calvavel_OZ_WS.Value).Trim).range("D" & ZL).value).Trim <> "" Then
                             drKABPOS.Item("DRUCK_OZ") = GL.GLModule.iBSStr(DocNUach.worksheets(GL.GLModule.iBSStr(Calvavel_OZ_WS.Value).Trim).range("D" & ZL).value).Trim 'Optische OZ, Druck-OZ, heißt nun Saismodell
                         End If
                         ' TEXT holds at most 255 characters, while LANG below keeps the full cell
@@ -203,6 +203,7 @@ Partial Class KABEU111
                     Catch exODBC As Exception
                         ' An error on one row is reported and the loop goes on with the next row.
                         Dim Fehler As New GL.Fehlermeldung(New StackTrace, exODBC, False, "")
+                        dtKABPOS.RejectChanges()
                     End Try
 
 
@@ -258,6 +259,10 @@ Partial Class KABEU111
         DollarStatus = 0
         ASK()
 
+        Finally
+            If DocNUach IsNot Nothing Then DocNUach.Close(False)
+            excel.Quit()
+        End Try
     End Sub
 
 End Class
