@@ -149,6 +149,7 @@ Partial Friend Class KABEU111
             ' Reading starts one row above ITM_ZVON and, through the loop condition, ends at
             ' ITM_ZBIS inclusive. For example, ITM_ZVON = 5 and ITM_ZBIS = 10 read rows 4 to 10.
             ZEILE = GL.iBSInt(ITM_ZVON.Value) - 1
+            Dim ZEILE_START As Integer = ZEILE
             ' This must be set before the loop, which stops early only when the flag is found
             ' False after DoEvents.
             Import_aktiv = True
@@ -242,9 +243,8 @@ Partial Friend Class KABEU111
                                     'Bisherige Mengen aufsummieren
                                     Using cmd As New OdbcCommand
                                         cmd.Parameters.Clear()
-                                        ' A failing query is ignored. ALLMENGE then keeps what was
-                                        ' summed so far, 0 if nothing was read, and the difference
-                                        ' is built from that.
+                                        ' A failing query is reported and ends the import before
+                                        ' anything is written.
                                         Try
                                             cmd.Connection = cnnPGMKAIBS
                                             cmd.CommandText = "SELECT * FROM KABMED WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ? ORDER BY ADRESSE ASC"
@@ -264,6 +264,9 @@ Partial Friend Class KABEU111
                                                 Next
                                             End If
                                         Catch ex As Exception
+                                            Dim st As New StackTrace()
+                                            Dim Fehler As New GL.Fehlermeldung(st, ex, False)
+                                            Exit Sub
                                         End Try
                                     End Using
                                     ' The sheet quantity minus the quantities already measured,
@@ -367,8 +370,8 @@ Partial Friend Class KABEU111
 
             '*** Protokoll anzeigen ***
             ASKText = ""
-            ' ZEILE is the final row counter here, ITM_ZBIS + 1, for example 51 for ITM_ZBIS = 50.
-            GL.PutItemID(ASKText, "T0", "Es wurden '" & ZEILE & "' Excelzeilen gelesen.")
+            ' ZEILE - ZEILE_START is the number of rows read in the loop.
+            GL.PutItemID(ASKText, "T0", "Es wurden '" & (ZEILE - ZEILE_START) & "' Excelzeilen gelesen.")
             GL.PutItemID(ASKText, "T1", "")
             GL.PutItemID(ASKText, "T2", "(Diese Ansätze werden anschließend im Protokoll angezeigt)")
             GL.PutItemID(ASKText, "T3", "")
@@ -504,6 +507,7 @@ Partial Friend Class KABEU111
                 End Try
             End Using
 
+            Dim ANZAHL As Integer = 0
             For i = 0 To dtPOS.Rows.Count - 1
                 ' An empty ERG marks a position that no sheet row matched. Entries are written in
                 ' the OZ order of dtPOS, and addresses rise accordingly.
@@ -561,12 +565,12 @@ Partial Friend Class KABEU111
                 ' The next address is prepared only after a successful save, because a failure
                 ' leaves the method.
                 L_ADR_PLUS()
+                ANZAHL = ANZAHL + 1
             Next
 
             ASKText = ""
-            ' ZEILE still holds the final row counter from the read loop (ITM_ZBIS + 1), not the
-            ' number of entries written.
-            GL.PutItemID(ASKText, "T0", "Das Aufmaßblatt '" & ITM_ANR.Value & "' wurde mit '" & ZEILE & "' Ansätzen erzeugt.")
+            ' ANZAHL holds the number of entries written.
+            GL.PutItemID(ASKText, "T0", "Das Aufmaßblatt '" & ITM_ANR.Value & "' wurde mit '" & ANZAHL & "' Ansätzen erzeugt.")
             GL.PutItemID(ASKText, "T1", "")
             GL.PutItemID(ASKText, "T2", "")
             GL.PutItemID(ASKText, "T3", "")
