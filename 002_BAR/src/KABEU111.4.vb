@@ -112,6 +112,8 @@ Partial Class KABEU111
                     If .ExecuteNonQuery = 0 Then
                     End If
                 Catch ex As Exception
+                    Dim o As New Fehlermeldung(New StackTrace, ex, False, "")
+                    Exit Sub
                 End Try
             End With
         Finally
@@ -139,9 +141,13 @@ Partial Class KABEU111
                         dtKABPOS = New DataTable
                         daKABPOS.Fill(dtKABPOS)
                     Catch ex As Exception
+                        Dim o As New Fehlermeldung(New StackTrace, ex, False, "")
+                        Exit Sub
                     Finally
                     End Try
                 Catch ex As Exception
+                    Dim o As New Fehlermeldung(New StackTrace, ex, False, "")
+                    Exit Sub
                 End Try
             End With
         Finally
@@ -334,11 +340,11 @@ Partial Class KABEU111
         Dim _cnt As Int32 = 0
         Dim lfdnr As Int32
         Dim SEGMSAV As String = ""
-        ' An empty OZ asks first. Yes breaks into the debugger, Cancel returns False, and No goes
+        ' An empty OZ asks first. Yes breaks into an attached debugger, Cancel returns False, and No goes
         ' on to write the segments.
         If ozneu = Nothing Or ozneu = "" Then
             MEDANSW = MsgBox("OZ_aktuell:" & ozneu & " J=Stop" & vbNewLine, MEDBUTTON, MEDTITLE)
-            If MEDANSW = vbYes Then
+            If MEDANSW = vbYes AndAlso System.Diagnostics.Debugger.IsAttached Then
                 Stop
             End If
             If MEDANSW = vbCancel Then
@@ -365,9 +371,9 @@ Partial Class KABEU111
             ' segment 2 starts at 15563.
             _length = TEXTSTART + SEGMLAENGE * (lfdnr - 1)
             ' A segment that would reach past the end of the text becomes the last one. With the
-            ' numbers above, segment 2 takes 20000 - 15563 = 4437 characters and ends the loop.
+            ' numbers above, segment 2 takes 20000 - 15563 + 1 = 4438 characters and ends the loop.
             If (_length + SEGMLAENGE) > _totallen Then
-                dr("DATA") = Mid(iBSStr(EXANZ.ActiveRow.Cells("LT").Value).Trim, _length, _totallen - _length)
+                dr("DATA") = Mid(iBSStr(EXANZ.ActiveRow.Cells("LT").Value).Trim, _length, _totallen - _length + 1)
                 _totallen = 0
             Else
                 ' Every segment except the last carries the four-digit number of the next segment
@@ -380,7 +386,7 @@ Partial Class KABEU111
                 ' A row that cannot be added is reported. Only Cancel aborts; otherwise the loop
                 ' continues with the next segment.
                 MEDANSW = MsgBox("OZ_aktuell:" & ozneu & " Segment:" & _segment & " J=Stop" & vbNewLine & ex.Message, MEDBUTTON, MEDTITLE)
-                If MEDANSW = vbYes Then
+                If MEDANSW = vbYes AndAlso System.Diagnostics.Debugger.IsAttached Then
                     Stop
                 End If
                 If MEDANSW = vbCancel Then
