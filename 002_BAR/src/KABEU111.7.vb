@@ -65,7 +65,8 @@ Partial Friend Class KABEU111
                 End If
             Next
         Else
-            For Each ACRow In EXANZ.Rows
+            For ZEILE = EXANZ.Rows.Count - 1 To 0 Step -1
+                ACRow = EXANZ.Rows(ZEILE)
                 If ACRow.Selected = True Then
                     ' False suppresses the grid's own delete prompt, since the user has already
                     ' confirmed.
