@@ -127,20 +127,13 @@ Partial Friend Class KABEU111
             Dim screenName As Boolean = True
             Dim strSceeenName As String = ""
 
-            ' Each screen is checked against its own Bounds width and height, not its origin. A
-            ' position past the extent of any single screen counts as off-screen. For example,
-            ' X_POS 2000 next to a 1920-wide screen fails the check even when a second screen lies
-            ' to its right.
+            ' The stored position is checked against the Bounds of each screen, origin included.
+            ' A position past the right or bottom edge of every screen counts as off-screen.
+            screenName = False
             For Each scr As Screen In allScreens
                 strSceeenName &= scr.DeviceName
-                Dim w As Integer = scr.Bounds.Width
-                Dim h As Integer = scr.Bounds.Height
-                If X_POS > w Then
-                    screenName = False
-                    Exit For
-                End If
-                If Y_POS > h Then
-                    screenName = False
+                If X_POS <= scr.Bounds.Right AndAlso Y_POS <= scr.Bounds.Bottom Then
+                    screenName = True
                     Exit For
                 End If
             Next
@@ -156,8 +149,7 @@ Partial Friend Class KABEU111
             'SPLITTER_VER
             Dim SPL_VER As Integer = 0
             ' If setting SplitterDistance throws, for example because the value does not fit the
-            ' container, 680 is used. The Sub then ends here, so the border, both menu options,
-            ' all position boxes, the column mappings and the colours below are not applied.
+            ' container, 680 is used.
             Try
                 SPL_VER = iBSInt(GL.UFModule.GetItemID(DrStrukt, "SPLITTER_VER"))
                 ' A stored splitter value of 0, or one that converts to 0, is treated as missing
@@ -166,7 +158,6 @@ Partial Friend Class KABEU111
                 SPLITTER_VER.SplitterDistance = SPL_VER
             Catch ex As Exception
                 SPLITTER_VER.SplitterDistance = 680
-                Exit Sub
             End Try
             SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
 
@@ -561,8 +552,8 @@ Partial Friend Class KABEU111
         Catch ex As Exception
             Exit Sub
         Finally
-            ' The command is disposed on every path out of the Try, including both Exit Sub
-            ' statements.
+            ' The command is disposed on every path out of the Try, including the Exit Sub
+            ' statement.
             If Not cmdDB_2 Is Nothing Then cmdDB_2.Dispose()
         End Try
 
