@@ -371,7 +371,7 @@ Partial Class KABEU111
         Me.CB_013.Name = "CB_013"
         Me.CB_013.RightToLeft = System.Windows.Forms.RightToLeft.Yes
         Me.CB_013.Size = New System.Drawing.Size(21, 23)
-        Me.CB_013.TabIndex = 3
+        Me.CB_013.TabIndex = 2
         UltraToolTipInfo54.ToolTipText = "Aktiviert: Übertrag in die Stufe 3 der Position"
         Me.UTOOLTIP.SetUltraToolTip(Me.CB_013, UltraToolTipInfo54)
         Me.CB_013.UseVisualStyleBackColor = True
