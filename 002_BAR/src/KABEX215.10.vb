@@ -459,7 +459,7 @@ Partial Friend Class KABEX215
                     ' through the relations. Keys come from the position's own parts. TX holds the
                     ' dotted number and OZ holds "Fehlstufe".
                     If lastTyp = 4 Then
-                        st4.Rows.Add(REF_ST5, REF_ST4, REF_ST3, REF_ST4 & "." & REF_ST3, "Fehlstufe")
+                        st4.Rows.Add(REF_ST5, REF_ST4, REF_ST4, "Fehlstufe")
                         st3.Rows.Add(REF_ST5, REF_ST4, REF_ST3, REF_ST4 & "." & REF_ST3, "Fehlstufe")    ' NEU
                         st2.Rows.Add(REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST4 & "." & REF_ST3 & "." & REF_ST2, "Fehlstufe")
                         st1.Rows.Add(REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST1, REF_ST4 & "." & REF_ST3 & "." & REF_ST2 & "." & REF_ST1, "Fehlstufe")
@@ -515,7 +515,7 @@ Partial Friend Class KABEX215
                     st5.Rows.Add(REF_ST5, REC_DAT, REC_OZ)
                     lastTyp = 4
                 ElseIf REF_POS = "" And REF_IND <> "" Then
-                    st4.Rows.Add(REF_IND, REF_IND & " " & REC_DAT, REC_OZ)
+                    st5.Rows.Add(REF_IND, REF_IND & " " & REC_DAT, REC_OZ)
                 End If
 
             Next

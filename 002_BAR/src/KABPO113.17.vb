@@ -278,7 +278,7 @@ Partial Friend Class KABPO113
                                         If REF_POS = "" And REF_IND <> "" Then
                                             '*** Nur Indexeinträge befüllen
                                             s_Text = REF_IND & " " & s_Text
-                                            t4.Rows.Add(REF_IND, s_Text, s_OZ)
+                                            t5.Rows.Add(REF_IND, s_Text, s_OZ)
                                         End If
 
                                     End If
