@@ -137,6 +137,11 @@ Partial Friend Class KABEX215
                 End Try
 
 
+                If dtKABPOS_REF.Rows.Count = 0 Then
+                    e.Handled = True
+                    Exit Select
+                End If
+
                 ' The output follows the current culture's separators. Under an English culture,
                 ' 1234.5 gives "1,234.50 €", and a quantity of 12.5 with DIM "m2" gives "12.500
                 ' m2".
@@ -182,6 +187,12 @@ Partial Friend Class KABEX215
                 Else
                     PRJ = PROJEKT_REF
                 End If
+
+                Try
+                    Dim sTrennzeichenPROJ As String() = PRJ.Split(New [Char]() {"·"c})
+                    PRJ = sTrennzeichenPROJ(0)
+                Catch ex As Exception
+                End Try
 
                 PROJEKT_REF = PRJ
 
@@ -260,6 +271,10 @@ Partial Friend Class KABEX215
 
                 End Try
 
+                If dtKABPOS_REF.Rows.Count = 0 Then
+                    e.Handled = True
+                    Exit Select
+                End If
 
                 ANZ_EP.Value = Format(iBSDec(dtKABPOS_REF.Rows(0).Item("EP_KAL")), "###,###,##0.00") & " €"
                 ANZ_LV.Value = Format(iBSDec(dtKABPOS_REF.Rows(0).Item("LV_MENGE")), "###,###,##0.000") & " " & iBSStr(dtKABPOS_REF.Rows(0).Item("DIM")).Trim
@@ -461,6 +476,9 @@ Partial Friend Class KABEX215
 
         End Try
 
+        If dtKABPOS_REF.Rows.Count = 0 Then
+            Exit Sub
+        End If
 
         ANZ_EP.Value = Format(iBSDec(dtKABPOS_REF.Rows(0).Item("EP_KAL")), "###,###,##0.00") & " €"
         ANZ_LV.Value = Format(iBSDec(dtKABPOS_REF.Rows(0).Item("LV_MENGE")), "###,###,##0.000") & " " & iBSStr(dtKABPOS_REF.Rows(0).Item("DIM")).Trim
