@@ -93,9 +93,12 @@ Partial Class KABEX215
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            Exit Sub
         Finally
             If Not kommando Is Nothing Then kommando.Dispose() : kommando = Nothing
         End Try
+
+        If dtKABPOS_REF.Rows.Count = 0 Then Exit Sub
 
         ' Einzelpreise
         ANZ_EP.Value = iBSDec(dtKABPOS_REF.Rows(0).Item("EP_KAL")).ToString("###,###,##0.00") & " €"
