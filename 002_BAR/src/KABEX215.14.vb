@@ -50,18 +50,24 @@ Partial Class KABEX215
         dst.Clear()
         dst = New DataTable
         dap.Fill(dst)
-        If dst.Rows.Count = 0 Then Exit Sub
+        If dst.Rows.Count = 0 Then
+          cmmPGMKAIBS.Dispose()
+          dap.Dispose()
+          Exit Sub
+        End If
 
       Catch ex As Exception
         Dim st As New StackTrace(True)
         Dim FLM As New GL.Fehlermeldung(st, ex, False, "")
+        cmmPGMKAIBS.Dispose()
+        dap.Dispose()
         Exit Sub
       Finally
 
       End Try
 
-      ' The grid stays unbound while rows are added and is bound again only at 211. Any Exit Sub
-      ' from here on leaves the grid with no data source.
+      ' The grid stays unbound while rows are added and is bound again at 211. Any Exit Sub
+      ' from here on binds the grid again in the Finally below.
       PRANZ.DataSource = Nothing
       PRANZ.DisplayLayout.ValueLists.Clear()
 
@@ -235,6 +241,9 @@ Partial Class KABEX215
         ' Ressorces feigeben, doppelt hält besser
         If cmmPGMKAIBS IsNot Nothing Then
           cmmPGMKAIBS.Dispose()
+        End If
+        If PRANZ.DataSource Is Nothing Then
+          PRANZ.DataSource = PRFUELLEN
         End If
       End Try
 
@@ -544,10 +553,12 @@ Partial Class KABEX215
         UTOOLTIP.Enabled = False
       End If
     End If
-    ' This runs after the loop above, so the first row ends up active whichever row the loop
-    ' activated.
-    Dim MYROW As UltraGridRow = PRANZ.Rows(0)
-    PRANZ.ActiveRow = MYROW
+    ' This runs after the loop above and makes the first row active only when no row is
+    ' active yet.
+    If PRANZ.Rows.Count > 0 AndAlso PRANZ.ActiveRow Is Nothing Then
+      Dim MYROW As UltraGridRow = PRANZ.Rows(0)
+      PRANZ.ActiveRow = MYROW
+    End If
 
     StartMerker = False
   End Sub
