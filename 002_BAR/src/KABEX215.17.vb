@@ -180,7 +180,7 @@ Partial Class KABEX215
             daKAVOR.Fill(dtKAVOR)
 
             Dim _VERZ As String = ""
-            If dtKAVOR.Rows.Count = 0 Then
+            If dtKAVOR.Rows.Count = 0 OrElse iBSStr(dtKAVOR.Rows(0).Item("DRVOR")).Trim = "" Then
                 'Es fehlen die Verzeichnisse in den globalen Einstellungen!
                 ASKText = ""
                 PutItemID(ASKText, "T0", "In den Globalen Einstellungen fehlt das Verzeichnis der INFO Dateien!")
@@ -206,6 +206,8 @@ Partial Class KABEX215
                 PROGRAMM_INFO = iBSStr(GetItemID(_VERZ, "INFO")).Trim & "\Teilleistungsexplorer"
             End If
         Catch ex As Exception
+            Dim _Err = New Fehlermeldung(New StackTrace, ex)
+            Exit Sub
         Finally
             If _cmdKAVOR IsNot Nothing Then
                 _cmdKAVOR.Dispose()
