@@ -320,6 +320,8 @@ Partial Class KABEX215
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim HFM As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then
                 cmd.Dispose()
