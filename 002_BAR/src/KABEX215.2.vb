@@ -58,18 +58,19 @@ Partial Class KABEX215
             End If
 
             Call L_PB_ANZ("EIN", Z1)
-            ' An exception ends the copy loop, but the progress bar is still switched off and the
-            ' marks cleared below.
-            Try
-                Dim row As UltraGridRow
-                For Each row In TLEKT.Rows
+            ' An exception skips only the row it occurs on; the progress bar is still switched off and
+            ' the marks cleared below.
+            Dim row As UltraGridRow
+            For Each row In TLEKT.Rows
+                Try
                     If row.Cells("MAR").Value = True Then
                         UPB.PerformStep()
                         L_TL_COPY(iBSInt(row.Cells("TNR").Value))
                     End If
-                Next
-            Catch ex As Exception
-            End Try
+                Catch ex As Exception
+                    Dim fehler As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+                End Try
+            Next
             Call L_PB_ANZ("AUS", Z1)
             Dim row2 As UltraGridRow
             For Each row2 In TLEKT.Rows
