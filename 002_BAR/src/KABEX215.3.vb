@@ -372,11 +372,19 @@ Partial Friend Class KABEX215
                         r3.Item("WERT") = iBSDec(dtKABPOV.Rows(zm1).Item("WERT"))
                         r3.Item("FORMEL") = iBSStr(dtKABPOV.Rows(zm1).Item("FORMEL").ToString).Trim
                         dtKABPOV.Rows.Add(r3)
-                        daKABPOV.Update(dtKABPOV)
+                        ' A variable that the target position already holds, e.g. copied with an
+                        ' earlier sub-item of the same position, is skipped; the others are copied.
+                        Try
+                            daKABPOV.Update(dtKABPOV)
+                        Catch ex As Exception
+                            dtKABPOV.Rows.Remove(r3)
+                        End Try
                     Next
 
                 Catch ex As Exception
-
+                    Dim st1 As New StackTrace()
+                    Dim fehler_log As New GL.Fehlermeldung(st1, ex, False, "")
+                    Exit Sub
                 Finally
                     myCmd3.Dispose()
                 End Try
@@ -384,7 +392,9 @@ Partial Friend Class KABEX215
             End If
 
         Catch ex As Exception
-
+            Dim st1 As New StackTrace()
+            Dim fehler_log As New GL.Fehlermeldung(st1, ex, False, "")
+            Exit Sub
         Finally
             If Not myCmd3 Is Nothing Then
                 myCmd3.Dispose()
