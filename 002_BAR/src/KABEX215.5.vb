@@ -115,6 +115,8 @@ Partial Friend Class KABEX215
             dtEKT.Columns.Add("RAL", GetType(String))
             dtEKT.Columns.Add("STX", GetType(String))
             dtEKT.Columns.Add("KOX", GetType(String))
+            ' Rows are added positionally: ZFA ("Zuschlag") takes EKT_EP_TXT, the rate or factor,
+            ' and EP_ ("Preis €") takes EKT_ZFA_TXT, the price amount (KABEX215.7 captions).
             dtEKT.Columns.Add("ZFA", GetType(String))
             dtEKT.Columns.Add("EP_", GetType(String))
             dtEKT.Columns.Add("FAK", GetType(Decimal))
@@ -276,7 +278,7 @@ Partial Friend Class KABEX215
 
                             ' The rate is rounded to cents away from zero. For example, ML 45.50 ×
                             ' BFAK 1.15 = 52.325, which becomes 52.33.
-                            ARA = Math.Round(ML * BFAK, 2, MidpointRounding.AwayFromZero)
+                            ARA = System.Convert.ToDouble(Math.Round(GL.iBSDec(BAR_Global.dtKABKOA_ALLE.Rows(KA_ZEILE).Item("ML")) * GL.iBSDec(BAR_Global.dtKABKOA_ALLE.Rows(KA_ZEILE).Item("BFAK")), 2, MidpointRounding.AwayFromZero))
 
                             EKT_FAK = GL.iBSDec(dtKABEKT.Rows(ZEILE_EKT).Item("FAK"))
                             EKT_KOF = GL.iBSDec(dtKABEKT.Rows(ZEILE_EKT).Item("KOF"))
@@ -399,7 +401,7 @@ Partial Friend Class KABEX215
                                             Try
                                                 ' This is a group total row. ENR 0 and an empty ART
                                                 ' set it apart from element rows.
-                                                dtEKT.Rows.Add(TL_NR, 0, "", TL_STAMM_EKT_TXT, GE_BEZ_TXT, "", "", gesuh.ToString("###,###,###,##0.0000"), gesuk.ToString("###,###,###,##0.00"), "", EKT_RAF_TXT, EKT_RAL_TXT, gesuk.ToString("###,###,###,##0.00"), "", gesup.ToString("###,###,###,##0.00"), EKT_FAK, EKT_LEI, EKT_KAT_TXT, EKT_KL_TXT)
+                                                dtEKT.Rows.Add(TL_NR, 0, "", TL_STAMM_EKT_TXT, GE_BEZ_TXT, "", "", gesuh.ToString("###,###,###,##0.0000"), gesuk.ToString("###,###,###,##0.00"), "", EKT_RAF_TXT, EKT_RAL_TXT, "", gesuk.ToString("###,###,###,##0.00"), "", gesup.ToString("###,###,###,##0.00"), EKT_FAK, EKT_LEI, EKT_KAT_TXT, EKT_KL_TXT)
                                             Catch ex As Exception
                                             End Try
                                             gesuh = 0
@@ -407,6 +409,22 @@ Partial Friend Class KABEX215
                                             gesup = 0
                                         End If
                                         TL_STAMM_EKT_TXT = EKT_GRUPPE_TXT
+                                        If TL_STAMM_EKT_TXT = "" Then
+                                            If EKT_KOF = 0 Or EKT_KOF = 1 Then
+                                                dtEKT.Rows.Add(TL_NR, EKT_NR_TXT, EKT_ART_TXT, EKT_STAMM_TXT, EKT_BEZ_TXT, EKT_ME_TXT, EKT_KA_TXT, EKT_STD_TXT, EKT_KOS_TXT, "", EKT_RAF_TXT, EKT_RAL_TXT, EKT_STX_TXT, EKT_KOX_TXT, EKT_EP_TXT, EKT_ZFA_TXT, EKT_FAK, EKT_LEI, EKT_KAT_TXT, EKT_KL_TXT)
+                                            Else
+                                                dtEKT.Rows.Add(TL_NR, EKT_NR_TXT, EKT_ART_TXT, EKT_STAMM_TXT, EKT_BEZ_TXT, EKT_ME_TXT, EKT_KA_TXT, EKT_STD_TXT, EKT_KOS_TXT, EKT_KOF, EKT_RAF_TXT, EKT_RAL_TXT, EKT_STX_TXT, EKT_KOX_TXT, EKT_EP_TXT, EKT_ZFA_TXT, EKT_FAK, EKT_LEI, EKT_KAT_TXT, EKT_KL_TXT)
+                                            End If
+                                        ElseIf ART = "S" Then
+                                            Dim STD_NEU As Decimal = GL.iBSDec(dtKABEKT.Rows(ZEILE_EKT).Item("STD"))
+                                            gesuh = gesuh + STD_NEU
+                                            gesuk = gesuk + Math.Round(System.Convert.ToDouble(STD_NEU) * ML * ZFAK * System.Convert.ToDouble(ANG), 2, MidpointRounding.AwayFromZero)
+                                            gesup = gesup + Math.Round(System.Convert.ToDouble(STD_NEU) * ARA * System.Convert.ToDouble(ANG), 2, MidpointRounding.AwayFromZero)
+                                        Else
+                                            Dim KOS_NEU As Decimal = GL.iBSDec(dtKABEKT.Rows(ZEILE_EKT).Item("KOS"))
+                                            gesuk = gesuk + Math.Round(System.Convert.ToDouble(KOS_NEU) * ZFAK * System.Convert.ToDouble(ANG), 2, MidpointRounding.AwayFromZero)
+                                            gesup = gesup + Math.Round(System.Convert.ToDouble(KOS_NEU) * BFAK * System.Convert.ToDouble(ANG), 2, MidpointRounding.AwayFromZero)
+                                        End If
                                     End If
                                 End If
                             Else
@@ -427,7 +445,7 @@ Partial Friend Class KABEX215
                         If gesup <> 0 Then
                             L_LESE_GE(TL_STAMM_EKT_TXT, GE_BEZ_TXT)
                             Try
-                                dtEKT.Rows.Add(TL_NR, 0, "", TL_STAMM_EKT_TXT, GE_BEZ_TXT, "", "", gesuh.ToString("###,###,###,##0.0000"), gesuk.ToString("###,###,###,##0.00"), "", EKT_RAF_TXT, EKT_RAL_TXT, gesuk.ToString("###,###,###,##0.00"), "", gesup.ToString("###,###,###,##0.00"), EKT_FAK, EKT_LEI, EKT_KAT_TXT, EKT_KL_TXT)
+                                dtEKT.Rows.Add(TL_NR, 0, "", TL_STAMM_EKT_TXT, GE_BEZ_TXT, "", "", gesuh.ToString("###,###,###,##0.0000"), gesuk.ToString("###,###,###,##0.00"), "", EKT_RAF_TXT, EKT_RAL_TXT, "", gesuk.ToString("###,###,###,##0.00"), "", gesup.ToString("###,###,###,##0.00"), EKT_FAK, EKT_LEI, EKT_KAT_TXT, EKT_KL_TXT)
                             Catch ex As Exception
                             End Try
                             gesuh = 0
@@ -448,7 +466,7 @@ Partial Friend Class KABEX215
                 If gesup <> 0 Then
                     L_LESE_GE(TL_STAMM_EKT_TXT, GE_BEZ_TXT)
                     Try
-                        dtEKT.Rows.Add(TL_NR, 0, "", TL_STAMM_EKT_TXT, GE_BEZ_TXT, "", "", gesuh.ToString("###,###,###,##0.0000"), gesuk.ToString("###,###,###,##0.00"), "", EKT_RAF_TXT, EKT_RAL_TXT, gesuk.ToString("###,###,###,##0.00"), "", gesup.ToString("###,###,###,##0.00"), EKT_FAK, EKT_LEI, EKT_KAT_TXT, EKT_KL_TXT)
+                        dtEKT.Rows.Add(TL_NR, 0, "", TL_STAMM_EKT_TXT, GE_BEZ_TXT, "", "", gesuh.ToString("###,###,###,##0.0000"), gesuk.ToString("###,###,###,##0.00"), "", EKT_RAF_TXT, EKT_RAL_TXT, "", gesuk.ToString("###,###,###,##0.00"), "", gesup.ToString("###,###,###,##0.00"), EKT_FAK, EKT_LEI, EKT_KAT_TXT, EKT_KL_TXT)
                     Catch ex As Exception
                     End Try
                 End If
