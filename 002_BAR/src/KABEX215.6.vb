@@ -60,11 +60,11 @@ Partial Friend Class KABEX215
         daKABEKT.SelectCommand = SCMDREC
         DTEKG = New DataTable
 
-        If daKABEKT.Fill(DTEKG) = 0 Then Return
-
-        Dim _summe As Decimal = 0
-
         Try
+            If daKABEKT.Fill(DTEKG) = 0 Then Return
+
+            Dim _summe As Decimal = 0
+
             For i = 0 To DTEKG.Rows.Count - 1
 
                 Da_Sum_G = GL.GLModule.iBSStr(DTEKG.Rows(i)("KA")).Trim
@@ -240,7 +240,8 @@ Partial Friend Class KABEX215
             End If
 
         Catch Exp As Exception
-
+            Dim st As New StackTrace(True)
+            Dim ff = New GL.Fehlermeldung(st, Exp, False)
 
         Finally
             If Not SCMDREC Is Nothing Then
@@ -387,6 +388,10 @@ Partial Friend Class KABEX215
 
         ' Double-clicks within the top 22 pixels of the grid are ignored.
         If e.Y < 22 Then
+            Exit Sub
+        End If
+
+        If Me.TLEKT.ActiveRow Is Nothing Then
             Exit Sub
         End If
 
