@@ -393,9 +393,10 @@ Partial Friend Class KABEX215
                 REF_OZIND = iBSInt(dtKABPRO.Rows(0)("OZ_IX_STELLEN"))
 
             Catch ex As Exception
-                ' Unlike the other handlers, this Catch does not leave the Sub. The tree is then
-                ' built with the REF_OZ digit counts from the previous call.
+                ' Like the other handlers, this Catch leaves the Sub, so no tree is built with the
+                ' REF_OZ digit counts from a previous call.
                 Dim objDBVGeTypEinh = New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                Exit Sub
             End Try
         End Using
 
@@ -519,7 +520,7 @@ Partial Friend Class KABEX215
                         ' A band without an OZ column throws here, and the Catch handles it.
                         OZINI = uchildrow.Cells("OZ").Value
                     Catch ex As Exception
-                        OZVGL = ""
+                        OZINI = ""
                     End Try
 
                     If OZINI = OZVGL Then
