@@ -456,6 +456,8 @@ Partial Class KABEX310
                 pos += 1
                 e.Layout.Bands(0).Columns("KURZ").Header.VisiblePosition = pos
                 pos += 1
+
+                iBS_SetStatusText("") : Me.Refresh()
             Catch ex As Exception
                 ' As in the tree view, a failure here returns before the saved layout, translation
                 ' and Show at the end.
