@@ -258,6 +258,7 @@ Partial Class KABEX310
             Case Keys.Enter
 
                 ' The row's POV cell holds the project number, trimmed as when the row was built.
+                If PRANZ.ActiveRow Is Nothing Then Exit Select
                 BAR_Global.PROJEKT_REF = GL.GLModule.iBSStr(PRANZ.ActiveRow.Cells("POV").Value).Trim
 
                 ' PROJEKT_REF is set before both loads, so they work on the picked row. ebene is
@@ -309,6 +310,7 @@ Partial Class KABEX310
 
         Else
 
+            If PRANZ.ActiveRow Is Nothing Then Exit Sub
             BAR_Global.PROJEKT_REF = GL.GLModule.iBSStr(PRANZ.ActiveRow.Cells("POV").Value).Trim
 
             L_RL_TREE()
