@@ -65,6 +65,7 @@ Partial Friend Class KABEX310
 
             Case 32
 
+                If BLANZ.ActiveRow Is Nothing Then Exit Select
                 If BLANZ.ActiveRow.Cells("MAR").Value = True Then
                     BLANZ.ActiveRow.Cells("MAR").Value = False
                 Else
@@ -427,26 +428,20 @@ Partial Friend Class KABEX310
 
                 ' Anzahl der vorhandenen Monitore ermitteln
                 Dim screens() As Screen = Screen.AllScreens
-                Dim onScreen As Boolean = True
+                Dim onScreen As Boolean = False
                 Dim allM As String = ""
 
-                ' The window counts as off screen as soon as X_POS exceeds the width, or Y_POS the
-                ' height, of any single screen in the list. The loop stops at the first such
-                ' screen.
+                ' The window counts as off screen only when X_POS exceeds the right edge, or
+                ' Y_POS the bottom edge, of every screen in the list. The loop stops at the
+                ' first screen that holds the position.
                 For Each scr As Screen In screens
                     allM = allM + scr.DeviceName
-                    Dim scrWidth As Integer = scr.Bounds.Width
-                    Dim scrHeight As Integer = scr.Bounds.Height
+                    Dim scrWidth As Integer = scr.Bounds.Right
+                    Dim scrHeight As Integer = scr.Bounds.Bottom
 
-                    ' Test auf des ersten Monitors
-                    If X_POS > scrWidth Then
-                        onScreen = False
-                        Exit For
-                    End If
-
-                    ' Test ob die Y Position auf dem Monitor liegt
-                    If Y_POS > scrHeight Then
-                        onScreen = False
+                    ' Test ob die Position auf diesem Monitor liegt
+                    If X_POS <= scrWidth And Y_POS <= scrHeight Then
+                        onScreen = True
                         Exit For
                     End If
                 Next
