@@ -136,6 +136,9 @@ Partial Friend Class KABEX310
                 PROGRAMM_INFO = iBSStr(GetItemID(InfoDatei, "INFO")).Trim & "\" & "Mengenermittlungsexplorer"
             End If
         Catch ex As Exception
+            Dim STPEND As New StackTrace
+            Dim ERRPEND As New GL.Fehlermeldung(STPEND, ex, False, "")
+            Exit Sub
 
         Finally
             If cmdKAVOR IsNot Nothing Then
