@@ -239,8 +239,8 @@ Partial Class KABEX310
                     With cmdUP
                         .Connection = cnnPGMKAIBS
                         .Parameters.Clear()
-                        ' Header and entries are updated in separate Try blocks, so the entry
-                        ' update still runs when the header update fails.
+                        ' Header and entries are updated in separate Try blocks; a failed header
+                        ' update leaves the method before the entries are touched.
                         .CommandText = "UPDATE KABMEK SET " & "BLATT = ? " & _
                                        "WHERE FIRMA = ? AND PROJEKT = ? AND BLATT = ?"
                         .Parameters.Add("BLATT", Odbc.OdbcType.Char).Value = (BNR_NEU.Text)
@@ -252,6 +252,7 @@ Partial Class KABEX310
                     End With
                 Catch ex As Exception
                     MessageBox.Show("Exception 2!", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
                 Finally
                     If Not cmdUP Is Nothing Then cmdUP.Dispose()
                 End Try
@@ -437,6 +438,7 @@ Partial Class KABEX310
                                         PutItemID(ASKText, "B4", "")
                                         PutItemID(ASKText, "B5", "")
                                         PutItemID(ASKText, "BI", "!")
+                                        Dim Save_Status As Integer = DollarStatus
                                         DollarStatus = 0
                                         ASK()
                                         ' The position is copied before the entry is inserted, so
@@ -449,6 +451,7 @@ Partial Class KABEX310
                                         Catch ex As Exception
                                             MessageBox.Show("Exception 9!", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End Try
+                                        DollarStatus = Save_Status
                                     End If
                                 End With
                             Catch ex As Exception
@@ -472,10 +475,8 @@ Partial Class KABEX310
                                 'nichts machen
                             Else
                                 ' Reached only when DollarStatus is not 2. It is 2 after "OK,
-                                ' Originaladresse beibehalten" in the other-project dialog, but
-                                ' every ASK call overwrites it, including the missing-position
-                                ' notice above, so the value read here is whatever the last ASK
-                                ' left.
+                                ' Originaladresse beibehalten" in the other-project dialog; the
+                                ' missing-position notice above restores it after its ASK call.
                                 rowNEU("ADRESSE") = ZielAdresse
                                 If iBSStr(rowNEU("ADRNAE")).Trim = "" Then
                                 Else                            'hier ist eine CALC-Position
@@ -522,6 +523,7 @@ Partial Class KABEX310
                                 PutItemID(ASKText, "BI", "F")
                                 DollarStatus = 0
                                 ASK()
+                                L_PB_ANZ("AUS", 0)
                                 Exit Sub
                             End Try
                         Catch ex As Exception
