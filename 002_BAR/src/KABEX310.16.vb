@@ -114,6 +114,7 @@ Partial Class KABEX310
             Catch ex As Exception
                 Dim MyStackTrace As New StackTrace
                 Dim MeinFehler As New Fehlermeldung(MyStackTrace, ex, False)
+                Exit Sub
             Finally
                 If (Not cmdDB Is Nothing) Then
                     cmdDB.Dispose()
@@ -189,7 +190,7 @@ Partial Class KABEX310
         ' L_ADR_NORM only adds the leading zeros.
         If ADRESSE_NEU.Text Like "#[A-Z]#" Or ADRESSE_NEU.Text Like "##[A-Z]#" Or ADRESSE_NEU.Text Like "###[A-Z]#" Or ADRESSE_NEU.Text Like "####[A-Z]#" Then
             L_ADR_NORM()
-            ' Number zero is rejected after padding. For example, "0A0" becomes "0000A0". The text
+            ' Only 0000A0 is rejected after padding, as in KABME310 ("0A0" gives "0000A0"). The text
             ' stays in the box and only a warning is shown.
             If ADRESSE_NEU.Text = "0000A0" Then
                 ASKText = ""
@@ -226,6 +227,7 @@ Partial Class KABEX310
         ' next caller does not see a stale -1.
         If DollarStatus < 0 Then DollarStatus = 0 : Exit Sub
         zADR = ADRESSE_NEU.Text
+        If zADR.Length < 6 Then Exit Sub
         ' These substrings need the six-character form that L_ADR_NORM produces. Shorter text
         ' would make Substring throw.
         zNUM = iBSInt(zADR.Substring(0, 4))
