@@ -44,6 +44,7 @@ Partial Friend Class KABEX310
           cmdPR1.Parameters.Add("NUMMER", OdbcType.Char).Value = iBSStr(QPNR.Text).Trim()
           cmdPR1.CommandType = CommandType.Text
           daKABPRQ.SelectCommand = cmdPR1
+          dtKABPRQ.Clear()
           daKABPRQ.Fill(dtKABPRQ)
           If dtKABPRQ.Rows.Count = 0 Then
             BAR_Global.ASKText = ""
@@ -98,6 +99,8 @@ Partial Friend Class KABEX310
 
 
         Catch ex As Exception
+          Dim Fehler As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+          Exit Select
         Finally
           cmdPR1.Dispose()
         End Try
@@ -137,6 +140,7 @@ Partial Friend Class KABEX310
       cmdPR1.Parameters.Add("NUMMER", OdbcType.Char).Value = iBSStr(QPNR.Text).Trim()
       cmdPR1.CommandType = CommandType.Text
       daKABPRQ.SelectCommand = cmdPR1
+      dtKABPRQ.Clear()
       daKABPRQ.Fill(dtKABPRQ)
       If dtKABPRQ.Rows.Count = 0 Then
         BAR_Global.ASKText = ""
@@ -183,6 +187,8 @@ Partial Friend Class KABEX310
       End If
 
     Catch ex As Exception
+      Dim Fehler As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+      Exit Sub
     Finally
       cmdPR1.Dispose()
     End Try
@@ -253,6 +259,7 @@ Partial Friend Class KABEX310
       End If
 
     Catch ex As Exception
+      Dim Fehler As New GL.Fehlermeldung(New StackTrace, ex, False, "")
     Finally
       cmdPO10.Dispose()
     End Try
