@@ -23,6 +23,7 @@ Partial Friend Class KABEX310
     Private Sub L_ME_KOP(ByVal _qadr As String, ByVal _art As String)
         '
         DollarStatus = 0
+        L_KOP_OK = False
         '
         Dim qpr As String = ""
 
@@ -73,6 +74,7 @@ Partial Friend Class KABEX310
             ' query.
             dtKABMED = New DataTable
             daKABMED.Fill(dtKABMED)
+            cbKABMED = New OdbcCommandBuilder(daKABMED)
 
             ' A missing source entry only warns and returns. DollarStatus is left to ASK, so the
             ' caller goes on with the next row unless it comes back negative.
@@ -178,6 +180,7 @@ Partial Friend Class KABEX310
             Try
                 ' A failed insert is logged and shown, but the owner display is still refreshed.
                 daKABMED.Update(dtKABMED)
+                L_KOP_OK = True
             Catch ex As Exception
                 '
                 Dim st As New System.Diagnostics.StackTrace()
@@ -359,7 +362,7 @@ Weiter:
         '
         Dim i As Integer = 0
         '
-        Do While i < m
+        Do While i < m - 1
             '
             L_ADR_PLUS()
             '
@@ -426,6 +429,8 @@ Weiter:
             Dim st As New System.Diagnostics.StackTrace()
             Dim fm As New GL.Fehlermeldung(st, ex, False, "")
             '
+            Exit Sub
+            '
         Finally
             '
             cmd1.Dispose()
@@ -477,7 +482,7 @@ Weiter:
                     ZielAdresse = ZielAdresse.Substring(0, 5) & adnr
                 End If
                 '***********
-                If verschieben Then
+                If verschieben AndAlso L_KOP_OK Then
                     '
                     Dim cmdX As New OdbcCommand
                     '
@@ -489,10 +494,10 @@ Weiter:
                         '
                         cmdX.CommandText = "DELETE KABMED WHERE FIRMA = ? AND PROJEKT = ? AND ADRESSE = ?"
 
-                        ' Move mode deletes the source entry in the reference project as soon as
+                        ' Move mode deletes the source entry in the source project as soon as
                         ' it has been copied.
                         cmdX.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
-                        cmdX.Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_REF
+                        cmdX.Parameters.Add("PROJEKT", OdbcType.Char).Value = L_QUELLPROJEKT()
                         cmdX.Parameters.Add("ADRESSE", OdbcType.Char).Value = row1.Cells("ADR").Value
                         '
                         cmdX.CommandType = CommandType.Text
@@ -500,6 +505,10 @@ Weiter:
                         cmdX.ExecuteNonQuery()
 
                     Catch ex As Exception
+                        '
+                        Dim st As New System.Diagnostics.StackTrace()
+                        Dim fm As New GL.Fehlermeldung(st, ex, False, "")
+                        '
                     Finally
                         '
                         cmdX.Dispose()
@@ -566,7 +575,7 @@ Weiter:
                             cmdX.CommandText = "DELETE KABMED WHERE FIRMA = ? AND PROJEKT = ? AND ADRESSE = ?"
 
                             cmdX.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
-                            cmdX.Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_REF
+                            cmdX.Parameters.Add("PROJEKT", OdbcType.Char).Value = L_QUELLPROJEKT()
                             cmdX.Parameters.Add("ADRESSE", OdbcType.Char).Value = iBSStr(row1.Cells("ADR").Value).Trim
                             '
                             cmdX.CommandType = CommandType.Text
@@ -593,5 +602,14 @@ Weiter:
         Cursor.Current = Cursors.Default
         '
     End Sub
+    '
+    Private L_KOP_OK As Boolean = False
+    '
+    Private Function L_QUELLPROJEKT() As String
+        If Not P_TRE Then
+            Return iBSStr(OZANZ.ActiveRow.Cells("PRNR").Value).Trim
+        End If
+        Return PROJEKT_REF
+    End Function
     '
 End Class
