@@ -14,9 +14,9 @@ Partial Friend Class KABEX310
 
         SaveAnz = MEANZ.Rows.Count
 
-        ' The loop runs SaveAnz + 1 times because 0 To SaveAnz is inclusive, e.g. 4 grid rows give
-        ' 5 calls. This leaves ADRESSE_NEU.Text as the upper end of the range checked below.
-        For j As Integer = 0 To SaveAnz
+        ' The loop runs SaveAnz - 1 times, e.g. 4 grid rows give 3 calls. This leaves
+        ' ADRESSE_NEU.Text as the last address used, the upper end of the range checked below.
+        For j As Integer = 1 To SaveAnz - 1
             L_ADR_PLUS()
         Next j
 
@@ -60,6 +60,7 @@ Partial Friend Class KABEX310
 
         Catch ex As Exception
             Dim objError As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Exit Sub
 
         Finally
             If Not Cmd Is Nothing Then
@@ -84,6 +85,8 @@ Partial Friend Class KABEX310
             '--------------------------------- 
             'Ev. Abbruch: 
             If DollarStatus < 0 Then
+                L_PB_ANZ("AUS", 0)
+                System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
                 Exit Sub
             End If
 
