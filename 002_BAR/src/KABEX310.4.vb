@@ -332,10 +332,12 @@ Partial Class KABEX310
                 F2.PerformClick()
                 Try
                     ' The owner must be a KABME310, or the cast throws. Any exception from the
-                    ' cast or the call is caught here and not reported, and the window stays
-                    ' minimized.
+                    ' cast or the call is reported here, the mark is set again and the window
+                    ' is restored.
                     CType(MyBase.Owner, KABME310).L_KABEX310_ANZ_ADR() 'Übergang zum Anzeigen (Einlesen und Anzeige der Ansätze) und ggf. Ändern
-                Catch ex As Exception
+                Catch ex As Exception : Dim FM As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False)
+                    nextrow.Cells("MAR").Value = True
+                    Me.WindowState = FormWindowState.Normal
                 End Try
                 ' Only the first marked row is handed over. Any further marked rows keep their
                 ' mark and are not passed on until F5 is pressed again.
