@@ -277,9 +277,12 @@ Partial Class KABEX310
             Select Case DollarStatus
                 Case 1 'Kopieren
                     L_ME_F3()
+                    IndUeb = RIndUeb
+                    INDEX_NEU.Text = IndUeb.ToString("#0")
                     ' When tsm_NFE is checked, F2 is clicked after the action as well, as after
                     ' both moves.
                     If tsm_NFE.Checked = True Then F2.PerformClick()
+                    F3.BackColor = GRS
                     Exit Sub
                 Case 2 'In Zielposition verschieben
                     ' Each marked entry is updated by its own statement, keyed on ADRESSE, with no
@@ -319,6 +322,8 @@ Partial Class KABEX310
                     Catch ex As Exception
                     End Try
 
+                    IndUeb = RIndUeb
+                    INDEX_NEU.Text = IndUeb.ToString("#0")
                     If tsm_NFE.Checked = True Then F2.PerformClick()
                     F3.BackColor = GRS
 
@@ -345,6 +350,8 @@ Partial Class KABEX310
                         '++
 
                         BLATT_NEU.Focus()
+                        IndUeb = RIndUeb
+                        INDEX_NEU.Text = IndUeb.ToString("#0")
                         F3.BackColor = GRS
                         If tsm_NFE.Checked = True Then F2.PerformClick()
                         Exit Sub
@@ -389,11 +396,15 @@ Partial Class KABEX310
                     End Try
 
                     If tsm_NFE.Checked = True Then F2.PerformClick()
+                    IndUeb = RIndUeb
+                    INDEX_NEU.Text = IndUeb.ToString("#0")
                     F3.BackColor = GRS
 
                     Exit Sub
 
                 Case 4 'Abbrechen
+                    IndUeb = RIndUeb
+                    INDEX_NEU.Text = IndUeb.ToString("#0")
                     F3.BackColor = GRS
                     Exit Sub
             End Select
@@ -403,7 +414,7 @@ Partial Class KABEX310
         L_ME_F3()
 
         ' This restore is reached only when the projects differ. Every same-project branch exits
-        ' before it, leaving IndUeb at the entered index.
+        ' before it and restores IndUeb itself.
         IndUeb = RIndUeb
         INDEX_NEU.Text = IndUeb.ToString("#0")
 
