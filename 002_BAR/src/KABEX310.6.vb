@@ -51,7 +51,8 @@ Partial Friend Class KABEX310
                 End If
             End If
         Catch ex As Exception
-
+            Dim FEHLERHND As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If odbcXCMD IsNot Nothing Then odbcXCMD.Dispose()
         End Try
@@ -187,7 +188,9 @@ Partial Friend Class KABEX310
                             odbcCMD_KABEX310.CommandType = CommandType.Text
                             odbcCMD_KABEX310.ExecuteNonQuery()
                         Catch ex As Exception
-
+                            Dim FEHLERHND As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                            F8.BackColor = F8_FARBE_H
+                            Exit Sub
                         Finally
                             If odbcCMD_KABEX310 IsNot Nothing Then odbcCMD_KABEX310.Dispose()
                         End Try
@@ -262,7 +265,8 @@ Partial Friend Class KABEX310
                                         odbcCMD.CommandType = CommandType.Text
                                         odbcCMD.ExecuteNonQuery()
                                     Catch ex As Exception
-
+                                        Dim FEHLERHND As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                                        Exit Do
                                     Finally
                                         If odbcCMD IsNot Nothing Then odbcCMD.Dispose()
                                     End Try
