@@ -399,7 +399,7 @@ Partial Friend Class KABEX310
                     ' Status 4 means only a level-5 heading came before. A position arriving now
                     ' needs placeholders for levels 4 down to 1.
                     If Status = 4 Then ' Vorherige Stufe fehlt
-                        tb4.Rows.Add(REF_ST5, REF_ST4, REF_ST3, REF_ST4 & "." & REF_ST3, "Fehlstufe")
+                        tb4.Rows.Add(REF_ST5, REF_ST4, REF_ST5 & "." & REF_ST4, "Fehlstufe")
                         tb3.Rows.Add(REF_ST5, REF_ST4, REF_ST3, REF_ST4 & "." & REF_ST3, "Fehlstufe")
                         tb2.Rows.Add(REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST4 & "." & REF_ST3 & "." & REF_ST2, "Fehlstufe")
                         tb1.Rows.Add(REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST1, REF_ST4 & "." & REF_ST3 & "." & REF_ST2 & "." & REF_ST1, "Fehlstufe")
@@ -444,7 +444,7 @@ Partial Friend Class KABEX310
                     tb5.Rows.Add(REF_ST5, TEXT, TEIL_OZ)
                     Status = 4
                 ElseIf REF_POS = "" And REF_IND <> "" Then
-                    tb4.Rows.Add(REF_IND, REF_IND & " " & TEXT, TEIL_OZ)
+                    tb5.Rows.Add(REF_IND, REF_IND & " " & TEXT, TEIL_OZ)
                 End If
             Next
 
@@ -509,7 +509,7 @@ Partial Friend Class KABEX310
                 e.Handled = True
 
             Case Keys.Down
-                OZANZ.PerformAction(UltraGridAction.BelowRow, True, True)
+                OZANZ.PerformAction(UltraGridAction.BelowRow, False, False)
                 e.Handled = True
 
             Case Keys.Right
