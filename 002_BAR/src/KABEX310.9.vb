@@ -44,7 +44,7 @@ Partial Class KABEX310
             ' made.
             If REF_POS = "" Then
                 If OZANZ.ActiveRow.Expanded Then
-                    OZANZ.PerformAction(UltraWinGrid.UltraGridAction.ExitEditMode)
+                    OZANZ.PerformAction(UltraWinGrid.UltraGridAction.CollapseRow)
                 Else
                     OZANZ.PerformAction(UltraWinGrid.UltraGridAction.ExpandRow)
                 End If
@@ -80,6 +80,7 @@ Partial Class KABEX310
             dtKABPOS_REF.Clear()
             dtKABPOS_REF = New DataTable
             daKABPOS_REF.Fill(dtKABPOS_REF)
+            If dtKABPOS_REF.Rows.Count = 0 Then Throw New InvalidOperationException()
 
         Catch ex As Exception
             ASKText = ""
