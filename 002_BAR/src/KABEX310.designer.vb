@@ -477,7 +477,8 @@ Partial Class KABEX310
         'tsm_AUM
         '
         Me.tsm_AUM.Name = "tsm_AUM"
-        Me.tsm_AUM.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
+        Me.tsm_AUM.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+            Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
         Me.tsm_AUM.Size = New System.Drawing.Size(382, 24)
         Me.tsm_AUM.Text = "Ansätze &kopieren/verschieben"
         Me.tsm_AUM.ToolTipText = "Wiederherstellen der Kopierfunktion für Ansätze." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
