@@ -265,6 +265,7 @@ RELATIV:
         RBANZ.Enabled = True
         FNR.Enabled = True
         FNR.Value = ""
+        Dim KZ_Wert As String = iBSStr(KZ.Value)
         KZ.Value = ""
         KOM_9.Value = ""
         FAKTOR.Value = ""
@@ -273,7 +274,7 @@ RELATIV:
         ' Turns the current item's "S" rows into comment rows. TERM moves to KOM, TERM is emptied
         ' and ERG set to 0.
         If KABME310_SME Then
-            If KZ.Value = "" Or KZ.Value = "Z" Or KZ.Value = "E" Or KZ.Value = "P" Then
+            If KZ_Wert = "" Or KZ_Wert = "Z" Or KZ_Wert = "E" Or KZ_Wert = "P" Then
                 Dim cmdKABMED As OdbcCommand = New OdbcCommand
                 Try
                     cmdKABMED.Connection = cnnPGMKAIBS
