@@ -41,16 +41,16 @@ Partial Class KABFO310
 
         Me.AutoScaleMode = Windows.Forms.AutoScaleMode.Dpi
 
+        L_HOLE_VG()
+        L_HOLE_RB()
+        L_HOLE_FO()
+
         ' On screens under 991 pixels high, the window is shortened to fit, with 50 pixels to
         ' spare.
         If SCREEN_VER < 991 Then
             PANEL_FOR.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
             Me.Height = SCREEN_VER - 50
         End If
-
-        L_HOLE_VG()
-        L_HOLE_RB()
-        L_HOLE_FO()
 
         ADRESSE.Appearance.ForeColor = FARBE_WIF_V
         ADRESSE.Appearance.BackColor = FARBE_WIF_H
@@ -442,27 +442,19 @@ Partial Class KABFO310
 
             allMyScreens = Windows.Forms.Screen.AllScreens
 
-            scnOK = True
+            scnOK = False
             AllMyScreensInfo = ""
 
-            ' The stored position is compared with each screen's width and height, not its origin.
-            ' The loop stops at the first screen it exceeds. For example, X_POS 2000 against a
-            ' 1920-wide screen resets the window.
+            ' The window is reset only when the stored position lies past the right or bottom
+            ' edge of every screen. The loop stops at the first screen that holds it.
             For Each MyScreen As Windows.Forms.Screen In allMyScreens
                 AllMyScreensInfo = AllMyScreensInfo & MyScreen.DeviceName
 
-                ScreenX = MyScreen.Bounds.Width
-                ScreenY = MyScreen.Bounds.Height
+                ScreenX = MyScreen.Bounds.Right
+                ScreenY = MyScreen.Bounds.Bottom
 
-                If X_POS > ScreenX Then
-                    'FEnster ist außerhalb der der Sichtebene
-                    scnOK = False
-                    Exit For
-                End If
-
-                If Y_POS > ScreenY Then
-                    'FEnster ist außerhalb der der Sichtebene
-                    scnOK = False
+                If X_POS <= ScreenX AndAlso Y_POS <= ScreenY Then
+                    scnOK = True
                     Exit For
                 End If
             Next
