@@ -59,6 +59,7 @@ Partial Friend Class KABFO310
     Dim HITS As Integer = 0
     Dim X_POS As Integer = 100
     Dim Y_POS As Integer = 100
+    Dim FettSchrift As Font = Nothing
 
     Dim dtMED As New DataTable
 
@@ -102,7 +103,7 @@ Partial Friend Class KABFO310
 
             With dtKAVOR.Rows(0)
                 ' Flags are stored as "T" or "F". A maximized window is saved as a flag next to
-                ' its last normal position and size.
+                ' its maximized position and size, which the next start does not read.
                 If Me.WindowState = FormWindowState.Maximized Then
                     PutItemID(ITZ, "MERKER_MAX", "T")
                 Else
@@ -343,13 +344,18 @@ Partial Friend Class KABFO310
         tsm_OPTIONEN.ShowDropDown()
     End Sub
 
+    Private Function L_FETT() As Font
+        If FettSchrift Is Nothing Then FettSchrift = New Font(FTAfx, 8, FontStyle.Bold)
+        Return FettSchrift
+    End Function
+
     ''' <summary>
     ''' Hovering highlights the button in bold and also moves the input focus onto it. MouseLeave
     ''' restores the standard color and font.
     ''' </summary>
     Private Sub F4_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F4.MouseEnter
         F4.ForeColor = FTAbs
-        F4.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F4.Font = L_FETT()
         F4.Focus()
     End Sub
 
@@ -360,7 +366,7 @@ Partial Friend Class KABFO310
 
     Private Sub F7_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = L_FETT()
         F7.Focus()
     End Sub
 
@@ -371,7 +377,7 @@ Partial Friend Class KABFO310
 
     Private Sub F8_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = L_FETT()
         F8.Focus()
     End Sub
 
@@ -382,7 +388,7 @@ Partial Friend Class KABFO310
 
     Private Sub F11_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F11.MouseEnter
         F11.ForeColor = FTAbs
-        F11.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F11.Font = L_FETT()
         F11.Focus()
     End Sub
 
