@@ -411,8 +411,8 @@ Partial Friend Class KABFO310
     Private Sub E01_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles E01.KeyDown
         Select Case e.KeyValue
             Case System.Windows.Forms.Keys.Up
-                ' Up keeps the focus on E01. There is no field above it in this sequence.
-                E01.Focus()
+                ' Up returns to FAKTOR, the field above E01 in this sequence.
+                FAKTOR.Focus()
             Case System.Windows.Forms.Keys.Down
                 ' L_FO_AUF runs before FNR is read and before E02's visibility is checked, both
                 ' here and under Enter.
