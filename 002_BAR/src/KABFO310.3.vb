@@ -439,10 +439,11 @@ Partial Class KABFO310
 
             Case 40 ' 1 Zeile nach unten = Pfeil Runter
 
+                L_FO_AUF()
+
                 ' With FNR zero, focus goes to R04. Otherwise it goes to E05, or the calculation
                 ' starts if E05 is hidden.
                 If iBSInt(FNR.Value) = 0 Then
-                    L_FO_AUF()
                     R04.Focus()
                 Else
                     If E05.Visible = False Then
