@@ -200,7 +200,7 @@ Partial Friend Class KABFO310
                     ' so they already hold these values when the click is handled. Exit Sub skips
                     ' the variable fields and leaves F8 enabled.
                     If iBSStr(dtKASFOR.Rows(0).Item("P01")).Trim = "K" Then
-                        KABME310_TERM = iBSStr(dtKASFOR.Rows(0).Item("BEZ")).Trim : KABME310_KZ = "*" : KABME310_KOM_9 = "" : KABME310_FAKTOR = "" : F8.PerformClick() : Exit Sub
+                        KABME310_TERM = iBSStr(dtKASFOR.Rows(0).Item("BEZ")).Trim : KABME310_KZ = "*" : KABME310_KOM_9 = "" : KABME310_FAKTOR = "" : F8.Enabled = True : F8.PerformClick() : Exit Sub
                     End If
                     L_EIN_INI()
 
