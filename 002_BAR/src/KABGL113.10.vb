@@ -107,8 +107,8 @@ Partial Friend Class KABGL113
         Try
             daKABGOZCmd.Connection = cnnPGMKAIBS
 
-            ' This is the same schema load as for KABPOS, but any error here and below is
-            ' swallowed and the start continues.
+            ' This is the same schema load as for KABPOS. An error here or below is reported
+            ' and ends L_START.
             daKABGOZCmd.CommandText = "SELECT * FROM KABGOZ WHERE FIRMA = -1"
 
             daKABGOZCmd.CommandType = System.Data.CommandType.Text
@@ -119,6 +119,9 @@ Partial Friend Class KABGL113
             daKABGOZ.Fill(dtKABGOZ)
 
         Catch ex As Exception
+            Dim st As New Diagnostics.StackTrace()
+            Dim FM As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
 
         End Try
@@ -130,6 +133,9 @@ Partial Friend Class KABGL113
             daKABGOZ.DeleteCommand = cbKABGOZ.GetDeleteCommand(True)
 
         Catch ex As Exception
+            Dim st As New Diagnostics.StackTrace()
+            Dim FM As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
         End Try
 
