@@ -372,7 +372,7 @@ Partial Class KABGL113
                 Else
                     ' Only the first matching row is read. DRVOR holds tagged items, and the
                     ' ARCHIV entry is taken from it below.
-                    DrVor = CStr(dtKAVOR.Rows(0)("DRVOR"))
+                    DrVor = GLModule.iBSStr(dtKAVOR.Rows(0)("DRVOR"))
                 End If
 
                 ArchivVerzeichnis = GLModule.iBSStr(GetItemID(DrVor, "ARCHIV"))
