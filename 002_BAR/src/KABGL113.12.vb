@@ -162,8 +162,8 @@ Partial Friend Class KABGL113
 
     ''' <summary>
     ''' Loads this user's saved window and menu settings, then the project header, the numbering
-    ''' widths and the colours. The settings part must run first: an error in it returns before the
-    ''' project is read.
+    ''' widths and the colours. The settings part must run first: an error in it is reported and the
+    ''' project is still read.
     ''' </summary>
     Private Sub L_HOLE_VG()
         '************************************* Vorbelegung des iBSOz-Controls *******************************************************************************
@@ -451,9 +451,10 @@ Partial Friend Class KABGL113
             End If
 
         Catch ex As Exception
-            ' After an error the form stays open without the project header, the colours or the
-            ' numbering widths. The Finally block still disposes the command.
-            Return
+            ' After an error it is reported and the project header, the colours and the numbering
+            ' widths are still loaded below. The Finally block still disposes the command.
+            Dim st = New StackTrace()
+            Dim meldung As New Fehlermeldung(st, ex, False, "")
         Finally
             If daKAVOR_command IsNot Nothing Then daKAVOR_command.Dispose()
         End Try
