@@ -247,7 +247,7 @@ Partial Friend Class KABGL113
                 Call ASK()
             End Try
 
-            ' Any failure while exporting or starting Excel is swallowed with no message. The path
+            ' Any failure while exporting or starting Excel is reported as an error message. The path
             ' is wrapped in quotes so that spaces in it survive as a single argument.
             Try
                 Me.iBS_SetStatusText("Starten von Excel aktiv...[-->" & fname_Excel & "]")
@@ -255,6 +255,8 @@ Partial Friend Class KABGL113
                 UltraGridExcelExporter.Export(OZANZ, fname_Excel)
                 Call System.Diagnostics.Process.Start("excel.exe", Chr(34) & fname_Excel & Chr(34))
             Catch ex As Exception
+                Dim st As New StackTrace()
+                Dim fhm As New Fehlermeldung(st, ex, False, "")
             End Try
         End If
 
@@ -404,7 +406,6 @@ Partial Friend Class KABGL113
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     Call ASK()
-                    Return
                 End Try
 
             End Try
@@ -415,7 +416,7 @@ Partial Friend Class KABGL113
         Me.iBS_SetStatusText("")
         Me.Refresh()
         System.Windows.Forms.Cursor.Current = Cursors.Arrow
-        If tsm_SW.Checked = True Then
+        If tsm_SW.Checked = True Or tsm_EXART_PDF.Checked = True Then
             Call L_OZ_LESEN()
             Call L_OZ_LIST()
         End If
