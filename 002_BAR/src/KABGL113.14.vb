@@ -69,12 +69,15 @@ Partial Friend Class KABGL113
 				' DRVOR holds keyed items and INFO is the help directory. The fixed subfolder name
 				' is appended, so an INFO of "C:\Info " becomes "C:\Info\Globaländerung
 				' Positionen".
-				sDRVOR = CStr(dtKAVOR.Rows(0).Item("DRVOR"))
+				sDRVOR = iBSStr(dtKAVOR.Rows(0).Item("DRVOR"))
 				BAR_Global.PROGRAMM_INFO = iBSStr(GetItemID(sDRVOR, "INFO")).Trim + "\" + "Globaländerung Positionen"
 
 			End If
 
 		Catch ex As System.Exception
+			Dim st As New System.Diagnostics.StackTrace()
+			Dim fmld As New GL.Fehlermeldung(st, ex, False, "")
+			Exit Sub
 		Finally
 			' Finally also runs on the Exit Sub above, so the command is disposed on every path.
 			If Not cmd Is Nothing Then cmd.Dispose()
@@ -241,7 +244,7 @@ Partial Friend Class KABGL113
 			BAR_Global.DollarStatus = 0
 
 			ASK()
-			H_ST4.Focus()
+			H_ST5.Focus()
 			Exit Sub
 
 		End If
@@ -379,7 +382,7 @@ Partial Friend Class KABGL113
 		Select Case e.KeyValue
 
 			Case Keys.Up
-				H_ST2.Value = ""
+				H_ST3.Value = ""
 				H_ST4.Focus()
 
 			Case Keys.Down
