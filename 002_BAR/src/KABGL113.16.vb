@@ -116,6 +116,7 @@ Partial Class KABGL113
                 ' befk is reused for every row. Without clearing, each pass would add three more
                 ' parameters, and they would no longer match the three placeholders.
                 befk.Parameters.Clear()
+                Dim bGelesen As Boolean = False
                 'PROJEKT & OZ
                 Try
                     befk.Connection = cnnPGMKAIBS
@@ -130,9 +131,17 @@ Partial Class KABGL113
                     daKABPOS.SelectCommand = befk
                     dtKABPOS = New DataTable
                     daKABPOS.Fill(dtKABPOS)
+                    bGelesen = True
                 Catch _ex As Exception
-
+                    Dim StErr As New System.Diagnostics.StackTrace(0, True)
+                    Dim Err1 As New GL.Fehlermeldung(StErr, _ex, False, "")
                 End Try
+
+                If Not bGelesen OrElse dtKABPOS.Rows.Count = 0 Then
+                    iMark = iMark - 1
+                    OZANZRow.Activated = False
+                    Continue For
+                End If
 
                 If _art = "LVVA" Then
                     dtKABPOS.Rows(0)("VA_MENGE") = dtKABPOS.Rows(0)("LV_MENGE")
@@ -209,10 +218,13 @@ Partial Class KABGL113
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     BAR.BAR_Subs.ASK()
-                    ' 2 is the "try again" button. The retry runs once, and because it sits inside
-                    ' the Catch block, an exception from it leaves this method.
+                    ' 2 is the "try again" button. The retry runs once, and a failure of it is reported.
                     If DollarStatus = 2 Then
-                        Dim iUPD As Integer = daKABPOS.Update(dtKABPOS)
+                        Try
+                            Dim iUPD As Integer = daKABPOS.Update(dtKABPOS)
+                        Catch ex2 As Exception
+                            Dim Err2 As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(0, True), ex2, False, "")
+                        End Try
                     End If
                 End Try
 
@@ -364,7 +376,7 @@ Partial Class KABGL113
     ''' </summary>
     Private Sub F2_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F2.MouseEnter
         F2.ForeColor = FTAbs
-        F2.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F2.Font = L_HoverFont()
         F2.Focus()
     End Sub
     Private Sub F2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F2.MouseLeave
@@ -373,7 +385,7 @@ Partial Class KABGL113
     End Sub
     Private Sub F3_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F3.MouseEnter
         F3.ForeColor = FTAbs
-        F3.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F3.Font = L_HoverFont()
         F3.Focus()
     End Sub
     Private Sub F3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F3.MouseLeave
@@ -382,7 +394,7 @@ Partial Class KABGL113
     End Sub
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = L_HoverFont()
         F7.Focus()
     End Sub
     Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
@@ -391,7 +403,7 @@ Partial Class KABGL113
     End Sub
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = L_HoverFont()
         F8.Focus()
     End Sub
     Private Sub F8_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseLeave
@@ -400,12 +412,20 @@ Partial Class KABGL113
     End Sub
     Private Sub F12_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F12.MouseEnter
         F12.ForeColor = FTAbs
-        F12.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F12.Font = L_HoverFont()
         F12.Focus()
     End Sub
     Private Sub F12_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F12.MouseLeave
         F12.ForeColor = FTAbi
         F12.Font = FTAf0
     End Sub
+
+    Private fntHover As Font = Nothing
+    Private Function L_HoverFont() As Font
+        If fntHover Is Nothing Then
+            fntHover = New Font(FTAfx, 8, FontStyle.Bold)
+        End If
+        Return fntHover
+    End Function
 
 End Class
