@@ -40,7 +40,7 @@ Partial Class KABGL113
         ' Dropdown entries are built as "NUMMER BEZ1", so ss(0) is the trade number. For example,
         ' "12 Maurerarbeiten" gives ss(0) = "12". The leading blank entry gives "", which is
         ' rejected below.
-        Dim ss() As String = DD_GW.Value.split(" ")
+        Dim ss() As String = If(DD_GW.Value Is Nothing, "", DD_GW.Value.ToString).Split(" ")
         If ss(0) = "" Then
             ASKText = ""
             PutItemID(ASKText, "T0", "Sie haben kein Gewerk gewählt!")
@@ -124,10 +124,11 @@ Partial Class KABGL113
                             dtKABPOS.Rows(0).Item("GEWERK") = ""
                             Try
                                 daKABPOS.Update(dtKABPOS)
+                                row.Cells("GWNR").Value = ""
+                                pos += 1
                             Catch ex As Exception
+                                Dim FE As New Fehlermeldung(New StackTrace, ex, False)
                             End Try
-                            row.Cells("GWNR").Value = ""
-                            pos += 1
                         End If
                     End If
 
@@ -145,6 +146,7 @@ Partial Class KABGL113
                         cmdCMD.CommandType = CommandType.Text
                         cmdCMD.ExecuteNonQuery()
                     Catch ex As Exception
+                        Dim FE As New Fehlermeldung(New StackTrace, ex, False)
                     Finally
                     End Try
 
@@ -154,6 +156,7 @@ Partial Class KABGL113
                 ' because it exits without reloading the grid.
                 row.Cells("MARK").Value = False
             Next row
+            If cmdCMD IsNot Nothing Then cmdCMD.Dispose()
 
             ASKText = ""
             PutItemID(ASKText, "T0", "Das Gewerk '" & ss(0) & "' wurde bei '" & pos & "' Positionen entfernt!")
@@ -207,6 +210,10 @@ Partial Class KABGL113
                     daKABPOS.Fill(dtKABPOS)
                 Catch ex As Exception
                 End Try
+                If dtKABPOS.Rows.Count = 0 Then
+                    urow.Activated = False
+                    Continue For
+                End If
                 dtKABPOS.Rows(0).Item("GEWERK") = ss(0)
                 Try
                     daKABPOS.Update(dtKABPOS)
@@ -230,7 +237,11 @@ Partial Class KABGL113
                     ' A save that failed with a lock is retried once, only if the user picks the
                     ' second button after closing the other application.
                     If DollarStatus = 2 Then
-                        daKABPOS.Update(dtKABPOS)
+                        Try
+                            daKABPOS.Update(dtKABPOS)
+                        Catch ex2 As Exception
+                            Dim FE As New Fehlermeldung(New StackTrace, ex2, False)
+                        End Try
                     End If
                 End Try
                 Try
