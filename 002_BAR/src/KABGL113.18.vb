@@ -106,14 +106,16 @@ Partial Class KABGL113
                         dtKABPOS = New DataTable
                         daKABPOS.Fill(dtKABPOS)
                     Catch ex As Exception
-
+                        dtKABPOS = New DataTable
                     End Try
 
 
                     ' A nonzero target price wins; zero counts as no target and the calculated
                     ' price is taken. Example: EP_ZIEL 14.00 gives EP_FAK 14.00, while EP_ZIEL 0
                     ' with EP_KAL 12.50 gives EP_FAK 12.50.
-                    If iBSDec(dtKABPOS.Rows(0)("EP_ZIEL")) <> 0 Then
+                    If dtKABPOS.Rows.Count = 0 Then
+
+                    ElseIf iBSDec(dtKABPOS.Rows(0)("EP_ZIEL")) <> 0 Then
                         dtKABPOS.Rows(0)("EP_FAK") = dtKABPOS.Rows(0)("EP_ZIEL")
                     Else
                         dtKABPOS.Rows(0)("EP_FAK") = dtKABPOS.Rows(0)("EP_KAL")
