@@ -223,6 +223,7 @@ Partial Friend Class KABGL113
         ' One TEXT column. Each counted failure of the moves below adds a line, and the rows end
         ' up in the log file.
         dtPROT.Columns.Add("TEXT", GetType(System.String))
+        AnzFeh = 0
 
         'Zuerst die Neunummerierung der Hauptpositionen!
         '------------------------------------------------
@@ -471,10 +472,8 @@ Partial Friend Class KABGL113
             End Try
         End If
 
-        ' From here on AnzFeh counts only failed moves below. The count that led to the deletes
-        ' above no longer decides the final message or whether the log is written, but the log
-        ' still lists every row already in dtPROT.
-        AnzFeh = 0
+        ' AnzFeh keeps the count that led to the deletes above and adds the failed moves below,
+        ' so both decide the final message and whether the log is written.
         '--------------------------------------------------------------------------------------
         Try
             '--------------------------------------------------------------------------------------
@@ -496,9 +495,7 @@ Partial Friend Class KABGL113
                 OdbcKommando_D.Dispose()
             End If
         Catch ex As Exception
-            ' Only the moves of KABPOS, OKABPOS, KABTL, KABEKT, KABMED, KABKTM and KABGOZ add a
-            ' log line and raise AnzFeh when they fail. The catch blocks of the other five add
-            ' nothing.
+            ' Every move adds a log line and raises AnzFeh when it fails.
             drPROT = dtPROT.NewRow
             drPROT("TEXT") = "[KABPOS] Fehler beim Umbenennen auf die Standardfirma [=" & PR_FIRMA & "]."
             dtPROT.Rows.Add(drPROT)
@@ -549,6 +546,10 @@ Partial Friend Class KABGL113
                 OdbcKommando_D.Dispose()
             End If
         Catch ex As Exception
+            drPROT = dtPROT.NewRow
+            drPROT("TEXT") = "[KABPON] Fehler beim Umbenennen auf die Standardfirma [=" & PR_FIRMA & "]."
+            dtPROT.Rows.Add(drPROT)
+            AnzFeh = AnzFeh + 1
         Finally
         End Try
 
@@ -569,6 +570,10 @@ Partial Friend Class KABGL113
                 OdbcKommando_D.Dispose()
             End If
         Catch ex As Exception
+            drPROT = dtPROT.NewRow
+            drPROT("TEXT") = "[KABPOT] Fehler beim Umbenennen auf die Standardfirma [=" & PR_FIRMA & "]."
+            dtPROT.Rows.Add(drPROT)
+            AnzFeh = AnzFeh + 1
         Finally
         End Try
 
@@ -589,6 +594,10 @@ Partial Friend Class KABGL113
                 OdbcKommando_D.Dispose()
             End If
         Catch ex As Exception
+            drPROT = dtPROT.NewRow
+            drPROT("TEXT") = "[KABPOV] Fehler beim Umbenennen auf die Standardfirma [=" & PR_FIRMA & "]."
+            dtPROT.Rows.Add(drPROT)
+            AnzFeh = AnzFeh + 1
         Finally
         End Try
 
@@ -682,6 +691,10 @@ Partial Friend Class KABGL113
                 OdbcKommando_D.Dispose()
             End If
         Catch ex As Exception
+            drPROT = dtPROT.NewRow
+            drPROT("TEXT") = "[KABME4] Fehler beim Umbenennen auf die Standardfirma [=" & PR_FIRMA & "]."
+            dtPROT.Rows.Add(drPROT)
+            AnzFeh = AnzFeh + 1
         Finally
         End Try
 
@@ -750,6 +763,10 @@ Partial Friend Class KABGL113
                 OdbcKommando_D.Dispose()
             End If
         Catch ex As Exception
+            drPROT = dtPROT.NewRow
+            drPROT("TEXT") = "[KABAOP] Fehler beim Umbenennen auf die Standardfirma [=" & PR_FIRMA & "]."
+            dtPROT.Rows.Add(drPROT)
+            AnzFeh = AnzFeh + 1
         Finally
         End Try
 
