@@ -16,8 +16,8 @@ Partial Class KABGL113
         Dim cmdFZuordnungUpdate As New OdbcCommand()
         cmdFZuordnungUpdate.Parameters.Clear()
 
-        ' Exceptions in this block and in every following block except KABPOS are swallowed
-        ' without being counted. The next table is still updated.
+        ' Exceptions in this block and in every following block are counted in AnzFeh.
+        ' The next table is still updated.
         Try
             cmdFZuordnungUpdate.Connection = cnnPGMKAIBS
             ' ODBC binds the ? markers by position, not by parameter name, so the Add order must
@@ -39,6 +39,7 @@ Partial Class KABGL113
             daKABTL.Fill(dtKABTL)
 
         Catch myException As Exception
+            AnzFeh = AnzFeh + 1
             'Fehlerbehandlung
         Finally
             If (cmdFZuordnungUpdate IsNot Nothing) Then
@@ -63,6 +64,7 @@ Partial Class KABGL113
             daKABEKT.Fill(dtKABEKT)
 
         Catch myException As Exception
+            AnzFeh = AnzFeh + 1
             'Fehlerbehandlung
         Finally
             If (cmdFZuordnungUpdate2 IsNot Nothing) Then
@@ -87,8 +89,12 @@ Partial Class KABGL113
             daKABMED.Fill(dtKABMED)
 
         Catch myException As Exception
+            AnzFeh = AnzFeh + 1
             'Fehlerbehandlung
         Finally
+            If (cmdFZuordnungUpdate3 IsNot Nothing) Then
+                cmdFZuordnungUpdate3.Dispose()
+            End If
         End Try
 
         Dim cmdFZuordnungUpdate4 As New OdbcCommand()
@@ -108,8 +114,12 @@ Partial Class KABGL113
             daKABKTM.Fill(dtKABKTM)
 
         Catch myException As Exception
+            AnzFeh = AnzFeh + 1
             'Fehlerbehandlung
         Finally
+            If (cmdFZuordnungUpdate4 IsNot Nothing) Then
+                cmdFZuordnungUpdate4.Dispose()
+            End If
         End Try
 
         Dim cmdFZuordnungDelete As New OdbcCommand()
@@ -129,8 +139,12 @@ Partial Class KABGL113
             daKABAOP.Fill(dtKABAOP)
 
         Catch myException As Exception
+            AnzFeh = AnzFeh + 1
             'Fehlerbehandlung
         Finally
+            If (cmdFZuordnungDelete IsNot Nothing) Then
+                cmdFZuordnungDelete.Dispose()
+            End If
         End Try
 
         Dim cmdFZuordnungDelete2 As New OdbcCommand()
@@ -150,8 +164,12 @@ Partial Class KABGL113
             daKABGOZ.Fill(dtKABGOZ)
 
         Catch myException As Exception
+            AnzFeh = AnzFeh + 1
             'Fehlerbehandlung
         Finally
+            If (cmdFZuordnungDelete2 IsNot Nothing) Then
+                cmdFZuordnungDelete2.Dispose()
+            End If
         End Try
 
         Dim cmdFZuordnungDelete3 As New OdbcCommand()
@@ -171,8 +189,12 @@ Partial Class KABGL113
             daKABPOT.Fill(dtKABPOT)
 
         Catch myException As Exception
+            AnzFeh = AnzFeh + 1
             'Fehlerbehandlung
         Finally
+            If (cmdFZuordnungDelete3 IsNot Nothing) Then
+                cmdFZuordnungDelete3.Dispose()
+            End If
         End Try
 
         Dim cmdFZuordnungDelete4 As New OdbcCommand()
@@ -192,6 +214,7 @@ Partial Class KABGL113
             daKABPON.Fill(dtKABPON)
 
         Catch myException As Exception
+            AnzFeh = AnzFeh + 1
             'Fehlerbehandlung
         Finally
             If (cmdFZuordnungDelete4 IsNot Nothing) Then
@@ -216,8 +239,12 @@ Partial Class KABGL113
             daKABPOV.Fill(dtKABPOV)
 
         Catch myException As Exception
+            AnzFeh = AnzFeh + 1
             'Fehlerbehandlung
         Finally
+            If (cmdFZuordnungDelete5 IsNot Nothing) Then
+                cmdFZuordnungDelete5.Dispose()
+            End If
         End Try
 
         Dim cmdKABME4Update As New OdbcCommand()
@@ -237,8 +264,12 @@ Partial Class KABGL113
             daKABME4.Fill(dtKABME4)
 
         Catch myException As Exception
+            AnzFeh = AnzFeh + 1
             'Fehlerbehandlung
         Finally
+            If (cmdKABME4Update IsNot Nothing) Then
+                cmdKABME4Update.Dispose()
+            End If
         End Try
 
         ' OKABPOS is updated before KABPOS, and both use the same match on FIRMA, PROJEKT and OZ.
@@ -259,6 +290,7 @@ Partial Class KABGL113
             daOKABPOS.Fill(dtOKABPOS)
 
         Catch myException As Exception
+            AnzFeh = AnzFeh + 1
             'Fehlerbehandlung
         Finally
             If (cmdKABPOSUpdate IsNot Nothing) Then
@@ -266,7 +298,7 @@ Partial Class KABGL113
             End If
         End Try
 
-        ' KABPOS is updated last, after all the other tables. Its failure is the only one counted
+        ' KABPOS is updated last, after all the other tables. Its failure is counted
         ' in AnzFeh, and by that point the other tables already carry neue_oz.
         Dim cmdKABPOSUpdate2 As New OdbcCommand()
         cmdKABPOSUpdate2.Parameters.Clear()
@@ -285,7 +317,7 @@ Partial Class KABGL113
             daKABPOS.Fill(dtKABPOS)
 
         Catch myException As Exception
-            ' A single call adds at most 1 here, because only this one block counts its failure.
+            ' A single call adds at most 1 here.
             AnzFeh = AnzFeh + 1
             'Fehlerbehandlung
         Finally
