@@ -794,6 +794,87 @@ Public Class B09Tests
         Assert.Equal(7D, CDec(zeilen.Rows(0)("ERG")))
     End Sub
 
+    ' KABME310's formula list (KABFO310) for line 0003A1 of position 01.0010 on sheet 02, after
+    ' the given formulas (KASFOR NUMMER, BEZ, HFOR, VAR01, VAR02, P01) are stored.
+    Private Shared Function Formelaufruf(ParamArray formeln() As String) As B03Tests.Lauf
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("DELETE FROM KASFOR WHERE NUMMER IN ('77', '78')", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+            For Each formel In formeln
+                cmd.CommandText = "INSERT INTO KASFOR (NUMMER, BEZ, HFOR, VAR01, VAR02, P01) VALUES " & formel
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABME310"), "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(l.Offen("KABME310"), "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value) = Position)
+                   B03Tests.Teil(f, "ADRESSE").Value = "0003A1"
+                   Klick(f, "F4")
+               End Sub)
+        Return l
+    End Function
+
+    Private Shared Sub Verlasse(f As Form, feld As String, wert As String)
+        B03Tests.Teil(f, feld).Value = wert
+        GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(B03Tests.Teil(f, feld), {EventArgs.Empty})
+    End Sub
+
+    ' A text formula (P01 "K") chosen after a formula with variables, which leaves F8 off, still
+    ' hands its text back: KABME310 writes it as a comment line.
+    <Fact>
+    Public Sub Text_formula_chosen_after_a_formula_with_variables_is_written_as_a_comment()
+        Aufmass("NK2_RUND=F")
+        Dim l = Formelaufruf("('77', 'Rechteck B09', 'L*B', 'L', 'B', NULL)", "('78', 'Putz innen', NULL, NULL, NULL, 'K')")
+        l.Dann(Sub()
+                   Verlasse(l.Offen("KABFO310"), "FNR", "77")
+                   Verlasse(l.Offen("KABFO310"), "FNR", "78")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABFO310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeilen As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT KZ, TERM, KOM FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = '0003A1'", "B09T")
+        Assert.Equal(1, zeilen.Rows.Count)
+        Assert.Equal("*", CStr(zeilen.Rows(0)("KZ")))
+        Assert.Contains("Putz innen", zeilen.Rows(0)("TERM").ToString & zeilen.Rows(0)("KOM").ToString)
+    End Sub
+
+    ' With the project's estimates switched on (SCHME), a formula line with the code H keeps the
+    ' position's estimate lines (KZ S): only a firm quantity turns them into comments.
+    <Fact>
+    Public Sub Formula_line_with_code_H_keeps_the_estimate_lines_of_its_position()
+        Aufmass("SCHME=T")
+        Dim l = Formelaufruf("('77', 'Rechteck B09', 'L*B', 'L', 'B', NULL)")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABMED SET KZ = 'S' WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABFO310")
+                   Verlasse(f, "KZ", "H")
+                   Verlasse(f, "FNR", "77")
+                   B03Tests.Teil(f, "E01").Value = "2"
+                   Taste(B03Tests.Teil(f, "E01"), Keys.Return)
+                   B03Tests.Teil(f, "E02").Value = "3"
+                   Taste(B03Tests.Teil(f, "E02"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() l.Offen("KABFO310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeilen As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, KZ FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? ORDER BY ADRESSE", "B09T")
+        Assert.Equal({"0002A1 S", "0003A1 H"}, zeilen.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & " " & CStr(r(1))))
+    End Sub
+
     ' KABME310's F2 (KABEX310), switched to the sheets of the reference project (here the project
     ' itself): the marked sheet is copied under the new sheet number with its lines.
     <Fact>
