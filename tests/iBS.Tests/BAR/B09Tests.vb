@@ -913,6 +913,78 @@ Public Class B09Tests
         Assert.Equal(1, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "02").Rows.Count)
     End Sub
 
+    ' KABEX310's source project (QPNR, Enter): a second project typed after a first is taken as
+    ' the reference project, not refused as missing.
+    <Fact>
+    Public Sub Copy_dialog_takes_a_second_source_project_typed_after_the_first()
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        Dim quelle As String = ""
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "F2"))
+        For Each projekt In {"B0708", "B09T"}
+            l.Dann(Sub()
+                       Dim feld = CType(B03Tests.Teil(l.Offen("KABEX310"), "QPNR"), ToolStripTextBox)
+                       feld.Text = projekt
+                       Taste(feld.TextBox, Keys.Return)
+                       quelle = BAR.BAR_Global.PROJEKT_REF
+                   End Sub)
+        Next
+        l.Dann(Sub() l.Offen("KABEX310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("B09T", quelle)
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("nicht vorhanden"))
+    End Sub
+
+    ' KABEX310's F3 (list view, entry of the clicked position marked): the entry is copied to the
+    ' typed start address when that is free, although the next address (0003B0) is taken.
+    <Fact>
+    Public Sub Copy_dialog_copies_an_entry_to_a_free_address_before_a_taken_one()
+        Aufmass("NK2_RUND=F")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B09T', '0003B0', '   :   :   :   :  1:      10:   ', '02', 91, '1', 1, 3)", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "F2"))
+        l.Dann(Sub() Klick(l.Offen("KABEX310"), "tsm_POLI"))
+        l.Dann(Sub()
+                   Dim view = CType(B03Tests.Teil(l.Offen("KABEX310"), "OZANZ"), UltraGrid).Controls.OfType(Of DataGridView)().Single()
+                   view.CurrentCell = view("DROZ", 0)
+                   GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(view, {New DataGridViewCellEventArgs(view.CurrentCell.ColumnIndex, 0)})
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEX310")
+                   CType(B03Tests.Teil(f, "MEANZ"), UltraGrid).Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("ADR").Value).Trim = "0002A1").Cells("MAR").Value = True
+                   CType(B03Tests.Teil(f, "ADRESSE_NEU"), ToolStripTextBox).Text = "0003A0"
+                   Klick(f, "F3")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEX310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("2*3,5", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT TERM FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0003A0").Rows(0)(0)))
+    End Sub
+
     ' The sheets dialog KABBL310 (F3 of KABME310) lists the positions of a sheet (KABBP310); F12
     ' deletes the lines of the marked position on that sheet (not on other sheets: sheet 05's line
     ' of the same position, typed in KABME310) and closes the list.
