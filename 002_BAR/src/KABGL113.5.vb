@@ -105,6 +105,10 @@ Partial Friend Class KABGL113
                         daKABPOS.Fill(dtKABPOS)
                     Catch ex As Exception
                     End Try
+                    If dtKABPOS.Rows.Count = 0 Then
+                        row.Activated = False
+                        Continue For
+                    End If
 
                     ' Assigning the column marks the row as Modified, which is what the later
                     ' Update picks up.
@@ -134,7 +138,11 @@ Partial Friend Class KABGL113
                         ' on the same table. Any other answer moves on to the next row, and this
                         ' row's change is not written.
                         If DollarStatus = 2 Then
-                            daKABPOS.Update(dtKABPOS)
+                            Try
+                                daKABPOS.Update(dtKABPOS)
+                            Catch ex2 As Exception
+                                Dim FE As New GL.Fehlermeldung(New StackTrace, ex2, False, "")
+                            End Try
                         End If
                     End Try
 
@@ -329,6 +337,10 @@ Partial Friend Class KABGL113
                             daKABPOS.Fill(dtKABPOS)
                         Catch ex As Exception
                         End Try
+                        If dtKABPOS.Rows.Count = 0 Then
+                            row.Activated = False
+                            Continue For
+                        End If
 
                         ' The short code wins over the number when it is present. For example, PNR
                         ' 3 with KUR "" stores 3, while PNR 3 with KUR "X" stores "X".
@@ -362,7 +374,11 @@ Partial Friend Class KABGL113
                             ASK()
 
                             If DollarStatus = 2 Then
-                                daKABPOS.Update(dtKABPOS)
+                                Try
+                                    daKABPOS.Update(dtKABPOS)
+                                Catch ex2 As Exception
+                                    Dim FE As New GL.Fehlermeldung(New StackTrace, ex2, False, "")
+                                End Try
                             End If
                         End Try
 
