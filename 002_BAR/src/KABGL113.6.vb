@@ -119,6 +119,7 @@ NextRow:
 						daKABPOS.Fill(dtKABPOS)
 					Catch ex As Exception
 					End Try
+					If dtKABPOS.Rows.Count = 0 Then GoTo NextItem
 					' For target prices the marker KZ_ZIEL is cleared together with EP_ZIEL;
 					' invoicing prices touch only EP_FAK.
 					If ABGLEICH = "Z" Then
@@ -148,7 +149,11 @@ NextRow:
 						ASK()
 						' Button 2 is "try again"; the position is saved once more.
 						If DollarStatus = 2 Then
-							daKABPOS.Update(dtKABPOS)
+							Try
+								daKABPOS.Update(dtKABPOS)
+							Catch ex2 As Exception
+								Dim FE As New GL.Fehlermeldung(New StackTrace, ex2, False, "")
+							End Try
 						End If
 					End Try
 				Else
