@@ -155,6 +155,10 @@ Partial Friend Class KABGL113
                     daKABPOS.Fill(dtKABPOS)
                 Catch ex As Exception
                 End Try
+                If dtKABPOS.Rows.Count = 0 Then
+                    row_OZANZ.Activated = False
+                    Continue For
+                End If
                 ' EP_Faktura
                 If Aufteilung_Stufe_1_Pos_Nachlass = True Then
                     ' The old price is formatted before the update so the log line reads
@@ -211,7 +215,11 @@ Partial Friend Class KABGL113
                     ' Retries once when the second button was chosen. With OK the position stays
                     ' unsaved and the loop goes on.
                     If DollarStatus = 2 Then
-                        daKABPOS.Update(dtKABPOS)
+                        Try
+                            daKABPOS.Update(dtKABPOS)
+                        Catch ex2 As Exception
+                            Dim Meldung As New GL.Fehlermeldung(New StackTrace, ex2, False, "")
+                        End Try
                     End If
                 End Try
             Else
