@@ -401,7 +401,10 @@ Partial Friend Class KABGL113
                     daKABPOS.Fill(dtKABPOS)
                 Catch ex As Exception
                 End Try
-                ' Rows(0) assumes the select returned the record for strOZ.
+                If dtKABPOS.Rows.Count = 0 Then
+                    row.Activated = False
+                    Continue Do
+                End If
                 dtKABPOS.Rows(0)!NACH_NR = iBSInt(NANR.Value)
                 Try
                     daKABPOS.Update(dtKABPOS)
@@ -424,7 +427,13 @@ Partial Friend Class KABGL113
                     ASK()
                     ' The save is retried only once, and only for the second button. Any other
                     ' answer leaves the row unsaved and moves on.
-                    If DollarStatus = 2 Then daKABPOS.Update(dtKABPOS)
+                    If DollarStatus = 2 Then
+                        Try
+                            daKABPOS.Update(dtKABPOS)
+                        Catch ex2 As Exception
+                            Dim FE As New GL.Fehlermeldung(New StackTrace, ex2, False, "")
+                        End Try
+                    End If
                 End Try
             Else
             End If
