@@ -378,6 +378,21 @@ Public Class B05Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KABGL113's trade button with positions marked (F2) and no trade chosen says so.
+    <Fact>
+    Public Sub Global_change_trade_button_without_a_trade_says_so()
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABGL113")))
+        l.Dann(Sub()
+                   Klick(B03Tests.Teil(l.Offen("KABGL113"), "F2"))
+                   Klick(B03Tests.Teil(l.Offen("KABGL113"), "B_GEWERK"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABGL113").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("kein Gewerk gewählt"))
+    End Sub
+
     ' KABSA113 (Sammeländerung), opened from KABPR111's menu for B0708: choosing "LV Mengen" in
     ' its list of kinds opens the positions on their quantity, and a quantity typed into a
     ' position's cell is written to KABPOS when the cell is left.
