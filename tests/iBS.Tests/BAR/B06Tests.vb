@@ -317,6 +317,39 @@ Public Class B06Tests
         Assert.Equal(91D, CDec(dr("GP_KAL")))
     End Sub
 
+    ' KABEN220 opened from the menu sums the project's hours per position, each rounded to the cent
+    ' in decimals: 1,005 h x 1 is 1,01 h.
+    <Fact>
+    Public Sub Detail_costing_project_hours_round_a_half_cent_up()
+        Dim l = ImProjekt("KABEN220")
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABPOS SET STD_VOR = 1.005, LV_MENGE = 1, GP_KAL = 10 WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = '   :   :   :   :  1:      10:   '")
+        Dim h As String = ""
+        l.Dann(Sub()
+                   h = CStr(B03Tests.Teil(l.Offen("KABEN220"), "GESAMT_H").Value)
+                   l.Offen("KABEN220").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("1,01 h", h)
+    End Sub
+
+    ' KABEN220: on a position without project variables the menu item "Positionsvariable" shows
+    ' the empty variables grid without an error.
+    <Fact>
+    Public Sub Detail_costing_variables_menu_on_a_position_without_variables()
+        Dim l = ImProjekt("KABEN220")
+        Dim fehler As String = ""
+        l.Dann(Sub()
+                   Try
+                       CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_POV"), ToolStripMenuItem).PerformClick()
+                   Catch ex As Exception
+                       fehler = ex.GetType.Name
+                   End Try
+                   l.Offen("KABEN220").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("", fehler)
+    End Sub
+
     ' KABLG215 (Geräteliste) opened from KABTK215's toolbar (tsb_LG) lists the equipment of the
     ' catalogue that the user's catalogue (KASKAT UK_GE) names, number and description per row.
     <Fact>
