@@ -681,6 +681,32 @@ Public Class B06Tests
         Assert.Equal("Pumpe bestellt", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT NOTIZ FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = ?", oz).Rows(0)(0)))
     End Sub
 
+    ' KABEN220 on a project with quantity notes (KABPRZ LVM_NOTIZ): F8 in the note works out its
+    ' "#" lines, stores their sum as the position's quantity and the note with the results, with
+    ' no blank lines added.
+    <Fact>
+    Public Sub Detail_costing_F8_works_out_the_quantity_note()
+        Dim l = ImProjekt("KABEN220")
+        Dim oz As String = "   :   :   :   :  1:      10:   "
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPRZ (FIRMA, PROJEKT, DATEN) VALUES (1, 'B06T', 'LVM_NOTIZ=T' || CHR(27))")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPON (FIRMA, PROJEKT, OZ, NOTIZ) VALUES (1, 'B06T', ?, 'alt')", oz)
+        ZurErstenPosition(l)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABEN220")
+                   Dim notiz As Control = CType(B03Tests.Teil(f, "NOTIZ"), Control)
+                   GetType(Control).GetMethod("OnEnter", Alle).Invoke(notiz, {EventArgs.Empty})
+                   CallByName(notiz, "Value", CallType.Let, "#2*3" & vbCrLf & "#4")
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Starte("KABPR111")
+        Dim dr As DataRow = B03Tests.Abfrage(CnnKAIBS, "SELECT N.NOTIZ, P.LV_MENGE FROM KABPON N, KABPOS P WHERE P.FIRMA = 1 AND P.PROJEKT = 'B06T' AND P.OZ = ? AND N.FIRMA = 1 AND N.PROJEKT = 'B06T' AND N.OZ = P.OZ", oz).Rows(0)
+        Assert.Equal("#2*3=6,000" & vbCrLf & "#4=4,000", CStr(dr("NOTIZ")))
+        Assert.Equal(10D, CDec(dr("LV_MENGE")))
+    End Sub
+
     ' KABAL220 switched to plain text (Optionen > Nur Text anzeigen) shows the long text of the
     ' position KABEN220 stands on, one without an RTF long text too.
     <Fact>
