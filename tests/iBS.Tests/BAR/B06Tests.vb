@@ -510,6 +510,21 @@ Public Class B06Tests
         Assert.Equal(122.75D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT EP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = '   :   :   :   :  1:      10:   '").Rows(0)(0)))
     End Sub
 
+    ' KABEN220's Sammeländerung EKT (menu) lists the position's cost elements, and F8 writes them
+    ' back: the stored factor 2 and output 4 of a cost element stay 2 and 4.
+    <Fact>
+    Public Sub Cost_element_batch_change_F8_keeps_the_stored_factor_and_output()
+        Dim l = MitKostenarten()
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, ME, KOS, STD, KOF, FAK, LEI) VALUES (1, 'B06T', '   :   :   :   :  1:      10:   ', 1, 1, '200', 'Beton', 'm3', 70, 0, 1, 2, 4)")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "tsm_EKSAM")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "F8")))
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Dim r As DataRow = B03Tests.Abfrage(CnnKAIBS, "SELECT FAK, LEI FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T'").Rows(0)
+        Assert.Equal("2/4", CDec(r(0)).ToString("0.##") & "/" & CDec(r(1)).ToString("0.##"))
+    End Sub
+
     ' KABEN220 on a project made new in KABPR111 from template '0', which takes over the company's
     ' cost types (KASKOA), with its OZ mask typed in KABOZ111 and a position in KABPO113: the wage 1
     ' is taken in hours (0,8 h; no mean wage, so 0,00), material 2 and equipment 3 in amounts
