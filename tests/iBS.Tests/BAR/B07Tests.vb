@@ -972,6 +972,93 @@ Public Class B07Tests
         Assert.Equal({"   :   :   :   :  1:      10:   |1|Schalung reinigen|5.00"}, ekt)
     End Sub
 
+    ' KABEX215 opened with KABEN220's F2 on B07V's position 10, B07W being B07V's reference
+    ' project with the sub-items 1 and 2 at its position 20 (and what zeilen inserts); schritt
+    ' runs on it.
+    Private Shared Function Uebernahme(ByVal schritt As Action(Of Form), ParamArray zeilen() As String) As B03Tests.Lauf
+        Projekt("B07V")
+        Projekt("B07W")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABTL", "KABEKT", "KABKOA", "KABPOV"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT IN ('B07V', 'B07W')")
+            Next
+            Sql(cmd, "UPDATE KABPRO SET REFERENZ = 'B07W' WHERE FIRMA = 1 AND NUMMER = 'B07V'")
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT IN ('B07V', 'B07W')")
+            For Each p As String In {"B07V", "B07W"}
+                Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, ML, KFAK, ZFAK, BFAK) VALUES (1, ?, 'A', '1', 'Lohn', 'Lohn', 'L', 'S', 'F', 45, 1, 1, 1)", p)
+            Next
+            For Each z As Object() In {New Object() {1, "Schalung stellen"}, New Object() {2, "Schalung reinigen"}}
+                Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, RAF, FAK, LEI) VALUES (1, 'B07W', '   :   :   :   :  1:      20:   ', ?, ?, 'm2', '1', 1, 1)", z)
+            Next
+            For Each z As String In zeilen
+                Sql(cmd, z)
+            Next
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07V")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABEN220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim en As Form = l.Offen("KABEN220")
+                   Dim grid = CType(B03Tests.Teil(en, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   grid.ActiveRow = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).EndsWith("10:   "))
+                   B03Tests.Teil(en, "F2").PerformClick()
+               End Sub)
+        l.Dann(Sub() schritt(l.Offen("KABEX215")))
+        For Each n In {"KABEX215", "KABEN220"}
+            Dim maske As String = n
+            l.Dann(Sub()
+                       If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                   End Sub)
+        Next
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Glob("PROJEKT_REF") = ""
+        End Try
+        Return l
+    End Function
+
+    ' The grid TLEKT of KABEX215 f, showing the sub-items of B07W's position 20 once it is
+    ' activated in ROANZ.
+    Private Shared Function Position20(ByVal f As Form) As Infragistics.Win.UltraWinGrid.UltraGrid
+        Dim ro = CType(B03Tests.Teil(f, "ROANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+        ro.ActiveRow = ro.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).EndsWith("20:   "))
+        Return CType(B03Tests.Teil(f, "TLEKT"), Infragistics.Win.UltraWinGrid.UltraGrid)
+    End Function
+
+    ' KABEX215's F3 copies with each marked sub-item the variables of the source position
+    ' (KABPOV): one that the target position already holds is skipped, the others are copied,
+    ' also with the second marked sub-item, and no error comes.
+    <Fact>
+    Public Sub Takeover_copies_the_variables_that_the_target_position_lacks()
+        Dim l = Uebernahme(Sub(f)
+                               For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In Position20(f).Rows
+                                   r.Cells("MAR").Value = True
+                               Next
+                               B03Tests.Teil(f, "F3").PerformClick()
+                           End Sub, "INSERT INTO KABPOV (FIRMA, PROJEKT, OZ, NUMMER, WERT) VALUES (1, 'B07W', '   :   :   :   :  1:      20:   ', 'A', 1.5), (1, 'B07W', '   :   :   :   :  1:      20:   ', 'B', 2.5), (1, 'B07V', '   :   :   :   :  1:      10:   ', 'A', 9)")
+        Dim pov = B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER, WERT FROM KABPOV WHERE FIRMA = 1 AND PROJEKT = 'B07V' ORDER BY NUMMER").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.0", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal(2, B03Tests.Abfrage(CnnKAIBS, "SELECT NR FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B07V'").Rows.Count)
+        Assert.Equal({"A=9.0", "B=2.5"}, pov)
+    End Sub
+
+    ' With the option tsm_VERDI KABEX215 shows a sub-item's cost elements as one total row per
+    ' catalog (SNR), with the hours STD and the price EP_ of the elements of that catalog.
+    <Fact>
+    Public Sub Takeover_grouped_by_catalog_shows_a_total_row_per_catalog()
+        Dim zeilen As New List(Of String)
+        Uebernahme(Sub(f)
+                       CType(B03Tests.Teil(f, "tsm_VERDI"), ToolStripMenuItem).PerformClick()
+                       For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In Position20(f).Rows(0).ChildBands(0).Rows
+                           zeilen.Add((CStr(r.Cells("SNR").Value) & "|" & CStr(r.Cells("STD").Value) & "|" & CStr(r.Cells("EP_").Value)).Replace(",", "."))
+                       Next
+                   End Sub, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, KATALOG, STD, FAK, LEI, KOF) VALUES (1, 'B07W', '   :   :   :   :  1:      20:   ', 1, 1, '1', 'Schalen', 'K1', 2, 1, 1, 1), (1, 'B07W', '   :   :   :   :  1:      20:   ', 1, 2, '1', 'Reinigen', 'K2', 3, 1, 1, 1)")
+        Assert.Equal({"K1|2.0000|90.00", "K2|3.0000|135.00"}, zeilen.ToArray)
+    End Sub
+
     ' KABNO220 (new BGK factors), opened from KABKK213's menu, lists the project's cost types
     ' with their BGK factor; a new factor typed into BGN is stored with F8 ("OK") as BGK and as
     ' the cost type's total factor BFAK, and the cost of each of its cost elements is scaled
