@@ -86,12 +86,18 @@ Partial Friend Class KABEU111
                     dtKABPOS = New DataTable
                     daKABPOS.Fill(dtKABPOS)
                 Catch ex As Exception
+                    Dim stObj As New StackTrace()
+                    Dim oFehler As New GL.Fehlermeldung(stObj, ex, False, "")
+                    Exit Sub
                 Finally
                 End Try
 
             End With
 
         Catch ex As Exception
+            Dim stObj As New StackTrace()
+            Dim oFehler As New GL.Fehlermeldung(stObj, ex, False, "")
+            Exit Sub
         Finally
             If Not sqlCom Is Nothing Then sqlCom.Dispose()
         End Try
@@ -104,8 +110,8 @@ Partial Friend Class KABEU111
         dtKABPOS.Rows(0)("LV_MENGE") = "0"
         dtKABPOS.Rows(0)("EP_ZIEL") = "0"
 
-        ' Only this last update reports an error. Failures in the delete, insert and reload above
-        ' stay silent.
+        ' Failures in the insert and reload above are reported and end the sub. A failure in the
+        ' delete above stays silent.
         Try
             daKABPOS.Update(dtKABPOS)
 
