@@ -513,7 +513,8 @@ Partial Friend Class KABEU111
             ' Must come before Dispose and before the connections close, because it reads the
             ' controls and uses cnnPGMKAIBS.
             L_SETZE_VG()
-            Me.Dispose()
+            ' Shown as a dialog, the caller disposes the form after ShowDialog returns.
+            If Not Me.Modal Then Me.Dispose()
             cnnPGMDBIBS.Close()
             cnnPGMKAIBS.Close()
         End If

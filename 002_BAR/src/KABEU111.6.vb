@@ -118,9 +118,10 @@ Partial Friend Class KABEU111
             cnnPGMKAIBS.ConnectionString = AppVar.cnnStrgKAIBS
             cnnPGMKAIBS.Open()
         Catch ex As Exception
-            ' A failed connection only sets the status. The remaining setup still runs against the
-            ' closed connections.
+            ' A failed connection sets the status, is reported, and ends the setup.
             DollarStatus = -999
+            Dim FM As New Fehlermeldung(New StackTrace, ex, False)
+            Exit Sub
         End Try
         ' The grid stays hidden until EXANZ.Show at the end, so every early Exit Sub below leaves
         ' it hidden.
@@ -155,7 +156,9 @@ Partial Friend Class KABEU111
             daKABPRO.SelectCommand = KABPROCommand
             dtKABPRO = New DataTable
             daKABPRO.Fill(dtKABPRO)
+            If dtKABPRO.Rows.Count = 0 Then Throw New InvalidOperationException(PROJEKT_AKT)
         Catch ex As Exception
+            ' A project that is missing or cannot be read is reported, and the window closes.
             ASKText = ""
             PutItemID(ASKText, "T0", "Projekt '" & PROJEKT_AKT & "' nicht gefunden!")
             PutItemID(ASKText, "T1", "")
@@ -172,6 +175,8 @@ Partial Friend Class KABEU111
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            Me.Close()
+            Exit Sub
         Finally
         End Try
         Try
@@ -185,8 +190,7 @@ Partial Friend Class KABEU111
             Exit Sub
         Finally
         End Try
-        ' These reads need the project row. They run even after the not-found message above, when
-        ' dtKABPRO holds no rows.
+        ' These reads need the project row, which the check above makes sure of.
         G_OZST5 = iBSInt(dtKABPRO.Rows(0)("OZ_S5_STELLEN"))
         G_OZST4 = iBSInt(dtKABPRO.Rows(0)("OZ_S4_STELLEN"))
         G_OZST3 = iBSInt(dtKABPRO.Rows(0)("OZ_S3_STELLEN"))
