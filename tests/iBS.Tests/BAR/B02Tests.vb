@@ -986,6 +986,31 @@ Public Class B02Tests
         Assert.Equal({12.5D, 40D}, pos.Rows.Cast(Of DataRow).Select(Function(r) CDec(r("LV_MENGE"))).ToArray)
     End Sub
 
+    ' KABEU111 with "EP" ticked in the direct import reads unit prices by OZ into the project's
+    ' positions: a sheet row whose OZ has no position is skipped, and the rows after it are
+    ' still written and counted.
+    <Fact>
+    Public Sub KABEU111_EpImport_UeberspringtUnbekannteOZ()
+        Projekt()
+        Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, TEXT) VALUES (1, 'B02T', '   :   :   :   :  1:      10:   ', 'Beton')")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_ep.xlsx")
+        Mappe(datei, {New String() {"01.0099", "5,00"}, New String() {"01.0010", "12,50"}})
+        Dim s As New Sitzung(Function(t) "F1")
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "NEU_DIREKT")))
+        s.Dann(Sub(f)
+                   B03Tests.Teil(f, "NEU_EIN").Value = datei
+                   B03Tests.Teil(f, "NEU_ZVON").Value = "1"
+                   B03Tests.Teil(f, "NEU_ZBIS").Value = "2"
+                   B03Tests.Teil(f, "NEU_SP1_0").Value = "A"
+                   B03Tests.Teil(f, "NEU_SP6").Value = "B"
+                   B03Tests.Teil(f, "CB_EP").Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABEU111")
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '1' EP's eingelesen."))
+        Assert.Equal(12.5D, CDec(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT EP_ZIEL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B02T'").Rows(0)(0)))
+    End Sub
+
     ' KAL600 to KAL604 (600-604, the DB forms of the Daten menu) check at start whether the company
     ' signed on is entitled to them (the code's licence check by company name). Signed on as a
     ' company that is not, each screen opened from its menu entry says so and closes itself, and
