@@ -73,8 +73,6 @@ Partial Friend Class KABGL113
                 ' and the remaining rows are still processed.
                 For zl = 0 To dtKABPOS.Rows.Count - 1
 
-                    lRecordcount = lRecordcount + dtKABPOS.Rows.Count
-
                     Dim cmdKABPOS As New Odbc.OdbcCommand()
 
                     cmdKABPOS.Parameters.Clear()
@@ -103,6 +101,7 @@ Partial Friend Class KABGL113
 
                         'SQL-Command ausführen
                         cmdKABPOS.ExecuteNonQuery()
+                        lRecordcount = lRecordcount + 1
 
                     Catch ex As Exception
 
@@ -169,8 +168,6 @@ Partial Friend Class KABGL113
 
                 For zl = 0 To dtOKABPOS.Rows.Count - 1
 
-                    lRecordcount = lRecordcount + dtOKABPOS.Rows.Count
-
                     Dim cmdOKABPOS As New Odbc.OdbcCommand()
 
                     cmdOKABPOS.Parameters.Clear()
@@ -191,6 +188,7 @@ Partial Friend Class KABGL113
 
                         'SQL-Command ausführen
                         cmdOKABPOS.ExecuteNonQuery()
+                        lRecordcount = lRecordcount + 1
 
                     Catch ex As Exception
 
@@ -239,8 +237,6 @@ Partial Friend Class KABGL113
 
                 For zl = 0 To dtKABTL.Rows.Count - 1
 
-                    lRecordcount = lRecordcount + dtKABTL.Rows.Count
-
                     Dim cmdKABTL As New Odbc.OdbcCommand()
 
                     cmdKABTL.Parameters.Clear()
@@ -268,6 +264,7 @@ Partial Friend Class KABGL113
 
                         'SQL-Command ausführen
                         cmdKABTL.ExecuteNonQuery()
+                        lRecordcount = lRecordcount + 1
 
                     Catch ex As Exception
 
@@ -316,8 +313,6 @@ Partial Friend Class KABGL113
 
                 For zl = 0 To dtKABEKT.Rows.Count - 1
 
-                    lRecordcount = lRecordcount + dtKABEKT.Rows.Count
-
                     Dim cmdKABEKT As New Odbc.OdbcCommand()
 
                     cmdKABEKT.Parameters.Clear()
@@ -347,6 +342,7 @@ Partial Friend Class KABGL113
 
                         'SQL-Command ausführen
                         cmdKABEKT.ExecuteNonQuery()
+                        lRecordcount = lRecordcount + 1
 
                     Catch ex As Exception
 
@@ -395,8 +391,6 @@ Partial Friend Class KABGL113
 
                 For zl = 0 To dtKABPON.Rows.Count - 1
 
-                    lRecordcount = lRecordcount + dtKABPON.Rows.Count
-
                     Dim cmdKABPON As New Odbc.OdbcCommand()
 
                     cmdKABPON.Parameters.Clear()
@@ -417,6 +411,7 @@ Partial Friend Class KABGL113
 
                         'SQL-Command ausführen
                         cmdKABPON.ExecuteNonQuery()
+                        lRecordcount = lRecordcount + 1
 
                     Catch ex As Exception
 
@@ -465,8 +460,6 @@ Partial Friend Class KABGL113
 
                 For zl = 0 To dtKABMED.Rows.Count - 1
 
-                    lRecordcount = lRecordcount + dtKABMED.Rows.Count
-
                     Dim cmdKABMED As New Odbc.OdbcCommand()
 
                     cmdKABMED.Parameters.Clear()
@@ -488,6 +481,7 @@ Partial Friend Class KABGL113
 
                         'SQL-Command ausführen
                         cmdKABMED.ExecuteNonQuery()
+                        lRecordcount = lRecordcount + 1
 
                     Catch ex As Exception
 
@@ -532,8 +526,6 @@ Partial Friend Class KABGL113
                 ' No log line is written for KABME4. Like KABMED, its rows are matched by ADRESSE.
                 For zl = 0 To dtKABME4.Rows.Count - 1
 
-                    lRecordcount = lRecordcount + dtKABME4.Rows.Count
-
                     Dim cmdKABME4 As New Odbc.OdbcCommand()
 
                     cmdKABME4.Parameters.Clear()
@@ -554,6 +546,7 @@ Partial Friend Class KABGL113
 
                         'SQL-Command ausführen
                         cmdKABME4.ExecuteNonQuery()
+                        lRecordcount = lRecordcount + 1
 
                     Catch ex As Exception
 
@@ -597,8 +590,6 @@ Partial Friend Class KABGL113
 
                 For zl = 0 To dtKABKTM.Rows.Count - 1
 
-                    lRecordcount = lRecordcount + dtKABKTM.Rows.Count
-
                     Dim cmdKABKTM As New Odbc.OdbcCommand()
 
                     cmdKABKTM.Parameters.Clear()
@@ -623,6 +614,7 @@ Partial Friend Class KABGL113
 
                         'SQL-Command ausführen
                         cmdKABKTM.ExecuteNonQuery()
+                        lRecordcount = lRecordcount + 1
 
                     Catch ex As Exception
 
@@ -666,8 +658,6 @@ Partial Friend Class KABGL113
 
                 For zl = 0 To dtKABAOP.Rows.Count - 1
 
-                    lRecordcount = lRecordcount + dtKABAOP.Rows.Count
-
                     Dim cmdKABAOP As New Odbc.OdbcCommand()
 
                     cmdKABAOP.Parameters.Clear()
@@ -688,6 +678,7 @@ Partial Friend Class KABGL113
 
                         'SQL-Command ausführen
                         cmdKABAOP.ExecuteNonQuery()
+                        lRecordcount = lRecordcount + 1
 
                     Catch ex As Exception
 
@@ -736,8 +727,6 @@ Partial Friend Class KABGL113
 
                 For zl = 0 To dtKABGOZ.Rows.Count - 1
 
-                    lRecordcount = lRecordcount + dtKABGOZ.Rows.Count
-
                     Dim cmdKABGOZ As New Odbc.OdbcCommand()
 
                     cmdKABGOZ.Parameters.Clear()
@@ -762,6 +751,7 @@ Partial Friend Class KABGL113
 
                         'SQL-Command ausführen
                         cmdKABGOZ.ExecuteNonQuery()
+                        lRecordcount = lRecordcount + 1
 
                     Catch ex As Exception
 
@@ -803,11 +793,7 @@ Partial Friend Class KABGL113
 
             If dtKABPOT.Rows.Count > 0 Then
 
-                lRecordcount = lRecordcount + dtKABPOT.Rows.Count
-
                 For zl = 0 To dtKABPOT.Rows.Count - 1
-
-                    lRecordcount = lRecordcount + dtKABPOT.Rows.Count
 
                     Dim cmdKABPOT As New Odbc.OdbcCommand()
 
@@ -832,6 +818,7 @@ Partial Friend Class KABGL113
 
                         'SQL-Command ausführen
                         cmdKABPOT.ExecuteNonQuery()
+                        lRecordcount = lRecordcount + 1
 
                     Catch ex As Exception
 
@@ -873,11 +860,7 @@ Partial Friend Class KABGL113
 
             If dtKABPOV.Rows.Count > 0 Then
 
-                lRecordcount = lRecordcount + dtKABPOV.Rows.Count
-
                 For zl = 0 To dtKABPOV.Rows.Count - 1
-
-                    lRecordcount = lRecordcount + dtKABPOV.Rows.Count
 
                     Dim cmdKABPOV As New Odbc.OdbcCommand()
 
@@ -902,6 +885,7 @@ Partial Friend Class KABGL113
 
                         'SQL-Command ausführen
                         cmdKABPOV.ExecuteNonQuery()
+                        lRecordcount = lRecordcount + 1
 
                     Catch ex As Exception
 
