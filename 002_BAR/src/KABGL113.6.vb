@@ -118,6 +118,7 @@ NextRow:
 						dtKABPOS = New DataTable
 						daKABPOS.Fill(dtKABPOS)
 					Catch ex As Exception
+						Dim FE As New GL.Fehlermeldung(New StackTrace, ex, False, "")
 					End Try
 					If dtKABPOS.Rows.Count = 0 Then GoTo NextItem
 					' For target prices the marker KZ_ZIEL is cleared together with EP_ZIEL;
