@@ -154,6 +154,8 @@ Partial Friend Class KABGL113
                     dtKABPOS = New DataTable
                     daKABPOS.Fill(dtKABPOS)
                 Catch ex As Exception
+                    Dim Meldung As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+                    dtKABPOS = New DataTable
                 End Try
                 If dtKABPOS.Rows.Count = 0 Then
                     row_OZANZ.Activated = False
@@ -347,7 +349,7 @@ Partial Friend Class KABGL113
         cmdKABPOS.Parameters.Clear()
         Try
             cmdKABPOS.Connection = cnnPGMKAIBS
-            cmdKABPOS.CommandText = "SELECT * FROM KABPOS WHERE FIRMA = ? AND PROJEKT = ? AND OZ > ? AND OZ <= ? ORDER BY OZ"
+            cmdKABPOS.CommandText = "SELECT * FROM KABPOS WHERE FIRMA = ? AND PROJEKT = ? AND OZ > ? AND OZ <= ? AND KZ_STUFE = ? ORDER BY OZ"
             cmdKABPOS.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
             cmdKABPOS.Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
             cmdKABPOS.Parameters.Add("OZ", OdbcType.Char).Value = strOZ_VON
