@@ -143,6 +143,7 @@ Partial Friend Class KABGL113
                 OZANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.NextCell, False, False)
                 e.Handled = True
             Case System.Windows.Forms.Keys.Space
+                If OZANZ.ActiveRow Is Nothing Then Exit Select
 
                 ' Space toggles the active row's mark and then moves on, so holding or repeating
                 ' Space marks row after row. Setting e.Handled keeps the grid from also processing
@@ -180,7 +181,7 @@ Partial Friend Class KABGL113
         Try
 
 
-            iBS_SetStatusText(iBSStr(OZANZ.ActiveRow.Cells("TEXT").Value).Trim)
+            iBS_SetStatusText(iBSStr(OZANZ.ActiveRow.Cells("KURZ").Value).Trim)
 
         Catch ex As Exception
 
