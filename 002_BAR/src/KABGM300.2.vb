@@ -119,6 +119,7 @@ Partial Public Class KABGM300
                 daKABPOS1.SelectCommand = dbCommandKABPOS1
                 dtKABPOS1 = New DataTable
                 daKABPOS1.Fill(dtKABPOS1)
+                If dtKABPOS1.Rows.Count = 0 Then Throw New InvalidOperationException()
 
             Catch ex As Exception
                 ASKText = ""
@@ -137,6 +138,7 @@ Partial Public Class KABGM300
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 ASK()
+                Return
             End Try
         End With
         dtKABPOS1.Rows(0)("TEXT") = KURZ.Value
