@@ -409,6 +409,7 @@ Partial Public Class KABGM300
             lv_LV_MENGE = GL.iBSDec(dtKABPOS1.Rows(0).Item("SF_MENGE"))
             ' An unchanged quantity writes nothing and leaves sum_lv and GPFN as they are.
             If sf_menge = lv_LV_MENGE Then
+                cmdKABPOS.Dispose()
                 Exit Sub
             End If
             If sf_menge = 0 Then
@@ -419,6 +420,7 @@ Partial Public Class KABGM300
         Catch ex As Exception
             Dim o_ST As New StackTrace()
             Dim GL_Error As New GL.Fehlermeldung(o_ST, ex, False, "")
+            cmdKABPOS.Dispose()
             Exit Sub
         End Try
 
@@ -434,11 +436,11 @@ Partial Public Class KABGM300
         ' the other positions do not have to be summed again. For example, with EP_FAK 12.50, a
         ' stored quantity of 4 and a new entry of 6, the old total is 50.00, the new one is 75.00,
         ' and sum_lv rises by 25.00.
-        sum_lv = Math.Round(sum_lv + lv_GP_FAK - lv_VGP_FAK, 2, MidpointRounding.AwayFromZero)
-        Me.OZANZ.ActiveRow.Cells("GPFN").Value = lv_GP_FAK
-
         Try
             daKABPOS1.Update(dtKABPOS1)
+            sum_lv = Math.Round(sum_lv + lv_GP_FAK - lv_VGP_FAK, 2, MidpointRounding.AwayFromZero)
+            Me.OZANZ.ActiveRow.Cells("GPFN").Value = lv_GP_FAK
+            Me.OZANZ.ActiveRow.Cells("SFMN").Value = sf_menge
         Catch ex As Exception
             Dim o_ST As New StackTrace()
             Dim GL_Error As New GL.Fehlermeldung(o_ST, ex, False, "")
@@ -467,7 +469,7 @@ Partial Public Class KABGM300
             Case Keys.Enter
                 ' On the last row, BelowRow alone would not leave the row. Moving up and then down
                 ' ends the edit and returns to the same row.
-                If Me.OZANZ.ActiveRow.Index = Me.OZANZ.Rows.Count - 1 Then
+                If Me.OZANZ.ActiveRow IsNot Nothing AndAlso Me.OZANZ.ActiveRow.Index = Me.OZANZ.Rows.Count - 1 Then
                     Me.OZANZ.PerformAction(UltraGridAction.AboveRow, True, True)
                     Me.OZANZ.PerformAction(UltraGridAction.BelowRow, True, True)
                     e.Handled = True
@@ -487,6 +489,7 @@ Partial Public Class KABGM300
         Dim lc_lv_row As Infragistics.Win.UltraWinGrid.UltraGridRow
 
         lc_lv_row = Me.OZANZ.ActiveRow
+        If lc_lv_row Is Nothing Then Exit Sub
 
         Me.OZANZ.ActiveCell = lc_lv_row.Cells("SFME")
         Me.OZANZ.PerformAction(UltraGridAction.EnterEditMode, False, False)
@@ -510,10 +513,17 @@ Partial Public Class KABGM300
                 ' column.
                 Dim i As Integer = 0
                 Dim lv_sort_text As String = ""
-                ' LVME and EPFA are sorted by their decimal companion columns, LVMN and EPFN, so
-                ' the order is numeric rather than by text.
+                ' LVME, SFME and EPFA are sorted by their decimal companion columns, LVMN, SFMN
+                ' and EPFN, so the order is numeric rather than by text.
                 If e.SortedColumns.Item(i).Key.ToUpper = "LVME" Then
                     lv_sort_text = lv_sort_text & "LVMN"
+                    If e.SortedColumns.Item(i).SortIndicator = Infragistics.Win.UltraWinGrid.SortIndicator.Descending Then
+                        lv_sort_text = lv_sort_text & " desc"
+                    Else
+                        lv_sort_text = lv_sort_text & " asc"
+                    End If
+                ElseIf e.SortedColumns.Item(i).Key.ToUpper = "SFME" Then
+                    lv_sort_text = lv_sort_text & "SFMN"
                     If e.SortedColumns.Item(i).SortIndicator = Infragistics.Win.UltraWinGrid.SortIndicator.Descending Then
                         lv_sort_text = lv_sort_text & " desc"
                     Else
