@@ -118,8 +118,8 @@ Partial Public Class KABGM300
         With dbCommand
             .Parameters.Clear()
 
-            ' An exception anywhere in this block, for example an out-of-range SplitterDistance,
-            ' ends L_HOLE_VG before the project is loaded.
+            ' An exception anywhere else in this block ends L_HOLE_VG before the project is
+            ' loaded. An out-of-range SplitterDistance is skipped.
             Try
                 .Connection = cnnPGMKAIBS
                 .CommandText = "SELECT * FROM KAVOR WHERE PROGRAMM = ? and BENUTZER = ?"
@@ -232,25 +232,19 @@ Partial Public Class KABGM300
                 'schauen, ob die Form auch im sichbaren bereich liegt:
                 Dim screens() As Screen = Screen.AllScreens()
 
-                Dim Ycool As Boolean = True
+                Dim Ycool As Boolean = False
                 Dim Ypos As Integer = 0
                 Dim Xpos As Integer = 0
                 Dim teststring As String = ""
-                ' The saved position is compared against each screen's width and height, not its
-                ' origin. One screen smaller than the position is enough to stop the loop.
-                ' Example: X_POS 2000 with a 1920 pixel wide screen gives Ycool = False.
+                ' The saved position is checked against each screen's right and bottom edges. One
+                ' screen that it does not lie past is enough to stop the loop.
                 For Each Screen As Screen In screens
                     teststring = teststring & Screen.DeviceName
                     Xpos = Screen.Bounds.Width
                     Ypos = Screen.Bounds.Height
 
-                    If x_pos > Xpos Then
-                        Ycool = False
-                        Exit For
-                    End If
-
-                    If y_pos > Ypos Then
-                        Ycool = False
+                    If x_pos <= Screen.Bounds.Right AndAlso y_pos <= Screen.Bounds.Bottom Then
+                        Ycool = True
                         Exit For
                     End If
 
@@ -382,7 +376,10 @@ Partial Public Class KABGM300
                     spv = 1150
                 End Try
 
-                SPLITTER_VER.SplitterDistance = spv
+                Try
+                    SPLITTER_VER.SplitterDistance = spv
+                Catch ex As Exception
+                End Try
 
 
                 Dim sph As Integer = 0
@@ -398,7 +395,10 @@ Partial Public Class KABGM300
                     sph = 150
                 End Try
 
-                SPLITTER_HOR.SplitterDistance = sph
+                Try
+                    SPLITTER_HOR.SplitterDistance = sph
+                Catch ex As Exception
+                End Try
 
 
                 ' The form is shown before the project query so the status text is visible during
