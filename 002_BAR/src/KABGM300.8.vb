@@ -100,31 +100,8 @@ Partial Public Class KABGM300
             nichts_machen = False
         End If
 
-        'Pdf eingestellt?
-        '----------------
-        If tsm_EXART_PDF.Checked = True Then
-            ' These edits change the grid rows themselves, not a copy. CR/LF becomes a space, LTEX
-            ' is emptied and KURZ is cut to 40 characters so each row fits one PDF line.
-            nichts_machen = True
-
-            'Vorher noch die Langtexte rausschmeissen...
-            For Each einRow As UltraGridRow In OZANZ.Rows
-                einRow.Cells("KURZ").Value = einRow.Cells("KURZ").Value.replace(Chr(13) & Chr(10), " ")
-                einRow.Cells("LTEX").Value = ""
-                Try
-                    ' Value is late-bound, so a cell whose value has no Length throws here. The
-                    ' empty Catch keeps that row's text uncut and moves on.
-                    If einRow.Cells("KURZ").Value.Length() > 40 Then einRow.Cells("KURZ").Value = einRow.Cells("KURZ").Value.Substring(0, 40)
-                Catch ex As Exception
-
-                End Try
-            Next
-
-            nichts_machen = False
-        End If
-
         ' If neither format is checked, Excel becomes the default, so every call exports
-        ' something. This runs after the PDF preparation above.
+        ' something.
         If tsm_EXART_EXCEL.Checked = False And tsm_EXART_PDF.Checked = False Then
             tsm_EXART_EXCEL.Checked = True
         End If
@@ -186,6 +163,25 @@ Partial Public Class KABGM300
         '-----------------
         If tsm_EXART_PDF.Checked = True Then
             DATEI_PDF = DATEI & ".pdf"
+
+            ' These edits change the grid rows themselves, not a copy. CR/LF becomes a space, LTEX
+            ' is emptied and KURZ is cut to 40 characters so each row fits one PDF line.
+            nichts_machen = True
+
+            'Vorher noch die Langtexte rausschmeissen...
+            For Each einRow As UltraGridRow In OZANZ.Rows
+                einRow.Cells("KURZ").Value = einRow.Cells("KURZ").Value.replace(Chr(13) & Chr(10), " ")
+                einRow.Cells("LTEX").Value = ""
+                Try
+                    ' Value is late-bound, so a cell whose value has no Length throws here. The
+                    ' empty Catch keeps that row's text uncut and moves on.
+                    If einRow.Cells("KURZ").Value.Length() > 40 Then einRow.Cells("KURZ").Value = einRow.Cells("KURZ").Value.Substring(0, 40)
+                Catch ex As Exception
+
+                End Try
+            Next
+
+            nichts_machen = False
 
             Try
                 If System.IO.File.Exists(DATEI_PDF) Then System.IO.File.Delete(DATEI_PDF)
@@ -320,15 +316,13 @@ Partial Public Class KABGM300
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    ' This returns before the list reload at the end of the method.
-                    Exit Sub
                 End Try
             End Try
         End If
 
 
-        ' The list is reloaded only when the colours were overwritten above.
-        If tsm_SW.Checked Then
+        ' The list is reloaded only when the colours or the PDF texts were overwritten above.
+        If tsm_SW.Checked Or tsm_EXART_PDF.Checked Then
             L_OZ_LIST()
         End If
     End Sub
@@ -379,12 +373,13 @@ Partial Public Class KABGM300
                 PROGRAMM_INFO = iBSStr(GetItemID(DRVOR, "INFO")).Trim & "\300 Schnellfaktura"
             End If
         Catch ex As Exception
+            Dim FEHLER As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If cmdDRVOR IsNot Nothing Then cmdDRVOR.Dispose()
         End Try
 
-        ' Errors from the query are swallowed above, so the info form still opens, using whatever
-        ' PROGRAMM_INFO already held.
+        ' Errors from the query are reported above and the info form is not opened.
         Dim MyForm As ANZINFO = New ANZINFO()
         Me.AddOwnedForm(MyForm)
         MyForm.ShowInTaskbar = True
