@@ -45,7 +45,9 @@ Partial Public Class KABGM300
     Private Sub F7_MouseLeave(sender As System.Object, e As System.EventArgs) Handles F7.MouseLeave
         F7.ForeColor = BAR_Global.FTAbi
         ' Replaces the bold 8-point font built on mouse-over with the shared FTAf0.
+        Dim hoverFont As System.Drawing.Font = F7.Font
         F7.Font = BAR_Global.FTAf0
+        If hoverFont IsNot BAR_Global.FTAf0 Then hoverFont.Dispose()
     End Sub
     Private Sub ToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem1.Click
         Me.Close()
