@@ -169,7 +169,7 @@ Partial Public Class KABGO115
                 daKABGOZ.Update(dtKABGOZ)
 
             Catch ex As Exception
-
+                dtKABGOZ.RejectChanges()
             Finally
 
             End Try
@@ -248,8 +248,8 @@ Partial Public Class KABGO115
             ASK()
 
             ' Here B0 is OK and B1 is Abbruch, the reverse of the other two delete dialogs. So a
-            ' status above 1 means cancel, and the marks are cleared.
-            If DollarStatus > 1 Then
+            ' status other than 1 (also the 0 set before ASK) means cancel, and the marks are cleared.
+            If DollarStatus <> 1 Then
                 For Each row As Infragistics.Win.UltraWinGrid.UltraGridRow In GOANZ.Rows
                     If row.Selected = True Or row.Cells("MAR").Value = True Then
                         row.Selected = False
@@ -301,7 +301,7 @@ Partial Public Class KABGO115
                                 End With
 
                             Catch ex As Exception
-
+                                Dim fm As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
                             Finally
                                 If Not cmdOLD Is Nothing Then
                                     cmdOLD.Dispose()
@@ -329,7 +329,7 @@ Partial Public Class KABGO115
                                 End With
 
                             Catch ex As Exception
-
+                                Dim fm As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
                             Finally
                                 If Not cmdOLD2 Is Nothing Then
                                     cmdOLD2.Dispose()
@@ -433,6 +433,8 @@ Partial Public Class KABGO115
 
         MyBase.iBS_SetStatusText("Löschen des Gewerkes aktiv...")
 
+        Dim _fehler As Boolean = False
+
         Dim cmdOLD0 As New System.Data.Odbc.OdbcCommand
         Try
             With cmdOLD0
@@ -449,7 +451,8 @@ Partial Public Class KABGO115
             End With
 
         Catch ex As Exception
-
+            Dim fm As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            _fehler = True
         Finally
             If Not cmdOLD0 Is Nothing Then
                 cmdOLD0.Dispose()
@@ -479,6 +482,8 @@ Partial Public Class KABGO115
             End With
 
         Catch ex As Exception
+            Dim fm As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            _fehler = True
 
         Finally
             If Not cmdOLD Is Nothing Then
@@ -486,6 +491,7 @@ Partial Public Class KABGO115
             End If
         End Try
 
+        If Not _fehler Then
         ASKText = ""
         PutItemID(ASKText, "T0", "Das Gewerk '" & GEWERK_NR & "' wurde gelöscht!")
         PutItemID(ASKText, "T1", "")
@@ -503,6 +509,7 @@ Partial Public Class KABGO115
 
         DollarStatus = 0
         ASK()
+        End If
 
         ' L_HOLE_GO is not called here, so the item grid is emptied directly rather than reloaded
         ' for the deleted trade.
@@ -569,6 +576,8 @@ Partial Public Class KABGO115
 
         MyBase.iBS_SetStatusText("Löschen Bieter aktiv...")
 
+        Dim _fehler As Boolean = False
+
         Dim cmdOLD As New System.Data.Odbc.OdbcCommand
         Try
             With cmdOLD
@@ -586,6 +595,8 @@ Partial Public Class KABGO115
             End With
 
         Catch ex As Exception
+            Dim fm As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            _fehler = True
 
         Finally
             If Not cmdOLD Is Nothing Then
@@ -593,6 +604,7 @@ Partial Public Class KABGO115
             End If
         End Try
 
+        If Not _fehler Then
         ASKText = ""
         PutItemID(ASKText, "T0", "Der Bieter wurde gelöscht!")
         PutItemID(ASKText, "T1", "")
@@ -610,6 +622,7 @@ Partial Public Class KABGO115
 
         DollarStatus = 0
         ASK()
+        End If
 
         L_HOLE_BI()
 
