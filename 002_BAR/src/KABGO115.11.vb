@@ -674,7 +674,7 @@ Partial Public Class KABGO115
 
             'Kürzen bei Overflow
             If _name.Length > 80 Then
-                _name = _name.Substring(0, 79)
+                _name = _name.Substring(0, 80)
             End If
         Catch ex As Exception
         End Try
