@@ -322,9 +322,13 @@ Partial Public Class KABGO115
                             cmm.Parameters.Add("OZ", OdbcType.Char).Value = oz
                             cmm.CommandType = CommandType.Text
                             cmm.ExecuteNonQuery()
-                            ozrow.Cells("GEWA").Value = ""
+                            Dim gw As String = "" : L_LESE_PG(oz, gw)
+                            ozrow.Cells("GEWA").Value = gw
                         End If
                     Catch myException As Exception
+                        Dim stTrace As New StackTrace()
+                        Dim FEM1 As GL.Fehlermeldung = New GL.Fehlermeldung(stTrace, myException, False, "")
+                        Exit Sub
                     Finally
                         If Not cmm Is Nothing Then cmm.Dispose()
                     End Try
