@@ -492,6 +492,8 @@ Partial Public Class KABGO115
 
             Exit Sub
         End Try
+        iBS_SetStatusText("")
+        Me.Refresh()
         GL.iBSTranslate.iBSTranslateGrid(PGANZ)
     End Sub
 #End Region
