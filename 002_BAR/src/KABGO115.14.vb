@@ -20,6 +20,7 @@ Partial Public Class KABGO115
         BIANZ.DataSource = Nothing
 
         Dim cmdX As New Odbc.OdbcCommand
+        Dim cmdY As New Odbc.OdbcCommand
 
         Try
 
@@ -81,7 +82,6 @@ Partial Public Class KABGO115
             dtGO.Columns.Add("TEX", GetType(System.String))
             dtGO.Columns.Add("LTE", GetType(System.String))
 
-            Dim cmdY As New Odbc.OdbcCommand
             Dim OZ As String = ""
             Dim DOZ As String = ""
             Dim LVM As String = ""
@@ -118,6 +118,7 @@ Partial Public Class KABGO115
                 LVM = ""
                 [DIM] = ""
                 TEX = ""
+                LTE = ""
 
                 ' A position listed in KABGOZ but absent from KABPOS still gets a row, with a
                 ' notice as its text and empty quantity and unit.
@@ -157,6 +158,12 @@ Partial Public Class KABGO115
             If cmdX IsNot Nothing Then
 
                 cmdX.Dispose()
+
+            End If
+
+            If cmdY IsNot Nothing Then
+
+                cmdY.Dispose()
 
             End If
 
