@@ -230,7 +230,6 @@ Partial Public Class KABGO115
       OZANZ.Focus()
     Catch ex As Exception
       Dim FM As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex)
-      Exit Sub
     Finally
       If (Not (cmdKABPOS Is Nothing)) Then
         cmdKABPOS.Dispose()
