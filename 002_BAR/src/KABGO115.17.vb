@@ -66,7 +66,9 @@ Partial Public Class KABGO115
                     ' loop still goes on to the next source row.
                     BAR_Global.daKABPOA.Update(BAR_Global.dtKABPOA)
                 Catch ex As Exception
-
+                    neu.RejectChanges()
+                    Dim stUpd As New StackTrace
+                    Dim fUpd As New Fehlermeldung(stUpd, ex, , "")
                 End Try
             Next
         Catch ex As Exception
