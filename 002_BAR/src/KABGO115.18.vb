@@ -330,7 +330,7 @@ Partial Public Class KABGO115
             LAENGE = 0
             Try
                 ' -----SPLITTER_GES
-                LAENGE = iBSInt(GetItemID(VG_SATZ, "SPLITTER"))
+                LAENGE = iBSInt(GetItemID(VG_SATZ, "SPLITTER_GES"))
                 If LAENGE = 0 Then LAENGE = 410
                 SPLITTER_GES.SplitterDistance = LAENGE
                 ' -----SPLITTER_OLI
