@@ -551,7 +551,8 @@ Partial Public Class KABGO115
         'tsm_PRO
         '
         Me.tsm_PRO.Name = "tsm_PRO"
-        Me.tsm_PRO.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
+        Me.tsm_PRO.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+            Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
         Me.tsm_PRO.Size = New System.Drawing.Size(438, 24)
         Me.tsm_PRO.Text = "Projektwechsel"
         '
