@@ -87,10 +87,12 @@ Partial Public Class KABGO115
             cnnPGMKAIBS.Open()
 
         Catch ex As Exception
-            ' A failed open does not stop the form here. DollarStatus = -999 is what the check
-            ' after the reference loads acts on, so the L_HOLE calls in between still run with
-            ' closed connections.
+            ' A failed open is reported and ends the form before any of the reference loads run.
+            Dim st As New StackTrace()
+            Dim neu As New Fehlermeldung(st, ex, False, "")
             DollarStatus = -999
+            Call L_ENDE()
+            Exit Sub
 
         End Try
 
