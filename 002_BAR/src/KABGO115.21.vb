@@ -152,6 +152,7 @@ Partial Public Class KABGO115
             Exit Sub
         End If
 
+        Dim PROJEKT_ALT As String = PROJEKT_NR
         PROJEKT_NR = PROZUF_NR
 
         'Daten holen und eintragen
@@ -172,7 +173,7 @@ Partial Public Class KABGO115
 
             If dtKABPRO.Rows.Count = 0 Then
                 ASKText = ""
-                UFModule.PutItemID(ASKText, "T0", "Projekt " & GLModule.iBSStr(dtKAUSER.Rows(0).Item("PROJEKT")) & " nicht gefunden!")
+                UFModule.PutItemID(ASKText, "T0", "Projekt " & GLModule.iBSStr(PROJEKT_NR) & " nicht gefunden!")
                 UFModule.PutItemID(ASKText, "T1", "")
                 UFModule.PutItemID(ASKText, "T2", "")
                 UFModule.PutItemID(ASKText, "T3", "")
@@ -187,6 +188,8 @@ Partial Public Class KABGO115
                 UFModule.PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 ASK()
+                PROJEKT_NR = PROJEKT_ALT
+                Exit Sub
             End If
 
             Dim NUMMER As String = GLModule.iBSStr(dtKABPRO.Rows(0).Item("NUMMER")).Trim
@@ -220,8 +223,7 @@ Partial Public Class KABGO115
         L_HOLE_OZ()
         L_HOLE_PG("")
 
-        ' The trade groups are loaded only when DollarStatus is 0 at this point. The not-found
-        ' message above sets it to 0 before ASK is shown.
+        ' The trade groups are loaded only when DollarStatus is 0 at this point.
         If DollarStatus = 0 Then L_HOLE_GO()
 
     End Sub
@@ -317,7 +319,7 @@ Partial Public Class KABGO115
             SPLITTER_OLI.SplitterDistance = 10
         Else
             mima_bip = False
-            tsb_MIMA.CheckState = CheckState.Checked
+            tsb_MIMA.CheckState = CheckState.Unchecked
             tsb_MIMA.Image = My.Resources.back_16
             SPLITTER_ORE.SplitterDistance = mima_ore
             SPLITTER_OLI.SplitterDistance = mima_oli
@@ -338,7 +340,7 @@ Partial Public Class KABGO115
             SPLITTER_GES.SplitterDistance = 40
         Else
             mima_lvp = False
-            tsb_HOTI.CheckState = CheckState.Checked
+            tsb_HOTI.CheckState = CheckState.Unchecked
             tsb_HOTI.Image = My.Resources.up_16
             SPLITTER_GES.SplitterDistance = mima_ges
             SPLITTER_TEX.SplitterDistance = 100
