@@ -121,6 +121,10 @@ Partial Public Class KABGO115
                 '
             Catch ex As Exception
                 '
+                Dim STP As New StackTrace : Dim FM As New Fehlermeldung(STP, ex, False, "")
+                '
+                Exit Sub
+                '
             Finally
                 '
                 cmdk.Dispose()
@@ -130,6 +134,7 @@ Partial Public Class KABGO115
             Call L_ZUORDNEN_BI(DollarStatus_M)
             '
         Catch ex As Exception
+            Dim STP As New StackTrace : Dim FM As New Fehlermeldung(STP, ex, False, "")
         End Try
         '
     End Sub
@@ -393,7 +398,7 @@ Partial Public Class KABGO115
                 Refresh()
                 '
                 UltraGridExcelExporter.Export(DRANZ, _xls_datei)
-                System.Diagnostics.Process.Start("excel.exe", _xls_datei)
+                System.Diagnostics.Process.Start("excel.exe", """" & _xls_datei & """")
                 '
             Catch ex As Exception
                 Dim STP As New StackTrace : Dim FM As New Fehlermeldung(STP, ex, False, "")
@@ -511,7 +516,7 @@ Partial Public Class KABGO115
                 Try
                     ' Fallback for when the normal display fails. The Word question is repeated
                     ' here so that it is asked on both paths.
-                    System.Diagnostics.Process.Start("AcroRd32.exe", _pdf_datei)
+                    System.Diagnostics.Process.Start("AcroRd32.exe", """" & _pdf_datei & """")
                     If WORD_Aufruf Then
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
