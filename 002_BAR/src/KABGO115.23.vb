@@ -319,6 +319,7 @@ Partial Public Class KABGO115
             End With
             '  
             '... und an Adapter binden
+            If daKABGOZ.SelectCommand IsNot Nothing Then daKABGOZ.SelectCommand.Dispose()
             daKABGOZ.SelectCommand = daKABGOZ_Command
             ' Fill adds to whatever a table already holds, so a fresh table keeps an earlier
             ' bidder's rows out.
