@@ -25,6 +25,8 @@ Partial Public Class KABGO115
         Next
 
         Dim j As Integer = 0
+        Dim SummeOK As Decimal = 0
+        Dim Fehler As Boolean = False
 
         For Each xrow As UltraGridRow In PREIN.Rows
             ' Sichtbarkeiten richten
@@ -49,8 +51,8 @@ Partial Public Class KABGO115
                         "WHERE FIRMA = ? AND PROJEKT = ? AND GEWERK = ? AND SUB = ? AND OZ = ?"
 
                     .Parameters.Add("EP", OdbcType.Decimal).Value = iBSDec(xrow.Cells("EP1").Value)
-                    ' Every row gets the same SUMME, the grand total over all grid rows, not its
-                    ' own line total.
+                    ' Every row gets the same SUMME, the bidder's grand total over all grid rows,
+                    ' as L_HOLE_BI stores it too; the bidders are ranked by it.
                     .Parameters.Add("SUMME", OdbcType.Decimal).Value = Summe
                     .Parameters.Add("NL_P", OdbcType.Decimal).Value = iBSDec(xrow.Cells("PRO").Value)
                     .Parameters.Add("KOM", OdbcType.Char).Value = iBSStr(xrow.Cells("KOM").Value).Trim
@@ -61,19 +63,21 @@ Partial Public Class KABGO115
                     .Parameters.Add("OZ", OdbcType.Char).Value = xrow.Cells("OZ_").Value
                     .CommandType = CommandType.Text
                     ' j counts every statement that ran without an exception, even one that
-                    ' matched no row. A failing row is skipped silently and the loop goes on.
+                    ' matched no row. A failing row is noted and the loop goes on.
                     .ExecuteNonQuery()
                     ' Diese Positionen gibt es jetzt im Preisspiegel
                     j = j + 1   ' Anzahl
+                    SummeOK = SummeOK + iBSDec(xrow.Cells("GP_").Value)
                 Catch ex As Exception
+                    Fehler = True
                 End Try
             End With
         Next
 
         ' ASK
         ASKText = ""
-        PutItemID(ASKText, "T0", "Es wurden '" & j & "' Bieterpreise mit einer Gesamtsumme von " & Summe.ToString("###,###,##0.00") & " € geschrieben.")
-        PutItemID(ASKText, "T1", "")
+        PutItemID(ASKText, "T0", "Es wurden '" & j & "' Bieterpreise mit einer Gesamtsumme von " & SummeOK.ToString("###,###,##0.00") & " € geschrieben.")
+        PutItemID(ASKText, "T1", If(Fehler, "Nicht alle Bieterpreise konnten gespeichert werden!", ""))
         PutItemID(ASKText, "T2", "")
         PutItemID(ASKText, "T3", "")
         PutItemID(ASKText, "T4", "")
@@ -90,6 +94,7 @@ Partial Public Class KABGO115
         ' The bidder data is reloaded only after the user confirms the message, so the grid still
         ' shows the entered values while the message is open.
         ASK()
+        If Fehler Then Exit Sub
 
         ' Bestand bzw. Anzahl neue Positionen aktualisieren 
         PREIN_Anzahl = 0
