@@ -338,12 +338,12 @@ Partial Public Class KABGO115
         ' and the last row is always coloured. For example, STU values A, A, B, B, C colour rows
         ' 1, 3 and 4. Row 0 always equals dzu1, so i - 1 never becomes -1.
         If PREIN.Rows.Count > 0 Then
-            Dim dzu1 As String = CStr(PREIN.Rows(0).Cells("STU").Value)
+            Dim dzu1 As String = iBSStr(PREIN.Rows(0).Cells("STU").Value)
             For i As Integer = 0 To PREIN.Rows.Count - 1
                 If iBSStr(PREIN.Rows(i).Cells("STU").Value) <> dzu1 Then
                     PREIN.Rows(i - 1).Cells("DOZ").Appearance.BackColor = gsv
                     PREIN.Rows(i - 1).Cells("SSU").Appearance.BackColor = gsv
-                    dzu1 = CStr(PREIN.Rows(i).Cells("STU").Value)
+                    dzu1 = iBSStr(PREIN.Rows(i).Cells("STU").Value)
                 End If
             Next
             ' The last row closes the final stage, and no following row can show the change. The
