@@ -20,9 +20,8 @@ Partial Public Class KABGO115
             iBS_SetStatusText("")
         Else
 
-            ' The flag is set before the query runs, so it stays 1 when no rows are found or the
-            ' query throws.
-            tsbOZMerker = 1
+            ' The flag is set only once the overview is shown, so it stays 0 when no rows are found
+            ' or the query throws.
 
             Dim myCommand As New System.Data.Odbc.OdbcCommand
             myCommand.Parameters.Clear()
@@ -50,6 +49,7 @@ Partial Public Class KABGO115
                 ' The overview fills the whole form and covers the grid until the button is
                 ' clicked again.
                 NOTIZ.Visible = True
+                tsbOZMerker = 1
                 NOTIZ.Dock = DockStyle.Fill
                 ' The header gets two tabs after the long first column title so the following
                 ' columns line up under the tab-separated values below.
@@ -311,13 +311,25 @@ Partial Public Class KABGO115
 
 #Region "Farbe wechslen"
 
+    Private fntFett As Font
+
+    Private Function L_FettFont() As Font
+        If fntFett Is Nothing Then fntFett = New Font(FTAfx, 8, FontStyle.Bold)
+        Return fntFett
+    End Function
+
+    Private Sub L_FettFont_Frei()
+        If fntFett IsNot Nothing Then fntFett.Dispose()
+        fntFett = Nothing
+    End Sub
+
     ''' <summary>
     ''' Hovering a function button also gives it keyboard focus, not just the highlight colour and
     ''' bold font. The other button handlers below follow the same pattern.
     ''' </summary>
     Private Sub F1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F1.MouseEnter
         F1.ForeColor = FTAbs
-        F1.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F1.Font = L_FettFont()
         F1.Focus()
     End Sub
 
@@ -327,72 +339,79 @@ Partial Public Class KABGO115
     Private Sub F1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F1.MouseLeave
         F1.ForeColor = FTAbi
         F1.Font = FTAf0
+        L_FettFont_Frei()
     End Sub
 
     Private Sub F2_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F2.MouseEnter
         F2.ForeColor = FTAbs
-        F2.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F2.Font = L_FettFont()
         F2.Focus()
     End Sub
 
     Private Sub F2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F2.MouseLeave
         F2.ForeColor = FTAbi
         F2.Font = FTAf0
+        L_FettFont_Frei()
     End Sub
 
     Private Sub F3_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F3.MouseEnter
         F3.ForeColor = FTAbs
-        F3.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F3.Font = L_FettFont()
         F3.Focus()
     End Sub
 
     Private Sub F3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F3.MouseLeave
         F3.ForeColor = FTAbi
         F3.Font = FTAf0
+        L_FettFont_Frei()
     End Sub
 
     Private Sub F4_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F4.MouseEnter
         F4.ForeColor = FTAbs
-        F4.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F4.Font = L_FettFont()
         F4.Focus()
     End Sub
 
     Private Sub F4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F4.MouseLeave
         F4.ForeColor = FTAbi
         F4.Font = FTAf0
+        L_FettFont_Frei()
     End Sub
 
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = L_FettFont()
         F7.Focus()
     End Sub
 
     Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        L_FettFont_Frei()
     End Sub
 
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = L_FettFont()
         F8.Focus()
     End Sub
 
     Private Sub F8_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseLeave
         F8.ForeColor = FTAbi
         F8.Font = FTAf0
+        L_FettFont_Frei()
     End Sub
 
     Private Sub F12_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F12.MouseEnter
         F12.ForeColor = FTAbs
-        F12.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F12.Font = L_FettFont()
         F12.Focus()
     End Sub
 
     Private Sub F12_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F12.MouseLeave
         F12.ForeColor = FTAbi
         F12.Font = FTAf0
+        L_FettFont_Frei()
     End Sub
 
 #End Region
@@ -472,12 +491,14 @@ Partial Public Class KABGO115
             ' Repaints so the status text is visible before the export blocks the UI thread.
             Me.Refresh()
 
-            ' Any error from the export or from starting Excel is swallowed here, so a failed
-            ' export shows no message. Only the status text and cursor are reset.
+            ' Any error from the export or from starting Excel is shown in the error dialog. The
+            ' status text and cursor are reset afterwards.
             Me.UltraGridExcelExporter.Export(Me.GOANZ, excelPathxls)
-            Process.Start("excel.exe", excelPathxls)
+            Process.Start("excel.exe", """" & excelPathxls & """")
 
         Catch ex As Exception
+
+            Dim neuerfehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
 
         End Try
 
