@@ -158,6 +158,7 @@ Partial Public Class KABGO115
             ' above.
             If Me.dtKABGOZ.Rows.Count = 0 Then
                 Me.iBS_SetStatusText("")
+                cmdKABGOZ.Dispose()
                 Exit Sub
             End If
 
