@@ -107,7 +107,9 @@ Partial Public Class KABGO115
                                         cmd.CommandType = CommandType.Text
                                         cmd.ExecuteNonQuery()
                                     Catch ex As Exception
-
+                                        iBS_SetStatusText("")
+                                        Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
+                                        Exit Sub
                                     End Try
                                 End Using
                                 iBS_SetStatusText("")
