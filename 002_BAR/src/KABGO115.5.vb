@@ -65,8 +65,8 @@ Partial Public Class KABGO115
         'Variablen aktualisieren
         'EP-Phase
         Try
-            ' EP is read from the cell only when the edited column is EP_. For any other column EP
-            ' stays 0, and that value is what the update below writes.
+            ' EP is read from the edited cell when the edited column is EP_. For any other column EP
+            ' is taken from the row's EP_ cell, and that value is what the update below writes.
             Select Case BIANZ.ActiveCell.Column.Key
 
                 Case Is = "EP_"
@@ -79,6 +79,9 @@ Partial Public Class KABGO115
                         End Try
                     Finally
                     End Try
+
+                Case Else
+                    EP = GL.iBSDec(BIANZ.ActiveRow.Cells("EP_").Value)
 
             End Select
         Catch ex As Exception
