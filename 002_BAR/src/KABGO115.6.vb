@@ -214,9 +214,13 @@ Partial Public Class KABGO115
                 PutItemID(ASKText, "BI", "I")
                 DollarStatus = 0
                 ASK()
+                BIANZ.ActiveRow.Cells("MAR").Value = False
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim FM As New Fehlermeldung(New StackTrace(), ex)
+            BIANZ.ActiveRow.Cells("MAR").Value = False
+            Exit Sub
         Finally
             If Not CMDPV Is Nothing Then CMDPV.Dispose()
         End Try
@@ -276,7 +280,7 @@ Partial Public Class KABGO115
 
         ' There is one file per user in TMPDIR, and CreateText overwrites the previous protocol.
         Dim FileName As String = TMPDIR & "\KABGO115_" & AppVar.BENUTZER & ".txt"
-        Dim write As IO.StreamWriter = IO.File.CreateText(FileName)
+        Using write As IO.StreamWriter = IO.File.CreateText(FileName)
         write.Write("Protokoll Preisübernahme: " & CStr(DateTime.Now) & " von: " & AppVar.BENUTZERNAME & vbNewLine)
         ' This requires dtKABPRO to hold the project row. An empty table throws here, after the
         ' prices are already written.
@@ -287,6 +291,7 @@ Partial Public Class KABGO115
             write.Write(DR("LNR") & vbTab & DR("DOZ") & vbTab & DR("KA_") & vbTab & DR("BIE") & vbTab & DR("EPN") & vbTab & vbTab & DR("KOM") & vbNewLine)
         Next
         write.Close()
+        End Using
         Process.Start("notepad.exe", FileName)
 
     End Sub
@@ -390,6 +395,7 @@ Partial Public Class KABGO115
                     daKABEKT.Update(dtKABEKT)
                 Catch ex As Exception
                     Dim FM As New Fehlermeldung(New StackTrace(), ex)
+                    dtKABEKT.RejectChanges()
                 Finally
                 End Try
 
@@ -405,7 +411,7 @@ Partial Public Class KABGO115
             dr("OZ") = _oz
             dr("NR") = 99
             If _name.Length > 80 Then
-                dr("BEZ") = _name.Substring(0, 79)
+                dr("BEZ") = _name.Substring(0, 80)
             Else
                 dr("BEZ") = _name
             End If
@@ -419,6 +425,7 @@ Partial Public Class KABGO115
             daKABTL.Update(dtKABTL)
         Catch ex As Exception
             Dim FM As New Fehlermeldung(New StackTrace(), ex)
+            dtKABTL.RejectChanges()
             ' This stops here so that no cost line is written without its part row.
             Exit Sub
         Finally
@@ -442,6 +449,7 @@ Partial Public Class KABGO115
             daKABEKT.Update(dtKABEKT)
         Catch ex As Exception
             Dim FM As New Fehlermeldung(New StackTrace(), ex)
+            dtKABEKT.RejectChanges()
         Finally
 
         End Try
