@@ -8,7 +8,7 @@ Partial Public Class KABGO115
     ''' <summary>
     ''' Deletes the calculation rows (KABEKT) and then the sub-item rows (KABTL) of position _oz in
     ''' the current company and project, only when TLLoeschen is set. cnnPGMKAIBS must already be
-    ''' open. Errors are swallowed, so a failed delete goes unreported.
+    ''' open. A failed delete is reported; after a failed KABEKT delete the KABTL rows stay.
     ''' </summary>
     Private Sub L_LOE_TL(ByVal _oz As String)
         Dim cmaPGMKAIBS_KABEKT As New OdbcCommand
@@ -34,13 +34,15 @@ Partial Public Class KABGO115
 
             End If
         Catch ex As Exception
+            Dim FM As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not cmaPGMKAIBS_KABEKT Is Nothing Then
                 cmaPGMKAIBS_KABEKT.Dispose()
             End If
         End Try
 
-        ' A failed KABEKT delete is caught above, so this delete still runs.
+        ' A failed KABEKT delete ends the sub above, so this delete does not run.
         Dim cmaPGMKAIBS_KABTL As New OdbcCommand
 
         'Teilleistung löschen
@@ -60,6 +62,7 @@ Partial Public Class KABGO115
                     End If
                 End With
             Catch ex As Exception
+                Dim FM As New GL.Fehlermeldung(New StackTrace, ex, False, "")
             Finally
                 If Not cmaPGMKAIBS_KABTL Is Nothing Then
                     cmaPGMKAIBS_KABTL.Dispose()
