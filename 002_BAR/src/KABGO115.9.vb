@@ -379,9 +379,9 @@ Partial Public Class KABGO115
         _OZ = ""
 
         For Each zeile In OZANZ.Rows
-            UPB.PerformStep()
-            ' The bar was set to the marked count, but it is stepped for every row, marked or not.
+            ' The bar was set to the marked count, and it is stepped for marked rows only.
             If zeile.Cells("MARK").Value = True Then
+                UPB.PerformStep()
 
                 Try
                     _OZ = zeile.Cells("OZ__").Value
@@ -421,7 +421,7 @@ Partial Public Class KABGO115
 
                     _upd.ExecuteNonQuery()
                 Catch ex As Exception
-
+                    Dim ff As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                 Finally
                     If Not (_upd Is Nothing) Then
                         _upd.Dispose()
@@ -506,8 +506,8 @@ Partial Public Class KABGO115
             ' Only the first band is laid out. The bidder list is shown as a single band.
             Dim band As UltraGridBand = e.Layout.Bands(0)
 
-            PART.DisplayLayout.Override.HotTrackCellAppearance.ForeColor = Drawing.Color.DarkBlue
-            PART.DisplayLayout.Override.HotTrackCellAppearance.BackColor = Drawing.Color.LightBlue
+            e.Layout.Override.HotTrackCellAppearance.ForeColor = Drawing.Color.DarkBlue
+            e.Layout.Override.HotTrackCellAppearance.BackColor = Drawing.Color.LightBlue
 
             ' Headers are hidden, so the caption set below matters only if they are shown again.
             band.ColHeadersVisible = False
