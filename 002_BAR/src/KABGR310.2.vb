@@ -35,6 +35,8 @@ Partial Class KABGR310
             Catch ex As Exception
             End Try
             GRAPHIK.Save(TMPDIR & "\" & AppVar.BENUTZER & "_Grafik.bmp", Imaging.ImageFormat.Bmp)
+            GRAPHIK.Dispose()
+            PrintDocument.Print()
             Threading.Thread.Sleep(500)
             F7.Visible = True
         End If
@@ -56,6 +58,7 @@ Partial Class KABGR310
         ' the page.
         RECT = New Rectangle(DPOI.X, DPOI.Y, GRAFIK.Width, GRAFIK.Height)
         g.DrawImage(GRAFIK, RECT)
+        GRAFIK.Dispose()
         g.Dispose()
     End Sub
 #End Region
@@ -583,12 +586,11 @@ Partial Class KABGR310
             Dim monitorWidth, monitorHeight As Integer
             For Each screen As System.Windows.Forms.Screen In MyScreens
                 ScreenString = ScreenString + screen.DeviceName
-                monitorWidth = screen.Bounds.Width()
-                monitorHeight = screen.Bounds.Height()
-                ' Each screen's own width and height are compared with the saved position, not the
-                ' screen's place on the desktop. With two 1920-pixel screens side by side, X_POS
-                ' 2500 exceeds the first screen's width and resets the window, even though that
-                ' position lies on the second screen.
+                monitorWidth = System.Windows.Forms.SystemInformation.VirtualScreen.Right
+                monitorHeight = System.Windows.Forms.SystemInformation.VirtualScreen.Bottom
+                ' The saved position is compared with the right and bottom edges of the desktop
+                ' spanning all screens. With two 1920-pixel screens side by side, X_POS 2500 lies
+                ' on the second screen and keeps the window there.
                 If X_POS > monitorWidth Then
                     Size = False
                     Exit For
