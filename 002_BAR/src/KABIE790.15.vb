@@ -530,7 +530,7 @@ Partial Friend Class KABIE790
             End If
 
             ' DRVOR is an item list read with GetItemID. If the column holds DBNull, this
-            ' assignment throws into the empty Catch below.
+            ' assignment throws into the Catch below.
             DRVOR = dtKAVOR.Rows(0)("DRVOR")
 
             ' Only the part of the window title before the first "[" names the info file. For a
@@ -541,6 +541,11 @@ Partial Friend Class KABIE790
             PROGRAMM_INFO = iBSStr(GetItemID(DRVOR, "INFO")).Trim & "\" & iBSStr(MNM(0)).Trim
 
         Catch ex As Exception
+            Dim st As New StackTrace()
+
+            Dim fm As New GL.Fehlermeldung(st, ex, False, "")
+
+            Exit Sub
 
         Finally
             If cmdComm IsNot Nothing Then
