@@ -428,12 +428,13 @@ Partial Friend Class KABIE790
                 ' The old table is emptied before it is replaced. Any other reference still held
                 ' to the old instance therefore sees no rows.
                 dtADUSER = New DataTable("dtADUSER")
-                ' If Fill throws, the exception is swallowed and the new table stays empty. A
-                ' database error is then reported just like an unknown user.
+                ' If Fill throws, the error is shown and the user check is skipped, so a database
+                ' error is not reported as an unknown user.
                 daADUSER.Fill(dtADUSER) 'Neuen Tabelleninhalt einfügen
 
             Catch ex As Exception
-
+                Dim fm As New [GL].Fehlermeldung(New StackTrace, ex, False, "")
+                Exit Sub
             Finally
                 If cmd IsNot Nothing Then cmd.Dispose()
             End Try
@@ -562,7 +563,7 @@ Partial Friend Class KABIE790
                 ' Every matching booking row is loaded, but only Rows.Count is read below.
                 cmd.CommandText = "SELECT * FROM FIBUCH WHERE KOSTENSTELLE = ?"
                 ' The parameter is bound as the converted integer, not the raw text. A failed Fill
-                ' is swallowed as above and shows up as "no bookings found".
+                ' is shown as an error, as above, and skips the booking check.
                 cmd.Parameters.Add("KOSTENSTELLE", OdbcType.Int).Value = iBSInt(KST_FIBUCH.Value)
                 cmd.CommandType = CommandType.Text
                 daFIBUCH.SelectCommand = cmd 'Wozu?
@@ -572,6 +573,8 @@ Partial Friend Class KABIE790
                 daFIBUCH.Fill(dtFIBUCH) 'Neuen Tabelleninhalt einfügen
 
             Catch ex As Exception
+                Dim fm As New [GL].Fehlermeldung(New StackTrace, ex, False, "")
+                Exit Sub
 
             Finally
                 If cmd IsNot Nothing Then cmd.Dispose()
@@ -617,14 +620,14 @@ Partial Friend Class KABIE790
         CB_DEL.BackColor = BAR_Global.FARBE_AKT_H
     End Sub
     ''' <summary>
-    ''' Up from CB_DEL jumps to CB_KASKAT, while Down from KST_FIBUCH leads here. Reordering fields
+    ''' Up from CB_DEL goes back to KST_FIBUCH, while Down from KST_FIBUCH leads here. Reordering fields
     ''' means checking both directions.
     ''' </summary>
     Private Sub CB_DEL_KeyDown(ByVal sender As Object, ByVal e As _
     System.Windows.Forms.KeyEventArgs) Handles CB_DEL.KeyDown
         Select Case e.KeyValue
             Case Keys.Up
-                CB_KASKAT.Focus()
+                KST_FIBUCH.Focus()
             Case Keys.Down
                 CB_FNR.Focus()
             Case Keys.Right
