@@ -49,7 +49,7 @@ Partial Friend Class KABIE790
                         .Connection = cnnPGMDBIBS
                         .CommandText = "SELECT * FROM ADUSER WHERE BENUTZER = ?"
                         ' Positional parameter for the single ? in this query.
-                        .Parameters.Add("BENUTZER", OdbcType.Char).Value = NAME_KAUSER.Value
+                        .Parameters.Add("BENUTZER", OdbcType.Char).Value = iBSStr(NAME_KAUSER.Value).Trim
                         .CommandType = CommandType.Text
 
                         daADUSER.SelectCommand = cmdKAUSERVATER
