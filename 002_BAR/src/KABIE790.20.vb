@@ -76,6 +76,11 @@ Partial Friend Class KABIE790
         Catch ex As Exception
             Dim st As StackTrace = New StackTrace
             Dim fm As Fehlermeldung = New Fehlermeldung(st, ex, False, "")
+            drPROTO = dtPROTO.NewRow
+            drPROTO("TEXT") = "Der Benutzer (Tabelle=KAUSERZ) '" & _n & "' wurde nicht überschrieben!"
+            dtPROTO.Rows.Add(drPROTO)
+            KAUSERZ_NO = KAUSERZ_NO + 1
+            Exit Sub
         End Try
         Try
             ' Update is in its own block so a rejected row is counted and logged instead of ending
@@ -116,6 +121,7 @@ Partial Friend Class KABIE790
         Catch ex As Exception
             Dim st As StackTrace = New StackTrace
             Dim fm As Fehlermeldung = New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         End Try
         Try
             daKAVOR.Update(dtKAVOR)
@@ -153,8 +159,8 @@ Partial Friend Class KABIE790
                 Dim fm As Fehlermeldung = New Fehlermeldung(st, ex, False, "")
             End Try
         End Using
-        ' With no rows nothing is written and no protocol entry is made. The user gets a single OK
-        ' message and focus returns to the field.
+        ' With no rows nothing is written and the protocol notes 0 records. The user gets a single
+        ' OK message and focus returns to the field.
         If dtFIBUCH.Rows.Count = 0 Then
             ASKText = ""
             PutItemID(ASKText, "T0", "Die Kostenstelle '" & iBSInt(KST_FIBUCH.Value) & "' ist nicht vorhanden!")
@@ -173,7 +179,6 @@ Partial Friend Class KABIE790
             DollarStatus = 0
             ASK()
             KST_FIBUCH.Focus()
-            Exit Sub
         End If
         For i As Integer = 0 To dtFIBUCH.Rows.Count - 1
             ' The line is rebuilt from the "FIBUCH" marker for every row, so values never carry
@@ -185,7 +190,7 @@ Partial Friend Class KABIE790
                     spalte = column.ToString
                     ' Line breaks inside a value become "|" so each booking stays on exactly one
                     ' line of the file.
-                    satz = iBSStr(dtFIBUCH.Rows(i)(column)).Trim.Replace(vbCrLf, "|")
+                    satz = iBSStr(dtFIBUCH.Rows(i)(column)).Trim.Replace(vbCrLf, "|").Replace(vbCr, "|").Replace(vbLf, "|")
                     PutItemID(liste, spalte, satz)
                 Catch ex As Exception
                 End Try
