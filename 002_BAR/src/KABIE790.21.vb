@@ -258,13 +258,18 @@ Partial Class KABIE790
             BENDAT = iBSDate(dr.Item("DAT_BELEG"))
 
             ' The row is added only after all fields and the amount read-back succeeded. Any
-            ' exception above leaves the table empty for the save step.
+            ' exception above leaves the table empty and skips the save step.
             dtFIBUCH.Rows.Add(dr)
         Catch ex As Exception
-            ' Errors while building the row are reported with the current stack trace and then
-            ' swallowed. Execution continues to the save step.
+            ' Errors while building the row are reported with the current stack trace, written
+            ' to the protocol and counted as failed. The save step is skipped.
             Dim st As StackTrace = New StackTrace()
             Dim ff As New Fehlermeldung(st, ex, False, "")
+            drPROTO = dtPROTO.NewRow
+            drPROTO.Item("TEXT") = "Der Buchungssatz mit dem Betrag '" & BETRAG_EU & "' wurde nicht überschrieben!"
+            dtPROTO.Rows.Add(drPROTO)
+            Me.FIBUCH_NO += 1
+            Exit Sub
         End Try
 
         Try
