@@ -54,6 +54,7 @@ Partial Friend Class KABIE790
             CB_KASKAT.Checked = True
             CB_KASBKR.Checked = True
             CB_GLME.Checked = True
+            CB_GLADRES.Checked = True
             CB_KAUSER.Checked = True
 
         End If
@@ -389,7 +390,9 @@ Partial Friend Class KABIE790
             End If
 
         Catch ex
-            Exit Sub
+            drPROTO = dtPROTO.NewRow
+            drPROTO.Item("TEXT") = "Export Material: Lesefehler beim Lesen!"
+            dtPROTO.Rows.Add(drPROTO)
         Finally
             ' The command is disposed whether the query succeeds or fails.
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
