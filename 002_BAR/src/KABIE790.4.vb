@@ -46,11 +46,12 @@ Partial Friend Class KABIE790
                     daKASLON.Fill(dtKASLON)
                 End If
             Catch ex As Exception
-                ' On a read failure this table is skipped: nothing goes to sw, no protocol line is
-                ' added, and the method returns before the status text, cursor and progress bar
-                ' are reset below. Unlike the other tables there is no retry for the current
-                ' company.
-                Exit Sub
+                ' On a read failure a protocol line notes the read error, and the method goes on
+                ' with whatever rows dtKASLON holds. Unlike the other tables there is no retry for
+                ' the current company.
+                drPROTO = dtPROTO.NewRow()
+                drPROTO("TEXT") = "Export Lohnansätze [KASLON]: Lesefehler beim Lesen!"
+                dtPROTO.Rows.Add(drPROTO)
             End Try
         End Using
 
