@@ -52,6 +52,7 @@ Partial Friend Class KABIE790
 			drPROTO = dtPROTO.NewRow
 			drPROTO.Item("TEXT") = "Export Stammdatenarten [KASSDA]: Lesefehler beim Lesen über alle Firmen. Es wird nur die aktuelle Firma exportiert!"
 			dtPROTO.Rows.Add(drPROTO)
+			cmd.Parameters.Clear()
 			cmd.Connection = cnnPGMKAIBS
 			cmd.CommandText = "SELECT * FROM KASSDA WHERE FIRMA = ? ORDER BY NUMMER"
 			cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = AppVar.FIRMA
@@ -153,6 +154,7 @@ Partial Friend Class KABIE790
 			drPROTO = dtPROTO.NewRow
 			drPROTO.Item("TEXT") = "Export Projektstati [KASPST]: Lesefehler beim Lesen über alle Firmen. Es wird nur die aktuelle Firma exportiert!"
 			dtPROTO.Rows.Add(drPROTO)
+			cmd.Parameters.Clear()
 			cmd.Connection = cnnPGMKAIBS
 			cmd.CommandText = "SELECT * FROM KASPST WHERE FIRMA = ? ORDER BY STATUS"
 			cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = AppVar.FIRMA
@@ -238,6 +240,7 @@ Partial Friend Class KABIE790
 			drPROTO = dtPROTO.NewRow
 			drPROTO.Item("TEXT") = "Export Kataloge [KASKAT]: Lesefehler beim Lesen über alle Firmen. Es wird nur die aktuelle Firma exportiert!"
 			dtPROTO.Rows.Add(drPROTO)
+			cmd.Parameters.Clear()
 			cmd.Connection = cnnPGMKAIBS
 			cmd.CommandText = "SELECT * FROM KASKAT WHERE FIRMA = ? ORDER BY NUMMER"
 			cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = AppVar.FIRMA
@@ -324,6 +327,7 @@ Partial Friend Class KABIE790
 			drPROTO = dtPROTO.NewRow
 			drPROTO.Item("TEXT") = "Export Belegkreise [KASBKR]: Lesefehler beim Lesen über alle Firmen. Es wird nur die aktuelle Firma exportiert!"
 			dtPROTO.Rows.Add(drPROTO)
+			cmd.Parameters.Clear()
 			cmd.Connection = cnnPGMKAIBS
 			cmd.CommandText = "SELECT * FROM KASBKR WHERE FIRMA = ? ORDER BY JAHR, BKR"
 			cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = AppVar.FIRMA
@@ -410,6 +414,7 @@ Partial Friend Class KABIE790
 			drPROTO = dtPROTO.NewRow
 			drPROTO.Item("TEXT") = "Export Stamm-TL [KASTL]: Lesefehler beim Lesen über alle Firmen. Es wird nur die aktuelle Firma exportiert!"
 			dtPROTO.Rows.Add(drPROTO)
+			cmd.Parameters.Clear()
 			cmd.Connection = cnnPGMKAIBS
 			cmd.CommandText = "SELECT * FROM KASTL WHERE FIRMA = ? ORDER BY FIRMA, KATALOG, NUMMER"
 			cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = AppVar.FIRMA
@@ -500,6 +505,7 @@ Partial Friend Class KABIE790
 			drPROTO = dtPROTO.NewRow
 			drPROTO.Item("TEXT") = "Export Stamm-TL [KASEKT]: Lesefehler beim Lesen über alle Firmen. Es wird nur die aktuelle Firma exportiert!"
 			dtPROTO.Rows.Add(drPROTO)
+			cmd.Parameters.Clear()
 			cmd.Connection = cnnPGMKAIBS
 			cmd.CommandText = "SELECT * FROM KASEKT WHERE FIRMA = ? ORDER BY FIRMA, KATALOG, NUMMER, EKT"
 			cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = AppVar.FIRMA
