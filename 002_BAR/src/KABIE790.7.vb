@@ -115,6 +115,7 @@ Partial Friend Class KABIE790
 
         ' Peek returns -1 only at the end of the stream, so every remaining line is read,
         ' including a last line without a line break.
+        Try
         Do While dsImportDatei.Peek >= 0
 
             ' The bar advances once for every line read, matched or not, so the count from the
@@ -160,7 +161,7 @@ Partial Friend Class KABIE790
 
             ' Each line is dispatched by a fixed prefix at its start. A line that matches no
             ' prefix is skipped silently and appears in no protocol count.
-            If strIBS.Substring(0, 10) = "IBS_KASMAT" Then
+            If strIBS.StartsWith("IBS_KASMAT", StringComparison.Ordinal) Then
                 ' The status text and Refresh run only when the table tag changes from the
                 ' previous line. A block of 5000 KASMAT lines therefore repaints once, not 5000
                 ' times.
@@ -170,128 +171,128 @@ Partial Friend Class KABIE790
                     Refresh()
                 End If
                 L_IMPORT_KASMAT(strIBS)
-            ElseIf strIBS.Substring(0, 10) = "IBS_KASLON" Then
+            ElseIf strIBS.StartsWith("IBS_KASLON", StringComparison.Ordinal) Then
                 If strGruppe <> "KASLON" Then
                     strGruppe = "KASLON"
                     iBS_SetStatusText("Import 'Material' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_KASLON(strIBS)
-            ElseIf strIBS.Substring(0, 10) = "IBS_KASGER" Then
+            ElseIf strIBS.StartsWith("IBS_KASGER", StringComparison.Ordinal) Then
                 If strGruppe <> "KASGER" Then
                     strGruppe = "KASGER"
                     iBS_SetStatusText("Import 'Gerät' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_KASGER(strIBS)
-            ElseIf strIBS.Substring(0, 10) = "IBS_KASKOA" Then
+            ElseIf strIBS.StartsWith("IBS_KASKOA", StringComparison.Ordinal) Then
                 If strGruppe <> "KASKOA" Then
                     strGruppe = "KASKOA"
                     iBS_SetStatusText("Import 'Kostenarten' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_KASKOA(strIBS)
-            ElseIf strIBS.Substring(0, 10) = "IBS_KASKOE" Then
+            ElseIf strIBS.StartsWith("IBS_KASKOE", StringComparison.Ordinal) Then
                 If strGruppe <> "KASKOE" Then
                     strGruppe = "KASKOE"
                     iBS_SetStatusText("Import 'Kostenarten (E)' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_KASKOE(strIBS)
-            ElseIf strIBS.Substring(0, 10) = "IBS_KASPOA" Then
+            ElseIf strIBS.StartsWith("IBS_KASPOA", StringComparison.Ordinal) Then
                 If strGruppe <> "KASPOA" Then
                     strGruppe = "KASPOA"
                     iBS_SetStatusText("Import 'Positionsarten' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_KASPOA(strIBS)
-            ElseIf strIBS.Substring(0, 10) = "IBS_KASGEW" Then
+            ElseIf strIBS.StartsWith("IBS_KASGEW", StringComparison.Ordinal) Then
                 If strGruppe <> "KASGEW" Then
                     strGruppe = "KASGEW"
                     iBS_SetStatusText("Import 'Warengruppen/Gewerke...' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_KASGEW(strIBS)
-            ElseIf strIBS.Substring(0, 10) = "IBS_KASSDA" Then
+            ElseIf strIBS.StartsWith("IBS_KASSDA", StringComparison.Ordinal) Then
                 If strGruppe <> "KASSDA" Then
                     strGruppe = "KASSDA"
                     iBS_SetStatusText("Import 'Stammdatenarten' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_KASSDA(strIBS)
-            ElseIf strIBS.Substring(0, 10) = "IBS_KASPST" Then
+            ElseIf strIBS.StartsWith("IBS_KASPST", StringComparison.Ordinal) Then
                 If strGruppe <> "KASPST" Then
                     strGruppe = "KASPST"
                     iBS_SetStatusText("Import 'Projektstati' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_KASPST(strIBS)
-            ElseIf strIBS.Substring(0, 10) = "IBS_KASKAT" Then
+            ElseIf strIBS.StartsWith("IBS_KASKAT", StringComparison.Ordinal) Then
                 If strGruppe <> "KASKAT" Then
                     strGruppe = "KASKAT"
                     iBS_SetStatusText("Import 'Kataloge' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_KASKAT(strIBS)
-            ElseIf strIBS.Substring(0, 10) = "IBS_KASBKR" Then
+            ElseIf strIBS.StartsWith("IBS_KASBKR", StringComparison.Ordinal) Then
                 If strGruppe <> "KASBKR" Then
                     strGruppe = "KASBKR"
                     iBS_SetStatusText("Import 'Belegkreise' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_KASBKR(strIBS)
-            ElseIf strIBS.Substring(0, 9) = "IBS_KASTL" Then
+            ElseIf strIBS.StartsWith("IBS_KASTL", StringComparison.Ordinal) Then
                 If strGruppe <> "KASTL" Then
                     strGruppe = "KASTL"
                     iBS_SetStatusText("Import 'Stammteilleistungen' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_KASTL(strIBS)
-            ElseIf strIBS.Substring(0, 10) = "IBS_KASEKT" Then
+            ElseIf strIBS.StartsWith("IBS_KASEKT", StringComparison.Ordinal) Then
                 ' KASEKT lines have no status change, so the text of the previous group stays on
                 ' screen while they run.
                 L_IMPORT_KASEKT(strIBS)
-            ElseIf strIBS.Substring(0, 10) = "IBS_KASFOR" Then
+            ElseIf strIBS.StartsWith("IBS_KASFOR", StringComparison.Ordinal) Then
                 If strGruppe <> "KASFOR" Then
                     strGruppe = "KASFOR"
                     iBS_SetStatusText("Import 'Formelbausteine' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_KASFOR(strIBS)
-            ElseIf strIBS.Substring(0, 11) = "IBS_GLADRES" Then
+            ElseIf strIBS.StartsWith("IBS_GLADRES", StringComparison.Ordinal) Then
                 If strGruppe <> "GLADRES" Then
                     strGruppe = "GLADRES"
                     iBS_SetStatusText("Import 'Adressen' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_GLADRES(strIBS)
-            ElseIf strIBS.Substring(0, 8) = "IBS_GLME" Then
+            ElseIf strIBS.StartsWith("IBS_GLME", StringComparison.Ordinal) Then
                 If strGruppe <> "GLME" Then
                     strGruppe = "GLME"
                     iBS_SetStatusText("Import 'Mengeneinheiten' aktiv... ")
                     Refresh()
                 End If
                 L_IMPORT_GLME(strIBS)
-            ElseIf strIBS.Substring(0, 6) = "ADUSER" Then
+            ElseIf strIBS.StartsWith("ADUSER", StringComparison.Ordinal) Then
                 ' ADUSER and FIBUCH set the status and repaint on every line, not only on a change
                 ' of group.
                 iBS_SetStatusText("Import 'Benutzervorgaben' aktiv... ")
                 Refresh()
                 L_IMPORT_ADUSER(strIBS)
-            ElseIf strIBS.Substring(0, 8) = "ADFAUSER" Then
+            ElseIf strIBS.StartsWith("ADFAUSER", StringComparison.Ordinal) Then
                 L_IMPORT_ADFAUSER(strIBS)
-            ElseIf strIBS.Substring(0, 7) = "KAUSERE" Then
+            ElseIf strIBS.StartsWith("KAUSERE", StringComparison.Ordinal) Then
                 L_IMPORT_KAUSERE(strIBS)
-            ElseIf strIBS.Substring(0, 7) = "KAUSERZ" Then
+            ElseIf strIBS.StartsWith("KAUSERZ", StringComparison.Ordinal) Then
                 ' KAUSERE and KAUSERZ must stay tested before KAUSER, because "KAUSER" is also the
                 ' first six characters of both. Moved below this branch, their lines would go to
                 ' L_IMPORT_KAUSER instead.
                 L_IMPORT_KAUSERZ(strIBS)
-            ElseIf strIBS.Substring(0, 6) = "KAUSER" Then
+            ElseIf strIBS.StartsWith("KAUSER", StringComparison.Ordinal) Then
                 L_IMPORT_KAUSER(strIBS)
-            ElseIf strIBS.Substring(0, 5) = "KAVOR" Then
+            ElseIf strIBS.StartsWith("KAVOR", StringComparison.Ordinal) Then
                 L_IMPORT_KAVOR(strIBS)
-            ElseIf strIBS.Substring(0, 6) = "FIBUCH" Then
+            ElseIf strIBS.StartsWith("FIBUCH", StringComparison.Ordinal) Then
 
                 iBS_SetStatusText("Import 'Buchungen' aktiv... ")
                 Refresh()
@@ -305,7 +306,9 @@ Partial Friend Class KABIE790
 
         ' The import reader is closed here on both normal end and cancel, before the protocol file
         ' is written.
-        dsImportDatei.Close()
+        Finally
+            dsImportDatei.Close()
+        End Try
         L_PB_ANZ("AUS", 0)
         DruckenAktiv = False
         F7.Text = "F7: Ende"
@@ -405,7 +408,7 @@ Partial Friend Class KABIE790
         End If
         If KAUSER_OK > 0 Or KAUSER_NO > 0 Then
             drPROTO = dtPROTO.NewRow
-            drPROTO.Item("TEXT") = "Import Benutzer [Tabelle=KAUSER]: " & KAUSER_OK & " Sätze geschrieben."
+            drPROTO.Item("TEXT") = "Import Benutzer [Tabelle=KAUSER]: " & KAUSER_OK & " Sätze geschrieben / " & KAUSER_NO & " Sätze nicht geschrieben. "
             dtPROTO.Rows.Add(drPROTO)
         End If
         If KAUSERE_OK > 0 Or KAUSERE_NO > 0 Then
@@ -418,7 +421,7 @@ Partial Friend Class KABIE790
             drPROTO.Item("TEXT") = "Import Benutzer [Tabelle=KAUSERZ]: " & KAUSERZ_OK & " Sätze geschrieben / " & KAUSERZ_NO & " Sätze nicht geschrieben. "
             dtPROTO.Rows.Add(drPROTO)
         End If
-        If KAVOR_OK > 0 Then
+        If KAVOR_OK > 0 Or KAVOR_NO > 0 Then
             drPROTO = dtPROTO.NewRow
             drPROTO.Item("TEXT") = "Import Benutzer [Tabelle=KAVOR]: " & KAVOR_OK & " Sätze geschrieben / " & KAVOR_NO & " Sätze nicht geschrieben. "
             dtPROTO.Rows.Add(drPROTO)
