@@ -163,16 +163,21 @@ Partial Friend Class KABKA111
                 dtKABKOE.Rows.Add(newRow_E)
 
                 Try
-                    ' A failed insert ends the copy silently. Rows added before it stay written.
+                    ' A failed insert is reported and ends the copy. Rows added before it stay written.
                     daKABKOE.Update(dtKABKOE)
                 Catch ex As Exception
+                    Dim st As New StackTrace()
+                    Dim ins As Exception = ex
+                    Dim fm As New Fehlermeldung(st, ins, False, "")
                     Exit Sub
                 End Try
 
             Next E
 
         Catch ex As Exception
-
+            Dim st As New StackTrace()
+            Dim ins As Exception = ex
+            Dim fm As New Fehlermeldung(st, ins, False, "")
         Finally
             If Not cmdKABKOE Is Nothing Then cmdKABKOE.Dispose()
         End Try
