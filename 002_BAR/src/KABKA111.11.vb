@@ -122,6 +122,8 @@ Partial Friend Class KABKA111
 
     Private NichtMehrWarnen As Boolean = False
 
+    Private VorgabenFehler As Boolean = False
+
     Private Pro_SK_R As Double = 0
 
 #End Region
@@ -335,22 +337,18 @@ Partial Friend Class KABKA111
             End If
 
             Dim monitors As Screen() = Screen.AllScreens
-            Dim bOK As Boolean = True
+            Dim bOK As Boolean = False
             Dim tstr As String = ""
             For Each test_mo As Screen In monitors
                 tstr = tstr & test_mo.DeviceName
-                Dim B As Integer = test_mo.Bounds.Width
-                Dim H As Integer = test_mo.Bounds.Height
+                Dim B As Integer = test_mo.Bounds.Right
+                Dim H As Integer = test_mo.Bounds.Bottom
 
-                ' Each monitor's width and height are compared with the saved position. A position
-                ' beyond any one of them resets the window through tsm_NORM. StartMerker is False
-                ' only while that click runs.
-                If X_POS > B Then
-                    bOK = False
-                    Exit For
-                End If
-                If Y_POS > H Then
-                    bOK = False
+                ' Each monitor's right and bottom edge on the desktop is compared with the saved
+                ' position. A position beyond those of every monitor resets the window through
+                ' tsm_NORM. StartMerker is False only while that click runs.
+                If X_POS <= B AndAlso Y_POS <= H Then
+                    bOK = True
                     Exit For
                 End If
             Next
@@ -424,9 +422,7 @@ Partial Friend Class KABKA111
                 SPLITTER_VER.SplitterDistance = rsplitter
             Catch ex As Exception
                 SPLITTER_VER.SplitterDistance = 305
-                ' If the stored distance is rejected, the method returns here, so the row height,
-                ' PDF orientation, font size and F-key colours below are not applied.
-                Exit Sub
+                ' If the stored distance is rejected, the default is used and loading continues.
             End Try
             SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
 
@@ -466,7 +462,25 @@ Partial Friend Class KABKA111
             End If
 
         Catch ex As Exception
-            ' Any error while loading returns at once, so the F-key colours are not set.
+            ' Any error while loading is reported and returns at once, so the F-key colours are
+            ' not set and the preferences are not written back on close.
+            VorgabenFehler = True
+            ASKText = ""
+            PutItemID(ASKText, "T0", "Fehler beim Lesen der Vorgaben")
+            PutItemID(ASKText, "T1", "")
+            PutItemID(ASKText, "T2", "")
+            PutItemID(ASKText, "T3", "")
+            PutItemID(ASKText, "T4", "")
+            PutItemID(ASKText, "T5", "")
+            PutItemID(ASKText, "B0", "OK")
+            PutItemID(ASKText, "B1", "")
+            PutItemID(ASKText, "B2", "")
+            PutItemID(ASKText, "B3", "")
+            PutItemID(ASKText, "B4", "")
+            PutItemID(ASKText, "B5", "")
+            PutItemID(ASKText, "BI", "F")
+            DollarStatus = 0
+            Call BAR_Subs.ASK()
             Exit Sub
         Finally
             If cmd_select IsNot Nothing Then cmd_select.Dispose()
@@ -483,6 +497,8 @@ Partial Friend Class KABKA111
 
     End Sub
     Private Sub L_SETZE_VG()
+
+        If VorgabenFehler Then Exit Sub
 
         Dim cmd_select As New OdbcCommand
         cmd_select.Parameters.Clear()
