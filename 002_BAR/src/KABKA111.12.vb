@@ -430,7 +430,7 @@ Partial Friend Class KABKA111
                 System.Diagnostics.Process.Start("excel.exe", Pfad_Datei_XLS)
 
             Catch ex As Exception
-
+                Dim FM As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             End Try
         End If
 
@@ -535,8 +535,8 @@ Partial Friend Class KABKA111
                 End If
             Catch ex As Exception
                 ' If publishing or PDF_Anzeige throws, the file is opened directly in Acrobat
-                ' Reader. If that fails too, a message names the configured PDFVIEWER and the
-                ' method returns.
+                ' Reader. If that fails too, a message names the configured PDFVIEWER, and the
+                ' export ends as after a successful one.
                 Try
 
                     System.Diagnostics.Process.Start("AcroRd32.exe", Pfad_Datei_PDF)
@@ -589,7 +589,6 @@ Partial Friend Class KABKA111
                     DollarStatus = 0
 
                     Call ASK()
-                    Exit Sub
                 End Try
             End Try
 
