@@ -63,6 +63,9 @@ Partial Class KABKA111
                 BAR_Global.PROGRAMM_INFO = iBSStr(GetItemID(DRVOR, "INFO")).Trim + "\Projektkostenarten"
             End If
         Catch ex As Exception
+            Dim MyStackTrace As New StackTrace
+            Dim oEX As New GL.Fehlermeldung(MyStackTrace, ex, False, "")
+            Exit Sub
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
@@ -138,11 +141,23 @@ Partial Class KABKA111
 
 #Region "Bearbeiten / Übertragen"
 
+    Private mHoverFont As System.Drawing.Font
+
+    Private Function HoverFont() As System.Drawing.Font
+        If mHoverFont Is Nothing Then mHoverFont = New System.Drawing.Font(BAR_Global.FTAfx, 8, System.Drawing.FontStyle.Bold)
+        Return mHoverFont
+    End Function
+
+    Private Sub KABKA111_HoverFont_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If mHoverFont IsNot Nothing Then mHoverFont.Dispose()
+        mHoverFont = Nothing
+    End Sub
+
     Private Sub F5_MouseEnter(sender As Object, e As EventArgs) Handles F5.MouseEnter
         ' On hover the button gets highlight colour, bold font and keyboard focus. MouseLeave
         ' restores colour and the shared FTAf0 font, but focus stays on the button.
         F5.ForeColor = BAR_Global.FTAbs
-        F5.Font = New System.Drawing.Font(BAR_Global.FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F5.Font = HoverFont()
         F5.Focus()
     End Sub
 
@@ -155,7 +170,7 @@ Partial Class KABKA111
 
     Private Sub F6_MouseEnter(sender As Object, e As EventArgs) Handles F6.MouseEnter
         F6.ForeColor = BAR_Global.FTAbs
-        F6.Font = New System.Drawing.Font(BAR_Global.FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F6.Font = HoverFont()
         F6.Focus()
     End Sub
 
@@ -166,7 +181,7 @@ Partial Class KABKA111
 
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         F7.ForeColor = BAR_Global.FTAbs
-        F7.Font = New System.Drawing.Font(BAR_Global.FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F7.Font = HoverFont()
         F7.Focus()
     End Sub
 
@@ -177,7 +192,7 @@ Partial Class KABKA111
 
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
         F8.ForeColor = BAR_Global.FTAbs
-        F8.Font = New System.Drawing.Font(BAR_Global.FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F8.Font = HoverFont()
         F8.Focus()
     End Sub
 
@@ -188,7 +203,7 @@ Partial Class KABKA111
 
     Private Sub F11_MouseEnter(sender As Object, e As EventArgs) Handles F11.MouseEnter
         F11.ForeColor = BAR_Global.FTAbs
-        F11.Font = New System.Drawing.Font(BAR_Global.FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F11.Font = HoverFont()
         F11.Focus()
     End Sub
 
@@ -199,7 +214,7 @@ Partial Class KABKA111
 
     Private Sub F12_MouseEnter(sender As Object, e As EventArgs) Handles F12.MouseEnter
         F12.ForeColor = BAR_Global.FTAbs
-        F12.Font = New System.Drawing.Font(BAR_Global.FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F12.Font = HoverFont()
         F12.Focus()
     End Sub
 
