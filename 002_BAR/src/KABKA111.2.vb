@@ -145,6 +145,8 @@ Partial Friend Class KABKA111
                 ' list.
                 If dtKABKOE.Rows.Count = 0 Then Exit Sub
             Catch ex As Exception
+                Dim ST As New StackTrace
+                Dim fm As New Fehlermeldung(ST, ex, False, "")
                 ' If the accounting row cannot be read, the cost type is redisplayed and the save
                 ' stops.
                 L_ANZ(NUMMER.Value)
@@ -220,6 +222,9 @@ Partial Friend Class KABKA111
                     HDATEN = H
                 End If
             Catch ex As Exception
+                Dim ST As New StackTrace
+                Dim fm As New Fehlermeldung(ST, ex, False, "")
+                Exit Sub
             End Try
             PutItemID(HDATEN, "PRO_LN", LN_PRO.Value * 100)
 
