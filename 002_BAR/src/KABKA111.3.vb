@@ -30,7 +30,7 @@ Partial Class KABKA111
 
                 If dtKABKOA.Rows.Count = 0 Then
 
-                    Dim cmdKABKOA2 As New OdbcCommand
+                    Using cmdKABKOA2 As New OdbcCommand
 
                     Try
                         'INDEX: Firma, Projekt, Gruppe, Nummer
@@ -38,7 +38,7 @@ Partial Class KABKA111
                         cmdKABKOA2.Connection = cnnPGMKAIBS
                         ' When there is no exact match, rows of group "A" are loaded from the
                         ' number in the first grid row onward. If the grid is empty, Rows(0)
-                        ' throws and the method exits.
+                        ' throws and the cost type counts as missing.
                         cmdKABKOA2.CommandText = "SELECT * FROM KABKOA WHERE FIRMA = ? AND PROJEKT = ? AND GRUPPE = ? AND NUMMER >= ?"
                         cmdKABKOA2.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                         cmdKABKOA2.Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_AKT
@@ -52,8 +52,9 @@ Partial Class KABKA111
                         daKABKOA.Fill(dtKABKOA)
 
                     Catch ex As Exception
-                        Exit Sub
+                        ' No row is loaded, so the "cost type missing" message below follows.
                     End Try
+                    End Using
 
                 End If
 
@@ -194,7 +195,7 @@ Partial Class KABKA111
             LB_BGK_PRO.Visible = False         'Label rauswerfen
         Else
             LB_BGK_PRO.Visible = True
-            LB_BGK_PRO.Text = (Math.Round(iBSDec(dtKABKOA.Rows(0)("BGK") - 1) * 100, 2, MidpointRounding.AwayFromZero).ToString("##0.00") & " %")
+            LB_BGK_PRO.Text = (Math.Round((iBSDec(dtKABKOA.Rows(0)("BGK")) - 1) * 100, 2, MidpointRounding.AwayFromZero).ToString("##0.00") & " %")
         End If
 
 
@@ -287,7 +288,8 @@ Partial Class KABKA111
                     End If
 
                 Catch ex As Exception
-
+                    Dim st As New System.Diagnostics.StackTrace()
+                    Dim mm As New GL.Fehlermeldung(st, ex)
                 End Try
             End Using
 
@@ -298,7 +300,7 @@ Partial Class KABKA111
             SK_PRO.Appearance.BackColor = FARBE_ANZ_H
             LN_PRO.Appearance.ForeColor = FARBE_ANZ_V
             LN_PRO.Appearance.BackColor = FARBE_ANZ_H
-            Zeile = dtKABPRZ.Rows(0).Item("DATEN")
+            If dtKABPRZ.Rows.Count > 0 Then Zeile = dtKABPRZ.Rows(0).Item("DATEN") Else Zeile = ""
 
             Try
                 Dim pljz As String = GetItemID(Zeile, "PRO_LN")
