@@ -60,12 +60,16 @@ Partial Class KABKA111
                 Catch ex As Exception
                     ' If saving the new row fails, the method returns and the display fields keep
                     ' their previous values.
+                    Dim st As New StackTrace
+                    Dim fm As New Fehlermeldung(st, ex, False)
                     Exit Sub
                 End Try
 
             End If
 
         Catch ex As Exception
+            Dim st As New StackTrace
+            Dim fm As New Fehlermeldung(st, ex, False)
             Exit Sub
         Finally
             If Not cmd Is Nothing Then
@@ -184,7 +188,9 @@ Partial Class KABKA111
             Try
                 daKABKOA.Update(dtKABKOA)
             Catch ex As Exception
-
+                Dim st As New StackTrace
+                Dim fm As New Fehlermeldung(st, ex, False)
+                Exit Sub
             End Try
 
         Catch ex As Exception
@@ -258,7 +264,8 @@ Partial Class KABKA111
                 Try
                     daKABKOE.Update(dtKABKOE)
                 Catch ex As Exception
-
+                    Dim st As New StackTrace
+                    Dim fm As New Fehlermeldung(st, ex, False)
                 End Try
 
             Catch ex As Exception
