@@ -76,6 +76,8 @@ Partial Class KABKA111
                         cmdDelZg.Parameters.Add("GRUPPE", Odbc.OdbcType.Char).Value = ZUGRU.Value
                         cmdDelZg.CommandType = CommandType.Text
                         cmdDelZg.ExecuteNonQuery()
+                        cmdDelZg.CommandText = "DELETE FROM KABKOE WHERE FIRMA = ? AND PROJEKT = ? AND GRUPPE = ?"
+                        cmdDelZg.ExecuteNonQuery()
 
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Die Zuschlagsgruppe '" & ZUGRU.Value & "' wurde gelöscht!")
@@ -103,6 +105,8 @@ Partial Class KABKA111
                         Exit Sub
 
                     Catch myException As Exception
+                        Dim trace As StackTrace = New StackTrace()
+                        Dim zgFehler As New GL.Fehlermeldung(trace, myException, False, "")
                     Finally
                         If cmdDelZg IsNot Nothing Then cmdDelZg.Dispose()
                     End Try
@@ -132,6 +136,8 @@ Partial Class KABKA111
                 End If
 
             Catch myException As Exception
+                Dim trace As StackTrace = New StackTrace()
+                Dim posFehler As New GL.Fehlermeldung(trace, myException, False, "")
             End Try
 
         Else                                ' Einzel-KA löschen
