@@ -106,8 +106,8 @@ Partial Friend Class KABKA111
             Dim GridColumnHPJM As Infragistics.Win.UltraWinGrid.UltraGridColumn
             Dim Position_ As Integer
 
-            KAANZ.DisplayLayout.Override.HotTrackCellAppearance.ForeColor = Color.DarkBlue
-            KAANZ.DisplayLayout.Override.HotTrackCellAppearance.BackColor = Color.LightBlue
+            KAART.DisplayLayout.Override.HotTrackCellAppearance.ForeColor = Color.DarkBlue
+            KAART.DisplayLayout.Override.HotTrackCellAppearance.BackColor = Color.LightBlue
 
             Band.ColHeadersVisible = True
 
@@ -233,6 +233,7 @@ Partial Friend Class KABKA111
             Dim objFehler As New GL.Fehlermeldung(New StackTrace, ex)
         Finally
             If Not cmdGUMGU Is Nothing Then cmdGUMGU.Dispose()
+            If Not cmdStatus Is Nothing Then cmdStatus.Dispose()
         End Try
     End Sub
 
