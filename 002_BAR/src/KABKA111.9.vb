@@ -242,14 +242,18 @@ Partial Class KABKA111
         Catch fehler As Exception
             ' If reading or showing the row fails, an expanded row is left by moving back one
             ' cell. Otherwise the cursor moves down one row and that row is loaded instead.
-            If KAANZ.ActiveRow.Expanded = True Then
-                KAANZ.PerformAction(UltraGridAction.PrevCellByTab, False, False)
-            Else
-                KAANZ.PerformAction(UltraGridAction.NextCellByTab, False, False)
-                KAANZ.PerformAction(UltraGridAction.BelowCell, False, False)
-                Dim KANR As String = iBSStr(KAANZ.ActiveRow.Cells("NUMMER").Value).Trim
-                L_ANZ(KANR)
-            End If
+            Try
+                If KAANZ.ActiveRow.Expanded = True Then
+                    KAANZ.PerformAction(UltraGridAction.PrevCellByTab, False, False)
+                Else
+                    KAANZ.PerformAction(UltraGridAction.NextCellByTab, False, False)
+                    KAANZ.PerformAction(UltraGridAction.BelowCell, False, False)
+                    Dim KANR As String = iBSStr(KAANZ.ActiveRow.Cells("NUMMER").Value).Trim
+                    L_ANZ(KANR)
+                End If
+            Catch ex As Exception
+                Dim Meldung As New Fehlermeldung(New StackTrace, ex, False, "")
+            End Try
         End Try
     End Sub
 
