@@ -22,7 +22,8 @@ Partial Class KABKA215
     ''' Copies one source position (_qoz in QProjekt) onto target position _zoz in ZProjekt. When
     ''' the menu option is checked it copies the target unit price first. It then replaces the
     ''' target's partial services (KABTL) and cost items (KABEKT) with copies of the source's.
-    ''' _AnzTL receives the number of source partial services read.
+    ''' _AnzTL receives the number of source partial services read, or the number copied if an
+    ''' insert fails.
     ''' </summary>
     Private Sub L_OZ_KOPIEREN(_qoz As String, _zoz As String, ByRef _AnzTL As Integer)
 
@@ -99,8 +100,8 @@ Partial Class KABKA215
         Finally
 
         End Try
-        ' Set from the rows read, before any insert, so this is the source count rather than the
-        ' number of rows actually written.
+        ' Set from the rows read, before any insert, so this is the source count. It is lowered to
+        ' the number of rows written if an insert fails.
         _AnzTL = dtKABTL.Rows.Count
 
         ' The target's partial services are deleted before the copies are inserted. The copied NR
@@ -187,10 +188,10 @@ Partial Class KABKA215
                     If iBSStr(dtKABTL.Rows(KABTL1).Item("RAF")).Trim.Substring(0, 1) = "," Then
                         ' A formula starting with a decimal comma gets a leading zero, e.g. ",5*2"
                         ' becomes "0,5*2".
-                        dtKABTL.Rows(KABTL1).Item("RAF") = "0" & iBSStr(dtKABTL.Rows(KABTL1).Item("RAF")).Trim
+                        NewKABTLRow("RAF") = "0" & iBSStr(dtKABTL.Rows(KABTL1).Item("RAF")).Trim
                     End If
                     Dim RAFSB As New System.Text.StringBuilder
-                    RAFSB.Append(iBSStr(dtKABTL.Rows(KABTL1).Item("RAF")).Trim)
+                    RAFSB.Append(iBSStr(NewKABTLRow("RAF")).Trim)
                     ' A comma directly after an operator or bracket gets a zero inserted, e.g.
                     ' "3*,5+(,25)" becomes "3*0,5+(0,25)".
                     RAFSB.Replace("+,", "+0,")
@@ -200,16 +201,16 @@ Partial Class KABKA215
                     RAFSB.Replace(":,", ":0,")
                     RAFSB.Replace("(,", "(0,")
                     RAFSB.Replace("),", ")0,")
-                    dtKABTL.Rows(KABTL1).Item("RAF") = RAFSB.ToString
+                    NewKABTLRow("RAF") = RAFSB.ToString
                 End If
                 NewKABTLRow("FAK") = iBSDec(dtKABTL.Rows(KABTL1).Item("FAK"))
                 NewKABTLRow("RAL") = iBSStr(dtKABTL.Rows(KABTL1).Item("RAL")).Trim
                 If iBSStr(dtKABTL.Rows(KABTL1).Item("RAL")).Trim <> "" Then
                     If iBSStr(dtKABTL.Rows(KABTL1).Item("RAL")).Trim.Substring(0, 1) = "," Then
-                        dtKABTL.Rows(KABTL1).Item("RAL") = "0" & iBSStr(dtKABTL.Rows(KABTL1).Item("RAL")).Trim
+                        NewKABTLRow("RAL") = "0" & iBSStr(dtKABTL.Rows(KABTL1).Item("RAL")).Trim
                     End If
                     Dim RALSB As New System.Text.StringBuilder
-                    RALSB.Append(iBSStr(dtKABTL.Rows(KABTL1).Item("RAL")).Trim)
+                    RALSB.Append(iBSStr(NewKABTLRow("RAL")).Trim)
                     RALSB.Replace("+,", "+0,")
                     RALSB.Replace("-,", "-0,")
                     RALSB.Replace("*,", "*0,")
@@ -217,7 +218,7 @@ Partial Class KABKA215
                     RALSB.Replace(":,", ":0,")
                     RALSB.Replace("(,", "(0,")
                     RALSB.Replace("),", ")0,")
-                    dtKABTL.Rows(KABTL1).Item("RAL") = RALSB.ToString
+                    NewKABTLRow("RAL") = RALSB.ToString
                 End If
                 NewKABTLRow("LEI") = iBSDec(dtKABTL.Rows(KABTL1).Item("LEI"))
                 NewKABTLRow("KOS") = iBSDec(dtKABTL.Rows(KABTL1).Item("KOS"))
@@ -225,9 +226,11 @@ Partial Class KABKA215
                 dtKABTL.Rows.Add(NewKABTLRow)
                 Try
                     ' Update writes all pending changes of the table, so it runs after each added
-                    ' row. A failure stops copying the remaining rows without a message.
+                    ' row. A failure is reported and stops copying the remaining rows.
                     daKABTL.Update(dtKABTL)
                 Catch ex As Exception
+                    Dim objFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex)
+                    _AnzTL = KABTL1
                     Exit For
                 End Try
 
@@ -292,10 +295,10 @@ Partial Class KABKA215
                 NewKABEKTRow("RAF") = iBSStr(dtKABEKT.Rows(KABKEKT1).Item("RAF").ToString).Trim
                 If iBSStr(dtKABEKT.Rows(KABKEKT1).Item("RAF")).Trim <> "" Then
                     If iBSStr(dtKABEKT.Rows(KABKEKT1).Item("RAF")).Trim.Substring(0, 1) = "," Then
-                        dtKABEKT.Rows(KABKEKT1).Item("RAF") = "0" & iBSStr(dtKABEKT.Rows(KABKEKT1).Item("RAF")).Trim
+                        NewKABEKTRow("RAF") = "0" & iBSStr(dtKABEKT.Rows(KABKEKT1).Item("RAF")).Trim
                     End If
                     Dim RAFSB As New System.Text.StringBuilder
-                    RAFSB.Append(iBSStr(dtKABEKT.Rows(KABKEKT1).Item("RAF")).Trim)
+                    RAFSB.Append(iBSStr(NewKABEKTRow("RAF")).Trim)
                     RAFSB.Replace("+,", "+0,")
                     RAFSB.Replace("-,", "-0,")
                     RAFSB.Replace("*,", "*0,")
@@ -303,15 +306,15 @@ Partial Class KABKA215
                     RAFSB.Replace(":,", ":0,")
                     RAFSB.Replace("(,", "(0,")
                     RAFSB.Replace("),", ")0,")
-                    dtKABEKT.Rows(KABKEKT1).Item("RAF") = RAFSB.ToString
+                    NewKABEKTRow("RAF") = RAFSB.ToString
                 End If
                 NewKABEKTRow("RAL") = iBSStr(dtKABEKT.Rows(KABKEKT1).Item("RAL").ToString).Trim
                 If iBSStr(dtKABEKT.Rows(KABKEKT1).Item("RAL")).Trim <> "" Then
                     If iBSStr(dtKABEKT.Rows(KABKEKT1).Item("RAL")).Trim.Substring(0, 1) = "," Then
-                        dtKABEKT.Rows(KABKEKT1).Item("RAL") = "0" & iBSStr(dtKABEKT.Rows(KABKEKT1).Item("RAL")).Trim
+                        NewKABEKTRow("RAL") = "0" & iBSStr(dtKABEKT.Rows(KABKEKT1).Item("RAL")).Trim
                     End If
                     Dim RALSB As New System.Text.StringBuilder
-                    RALSB.Append(iBSStr(dtKABEKT.Rows(KABKEKT1).Item("RAL")).Trim)
+                    RALSB.Append(iBSStr(NewKABEKTRow("RAL")).Trim)
                     RALSB.Replace("+,", "+0,")
                     RALSB.Replace("-,", "-0,")
                     RALSB.Replace("*,", "*0,")
@@ -319,7 +322,7 @@ Partial Class KABKA215
                     RALSB.Replace(":,", ":0,")
                     RALSB.Replace("(,", "(0,")
                     RALSB.Replace("),", ")0,")
-                    dtKABEKT.Rows(KABKEKT1).Item("RAL") = RALSB.ToString
+                    NewKABEKTRow("RAL") = RALSB.ToString
                 End If
                 NewKABEKTRow("FAK") = iBSDec(dtKABEKT.Rows(KABKEKT1).Item("FAK"))
                 NewKABEKTRow("LEI") = iBSDec(dtKABEKT.Rows(KABKEKT1).Item("LEI"))
