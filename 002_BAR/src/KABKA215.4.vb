@@ -344,6 +344,7 @@ Partial Class KABKA215
             Case 37
             Case 34
             Case 32
+                If QPANZ.ActiveRow Is Nothing OrElse ZPANZ.ActiveRow Is Nothing Then Exit Sub
                 If QPANZ.ActiveRow.Cells("MARK").Value = False Then
                     'Quellposition aktuallisieren
                     QPANZ.ActiveRow.Cells("MARK").Value = True
@@ -376,6 +377,7 @@ Partial Class KABKA215
         Select Case QPANZ.ActiveCell.Column.Key
 
             Case "MARK"
+                If ZPANZ.ActiveRow Is Nothing Then Exit Sub
                 ' Clicking the MARK cell links the same way as Space. A row that is already marked
                 ' is left as it is.
                 If QPANZ.ActiveRow.Cells("MARK").Value = False Then
