@@ -468,6 +468,7 @@ Partial Class KABKA215
         Catch ex As Exception
             Dim st As New StackTrace
             Dim fm As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdSel Is Nothing Then cmdSel.Dispose()
         End Try
