@@ -138,7 +138,6 @@ Partial Friend Class KABKA215
 
         Catch ex As Exception
             Dim Fehler As New Fehlermeldung(New StackTrace, ex, False, "")
-            Exit Sub
 
         Finally
             If objcmd IsNot Nothing Then objcmd.Dispose()
@@ -221,8 +220,9 @@ Partial Friend Class KABKA215
 
             Case Keys.Enter
 
-                ' This assumes an active row. Without one, ActiveRow is Nothing and this line
-                ' throws.
+                ' This needs an active row. Without one, ActiveRow is Nothing and the key is
+                ' ignored.
+                If PRANZ.ActiveRow Is Nothing Then Exit Sub
                 Dim PROJEKT As String = iBSStr(PRANZ.ActiveRow.Cells("NUMMER").Value).Trim
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Ist das Projekt '" & PROJEKT & "' Quell- oder Zielprojekt?")
