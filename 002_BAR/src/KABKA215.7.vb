@@ -300,7 +300,7 @@ Partial Friend Class KABKA215 ' AKTUELL
 
         Try
             ' Both connections must open for the later fills. On failure, DollarStatus becomes
-            ' -999 and the start continues.
+            ' -999, the error is reported and the start ends.
             cnnPGMDBIBS.ConnectionString = AppVar.cnnStrgDBIBS
             cnnPGMDBIBS.Open()
 
@@ -309,6 +309,9 @@ Partial Friend Class KABKA215 ' AKTUELL
 
         Catch ex As Exception
             DollarStatus = -999
+            Dim st As New StackTrace(True)
+            Dim f As New Fehlermeldung(st, ex)
+            Exit Sub
         Finally
         End Try
 
