@@ -203,6 +203,8 @@ Partial Friend Class KABKA215
                 vorgaben = CStr(dtKAVOR.Rows(0)("DRVOR"))
                 BAR_Global.PROGRAMM_INFO = GL.GLModule.iBSStr(GL.UFModule.GetItemID(vorgaben, "INFO")).Trim() & "\Kostenabgleich"
             Catch ex As Exception
+                Dim fehler As New GL.Fehlermeldung(New StackTrace(), ex, False, "")
+                Exit Sub
             End Try
         End Using
         frmInfo = New ANZINFO
