@@ -134,6 +134,7 @@ Partial Friend Class KABKD111
             dtKABPRO = New DataTable
 
             daKABPRO.Fill(dtKABPRO)
+            If dtKABPRO.Rows.Count = 0 Then Throw New RowNotInTableException()
 
         Catch exc As Exception
             ASKText = ""
@@ -152,6 +153,7 @@ Partial Friend Class KABKD111
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then
                 cmd.Dispose()
