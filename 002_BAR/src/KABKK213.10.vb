@@ -15,8 +15,8 @@ Partial Public Class KABKK213
 
 #Region "OZANZ-Funktionen"
     Private Sub OZANZ_InitializeLayout(sender As Object, e As InitializeLayoutEventArgs) Handles OZANZ.InitializeLayout
-        ' nichts_machen stays True while the layout is built and is reset only at the end of this
-        ' method.
+        ' nichts_machen stays True while the layout is built and is reset at the end of this
+        ' method or when the layout setup fails.
         nichts_machen = True
         iBS_SetStatusText("Aufbereiten Positionsanzeige...")
         ' Refresh paints the status text before the layout work starts.
@@ -659,6 +659,7 @@ Partial Public Class KABKK213
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim fm As New GL.Fehlermeldung(st, ex, False, "")
+            nichts_machen = False
             Exit Sub
         End Try
 
@@ -679,7 +680,6 @@ Partial Public Class KABKK213
             Catch ex As Exception
                 Dim st As New StackTrace()
                 Dim fm As New GL.Fehlermeldung(st, ex, False, "")
-                Exit Sub
             End Try
         End If
 
