@@ -67,6 +67,7 @@ Partial Public Class KABKK213
             Dim fm As New GL.Fehlermeldung(st, ex, False)
         Finally
             cmd.Dispose()
+            cnn.Dispose()
         End Try
 
     End Sub
@@ -180,22 +181,17 @@ Partial Public Class KABKK213
             End If
 
             screens = Screen.AllScreens
-            SetPos = True
+            SetPos = False
             ScreenNamen = ""
 
             For Each sc As Screen In screens
                 ScreenNamen += sc.DeviceName
-                pos_x = sc.Bounds.Width
-                pos_y = sc.Bounds.Height
+                pos_x = sc.Bounds.Right
+                pos_y = sc.Bounds.Bottom
                 'Monitor noch eingeschaltet
 
-                If x_pos > pos_x Then
-                    SetPos = False
-                    Exit For
-                End If
-                If y_pos > pos_y Then
-                    SetPos = False
-                    Exit For
+                If x_pos <= pos_x AndAlso y_pos <= pos_y Then
+                    SetPos = True
                 End If
             Next
             If Not SetPos Then
@@ -399,6 +395,7 @@ Partial Public Class KABKK213
                 DollarStatus = 0
                 ASK()
                 L_ENDE()
+                Exit Sub
             End If
 
             Dim nr As String = GL.GLModule.iBSStr(dtKABPRO.Rows(0).Item("NUMMER")).Trim
@@ -427,6 +424,7 @@ Partial Public Class KABKK213
             Dim st As New StackTrace(True)
             Dim fm As New GL.Fehlermeldung(st, ex, False)
             L_ENDE()
+            Exit Sub
         Finally
             cmdKABPRO.Dispose()
         End Try
