@@ -533,11 +533,13 @@ Partial Public Class KABKK213
 
     End Sub
 
+    Private ErsterPaint As Boolean = True
+
     Private Sub KABKK213_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
 
-        ' Acts only while StartMerker is still True, and it clears the flag itself, so it runs at
+        ' Acts only on the first Paint, and it clears ErsterPaint itself, so it runs at
         ' most once.
-        If StartMerker = False Then Exit Sub
+        If ErsterPaint = False Then Exit Sub
 
         '9.20.22 ggf. fehler
         RTF_TEXT.Enabled = False
@@ -552,6 +554,7 @@ Partial Public Class KABKK213
 
         End Try
 
+        ErsterPaint = False
         StartMerker = False
 
     End Sub
