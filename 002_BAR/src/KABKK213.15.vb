@@ -201,7 +201,7 @@ Partial Public Class KABKK213
     ''' <summary>
     ''' Setting DataSource to Nothing and back to dtKABPOS_ALL makes the grid rebind and rebuild its
     ''' layout, so the changed column check takes effect. Hiding the grid avoids visible redraws in
-    ''' between. Rows(0) requires at least one row in the table.
+    ''' between. Rows(0) is used only when the table has at least one row.
     ''' </summary>
     Private Sub tsm_SP1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsm_SP1.Click
         OZANZ.Hide()
@@ -210,8 +210,11 @@ Partial Public Class KABKK213
         OZANZ.Show()
         With OZANZ
             ' This handler puts the cursor on KA02; all other column handlers use KA01.
-            .Focus() : .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA02")
-            .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            .Focus()
+            If .Rows.Count > 0 Then
+                .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA02")
+                .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            End If
         End With
         ' Reopens the column menu so several columns can be toggled one after another.
         tsm_SPALTEN.ShowDropDown()
@@ -222,8 +225,11 @@ Partial Public Class KABKK213
         OZANZ.DataSource = dtKABPOS_ALL
         OZANZ.Show()
         With OZANZ
-            .Focus() : .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
-            .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            .Focus()
+            If .Rows.Count > 0 Then
+                .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
+                .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            End If
         End With
         tsm_SPALTEN.ShowDropDown()
     End Sub
@@ -233,8 +239,11 @@ Partial Public Class KABKK213
         OZANZ.DataSource = dtKABPOS_ALL
         OZANZ.Show()
         With OZANZ
-            .Focus() : .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
-            .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            .Focus()
+            If .Rows.Count > 0 Then
+                .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
+                .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            End If
         End With
         tsm_SPALTEN.ShowDropDown()
     End Sub
@@ -244,8 +253,11 @@ Partial Public Class KABKK213
         OZANZ.DataSource = dtKABPOS_ALL
         OZANZ.Show()
         With OZANZ
-            .Focus() : .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
-            .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            .Focus()
+            If .Rows.Count > 0 Then
+                .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
+                .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            End If
         End With
         tsm_SPALTEN.ShowDropDown()
     End Sub
@@ -255,8 +267,11 @@ Partial Public Class KABKK213
         OZANZ.DataSource = dtKABPOS_ALL
         OZANZ.Show()
         With OZANZ
-            .Focus() : .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
-            .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            .Focus()
+            If .Rows.Count > 0 Then
+                .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
+                .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            End If
         End With
         tsm_SPALTEN.ShowDropDown()
     End Sub
@@ -266,8 +281,11 @@ Partial Public Class KABKK213
         OZANZ.DataSource = dtKABPOS_ALL
         OZANZ.Show()
         With OZANZ
-            .Focus() : .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
-            .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            .Focus()
+            If .Rows.Count > 0 Then
+                .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
+                .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            End If
         End With
         tsm_SPALTEN.ShowDropDown()
     End Sub
@@ -277,8 +295,11 @@ Partial Public Class KABKK213
         OZANZ.DataSource = dtKABPOS_ALL
         OZANZ.Show()
         With OZANZ
-            .Focus() : .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
-            .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            .Focus()
+            If .Rows.Count > 0 Then
+                .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
+                .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            End If
         End With
         tsm_SPALTEN.ShowDropDown()
     End Sub
@@ -288,8 +309,11 @@ Partial Public Class KABKK213
         OZANZ.DataSource = dtKABPOS_ALL
         OZANZ.Show()
         With OZANZ
-            .Focus() : .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
-            .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            .Focus()
+            If .Rows.Count > 0 Then
+                .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
+                .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            End If
         End With
         tsm_SPALTEN.ShowDropDown()
     End Sub
@@ -299,8 +323,11 @@ Partial Public Class KABKK213
         OZANZ.DataSource = dtKABPOS_ALL
         OZANZ.Show()
         With OZANZ
-            .Focus() : .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
-            .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            .Focus()
+            If .Rows.Count > 0 Then
+                .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
+                .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            End If
         End With
         tsm_SPALTEN.ShowDropDown()
     End Sub
@@ -315,8 +342,11 @@ Partial Public Class KABKK213
         OZANZ.DataSource = dtKABPOS_ALL
         OZANZ.Show()
         With OZANZ
-            .Focus() : .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
-            .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            .Focus()
+            If .Rows.Count > 0 Then
+                .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
+                .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            End If
         End With
         tsm_SPALTEN.ShowDropDown()
     End Sub
@@ -329,8 +359,11 @@ Partial Public Class KABKK213
         OZANZ.DataSource = dtKABPOS_ALL
         OZANZ.Show()
         With OZANZ
-            .Focus() : .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
-            .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            .Focus()
+            If .Rows.Count > 0 Then
+                .ActiveRow = .Rows(0) : .ActiveCell = .Rows(0).Cells("KA01")
+                .PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            End If
         End With
         tsm_SPALTEN.ShowDropDown()
     End Sub
@@ -394,7 +427,7 @@ Partial Public Class KABKK213
             ' KABUM218 opens only when ABGABESUMME is above zero after KABPU220 has closed; zero
             ' or a negative value skips it.
             Dim DaZusatz2 As New KABUM218
-            daZusatz.ShowInTaskbar = False
+            DaZusatz2.ShowInTaskbar = False
             Try
                 Me.Enabled = False : DaZusatz2.ShowDialog() : DaZusatz2.Dispose()
             Catch ex As Exception
@@ -465,8 +498,8 @@ Partial Public Class KABKK213
         x_pos = 0 : y_pos = 0 : Me.Width = 1280 : Me.Height = 1024
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.SetDesktopBounds(x_pos, y_pos, Me.Width, Me.Height)
-        ' Requires an active row in OZANZ.
-        OZANZ.ActiveRow.Height = 25
+        ' The row height is set only when OZANZ has an active row.
+        If OZANZ.ActiveRow IsNot Nothing Then OZANZ.ActiveRow.Height = 25
         ' Layout values are handed to L_SETZE_VG before the list is rebuilt.
         L_SETZE_VG() : L_OZ_LIST()
     End Sub
