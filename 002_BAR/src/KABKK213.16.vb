@@ -456,7 +456,6 @@ Partial Public Class KABKK213
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    Exit Sub
                 End Try
             End Try
             nichts_machen = False
