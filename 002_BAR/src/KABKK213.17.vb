@@ -229,7 +229,7 @@ Partial Public Class KABKK213
                 fKABKO113 = My.Forms.KABKO113
             ElseIf _art = "KABUP113" Then
                 fKABKO113 = My.Forms.KABUP113
-            ElseIf _art = "KABUP113" Then
+            ElseIf _art = "KABEU111" Then
                 fKABKO113 = My.Forms.KABEU111
             ElseIf _art = "KABGL113" Then
                 fKABKO113 = My.Forms.KABGL113
@@ -483,8 +483,9 @@ Partial Public Class KABKK213
             daKAVOR.DeleteCommand = daKAVORcb.GetDeleteCommand(True)
             If daKAVOR.Fill(dtKAVOR) = 0 Then
                 Dim _row As DataRow = dtKAVOR.NewRow
-                ' _DrVo still holds the DRVOR text last read in the first loop, or "" if that
-                ' query found no rows. PutItemID sets the PROJEKT_NR item inside that text.
+                ' _DrVo is cleared, so the new row starts from empty text. PutItemID sets the
+                ' PROJEKT_NR item inside that text.
+                _DrVo = ""
                 PutItemID(_DrVo, "PROJEKT_NR", PROJEKT_NR)
                 _row("DRVOR") = _DrVo
                 _row("PROGRAMM") = "210START"
@@ -499,6 +500,9 @@ Partial Public Class KABKK213
             End If
         Catch ex As Exception
         Finally
+            If cmd IsNot Nothing Then
+                CType(cmd, IDisposable).Dispose()
+            End If
         End Try
     End Sub
 
