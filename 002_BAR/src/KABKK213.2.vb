@@ -131,6 +131,9 @@ Partial Public Class KABKK213
                 daKABPOS.SelectCommand = cmdKABPOS
                 dtKABPOS = New DataTable()
                 daKABPOS.Fill(dtKABPOS)
+                If dtKABPOS.Rows.Count = 0 Then
+                    Throw New InvalidOperationException("KABPOS")
+                End If
             Catch ex As Exception
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Position/Stufe " & G_DROZ & " nicht gefunden [Fehlstufe?]!")
@@ -148,6 +151,7 @@ Partial Public Class KABKK213
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 ASK()
+                Exit Sub
             End Try
         End With
         dtKABPOS.Rows(0).Item("TEXT") = Me.KURZ.Value
