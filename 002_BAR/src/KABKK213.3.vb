@@ -113,7 +113,7 @@ Partial Public Class KABKK213
                 MacheCmdParameterBool(cmdKABPOS, "KZ_STUFE", False)
                 ' The wildcards on both sides match the text anywhere. A % or _ typed by the user
                 ' also acts as a wildcard.
-                cmdKABPOS.Parameters.Add("TEXT", Odbc.OdbcType.Char).Value = "%" & tsn_TEXT.Text & "%"
+                cmdKABPOS.Parameters.Add("TEXT", Odbc.OdbcType.Char).Value = "%" & tsn_TEXT.Text.ToLower() & "%"
                 cmdKABPOS.CommandType = CommandType.Text
 
                 daKABPOS.SelectCommand = cmdKABPOS
@@ -210,11 +210,11 @@ Partial Public Class KABKK213
 
             For ZPROT As Integer = 0 To dtKABPOS_ALL.Rows.Count - 1
 
-                If dtKABPOS.Rows.Count < 50 Then
+                If dtKABPOS_ALL.Rows.Count < 50 Then
 
                     ipb = 0
 
-                ElseIf dtKABPOS.Rows.Count < 100 Then
+                ElseIf dtKABPOS_ALL.Rows.Count < 100 Then
 
                     ipb = ZPROT Mod 10
 
