@@ -64,8 +64,8 @@ Partial Public Class KABKK213
                 For a As Integer = 0 To tl_anz - 1
                     tl_nr_ = GL.GLModule.iBSInt(Me.dtKABTL.Rows(a).Item("NR"))
                     ' The sub-item weight is FAK / LEI, rounded to 6 places. For example, FAK 3
-                    ' and LEI 2 give 1.5. A zero LEI throws, and the empty Catch below ends the
-                    ' summation.
+                    ' and LEI 2 give 1.5. A zero LEI throws, and the Catch below reports the error
+                    ' and ends the summation with zero totals.
                     tl_fak = GL.GLModule.iBSDec(Me.dtKABTL.Rows(a).Item("FAK")) / GL.GLModule.iBSDec(Me.dtKABTL.Rows(a).Item("LEI"))
                     tl_fak = Math.Round(tl_fak, 6, MidpointRounding.AwayFromZero)
 
@@ -128,6 +128,17 @@ Partial Public Class KABKK213
 
                 Next
             Catch ts As Exception
+                Dim st As New StackTrace(True)
+                Dim ef As New GL.Fehlermeldung(st, ts, False, "")
+                k1_ein = 0
+                k2_ein = 0
+                k3_ein = 0
+                k4_ein = 0
+                k5_ein = 0
+                k6_ein = 0
+                k7_ein = 0
+                k8_ein = 0
+                k9_ein = 0
             End Try
         End Using
     End Sub
