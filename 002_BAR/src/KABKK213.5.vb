@@ -318,6 +318,7 @@ Partial Public Class KABKK213
                     Dim GP_ALT = Math.Round(EP_ALT * LV_MENGE, 2, MidpointRounding.AwayFromZero)
                     Dim GP_NEU = Math.Round(ep_ka * LV_MENGE, 2, MidpointRounding.AwayFromZero)
                     OZANZ.ActiveRow.Cells("GP__").Value = GP_NEU.ToString("###,###,###,##0.00")
+                    dtKABPOS.Rows(0).Item("GP_KAL") = GP_NEU
                 End If
 
                 daKABPOS.Update(dtKABPOS)
