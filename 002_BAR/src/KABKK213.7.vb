@@ -127,6 +127,7 @@ Partial Public Class KABKK213
                     Call PutItemID(ASKText, "BI", "W")
                     DollarStatus = 0
                     ASK()
+                    OZANZ.ActiveRow.Cells("KA01").Value = ""
                     Exit Sub
                 End If
             Case "KA02"
