@@ -147,9 +147,9 @@ Partial Public Class KABKK213
 
     End Sub
     Private Sub OZANZ_AfterRowResize(sender As Object, e As Infragistics.Win.UltraWinGrid.RowEventArgs) Handles OZANZ.AfterRowResize
-        ' The height is read from the active row, not from e.Row, and is stored as an integer
+        ' The height is read from the resized row (e.Row) and is stored as an integer
         ' before the status text and font are updated.
-        ozanz_zh = iBSInt(OZANZ.ActiveRow.Height)
+        ozanz_zh = iBSInt(e.Row.Height)
         iBS_SetStatusText(ozanz_zh)
         ' The font is adjusted after the height has been stored and shown.
         L_OZANZ_FONT()
