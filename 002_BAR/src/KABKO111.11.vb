@@ -179,11 +179,11 @@ Partial Friend Class KABKO111
             ' last.
             Cursor.Current = System.Windows.Forms.Cursors.WaitCursor : UPB.PerformStep()
             Dim com As New OdbcCommand
+            Dim trans As OdbcTransaction = cnnPGMKAIBS.BeginTransaction()
 
-            ' Each UPDATE runs on its own, with no enclosing transaction. If a step that shows an
-            ' error message exits, the tables already done carry the new number and all later ones
-            ' still carry the old one. The wait cursor and progress bar are not reset on that
-            ' path.
+            ' All UPDATEs run in one transaction. If a step that shows an error message exits,
+            ' the transaction is rolled back and every table keeps the old number. The wait
+            ' cursor and progress bar are not reset on that path.
             With com
                 Try
                     .Connection = cnnPGMKAIBS
@@ -192,6 +192,7 @@ Partial Friend Class KABKO111
                     ' three Add calls must stay in the order new number, firm, old number. The
                     ' repeated name "PROJEKT" does not matter.
                     .CommandText = "UPDATE KABPOS SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -199,11 +200,11 @@ Partial Friend Class KABKO111
                     .ExecuteNonQuery()
                 Catch ex As Exception
                     ' Fehlermeldung is built from the current stack trace and the exception. The
-                    ' sub then exits with the earlier tables already renamed.
+                    ' transaction is then rolled back and the sub exits.
                     MessageBox.Show("Fehler beim Umbenennen der Positionen!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim FM As New Fehlermeldung(ST, ex)
-                    Exit Sub
+                    trans.Rollback() : Exit Sub
                 Finally
                     .Dispose()
                 End Try
@@ -214,6 +215,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE OKABPOS SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -223,7 +225,7 @@ Partial Friend Class KABKO111
                     MessageBox.Show("Fehler beim Umbenennen der Positionen [Langtextbereiche]!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim FM As New Fehlermeldung(ST, ex)
-                    Exit Sub
+                    trans.Rollback() : Exit Sub
                 Finally
                     .Dispose()
                 End Try
@@ -234,6 +236,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABPON SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -243,7 +246,7 @@ Partial Friend Class KABKO111
                     MessageBox.Show("Fehler beim Umbenennen der Positionsnotizen!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim FM As New Fehlermeldung(ST, ex)
-                    Exit Sub
+                    trans.Rollback() : Exit Sub
                 Finally
                     .Dispose()
                 End Try
@@ -257,6 +260,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABPOT SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -273,6 +277,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABPOV SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -289,6 +294,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABTL SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -298,7 +304,7 @@ Partial Friend Class KABKO111
                     MessageBox.Show("Fehler beim Umbenennen der Teilleistungen!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim FM As New Fehlermeldung(ST, ex)
-                    Exit Sub
+                    trans.Rollback() : Exit Sub
                 Finally
                     .Dispose()
                 End Try
@@ -309,6 +315,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABEKT SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -318,7 +325,7 @@ Partial Friend Class KABKO111
                     MessageBox.Show("Fehler beim Umbenennen der KABEKT!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim FM As New Fehlermeldung(ST, ex)
-                    Exit Sub
+                    trans.Rollback() : Exit Sub
                 Finally
                     .Dispose()
                 End Try
@@ -329,6 +336,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABMEK SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -338,7 +346,7 @@ Partial Friend Class KABKO111
                     MessageBox.Show("Fehler beim Umbenennen der KABMEK!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim FM As New Fehlermeldung(ST, ex)
-                    Exit Sub
+                    trans.Rollback() : Exit Sub
                 Finally
                     .Dispose()
                 End Try
@@ -349,6 +357,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABMED SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -358,7 +367,7 @@ Partial Friend Class KABKO111
                     MessageBox.Show("Fehler beim Umbenennen der KABMED!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim FM As New Fehlermeldung(ST, ex)
-                    Exit Sub
+                    trans.Rollback() : Exit Sub
                 Finally
                     .Dispose()
                 End Try
@@ -369,6 +378,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABME4 SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -385,6 +395,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABMET SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -401,6 +412,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABKTM SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -417,6 +429,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABAUS SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -433,6 +446,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABGOZ SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -449,6 +463,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABBIE SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -465,6 +480,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABKOA SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -474,7 +490,7 @@ Partial Friend Class KABKO111
                     MessageBox.Show("Fehler beim Umbenennen der KABKOA!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim FM As New Fehlermeldung(ST, ex)
-                    Exit Sub
+                    trans.Rollback() : Exit Sub
                 Finally
                     .Dispose()
                 End Try
@@ -485,6 +501,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABKOE SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -501,6 +518,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABPOA SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -510,7 +528,7 @@ Partial Friend Class KABKO111
                     MessageBox.Show("Fehler beim Umbenennen der KABPOA!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim FM As New Fehlermeldung(ST, ex)
-                    Exit Sub
+                    trans.Rollback() : Exit Sub
                 Finally
                     .Dispose()
                 End Try
@@ -521,6 +539,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABPRA SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -530,7 +549,7 @@ Partial Friend Class KABKO111
                     MessageBox.Show("Fehler beim Umbenennen der KABPRA!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim FM As New Fehlermeldung(ST, ex)
-                    Exit Sub
+                    trans.Rollback() : Exit Sub
                 Finally
                     .Dispose()
                 End Try
@@ -541,6 +560,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABPRN SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -557,6 +577,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABPRZ SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -566,7 +587,7 @@ Partial Friend Class KABKO111
                     MessageBox.Show("Fehler beim Umbenennen der KABPRA!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim FM As New Fehlermeldung(ST, ex)
-                    Exit Sub
+                    trans.Rollback() : Exit Sub
                 Finally
                     .Dispose()
                 End Try
@@ -577,6 +598,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABKTR SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -593,6 +615,7 @@ Partial Friend Class KABKO111
                     .Connection = cnnPGMKAIBS
                     .Parameters.Clear()
                     .CommandText = "UPDATE KABULV SET PROJEKT = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -602,7 +625,7 @@ Partial Friend Class KABKO111
                     MessageBox.Show("Fehler beim Umbenennen der KABPRA!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim FM As New Fehlermeldung(ST, ex)
-                    Exit Sub
+                    trans.Rollback() : Exit Sub
                 Finally
                     .Dispose()
                 End Try
@@ -616,6 +639,7 @@ Partial Friend Class KABKO111
                     ' PROJEKT. Until this step succeeds the header keeps the old number, so an
                     ' exit in any earlier step leaves the project still found under PROJEKT_NR.
                     .CommandText = "UPDATE KABPRO SET NUMMER = ? WHERE FIRMA = ? AND NUMMER = ?"
+                    .Transaction = trans
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = iBSStr(H_ZIEL.Value).Trim
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
@@ -625,11 +649,12 @@ Partial Friend Class KABKO111
                     MessageBox.Show("Fehler beim Umbenennen der Projekte!", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim ST As New System.Diagnostics.StackTrace()
                     Dim FM As New Fehlermeldung(ST, ex)
-                    Exit Sub
+                    trans.Rollback() : Exit Sub
                 Finally
                     .Dispose()
                 End Try
             End With
+            trans.Commit()
             MessageBox.Show("Das Projekt '" & PROJEKT_NR & "' wurde umbenannt in '" & iBSStr(H_ZIEL.Value).Trim & "'", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Cursor.Current = System.Windows.Forms.Cursors.Arrow : Call L_PB_ANZ("AUS", 0)
 
