@@ -149,10 +149,15 @@ Partial Friend Class KABKO111
 
         Catch ex As Exception
 
+            ' Fehlermeldung aufnehmen
+            Dim FMTEXT As String = ""
+            Dim Fehlermeldung As New Fehlermeldung(New StackTrace(), ex, False, FMTEXT)
+            Exit Sub
+
         Finally
             ' Finally also runs after the Exit Sub above, so the command is disposed on every
-            ' path. Any exception in the lookup is swallowed, and the help window then opens with
-            ' whatever PROGRAMM_INFO already held.
+            ' path. Any exception in the lookup is reported, and the help window is then not
+            ' opened.
             If Not kbcmd Is Nothing Then kbcmd.Dispose()
         End Try
         ' ***********************************************************************************************
