@@ -52,11 +52,13 @@ Partial Friend Class KABKO111
                 dtKABKOA.Rows.Add(drKAB)
                 Try
                     ' Update is given the whole table, but rows loaded by Fill are Unchanged, so
-                    ' only the newly added copy is written. An Update error is caught here with no
-                    ' message and ends the method. The message below appears only when setting
+                    ' only the newly added copy is written. An Update error is caught here, reported
+                    ' through Fehlermeldung, and ends the method. The message below appears only when setting
                     ' PROJEKT or adding the row fails.
                     daKABKOA.Update(dtKABKOA)
                 Catch exf As Exception
+                    Dim st As StackTrace = New StackTrace()
+                    Dim F As Fehlermeldung = New Fehlermeldung(st, exf, False, "")
                     Exit Sub
                 End Try
             Catch ex As Exception
@@ -105,6 +107,8 @@ Partial Friend Class KABKO111
             daKABKOE.Fill(dtKABKOE)
             If dtKABKOE.Rows.Count = 0 Then Exit Sub
         Catch ex As Exception
+            Dim st As StackTrace = New StackTrace()
+            Dim F As Fehlermeldung = New Fehlermeldung(st, ex, False, "")
             Exit Sub
         Finally
         End Try
@@ -121,8 +125,10 @@ Partial Friend Class KABKO111
                 Try
                     daKABKOE.Update(dtKABKOE)
                 Catch ex1 As Exception
-                    ' An Update error stops the remaining KABKOE rows without a message. Rows
+                    ' An Update error is reported and stops the remaining KABKOE rows. Rows
                     ' already inserted stay in the target project.
+                    Dim st As StackTrace = New StackTrace()
+                    Dim F As Fehlermeldung = New Fehlermeldung(st, ex1, False, "")
                     Exit For
                 End Try
             Catch ex As Exception
@@ -189,8 +195,10 @@ Partial Friend Class KABKO111
                 Try
                     daKABPOA.Update(dtKABPOA)
                 Catch exf As Exception
-                    ' An Update error silently stops the remaining rows. Earlier copies stay
+                    ' An Update error is reported and stops the remaining rows. Earlier copies stay
                     ' written.
+                    Dim st As StackTrace = New StackTrace()
+                    Dim F As Fehlermeldung = New Fehlermeldung(st, exf, False, "")
                     Exit For
                 End Try
             Catch ex As Exception
@@ -260,6 +268,8 @@ Partial Friend Class KABKO111
                 Try
                     daKABPRA.Update(dtKABPRA)
                 Catch exf As Exception
+                    Dim st As StackTrace = New StackTrace()
+                    Dim F As Fehlermeldung = New Fehlermeldung(st, exf, False, "")
                     Exit For
                 End Try
             Catch ex As Exception
@@ -326,6 +336,8 @@ Partial Friend Class KABKO111
                 Try
                     daKABPRN.Update(dtKABPRN)
                 Catch exf As Exception
+                    Dim st As StackTrace = New StackTrace()
+                    Dim F As Fehlermeldung = New Fehlermeldung(st, exf, False, "")
                     Exit For
                 End Try
             Catch ex As Exception
@@ -395,6 +407,8 @@ Partial Friend Class KABKO111
                 daKABPRZ.Update(dtKABPRZ)
             Catch ex3 As Exception
                 ' When the insert fails in Update, the BAUAKTE reset below is skipped as well.
+                Dim st As StackTrace = New StackTrace()
+                Dim F As Fehlermeldung = New Fehlermeldung(st, ex3, False, "")
                 Exit Sub
             End Try
         Catch ex As Exception
