@@ -106,16 +106,17 @@ Partial Class KABKO111
 
 				Catch exb As Exception
 
-					' A failed save ends the copy of the remaining cost carriers without a
-					' message. The dialog below only reports errors raised before Update.
-					Exit For
+					' A row that fails to save is taken out of the table so later saves do not
+					' send it again. The dialog below reports the error.
+					dtKABKTR.Rows.Remove(NEUZEILE)
+					Throw
 
 				End Try
 
 			Catch ex As Exception
 
-				' Reached when setting PROJEKT or adding the row throws. That row is not saved,
-				' and the loop goes on with the next one.
+				' Reached when setting PROJEKT, adding or saving the row throws. That row is not
+				' saved, and the loop goes on with the next one.
 				BAR_Global.ASKText = ""
 				PutItemID(BAR_Global.ASKText, "T0", "Fehler beim Speichern der Projektkostenträger [KABKTR]!")
 				PutItemID(BAR_Global.ASKText, "T1", "")
@@ -220,8 +221,9 @@ Partial Class KABKO111
 
 				Catch exb As Exception
 
-					' A failed save ends this copy without a message.
-					Exit For
+					' A row that fails to save is taken out of the table and reported below.
+					dtKABULV.Rows.Remove(NEUZEILE)
+					Throw
 
 				End Try
 
@@ -326,8 +328,9 @@ Partial Class KABKO111
 
 				Catch exb As Exception
 
-					' A failed save ends this copy without a message.
-					Exit For
+					' A row that fails to save is taken out of the table and reported below.
+					dtKABULV.Rows.Remove(NEUZEILE)
+					Throw
 
 				End Try
 
@@ -443,13 +446,16 @@ Partial Class KABKO111
 			Try                                                                 'Fehlerbehandlung
 				NEUZEILE("PROJEKT") = H_ZIEL.Value                              'Geänderte Projekt
 				dtKABPOS.Rows.Add(NEUZEILE)                                     'Der Tabelle eine neue Zeile zufügen und speichern
-				' Database errors are swallowed here, and the loop goes on with the next item.
+				' A row that fails to save is taken out of the table and reported below, and the
+				' loop goes on with the next item.
 				Try
 					daKABPOS.Update(dtKABPOS)                                   'Eintrag in Datenbank speichern
 					' Counts only rows whose Update returned without error. The field is never
 					' reset in this class, so it adds up across calls.
 					AnzahlPositionen = AnzahlPositionen + 1
 				Catch exb As Exception
+					dtKABPOS.Rows.Remove(NEUZEILE)
+					Throw
 				End Try
 
 			Catch ex As Exception
@@ -546,6 +552,8 @@ Partial Class KABKO111
 					daOKABPOS.Update(dtOKABPOS)                                 'Eintrag in Datenbank speichern
 
 				Catch exb As Exception
+					dtOKABPOS.Rows.Remove(NEUZEILE)
+					Throw
 				End Try
 
 			Catch ex As Exception
@@ -637,6 +645,8 @@ Partial Class KABKO111
 					daKABPON.Update(dtKABPON)                               'Eintrag in Datenbank speichern
 
 				Catch exb As Exception
+					dtKABPON.Rows.Remove(NEUZEILE)
+					Throw
 				End Try
 
 			Catch ex As Exception
