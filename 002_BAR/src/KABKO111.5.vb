@@ -76,6 +76,8 @@ Partial Friend Class KABKO111
                     ' rows of earlier iterations.
                     daKABPOT.Update(dtKABPOT)
                 Catch ex As Exception
+                    dtKABPOT.Rows.Remove(NeueZeile)
+                    Throw
                 End Try
             Catch ex As Exception
 
@@ -165,7 +167,8 @@ Partial Friend Class KABKO111
                 Try
                     daKABPOV.Update(dtKABPOV)
                 Catch ex As Exception
-
+                    dtKABPOV.Rows.Remove(NeueZeile)
+                    Throw
                 End Try
             Catch ex As Exception
 
@@ -255,7 +258,8 @@ Partial Friend Class KABKO111
                 Try
                     daKABTL.Update(dtKABTL)
                 Catch ex As Exception
-
+                    dtKABTL.Rows.Remove(NeueZeile)
+                    Throw
                 End Try
             Catch ex As Exception
 
@@ -344,7 +348,8 @@ Partial Friend Class KABKO111
                 Try
                     daKABEKT.Update(dtKABEKT)
                 Catch ex As Exception
-
+                    dtKABEKT.Rows.Remove(NeueZeile)
+                    Throw
                 End Try
             Catch ex As Exception
 
@@ -432,7 +437,8 @@ Partial Friend Class KABKO111
                 Try
                     daKABMEK.Update(dtKABMEK)
                 Catch ex As Exception
-
+                    ' A sheet the target project already holds is skipped.
+                    dtKABMEK.Rows.Remove(NeueZeile)
                 End Try
             Catch ex As Exception
 
@@ -526,7 +532,8 @@ Partial Friend Class KABKO111
                 Try
                     daKABMED.Update(dtKABMED)
                 Catch ex As Exception
-
+                    dtKABMED.Rows.Remove(NeueZeile)
+                    Throw
                 End Try
             Catch ex As Exception
 
