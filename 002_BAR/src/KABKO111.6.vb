@@ -73,6 +73,8 @@ Partial Friend Class KABKO111
                     ' added.
                     daKABME4.Update(dtKABME4)
                Catch ex As Exception
+                    newrow.RejectChanges()
+                    Throw
                 End Try
             Catch ex As Exception
                 ' The message built here has only the text line T0 and the single button B0 "OK"
@@ -148,6 +150,8 @@ Partial Friend Class KABKO111
                 Try
                     daKABMET.Update(dtKABMET)
                 Catch ex As Exception
+                    ' Runs once per marked position: a row the target already holds is skipped.
+                    newrow.RejectChanges()
                 End Try
             Catch ex As Exception
                 ASKText = ""
@@ -219,6 +223,8 @@ Partial Friend Class KABKO111
                 Try
                     daKABKTM.Update(dtKABKTM)
                 Catch ex As Exception
+                    newrow.RejectChanges()
+                    Throw
                 End Try
             Catch ex As Exception
                 ASKText = ""
@@ -289,6 +295,8 @@ Partial Friend Class KABKO111
                 Try
                     daKABAUS.Update(dtKABAUS)
                 Catch ex As Exception
+                    ' Runs once per marked position: a row the target already holds is skipped.
+                    newrow.RejectChanges()
                 End Try
             Catch ex As Exception
                 ASKText = ""
@@ -360,6 +368,8 @@ Partial Friend Class KABKO111
                 Try
                     daKABGOZ.Update(dtKABGOZ)
                 Catch ex As Exception
+                    newrow.RejectChanges()
+                    Throw
                 End Try
             Catch ex As Exception
                 ASKText = ""
@@ -430,6 +440,8 @@ Partial Friend Class KABKO111
                 Try
                     daKABBIE.Update(dtKABBIE)
                 Catch ex As Exception
+                    ' Runs once per marked position: a row the target already holds is skipped.
+                    newrow.RejectChanges()
                 End Try
             Catch ex As Exception
                 ASKText = ""
