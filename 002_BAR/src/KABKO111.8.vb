@@ -273,6 +273,7 @@ Partial Class KABKO111
 
         'KABPRA
         Dim objKABPRASelect As New Odbc.OdbcCommand
+        Dim kabpra_fehlt As Boolean = False
 
         objKABPRASelect.Parameters.Clear()
 
@@ -290,13 +291,13 @@ Partial Class KABKO111
             daKABPRA.Fill(dtKABPRA)
 
         Catch ex As Exception
-            ' A failed KABPRA fill sets kabktr_fehlt. The check below tests that same flag.
-            kabktr_fehlt = True
+            ' A failed KABPRA fill sets kabpra_fehlt. The check below tests that same flag.
+            kabpra_fehlt = True
         Finally
 
         End Try
 
-        If kabktr_fehlt = False Then
+        If kabpra_fehlt = False Then
             Try
                 cbKABPRA = New Odbc.OdbcCommandBuilder(daKABPRA)
 
@@ -456,8 +457,7 @@ Partial Class KABKO111
             daKABKTR.Fill(dtKABKTR)
 
         Catch ex As Exception
-            ' kabktr_fehlt is also set by a failed KABPRA fill above. If it is already True, this
-            ' builder is skipped even when KABKTR itself filled.
+            ' Optional table; the flag is set only on failure.
             kabktr_fehlt = True
         Finally
 
