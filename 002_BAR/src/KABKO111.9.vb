@@ -313,6 +313,7 @@ Partial Class KABKO111
             Dim ST As New Diagnostics.StackTrace(True)
             Dim FM As New Fehlermeldung(ST, ex, False)
             Me.Close()
+            Exit Sub
 
         Finally
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
@@ -405,20 +406,16 @@ Partial Class KABKO111
             End If
 
             Dim allScreens As Screen() = Screen.AllScreens
-            Dim Iststop As Boolean = True
+            Dim Iststop As Boolean = False
             Dim Ist As String = ""
-            ' If the saved position is beyond the width or height of any screen checked, the loop
-            ' stops and the layout is reset through tsm_NORM.
+            ' If the saved position is beyond the right or bottom edge of every screen, the
+            ' layout is reset through tsm_NORM.
             For Each aScreen As Screen In allScreens
                 Ist = Ist & aScreen.DeviceName
-                Dim u_x As Integer = aScreen.Bounds.Width
-                Dim u_y As Integer = aScreen.Bounds.Height
-                If X_POS > u_x Then
-                    Iststop = False
-                    Exit For
-                End If
-                If Y_POS > u_y Then
-                    Iststop = False
+                Dim u_x As Integer = aScreen.Bounds.Right
+                Dim u_y As Integer = aScreen.Bounds.Bottom
+                If X_POS <= u_x AndAlso Y_POS <= u_y Then
+                    Iststop = True
                     Exit For
                 End If
             Next
@@ -499,6 +496,8 @@ Partial Class KABKO111
         Catch ex As Exception
             ' A failure while reading defaults returns before the button and field colours below
             ' are applied.
+            Dim ST As New Diagnostics.StackTrace(True)
+            Dim FM As New Fehlermeldung(ST, ex, False)
             Return
         Finally
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
