@@ -238,7 +238,7 @@ Partial Class KABKO113
     End Sub
 
     Private Sub QUANZ_AfterRowResize(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinGrid.RowEventArgs) Handles QUANZ.AfterRowResize
-        zianz_zh = QUANZ.ActiveRow.Height
+        zianz_zh = e.Row.Height
         ' The same row height goes to all three grids so their rows stay aligned.
         Me.PRANZ.DisplayLayout.Override.DefaultRowHeight = zianz_zh
         Me.QUANZ.DisplayLayout.Override.DefaultRowHeight = zianz_zh
@@ -262,8 +262,12 @@ Partial Class KABKO113
                 For Each ROZ As UltraWinGrid.UltraGridRow In QUANZ.Rows
                     If ROZ.Cells("MARK").Value = True Then
                         ROZ.Cells("MARK").Value = False
+                        ROZ.Selected = False
+                        ROZ.Appearance.BackColor = POANZ_FARBE_H1
                     Else
                         ROZ.Cells("MARK").Value = True
+                        ROZ.Selected = True
+                        ROZ.Appearance.BackColor = Color.Aqua
                     End If
                 Next
             End If
