@@ -223,7 +223,7 @@ PB_AUS:     If IsNothing(DB_SELECT) = False Then DB_SELECT.Dispose()
 
         ' Resizing one row sets the height for all three grids. zianz_zh is also reused as the
         ' default height when the layout is next initialized.
-        zianz_zh = PRANZ.ActiveRow.Height
+        zianz_zh = e.Row.Height
 
         PRANZ.DisplayLayout.Override.DefaultRowHeight = zianz_zh
         QUANZ.DisplayLayout.Override.DefaultRowHeight = zianz_zh
