@@ -130,7 +130,7 @@ Partial Class KABKO113
             Dateiname_Excel = Dateiname & ".xls"
             Try
                 ' If the old file cannot be deleted, the message is shown but the export still
-                ' runs. Any error from Export or from starting Excel is swallowed below.
+                ' runs. Any error from Export or from starting Excel is reported below.
                 If System.IO.File.Exists(Dateiname_Excel) Then System.IO.File.Delete(Dateiname_Excel)
             Catch ex As Exception
                 'vermutlich schon geöffnet'
@@ -159,7 +159,8 @@ Partial Class KABKO113
                 UltraGridExcelExporter.Export(Me.ZIANZ, Dateiname_Excel)
                 Process.Start("excel.exe", Dateiname_Excel)
             Catch ex As Exception
-                'nichts'
+                Dim oStack As New System.Diagnostics.StackTrace()
+                Dim fm As New GL.Fehlermeldung(oStack, ex, False, "")
             End Try
         End If
         If tsm_EXART_PDF.Checked = True Then
@@ -432,6 +433,9 @@ Partial Class KABKO113
             PROGRAMM_INFO = iBSStr(GetItemID(strDRVOR, "INFO")).Trim & "\Kopieren von Positionen"
 
         Catch exp As Exception
+            Dim stacktrace As New System.Diagnostics.StackTrace()
+            Dim fm As New GL.Fehlermeldung(stacktrace, exp, False, "")
+            Exit Sub
         Finally
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
         End Try
