@@ -106,7 +106,7 @@ Partial Friend Class KABKO113
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs24", "fs18")
                 ElseIf RTF_LANG.Content.IndexOf("fs22") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs22", "fs18")
-                ElseIf RTF_LANG.Content.IndexOf("fs18") >= 0 Then
+                ElseIf RTF_LANG.Content.IndexOf("fs20") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs20", "fs18")
                 End If
             ElseIf RTF_ARIAL_10 = True Then
@@ -132,7 +132,7 @@ Partial Friend Class KABKO113
                 End If
                 If RTF_LANG.Content.IndexOf("fs24") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs24", "fs22")
-                ElseIf RTF_LANG.Content.IndexOf("fs22") >= 0 Then
+                ElseIf RTF_LANG.Content.IndexOf("fs20") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs20", "fs22")
                 ElseIf RTF_LANG.Content.IndexOf("fs18") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs18", "fs22")
@@ -147,7 +147,7 @@ Partial Friend Class KABKO113
                 If RTF_LANG.Content.IndexOf("fs24") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs22", "fs24")
                 ElseIf RTF_LANG.Content.IndexOf("fs22") >= 0 Then
-                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs20", "fs24")
+                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs22", "fs24")
                 ElseIf RTF_LANG.Content.IndexOf("fs18") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs18", "fs24")
                 End If
@@ -192,7 +192,7 @@ Partial Friend Class KABKO113
                 ElseIf RTF_LANG.Content.IndexOf("fs22") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs22", "fs22")
                 ElseIf RTF_LANG.Content.IndexOf("fs20") >= 0 Then
-                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs18", "fs22")
+                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs20", "fs22")
                 End If
             ElseIf RTF_COURIER_12 = True Then
                 'Courier _12
@@ -206,7 +206,7 @@ Partial Friend Class KABKO113
                 ElseIf RTF_LANG.Content.IndexOf("fs22") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs22", "fs24")
                 ElseIf RTF_LANG.Content.IndexOf("fs20") >= 0 Then
-                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs18", "fs24")
+                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs20", "fs24")
                 End If
             End If
         Catch ex As Exception
