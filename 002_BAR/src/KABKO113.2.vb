@@ -372,6 +372,7 @@ Partial Class KABKO113
                                       BAR_Global.G_IND, ZSTXT) 'Stufe/Position mit Stufentext
                         'die StufenOZ umschreiben auf die Stufe2
                         If BAR_Global.G_OZST5 > 0 Then
+                            BAR_Global.G_ST5 = D2
                         ElseIf BAR_Global.G_OZST4 > 0 Then
                             BAR_Global.G_ST4 = D2
                         ElseIf BAR_Global.G_OZST3 > 0 Then
@@ -388,8 +389,8 @@ Partial Class KABKO113
                                       BAR_Global.G_ST1, BAR_Global.G_POS, BAR_Global.G_IND)
                         'gefundene abgeglichene Position suchen
                         Dim cmdKABPO1 As New System.Data.Odbc.OdbcCommand
-                        ' An error for one position is swallowed: that position gets no log line
-                        ' and no count, and the loop carries on.
+                        ' An error for one position gets a log line but no count, and the loop
+                        ' carries on.
                         Try
                             With cmdKABPO1
                                 .Connection = cnnPGMKAIBS
@@ -450,7 +451,9 @@ Partial Class KABKO113
                                 End If
                             End If
                         Catch ex As Exception
-
+                            drPROTO = dtPROTO.NewRow
+                            drPROTO("TEXT") = ZSTXT & "-->Fehler beim Abgleich: " & ex.Message
+                            dtPROTO.Rows.Add(drPROTO)
                         Finally
                             If (Not IsNothing(cmdKABPO1)) Then
                                 cmdKABPO1.Dispose()
