@@ -269,6 +269,8 @@ Partial Friend Class KABKO113
 
             Next
         Catch EX As Exception
+            Dim st As New StackTrace()
+            Dim Fehler As New Fehlermeldung(st, EX, False)
         End Try
         ' Also reached when an exception ended the loop early; the counts then cover only the rows
         ' processed before it.
@@ -474,7 +476,8 @@ Partial Friend Class KABKO113
                     ' inserts only the row added in this pass.
                     Me.daKABTL.Update(Me.dtKABTL)
                 Catch ex As Exception
-                    Exit Sub
+                    _anzt = 0
+                    Throw
                 End Try
             Catch ex As Exception
                 Dim st As New StackTrace()
@@ -543,7 +546,8 @@ Partial Friend Class KABKO113
                 Try
                     Me.daKABEKT.Update(Me.dtKABEKT)
                 Catch ex As Exception
-                    Exit For
+                    _anzt = 0
+                    Throw
                 End Try
             Catch ex As Exception
                 Dim st As New StackTrace()
