@@ -9,6 +9,9 @@ Imports Infragistics.Win
 Partial Friend Class KABKO113
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
+    ' True when L_KABPOS has saved the copied KABPOS row.
+    Private KABPOS_OK As Boolean
+
     ' ------------------------------------------------------------- [KABPOS lesen]
     Private Sub L_OZ_LESEN(ByRef _oz__ As String, ByRef _reco As Boolean)
 
@@ -160,6 +163,8 @@ Partial Friend Class KABKO113
                             BAR_Global.daKABPOA.Fill(dtKABPOA)
 
                         Catch ex As Exception
+                            Dim st As New StackTrace
+                            Dim fm As New GL.Fehlermeldung(st, ex, False, "")
                         End Try
                     End With
                 End Using
@@ -230,9 +235,6 @@ Partial Friend Class KABKO113
                 ' Rows without a source project are skipped and not counted.
                 If QPR = "" Then
                 Else
-                    ' NNOK is raised before any table is written. The final count therefore
-                    ' includes rows whose copy later exits early or fails to save.
-                    NNOK = NNOK + 1
 
 
                     Dim ST5 As String
@@ -312,33 +314,43 @@ Partial Friend Class KABKO113
                     ' below, so all copies of one grid row share the same new OZ.
                     L_KABPOS(XTEXT, QPR, QOZ, LVME, _ME__, XKURZ)  'KABPOS
 
-                    L_OKABPOS(XTEXT, QPR, QOZ)  'OKABPOS
+                    ' NNOK counts only saved KABPOS rows. When a source record exists but its
+                    ' copy was not saved, the other tables are not copied for this row.
+                    If KABPOS_OK = True Then
+                        NNOK = NNOK + 1
+                    End If
 
-                    L_KABPON(XTEXT, QPR, QOZ)  'KABPON
+                    If KABPOS_OK = True OrElse dtKABPOS Is Nothing OrElse dtKABPOS.Rows.Count = 0 Then
+                        L_OKABPOS(XTEXT, QPR, QOZ)  'OKABPOS
 
-                    L_KABPOT(XTEXT, QPR, QOZ)  'KABPOT
+                        L_KABPON(XTEXT, QPR, QOZ)  'KABPON
 
-                    L_KABPOV(XTEXT, QPR, QOZ)  'KABPOV
+                        L_KABPOT(XTEXT, QPR, QOZ)  'KABPOT
 
-                    L_KABTL(XTEXT, QPR, QOZ)    'KABTL
+                        L_KABPOV(XTEXT, QPR, QOZ)  'KABPOV
 
-                    L_KABEKT(XTEXT, QPR, QOZ)    'KABEKT
+                        L_KABTL(XTEXT, QPR, QOZ)    'KABTL
 
-                    L_KABMEK(XTEXT, QPR, QOZ)    'KABMEK
+                        L_KABEKT(XTEXT, QPR, QOZ)    'KABEKT
 
-                    L_KABMED(XTEXT, QPR, QOZ)    'KABMED
+                        L_KABMEK(XTEXT, QPR, QOZ)    'KABMEK
 
-                    L_KABME4(XTEXT, QPR, QOZ)    'KABME4
+                        L_KABMED(XTEXT, QPR, QOZ)    'KABMED
 
-                    L_KABKTM(XTEXT, QPR, QOZ)   'KABKTM
+                        L_KABME4(XTEXT, QPR, QOZ)    'KABME4
 
-                    L_KABGOZ(XTEXT, QPR, QOZ)   'KABGOZ
+                        L_KABKTM(XTEXT, QPR, QOZ)   'KABKTM
+
+                        L_KABGOZ(XTEXT, QPR, QOZ)   'KABGOZ
+                    End If
                 End If
 
                 _rowx.Activated = False
                 _rowx.Selected = False
             Next
         Catch ex As Exception
+            Dim st As New StackTrace
+            Dim fm As New GL.Fehlermeldung(st, ex, False, "")
         End Try
 
         BAR_Global.ASKText = ""
@@ -365,6 +377,8 @@ Partial Friend Class KABKO113
 
     ' ------------------------------------------------------------- [KABPOS]
     Private Sub L_KABPOS(ByVal _zoz As String, ByVal _qpr As String, ByVal _qoz As String, ByVal _lvme As String, ByVal _me__ As String, ByVal _kurz As String)
+
+        KABPOS_OK = False
 
         Using cmdKABPOS As New OdbcCommand
 
@@ -449,17 +463,17 @@ Partial Friend Class KABKO113
         '************************************************
         If RTF_AKTIV = True Then
             Try
-                If new_dr("RTF_LANG") = Nothing Then
+                If IsDBNull(new_dr("RTF_LANG")) OrElse new_dr("RTF_LANG") = Nothing Then
                     If iBSStr(new_dr.Item("LANG")).Trim = "" Then
                     Else
-                        RTF_LANG.Content = iBSStr(new_dr.Item("RTF_LANG")).Trim
+                        RTF_LANG.Content = iBSStr(new_dr.Item("LANG")).Trim
                     End If
                 Else
                     RTF_LANG.Content = sav_dr("RTF_LANG")
                 End If
 
                 Call L_RTF_NORM()
-                sav_dr("RTF_LANG") = RTF_LANG.Content
+                new_dr("RTF_LANG") = RTF_LANG.Content
             Catch ex As Exception
             End Try
         End If
@@ -488,11 +502,11 @@ Partial Friend Class KABKO113
             dtKABPOS.Rows.Add(new_dr) 'speichern
 
             Try
-                ' A failure in Update leaves without any message. The error dialog below only
-                ' covers failures while setting values or adding the row.
+                ' A failure in Update is passed on to the error dialog below.
                 daKABPOS.Update(dtKABPOS)
+                KABPOS_OK = True
             Catch ex As Exception
-                Exit Sub
+                Throw
             End Try
 
         Catch ex As Exception
@@ -575,7 +589,7 @@ Partial Friend Class KABKO113
             Try
                 daOKABPOS.Update(dtOKABPOS)
             Catch ex As Exception
-                Exit Sub
+                Throw
             End Try
 
         Catch ex As Exception
