@@ -74,8 +74,9 @@ Partial Friend Class KABKO113
                     daKABPON.Update(dtKABPON)
 
                 Catch ex As Exception
-                    ' A failed insert ends the loop with no message. Copies saved on earlier
+                    ' A failed insert is reported and ends the loop. Copies saved on earlier
                     ' passes stay in the database, and later source rows are not copied.
+                    Dim E As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                     Exit For
 
                 End Try
@@ -129,7 +130,8 @@ Partial Friend Class KABKO113
                 Exit Sub
             End If
         Catch ex As Exception
-            ' A failed read returns without a message, unlike L_KABPON.
+            ' A failed read is reported and returns, as in L_KABPON.
+            Dim E As New GL.Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub
         Finally
             If GCom IsNot Nothing Then GCom.Dispose()
@@ -157,6 +159,7 @@ Partial Friend Class KABKO113
                     daKABPOT.Update(dtKABPOT)
 
                 Catch ex As Exception
+                    Dim E As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                     Exit For
 
                 End Try
@@ -203,7 +206,8 @@ Partial Friend Class KABKO113
                 Exit Sub
             End If
         Catch ex As Exception
-            ' A failed read returns without a message, unlike L_KABPON.
+            ' A failed read is reported and returns, as in L_KABPON.
+            Dim E As New GL.Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub
         Finally
             If GCom IsNot Nothing Then GCom.Dispose()
@@ -231,6 +235,7 @@ Partial Friend Class KABKO113
                     daKABPOV.Update(dtKABPOV)
 
                 Catch ex As Exception
+                    Dim E As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                     Exit For
 
                 End Try
@@ -311,6 +316,7 @@ Partial Friend Class KABKO113
                     daKABTL.Update(dtKABTL)
 
                 Catch ex As Exception
+                    Dim E As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                     Exit For
 
                 End Try
@@ -391,6 +397,7 @@ Partial Friend Class KABKO113
                     daKABEKT.Update(dtKABEKT)
 
                 Catch ex As Exception
+                    Dim E As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                     Exit For
 
                 End Try
@@ -469,11 +476,14 @@ Partial Friend Class KABKO113
                 dtKABMEK.Rows.Add(Row)
 
                 Try
-                    ' A failed insert here is skipped silently and the loop continues with the
-                    ' next sheet. The item tables stop at the first failure instead.
+                    ' A sheet the target already holds (so on each further row copied from the same
+                    ' project) fails here: its row is removed, so that the next Update does not
+                    ' send it again, and the loop continues with the next sheet. The item tables
+                    ' stop at the first failure instead.
                     daKABMEK.Update(dtKABMEK)
 
                 Catch ex As Exception
+                    dtKABMEK.Rows.Remove(Row)
 
                 End Try
             Catch ex As Exception
