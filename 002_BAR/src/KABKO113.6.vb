@@ -70,8 +70,9 @@ Partial Friend Class KABKO113
                     ' just the row added here.
                     daKABMED.Update(dtKABMED)
                 Catch ex As Exception
-                    ' A failed insert ends the copy without a message; rows inserted before it
+                    ' A failed insert is reported and ends the copy; rows inserted before it
                     ' remain.
+                    Dim objError As New GL.Fehlermeldung(New StackTrace, ex)
                     Exit For
                 End Try
 
@@ -235,6 +236,8 @@ Partial Friend Class KABKO113
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim objError As New GL.Fehlermeldung(New StackTrace, ex)
+            Exit Sub
         Finally
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
         End Try
@@ -252,9 +255,10 @@ Partial Friend Class KABKO113
                 dtKABME4.Rows.Add(drNEU)
                 Try
                     ' As with KABMED, each call inserts only the newly added row, and a failure
-                    ' stops the copy without a message.
+                    ' is reported and stops the copy.
                     daKABME4.Update(dtKABME4)
                 Catch ex As Exception
+                    Dim objError As New GL.Fehlermeldung(New StackTrace, ex)
                     Exit For
                 End Try
 
@@ -309,6 +313,7 @@ Partial Friend Class KABKO113
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim objError As New GL.Fehlermeldung(New StackTrace, ex)
             Exit Sub
         Finally
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
@@ -328,6 +333,7 @@ Partial Friend Class KABKO113
                 Try
                     daKABKTM.Update(dtKABKTM)
                 Catch ex As Exception
+                    Dim objError As New GL.Fehlermeldung(New StackTrace, ex)
                     Exit For
                 End Try
 
@@ -401,6 +407,7 @@ Partial Friend Class KABKO113
                 Try
                     daKABGOZ.Update(dtKABGOZ)
                 Catch ex As Exception
+                    Dim objError As New GL.Fehlermeldung(New StackTrace, ex)
                     Exit For
                 End Try
             Catch ex As Exception
