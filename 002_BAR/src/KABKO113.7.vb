@@ -208,7 +208,7 @@ Partial Friend Class KABKO113
                 ' LZPO = Position
                 LPO = LZPO.ToString("########")
                 LZSTR = LPO.Length
-                While G_OZPOS > LZSTR
+                While z_ozpos > LZSTR
                     LPO = "0" + LPO : LZSTR += 1
                 End While
                 ROW.Cells("POS").Value = LPO
