@@ -4,12 +4,12 @@ Partial Class KABKO113
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
-    ''' Keeps all three grids at the same row height, taken from the active row of ZIANZ after a
+    ''' Keeps all three grids at the same row height, taken from the resized row of ZIANZ after a
     ''' resize.
     ''' </summary>
     Private Sub ZIANZ_AfterRowResize(ByVal sender As Object, _
                               ByVal e As Infragistics.Win.UltraWinGrid.RowEventArgs) Handles ZIANZ.AfterRowResize
-        zianz_zh = ZIANZ.ActiveRow.Height
+        zianz_zh = e.Row.Height
         PRANZ.DisplayLayout.Override.DefaultRowHeight = zianz_zh
         QUANZ.DisplayLayout.Override.DefaultRowHeight = zianz_zh
         ZIANZ.DisplayLayout.Override.DefaultRowHeight = zianz_zh
@@ -68,6 +68,7 @@ Partial Class KABKO113
             ' PageUp jumps to the first row but stays in the same column. This only applies to POS
             ' and ST1 to ST5. Other columns get the grid's default handling.
             Case 33
+                If ZIANZ.ActiveCell Is Nothing Then Exit Select
                 If ZIANZ.ActiveCell.Column.Key = "ST5" Then
                     ' This action also changes the column, so the original column is reactivated
                     ' on the next line.
@@ -111,6 +112,7 @@ Partial Class KABKO113
 
             ' PageDown mirrors PageUp but goes to the last row.
             Case 34
+                If ZIANZ.ActiveCell Is Nothing Then Exit Select
                 If ZIANZ.ActiveCell.Column.Key = "ST5" Then
                     Me.ZIANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.LastRowLastColumn, True, True)
                     Me.ZIANZ.ActiveCell = ZIANZ.ActiveRow.Cells("ST5")
