@@ -129,8 +129,8 @@ Partial Friend Class KABKO113
 
             ' Relations.Add also creates a unique constraint on st1.S1 and a foreign key on
             ' pos.S1. A repeated stage-1 key, or a position whose non-null S1 has no st1 row,
-            ' therefore throws here. In this method the exception reaches the empty Catch, and the
-            ' grid keeps its earlier DataSource.
+            ' therefore throws here. In this method the exception reaches the Catch, which reports a
+            ' faulty OZ structure, and the grid keeps its earlier DataSource.
             Dim re_s1 As New System.Data.DataRelation("S1_S0", dc_st1, dc_pos)
             ds1.Relations.Add(re_s1)
 
@@ -139,6 +139,25 @@ Partial Friend Class KABKO113
             OZANZ.DataSource = ds1
 
         Catch ex As Exception
+
+            '''' Fehlermeldung wenn die OZ Struktur oder Anzahl Stufenstellen nicht stimmt
+            ASKText = ""
+            PutItemID(ASKText, "T0", "Die OZ Struktur des Projektes ist fehlerhaft!")
+            PutItemID(ASKText, "T1", "")
+            PutItemID(ASKText, "T2", "")
+            PutItemID(ASKText, "T3", "")
+            PutItemID(ASKText, "T4", "")
+            PutItemID(ASKText, "T5", "")
+            PutItemID(ASKText, "B0", "OK")
+            PutItemID(ASKText, "B1", "")
+            PutItemID(ASKText, "B2", "")
+            PutItemID(ASKText, "B3", "")
+            PutItemID(ASKText, "B4", "")
+            PutItemID(ASKText, "B5", "")
+            PutItemID(ASKText, "BI", "F")
+
+            DollarStatus = 0
+            ASK()
 
         End Try
 
@@ -573,6 +592,8 @@ Partial Friend Class KABKO113
                 e.Handled = True
 
             Case 32
+
+                If Me.OZANZ.ActiveRow Is Nothing Then Exit Select
 
                 If Me.OZANZ.ActiveRow.Cells("MARK").Value = True Then
 
