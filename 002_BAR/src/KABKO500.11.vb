@@ -160,8 +160,8 @@ Partial Class KABKO500
 
         aPos = Z.IndexOf("A=")
 
-        ' Named colours print as "Color [Name]" with no A=. Only the names listed below are
-        ' mapped. Any other name returns with the caller's values unchanged.
+        ' Named colours print as "Color [Name]" with no A=. The names listed below are
+        ' mapped. Any other name takes its R, G and B from the chosen colour.
         If aPos = -1 Then
             A = 255
             If Z = "Color [Red]" Then
@@ -196,6 +196,8 @@ Partial Class KABKO500
                 _r = 192 : _g = 192 : _b = 192
             ElseIf Z = "Color [White]" Then
                 _r = 255 : _g = 255 : _b = 255
+            Else
+                _r = ColorDialog.Color.R : _g = ColorDialog.Color.G : _b = ColorDialog.Color.B
             End If
             Exit Sub
         Else
