@@ -311,7 +311,7 @@ Partial Friend Class KABKO500
                     End If
                 End If
 
-                If CB_SOK.Checked = True Then
+                If CB_SOK.Checked = True Or CB_SOL.Checked Then
                     If Summe_PROJEKT <> GL.iBSStr(dtKABKOS.Rows(z).Item("PROJEKT")).Trim Then
                         If GP_Sum > 0 Then
                             ' The cost-centre sum row carries only the total price, with no
@@ -319,7 +319,7 @@ Partial Friend Class KABKO500
                             EDTPANZ.Rows.Add("", "", "***Summe: " & OLD_KNR, OLD_KTX, "", "", "", "", "", "", GP_Sum.ToString("###,###,##0.00"))
                             EDTPANZ.Rows.Add("", "", "", "", "", "", "", "", "", "")
                         End If
-                        Summe_PROJEKT = GL.iBSInt(dtKABKOS.Rows(z).Item("PROJEKT"))
+                        Summe_PROJEKT = GL.iBSStr(dtKABKOS.Rows(z).Item("PROJEKT")).Trim
                         Menge_Sum = 0
                         GP_Sum = 0
                     End If
@@ -523,6 +523,8 @@ Partial Friend Class KABKO500
                 UltraGridExcelExporter.Export(EPANZ, AUS_Pfad_Name_XLS)
                 System.Diagnostics.Process.Start("excel.exe", AUS_Pfad_Name_XLS)
             Catch Exp As Exception
+                Dim stack As New StackTrace()
+                Dim M_Exp As Fehlermeldung = New Fehlermeldung(stack, Exp, False, "")
             End Try
 
             iBS_SetStatusText("")
