@@ -136,6 +136,7 @@ Partial Class KABKO500
             End With
         Catch ex As Exception
             Dim objError As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            DollarStatus = -1
             Exit Sub
         Finally
             If cmdGLADRES IsNot Nothing Then cmdGLADRES.Dispose()
@@ -250,7 +251,9 @@ Partial Class KABKO500
                         ByVal e As System.EventArgs) Handles F3.MouseLeave
         '
         F3.ForeColor = FTAbi
+        Dim altFont As System.Drawing.Font = F3.Font
         F3.Font = FTAf0
+        If altFont IsNot Nothing AndAlso altFont IsNot FTAf0 Then altFont.Dispose()
         '
     End Sub
 
@@ -267,7 +270,9 @@ Partial Class KABKO500
                         ByVal e As System.EventArgs) Handles F7.MouseLeave
         '
         F7.ForeColor = FTAbi
+        Dim altFont As System.Drawing.Font = F7.Font
         F7.Font = FTAf0
+        If altFont IsNot Nothing AndAlso altFont IsNot FTAf0 Then altFont.Dispose()
         '
     End Sub
 
@@ -284,7 +289,9 @@ Partial Class KABKO500
                         ByVal e As System.EventArgs) Handles F8.MouseLeave
         '
         F8.ForeColor = FTAbi
+        Dim altFont As System.Drawing.Font = F8.Font
         F8.Font = FTAf0
+        If altFont IsNot Nothing AndAlso altFont IsNot FTAf0 Then altFont.Dispose()
         '
     End Sub
 #End Region
