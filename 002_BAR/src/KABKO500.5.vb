@@ -149,9 +149,6 @@ Partial Class KABKO500
 
             Dim fm As New Fehlermeldung(st, ex, False, "")
 
-            ' Also skips the cursor and progress bar reset after the Try block.
-            Exit Sub
-
         Finally
 
             If cmd IsNot Nothing Then
