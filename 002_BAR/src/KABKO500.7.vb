@@ -227,8 +227,8 @@ Partial Friend Class KABKO500
 
         '++ Verbindung zur DBIBS öffnen
         Try
-            ' An open failure is not reported here. It only sets DollarStatus to -999, and startup
-            ' continues with the loads below.
+            ' An open failure is reported, sets DollarStatus to -999 and closes the form before
+            ' any of the loads below run.
             cnnPGMDBIBS.ConnectionString = AppVar.cnnStrgDBIBS
             cnnPGMDBIBS.Open()
             cnnPGMKAIBS.ConnectionString = AppVar.cnnStrgKAIBS
@@ -236,6 +236,10 @@ Partial Friend Class KABKO500
         Catch ex As Exception
 
             DollarStatus = -999
+            Dim stFehler As New StackTrace()
+            Dim fm As New Fehlermeldung(stFehler, ex, False, "")
+            Me.Close()
+            Exit Sub
         End Try
 
         '++ Grids ausblenden
