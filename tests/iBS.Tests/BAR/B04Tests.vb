@@ -339,6 +339,21 @@ Public Class B04Tests
         Assert.Equal({"Nachunternehmer B04", "NU", "A"}, {CStr(r(0)).Trim, CStr(r(1)).Trim, CStr(r(2)).Trim})
     End Sub
 
+    ' KABKA111: F12 on surcharge group Z, which no position uses, answered "Komplette
+    ' Zuschlagsgruppe löschen", deletes the group's cost types and their ledger rows (KABKOE).
+    <Fact>
+    Public Sub KABKA111_F12_LoeschtDieZuschlagsgruppeMitIhrenSachkonten()
+        Befehle("DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND GRUPPE = 'Z'", "DELETE FROM KABKOE WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND GRUPPE = 'Z'",
+                "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, AGK, WUG, BGK, BFAK) VALUES (1, 'B03T', 'Z', '1', 'Lohn Z', 'LZ', 'L', 'S', 'F', 1, 1, 1, 1, 1, 1)",
+                "INSERT INTO KABKOE (FIRMA, PROJEKT, GRUPPE, NUMMER, BEBU_ZUF) VALUES (1, 'B03T', 'Z', '1', 4711)")
+        Dim s As New B02Tests.Sitzung(Function(t) If(t.Contains("Komplette Zuschlagsgruppe"), "F3", "F1")) With {.Nummer = "B03T"}
+        s.Dann(Sub(f) B03Tests.Teil(f, "ZUGRU").Value = "Z")
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "F12")))
+        s.Starte("KABKA111")
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("'Z' wurde gelöscht"))
+        Assert.Equal(0, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABKOE WHERE FIRMA = ? AND PROJEKT = ? AND GRUPPE = ?", 1, "B03T", "Z").Rows.Count)
+    End Sub
+
     ' KABKT111 (cost carriers), on a project made new in KABPR111, which has none: Enter without
     ' a number is refused; Enter on a new number makes the cost carrier, and F8 writes its name,
     ' client and routing ID to KABKTR.
