@@ -959,6 +959,29 @@ Public Class B05Tests
         Assert.Equal("10  |20 3 7", String.Join("|", pos))
     End Sub
 
+    ' F12 numbers KABKO113's target list in the target's position width (4), not the source's (3).
+    <Fact>
+    Public Sub Copy_numbers_the_positions_in_the_target_projects_width()
+        Projekt("B5K1")
+        Projekt("B5K2")
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABPRO SET OZ_PO_STELLEN = 3 WHERE FIRMA = 1 AND NUMMER = 'B5K2'")
+        Dim ziel = Kopiere("B5K1", "B5K2", "  10:", Sub(f)
+                                                   End Sub)
+        Assert.Equal("01. Erdbau|01.0010 Aushub|01.0020 Aushub", String.Join("|", ziel))
+    End Sub
+
+    ' A copy given the number of a position the target already holds is not saved, and brings
+    ' none of its source's tables to that position: it gets no note (KABPON) of the source's.
+    <Fact>
+    Public Sub Copy_onto_an_existing_position_number_leaves_that_position_alone()
+        Projekt("B5K3")
+        Projekt("B5K4")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPON WHERE FIRMA = 1 AND PROJEKT IN ('B5K3', 'B5K4')")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPON (FIRMA, PROJEKT, OZ, NOTIZ) VALUES (1, 'B5K4', '   :   :   :   :  1:      10:   ', 'Notiz')")
+        Kopiere("B5K3", "B5K4", "  10:", Sub(f) CType(B03Tests.Teil(f, "ZIANZ"), UltraGrid).Rows(2).Cells("POS").Value = "0010")
+        Assert.Empty(B03Tests.Abfrage(CnnKAIBS, "SELECT NOTIZ FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B5K3'").Rows)
+    End Sub
+
     ' KABKO113's Excel entry (tsm_EXCEL), opened from KABPR111's menu on the target project B05E,
     ' exports the target list to TMPDIR\<user>.xls: each stage and position with its number,
     ' quantity, unit and text.
