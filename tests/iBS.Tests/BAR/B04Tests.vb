@@ -165,6 +165,36 @@ Public Class B04Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KABKO111 into an existing target (answered "Kopieren"): a quantity sheet the target holds is
+    ' skipped without a message and the sheet after it is copied; the tender, copied again for
+    ' each position, is there once and gives no message either.
+    <Fact>
+    Public Sub KABKO111_F8_KopiertInsVorhandeneProjektNurFehlendeZeilen()
+        Befehle("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B04V'", "DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT IN ('B0708', 'B04V')", "DELETE FROM KABAUS WHERE FIRMA = 1 AND PROJEKT IN ('B0708', 'B04V')",
+                "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1) VALUES (1, 'B04V', 'Ziel B04')", "INSERT INTO KABAUS (FIRMA, PROJEKT, NUMMER) VALUES (1, 'B0708', '1')",
+                "INSERT INTO KABMEK (FIRMA, PROJEKT, BLATT) VALUES (1, 'B0708', '1'), (1, 'B0708', '2'), (1, 'B04V', '1')")
+        Dim l As New B03Tests.Lauf
+        Dim antwort As New Timer With {.Interval = 100}
+        AddHandler antwort.Tick, Sub() l.Antwort = If(CStr(B03Tests.Glob("ASKText")).Contains("existiert bereits"), "F2", "F1")
+        antwort.Start()
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABKO111")))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABKO111"), "H_ZIEL").Value = "B04V"
+                   Klick(B03Tests.Teil(l.Offen("KABKO111"), "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABKO111") IsNot Nothing Then l.Offen("KABKO111").Close())
+        l.Starte("KABPR111")
+        antwort.Dispose()
+        Dim blaetter = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT BLATT FROM KABMEK WHERE FIRMA = ? AND PROJEKT = ? ORDER BY BLATT", 1, "B04V").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim)
+        Befehle("DELETE FROM KABMEK WHERE FIRMA = 1 AND PROJEKT = 'B0708'", "DELETE FROM KABAUS WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'3' Positionen kopiert"))
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("Fehler beim Speichern"))
+        Assert.Equal({"1", "2"}, blaetter)
+        Assert.Equal(1, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABAUS WHERE FIRMA = ? AND PROJEKT = ?", 1, "B04V").Rows.Count)
+    End Sub
+
     ' Funktionen > Projekt löschen in KABPR111, on a copy of B03T made with KABKO111: refused while
     ' the delete lock is ticked; without it, answered "JA" twice and "Nein" to archiving first, it
     ' deletes the project with its positions and names it in its last message.
