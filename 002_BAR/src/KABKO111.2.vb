@@ -367,8 +367,10 @@ Partial Friend Class KABKO111
                 ' Update sends a single insert.
                 daKABPRO.Update(dtKABPRO)
             Catch ex As Exception
-                ' An insert failure returns here without the dialog below. That dialog covers
-                ' failures while setting the overridden fields.
+                ' An insert failure is reported through Fehlermeldung and returns here without the
+                ' dialog below. That dialog covers failures while setting the overridden fields.
+                Dim st As New StackTrace
+                Dim F As New Fehlermeldung(st, ex, False, "")
                 Exit Sub
             End Try
             '
