@@ -65,9 +65,9 @@ Partial Friend Class KABIE790
                         If spalte = "NUMMER" Then
                             PutItemID(liste, "IBS_KASFOR:NUMMER", iBSStr(dtKASFOR.Rows(index).Item(c)).Trim)
                         Else
-                            ' Only the CR LF pair is replaced, so the record stays on one line.
+                            ' CR LF, CR and LF are replaced, so the record stays on one line.
                             ' For example, "Zeile1" & vbCrLf & "Zeile2" becomes "Zeile1|Zeile2".
-                            satz = iBSStr(dtKASFOR.Rows(index).Item(c)).Trim.Replace(vbCrLf, "|")
+                            satz = iBSStr(dtKASFOR.Rows(index).Item(c)).Trim.Replace(vbCrLf, "|").Replace(vbCr, "|").Replace(vbLf, "|")
                             PutItemID(liste, spalte, satz)
                         End If
                     Catch ex As Exception
@@ -154,7 +154,7 @@ Partial Friend Class KABIE790
                         If spalte = "IDENT" Then
                             PutItemID(liste, "IBS_GLADRES:IDENT", iBSStr(dtGLADRES.Rows(index).Item(c)).Trim)
                         Else
-                            satz = iBSStr(dtGLADRES.Rows(index).Item(c)).Trim.Replace(vbCrLf, "|")
+                            satz = iBSStr(dtGLADRES.Rows(index).Item(c)).Trim.Replace(vbCrLf, "|").Replace(vbCr, "|").Replace(vbLf, "|")
                             PutItemID(liste, spalte, satz)
                         End If
                     Catch ex As Exception
@@ -225,7 +225,7 @@ Partial Friend Class KABIE790
                         If spalte = "FIRMA" Then
                             PutItemID(liste, "IBS_GLME:FIRMA", iBSStr(dtGLME.Rows(index).Item(c)).Trim)
                         Else
-                            satz = iBSStr(dtGLME.Rows(index).Item(c)).Trim.Replace(vbCrLf, "|")
+                            satz = iBSStr(dtGLME.Rows(index).Item(c)).Trim.Replace(vbCrLf, "|").Replace(vbCr, "|").Replace(vbLf, "|")
                             PutItemID(liste, spalte, satz)
                         End If
                     Catch ex As Exception
