@@ -921,6 +921,72 @@ Public Class B02Tests
         Assert.Equal({"T1 Schon da", "T2 Zweite B02"}, neu.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & " " & CStr(r(1)).Trim).ToArray)
     End Sub
 
+    ' KABIE790 import of a file with a blank line between two materials: both are written.
+    <Fact>
+    Public Sub KABIE790_Import_UeberspringtLeereZeilen()
+        Projekt()
+        Sql("DELETE FROM KASMAT WHERE FIRMA = 98 AND KATALOG = 'B02L'")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_stammdaten4.txt")
+        Dim satz = Function(n As String) "IBS_KASMAT:FIRMA=1" & Chr(27) & "KATALOG=B02L" & Chr(27) & "NUMMER=" & n & Chr(27) & "KBEZ=Material " & n
+        IO.File.WriteAllLines(datei, {satz("1"), "", satz("2")}, Text.Encoding.Default)
+        Dim i As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
+        i.Dann(Sub(f)
+                   B03Tests.Teil(f, "EXPORT").Value = ""
+                   B03Tests.Teil(f, "IMPORT").Value = datei
+                   B03Tests.Teil(f, "FIRMA_Q").Value = "1"
+                   B03Tests.Teil(f, "FIRMA_Z").Value = "98"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        i.Starte("KABIE790")
+        Dim neu = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER FROM KASMAT WHERE FIRMA = 98 AND KATALOG = 'B02L' ORDER BY NUMMER")
+        Sql("DELETE FROM KASMAT WHERE FIRMA = 98 AND KATALOG = 'B02L'")
+        Assert.Equal({"1", "2"}, neu.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray)
+    End Sub
+
+    ' KABIE790 export of a booking whose text holds a lone line feed: the booking stays on one
+    ' line of the file, the break written as "|".
+    <Fact>
+    Public Sub KABIE790_Export_SchreibtEinenZeilenvorschubImTextAlsStrich()
+        Projekt()
+        Sql("DELETE FROM DBIBS.FIBUCH WHERE KOSTENSTELLE = 9903")
+        Sql("INSERT INTO DBIBS.FIBUCH (FIRMA, JOURNAL_NR, BELKR, USER_NR, LFD_NR_USER, LFD_NR_USER_PR, KOSTENSTELLE, BETRAG_EU, TEXT) VALUES (1, 9903, 1, 1, 1, '1', 9903, 1, ?)", "Buchung" & vbLf & "B02")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_stammdaten5.txt")
+        IO.File.Delete(datei)
+        Dim s As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
+        s.Dann(Sub(f)
+                   B03Tests.Teil(f, "EXPORT").Value = datei
+                   B03Tests.Teil(f, "IMPORT").Value = ""
+                   CType(B03Tests.Teil(f, "CB_FIBUCH"), CheckBox).Checked = True
+                   B03Tests.Teil(f, "KST_FIBUCH").Value = "9903"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABIE790")
+        Sql("DELETE FROM DBIBS.FIBUCH WHERE KOSTENSTELLE = 9903")
+        Assert.Contains(IO.File.ReadAllLines(datei, Text.Encoding.Default), Function(z) z.StartsWith("FIBUCH") AndAlso z.Contains("TEXT=Buchung|B02"))
+    End Sub
+
+    ' KABIE790 "Alle Aktivieren" ticks every table, the addresses too: the export holds them.
+    <Fact>
+    Public Sub KABIE790_AlleAktivieren_ExportiertAuchDieAdressen()
+        Projekt()
+        Sql("DELETE FROM DBIBS.GLADRES WHERE IDENT = 99903")
+        Sql("INSERT INTO DBIBS.GLADRES (IDENT, NAME1) VALUES (99903, 'Adresse B02')")
+        Dim datei = IO.Path.Combine(IO.Path.GetTempPath(), "b02_stammdaten6.txt")
+        IO.File.Delete(datei)
+        Dim s As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
+        s.Dann(Sub(f)
+                   B03Tests.Teil(f, "EXPORT").Value = datei
+                   B03Tests.Teil(f, "IMPORT").Value = ""
+                   Dim alle = B03Tests.Teil(f, "B_MARK")
+                   Klick(alle)
+                   If alle.Text <> "Alle Deaktivieren" Then Klick(alle)
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        s.Starte("KABIE790")
+        Sql("DELETE FROM DBIBS.GLADRES WHERE IDENT = 99903")
+        Assert.Contains(IO.File.ReadAllLines(datei, Text.Encoding.Default), Function(z) z.StartsWith("IBS_GLADRES:IDENT=99903"))
+    End Sub
+
     ''' <summary>Eine Excel-Datei (xlsx) mit einem Blatt, jede Zeile aus Textzellen A, B, C ...</summary>
     Friend Shared Sub Mappe(datei As String, zeilen As String()())
         Dim blatt As New Text.StringBuilder("<?xml version=""1.0"" encoding=""UTF-8""?><worksheet xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><sheetData>")
