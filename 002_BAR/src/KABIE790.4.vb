@@ -171,6 +171,7 @@ Partial Friend Class KABIE790
                 ' The catch is also reached when the company filtered query failed, and then the
                 ' same query simply runs again. This Fill has no Try of its own, so a second read
                 ' error leaves the method through the Using block to the caller.
+                KASGERCommand.Parameters.Clear()
                 KASGERCommand.Connection = cnnPGMKAIBS
                 KASGERCommand.CommandText = "SELECT * FROM KASGER WHERE FIRMA = ? ORDER BY KATALOG, NUMMER"
                 KASGERCommand.Parameters.Add("FIRMA", OdbcType.Int).Value = AppVar.FIRMA
@@ -267,6 +268,7 @@ Partial Friend Class KABIE790
                 drPROTO("TEXT") = "Export Kostenarten [KASKOA]: Lesefehler beim Lesen über alle Firmen. Es wird nur die aktuelle Firma exportiert!"
                 dtPROTO.Rows.Add(drPROTO)
 
+                KASKOACommand.Parameters.Clear()
                 KASKOACommand.Connection = cnnPGMKAIBS
                 KASKOACommand.CommandText = "SELECT * FROM KASKOA WHERE FIRMA = ? ORDER BY NUMMER"
                 KASKOACommand.Parameters.Add("FIRMA", OdbcType.Int).Value = AppVar.FIRMA
@@ -357,6 +359,7 @@ Partial Friend Class KABIE790
                 drPROTO("TEXT") = "Export Kostenarten [KASKOE]: Lesefehler beim Lesen über alle Firmen. Es wird nur die aktuelle Firma exportiert!"
                 dtPROTO.Rows.Add(drPROTO)
 
+                KASKOECommand.Parameters.Clear()
                 KASKOECommand.Connection = cnnPGMKAIBS
                 KASKOECommand.CommandText = "SELECT * FROM KASKOE WHERE FIRMA = ? ORDER BY NUMMER"
                 KASKOECommand.Parameters.Add("FIRMA", OdbcType.Int).Value = AppVar.FIRMA
@@ -447,6 +450,7 @@ Partial Friend Class KABIE790
                 drPROTO("TEXT") = "Export Positionsarten [KASPOA]: Lesefehler beim Lesen über alle Firmen. Es wird nur die aktuelle Firma exportiert!"
                 dtPROTO.Rows.Add(drPROTO)
 
+                KASPOACommand.Parameters.Clear()
                 KASPOACommand.Connection = cnnPGMKAIBS
                 KASPOACommand.CommandText = "SELECT * FROM KASPOA WHERE FIRMA = ? ORDER BY NUMMER"
                 KASPOACommand.Parameters.Add("FIRMA", OdbcType.Int).Value = AppVar.FIRMA
@@ -541,6 +545,7 @@ Partial Friend Class KABIE790
                 drPROTO("TEXT") = "Export Stammgruppen [KASGEW]: Lesefehler beim Lesen über alle Firmen. Es wird nur die aktuelle Firma exportiert!"
                 dtPROTO.Rows.Add(drPROTO)
 
+                KASGEWCommand.Parameters.Clear()
                 KASGEWCommand.Connection = cnnPGMKAIBS
                 KASGEWCommand.CommandText = "SELECT * FROM KASGEW WHERE FIRMA = ? ORDER BY NUMMER"
                 KASGEWCommand.Parameters.Add("FIRMA", OdbcType.Int).Value = AppVar.FIRMA
