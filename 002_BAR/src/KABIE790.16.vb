@@ -417,8 +417,8 @@ Partial Friend Class KABIE790
                 ' ODBC binds "?" placeholders by position, not by the parameter name. Another
                 ' placeholder needs its parameter added in the same order.
                 cmd.CommandText = "SELECT * FROM ADUSER WHERE BENUTZER = ?"
-                ' The value is bound as typed, without the Trim used in the blank test above.
-                cmd.Parameters.Add("BENUTZER", Odbc.OdbcType.Char).Value = NAME_KAUSER.Value
+                ' The value is bound trimmed, as in the blank test above.
+                cmd.Parameters.Add("BENUTZER", Odbc.OdbcType.Char).Value = [GL].GLModule.iBSStr(NAME_KAUSER.Value).Trim
                 cmd.CommandType = CommandType.Text
                 ' Fill runs the adapter's SelectCommand, so the command has to be set here for the
                 ' query to reach the database.
