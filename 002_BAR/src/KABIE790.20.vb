@@ -95,8 +95,8 @@ Partial Friend Class KABIE790
         End Try
     End Sub
     ''' <summary>
-    ''' Imports one print-preset record the same way as L_IMPORT_KAUSERZ. A failed update leaves
-    ''' KAVOR_OK unchanged and writes no protocol line.
+    ''' Imports one print-preset record the same way as L_IMPORT_KAUSERZ. A record that is not
+    ''' written counts in KAVOR_NO and writes no protocol line of its own.
     ''' </summary>
     Private Sub L_IMPORT_KAVOR(ByVal _x As String)
         Dim _n As String = ""
@@ -121,12 +121,14 @@ Partial Friend Class KABIE790
         Catch ex As Exception
             Dim st As StackTrace = New StackTrace
             Dim fm As Fehlermeldung = New Fehlermeldung(st, ex, False, "")
+            KAVOR_NO = KAVOR_NO + 1
             Exit Sub
         End Try
         Try
             daKAVOR.Update(dtKAVOR)
             KAVOR_OK = KAVOR_OK + 1
         Catch ex As Exception
+            KAVOR_NO = KAVOR_NO + 1
         End Try
     End Sub
 
