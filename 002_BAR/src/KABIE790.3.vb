@@ -429,7 +429,7 @@ Partial Friend Class KABIE790
                         Else
                             ' CR+LF inside a value becomes "|" so each record stays on a single
                             ' line of the file.
-                            satz = iBSStr(dtKASMAT.Rows(ie).Item(kmw)).Trim.Replace(vbCrLf, "|")
+                            satz = iBSStr(dtKASMAT.Rows(ie).Item(kmw)).Trim.Replace(vbCrLf, "|").Replace(vbCr, "|").Replace(vbLf, "|")
                             PutItemID(liste, spalte, satz)
                         End If
                     Catch ex
