@@ -91,12 +91,12 @@ Partial Friend Class KABIE790
                             ' replacement. Every other column keeps its database name as key.
                             Call PutItemID(liste, "IBS_KASLON:" & "FIRMA", iBSStr(dtKASLON.Rows(iRow).Item(dCol)).Trim)
                         Else
-                            ' Only a CR+LF pair is turned into "|", so a multi-line text stays on
+                            ' A CR+LF pair is turned into "|", so a multi-line text stays on
                             ' one export line. For example, "Zeile 1" CR LF "Zeile 2" becomes
-                            ' "Zeile 1|Zeile 2". A lone CR or LF is kept, and a "|" that was
+                            ' "Zeile 1|Zeile 2". A lone CR or LF becomes "|" too, and a "|" that was
                             ' already in the text can no longer be told apart from a replaced line
                             ' break.
-                            satz = iBSStr(dtKASLON.Rows(iRow).Item(dCol)).Trim.Replace(Chr(13) & Chr(10), "|")
+                            satz = iBSStr(dtKASLON.Rows(iRow).Item(dCol)).Trim.Replace(Chr(13) & Chr(10), "|").Replace(Chr(13), "|").Replace(Chr(10), "|")
                             Call PutItemID(liste, spalte, satz)
                         End If
 
@@ -208,7 +208,7 @@ Partial Friend Class KABIE790
                             ' its own table name in the FIRMA key.
                             Call PutItemID(liste, "IBS_KASGER:" & "FIRMA", iBSStr(dtKASGER.Rows(iRow).Item(dCol)).Trim)
                         Else
-                            satz = iBSStr(dtKASGER.Rows(iRow).Item(dCol)).Trim.Replace(Chr(13) & Chr(10), "|")
+                            satz = iBSStr(dtKASGER.Rows(iRow).Item(dCol)).Trim.Replace(Chr(13) & Chr(10), "|").Replace(Chr(13), "|").Replace(Chr(10), "|")
                             Call PutItemID(liste, spalte, satz)
                         End If
 
@@ -301,7 +301,7 @@ Partial Friend Class KABIE790
                         If spalte = "FIRMA" Then
                             Call PutItemID(liste, "IBS_KASKOA:" & "FIRMA", iBSStr(dtKASKOA.Rows(iRow).Item(dCol)).Trim)
                         Else
-                            satz = iBSStr(dtKASKOA.Rows(iRow).Item(dCol)).Trim.Replace(Chr(13) & Chr(10), "|")
+                            satz = iBSStr(dtKASKOA.Rows(iRow).Item(dCol)).Trim.Replace(Chr(13) & Chr(10), "|").Replace(Chr(13), "|").Replace(Chr(10), "|")
                             Call PutItemID(liste, spalte, satz)
                         End If
 
@@ -392,7 +392,7 @@ Partial Friend Class KABIE790
                         If spalte = "FIRMA" Then
                             Call PutItemID(liste, "IBS_KASKOE:" & "FIRMA", iBSStr(dtKASKOE.Rows(iRow).Item(dCol)).Trim)
                         Else
-                            satz = iBSStr(dtKASKOE.Rows(iRow).Item(dCol)).Trim.Replace(Chr(13) & Chr(10), "|")
+                            satz = iBSStr(dtKASKOE.Rows(iRow).Item(dCol)).Trim.Replace(Chr(13) & Chr(10), "|").Replace(Chr(13), "|").Replace(Chr(10), "|")
                             Call PutItemID(liste, spalte, satz)
                         End If
 
@@ -483,7 +483,7 @@ Partial Friend Class KABIE790
                         If spalte = "FIRMA" Then
                             Call PutItemID(liste, "IBS_KASPOA:" & "FIRMA", iBSStr(dtKASPOA.Rows(iRow).Item(dCol)).Trim)
                         Else
-                            satz = iBSStr(dtKASPOA.Rows(iRow).Item(dCol)).Trim.Replace(Chr(13) & Chr(10), "|")
+                            satz = iBSStr(dtKASPOA.Rows(iRow).Item(dCol)).Trim.Replace(Chr(13) & Chr(10), "|").Replace(Chr(13), "|").Replace(Chr(10), "|")
                             Call PutItemID(liste, spalte, satz)
                         End If
 
@@ -578,7 +578,7 @@ Partial Friend Class KABIE790
                         If spalte = "FIRMA" Then
                             Call PutItemID(liste, "IBS_KASGEW:" & "FIRMA", iBSStr(dtKASGEW.Rows(iRow).Item(dCol)).Trim)
                         Else
-                            satz = iBSStr(dtKASGEW.Rows(iRow).Item(dCol)).Trim.Replace(Chr(13) & Chr(10), "|")
+                            satz = iBSStr(dtKASGEW.Rows(iRow).Item(dCol)).Trim.Replace(Chr(13) & Chr(10), "|").Replace(Chr(13), "|").Replace(Chr(10), "|")
                             Call PutItemID(liste, spalte, satz)
                         End If
 
