@@ -94,8 +94,8 @@ Partial Friend Class KABIE790
 						Else
 							' Trim runs before the replace. CR LF becomes "|" so a multi-line
 							' value stays on the record's single line, e.g. "A" CR LF "B" is
-							' written as "A|B". A lone CR or LF is not replaced.
-							satz = iBSStr(dtKASSDA.Rows(datensatzanz).Item(spaltenname)).Trim.Replace(Chr(13) & Chr(10), "|")
+							' written as "A|B". A lone CR or LF becomes "|" too.
+							satz = iBSStr(dtKASSDA.Rows(datensatzanz).Item(spaltenname)).Trim.Replace(Chr(13) & Chr(10), "|").Replace(Chr(13), "|").Replace(Chr(10), "|")
 							PutItemID(liste, spalte, satz)
 						End If
 					Catch ex As Exception
@@ -184,7 +184,7 @@ Partial Friend Class KABIE790
 						If spalte = "FIRMA" Then
 							PutItemID(liste, "IBS_KASPST:FIRMA", iBSStr(dtKASPST.Rows(datensatzanz).Item(spaltenname)).Trim)
 						Else
-							satz = iBSStr(dtKASPST.Rows(datensatzanz).Item(spaltenname)).Trim.Replace(Chr(13) & Chr(10), "|")
+							satz = iBSStr(dtKASPST.Rows(datensatzanz).Item(spaltenname)).Trim.Replace(Chr(13) & Chr(10), "|").Replace(Chr(13), "|").Replace(Chr(10), "|")
 							PutItemID(liste, spalte, satz)
 						End If
 					Catch ex As Exception
@@ -270,7 +270,7 @@ Partial Friend Class KABIE790
 						If spalte = "FIRMA" Then
 							PutItemID(liste, "IBS_KASKAT:FIRMA", iBSStr(dtKASKAT.Rows(datensatzanz).Item(spaltenname)).Trim)
 						Else
-							satz = iBSStr(dtKASKAT.Rows(datensatzanz).Item(spaltenname)).Trim.Replace(Chr(13) & Chr(10), "|")
+							satz = iBSStr(dtKASKAT.Rows(datensatzanz).Item(spaltenname)).Trim.Replace(Chr(13) & Chr(10), "|").Replace(Chr(13), "|").Replace(Chr(10), "|")
 							PutItemID(liste, spalte, satz)
 						End If
 					Catch ex As Exception
@@ -357,7 +357,7 @@ Partial Friend Class KABIE790
 						If spalte = "FIRMA" Then
 							PutItemID(liste, "IBS_KASBKR:FIRMA", iBSStr(dtKASBKR.Rows(datensatzanz).Item(spaltenname)).Trim)
 						Else
-							satz = iBSStr(dtKASBKR.Rows(datensatzanz).Item(spaltenname)).Trim.Replace(Chr(13) & Chr(10), "|")
+							satz = iBSStr(dtKASBKR.Rows(datensatzanz).Item(spaltenname)).Trim.Replace(Chr(13) & Chr(10), "|").Replace(Chr(13), "|").Replace(Chr(10), "|")
 							PutItemID(liste, spalte, satz)
 						End If
 					Catch ex As Exception
@@ -444,7 +444,7 @@ Partial Friend Class KABIE790
 						If spalte = "FIRMA" Then
 							PutItemID(liste, "IBS_KASTL:FIRMA", iBSStr(dtKASTL.Rows(datensatzanz).Item(spaltenname)).Trim)
 						Else
-							satz = iBSStr(dtKASTL.Rows(datensatzanz).Item(spaltenname)).Trim.Replace(Chr(13) & Chr(10), "|")
+							satz = iBSStr(dtKASTL.Rows(datensatzanz).Item(spaltenname)).Trim.Replace(Chr(13) & Chr(10), "|").Replace(Chr(13), "|").Replace(Chr(10), "|")
 							PutItemID(liste, spalte, satz)
 						End If
 					Catch ex As Exception
@@ -535,7 +535,7 @@ Partial Friend Class KABIE790
 						If spalte = "FIRMA" Then
 							PutItemID(liste, "IBS_KASEKT:FIRMA", iBSStr(dtKASEKT.Rows(datensatzanz).Item(spaltenname)).Trim)
 						Else
-							satz = iBSStr(dtKASEKT.Rows(datensatzanz).Item(spaltenname)).Trim.Replace(Chr(13) & Chr(10), "|")
+							satz = iBSStr(dtKASEKT.Rows(datensatzanz).Item(spaltenname)).Trim.Replace(Chr(13) & Chr(10), "|").Replace(Chr(13), "|").Replace(Chr(10), "|")
 							PutItemID(liste, spalte, satz)
 						End If
 					Catch ex As Exception
