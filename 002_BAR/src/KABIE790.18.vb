@@ -100,8 +100,8 @@ Partial Friend Class KABIE790
                     spalte = spalte1.ToString
                     ' Values are trimmed, and CR/LF pairs become "|" so a multi-line value stays
                     ' on its one output line. Example: "Zeile1" & vbCrLf & "Zeile2" is written as
-                    ' "Zeile1|Zeile2". A lone CR or LF is kept.
-                    satz = iBSStr(dtADUSER.Rows(x).Item(spalte1)).Trim.Replace(vbCrLf, "|")
+                    ' "Zeile1|Zeile2". A lone CR or LF becomes "|" too.
+                    satz = iBSStr(dtADUSER.Rows(x).Item(spalte1)).Trim.Replace(vbCrLf, "|").Replace(vbCr, "|").Replace(vbLf, "|")
                     PutItemID(liste, spalte, satz)
                 Catch ex As Exception
                 End Try
@@ -167,7 +167,7 @@ Partial Friend Class KABIE790
             For Each spalte1 As DataColumn In dtADFAUSER.Columns
                 Try
                     spalte = spalte1.ToString
-                    satz = iBSStr(dtADFAUSER.Rows(x).Item(spalte1)).Trim.Replace(vbCrLf, "|")
+                    satz = iBSStr(dtADFAUSER.Rows(x).Item(spalte1)).Trim.Replace(vbCrLf, "|").Replace(vbCr, "|").Replace(vbLf, "|")
                     PutItemID(liste, spalte, satz)
                 Catch ex As Exception
                 End Try
@@ -228,7 +228,7 @@ Partial Friend Class KABIE790
             For Each spalte1 As DataColumn In dtKAUSER.Columns
                 Try
                     spalte = spalte1.ToString
-                    satz = iBSStr(dtKAUSER.Rows(x).Item(spalte1)).Trim.Replace(vbCrLf, "|")
+                    satz = iBSStr(dtKAUSER.Rows(x).Item(spalte1)).Trim.Replace(vbCrLf, "|").Replace(vbCr, "|").Replace(vbLf, "|")
                     PutItemID(liste, spalte, satz)
                 Catch ex As Exception
                 End Try
@@ -284,7 +284,7 @@ Partial Friend Class KABIE790
             For Each spalte1 As DataColumn In dtKAUSERE.Columns
                 Try
                     spalte = spalte1.ToString
-                    satz = iBSStr(dtKAUSERE.Rows(x).Item(spalte1)).Trim.Replace(vbCrLf, "|")
+                    satz = iBSStr(dtKAUSERE.Rows(x).Item(spalte1)).Trim.Replace(vbCrLf, "|").Replace(vbCr, "|").Replace(vbLf, "|")
                     PutItemID(liste, spalte, satz)
                 Catch ex As Exception
                 End Try
@@ -341,7 +341,7 @@ Partial Friend Class KABIE790
             For Each spalte1 As DataColumn In dtKAUSERZ.Columns
                 Try
                     spalte = spalte1.ToString
-                    satz = iBSStr(dtKAUSERZ.Rows(x).Item(spalte1)).Trim.Replace(vbCrLf, "|")
+                    satz = iBSStr(dtKAUSERZ.Rows(x).Item(spalte1)).Trim.Replace(vbCrLf, "|").Replace(vbCr, "|").Replace(vbLf, "|")
                     PutItemID(liste, spalte, satz)
                 Catch ex As Exception
                 End Try
@@ -387,7 +387,7 @@ Partial Friend Class KABIE790
                 For Each spalte1 As DataColumn In dtKAVOR.Columns
                     Try
                         spalte = spalte1.ToString
-                        satz = iBSStr(dtKAVOR.Rows(x).Item(spalte1)).Trim.Replace(vbCrLf, "|")
+                        satz = iBSStr(dtKAVOR.Rows(x).Item(spalte1)).Trim.Replace(vbCrLf, "|").Replace(vbCr, "|").Replace(vbLf, "|")
                         PutItemID(liste, spalte, satz)
                     Catch ex As Exception
                     End Try
