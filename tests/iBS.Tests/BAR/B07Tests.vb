@@ -1476,6 +1476,34 @@ Public Class B07Tests
         Assert.Equal("7001=90,40 7002=70,30", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT SUB, EP FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND SUB > 0 ORDER BY SUB, OZ").Rows.Cast(Of DataRow).GroupBy(Function(r) CInt(r(0))).Select(Function(g) g.Key & "=" & String.Join(",", g.Select(Function(r) CDec(r(1)).ToString("0"))))))
     End Sub
 
+    ' KABGO115 for project B0708, whose bidder 7 offers 85 on position 10: a comment typed at that
+    ' position in the bidder grid and taken with Enter is stored, and the position keeps its price.
+    <Fact>
+    Public Sub Tender_comment_typed_at_a_bidder_position_keeps_its_price()
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABGOZ (FIRMA, PROJEKT, OZ, GEWERK, SUB, EP) VALUES (1, 'B0708', '   :   :   :   :  1:      10:   ', '01', '0', 0), (1, 'B0708', '   :   :   :   :  1:      10:   ', '01', '7', 85)")
+        Dim l As New B03Tests.Lauf
+        Dim go = Function() l.Offen("KABGO115")
+        Dim bieter = Function() CType(B03Tests.Teil(go(), "BIANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABGO115"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() Klicke(B03Tests.Teil(go(), "PGANZ"), 0, "BEZ"))
+        l.Dann(Sub()
+                   bieter().Rows(0).ChildBands(0).Rows(0).Cells("KOM").Activated = True
+                   bieter().PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+               End Sub)
+        l.Dann(Sub()
+                   Dim feld As Control = bieter().Controls.OfType(Of DataGridView).Single().EditingControl
+                   feld.Text = "Nachfrage"
+                   Taste(feld, Keys.Enter)
+               End Sub)
+        l.Dann(Sub() go().Close())
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Dim zeile As DataRow = B03Tests.Abfrage(CnnKAIBS, "SELECT EP, KOM FROM KABGOZ WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND SUB = '7'").Rows(0)
+        Assert.Equal("85 Nachfrage", CDec(zeile(0)).ToString("0") & " " & CStr(zeile(1)))
+    End Sub
+
     ''' <summary>
     ''' B0708 made current and KABGO115 opened from the menu: the prices of trade 01's two bidders,
     ''' Bau Eins (90 and 40) and Bau Zwei (70 and 30), typed in its price entry and stored with F8.
