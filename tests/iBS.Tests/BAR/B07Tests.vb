@@ -1504,6 +1504,32 @@ Public Class B07Tests
         Assert.Equal("85 Nachfrage", CDec(zeile(0)).ToString("0") & " " & CStr(zeile(1)))
     End Sub
 
+    ' KABGO115 opened from KABPR111's menu with the user's stored layout (KAVOR) holding the main
+    ' splitter at 300: the splitter opens there, and the bidder maximise button (tsb_MIMA) shows
+    ' checked after its first click and unchecked after the second, which restores the layout.
+    <Fact>
+    Public Sub Tender_screen_opens_at_the_stored_splitter_and_its_maximise_button_toggles_back()
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'KABGO115' AND BENUTZER = 'IBS'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABGO115', 'IBS', ?)", "MERKER_MAX=T" & Chr(27) & "SPLITTER_GES=300")
+        Dim l As New B03Tests.Lauf
+        Dim go = Function() l.Offen("KABGO115")
+        Dim stand As New List(Of String)
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABGO115"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   stand.Add(CStr(CType(B03Tests.Teil(go(), "SPLITTER_GES"), SplitContainer).SplitterDistance))
+                   Dim mima As ToolStripButton = CType(B03Tests.Teil(go(), "tsb_MIMA"), ToolStripButton)
+                   For i As Integer = 1 To 2
+                       mima.PerformClick()
+                       stand.Add(mima.CheckState.ToString)
+                   Next
+                   go().Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"300", "Checked", "Unchecked"}, stand)
+    End Sub
+
     ''' <summary>
     ''' B0708 made current and KABGO115 opened from the menu: the prices of trade 01's two bidders,
     ''' Bau Eins (90 and 40) and Bau Zwei (70 and 30), typed in its price entry and stored with F8.
