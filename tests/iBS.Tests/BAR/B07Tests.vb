@@ -283,6 +283,29 @@ Public Class B07Tests
         Assert.Equal(2.5D, CDec(dt.Rows(0)("STD")))
     End Sub
 
+    ' KABKK213: hours typed into a position's wage column give it a new unit price (EP_KAL), and
+    ' its stored total (GP_KAL) follows at the position's quantity: 2 h at ML 45 on 12,5.
+    <Fact>
+    Public Sub Short_costing_stores_the_positions_new_price_and_total()
+        Projekt("B07S")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07S'")
+            Sql(cmd, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B07S'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, BGK_AUS, ML, BFAK) VALUES (1, 'B07S', 'A', '1', 'Lohn', 'Lohn', 'L', 'F', 45, 1)")
+        End Using
+        Menue("B07S", "KABKK213", Sub(l, f)
+                                      Dim grid = CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                      Dim z = Zeile(grid, "KURZ", "Beton")
+                                      grid.ActiveCell = z.Cells("KA01")
+                                      z.Cells("KA01").Value = "2"
+                                      grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                      grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                  End Sub)
+        Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT EP_KAL, GP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07S' AND TEXT = 'Beton'")
+        Assert.Equal("90.00/1125.00", CDec(dt.Rows(0)(0)).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "/" & CDec(dt.Rows(0)(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
+    End Sub
+
     ' KABKK213: a column defined anew through "Spalten neu definieren" takes its cost type's rate:
     ' the hours column 1 set to wage 100 prices 0,8 h at ML 40 x BFAK 1,25, column 2 set to
     ' material 200 prices 70 at BFAK 1,10; the position's EP is 40,00 + 77,00.
