@@ -306,6 +306,24 @@ Public Class B07Tests
         Assert.Equal("90.00/1125.00", CDec(dt.Rows(0)(0)).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "/" & CDec(dt.Rows(0)(1)).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
     End Sub
 
+    ' KABKK213: after a text search that finds nothing, switching a column off ("Spalten
+    ' deaktivieren") rebinds the empty list without an exception.
+    <Fact>
+    Public Sub Short_costing_switches_a_column_off_after_a_search_without_hits()
+        Dim fehler As String = ""
+        Dim l = Menue("B0708", "KABKK213", Sub(lauf, f)
+                                               B03Tests.Teil(f, "SUEIN").Value = "Ziegel"
+                                               B03Tests.Teil(f, "B_SUCH").PerformClick()
+                                               Try
+                                                   CType(B03Tests.Teil(f, "tsm_SP2"), ToolStripItem).PerformClick()
+                                               Catch ex As Exception
+                                                   fehler = ex.Message
+                                               End Try
+                                           End Sub)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Keine Positionen mit dem Text"))
+        Assert.Equal("", fehler)
+    End Sub
+
     ' KABKK213: a column defined anew through "Spalten neu definieren" takes its cost type's rate:
     ' the hours column 1 set to wage 100 prices 0,8 h at ML 40 x BFAK 1,25, column 2 set to
     ' material 200 prices 70 at BFAK 1,10; the position's EP is 40,00 + 77,00.
