@@ -765,6 +765,45 @@ Public Class B03Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("'1' Positionen abgeglichen"))
     End Sub
 
+    ' KABKA215's F8 on a source partial service whose formula starts with a comma: the copy gets
+    ' the formula with its leading zero, and the source project keeps its own formula.
+    <Fact>
+    Public Sub KABKA215_F8_ErgaenztDieFormelNurInDerKopie()
+        Const OZ As String = "   :   :   :   :  1:      10:   "
+        For Each befehl As String In {"DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT IN ('B03A', 'B03B')", "DELETE FROM KABTL WHERE FIRMA = 1 AND PROJEKT IN ('B03A', 'B03B')",
+                                      "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER IN ('B03A', 'B03B')", "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, USTNR) VALUES (1, 'B03A', 'Quelle', 1)",
+                                      "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, USTNR) VALUES (1, 'B03B', 'Ziel', 1)",
+                                      "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, POSART, LV_MENGE, EP_KAL) VALUES (1, 'B03A', '" & OZ & "', 'F', 'Mauerwerk', 'm2', '1', 100, 80)",
+                                      "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, DIM, POSART, LV_MENGE, EP_KAL) VALUES (1, 'B03B', '" & OZ & "', 'F', 'Mauerwerk', 'm2', '1', 50, 0)",
+                                      "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, ME, RAF, FAK, LEI, KOS, STD) VALUES (1, 'B03A', '" & OZ & "', 1, 'Mauern', 'm2', ',5*2', 1, 1, 60, 0.8)"}
+            Abfrage(CnnKAIBS, befehl)
+        Next
+        Dim l As New Lauf
+        Dim ka = Function() l.Offen("KABKA215")
+        Dim grid = Function(name As String) CType(Teil(ka(), name), UltraGrid)
+        Dim taste = Sub(g As UltraGrid, k As Keys) GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New KeyEventArgs(k)})
+        Aktuell(l, "B03B")
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsm_KABKA215"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   grid("PRANZ").ActiveRow = grid("PRANZ").Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("NUMMER").Value).Trim = "B03A")
+                   taste(grid("PRANZ"), Keys.Enter)
+               End Sub)
+        l.Dann(Sub()
+                   grid("QPANZ").ActiveRow = grid("QPANZ").Rows(0)
+                   grid("ZPANZ").ActiveRow = grid("ZPANZ").Rows(0)
+                   taste(grid("QPANZ"), Keys.Space)
+                   Dim f8 As Object = AlleTeile(ka()).First(Function(c) TypeOf c Is Button AndAlso c.Text.StartsWith("F8:"))
+                   f8.GetType().GetMethod("PerformClick").Invoke(f8, Nothing)
+               End Sub)
+        l.Dann(Sub()
+                   If l.Offen("KABZG220") IsNot Nothing Then l.Offen("KABZG220").Close()
+               End Sub)
+        l.Dann(Sub() ka().Close())
+        l.Starte("KABPR111")
+        Dim raf = Abfrage(CnnKAIBS, "SELECT PROJEKT, RAF FROM KABTL WHERE FIRMA = 1 AND PROJEKT IN ('B03A', 'B03B') ORDER BY PROJEKT").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & " " & CStr(r(1)).Split("="c)(0))
+        Assert.Equal({"B03A ,5*2", "B03B 0,5*2"}, raf)
+    End Sub
+
     ''' <summary>The controls of a window with those they hold.</summary>
     Friend Shared Function AlleTeile(ctl As Control) As IEnumerable(Of Control)
         Return ctl.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AlleTeile(c)))

@@ -393,6 +393,25 @@ Public Class B05Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("kein Gewerk gewählt"))
     End Sub
 
+    ' KABGL113's "Wiederherstellung nach Neunummerierung" moves the positions parked under company
+    ' 268 back to the project's company and counts each restored record once.
+    <Fact>
+    Public Sub Global_change_restore_counts_each_parked_position_once()
+        Projekt("B05W")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPOS WHERE FIRMA = 268 AND PROJEKT = 'B05W'")
+        For Each oz In {"   :   :   :   :  1:      20:   ", "   :   :   :   :  1:      30:   "}
+            B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (268, 'B05W', ?, 'F', 'Verfuellen', 1)", oz)
+        Next
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B05W")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABGL113")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABGL113"), "tsm_F268")))
+        l.Dann(Sub() l.Offen("KABGL113").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'2' Sätze wieder hergestellt"))
+        Assert.Equal(3, B03Tests.Abfrage(CnnKAIBS, "SELECT OZ FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05W' AND KZ_STUFE = 'F'").Rows.Count)
+    End Sub
+
     ' KABSA113 (Sammeländerung), opened from KABPR111's menu for B0708: choosing "LV Mengen" in
     ' its list of kinds opens the positions on their quantity, and a quantity typed into a
     ' position's cell is written to KABPOS when the cell is left.
