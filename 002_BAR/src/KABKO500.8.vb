@@ -85,8 +85,8 @@ Partial Friend Class KABKO500
         '++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
         dbCommand.Parameters.Clear()
 
-        ' Any exception in this block leaves the sub at once, so the display colours, date range
-        ' and F7/F8 colours below are then never applied.
+        ' Any exception in this block ends the rest of it and is reported. The display colours,
+        ' date range and F7/F8 colours below are still applied.
         Try
 
             dbCommand.Connection = cnnPGMKAIBS
@@ -199,27 +199,21 @@ Partial Friend Class KABKO500
 
             Dim SCREENS As Screen() = Screen.AllScreens
 
-            Dim ALLE_EBENEN As Boolean = True
+            Dim ALLE_EBENEN As Boolean = False
             Dim LIU As String = ""
             Dim LIX As Integer
             Dim LIY As Integer
 
-            ' Each screen is compared by its width and height only, not its offset. Example: X_POS
-            ' 1500 with screens 1920 and 1280 wide passes the first and fails the second, so the
-            ' window is reset.
+            ' The position is valid when it lies within the right and bottom edge of at least one
+            ' screen. Otherwise the window is reset.
             For Each SCR As Screen In SCREENS
 
                 LIU &= SCR.DeviceName
-                LIX = SCR.Bounds.Width
-                LIY = SCR.Bounds.Height
+                LIX = SCR.Bounds.Right
+                LIY = SCR.Bounds.Bottom
 
-                If X_POS > LIX Then
-                    ALLE_EBENEN = False
-                    Exit For
-                End If
-
-                If Y_POS > LIY Then
-                    ALLE_EBENEN = False
+                If X_POS <= LIX And Y_POS <= LIY Then
+                    ALLE_EBENEN = True
                     Exit For
                 End If
 
@@ -235,7 +229,7 @@ Partial Friend Class KABKO500
             End If
 
             ' A stored 0 cannot be told from a missing key, so it becomes 240. FromArgb throws for
-            ' components above 255, which ends the whole load through the outer catch.
+            ' components above 255, which ends the rest of this block through the outer catch.
             KO500_HR = iBSInt(GetItemID(ITEMX, "KO500_HR"))
             If KO500_HR = 0 Then
                 KO500_HR = 240
@@ -318,19 +312,17 @@ Partial Friend Class KABKO500
                 End If
             End If
 
-            ' This fallback runs before CB_SOL is read, so a missing CB_SOL key can still uncheck
-            ' CB_SOK afterwards.
+            ' This fallback runs before CB_SOL is read. A missing CB_SOL key keeps the choice made
+            ' so far.
             If CB_SOK.Checked = False And CB_SOA.Checked = False Then
                 CB_SOK.Checked = True
             End If
 
             ' These checks run in order and each later key can override the earlier ones. With
-            ' none of the CB keys stored, as in a freshly created row, the result is CB_SOA
-            ' checked and CB_SOK and CB_SOL unchecked.
+            ' none of the CB keys stored, as in a freshly created row, the result is CB_SOK
+            ' checked and CB_SOA and CB_SOL unchecked.
             If iBSStr(GetItemID(ITEMX, "CB_SOL")) = "" Then
                 CB_SOL.Checked = False
-                CB_SOA.Checked = True
-                CB_SOK.Checked = False
             Else
                 If iBSStr(GetItemID(ITEMX, "CB_SOL")) = "T" Then
                     CB_SOL.Checked = True
@@ -466,7 +458,7 @@ Partial Friend Class KABKO500
             SPLITTER_HRE.BorderStyle = BorderStyle.FixedSingle
 
         Catch ex As Exception
-            Exit Sub
+            Dim fm As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
 
         End Try
@@ -497,21 +489,19 @@ Partial Friend Class KABKO500
         DAT_VON.Appearance.BackColor = FARBE_ANZ_H
 
         If tsm_JAHR.Checked = True Then
-            ' Month and year are cut from the default date text at positions 3 and 5 and at 6 to
-            ' 9, so the date must print as day.month.year.
-            Dim LI_M As Integer = iBSInt(Date.Now.ToString.Substring(3, 2))
-            Dim LI_J As Integer = iBSInt(Date.Now.ToString.Substring(6, 4))
+            ' Month and year are taken from the current date.
+            Dim LI_M As Integer = Date.Now.Month
+            Dim LI_J As Integer = Date.Now.Year
             ' The start date becomes the first day of the previous month. January rolls back to
             ' December of the previous year.
             If LI_M = 1 Then
                 LI_M = 12
                 LI_J = LI_J - 1
-                ' ToString("##") writes no leading zero, so February is written as "01.2."
-                ' followed by the year.
-                DAT_VON.Value = "01." & LI_M.ToString("##") & "." & LI_J.ToString("####")
+                ' The date is built from the numbers directly.
+                DAT_VON.Value = New Date(LI_J, LI_M, 1)
             Else
                 LI_M = LI_M - 1
-                DAT_VON.Value = "01." & LI_M.ToString("##") & "." & Date.Now.ToString.Substring(6, 4)
+                DAT_VON.Value = New Date(LI_J, LI_M, 1)
             End If
 
         Else
