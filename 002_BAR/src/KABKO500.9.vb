@@ -530,7 +530,9 @@ Partial Class KABKO500
             PROGRAMM_INFO = iBSStr(GetItemID(DRVOR, "INFO")).Trim & "\500 Kostenerfassung"
 
         Catch ex As Exception
-
+            Dim st As New StackTrace()
+            Dim A As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
