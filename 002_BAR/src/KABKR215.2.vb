@@ -26,16 +26,26 @@ Partial Public Class KABKR215
 
         Call PALAB(Me)
 
-        ' A failure to open either connection only sets DollarStatus to -999. The method still
-        ' continues.
+        ' A failure to open either connection sets DollarStatus to -999 and is reported. The
+        ' method still continues.
         Try
             cnnPGMDBIBS.ConnectionString = AppVar.cnnStrgDBIBS
             cnnPGMDBIBS.Open()
+        Catch ex As Exception
+            DollarStatus = -999
+            Dim strMsg As String = ""
+            Dim objFehler As Fehlermeldung
+            objFehler = New Fehlermeldung(New StackTrace, ex, False, strMsg)
+        End Try
 
+        Try
             cnnPGMKAIBS.ConnectionString = AppVar.cnnStrgKAIBS
             cnnPGMKAIBS.Open()
         Catch ex As Exception
             DollarStatus = -999
+            Dim strMsg As String = ""
+            Dim objFehler As Fehlermeldung
+            objFehler = New Fehlermeldung(New StackTrace, ex, False, strMsg)
         End Try
 
         OZANZ.Hide()
