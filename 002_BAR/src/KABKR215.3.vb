@@ -10,8 +10,7 @@ Partial Public Class KABKR215
     ''' <summary>
     ''' Saves the new item. It checks the number, rejects an existing item with the same number, and
     ''' adds a heading for each filled level from 5 down to 1. Then it adds the item and copies the
-    ''' current item's component list to it. Every error shows a message and exits, except a failed
-    ''' read.
+    ''' current item's component list to it. Every error shows a message and exits.
     ''' </summary>
     Private Sub L_SPEICHERN()
         Dim OZ As String
@@ -136,6 +135,7 @@ Partial Public Class KABKR215
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            Exit Sub
         Finally
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
         End Try
@@ -253,17 +253,16 @@ Stufe_4_Ende:
         End If
 
         OZ = ""
-        ' Only the highest level the reference number uses is checked, because of the nested Else.
-        ' If REF_OZST5 is above zero, ST4_NR is not filled here even when it is empty.
+        ' Each higher level the reference number uses is checked, and an empty one is filled
+        ' from the new item.
         If REF_OZST5 > 0 Then
             If ST5_NR.Value = "" Then
                 ST5_NR.Value = NEU_ST5.Value
             End If
-        Else
-            If REF_OZST4 > 0 Then
-                If ST4_NR.Value = "" Then
-                    ST4_NR.Value = NEU_ST4.Value
-                End If
+        End If
+        If REF_OZST4 > 0 Then
+            If ST4_NR.Value = "" Then
+                ST4_NR.Value = NEU_ST4.Value
             End If
         End If
 
@@ -317,17 +316,15 @@ Stufe_3_Ende:
             If ST5_NR.Value = "" Then
                 ST5_NR.Value = NEU_ST5.Value
             End If
-        Else
-            If REF_OZST4 > 0 Then
-                If ST4_NR.Value = "" Then
-                    ST4_NR.Value = NEU_ST4.Value
-                End If
-            Else
-                If REF_OZST3 > 0 Then
-                    If ST3_NR.Value = "" Then
-                        ST3_NR.Value = NEU_ST3.Value
-                    End If
-                End If
+        End If
+        If REF_OZST4 > 0 Then
+            If ST4_NR.Value = "" Then
+                ST4_NR.Value = NEU_ST4.Value
+            End If
+        End If
+        If REF_OZST3 > 0 Then
+            If ST3_NR.Value = "" Then
+                ST3_NR.Value = NEU_ST3.Value
             End If
         End If
 
@@ -382,23 +379,20 @@ Stufe_2_Ende:
             If ST5_NR.Value = "" Then
                 ST5_NR.Value = NEU_ST5.Value
             End If
-        Else
-            If REF_OZST4 > 0 Then
-                If ST4_NR.Value = "" Then
-                    ST4_NR.Value = NEU_ST4.Value
-                End If
-            Else
-                If REF_OZST3 > 0 Then
-                    If ST3_NR.Value = "" Then
-                        ST3_NR.Value = NEU_ST3.Value
-                    End If
-                Else
-                    If REF_OZST2 > 0 Then
-                        If ST2_NR.Value = "" Then
-                            ST2_NR.Value = NEU_ST2.Value
-                        End If
-                    End If
-                End If
+        End If
+        If REF_OZST4 > 0 Then
+            If ST4_NR.Value = "" Then
+                ST4_NR.Value = NEU_ST4.Value
+            End If
+        End If
+        If REF_OZST3 > 0 Then
+            If ST3_NR.Value = "" Then
+                ST3_NR.Value = NEU_ST3.Value
+            End If
+        End If
+        If REF_OZST2 > 0 Then
+            If ST2_NR.Value = "" Then
+                ST2_NR.Value = NEU_ST2.Value
             End If
         End If
 
