@@ -346,6 +346,13 @@ Partial Public Class KABKR215
 
                 ElseIf REF_ST1 <> "" Then 'Stufe 1
 
+                    If iTEST = 3 Then
+
+                        st3.Rows.Add(REF_ST4, REF_ST3, REF_ST4 & "." & REF_ST3, "Fehlstufe")
+                        st2.Rows.Add(REF_ST4, REF_ST3, REF_ST2, REF_ST4 & "." & REF_ST3 & "." & REF_ST2, "Fehlstufe")
+
+                    End If 'Fehlstufe
+
                     If iTEST = 2 Then
 
                         st2.Rows.Add(REF_ST4, REF_ST3, REF_ST2, REF_ST4 & "." & REF_ST3 & "." & REF_ST2, "Fehlstufe")
