@@ -517,20 +517,16 @@ Partial Public Class KABKR215
       End If
 
       Dim screens() As System.Windows.Forms.Screen = System.Windows.Forms.Screen.AllScreens
-      Dim mon_ok As Boolean = True
+      Dim mon_ok As Boolean = False
       Dim sc As String = ""
-      ' The position counts as off-screen if X exceeds the width or Y exceeds the height of any
-      ' single screen. The check uses only the screen sizes, not their positions.
+      ' The position counts as off-screen unless it lies within the right and bottom edge of at
+      ' least one screen.
       For Each myScreen As System.Windows.Forms.Screen In screens
         sc = sc & myScreen.DeviceName
-        Dim breite As Integer = myScreen.Bounds.Width
-        Dim hoehe As Integer = myScreen.Bounds.Height
-        If x_pos > breite Then
-          mon_ok = False
-          Exit For
-        End If
-        If y_pos > hoehe Then
-          mon_ok = False
+        Dim breite As Integer = myScreen.Bounds.Right
+        Dim hoehe As Integer = myScreen.Bounds.Bottom
+        If x_pos <= breite And y_pos <= hoehe Then
+          mon_ok = True
           Exit For
         End If
       Next
