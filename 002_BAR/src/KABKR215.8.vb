@@ -57,7 +57,7 @@ Partial Public Class KABKR215
     End Sub
 
     ''' <summary>
-    ''' Up goes back to ST3_NR. Down and Enter move on to ST1_NR.
+    ''' Up goes back to ST2_NR. Down and Enter move on to ST1_NR.
     ''' </summary>
     Private Sub ST2_TX_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ST2_TX.KeyDown
 
@@ -65,7 +65,7 @@ Partial Public Class KABKR215
 
             Case System.Windows.Forms.Keys.Up                                                               'Taste Cursor-Hoch
 
-                ST3_NR.Focus()                                                                              'nächstes aktives Feld suchen und Focus setzen
+                ST2_NR.Focus()                                                                              'nächstes aktives Feld suchen und Focus setzen
 
             Case System.Windows.Forms.Keys.Down                                                             'Taste Cursor-Runter
 
