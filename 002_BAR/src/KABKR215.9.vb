@@ -92,6 +92,8 @@ Partial Public Class KABKR215
             prov = Me.Text.Split(New Char() {"["c})
             PROGRAMM_INFO = GL.GLModule.iBSStr(GL.UFModule.GetItemID(DRVOR, "INFO")).Trim & "\" & GL.GLModule.iBSStr(prov(0)).Trim
         Catch ex As Exception
+            Dim FM As New Fehlermeldung(New StackTrace, ex)
+            Exit Sub
         Finally
             If Not cmdKAVOR Is Nothing Then cmdKAVOR.Dispose()
         End Try
@@ -137,11 +139,15 @@ Partial Public Class KABKR215
         tsm_OPTIONEN.ShowDropDown()
     End Sub
 
+    Private F7HoverFont As System.Drawing.Font
+    Private F8HoverFont As System.Drawing.Font
+
     Private Sub F7_MouseEnter(sender As Object, e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = BAR_Global.FTAbs
         ' Hover styling creates a new bold 8-point font, and MouseLeave restores the shared FTAf0
         ' font.
-        F7.Font = New System.Drawing.Font(BAR_Global.FTAfx, 8, System.Drawing.FontStyle.Bold)
+        If F7HoverFont Is Nothing Then F7HoverFont = New System.Drawing.Font(BAR_Global.FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F7.Font = F7HoverFont
         ' Moving focus to the button on hover fires PO_LANG_Leave, which resets the field's
         ' highlight and status text.
         F7.Focus()
@@ -150,17 +156,26 @@ Partial Public Class KABKR215
     Private Sub F7_MouseLeave(sender As Object, e As System.EventArgs) Handles F7.MouseLeave
         F7.ForeColor = BAR_Global.FTAbi
         F7.Font = BAR_Global.FTAf0
+        If F7HoverFont IsNot Nothing Then
+            F7HoverFont.Dispose()
+            F7HoverFont = Nothing
+        End If
     End Sub
 
     Private Sub F8_MouseEnter(sender As Object, e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = BAR_Global.FTAbs
-        F8.Font = New System.Drawing.Font(BAR_Global.FTAfx, 8, System.Drawing.FontStyle.Bold)
+        If F8HoverFont Is Nothing Then F8HoverFont = New System.Drawing.Font(BAR_Global.FTAfx, 8, System.Drawing.FontStyle.Bold)
+        F8.Font = F8HoverFont
         F8.Focus()
     End Sub
 
     Private Sub F8_MouseLeave(sender As Object, e As System.EventArgs) Handles F8.MouseLeave
         F8.ForeColor = BAR_Global.FTAbi
         F8.Font = BAR_Global.FTAf0
+        If F8HoverFont IsNot Nothing Then
+            F8HoverFont.Dispose()
+            F8HoverFont = Nothing
+        End If
     End Sub
 
 
