@@ -152,7 +152,7 @@ Partial Class KABKT111
         eMail.Appearance.BackColor = FARBE_AKT_H
         iBS_SetStatusText("eMail des Ansprechpartner des Bieters (AN) für XRechnungen.")
         Refresh()
-        AKT_FELD = "Telefon"
+        AKT_FELD = "eMail"
     End Sub
     Private Sub eMail_KeyDown(sender As Object, e As KeyEventArgs) Handles eMail.KeyDown
         Select Case e.KeyValue
@@ -257,7 +257,7 @@ Partial Class KABKT111
         eMail_AG.Appearance.BackColor = FARBE_AKT_H
         iBS_SetStatusText("eMail des Ansprechpartner des Auftraggebers (AG) für XRechnungen.")
         Refresh()
-        AKT_FELD = "Telefon (AG)"
+        AKT_FELD = "eMail (AG)"
     End Sub
     Private Sub eMail_AG_KeyDown(sender As Object, e As KeyEventArgs) Handles eMail_AG.KeyDown
         Select Case e.KeyValue
