@@ -42,8 +42,8 @@ Partial Friend Class KABKT111
                 dtKABKTR = New DataTable
                 daKABKTR.Fill(dtKABKTR)
 
-                ' With no match the fields keep their previous contents and DollarStatus stays
-                ' 0.
+                ' With no match the fields keep their previous contents and DollarStatus is
+                ' -1.
                 If dtKABKTR.Rows.Count = 0 Then
                     'kein Kostenträger vorhanden
                     ASKText = ""
@@ -62,6 +62,7 @@ Partial Friend Class KABKT111
                     PutItemID(ASKText, "BI", "W")
                     DollarStatus = 0
                     ASK()
+                    DollarStatus = -1
                     Exit Sub
                 End If
             Catch ex As Exception
