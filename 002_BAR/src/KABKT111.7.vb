@@ -56,6 +56,7 @@ Partial Class KABKT111
       Case 13                                               'Eingabe
         ' Enter copies BANKNR of the active row into BANR and moves focus there. Unlike the
         ' navigation keys, it is not marked as handled.
+        If BAANZ.ActiveRow Is Nothing Then Exit Sub
         BANR.Value = iBSInt(BAANZ.ActiveRow.Cells("BANKNR").Value)
         BANR.Focus()
     End Select
@@ -180,8 +181,8 @@ Partial Class KABKT111
 
     PALAB(Me)
 
-    ' While this is True, BAANZ_KeyDown ignores every key. It is reset only at the end of L_START,
-    ' so any earlier Exit Sub leaves it True.
+    ' While this is True, BAANZ_KeyDown ignores every key. It is reset at the end of L_START;
+    ' an error on the way is reported and the start goes on.
     StartMerker = True
 
     Try
@@ -242,7 +243,6 @@ Partial Class KABKT111
 
     Catch ex As Exception
       Dim objFehler As New Fehlermeldung(New StackTrace, ex)
-      Exit Sub
     Finally
 
     End Try
@@ -257,7 +257,6 @@ Partial Class KABKT111
       daKABKTR.DeleteCommand = cbKABKTR.GetDeleteCommand(True)
     Catch ex As Exception
       Dim objFehler As New Fehlermeldung(New StackTrace, ex)
-      Exit Sub
     Finally
     End Try
 
