@@ -120,6 +120,8 @@ Partial Class KABKT111
             If dtKABPRO.Rows.Count = 0 Then Exit Sub
 
         Catch ex As Exception
+            Dim fm As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
         End Try
@@ -263,11 +265,11 @@ Partial Class KABKT111
             ' ##### FENSTER-POSITION NICHT AUF GHOST-SCREEN ####
             ' #################################################
             Dim ScrBA() As Screen
-            ' A position beyond the width or height of any single screen counts as off-screen, and
-            ' the loop stops at the first such screen. Example: with screens of 1920 and 2560
-            ' width, X_POS 2200 fails against the 1920 screen and the normal view is forced.
+            ' A position beyond the right or bottom edge of every screen counts as off-screen, and
+            ' the normal view is forced. Example: with screens of 1920 and 2560 width side by
+            ' side, X_POS 2200 lies on the second screen and is kept.
             ScrBA = Screen.AllScreens
-            Dim Scr2 As Boolean = True
+            Dim Scr2 As Boolean = False
             Dim bereich As Screen
             Dim scrName As String = ""
             Dim scrWi As Integer
@@ -276,14 +278,10 @@ Partial Class KABKT111
             For Each bereich In ScrBA
 
                 scrName &= bereich.DeviceName
-                scrWi = bereich.Bounds.Width
-                scrHe = bereich.Bounds.Height
-                If X_POS > scrWi Then
-                    Scr2 = False
-                    Exit For
-                End If
-                If Y_POS > scrHe Then
-                    Scr2 = False
+                scrWi = bereich.Bounds.Right
+                scrHe = bereich.Bounds.Bottom
+                If X_POS <= scrWi And Y_POS <= scrHe Then
+                    Scr2 = True
                     Exit For
                 End If
 
