@@ -103,14 +103,15 @@ Partial Friend Class KABKT111
                 ASK()
             End Try
 
-            ' Any error from the grid export or from starting Excel is caught without a message.
+            ' Any error from the grid export or from starting Excel is caught and reported.
             Try
                 Me.iBS_SetStatusText("Starten von Excel aktiv...[-->" & P_EXCEL & "]")
                 ' Refresh paints the status text before the export blocks the UI thread.
                 Me.Refresh()
                 UltraGridExcelExporter.Export(KTANZ, P_EXCEL)
-                System.Diagnostics.Process.Start("excel.exe", P_EXCEL)
+                System.Diagnostics.Process.Start("excel.exe", """" & P_EXCEL & """")
             Catch ex As Exception
+                Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
             End Try
         End If
 
@@ -168,12 +169,18 @@ Partial Friend Class KABKT111
 
             UltraGridDocumentExporter.Export(KTANZ, s)
 
-            ' Publish is inside this Try, so a failed publish also falls through to starting
-            ' AcroRd32.exe directly. Only if that fails too is the message shown and the method
-            ' left.
+            ' A failed publish is reported and no viewer is started. If PDF_Anzeige fails,
+            ' AcroRd32.exe is started directly. Only if that fails too is the message shown.
+            Dim PdfFehler As Boolean = False
             Try
                 rep.Publish(P_PDF, Report.FileFormat.PDF)
-                PDF_Anzeige("A", P_PDF)
+            Catch ex As Exception
+                PdfFehler = True
+                Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
+            End Try
+
+            Try
+                If PdfFehler = False Then PDF_Anzeige("A", P_PDF)
             Catch ex As Exception
                 Try
                     System.Diagnostics.Process.Start("AcroRd32.exe", P_PDF)
@@ -194,7 +201,6 @@ Partial Friend Class KABKT111
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    Exit Sub
                 End Try
             End Try
 
@@ -477,13 +483,22 @@ Partial Friend Class KABKT111
         tsm_OPTIONEN.ShowDropDown()
     End Sub
 
+    Private FTAfxFettKey As System.Drawing.Font = Nothing
+
+    Private Function L_FTAfxFettKey() As System.Drawing.Font
+        If FTAfxFettKey Is Nothing Then
+            FTAfxFettKey = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        End If
+        Return FTAfxFettKey
+    End Function
+
     ''' <summary>
-    ''' Hovering makes the key bold and gives it focus, so Enter acts on the hovered key. Each hover
-    ''' creates a new Font object.
+    ''' Hovering makes the key bold and gives it focus, so Enter acts on the hovered key. All keys
+    ''' share one bold Font object, freed when the mouse leaves the key.
     ''' </summary>
     Private Sub F5_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseEnter
         F5.ForeColor = FTAbs
-        F5.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = L_FTAfxFettKey()
         F5.Focus()
     End Sub
 
@@ -491,61 +506,67 @@ Partial Friend Class KABKT111
         ' Leaving restores the standard colour and font.
         F5.ForeColor = FTAbi
         F5.Font = FTAf0
+        If FTAfxFettKey IsNot Nothing Then FTAfxFettKey.Dispose() : FTAfxFettKey = Nothing
     End Sub
 
     Private Sub F6_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F6.MouseEnter
         F6.ForeColor = FTAbs
-        F6.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F6.Font = L_FTAfxFettKey()
         F6.Focus()
     End Sub
 
     Private Sub F6_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F6.MouseLeave
         F6.ForeColor = FTAbi
         F6.Font = FTAf0
+        If FTAfxFettKey IsNot Nothing Then FTAfxFettKey.Dispose() : FTAfxFettKey = Nothing
     End Sub
 
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = L_FTAfxFettKey()
         F7.Focus()
     End Sub
 
     Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        If FTAfxFettKey IsNot Nothing Then FTAfxFettKey.Dispose() : FTAfxFettKey = Nothing
     End Sub
 
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = L_FTAfxFettKey()
         F8.Focus()
     End Sub
 
     Private Sub F8_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseLeave
         F8.ForeColor = FTAbi
         F8.Font = FTAf0
+        If FTAfxFettKey IsNot Nothing Then FTAfxFettKey.Dispose() : FTAfxFettKey = Nothing
     End Sub
 
     Private Sub F11_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F11.MouseEnter
         F11.ForeColor = FTAbs
-        F11.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F11.Font = L_FTAfxFettKey()
         F11.Focus()
     End Sub
 
     Private Sub F11_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F11.MouseLeave
         F11.ForeColor = FTAbi
         F11.Font = FTAf0
+        If FTAfxFettKey IsNot Nothing Then FTAfxFettKey.Dispose() : FTAfxFettKey = Nothing
     End Sub
 
     Private Sub F12_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F12.MouseEnter
         F12.ForeColor = FTAbs
-        F12.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F12.Font = L_FTAfxFettKey()
         F12.Focus()
     End Sub
 
     Private Sub F12_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F12.MouseLeave
         F12.ForeColor = FTAbi
         F12.Font = FTAf0
+        If FTAfxFettKey IsNot Nothing Then FTAfxFettKey.Dispose() : FTAfxFettKey = Nothing
     End Sub
 
     ''' <summary>
