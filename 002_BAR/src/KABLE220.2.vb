@@ -166,7 +166,7 @@ Partial Class KABLE220
 
             ' Entries without a position number get no unit or total price.
             If iBSStr(dtEKT.Rows(_punkt).Item("OZ")).Trim = "" Then
-                dtAUS.Rows.Add(False, _KA, _art, "???", _TL, _NR, _BEZ, _ME, _STD, _KOS, _FAK, _LEI, "???")
+                dtAUS.Rows.Add(False, _KA, _art, "???", "", "", "", _TL, _NR, _BEZ, _ME, _STD, _KOS, _FAK, _LEI, "???", "", "")
             Else
                 _OZ = iBSStr(dtEKT.Rows(_punkt).Item("OZ"))
                 Try
@@ -230,10 +230,9 @@ Partial Class KABLE220
                     PutItemID(ASKText, "BI", "W")
                     DollarStatus = 0
                     ASK()
-                    ' A DollarStatus above 1 leaves the method before the grid is bound, so the
-                    ' rows collected so far are never shown. Any other answer goes on with the
-                    ' next entry.
-                    If DollarStatus > 1 Then Exit Sub
+                    ' A DollarStatus above 1 ends the loop; the grid then shows the rows
+                    ' collected so far. Any other answer goes on with the next entry.
+                    If DollarStatus > 1 Then Exit For
                 End Try
 
             End If
@@ -312,6 +311,7 @@ Partial Class KABLE220
         Select Case e.KeyValue
             Case Keys.Space
                 ' Space toggles the mark. Handled stops the grid from acting on the key itself.
+                If _Row Is Nothing Then Exit Sub
                 If EKANZ.ActiveRow.Cells("MAR").Value = True Then
                     EKANZ.ActiveRow.Cells("MAR").Value = False
                 Else
