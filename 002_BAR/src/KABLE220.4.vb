@@ -74,7 +74,7 @@ Partial Class KABLE220
 
         F8.BackColor = F8_FARBE_H
         Me.Refresh()
-        ' Exiting here skips the reload at the end, so the grid keeps only the marked rows.
+        ' Exiting here reloads the grid first, so the deleted rows come back.
         If TMPDIR = "" Then
             ASKText = ""
             GL.PutItemID(ASKText, "T0", "Das 'TMP' Verzeichnis '" & TMPDIR & "' existiert nicht!")
@@ -92,6 +92,7 @@ Partial Class KABLE220
             GL.PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            L_EKT_NEU()
             Exit Sub
         Else
             ' TMPDIR is joined straight to the user name, so it must end with a path separator.
@@ -137,6 +138,7 @@ Partial Class KABLE220
                     GL.PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
+                    L_EKT_NEU()
                     Exit Sub
                 End Try
                 'Setzen der Ortszusatz-Merker in einem eigenen Feld
@@ -144,11 +146,11 @@ Partial Class KABLE220
                     Dim OrtzusatzFeld As String = ""
                     For Each ZEILE As UltraGridRow In EKANZ.Rows
                         OrtzusatzFeld = GL.iBSStr(ZEILE.Cells("DOZ").Value).Trim
-                        ' A trimmed value longer than 40 characters is cut to its first 39; a
-                        ' 45-character value becomes 39. This change stays in the grid, so an
+                        ' A trimmed value longer than 40 characters is cut to its first 40; a
+                        ' 45-character value becomes 40. This change stays in the grid, so an
                         ' Excel export that follows also sees it.
                         If OrtzusatzFeld.Length > 40 Then
-                            ZEILE.Cells("DOZ").Value = OrtzusatzFeld.Substring(0, 39)
+                            ZEILE.Cells("DOZ").Value = OrtzusatzFeld.Substring(0, 40)
                         Else
                             ZEILE.Cells("DOZ").Value = OrtzusatzFeld
                         End If
@@ -259,16 +261,19 @@ Partial Class KABLE220
                     GL.PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
+                    L_EKT_NEU()
                     Exit Sub
                 End Try
                 Try
                     Me.iBS_SetStatusText("Starten von Excel aktiv...[-->" & Dateiname_XLS & "]")
                     Me.Refresh()
-                    ' Any failure of the Excel export or of starting Excel is ignored. The status
-                    ' text and cursor below are still reset.
+                    ' Any failure of the Excel export or of starting Excel is reported through
+                    ' GL.Fehlermeldung. The status text and cursor below are still reset.
                     UltraGridExcelExporter.Export(EKANZ, Dateiname_XLS)
                     System.Diagnostics.Process.Start("excel.exe", """" & Dateiname_XLS & """")
                 Catch ex As Exception
+                    Dim ST As New System.Diagnostics.StackTrace(0, True)
+                    Dim FM As New GL.Fehlermeldung(ST, ex, False, "")
                 End Try
             End If
             Me.iBS_SetStatusText("")
@@ -478,6 +483,16 @@ Partial Class KABLE220
     Private Function InitPGM() As Boolean
         Return True
     End Function
+
+    Private Sub L_EKT_NEU()
+        If CB_KA.Checked = True Then
+            L_HOLE_EKT("K")
+        Else
+            If CB_OZ.Checked = True Then
+                L_HOLE_EKT("P")
+            End If
+        End If
+    End Sub
 
 #Region "Convert-Sachen"
     ''' <summary>
