@@ -282,6 +282,7 @@ Partial Friend Class KABLE220
             L_CHECK_F8()
 
         Catch ex As Exception
+            Dim neV As New Fehlermeldung(New StackTrace, ex, False)
         Finally
             '' Befehl freigeben
             If ODBC_Command IsNot Nothing Then
@@ -496,13 +497,15 @@ Partial Friend Class KABLE220
             '================
             '  LAGE
             '================
-            GL.UFModule.PutItemID(DRVOR, "X_POS", CStr(Me.Location.X))
-            GL.UFModule.PutItemID(DRVOR, "Y_POS", CStr(Me.Location.Y))
+            ' When minimized, the restore bounds are stored instead of the minimized position.
+            Dim Lage As Rectangle = If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds, Me.Bounds)
+            GL.UFModule.PutItemID(DRVOR, "X_POS", CStr(Lage.X))
+            GL.UFModule.PutItemID(DRVOR, "Y_POS", CStr(Lage.Y))
             '================
             '  MASSE
             '================
-            GL.UFModule.PutItemID(DRVOR, "ME_X", CStr(Me.Width))
-            GL.UFModule.PutItemID(DRVOR, "ME_Y", CStr(Me.Height))
+            GL.UFModule.PutItemID(DRVOR, "ME_X", CStr(Lage.Width))
+            GL.UFModule.PutItemID(DRVOR, "ME_Y", CStr(Lage.Height))
             '================
             '  Sortierung
             '================
