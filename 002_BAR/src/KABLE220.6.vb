@@ -306,6 +306,7 @@ Partial Class KABLE220
         End If
         CB_KA.Checked = False
         tsm_SORT_KA.Checked = False
+        tsm_SORT_OZ.Checked = True
         L_HOLE_EKT("P")
     End Sub
     ''' <summary>
