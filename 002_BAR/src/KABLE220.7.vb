@@ -65,8 +65,8 @@ Partial Class KABLE220
 
     F7.Text = "F7: Abbrechen"
 
-    ' Anz is reused as the deletion counter. It is incremented before the DELETE, so rows whose
-    ' DELETE failed are counted too.
+    ' Anz is reused as the deletion counter. It is incremented only when the DELETE removed a
+    ' record.
     Anz = 0
 
     For Each urowEKT As Infragistics.Win.UltraWinGrid.UltraGridRow In EKANZ.Rows
@@ -83,12 +83,8 @@ Partial Class KABLE220
       End If
       If urowEKT.Cells("MAR").Value = True Then
         UPB.PerformStep()
-        Anz += 1
-        ' The "deleted" log line is written before the DELETE runs. On failure, an error line
-        ' follows it in the log.
-        drPROTO = dtPROTO.NewRow
-        drPROTO("TEXT") = "Der EKT '" & iBSStr(urowEKT.Cells("TL_").Value).Trim & "/" & iBSStr(urowEKT.Cells("NR_").Value).Trim & "' an Position '" & urowEKT.Cells("DOZ").Value & "' wurde gelöscht."
-        dtPROTO.Rows.Add(drPROTO)
+        ' The "deleted" log line is written only after the DELETE removed a record. On failure,
+        ' an error line is written instead.
         Using cmdDELETE As New System.Data.Odbc.OdbcCommand
           Try
             cmdDELETE.Connection = cnnPGMKAIBS
@@ -102,7 +98,12 @@ Partial Class KABLE220
             cmdDELETE.Parameters.Add("TL", Odbc.OdbcType.Int).Value = iBSStr(urowEKT.Cells("TL_").Value)
             cmdDELETE.Parameters.Add("NR", Odbc.OdbcType.Int).Value = iBSStr(urowEKT.Cells("NR_").Value)
             cmdDELETE.CommandType = CommandType.Text
-            cmdDELETE.ExecuteNonQuery()
+            If cmdDELETE.ExecuteNonQuery() > 0 Then
+              Anz += 1
+              drPROTO = dtPROTO.NewRow
+              drPROTO("TEXT") = "Der EKT '" & iBSStr(urowEKT.Cells("TL_").Value).Trim & "/" & iBSStr(urowEKT.Cells("NR_").Value).Trim & "' an Position '" & urowEKT.Cells("DOZ").Value & "' wurde gelöscht."
+              dtPROTO.Rows.Add(drPROTO)
+            End If
           Catch ex As Exception
             drPROTO = dtPROTO.NewRow
             drPROTO("TEXT") = "Fehler beim Löschen des EKT's '" & iBSStr(urowEKT.Cells("TL_").Value).Trim & "/" & iBSStr(urowEKT.Cells("NR_").Value).Trim & "' an Position '" & urowEKT.Cells("DOZ").Value & "'!"
