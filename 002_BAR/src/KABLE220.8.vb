@@ -128,6 +128,9 @@ Partial Class KABLE220
 
         ' Only ART values are compared, so the two cost types must share the same input type
         ' before any row is touched.
+        If dtKABKAA Is Nothing OrElse dtKABKAN Is Nothing OrElse dtKABKAA.Rows.Count = 0 OrElse dtKABKAN.Rows.Count = 0 Then
+            Exit Sub
+        End If
         If dtKABKAA.Rows(0).Item("ART") <> dtKABKAN.Rows(0).Item("ART") Then
             ASKText = ""
             Dim TMP_1 As String = ""
@@ -296,7 +299,10 @@ Partial Class KABLE220
                         MyCmd.Parameters.Add("NR", Odbc.OdbcType.Int).Value = iBSStr(MyRow.Cells("NR_").Value)
                         MyCmd.Parameters.Add("KA", Odbc.OdbcType.Char).Value = iBSStr(Tmp_KAA(0)).Trim
                         MyCmd.CommandType = CommandType.Text
-                        MyCmd.ExecuteNonQuery()
+                        If MyCmd.ExecuteNonQuery() = 0 Then
+                            dtPROTO.Rows.Remove(drPROTO)
+                            ANZ -= 1
+                        End If
                     Catch ex As Exception
                         ' An error on one row is logged and shown, and the loop then continues
                         ' with the next row.
