@@ -242,7 +242,7 @@ Partial Class KABLE220
         '
         Me.tsm_KA.Image = My.Resources.Resources.ref_16
         Me.tsm_KA.Name = "tsm_KA"
-        Me.tsm_KA.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.K), System.Windows.Forms.Keys)
+        Me.tsm_KA.ShortcutKeys = System.Windows.Forms.Keys.None
         Me.tsm_KA.Size = New System.Drawing.Size(255, 24)
         Me.tsm_KA.Text = "Kostenart ersetzen"
         Me.tsm_KA.ToolTipText = "Eine gewählte Kostenart durch eine andere Kostenart ersetzen"
