@@ -58,19 +58,21 @@ Friend Class KABLG215
 
 
         ' The owner's caption decides which form type receives the number. Both checks run
-        ' independently, and any exception from the cast or the call is swallowed.
+        ' independently, and any exception from the cast or the call is reported.
         If Owner.Text.IndexOf("215") >= 0 Then
             Try
                 DirectCast(Owner, KABTK215).L_KABLG215_LM(_gnr)
             Catch ex As Exception
-
+                Dim st As New StackTrace(True)
+                Dim ML As New Fehlermeldung(st, ex, False)
             End Try
         End If
         If Owner.Text.IndexOf("220") >= 0 Then
             Try
                 DirectCast(Owner, KABEN220).L_KABLG215_LM(_gnr)
             Catch ex As Exception
-
+                Dim st As New StackTrace(True)
+                Dim ML As New Fehlermeldung(st, ex, False)
             End Try
         End If
 
@@ -198,6 +200,10 @@ Friend Class KABLG215
     End Sub
 
     Private Sub GEANZ_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles GEANZ.MouseDoubleClick
+        ' A double-click on a cell has already been handed over by ClickCell.
+        Dim el As Infragistics.Win.UIElement = GEANZ.DisplayLayout.UIElement.ElementFromPoint(e.Location)
+        If el IsNot Nothing AndAlso el.GetContext(GetType(Infragistics.Win.UltraWinGrid.UltraGridCell)) IsNot Nothing Then Exit Sub
+        If GEANZ.ActiveRow Is Nothing Then Exit Sub
         L_UEB(iBSStr(GEANZ.ActiveRow.Cells("OZ").Value).Trim)
     End Sub
     Private Sub GEANZ_AfterRowExpanded(sender As Object, e As Infragistics.Win.UltraWinGrid.RowEventArgs) Handles GEANZ.AfterRowExpanded
@@ -756,22 +762,18 @@ Friend Class KABLG215
 
             screens = System.Windows.Forms.Screen.AllScreens
 
-            Dim WB As Boolean = True
+            Dim WB As Boolean = False
             Dim stra As String = ""
 
             For Each screen As System.Windows.Forms.Screen In screens
                 stra = stra & screen.DeviceName
-                x = screen.Bounds.Width
-                y = screen.Bounds.Height
+                x = screen.Bounds.Right
+                y = screen.Bounds.Bottom
 
-                ' The saved position is reset when X_POS exceeds the width, or Y_POS the height,
-                ' of any single screen in the list.
-                If X_POS > x Then
-                    WB = False
-                    Exit For
-                End If
-                If Y_POS > y Then
-                    WB = False
+                ' The saved position is kept when it lies within the right and bottom edge of at
+                ' least one screen in the list.
+                If X_POS <= x AndAlso Y_POS <= y Then
+                    WB = True
                     Exit For
                 End If
             Next
@@ -842,6 +844,8 @@ Friend Class KABLG215
 
         Catch ex As Exception
             ' Any failure above leaves uk_ge empty, because the catalogue lookup below is skipped.
+            Dim st As New StackTrace(True)
+            Dim ML As New Fehlermeldung(st, ex, False)
             Exit Sub
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
@@ -1079,7 +1083,7 @@ Friend Class KABLG215
             iBS_SetStatusText("Teilleistung wählen...")
             Me.Refresh()
             GEANZ.Focus()
-            GEANZ.Rows(0).Activated = True
+            If GEANZ.Rows.Count > 0 Then GEANZ.Rows(0).Activated = True
 
         End If
 
@@ -1391,7 +1395,7 @@ Friend Class KABLG215
 
         If tsm_AUF_TL.Checked = True Then
             GEANZ.Focus()
-            GEANZ.Rows(0).Activated = True
+            If GEANZ.Rows.Count > 0 Then GEANZ.Rows(0).Activated = True
 
         End If
 
