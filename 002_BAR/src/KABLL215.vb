@@ -382,21 +382,17 @@ Partial Friend Class KABLL215
 
             End If
             Dim Screens() As Screen = Screen.AllScreens
-            Dim _weiter As Boolean = True
+            Dim _weiter As Boolean = False
             Dim ScreenString As String = ""
-            ' The saved position is checked against every screen's width and height, and one
-            ' failing screen is enough to reset the window. Example: X_POS 2500 with a
+            ' The saved position is kept if it lies within the right and bottom edge of at least
+            ' one screen, otherwise the window is reset. Example: X_POS 2500 with a single
             ' 1920-pixel-wide screen triggers a reset.
             For Each BildSchirm As Screen In Screens
                 ScreenString &= BildSchirm.DeviceName
-                Dim X_AUS As Integer = CInt(BildSchirm.Bounds.Width)
-                Dim Y_AUS As Integer = CInt(BildSchirm.Bounds.Height)
-                If X_POS > X_AUS Then
-                    _weiter = False
-                    Exit For
-                End If
-                If Y_POS > Y_AUS Then
-                    _weiter = False
+                Dim X_AUS As Integer = CInt(BildSchirm.Bounds.Right)
+                Dim Y_AUS As Integer = CInt(BildSchirm.Bounds.Bottom)
+                If X_POS <= X_AUS AndAlso Y_POS <= Y_AUS Then
+                    _weiter = True
                     Exit For
                 End If
             Next
@@ -466,6 +462,8 @@ Partial Friend Class KABLL215
         Catch ex As Exception
             ' Any failure while reading the settings also skips the catalogue lookup below. uk_lo
             ' then stays empty and the list query finds no rows.
+            Dim stMyST As New StackTrace(True)
+            Dim _Fehlermeldung As New Fehlermeldung(stMyST, ex, False)
             Exit Sub
         Finally
             If cmd IsNot Nothing Then
@@ -490,8 +488,9 @@ Partial Friend Class KABLL215
                 cmdKAUSER.Dispose()
             End If
         End Try
-        Dim KA As String = iBSStr(dtKAUSER.Rows(0)("KATALOG")).Trim
-        ' An empty catalogue number in the user record falls back to catalogue "1".
+        Dim KA As String = ""
+        If dtKAUSER.Rows.Count > 0 Then KA = iBSStr(dtKAUSER.Rows(0)("KATALOG")).Trim
+        ' An empty catalogue number or a missing user record falls back to catalogue "1".
         If KA = "" Then KA = "1"
         Dim cmdKAKUSK As New OdbcCommand
         Try
@@ -832,6 +831,9 @@ Partial Friend Class KABLL215
                 PROGRAMM_INFO = iBSStr(GetItemID(CFG_VG, "INFO")).Trim & "\Liste der Lohndaten"
             End If
         Catch ex As Exception
+            Dim stMyST As New StackTrace(True)
+            Dim _Fehlermeldung As New Fehlermeldung(stMyST, ex, False)
+            Exit Sub
         Finally
             If cmdPOS IsNot Nothing Then
                 cmdPOS.Dispose()
@@ -1178,6 +1180,10 @@ Partial Friend Class KABLL215
 
     Private Sub LOANZ_MouseDoubleClick(sender As Object, e As MouseEventArgs) _
      Handles LOANZ.MouseDoubleClick
+        ' A double-click on a cell has already been handed over by ClickCell.
+        Dim el As Infragistics.Win.UIElement = LOANZ.DisplayLayout.UIElement.ElementFromPoint(e.Location)
+        If el IsNot Nothing AndAlso el.GetContext(GetType(Infragistics.Win.UltraWinGrid.UltraGridCell)) IsNot Nothing Then Exit Sub
+        If LOANZ.ActiveRow Is Nothing Then Exit Sub
         L_UEB(iBSStr(LOANZ.ActiveRow.Cells("OZ").Value).Trim)
     End Sub
     Private Sub LOANZ_AfterRowExpanded(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.RowEventArgs) _
@@ -1206,7 +1212,7 @@ Partial Friend Class KABLL215
                 e.Handled = True
             Case Keys.Left
                 ' Left collapses an expanded row and otherwise moves to the previous column.
-                If LOANZ.ActiveRow.Expanded Then
+                If LOANZ.ActiveRow IsNot Nothing AndAlso LOANZ.ActiveRow.Expanded Then
                     LOANZ.PerformAction(UltraWinGrid.UltraGridAction.Collapse)
                 Else
                     LOANZ.PerformAction(UltraWinGrid.UltraGridAction.PrevColByPos)
@@ -1220,7 +1226,7 @@ Partial Friend Class KABLL215
                 e.Handled = True
             ' Enter passes the active row's number to the owner. e.Handled is left unset.
             Case Keys.Enter
-                L_UEB(iBSStr(LOANZ.ActiveRow.Cells("OZ").Value).Trim)
+                If LOANZ.ActiveRow IsNot Nothing Then L_UEB(iBSStr(LOANZ.ActiveRow.Cells("OZ").Value).Trim)
             Case Keys.End
             Case Keys.Home
         End Select
