@@ -243,6 +243,9 @@ Class KABLM215
     End Sub
 
     Private Sub MAANZ_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MAANZ.MouseDoubleClick
+        ' A double-click on a cell has already been handed over by ClickCell.
+        Dim el As Infragistics.Win.UIElement = MAANZ.DisplayLayout.UIElement.ElementFromPoint(e.Location)
+        If el IsNot Nothing AndAlso el.GetContext(GetType(Infragistics.Win.UltraWinGrid.UltraGridCell)) IsNot Nothing Then Exit Sub
         L_UEB(iBSStr(Me.MAANZ.ActiveRow.Cells("OZ").Value).Trim)
     End Sub
 
@@ -929,8 +932,8 @@ Class KABLM215
                 End If
             End If
         Catch ex As Exception
-            ' On any error here, the user and catalog lookups are skipped and uk_ma stays empty.
-            Exit Sub
+            ' Any error here is reported, and the user and catalog lookups still run.
+            Dim NewError As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
             If cmd IsNot Nothing Then
                 cmd.Dispose()
