@@ -421,23 +421,19 @@ Class KABLT113
             ' Prüfung, ob bei mehreren Monitoren die Form auf dem Monitor angezeigt wird
             '
             Dim SCLST = Screen.AllScreens
-            Dim Found = True
+            Dim Found = False
             Dim MonRes_X As Integer
             Dim MonRes_Y As Integer
             Dim X As String = ""
-            ' A position beyond the width or height of a screen's bounds counts as off-screen. For
-            ' example, X_POS 2000 against a 1920-wide screen resets the form. The loop stops at
-            ' the first screen that fails.
+            ' A position beyond the width or height of every screen's bounds, measured from that
+            ' screen's origin, counts as off-screen. For example, X_POS 2000 with a single
+            ' 1920-wide screen resets the form. The loop stops at the first screen that holds it.
             For Each Bildschirm In SCLST
                 X = X & Bildschirm.DeviceName
                 MonRes_X = Bildschirm.Bounds.Width
                 MonRes_Y = Bildschirm.Bounds.Height
-                If X_POS > MonRes_X Then
-                    Found = False
-                    Exit For
-                End If
-                If Y_POS > MonRes_Y Then
-                    Found = False
+                If X_POS - Bildschirm.Bounds.X <= MonRes_X AndAlso Y_POS - Bildschirm.Bounds.Y <= MonRes_Y Then
+                    Found = True
                     Exit For
                 End If
             Next
@@ -542,6 +538,11 @@ Class KABLT113
                 PutItemID(DRVOR, "tsm_RTF", "A11")
             ElseIf tsm_RTF_ARIAL_12.Checked Then
                 PutItemID(DRVOR, "tsm_RTF", "A12")
+            End If
+            If tsm_TT.Checked Then
+                PutItemID(DRVOR, "tsm_TT", "T")
+            Else
+                PutItemID(DRVOR, "tsm_TT", "F")
             End If
             drKAVOR.Item("DRVOR") = DRVOR
             drKAVOR.Item("PROGRAMM") = Me.Name
@@ -774,6 +775,8 @@ Class KABLT113
             ' The subfolder Materialexplorer is appended to the stored directory.
             BAR_Global.PROGRAMM_INFO = iBSStr(GetItemID(DRVOR, "INFO")).Trim & "\Materialexplorer"
         Catch ex As Exception
+            Dim objKAError = New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
         End Try
@@ -917,6 +920,8 @@ Class KABLT113
             ' With no text blocks the grid is hidden and the method returns early.
             If dtGLRTFTEXT.Rows.Count = 0 Then 'Datensatz nicht vorhanden
                 TXANZ.Hide()
+                Me.iBS_SetStatusText("")
+                Me.Refresh()
                 Exit Sub
             End If
             Dim TNR As String      'Nr in GLRTFTEXT ohne den Prefix 'BAR-'
