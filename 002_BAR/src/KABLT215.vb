@@ -196,6 +196,9 @@ Partial Friend Class KABLT215
     End Sub
 
     Private Sub TLANZ_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles TLANZ.MouseDoubleClick
+        ' A double-click on a cell has already been handed over by ClickCell.
+        Dim el As Infragistics.Win.UIElement = TLANZ.DisplayLayout.UIElement.ElementFromPoint(e.Location)
+        If el IsNot Nothing AndAlso el.GetContext(GetType(Infragistics.Win.UltraWinGrid.UltraGridCell)) IsNot Nothing Then Exit Sub
         If TLANZ.ActiveRow Is Nothing Then Exit Sub
         L_UEB(iBSStr(TLANZ.ActiveRow.Cells("OZ").Value).Trim)
     End Sub
@@ -222,7 +225,7 @@ Partial Friend Class KABLT215
             Case Keys.Left
                 ' Left collapses an expanded row first and moves to the previous column only when
                 ' the row is not expanded.
-                If TLANZ.ActiveRow.Expanded = True Then
+                If TLANZ.ActiveRow IsNot Nothing AndAlso TLANZ.ActiveRow.Expanded = True Then
                     TLANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.CollapseRow, False, False)
                 Else
                     TLANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.PrevColumn, False, False)
@@ -237,7 +240,7 @@ Partial Friend Class KABLT215
             ' Enter hands over the active row's number. The key is not marked handled, so the grid
             ' still sees it.
             Case Keys.Enter
-                L_UEB(iBSStr(TLANZ.ActiveRow.Cells("OZ").Value).Trim)
+                If TLANZ.ActiveRow IsNot Nothing Then L_UEB(iBSStr(TLANZ.ActiveRow.Cells("OZ").Value).Trim)
             Case Keys.End
             Case Keys.Home
             Case Else
@@ -846,28 +849,26 @@ Partial Friend Class KABLT215
                 'Zuordnung der Bildschirme abarbeiten
                 '
                 Dim allScreens() As Screen = Screen.AllScreens
-                Dim lauf As Boolean = True
+                Dim lauf As Boolean = False
                 Dim retstring As String = ""
 
-                ' The loop body always ends in Exit For, so only the first entry of
-                ' Screen.AllScreens is checked. The position counts as valid if X <= width and Y
-                ' <= height of that screen. On a 1920 x 1080 screen, X_POS 2500 fails and Y_POS
-                ' 900 passes.
+                ' Every entry of Screen.AllScreens is checked. The position counts as valid if
+                ' X <= right edge and Y <= bottom edge of at least one screen. On a single
+                ' 1920 x 1080 screen, X_POS 2500 fails and Y_POS 900 passes.
                 For Each srcreen In allScreens
 
                     retstring = retstring & srcreen.DeviceName
-                    Dim bs_width = srcreen.Bounds.Width
-                    Dim bs_height = srcreen.Bounds.Height
+                    Dim bs_width = srcreen.Bounds.Right
+                    Dim bs_height = srcreen.Bounds.Bottom
 
                     If Not X_POS <= bs_width Then
-                        lauf = False
-                        Exit For
+                        Continue For
                     End If
                     If Not Y_POS <= bs_height Then
-                        lauf = False
-                        Exit For
+                        Continue For
                     End If
 
+                    lauf = True
                     Exit For
 
 
@@ -992,7 +993,8 @@ Partial Friend Class KABLT215
         End Try
 
         ' An empty KATALOG in the user record falls back to catalogue "1".
-        Dim katname As String = iBSStr(dtKAUSER.Rows(0).Item("KATALOG")).Trim
+        Dim katname As String = ""
+        If dtKAUSER IsNot Nothing AndAlso dtKAUSER.Rows.Count > 0 Then katname = iBSStr(dtKAUSER.Rows(0).Item("KATALOG")).Trim
         If katname = "" Then katname = "1"
 
         Dim cmdd As New OdbcCommand
