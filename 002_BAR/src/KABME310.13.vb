@@ -192,6 +192,7 @@ Partial Friend Class KABME310
 
             Dim stack As New System.Diagnostics.StackTrace
             Dim fm As New Fehlermeldung(stack, ex)
+            Exit Sub
         Finally
             If Not IsNothing(ocmKABPOA) Then ocmKABPOA.Dispose()
         End Try
@@ -248,7 +249,7 @@ Partial Friend Class KABME310
 
         ' Only rows 0 to 10 are searched for the first non-group row.
         If LEPO = Nothing Then
-            For index As Integer = 0 To 10
+            For index As Integer = 0 To Math.Min(10, dtKABPOS.Rows.Count - 1)
                 If iBSBool(dtKABPOS.Rows(index).Item("KZ_STUFE")) = False Then
                     LEPO = iBSStr(dtKABPOS.Rows(index).Item("OZ"))
                     Exit For
