@@ -217,9 +217,9 @@ Partial Friend Class KABME310
                     ebene = 0
                 ElseIf G_ST1 <> "" Then
 
-                    ' Only the level directly above is filled here; ebene = 3 is not handled in
-                    ' this branch.
-                    If ebene = 2 Then dtST2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
+                    ' The missing levels above are filled here with Fehlstufe rows.
+                    If ebene = 3 Then dtST3.Rows.Add(G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                    If ebene >= 2 Then dtST2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
                     dtST1.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST1, tmp1, tmp)
                     ebene = 0
                 ElseIf G_ST2 <> "" Then
