@@ -169,15 +169,15 @@ Partial Friend Class KABME310
                     ' for those levels first. This gives the position a parent for the relations
                     ' built after the loop.
                     If intZH = 4 Then ' Fehlstufe 2 Ebene St3 abschließen
-                        dtST4.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                        dtST4.Rows.Add(G_ST5, G_ST4, G_ST4, "Fehlstufe")
                         dtST3.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
                         dtST2.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
-                        dtST1.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST3, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
+                        dtST1.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
                     End If
                     If intZH = 3 Then ' Fehlstufe 1 Ebene St2 abschließen
                         dtST3.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
                         dtST2.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
-                        dtST1.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST3, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
+                        dtST1.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
                     End If
                     If intZH = 2 Then ' ohne Fehlstufe St2 abschließen
                         dtST2.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
@@ -219,7 +219,7 @@ Partial Friend Class KABME310
                         dtST5.Rows.Add(G_ST5, strOZA, strOZ)
                         intZH = 4
                     ElseIf G_POS = "" And G_IND <> "" Then ' Index?
-                        dtST4.Rows.Add(G_IND, G_IND & " " & strOZA, strOZ)
+                        dtST5.Rows.Add(G_IND, G_IND & " " & strOZA, strOZ)
                     End If
                 End If
                 ' LEPO takes the OZ of the first row that is not a section level and keeps it,
@@ -327,6 +327,7 @@ Partial Friend Class KABME310
 
                 End Try
 
+                If OZANZ.ActiveRow Is Nothing Then Exit Select
                 ' Unlike AfterRowActivate, Enter syncs the sheet for section rows too, without
                 ' checking G_POS.
                 Try
@@ -390,6 +391,7 @@ Partial Friend Class KABME310
     Private Sub OZANZ_AfterRowExpanded(sender As Object, e As RowEventArgs) Handles OZANZ.AfterRowExpanded
     End Sub
     Private Sub OZANZ_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles OZANZ.MouseDoubleClick
+        If OZANZ.ActiveRow Is Nothing Then Return
         If OZANZ.ActiveRow.Expanded Then
             OZANZ.PerformAction(CType(40, UltraGridAction), False, False)
         Else
@@ -444,8 +446,8 @@ Partial Friend Class KABME310
     End Sub
     Private Sub OZANZ_AfterRowResize(sender As Object, e As RowEventArgs) Handles OZANZ.AfterRowResize
         If StartMerker Then Return
-        ' The height of the active row is kept in ozanz_zh and shown in the status bar.
-        ozanz_zh = iBSInt(OZANZ.ActiveRow.Height)
+        ' The height of the resized row is kept in ozanz_zh and shown in the status bar.
+        ozanz_zh = iBSInt(e.Row.Height)
         iBS_SetStatusText(ozanz_zh)
     End Sub
 
