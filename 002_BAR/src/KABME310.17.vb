@@ -805,7 +805,7 @@ Partial Class KABME310
                                 column.AllowRowFiltering = Infragistics.Win.DefaultableBoolean.True
                                 ' Kurztext is the only multi-line column. Its full height shows
                                 ' only when rows may size freely.
-                                column.Layout.Override.CellMultiLine = DefaultableBoolean.True
+                                column.CellMultiLine = DefaultableBoolean.True
                                 column.Level = 0
                             Case "part"
                                 column.Header.Caption = "Art"
