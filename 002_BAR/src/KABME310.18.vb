@@ -354,6 +354,7 @@ Partial Friend Class KABME310
         Catch ex As Exception
             Dim objStackTrace As New System.Diagnostics.StackTrace()
             Dim objFehler As New GL.Fehlermeldung(objStackTrace, ex)
+            Exit Sub
         Finally
             If Not cmdDB Is Nothing Then
                 cmdDB.Dispose()
@@ -405,6 +406,8 @@ Partial Friend Class KABME310
             ucmdDB.CommandType = CommandType.Text
             ucmdDB.ExecuteNonQuery()
         Catch ex As Exception
+            Dim objStackTrace As New System.Diagnostics.StackTrace()
+            Dim objFehler As New GL.Fehlermeldung(objStackTrace, ex)
         Finally
             If Not ucmdDB Is Nothing Then
                 ucmdDB.Dispose()
