@@ -153,6 +153,7 @@ Partial Class KABME310
          KTRA = iBSStr(dtKABMEK.Rows(KAB_I).Item("KTRA")).Trim
 
          ' If several quantity flags are set, FA wins over LV, LV over VA, and VA over GS.
+         MengenSpalte = ""
          If iBSBool(dtKABMEK.Rows(KAB_I).Item("FA_MENGE")) Then
             MengenSpalte = "FA"
          ElseIf iBSBool(dtKABMEK.Rows(KAB_I).Item("LV_MENGE")) Then
