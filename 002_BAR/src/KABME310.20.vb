@@ -270,6 +270,8 @@ Partial Class KABME310
             End If
 
         Catch ex As Exception
+            Dim S As New StackTrace
+            Dim F As New Fehlermeldung(S, ex)
             BPANZ.Show()
             BPANZ.DataSource = dtBPO
             Exit Sub
