@@ -81,14 +81,15 @@ Partial Friend Class KABME310
 
                 daKABME1.SelectCommand = _ODBC_COMMAND
 
-                ' A fresh table is filled on each request. If the query fails, _Count stays 0 and
-                ' the question still appears, showing 0.
+                ' A fresh table is filled on each request. If the query fails, the error is
+                ' reported and no question appears.
                 dtKABME1 = New DataTable
                 daKABME1.Fill(dtKABME1)
                 _Count = dtKABME1.Rows.Count
 
             Catch _EX As Exception
-
+                Dim _Fehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, _EX, False, "")
+                Exit Sub
 
             Finally
                 If _ODBC_COMMAND IsNot Nothing Then _ODBC_COMMAND.Dispose()
@@ -278,7 +279,7 @@ Partial Friend Class KABME310
                 For Each Col In .Columns
 
                     ' No cell in this grid can be edited; it serves only to pick a position.
-                    Col.CellActivation = Infragistics.Win.UltraWinGrid.Activation.Disabled
+                    Col.CellActivation = Infragistics.Win.UltraWinGrid.Activation.NoEdit
                     Col.Group = .Groups("T1")
                     ColKEY = Col.Key.ToLower
                     Select Case ColKEY
