@@ -102,7 +102,7 @@ Partial Friend Class KABME310
                 ASK()
 
                 If DollarStatus = 2 Then
-                    Dim cmdDELAD As New OdbcCommand
+                    Using cmdDELAD As New OdbcCommand
                     cmdDELAD.Parameters.Clear()
                     cmdDELAD.Connection = cnnPGMKAIBS
                     ' Deletes every KABMED row of this company and project with the trimmed
@@ -114,6 +114,7 @@ Partial Friend Class KABME310
                     cmdDELAD.Parameters.Add("ADRESSE", OdbcType.Char).Value = iBSStr(dtADR.Rows(zaehler).Item("ADRESSE")).Trim
                     cmdDELAD.CommandType = CommandType.Text
                     cmdDELAD.ExecuteNonQuery()
+                    End Using
                 End If
 
                 Continue For
