@@ -162,9 +162,10 @@ Partial Friend Class KABME310
             cmdKABME4.CommandType = CommandType.Text
             daKABME4.SelectCommand = cmdKABME4
             dtKABME4 = New DataTable
-            ' Failures for this table and its commands are caught without any report.
+            ' Failures for this table and its commands are reported like those of the other tables.
             daKABME4.Fill(dtKABME4)
         Catch ex As Exception
+            Dim FM As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, True)
         Finally
         End Try
 
@@ -174,6 +175,7 @@ Partial Friend Class KABME310
             daKABME4.UpdateCommand = cbKABME4.GetUpdateCommand(True)
             daKABME4.DeleteCommand = cbKABME4.GetDeleteCommand(True)
         Catch ex As Exception
+            Dim FM As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, True)
         Finally
         End Try
     End Sub
