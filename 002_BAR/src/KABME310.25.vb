@@ -205,7 +205,12 @@ Partial Class KABME310
             End If
 
         Catch ex As Exception
-
+            Dim st As New StackTrace(True)
+            Dim fm As New Fehlermeldung(st, ex)
+            DD_KTR.Visible = False
+            TSDD_KTR.Visible = False
+            tss_KTR.Visible = False
+            Exit Sub
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
@@ -264,6 +269,7 @@ Partial Class KABME310
                 ASK()
 
                 Me.Close()
+                Exit Sub
             End If
 
             Dim Projektnummer, Nummer, KuBez1, KuBez2, KuBez3 As String
