@@ -190,23 +190,18 @@ Partial Friend Class KABME310
             End If
             Dim Screens() As Screen
             Screens = Screen.AllScreens()
-            Dim ok As Boolean = True
+            Dim ok As Boolean = False
             Dim ScreenName As String = ""
             Dim len, hoe As Integer
-            ' The stored position is compared with each screen's own width and height, not with
-            ' the combined desktop, and screen offsets are ignored. For example, with screens 1920
-            ' and 1280 wide, an X_POS of 1500 fails on the second screen and resets the window.
+            ' The stored position is accepted when it lies within the right and bottom edges of at
+            ' least one screen. For example, with screens 1920 and 1280 wide, an X_POS of 1500
+            ' passes on the first screen and the window keeps its placement.
             For Each aktScreen As Screen In Screens
                 ScreenName &= aktScreen.DeviceName
-                len = aktScreen.Bounds.Width
-                hoe = aktScreen.Bounds.Height
-                If X_POS > len Then
-                    ok = False
-                    Exit For
-                End If
-                If Y_POS > hoe Then
-                    ok = False
-                    Exit For
+                len = aktScreen.Bounds.Right
+                hoe = aktScreen.Bounds.Bottom
+                If X_POS <= len AndAlso Y_POS <= hoe Then
+                    ok = True
                 End If
             Next
 
