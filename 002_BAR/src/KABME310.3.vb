@@ -17,43 +17,6 @@ Partial Friend Class KABME310
         ' value is used afterwards to reselect the grid row.
         Dim MerkAdresse As String = CType(ADRESSE.Value, String)
 
-        ' This runs before any input check. An 'S' line that is rejected afterwards (empty term,
-        ' bad address, evaluation error) has still already turned this OZ's earlier estimate rows
-        ' into comments. Those rows keep their text in KOM, with TERM cleared and ERG 0. The new
-        ' line is written later, so only it stays an estimate. Errors here are ignored.
-        If Me.KZ.Value = "S" Then
-            If SchmeOK = True Then
-                Dim OdbcCom As New System.Data.Odbc.OdbcCommand
-                Try
-                    OdbcCom.Connection = cnnPGMKAIBS
-                    OdbcCom.Parameters.Clear()
-                    OdbcCom.CommandText = "UPDATE KABMED SET " & _
-                    "KZ = '*', " & _
-                    "KOM = TERM, " & _
-                    "TERM = '', " & _
-                    "ERG = 0 " & _
-                    " WHERE" & _
-                    " FIRMA = ? AND" & _
-                    " PROJEKT = ? AND" & _
-                    " OZ = ? AND" & _
-                    " KZ = ?"
-
-                    OdbcCom.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
-                    OdbcCom.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
-                    OdbcCom.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = OZAktuell
-                    OdbcCom.Parameters.Add("KZ", Odbc.OdbcType.Char).Value = "S"
-
-                    OdbcCom.CommandType = CommandType.Text
-                    OdbcCom.ExecuteNonQuery()
-                Catch ex As Exception
-
-                Finally
-                    If OdbcCom IsNot Nothing Then OdbcCom.Dispose()
-                End Try
-            End If
-
-        End If
-
         ' KZ '*' marks a comment line: no term check, no evaluation, and ERG stays 0.
         If Me.KZ.Value = "*" Then
         Else
@@ -65,7 +28,7 @@ Partial Friend Class KABME310
                 Exit Sub
             End If
 
-            If Me.ADRESSE.Value.substring(0, 4) = "0000" Then
+            If iBSStr(Me.ADRESSE.Value).PadLeft(6, "0"c).Substring(0, 4) = "0000" Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Sie haben keine gültige Adresse eingeben!")
                 PutItemID(ASKText, "T1", "")
@@ -155,7 +118,7 @@ Partial Friend Class KABME310
             Try
                 ' The shown and stored term uses "**" for powers. The evaluator gets "^" again
                 ' further down.
-                Me.TERM.Value = Teile(0).Replace("^", "**") & "=" & Teile(1)
+                Me.TERM.Value = If(OpZahl = 6 And iBSDec(Ansatz) <> 0, Me.TERM.Value, Teile(0).Replace("^", "**") & "=" & Teile(1))
             Catch ex As Exception
                 Me.TERM.Value = Teile(0).Replace("^", "**") & "="
             End Try
@@ -244,6 +207,43 @@ Partial Friend Class KABME310
                 Me.TERM.Focus()
                 Exit Sub
             End Try
+        End If
+
+        ' This runs after the input checks, so only an 'S' line that passed them turns this OZ's
+        ' earlier estimate rows into comments. Those rows keep their text in KOM, with TERM cleared
+        ' and ERG 0. The new line is written later, so only it stays an estimate. Errors here are
+        ' ignored.
+        If Me.KZ.Value = "S" Then
+            If SchmeOK = True Then
+                Dim OdbcCom As New System.Data.Odbc.OdbcCommand
+                Try
+                    OdbcCom.Connection = cnnPGMKAIBS
+                    OdbcCom.Parameters.Clear()
+                    OdbcCom.CommandText = "UPDATE KABMED SET " & _
+                    "KZ = '*', " & _
+                    "KOM = TERM, " & _
+                    "TERM = '', " & _
+                    "ERG = 0 " & _
+                    " WHERE" & _
+                    " FIRMA = ? AND" & _
+                    " PROJEKT = ? AND" & _
+                    " OZ = ? AND" & _
+                    " KZ = ?"
+
+                    OdbcCom.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
+                    OdbcCom.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
+                    OdbcCom.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = OZAktuell
+                    OdbcCom.Parameters.Add("KZ", Odbc.OdbcType.Char).Value = "S"
+
+                    OdbcCom.CommandType = CommandType.Text
+                    OdbcCom.ExecuteNonQuery()
+                Catch ex As Exception
+
+                Finally
+                    If OdbcCom IsNot Nothing Then OdbcCom.Dispose()
+                End Try
+            End If
+
         End If
 
         L_ME_PRU()
@@ -546,7 +546,12 @@ Partial Friend Class KABME310
                         TagAdresse = CType(Me.ADRESSE.Value, String)
                         aktind1 = CInt(TagAdresse.Substring(5, 1))
                         aktind1 = aktind1 - 1
-                        TagAdresse = TagAdresse.Substring(0, 5) & CType(aktind1, String)
+                        If aktind1 < 0 Then
+                            Dim Buchstaben As String = "ABCDEFGHJKLMNPQRSTUVWXYZ"
+                            TagAdresse = TagAdresse.Substring(0, 4) & Buchstaben.Substring(Buchstaben.IndexOf(TagAdresse.Substring(4, 1)) - 1, 1) & "9"
+                        Else
+                            TagAdresse = TagAdresse.Substring(0, 5) & CType(aktind1, String)
+                        End If
                     Else
                         aa = ""
                         TagAdresse = CType(Me.ADRESSE.Value, String)
