@@ -22,6 +22,7 @@ Partial Friend Class KABME310
         ' When checked, the search stays open as a modeless owned window. Otherwise it runs as a
         ' modal dialog and the result is applied here.
         If tsm_POSUCH_PA.Checked Then
+            f_POSUCH.Dispose()
             If X_POSUCH Is Nothing Then
                 X_POSUCH = New POSUCH()
                 Me.AddOwnedForm(X_POSUCH)
