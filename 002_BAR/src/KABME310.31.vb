@@ -51,8 +51,8 @@ Partial Friend Class KABME310
 
 
     ''' <summary>
-    ''' Without an active row KAS113_LSHIFT throws, the exception is swallowed and the G_ level
-    ''' parts keep their values from the previous position.
+    ''' Without an active row KAS113_LSHIFT throws, the exception is swallowed, G_POS is cleared
+    ''' and the other G_ level parts keep their values from the previous position.
     ''' </summary>
     Private Sub F5_Click(sender As System.Object, e As System.EventArgs) Handles F5.Click
         OZANZ.PerformAction(CType(30, UltraGridAction), False, False)
@@ -61,7 +61,7 @@ Partial Friend Class KABME310
         Try
             Call KAS113_LSHIFT(iBSStr(OZANZ.ActiveRow.Cells("OZ").Value), G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
         Catch ex As System.Exception
-
+            G_POS = ""
         End Try
 
         ' An empty G_POS means the row is not a position, so the grid action is performed again
@@ -109,7 +109,7 @@ Partial Friend Class KABME310
         Try
             Call KAS113_LSHIFT(iBSStr(OZANZ.ActiveRow.Cells("OZ").Value), G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
         Catch ex As System.Exception
-
+            G_POS = ""
         End Try
         If G_POS = "" Then
             OZANZ.PerformAction(CType(30, UltraGridAction), False, False)
@@ -456,7 +456,7 @@ Partial Friend Class KABME310
             Case System.Windows.Forms.Keys.PageDown
             Case System.Windows.Forms.Keys.Home
             Case System.Windows.Forms.Keys.Enter
-                H_ST5.Focus()
+                H_ST4.Focus()
             Case System.Windows.Forms.Keys.End
             Case Else
         End Select
@@ -466,7 +466,7 @@ Partial Friend Class KABME310
     ''' Empty fields are left unpadded and keep their highlight colours, because the sub exits
     ''' before resetting them.
     ''' </summary>
-    Private Sub H_ST5_Leave(sender As System.Object, e As System.EventArgs) Handles H_ST4.Leave
+    Private Sub H_ST5_Leave(sender As System.Object, e As System.EventArgs) Handles H_ST5.Leave
 
         If H_ST5.Value = "" Then Exit Sub
         Dim zl As Integer
@@ -547,12 +547,12 @@ Partial Friend Class KABME310
     End Sub
 
     ''' <summary>
-    ''' Up clears H_ST2 and moves to level 4. Down and Enter move to level 2.
+    ''' Up clears this level and moves to level 4. Down and Enter move to level 2.
     ''' </summary>
     Private Sub H_ST3_KeyDown(sender As Object, e As KeyEventArgs) Handles H_ST3.KeyDown
         Select Case e.KeyValue
             Case System.Windows.Forms.Keys.Up
-                H_ST2.Value = ""
+                H_ST3.Value = ""
                 H_ST4.Focus()
             Case System.Windows.Forms.Keys.Down
                 H_ST2.Focus()
