@@ -117,6 +117,7 @@ Partial Class KABME310
             End If
         Catch ex As Exception
             Dim EX1 As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdAnzWRKM Is Nothing Then cmdAnzWRKM.Dispose()
         End Try
@@ -251,6 +252,8 @@ Partial Class KABME310
                     cmdCheLBNR.CommandType = CommandType.Text
                     cmdCheLBNR.ExecuteNonQuery()
                 Catch ex As Exception
+                    Dim EX1 As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+                    Exit Sub
                 Finally
                     If Not cmdCheLBNR Is Nothing Then cmdCheLBNR.Dispose()
                 End Try
@@ -264,6 +267,8 @@ Partial Class KABME310
             End If
 
         Catch ex As Exception
+            Dim EX1 As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdCheLBNR Is Nothing Then cmdCheLBNR.Dispose()
         End Try
@@ -339,6 +344,7 @@ Partial Class KABME310
             ' 900000 ms is 15 minutes and 1800000 ms is 30 minutes. If neither item is checked, i
             ' stays 0, so ExportBlatt fires once right away and never repeats. The callback runs
             ' on a thread-pool thread, not the UI thread.
+            If Not EXPORT_TIMER Is Nothing Then EXPORT_TIMER.Dispose()
             EXPORT_TIMER = New System.Threading.Timer(New TimerCallback(AddressOf ExportBlatt), "", i, i)
         End If
 
