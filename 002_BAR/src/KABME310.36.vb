@@ -162,9 +162,9 @@ Partial Class KABME310
         TERM.BackColor = FARBE_ANZ_H
         iBS_SetStatusText("")
 
-        If TERM.Value <> "" Then
+        If TERM.Value <> "" And KZ.Value <> "*" Then
             Try
-                TERM.Value.replace(".", ",")
+                TERM.Value = TERM.Value.replace(".", ",")
             Catch ex As Exception
             End Try
         End If
