@@ -18,12 +18,13 @@ Partial Friend Class KABME310
         ' Address form is one to four digits, a letter and one digit, e.g. 12B3.
         If ADRESSE.Value Like "#[A-Z]#" = True Or ADRESSE.Value Like "##[A-Z]#" = True _
             Or ADRESSE.Value Like "###[A-Z]#" = True Or ADRESSE.Value Like "####[A-Z]#" = True Then
+            Dim EingabeAdresse As String = ADRESSE.Value
             Call L_ADR_NORM()
             ' L_ADR_NORM marks an implausible address as 0000A0. It is only reported here, not
             ' checked in the database.
             If ADRESSE.Value = "0000A0" Then
                 BAR_Global.ASKText = ""
-                PutItemID(BAR_Global.ASKText, "T0", "Die eingegebene Adresse '" & ADRESSE.Value & "' ist nicht plausibel!")
+                PutItemID(BAR_Global.ASKText, "T0", "Die eingegebene Adresse '" & EingabeAdresse & "' ist nicht plausibel!")
                 PutItemID(BAR_Global.ASKText, "T1", "")
                 PutItemID(BAR_Global.ASKText, "T2", "")
                 PutItemID(BAR_Global.ASKText, "T3", "")
@@ -58,9 +59,9 @@ Partial Friend Class KABME310
 
                         If dtKABMED.Rows.Count > 0 Then
                             ' Keeps the first five characters and adds one to the last digit, e.g.
-                            ' 0012B3 gives 0012B4. This assumes a normalised value of four digits,
+                            ' 0012B3 gives 0012B4, and 9 wraps to 0. This assumes a normalised value of four digits,
                             ' a letter and a digit.
-                            Dim NeueAdresse As String = ADRESSE.Value.substring(0, 5) & (iBSInt(ADRESSE.Value.substring(5, 1)) + 1).ToString("0")
+                            Dim NeueAdresse As String = ADRESSE.Value.substring(0, 5) & ((iBSInt(ADRESSE.Value.substring(5, 1)) + 1) Mod 10).ToString("0")
                             BAR_Global.ASKText = ""
                             PutItemID(BAR_Global.ASKText, "T0", "An der neuen Adresse '" & ADRESSE.Value & "' befindet sich bereits ein Ansatz!")
                             PutItemID(BAR_Global.ASKText, "T1", "")
@@ -160,7 +161,7 @@ Partial Friend Class KABME310
             End If
         Else
             ' Not in address form, so the input is read as a bare number. The search runs over
-            ' that number's range, e.g. 12 searches 0012A0 to 0012Z0. Descending order puts the
+            ' that number's range, e.g. 12 searches 0012A0 to 0012Z9. Descending order puts the
             ' highest existing address in the first row.
             Dim cmdKABMED As New OdbcCommand()
             cmdKABMED.Parameters.Clear()
@@ -172,7 +173,7 @@ Partial Friend Class KABME310
                 ' ODBC binds "?" markers by position, not by name. Two parameters called ADRESSE
                 ' are therefore fine, but the lower bound must be added before the upper one.
                 cmdKABMED.Parameters.Add("ADRESSE", OdbcType.Char).Value = iBSInt(ADRESSE.Value).ToString("0000") & "A0"
-                cmdKABMED.Parameters.Add("ADRESSE", OdbcType.Char).Value = iBSInt(ADRESSE.Value).ToString("0000") & "Z0"
+                cmdKABMED.Parameters.Add("ADRESSE", OdbcType.Char).Value = iBSInt(ADRESSE.Value).ToString("0000") & "Z9"
                 cmdKABMED.CommandType = CommandType.Text
                 daKABMED.SelectCommand = cmdKABMED
                 dtKABMED = New DataTable()
