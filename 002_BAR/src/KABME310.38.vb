@@ -77,6 +77,7 @@ Partial Class KABME310
                 ASK()
                 E01.Value = ""
                 E01.Focus()
+                Exit Sub
             End If
             ' Part 0 of the split is the integer part and every later part is treated as decimals.
             ' The length counts every character, so "+123456,1" fails with 7 places. "12,3456"
