@@ -68,23 +68,6 @@ Partial Friend Class KABME310
 
 SpeichernRechnung:
 
-        Try
-            transAktion.Connection = cnnPGMKAIBS
-            transAktion.Parameters.Clear()
-            ' Deleting by company, project and address before inserting makes the save a
-            ' replacement, so saving the same address twice never leaves two entries.
-            transAktion.CommandText = "DELETE FROM KABMED WHERE FIRMA = ? AND PROJEKT = ? AND ADRESSE = ?"
-            transAktion.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
-            transAktion.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
-            transAktion.Parameters.Add("ADRESSE", Odbc.OdbcType.Char).Value = ADRESSE.Value
-            transAktion.CommandType = CommandType.Text
-            transAktion.ExecuteNonQuery()
-
-        Catch ex As Exception
-        Finally
-            If transAktion IsNot Nothing Then transAktion.Dispose()
-        End Try
-
         'Neuer Ansatz
         If ADRESSE.Value = "" Then
             F11.PerformClick()
@@ -130,9 +113,9 @@ SpeichernRechnung:
         Loop
 
         Try
-            AW1.Replace("PI", "pi")
-            AW1.Replace("SIN", "sin")
-            AW1.Replace("TAN", "tan")
+            AW1 = AW1.Replace("PI", "pi")
+            AW1 = AW1.Replace("SIN", "sin")
+            AW1 = AW1.Replace("TAN", "tan")
         Catch ex As Exception
             Exit Sub
         End Try
@@ -186,6 +169,23 @@ SpeichernRechnung:
             ASK()
             E01.Focus()
             Exit Sub
+        End Try
+
+        Try
+            transAktion.Connection = cnnPGMKAIBS
+            transAktion.Parameters.Clear()
+            ' Deleting by company, project and address before inserting makes the save a
+            ' replacement, so saving the same address twice never leaves two entries.
+            transAktion.CommandText = "DELETE FROM KABMED WHERE FIRMA = ? AND PROJEKT = ? AND ADRESSE = ?"
+            transAktion.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
+            transAktion.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
+            transAktion.Parameters.Add("ADRESSE", Odbc.OdbcType.Char).Value = ADRESSE.Value
+            transAktion.CommandType = CommandType.Text
+            transAktion.ExecuteNonQuery()
+
+        Catch ex As Exception
+        Finally
+            If transAktion IsNot Nothing Then transAktion.Dispose()
         End Try
 
         ' dtKABMED must already carry the KABMED columns. When the duplicate check was skipped,
