@@ -65,8 +65,7 @@ Partial Friend Class KABME310
                 E03.Focus()
                 Exit Sub
             End If
-            ' There is no Exit Sub here. A keeps the entered text, so the comma checks below still
-            ' run on it after the field has been cleared.
+            ' Exit Sub here also skips the comma checks and the colour reset at the end.
             If iBSDec(A) > M Then
                 BAR_Global.ASKText = ""
                 PutItemID(BAR_Global.ASKText, "T0", "Sie haben einen zu großen Werte eingegeben.")
@@ -86,6 +85,7 @@ Partial Friend Class KABME310
                 Call ASK()
                 E03.Value = ""
                 E03.Focus()
+                Exit Sub
             End If
         End If
         If A <> "" Then
