@@ -76,6 +76,7 @@ Partial Friend Class KABME310
         ASK()
         E04.Value = ""
         E04.Focus()
+        Exit Sub
       End If
       '-------------------------------------------------------------------------------------------------------------------
       If s1 <> "" Then
@@ -96,6 +97,7 @@ Partial Friend Class KABME310
             ASK()
             E04.Value = ""
             E04.Focus()
+            Exit Sub
           End If
 
           If strPositions(1).Length > 3 Then
