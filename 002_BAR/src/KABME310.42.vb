@@ -55,8 +55,8 @@ Partial Friend Class KABME310
                 PutItemID(ASKText, "BI", "W")
                 DollarStatus = 0
                 ASK()
-                E04.Value = ""
-                E04.Focus()
+                E05.Value = ""
+                E05.Focus()
                 Exit Sub
             End If
         End If
