@@ -35,7 +35,7 @@ Partial Friend Class KABME310
             intAnzahl = 1
             ' A leading decimal comma gets a zero, so ",5" becomes "0,5". The two Replace calls
             ' turn "-,5" into "-0,5" and "+,5" into "+0,5".
-            If iBSStr(Me.E01.Value).Trim.Substring(0, 1) = "," Then Me.E01.Value = "0" & iBSStr(Me.E01.Value).Trim
+            If iBSStr(Me.E01.Value).Trim.StartsWith(",") Then Me.E01.Value = "0" & iBSStr(Me.E01.Value).Trim
             Me.E01.Value = Me.E01.Value.Replace("-,", "-0,")
             Me.E01.Value = Me.E01.Value.Replace("+,", "+0,")
             Try
@@ -73,7 +73,7 @@ Partial Friend Class KABME310
         '2
         If Me.E02.Value <> "" Then
             intAnzahl = 2
-            If iBSStr(Me.E02.Value).Trim.Substring(0, 1) = "," Then Me.E02.Value = "0" & iBSStr(Me.E02.Value).Trim
+            If iBSStr(Me.E02.Value).Trim.StartsWith(",") Then Me.E02.Value = "0" & iBSStr(Me.E02.Value).Trim
             Me.E02.Value = Me.E02.Value.Replace("-,", "-0,")
             Me.E02.Value = Me.E02.Value.Replace("+,", "+0,")
             While strAlt.IndexOf(Me.B_V02.Text) >= 0
@@ -100,7 +100,7 @@ Partial Friend Class KABME310
         '3
         If Me.E03.Value <> "" Then
             intAnzahl = 3
-            If iBSStr(Me.E03.Value).Trim.Substring(0, 1) = "," Then Me.E03.Value = "0" & iBSStr(Me.E03.Value).Trim
+            If iBSStr(Me.E03.Value).Trim.StartsWith(",") Then Me.E03.Value = "0" & iBSStr(Me.E03.Value).Trim
             Me.E03.Value = Me.E03.Value.Replace("-,", "-0,")
             Me.E03.Value = Me.E03.Value.Replace("+,", "+0,")
             While strAlt.IndexOf(Me.B_V03.Text) >= 0
@@ -126,7 +126,7 @@ Partial Friend Class KABME310
         '4
         If Me.E04.Value <> "" Then
             intAnzahl = 4
-            If iBSStr(Me.E04.Value).Trim.Substring(0, 1) = "," Then Me.E04.Value = "0" & iBSStr(Me.E04.Value).Trim
+            If iBSStr(Me.E04.Value).Trim.StartsWith(",") Then Me.E04.Value = "0" & iBSStr(Me.E04.Value).Trim
             Me.E04.Value = Me.E04.Value.Replace("-,", "-0,")
             Me.E04.Value = Me.E04.Value.Replace("+,", "+0,")
             While strAlt.IndexOf(Me.B_V04.Text) >= 0
@@ -155,7 +155,7 @@ Partial Friend Class KABME310
                 ' Unlike the other fields, E05 is normalized only when its variable occurs in the
                 ' term.
                 intAnzahl = 5
-                If iBSStr(Me.E05.Value).Trim.Substring(0, 1) = "," Then Me.E05.Value = "0" & iBSStr(Me.E05.Value).Trim
+                If iBSStr(Me.E05.Value).Trim.StartsWith(",") Then Me.E05.Value = "0" & iBSStr(Me.E05.Value).Trim
                 Me.E05.Value = Me.E05.Value.Replace("-,", "-0,")
                 Me.E05.Value = Me.E05.Value.Replace("+,", "+0,")
                 intStart = strAlt.IndexOf(Me.B_V05.Text) 'Textanfang (Art der Variablen steht im Knopf)
