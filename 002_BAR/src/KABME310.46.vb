@@ -110,8 +110,10 @@ Partial Friend Class KABME310
                 Dim Faktor As Decimal
                 ' Breite ABSICHTLICH NICH prüfen, wenn Höhe passt geht es sonst auch bei der Breite IMMER SPLITTER bleibt zu!
                 Faktor = SPLITTER_HMI.SplitterDistance / PIBOX.Image.Height
-                If Faktor > 0 Then
-                    PIBOX.Image = New System.Drawing.Bitmap(PIBOX.Image, New System.Drawing.Size(CInt(PIBOX.Image.Width * Faktor), CInt(PIBOX.Image.Height * Faktor)))
+                If Faktor < 1 Then
+                    Dim AltesBild As System.Drawing.Image = PIBOX.Image
+                    PIBOX.Image = New System.Drawing.Bitmap(AltesBild, New System.Drawing.Size(CInt(AltesBild.Width * Faktor), CInt(AltesBild.Height * Faktor)))
+                    AltesBild.Dispose()
                 End If
             Catch ex As Exception
             End Try
