@@ -229,9 +229,11 @@ Partial Class KABME310
             PROGRAMM_INFO = GL.iBSStr(GetItemID(DRVOR, "INFO")).Trim & "\" & Me.Name
             '####################################################################################################################################
         Catch ex As Exception
+            Dim FM As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
-            ' Errors in the lookup above are caught without a message. The info window below
-            ' is opened anyway, with whatever PROGRAMM_INFO already holds.
+            ' Errors in the lookup above are shown as a message, and no info window is
+            ' opened.
             If Not command Is Nothing Then
                 command.Dispose()
             End If
