@@ -612,6 +612,7 @@ Partial Friend Class KABME310
                                                         End With
                                                     Catch ex As Exception
                                                     Finally
+                                                        odbUPD.Dispose()
                                                     End Try
 
 
@@ -638,6 +639,7 @@ Partial Friend Class KABME310
                                                         End With
                                                     Catch ex As Exception
                                                     Finally
+                                                        odbUPD.Dispose()
                                                     End Try
 
                                                 End If
@@ -834,7 +836,7 @@ Partial Friend Class KABME310
                             End If
 
                         End If
-                    ElseIf SATZ_EIN.Substring(0, 2) <> "00" And SATZ_EIN.Substring(0, 2) <> "" Then
+                    ElseIf SATZ_EIN.Substring(0, 2) <> "00" And SATZ_EIN.Substring(0, 2).Trim <> "" Then
                         ASKText = ""
                         ' "99" sheet ends are ignored. For any other unknown type, only Abbruch
                         ' (2) stops the import. Otherwise the line is skipped.
@@ -868,7 +870,8 @@ Partial Friend Class KABME310
                 Loop
             End Using
         Catch ex As Exception
-
+            Dim Fehler = New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex)
+            Exit Sub
         End Try
 
         ASKText = ""
