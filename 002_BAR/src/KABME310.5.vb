@@ -76,7 +76,7 @@ Partial Friend Class KABME310
             If _e4 = "" Then
                 _term = "(" & sh & "*(" & sh & "-" & _e1 & ")*(" & sh & "-" & _e2 & ")*(" & sh & "-" & _e3 & "))^0.5"
             Else
-                _term = "(" & sh & "*(" & sh & "-" & _e1 & ")*(" & sh & "-" & _e2 & ")*(" & sh & "-" & _e3 & ")^0.5)*" & _e4
+                _term = "(" & sh & "*(" & sh & "-" & _e1 & ")*(" & sh & "-" & _e2 & ")*(" & sh & "-" & _e3 & "))^0.5*" & _e4
             End If
         ElseIf _fnr = 4 Then
             If _e3 = "" Then _term = _e1 & "*" & _e2 Else _term = _e1 & "*" & _e2 & "*" & _e3
