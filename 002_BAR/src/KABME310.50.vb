@@ -154,6 +154,7 @@ Partial Friend Class KABME310
         Catch ex As Exception
             ' Even when the update fails, the cost centre becomes the filter and the measurement
             ' list is reloaded.
+            Dim Fehler As New Fehlermeldung(New StackTrace, ex, False)
             GoTo AUS
         End Try
 
@@ -265,7 +266,7 @@ AUS:
                 Exit Sub
             End If
         Catch ex As Exception
-            Exit Sub
+            Dim Fehler As New Fehlermeldung(New StackTrace, ex, False)
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
