@@ -134,11 +134,13 @@ Partial Friend Class KABME310
         UltraGridDocumentExporter.TargetPaperOrientation = Infragistics.Documents.Reports.Report.PageOrientation.Portrait  'entspricht 'Hochformat'
         UltraGridDocumentExporter.Export(BSANZ, Abschnitt1)
         'Publish to a PDF file with the report.
+        Dim PDFErzeugt As Boolean = False
         Try
             ' A failure in Publish or PDF_Anzeige falls back to starting AcroRd32.exe on the same
             ' path. If that start also fails, the message names PDFVIEWER and Exit Sub skips the
             ' status and cursor reset at the end.
             report.Publish(PDFDatei, Infragistics.Documents.Reports.Report.FileFormat.PDF)
+            PDFErzeugt = True
             PDF_Anzeige("A", PDFDatei)
             If WORD_Aufruf = True Then
                 ASKText = "" : PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -171,6 +173,13 @@ Partial Friend Class KABME310
                 End If
             End If
         Catch ex As System.Exception
+            If PDFErzeugt = False Then
+                Dim StackTrace As New System.Diagnostics.StackTrace
+                Dim Fehlermeldung As New GL.Fehlermeldung(StackTrace, ex, False)
+                iBS_SetStatusText("") : Refresh()
+                Cursor.Current = Cursors.Arrow
+                Exit Sub
+            End If
             Try
                 System.Diagnostics.Process.Start("AcroRd32.exe", Chr(34) + PDFDatei + Chr(34))
                 If WORD_Aufruf = True Then
@@ -345,7 +354,8 @@ Partial Friend Class KABME310
                 ' closed connection by itself, but this call does not.
                 dbCommand.ExecuteNonQuery()
             Catch ex As Exception
-                'Hier passiert nichts!
+                Dim StackTrace As New System.Diagnostics.StackTrace
+                Dim Fehlermeldung As New GL.Fehlermeldung(StackTrace, ex, False)
             End Try
         End Using
 #End Region 'DB-->Kennzeichn upd
