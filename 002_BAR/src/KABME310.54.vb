@@ -322,7 +322,7 @@ Partial Friend Class KABME310
                 RBANZ.PerformAction(UltraGridAction.AboveRow, False, False)
                 e.Handled = True
             Case (Keys.Down)
-                RBANZ.PerformAction(UltraGridAction.BelowCell, False, False)
+                RBANZ.PerformAction(UltraGridAction.BelowRow, False, False)
                 e.Handled = True
             Case (Keys.Left)
             Case (Keys.Right)
@@ -346,7 +346,7 @@ Partial Friend Class KABME310
                         F7.Text = "F7:Abbruch"
                         FNR.Value = iBSInt(RBANZ.ActiveRow.Cells("BILD").Value)
                         L_FO_ANZ(iBSInt(FNR.Value), "")
-                    ElseIf (iBSInt(RBANZ.ActiveRow.Cells("BILD").Value) > 20 And iBSInt(RBANZ.ActiveCell.Value) < 30) Then
+                    ElseIf (iBSInt(RBANZ.ActiveRow.Cells("BILD").Value) > 20 And iBSInt(RBANZ.ActiveRow.Cells("BILD").Value) < 30) Then
                         F7.Text = "F7:Abbruch"
                         FNR.Value = iBSInt(RBANZ.ActiveRow.Cells("BILD").Value)
                         L_FO_ANZ(iBSInt(FNR.Value), "")
@@ -408,7 +408,7 @@ Partial Friend Class KABME310
         RBANZ.Visible = False
         tsb_RB.Checked = False
         Try
-            If (iBSInt(RBANZ.ActiveCell.Value) >= 0 And iBSInt(RBANZ.ActiveCell.Value) < 10) Then
+            If (iBSInt(RBANZ.ActiveRow.Cells("BILD").Value) >= 0 And iBSInt(RBANZ.ActiveRow.Cells("BILD").Value) < 10) Then
                 F7.Text = "F7:Abbruch"
                 FNR.Value = iBSInt(RBANZ.ActiveRow.Cells("BILD").Value)
                 L_FO_ANZ(iBSInt(FNR.Value), "")
@@ -416,13 +416,13 @@ Partial Friend Class KABME310
                 F7.Text = "F7:Abbruch"
                 FNR.Value = iBSInt(RBANZ.ActiveRow.Cells("BILD").Value)
                 L_FO_ANZ(iBSInt(FNR.Value), "")
-            ElseIf (iBSInt(RBANZ.ActiveRow.Cells("BILD").Value) > 20 And iBSInt(RBANZ.ActiveCell.Value) < 30) Then
+            ElseIf (iBSInt(RBANZ.ActiveRow.Cells("BILD").Value) > 20 And iBSInt(RBANZ.ActiveRow.Cells("BILD").Value) < 30) Then
                 F7.Text = "F7:Abbruch"
                 FNR.Value = iBSInt(RBANZ.ActiveRow.Cells("BILD").Value)
                 L_FO_ANZ(iBSInt(FNR.Value), "")
-            ElseIf (iBSInt(RBANZ.ActiveCell.Value) > 9) Then
+            ElseIf (iBSInt(RBANZ.ActiveRow.Cells("BILD").Value) > 9) Then
                 ASKText = ""
-                PutItemID(ASKText, "T0", "Die Formel '" & iBSInt(RBANZ.ActiveCell.Value) & "' existiert noch nicht!")
+                PutItemID(ASKText, "T0", "Die Formel '" & iBSInt(RBANZ.ActiveRow.Cells("BILD").Value) & "' existiert noch nicht!")
                 PutItemID(ASKText, "T1", "Wenden Sie sich bitte an Ihren Softwareberater!")
                 PutItemID(ASKText, "T2", "")
                 PutItemID(ASKText, "T3", "")
