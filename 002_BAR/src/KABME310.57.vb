@@ -175,6 +175,9 @@ Partial Friend Class KABME310
             Try
                 daKABMEK.Update(dtKABMEK)
             Catch ex As Exception
+                Dim st As New StackTrace()
+                Dim xFehler As New Fehlermeldung(st, ex, False, "")
+                Exit Sub
             End Try
 
         Catch ex As Exception
@@ -238,7 +241,10 @@ Partial Friend Class KABME310
                 GB_FAK_POS_BIS.Focus()
                 Exit Sub
             End If
-        Catch
+        Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim xFehler As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         End Try
 
         L_PB_ANZ("EIN", dtKABPOS.Rows.Count)
@@ -282,7 +288,7 @@ Partial Friend Class KABME310
             Try
                 KABMED("FIRMA") = PR_FIRMA
                 KABMED("PROJEKT") = PROJEKT_NR
-                KABMED("BLATT") = GB_FAK_BNR.Value
+                KABMED("BLATT") = iBSStr(GB_FAK_BNR.Value).Trim
                 KABMED("ADRESSE") = iBSStr(ADRESSE.Value).Trim
                 KABMED("OZ") = dtKABPOS.Rows(TMP_COUNT).Item("OZ")
 
