@@ -77,7 +77,7 @@ Partial Friend Class KABME310
             Case 36 ' Pos 1
             Case 35 ' Ende
             Case 13 ' Enter
-                GB_FAK_ST5_VON.Focus()
+                GB_FAK_ST4_VON.Focus()
             Case 127
                 F7.PerformClick()
         End Select
@@ -360,7 +360,7 @@ Partial Friend Class KABME310
             Case 36 ' Pos 1
             Case 35 ' Ende
             Case 13 ' Enter
-                GB_FAK_ST5_BIS.Focus()
+                GB_FAK_ST4_BIS.Focus()
             Case 127
                 F7.PerformClick()
         End Select
@@ -378,7 +378,7 @@ Partial Friend Class KABME310
             End While
         End If
         If GB_FAK_ST5_BIS.Value = "" Then
-            GB_FAK_ST5_BIS.Value = GB_FAK_ST5_BIS.Value
+            GB_FAK_ST5_BIS.Value = GB_FAK_ST5_VON.Value
         End If
     End Sub
 
@@ -423,7 +423,7 @@ Partial Friend Class KABME310
             End While
         End If
         If GB_FAK_ST4_BIS.Value = "" Then
-            GB_FAK_ST4_BIS.Value = GB_FAK_ST4_BIS.Value
+            GB_FAK_ST4_BIS.Value = GB_FAK_ST4_VON.Value
         End If
     End Sub
 
