@@ -34,7 +34,7 @@ Partial Friend Class KABME310
             Loop
         End If
         If GB_FAK_ST3_BIS.Value = "" Then
-            GB_FAK_ST3_BIS.Value = GB_FAK_ST3_BIS.Value
+            GB_FAK_ST3_BIS.Value = GB_FAK_ST3_VON.Value
         End If
     End Sub
 
@@ -86,7 +86,7 @@ Partial Friend Class KABME310
             Loop
         End If
         If GB_FAK_ST2_BIS.Value = "" Then
-            GB_FAK_ST2_BIS.Value = GB_FAK_ST2_BIS.Value
+            GB_FAK_ST2_BIS.Value = GB_FAK_ST2_VON.Value
         End If
     End Sub
 
@@ -132,7 +132,7 @@ Partial Friend Class KABME310
             Loop
         End If
         If GB_FAK_ST1_BIS.Value = "" Then
-            GB_FAK_ST1_BIS.Value = GB_FAK_ST1_BIS.Value
+            GB_FAK_ST1_BIS.Value = GB_FAK_ST1_VON.Value
         End If
 
     End Sub
@@ -175,7 +175,7 @@ Partial Friend Class KABME310
             Loop
         End If
         If GB_FAK_POS_BIS.Value = "" Then
-            GB_FAK_POS_BIS.Value = GB_FAK_POS_BIS.Value
+            GB_FAK_POS_BIS.Value = GB_FAK_POS_VON.Value
         End If
 
     End Sub
@@ -214,9 +214,9 @@ Partial Friend Class KABME310
         TERM.Multiline = False
         If tsm_F91_2.Checked = False Then
             tsm_F91_2.Checked = True
-            TERM.Height = TERM.Height * 2
-            TERM.Multiline = True
         End If
+        TERM.Height = TERM.Height * 2
+        TERM.Multiline = True
         tsm_F91_1.Checked = False
         tsm_F91_3.Checked = False
         tsm_F91_4.Checked = False
@@ -232,9 +232,9 @@ Partial Friend Class KABME310
         TERM.Multiline = False
         If tsm_F91_3.Checked = False Then
             tsm_F91_3.Checked = True
-            TERM.Height = TERM.Height * 3
-            TERM.Multiline = True
         End If
+        TERM.Height = TERM.Height * 3
+        TERM.Multiline = True
         tsm_F91_1.Checked = False
         tsm_F91_2.Checked = False
         tsm_F91_4.Checked = False
@@ -249,9 +249,9 @@ Partial Friend Class KABME310
         TERM.Multiline = False
         If tsm_F91_4.Checked = False Then
             tsm_F91_4.Checked = True
-            TERM.Height = TERM.Height * 4
-            TERM.Multiline = True
         End If
+        TERM.Height = TERM.Height * 4
+        TERM.Multiline = True
         tsm_F91_1.Checked = False
         tsm_F91_2.Checked = False
         tsm_F91_3.Checked = False
@@ -266,9 +266,9 @@ Partial Friend Class KABME310
         TERM.Multiline = False
         If tsm_F91_5.Checked = False Then
             tsm_F91_5.Checked = True
-            TERM.Height = TERM.Height * 5
-            TERM.Multiline = True
         End If
+        TERM.Height = TERM.Height * 5
+        TERM.Multiline = True
         tsm_F91_1.Checked = False
         tsm_F91_2.Checked = False
         tsm_F91_3.Checked = False
@@ -297,9 +297,9 @@ Partial Friend Class KABME310
             MyCommand.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
             ' Both placeholders are called "ADRESSE", but ODBC binds "?" by position, so the lower
             ' bound must be added before the upper bound. Example: BLATT = 12 gives the range
-            ' "0012A0" to "0012Z0".
+            ' "0012A0" to "0012Z9".
             MyCommand.Parameters.Add("ADRESSE", Odbc.OdbcType.Char).Value = iBSInt(BLATT.Value).ToString("0000") & "A0"
-            MyCommand.Parameters.Add("ADRESSE", Odbc.OdbcType.Char).Value = iBSInt(BLATT.Value).ToString("0000") & "Z0"
+            MyCommand.Parameters.Add("ADRESSE", Odbc.OdbcType.Char).Value = iBSInt(BLATT.Value).ToString("0000") & "Z9"
             MyCommand.CommandType = CommandType.Text
 
             daKABMED.SelectCommand = MyCommand
@@ -473,6 +473,7 @@ Partial Friend Class KABME310
         End Try
 
         'Dann sich selbst am PROGRAMM anmelden.
+        Dim xcmd As OdbcCommandBuilder = Nothing
         MyCommand.Parameters.Clear()
         Try
             MyCommand.Connection = cnnPGMKAIBS
@@ -486,7 +487,7 @@ Partial Friend Class KABME310
             daKAVOR.Fill(dtKAVOR)
             ' The command builder derives insert, update and delete from the SELECT set on
             ' daKAVOR, so the SelectCommand must be assigned first.
-            Dim xcmd As OdbcCommandBuilder = New OdbcCommandBuilder(daKAVOR)
+            xcmd = New OdbcCommandBuilder(daKAVOR)
             daKAVOR.InsertCommand = xcmd.GetInsertCommand(True)
             daKAVOR.UpdateCommand = xcmd.GetUpdateCommand(True)
             daKAVOR.DeleteCommand = xcmd.GetDeleteCommand(True)
@@ -495,6 +496,7 @@ Partial Friend Class KABME310
             ' adds no duplicate.
             If daKAVOR.Fill(dtKAVOR) = 0 Then
                 newRow = dtKAVOR.NewRow()
+                DrVor = ""
                 PutItemID(DrVor, "PROJEKT_NR", PROJEKT_NR)
                 newRow("DRVOR") = DrVor
                 newRow("PROGRAMM") = "310START"
@@ -504,6 +506,12 @@ Partial Friend Class KABME310
             End If
         Catch ex As Exception
         Finally
+            If xcmd IsNot Nothing Then
+                xcmd.Dispose()
+            End If
+            If MyCommand IsNot Nothing Then
+                MyCommand.Dispose()
+            End If
         End Try
     End Sub
 
