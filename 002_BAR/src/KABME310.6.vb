@@ -30,6 +30,7 @@ Partial Class KABME310
                             "FIRMA = ? AND " &
                             "PROJEKT = ? AND " &
                             "ADRESSE = ?"
+                        .Parameters.Clear()
                         .Parameters.Add("FIRMA", OdbcType.Int).Value = BAR_Global.PR_FIRMA
                         .Parameters.Add("PROJEKT", OdbcType.Char).Value = BAR_Global.PROJEKT_NR
                         .Parameters.Add("ADRESSE", OdbcType.Char).Value = GL.iBSStr(dtKABMED.Rows.Item(0).Item("ADRVOR")).Trim
@@ -79,6 +80,7 @@ Partial Class KABME310
                         "FIRMA = ? AND " &
                         "PROJEKT = ? AND " &
                         "ADRESSE = ?"
+                    .Parameters.Clear()
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = BAR_Global.PR_FIRMA
                     .Parameters.Add("PROJEKT", OdbcType.Char).Value = BAR_Global.PROJEKT_NR
                     .Parameters.Add("ADRESSE", OdbcType.Char).Value = atab(i)
@@ -126,7 +128,9 @@ Partial Class KABME310
                     ' Scans back from index 37, so a cut never yields more than 38 characters.
                     For j As Integer = 37 To 1 Step -1
                         bu = temp.Substring(j, 1)
-                        If bu = "+" Or bu = "-" Or bu = "*" Or bu = "/" Or bu = "^" Or bu = "(" Or bu = ")" Then
+                        If bu = "+" Or bu = "-" Or bu = "*" Or bu = "/" Or bu = "^" Or bu = "(" Or bu = ")" Or j = 1 Then
+                            ' Without any operator in range, the line is cut at 38 characters.
+                            If j = 1 AndAlso "+-*/^()".IndexOf(bu) < 0 Then j = 37
                             ' Moving one past the operator keeps it at the end of the current
                             ' line. For example, an operator at index 20 gives a 21-character
                             ' line, and the rest continues from index 21.
