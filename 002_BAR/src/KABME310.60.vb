@@ -113,6 +113,7 @@ Partial Class KABME310
         Catch ex As Exception
 
             Dim FM As New Fehlermeldung(New StackTrace(), ex)
+            Exit Sub
 
         Finally
 
@@ -177,6 +178,7 @@ Partial Class KABME310
 
         ' The last unit has no following group change, so its row is added after the loop.
         dtBPO.Rows.Add(_KTR_WECHSEL, "", "", _KTR_BEZ, "", _HERK.ToString("###,###,##0.00"), "")
+        _HART += _HERK
 
         SummeBlatt = "Σ " & _HART.ToString("###,###,##0.000") & " €"
 
@@ -216,6 +218,8 @@ Partial Class KABME310
             End If
 
         Catch ex As Exception
+            Dim FM As New Fehlermeldung(New StackTrace(), ex)
+            Exit Sub
 
         Finally
 
