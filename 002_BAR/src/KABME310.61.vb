@@ -17,8 +17,8 @@ Partial Class KABME310
 
             Dim drBlattKopf As System.Data.DataRow
 
-            ' The detail lines in KABMED are deleted before the header in KABMEK. Each delete
-            ' swallows its own error, so the log line below is written even if a delete failed.
+            ' The detail lines in KABMED are deleted before the header in KABMEK. A failed delete
+            ' is passed on to the outer Catch, so no log line is written and no header is imported.
             If tsm_IMPORT_DEL.Checked Then
                 ' Sätze löschen die das Aufmaßblatt namens _BLATT enthalten
                 Using cmd As New System.Data.Odbc.OdbcCommand
@@ -32,6 +32,7 @@ Partial Class KABME310
                         cmd.CommandType = CommandType.Text
                         cmd.ExecuteNonQuery()
                     Catch ex As Exception
+                        Throw
                     End Try
                 End Using
 
@@ -46,6 +47,7 @@ Partial Class KABME310
                         cmd.CommandType = CommandType.Text
                         cmd.ExecuteNonQuery()
                     Catch ex As Exception
+                        Throw
                     End Try
                 End Using
 
@@ -177,6 +179,7 @@ Partial Class KABME310
                 drPROTO = dtPROTO.NewRow
                 drPROTO("TEXT") = "Fehler beim Schreiben Aufmaßblattkopf: '" & _BLATT & "' Eventuell ist er bereits vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
+                dtKABMEK.Rows.Remove(drBlattKopf)
                 ImportFel = ImportFel + 1
             End Try
 
@@ -287,6 +290,7 @@ Partial Class KABME310
                 drPROTO = dtPROTO.NewRow
                 drPROTO("TEXT") = "Fehler beim Schreiben an Adresse: '" & drKOPF("ADRESSE") & "'. Eventuell ist diese bereits vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
+                dtKABMED.Rows.Remove(drKOPF)
                 ImportFel = ImportFel + 1
             End Try
 
