@@ -169,6 +169,7 @@ Partial Friend Class KABME310
 
                 DollarStatus = 0
                 ASK()
+                sw.Close()
                 Exit Sub
             End If
         Catch Ex As Exception
@@ -277,11 +278,14 @@ Partial Friend Class KABME310
                     DollarStatus = 0
                     ASK()
                 End If
+                sw.Close()
                 Exit Sub
             End If
         Catch Ex As Exception
             Dim st As New StackTrace(True)
             Dim frm As New Fehlermeldung(st, Ex)
+            sw.Close()
+            Exit Sub
         Finally
             If Not cmd_KABMED Is Nothing Then
                 cmd_KABMED.Dispose()
@@ -307,6 +311,7 @@ Partial Friend Class KABME310
                             PutItemID(Zeile, FELD, DATEN)
                         Else
                             DATEN = iBSStr(dtKABMED.Rows(ZZ)(spalte)).Trim
+                            DATEN = DATEN.Replace(vbCrLf, "|")
                             PutItemID(Zeile, FELD, DATEN)
                         End If
                     Catch ex As Exception
@@ -364,14 +369,16 @@ Partial Friend Class KABME310
     ''' Export
     ''' </summary>
     Private Sub BGW_DoWork(sender As Object, e As DoWorkEventArgs) Handles BGW.DoWork
-        ' The log row with project, sheet and time is added before the export, so it comes ahead
-        ' of that export's own messages.
-        drPROTO = dtPROTO.NewRow                                            'neue Zeile
-        drPROTO("TEXT") = "Export Aufmaßblatt von Projekt : '" & PROJEKT_NR & "' Blattnummer: '" & BLATT.Value & "' " & Date.Now
-        dtPROTO.Rows.Add(drPROTO)
-        ' The export runs through the menu item's click handler. That handler chooses between log
-        ' entries and dialogs from tsm_EXPORT_AUTO.Checked.
-        tsm_EXPORT.PerformClick()
+        Invoke(New MethodInvoker(Sub()
+            ' The log row with project, sheet and time is added before the export, so it comes ahead
+            ' of that export's own messages.
+            drPROTO = dtPROTO.NewRow                                            'neue Zeile
+            drPROTO("TEXT") = "Export Aufmaßblatt von Projekt : '" & PROJEKT_NR & "' Blattnummer: '" & BLATT.Value & "' " & Date.Now
+            dtPROTO.Rows.Add(drPROTO)
+            ' The export runs through the menu item's click handler. That handler chooses between log
+            ' entries and dialogs from tsm_EXPORT_AUTO.Checked.
+            tsm_EXPORT.PerformClick()
+        End Sub))
     End Sub
 
     Private Sub tscb_POLI_TextChanged(sender As Object, e As EventArgs) Handles tscb_POLI.TextChanged
