@@ -40,6 +40,8 @@ Partial Friend Class KABME310
         Dim frmL_KABPO113 As New KABPO113
 
         AddOwnedForm(frmL_KABPO113)
+        RemoveOwnedForm(frmL_KABPO113)
+        frmL_KABPO113.Dispose()
 
         '**********************************************************************************************
 
@@ -112,7 +114,7 @@ Partial Friend Class KABME310
             Try
                 daKABPOS1.Update(dtKABPOS1)
             Catch ex As Exception
-
+                Dim fm As New Fehlermeldung(New StackTrace, ex, False, "")
             End Try
         Else
             Exit Sub
@@ -458,8 +460,8 @@ Partial Friend Class KABME310
                         ' Rows arrive sorted by BLATT, so the rows of one sheet are consecutive.
                         ' iMenge collects the current sheet until BLATT changes, and only then is
                         ' the finished sheet written. sBlatt may carry " • TEXT_01", which is why
-                        ' it is tested with IndexOf rather than equality.
-                        If sBlatt.IndexOf(GLModule.iBSStr(dtKABME1.Rows(i1).Item("BLATT")).Trim()) >= 0 Then
+                        ' the bare sBlatt1 is compared instead.
+                        If sBlatt1 = GLModule.iBSStr(dtKABME1.Rows(i1).Item("BLATT")).Trim() Then
                             iMenge += GLModule.iBSDec(dtKABME1.Rows(i1).Item("ERG"))
                         Else
                             ' Writes the sheet just finished. Example: with STD_VOR 0.25 and ERG
