@@ -122,10 +122,10 @@ Partial Friend Class KABME310
 
             For Each col As UltraGridColumn In bCurrentBand.Columns
                 col.CellActivation = Activation.ActivateOnly
-                ' For each grid column this loop runs once per data table column plus one. Each
+                ' For each grid column this loop runs once per data table column. Each
                 ' pass applies the same Select Case again, and in Case Else the caption comes from
-                ' arrH at the current index.
-                For i As Integer = 0 To dtZMA.Columns.Count
+                ' arrH at the index of the data table column whose name matches the key.
+                For i As Integer = 0 To dtZMA.Columns.Count - 1
                     ' Keys are compared in lower case here. The Excel export handler below
                     ' compares them case-sensitively against upper-case keys.
                     Select Case col.Key.ToLower
@@ -211,7 +211,9 @@ Partial Friend Class KABME310
                             ' with the caption "OZ".
                             col.Hidden = True
                         Case Else
-                            col.Header.Caption = arrH(i)
+                            If dtZMA.Columns(i).ColumnName = col.Key Then
+                                col.Header.Caption = arrH(i)
+                            End If
                             col.Width = 80
                             col.CellAppearance.TextHAlign = Infragistics.Win.HAlign.Center
                             col.Header.Appearance.TextHAlign = Infragistics.Win.HAlign.Right
@@ -308,8 +310,8 @@ Partial Friend Class KABME310
             Exit Sub
         End If
 
-        ' The height is read from the active row, not from e.Row.
-        MEANZ_ZH = MEANZ.ActiveRow.Height
+        ' The height is read from the resized row, e.Row.
+        MEANZ_ZH = e.Row.Height
 
         ' ASKText is emptied before the items are added, so entries from an earlier prompt do not
         ' carry over. Unused text and button slots are set to empty strings explicitly.
