@@ -85,10 +85,10 @@ Partial Friend Class KABME310
             ' into the hit list.
             If ENTER_KEY Then
 
-                ' Counts the view but reads FIANZ.Rows(0), so FIANZ must already be bound to
-                ' dvPOS, which TextChanged does.
+                ' Counts the view and reads FIANZ.Rows(0), so FIANZ is bound to dvPOS first.
                 If dvPOS.Count = 1 Then
 
+                    FIANZ.DataSource = dvPOS
                     SUEIN.Visible = False
                     SUEIN.Value = ""
                     OZANZ.Show()
