@@ -63,6 +63,7 @@ WiederEinlesen:
         Catch ex As Exception
             Dim trace As New StackTrace()
             Dim ErrAbt As New GL.Fehlermeldung(trace, ex, False, "")
+            GoTo AbBierOder
 
         Finally
             If (Not cmd Is Nothing) Then
@@ -143,6 +144,8 @@ WiederEinlesen:
             ' Combines up to six linked records, atab(0) to atab(5), into one term in array order.
             ' It stops at the first missing row, failed query or empty entry.
             For T91 As Integer = 0 To 5
+
+                cmd = New System.Data.Odbc.OdbcCommand()
 
                 Try
 
