@@ -18,7 +18,8 @@ Partial Friend Class KABME310
         ' With CB_OFF checked and more than 10 grid rows loaded, the existing dtMED is kept and
         ' later rows are appended to it. Otherwise the grid table is rebuilt empty with the 13
         ' columns that dtMED.Rows.Add fills positionally below.
-        If CB_OFF.Checked And dtMED.Rows.Count > 10 Then
+        Dim wAnhaengen As Boolean = CB_OFF.Checked And dtMED.Rows.Count > 10
+        If wAnhaengen Then
         Else
             dtMED = New DataTable
             dtMED.Columns.Add("BNR", GetType(String))
@@ -59,8 +60,11 @@ Partial Friend Class KABME310
                 MEANZ.DataSource = dtMED
             End If
         Catch ex As Exception
-            ' On a query failure the method leaves silently, keeping the previous grid and the
-            ' zeroed totals.
+            ' On a query failure the error is reported and the method leaves with the current
+            ' grid table and the zeroed totals.
+            Dim ST As New StackTrace
+            Dim MSG As New Fehlermeldung(ST, ex, False, "")
+            MEANZ.DataSource = dtMED
             Exit Sub
         Finally
             If KABMEDcmd IsNot Nothing Then KABMEDcmd.Dispose()
@@ -77,7 +81,7 @@ Partial Friend Class KABME310
         Dim wBlattLast As String = ""
         For i_kabmed As Integer = 0 To dtKABMED.Rows.Count - 1
 
-            If CB_OFF.Checked And dtMED.Rows.Count > 10 Then
+            If wAnhaengen Then
                 Try
                     ' In append mode the previous row is deselected. With index 0 this addresses
                     ' row -1, and the exception is ignored.
@@ -216,7 +220,7 @@ Partial Friend Class KABME310
                             wTerm = "Formel 54: Stationen - Breite - Tiefe 1/2"
                         ElseIf wTek = "56" Then
                             If iBSStr(dtKABMED.Rows(i_kabmed)("TERM")).Trim.IndexOf("[LS") >= 0 Then
-
+                                wTerm = iBSStr(dtKABMED.Rows(i_kabmed)("TERM")).Trim
                             Else
                                 wTerm = iBSDec(dtKABMED.Rows(i_kabmed)("WERT1")).ToString("###,###,##0.000") _
                                     & "=" _
