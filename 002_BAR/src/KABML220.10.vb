@@ -391,7 +391,10 @@ Partial Friend Class KABML220
 			daveri = dtKAVOR.Rows(0).Item("DRVOR")
 			PROGRAMM_INFO = GLModule.iBSStr(GetItemID(daveri, "INFO")).Trim & "\" & "Mittellohnermittlung"
 
-		Catch
+		Catch ex As Exception
+			Dim st_Trace As StackTrace = New StackTrace
+			Dim fehler As GL.Fehlermeldung = New GL.Fehlermeldung(st_Trace, ex, False, "")
+			Exit Sub
 		Finally
 			If Not cmdSEARCH Is Nothing Then cmdSEARCH.Dispose()
 		End Try
@@ -489,41 +492,49 @@ Partial Friend Class KABML220
 
 #Region "Buttons"
 
+	Private HoverFont As Font = Nothing
+
 	''' <summary>
 	''' Hovering also moves focus to the button. This fires Leave on a percentage field that had
 	''' focus, so a recalculation runs before any click.
 	''' </summary>
 	Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
 		F7.ForeColor = FTAbs
-		F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+		If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+		F7.Font = HoverFont
 		F7.Focus()
 	End Sub
 
 	Private Sub F7_MouseLeave(sender As Object, e As EventArgs) Handles F7.MouseLeave
 		F7.ForeColor = FTAbi
 		F7.Font = FTAf0
+		If HoverFont IsNot Nothing Then HoverFont.Dispose() : HoverFont = Nothing
 	End Sub
 
 	Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
 		F8.ForeColor = FTAbs
-		F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+		If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+		F8.Font = HoverFont
 		F8.Focus()
 	End Sub
 
 	Private Sub F8_MouseLeave(sender As Object, e As EventArgs) Handles F8.MouseLeave
 		F8.ForeColor = FTAbi
 		F8.Font = FTAf0
+		If HoverFont IsNot Nothing Then HoverFont.Dispose() : HoverFont = Nothing
 	End Sub
 
 	Private Sub F11_MouseEnter(sender As Object, e As EventArgs) Handles F11.MouseEnter
 		F11.ForeColor = FTAbs
-		F11.Font = New Font(FTAfx, 8, FontStyle.Bold)
+		If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+		F11.Font = HoverFont
 		F11.Focus()
 	End Sub
 
 	Private Sub F11_MouseLeave(sender As Object, e As EventArgs) Handles F11.MouseLeave
 		F11.ForeColor = FTAbi
 		F11.Font = FTAf0
+		If HoverFont IsNot Nothing Then HoverFont.Dispose() : HoverFont = Nothing
 	End Sub
 
 #End Region
