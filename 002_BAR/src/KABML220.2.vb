@@ -108,17 +108,12 @@ Partial Friend Class KABML220
             dtKABULV = New DataTable
             daKABULV.Fill(dtKABULV)
 
-            ' With no surcharge lines, this returns before the progress bar is switched off and
-            ' before L_RECHNEN.
-            If dtKABULV.Rows.Count = 0 Then
-                Exit Sub
-            End If
-
             For I As Integer = 0 To dtKABULV.Rows.Count - 1
                 ZLEIN.Rows(I).Cells("BEZ").Value = iBSStr(dtKABULV.Rows(I).Item("BEZ")).Trim
                 ZLEIN.Rows(I).Cells("ANZ").Value = iBSDec(dtKABULV.Rows(I).Item("ANZ")).ToString("##0.00")
                 ZLEIN.Rows(I).Cells("FAK").Value = iBSDec(dtKABULV.Rows(I).Item("FAK")).ToString("###,###,##0.00")
                 ZLEIN.Rows(I).Cells("PRO").Value = iBSDec(dtKABULV.Rows(I).Item("PRO")).ToString("###,###,##0.00")
+                PRO = iBSDec(dtKABULV.Rows(I).Item("PRO"))
                 ANZ = iBSDec(dtKABULV.Rows(I).Item("ANZ"))
                 ' A surcharge line without a quantity counts its FAK once.
                 If ANZ = 0 Then ANZ = 1
@@ -139,7 +134,7 @@ Partial Friend Class KABML220
 
         L_PB_ANZ("AUS", 0)
 
-        ' Reached only when both reads succeeded and at least one surcharge line exists.
+        ' Reached only when both reads succeeded, also with no surcharge lines.
         L_RECHNEN()
 
     End Sub
@@ -193,6 +188,9 @@ Partial Friend Class KABML220
             End If
 
         Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim F As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If CMD IsNot Nothing Then
                 CMD.Dispose()
