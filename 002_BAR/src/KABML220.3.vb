@@ -81,6 +81,9 @@ Partial Friend Class KABML220
                     ' pending, so each call writes only the new row.
                     daKABULV.Update(dtKABULV)
                 Catch ex
+                    fm = New Fehlermeldung(New StackTrace, ex, False, strFehler)
+                    ' Rows already copied are shown; with none, L_ANZ would start this copy again.
+                    If ny > 0 Then L_ANZ()
                     Exit Sub
                 End Try
             Catch ex
@@ -320,12 +323,12 @@ Partial Friend Class KABML220
             Case Windows.Forms.Keys.Left
             Case Windows.Forms.Keys.PageDown
                 MLEIN.PerformAction(UltraGridAction.ExitEditMode, False, False)
-                MLEIN.ActiveRow.Cells("SNR").Activated = True
+                MLEIN.ActiveRow.Cells("BEZ").Activated = True
                 MLEIN.PerformAction(UltraGridAction.EnterEditMode, False, False)
                 e.Handled = True
             Case Windows.Forms.Keys.PageUp
-                MLEIN.PerformAction(UltraGridAction.PageDownCell, False, False)
-                MLEIN.ActiveRow.Cells("SNR").Activated = True
+                MLEIN.PerformAction(UltraGridAction.PageUpCell, False, False)
+                MLEIN.ActiveRow.Cells("BEZ").Activated = True
                 MLEIN.PerformAction(UltraGridAction.EnterEditMode, False, False)
                 e.Handled = True
             Case Windows.Forms.Keys.Enter
