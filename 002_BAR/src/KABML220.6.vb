@@ -117,21 +117,17 @@ Partial Friend Class KABML220
                 End If
 
                 Dim allScreens() As Screen = Screen.AllScreens
-                ' The saved position is checked against each screen's own width and height, not
-                ' against the combined desktop. If any one screen is narrower than X_POS or
-                ' shorter than Y_POS, the view is reset through tsm_NORM.
-                Dim screenOK As Boolean = True
+                ' The saved position is checked against each screen's bounds on the desktop. If it
+                ' lies past the right or bottom edge of every screen, the view is reset through
+                ' tsm_NORM.
+                Dim screenOK As Boolean = False
                 Dim deviceName As String = ""
                 For Each currentScreen As Screen In allScreens
                     deviceName &= currentScreen.DeviceName
-                    Dim width As Integer = currentScreen.Bounds.Width
-                    Dim height As Integer = currentScreen.Bounds.Height
-                    If X_POS > width Then
-                        screenOK = False
-                        Exit For
-                    End If
-                    If Y_POS > height Then
-                        screenOK = False
+                    Dim width As Integer = currentScreen.Bounds.Right
+                    Dim height As Integer = currentScreen.Bounds.Bottom
+                    If X_POS <= width And Y_POS <= height Then
+                        screenOK = True
                         Exit For
                     End If
                 Next
@@ -252,9 +248,10 @@ Partial Friend Class KABML220
                 End If
 
             Catch ex As Exception
-                ' Any failure while reading or applying the view settings leaves the method here.
-                ' The project header, numbering digits, surcharges and colours are then never set.
-                Exit Sub
+                ' Any failure while reading or applying the view settings is reported, and loading
+                ' continues with the project header, numbering digits, surcharges and colours.
+                Dim errTrace = New StackTrace()
+                Dim milli = New Fehlermeldung(errTrace, ex, False, "")
             End Try
 
         End Using
@@ -326,6 +323,7 @@ Partial Friend Class KABML220
                 Dim errTrace = New StackTrace()
                 Dim milli = New Fehlermeldung(errTrace, ex, False, "")
                 Close()
+                Exit Sub
             End Try
         End Using
 
