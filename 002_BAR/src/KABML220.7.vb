@@ -203,8 +203,8 @@ Partial Friend Class KABML220
 
         StartMerker = True
 
-        ' Both connections share one Try. If the first Open fails, the second is not attempted,
-        ' and DollarStatus -999 is the only trace; the loading below still runs.
+        ' Both connections share one Try. If the first Open fails, the second is not attempted;
+        ' the error is reported, DollarStatus is set to -999 and the loading below is skipped.
         Try
             cnnPGMDBIBS.ConnectionString = cnnStrgDBIBS
             cnnPGMDBIBS.Open()
@@ -212,6 +212,9 @@ Partial Friend Class KABML220
             cnnPGMKAIBS.Open()
         Catch ex As Exception
             DollarStatus = -999
+            Dim st As New StackTrace
+            Dim FM As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         End Try
 
         MLEIN.Hide()
