@@ -194,7 +194,7 @@ Partial Friend Class KABML220
                         ' used for matching.
                         myxCmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
                         myxCmd.Parameters.Add("NUMMER", Odbc.OdbcType.Char).Value = iBSStr(Me.tsm_UEBERNAHME_PNR.Text).Trim
-                        myxCmd.CommandType = CommandType.Text : daKABPR1.SelectCommand = myxCmd : daKABPR1.Fill(dtKABPR1)
+                        myxCmd.CommandType = CommandType.Text : daKABPR1.SelectCommand = myxCmd : dtKABPR1.Clear() : daKABPR1.Fill(dtKABPR1)
                         ' If the named project does not exist, the form is closed without saving
                         ' anything.
                         If dtKABPR1.Rows.Count = 0 Then
@@ -205,6 +205,7 @@ Partial Friend Class KABML220
                             L_SPEICHERN(iBSStr(Me.tsm_UEBERNAHME_PNR.Text).Trim)
                         End If
                     Catch ex As Exception
+                        ASKText = "" : PutItemID(ASKText, "T0", "Die Mittellohnberechnung konnte nicht in das Projekt '" & iBSStr(Me.tsm_UEBERNAHME_PNR.Text).Trim & "' übernommen werden!") : PutItemID(ASKText, "T1", ex.Message) : PutItemID(ASKText, "T2", "") : PutItemID(ASKText, "T3", "") : PutItemID(ASKText, "T4", "") : PutItemID(ASKText, "T5", "") : PutItemID(ASKText, "B0", "OK") : PutItemID(ASKText, "B1", "") : PutItemID(ASKText, "B2", "") : PutItemID(ASKText, "B3", "") : PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "") : PutItemID(ASKText, "BI", "F") : DollarStatus = 0 : ASK()
                     End Try
                 End Using
             End If
