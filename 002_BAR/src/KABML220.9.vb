@@ -249,7 +249,7 @@ Partial Friend Class KABML220
             FexcelSTR = TMP_FILE_ARB & ".xls"
             Try
                 ' If the delete fails, the message is shown but the export still runs. Its own
-                ' failure is then swallowed by the empty Catch below.
+                ' failure is then reported by the Catch below.
                 If File.Exists(FexcelSTR) Then File.Delete(FexcelSTR)
             Catch outEx As System.Exception
                 ASKText = ""
@@ -274,11 +274,13 @@ Partial Friend Class KABML220
                 Me.Refresh()
 
                 UltraGridExcelExporter.Export(Me.DRANZ, FexcelSTR)
-                ' Any export or launch error is ignored without a message; the status text is
+                ' Any export or launch error is reported; the status text is
                 ' cleared further down.
                 Process.Start("excel.exe", """" & FexcelSTR & """")
 
             Catch outEx As System.Exception
+                Dim st As New System.Diagnostics.StackTrace
+                Dim er As New Fehlermeldung(st, outEx)
             End Try
         End If
 
@@ -429,7 +431,6 @@ Partial Friend Class KABML220
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    Exit Sub
                 End Try
             End Try
             nichts_machen = False
