@@ -33,7 +33,11 @@ Partial Class KABNK510
         ' A new table on every call keeps rows from an earlier project out of the result.
         dtKABPOS = New DataTable()
 
-        daKABPOS.Fill(dtKABPOS)
+        Try
+            daKABPOS.Fill(dtKABPOS)
+        Finally
+            O_Command.Dispose()
+        End Try
 
         ' With no rows, only the message is shown. The grid stays hidden and no progress bar is
         ' started.
