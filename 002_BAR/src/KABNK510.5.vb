@@ -354,24 +354,19 @@ Partial Friend Class KABNK510
             '######################################################################################################
 
             Dim screens() As Screen = Screen.AllScreens
-            Dim my_OK As Boolean = True
+            Dim my_OK As Boolean = False
             Dim str_ss As String = ""
             Dim my_dx As Integer = 0
             Dim my_dy As Integer = 0
-            ' Each screen's width and height are compared, not its position on the desktop. A
-            ' stored position beyond the size of any single screen counts as off-screen and
-            ' triggers the reset below.
+            ' Each screen's bounds on the desktop are compared. A stored position past the right
+            ' or bottom edge of every screen counts as off-screen and triggers the reset below.
             For Each scren As Screen In screens
                 str_ss = str_ss & scren.DeviceName
-                my_dx = scren.Bounds.Width
-                my_dy = scren.Bounds.Height
+                my_dx = scren.Bounds.Right
+                my_dy = scren.Bounds.Bottom
 
-                If X_POS > my_dx Then
-                    my_OK = False
-                    Exit For
-                End If
-                If Y_POS > my_dy Then
-                    my_OK = False
+                If X_POS <= my_dx And Y_POS <= my_dy Then
+                    my_OK = True
                     Exit For
                 End If
             Next
