@@ -85,6 +85,9 @@ Partial Friend Class KABNK510
                 PROGRAMM_INFO = iBSStr(GetItemID(DRVOR, "INFO")).Trim + "\510 Nachkalkulation"
             End If
         Catch ex As System.Exception
+            Dim st As New StackTrace()
+            Dim FHM As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then
                 cmd.Dispose()
@@ -225,6 +228,7 @@ Partial Friend Class KABNK510
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 ASK()
+                Exit Sub
             End Try
 
             Try
@@ -233,8 +237,10 @@ Partial Friend Class KABNK510
 
                 UltraGridExcelExporter.Export(NUANZ, ExcelDatei)
 
-                System.Diagnostics.Process.Start("excel.exe", ExcelDatei)
+                System.Diagnostics.Process.Start("excel.exe", """" & ExcelDatei & """")
             Catch ex As System.Exception
+                Dim st As New StackTrace()
+                Dim FHM As New Fehlermeldung(st, ex, False, "")
             End Try
             ' After the Excel export, the handler finishes through the F7 handler instead of the
             ' PDF tail below.
@@ -340,7 +346,7 @@ Partial Friend Class KABNK510
             ' If publishing or showing the PDF fails, the file is opened directly with AcroRd32 as
             ' a second attempt.
             Try
-                System.Diagnostics.Process.Start("AcroRd32.exe", PDFDatei)
+                System.Diagnostics.Process.Start("AcroRd32.exe", """" & PDFDatei & """")
 
                 If WORD_Aufruf = True Then
                     ASKText = ""
@@ -448,11 +454,14 @@ Partial Friend Class KABNK510
 
     End Sub
 
+    Private HoverFont As Font = Nothing
+
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
         ' On hover the caption switches to 8 pt bold of FTAfx in FTAbs. MouseLeave restores FTAbi
         ' and FTAf0.
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = HoverFont
         ' Hovering moves the keyboard focus to the button, so Enter then triggers it.
         F7.Focus()
     End Sub
@@ -460,28 +469,33 @@ Partial Friend Class KABNK510
     Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        If HoverFont IsNot Nothing Then HoverFont.Dispose() : HoverFont = Nothing
     End Sub
 
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = HoverFont
         F8.Focus()
     End Sub
 
     Private Sub F8_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseLeave
         F8.ForeColor = FTAbi
         F8.Font = FTAf0
+        If HoverFont IsNot Nothing Then HoverFont.Dispose() : HoverFont = Nothing
     End Sub
 
     Private Sub F11_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F11.MouseEnter
         F11.ForeColor = FTAbs
-        F11.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F11.Font = HoverFont
         F11.Focus()
     End Sub
 
     Private Sub F11_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F11.MouseLeave
         F11.ForeColor = FTAbi
         F11.Font = FTAf0
+        If HoverFont IsNot Nothing Then HoverFont.Dispose() : HoverFont = Nothing
     End Sub
 
     Private Sub tsm_NU_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsm_NU.Click
