@@ -43,7 +43,7 @@ Partial Friend Class KABNK510
 
         End If
 
-        Cursor.Position = New Point(Cursor.Position.X, Cursor.Position.X + 100)
+        Cursor.Position = New Point(Cursor.Position.X, Cursor.Position.Y + 100)
         Thread.Sleep(200)
         Me.Refresh()
 
@@ -114,6 +114,7 @@ Partial Friend Class KABNK510
 
             ASK()
             F7.PerformClick()
+            Exit Sub
 
 
         End If
@@ -214,6 +215,12 @@ Partial Friend Class KABNK510
 
 
             Catch ex As Exception
+
+                Dim fm As New Fehlermeldung(New StackTrace, ex, False, "")
+                L_PB_ANZ("AUS", 0)
+                Cursor.Current = Cursors.Default
+                iBS_SetStatusText("")
+                Exit Sub
 
             Finally
 
