@@ -62,6 +62,7 @@ Partial Class KABNK510
         gpnu3 = 0
         gpei4 = 0
         gpnu4 = 0
+        start_s4 = ""
 
     End Sub
 
@@ -98,6 +99,8 @@ Partial Class KABNK510
             End If
             KAS113_LSHIFT(CStr(dtKABPOS_1.Rows(0).Item("OZ")), G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, _doz)
         Catch ex As Exception
+            DollarStatus = -1
+            Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
@@ -173,6 +176,8 @@ Partial Class KABNK510
                 PutItemID(ASKText, "B5", "")
                 PutItemID(ASKText, "BI", "F")
 
+                DD_BI.Items.Clear()
+                DD_BI.Text = ""
                 DollarStatus = 0
                 ASK()
                 DD_GW.Focus()
