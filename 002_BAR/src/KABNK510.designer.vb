@@ -740,7 +740,7 @@ Partial Class KABNK510
         'F2
         '
         Me.F2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.F2.Location = New System.Drawing.Point(788, 913)
+        Me.F2.Location = New System.Drawing.Point(694, 913)
         Me.F2.Name = "F2"
         Me.F2.Size = New System.Drawing.Size(200, 25)
         Me.F2.TabIndex = 303
