@@ -53,6 +53,7 @@ Partial Friend Class KABNL113
                    OZANZ.Rows(I).Cells("S1").Value = "" Then
                     St4 = St4 + SW_4.Value
                     OZANZ.Rows(I).Cells("S4").Value = St4.ToString("##0")
+                    OZANZ.Rows(I).Cells("S5").Value = St5.ToString("##0")
                     St3 = 0
                     St2 = 0
                     St1 = 0
@@ -64,6 +65,7 @@ Partial Friend Class KABNL113
                     ' the number of the level-4 row above it in grid order and not its old
                     ' parent's number.
                     OZANZ.Rows(I).Cells("S4").Value = St4.ToString("##0")
+                    OZANZ.Rows(I).Cells("S5").Value = St5.ToString("##0")
                     St2 = 0
                     St1 = 0
                 ElseIf OZANZ.Rows(I).Cells("S1").Value = "" Then
@@ -71,6 +73,7 @@ Partial Friend Class KABNL113
                     OZANZ.Rows(I).Cells("S2").Value = St2.ToString("##0")
                     OZANZ.Rows(I).Cells("S3").Value = St3.ToString("##0")
                     OZANZ.Rows(I).Cells("S4").Value = St4.ToString("##0")
+                    OZANZ.Rows(I).Cells("S5").Value = St5.ToString("##0")
                     St1 = 0
                 Else
                     St1 = St1 + SW_1.Value
@@ -78,6 +81,7 @@ Partial Friend Class KABNL113
                     OZANZ.Rows(I).Cells("S2").Value = St2.ToString("##0")
                     OZANZ.Rows(I).Cells("S3").Value = St3.ToString("##0")
                     OZANZ.Rows(I).Cells("S4").Value = St4.ToString("##0")
+                    OZANZ.Rows(I).Cells("S5").Value = St5.ToString("##0")
                 End If
             ElseIf G_OZST4 > 0 Then
                 If OZANZ.Rows(I).Cells("S3").Value = "" And _
@@ -92,18 +96,21 @@ Partial Friend Class KABNL113
                    OZANZ.Rows(I).Cells("S1").Value = "" Then
                     St3 = St3 + SW_3.Value
                     OZANZ.Rows(I).Cells("S3").Value = St3.ToString("##0")
+                    OZANZ.Rows(I).Cells("S4").Value = St4.ToString("##0")
                     St2 = 0
                     St1 = 0
                 ElseIf OZANZ.Rows(I).Cells("S1").Value = "" Then
                     St2 = St2 + SW_2.Value
                     OZANZ.Rows(I).Cells("S2").Value = St2.ToString("##0")
                     OZANZ.Rows(I).Cells("S3").Value = St3.ToString("##0")
+                    OZANZ.Rows(I).Cells("S4").Value = St4.ToString("##0")
                     St1 = 0
                 Else
                     St1 = St1 + SW_1.Value
                     OZANZ.Rows(I).Cells("S1").Value = St1.ToString("##0")
                     OZANZ.Rows(I).Cells("S2").Value = St2.ToString("##0")
                     OZANZ.Rows(I).Cells("S3").Value = St3.ToString("##0")
+                    OZANZ.Rows(I).Cells("S4").Value = St4.ToString("##0")
                 End If
             ElseIf G_OZST3 > 0 Then
                 If OZANZ.Rows(I).Cells("S2").Value = "" And _
@@ -115,11 +122,13 @@ Partial Friend Class KABNL113
                 ElseIf OZANZ.Rows(I).Cells("S1").Value = "" Then
                     St2 = St2 + SW_2.Value
                     OZANZ.Rows(I).Cells("S2").Value = St2.ToString("##0")
+                    OZANZ.Rows(I).Cells("S3").Value = St3.ToString("##0")
                     St1 = 0
                 Else
                     St1 = St1 + SW_1.Value
                     OZANZ.Rows(I).Cells("S1").Value = St1.ToString("##0")
                     OZANZ.Rows(I).Cells("S2").Value = St2.ToString("##0")
+                    OZANZ.Rows(I).Cells("S3").Value = St3.ToString("##0")
                 End If
             ElseIf G_OZST2 > 0 Then
                 If OZANZ.Rows(I).Cells("S1").Value = "" Then
