@@ -457,13 +457,12 @@ Friend Partial Class KABNL113
             Dim TopPosi As Integer = 0
 
             Dim AS_Screens() As Screen = Screen.AllScreens
-            Dim aoK As Boolean = True
+            Dim aoK As Boolean = False
             Dim DeviceName As String = ""
 
-            ' Each screen is checked against its own width and height, not its desktop offset, so
-            ' a stored position beyond the size of any one screen counts as off-screen. For
-            ' example, X_POS 2500 fails against a 1920 x 1080 screen, even if a second screen lies
-            ' to its right.
+            ' The stored position counts as on-screen when it does not exceed the right and bottom
+            ' edge of at least one screen, offsets included. For example, X_POS 2500 passes when a
+            ' second screen lies to the right of a 1920 x 1080 screen.
             For Each sc As Screen In AS_Screens
 
                 DeviceName = DeviceName & sc.DeviceName
@@ -471,13 +470,8 @@ Friend Partial Class KABNL113
                 LeftPosi = sc.Bounds.Width
                 TopPosi = sc.Bounds.Height
 
-                If X_POS > LeftPosi Then
-                    aoK = False
-                    Exit For
-                End If
-
-                If Y_POS > TopPosi Then
-                    aoK = False
+                If X_POS <= sc.Bounds.Right And Y_POS <= sc.Bounds.Bottom Then
+                    aoK = True
                     Exit For
                 End If
 
@@ -626,10 +620,13 @@ Friend Partial Class KABNL113
 
             End If
 
-            PutItemID(InitString, "X_POS", Me.Location.X)
-            PutItemID(InitString, "Y_POS", Me.Location.Y)
-            PutItemID(InitString, "ME_X", Me.Width)
-            PutItemID(InitString, "ME_Y", Me.Height)
+            Dim SaveBounds As System.Drawing.Rectangle = Me.Bounds
+            If Me.WindowState = FormWindowState.Minimized Then SaveBounds = Me.RestoreBounds
+
+            PutItemID(InitString, "X_POS", SaveBounds.X)
+            PutItemID(InitString, "Y_POS", SaveBounds.Y)
+            PutItemID(InitString, "ME_X", SaveBounds.Width)
+            PutItemID(InitString, "ME_Y", SaveBounds.Height)
 
             If tsm_TT.Checked Then
 
