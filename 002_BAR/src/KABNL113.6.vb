@@ -86,14 +86,17 @@ Partial Friend Class KABNL113
             End If
 
         Catch ex As Exception
+            Dim FehlerTrace = New StackTrace
+            Dim v As New Fehlermeldung(FehlerTrace, ex)
+            Exit Sub
         Finally
             If Not objCommand Is Nothing Then
                 objCommand.Dispose()
             End If
         End Try
 
-        ' An exception while reading the settings is swallowed, and execution still reaches this
-        ' point. The help window then opens with whatever PROGRAMM_INFO held before.
+        ' An exception while reading the settings is reported and ends the click, so this point is
+        ' reached only after PROGRAMM_INFO has been read.
         Dim iDialog As ANZINFO = New ANZINFO
         ' As an owned form, the help window is closed and minimized together with this form.
         AddOwnedForm(iDialog)
@@ -121,9 +124,21 @@ Partial Friend Class KABNL113
         tsm_OPTIONEN.ShowDropDown()
     End Sub
 
+    Private fntFett As Font
+
+    Private Function L_FettFont() As Font
+        If fntFett Is Nothing Then fntFett = New Font(FTAfx, 8, FontStyle.Bold)
+        Return fntFett
+    End Function
+
+    Private Sub L_FettFont_Frei()
+        If fntFett IsNot Nothing Then fntFett.Dispose()
+        fntFett = Nothing
+    End Sub
+
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = L_FettFont()
         ' Hovering also moves keyboard focus to the button.
         F7.Focus()
     End Sub
@@ -131,28 +146,31 @@ Partial Friend Class KABNL113
     Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        L_FettFont_Frei()
     End Sub
 
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = L_FettFont()
         F8.Focus()
     End Sub
 
     Private Sub F8_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseLeave
         F8.ForeColor = FTAbi
         F8.Font = FTAf0
+        L_FettFont_Frei()
     End Sub
 
     Private Sub F11_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F11.MouseEnter
         F11.ForeColor = FTAbs
-        F11.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F11.Font = L_FettFont()
         F11.Focus()
     End Sub
 
     Private Sub F11_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F11.MouseLeave
         F11.ForeColor = FTAbi
         F11.Font = FTAf0
+        L_FettFont_Frei()
     End Sub
 
     Private Sub tsb_EXPAND_Click(sender As System.Object, e As System.EventArgs) Handles tsb_EXPAND.Click
@@ -189,8 +207,8 @@ Partial Friend Class KABNL113
     ''' <summary>
     ''' Removes every row with FIRMA 999 from ten tables, one DELETE per table in the order listed.
     ''' Each statement has its own Try, so an exception in one table is caught and the remaining
-    ''' tables are still processed. The protocol records only a start line and an end line, not the
-    ''' result for each table.
+    ''' tables are still processed. The protocol records a start line, an end line and a line for
+    ''' each table whose DELETE failed.
     ''' </summary>
     Private Sub L_LOE_999()
         iBS_SetStatusText("Löschen Firma '999' aktiv...")
@@ -212,6 +230,7 @@ Partial Friend Class KABNL113
             objCommand.CommandType = CommandType.Text
             objCommand.ExecuteNonQuery()
         Catch ex As Exception
+            L_PROTO_FEHLER("KABGOZ")
         Finally
             If Not objCommand Is Nothing Then
                 objCommand.Dispose()
@@ -226,6 +245,7 @@ Partial Friend Class KABNL113
             objCommand.CommandType = CommandType.Text
             objCommand.ExecuteNonQuery()
         Catch ex As Exception
+            L_PROTO_FEHLER("KABKTM")
         Finally
             If Not objCommand Is Nothing Then
                 objCommand.Dispose()
@@ -240,6 +260,7 @@ Partial Friend Class KABNL113
             objCommand.CommandType = CommandType.Text
             objCommand.ExecuteNonQuery()
         Catch ex As Exception
+            L_PROTO_FEHLER("KABMED")
         Finally
             If Not objCommand Is Nothing Then
                 objCommand.Dispose()
@@ -254,6 +275,7 @@ Partial Friend Class KABNL113
             objCommand.CommandType = CommandType.Text
             objCommand.ExecuteNonQuery()
         Catch ex As Exception
+            L_PROTO_FEHLER("KABEKT")
         Finally
             If Not objCommand Is Nothing Then
                 objCommand.Dispose()
@@ -268,6 +290,7 @@ Partial Friend Class KABNL113
             objCommand.CommandType = CommandType.Text
             objCommand.ExecuteNonQuery()
         Catch ex As Exception
+            L_PROTO_FEHLER("KABTL")
         Finally
             If Not objCommand Is Nothing Then
                 objCommand.Dispose()
@@ -282,6 +305,7 @@ Partial Friend Class KABNL113
             objCommand.CommandType = CommandType.Text
             objCommand.ExecuteNonQuery()
         Catch ex As Exception
+            L_PROTO_FEHLER("KABPOV")
         Finally
             If Not objCommand Is Nothing Then
                 objCommand.Dispose()
@@ -296,6 +320,7 @@ Partial Friend Class KABNL113
             objCommand.CommandType = CommandType.Text
             objCommand.ExecuteNonQuery()
         Catch ex As Exception
+            L_PROTO_FEHLER("KABPOT")
         Finally
             If Not objCommand Is Nothing Then
                 objCommand.Dispose()
@@ -310,6 +335,7 @@ Partial Friend Class KABNL113
             objCommand.CommandType = CommandType.Text
             objCommand.ExecuteNonQuery()
         Catch ex As Exception
+            L_PROTO_FEHLER("KABPON")
         Finally
             If Not objCommand Is Nothing Then
                 objCommand.Dispose()
@@ -324,6 +350,7 @@ Partial Friend Class KABNL113
             objCommand.CommandType = CommandType.Text
             objCommand.ExecuteNonQuery()
         Catch ex As Exception
+            L_PROTO_FEHLER("OKABPOS")
         Finally
             If Not objCommand Is Nothing Then
                 objCommand.Dispose()
@@ -338,6 +365,7 @@ Partial Friend Class KABNL113
             objCommand.CommandType = CommandType.Text
             objCommand.ExecuteNonQuery()
         Catch ex As Exception
+            L_PROTO_FEHLER("KABPOS")
         Finally
             If Not objCommand Is Nothing Then
                 objCommand.Dispose()
@@ -348,6 +376,12 @@ Partial Friend Class KABNL113
         drPROTO.Item("TEXT") = "····················"
         dtPROTO.Rows.Add(drPROTO)
 
+    End Sub
+
+    Private Sub L_PROTO_FEHLER(ByVal Tabelle As String)
+        drPROTO = dtPROTO.NewRow
+        drPROTO.Item("TEXT") = "Fehler beim Löschen " & Tabelle
+        dtPROTO.Rows.Add(drPROTO)
     End Sub
 
 End Class
