@@ -159,6 +159,7 @@ Partial Friend Class KABNO220
 
                 DollarStatus = 0
                 ASK()
+                odbCMD.Dispose()
                 Exit Sub
             End If
 
@@ -175,6 +176,7 @@ Partial Friend Class KABNO220
         '*** neuen BFAK berechnen
 
         BFAKN = Math.Round(KFak * ZFak * _bgn * AGK * WUG, 6, MidpointRounding.AwayFromZero)
+        If BFAKN = 0 Then odbCMD.Dispose() : Exit Sub
 
         dtKABKOA.Rows(0).Item("BGK") = _bgn
         dtKABKOA.Rows(0).Item("BFAK") = BFAKN
@@ -185,6 +187,8 @@ Partial Friend Class KABNO220
         Catch ex As Exception
             Dim objFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False)
             Exit Sub
+        Finally
+            odbCMD.Dispose()
         End Try
         '*** alle EKT-Sätze lesen
 
@@ -280,6 +284,8 @@ Partial Friend Class KABNO220
         Try
             daKABEKT.Update(dtKABEKT)
         Catch ex As Exception
+            L_PB_ANZ("AUS", 0)
+            Throw
         Finally
             If odbcEKT Is Nothing = False Then odbcEKT.Dispose() : odbcEKT = Nothing
         End Try
