@@ -98,7 +98,7 @@ Partial Class KABNO220
                         CU.Header.Appearance.TextHAlign = Infragistics.Win.HAlign.Center
                         CU.Header.Appearance.BackColor = HeaderFarbe
                         CU.Width = 30
-                        CU.CellActivation = Infragistics.Win.UltraWinGrid.Activation.AllowEdit
+                        CU.CellActivation = Infragistics.Win.UltraWinGrid.Activation.NoEdit
                         CU.CellAppearance.TextHAlign = Infragistics.Win.HAlign.Right
                         CU.Format = "N6"
                         ' The mask allows up to two integer digits and six decimals, matching the
@@ -119,7 +119,7 @@ Partial Class KABNO220
                         CU.Header.Appearance.TextHAlign = Infragistics.Win.HAlign.Center
                         CU.Header.Appearance.BackColor = HeaderFarbe
                         CU.Width = 30
-                        CU.CellActivation = Infragistics.Win.UltraWinGrid.Activation.NoEdit
+                        CU.CellActivation = Infragistics.Win.UltraWinGrid.Activation.AllowEdit
                         CU.CellAppearance.TextHAlign = Infragistics.Win.HAlign.Right
                         CU.Format = "N6"
                         CU.MaskInput = "nn.nnnnnn"
