@@ -116,21 +116,17 @@ Partial Friend Class KABNO220
 
 
                 Dim AnzahlMonitore As System.Windows.Forms.Screen() = System.Windows.Forms.Screen.AllScreens
-                Dim PositionOK As Boolean = True
+                Dim PositionOK As Boolean = False
                 Dim NAMEN As String = ""
 
                 For Each n In AnzahlMonitore
                     NAMEN = NAMEN & n.DeviceName
-                    Dim Width As Int32 = n.Bounds.Width
-                    Dim Height As Int32 = n.Bounds.Height
+                    Dim Width As Int32 = n.Bounds.Right
+                    Dim Height As Int32 = n.Bounds.Bottom
 
                     ' Breite
-                    If X_POS > Width Then
-                        PositionOK = False
-                        Exit For
-                    End If
-                    If Y_POS > Height Then
-                        PositionOK = False
+                    If X_POS <= Width AndAlso Y_POS <= Height Then
+                        PositionOK = True
                         Exit For
                     End If
 
@@ -201,7 +197,7 @@ Partial Friend Class KABNO220
                 Try
                     sv = iBSInt(GetItemID(DRVOR, "SPLITTER_VER"))
                     ' Zero or an unreadable value falls back to 435. A distance the container
-                    ' rejects throws and ends the method through the outer catch.
+                    ' rejects throws and is reported through the outer catch.
                     If sv = 0 Then sv = 435
                 Catch ex As Exception
                     sv = 435
@@ -211,10 +207,11 @@ Partial Friend Class KABNO220
                 SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
 
             Catch ex As Exception
-                ' Any failure while reading or applying the saved layout leaves the method here,
-                ' so the project header, outline digit settings, colours and the F8 locks are then
-                ' never applied.
-                Exit Sub ' Fehler beim Lesen der Vorlagen!
+                ' Any failure while reading or applying the saved layout is reported here, and the
+                ' project header, outline digit settings, colours and the F8 locks are still
+                ' applied.
+                Dim SD As New System.Diagnostics.StackTrace
+                Dim E As New Fehlermeldung(SD, ex, False, "") ' Fehler beim Lesen der Vorlagen!
 
             End Try
 
@@ -293,6 +290,7 @@ Partial Friend Class KABNO220
                 Dim SD As New System.Diagnostics.StackTrace
                 Dim E As New Fehlermeldung(SD, ex, False, "")
                 Me.Close()
+                Exit Sub
 
             End Try
         End Using
@@ -300,7 +298,7 @@ Partial Friend Class KABNO220
         ' An empty status skips the lock check. Status rows are looked up under ST_FIRMA, not
         ' PR_FIRMA.
         If iBSStr(dtKABPRO.Rows(0).Item("STATUS")).Trim <> "" Then
-            Dim cmd As New System.Data.Odbc.OdbcCommand
+            Using cmd As New System.Data.Odbc.OdbcCommand
             Try
                 cmd.Parameters.Clear()
                 cmd.Connection = cnnPGMKAIBS
@@ -349,6 +347,7 @@ Partial Friend Class KABNO220
                 Exit Sub
 
             End Try
+            End Using
 
         End If
 
