@@ -56,6 +56,8 @@ Partial Friend Class KABNO220
             PROGRAMM_INFO = GLModule.iBSStr(UFModule.GetItemID(DRVOR, "INFO")).Trim & "\Nachtragsoptimierung"
 
         Catch ex As Exception
+            Dim FM As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Exit Sub
         Finally
             cmdPROVOR.Dispose()
         End Try
@@ -355,9 +357,21 @@ Partial Friend Class KABNO220
         CB_EKT.BackColor = Color.FromArgb(255, 240, 240, 240)
     End Sub
 
+    Private fntFett As Font
+
+    Private Function L_FettFont() As Font
+        If fntFett Is Nothing Then fntFett = New Font(FTAfx, 8, FontStyle.Bold)
+        Return fntFett
+    End Function
+
+    Private Sub L_FettFont_Frei()
+        If fntFett IsNot Nothing Then fntFett.Dispose()
+        fntFett = Nothing
+    End Sub
+
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = L_FettFont()
         ' Hovering moves focus to the button, which fires Leave on the previously focused checkbox
         ' and clears the status text.
         F7.Focus()
@@ -367,17 +381,19 @@ Partial Friend Class KABNO220
         ' Leaving with the mouse resets colour and font, but focus stays on the button.
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        L_FettFont_Frei()
     End Sub
 
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = L_FettFont()
         F8.Focus()
     End Sub
 
     Private Sub F8_MouseLeave(sender As Object, e As EventArgs) Handles F8.MouseLeave
         F8.ForeColor = FTAbi
         F8.Font = FTAf0
+        L_FettFont_Frei()
     End Sub
 
 End Class
