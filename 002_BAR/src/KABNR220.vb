@@ -436,8 +436,8 @@ Friend Class KABNR220
                 cmdKABKOA.Dispose()
             End Try
         End If
-        ' PR_GES_B collects GP_KAL of the positions priced in this run and becomes KALKULIERT of
-        ' the project.
+        ' PR_GES_B collects GP_KAL of the positions priced in this run and, in a whole-project
+        ' run, becomes KALKULIERT of the project.
         PR_GES_B = 0
         PR_GES_H = 0
 
@@ -708,8 +708,8 @@ Friend Class KABNR220
 					dtKABPOS.Rows(i)("EP_KAL") = EP_KAL
 					dtKABPOS.Rows(i)("STD_VOR") = STD_VOR
 					' When the loaded table has no EP_KOS column the assignment fails; the column
-					' is then added to the database table as NUMBER(14,2), while the table in
-					' memory still lacks it for this run.
+					' is then added to the database table as NUMBER(14,2) and to the table in
+					' memory for this run.
 					Try
 						dtKABPOS.Rows(i)("EP_KOS") = EP_KOS
 					Catch ex As Exception
@@ -720,6 +720,8 @@ Friend Class KABNR220
 						cmdKABPOS.CommandText = "ALTER TABLE KABPOS ADD (EP_KOS NUMBER(14,2))"
 						cmdKABPOS.CommandType = CommandType.Text
 						cmdKABPOS.ExecuteNonQuery()
+						dtKABPOS.Columns.Add("EP_KOS", GetType(Decimal))
+						dtKABPOS.Rows(i)("EP_KOS") = EP_KOS
 					End Try
 
 					AnzahlMO += 1
@@ -728,6 +730,9 @@ Friend Class KABNR220
 					' percentage unit this becomes 0.38.
 					If iBSDec(dtKABPOS.Rows(i)("EP_ZIEL")) = 0 Then
 						dtKABPOS.Rows(i)("GP_KAL") = Math.Round(iBSDec(dtKABPOS.Rows(i)("EP_KAL")) * iBSDec(dtKABPOS.Rows(i)("LV_MENGE")), 2, MidpointRounding.AwayFromZero)
+						If iBSStr(dtKABPOS.Rows(i)("DIM")).Trim = "%" Or iBSStr(dtKABPOS.Rows(i)("DIM")).Trim.ToLower = "pro" Or iBSStr(dtKABPOS.Rows(i)("DIM")).Trim.ToLower = "proz" Then
+							dtKABPOS.Rows(i)("GP_KAL") = Math.Round(iBSDec(dtKABPOS.Rows(i)("GP_KAL")) / 100, 2, MidpointRounding.AwayFromZero)
+						End If
 					Else
 						dtKABPOS.Rows(i)("GP_KAL") = Math.Round(iBSDec(dtKABPOS.Rows(i)("EP_ZIEL")) * iBSDec(dtKABPOS.Rows(i)("LV_MENGE")), 2, MidpointRounding.AwayFromZero)
 						AnzahlZielEP += 1
@@ -854,8 +859,10 @@ Friend Class KABNR220
 				ASK()
 			End Try
 
-			' Needs the project row loaded by L_HOLE_PR.
-			dtKABPRO.Rows(0)("KALKULIERT") = PR_GES_B
+			' Needs the project row loaded by L_HOLE_PR; only a whole-project run sets the total.
+			If OZ = "" And Position_Von = "" And Not (Nachtrag_Von > 0 And Nachtrag_Bis > 0) Then
+				dtKABPRO.Rows(0)("KALKULIERT") = PR_GES_B
+			End If
 			Try
 
 				daKABPRO.Update(dtKABPRO)
@@ -1413,7 +1420,7 @@ Friend Class KABNR220
 		' Only the part before the first "=" is evaluated, so a stored "formula=result" is
 		' evaluated again from its formula; without "=", only the part before the first space is
 		' used.
-		einspl = _ein.Split(" "c)
+		einspl = _ein.Split(New Char() {" "c}, 2)
 		einspl_v = _ein.Split("="c)
 		If _ein.IndexOf("=") < 0 Then
             einspl_v(0) = einspl(0)
@@ -1560,13 +1567,14 @@ Friend Class KABNR220
             cmdKABMED.CommandText = "SELECT DISTINCT KABMED.*, KABMEK.TEXT_01 " &
                                     "FROM KABMED, KABMEK " &
                                     "WHERE KABMEK.FIRMA = ? AND KABMEK.PROJEKT = ? " &
-                                    "AND KABMED.PROJEKT = ? AND KABMEK.BLATT = KABMED.BLATT " &
+                                    "AND KABMED.FIRMA = ? AND KABMED.PROJEKT = ? AND KABMEK.BLATT = KABMED.BLATT " &
                                     "AND KABMED.OZ = ? AND KABMEK.AKTIV_KZ = ? AND KABMED.MKZ = ? " &
                                     "ORDER BY KABMED.BLATT ASC, KABMED.ADRESSE ASC"
             ' ODBC binds each ? by position, so PROJEKT is added once per placeholder and the
             ' order must follow the SQL.
             cmdKABMED.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
             cmdKABMED.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
+            cmdKABMED.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
             cmdKABMED.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
             cmdKABMED.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = _oz
             DBZugriff.MacheCmdParameterBool(cmdKABMED, "AKTIV_KZ", True)
