@@ -403,17 +403,19 @@ Partial Friend Class KABNR310
                     If AnfangAdresse <> "" And EndeAdresse <> "" Then
                         LC_cmd23.Parameters.Clear()
                         LC_cmd23.Connection = cnnPGMKAIBS
-                        ' The UPDATE has no OZ or BLATT condition. The address range therefore
-                        ' applies to every Formula 23 row of the project that falls between the
-                        ' two addresses.
+                        ' The UPDATE is limited to the current OZ and sheet. The address range
+                        ' therefore applies only to the Formula 23 rows of this group that fall
+                        ' between the two addresses.
                         LC_cmd23.CommandText = "UPDATE KABMED SET KZ = ? " & _
-                        "WHERE FIRMA = ? AND PROJEKT = ? AND ADRESSE >= ? AND ADRESSE <= ? AND FORMEL = ?"
+                        "WHERE FIRMA = ? AND PROJEKT = ? AND ADRESSE >= ? AND ADRESSE <= ? AND FORMEL = ? AND OZ = ? AND BLATT = ?"
                         LC_cmd23.Parameters.Add("KZ", OdbcType.Char).Value = "H"
                         LC_cmd23.Parameters.Add("FIRMA", OdbcType.Int).Value = BAR_Global.PR_FIRMA
                         LC_cmd23.Parameters.Add("PROJEKT", OdbcType.Char).Value = BAR_Global.PROJEKT_NR
                         LC_cmd23.Parameters.Add("ADRESSE", OdbcType.Char).Value = AnfangAdresse
                         LC_cmd23.Parameters.Add("ADRESSE", OdbcType.Char).Value = EndeAdresse
                         LC_cmd23.Parameters.Add("FORMEL", OdbcType.Int).Value = 23
+                        LC_cmd23.Parameters.Add("OZ", OdbcType.Char).Value = AnfangOZ
+                        LC_cmd23.Parameters.Add("BLATT", OdbcType.Char).Value = AnfangBlatt
                         LC_cmd23.CommandType = CommandType.Text
                         LC_cmd23.ExecuteNonQuery()
                         ' After an update a new run starts at the next non-H row. EndeAdresse
@@ -668,10 +670,10 @@ Partial Friend Class KABNR310
                 ' Example: WERT1 2 with RZ1 "*" and WERT2 3 with RZ2 "=" give "2,000*3,000=".
                 TMP_Ansatz = TMP_Ansatz & WeA_D & RA_D & WeA_E & RA_E & WeA_F & RA_F & WeA_G & RA_G & WeA_U & RA_U
 
-                ' Formula 30 drops the last character of the term and takes the square root.
+                ' Once the term holds "=", Formula 30 drops its last character and takes the square root.
                 ' Example: "9,000+16,000=" becomes "(9,000+16,000)^0.5", which is 5. If the term
                 ' is empty, the catch leaves it empty.
-                If Formel = 30 Then
+                If Formel = 30 And TMP_Ansatz.IndexOf("=") >= 0 Then
                     Try
                         TMP_Ansatz = TMP_Ansatz.Substring(0, TMP_Ansatz.Length - 1)
                     Catch ex As Exception
@@ -1167,7 +1169,10 @@ Rechn:
             _ok = True                                            ' Rechenoperationen dürfen weitergeführt werden....
             Call L_ME_AW(tab(0))    ' Neuen Ansatz als aufzulösende Formel neu vorbereiten.....
 
-            If DollarStatus < 0 Then Exit Sub
+            If DollarStatus < 0 Then
+                _ok = False
+                Exit Sub
+            End If
 
         End While
 
@@ -1196,6 +1201,7 @@ Rechn:
             dtPROTO.Rows.Add(drPROTO)
             AnzahlFehler = AnzahlFehler + 1
             DollarStatus = -1
+            _ok = False
             Exit Sub
         End Try
         ' A power-term note is a warning only. It still counts in AnzahlFehler, so it triggers the
@@ -1212,11 +1218,12 @@ Rechn:
     End Sub
     ''' <summary>
     ''' Replaces the first address reference in _term with that address's stored value. The
-    ''' reference is found from the first capital letter in the term: up to four digits before it,
+    ''' reference is found from the first capital letter in the term that has a digit directly
+    ''' before it and a digit or nothing after it: up to four digits before it,
     ''' the letter, and exactly one digit after it. Example: "12B3*2,000=" gives the address "12B3",
     ''' which is padded with leading zeros to six characters as "0012B3". If that row holds 4.5, the
-    ''' term becomes "4,500*2,000=". The letter must have a digit directly before it, and the
-    ''' character after it must be a digit or missing. Otherwise the integer conversions throw.
+    ''' term becomes "4,500*2,000=". Capital letters without such digits, as in PI or SIN, are
+    ''' skipped. If no letter qualifies, the integer conversions throw.
     ''' </summary>
     Private Sub L_ME_AW(ByRef _term As String)
 
@@ -1238,7 +1245,7 @@ Rechn:
         Dim endepos As Integer
 
         Do Until Zaehler >= laenge
-            If _term.Substring(Zaehler, 1) >= "A" And _term.Substring(Zaehler, 1) <= "Z" Then
+            If Zaehler > 0 AndAlso (_term.Substring(Zaehler - 1) Like "#[A-Z]#*" Or _term.Substring(Zaehler - 1) Like "#[A-Z]") Then
                 Ansatz = _term.Substring(Zaehler, 1)
                 Try
                     Zehner = _term.Substring(Zaehler + 1, 1)
@@ -1362,6 +1369,7 @@ wauswerten:
             End If
         Catch ex As Exception
             Dim neueFehlermeldung As New GL.Fehlermeldung(New StackTrace, ex, False)
+            DollarStatus = -1
             Exit Sub
         Finally
             If Not LC_cmd_21 Is Nothing Then
@@ -1433,15 +1441,15 @@ wauswerten:
 
         ' There is one file per user, and it is overwritten on every run.
         Dim tmp_Datei As String = TMPDIR & "\Nachrechnung_" & AppVar.BENUTZER & ".txt"
-        Dim sw As System.IO.StreamWriter = System.IO.File.CreateText(tmp_Datei)
+        Using sw As System.IO.StreamWriter = System.IO.File.CreateText(tmp_Datei)
 
         sw.Write("Protokoll Projektnachrechnung Adressen: " & Date.Now & " von: " & AppVar.BENUTZERNAME & vbNewLine)
-        ' dtKABPRO must already hold the project row loaded in L_HOLE_VG.
-        sw.Write("Projekt: " & iBSStr(BAR_Global.PROJEKT_NR).Trim & " - " & iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim & vbNewLine & vbNewLine)
+        ' The project name comes from the row loaded in L_HOLE_VG and stays empty without it.
+        sw.Write("Projekt: " & iBSStr(BAR_Global.PROJEKT_NR).Trim & " - " & If(dtKABPRO.Rows.Count > 0, iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim, "") & vbNewLine & vbNewLine)
         For Each dr As DataRow In dtPROTO.Rows
             sw.Write(dr("TEXT") & vbNewLine)
         Next
-        sw.Close()
+        End Using
 
         Process.Start("notepad.exe", tmp_Datei)
     End Sub
@@ -1952,7 +1960,7 @@ wauswerten:
             End If
 
         Catch ex As Exception
-            Exit Sub
+            Dim neueFehlermeldung As New GL.Fehlermeldung(New StackTrace, ex, False)
         Finally
 
         End Try
@@ -2012,6 +2020,7 @@ wauswerten:
 
         ' With ME_RUND set, the decimal places come per unit from GLME in L_LESE_ME, and KABPRZ is
         ' not read.
+        If dtKABPRO.Rows.Count = 0 Then Exit Sub
         If iBSBool(dtKABPRO.Rows(0)("ME_RUND")) = True Then
             nako_oz = True
             Exit Sub
@@ -2226,10 +2235,11 @@ wauswerten:
         End Try
 
         Try
-            ' This takes fixed character positions, so DATUM_ERF must print as dd.MM.yyyy. If the
-            ' parse fails, Datum_1619 keeps the previous sheet's value.
-            Datum_1619 = dtKABMEK.Rows(0)("DATUM_ERF").ToString.Substring(6, 4) & dtKABMEK.Rows(0)("DATUM_ERF").ToString.Substring(3, 2) & dtKABMEK.Rows(0)("DATUM_ERF").ToString.Substring(0, 2)
+            ' DATUM_ERF is converted as a date, whatever its printed form. If the conversion
+            ' fails, Datum_1619 is left empty and the sheet counts to Summe_19.
+            Datum_1619 = CDate(dtKABMEK.Rows(0)("DATUM_ERF")).ToString("yyyyMMdd")
         Catch ex As Exception
+            Datum_1619 = ""
 
         End Try
 
