@@ -42,6 +42,7 @@ Partial Class KABOP220
 
         L_PB_ANZ("EIN", OZANZ.Rows.Count)
         Dim anz As Integer = 0
+        Dim fehler As Integer = 0
 
         Using cmd As New OdbcCommand
             For i1 As Integer = 0 To OZANZ.Rows.Count - 1
@@ -52,8 +53,8 @@ Partial Class KABOP220
                 ' the database.
                 If iBSStr(OZANZ.Rows(i1).Cells("LVME").Value).Trim = "" Then Continue For
 
-                ' anz rises for every row that passes the LVME check, and this count is what the
-                ' closing message reports.
+                ' anz rises for every row that passes the LVME check and is taken back if the
+                ' write fails; this count is what the closing message reports.
                 anz += 1
                 ' The current row is activated and selected while it is written, and released
                 ' again afterwards.
@@ -77,6 +78,8 @@ Partial Class KABOP220
                     cmd.ExecuteNonQuery()
 
                 Catch ex As Exception
+                    anz -= 1
+                    fehler += 1
                 End Try
 
                 OZANZ.Rows(i1).Activated = False
@@ -87,7 +90,7 @@ Partial Class KABOP220
 
         ASKText = ""
         PutItemID(ASKText, "T0", "Es wurden '" & CStr(anz) & "' Positionen gepeichert.")
-        PutItemID(ASKText, "T1", "")
+        PutItemID(ASKText, "T1", If(fehler > 0, "Bei '" & CStr(fehler) & "' Positionen ist das Speichern fehlgeschlagen.", ""))
         PutItemID(ASKText, "T2", "")
         PutItemID(ASKText, "T3", "")
         PutItemID(ASKText, "T4", "")
