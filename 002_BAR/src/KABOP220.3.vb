@@ -108,9 +108,8 @@ Partial Friend Class KABOP220
                 If GLModule.iBSStr(dtPOS.Rows(index).Item("TYP")).Trim = "T" Then
                 Else
                     ' Computed cells are cleared first, so a value from an earlier run does not
-                    ' survive when the branches below leave a column unset. ZIEL-KALK is not
-                    ' cleared. When either unit price is 0 it keeps its existing value, and every
-                    ' step below reads that value.
+                    ' survive when the branches below leave a column unset. ZIEL-KALK is
+                    ' cleared when either unit price is 0, and every step below reads that value.
                     dtPOS.Rows(index).Item("UML_NEG_LV") = ""
                     dtPOS.Rows(index).Item("UML_NEG_LVN") = 0
                     dtPOS.Rows(index).Item("UML_NEG_VA") = ""
@@ -128,6 +127,8 @@ Partial Friend Class KABOP220
                         ' steps below. Example: EP_ZIEL 12.50 and EP_KALK 14.00 give -1.50. With
                         ' LVME 200 and VAME 180, UML_NEG_LV is -300.00 and UML_NEG_VA is -270.00.
                         dtPOS.Rows(index).Item("ZIEL-KALK") = (GLModule.iBSDec(dtPOS.Rows(index).Item("EP_ZIEL")) - GLModule.iBSDec(dtPOS.Rows(index).Item("EP_KALK"))).ToString("###,###,##0.00")
+                    Else
+                        dtPOS.Rows(index).Item("ZIEL-KALK") = ""
                     End If
                     ' A negative difference fills only the NEG columns, a positive one only the
                     ' POS columns, and zero leaves both empty. Rounding is to cents, away from
