@@ -481,7 +481,9 @@ Partial Class KABOP220
                 i += 1
                 e.Layout.Bands(0).Columns("UML_POS_LV").Header.VisiblePosition = i
                 i += 1
-                e.Layout.Bands(0).Columns("UML_NEG_LV").Header.VisiblePosition = i
+                e.Layout.Bands(0).Columns("UML_NEG_VA").Header.VisiblePosition = i
+                i += 1
+                e.Layout.Bands(0).Columns("UML_POS_VA").Header.VisiblePosition = i
                 i += 1
                 e.Layout.Bands(0).Columns("ANG_DIF_LV").Header.VisiblePosition = i
                 i += 1
