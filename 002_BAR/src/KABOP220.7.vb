@@ -10,7 +10,7 @@ Partial Class KABOP220
     '########################################################################
 
     '########################################################################
-    Private Sub L_LESE_PA(ByVal _part As String, ByRef _kurz As String, ByVal _nep As String)
+    Private Sub L_LESE_PA(ByVal _part As String, ByRef _kurz As String, ByRef _nep As String)
         '##############################
         '### Routine zum lesen der Teile von KABPOA
         _kurz = ""
@@ -40,6 +40,7 @@ Partial Class KABOP220
         Catch ex As Exception
             Dim MyStackTrace = New StackTrace(ex, True)
             Dim KeineNummer As New GL.Fehlermeldung(MyStackTrace, ex, False)
+            Exit Sub
         Finally
             U_cmd.Dispose()
         End Try
