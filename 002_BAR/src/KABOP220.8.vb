@@ -230,23 +230,18 @@ Partial Class KABOP220
             Dim wer As String
 
             ich = Screen.AllScreens
-            ichFound = True
+            ichFound = False
             wer = ""
-            ' The stored position counts as off-screen if it lies beyond the width or height of
-            ' any single screen, not of the whole desktop. For example, with two 1920x1080
-            ' screens, X_POS 2500 fails the check against the first screen.
+            ' The stored position counts as off-screen only if it lies past the right or bottom
+            ' edge of every screen of the desktop. For example, with two 1920x1080 screens side
+            ' by side, X_POS 2500 lies on the second screen.
             For Each schirm In ich
                 wer = wer & schirm.DeviceName
                 br = schirm.Bounds.Width
                 ho = schirm.Bounds.Height
 
-                If X_POS > br Then
-                    ichFound = False
-                    Exit For
-                End If
-
-                If Y_POS > ho Then
-                    ichFound = False
+                If X_POS <= schirm.Bounds.Right AndAlso Y_POS <= schirm.Bounds.Bottom Then
+                    ichFound = True
                     Exit For
                 End If
             Next
@@ -368,9 +363,10 @@ Partial Class KABOP220
 
 
         Catch ex As Exception
-            ' Any error while reading the settings leaves the method silently. The project header,
-            ' numbering layout and colours are then not loaded, and the form stays open.
-            Exit Sub
+            ' An error while reading the settings is reported through GL.Fehlermeldung; the
+            ' project header, numbering layout and colours are loaded all the same.
+            Dim st As New StackTrace(True)
+            Dim FM As New GL.Fehlermeldung(st, ex, False)
         Finally
             If Not cmdKAVOR Is Nothing Then cmdKAVOR.Dispose()
         End Try
@@ -512,8 +508,9 @@ Partial Class KABOP220
                 GL.UFModule.PutItemID(ItemPointer, "MERKER_MAX", "F")
             End If
 
-            GL.UFModule.PutItemID(ItemPointer, "X_POS", Me.Location.X)
-            GL.UFModule.PutItemID(ItemPointer, "Y_POS", Me.Location.Y)
+            Dim lage As System.Drawing.Point = If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds.Location, Me.Location)
+            GL.UFModule.PutItemID(ItemPointer, "X_POS", lage.X)
+            GL.UFModule.PutItemID(ItemPointer, "Y_POS", lage.Y)
             GL.UFModule.PutItemID(ItemPointer, "ME_X", Me.Width)
             GL.UFModule.PutItemID(ItemPointer, "ME_Y", Me.Height)
 
