@@ -447,7 +447,7 @@ Partial Friend Class KABOP220
                             Catch pdfex1 As Exception
                                 'Datei kann nicht bearbeitet werden!
                                 Dim ST As New System.Diagnostics.StackTrace()
-                                MyFehlermeldung = New GL.Fehlermeldung(ST, pdfex, False, myLF)
+                                MyFehlermeldung = New GL.Fehlermeldung(ST, pdfex1, False, myLF)
                             End Try
                         End If
 
@@ -470,7 +470,6 @@ Partial Friend Class KABOP220
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     Call ASK()
-                    Exit Sub
                 End Try
 
 
@@ -555,9 +554,8 @@ Partial Friend Class KABOP220
 
         With cmdDB
 
-            ' Any error in the query is swallowed, and the info form still opens with the
-            ' PROGRAMM_INFO value it had before. Finally disposes the command, also on the early
-            ' Exit Sub.
+            ' An error in the query is reported and the info form is not opened. Finally disposes
+            ' the command, also on the early Exit Sub.
             Try
                 .Parameters.Clear()
                 .Connection = cnnPGMKAIBS
@@ -599,6 +597,9 @@ Partial Friend Class KABOP220
                 PROGRAMM_INFO = iBSStr(GetItemID(strDRVOR, "INFO")).Trim & "\Angebotsoptimierung"
 
             Catch ex
+                Dim ST As New System.Diagnostics.StackTrace()
+                MyFehlermeldung = New GL.Fehlermeldung(ST, ex, False, myLF)
+                Exit Sub
             Finally
                 cmdDB.Dispose()
 
@@ -687,7 +688,9 @@ Partial Friend Class KABOP220
 
     Private Sub F5_MouseLeave(sender As Object, e As System.EventArgs) Handles F5.MouseLeave
         F5.ForeColor = FTAbi
+        Dim fntHover As Font = F5.Font
         F5.Font = FTAf0
+        If fntHover IsNot FTAf0 Then fntHover.Dispose()
     End Sub
 
 
@@ -700,7 +703,9 @@ Partial Friend Class KABOP220
 
     Private Sub F7_MouseLeave(sender As Object, e As System.EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi
+        Dim fntHover As Font = F7.Font
         F7.Font = FTAf0
+        If fntHover IsNot FTAf0 Then fntHover.Dispose()
     End Sub
 
 
@@ -712,7 +717,9 @@ Partial Friend Class KABOP220
 
     Private Sub F8_MouseLeave(sender As Object, e As System.EventArgs) Handles F8.MouseLeave
         F8.ForeColor = FTAbi
+        Dim fntHover As Font = F8.Font
         F8.Font = FTAf0
+        If fntHover IsNot FTAf0 Then fntHover.Dispose()
     End Sub
 
 
