@@ -1100,4 +1100,76 @@ Public Class B09Tests
         l.Starte("KABPR111")
         Assert.Contains("tsm_SCHRIST=T", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KABBP310' AND BENUTZER = 'IBS'").Rows(0)(0)))
     End Sub
+
+    ' A term longer than one line (38 characters) saved at 0002A9 is written as a chain of three
+    ' lines: the middle line 0002B0 points back to 0002A9 and on to 0002B1, the last one carries
+    ' the result.
+    <Fact>
+    Public Sub Long_term_is_written_as_a_chain_of_linked_lines()
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value) = Position)
+                   B03Tests.Teil(f, "ADRESSE").Value = "0002A9"
+                   B03Tests.Teil(f, "TERM").Value = String.Join("+", Enumerable.Repeat("1", 40))
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim kette As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, ADRVOR, ADRNAE, ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE > '0002A1' ORDER BY ADRESSE", "B09T")
+        Assert.Equal({"0002A9", "0002B0", "0002B1"}, kette.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ADRESSE")).Trim))
+        Assert.Equal("0002A9", CStr(kette.Rows(1)("ADRVOR")).Trim)
+        Assert.Equal("0002B1", CStr(kette.Rows(1)("ADRNAE")).Trim)
+        Assert.Equal(40D, CDec(kette.Rows(2)("ERG")))
+    End Sub
+
+    ' Formula 3 (triangle or prism over its three sides, term "#3"): sides 3, 4 and 5 with the
+    ' height 2 give the prism 6 * 2 = 12; Enter in the last field writes it at the line's address.
+    <Fact>
+    Public Sub Formula_3_gives_the_prism_over_the_three_sides()
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   Dim oz = CType(B03Tests.Teil(f, "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value) = Position)
+                   B03Tests.Teil(f, "TERM").Value = "#3"
+                   Taste(B03Tests.Teil(f, "TERM"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "ADRESSE").Value = "0002A5"
+                   For Each feld In {"E01=3", "E02=4", "E03=5", "E04=2"}
+                       B03Tests.Teil(f, feld.Split("="c)(0)).Value = feld.Split("="c)(1)
+                   Next
+                   Taste(B03Tests.Teil(f, "E04"), Keys.Return)
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeile As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT FORMEL, ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0002A5")
+        Assert.Equal(3, CInt(zeile.Rows(0)("FORMEL")))
+        Assert.Equal(12D, CDec(zeile.Rows(0)("ERG")))
+    End Sub
 End Class
