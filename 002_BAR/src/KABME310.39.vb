@@ -69,8 +69,6 @@ Partial Friend Class KABME310
                 E02.Focus()
                 Exit Sub
             End If
-            ' No Exit Sub here. The comma checks below still run on LAEN1, which keeps the entered
-            ' text after E02 is cleared, so one entry can raise more than one message.
             If (iBSDec(LAEN1) > LAEN3) Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Sie haben einen zu großen Werte eingegeben.")
@@ -90,6 +88,7 @@ Partial Friend Class KABME310
                 ASK()
                 E02.Value = ""
                 E02.Focus()
+                Exit Sub
             End If
         End If
         If LAEN1 <> "" Then
