@@ -1172,4 +1172,58 @@ Public Class B09Tests
         Assert.Equal(3, CInt(zeile.Rows(0)("FORMEL")))
         Assert.Equal(12D, CDec(zeile.Rows(0)("ERG")))
     End Sub
+
+    ' KABME310 with sheet 02 open on position 01.0010 (project B09T as Aufmass leaves it).
+    Private Shared Function Erfassung() As B03Tests.Lauf
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim oz = CType(B03Tests.Teil(l.Offen("KABME310"), "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value) = Position)
+               End Sub)
+        Return l
+    End Function
+
+    ' A term typed with a decimal point and saved with a click on F8 (the click takes the focus from
+    ' TERM) is computed with the point as the decimal comma, as Enter does: 2.5*4 gives 10.
+    <Fact>
+    Public Sub Term_with_a_point_saved_by_a_click_on_F8_takes_the_point_as_comma()
+        Dim l = Erfassung()
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "ADRESSE").Value = "0003A1"
+                   Verlasse(f, "TERM", "2.5*4")
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(10D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0003A1").Rows(0)(0)))
+    End Sub
+
+    ' A variable value above the field's maximum (E01 999999, E02 to E04 999) brings that one
+    ' message and empties the field; its places before the comma are not checked as well.
+    <Fact>
+    Public Sub Variable_value_above_its_maximum_brings_one_message()
+        Dim l = Erfassung()
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   For Each feld In {"E01 1234567,5", "E02 1234,5", "E03 1234,5", "E04 1234,5"}
+                       Verlasse(f, feld.Split(" "c)(0), feld.Split(" "c)(1))
+                   Next
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(4, l.Meldungen.Where(Function(m) m.Contains("zu großen Werte")).Count)
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("Vorkommastellen"))
+    End Sub
 End Class
