@@ -1226,4 +1226,22 @@ Public Class B09Tests
         Assert.Equal(4, l.Meldungen.Where(Function(m) m.Contains("zu großen Werte")).Count)
         Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("Vorkommastellen"))
     End Sub
+
+    ' KABME310's Optionen > Formel 91 > "2-zeilig" chosen again while it is ticked keeps the term
+    ' field two lines high, as the first choice made it.
+    <Fact>
+    Public Sub Term_field_keeps_its_height_when_its_line_count_is_chosen_again()
+        Dim l As New B03Tests.Lauf
+        Dim hoehen As New List(Of Integer)
+        Menue(l, "tsm_F91_2")
+        l.Dann(Sub()
+                   hoehen.Add(CType(B03Tests.Teil(l.Offen("KABME310"), "TERM"), Control).Height)
+                   Klick(l.Offen("KABME310"), "tsm_F91_2")
+                   hoehen.Add(CType(B03Tests.Teil(l.Offen("KABME310"), "TERM"), Control).Height)
+                   Klick(l.Offen("KABME310"), "tsm_F91_1")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Equal({50, 50}, hoehen)
+    End Sub
 End Class
