@@ -1244,4 +1244,24 @@ Public Class B09Tests
         l.Starte("KABPR111")
         Assert.Equal({50, 50}, hoehen)
     End Sub
+
+    ' KABME310's DA11 import (Funktionen > Import DA11) passes over a blank line of the file, as
+    ' after its sheet end, without asking about an unknown record type.
+    <Fact>
+    Public Sub DA11_import_passes_over_blank_lines()
+        Dim datei As String = IO.Path.Combine(IO.Path.GetTempPath(), "B09T_DA11.txt")
+        IO.File.WriteAllLines(datei, {"99", ""})
+        Dim l As New B03Tests.Lauf
+        Menue(l, "tsm_IMPORT_DA11")
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "DA11_EIN").Value = datei
+                   B03Tests.Teil(f, "DA11_BNR").Value = "02"
+                   Klick(f, "DA11_OK")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '0' Datensätze eingelesen."))
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("Unbekannte Datenart"))
+    End Sub
 End Class
