@@ -888,4 +888,43 @@ Public Class B06Tests
         Next
     End Sub
 
+    ' KABLE220: the cost type exchange of two marked cost items, of which only the first has the
+    ' old cost type, changes that one and reports one changed item.
+    <Fact>
+    Public Sub Cost_item_list_exchange_counts_only_the_items_of_the_old_cost_type()
+        Dim l = EktListe(Sub(f)
+                             For Each r As UltraGridRow In CType(B03Tests.Teil(f, "EKANZ"), UltraGrid).Rows
+                                 r.Cells("MAR").Value = True
+                             Next
+                             CType(B03Tests.Teil(f, "tsm_KA"), ToolStripMenuItem).PerformClick()
+                             B03Tests.Teil(f, "DD_KAA").Value = "1"
+                             B03Tests.Teil(f, "DD_KAN").Value = "2"
+                             Klick(B03Tests.Teil(f, "B_KA"))
+                         End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("1=2 2=2", Ekt())
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '1' EKT's geändert!"))
+    End Sub
+
+    ' KABLE220: F8 with no TMP folder set shows its message and the list keeps all cost items,
+    ' not only the marked one.
+    <Fact>
+    Public Sub Cost_item_list_F8_without_a_TMP_folder_keeps_the_list()
+        Dim tmp As Object = B03Tests.Glob("TMPDIR")
+        Dim zeilen As Integer = 0
+        Dim l = EktListe(Sub(f)
+                             CType(B03Tests.Teil(f, "EKANZ"), UltraGrid).Rows(1).Cells("MAR").Value = True
+                             B03Tests.Glob("TMPDIR") = ""
+                             Klick(B03Tests.Teil(f, "F8"))
+                             zeilen = CType(B03Tests.Teil(f, "EKANZ"), UltraGrid).Rows.Count
+                         End Sub)
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Glob("TMPDIR") = tmp
+        End Try
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("existiert nicht!"))
+        Assert.Equal(2, zeilen)
+    End Sub
+
 End Class
