@@ -335,13 +335,12 @@ Partial Friend Class KABML220
             Case Keys.Left ' LINKS
             Case Keys.PageDown ' Pfeil runter
                 ZLEIN.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.FirstRowInGrid, False, False)
-                ' ZLEIN needs a column with key "SNR", or Cells.Item fails here.
-                ZLEIN.ActiveRow.Cells.Item("SNR").Activated = True
+                ZLEIN.ActiveRow.Cells.Item("BEZ").Activated = True
                 ZLEIN.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
                 e.Handled = True
             Case Keys.PageUp ' Pfeil hoch
                 ZLEIN.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.LastRowInGrid, False, False)
-                ZLEIN.ActiveRow.Cells.Item("SNR").Activated = True
+                ZLEIN.ActiveRow.Cells.Item("BEZ").Activated = True
                 ZLEIN.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
                 e.Handled = True
             Case Keys.Enter ' Enter
