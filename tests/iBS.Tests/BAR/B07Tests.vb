@@ -1606,4 +1606,53 @@ Public Class B07Tests
         Next
     End Sub
 
+    ' KABML220 for a project with wage lines and no surcharge lines: the shown average wage
+    ' (ML_N2) is worked out at the start, and F8 at once stores it as the wage cost type's ML.
+    <Fact>
+    Public Sub Average_wage_without_surcharge_lines_is_stored_with_F8_at_once()
+        MittellohnProjekt()
+        Dim netto As String = ""
+        Dim l = Unter("B07M", "KABKK213", "KABML220", "KABML220", Sub(lauf, f)
+                                                                       netto = CStr(B03Tests.Teil(f, "ML_N2").Value)
+                                                                       B03Tests.Teil(f, "F8").PerformClick()
+                                                                   End Sub)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal(22.5D, CDec(netto))
+        Assert.Equal(22.5D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT ML FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07M'").Rows(0)(0)))
+    End Sub
+
+    ' KABML220's page keys: PageUp in the wage lines pages up, PageDown in the surcharge lines
+    ' goes to the first line, each onto the description (BEZ).
+    <Fact>
+    Public Sub Average_wage_page_keys_go_to_the_description()
+        MittellohnProjekt()
+        Dim orte As New List(Of String)
+        Dim l = Unter("B07M", "KABKK213", "KABML220", "KABML220", Sub(lauf, f)
+                                                                       For Each w In {"MLEIN", "ZLEIN"}
+                                                                           Dim grid = CType(B03Tests.Teil(f, w), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                                                           grid.ActiveCell = grid.Rows(40).Cells("FAK")
+                                                                           GetType(Control).GetMethod("OnKeyDown", Alle).Invoke(grid, {New KeyEventArgs(If(w = "MLEIN", Keys.PageUp, Keys.PageDown))})
+                                                                           orte.Add(grid.ActiveCell.Column.Key & If(grid.ActiveRow.Index < 40, "<40", "") & If(grid.ActiveRow.Index = 0, "=0", ""))
+                                                                       Next
+                                                                   End Sub)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"BEZ<40", "BEZ<40=0"}, orte.ToArray)
+    End Sub
+
+    ' B07M with the wage lines 1 x 30 and 3 x 20 (average 22.50), no surcharge lines, and the
+    ' wage cost type at ML 20.
+    Private Shared Sub MittellohnProjekt()
+        Projekt("B07M")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABULV"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07M'")
+            Next
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, AGK, WUG, BGK, BFAK, ML) VALUES (1, 'B07M', 'A', '1', 'Lohn', 'Lohn', 'L', 'S', 'F', 1, 1, 1, 1, 1, 1, 20)")
+            For Each z As Object() In {New Object() {9000, "Polier", 1D, 30D}, New Object() {9001, "Maurer", 3D, 20D}}
+                Sql(cmd, "INSERT INTO KABULV (FIRMA, PROJEKT, VERFAHREN, NUMMER, BEZ, ANZ, FAK) VALUES (1, 'B07M', 'M', ?, ?, ?, ?)", z)
+            Next
+        End Using
+    End Sub
+
 End Class
