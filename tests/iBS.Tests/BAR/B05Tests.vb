@@ -1071,4 +1071,39 @@ Public Class B05Tests
         Assert.Contains("Projekt: B05C", protokoll)
     End Sub
 
+    ' KABNL113 with three stage levels: F11 gives the lower stages the new number of their top
+    ' stage as well, so they stay below it.
+    <Fact>
+    Public Sub Restructure_F11_gives_the_lower_stages_the_new_top_number()
+        Projekt("B05L")
+        For Each befehl In {"DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05L'", "UPDATE KABPRO SET OZ_S3_STELLEN = 2, OZ_S2_STELLEN = 2 WHERE FIRMA = 1 AND NUMMER = 'B05L'"}
+            B03Tests.Abfrage(CnnKAIBS, befehl)
+        Next
+        For Each oz In {"   :   :  1:   :   ", "   :   :  1:  1:   ", "   :   :  1:  1:  1"}
+            B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B05L', '" & oz & ":        :   ', 'T', 'Stufe', 0)")
+        Next
+        Dim stufen As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05L")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABNL113")))
+        Dim stufe As Action = Nothing
+        stufe = Sub()
+                    Dim f As Form = l.Offen("KABNL113")
+                    If Not CType(B03Tests.Teil(f, "OZANZ"), Control).Visible Then
+                        l.Dann(stufe)
+                        Return
+                    End If
+                    B03Tests.Teil(f, "SW_3").Value = 10
+                    Klick(B03Tests.Teil(f, "F11"))
+                    For Each r As UltraGridRow In CType(B03Tests.Teil(f, "OZANZ"), UltraGrid).Rows
+                        stufen.Add(CStr(r.Cells("S3").Value))
+                    Next
+                    f.Close()
+                End Sub
+        l.Dann(stufe)
+        l.Starte("KABPR111")
+        Assert.Equal("10|10|10", String.Join("|", stufen))
+    End Sub
+
 End Class
