@@ -1655,4 +1655,36 @@ Public Class B07Tests
         End Using
     End Sub
 
+    ' KABNR220 from KABUM218's L_NR prices a position counted in percent ("%") at its unit price
+    ' times the quantity over 100, as it does with a target price.
+    <Fact>
+    Public Sub Recalculation_prices_a_percent_position_at_a_hundredth()
+        Projekt("B07P")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABEKT", "KABTL"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07P'")
+            Next
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A', DIM = '%' WHERE FIRMA = 1 AND PROJEKT = 'B07P'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, BFAK) VALUES (1, 'B07P', 'A', '2', 'Stoffe', 'M', 'M', 'F', 1, 1, 1.2)")
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B07P', '   :   :   :   :  1:      10:   ', 1, 'Beton', 1, 1)")
+            Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, FAK, LEI, KOS) VALUES (1, 'B07P', '   :   :   :   :  1:      10:   ', 1, 1, '2', 1, 1, 10)")
+        End Using
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07P")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABKK213"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABKK213"), "tsm_KABUM218"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABUM218")
+                   f.GetType().GetMethod("L_NR", Alle).Invoke(f, Nothing)
+                   f.Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABKK213").Close())
+        l.Starte("KABPR111")
+        Dim r As DataRow = B03Tests.Abfrage(CnnKAIBS, "SELECT EP_KAL, LV_MENGE, GP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07P' AND TEXT = 'Beton'").Rows(0)
+        Assert.NotEqual(0D, CDec(r(0)))
+        Assert.Equal(Math.Round(CDec(r(0)) * CDec(r(1)) / 100, 2), CDec(r(2)))
+    End Sub
+
 End Class
