@@ -1687,4 +1687,31 @@ Public Class B07Tests
         Assert.Equal(Math.Round(CDec(r(0)) * CDec(r(1)) / 100, 2), CDec(r(2)))
     End Sub
 
+    ' KABOP220 sums: a position whose position type is a unit-price-only one (KABPOA NEP) shows
+    ' "NEP" and adds nothing to the totals, and a target price typed and then removed again
+    ' leaves no difference behind when F5 recalculates: 12,5 x 80 = 1.000,00, no difference.
+    <Fact>
+    Public Sub Price_optimisation_totals_leave_out_unit_price_only_positions_and_removed_target_prices()
+        Projekt("B07N")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP) VALUES (1, 'B07N', 2, 'E', 'Nur Einheitspreis', 'T')")
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABPOS SET POSART = '2' WHERE FIRMA = 1 AND PROJEKT = 'B07N' AND TEXT = 'Schalung'")
+        Dim werte As New List(Of String)
+        Dim l = Unter("B07N", "KABEN220", "KABOP220", "KABOP220", Sub(lauf, f)
+                                                                       Dim grid = CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                                                       For Each ep In {"90", ""}
+                                                                           Dim z = Zeile(grid, "KURZ", "Beton")
+                                                                           grid.ActiveCell = z.Cells("EP_ZIEL")
+                                                                           z.Cells("EP_ZIEL").Value = ep
+                                                                           grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                                                                           grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                                                                           B03Tests.Teil(f, "F5").PerformClick()
+                                                                       Next
+                                                                       werte.Add(CStr(Zeile(grid, "KURZ", "Schalung").Cells("NEP").Value))
+                                                                       Dim summe = Zeile(grid, "KURZ", "***Gesamtsummen")
+                                                                       werte.Add(CStr(summe.Cells("GP_KALK").Value) & "/" & CStr(summe.Cells("ANG_DIF_LV").Value))
+                                                                   End Sub)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"NEP", "1.000,00/0,00"}, werte.ToArray)
+    End Sub
+
 End Class
