@@ -1714,4 +1714,47 @@ Public Class B07Tests
         Assert.Equal({"NEP", "1.000,00/0,00"}, werte.ToArray)
     End Sub
 
+    ' KABKR215 into a reference project numbered in five levels: a level-3 and a level-1 heading
+    ' typed, with the levels between them standing already, take those levels from the new
+    ' position's number (not left blank) into their own numbers.
+    <Fact>
+    Public Sub Takeover_puts_new_headings_under_the_levels_of_the_new_number()
+        Projekt("B07C")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07S'")
+            Sql(cmd, "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B07S'")
+            Sql(cmd, "INSERT INTO KABPRO (FIRMA, NUMMER, KUERZEL, STATUS, KUBEZ1, OZ_S5_STELLEN, OZ_S4_STELLEN, OZ_S3_STELLEN, OZ_S2_STELLEN, OZ_S1_STELLEN) VALUES (1, 'B07S', 'REF', 'A', 'Referenz', 1, 1, 1, 1, 1)")
+            Sql(cmd, "UPDATE KABPRO SET REFERENZ = 'B07S' WHERE FIRMA = 1 AND NUMMER = 'B07C'")
+        End Using
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B07C")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABEN220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim grid = CType(B03Tests.Teil(l.Offen("KABEN220"), "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   grid.ActiveRow = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value).EndsWith("10:   "))
+                   B03Tests.Teil(l.Offen("KABEN220"), "F11").PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABKR215")
+                   For Each w In {"ST3_NR=3", "ST3_TX=Rohbau", "ST1_NR=5", "ST1_TX=Mauern", "NEU_ST5=1", "NEU_ST4=2", "NEU_ST3=3", "NEU_ST2=4", "NEU_ST1=5", "NEU_POS=30"}
+                       B03Tests.Teil(f, w.Split("="c)(0)).Value = w.Split("="c)(1)
+                   Next
+                   B03Tests.Teil(f, "F8").PerformClick()
+               End Sub)
+        For Each n In {"KABKR215", "KABEN220"}
+            Dim maske As String = n
+            l.Dann(Sub()
+                       If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                   End Sub)
+        Next
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Glob("PROJEKT_REF") = ""
+        End Try
+        Dim oz = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07S' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray
+        Assert.Equal({"  1:  2:  3:   :   :        :   ", "  1:  2:  3:  4:  5:        :   ", "  1:  2:  3:  4:  5:      30:   "}, oz)
+    End Sub
+
 End Class
