@@ -773,4 +773,20 @@ Public Class B04Tests
         Assert.Equal(3, l.Meldungen.Where(Function(m) m.ToLower.Contains("keine positionen vorhanden")).Count)
     End Sub
 
+    ' KABKT111: F12 on the cost carrier chosen in the list, answered "Löschen" (F2), deletes it
+    ' from KABKTR.
+    <Fact>
+    Public Sub KABKT111_F12_LoeschtDenKostentraeger()
+        Befehle("DELETE FROM KABKTR WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND NUMMER = '9'", "INSERT INTO KABKTR (FIRMA, PROJEKT, NUMMER, BEZ) VALUES (1, 'B03T', '9', 'Abschnitt 9')")
+        Dim s As New B02Tests.Sitzung(Function(t) If(t.Contains("gelöscht werden?"), "F2", "F1")) With {.Nummer = "B03T"}
+        s.Dann(Sub(f)
+                   Dim grid = CType(B03Tests.Teil(f, "KTANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   grid.ActiveRow = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(z) CStr(z.Cells("NUMMER").Value).Trim = "9")
+               End Sub)
+        s.Dann(Sub(f) Klick(B03Tests.Teil(f, "F12")))
+        s.Starte("KABKT111")
+        Assert.Contains(s.Meldungen, Function(m) m.Contains("gelöscht werden?"))
+        Assert.Equal(0, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABKTR WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B03T", "9").Rows.Count)
+    End Sub
+
 End Class
