@@ -154,9 +154,8 @@ Partial Class KABOZ111
                 dtKABPRO.Rows(0).Item("OZ_MASKE") = s_PO_MASKE.Substring(0, i_PO_STELLEN) & s_IX_MASKE.Substring(0, i_IX_STELLEN)
             End If
         Catch ex As Exception
-            ' The error is swallowed here, so the caller still saves and closes with the empty
-            ' mask.
-            Exit Sub
+            ' The error is passed on, so the caller reports it and neither saves nor closes.
+            Throw
         End Try
 
     End Sub
