@@ -37,6 +37,7 @@ Partial Friend Class KABOZ111
                 ' from an earlier Fill.
                 dtKABPRO = New DataTable
                 daKABPRO.Fill(dtKABPRO)
+                If dtKABPRO.Rows.Count = 0 Then Throw New Exception("Projekt '" & PROJEKT_AKT & "' nicht gefunden!")
             End With
         Catch ex As Exception
             ' ASKText is rebuilt from empty. Every text and button slot is written, and only T0
@@ -57,6 +58,7 @@ Partial Friend Class KABOZ111
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            Exit Sub
         Finally
             cmd.Dispose()
         End Try
