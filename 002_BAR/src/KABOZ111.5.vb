@@ -49,6 +49,8 @@ Partial Friend Class KABOZ111
 
     Private anzanz As Integer = 0
 
+    Private fntF7F8 As Drawing.Font = Nothing
+
     Public Sub New()
         InitializeComponent()
     End Sub
@@ -214,24 +216,20 @@ Partial Friend Class KABOZ111
             End If
 
             Dim screens = Screen.AllScreens
-            Dim ssss As Boolean = True
+            Dim ssss As Boolean = False
             Dim xx As String = ""
             Dim g_X As Integer
             Dim g_Y As Integer
-            ' If the saved position is past the width or height of any attached screen, the layout
-            ' is reset to the defaults. For example, X_POS 2500 with a 1920-pixel screen resets
-            ' it.
+            ' If the saved position lies past the right or bottom edge of every attached screen,
+            ' the layout is reset to the defaults. For example, X_POS 2500 with a single
+            ' 1920-pixel screen resets it.
             For Each scrn In screens
                 xx &= scrn.DeviceName
                 g_X = scrn.Bounds.Width
                 g_Y = scrn.Bounds.Height
 
-                If X_POS > g_X Then
-                    ssss = False
-                    Exit For
-                End If
-                If Y_POS > g_Y Then
-                    ssss = False
+                If X_POS <= scrn.Bounds.Right And Y_POS <= scrn.Bounds.Bottom Then
+                    ssss = True
                     Exit For
                 End If
             Next
@@ -289,7 +287,8 @@ Partial Friend Class KABOZ111
 
 
         Catch ex As Exception
-            Exit Sub
+            Dim st As New StackTrace()
+            Dim F As New Fehlermeldung(st, ex, False, "")
         Finally
             If SelectCommand_Local IsNot Nothing Then
                 SelectCommand_Local.Dispose()
@@ -366,10 +365,12 @@ Partial Friend Class KABOZ111
                 PutItemID(DRVOR, "MERKER_MAX", "F")
             End If
 
-            PutItemID(DRVOR, "X_POS", CType(Me.Location.X, String))
-            PutItemID(DRVOR, "Y_POS", CType(Me.Location.Y, String))
-            PutItemID(DRVOR, "ME_X", CType(Me.Width, String))
-            PutItemID(DRVOR, "ME_Y", CType(Me.Height, String))
+            Dim bnds As Drawing.Rectangle = Me.Bounds
+            If Me.WindowState = FormWindowState.Minimized Then bnds = Me.RestoreBounds
+            PutItemID(DRVOR, "X_POS", CType(bnds.X, String))
+            PutItemID(DRVOR, "Y_POS", CType(bnds.Y, String))
+            PutItemID(DRVOR, "ME_X", CType(bnds.Width, String))
+            PutItemID(DRVOR, "ME_Y", CType(bnds.Height, String))
 
             Dim x1 As Integer = 0
             x1 = SPLITTER_VER.SplitterDistance
@@ -578,6 +579,8 @@ Partial Friend Class KABOZ111
             PROGRAMM_INFO = iBSStr(GetItemID(DRVOR, "INFO")).Trim & "\OZ Maske"
 
         Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim F As New Fehlermeldung(st, ex, False, "")
             Exit Sub
         Finally
             If SelectCommand_Local IsNot Nothing Then
@@ -617,24 +620,28 @@ Partial Friend Class KABOZ111
 #Region "F7-Start"
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Drawing.Font(FTAfx, 8, Drawing.FontStyle.Bold)
+        If fntF7F8 Is Nothing Then fntF7F8 = New Drawing.Font(FTAfx, 8, Drawing.FontStyle.Bold)
+        F7.Font = fntF7F8
         F7.Focus()
     End Sub
     Private Sub F7_MouseLeave(sender As Object, e As EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        If fntF7F8 IsNot Nothing Then fntF7F8.Dispose() : fntF7F8 = Nothing
     End Sub
 #End Region
 
 #Region "F8-Weiter"
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Drawing.Font(FTAfx, 8, Drawing.FontStyle.Bold)
+        If fntF7F8 Is Nothing Then fntF7F8 = New Drawing.Font(FTAfx, 8, Drawing.FontStyle.Bold)
+        F8.Font = fntF7F8
         F8.Focus()
     End Sub
     Private Sub F8_MouseLeave(sender As Object, e As EventArgs) Handles F8.MouseLeave
         F8.ForeColor = FTAbi
         F8.Font = FTAf0
+        If fntF7F8 IsNot Nothing Then fntF7F8.Dispose() : fntF7F8 = Nothing
     End Sub
 #End Region
 
