@@ -35,9 +35,10 @@ Partial Friend Class KABPA111
             dtKABPOA = New DataTable
             daKABPOA.Fill(dtKABPOA)
         Catch ex As Exception
-            ' A failed read is reported here but does not end the method, so the row check below
-            ' still runs.
+            ' A failed read is reported here and ends the method, so the row check below does
+            ' not run.
             Dim fm As New Fehlermeldung(New StackTrace, ex)
+            Exit Sub
         Finally
             KOM.Dispose()
         End Try
