@@ -192,10 +192,12 @@ Partial Friend Class KABPA111
             dtKABPOA.Rows.Add(NeuAnlageRW)
             Try
                 ' Update inserts the added row through the adapter's InsertCommand. If the insert
-                ' fails, the method returns here without a message and before the list is
-                ' reloaded.
+                ' fails, the error is shown, the added row is discarded and the method returns
+                ' before the list is reloaded.
                 daKABPOA.Update(dtKABPOA)
             Catch ex As Exception
+                dtKABPOA.RejectChanges()
+                Dim Fehler As New GL.Fehlermeldung(New StackTrace(), ex)
                 Exit Sub
             End Try
 
@@ -260,7 +262,7 @@ Partial Friend Class KABPA111
             kom.Connection = cnnPGMKAIBS
             kom.CommandText = "SELECT * FROM KABPOS WHERE FIRMA = ? AND PROJEKT = ? AND POSART = ? ORDER BY OZ"
             kom.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
-            kom.Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
+            kom.Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_AKT
             kom.Parameters.Add("POSART", OdbcType.Char).Value = (H_NUMMER.Value)
             kom.CommandType = CommandType.Text
             daKABPOS.SelectCommand = kom
@@ -268,6 +270,8 @@ Partial Friend Class KABPA111
             daKABPOS.Fill(dtKABPOS)
 
         Catch ex As Exception
+            Dim Fehler As New GL.Fehlermeldung(New StackTrace(), ex)
+            Exit Sub
         Finally
             If Not kom Is Nothing Then kom.Dispose()
         End Try
@@ -317,7 +321,7 @@ Partial Friend Class KABPA111
             Next
             sw.Close()
             ' The list opens in Notepad and the delete is skipped entirely.
-            System.Diagnostics.Process.Start("notepad.exe", _f)
+            System.Diagnostics.Process.Start("notepad.exe", ControlChars.Quote & _f & ControlChars.Quote)
 
             Exit Sub
         End If
