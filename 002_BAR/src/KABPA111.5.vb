@@ -58,6 +58,7 @@ Partial Friend Class KABPA111
                 End If
 
             Catch ex As Exception
+                Dim Fehler As New Fehlermeldung(New StackTrace(True), ex, False)
             Finally
                 If Not Command Is Nothing Then
                     Command.Dispose()
@@ -239,6 +240,8 @@ Partial Friend Class KABPA111
             End If
 
         Catch ex As Exception
+            Dim Fehler As New Fehlermeldung(New StackTrace(True), ex, False)
+            Exit Sub
         Finally
             If Not Command Is Nothing Then
                 Command.Dispose()
