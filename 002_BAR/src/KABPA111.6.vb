@@ -136,7 +136,7 @@ Partial Friend Class KABPA111
                 VPos = VPos + 1
                 e.Layout.Bands(0).Columns("BEZEICHNUNG").Header.VisiblePosition = VPos
                 VPos = VPos + 1
-                e.Layout.Bands(0).Columns("NEP").Header.VisiblePosition = VPos
+                e.Layout.Bands(0).Columns("NEPA").Header.VisiblePosition = VPos
                 VPos = VPos + 1
             End With
         Catch ex As Exception
