@@ -359,21 +359,20 @@ Partial Class KABPA111
             ' Anzahl der Bildschirme ermitteln
             Dim screens() As Screen = Screen.AllScreens
             Dim givenScreen As Screen
-            Dim ok As Boolean = True
+            Dim ok As Boolean = False
             Dim name As String = ""
             Dim y As Integer
             Dim x As Integer
 
             For Each givenScreen In screens
                 name = name & givenScreen.DeviceName
-                x = givenScreen.Bounds.Width
-                y = givenScreen.Bounds.Height
+                x = givenScreen.Bounds.Right
+                y = givenScreen.Bounds.Bottom
 
-                ' A saved position larger than the width or height of any single screen counts as
-                ' off-screen, for example X_POS 2100 against a 1920 pixel wide screen. The loop
-                ' stops at that screen.
-                If (X_POS > x) Then ok = False : Exit For
-                If (Y_POS > y) Then ok = False : Exit For
+                ' A saved position beyond the right or bottom edge of every screen counts as
+                ' off-screen, for example X_POS 2100 with only one 1920 pixel wide screen. The loop
+                ' stops at the first screen that holds the position.
+                If (X_POS <= x) AndAlso (Y_POS <= y) Then ok = True : Exit For
             Next
 
             If ok = False Then
@@ -563,8 +562,8 @@ Partial Class KABPA111
                 End If
 
                 '*****X_POS, Y_POS
-                GL.UFModule.PutItemID(drVN, "X_POS", Me.Location.X)
-                GL.UFModule.PutItemID(drVN, "Y_POS", Me.Location.Y)
+                GL.UFModule.PutItemID(drVN, "X_POS", If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds.X, Me.Location.X))
+                GL.UFModule.PutItemID(drVN, "Y_POS", If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds.Y, Me.Location.Y))
 
                 GL.UFModule.PutItemID(drVN, "ME_X", Me.Width)
                 GL.UFModule.PutItemID(drVN, "ME_Y", Me.Height)
