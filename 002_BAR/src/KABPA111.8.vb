@@ -274,8 +274,7 @@ Partial Friend Class KABPA111
         ' Grüne Farbe entfernen '
         If tsm_SW.Checked = True Then
             ' Cell colours are forced to black on white so the export does not carry the grid
-            ' colouring. The colours come back from the L_HOLE_PA reload at the end, and only if
-            ' the method gets that far.
+            ' colouring. The colours come back from an L_HOLE_PA reload before the method returns.
             For Each Row As UltraGridRow In PAANZ.Rows
                 For Each Cell As UltraGridCell In Row.Cells
                     Cell.Appearance.ForeColor() = Color.Black
@@ -324,9 +323,10 @@ Partial Friend Class KABPA111
                 Me.iBS_SetStatusText("Starten von Excel aktiv...[-->" & EXNAME & "]")
                 Me.Refresh()
                 UltraGridExcelExporter.Export(PAANZ, EXNAME)
-                Process.Start("excel.exe", EXNAME)
+                Process.Start("excel.exe", ControlChars.Quote & EXNAME & ControlChars.Quote)
 
             Catch ex As Exception
+                Dim fm As New Fehlermeldung(New StackTrace, ex, False, "")
             End Try
 
         End If
@@ -429,7 +429,7 @@ Partial Friend Class KABPA111
                 Try
                     ' If publishing or the normal display fails, the file is handed directly to
                     ' the fixed viewer executable instead.
-                    Process.Start("AcroRd32.exe", PDFNAME)
+                    Process.Start("AcroRd32.exe", ControlChars.Quote & PDFNAME & ControlChars.Quote)
 
                     ' Word Aufruf
                     If WORD_Aufruf = True Then
@@ -464,8 +464,8 @@ Partial Friend Class KABPA111
                     End If
                 Catch exc As Exception
                     ' This path means the file could not be opened at all. The message names the
-                    ' configured PDFVIEWER and leaves the method before the status text, cursor
-                    ' and colours are reset.
+                    ' configured PDFVIEWER; the status text, cursor and colours are then reset as
+                    ' after a successful export.
                     ASKText = ""
                     PutItemID(ASKText, "T0", "Die Datei '" & PDFNAME & "' ist nicht vorhanden oder es ist ein falscher PDF Viewer" & vbNewLine & PDFVIEWER & vbNewLine & "eingestellt!")
                     PutItemID(ASKText, "T1", "")
@@ -482,7 +482,6 @@ Partial Friend Class KABPA111
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    Exit Sub
                 End Try
 
             End Try
