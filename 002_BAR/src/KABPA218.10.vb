@@ -88,14 +88,15 @@ Partial Friend Class KABPA218
                     ASK()
                 End Try
 
-                ' Failures while exporting or starting Excel are swallowed. The user gets no
-                ' message from this block.
+                ' Failures while exporting or starting Excel are shown, and the export goes on.
                 Try
                     iBS_SetStatusText("Starten von Excel aktiv...[-->" & Datei_X & "]")
                     Me.Refresh()
                     UltraGridExcelExporter.Export(EKANZ, Datei_X)
-                    Process.Start("excel.exe", Datei_X)
+                    Process.Start("excel.exe", ChrW(34) & Datei_X & ChrW(34))
                 Catch ex As Exception
+                    Dim MyST As New StackTrace
+                    Dim MyFM As New Fehlermeldung(MyST, ex, False, "")
                 End Try
             End If
 
@@ -155,7 +156,7 @@ Partial Friend Class KABPA218
 
                 UltraGridDocumentExporter.Export(EKANZ, xSection)
                 ' If publishing or opening the PDF fails, the file is opened with AcroRd32
-                ' instead. If that fails too, a message is shown and the sub returns at once.
+                ' instead. If that fails too, a message is shown and the sub ends as below.
                 Try
                     xReport.Publish(Datei_P, Infragistics.Documents.Reports.Report.FileFormat.PDF)
                     PDF_Anzeige("A", Datei_P)
@@ -194,7 +195,7 @@ Partial Friend Class KABPA218
                     End If
                 Catch ex As Exception
                     Try
-                        Process.Start("AcroRd32.exe", Datei_P)
+                        Process.Start("AcroRd32.exe", ChrW(34) & Datei_P & ChrW(34))
                         If WORD_Aufruf = True Then
                             ASKText = ""
                             PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -242,7 +243,6 @@ Partial Friend Class KABPA218
                         PutItemID(ASKText, "BI", "F")
                         DollarStatus = 0
                         ASK()
-                        Exit Sub
                     End Try
                 End Try
                 KeineEvents = False
@@ -367,6 +367,9 @@ Partial Friend Class KABPA218
                 PROGRAMM_INFO = iBSStr(GetItemID(Daten, "INFO")).Trim & "\Preisaktualisierung"
             End With
         Catch ex As Exception
+            Dim MyST As New StackTrace
+            Dim MyFM As New Fehlermeldung(MyST, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdKAVOR Is Nothing Then cmdKAVOR.Dispose()
         End Try
@@ -487,6 +490,7 @@ Partial Friend Class KABPA218
 
                 ' DefaultDrucker is the system default printer, else the first installed one.
                 Dim InstalledPrinters As Drawing.Printing.PrinterSettings.StringCollection = Drawing.Printing.PrinterSettings.InstalledPrinters
+                DD_DRU.Items.Clear()
                 For Each Printer As String In InstalledPrinters
                     DD_DRU.Items.Add(Printer)
                     If DefaultDrucker = "" Then DefaultDrucker = Printer
