@@ -272,8 +272,9 @@ Partial Friend Class KABPA218
             'End Region
 
         Catch ex As Exception
-            ' The error is reported, but output below still runs with the tables built so far.
+            ' The error is reported and the run ends without output.
             Dim ff As New Fehlermeldung(New StackTrace, ex)
+            Exit Sub
         End Try
 
         '-------------------------------------------------------------------------------
