@@ -543,6 +543,7 @@ Partial Class KABPA218
                     ' A negative DollarStatus from L_HOLE_KAFI stops here, before the list is
                     ' rebuilt and the input is cleared.
                     If BAR_Global.DollarStatus < 0 Then
+                        StartMerker = False
                         Exit Sub
                     End If
                     LB_ANZ_B.Visible = False
@@ -556,7 +557,9 @@ Partial Class KABPA218
                 End If
             End If
         Catch ex As Exception
-
+            StartMerker = False
+            Dim st As New Diagnostics.StackTrace(ex, True)
+            Dim fm As New GL.Fehlermeldung(st, ex, False, BC_AS_MOD & BC_AS_FORM & System.Reflection.MethodInfo.GetCurrentMethod.Name)
         End Try
     End Sub
     ''' <summary>
@@ -592,7 +595,9 @@ Partial Class KABPA218
             End If
 
         Catch ex As Exception
-
+            Dim st As New Diagnostics.StackTrace(ex, True)
+            Dim fm As New GL.Fehlermeldung(st, ex, False, BC_AS_MOD & BC_AS_FORM & System.Reflection.MethodInfo.GetCurrentMethod.Name)
+            Exit Sub
         Finally
             If Not cmdKABPOA Is Nothing Then
                 cmdKABPOA.Dispose()
