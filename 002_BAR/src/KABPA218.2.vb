@@ -449,13 +449,18 @@ Partial Friend Class KABPA218
                 If Nr1 = iBSStr(dtKABEKT.Rows(A).Item("STAMM")).Trim And Bez1 = iBSStr(dtKABEKT.Rows(A).Item("BEZ")).Trim And KaVon = iBSStr(dtKABEKT.Rows(A).Item("KA")).Trim Then
                 Else
                     'SummenEintrag für EKT-Summen-Tabelle
-                    tab = KABI 'Index OK für Letzte KA und Aufbewahrung für LabelEbene 5
+                    Select Case iBSStr(dtKABKOA_ALLE.Rows(tab).Item("KAART")).Trim
+                        Case "M", "G", "L"
+                            TABA = iBSStr(dtKABKOA_ALLE.Rows(tab).Item("KAART")).Trim
+                        Case Else
+                            TABA = ""
+                    End Select
 
                     ' This writes the group that just ended, so it must run before Nr1, KaVon and
                     ' the totals are reset. Values are matched by position to the SUM columns SNR,
                     ' VOK, BEZ, KA_, MEN, ME_, EKO, SKO, ALT, ORG, ART, TAB, DRU. A column added
                     ' or moved there must be mirrored here and in the final Add after the loop.
-                    ' TABA is only assigned after the loop, so rows added here carry an empty TAB.
+                    ' TABA holds the table kind of the group that just ended.
                     dtSUM.Rows.Add(Nr1, vok, Bez1, KaVon, men.ToString("###,###,##0.000"),
                                    ME1, SKO.ToString("###,###,##0.00"), EKO.ToString("###,###,##0.00"),
                                    SKO.ToString("###,###,##0.00"), EKOHS.ToString("###,###,##0.00"), "SUM", TABA, True)
@@ -543,10 +548,13 @@ Partial Friend Class KABPA218
                 dtEKT2.Rows.Add(Nr1, G_DROZ, Bez1, altek.ToString("###,###,##0.000"),
                                 roBAFAK, LANZ, fak.ToString("###,###,##0.000000"), SKOANZ, PEKANZ, "EKT", tl, nr, roBALEI)
 
+                tab = KABI 'Index OK für Letzte KA und Aufbewahrung für LabelEbene 5
+
 
             Next A
 
             'Stammdaten der letzten KA lesen und Tabellenart merken
+            TABA = ""
             If iBSStr(dtKABKOA_ALLE.Rows(tab).Item("KAART")).Trim = "M" Then
                 L_LESE_KASMAT(Nr1, EKOHS, ME1)
                 TABA = "M"
@@ -586,13 +594,13 @@ Partial Friend Class KABPA218
                     If ME1 <> "" Then
                         DS.Tables.Item("SUM").Rows(B).Item("ME_") = ME1
                     End If
-                ElseIf iBSStr(DS.Tables.Item("SUM").Rows(B).Item("ART")).Trim = "G" Then
+                ElseIf TAB1 = "G" Then
                     ME1 = ""
                     L_LESE_KASGER(Nr1, ME1)
                     If ME1 <> "" Then
                         DS.Tables.Item("SUM").Rows(B).Item("ME_") = ME1
                     End If
-                ElseIf iBSStr(DS.Tables.Item("SUM").Rows(B).Item("ART")).Trim = "L" Then
+                ElseIf TAB1 = "L" Then
                     ME1 = ""
                     L_LESE_KASLON(Nr1, ME1)
                     If ME1 <> "" Then
@@ -672,12 +680,11 @@ Partial Friend Class KABPA218
                 SUM_EKT(0) = DS.Tables("EKT").Columns("BEZ")
 
                 Dim SUM_EKT_REL As DataRelation
-                SUM_EKT_REL = New DataRelation("S1_S0", SUM_BEZ, SUM_EKT)
+                SUM_EKT_REL = New DataRelation("S1_S0", SUM_BEZ, SUM_EKT, False)
 
-                ' The relation links summary rows to detail rows by BEZ, not by SNR. By default it
-                ' adds a unique constraint on SUM.BEZ and requires every EKT.BEZ to exist in SUM.
-                ' If two summary rows share a BEZ, Add throws, the empty Catch swallows it, and
-                ' the grid gets DS without the relation.
+                ' The relation links summary rows to detail rows by BEZ, not by SNR. It is created
+                ' without constraints, so SUM.BEZ need not be unique and an EKT.BEZ need not exist
+                ' in SUM.
                 DS.Relations.Add(SUM_EKT_REL)
             Catch ex As Exception
             End Try
