@@ -246,9 +246,11 @@ Partial Class KABPA218
 
                 anzDS = 0
 
-                ' With a new price of zero no row is changed, yet Update still runs and the
-                ' message reports 0 changed items.
+                ' With a new price of zero no row is changed; the cell shows the old price again
+                ' and nothing is written.
                 If kosdec = 0 Then
+                    EKANZ.ActiveRow.Cells("EKO").Value = iBSDec(eko_alt).ToString("###,###,##0.00")
+                    Exit Sub
 
                 Else
                     For I As Integer = 0 To dtKABEKT_UP.Rows.Count - 1
