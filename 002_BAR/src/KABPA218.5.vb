@@ -187,7 +187,7 @@ Partial Class KABPA218
                                             DollarStatus = 0
                                             ASK()
 
-                                            Exit Try
+                                            Exit Select
                                         Else
                                         End If
 
@@ -196,6 +196,7 @@ Partial Class KABPA218
                                 Catch ex As Exception
                                     Dim st As New StackTrace(True)
                                     Dim a As New Fehlermeldung(st, ex, False)
+                                    Exit Select
                                 Finally
                                     cmdA2.Dispose()
                                 End Try
@@ -233,9 +234,11 @@ Partial Class KABPA218
                                 Dim snr_neu As String = iBSStr(EKANZ.ActiveRow.Cells("SNR").Value).Trim
                                 Dim ii As Integer = 0
 
-                                ' A new price of zero never overwrites entries; the update still
-                                ' runs but changes nothing, and the report says 0.
+                                ' A new price of zero never overwrites entries; the cell shows the
+                                ' old price again and nothing is written.
                                 If kos_neu = 0 Then
+                                    EKANZ.ActiveRow.Cells("EKO").Value = iBSDec(eko_alt).ToString("###,###,##0.00")
+                                    Exit Select
                                 Else
                                     For i = 0 To dtKABEKT_UP.Rows.Count - 1
                                         Dim KOS As Decimal = iBSDec(dtKABEKT_UP.Rows(i)("KOS"))
