@@ -177,18 +177,17 @@ Partial Friend Class KABPA218
             Dim s As Screen() = Windows.Forms.Screen.AllScreens
             Dim iX, iY As Integer
 
-            Dim retval As Boolean = True
+            Dim retval As Boolean = False
             Dim sz As String = ""
             For Each Scr As Screen In s
                 sz = sz & Scr.DeviceName
                 Bounds = Scr.Bounds
-                iX = Bounds.Width
-                iY = Bounds.Height
-                ' Each screen is checked on its own size, so the first screen narrower or shorter
-                ' than the saved position counts as failing. For example, X_POS 2000 against a
-                ' 1920-wide screen sets retval False.
-                If X_POS > iX Then retval = False : Exit For
-                If Y_POS > iY Then retval = False : Exit For
+                iX = Bounds.Right
+                iY = Bounds.Bottom
+                ' The saved position counts as valid when it lies within the right and bottom
+                ' edges of any screen. For example, X_POS 2000 passes on a second monitor that
+                ' spans 1920 to 3840.
+                If X_POS <= iX AndAlso Y_POS <= iY Then retval = True : Exit For
             Next
 
             If Not retval Then
@@ -396,9 +395,9 @@ Partial Friend Class KABPA218
             End If
 
         Catch ex As Exception
-            ' An error here leaves without a message and skips the project, archive and menu-lock
-            ' steps.
-            Exit Sub
+            ' An error here is reported and the project, archive and menu-lock steps still run.
+            Dim st1 As New StackTrace(True)
+            Dim Fehl As New Fehlermeldung(st1, ex, False)
 
         Finally
             If Not CMD Is Nothing Then
@@ -538,6 +537,10 @@ Partial Friend Class KABPA218
                 ' Leaving here skips the colour settings and the menu lock below.
                 Exit Sub
 
+            Finally
+                If Not cmd60 Is Nothing Then
+                    cmd60.Dispose()
+                End If
             End Try
         End If
 
