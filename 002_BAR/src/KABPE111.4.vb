@@ -23,6 +23,7 @@ Partial Public Class KABPE111
 
 
     Dim StartMerker As Boolean = True
+    Dim ErstPaint As Boolean = True
     Dim AKT_FELD As String = ""
 
     Dim x_pos As Integer = 0
@@ -141,24 +142,19 @@ Partial Public Class KABPE111
             End If
             ' Prüfen ob X_POS , Y_POS für aktuellen Bildschirm zu groß ist 
             Dim dblDisplays() As Screen = Screen.AllScreens
-            Dim RechtGültig As Boolean = True
+            Dim RechtGültig As Boolean = False
             Dim RechtMax As Integer
             Dim UntenMax As Integer
             Dim T As String = ""
             Dim d As Screen
-            ' The saved position is compared with each screen's width and height, not with where
-            ' the screen sits. The first screen smaller than the position marks it invalid, e.g. x
-            ' = 2000 fails against a 1920-wide screen.
+            ' The saved position is compared with each screen's right and bottom edge. It is valid
+            ' as soon as one screen reaches it.
             For Each d In dblDisplays
                 T = T & d.DeviceName
-                RechtMax = d.Bounds.Width
-                UntenMax = d.Bounds.Height
-                If Me.x_pos > RechtMax Then
-                    RechtGültig = False
-                    Exit For
-                End If
-                If Me.y_pos > UntenMax Then
-                    RechtGültig = False
+                RechtMax = d.Bounds.Right
+                UntenMax = d.Bounds.Bottom
+                If Me.x_pos <= RechtMax And Me.y_pos <= UntenMax Then
+                    RechtGültig = True
                     Exit For
                 End If
             Next d
@@ -357,6 +353,10 @@ Partial Public Class KABPE111
     End Sub
 
     Private Sub KABPA111_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
+        If Not ErstPaint Then
+            Return
+        End If
+        ErstPaint = False
         Me.PA01.Focus()
     End Sub
 
