@@ -449,6 +449,7 @@ Partial Public Class KABPE111
         PA12.Value = Nothing
         PA12.Focus()
     End Sub
+    Private HoverFont As Font = Nothing
     ''' <summary>
     ''' Taking focus on hover fires Leave on the active input field. Just pointing at F7 therefore
     ''' runs that field's type check and can bring up the warning.
@@ -456,19 +457,22 @@ Partial Public Class KABPE111
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
         ' MouseLeave puts back FTAbi and FTAf0.
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = HoverFont
         F7.Focus()
     End Sub
     Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        If HoverFont IsNot Nothing Then HoverFont.Dispose() : HoverFont = Nothing
     End Sub
     ''' <summary>
     ''' Hovering over F8 also takes focus and so triggers the same Leave check as F7.
     ''' </summary>
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = HoverFont
         F8.Focus()
     End Sub
 
