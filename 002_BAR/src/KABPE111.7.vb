@@ -11,6 +11,7 @@ Partial Public Class KABPE111
         ' Restores the F8 button's normal colour and font when the mouse leaves it.
         F8.ForeColor = FTAbi
         F8.Font = FTAf0
+        If HoverFont IsNot Nothing Then HoverFont.Dispose() : HoverFont = Nothing
     End Sub
 
 
@@ -33,7 +34,6 @@ Partial Public Class KABPE111
         y_pos = 0
         Me.Width = 923
         Me.Height = 570
-        SPLITTER_VER.SplitterDistance = 455
 
         ' Restore to normal first, so the bounds below apply to the visible window and not only to
         ' the size it will have after a later restore.
@@ -41,6 +41,7 @@ Partial Public Class KABPE111
         ' Desktop coordinates start at the working area's top-left, so (0, 0) places the window
         ' there at 923 x 570.
         Me.SetDesktopBounds(x_pos, y_pos, Me.Width, Me.Height)
+        SPLITTER_VER.SplitterDistance = 455
 
         ' Runs after the window and splitter have their final size.
         L_SETZE_VG()
