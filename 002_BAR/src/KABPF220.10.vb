@@ -36,6 +36,7 @@ Partial Friend Class KABPF220
 			End With
 		Catch ex As Exception
 			Dim ErrMsg As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+			Exit Sub
 		Finally
 			cmd?.Dispose()
 		End Try
@@ -43,7 +44,7 @@ Partial Friend Class KABPF220
 		'*** NEP-Kennzeichen füllen *********************************************************************
 		If iBSBool(dtKABPOA1.Rows(0)("NURTEXT")) Then
 			_nep = "NEP"
-		ElseIf iBSBool(dtKABPOA.Rows(0)("NEP")) Then
+		ElseIf iBSBool(dtKABPOA1.Rows(0)("NEP")) Then
 			_nep = "NEP"
 		End If
 
@@ -51,40 +52,48 @@ Partial Friend Class KABPF220
 		_bpa = iBSStr(dtKABPOA1.Rows(0)("BEZEICHNUNG")).Trim
 	End Sub
 
+	Private HoverFont As Font = Nothing
+
 	''' <summary>
 	''' Hover makes the button bold and gives it focus; MouseLeave restores the normal look.
 	''' </summary>
 	Private Sub F5_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseEnter
 		F5.ForeColor = FTAbs
-		F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+		If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+		F5.Font = HoverFont
 		F5.Focus()
 	End Sub
 
 	Private Sub F5_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseLeave
 		F5.ForeColor = FTAbi
 		F5.Font = FTAf0
+		If HoverFont IsNot Nothing Then HoverFont.Dispose() : HoverFont = Nothing
 	End Sub
 
 	Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
 		F7.ForeColor = FTAbs
-		F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+		If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+		F7.Font = HoverFont
 		F7.Focus()
 	End Sub
 
 	Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
 		F7.ForeColor = FTAbi
 		F7.Font = FTAf0
+		If HoverFont IsNot Nothing Then HoverFont.Dispose() : HoverFont = Nothing
 	End Sub
 
 	Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
 		F8.ForeColor = FTAbs
-		F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+		If HoverFont Is Nothing Then HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+		F8.Font = HoverFont
 		F8.Focus()
 	End Sub
 
 	Private Sub F8_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseLeave
 		F8.ForeColor = FTAbi
 		F8.Font = FTAf0
+		If HoverFont IsNot Nothing Then HoverFont.Dispose() : HoverFont = Nothing
 	End Sub
 
 End Class
