@@ -81,7 +81,7 @@ Partial Friend Class KABPF220
             Try
                 Me.iBS_SetStatusText("Starten von Excel aktiv...[-->" & XLDATEI & "]")
                 Me.Refresh()
-                ' Any failure in the export or in starting Excel is caught here without a message.
+                ' Any failure in the export or in starting Excel is caught and reported here.
                 ' The panel is still hidden and the flag reset below.
                 UltraGridExcelExporter.Export(DRANZ, XLDATEI)
                 Dim proc As System.Diagnostics.Process
@@ -89,6 +89,7 @@ Partial Friend Class KABPF220
                 ' Excel as one argument.
                 proc = System.Diagnostics.Process.Start("excel.exe", Chr(34) & XLDATEI & Chr(34))
             Catch ex As Exception
+                Dim NeuerFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             End Try
             Me.iBS_SetStatusText("")
             Me.Refresh()
@@ -124,7 +125,6 @@ Partial Friend Class KABPF220
                 ' user sees progress row by row.
                 aRow.Activated = True
                 aRow.Selected = True
-                I = I + 1
                 cmdDB = New OdbcCommand
                 Try
                     With cmdDB
@@ -142,10 +142,11 @@ Partial Friend Class KABPF220
                         ' exactly for the row to be updated.
                         .Parameters.Add("OZ", Odbc.OdbcType.Char).Value = aRow.Cells("OZ__").Value
                         .CommandType = CommandType.Text
-                        .ExecuteNonQuery()
+                        If .ExecuteNonQuery() > 0 Then I = I + 1
                     End With
                 Catch ex As Exception
                 Finally
+                    If Not cmdDB Is Nothing Then cmdDB.Dispose()
                 End Try
                 Application.DoEvents()
                 aRow.Activated = False
