@@ -119,12 +119,12 @@ Partial Friend Class KABPF220
             ' stays in the FAK_ column.
             Case Keys.Up
                 OZANZ.PerformAction(UltraGridAction.AboveCell, True, True)
-                OZANZ.ActiveRow.Cells("FAK_").Activated = True
+                If OZANZ.ActiveRow IsNot Nothing Then OZANZ.ActiveRow.Cells("FAK_").Activated = True
                 OZANZ.PerformAction(UltraGridAction.EnterEditMode, False, False)
                 e.Handled = True
             Case Keys.Down
                 OZANZ.PerformAction(UltraGridAction.BelowCell, True, True)
-                OZANZ.ActiveRow.Cells("FAK_").Activated = True
+                If OZANZ.ActiveRow IsNot Nothing Then OZANZ.ActiveRow.Cells("FAK_").Activated = True
                 OZANZ.PerformAction(UltraGridAction.EnterEditMode, False, False)
                 e.Handled = True
             Case Keys.Right
@@ -134,7 +134,7 @@ Partial Friend Class KABPF220
 
             Case Keys.Return
                 OZANZ.PerformAction(UltraGridAction.BelowCell, True, True)
-                OZANZ.ActiveRow.Cells("FAK_").Activated = True
+                If OZANZ.ActiveRow IsNot Nothing Then OZANZ.ActiveRow.Cells("FAK_").Activated = True
                 OZANZ.PerformAction(UltraGridAction.EnterEditMode, False, False)
                 e.Handled = True
             ' Escape closes the screen.
@@ -207,7 +207,7 @@ Partial Friend Class KABPF220
                 GPNUMMER = iBSDec(Me.OZANZ.ActiveRow.Cells("GP__").Value)
                 ' The factor is derived back from the entered price and rounded to 6 places, e.g.
                 ' 13.75 / 12.50 = 1.100000.
-                FAKTOR = Math.Round(EPNUMMER / EP, 6, MidpointRounding.AwayFromZero)
+                If EP <> 0 Then FAKTOR = Math.Round(EPNUMMER / EP, 6, MidpointRounding.AwayFromZero)
                 GPNUMMER = Math.Round(EPNUMMER * LVMENGE, 2, MidpointRounding.AwayFromZero)
                 Me.OZANZ.ActiveRow.Cells("FAK_").Value = FAKTOR.ToString("##0.000000")
                 Me.OZANZ.ActiveRow.Cells("GP__").Value = GPNUMMER.ToString("###,###,##0.00")
