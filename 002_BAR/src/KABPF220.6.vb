@@ -66,8 +66,8 @@ Partial Class KABPF220
                 PutItemID(l_DRVOR, "PDF_QUER", "F")
                 PutItemID(l_DRVOR, "EXART_EXCEL", "T")
                 PutItemID(l_DRVOR, "EXART_PDF", "F")
-                PutItemID(l_DRVOR, "MAX", "1200000")
-                PutItemID(l_DRVOR, "MIN", "0800000")
+                PutItemID(l_DRVOR, "MAX", "120000")
+                PutItemID(l_DRVOR, "MIN", "80000")
                 PutItemID(l_DRVOR, "SPLITTER_VER", "890")
                 PutItemID(l_DRVOR, "X_POS", "0")
                 PutItemID(l_DRVOR, "Y_POS", "0")
@@ -108,22 +108,18 @@ Partial Class KABPF220
                     Me.SetDesktopBounds(X_POS, Y_POS, txt_bg_x, txt_bg_y)
                 End If
             End If
-            ' The stored position is compared with each screen's width and height, not with where
-            ' that screen sits on the desktop. The first screen smaller than X_POS or Y_POS fails
-            ' the check, and the window is reset through tsm_NORM.
+            ' The stored position is compared with each screen's right and bottom edge on the
+            ' desktop. When no screen reaches X_POS and Y_POS, the check fails and the window is
+            ' reset through tsm_NORM.
             Dim l_screen() As Screen = Screen.AllScreens
-            Dim l_ok As Boolean = True
+            Dim l_ok As Boolean = False
             Dim l_bildschirm As String = ""
             For Each l_screen_einzel As Screen In l_screen
                 l_bildschirm += l_screen_einzel.DeviceName
-                Dim l_width As Integer = l_screen_einzel.Bounds.Width
-                Dim l_hight As Integer = l_screen_einzel.Bounds.Height
-                If X_POS > l_width Then
-                    l_ok = False
-                    Exit For
-                End If
-                If Y_POS > l_hight Then
-                    l_ok = False
+                Dim l_width As Integer = l_screen_einzel.Bounds.Right
+                Dim l_hight As Integer = l_screen_einzel.Bounds.Bottom
+                If X_POS <= l_width AndAlso Y_POS <= l_hight Then
+                    l_ok = True
                     Exit For
                 End If
             Next
@@ -245,7 +241,8 @@ Partial Class KABPF220
             SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
 
         Catch ex As Exception
-            Exit Sub
+            Dim ObjTr = New Diagnostics.StackTrace()
+            Dim fm = New GL.Fehlermeldung(ObjTr, ex, False, "")
         Finally
             If Not IsNothing(cmdOdbc) Then
                 cmdOdbc.Dispose()
