@@ -438,6 +438,7 @@ Partial Class KABPF220
                         kont = kont + f 'neuer GP
 
                     Catch exf As Exception
+                        kont = kont + iBSDec(row.Cells("GP__").Value)
 
                     End Try
                 End If
@@ -477,8 +478,10 @@ alte_positionen:
                     epi = Math.Round(gp / lvme, 2, MidpointRounding.AwayFromZero)
 
                     ' The factor is stated against the base EP in EPK_.
-                    fak_na_max = Math.Round(epi / ep, 6, MidpointRounding.AwayFromZero)
-                    row_x.Cells("FAK_").Value = fak_na_max.ToString("0.000000")
+                    If ep <> 0 Then
+                        fak_na_max = Math.Round(epi / ep, 6, MidpointRounding.AwayFromZero)
+                        row_x.Cells("FAK_").Value = fak_na_max.ToString("0.000000")
+                    End If
                     row_x.Cells("EPZ_").Value = epi.ToString("###,###,##0.00")
                     f = Math.Round(epi * lvme, 2, MidpointRounding.AwayFromZero)
                     row_x.Cells("GP__").Value = f
@@ -523,7 +526,9 @@ alte_positionen:
             ASK()
 
             Me.OZANZ.Focus()
-            Me.OZANZ.Rows(0).Cells("FAK_").Activated = True
+            If Me.OZANZ.Rows.Count > 0 Then
+                Me.OZANZ.Rows(0).Cells("FAK_").Activated = True
+            End If
             Me.OZANZ.PerformAction(24, False, False)
 
             Exit Sub
