@@ -113,27 +113,6 @@ Partial Friend Class KABPF220
             Next UGR
         End If
 
-        If tsm_EXART_PDF.Checked Then
-            ' The flag is held True only while the short texts are rewritten, and is cleared right
-            ' after the loop.
-            nichts_machen = True
-            Dim UGR As Infragistics.Win.UltraWinGrid.UltraGridRow
-            For Each UGR In DRANZ.Rows
-                ' For the PDF, line breaks in the short text become spaces, and the text is cut to
-                ' 40 characters so each position stays on one line.
-                UGR.Cells("KURZ").Value = UGR.Cells("KURZ").Value.replace(vbNewLine, " ")
-
-                Try
-                    ' If shortening fails, the text keeps its full length and the export
-                    ' continues.
-                    If UGR.Cells("KURZ").Value.Length > 40 Then UGR.Cells("KURZ").Value = UGR.Cells("KURZ").Value.Substring(0, 40)
-                Catch ex As Exception
-                End Try
-
-            Next UGR
-            nichts_machen = False
-        End If
-
         ' This branch writes no file. It shows the grid full size for editing and ends once the
         ' message is confirmed.
         If DRANZ_MERKER Then
@@ -213,7 +192,7 @@ Partial Friend Class KABPF220
                         ' as one argument.
                         Diagnostics.Process.Start("excel.exe", Chr(34) & FILENAME_XLS & Chr(34))
                     Catch ex As Exception
-
+                        Dim Fehlermeldung As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
                     End Try
                 End If
 
@@ -255,6 +234,21 @@ Partial Friend Class KABPF220
                     Else
                         UltraGridDocumentExporter.TargetPaperOrientation = Infragistics.Documents.Reports.Report.PageOrientation.Portrait
                     End If
+                    Dim UGR As Infragistics.Win.UltraWinGrid.UltraGridRow
+                    For Each UGR In DRANZ.Rows
+                        ' For the PDF, line breaks in the short text become spaces, and the text is
+                        ' cut to 40 characters so each position stays on one line. The spreadsheet
+                        ' above and the grid shown by "Ausgabe bearbeiten" keep the full text.
+                        UGR.Cells("KURZ").Value = UGR.Cells("KURZ").Value.replace(vbNewLine, " ")
+
+                        Try
+                            ' If shortening fails, the text keeps its full length and the export
+                            ' continues.
+                            If UGR.Cells("KURZ").Value.Length > 40 Then UGR.Cells("KURZ").Value = UGR.Cells("KURZ").Value.Substring(0, 40)
+                        Catch ex As Exception
+                        End Try
+
+                    Next UGR
                     ' hier wird das Grid exportiert
                     UltraGridDocumentExporter.Export(DRANZ, Section)
                     Try
@@ -320,7 +314,6 @@ Partial Friend Class KABPF220
                             PutItemID(ASKText, "T4", "") : PutItemID(ASKText, "T5", "")
                             PutItemID(ASKText, "B0", "OK") : PutItemID(ASKText, "B1", "") : PutItemID(ASKText, "B2", "") : PutItemID(ASKText, "B3", "")
                             PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "") : PutItemID(ASKText, "BI", "F") : DollarStatus = 0 : ASK()
-                            Exit Sub
                         End Try
                     End Try
 
