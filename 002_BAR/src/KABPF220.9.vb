@@ -365,8 +365,8 @@ Partial Friend Class KABPF220
 
 
     ''' <summary>
-    ''' An exception while reading the settings is caught without a message, and the info window
-    ''' below still opens with the current PROGRAMM_INFO.
+    ''' An exception while reading the settings is reported with a message, and the info window
+    ''' below then does not open.
     ''' </summary>
     Private Sub tsm_INFO_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsm_INFO.Click
         Dim cmdVERZ As New OdbcCommand
@@ -419,6 +419,10 @@ Partial Friend Class KABPF220
             ' an INFO entry "Hilfe" gives "Hilfe\Positionsfaktoren".
             PROGRAMM_INFO = iBSStr(GetItemID(MODVERZ, "INFO")).Trim & "\" & "Positionsfaktoren"
         Catch ex As System.Exception
+            Dim FM As GL.Fehlermeldung
+            Dim st As New StackTrace(True)
+            FM = New GL.Fehlermeldung(st, ex, False)
+            Exit Sub
         Finally
             If Not cmdVERZ Is Nothing Then
                 cmdVERZ.Dispose()
