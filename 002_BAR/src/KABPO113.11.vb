@@ -223,6 +223,10 @@ Partial Class KABPO113
                     End If
                     LASTRU = 0
                 ElseIf G_ST1 <> "" Then
+                    If LASTRU = 3 Then
+                        dt_st3.Rows.Add(G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                        dt_st2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
+                    End If
                     If LASTRU = 2 Then
                         dt_st2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
                     End If
