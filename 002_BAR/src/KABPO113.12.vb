@@ -230,15 +230,15 @@ Partial Class KABPO113
                 ' relations are built.
                 If G_POS <> "" Then
                     If ierror = 4 Then
-                        dt14.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                        dt14.Rows.Add(G_ST5, G_ST4, G_ST4, "Fehlstufe")
                         dt13.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
                         dt12.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
-                        dt11.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST3, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
+                        dt11.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
                     End If
                     If ierror = 3 Then
                         dt13.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
                         dt12.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
-                        dt11.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST3, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
+                        dt11.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
                     End If
                     If ierror = 2 Then
                         dt12.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
@@ -259,7 +259,9 @@ Partial Class KABPO113
                     ierror = 0
 
                 ElseIf G_ST1 <> "" Then
-                    If ierror = 2 Then dt12.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
+                    If ierror = 4 Then dt14.Rows.Add(G_ST5, G_ST4, G_ST4, "Fehlstufe")
+                    If ierror >= 3 Then dt13.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                    If ierror >= 2 Then dt12.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
                     dt11.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, OZ_TEXT_LANG, OZ)
                     ierror = 0
 
@@ -430,7 +432,7 @@ Partial Class KABPO113
                     End If
                 End If
             Catch ex As Exception
-                If OZANZ.ActiveRow.Expanded = True Then
+                If OZANZ.ActiveRow Is Nothing OrElse OZANZ.ActiveRow.Expanded = True Then
                 Else
                     OZANZ.PerformAction(UltraGridAction.ExpandRow)
                 End If
