@@ -49,6 +49,7 @@ Partial Friend Class KABPO113
             End Try
             L_ANZ_OZ(OZAktuell)
         End If
+        If Me.OZANZ.ActiveRow Is Nothing Then Exit Sub
         If Me.OZANZ.ActiveRow.Expanded = True Then
             OZANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.CollapseRow)
         Else
@@ -89,7 +90,7 @@ Partial Friend Class KABPO113
     Private Sub OZANZ_AfterRowResize(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.RowEventArgs) Handles OZANZ.AfterRowResize
         ' While StartMerker is set, resizes leave the status bar unchanged.
         If StartMerker Then Exit Sub
-        ozanz_zh = iBSInt(OZANZ.ActiveRow.Height)
+        ozanz_zh = iBSInt(e.Row.Height)
         iBS_SetStatusText(ozanz_zh)
     End Sub
 
