@@ -50,9 +50,10 @@ Partial Friend Class KABPO113
                 daKABPOS_REF.SelectCommand = cmdTMP
                 dtKABPOS_REF = New System.Data.DataTable
                 daKABPOS_REF.Fill(dtKABPOS_REF)
-                ' With no rows the method returns before the grid is rebound, so ROANZ keeps
-                ' whatever it showed before.
+                ' With no rows the binding is released and the method returns, so ROANZ shows
+                ' no positions.
                 If dtKABPOS_REF.Rows.Count = 0 Then
+                    ROANZ.DataSource = Nothing                          'Daten Binding lösen
                     Exit Sub
                 End If
                 ' DROZ, KURZ and PRNR are added only after Fill, so they are filled per row in the
@@ -120,6 +121,11 @@ Partial Friend Class KABPO113
             Catch exc As Exception
                 Dim st As New System.Diagnostics.StackTrace()
                 Dim bbb As New Fehlermeldung(st, exc, False, "")
+            Finally
+                System.Windows.Forms.Cursor.Current = Cursors.Arrow            'Mauszeiger verändern
+                If cmdTMP IsNot Nothing Then
+                    cmdTMP.Dispose()
+                End If
             End Try
         Else
             cmdTMP.Parameters.Clear()
@@ -283,6 +289,7 @@ Partial Friend Class KABPO113
         Catch exc As Exception
             Dim st As New System.Diagnostics.StackTrace()
             Dim bbb As New Fehlermeldung(st, exc, False, "")
+            Exit Sub
         Finally
             dtCMD.Dispose()
             If dtCMD IsNot Nothing Then
