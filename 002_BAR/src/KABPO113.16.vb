@@ -475,8 +475,12 @@ Partial Friend Class KABPO113
                     lCount = 0
 
                 ElseIf REF_ST1 <> "" Then
-                    ' Only a gap of exactly one level is filled here. lCount 2 means the last
-                    ' header was level 3.
+                    ' Gaps of one or two levels are filled here. lCount 2 means the last
+                    ' header was level 3, and lCount 3 means it was level 4.
+                    If lCount = 3 Then
+                        dtK32.Rows.Add(REF_ST4, REF_ST3, REF_ST4 & "." & REF_ST3, "Fehlstufe")
+                        dtK22.Rows.Add(REF_ST4, REF_ST3, REF_ST2, REF_ST4 & "." & REF_ST3 & "." & REF_ST2, "Fehlstufe")
+                    End If
                     If lCount = 2 Then
                         dtK22.Rows.Add(REF_ST4, REF_ST3, REF_ST2, REF_ST4 & "." & REF_ST3 & "." & REF_ST2, "Fehlstufe")
 
