@@ -318,9 +318,9 @@ Partial Class KABPO113
                         End Select
                     Next
                 ElseIf REF_OZST2 > 0 Then
-                    ' Two levels. Each band has its own Try, but both catches leave the method. So
-                    ' a missing Bands(2) keeps the styling already applied to Bands(1) and skips
-                    ' the translation.
+                    ' Two levels. Each band has its own Try, but both catches report the error and
+                    ' leave the method. So a missing Bands(2) keeps the styling already applied to
+                    ' Bands(1) and skips the translation.
                     Try
                         bBand1 = ug.DisplayLayout.Bands(1)
                         bBand1.ColHeadersVisible = False
@@ -339,6 +339,7 @@ Partial Class KABPO113
                             End Select
                         Next
                     Catch ex As Exception
+                        Dim fm As New Fehlermeldung(New StackTrace(), ex)
                         Exit Sub
                     End Try
                     Try
@@ -359,6 +360,7 @@ Partial Class KABPO113
                             End Select
                         Next
                     Catch ex As Exception
+                        Dim fm As New Fehlermeldung(New StackTrace(), ex)
                         Exit Sub
                     End Try
                 ElseIf REF_OZST1 > 0 Then
@@ -381,6 +383,7 @@ Partial Class KABPO113
                             End Select
                         Next
                     Catch exp As Exception
+                        Dim fm As New Fehlermeldung(New StackTrace(), exp)
                         Exit Sub
                     End Try
                 Else
@@ -405,8 +408,10 @@ Partial Class KABPO113
                     Next
                 End If
             Catch exp As Exception
-                ' Every failure in the tree branch ends the method without a message and without
-                ' translating the grid.
+                ' Every failure in the tree branch is handed to Fehlermeldung with the current
+                ' stack trace, and the method then ends without translating the grid.
+                Dim st As New StackTrace()
+                Dim fm As New Fehlermeldung(st, exp)
                 Exit Sub
             End Try
         Else 'Groupd by Position
@@ -483,7 +488,7 @@ Partial Class KABPO113
                 iPos += 1
 
             Catch ex As Exception
-                ' Only this branch hands the error and the current stack trace to Fehlermeldung.
+                ' As in the tree branch, the error and the current stack trace go to Fehlermeldung.
                 ' The method then ends without translating the grid.
                 Dim st As New StackTrace()
                 Dim fm As New Fehlermeldung(st, ex)
