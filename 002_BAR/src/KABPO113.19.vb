@@ -21,9 +21,8 @@ Partial Friend Class KABPO113
         REANZ.DataSource = Nothing
         REANZ.DisplayLayout.ValueLists.Clear()
 
-        Dim cmd As New OdbcCommand
+        Using cmd As New OdbcCommand, da As New OdbcDataAdapter
         Dim pdata As New DataTable
-        Dim da As New OdbcDataAdapter
         Dim dt As New DataTable
         dt.Columns.Add("POV", GetType(String))
         dt.Columns.Add("BEZ", GetType(String))
@@ -261,6 +260,7 @@ Partial Friend Class KABPO113
         REANZ.DataSource = dvREANZ
 
         REANZ.Show()
+        End Using
     End Sub
     Private Sub REANZ_KeyDown(sender As Object, e As KeyEventArgs) Handles REANZ.KeyDown
 
@@ -291,6 +291,7 @@ Partial Friend Class KABPO113
             ' Both project fields and rltre are set before L_RO_TREE runs. Focus then moves to
             ' ROANZ.
             Case Keys.Enter
+                If REANZ.ActiveRow Is Nothing Then Exit Sub
                 PROJEKT_REF = iBSStr(REANZ.ActiveRow.Cells("POV").Value).Trim
                 PROJEKT_REO = PROJEKT_REF
                 rltre = True
