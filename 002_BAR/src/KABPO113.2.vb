@@ -25,8 +25,8 @@ Partial Friend Class KABPO113
                 dtKABPOS.Rows.Add(dr7)
                 ' Inserts a blank item under the key built from the stage, position and index
                 ' fields. It then reloads so that dtKABPOS holds only this row. LEPO is set only
-                ' when the reload succeeds, otherwise it keeps its previous key. Errors are
-                ' ignored.
+                ' when the reload succeeds, otherwise it keeps its previous key. On an error the
+                ' message is shown and the save stops.
                 daKABPOS.Update(dtKABPOS)
 
                 Using cmd6 As New OdbcCommand
@@ -45,11 +45,14 @@ Partial Friend Class KABPO113
                         daKABPOS.Fill(dtKABPOS)
                         LEPO = LV
                     Catch ex As Exception
-
+                        Throw
                     End Try
                 End Using
             Catch ex As Exception
-
+                Dim st As New StackTrace()
+                Dim dummytext As String = ""
+                Dim dummy As New GL.Fehlermeldung(st, ex, False, dummytext)
+                Exit Sub
             End Try
         End If
 
@@ -576,7 +579,7 @@ Partial Friend Class KABPO113
                                     .CommandText = "SELECT OZ FROM " & "KABTL " &
                                 "WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ? AND NR > ?"
                                     .Parameters.Add("FIRMA", OdbcType.Int).Value = BAR_Global.PR_FIRMA
-                                    .Parameters.Add("PROJEKT", OdbcType.Char).Value = BAR_Global.PROJEKT_REF
+                                    .Parameters.Add("PROJEKT", OdbcType.Char).Value = qprojekt
                                     .Parameters.Add("OZ", OdbcType.Char).Value = qoz
                                     .Parameters.Add("NR", OdbcType.Int).Value = 0
                                     .CommandType = CommandType.Text
