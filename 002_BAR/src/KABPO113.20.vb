@@ -108,6 +108,9 @@ Partial Friend Class KABPO113
 
         End If
 
+        If ROANZ.ActiveRow Is Nothing Then
+            Exit Sub
+        End If
         OZ_REF = iBSStr(ROANZ.ActiveRow.Cells("OZ").Value)
         ' The comparison ignores case. A gap level is never looked up; only edit mode is left.
         If OZ_REF.ToLower = "fehlstufe" Then
