@@ -732,6 +732,10 @@ Partial Class KABPO113
 
         Catch ex As Exception
 
+            Dim StackTrace As New StackTrace
+
+            Dim AktFehler As New GL.Fehlermeldung(StackTrace, ex, False)
+
         Finally
 
             If cmdKABPOS IsNot Nothing Then
