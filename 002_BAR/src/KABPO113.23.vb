@@ -146,12 +146,12 @@ Partial Friend Class KABPO113
         Finally
             If Not KOMMANDO Is Nothing Then KOMMANDO.Dispose()
         End Try
-        ' The binding runs even after a failed load. Rows(0) needs the table to hold at least one
-        ' row.
+        ' The binding runs even after a failed load. Rows(0) is only activated when the table holds
+        ' at least one row.
         DD_PA.DataSource = dtKABPOA
         DD_PA.ValueMember = "KEY"
         DD_PA.DisplayMember = "BEZEICHNUNG"
-        DD_PA.Rows(0).Activated = True
+        If DD_PA.Rows.Count > 0 Then DD_PA.Rows(0).Activated = True
     End Sub
 
     ''' <summary>
@@ -242,11 +242,11 @@ Partial Friend Class KABPO113
                 drNeu.Item("KOMMENTAR") = iBSStr(dtKASPOA.Rows(i).Item("KOMMENTAR")).Trim
                 dtKABPOA.Rows.Add(drNeu)
                 Try
-                    ' Each Update writes all rows still marked as added. A row whose write fails
-                    ' is therefore tried again with the next one. A failure is not reported.
+                    ' Each Update writes all rows still marked as added. A failed write ends the
+                    ' copying and is reported by the outer handler.
                     daKABPOA.Update(dtKABPOA)
                 Catch ex As Exception
-
+                    Throw
                 End Try
             Next i
         Catch ex As Exception
