@@ -80,7 +80,7 @@ Partial Class KABPO113
             daKAVOR.Fill(dtKAVOR)
             ' OdbcCommandBuilder derives insert, update and delete from the SELECT above. Update
             ' and delete generation needs a key or unique column in KAVOR. Without one, the Get
-            ' call throws and the outer Catch ends the method.
+            ' call throws and the outer Catch skips the remaining settings.
             Dim CB As New Odbc.OdbcCommandBuilder(daKAVOR)
             daKAVOR.InsertCommand = CB.GetInsertCommand(True)
             daKAVOR.UpdateCommand = CB.GetUpdateCommand(True)
@@ -179,23 +179,21 @@ Partial Class KABPO113
             Dim offscreen As Boolean = True
             Dim screenname As String = ""
 
-            ' The loop stops at the first screen whose width is below X_POS or whose height is
-            ' below Y_POS. Only then is tsm_NORM clicked. X_POS and Y_POS are assigned only in the
-            ' non-maximized branch, so when MERKER_MAX is "T" they keep their earlier values.
+            ' The loop stops at the first screen whose right edge is not left of X_POS and whose
+            ' bottom edge is not above Y_POS. Only if no screen matches is tsm_NORM clicked. X_POS
+            ' and Y_POS are assigned only in the non-maximized branch, so when MERKER_MAX is "T"
+            ' they keep their earlier values.
             For Each scr As Screen In screens
 
                 screenname = screenname + scr.DeviceName
-                Dim width As Integer = scr.Bounds.Width
-                Dim heigth As Integer = scr.Bounds.Height
+                Dim width As Integer = scr.Bounds.Right
+                Dim heigth As Integer = scr.Bounds.Bottom
 
-                If X_POS > width Then
-                    offscreen = False
+                If X_POS <= width And Y_POS <= heigth Then
+                    offscreen = True
                     Exit For
                 End If
-                If Y_POS > heigth Then
-                    offscreen = False
-                    Exit For
-                End If
+                offscreen = False
                 'Else lassen wir es auf volle groesse
 
             Next
@@ -556,9 +554,9 @@ Partial Class KABPO113
             PO113_HB = iBSInt(GetItemID(DR_VOR, "PO113_HB"))
             If PO113_HB = 0 Then PO113_HB = 240
 
-            ' Color.FromArgb throws for a component outside 0 to 255. The outer Catch then leaves
-            ' the method, and nothing after this line is applied: no splitters, fonts or recent
-            ' projects. A stored 0 becomes 240, giving 240,240,240.
+            ' Color.FromArgb throws for a component outside 0 to 255. The outer Catch then reports
+            ' it, and the settings after this line are not applied: no splitters or fonts. A
+            ' stored 0 becomes 240, giving 240,240,240.
             Me.BackColor = Color.FromArgb(255, PO113_HR, PO113_HG, PO113_HB)
 
             If iBSStr(GetItemID(DR_VOR, "tsm_TT")) = "" Then
@@ -916,9 +914,9 @@ Partial Class KABPO113
             End If
 
         Catch ex As Exception
-            ' Any exception in the settings block leaves the method without a message. The recent
-            ' projects, L_HOLE_PR and the colour assignments below then do not run.
-            Exit Sub
+            ' Any exception in the settings block is passed to Fehlermeldung. The recent projects,
+            ' L_HOLE_PR and the colour assignments below still run.
+            Dim FM As New Fehlermeldung(New StackTrace(), ex, False, "")
         Finally
         End Try
 
@@ -989,8 +987,8 @@ Partial Class KABPO113
 
 
             Catch ex As Exception
-                ' Unlike the first block, failures while reading the recent projects are passed to
-                ' Fehlermeldung before the method is left.
+                ' As in the first block, failures while reading the recent projects are passed to
+                ' Fehlermeldung, here before the method is left.
                 Dim FM As New Fehlermeldung(New StackTrace(), ex, False, "")
                 Exit Sub
             Finally
@@ -1007,8 +1005,8 @@ Partial Class KABPO113
         End Try
 
 
-        ' L_HOLE_PR and the following colour assignments from the FARBE fields run only if both
-        ' database blocks completed without an exception.
+        ' L_HOLE_PR and the following colour assignments from the FARBE fields run only if the
+        ' second database block completed without an exception.
         L_HOLE_PR()
 
         '---------
