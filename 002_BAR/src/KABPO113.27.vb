@@ -111,7 +111,8 @@ Partial Friend Class KABPO113
                     System.Diagnostics.Process.Start("excel.exe", PFAD_xls)
 
                 Catch ex As Exception
-
+                    Dim ST_Trace As New StackTrace()
+                    Dim F01 As New GL.Fehlermeldung(ST_Trace, ex, False, "")
 
                 End Try
 
@@ -282,7 +283,6 @@ Partial Friend Class KABPO113
 
                         DollarStatus = 0
                         ASK()
-                        Exit Sub
                     End Try
 
                 End Try
@@ -385,7 +385,9 @@ Partial Friend Class KABPO113
             NOTIZ.Value = Nothing
             For index = 0 To 1000
                 Try
-                    NOTIZ.Value = NOTIZ.Value & n_lines(index) & vbCrLf
+                    If index = n_lines.Length - 1 Then Exit For
+                    If index > 0 Then NOTIZ.Value = NOTIZ.Value & vbCrLf
+                    NOTIZ.Value = NOTIZ.Value & n_lines(index)
 
                 Catch ex As Exception
                     Exit For 'the end
@@ -572,7 +574,9 @@ Partial Friend Class KABPO113
             End If
 
         Catch ex As Exception
-
+            Dim ST_Trace As New StackTrace()
+            Dim F01 As New GL.Fehlermeldung(ST_Trace, ex, False, "")
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then
                 cmd.Dispose()
@@ -580,8 +584,7 @@ Partial Friend Class KABPO113
 
         End Try
 
-        ' This is reached when no row is found and also when the lookup throws, so a failed query
-        ' opens the position as new.
+        ' This is reached when no row is found, so the position is opened as new.
         nicht_da_oz = True
 
         L_ANZ_NEU()
