@@ -94,7 +94,8 @@ Partial Class KABPO113
             OZ = iBSStr(dtKABPOS.Rows(0).Item("OZ"))
             L_ANZ_OZ(OZ)
 
-        Catch
+        Catch ex As Exception
+            Dim fm As New GL.Fehlermeldung(New StackTrace, ex, False)
         Finally
             If cmd IsNot Nothing Then
                 cmd.Dispose()
