@@ -24,10 +24,10 @@ Partial Class KABPO113
         Dim PMYTITEL = "OKABPOS - Aktuelle Ordnungszahl:"
         Dim PMYSTYLE As Microsoft.VisualBasic.MsgBoxStyle = MsgBoxStyle.YesNoCancel + MsgBoxStyle.DefaultButton2
         Dim PMYREPLY As MsgBoxResult
-        ' Each segment takes 8139 characters, starting at character 7424. Mid is 1-based, so text
-        ' before character 7424 is never stored here.
+        ' Each segment takes 8139 characters, starting at character 7423, the first one that LANG
+        ' does not keep (it keeps 7422 characters and the segment number). Mid is 1-based.
         Dim PHAuswahlL As Integer = 8139
-        Dim pAnfangL As Integer = 7424
+        Dim pAnfangL As Integer = 7423
         Dim pPositionL As Integer = H_LANG.Text.Length
         Dim pBlockPozL As Integer = H_LANG.Text.Length
         Dim pSatzL As Integer = 0
@@ -67,14 +67,14 @@ Partial Class KABPO113
             ' the row that follows.
             _segment = String.Format("{0,4:d4}", idx + 1)
 
-            ' For a text of 20000 characters, segment 1 starts at 7424 and segment 2 starts at
-            ' 7424 + 8139 = 15563.
+            ' For a text of 20000 characters, segment 1 starts at 7423 and segment 2 starts at
+            ' 7423 + 8139 = 15562.
             pPositionL = pAnfangL + (PHAuswahlL * (idx - 1))
             ' This is the last segment when another full block would pass the text length. The
             ' last segment carries no link and sets pBlockPozL to 0 to end the loop. In the 20000
-            ' example, segment 2 gets Mid(text, 15563, 4437).
+            ' example, segment 2 gets the rest of the text from 15562, 4439 characters.
             If pPositionL + PHAuswahlL > pBlockPozL Then
-                DRN.Item("DATA") = Mid(H_LANG.Text, pPositionL, pBlockPozL - pPositionL)
+                DRN.Item("DATA") = Mid(H_LANG.Text, pPositionL)
                 pBlockPozL = 0
             Else
                 DRN.Item("DATA") = Mid(H_LANG.Text, pPositionL, PHAuswahlL) & _segment & Chr(0)
@@ -137,8 +137,8 @@ Partial Class KABPO113
 
                 If dtKABPON.Rows.Count = 0 Then
                     Dim DRN As DataRow
-                    ' Insert and update errors are caught and dropped without a message. Only a
-                    ' failing Fill reaches Fehlermeldung.
+                    ' Insert and update errors are reported through Fehlermeldung, as is a
+                    ' failing Fill.
                     Try
                         DRN = dtKABPON.NewRow
 
@@ -155,6 +155,7 @@ Partial Class KABPO113
                         daKABPON.Update(dtKABPON)
 
                     Catch ex As Exception
+                        Dim oFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, jj)
                     Finally
                     End Try
                 Else
@@ -164,6 +165,7 @@ Partial Class KABPO113
                         daKABPON.Update(dtKABPON)
 
                     Catch ex As Exception
+                        Dim oFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, jj)
                     Finally
                     End Try
                 End If
@@ -240,7 +242,7 @@ Partial Class KABPO113
 
             cmdKABTL.Parameters.Clear()
             ' Removes every row of the target position, including rows with NR <= 0 that were not
-            ' counted. A failing delete is ignored and the copy still runs.
+            ' counted. A failing delete is reported and the copy does not run.
             cmdKABTL.CommandText = "DELETE FROM KABTL WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             cmdKABTL.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
             cmdKABTL.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
@@ -250,6 +252,9 @@ Partial Class KABPO113
 
 
         Catch ex As Exception
+            Dim oFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            cmdKABTL.Dispose()
+            Exit Sub
         Finally
 
         End Try
@@ -304,10 +309,11 @@ Partial Class KABPO113
                     rowNEU("OZ") = _zoz
                     dtKABTL.Rows.Add(rowNEU)
                     Try
-                        ' The save runs after each row. If a save fails, the method exits without
-                        ' a message, and rows saved before it stay in the table.
+                        ' The save runs after each row. If a save fails, the error is reported and
+                        ' the method exits, and rows saved before it stay in the table.
                         daKABTL.Update(dtKABTL)
                     Catch ex As Exception
+                        Dim oFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
                         Exit Sub
                     End Try
                 Catch ex As Exception
@@ -356,6 +362,9 @@ Partial Class KABPO113
                 .ExecuteNonQuery()
             End With
         Catch ex As Exception
+            Dim oFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            cmdq.Dispose()
+            Exit Sub
         Finally
         End Try
 
@@ -402,6 +411,7 @@ Partial Class KABPO113
                     Try
                         daKABEKT.Update(dtKABEKT)
                     Catch ex As Exception
+                        Dim oFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
                         Exit Sub
                     End Try
                 Catch ex As Exception
@@ -481,6 +491,7 @@ Partial Class KABPO113
                     Try
                         daKABPOV.Update(dtKABPOV)
                     Catch ex As Exception
+                        Dim oFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
                         Exit Sub
                     End Try
                 Catch ex As Exception
