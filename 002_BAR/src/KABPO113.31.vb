@@ -280,6 +280,7 @@ Partial Friend Class KABPO113
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            Exit Sub
         Finally
             ' The command is disposed whether the query succeeds or fails.
             If Not cmd Is Nothing Then cmd.Dispose()
