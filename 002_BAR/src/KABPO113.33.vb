@@ -447,7 +447,7 @@ Partial Friend Class KABPO113
                 If H_POS.Value = "" Then
                     MW_AUS.Focus()
                 Else
-                    F8.Focus()
+                    CB_MAS_AUS.Focus()
                 End If
                 '
             Case 39       'Cursor RECH
@@ -459,8 +459,8 @@ Partial Friend Class KABPO113
             Case 36       'Cursor POS1
                 '
             Case 13
-                ' Enter goes to CB_MAS_AUS here, while Cursor down on a position goes to F8; the
-                ' two keys lead to different fields.
+                ' Enter goes to CB_MAS_AUS here, as Cursor down on a position does; the two keys
+                ' lead to the same field.
                 If H_POS.Value = "" Then
                     MW_AUS.Focus()
                 Else
@@ -542,11 +542,6 @@ Partial Friend Class KABPO113
         iBS_SetStatusText("")
         Me.Refresh()
         '
-        If RTF_AKTIV = True Then
-            RTF_TEXT.Focus()
-        Else
-            H_LANG.Focus()
-        End If
         MW_AUS.BackColor = System.Drawing.Color.FromArgb(255, 240, 240, 240)
         '
     End Sub
