@@ -149,6 +149,8 @@ Partial Class KABPO113
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim fm As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not (cmdKABPOS Is Nothing) Then cmdKABPOS.Dispose()
         End Try
