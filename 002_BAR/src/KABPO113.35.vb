@@ -79,6 +79,8 @@ Partial Friend Class KABPO113
             dtKABPOS = New DataTable
             daKABPOS.Fill(dtKABPOS)
         Catch ex As Exception
+            Dim fm As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             dcKABPOS.Dispose()
         End Try
@@ -406,10 +408,11 @@ Partial Friend Class KABPO113
                     iBS_SetStatusText("Starten von Excel aktiv...[-->" & Filename_excel & "]")
                     Me.Refresh()
 
-                    ' Export or launch errors are ignored without a message.
+                    ' Export or launch errors are reported with a message.
                     UltraGridExcelExporter.Export(DRANZ, Filename_excel)
                     Process.Start("excel.exe", Filename_excel)
                 Catch ex As Exception
+                    Dim fm As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                 End Try
             End If
 
@@ -495,7 +498,6 @@ Partial Friend Class KABPO113
                         PutItemID(BAR_Global.ASKText, "BI", "F")
                         BAR_Global.DollarStatus = 0
                         ASK()
-                        Exit Sub
                     End Try
                 End Try
                 Me.nichts_machen = False
