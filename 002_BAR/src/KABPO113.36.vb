@@ -331,6 +331,9 @@ Partial Class KABPO113
                 End If
             End With
         Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim x As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdtmp Is Nothing Then
                 cmdtmp.Dispose()
