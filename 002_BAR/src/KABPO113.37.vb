@@ -29,7 +29,7 @@ Partial Friend Class KABPO113
                 _t = 255
                 'Bunte ColorArray
                 Select Case iColor
-                    ' A named colour not listed here leaves _r, _g and _b at the values passed in.
+                    ' A named colour not listed here takes its components from the dialog's colour.
                     Case "Color [Red]"
                         _r = 255
                         _g = 0
@@ -94,6 +94,10 @@ Partial Friend Class KABPO113
                         _r = 255
                         _g = 255
                         _b = 255
+                    Case Else
+                        _r = ColorDialog.Color.R
+                        _g = ColorDialog.Color.G
+                        _b = ColorDialog.Color.B
                 End Select
             Else
                 _farbe = iColor.Substring(_t + 2, 3)
