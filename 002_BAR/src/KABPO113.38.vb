@@ -328,7 +328,11 @@ Partial Friend Class KABPO113
                             Next
                         End If
                     Catch ex As Exception
-
+                        Dim fm As New Fehlermeldung(New StackTrace, ex, False, "")
+                        L_PB_ANZ("AUS", 0)
+                        iBS_SetStatusText("")
+                        Cursor.Current = savCursor
+                        Exit Sub
                     Finally
                         If Not cmdDB Is Nothing Then
                             cmdDB.Dispose()
@@ -539,7 +543,6 @@ Partial Friend Class KABPO113
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    Exit Sub
                 End Try
             End Try
 
