@@ -70,10 +70,12 @@ Partial Friend Class KABPO113
                 Try
                     ' Each call passes the whole table, but rows saved earlier were accepted by
                     ' the previous Update, so only the newly added row is inserted. A failed
-                    ' Update ends the loop without a message; the message below covers only
+                    ' Update is reported and ends the loop; the message below covers only
                     ' setting the keys or adding the row.
                     daKABMED.Update(dtKABMED)
                 Catch ex As Exception
+                    Dim st As New StackTrace(True)
+                    Dim fm As New GL.Fehlermeldung(st, ex)
                     Exit For
                 End Try
 
@@ -101,7 +103,7 @@ Partial Friend Class KABPO113
     End Sub
     ''' <summary>
     ''' Same copy for KABME4, from project _qpr, item _qoz to zprojekt, item _zoz. A failed read is
-    ''' not reported here, unlike in the KABMED and KABGOZ copies.
+    ''' reported, as in the KABMED and KABGOZ copies.
     ''' </summary>
     Private Sub L_KABME4(ByVal _zoz As String, ByVal _qpr As String, ByVal _qoz As String)
 
@@ -129,6 +131,9 @@ Partial Friend Class KABPO113
             If dtKABME4.Rows.Count = 0 Then Exit Sub
 
         Catch ex As Exception
+            Dim st As New StackTrace(True)
+            Dim fm As New GL.Fehlermeldung(st, ex)
+            Exit Sub
         Finally
             If cmd IsNot Nothing Then cmd.Dispose()
         End Try
@@ -149,6 +154,8 @@ Partial Friend Class KABPO113
                 Try
                     daKABME4.Update(dtKABME4)
                 Catch ex As Exception
+                    Dim st As New StackTrace(True)
+                    Dim fm As New GL.Fehlermeldung(st, ex)
                     Exit For
                 End Try
 
@@ -228,6 +235,8 @@ Partial Friend Class KABPO113
                 Try
                     daKABGOZ.Update(dtKABGOZ)
                 Catch ex As Exception
+                    Dim st As New StackTrace(True)
+                    Dim fm As New GL.Fehlermeldung(st, ex)
                     Exit For
                 End Try
 
