@@ -372,14 +372,15 @@ Partial Class KABPO113
         End If
     End Sub
     ''' <summary>
-    ''' Any exception from L_ZEIGE_RL is discarded without a message.
+    ''' Any exception from L_ZEIGE_RL is reported through Fehlermeldung.
     ''' </summary>
     Private Sub tsm_REFOZ_Click(sender As Object, e As EventArgs) Handles tsm_REFOZ.Click
         Me.ROANZ.Focus()
         Try
             L_ZEIGE_RL()
         Catch ex As Exception
-
+            Dim stack As New StackTrace(True)
+            Dim MyFehler As New Fehlermeldung(stack, ex, False)
         End Try
     End Sub
 
@@ -580,6 +581,8 @@ Partial Class KABPO113
                 Next
                 Me.TXANZ.DataSource = dtTEX
             Catch ex As Exception
+                Dim stack As New StackTrace(True)
+                Dim MyFehler As New Fehlermeldung(stack, ex, False)
                 Return
             Finally
                 If cmd IsNot Nothing Then
