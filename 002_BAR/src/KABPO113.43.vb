@@ -82,6 +82,10 @@ Partial Class KABPO113
 
             Case Keys.Enter
 
+                If TXANZ.ActiveRow Is Nothing Then
+                    Exit Sub
+                End If
+
                 If RTF_AKTIV = True Then
                     Dim s_Programm As String = iBSStr(TXANZ.ActiveRow.Cells("TNR").Value).Trim
 
@@ -108,6 +112,7 @@ Partial Class KABPO113
                             Catch exce As Exception
                                 Dim st As New StackTrace(True)
                                 Dim fm As New Fehlermeldung(st, exce)
+                                Exit Sub
                             End Try
 
                         End With
@@ -123,7 +128,10 @@ Partial Class KABPO113
                 Else
                     ' Outside RTF mode, the trimmed TEX cell is copied as it is, without a
                     ' database lookup.
-                    Clipboard.SetText(iBSStr(TXANZ.ActiveRow.Cells("TEX").Value).Trim)
+                    Dim s_Tex As String = iBSStr(TXANZ.ActiveRow.Cells("TEX").Value).Trim
+                    If s_Tex <> "" Then
+                        Clipboard.SetText(s_Tex)
+                    End If
                 End If
 
                 TXANZ.Hide()
@@ -170,6 +178,7 @@ Partial Class KABPO113
                     Catch exce As Exception
                         Dim st As New StackTrace(True)
                         Dim fm As New Fehlermeldung(st, exce)
+                        Exit Sub
                     End Try
 
                 End With
@@ -444,7 +453,7 @@ Partial Class KABPO113
                 ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs18")
                     Geandert = True
-                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs18")
                     Geandert = True
                 End If
@@ -483,7 +492,7 @@ Partial Class KABPO113
                 If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs22")
                     Geandert = True
-                ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs22")
                     Geandert = True
                 ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
@@ -501,10 +510,10 @@ Partial Class KABPO113
                     Geandert = True
                 End If
 
-                If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
+                If RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
                     Geandert = True
-                ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs24")
                     Geandert = True
                 ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
@@ -549,8 +558,8 @@ Partial Class KABPO113
                 ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs20")
                     Geandert = True
-                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
-                    RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs20")
+                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                    RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs20")
                     Geandert = True
                 End If
 
@@ -567,10 +576,10 @@ Partial Class KABPO113
                 If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs22")
                     Geandert = True
-                ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
-                    RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs22")
-                    Geandert = True
                 ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
+                    RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs22")
+                    Geandert = True
+                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs22")
                     Geandert = True
                 End If
@@ -585,13 +594,13 @@ Partial Class KABPO113
                     Geandert = True
                 End If
 
-                If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
-                    RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
-                    Geandert = True
-                ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                If RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
                     Geandert = True
                 ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
+                    RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs24")
+                    Geandert = True
+                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs24")
                     Geandert = True
                 End If
