@@ -223,8 +223,7 @@ Partial Class KABPO113
                     Try
 
                         ' Update sends every pending change in the table, not just row kk. A row
-                        ' whose update failed stays pending and is sent again on each later call,
-                        ' with the log entry naming the current position.
+                        ' whose update failed is reverted, so it is not sent again on later calls.
                         daKABPOS.Update(dtKABPOS)
 
                     Catch ex As Exception
@@ -234,6 +233,7 @@ Partial Class KABPO113
                         drPROTO = dtPROTO.NewRow
                         drPROTO("TEXT") = "Umlautnormierung [Update] fehlgeschlagen an Position: " & G_DROZ
                         dtPROTO.Rows.Add(drPROTO)
+                        dtKABPOS.Rows(kk).RejectChanges()
                         'ERROR
                     End Try
                 Catch ex As Exception
@@ -248,7 +248,7 @@ Partial Class KABPO113
             If nrPROTO = 0 Then
 
                 ASKText = ""
-                PutItemID(ASKText, "T0", "Es wurden '" & dtKABPOS.Rows.Count - 1 & "' Positionen normiert.")
+                PutItemID(ASKText, "T0", "Es wurden '" & dtKABPOS.Rows.Count & "' Positionen normiert.")
                 PutItemID(ASKText, "T1", "")
                 PutItemID(ASKText, "T2", "")
                 PutItemID(ASKText, "T3", "")
