@@ -117,6 +117,8 @@ Partial Class KABPO113
 
             Dim strTEXT As String = ""
             Dim iTEILER As Integer = 0
+            Dim iPOSFEHL As Integer = 0
+            Dim iPROTOVOR As Integer = 0
             'Datadable-Zeilen bearbeiten
             For ifor = 0 To dtKABPOS.Rows.Count - 1
                 '-------------------------------------------------- Progress Bar -----------------------------------------------------------------------------
@@ -151,6 +153,7 @@ Partial Class KABPO113
                 '---------------------------------------------------------------------------------------------------------------------------------------------
                 KAS113_LSHIFT(dtKABPOS.Rows(ifor)("OZ"), G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
                 strTEXT = G_DROZ
+                iPROTOVOR = nrPROTO
                 '-------------------------------------------------------------------------------------------------
                 If G_OZST1 > 0 Then
                     Call KAS113_RSHIFT(G_DROZ, "", G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, "", "")
@@ -162,8 +165,8 @@ Partial Class KABPO113
                         drPROTO.Item("TEXT") = strTEXT & "<-- Die Stufe 1 bei dieser Position ist nicht vorhanden!"
                         dtPROTO.Rows.Add(drPROTO)                 'Tabellenzeile in die Tabelle einfügen
                         ' nrPROTO counts log lines, not distinct positions. A position missing two
-                        ' stages adds two, so the count shown in the result dialog can be higher
-                        ' than the number of positions affected.
+                        ' stages adds two; the result dialog shows iPOSFEHL, the number of positions
+                        ' affected.
                         nrPROTO = nrPROTO + 1                   'Addition der Anzahl Positionen
                     End If
                 End If
@@ -212,6 +215,7 @@ Partial Class KABPO113
                     End If
 
                 End If
+                If nrPROTO > iPROTOVOR Then iPOSFEHL = iPOSFEHL + 1
 
             Next        'Datedtable Zeilen bearbeiten
 
@@ -240,7 +244,7 @@ Partial Class KABPO113
                 ASK()
             Else            'Fehler gefunden und anzeigen
                 ASKText = ""
-                PutItemID(ASKText, "T0", "Es wurden bei '" & nrPROTO & "' Positionen fehlende Stufen festgestellt!")
+                PutItemID(ASKText, "T0", "Es wurden bei '" & iPOSFEHL & "' Positionen fehlende Stufen festgestellt!")
                 PutItemID(ASKText, "T1", "")
                 PutItemID(ASKText, "T2", "Sie erhalten jetzt eine Auflistung.")
                 PutItemID(ASKText, "T3", "")
@@ -311,7 +315,7 @@ Partial Class KABPO113
             End If
 
         Catch EX As Exception
-
+            DollarStatus = -1
         Finally
             ' Finally disposes the command on every path, including the Exit Sub above.
             cmdKABPOS.Dispose()
