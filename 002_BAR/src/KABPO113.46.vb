@@ -139,7 +139,7 @@ Partial Friend Class KABPO113
             End Try
         Catch ex As Exception
             Dim st As New StackTrace : Dim er As New Fehlermeldung(st, ex, False)
-
+            Exit Sub
         Finally
             If cmZEKALK IsNot Nothing Then cmZEKALK.Dispose()
         End Try
@@ -148,6 +148,7 @@ Partial Friend Class KABPO113
         ' to, and returns the highest ADRESSE of the whole project across all sheets, so numbering
         ' continues after it.
         Dim adr As String : adr = "" : Call L_ADR_HOCH(adr)
+        If adr = "" Then Exit Sub
         cmKABPON.Parameters.Clear()
         Try
             '*** laden der DataTable KABPON ***
@@ -388,7 +389,7 @@ Partial Friend Class KABPO113
             End If
         Catch ex As Exception
             Dim st As New StackTrace : Dim er As New Fehlermeldung(st, ex, False)
-
+            _adr = "" : Exit Sub
         Finally
             If cmKABMED IsNot Nothing Then cmKABMED.Dispose()
         End Try
