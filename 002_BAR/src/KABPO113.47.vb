@@ -173,9 +173,9 @@ Partial Class KABPO113
 
                 arr(i) = arr(i).Replace("á", "ß")
                 arr(i) = arr(i).Replace("„", "ä")
-                arr(i) = arr(i).Replace("""", "ö")
-                arr(i) = arr(i).Replace(CStr(ChrW(&H81)), "ü")
+                arr(i) = arr(i).Replace(CStr(ChrW(&H201D)), "ö")
                 arr(i) = arr(i).Replace("š" & ChrW(&H81), "Ü")
+                arr(i) = arr(i).Replace(CStr(ChrW(&H81)), "ü")
 
                 If NOTIZ.Value = "" Then
                     NOTIZ.Value = arr(i) + vbNewLine
@@ -198,9 +198,9 @@ Partial Class KABPO113
                 Exit For
             End Try
 
-            ' Holds the index of the last line written, not a count. When three lines are written,
-            ' the status shows 2.
-            InxMerker = i
+            ' Holds the number of lines written so far. When three lines are written,
+            ' the status shows 3.
+            InxMerker = i + 1
 
         Next
 
@@ -319,9 +319,9 @@ Partial Class KABPO113
 
                 arr(i) = arr(i).Replace("á", "ß")
                 arr(i) = arr(i).Replace("„", "ä")
-                arr(i) = arr(i).Replace("""", "ö")
-                arr(i) = arr(i).Replace(CStr(ChrW(&H81)), "ü")
+                arr(i) = arr(i).Replace(CStr(ChrW(&H201D)), "ö")
                 arr(i) = arr(i).Replace("š" & ChrW(&H81), "Ü")
+                arr(i) = arr(i).Replace(CStr(ChrW(&H81)), "ü")
 
                 If NOTIZ.Value = "" Then
                     NOTIZ.Value = arr(i) + vbNewLine
@@ -335,9 +335,9 @@ Partial Class KABPO113
                 Exit For
             End Try
 
-            ' Holds the index of the last line written, not a count. When three lines are written,
-            ' the status shows 2.
-            InxMerker = i
+            ' Holds the number of lines written so far. When three lines are written,
+            ' the status shows 3.
+            InxMerker = i + 1
 
         Next
 
@@ -346,10 +346,17 @@ Partial Class KABPO113
 
     End Sub
 
+    Private mFettFont As Font
+
+    Private Function FettFont() As Font
+        If mFettFont Is Nothing Then mFettFont = New Font(FTAfx, 8.0!, Drawing.FontStyle.Bold)
+        Return mFettFont
+    End Function
+
     Private Sub F1_MouseEnter(sender As Object, e As EventArgs) Handles F1.MouseEnter
 
         F1.ForeColor = FTAbs
-        F1.Font = New Font(FTAfx, 8.0!, Drawing.FontStyle.Bold)
+        F1.Font = FettFont()
         ' Hovering moves focus to the button. MouseLeave restores the colour and font but not the
         ' focus.
         F1.Focus()
@@ -360,13 +367,14 @@ Partial Class KABPO113
 
         F1.ForeColor = FTAbi
         F1.Font = FTAf0
+        If mFettFont IsNot Nothing Then mFettFont.Dispose() : mFettFont = Nothing
 
     End Sub
 
     Private Sub F2_MouseEnter(sender As Object, e As EventArgs) Handles F2.MouseEnter
 
         F2.ForeColor = FTAbs
-        F2.Font = New Font(FTAfx, 8.0!, Drawing.FontStyle.Bold)
+        F2.Font = FettFont()
         F2.Focus()
 
     End Sub
@@ -375,13 +383,14 @@ Partial Class KABPO113
 
         F2.ForeColor = FTAbi
         F2.Font = FTAf0
+        If mFettFont IsNot Nothing Then mFettFont.Dispose() : mFettFont = Nothing
 
     End Sub
 
     Private Sub F3_MouseEnter(sender As Object, e As EventArgs) Handles F3.MouseEnter
 
         F3.ForeColor = FTAbs
-        F3.Font = New Font(FTAfx, 8.0!, Drawing.FontStyle.Bold)
+        F3.Font = FettFont()
         F3.Focus()
 
     End Sub
@@ -390,13 +399,14 @@ Partial Class KABPO113
 
         F3.ForeColor = FTAbi
         F3.Font = FTAf0
+        If mFettFont IsNot Nothing Then mFettFont.Dispose() : mFettFont = Nothing
 
     End Sub
 
     Private Sub F4_MouseEnter(sender As Object, e As EventArgs) Handles F4.MouseEnter
 
         F4.ForeColor = FTAbs
-        F4.Font = New Font(FTAfx, 8.0!, Drawing.FontStyle.Bold)
+        F4.Font = FettFont()
         F4.Focus()
 
     End Sub
@@ -405,13 +415,14 @@ Partial Class KABPO113
 
         F4.ForeColor = FTAbi
         F4.Font = FTAf0
+        If mFettFont IsNot Nothing Then mFettFont.Dispose() : mFettFont = Nothing
 
     End Sub
 
     Private Sub F5_MouseEnter(sender As Object, e As EventArgs) Handles F5.MouseEnter
 
         F5.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8.0!, Drawing.FontStyle.Bold)
+        F5.Font = FettFont()
         F5.Focus()
 
     End Sub
@@ -420,13 +431,14 @@ Partial Class KABPO113
 
         F5.ForeColor = FTAbi
         F5.Font = FTAf0
+        If mFettFont IsNot Nothing Then mFettFont.Dispose() : mFettFont = Nothing
 
     End Sub
 
     Private Sub F6_MouseEnter(sender As Object, e As EventArgs) Handles F6.MouseEnter
 
         F6.ForeColor = FTAbs
-        F6.Font = New Font(FTAfx, 8.0!, Drawing.FontStyle.Bold)
+        F6.Font = FettFont()
         F6.Focus()
 
     End Sub
@@ -435,13 +447,14 @@ Partial Class KABPO113
 
         F6.ForeColor = FTAbi
         F6.Font = FTAf0
+        If mFettFont IsNot Nothing Then mFettFont.Dispose() : mFettFont = Nothing
 
     End Sub
 
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
 
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8.0!, Drawing.FontStyle.Bold)
+        F7.Font = FettFont()
         F7.Focus()
 
     End Sub
@@ -450,13 +463,14 @@ Partial Class KABPO113
 
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        If mFettFont IsNot Nothing Then mFettFont.Dispose() : mFettFont = Nothing
 
     End Sub
 
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
 
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8.0!, Drawing.FontStyle.Bold)
+        F8.Font = FettFont()
         F8.Focus()
 
     End Sub
@@ -465,13 +479,14 @@ Partial Class KABPO113
 
         F8.ForeColor = FTAbi
         F8.Font = FTAf0
+        If mFettFont IsNot Nothing Then mFettFont.Dispose() : mFettFont = Nothing
 
     End Sub
 
     Private Sub F11_MouseEnter(sender As Object, e As EventArgs) Handles F11.MouseEnter
 
         F11.ForeColor = FTAbs
-        F11.Font = New Font(FTAfx, 8.0!, Drawing.FontStyle.Bold)
+        F11.Font = FettFont()
         F11.Focus()
 
     End Sub
@@ -480,13 +495,14 @@ Partial Class KABPO113
 
         F11.ForeColor = FTAbi
         F11.Font = FTAf0
+        If mFettFont IsNot Nothing Then mFettFont.Dispose() : mFettFont = Nothing
 
     End Sub
 
     Private Sub F12_MouseEnter(sender As Object, e As EventArgs) Handles F12.MouseEnter
 
         F12.ForeColor = FTAbs
-        F12.Font = New Font(FTAfx, 8.0!, Drawing.FontStyle.Bold)
+        F12.Font = FettFont()
         F12.Focus()
 
     End Sub
@@ -495,6 +511,7 @@ Partial Class KABPO113
 
         F12.ForeColor = FTAbi
         F12.Font = FTAf0
+        If mFettFont IsNot Nothing Then mFettFont.Dispose() : mFettFont = Nothing
 
     End Sub
 
