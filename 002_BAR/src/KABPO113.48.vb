@@ -10,8 +10,8 @@ Partial Friend Class KABPO113
 
     ''' <summary>
     ''' Adds the unit price of position _oz to _epo and never resets it, so the caller sets the
-    ''' start value. Every query error is swallowed, so a failure leaves _epo with whatever was
-    ''' summed up to that point.
+    ''' start value. Every query error is caught; an error in a part line is reported and ends the
+    ''' summing, so a failure leaves _epo with whatever was summed up to that point.
     ''' </summary>
     Private Sub L_EP_OZ(ByRef _epm As Decimal, ByRef _epo As Decimal, ByVal _oz As String)
         Dim RF_KABKOA As Odbc.OdbcCommand = New Odbc.OdbcCommand
@@ -128,6 +128,9 @@ Partial Friend Class KABPO113
                         Next
                     End If
                 Catch ex As Exception
+                    Dim st As New StackTrace()
+                    Dim fm As New Fehlermeldung(st, ex, False, "")
+                    Throw
                 Finally
                     If (Not RF_KABEKT Is Nothing) Then
                         RF_KABEKT.Dispose()
@@ -408,9 +411,10 @@ Partial Friend Class KABPO113
             daKAVOR.DeleteCommand = KAVORCB.GetDeleteCommand(True)
             If daKAVOR.Fill(dtKAVOR) = 0 Then
                 Dim r310 As DataRow = dtKAVOR.NewRow
+                wBENUTZER = ""
                 PutItemID(wBENUTZER, "PROJEKT_NR", PROJEKT_NR)
                 r310.Item("DRVOR") = wBENUTZER
-                r310.Item("PROGRAMM") = "310START"
+                r310.Item("PROGRAMM") = "210START"
                 r310.Item("BENUTZER") = AppVar.BENUTZER
                 dtKAVOR.Rows.Add(r310)
                 daKAVOR.Update(dtKAVOR)
