@@ -150,7 +150,12 @@ Partial Friend Class KABPO113
                 Next
 
             Catch ex As Exception
+                H_LANG.Value = iBSStr(dtKABPOS.Rows(0).Item("LANG")).Trim
             Finally
+                If Not cmdTAB Is Nothing Then
+                    cmdTAB.Dispose()
+                    cmdTAB = Nothing
+                End If
             End Try
 
             H_LANG.Appearance.ForeColor = FARBE_ANZ_V
@@ -484,6 +489,7 @@ Partial Friend Class KABPO113
             End Try
 
         Catch ex As Exception
+            Exit Sub
         Finally
             ' This runs on every exit from the Try, including the new-position and heading exits.
             Cursor.Current = Cursors.Arrow
