@@ -203,22 +203,22 @@ Partial Friend Class KABPO113
                             Try
                                 Dim NZDR As DataRow
                                 NZDR = DS_OZANZ.Tables(5).NewRow
-                                ' When the first row already has a larger OZ, iii - 1 is -1 and
-                                ' Rows(-1) throws. The Catch then moves on to the next row, so the
-                                ' new row lands later in the table or is appended after the loop.
-                                NZDR.Item("S5") = DS_OZANZ.Tables(5).Rows(iii - 1).Item("S5")
+                                ' When the first row already has a larger OZ, the values are
+                                ' copied from that first row instead, so the new row goes to the
+                                ' top of the table.
+                                NZDR.Item("S5") = DS_OZANZ.Tables(5).Rows(Math.Max(iii - 1, 0)).Item("S5")
                                 ' Copying S5 from the row before and then overwriting it when it
                                 ' differs always leaves S5 equal to G_ST5. The same holds for S4
-                                ' to S1 below. Only the row before decides whether the copy
+                                ' to S1 below. Only the row copied from decides whether the copy
                                 ' throws.
                                 If NZDR.Item("S5") <> G_ST5 Then NZDR.Item("S5") = G_ST5
-                                NZDR.Item("S4") = DS_OZANZ.Tables(5).Rows(iii - 1).Item("S4")
+                                NZDR.Item("S4") = DS_OZANZ.Tables(5).Rows(Math.Max(iii - 1, 0)).Item("S4")
                                 If NZDR.Item("S4") <> G_ST4 Then NZDR.Item("S4") = G_ST4
-                                NZDR.Item("S3") = DS_OZANZ.Tables(5).Rows(iii - 1).Item("S3")
+                                NZDR.Item("S3") = DS_OZANZ.Tables(5).Rows(Math.Max(iii - 1, 0)).Item("S3")
                                 If NZDR.Item("S3") <> G_ST3 Then NZDR.Item("S3") = G_ST3
-                                NZDR.Item("S2") = DS_OZANZ.Tables(5).Rows(iii - 1).Item("S2")
+                                NZDR.Item("S2") = DS_OZANZ.Tables(5).Rows(Math.Max(iii - 1, 0)).Item("S2")
                                 If NZDR.Item("S2") <> G_ST2 Then NZDR.Item("S2") = G_ST2
-                                NZDR.Item("S1") = DS_OZANZ.Tables(5).Rows(iii - 1).Item("S1")
+                                NZDR.Item("S1") = DS_OZANZ.Tables(5).Rows(Math.Max(iii - 1, 0)).Item("S1")
                                 If NZDR.Item("S1") <> G_ST1 Then NZDR.Item("S1") = G_ST1
                                 NZDR.Item("S0") = G_POS
                                 NZDR.Item("TX") = Blatt5
@@ -268,13 +268,13 @@ Partial Friend Class KABPO113
                                 Try
                                     Dim NZDR As DataRow
                                     NZDR = DS_OZANZ.Tables(4).NewRow
-                                    NZDR.Item("S4") = DS_OZANZ.Tables(4).Rows(iii - 1).Item("S4")
+                                    NZDR.Item("S4") = DS_OZANZ.Tables(4).Rows(Math.Max(iii - 1, 0)).Item("S4")
                                     If NZDR.Item("S4") <> G_ST4 Then NZDR.Item("S4") = G_ST4
-                                    NZDR.Item("S3") = DS_OZANZ.Tables(4).Rows(iii - 1).Item("S3")
+                                    NZDR.Item("S3") = DS_OZANZ.Tables(4).Rows(Math.Max(iii - 1, 0)).Item("S3")
                                     If NZDR.Item("S3") <> G_ST3 Then NZDR.Item("S3") = G_ST3
-                                    NZDR.Item("S2") = DS_OZANZ.Tables(4).Rows(iii - 1).Item("S2")
+                                    NZDR.Item("S2") = DS_OZANZ.Tables(4).Rows(Math.Max(iii - 1, 0)).Item("S2")
                                     If NZDR.Item("S2") <> G_ST2 Then NZDR.Item("S2") = G_ST2
-                                    NZDR.Item("S1") = DS_OZANZ.Tables(4).Rows(iii - 1).Item("S1")
+                                    NZDR.Item("S1") = DS_OZANZ.Tables(4).Rows(Math.Max(iii - 1, 0)).Item("S1")
                                     If NZDR.Item("S1") <> G_ST1 Then NZDR.Item("S1") = G_ST1
                                     NZDR.Item("S0") = G_POS
                                     NZDR.Item("TX") = Blatt5
@@ -318,11 +318,11 @@ Partial Friend Class KABPO113
                                     Try
                                         Dim NZDR As DataRow
                                         NZDR = DS_OZANZ.Tables(3).NewRow
-                                        NZDR.Item("S3") = DS_OZANZ.Tables(3).Rows(iii - 1).Item("S3")
+                                        NZDR.Item("S3") = DS_OZANZ.Tables(3).Rows(Math.Max(iii - 1, 0)).Item("S3")
                                         If NZDR.Item("S3") <> G_ST3 Then NZDR.Item("S3") = G_ST3
-                                        NZDR.Item("S2") = DS_OZANZ.Tables(3).Rows(iii - 1).Item("S2")
+                                        NZDR.Item("S2") = DS_OZANZ.Tables(3).Rows(Math.Max(iii - 1, 0)).Item("S2")
                                         If NZDR.Item("S2") <> G_ST2 Then NZDR.Item("S2") = G_ST2
-                                        NZDR.Item("S1") = DS_OZANZ.Tables(3).Rows(iii - 1).Item("S1")
+                                        NZDR.Item("S1") = DS_OZANZ.Tables(3).Rows(Math.Max(iii - 1, 0)).Item("S1")
                                         If NZDR.Item("S1") <> G_ST1 Then NZDR.Item("S1") = G_ST1
                                         NZDR.Item("S0") = G_POS
                                         NZDR.Item("TX") = Blatt5
@@ -362,9 +362,9 @@ Partial Friend Class KABPO113
                                         Try
                                             Dim NZDR As DataRow
                                             NZDR = DS_OZANZ.Tables(2).NewRow
-                                            NZDR.Item("S2") = DS_OZANZ.Tables(2).Rows(iii - 1).Item("S2")
+                                            NZDR.Item("S2") = DS_OZANZ.Tables(2).Rows(Math.Max(iii - 1, 0)).Item("S2")
                                             If NZDR.Item("S2") <> G_ST2 Then NZDR.Item("S2") = G_ST2
-                                            NZDR.Item("S1") = DS_OZANZ.Tables(2).Rows(iii - 1).Item("S1")
+                                            NZDR.Item("S1") = DS_OZANZ.Tables(2).Rows(Math.Max(iii - 1, 0)).Item("S1")
                                             If NZDR.Item("S1") <> G_ST1 Then NZDR.Item("S1") = G_ST1
                                             NZDR.Item("S0") = G_POS
                                             NZDR.Item("TX") = Blatt5
@@ -402,7 +402,7 @@ Partial Friend Class KABPO113
                                             Try
                                                 Dim NZDR As DataRow
                                                 NZDR = DS_OZANZ.Tables(1).NewRow
-                                                NZDR.Item("S1") = DS_OZANZ.Tables(1).Rows(iii - 1).Item("S1")
+                                                NZDR.Item("S1") = DS_OZANZ.Tables(1).Rows(Math.Max(iii - 1, 0)).Item("S1")
                                                 If NZDR.Item("S1") <> G_ST1 Then NZDR.Item("S1") = G_ST1
                                                 NZDR.Item("S0") = G_POS
                                                 NZDR.Item("TX") = Blatt5
