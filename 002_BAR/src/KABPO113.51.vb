@@ -296,14 +296,14 @@ Partial Class KABPO113
                     ' the cleaned plain text in a single format instead of the original formatting
                     ' runs.
                     RichTextBox.Text = RichTextBox.Text.Replace(vbNewLine, " ")
-                    ' Non-breaking spaces are removed rather than turned into spaces, so words
-                    ' they joined end up written together.
-                    RichTextBox.Text = RichTextBox.Text.Replace(Chr(160), "")
-                    ' Collapsing starts only when a run of three spaces exists. Once it does,
+                    ' Non-breaking spaces are turned into ordinary spaces, so words they joined
+                    ' stay separated.
+                    RichTextBox.Text = RichTextBox.Text.Replace(Chr(160), " ")
+                    ' Collapsing starts when a run of two spaces exists. Once it does,
                     ' every double space in the text is reduced. Each pass shrinks a run of n
                     ' spaces to about n/2, e.g. 5 to 3 to 2 to 1 in three passes, and 500 passes
                     ' bound the loop.
-                    If RichTextBox.Text.IndexOf("   ") >= 0 Then
+                    If RichTextBox.Text.IndexOf("  ") >= 0 Then
                         While RichTextBox.Text.IndexOf("  ") >= 0
                             lauf = lauf + 1
                             RichTextBox.Text = RichTextBox.Text.Replace("  ", " ")
@@ -331,14 +331,15 @@ Partial Class KABPO113
             '
             Try
                 ' Update runs once per position, so each pass writes the rows changed since the
-                ' last successful call. A row whose update throws stays modified and is sent again
-                ' on every later pass, so one failure can be logged under several positions.
+                ' last successful call. A row whose update throws is reverted, so it is not sent
+                ' again on later passes.
                 daKABPOS.Update(dtKABPOS)
             Catch ex As Exception
                 nrPROTO = nrPROTO + 1
                 drPROTO = dtPROTO.NewRow()
                 drPROTO.Item("TEXT") = "Leerzeichenreduzierung [Update] fehlgeschlagen an Position: " & G_DROZ
                 dtPROTO.Rows.Add(drPROTO)
+                dtKABPOS.Rows(ic).RejectChanges()
             End Try
         Next ic
         '*************************************
@@ -349,7 +350,7 @@ Partial Class KABPO113
         '*************************************
         If nrPROTO = 0 Then
             ASKText = ""
-            PutItemID(ASKText, "T0", " Es wurden '" & dtKABPOS.Rows.Count - 1 & "' Positionen normiert.")
+            PutItemID(ASKText, "T0", " Es wurden '" & dtKABPOS.Rows.Count & "' Positionen normiert.")
             PutItemID(ASKText, "T1", "")
             PutItemID(ASKText, "T2", "")
             PutItemID(ASKText, "T3", "")
