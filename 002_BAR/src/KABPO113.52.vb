@@ -86,8 +86,10 @@ Partial Friend Class KABPO113
             row.Activated = False
             row.Selected = False
           Next
-          FIANZ.Rows(0).Activated = True
-          FIANZ.Rows(0).Selected = True
+          If FIANZ.Rows.Count > 0 Then
+            FIANZ.Rows(0).Activated = True
+            FIANZ.Rows(0).Selected = True
+          End If
           Me.iBS_SetStatusText("Mit den Pfeiltasten die gewünschte Position wählen, dann mit 'Enter' anzeigen. Mit 'ESC' oder 'F7'  abbrechen.")
           Refresh()
 
