@@ -71,7 +71,7 @@ Partial Class KABPO113
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs18")
                     ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs18")
-                    ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                    ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs18")
                     End If
 
@@ -102,7 +102,7 @@ Partial Class KABPO113
 
                     If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs22")
-                    ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                    ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs22")
                     ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs22")
@@ -120,7 +120,7 @@ Partial Class KABPO113
                     If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
                     ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
-                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs24")
+                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
                     ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs24")
                     End If
@@ -173,7 +173,7 @@ Partial Class KABPO113
                     ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs22")
                     ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
-                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs22")
+                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs22")
                     End If
 
                 ElseIf tsm_RTF_COURIER_12.Checked Then
@@ -189,7 +189,7 @@ Partial Class KABPO113
                     ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
                     ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
-                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs24")
+                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs24")
                     End If
 
                 End If
@@ -324,6 +324,9 @@ Partial Class KABPO113
             daKABMED.Fill(dtKABMED)
 
         Catch ex As Exception
+            Dim stack As New Diagnostics.StackTrace()
+            Dim objFehler As New Fehlermeldung(stack, ex)
+            Exit Sub
         Finally
             If cnnPGMKAIBS IsNot Nothing Then
                 SQLCMD.Dispose()
@@ -433,6 +436,10 @@ Partial Class KABPO113
         End If
 
         ' The long text is always taken from the reference, regardless of the short-text rule.
+        If dtKABPOS_REF.Rows.Count = 0 Then
+            L_RO_TREE()
+            Exit Sub
+        End If
         H_LANG.Appearance.ForeColor = FARBE_HIR_V
         H_LANG.Appearance.BackColor = FARBE_HIR_H
         H_LANG.Value = iBSStr(dtKABPOS_REF.Rows(0).Item("LANG")).Trim
