@@ -240,7 +240,7 @@ NEU:
                 GL.DBZugriff.MacheCmdParameterBool(c_KABPOS, "KZ_STUFE", False)
                 ' The search text is used inside LIKE as it is, so "%" or "_" typed by the user
                 ' act as wildcards.
-                c_KABPOS.Parameters.Add("TEXT", Odbc.OdbcType.Char).Value = "%" & tsm_TEXT.Text & "%"
+                c_KABPOS.Parameters.Add("TEXT", Odbc.OdbcType.Char).Value = "%" & tsm_TEXT.Text.ToLower() & "%"
                 c_KABPOS.CommandType = CommandType.Text
                 daKABPOS.SelectCommand = c_KABPOS
                 dtKABPOS = New DataTable
