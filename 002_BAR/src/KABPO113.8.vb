@@ -210,6 +210,7 @@ Partial Friend Class KABPO113
             End If
         Catch ex As Exception
             Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then
                 cmd.Dispose()
