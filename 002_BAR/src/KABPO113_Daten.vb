@@ -183,7 +183,7 @@ Partial Friend Class KABPO113
             Dim fhrMLD As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, excEX, False)
             Me.Close()
 
-            Exit Try
+            Exit Sub
         Finally
             If cmd_HOLEN IsNot Nothing Then cmd_HOLEN.Dispose()
         End Try
@@ -211,6 +211,8 @@ Partial Friend Class KABPO113
                 Dim fhrMLD As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, excEX, False)
 
                 Exit Try
+            Finally
+                If objZUGR IsNot Nothing Then objZUGR.Dispose()
             End Try
         End If
     End Sub
