@@ -12,6 +12,7 @@ Partial Friend Class KABPR111
         Dim cmdSelect As Odbc.OdbcCommand = New Odbc.OdbcCommand
 
         If _vorlage = "0" Then
+            cmdSelect.Dispose()
             Using cmdSELECT2 As Odbc.OdbcCommand = New Odbc.OdbcCommand
                 cmdSELECT2.Parameters.Clear()
                 Try
@@ -89,6 +90,7 @@ Partial Friend Class KABPR111
                         Try
                             daKABPOA.Update(dtKABPOA)
                         Catch ex As Exception
+                            dtKABPOA.Rows.Remove(r_kabpoa)
                         End Try
                     Next
 
@@ -114,10 +116,12 @@ Partial Friend Class KABPR111
                 daKABPOA.Fill(dtKABPOA)
                 daKABPOA.InsertCommand = New Odbc.OdbcCommandBuilder(daKABPOA).GetInsertCommand(True)
                 If dtKABPOA.Rows.Count = 0 Then
+                    cmdSelect.Dispose()
                     Exit Sub
                 End If
 
             Catch ex As Exception
+                cmdSelect.Dispose()
                 Dim FEHLER As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                 Exit Sub
             Finally
@@ -143,10 +147,11 @@ Partial Friend Class KABPR111
                     t_kabpoa.Item("PROJEKT") = H_NUMMER.Value
                     dtKABPOA.Rows.Add(t_kabpoa)
 
-                    ' A failed save stops copying the remaining rows without a message.
+                    ' A failed save is reported and stops copying the remaining rows.
                     Try
                         daKABPOA.Update(dtKABPOA)
                     Catch ex As Exception
+                        Dim FEHLER As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                         Exit For
                     End Try
                 Catch ex As Exception
@@ -226,10 +231,11 @@ Partial Friend Class KABPR111
                 t_kabprn("USER_ANL") = AppVar.BENUTZER
                 dtKABPRN.Rows.Add(t_kabprn)
 
-                ' A failed save stops copying the remaining notes without a message.
+                ' A failed save is reported and stops copying the remaining notes.
                 Try
                     daKABPRN.Update(dtKABPRN)
                 Catch ex As Exception
+                    Dim FEHLER As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                     Exit For
                 End Try
             Catch ex As Exception
@@ -403,10 +409,11 @@ Partial Friend Class KABPR111
                 t_kabulv.Item("PROJEKT") = H_NUMMER.Value
                 dtKABULV.Rows.Add(t_kabulv)
 
-                ' A failed save stops copying the remaining rows without a message.
+                ' A failed save is reported and stops copying the remaining rows.
                 Try
                     daKABULV.Update(dtKABULV)
                 Catch ex As Exception
+                    Dim FEHLER As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                     Exit For
                 End Try
             Catch ex As Exception
