@@ -66,6 +66,7 @@ Partial Friend Class KABPR111
                     ' A failed insert ends the loop, and copies saved before it remain.
                     daKABULV.Update(dtKABULV)
                 Catch ex As Exception
+                    Dim ErrMsg As New Fehlermeldung(New StackTrace, ex, False, "")
                     Exit For
                 End Try
             Catch ex As Exception
