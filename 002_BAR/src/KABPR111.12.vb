@@ -171,10 +171,14 @@ Partial Friend Class KABPR111
             dtKABPRO = New DataTable
             Try
                 ' On a failed Fill, Exit Sub still runs the outer Finally, so the command is
-                ' disposed. The cursor, F3 and progress-bar steps after the Try are skipped.
+                ' disposed. The grid, cursor and F3 are reset here before leaving.
                 daKABPRO.Fill(dtKABPRO)
             Catch ex As Exception
                 Dim FEHLER As New Fehlermeldung(New StackTrace, ex)
+                PRANZ.Show()
+                F3.BackColor = F3_FARBE_H
+                F3.Text = "F3: Alle Projekte einlesen"
+                Cursor.Current = Cursors.Arrow
                 Exit Sub
             End Try
 
@@ -229,6 +233,9 @@ Partial Friend Class KABPR111
             HITS = dtKABPRO.Rows.Count
             ' With the 100-row limit, HITS is capped at 100. Example: 250 rows give HITS = 100.
             If tsm_ANZ_LI_100.Checked = True And HITS > 100 Then HITS = 100
+            For ix As Integer = dtKABPRO.Rows.Count - 1 To HITS Step -1
+                dtKABPRO.Rows.RemoveAt(ix)
+            Next
 
             Dim pb As Integer = 0
             Dim sta1 As String = ""
@@ -279,11 +286,6 @@ Partial Friend Class KABPR111
                     UPB.PerformStep()
                     Me.iBS_SetStatusText("Einlesen der Projekte ['" & ix & "' von'" & dtKABPRO.Rows.Count & "'] aktiv...")
                     Me.Refresh()
-                    ' With the 100-row limit, the loop ends at the first progress step. Example:
-                    ' 300 rows step every 50, so only rows 0 to 49 are enriched. Rows with an
-                    ' excluded status or group are still counted. Under 50 rows, all rows are
-                    ' processed.
-                    If tsm_ANZ_LI_100.Checked = True Then Exit For
                 End If
 
                 ' Rows with the excluded status or group are skipped here and deleted further
