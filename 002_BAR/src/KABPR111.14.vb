@@ -515,11 +515,11 @@ Partial Class KABPR111
                 ' If one of these keys is missing, the lookup throws and the remaining ones are
                 ' skipped. Positions already assigned stay set, and the error is swallowed.
                 Try
-                    e.Layout.Bands(0).Columns("ZUTX1").Header.VisiblePosition = position_col
+                    e.Layout.Bands(0).Columns("AD_TEXT1").Header.VisiblePosition = position_col
                     position_col = position_col + 1
-                    e.Layout.Bands(0).Columns("ZUTX2").Header.VisiblePosition = position_col
+                    e.Layout.Bands(0).Columns("AD_TEXT2").Header.VisiblePosition = position_col
                     position_col = position_col + 1
-                    e.Layout.Bands(0).Columns("ZUTX3").Header.VisiblePosition = position_col
+                    e.Layout.Bands(0).Columns("AD_TEXT3").Header.VisiblePosition = position_col
                     position_col = position_col + 1
                 Catch ex As Exception
 
