@@ -75,6 +75,8 @@ Partial Friend Class KABPR111
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim FEHLER As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+            Exit Sub
         Finally
             KCMDA2.Dispose()
         End Try
@@ -293,6 +295,7 @@ UC:
                 PutItemID(ASKText, "BI", "I")
                 DollarStatus = 0
                 ASK()
+                KCMDA.Dispose()
                 Exit Sub
             End If
             L_PB_ANZ("EIN", dtKABPRO.Rows.Count)
@@ -302,7 +305,7 @@ UC:
             ' BAUHERR differs from the previous row. This removes duplicates only because the
             ' query sorts by BAUHERR.
             Dim BAUHERR_VOR As String = iBSStr(dtKABPRO.Rows(0)("BAUHERR")).Trim
-            dtGRU.Rows.Add(New String() {BAUHERR_VOR, BAUHERR_VOR})
+            If BAUHERR_VOR <> "" Then dtGRU.Rows.Add(New String() {BAUHERR_VOR, BAUHERR_VOR})
             For i = 0 To dtKABPRO.Rows.Count - 1
                 UPB.PerformStep()
                 ' Rows for the same client skip to the end of the loop; BAUHERR_VOR would be
@@ -328,6 +331,7 @@ UC:             BAUHERR_VOR = iBSStr(dtKABPRO.Rows(i)("BAUHERR")).Trim
 UC1:        Next i
         Catch ex As Exception
             Dim FEHLER As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+            KCMDA.Dispose()
             Exit Sub
         Finally
         End Try
