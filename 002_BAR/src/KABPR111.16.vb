@@ -51,7 +51,9 @@ Partial Class KABPR111
                         L_PR_AKT("N")
                     End If
                 Catch ex As Exception
-                    If STANZ.ActiveRow.Expanded Then
+                    If STANZ.ActiveRow Is Nothing Then
+                        ' No active row, so there is nothing to expand or collapse.
+                    ElseIf STANZ.ActiveRow.Expanded Then
                         STANZ.PerformAction(UltraGridAction.CollapseRow)
                     Else
                         STANZ.PerformAction(UltraGridAction.ExpandRow)
