@@ -275,6 +275,8 @@ Partial Friend Class KABPR111
                         cmdKAVORDEL.ExecuteNonQuery()
 
                     Catch ex As Exception
+                        Dim ST As New System.Diagnostics.StackTrace(True)
+                        Dim FM As New GL.Fehlermeldung(ST, ex, True)
                     Finally
                         cmdKAVORDEL.Dispose()
                     End Try
