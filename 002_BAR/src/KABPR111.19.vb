@@ -72,6 +72,7 @@ Partial Class KABPR111
 
             Dim SelectedRows As UltraWinGrid.SelectedRowsCollection
             SelectedRows = CType(e.Data.GetData(GetType(UltraWinGrid.SelectedRowsCollection)), UltraWinGrid.SelectedRowsCollection)
+            If SelectedRows Is Nothing Then Exit Sub
 
             Dim rowEnum As UltraWinGrid.RowEnumerator
             rowEnum = SelectedRows.GetEnumerator()
