@@ -430,12 +430,12 @@ Partial Class KABPR111
                     myForm111.ShowInTaskbar = False
                     myForm111.ShowDialog()
                     ' A form shown with ShowDialog is not disposed when it closes, so it is
-                    ' released here.
-                    myForm111.Dispose()
+                    ' released in Finally.
                 Catch ex As Exception
-
+                    Dim FEHLER As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                 Finally
                     Enabled = True
+                    myForm111.Dispose()
                 End Try
             End If
 
