@@ -164,7 +164,7 @@ Partial Friend Class KABPR111
     End Sub
     Private Sub L_LESE_MA(_ident As Integer)
 
-        ' DollarStatus is reset first, so -1 afterwards always means no GLADAP row for this IDENT.
+        ' DollarStatus is reset first, so -1 afterwards always means no GLADAP row was read for this IDENT.
         ' dtGLADAP is replaced on each call, so rows from an earlier call are dropped.
         DollarStatus = 0
 
@@ -184,6 +184,9 @@ Partial Friend Class KABPR111
                 If dtGLADAP.Rows.Count = 0 Then DollarStatus = -1
             End With
         Catch ex As Exception
+            DollarStatus = -1
+            Dim objStackTrace As New StackTrace
+            Dim objFehlermeldung As New Fehlermeldung(objStackTrace, ex, False, "")
             Exit Sub
         Finally
             odbcCommand.Dispose()
@@ -191,7 +194,7 @@ Partial Friend Class KABPR111
     End Sub
     Private Sub L_LESE_BM(_ident As Integer)
 
-        ' DollarStatus is reset first, so -1 afterwards always means no GLADBEM row for this
+        ' DollarStatus is reset first, so -1 afterwards always means no GLADBEM row was read for this
         ' IDENT. dtGLADBEM is replaced on each call.
         DollarStatus = 0
 
@@ -212,6 +215,9 @@ Partial Friend Class KABPR111
                 If dtGLADBEM.Rows.Count = 0 Then DollarStatus = -1
             End With
         Catch ex As Exception
+            DollarStatus = -1
+            Dim objStackTrace As New StackTrace
+            Dim objFehlermeldung As New Fehlermeldung(objStackTrace, ex, False, "")
             Exit Sub
         Finally
             odbcCommand.Dispose()
@@ -219,10 +225,11 @@ Partial Friend Class KABPR111
     End Sub
     Private Sub L_LESE_ADN(ByRef name As String, ByRef ident As Integer, _typ As String)
 
-        Dim odbcCommand As New System.Data.Odbc.OdbcCommand
         ' An empty name returns at once, leaving name, ident and ADNR unchanged and running no
         ' query.
         If name = "" Then Exit Sub
+
+        Dim odbcCommand As New System.Data.Odbc.OdbcCommand
         ' Only the text before the first "·" is searched. This lets a display string built below
         ' be fed back in, and it matches again on its NAME1 part. For example, "abc · x · 1 y" is
         ' searched as "abc".
@@ -300,6 +307,7 @@ Partial Friend Class KABPR111
             Dim objFehlermeldung As New Fehlermeldung(objStackTrace, ex, False, "")
             Exit Sub
         Finally
+            odbcCommand.Dispose()
         End Try
 
 
@@ -308,6 +316,7 @@ Partial Friend Class KABPR111
         ' again and rebuilds name from it.
         If ident > 0 Then
 
+            odbcCommand = New System.Data.Odbc.OdbcCommand
             Try
                 With odbcCommand
 
@@ -342,6 +351,7 @@ Partial Friend Class KABPR111
                 Dim objFehlermeldung As New Fehlermeldung(objStackTrace, ex, False, "")
                 Exit Sub
             Finally
+                odbcCommand.Dispose()
             End Try
 
         End If
