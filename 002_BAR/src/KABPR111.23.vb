@@ -71,8 +71,12 @@ Partial Class KABPR111
             End If
         End Try
 
-        ' Only the first returned row is used, so the query must return at least one row for this
-        ' user before this line runs.
+        ' Only the first returned row is used. When the user has no row yet, all slots stay hidden
+        ' and only L_HOLE_LP runs.
+        If dtKAUSERZ.Rows.Count = 0 Then
+            L_HOLE_LP()
+            Exit Sub
+        End If
         Dim strFP As String = iBSStr(dtKAUSERZ.Rows(0).Item("DATEN")).Trim
 
         Dim lbColor As System.Drawing.Color
