@@ -33,8 +33,9 @@ Partial Class KABPR111
         Dim ProData As New DataTable With {.TableName = "PROFAV"}
         ProData.Columns.Add("PRO", GetType(String))
 
-        ' Only the first KAUSERZ row for the user is read, so at least one row must exist; its P1
-        ' to P9 and P0 column pairs hold the ten favourite slots.
+        ' Only the first KAUSERZ row for the user is read; its P1 to P9 and P0 column pairs hold the
+        ' ten favourite slots. A user without a row yet gets an empty list.
+        If dtKAUSERZ.Rows.Count = 0 Then Exit Sub
         Dim txt As String = iBSStr(dtKAUSERZ.Rows(0).Item("DATEN")).Trim
         ' Slot order is P1 through P9 and then P0, so index 9 reads the P0 columns and becomes the
         ' tenth row.
@@ -265,7 +266,8 @@ Partial Class KABPR111
                 End If
 
             Catch ex As Exception
-
+                Dim ErrorProt = New Fehlermeldung(New StackTrace, ex, False, "")
+                Exit Sub
             Finally
                 If SqlComm IsNot Nothing Then SqlComm.Dispose()
             End Try
@@ -338,6 +340,7 @@ Partial Class KABPR111
             Dim ErrorProt As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
             If SqlComm IsNot Nothing Then SqlComm.Dispose()
+            cnnSTAMM.Dispose()
         End Try
 
         ' A preset status overrides that default. It is applied after the loop so the loop cannot
