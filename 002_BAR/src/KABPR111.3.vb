@@ -25,7 +25,7 @@ Partial Friend Class KABPR111
         Dim cmdSearch As New OdbcCommand
         cmdSearch.Parameters.Clear()
 
-        Dim cb As OdbcCommandBuilder
+        Dim cb As OdbcCommandBuilder = Nothing
 
         Try
             With cmdSearch
@@ -283,6 +283,7 @@ Partial Friend Class KABPR111
         Finally
             ' Runs on every exit path, including the early Exit Sub in both handlers.
             If cmdSearch IsNot Nothing Then cmdSearch.Dispose()
+            If cb IsNot Nothing Then cb.Dispose()
         End Try
 
     End Sub
