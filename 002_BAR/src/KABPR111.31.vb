@@ -140,7 +140,7 @@ Partial Class KABPR111
 
             If tsm_AUS_TE1.Checked = True Then PutItemID(DRVOR, "tsm_AUS_TE1", "T") Else PutItemID(DRVOR, "tsm_AUS_TE1", "F")
             If tsm_AUS_TE2.Checked = True Then PutItemID(DRVOR, "tsm_AUS_TE2", "T") Else PutItemID(DRVOR, "tsm_AUS_TE2", "F")
-            If tsm_AUS_TE1.Checked = True Then PutItemID(DRVOR, "tsm_AUS_TE3", "T") Else PutItemID(DRVOR, "tsm_AUS_TE3", "F")
+            If tsm_AUS_TE3.Checked = True Then PutItemID(DRVOR, "tsm_AUS_TE3", "T") Else PutItemID(DRVOR, "tsm_AUS_TE3", "F")
             If tsm_AUS_TE4.Checked = True Then PutItemID(DRVOR, "tsm_AUS_TE4", "T") Else PutItemID(DRVOR, "tsm_AUS_TE4", "F")
             If tsm_AUS_TE5.Checked = True Then PutItemID(DRVOR, "tsm_AUS_TE5", "T") Else PutItemID(DRVOR, "tsm_AUS_TE5", "F")
 
