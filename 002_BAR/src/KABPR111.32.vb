@@ -465,7 +465,7 @@ Partial Friend Class KABPR111
                 ' read, the outer Catch shows the message and the cleanup below still runs.
                 Dim kommandozeile = System.IO.File.ReadAllText(param(1))
 
-                If kommandozeile.IndexOf("<VM_SHUTDOWN>") > 0 Then
+                If kommandozeile.IndexOf("<VM_SHUTDOWN>") >= 0 Then
                     ' The offset 13 is the length of "<VM_SHUTDOWN>", so the start lands on the
                     ' first character after the opening tag. For
                     ' "x<VM_SHUTDOWN>C:\a.exe</VM_SHUTDOWN>" the start is 1 + 13 = 14, the closing
@@ -483,9 +483,8 @@ Partial Friend Class KABPR111
                         P.Start()
                     Catch ex As Exception
                         Dim err As New GL.Fehlermeldung(New StackTrace, ex, False, "")
-                        ' Leaving here after a failed start skips the temp-file cleanup, L_LIZ_AB,
-                        ' Dispose and the connection Close calls below.
-                        Exit Sub
+                        ' A failed start is reported, and the temp-file cleanup, L_LIZ_AB,
+                        ' Dispose and the connection Close calls below still run.
                     End Try
                 End If
 
