@@ -33,7 +33,7 @@ Partial Friend Class KABPR111
                 PDFDATEI = TEXT1 & ".pdf"
                 Try
                     ' The old file is removed first. If it is locked, for example because it is
-                    ' still open in a viewer, only a message is shown and the export goes on.
+                    ' still open in a viewer, a message is shown and the PDF export is skipped.
                     If System.IO.File.Exists(PDFDATEI) Then
                         System.IO.File.Delete(PDFDATEI)
                     End If
@@ -54,6 +54,7 @@ Partial Friend Class KABPR111
                     PutItemID(BAR_Global.ASKText, "BI", "F")
                     BAR_Global.DollarStatus = 0
                     ASK()
+                    GoTo Excel_Export
                 End Try
                 ' nichts_machen stays set for the whole PDF export and is cleared after the viewer
                 ' or Word step.
@@ -128,7 +129,7 @@ Partial Friend Class KABPR111
                     ' This runs when publishing or opening the PDF threw. The file is then passed
                     ' straight to Acrobat Reader, and the Word prompt is offered again.
                     Try
-                        Process.Start("AcroRd32.exe", PDFDATEI)
+                        Process.Start("AcroRd32.exe", """" & PDFDATEI & """")
                         If WORD_Aufruf = True Then
                             BAR_Global.ASKText = ""
                             PutItemID(BAR_Global.ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -178,13 +179,11 @@ Partial Friend Class KABPR111
                         PutItemID(BAR_Global.ASKText, "BI", "F")
                         BAR_Global.DollarStatus = 0
                         ASK()
-                        ' Leaving here skips the Excel export and the panel reset at the end of
-                        ' export mode.
-                        Exit Sub
                     End Try
                 End Try
                 nichts_machen = False
             End If
+Excel_Export:
             If tsm_EXART_EXCEL.Checked = True Then
                 EXCELDATEI = TEXT1 & ".xls"
                 Try
@@ -208,16 +207,20 @@ Partial Friend Class KABPR111
                     PutItemID(BAR_Global.ASKText, "BI", "F")
                     BAR_Global.DollarStatus = 0
                     ASK()
+                    GoTo Export_Ende
                 End Try
                 Try
                     iBS_SetStatusText("Starten von Excel aktiv...[-->" & EXCELDATEI & "]")
                     Me.Refresh()
                     ' The Excel export always takes the DRANZ grid, not the grid used for the PDF.
                     UltraGridExcelExporter.Export(DRANZ, EXCELDATEI)
-                    Process.Start("excel.exe", EXCELDATEI)
+                    Process.Start("excel.exe", """" & EXCELDATEI & """")
                 Catch ex As Exception
+                    Dim CODEZEILE As System.Diagnostics.StackTrace = New System.Diagnostics.StackTrace
+                    Dim EINEMELDUNG As New GL.Fehlermeldung(CODEZEILE, ex, False, "")
                 End Try
             End If
+Export_Ende:
             ' Leaving export mode hides the print panel, restores the stored splitter position and
             ' disables F8 until export mode is entered again.
             DRANZ_MERKER = False
@@ -370,6 +373,8 @@ Partial Friend Class KABPR111
                     KommandoS.CommandType = CommandType.Text
                     KommandoS.ExecuteNonQuery()
                 Catch ex As Exception
+                    Dim CODEZEILE As System.Diagnostics.StackTrace = New System.Diagnostics.StackTrace
+                    Dim EINEMELDUNG As New GL.Fehlermeldung(CODEZEILE, ex, False, "")
                 Finally
                     If KommandoS IsNot Nothing Then KommandoS.Dispose()
                 End Try
@@ -453,6 +458,8 @@ Partial Friend Class KABPR111
                     KommandoS.CommandType = CommandType.Text
                     KommandoS.ExecuteNonQuery()
                 Catch ex As Exception
+                    Dim CODEZEILE As System.Diagnostics.StackTrace = New System.Diagnostics.StackTrace
+                    Dim EINEMELDUNG As New GL.Fehlermeldung(CODEZEILE, ex, False, "")
                 Finally
                     If KommandoS IsNot Nothing Then KommandoS.Dispose()
                 End Try
