@@ -53,7 +53,8 @@ Partial Friend Class KABPR111
                             .ExecuteNonQuery()
                         End With
                     Catch ex As Exception
-
+                        Dim st As New StackTrace
+                        Dim fm As New Fehlermeldung(st, ex, False, "")
                     End Try
                 End Using
             End If
@@ -331,6 +332,8 @@ Partial Friend Class KABPR111
                             .ExecuteNonQuery()
                         End With
                     Catch ex As Exception
+                        Dim st As New StackTrace
+                        Dim fm As New Fehlermeldung(st, ex, False, "")
                     End Try
                 End Using
             End If
@@ -456,6 +459,8 @@ Partial Friend Class KABPR111
                             .ExecuteNonQuery()
                         End With
                     Catch ex As Exception
+                        Dim st As New StackTrace
+                        Dim fm As New Fehlermeldung(st, ex, False, "")
                     End Try
                 End Using
             End If
@@ -551,6 +556,8 @@ Partial Friend Class KABPR111
                             .ExecuteNonQuery()
                         End With
                     Catch ex As Exception
+                        Dim st As New StackTrace
+                        Dim fm As New Fehlermeldung(st, ex, False, "")
                     End Try
                 End Using
             End If
