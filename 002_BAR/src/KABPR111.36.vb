@@ -48,10 +48,10 @@ Partial Class KABPR111
             '-----------------------------------------------
             'Kontrolle:
             If BAR_Global.DollarStatus = 2 Then
-                'Vorgabesatz löschen (Leider ohne rückmeldung ob das auch geklappt hat,- aber es wir schon passen)
+                'Vorgabesatz löschen
                 Dim Del As New System.Data.Odbc.OdbcCommand
 
-                ' Any failure of the delete, including an unopened cnnPGMKAIBS, ends in the empty
+                ' Any failure of the delete, including an unopened cnnPGMKAIBS, is reported in the
                 ' Catch. The sub-program then opens anyway with whatever defaults are still
                 ' stored.
                 Try
@@ -70,6 +70,7 @@ Partial Class KABPR111
                     Del.ExecuteNonQuery()
 
                 Catch ex As Exception
+                    Dim frmF As New Fehlermeldung(New StackTrace, ex, False, "")
                 Finally
                     If Not Del Is Nothing Then
                         Del.Dispose()
@@ -161,7 +162,7 @@ Partial Class KABPR111
             '-----------------------------------------------
             'Kontrolle:
             If BAR_Global.DollarStatus = 2 Then
-                'Vorgabesatz löschen (Leider ohne rückmeldung ob das auch geklappt hat,- aber es wir schon passen)
+                'Vorgabesatz löschen
                 Dim Del As New System.Data.Odbc.OdbcCommand
 
                 Try
@@ -175,6 +176,7 @@ Partial Class KABPR111
                     Del.ExecuteNonQuery()
 
                 Catch ex As Exception
+                    Dim frmF As New Fehlermeldung(New StackTrace, ex, False, "")
                 Finally
                     If Not Del Is Nothing Then
                         Del.Dispose()
@@ -249,7 +251,7 @@ Partial Class KABPR111
             '-----------------------------------------------
             'Kontrolle:
             If BAR_Global.DollarStatus = 2 Then
-                'Vorgabesatz löschen (Leider ohne rückmeldung ob das auch geklappt hat,- aber es wir schon passen)
+                'Vorgabesatz löschen
                 Dim Del As New System.Data.Odbc.OdbcCommand
 
                 Try
@@ -263,6 +265,7 @@ Partial Class KABPR111
                     Del.ExecuteNonQuery()
 
                 Catch ex As Exception
+                    Dim frmF As New Fehlermeldung(New StackTrace, ex, False, "")
                 Finally
                     If Not Del Is Nothing Then
                         Del.Dispose()
@@ -337,7 +340,7 @@ Partial Class KABPR111
             '-----------------------------------------------
             'Kontrolle:
             If BAR_Global.DollarStatus = 2 Then
-                'Vorgabesatz löschen (Leider ohne rückmeldung ob das auch geklappt hat,- aber es wir schon passen)
+                'Vorgabesatz löschen
                 Dim Del As New System.Data.Odbc.OdbcCommand
 
                 Try
@@ -351,6 +354,7 @@ Partial Class KABPR111
                     Del.ExecuteNonQuery()
 
                 Catch ex As Exception
+                    Dim frmF As New Fehlermeldung(New StackTrace, ex, False, "")
                 Finally
                     If Not Del Is Nothing Then
                         Del.Dispose()
@@ -391,8 +395,8 @@ Partial Class KABPR111
 
     End Sub
     ''' <summary>
-    ''' Same prompt and delete as the other handlers, for KABGO115. This handler does not report
-    ''' errors, does not set LetztesDruckProgramm, and does not call L_ANZ_PRO.
+    ''' Same prompt and delete as the other handlers, for KABGO115. This handler does not set
+    ''' LetztesDruckProgramm, and does not call L_ANZ_PRO.
     ''' </summary>
     Private Sub tsm_KABGO115_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsm_KABGO115.Click
 
@@ -426,7 +430,7 @@ Partial Class KABPR111
             '-----------------------------------------------
             'Kontrolle:
             If BAR_Global.DollarStatus = 2 Then
-                'Vorgabesatz löschen (Leider ohne rückmeldung ob das auch geklappt hat,- aber es wir schon passen)
+                'Vorgabesatz löschen
                 Dim Del As New System.Data.Odbc.OdbcCommand
 
                 Try
@@ -440,6 +444,7 @@ Partial Class KABPR111
                     Del.ExecuteNonQuery()
 
                 Catch ex As Exception
+                    Dim frmF As New Fehlermeldung(New StackTrace, ex, False, "")
                 Finally
                     If Not Del Is Nothing Then
                         Del.Dispose()
@@ -463,15 +468,16 @@ Partial Class KABPR111
             frm.Dispose()
 
         Catch ex As Exception
-            ' Unlike the other handlers, an error from KABGO115 is swallowed here without a
-            ' message, and execution goes on to record 115 as the last variant.
-            Exit Try
+            ' As in the other handlers, an error from KABGO115 is reported and 115 is not
+            ' recorded as the last variant.
+            Dim frmF As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
 
         Finally
             Me.Enabled = True
         End Try
 
-        ' This is reached even after an exception, because Exit Try only leaves the Try block.
+        ' This is reached only when the dialog returned without an exception.
         BAR_Global.LetzteVariante = 115
 
         Me.tsb_KABKA215.ToolTipText = "Aufrufen der Letzten Programmvariante = " & CStr(BAR_Global.LetzteVariante)
@@ -515,7 +521,7 @@ Partial Class KABPR111
             '-----------------------------------------------
             'Kontrolle:
             If BAR_Global.DollarStatus = 2 Then
-                'Vorgabesatz löschen (Leider ohne rückmeldung ob das auch geklappt hat,- aber es wir schon passen)
+                'Vorgabesatz löschen
                 Dim Del As New System.Data.Odbc.OdbcCommand
 
                 Try
@@ -529,6 +535,7 @@ Partial Class KABPR111
                     Del.ExecuteNonQuery()
 
                 Catch ex As Exception
+                    Dim frmF As New Fehlermeldung(New StackTrace, ex, False, "")
                 Finally
                     If Not Del Is Nothing Then
                         Del.Dispose()
@@ -605,7 +612,7 @@ Partial Class KABPR111
             '-----------------------------------------------
             'Kontrolle:
             If BAR_Global.DollarStatus = 2 Then
-                'Vorgabesatz löschen (Leider ohne rückmeldung ob das auch geklappt hat,- aber es wir schon passen)
+                'Vorgabesatz löschen
                 Dim Del As New System.Data.Odbc.OdbcCommand
 
                 Try
@@ -619,6 +626,7 @@ Partial Class KABPR111
                     Del.ExecuteNonQuery()
 
                 Catch ex As Exception
+                    Dim frmF As New Fehlermeldung(New StackTrace, ex, False, "")
                 Finally
                     If Not Del Is Nothing Then
                         Del.Dispose()
