@@ -56,6 +56,8 @@ Partial Class KABPR111
                         cmdTMP.CommandType = CommandType.Text
                         cmdTMP.ExecuteNonQuery()
                     Catch ex As Exception
+                        Dim st As New System.Diagnostics.StackTrace()
+                        Dim fm As New GL.Fehlermeldung(st, ex, False, "")
                     End Try
                 End Using
             End If
@@ -131,6 +133,8 @@ Partial Class KABPR111
                         cmdTMP.CommandType = CommandType.Text
                         cmdTMP.ExecuteNonQuery()
                     Catch ex As Exception
+                        Dim st As New System.Diagnostics.StackTrace()
+                        Dim fm As New GL.Fehlermeldung(st, ex, False, "")
                     End Try
                 End Using
             End If
@@ -191,6 +195,8 @@ Partial Class KABPR111
                         cmdTMP.CommandType = CommandType.Text
                         cmdTMP.ExecuteNonQuery()
                     Catch ex As Exception
+                        Dim st As New System.Diagnostics.StackTrace()
+                        Dim fm As New GL.Fehlermeldung(st, ex, False, "")
                     End Try
                 End Using
             End If
@@ -252,6 +258,8 @@ Partial Class KABPR111
                         cmdTMP.CommandType = CommandType.Text
                         cmdTMP.ExecuteNonQuery()
                     Catch ex As Exception
+                        Dim st As New System.Diagnostics.StackTrace()
+                        Dim fm As New GL.Fehlermeldung(st, ex, False, "")
                     End Try
                 End Using
             End If
@@ -319,6 +327,8 @@ Partial Class KABPR111
                         cmdTMP.CommandType = CommandType.Text
                         cmdTMP.ExecuteNonQuery()
                     Catch ex As Exception
+                        Dim st As New System.Diagnostics.StackTrace()
+                        Dim fm As New GL.Fehlermeldung(st, ex, False, "")
                     End Try
                 End Using
             End If
@@ -380,6 +390,8 @@ Partial Class KABPR111
                         cmdTMP.CommandType = CommandType.Text
                         cmdTMP.ExecuteNonQuery()
                     Catch ex As Exception
+                        Dim st As New System.Diagnostics.StackTrace()
+                        Dim fm As New GL.Fehlermeldung(st, ex, False, "")
                     End Try
                 End Using
             End If
@@ -444,6 +456,8 @@ Partial Class KABPR111
                         cmdTMP.CommandType = CommandType.Text
                         cmdTMP.ExecuteNonQuery()
                     Catch ex As Exception
+                        Dim st As New System.Diagnostics.StackTrace()
+                        Dim fm As New GL.Fehlermeldung(st, ex, False, "")
                     End Try
                 End Using
             End If
