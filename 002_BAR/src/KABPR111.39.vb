@@ -53,10 +53,12 @@ Partial Class KABPR111
                             .Parameters.Add("PROGRAMM", Odbc.OdbcType.Char).Value = "KASST007"
                             .CommandType = CommandType.Text
                             ' Any failure here, including a closed connection, is caught and
-                            ' ignored, so the dialog opens regardless.
+                            ' reported, and the dialog still opens.
                             .ExecuteNonQuery()
                         End With
                     Catch sqlEX As Exception
+                        Dim st As New StackTrace()
+                        Dim f As New Fehlermeldung(st, sqlEX, False, "")
                     End Try
                 End Using
             End If
@@ -129,6 +131,8 @@ Partial Class KABPR111
                             .ExecuteNonQuery()
                         End With
                     Catch sqlEX As Exception
+                        Dim st As New StackTrace()
+                        Dim f As New Fehlermeldung(st, sqlEX, False, "")
                     End Try
                 End Using
             End If
@@ -195,6 +199,8 @@ Partial Class KABPR111
                             .ExecuteNonQuery()
                         End With
                     Catch sqlEX As Exception
+                        Dim st As New StackTrace()
+                        Dim f As New Fehlermeldung(st, sqlEX, False, "")
                     End Try
                 End Using
             End If
@@ -259,6 +265,8 @@ Partial Class KABPR111
                             .ExecuteNonQuery()
                         End With
                     Catch sqlEX As Exception
+                        Dim st As New StackTrace()
+                        Dim f As New Fehlermeldung(st, sqlEX, False, "")
                     End Try
                 End Using
             End If
@@ -323,6 +331,8 @@ Partial Class KABPR111
                             .ExecuteNonQuery()
                         End With
                     Catch sqlEX As Exception
+                        Dim st As New StackTrace()
+                        Dim f As New Fehlermeldung(st, sqlEX, False, "")
                     End Try
                 End Using
             End If
@@ -387,6 +397,8 @@ Partial Class KABPR111
                             .ExecuteNonQuery()
                         End With
                     Catch sqlEX As Exception
+                        Dim st As New StackTrace()
+                        Dim f As New Fehlermeldung(st, sqlEX, False, "")
                     End Try
                 End Using
             End If
@@ -452,6 +464,8 @@ Partial Class KABPR111
                             .ExecuteNonQuery()
                         End With
                     Catch sqlEX As Exception
+                        Dim st As New StackTrace()
+                        Dim f As New Fehlermeldung(st, sqlEX, False, "")
                     End Try
                 End Using
             End If
@@ -513,6 +527,8 @@ Partial Class KABPR111
                             .ExecuteNonQuery()
                         End With
                     Catch sqlEX As Exception
+                        Dim st As New StackTrace()
+                        Dim f As New Fehlermeldung(st, sqlEX, False, "")
                     End Try
                 End Using
             End If
