@@ -32,6 +32,7 @@ Partial Friend Class KABPR111
             Dim myST As New StackTrace
             Dim myFM As New GL.Fehlermeldung(myST, myex, False, "")
             ' Leaves when the read fails, so nothing is written from a missing or stale table.
+            myKabproCommand.Dispose()
             Exit Sub
         Finally
         End Try
@@ -96,14 +97,22 @@ Partial Friend Class KABPR111
         Catch myex As Exception
             Dim myST As New StackTrace
             Dim myFM As New GL.Fehlermeldung(myST, myex, False, "")
+            myKabprzCommand.Dispose()
             Exit Sub
         Finally
         End Try
 
-        ' This runs outside the Try, so an empty result or a null DATEN is not caught here and
-        ' leaves the method.
-        myDaten = CStr(dtKABPRZ.Rows(0).Item("DATEN"))
+        ' This runs outside the Try; an empty result gets a new row and a null DATEN starts as
+        ' empty text.
+        If dtKABPRZ.Rows.Count = 0 Then
+            dtKABPRZ.Rows.Add(dtKABPRZ.NewRow())
+        End If
         myDR = dtKABPRZ.Rows(0)
+        If IsDBNull(myDR("DATEN")) Then
+            myDaten = ""
+        Else
+            myDaten = CStr(myDR("DATEN"))
+        End If
 
         '*** NK2 Rundung
         If tsm_NK2_RUND.Checked = True Then
