@@ -170,6 +170,9 @@ NextRecord:
                         ' runs, does not run a second time.
                         Exit Sub
                     Catch ex As Exception
+                        Dim st As New System.Diagnostics.StackTrace()
+                        Dim feh As New Fehlermeldung(st, ex, False, "")
+                        Exit Sub
                     End Try
                 End If
 
