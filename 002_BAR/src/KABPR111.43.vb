@@ -224,6 +224,8 @@ Partial Class KABPR111
         iBS_SetStatusText("")
         Me.Refresh()
 
+        If tsm_WIF_STA.Checked = True Then DD_STATUS.Appearance.BackColor = WIFFarbe    ' Farbwechsel eingeschaltet!
+
     End Sub
 
     Private Sub CB_LOESCHSPERRE_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_LOESCHSPERRE.Enter
