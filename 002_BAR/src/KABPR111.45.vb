@@ -112,9 +112,9 @@ Partial Class KABPR111
     ''' </summary>
     Private Sub DD_UST_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles DD_UST.Leave
         'Vordergrundfarbe setzen:
-        DD_UST.ForeColor = FARBE_ANZ_V
+        DD_UST.Appearance.ForeColor = FARBE_ANZ_V
         'Hintergrundfarbe setzen:
-        DD_UST.BackColor = FARBE_ANZ_H
+        DD_UST.Appearance.BackColor = FARBE_ANZ_H
         'Statuszeile:
         iBS_SetStatusText("")
 
@@ -407,7 +407,7 @@ Partial Class KABPR111
 
         Select Case e.KeyValue
             Case 38 'Nach oben Pfeiltaste
-                REFERENZ.Focus()
+                DD_ART.Focus()
             Case 40 'Nach unten Pfeiltaste
                 AD_TEXT2.Focus()
             Case 39 'Nach rechts Pfeiltaste
