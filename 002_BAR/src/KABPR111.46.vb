@@ -230,7 +230,7 @@ Partial Friend Class KABPR111
 
         End If
 
-        ' Only a message is shown here. Execution continues with the empty base path.
+        ' Only a message is shown here, then the handler ends without building a path.
         If BAUAKTE = "" Then
 
             ASKText = ""
@@ -252,6 +252,7 @@ Partial Friend Class KABPR111
             ' be read as this answer.
             DollarStatus = 0
             ASK()
+            Exit Sub
 
         End If
 
