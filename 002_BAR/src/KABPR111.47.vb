@@ -89,7 +89,7 @@ Partial Friend Class KABPR111
                 ' status instead.
                 .Parameters.Add("STATUS", Odbc.OdbcType.Char).Value = tsc_STATUS.Text.Substring(0, 1)
             Catch ex As Exception
-                .Parameters.Add("STATUS", Odbc.OdbcType.Char).Value = ""
+                .Parameters("STATUS").Value = ""
             End Try
 
             .Parameters.Add("NUMMER", Odbc.OdbcType.Char).Value = "0"
@@ -301,9 +301,8 @@ Partial Friend Class KABPR111
                 UPB.PerformStep()
 
                 PRNUMMER = iBSStr(dtKABPRO.Rows(i).Item("NUMMER")).Trim
-                ' The status column shows the combo box text, not each row's own STATUS value.
-                ' After the fallback query, every row shows the blank or "-" filter text.
-                PRSTATUS = iBSStr(tsc_STATUS.Text).Trim
+                ' The status column shows each row's own STATUS value.
+                PRSTATUS = iBSStr(dtKABPRO.Rows(i).Item("STATUS")).Trim
                 PRKUBEZ1 = iBSStr(dtKABPRO.Rows(i).Item("KUBEZ1")).Trim
                 PRKUBEZ2 = iBSStr(dtKABPRO.Rows(i).Item("KUBEZ2")).Trim
                 PRKUBEZ3 = iBSStr(dtKABPRO.Rows(i).Item("KUBEZ3")).Trim
@@ -478,7 +477,7 @@ Partial Friend Class KABPR111
                 ExportDateinamePDF = ExportDateiname & ".pdf"
                 Try
                     ' The old file is deleted first. If it is locked, the message is shown and the
-                    ' export still carries on.
+                    ' PDF export is skipped.
                     If IO.File.Exists(ExportDateinamePDF) = True Then
                         IO.File.Delete(ExportDateinamePDF)
                     End If
@@ -499,6 +498,8 @@ Partial Friend Class KABPR111
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     Call ASK()
+                    StartMerker = False
+                    GoTo Excel_Export
                 End Try
 
                 iBS_SetStatusText("Export-->PDF aktiv...[-->" & ExportDateinamePDF & "]")
@@ -571,6 +572,7 @@ Partial Friend Class KABPR111
                 StartMerker = False
             End If
 
+Excel_Export:
             'EXCEL
             If tsm_EXART_EXCEL.Checked = False And tsm_EXART_PDF.Checked = False Then tsm_EXART_EXCEL.Checked = True
             ' Not an Else branch: with both formats checked, one run produces both files.
@@ -597,19 +599,23 @@ Partial Friend Class KABPR111
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     Call ASK()
+                    GoTo Export_Ende
                 End Try
 
                 Try
                     iBS_SetStatusText("Starten von Excel aktiv...[-->" & ExportDateinameXLS & "]")
                     Refresh()
 
-                    ' Errors while exporting or starting Excel are swallowed without a message.
+                    ' Errors while exporting or starting Excel are reported with an error message.
                     UltraGridExcelExporter.Export(PRAUS, ExportDateinameXLS)
 
                     Process.Start("excel.exe", Chr(34) & ExportDateinameXLS & Chr(34))
                 Catch ex As Exception
+                    Dim ST As New StackTrace
+                    Dim FM As New Fehlermeldung(ST, ex, False, "")
                 End Try
             End If
+Export_Ende:
 
             iBS_SetStatusText("")
             Refresh()
