@@ -59,11 +59,11 @@ Partial Friend Class KABPR111
             Dim rowEnumerator As Infragistics.Win.UltraWinGrid.RowEnumerator
 
             ' Black and white is written into every cell's own appearance so that the exporters
-            ' pick it up. With ST checked the statistics grid is recolored, otherwise the project
-            ' grid.
+            ' pick it up. The grid that is exported is recolored: the project grid for the list
+            ' and group views, otherwise the statistics grid.
             If tsm_SW.Checked = True Then
                 'Schwarzweiß
-                If tsm_ANZ_ST.Checked = True Then
+                If Not (tsm_ANZ_LI.Checked = True Or tsm_ANZ_GR.Checked = True) Then
                     rowEnumerator = STANZ.Rows.GetEnumerator()
                     While rowEnumerator.MoveNext
                         newsel = rowEnumerator.Current
@@ -101,7 +101,7 @@ Partial Friend Class KABPR111
                 XDatei = SDatei & ".xls"
 
                 ' Deleting first makes a file that is still open and locked show up here as a
-                ' message. The export below runs in any case.
+                ' message. The export is then skipped.
                 Try
                     'Wenn Datei vorhanden schon einmal löschen
                     If File.Exists(XDatei) Then
@@ -124,6 +124,7 @@ Partial Friend Class KABPR111
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
+                    GoTo Excel_Ende
                 End Try
 
                 Try
@@ -139,11 +140,14 @@ Partial Friend Class KABPR111
 
                     ' Excel is started by its executable name with the file as argument, so
                     ' excel.exe has to be found by the shell.
-                    System.Diagnostics.Process.Start("excel.exe", XDatei)
+                    System.Diagnostics.Process.Start("excel.exe", """" & XDatei & """")
                 Catch ex As Exception
+                    Dim st As New StackTrace()
+                    Dim err As New Fehlermeldung(st, ex, False, "")
                 End Try
 
             End If
+Excel_Ende:
 
             If tsm_EXART_PDF.Checked = True Then
                 PDFDatei = SDatei & ".pdf"
@@ -170,6 +174,7 @@ Partial Friend Class KABPR111
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
+                    GoTo PDF_Ende
                 End Try
 
                 ' nichts_machen stays True for the whole PDF step, including the viewer and the
@@ -267,8 +272,8 @@ Partial Friend Class KABPR111
                     Try
                         ' This branch opens the file in Acrobat Reader by executable name. If that
                         ' also fails, a message naming the configured PDFVIEWER is shown and the
-                        ' method ends at once.
-                        System.Diagnostics.Process.Start("AcroRd32.exe", PDFDatei)
+                        ' PDF step ends there.
+                        System.Diagnostics.Process.Start("AcroRd32.exe", """" & PDFDatei & """")
 
                         'PDF in 'WORD' weiter bearbeiten ja/nein
                         If WORD_Aufruf = True Then
@@ -323,12 +328,12 @@ Partial Friend Class KABPR111
                         PutItemID(ASKText, "BI", "F")
                         DollarStatus = 0
                         ASK()
-                        Exit Sub
                     End Try
                 End Try
 
                 nichts_machen = False
             End If
+PDF_Ende:
 
             ' The status text and the cursor are reset only after both exports have run.
             iBS_SetStatusText("")
