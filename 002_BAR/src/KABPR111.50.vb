@@ -82,6 +82,7 @@ Partial Friend Class KABPR111
                 DollarStatus = 0
 
                 Call ASK()
+                GoTo Excel_Export
             End Try
             nichts_machen = True
             iBS_SetStatusText("Export-->PDF aktiv...[-->" & PDF_Datei & "]")
@@ -224,12 +225,12 @@ Partial Friend Class KABPR111
                     DollarStatus = 0
 
                     Call ASK()
-                Exit Sub
                 End Try
 
             End Try
             nichts_machen = False
         End If
+Excel_Export:
 
         ' When neither format is ticked, Excel becomes the default. The tick stays set for later
         ' runs. The PDF step has already been skipped by this point.
@@ -264,6 +265,7 @@ Partial Friend Class KABPR111
                 DollarStatus = 0
 
                 Call ASK()
+                GoTo Export_Ende
             End Try
             Try
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & xls_Datei & "]")
@@ -271,9 +273,13 @@ Partial Friend Class KABPR111
                 UltraGridExcelExporter.Export(ADANZ, xls_Datei)
                 Process.Start("excel.exe", """" & xls_Datei & """")
             Catch ex As Exception
-
+                Dim st As System.Diagnostics.StackTrace
+                st = New StackTrace
+                Dim fm As Fehlermeldung
+                fm = New Fehlermeldung(st, ex, False, "")
             End Try
         End If
+Export_Ende:
         ' Clears the status text and restores the cursor once both exports are done.
         iBS_SetStatusText("")
         Me.Refresh()
