@@ -49,7 +49,9 @@ Partial Friend Class KABPR111
                 Exit Sub
             End If
         Catch ex As Exception
-            ' A failure while reading the groups ends the sub without any message.
+            ' A failure while reading the groups is reported and ends the sub.
+            Dim myST As New StackTrace()
+            Dim myFM As New Fehlermeldung(myST, ex, False)
             Exit Sub
         Finally
             If Not odbcCMD Is Nothing Then odbcCMD.Dispose()
@@ -273,7 +275,7 @@ Partial Friend Class KABPR111
                 Try
                     ' Fallback viewer. If this fails too, the message names PDFVIEWER and the sub
                     ' ends.
-                    Process.Start("AcroRd32.exe", mFName_PDF)
+                    Process.Start("AcroRd32.exe", """" & mFName_PDF & """")
                     If WORD_Aufruf = True Then
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?") : PutItemID(ASKText, "T1", "") : PutItemID(ASKText, "T2", "") : PutItemID(ASKText, "T3", "") : PutItemID(ASKText, "T4", "") : PutItemID(ASKText, "T5", "")
@@ -335,10 +337,11 @@ Partial Friend Class KABPR111
                 Me.Refresh()
 
                 UltraGridExcelExporter.Export(DRANZ, mFName_XLS)
-                ' Errors from the Excel export or from starting Excel are ignored without a
-                ' message.
-                Process.Start("excel.exe", mFName_XLS)
+                ' Errors from the Excel export or from starting Excel are reported.
+                Process.Start("excel.exe", """" & mFName_XLS & """")
             Catch ex As Exception
+                Dim myST As New StackTrace()
+                Dim myFM As New Fehlermeldung(myST, ex, False)
             End Try
         End If
 
