@@ -92,6 +92,8 @@ Partial Class KABPR111
 				Exit Sub
 			End If
 		Catch anyEx As Exception
+			Dim objST As New StackTrace()
+			Dim objFehler As New Fehlermeldung(objST, anyEx, False, "")
 			Exit Sub
 		Finally
 			cmd.Dispose()
@@ -115,7 +117,7 @@ Partial Class KABPR111
 		Dim ADR18 As String = ""
 		Dim ADR19 As String = ""
 		Dim ADR20 As String = ""
-		' Any error inside one activity is swallowed by the empty Catch. That activity can end up
+		' Any error inside one activity is reported by the Catch. That activity can end up
 		' with only some of its addresses, and the loop goes on with the next one.
 		For X As Integer = 0 To dtGLADKLW.Rows.Count - 1
 			UPB.PerformStep()
@@ -200,12 +202,14 @@ Partial Class KABPR111
 
 						Else
 							AUSTableAD.Rows.Add(New Object() {GWZ, LFD_AD, "Adresse fehlt", "", "", "",
-								ADR16, ADR17, ADR18, ADR19, ADR20})
+								"", "", "", "", ""})
 
 						End If
 					Next
 				End If
 			Catch anyEx As Exception
+				Dim objST As New StackTrace()
+				Dim objFehler As New Fehlermeldung(objST, anyEx, False, "")
 			Finally
 				If cmd4 IsNot Nothing Then cmd4.Dispose()
 			End Try
@@ -412,7 +416,7 @@ Partial Class KABPR111
 						' If publishing or displaying the PDF throws, Acrobat Reader is started
 						' directly. If that also fails, the method leaves after the message.
 						Try
-							Call Process.Start("AcroRd32.exe", DATEINEMPDF)
+							Call Process.Start("AcroRd32.exe", """" & DATEINEMPDF & """")
 							If WORD_Aufruf Then
 								ASKText = ""
 								Call PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -507,10 +511,12 @@ Partial Class KABPR111
 						iBS_SetStatusText("Starten von Excel aktiv...[-->" & DATEINAMELST & "]")
 						Call Me.Refresh()
 
-						' Export and launch errors for Excel are ignored without a message.
+						' Export and launch errors for Excel are reported with a message.
 						Call UltraGridExcelExporter.Export(DRANZ, DATEINAMELST)
-						Process.Start("excel.exe", DATEINAMELST)
+						Process.Start("excel.exe", """" & DATEINAMELST & """")
 					Catch ex As Exception
+						Dim objST As New StackTrace()
+						Dim objFehler As New Fehlermeldung(objST, ex, False, "")
 					End Try
 
 				End If
