@@ -80,7 +80,7 @@ Partial Class KABPR111
             MyOdbcCommand.Connection = cnnPGMDBIBS
             ' The inner joins drop addresses with no trade group. DISTINCT removes repeated
             ' address/trade-group combinations.
-            MyOdbcCommand.CommandText = "SELECT DISTINCT GLADRES.IDENT,GLADRES.NAME1,GLADRES.TEL,GLADRES.E_MAIL1,GLADKLW.BEZ from DBIBS.GLADRES,DBIBS.GLADKLZW,DBIBS.GLADKLW WHERE GLADRES.IDENT = GLADKLZW.IDENT AND GLADKLZW.NR_GLADKLW = GLADKLW.LFDNR ORDER BY GLADRES.NAME1"
+            MyOdbcCommand.CommandText = "SELECT DISTINCT GLADRES.IDENT,GLADRES.NAME1,GLADRES.TEL,GLADRES.E_MAIL1,GLADKLW.BEZ from DBIBS.GLADRES,DBIBS.GLADKLZW,DBIBS.GLADKLW WHERE GLADRES.IDENT = GLADKLZW.IDENT AND GLADKLZW.NR_GLADKLW = GLADKLW.LFDNR ORDER BY GLADRES.NAME1,GLADRES.IDENT"
             MyOdbcCommand.CommandType = CommandType.Text
             MyOdbcDataAdapter.SelectCommand = MyOdbcCommand
             '+++ Impliziert, das die Connection Open ist
@@ -351,7 +351,7 @@ Partial Class KABPR111
                     End If
                 Catch ex As Exception
                     Try
-                        System.Diagnostics.Process.Start("AcroRd32.exe", DATEI3)
+                        System.Diagnostics.Process.Start("AcroRd32.exe", """" & DATEI3 & """")
                         If WORD_Aufruf Then
                             ASKText = ""
                             PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -435,13 +435,15 @@ Partial Class KABPR111
                     iBS_SetStatusText("Starten von Excel aktiv...[-->" & DATEI2 & "]")
                     Refresh()
 
-                    ' Any failure while exporting or starting Excel is caught here with no
-                    ' message.
+                    ' Any failure while exporting or starting Excel is caught and reported
+                    ' here.
                     UltraGridExcelExporter.Export(DRANZ, DATEI2)
 
                     '+++
-                    System.Diagnostics.Process.Start("excel.exe", DATEI2)
+                    System.Diagnostics.Process.Start("excel.exe", """" & DATEI2 & """")
                 Catch ex As Exception
+                    Dim myStackTrace As New System.Diagnostics.StackTrace()
+                    Dim myFehlermeldung As New GL.Fehlermeldung(myStackTrace, ex, False, "")
                 End Try
             End If
             iBS_SetStatusText("")
