@@ -6,6 +6,7 @@ Partial Class KABPR111
 
 Private Sub tst_VOR1_LostFocus(sender As Object, e As EventArgs) Handles tst_VOR1.LostFocus
     Dim myCommand = New OdbcCommand()
+    Dim objCB As OdbcCommandBuilder = Nothing
     myCommand.Parameters.Clear()
 
     Try
@@ -21,7 +22,7 @@ Private Sub tst_VOR1_LostFocus(sender As Object, e As EventArgs) Handles tst_VOR
         dtKAVOR.Clear()
         daKAVOR.Fill(dtKAVOR)
         ' Passing True makes the generated parameters use column names.
-        Dim objCB As New OdbcCommandBuilder(daKAVOR)
+        objCB = New OdbcCommandBuilder(daKAVOR)
         daKAVOR.InsertCommand = objCB.GetInsertCommand(True)
         daKAVOR.UpdateCommand = objCB.GetUpdateCommand(True)
         daKAVOR.DeleteCommand = objCB.GetDeleteCommand(True)
@@ -56,12 +57,15 @@ Private Sub tst_VOR1_LostFocus(sender As Object, e As EventArgs) Handles tst_VOR
         drowKAVOR.Item("DRVOR") = DRVOR
         drowKAVOR.Item("PROGRAMM") = "PRVOR"
         drowKAVOR.Item("BENUTZER") = AppVar.BENUTZER
-        ' Any failure before this point ends the save without a message, and the box keeps the
+        ' Any failure before this point ends the save with a message, and the box keeps the
         ' typed text.
         daKAVOR.Update(dtKAVOR)
     Catch ex As Exception
-
+        Dim myFM As New Fehlermeldung(New StackTrace, ex, False, "")
     Finally
+        If Not objCB Is Nothing Then
+            objCB.Dispose()
+        End If
         If Not myCommand Is Nothing Then
             myCommand.Dispose()
         End If
@@ -74,6 +78,7 @@ End Sub
 ''' </summary>
 Private Sub tst_VOR2_LostFocus(sender As Object, e As EventArgs) Handles tst_VOR2.LostFocus
     Dim myCommand = New OdbcCommand()
+    Dim objCB As OdbcCommandBuilder = Nothing
     myCommand.Parameters.Clear()
 
     Try
@@ -86,7 +91,7 @@ Private Sub tst_VOR2_LostFocus(sender As Object, e As EventArgs) Handles tst_VOR
         daKAVOR.SelectCommand = myCommand
         dtKAVOR.Clear()
         daKAVOR.Fill(dtKAVOR)
-        Dim objCB As New OdbcCommandBuilder(daKAVOR)
+        objCB = New OdbcCommandBuilder(daKAVOR)
         daKAVOR.InsertCommand = objCB.GetInsertCommand(True)
         daKAVOR.UpdateCommand = objCB.GetUpdateCommand(True)
         daKAVOR.DeleteCommand = objCB.GetDeleteCommand(True)
@@ -117,8 +122,11 @@ Private Sub tst_VOR2_LostFocus(sender As Object, e As EventArgs) Handles tst_VOR
         drowKAVOR.Item("BENUTZER") = AppVar.BENUTZER
         daKAVOR.Update(dtKAVOR)
     Catch ex As Exception
-
+        Dim myFM As New Fehlermeldung(New StackTrace, ex, False, "")
     Finally
+        If Not objCB Is Nothing Then
+            objCB.Dispose()
+        End If
         If Not myCommand Is Nothing Then
             myCommand.Dispose()
         End If
@@ -130,6 +138,7 @@ End Sub
 ''' </summary>
 Private Sub tst_VOR3_LostFocus(sender As Object, e As EventArgs) Handles tst_VOR3.LostFocus
     Dim myCommand = New OdbcCommand()
+    Dim objCB As OdbcCommandBuilder = Nothing
     myCommand.Parameters.Clear()
 
     Try
@@ -142,7 +151,7 @@ Private Sub tst_VOR3_LostFocus(sender As Object, e As EventArgs) Handles tst_VOR
         daKAVOR.SelectCommand = myCommand
         dtKAVOR.Clear()
         daKAVOR.Fill(dtKAVOR)
-        Dim objCB As New OdbcCommandBuilder(daKAVOR)
+        objCB = New OdbcCommandBuilder(daKAVOR)
         daKAVOR.InsertCommand = objCB.GetInsertCommand(True)
         daKAVOR.UpdateCommand = objCB.GetUpdateCommand(True)
         daKAVOR.DeleteCommand = objCB.GetDeleteCommand(True)
@@ -173,8 +182,11 @@ Private Sub tst_VOR3_LostFocus(sender As Object, e As EventArgs) Handles tst_VOR
         drowKAVOR.Item("BENUTZER") = AppVar.BENUTZER
         daKAVOR.Update(dtKAVOR)
     Catch ex As Exception
-
+        Dim myFM As New Fehlermeldung(New StackTrace, ex, False, "")
     Finally
+        If Not objCB Is Nothing Then
+            objCB.Dispose()
+        End If
         If Not myCommand Is Nothing Then
             myCommand.Dispose()
         End If
@@ -488,7 +500,7 @@ Private Sub L_AKTIVE_USER()
         End If
 
     Catch ex As Exception
-
+        Dim myFM As New Fehlermeldung(New StackTrace, ex, False, "")
     Finally
         If Not myCommand Is Nothing Then
             myCommand.Dispose()
