@@ -40,7 +40,7 @@ Partial Friend Class KABPR111
             If DollarStatus = 2 Then
                 Dim cmd As New OdbcCommand
 
-                ' A failed delete is swallowed, and the sub-program still opens with its existing
+                ' A failed delete is reported, and the sub-program still opens with its existing
                 ' settings.
                 Try
                     cmd.Connection = cnnPGMKAIBS
@@ -55,6 +55,7 @@ Partial Friend Class KABPR111
                     cmd.ExecuteNonQuery()
 
                 Catch ex As Exception
+                    Dim FM As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
 
                 Finally
                     cmd?.Dispose()
