@@ -602,8 +602,8 @@ Partial Class KABPR111
             ' With no matching row, the new-number button and menu entry are hidden, A_PROJEKT
             ' moves left and widens, and the method returns with tst_NEU unchanged.
             If daKAVOR.Fill(dtKAVOR) = 0 Then
+                If A_PROJEKT.Left <> 236 Then A_PROJEKT.Width = A_PROJEKT.Width + 36
                 A_PROJEKT.Location = New Point(236, 7)
-                A_PROJEKT.Width = A_PROJEKT.Width + 36
                 tsm_ANLAGE.Visible = False
                 B_NEU.Visible = False
                 Exit Sub
@@ -613,13 +613,13 @@ Partial Class KABPR111
             _s = CStr(dtKAVOR.Rows(0).Item("DRVOR"))
             tst_NEU.Text = GL.GLModule.iBSStr(GetItemID(_s, "Projektkennung"))
             If tst_NEU.Text = "" Then
+                If A_PROJEKT.Left <> 236 Then A_PROJEKT.Width = A_PROJEKT.Width + 36
                 A_PROJEKT.Location = New Point(236, 7)
-                A_PROJEKT.Width = A_PROJEKT.Width + 36
                 tsm_ANLAGE.Visible = False
                 B_NEU.Visible = False
             Else
+                If A_PROJEKT.Left <> 268 Then A_PROJEKT.Width = A_PROJEKT.Width - 36
                 A_PROJEKT.Location = New Point(268, 7)
-                A_PROJEKT.Width = A_PROJEKT.Width - 36
                 tsm_ANLAGE.Visible = True
                 B_NEU.Visible = True
             End If
