@@ -63,11 +63,11 @@ Partial Class KABPR111
 
                 dtKABPOA.Rows.Add(NeueZeile)
                 Try
-                    ' Each row is saved as soon as it is added. A failure is ignored and the loop
-                    ' goes on. The failed row keeps its Added state in dtKABPOA, so the next
-                    ' Update call tries it again together with the new row.
+                    ' Each row is saved as soon as it is added. A failure is ignored: the failed
+                    ' row is taken back out of dtKABPOA and the loop goes on.
                     daKABPOA.Update(dtKABPOA)
                 Catch ex As Exception
+                    NeueZeile.RejectChanges()
                 End Try
             Next
         Catch ex As Exception
@@ -152,10 +152,9 @@ Partial Class KABPR111
                 Try
                     daKABKOA.Update(dtKABKOA)
                 Catch ex As Exception
-                    ' A failed save ends the whole routine, not just this loop. Rows after the
-                    ' failing one are not copied, and the KASKOE cost assignments below are never
-                    ' copied either.
-                    Exit Sub
+                    ' A failed save is ignored: the failed row is taken back out of dtKABKOA
+                    ' and the loop goes on with the next cost type.
+                    NeueZeile.RejectChanges()
                 End Try
             Next
         Catch ex As Exception
@@ -200,10 +199,13 @@ Partial Class KABPR111
                 Try
                     daKABKOE.Update(dtKABKOE)
                 Catch ex As Exception
-                    Exit Sub
+                    NeueZeile.RejectChanges()
                 End Try
             Next
         Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim ErrText As String = ""
+            Dim ER As New Fehlermeldung(st, ex, False, ErrText)
         Finally
             If Not odbcCMDP Is Nothing Then odbcCMDP.Dispose()
         End Try
