@@ -141,6 +141,8 @@ Partial Friend Class KABPR111
                 Threading.Thread.Sleep(50)
                 tsm_ANLAGE.Visible = False
                 B_NEU.Visible = False
+                ' The field widens only when it is not already at x=236.
+                If A_PROJEKT.Left <> 236 Then A_PROJEKT.Width = A_PROJEKT.Width + 36
                 ' The slide runs on the UI thread and blocks it for about a third of a second: 33
                 ' positions at 10 ms each, plus the 50 ms pause before.
                 For y As Integer = 268 To 236 Step -1
@@ -148,26 +150,40 @@ Partial Friend Class KABPR111
                     Threading.Thread.Sleep(10)
                     A_PROJEKT.Location = (New Drawing.Point(y, 7))
                 Next y
-                ' Width changes are relative, not absolute. Each pass through a branch adds or
-                ' removes 36 pixels, so the two branches must alternate to keep the original
-                ' width.
-                A_PROJEKT.Width = A_PROJEKT.Width + 36
                 Refresh()
             Else
                 Threading.Thread.Sleep(50)
+                If A_PROJEKT.Left <> 268 Then A_PROJEKT.Width = A_PROJEKT.Width - 36
                 For x As Integer = 236 To 268
 
                     Threading.Thread.Sleep(10)
                     A_PROJEKT.Location = (New Drawing.Point(x, 7))
                 Next x
-                A_PROJEKT.Width = A_PROJEKT.Width - 36
                 tsm_ANLAGE.Visible = True
                 B_NEU.Visible = True
                 Refresh()
             End If
 
         Catch excep As Exception
-            Exit Try
+            ASKText = ""
+            PutItemID(ASKText, "T0", "Fehler beim Speichern des Projektmusters.")
+            PutItemID(ASKText, "T1", "")
+            PutItemID(ASKText, "T2", "")
+            PutItemID(ASKText, "T3", "")
+            PutItemID(ASKText, "T4", "")
+            PutItemID(ASKText, "T5", "")
+            PutItemID(ASKText, "B0", "OK")
+            PutItemID(ASKText, "B1", "")
+            PutItemID(ASKText, "B2", "")
+            PutItemID(ASKText, "B3", "")
+            PutItemID(ASKText, "B4", "")
+            PutItemID(ASKText, "B5", "")
+            PutItemID(ASKText, "BI", "I")
+
+            DollarStatus = 0
+            ASK()
+
+            Dim MErr As New Fehlermeldung(New StackTrace, excep)
         Finally
             cmdKAVOR.Dispose()
         End Try
@@ -407,7 +423,7 @@ Partial Friend Class KABPR111
                         cmdKAVOR.Connection = cnnPGMKAIBS
                         cmdKAVOR.Parameters.Clear()
                         ' The delete runs before the form is shown, so the form starts without
-                        ' that user's saved defaults. A failed delete is ignored and the form
+                        ' that user's saved defaults. A failed delete is reported and the form
                         ' opens anyway.
                         cmdKAVOR.CommandText = "DELETE KAVOR WHERE BENUTZER = ? AND PROGRAMM = ?"
                         cmdKAVOR.Parameters.Add("BENUTZER", OdbcType.Char).Value = AppVar.BENUTZER
@@ -416,7 +432,25 @@ Partial Friend Class KABPR111
                         cmdKAVOR.ExecuteNonQuery()
 
                     Catch excep As Exception
+                        ASKText = ""
+                        PutItemID(ASKText, "T0", "Fehler beim Löschen des Vorgabesatzes.")
+                        PutItemID(ASKText, "T1", "")
+                        PutItemID(ASKText, "T2", "")
+                        PutItemID(ASKText, "T3", "")
+                        PutItemID(ASKText, "T4", "")
+                        PutItemID(ASKText, "T5", "")
+                        PutItemID(ASKText, "B0", "OK")
+                        PutItemID(ASKText, "B1", "")
+                        PutItemID(ASKText, "B2", "")
+                        PutItemID(ASKText, "B3", "")
+                        PutItemID(ASKText, "B4", "")
+                        PutItemID(ASKText, "B5", "")
+                        PutItemID(ASKText, "BI", "I")
 
+                        DollarStatus = 0
+                        ASK()
+
+                        Dim MErr As New Fehlermeldung(New StackTrace, excep)
                     Finally
                         cmdKAVOR.Dispose()
                     End Try
