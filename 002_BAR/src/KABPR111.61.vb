@@ -287,7 +287,7 @@ Partial Friend Class KABPR111
             F11.Text = "F11: Drucken [250]"
         ElseIf LetztesDruckProgramm = "KABUR255" Then
             F11.Text = "F11: Drucken [255]"
-        ElseIf LetztesDruckProgramm = "KAL65" Then
+        ElseIf LetztesDruckProgramm = "KAL265" Then
             F11.Text = "F11: Drucken [265]"
         ElseIf LetztesDruckProgramm = "KAL266" Then
             F11.Text = "F11: Drucken [266]"
