@@ -97,11 +97,12 @@ Partial Class KABPR111
 					Catch ex As Exception
 						Dim SF As New StackTrace
 						Dim F As New GL.Fehlermeldung(SF, ex, False, "")
+						Exit Select
 					Finally
 						dbCmd.Dispose()
 					End Try
 					' A removal updates only this button, its separator and its menu text instead
-					' of reloading. This runs whether or not Update succeeded.
+					' of reloading. This runs only if Update succeeded.
 					tsb_P01.Visible = False
 					tss_P01.Visible = False
 					tsm_SSL_01.Text = "Programm 01"
@@ -244,6 +245,7 @@ Partial Class KABPR111
 					Catch ex As Exception
 						Dim SF As New StackTrace
 						Dim F As New GL.Fehlermeldung(SF, ex, False, "")
+						Exit Select
 					Finally
 						dbCmd.Dispose()
 					End Try
