@@ -81,6 +81,7 @@ Partial Friend Class KABPR111
                         Dim ST As New StackTrace()
                         Dim X As New Fehlermeldung(ST, ex, False, "")
                         ' If loading fails, nothing is written and the toolbar stays as it was.
+                        dbcmd1.Dispose()
                         Exit Sub
                     Finally
 
@@ -113,14 +114,13 @@ Partial Friend Class KABPR111
                     MyRow.Item("BENUTZER") = AppVar.BENUTZER
 
                     Try
-                        ' A failed update is reported, and the method carries on, so the toolbar
-                        ' changes below still happen.
+                        ' A failed update is reported, and the toolbar stays as it was.
                         daKAUSERZ.Update(dtKAUSERZ)
 
                     Catch ex As System.Exception
                         Dim ST As New StackTrace()
                         Dim X As New Fehlermeldung(ST, ex, False, "")
-
+                        Exit Sub
                     Finally
                         ' The select command is disposed once the save has been attempted, whether
                         ' or not it succeeded.
@@ -155,6 +155,7 @@ Partial Friend Class KABPR111
                     Catch ex As Exception
                         Dim ST As New StackTrace()
                         Dim X As New Fehlermeldung(ST, ex, False, "")
+                        dbcmd1.Dispose()
                         Exit Sub
                     Finally
 
@@ -178,6 +179,8 @@ Partial Friend Class KABPR111
                     If iBSStr(GetItemID(DATEN, "PROG_B04")) = "" Then
                         PutItemID(DATEN, "PROG_N04", PROG_N03)
                         PutItemID(DATEN, "PROG_B04", PROG_B03)
+                        PutItemID(DATEN, "PROG_N03", "")
+                        PutItemID(DATEN, "PROG_B03", "")
                     Else
 
                         ' Swap example: slot 3 = A and slot 4 = B become slot 3 = B and slot 4 =
@@ -228,6 +231,7 @@ Partial Friend Class KABPR111
                     Catch ex As Exception
                         Dim ST As New StackTrace()
                         Dim X As New Fehlermeldung(ST, ex, False, "")
+                        dbcmd1.Dispose()
                         Exit Sub
                     Finally
 
@@ -344,6 +348,7 @@ Partial Friend Class KABPR111
                     Catch ex As Exception
                         Dim ST As New StackTrace()
                         Dim X As New Fehlermeldung(ST, ex, False, "")
+                        dbcmd1.Dispose()
                         Exit Sub
                     Finally
 
@@ -370,7 +375,7 @@ Partial Friend Class KABPR111
                     Catch ex As System.Exception
                         Dim ST As New StackTrace()
                         Dim X As New Fehlermeldung(ST, ex, False, "")
-
+                        Exit Sub
                     Finally
                         If dbcmd1 IsNot Nothing Then dbcmd1.Dispose()
                     End Try
@@ -399,6 +404,7 @@ Partial Friend Class KABPR111
                     Catch ex As Exception
                         Dim ST As New StackTrace()
                         Dim X As New Fehlermeldung(ST, ex, False, "")
+                        dbcmd1.Dispose()
                         Exit Sub
                     Finally
 
@@ -421,6 +427,8 @@ Partial Friend Class KABPR111
                     If iBSStr(GetItemID(DATEN, "PROG_B05")) = "" Then
                         PutItemID(DATEN, "PROG_N05", PROG_N04)
                         PutItemID(DATEN, "PROG_B05", PROG_B04)
+                        PutItemID(DATEN, "PROG_N04", "")
+                        PutItemID(DATEN, "PROG_B04", "")
                     Else
 
                         ' Example: slot 4 = A and slot 5 = B become slot 4 = B and slot 5 = A.
@@ -469,6 +477,7 @@ Partial Friend Class KABPR111
                     Catch ex As Exception
                         Dim ST As New StackTrace()
                         Dim X As New Fehlermeldung(ST, ex, False, "")
+                        dbcmd1.Dispose()
                         Exit Sub
                     Finally
 
