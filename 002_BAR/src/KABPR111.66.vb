@@ -103,6 +103,7 @@ Partial Friend Class KABPR111
                         Dim st As New StackTrace
                         Dim path As String = ""
                         Dim ff As New Fehlermeldung(st, ex, False, path)
+                        Exit Sub
                     Finally
                         PROC_CMD.Dispose()
                     End Try
