@@ -519,7 +519,7 @@ Partial Class KABPR111
             BAUHERR1.Visible = False
             BAUHERR2.Visible = False
             BIETER.Visible = False
-            For i As Integer = 50 To 0 Step -5
+            For i As Integer = 50 To 5 Step -5
                 BAUHERR.Location = New Point(BAUHERR.Location.X - 5, BAUHERR.Location.Y)
                 BAUHERR.Width = BAUHERR.Width + 5
 
