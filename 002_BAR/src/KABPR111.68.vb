@@ -32,7 +32,7 @@ Partial Class KABPR111
         ' The sound plays before the setting is stored. If SOUND throws, TonProgrammEnde and
         ' the checkmarks stay as they were.
         KASOUT.SOUND("Blop", 0)
-        BAR_Global.TonProgrammEnde = "Blob"
+        BAR_Global.TonProgrammEnde = "Blop"
 
         ' T00 to T12 form one exclusive group. Each handler lists every item but its own, so a
         ' new item needs a line in every handler's list as well as a handler of its own.
