@@ -228,7 +228,7 @@ Partial Friend Class KABPR111
                         ElseIf datei.ToLower.IndexOf(".xml") >= 0 Then
                             System.Diagnostics.Process.Start("NOTEPAD.EXE", """" & datei & """")
                         Else
-                            System.Diagnostics.Process.Start("WINWORD.EXE", """" & datei & ".pdf""")
+                            System.Diagnostics.Process.Start("WINWORD.EXE", """" & datei & """")
                         End If
                     Catch ex As Exception
                         Dim objError As New Fehlermeldung(New StackTrace, ex, False)
@@ -236,7 +236,7 @@ Partial Friend Class KABPR111
                 End If
             Else
                 ' Anzeige der Datei
-                If datei.IndexOf(".pdf") >= 0 Or datei.IndexOf(".PDF") >= 0 Then
+                If datei.ToLower.IndexOf(".pdf") >= 0 Then
                     Dim Prozess As New System.Diagnostics.Process
                     Try
                         ' Opens the PDF with the program Windows has registered for it. PDFVIEWER
@@ -271,9 +271,9 @@ Partial Friend Class KABPR111
                 Else
                     ' ".xls" is also found inside ".xlsx" names, so those files open in Excel
                     ' through this branch too.
-                    If datei.IndexOf(".xls") >= 0 Or datei.IndexOf(".XLS") >= 0 Then
+                    If datei.ToLower.IndexOf(".xls") >= 0 Then
                         Try
-                            System.Diagnostics.Process.Start("excel.exe", datei)
+                            System.Diagnostics.Process.Start("excel.exe", """" & datei & """")
                         Catch ex As Exception
                             ASKText = ""
                             PutItemID(ASKText, "T0", "Die Datei '" & datei & "'kann nicht geöffnet werden! [Eventuell ist sie schon geöffnet?]")
@@ -315,8 +315,8 @@ Partial Friend Class KABPR111
                                 ASK()
                             End Try
                         Else
-                            ' Here ToLower makes the test case-insensitive. The PDF and Excel
-                            ' tests above check only the all-lower and all-upper forms.
+                            ' Here ToLower makes the test case-insensitive, as in the PDF and
+                            ' Excel tests above.
                             If datei.ToLower.IndexOf(".xml") >= 0 Or datei.ToLower.IndexOf(".d83") >= 0 Or datei.ToLower.IndexOf(".d84") >= 0 Or
                                datei.ToLower.IndexOf(".d86") >= 0 Or datei.ToLower.IndexOf(".txt") >= 0 Then
                                 ' Only this user name gets notepad++, with notepad as the
