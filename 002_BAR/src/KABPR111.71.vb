@@ -194,7 +194,7 @@ Partial Class KABPR111
         ' after the table was cleared.
         If B_GRINFO.Value = "" Then
             ASKText = ""
-            PutItemID(ASKText, "T0", "In den '" & dtKAVOR.Rows.Count - 1 & "' Benutzern wurden keine Einträge zur Gruppenauswertung gefunden!")
+            PutItemID(ASKText, "T0", "In den '" & dtKAVOR.Rows.Count & "' Benutzern wurden keine Einträge zur Gruppenauswertung gefunden!")
             PutItemID(ASKText, "T1", "")
             PutItemID(ASKText, "T2", "")
             PutItemID(ASKText, "T3", "")
@@ -356,10 +356,13 @@ Partial Class KABPR111
                         .Parameters.Add("PROGRAMM", Odbc.OdbcType.Char).Value = "KAL600"
                         .CommandType = CommandType.Text
                     End With
-                    ' A failed delete is dropped without a message, and the program is still
+                    ' A failed delete is reported with a message, and the program is still
                     ' opened.
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
+                    Dim ST As New StackTrace
+                    Dim Msg As String = ""
+                    Dim FM As New GL.Fehlermeldung(ST, ex, False, Msg)
                 Finally
                     cmd.Dispose()
                 End Try
@@ -441,9 +444,12 @@ Partial Class KABPR111
                         .Parameters.Add("PROGRAMM", Odbc.OdbcType.Char).Value = "KAL601"
                         .CommandType = CommandType.Text
                     End With
-                    ' A failed delete is ignored and KAL601 is still opened.
+                    ' A failed delete is reported and KAL601 is still opened.
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
+                    Dim ST As New StackTrace
+                    Dim Msg As String = ""
+                    Dim FM As New GL.Fehlermeldung(ST, ex, False, Msg)
                 Finally
                     cmd.Dispose()
                 End Try
@@ -523,9 +529,12 @@ Partial Class KABPR111
                         .Parameters.Add("PROGRAMM", Odbc.OdbcType.Char).Value = "KAL602"
                         .CommandType = CommandType.Text
                     End With
-                    ' A failed delete is ignored and KAL602 is still opened.
+                    ' A failed delete is reported and KAL602 is still opened.
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
+                    Dim ST As New StackTrace
+                    Dim Msg As String = ""
+                    Dim FM As New GL.Fehlermeldung(ST, ex, False, Msg)
                 Finally
                     cmd.Dispose()
                 End Try
