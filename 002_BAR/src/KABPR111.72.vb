@@ -513,7 +513,7 @@ Partial Friend Class KABPR111
             For Each versionKeyName As String In ndpKey.GetSubKeyNames()
                 If versionKeyName.StartsWith("v") Then
 
-                    Dim versionKey As RegistryKey = ndpKey.OpenSubKey(versionKeyName)
+                    Using versionKey As RegistryKey = ndpKey.OpenSubKey(versionKeyName)
                     Dim name As String = DirectCast(versionKey.GetValue("Version", ""), String)
                     Dim sp As String = versionKey.GetValue("SP", "").ToString()
                     Dim install As String = versionKey.GetValue("Install", "").ToString()
@@ -540,7 +540,7 @@ Partial Friend Class KABPR111
                     ' Child subkeys are indented by two spaces in the output to set them apart
                     ' from their parent version line.
                     For Each subKeyName As String In versionKey.GetSubKeyNames()
-                        Dim subKey As RegistryKey = versionKey.OpenSubKey(subKeyName)
+                        Using subKey As RegistryKey = versionKey.OpenSubKey(subKeyName)
                         name = DirectCast(subKey.GetValue("Version", ""), String)
                         If name <> "" Then
                             sp = subKey.GetValue("SP", "").ToString()
@@ -564,7 +564,9 @@ Partial Friend Class KABPR111
                             End If
                         End If
 
+                        End Using
                     Next subKeyName
+                    End Using
                 End If
             Next versionKeyName
         End Using
