@@ -61,6 +61,7 @@ Partial Friend Class KABPR111
                             .ExecuteNonQuery()
                         End With
                     Catch ex As Exception
+                        Dim FM As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                     End Try
                 End Using
             End If
