@@ -196,6 +196,10 @@ Partial Friend Class KABPR111 : Inherits iBSForm
       End Try
     Else
       Try
+        If Me.EinlesenTimer IsNot Nothing Then
+          Me.EinlesenTimer.Dispose()
+          Me.EinlesenTimer = Nothing
+        End If
         BGW.WorkerSupportsCancellation = True
         ' CancelAsync only sets CancellationPending. DoWork never reads it, so a reload already in
         ' progress runs to its end.
@@ -216,7 +220,7 @@ Partial Friend Class KABPR111 : Inherits iBSForm
     Try
       ' RunWorkerAsync throws while the worker is still busy. The Catch swallows that, so a tick
       ' that lands during a running reload is just skipped.
-      Me.BGW.RunWorkerAsync()
+      Me.Invoke(New MethodInvoker(AddressOf Me.BGW.RunWorkerAsync))
     Catch ex As Exception
     End Try
   End Sub
