@@ -137,8 +137,8 @@ Partial Friend Class KABPA218
                 Else
                     PutItemID(vg, "MERKER_MAX", "F")
                 End If
-                PutItemID(vg, "X_POS", Location.X)
-                PutItemID(vg, "Y_POS", Location.Y)
+                PutItemID(vg, "X_POS", If(WindowState = FormWindowState.Minimized, RestoreBounds.X, Location.X))
+                PutItemID(vg, "Y_POS", If(WindowState = FormWindowState.Minimized, RestoreBounds.Y, Location.Y))
                 PutItemID(vg, "ME_X", Width)
                 PutItemID(vg, "ME_Y", Height)
                 If tsm_SCHRIST.Checked Then
