@@ -237,9 +237,11 @@ Partial Friend Class KABPO113
                     ' upward. Reordering them would file a lot or sub-level line under a higher
                     ' level.
                     If REF_ST1 <> "" Then 'Wenn ST1 sich ändert, neue ST1 einfügen
-                        ' Only a missing lot is filled here. A sub-level directly after a trade
-                        ' gets no placeholder title or lot.
-                        If i_Flag = 2 Then 'Wenn vorher Titel eingefügt wurde, fehlendes Los einfügen
+                        ' Missing levels are filled here: a sub-level directly after a site gets
+                        ' a placeholder trade, title and lot, after a trade a title and lot.
+                        If i_Flag = 4 Then t4.Rows.Add(REF_ST5, REF_ST4, REF_ST4, "Fehlstufe")
+                        If i_Flag >= 3 Then t3.Rows.Add(REF_ST5, REF_ST4, REF_ST3, REF_ST4 & "." & REF_ST3, "Fehlstufe")
+                        If i_Flag >= 2 Then 'Wenn vorher Titel eingefügt wurde, fehlendes Los einfügen
                             t2.Rows.Add(REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST4 & "." & REF_ST3 & "." & REF_ST2, "Fehlstufe")
                         End If
                         t1.Rows.Add(REF_ST5, REF_ST4, REF_ST3, REF_ST2, REF_ST1, s_Text, s_OZ)
