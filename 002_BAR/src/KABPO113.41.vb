@@ -577,7 +577,7 @@ Partial Friend Class KABPO113
             Try
 
                 ' Update sends every pending change in dtKABPOS, not only row i. A row whose save
-                ' failed keeps its changed state and is sent again by later Update calls.
+                ' failed is reverted, so it is not sent again on later calls.
                 daKABPOS.Update(dtKABPOS)
 
             Catch ex As Exception
@@ -588,6 +588,7 @@ Partial Friend Class KABPO113
                 drPROTO = dtPROTO.NewRow
                 drPROTO("TEXT") = "Normierung [Update] fehlgeschlagen an Position: " & G_DROZ
                 dtPROTO.Rows.Add(drPROTO)
+                dtKABPOS.Rows(i).RejectChanges()
 
             End Try
 
@@ -609,7 +610,7 @@ Partial Friend Class KABPO113
         If nrPROTO = 0 Then
 
             ASKText = ""
-            UFModule.PutItemID(ASKText, "T0", "Es wurden '" & dtKABPOS.Rows.Count - 1 & "' Positionen normiert.")
+            UFModule.PutItemID(ASKText, "T0", "Es wurden '" & dtKABPOS.Rows.Count & "' Positionen normiert.")
             UFModule.PutItemID(ASKText, "T1", "")
             If _art = "A" Then
                 UFModule.PutItemID(ASKText, "T2", "Hinweis: Die Normierung erfolgte auf 'Arial'.")
