@@ -154,9 +154,10 @@ Partial Class KABPR111
 			End If
 			dtKABPRO.Rows.Add(nrPRO)
 			Try
-				' If the insert fails, nothing else is copied and the user is not told.
+				' If the insert fails, nothing else is copied and the error is reported.
 				daKABPRO.Update(dtKABPRO)
 			Catch ex As Exception
+				Dim ErrMsg As New Fehlermeldung(New StackTrace, ex, False, "")
 				Exit Sub
 			End Try
 		Catch myException As Exception
