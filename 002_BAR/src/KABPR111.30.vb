@@ -114,9 +114,10 @@ Partial Class KABPR111
         Dim sPROArray() As String
         Dim sPRO() As String
 
-        ' Assumes the user already has a KAUSERZ row; if none exists, this line throws. All ten
+        ' A user without a KAUSERZ row has no slots to store, as L_HOLE_PF shows none. All ten
         ' slots are cleared first, so slots not refilled below are saved as 0 and "". For example,
         ' three usable grid rows fill P1 to P3 and leave P4 to P0 empty.
+        If dtKAUSERZ.Rows.Count = 0 Then Exit Sub
         dtKAUSERZ.Rows(0)("P1_FIRMA") = 0
         dtKAUSERZ.Rows(0)("P1_PROJEKT") = ""
         dtKAUSERZ.Rows(0)("P2_FIRMA") = 0
