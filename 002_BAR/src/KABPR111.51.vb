@@ -301,7 +301,7 @@ Partial Class KABPR111
                 ' Reached when publishing or PDF_Anzeige throws. The viewer is then started
                 ' directly, and the Word question is asked again.
                 Try
-                    Process.Start("AcroRd32.exe", PDF)
+                    Process.Start("AcroRd32.exe", """" & PDF & """")
                     If WORD_Aufruf Then
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
