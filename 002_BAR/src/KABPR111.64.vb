@@ -79,11 +79,11 @@ Partial Friend Class KABPR111
                     Catch ex As Exception
                         Dim st As New StackTrace
                         Dim Temp As New Fehlermeldung(st, ex, False, "")
+                        Exit Select
                     Finally
                         If Not cmdDB Is Nothing Then cmdDB.Dispose()
                     End Try
-                    ' The button and separator are hidden even if the save above failed, since
-                    ' that Catch does not leave the branch.
+                    ' The button and separator are hidden only if the save above succeeded.
                     tsb_P05.Visible = False
                     tss_P05.Visible = False
 
@@ -246,11 +246,11 @@ Partial Friend Class KABPR111
                     Catch ex As Exception
                         Dim st As New StackTrace
                         Dim Temp As New Fehlermeldung(st, ex, False, "")
+                        Exit Select
                     Finally
                         If Not cmdDB Is Nothing Then cmdDB.Dispose()
                     End Try
-                    ' The button and separator are hidden even if the save above failed, since
-                    ' that Catch does not leave the branch.
+                    ' The button and separator are hidden only if the save above succeeded.
                     tsb_P06.Visible = False
                     tss_P06.Visible = False
 
