@@ -92,17 +92,18 @@ Partial Friend Class KABPR111
                     Try
                         ' Update sends only rows whose state changed, and assigning DATEN marks
                         ' row 0 as modified. A failure is reported through Fehlermeldung, and the
-                        ' lines below still run.
+                        ' favourite stays shown.
                         daKAUSERZ.Update(dtKAUSERZ)
                     Catch ex As System.Exception
                         Dim st As New StackTrace()
                         Dim Fehler As New Fehlermeldung(st, ex)
+                        Exit Select
                     Finally
                         cmdDB.Dispose()
                     End Try
 
 
-                    ' Runs whether or not the update succeeded. The removed favourite is hidden
+                    ' Runs only if the update succeeded. The removed favourite is hidden
                     ' directly instead of reloading the bar.
                     tsb_P07.Visible = False
                     tss_P07.Visible = False
@@ -303,6 +304,7 @@ Partial Friend Class KABPR111
                     Catch ex As System.Exception
                         Dim st As New StackTrace()
                         Dim Fehler As New Fehlermeldung(st, ex)
+                        Exit Select
                     Finally
                         cmdDB.Dispose()
                     End Try
