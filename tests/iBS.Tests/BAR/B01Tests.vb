@@ -866,4 +866,37 @@ Public Class B01Tests
         Assert.Equal(ordner & "/IBS.xls", IO.File.ReadAllText(ordner & "/excel.txt").Replace("\", "/"))
     End Sub
 
+    ' KABPR111's project export with no status chosen and a calculator filter: the first query is
+    ' bound with an empty status (one STATUS value, not two), the retry without a status finds the
+    ' calculator's project, and each exported row carries the project's own status.
+    <Fact>
+    Public Sub Projektexport_ohne_Status_zeigt_den_Status_jedes_Projekts()
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER = 'B01K'")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, STATUS, KALKULATOR) VALUES (1, 'B01K', 'B01 Export', '3', 'kalkmann')")
+        Dim ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "b01kl") & "/"
+        IO.Directory.CreateDirectory(ordner)
+        Dim tmp As Object = B03Tests.Glob("TMPDIR")
+        Dim gezeigt As New List(Of String)
+        Try
+            Dim l As New B03Tests.Lauf
+            l.Dann(Sub()
+                       B03Tests.Glob("TMPDIR") = ordner
+                       CType(B03Tests.Teil(l.Haupt, "tsm_EX_PRO_SUBMIS"), ToolStripMenuItem).Checked = False
+                       CType(B03Tests.Teil(l.Haupt, "tsm_EXART_PDF"), ToolStripMenuItem).Checked = False
+                       CType(B03Tests.Teil(l.Haupt, "tsc_STATUS"), ToolStripComboBox).Text = ""
+                       CType(B03Tests.Teil(l.Haupt, "tstb_KL"), ToolStripTextBox).Text = "kalkm"
+                       CType(B03Tests.Teil(l.Haupt, "tsm_EX_PRO"), ToolStripMenuItem).PerformClick()
+                   End Sub)
+            l.Dann(Sub()
+                       For Each r As UltraGridRow In CType(B03Tests.Teil(l.Haupt, "PRAUS"), UltraGrid).Rows
+                           gezeigt.Add(CStr(r.Cells("NUMMER").Value) & "/" & CStr(r.Cells("STATUS").Value))
+                       Next
+                   End Sub)
+            l.Starte("KABPR111")
+            Assert.Equal({"B01K/3"}, gezeigt.ToArray)
+        Finally
+            B03Tests.Glob("TMPDIR") = tmp
+        End Try
+    End Sub
+
 End Class
