@@ -947,4 +947,139 @@ Public Class B03Tests
         Assert.Equal({"002 4,0*2,5*0,6 6", "002 Fundament Achse A 0", "002 3,2*1,5*0,5 2,4"}, Abfrage(CnnKAIBS, "SELECT BLATT, NVL(KOM, TERM), ERG FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B0708' ORDER BY ADRESSE").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1) & " " & CDbl(r(2))).ToArray)
     End Sub
 
+    ' Ansicht "Die letzten 100" lists the 100 projects created last, however many the company
+    ' has: with 120 new ones the list holds 100 rows.
+    <Fact>
+    Public Sub KABPR111_DieLetzten100_ZeigtHundertProjekte()
+        Using cnn As New OdbcConnection(CnnKAIBS)
+            cnn.Open()
+            For i = 1 To 120
+                Using cmd As New OdbcCommand("INSERT INTO KABPRO (FIRMA, NUMMER, KUBEZ1, DAT_ANL) VALUES (1, ?, 'Hundert', ?)", cnn)
+                    cmd.Parameters.Add("NUMMER", OdbcType.Char).Value = "B03H" & i.ToString("000")
+                    cmd.Parameters.Add("DAT_ANL", OdbcType.Date).Value = Date.Today
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim zeilen As Integer = -1
+        Dim l As New Lauf
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsm_ANZ_LI_100"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() zeilen = CType(Teil(l.Haupt, "PRANZ"), UltraGrid).Rows.Count)
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsm_ANZ_LI_ALL"), ToolStripMenuItem).PerformClick())
+        l.Starte("KABPR111")
+        Using cnn As New OdbcConnection(CnnKAIBS)
+            cnn.Open()
+            Using cmd As New OdbcCommand("DELETE FROM KABPRO WHERE FIRMA = 1 AND NUMMER LIKE 'B03H%'", cnn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Assert.Equal(100, zeilen)
+    End Sub
+
+    ' KABPR111 stores its display options when it closes: "Zusatztext 3" hidden while
+    ' "Zusatztext 1" stays shown is stored as hidden, as the next start reads it.
+    <Fact>
+    Public Sub KABPR111_Schliessen_SpeichertZusatztext3Ausblenden()
+        Dim l As New Lauf
+        l.Dann(Sub()
+                   CType(Teil(l.Haupt, "tsm_AUS_TE1"), ToolStripMenuItem).Checked = False
+                   CType(Teil(l.Haupt, "tsm_AUS_TE3"), ToolStripMenuItem).Checked = True
+               End Sub)
+        l.Starte("KABPR111")
+        Dim drvor As String = CStr(Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KABPR111' AND BENUTZER = 'IBS'").Rows(0)(0))
+        Assert.Equal({"F", "T"}, {GL.UFModule.GetItemID(drvor, "tsm_AUS_TE1"), GL.UFModule.GetItemID(drvor, "tsm_AUS_TE3")})
+    End Sub
+
+    ' A favourite moved right (right click on slot 3, "Nach rechts verschieben") into an empty
+    ' slot 4 leaves slot 3 empty: it moves, it is not doubled.
+    <Fact>
+    Public Sub KABPR111_FavoritNachRechts_InDenLeerenPlatz_Wandert()
+        Dim daten As String = "CB_HOE=T"
+        GL.UFModule.PutItemID(daten, "PROG_N03", "GLADRESSEN")
+        GL.UFModule.PutItemID(daten, "PROG_B03", "Adressen")
+        Abfrage(CnnKAIBS, "UPDATE KAUSERZ SET DATEN = ? WHERE BENUTZER = ?", daten, "IBS")
+        Dim l As New Lauf
+        l.Dann(Sub()
+                   l.Antwort = "F3"
+                   GetType(ToolStripItem).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Teil(l.Haupt, "tsb_P03"), {New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)})
+               End Sub)
+        l.Starte("KABPR111")
+        daten = CStr(Abfrage(CnnKAIBS, "SELECT DATEN FROM KAUSERZ WHERE BENUTZER = ?", "IBS").Rows(0)(0))
+        Assert.Equal({"", "GLADRESSEN"}, {GL.GLModule.iBSStr(GL.UFModule.GetItemID(daten, "PROG_N03")), GL.GLModule.iBSStr(GL.UFModule.GetItemID(daten, "PROG_N04"))})
+        Assert.Empty(l.Fehler)
+    End Sub
+
+    ' KABPO113 for project B0708: a note typed with a quoted word and trimmed by one place with
+    ' Funktionen > Notizen normieren (Trim) > Links keeps its double quotes (the trim turns only
+    ' the DOS umlauts back into umlauts).
+    <Fact>
+    Public Sub KABPO113_note_trim_keeps_double_quotes()
+        Dim l As New Lauf
+        Dim po = Function() l.Offen("KABPO113")
+        Dim notiz As String = ""
+        Aktuell(l, "B0708")
+        l.Dann(Sub() CType(Teil(l.Haupt, "tsm_KABPO113"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   CType(Teil(po(), "NOTIZ"), Control).Focus()
+                   ScreenControlsTests.Schreibe(po(), "xWand ""A"" innen")
+               End Sub)
+        l.Dann(Sub()
+                   CType(Teil(po(), "tsm_FUNKTIONEN"), ToolStripMenuItem).ShowDropDown()
+                   CType(Teil(po(), "tsm_NOTIZ_NORM"), ToolStripMenuItem).ShowDropDown()
+                   CType(Teil(po(), "tsm_NOTIZ_NORM_LI"), ToolStripMenuItem).ShowDropDown()
+               End Sub)
+        l.Dann(Sub()
+                   Dim feld As ToolStripTextBox = Teil(po(), "tstb_NOTIZ_NORM_LI")
+                   B10Tests.Maus(feld.TextBox)
+                   ScreenControlsTests.Schreibe(feld.GetCurrentParent(), "1")
+               End Sub)
+        l.Dann(Sub()
+                   CType(Teil(po(), "tsm_FUNKTIONEN"), ToolStripMenuItem).HideDropDown()
+                   CType(Teil(po(), "tsm_NOTIZ_NORM_LI"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   notiz = CStr(Teil(po(), "NOTIZ").Value)
+                   po().Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Contains("Wand ""A"" innen", notiz)
+    End Sub
+
+    ' Optionen "Schnellstartleiste" switched on and off for a user who has no favourites row
+    ' (KAUSERZ) yet: the program slots stay hidden, the project favourites empty, and no error.
+    <Fact>
+    Public Sub KABPR111_Schnellstart_OhneFavoritensatz_BleibtLeer()
+        Using cnn As New OdbcConnection(CnnKAIBS)
+            cnn.Open()
+            Using cmd As New OdbcCommand("DELETE FROM KAUSERZ WHERE BENUTZER = 'IBS'", cnn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim fehler As String = "", sichtbar As Boolean = True
+        Dim l As New Lauf
+        For i = 1 To 2
+            l.Dann(Sub()
+                       Try
+                           CType(Teil(l.Haupt, "tsm_SSL"), ToolStripMenuItem).PerformClick()
+                       Catch ex As Exception
+                           fehler &= ex.Message
+                       End Try
+                       If CType(Teil(l.Haupt, "tsm_SSL"), ToolStripMenuItem).Checked Then sichtbar = CType(Teil(l.Haupt, "tsb_P01"), ToolStripItem).Visible
+                   End Sub)
+        Next
+        ' The sample's row back before the end, where the project favourites are saved into it.
+        l.Dann(Sub()
+                   Using cnn As New OdbcConnection(CnnKAIBS)
+                       cnn.Open()
+                       Using cmd As New OdbcCommand("INSERT INTO KAUSERZ (BENUTZER, DATEN) VALUES ('IBS', 'CB_HOE=T')", cnn)
+                           cmd.ExecuteNonQuery()
+                       End Using
+                   End Using
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("", fehler)
+        Assert.False(sichtbar)
+        Assert.Empty(l.Fehler)
+    End Sub
+
 End Class
