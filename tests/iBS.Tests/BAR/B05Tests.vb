@@ -1106,4 +1106,45 @@ Public Class B05Tests
         Assert.Equal("10|10|10", String.Join("|", stufen))
     End Sub
 
+    ' KABPO113 opened from KABPR111's menu for B0708, on its position 01.0010: a long text of
+    ' 8000 characters typed after the short text and saved with F8 keeps every character past
+    ' the 7422 that LANG holds in OKABPOS, the last one included.
+    <Fact>
+    Public Sub Positions_F8_stores_a_long_text_to_its_last_character()
+        Dim text As String = New String("x"c, 7999) & "Z"
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABPO113")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPO113")
+                   CType(B03Tests.Teil(f, "H_TEXT"), Control).Focus()
+                   B03Tests.Teil(f, "H_LANG").Value = text
+                   B10Tests.Maus(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABPO113").Close())
+        l.Starte("KABPR111")
+        Dim rest = B03Tests.Abfrage(CnnKAIBS, "SELECT DATA FROM OKABPOS WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND OZ = '   :   :   :   :  1:      10:   '")
+        Assert.Equal(Mid(text, 7423), CStr(rest.Rows.Cast(Of DataRow).Single()(0)))
+    End Sub
+
+    ' KABPO113 opened from KABPR111's menu for a project with four stage levels whose level-1
+    ' stage follows its level-4 stage directly: the position tree is built with the missing
+    ' levels filled in, without the message that the OZ structure is faulty.
+    <Fact>
+    Public Sub Positions_tree_fills_the_levels_missing_between_a_level_4_and_a_level_1_stage()
+        Projekt("B05T")
+        For Each befehl In {"DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05T'", "UPDATE KABPRO SET OZ_S4_STELLEN = 2, OZ_S3_STELLEN = 2, OZ_S2_STELLEN = 2 WHERE FIRMA = 1 AND NUMMER = 'B05T'"}
+            B03Tests.Abfrage(CnnKAIBS, befehl)
+        Next
+        For Each oz In {"   :  1:   :   :   :        :   ", "   :  1:  1:  1:  1:        :   ", "   :  1:  1:  1:  1:      10:   "}
+            B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B05T', '" & oz & "', '" & If(oz.EndsWith("10:   "), "F", "T") & "', 'Stufe', 0)")
+        Next
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B05T")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABPO113")))
+        l.Dann(Sub() l.Offen("KABPO113").Close())
+        l.Starte("KABPR111")
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("OZ Struktur"))
+    End Sub
+
 End Class
