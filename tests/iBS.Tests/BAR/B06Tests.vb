@@ -927,4 +927,33 @@ Public Class B06Tests
         Assert.Equal(2, zeilen)
     End Sub
 
+    ' KABPO113 on a project with quantity notes (KABPRZ LVM_NOTIZ), on position 01.0010: a note
+    ' typed there and saved with F8 keeps its lines, the "#" line worked out, and gains no blank
+    ' line.
+    <Fact>
+    Public Sub Positions_F8_keeps_the_quantity_note_without_blank_lines()
+        Dim l = ImProjekt("KABPO113")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPRZ (FIRMA, PROJEKT, DATEN) VALUES (1, 'B06T', 'LVM_NOTIZ=T' || CHR(27))")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPO113")
+                   B03Tests.Teil(f, "H_ST1").Value = "1"
+                   B03Tests.Teil(f, "H_POS").Value = "10"
+                   B03Tests.Teil(f, "H_IND").Value = ""
+                   For Each feld In {"H_ST1", "H_POS", "H_IND"}
+                       GetType(Control).GetMethod("OnLeave", Alle).Invoke(B03Tests.Teil(f, feld), {EventArgs.Empty})
+                   Next
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPO113")
+                   CType(B03Tests.Teil(f, "NOTIZ"), Control).Focus()
+                   ScreenControlsTests.Schreibe(f, "#2*3" & vbCr & "Fundament")
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABPO113").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("#2*3=6,000" & vbCrLf & "Fundament", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT NOTIZ FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = '   :   :   :   :  1:      10:   '").Rows(0)(0)))
+    End Sub
+
 End Class
