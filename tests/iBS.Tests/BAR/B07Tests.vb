@@ -1757,4 +1757,69 @@ Public Class B07Tests
         Assert.Equal({"  1:  2:  3:   :   :        :   ", "  1:  2:  3:  4:  5:        :   ", "  1:  2:  3:  4:  5:      30:   "}, oz)
     End Sub
 
+    ' KABPF220 opened for the first time (no settings row) starts with the factor range 1.2 to
+    ' 0.8 (stored scaled by 100000), and marks a position whose own kind is an NEP kind as NEP,
+    ' beside a normal one (the kind read for the position, not the first row of another list).
+    <Fact>
+    Public Sub Position_factors_start_at_the_default_range_and_mark_positions_of_an_NEP_kind()
+        Projekt("B07Q")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KAVOR WHERE PROGRAMM = 'KABPF220'")
+            Sql(cmd, "INSERT INTO KABPOA (FIRMA, PROJEKT, NUMMER, KURZ, BEZEICHNUNG, NEP) VALUES (1, 'B07Q', 2, 'E', 'Eventualposition', 'T')")
+            Sql(cmd, "UPDATE KABPOS SET GP_KAL = LV_MENGE * EP_KAL WHERE FIRMA = 1 AND PROJEKT = 'B07Q'")
+            Sql(cmd, "UPDATE KABPOS SET POSART = '2' WHERE FIRMA = 1 AND PROJEKT = 'B07Q' AND TEXT = 'Schalung'")
+        End Using
+        Dim werte As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07Q")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABKK213"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABKK213"), "tsm_KABPF220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPF220")
+                   werte.Add(CDec(B03Tests.Teil(f, "FAKTOR_MAX").Value).ToString("0.0", Globalization.CultureInfo.InvariantCulture))
+                   werte.Add(CDec(B03Tests.Teil(f, "FAKTOR_MIN").Value).ToString("0.0", Globalization.CultureInfo.InvariantCulture))
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       werte.Add(CStr(r.Cells("KURZ").Value) & "=" & CStr(r.Cells("NEP_").Value))
+                   Next
+                   f.Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABKK213").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"1.2", "0.8", "Beton=", "Schalung=NEP"}, werte.ToArray)
+    End Sub
+
+    ' KABPA218 takes the unit of each summary row of material from its master record in KASMAT,
+    ' for every description listed, not only the last.
+    <Fact>
+    Public Sub Cost_element_pool_shows_each_material_summary_with_its_master_unit()
+        Projekt("B07H")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABEKT", "KABTL"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07H'")
+            Next
+            Sql(cmd, "DELETE FROM KASMAT WHERE FIRMA = 1 AND KATALOG = 'B07H'")
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT = 'B07H'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, BFAK) VALUES (1, 'B07H', 'A', '2', 'Stoffe', 'Stoffe', 'M', 'M', 'F', 1, 1, 1)")
+            For Each z As Object() In {New Object() {"10", 1, "Kies", "B07H1"}, New Object() {"20", 2, "Sand", "B07H2"}}
+                Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, STAMM, FAK, LEI, KOS) VALUES (1, 'B07H', '   :   :   :   :  1:      ' || ? || ':   ', 1, ?, '2', ?, ?, 1, 1, 10)", z)
+            Next
+            For Each z As Object() In {New Object() {"B07H1", "t"}, New Object() {"B07H2", "m3"}}
+                Sql(cmd, "INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, ME, KPREIS) VALUES (1, 'B07H', ?, ?, 10)", z)
+            Next
+        End Using
+        Dim zeilen As New List(Of String)
+        Dim l = Unter("B07H", "KABEN220", "KABPA218", "KABPA218", Sub(lauf, f)
+                                                                       Dim grid = CType(B03Tests.Teil(f, "EKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                                                       For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In grid.Rows
+                                                                           zeilen.Add(CStr(r.Cells("BEZ").Value).Trim & "=" & Convert.ToString(r.Cells("ME_").Value).Trim)
+                                                                       Next
+                                                                   End Sub)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"Kies=t", "Sand=m3"}, zeilen.ToArray)
+    End Sub
+
 End Class
