@@ -469,7 +469,7 @@ Partial Friend Class KABPR111
     Private Sub F3_MouseLeave(sender As Object, e As EventArgs) Handles F3.MouseLeave
         ' Restores the normal colour FTAbi and the shared font FTAf0. The same pair of handlers is
         ' repeated for F4 to F11.
-        F3.ForeColor = BAR_Global.FTAbi : F3.Font = BAR_Global.FTAf0
+        Dim altFont As Font = F3.Font : F3.ForeColor = BAR_Global.FTAbi : F3.Font = BAR_Global.FTAf0 : If altFont IsNot BAR_Global.FTAf0 Then altFont.Dispose()
     End Sub
 
     'F4
@@ -477,7 +477,7 @@ Partial Friend Class KABPR111
         F4.ForeColor = BAR_Global.FTAbs : F4.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold) : F4.Focus()
     End Sub
     Private Sub F4_MouseLeave(sender As Object, e As EventArgs) Handles F4.MouseLeave
-        F4.ForeColor = BAR_Global.FTAbi : F4.Font = BAR_Global.FTAf0
+        Dim altFont As Font = F4.Font : F4.ForeColor = BAR_Global.FTAbi : F4.Font = BAR_Global.FTAf0 : If altFont IsNot BAR_Global.FTAf0 Then altFont.Dispose()
     End Sub
 
     'F5
@@ -485,7 +485,7 @@ Partial Friend Class KABPR111
         F5.ForeColor = BAR_Global.FTAbs : F5.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold) : F5.Focus()
     End Sub
     Private Sub F5_MouseLeave(sender As Object, e As EventArgs) Handles F5.MouseLeave
-        F5.ForeColor = BAR_Global.FTAbi : F5.Font = BAR_Global.FTAf0
+        Dim altFont As Font = F5.Font : F5.ForeColor = BAR_Global.FTAbi : F5.Font = BAR_Global.FTAf0 : If altFont IsNot BAR_Global.FTAf0 Then altFont.Dispose()
     End Sub
 
     'F6
@@ -493,7 +493,7 @@ Partial Friend Class KABPR111
         F6.ForeColor = BAR_Global.FTAbs : F6.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold) : F6.Focus()
     End Sub
     Private Sub F6_MouseLeave(sender As Object, e As EventArgs) Handles F6.MouseLeave
-        F6.ForeColor = BAR_Global.FTAbi : F6.Font = BAR_Global.FTAf0
+        Dim altFont As Font = F6.Font : F6.ForeColor = BAR_Global.FTAbi : F6.Font = BAR_Global.FTAf0 : If altFont IsNot BAR_Global.FTAf0 Then altFont.Dispose()
     End Sub
 
     'F7
@@ -501,7 +501,7 @@ Partial Friend Class KABPR111
         F7.ForeColor = BAR_Global.FTAbs : F7.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold) : F7.Focus()
     End Sub
     Private Sub F7_MouseLeave(sender As Object, e As EventArgs) Handles F7.MouseLeave
-        F7.ForeColor = BAR_Global.FTAbi : F7.Font = BAR_Global.FTAf0
+        Dim altFont As Font = F7.Font : F7.ForeColor = BAR_Global.FTAbi : F7.Font = BAR_Global.FTAf0 : If altFont IsNot BAR_Global.FTAf0 Then altFont.Dispose()
     End Sub
 
     'F8
@@ -509,7 +509,7 @@ Partial Friend Class KABPR111
         F8.ForeColor = BAR_Global.FTAbs : F8.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold) : F8.Focus()
     End Sub
     Private Sub F8_MouseLeave(sender As Object, e As EventArgs) Handles F8.MouseLeave
-        F8.ForeColor = BAR_Global.FTAbi : F8.Font = BAR_Global.FTAf0
+        Dim altFont As Font = F8.Font : F8.ForeColor = BAR_Global.FTAbi : F8.Font = BAR_Global.FTAf0 : If altFont IsNot BAR_Global.FTAf0 Then altFont.Dispose()
     End Sub
 
     'F9
@@ -517,7 +517,7 @@ Partial Friend Class KABPR111
         F9.ForeColor = BAR_Global.FTAbs : F9.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold) : F9.Focus()
     End Sub
     Private Sub F9_MouseLeave(sender As Object, e As EventArgs) Handles F9.MouseLeave
-        F9.ForeColor = BAR_Global.FTAbi : F9.Font = BAR_Global.FTAf0
+        Dim altFont As Font = F9.Font : F9.ForeColor = BAR_Global.FTAbi : F9.Font = BAR_Global.FTAf0 : If altFont IsNot BAR_Global.FTAf0 Then altFont.Dispose()
     End Sub
 
     'F11
@@ -525,7 +525,7 @@ Partial Friend Class KABPR111
         F11.ForeColor = BAR_Global.FTAbs : F11.Font = New Font(BAR_Global.FTAfx, 8, FontStyle.Bold) : F11.Focus()
     End Sub
     Private Sub F11_MouseLeave(sender As Object, e As EventArgs) Handles F11.MouseLeave
-        F11.ForeColor = BAR_Global.FTAbi : F11.Font = BAR_Global.FTAf0
+        Dim altFont As Font = F11.Font : F11.ForeColor = BAR_Global.FTAbi : F11.Font = BAR_Global.FTAf0 : If altFont IsNot BAR_Global.FTAf0 Then altFont.Dispose()
     End Sub
 
     Private Sub tsm_PF_Click(sender As Object, e As EventArgs) Handles tsm_PF.Click
