@@ -377,10 +377,11 @@ Partial Friend Class KABPR111
         Dim DateiInhalt As String = ""
 
         Try
-            ' Today is turned into text in the current culture's short date format. The name is
+            ' Today is turned into text in the current culture's short date format, with any
+            ' slashes replaced by hyphens. The name is
             ' the same for one user on one day, and WriteAllText with False overwrites an earlier
             ' file.
-            Dim DateiName As String = My.Computer.FileSystem.SpecialDirectories.Temp & "\Termin_" & AppVar.BENUTZER & "_" & Today & ".ics"
+            Dim DateiName As String = My.Computer.FileSystem.SpecialDirectories.Temp & "\Termin_" & AppVar.BENUTZER & "_" & Today.ToShortDateString().Replace("/", "-") & ".ics"
             'ICS-Datei erzeugen 
             '--------------------------------------------------------------
             'Nachstehende Tags sind für einen Import zwingend erforderlich
@@ -431,7 +432,7 @@ Partial Friend Class KABPR111
             If FBD.ShowDialog() = DialogResult.OK Then
                 ' The same name pattern as the temp file is used, so a file from the same day in
                 ' that folder is overwritten.
-                Dim DateiName As String = FBD.SelectedPath & "\Termin_" & AppVar.BENUTZER & "_" & Today & ".ics"
+                Dim DateiName As String = FBD.SelectedPath & "\Termin_" & AppVar.BENUTZER & "_" & Today.ToShortDateString().Replace("/", "-") & ".ics"
                 My.Computer.FileSystem.WriteAllText(DateiName, DateiInhalt, False, Encoding.UTF8)
             End If
         End Try
