@@ -220,7 +220,7 @@ Partial Friend Class KABPR111
 
 
                             Catch ex As Exception
-
+                                Dim exp As New Fehlermeldung(New StackTrace, ex)
                             Finally
                                 cmdKABPRZ.Dispose()
                             End Try
@@ -276,13 +276,14 @@ Partial Friend Class KABPR111
                         dtKABKOE.Rows.Add(rowKABKOE)
 
 
-                        ' A failed comment write ends the method without a message, leaving the
+                        ' A failed comment write is reported and ends the method, leaving the
                         ' comments copied so far.
                         Try
                             'Kommentare in Projekt eintragen
                             daKABKOE.Update(dtKABKOE)
 
                         Catch ex As Exception
+                            Dim exp As New Fehlermeldung(New StackTrace, ex)
                             Exit Sub
                         End Try
 
@@ -291,7 +292,7 @@ Partial Friend Class KABPR111
 
 
             Catch ex As Exception
-
+                Dim exp As New Fehlermeldung(New StackTrace, ex)
             Finally
                 cmdKASKOE.Dispose()
             End Try
@@ -356,10 +357,11 @@ Partial Friend Class KABPR111
                     'AUSGABEDATEN AKTUALISIEREN
 
                     Try
-                        ' A failed write ends the method without a message. The remaining header
+                        ' A failed write is reported and ends the method. The remaining header
                         ' rows and all comments are then not copied.
                         daKABKOA.Update(dtKABKOA)
                     Catch exp As Exception
+                        Dim ex As New Fehlermeldung(New StackTrace, exp)
                         Exit Sub
                     End Try
 
@@ -397,6 +399,7 @@ Partial Friend Class KABPR111
                 End If
 
             Catch ex As Exception
+                Dim exp As New Fehlermeldung(New StackTrace, ex)
                 Exit Sub
             Finally
                 cmdKABKOE.Dispose()
@@ -422,9 +425,10 @@ Partial Friend Class KABPR111
 
                     Try
                         ' A failed comment write stops the copying of the remaining comments. It
-                        ' shows no message and leaves the header rows in place.
+                        ' shows a message and leaves the header rows in place.
                         daKABKOE.Update(dtKABKOE)
                     Catch exp As Exception
+                        Dim ex As New Fehlermeldung(New StackTrace, exp)
                         Exit For
                     End Try
 
