@@ -164,27 +164,22 @@ Partial Public Class KABPS115
                 Dim screens As Screen() = Screen.AllScreens
                 Dim passt As Boolean
                 Dim alleMonitore As String
-                passt = True
+                passt = False
                 alleMonitore = ""
 
                 Dim myHeight As Integer
                 Dim myWidth As Integer
-                ' A position counts as off-screen when it exceeds the width or height of any
-                ' single monitor, each measured from zero. With two 1920-wide monitors, X_POS 2000
-                ' fails the check.
+                ' A position counts as off-screen when it lies beyond the right or bottom edge of
+                ' every monitor, each measured from its own origin. With two 1920-wide monitors
+                ' side by side, X_POS 2000 passes the check.
                 For Each Monitor As Screen In screens
                     alleMonitore = alleMonitore & Monitor.DeviceName
                     myWidth = Monitor.Bounds.Width
                     myHeight = Monitor.Bounds.Height
 
-                    If x_pos > myWidth Then
-                        passt = False
+                    If x_pos <= Monitor.Bounds.Left + myWidth AndAlso y_pos <= Monitor.Bounds.Top + myHeight Then
+                        passt = True
                         Exit For
-                    Else
-                        If y_pos > myHeight Then
-                            passt = False
-                            Exit For
-                        End If
                     End If
                 Next
                 ' StartMerker is False only while the tsm_NORM click runs, and it is set to True
@@ -538,6 +533,8 @@ Partial Public Class KABPS115
                 Dim myST As New StackTrace
                 Dim nErrReturn As New Fehlermeldung(myST, ex, False, "")
                 Exit Sub
+            Finally
+                If cmd_KASPST IsNot Nothing Then cmd_KASPST.Dispose()
             End Try
         End If
     End Sub
