@@ -775,9 +775,11 @@ Partial Public Class KABPS115
             'Fill Adapter...
             daKABBIE.Fill(dtKABBIE)
 
-            ' Exit Sub here still runs Finally, but it skips the binding below, so H_BIE keeps its
-            ' previous list when no bidder matches.
+            ' Exit Sub here still runs Finally, but it skips the binding below, so H_BIE is emptied
+            ' first when no bidder matches.
             If dtKABBIE.Rows.Count = 0 Then
+                H_BIE.DataSource = Nothing
+                H_BIE.Value = Nothing
                 Exit Sub
             End If
 
