@@ -247,12 +247,12 @@ Partial Public Class KABPS115
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & k1 & "]")
                 Refresh()
 
-                ' A failure in the export or in starting excel.exe is dropped without any message.
+                ' A failure in the export or in starting excel.exe is reported through Fehlermeldung.
                 UltraGridExcelExporter.Export(Me.OZANZ, k1)
                 System.Diagnostics.Process.Start("excel.exe", Chr(34) & k1 & Chr(34))
 
             Catch ex As Exception
-                Exit Try
+                Dim FM As New Fehlermeldung(New Diagnostics.StackTrace(), ex, False, "")
             End Try
         End If
 
