@@ -57,7 +57,7 @@ Partial Public Class KABPS115
                 Exit Sub
             End If
 
-            L_PB_ANZ("EIN", dtKABGOZ.Rows.Count)
+            L_PB_ANZ("EIN", dtKABBIE.Rows.Count)
 
             ' Columns are rebuilt on each call so repeated calls do not add duplicate columns.
             ' Rows.Add below is positional and must follow this order, with EIN before AUS.
@@ -172,8 +172,8 @@ Partial Public Class KABPS115
                 xlsFILE = fn & ".xls"
                 Try
                     ' Deleting first means a file held open elsewhere shows up here with a
-                    ' message. The export below still runs afterwards, and a failure there is
-                    ' swallowed without a message.
+                    ' message. The export below still runs afterwards, and a failure there
+                    ' shows its own message.
                     If System.IO.File.Exists(xlsFILE) = True Then
                         System.IO.File.Delete(xlsFILE)
                     End If
@@ -203,7 +203,22 @@ Partial Public Class KABPS115
                     ' argument.
                     Process.Start("excel.exe", """" & xlsFILE & """")
                 Catch ex As Exception
-
+                    ASKText = ""
+                    PutItemID(ASKText, "T0", "Die Datei '" & xlsFILE & "' kann nicht erstellt oder in Excel geöffnet werden!")
+                    PutItemID(ASKText, "T1", ex.Message)
+                    PutItemID(ASKText, "T2", "")
+                    PutItemID(ASKText, "T3", "")
+                    PutItemID(ASKText, "T4", "")
+                    PutItemID(ASKText, "T5", "")
+                    PutItemID(ASKText, "B0", "OK")
+                    PutItemID(ASKText, "B1", "")
+                    PutItemID(ASKText, "B2", "")
+                    PutItemID(ASKText, "B3", "")
+                    PutItemID(ASKText, "B4", "")
+                    PutItemID(ASKText, "B5", "")
+                    PutItemID(ASKText, "BI", "F")
+                    DollarStatus = 0
+                    ASK()
                 End Try
             End If
             If tsm_EXART_PDF.Checked = True Then
