@@ -94,7 +94,7 @@ Partial Public Class KABPS115
             dtEX.Columns.Add("MEP", GetType(System.String))
             dtEX.Columns.Add("MGP", GetType(System.String))
 
-            Dim MyCommand1 As OdbcCommand = New OdbcCommand()
+            Using MyCommand1 As OdbcCommand = New OdbcCommand()
 
             Dim xOZ As String = ""
             Dim xDOZ As String = ""
@@ -171,6 +171,7 @@ Partial Public Class KABPS115
                 dtEX.Rows.Add(xOZ, xDOZ, xTEX, xLVM, xDIM, xLVM, xEP, xLVN, 0, 0, 0, 0, 0, 0)
 
             Next ii
+            End Using
 
         Catch ex As Exception
 
@@ -207,13 +208,21 @@ Partial Public Class KABPS115
                 Dim s2 As Integer = stelle - s1
                 Dim b1 As String = anz_bez(i1).Substring(0, s1)
                 Dim b2 As String = anz_bez(i1).Substring(s1, s2)
+                Dim n1 As String = "EP " & b1
+                Dim n2 As String = b2 & " GP"
+                Do While dtEX.Columns.Contains(n1)
+                    n1 = n1 & " "
+                Loop
+                Do While dtEX.Columns.Contains(n2)
+                    n2 = n2 & " "
+                Loop
 
                 ' Later loops address bidder columns by position, starting at index 14 with a
                 ' stride of 3 (EP, GP, KZ). All three Adds must succeed for every bidder, because
                 ' the exception here is swallowed.
                 Try
-                    dtEX.Columns.Add("EP " & b1, GetType(System.String))
-                    dtEX.Columns.Add(b2 & " GP", GetType(System.String))
+                    dtEX.Columns.Add(n1, GetType(System.String))
+                    dtEX.Columns.Add(n2, GetType(System.String))
                     dtEX.Columns.Add(anz_tab(i1) & "/KZ", GetType(System.String))
                 Catch ex As Exception
 
@@ -224,8 +233,8 @@ Partial Public Class KABPS115
                 For Each myrow As DataRow In dtEX.Rows
                     xLVNS = iBSDec(myrow("LVN"))
                     L_LESE_KABGOZ(myrow("OZ_"), anz_tab(i1), DD_GW.Value, xEPEE, xLVNE, "", xLVNS)
-                    myrow("EP " & b1) = xEPEE.ToString("###,###,##0.00")
-                    myrow(b2 & " GP") = xLVNE.ToString("###,###,##0.00")
+                    myrow(n1) = xEPEE.ToString("###,###,##0.00")
+                    myrow(n2) = xLVNE.ToString("###,###,##0.00")
 
                     Try
                         ' A zero unit price flags this bidder's cell as "F" (no bid), which the
@@ -482,7 +491,7 @@ Partial Public Class KABPS115
 
         Try
             ' If the delete fails, only a message is shown; the export is still attempted and any
-            ' failure there is silently ignored.
+            ' failure there is reported.
             If System.IO.File.Exists(xAL) = True Then
                 System.IO.File.Delete(xAL)
             End If
@@ -514,9 +523,9 @@ Partial Public Class KABPS115
             UltraGridExcelExporter.Export(DRANZ, xAL)
 
             ' Excel is started only after the export has written the file.
-            Process.Start("excel.exe", xAL)
+            Process.Start("excel.exe", """" & xAL & """")
         Catch ex As Exception
-
+            Dim ff As New Fehlermeldung(New StackTrace(), ex, False, "")
         End Try
 
 
