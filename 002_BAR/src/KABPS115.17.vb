@@ -73,10 +73,15 @@ Partial Public Class KABPS115
 #End Region
 
 #Region "Function Key enter"
+    Private F4HoverFont, F5HoverFont, F7HoverFont As System.Drawing.Font
+
     Private Sub F4_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F4.MouseEnter
         F4.ForeColor = FTAbs
-        ' A new 8-point bold font is built on every hover.
-        F4.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        ' A new 8-point bold font is built on every hover; the previous hover font is released.
+        Dim oldHoverFont As System.Drawing.Font = F4HoverFont
+        F4HoverFont = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F4.Font = F4HoverFont
+        If oldHoverFont IsNot Nothing Then oldHoverFont.Dispose()
         ' Hovering also moves focus onto the button, not just the highlight; F5 and F7 repeat the
         ' same steps.
         F4.Focus()
@@ -89,7 +94,10 @@ Partial Public Class KABPS115
     End Sub
     Private Sub F5_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F5.MouseEnter
         F5.ForeColor = FTAbs
-        F5.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        Dim oldHoverFont As System.Drawing.Font = F5HoverFont
+        F5HoverFont = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = F5HoverFont
+        If oldHoverFont IsNot Nothing Then oldHoverFont.Dispose()
         F5.Focus()
     End Sub
 
@@ -99,7 +107,10 @@ Partial Public Class KABPS115
     End Sub
     Private Sub F7_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        Dim oldHoverFont As System.Drawing.Font = F7HoverFont
+        F7HoverFont = New System.Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = F7HoverFont
+        If oldHoverFont IsNot Nothing Then oldHoverFont.Dispose()
         F7.Focus()
 
     End Sub
