@@ -241,9 +241,13 @@ Partial Public Class KABPS115
                 LVN = iBSDec(Row.Cells("LVN").Value)
                 knzt = Row.Cells("TEX").Value
 
-                ' The cell holds the unit price on its first line and a total on its second line,
-                ' so each transferred cell needs both lines.
+                ' The cell holds the unit price on its first line and a total on its second line;
+                ' a missing second line counts as empty.
                 strArray111 = Row.Cells(tl).Value.split(vbNewLine)
+                If strArray111.Length < 2 Then
+                    ReDim Preserve strArray111(1)
+                    strArray111(1) = ""
+                End If
                 ' When the first line contains "++" or "->", the price is the second
                 ' space-separated word, e.g. "++ 12,50" gives "12,50". Both checks can apply one
                 ' after the other.
@@ -365,10 +369,11 @@ Partial Public Class KABPS115
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & dateiname & "]")
                 Me.Refresh()
 
-                ' Export or start errors are swallowed, so a missing Excel shows no message.
+                ' Export or start errors are reported, so a missing Excel shows a message.
                 UltraGridExcelExporter.Export(DRANZ, dateiname)
-                Process.Start("excel.exe", dateiname)
+                Process.Start("excel.exe", """" & dateiname & """")
             Catch ex As Exception
+                Dim f As New GL.Fehlermeldung(New StackTrace(), ex, False)
 
             End Try
 
