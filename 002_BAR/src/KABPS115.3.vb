@@ -99,8 +99,8 @@ Partial Public Class KABPS115
         PutItemID(ASKText, "T5", "")
         PutItemID(ASKText, "B0", "OK")
         PutItemID(ASKText, "B1", "OK, Vorhandene Kostenermittlung löschen")
-        PutItemID(ASKText, "B2", "Abbruch")
         PutItemID(ASKText, "B2", "")
+        PutItemID(ASKText, "B2", "Abbruch")
         PutItemID(ASKText, "B3", "")
         PutItemID(ASKText, "B4", "")
         PutItemID(ASKText, "B5", "")
@@ -152,6 +152,10 @@ Partial Public Class KABPS115
                     End If
                     If pfRest = 0 Then
                         pfRest = iBSDec(CObj(pstr_txt(0)))
+                        If pfRest <> 0 Then
+                            pfGP = iBSDec(CObj(pstr_txt(1)))
+                            TMP_NR = anz_tab(pi)
+                        End If
                     Else
                         'pstr_txt(0) ist EP bzw. GP
                         If iBSDec(CObj(pstr_txt(0))) = 0 Then
@@ -235,15 +239,16 @@ Partial Public Class KABPS115
             ASK()
         End Try
 
-        ' Export or Excel start failures are ignored, and the recalculation question still
+        ' Export or Excel start failures are reported, and the recalculation question still
         ' follows.
         Try
             Me.iBS_SetStatusText("Starten von Excel aktiv...[-->" & DATEI_PFAD & "]")
             Me.Refresh()
             UltraGridExcelExporter.Export(DRANZ, DATEI_PFAD)
-            Process.Start("excel.exe", DATEI_PFAD)
+            Process.Start("excel.exe", Chr(34) & DATEI_PFAD & Chr(34))
 
         Catch ex As Exception
+            Dim f As New Fehlermeldung(New StackTrace(), ex, False, "")
 
         End Try
         ASKText = ""
