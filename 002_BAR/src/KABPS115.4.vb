@@ -214,11 +214,11 @@ Partial Public Class KABPS115
                             BAR_SUBs.ASK()
                             Exit Sub
                         Case Else
-                            ' A price cell must hold at least two lines. A missing second line or
-                            ' non-numeric text there throws out of this method, since this loop
-                            ' has no Try.
-                            Werte = cell.Value.split(vbCrLf)
-                            EP_NEU = CDec(Werte(1))
+                            ' A price cell is expected to hold two lines. An empty cell or a
+                            ' missing second line counts as a price of 0.
+                            Werte = GL.iBSStr(cell.Value).Split(vbCrLf)
+                            If Werte.Length < 2 Then Werte = New String() {Werte(0), ""}
+                            EP_NEU = GL.iBSDec(Werte(1))
 
                             If EP_NEU = 0 Then
 
@@ -325,7 +325,8 @@ Partial Public Class KABPS115
                         End If
                         OZ = row.Cells("OZ_").Value
                         NR = row.Cells("DOZ").Value
-                        Werte = cell.Value.split(vbCrLf)
+                        Werte = GL.iBSStr(cell.Value).Split(vbCrLf)
+                        If Werte.Length < 2 Then Werte = New String() {Werte(0), ""}
 
                         ' A first line marked with "++" or "->" keeps only its second
                         ' space-separated token, e.g. "-> 12,50" gives "12,50". The marker must be
@@ -401,7 +402,7 @@ Partial Public Class KABPS115
 
             ' If the old file cannot be deleted, e.g. while it is open, only a message is shown.
             ' The export below still runs, and any error from it or from starting Excel is
-            ' swallowed.
+            ' reported.
             Try
                 If File.Exists(TMPFILE) Then File.Delete(TMPFILE)
             Catch ex As System.Exception
@@ -432,8 +433,9 @@ Partial Public Class KABPS115
                 Me.Refresh()
 
                 UltraGridExcelExporter.Export(DRANZ, TMPFILE)
-                System.Diagnostics.Process.Start("excel.exe", TMPFILE)
+                System.Diagnostics.Process.Start("excel.exe", Chr(34) & TMPFILE & Chr(34))
             Catch ex As System.Exception
+                Dim objError As New GL.Fehlermeldung(New StackTrace, ex, False, "")
             End Try
 
             BAR_Global.ASKText = ""
