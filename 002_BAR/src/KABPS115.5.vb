@@ -198,6 +198,7 @@ Partial Public Class KABPS115
                     ' are skipped. The minimum therefore ends up as the lowest non-zero price.
                     If x_mnp = 0 Then
                         x_mnp = iBSDec(werte(0))
+                        ist_mnp = iBSDec(werte(1))
                     Else
                         If iBSDec(werte(0)) = 0 Then
                             ' soll übergangen werden ... nicht preisrelevant ...
@@ -244,6 +245,8 @@ Partial Public Class KABPS115
                 Else
 
                     ' 29.04.2019 ---------------------
+                    x_avp = Math.Round(ist_avp / ist_anz, 2, MidpointRounding.AwayFromZero)
+                    x_avr = Math.Round(ist_avr / ist_anz, 2, MidpointRounding.AwayFromZero)
                     ist_mnp = Math.Round(x_mnp * iBSDec(row.Cells.Item("LVN").Value), 2, MidpointRounding.AwayFromZero)
                     row.Cells.Item(ANZ_VOR - 1).Value = x_mnp.ToString("###,###,##0.00") & vbCrLf &
                                                         ist_mnp.ToString("###,###,##0.00") & vbCrLf &
@@ -259,11 +262,11 @@ Partial Public Class KABPS115
                 Else
                     x_avp = Math.Round(ist_avp / ist_anz, 2, MidpointRounding.AwayFromZero)
                     x_avr = Math.Round(ist_avr / ist_anz, 2, MidpointRounding.AwayFromZero)
-                    ' In average mode the third line is the lowest price divided by itself, always
-                    ' 100.0 %. ist_anz > 0 ensures the lowest price is non-zero here.
+                    ' In average mode the third line is the average as a percentage of the lowest
+                    ' price. ist_anz > 0 ensures the lowest price is non-zero here.
                     row.Cells.Item(ANZ_VOR - 1).Value = Math.Round(ist_avp / ist_anz, 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00") & vbCrLf &
                                                         Math.Round(ist_avr / ist_anz, 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00") & vbCrLf &
-                                                        Math.Round((x_mnp * 100) / x_mnp, 1, MidpointRounding.AwayFromZero).ToString("###,###,##0.0") & " %"
+                                                        Math.Round((x_avp * 100) / x_mnp, 1, MidpointRounding.AwayFromZero).ToString("###,###,##0.0") & " %"
                     ' This totals the per-row average of the second lines. It is written to the
                     ' "XXXXX" row when the ideal-bidder option is off.
                     x_sum += Math.Round(ist_avr / ist_anz, 2, MidpointRounding.AwayFromZero)
@@ -537,7 +540,7 @@ Partial Public Class KABPS115
                         werte = row.Cells.Item(str_poz).Value.split(vbCrLf)
                         werte(0).TrimStart("+"c)
                     Catch ex As Exception
-
+                        werte = Nothing
                     End Try
 
                     Try

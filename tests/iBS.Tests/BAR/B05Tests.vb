@@ -185,7 +185,7 @@ Public Class B05Tests
         l.Starte("KABPR111")
         IO.Directory.Delete(tmp, True)
         Assert.Equal("Position|Kurztext|Menge ME|EP €|Idealer Bieter|Bau Meier|Huber GmbH", blatt(0))
-        Assert.Equal("01.0010|Aushub|10,000 m3|100,00/1.000,00/111,1 %|90,00/900,00/0,0 %|90,00/900,00/100,0 %|110,00/1.100,00/122,2 %", blatt(1))
+        Assert.Equal("01.0010|Aushub|10,000 m3|100,00/1.000,00/111,1 %|90,00/900,00/111,1 %|90,00/900,00/100,0 %|110,00/1.100,00/122,2 %", blatt(1))
         Assert.Equal("|Abgabesummen: Rohbau/Summe Fehlpreise:/Gesamtsummen:||1.000,00|900,00|900,00/0,00/900,00|1.100,00/0,00/1.100,00", blatt(2))
         Assert.Equal("|Rang: //||||1//|2//", blatt(3))
     End Sub
