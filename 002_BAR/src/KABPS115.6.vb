@@ -294,7 +294,7 @@ Partial Public Class KABPS115
           dtOZ.Columns.Add("EP_", System.Type.GetType("System.String"))
           dtOZ.Columns.Add("MIT", System.Type.GetType("System.String"))
 
-          Dim cmKABPOS As New Odbc.OdbcCommand
+          Using cmKABPOS As New Odbc.OdbcCommand
           Dim _oz As String = ""
           Dim _doz As String = ""
           Dim _lvm As String = ""
@@ -345,6 +345,9 @@ Partial Public Class KABPS115
             ' as its text.
             If dtKABPOS.Rows.Count = 0 Then
               _tex = "Die Position ist nicht (mehr) vorhanden"
+              _lvd = ""
+              _ep_d = ""
+              _gb_d = ""
             Else
               Call L_LESE_PA(iBSStr(dtKABPOS.Rows(0).Item("POSART")).Trim, _au)
               If tsm_MH_LV.Checked = True Then
@@ -401,6 +404,7 @@ Partial Public Class KABPS115
             '---------------------------------------------------------------------------------------------
           Next
           '---------------------------------------------------------------------------------------------
+          End Using
           dtOZ.Rows.Add("XXXXX",
                         "",
                         "Abgabesummen: " & DD_GW.Text & vbCrLf &
