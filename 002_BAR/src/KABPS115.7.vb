@@ -73,9 +73,9 @@ Partial Public Class KABPS115
         If StartMerker = True Then
             Exit Sub
         End If
-        ' With synchronized row sizing all rows share one height, so the active row's height
+        ' With synchronized row sizing all rows share one height, so the resized row's height
         ' stands for every row.
-        ozanz_zh = iBSInt(OZANZ.ActiveRow.Height)
+        ozanz_zh = iBSInt(e.Row.Height)
         Me.iBS_SetStatusText(ozanz_zh)
         ' Saved height becomes the default row height at the next layout pass and drives the
         ' automatic font size now.
