@@ -64,9 +64,9 @@ Partial Public Class KABPS115
         If iBSStr(dtGLADRES.Rows(0)("VNAME")).Trim = "" Then
             _name = iBSStr(dtGLADRES.Rows(0)("NAME1")).Trim
         Else
-            ' The two lengths are added without the separating space. For example, 20 + 21 = 41
-            ' shows a warning and uses NAME1 alone.
-            If iBSStr(dtGLADRES.Rows(0)("VNAME")).Trim.Length + iBSStr(dtGLADRES.Rows(0)("NAME1")).Trim.Length > 40 Then
+            ' The two lengths are added together with the separating space. For example,
+            ' 20 + 20 + 1 = 41 shows a warning and uses NAME1 alone.
+            If iBSStr(dtGLADRES.Rows(0)("VNAME")).Trim.Length + iBSStr(dtGLADRES.Rows(0)("NAME1")).Trim.Length + 1 > 40 Then
                 '*** Ausgabe Status ***
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Vor- und Nachname übersteigen '40' Stellen!")
@@ -221,11 +221,15 @@ Partial Public Class KABPS115
                 '*** Ausgabe Status ***
                 DollarStatus = 0
                 ASK()
+                cmdKABKOA.Dispose()
+                iBS_SetStatusText("")
                 Exit Sub
             End If
         Catch ex As Exception
             Dim st As New StackTrace(True)
             Dim f As New Fehlermeldung(st, ex)
+            cmdKABKOA.Dispose()
+            iBS_SetStatusText("")
             Exit Sub
         End Try
         For j = 0 To dtKABKOA.Rows.Count - 1
@@ -456,6 +460,7 @@ Partial Public Class KABPS115
         Catch ex As Exception
             Dim st As New StackTrace(True)
             Dim f As New Fehlermeldung(st, ex)
+            Exit Sub
         Finally
             If Not cmdKABPOA Is Nothing Then
                 cmdKABPOA.Dispose()
