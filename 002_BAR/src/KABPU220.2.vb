@@ -77,7 +77,7 @@ Partial Friend Class KABPU220
         Refresh()
 
         ' All stored deductions for this company and project are removed first, so the inserts
-        ' below replace them completely. A failed delete is ignored and saving continues.
+        ' below replace them completely. A failed delete is reported and nothing is saved.
         Using cmd As New Odbc.OdbcCommand
             Try
                 cmd.Connection = cnnPGMKAIBS
@@ -88,6 +88,8 @@ Partial Friend Class KABPU220
                 cmd.CommandType = CommandType.Text
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
+                Dim fehler As New Fehlermeldung(New StackTrace, ex)
+                Exit Sub
             End Try
         End Using
 
@@ -148,6 +150,8 @@ Partial Friend Class KABPU220
                     dtKABPOS = New DataTable()
                     daKABPOS.Fill(dtKABPOS)
                 Catch ex As Exception
+                    Dim fehler As New Fehlermeldung(New StackTrace, ex)
+                    Exit Sub
                 End Try
                 dtKABPOS.Rows(0).Item("EP_ZIEL") = wNew
 
@@ -243,6 +247,9 @@ Partial Friend Class KABPU220
                     ' total price is shown as the unit price.
                     wLVME = 1
                 End Try
+                If wLVME = 0 Then
+                    wLVME = 1
+                End If
                 wNEU = Round(((wGP - wGPAB) / wLVME), 2, MidpointRounding.AwayFromZero)
                 OZANZ.ActiveRow.Cells("NEU_").Value = wNEU.ToString("###,###,###,##0.00")
 
