@@ -121,6 +121,7 @@ Partial Class KABPU220
             If ABRG <> 0 Then
                 DR("FAK_") = FAK
                 DR("GPAB") = ABRG.ToString("###,###,##0.00")  'Endpreis/Rechnungspreis
+                DR("GPAN") = ABRG
                 DR("NEU_") = iBSDec(dtKABPOS.Rows(IND)("EP_ZIEL"))  'neuer Einheitswert
             End If
 
@@ -299,6 +300,7 @@ Partial Class KABPU220
 
                 If akt_eingabe = "" Then
                     OZANZ.ActiveRow.Cells("GPAB").Value = ""
+                    OZANZ.ActiveRow.Cells("GPAN").Value = DBNull.Value
                 Else
                     ' Only the text before the first space is evaluated, so "10*2,5 Stück" is
                     ' evaluated as "10*2,5".
@@ -317,6 +319,7 @@ Partial Class KABPU220
                         ' Halves round away from zero, so -0,125 gives -0,13.
                         ergebnis = Math.Round(rechner1.Eval(A5(0), GRADEINGABEN), 2, MidpointRounding.AwayFromZero)
                         OZANZ.ActiveRow.Cells("GPAB").Value = ergebnis.ToString("###,###,###,##0.00")
+                        OZANZ.ActiveRow.Cells("GPAN").Value = ergebnis
 
                     Catch ex As Exception
 
