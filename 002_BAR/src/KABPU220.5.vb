@@ -429,6 +429,7 @@ Partial Class KABPU220
                 Dim ErrStr As String
                 ErrStr = ""
                 Dim _Fehlermeldung = New GL.Fehlermeldung(New StackTrace, ex, False, ErrStr)
+                Exit Sub
             Finally
                 If cmdxANG IsNot Nothing Then cmdxANG.Dispose()
             End Try
