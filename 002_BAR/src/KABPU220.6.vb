@@ -191,19 +191,15 @@ Partial Friend Class KABPU220
             Dim schirm As String = ""
             Dim X_MAX As Integer
             Dim Y_MAX As Integer
-            ' The stored position is compared with each screen's width and height in turn, and the
-            ' first screen that is exceeded ends the loop. Example: X_POS 2500 on a
-            ' 1920-pixel-wide screen sets TF to False, and the window is normalized.
+            ' The stored position is checked against the bounds of every screen. If no screen
+            ' contains it, TF is False and the window is normalized.
+            TF = False
             For Each NORMAL_AIR In schirme
                 schirm = schirm & NORMAL_AIR.DeviceName
                 X_MAX = NORMAL_AIR.Bounds.Width
                 Y_MAX = NORMAL_AIR.Bounds.Height
-                If X_POS > X_MAX Then
-                    TF = False
-                    Exit For
-                End If
-                If Y_POS > Y_MAX Then
-                    TF = False
+                If NORMAL_AIR.Bounds.Contains(X_POS, Y_POS) Then
+                    TF = True
                     Exit For
                 End If
             Next
@@ -313,9 +309,10 @@ Partial Friend Class KABPU220
 
         Catch ex As Exception
             ' Any failure while reading the settings, including an out-of-range SplitterDistance,
-            ' leaves silently here. The project header, the outline settings and the colours below
-            ' are then never loaded.
-            Exit Sub
+            ' is reported here and skips the rest of this block. The project header, the outline
+            ' settings and the colours below are still loaded.
+            Dim st As New StackTrace()
+            Dim Fehler As New Fehlermeldung(st, ex, False, "")
         Finally
             If Not mycmd Is Nothing Then mycmd.Dispose()
         End Try
@@ -440,10 +437,14 @@ Partial Friend Class KABPU220
                 PutItemID(myDRVOR, "MERKER_MAX", "F")
 
             End If
-            PutItemID(myDRVOR, "X_POS", Me.Location.X)
-            PutItemID(myDRVOR, "Y_POS", Me.Location.Y)
-            PutItemID(myDRVOR, "ME_X", Me.Width)
-            PutItemID(myDRVOR, "ME_Y", Me.Height)
+            Dim myBOUNDS As System.Drawing.Rectangle = Me.Bounds
+            If Me.WindowState = FormWindowState.Minimized Then
+                myBOUNDS = Me.RestoreBounds
+            End If
+            PutItemID(myDRVOR, "X_POS", myBOUNDS.X)
+            PutItemID(myDRVOR, "Y_POS", myBOUNDS.Y)
+            PutItemID(myDRVOR, "ME_X", myBOUNDS.Width)
+            PutItemID(myDRVOR, "ME_Y", myBOUNDS.Height)
 
             Dim mySPLITTER_VER As Integer = 0
 
@@ -573,12 +574,13 @@ Partial Friend Class KABPU220
 
     '*-- Wichtig für Ultragrid bei Focus - sonst läuft Initio Grid querrrrrrr
     Private Sub KABPU220_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
-        ' OZANZ must already hold at least one row by the first Paint, because Rows(0) on an empty
-        ' grid throws. StartMerker makes this run once.
+        ' On an empty OZANZ grid no row is activated. StartMerker makes this run once.
         If StartMerker Then
             OZANZ.Focus()
-            OZANZ.Rows(0).Cells("FAK_").Activated = True
-            OZANZ.PerformAction(UltraWinGrid.UltraGridAction.AboveCell, False, False)
+            If OZANZ.Rows.Count > 0 Then
+                OZANZ.Rows(0).Cells("FAK_").Activated = True
+                OZANZ.PerformAction(UltraWinGrid.UltraGridAction.AboveCell, False, False)
+            End If
             StartMerker = False
         End If
 
