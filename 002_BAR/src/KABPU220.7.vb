@@ -190,8 +190,8 @@ Partial Friend Class KABPU220
                 DollarStatus = 0
                 ASK()
             End Try
-            ' An exception from the export or from starting Excel is caught and ignored. The
-            ' cleanup below always runs.
+            ' An exception from the export or from starting Excel is caught and shown as a
+            ' message. The cleanup below always runs.
             Try
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & excelFilename & "]")
                 Refresh()
@@ -199,7 +199,22 @@ Partial Friend Class KABPU220
                 ' öffnen dieser Excel-Datei (muss ja auch nicht sein, oder?) 
                 Process.Start("excel.exe", """" & excelFilename & """")
             Catch ex As Exception
-
+                ASKText = ""
+                PutItemID(ASKText, "T0", "Der Export nach '" & excelFilename & "' ist fehlgeschlagen!")
+                PutItemID(ASKText, "T1", ex.Message)
+                PutItemID(ASKText, "T2", "")
+                PutItemID(ASKText, "T3", "")
+                PutItemID(ASKText, "T4", "")
+                PutItemID(ASKText, "T5", "")
+                PutItemID(ASKText, "B0", "OK")
+                PutItemID(ASKText, "B1", "")
+                PutItemID(ASKText, "B2", "")
+                PutItemID(ASKText, "B3", "")
+                PutItemID(ASKText, "B4", "")
+                PutItemID(ASKText, "B5", "")
+                PutItemID(ASKText, "BI", "F")
+                DollarStatus = 0
+                ASK()
             End Try
             iBS_SetStatusText("")
             Refresh()
