@@ -339,7 +339,7 @@ Partial Class KABPU220
               End If
             Catch ex As Exception
               Try
-                System.Diagnostics.Process.Start("AcroRd32.exe", EXFILE_PDF)
+                System.Diagnostics.Process.Start("AcroRd32.exe", Chr(34) & EXFILE_PDF & Chr(34))
                 If WORD_Aufruf = True Then
                   ASKText = ""
                   PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -386,12 +386,16 @@ Partial Class KABPU220
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 ASK()
+                Me.nichts_machen = False
+                Me.iBS_SetStatusText("")
+                Me.Refresh()
+                System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
                 Exit Sub
               End Try
             End Try
             Me.nichts_machen = False
           End If
-          ' The status text and cursor are reset only on paths that reach this point.
+          ' The status text and cursor are reset here, and also just before the early return above.
           Me.iBS_SetStatusText("")
           Me.Refresh()
           System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
