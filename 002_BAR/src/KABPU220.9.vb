@@ -391,6 +391,8 @@ Partial Friend Class KABPU220
             PROGRAMM_INFO = iBSStr(GetItemID(SPACE, "INFO")).Trim & "\" & Text
 
         Catch ex As Exception
+            Dim st As New StackTrace(True)
+            Dim er As New Fehlermeldung(st, ex, False)
             Exit Sub
         Finally
             If (ocmKAVOR IsNot Nothing) Then ocmKAVOR.Dispose()
