@@ -151,6 +151,7 @@ Partial Friend Class KABPV215
                         daKABPOV.Update(dtKABPOV)
                         i = i + 1
                     Catch ex As Exception
+                        dtKABPOV.RejectChanges()
                         Dim daKABPOVcmd As New Odbc.OdbcCommand
                         Try
                             With daKABPOVcmd
@@ -171,7 +172,7 @@ Partial Friend Class KABPV215
                             End With
                         Catch ex2 As Exception
                             Dim st As New StackTrace()
-                            Dim FM As New Fehlermeldung(st, ex, False, "")
+                            Dim FM As New Fehlermeldung(st, ex2, False, "")
                         Finally
                             If Not daKABPOVcmd Is Nothing Then
                                 daKABPOVcmd.Dispose()
