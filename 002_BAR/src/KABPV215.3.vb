@@ -99,8 +99,12 @@ Partial Friend Class KABPV215
                 Me.Close()
                 e.Handled = True
             Case Keys.Space
-                ' Space toggles the delete mark and moves to the next row. Unlike a click on MAR,
-                ' it changes neither row selection nor back colour.
+                ' While the Bezeichnung or Formel cell is being edited, Space goes to the editor.
+                ' Otherwise Space toggles the delete mark and moves to the next row. Unlike a
+                ' click on MAR, it changes neither row selection nor back colour.
+                If PVEIN.ActiveCell IsNot Nothing AndAlso PVEIN.ActiveCell.IsInEditMode AndAlso (PVEIN.ActiveCell.Column.Key = "BEZ" OrElse PVEIN.ActiveCell.Column.Key = "FOR") Then
+                    Exit Sub
+                End If
                 If PVEIN.ActiveRow.Cells("MAR").Value = True Then
                     PVEIN.ActiveRow.Cells("MAR").Value = False
                 Else
