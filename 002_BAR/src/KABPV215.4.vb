@@ -30,9 +30,11 @@ Partial Friend Class KABPV215
             cnnPGMKAIBS.Open()
 
         Catch ex As Exception
-            ' A failed Open only sets DollarStatus; setup carries on, and if the first Open
-            ' throws, the second is never attempted.
+            ' A failed Open sets DollarStatus, reports the error and ends the setup.
             DollarStatus = -999
+
+            Dim ObjFehler As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
 
         End Try
 
