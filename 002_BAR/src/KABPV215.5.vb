@@ -113,13 +113,11 @@ Partial Friend Class KABPV215
                 DRVOR = dtKAVOR.Rows(0).Item("DRVOR")
             End If
 
-            ' Exit Try leaves the whole block, so a maximized window restores none of the size,
-            ' position or menu options below. Anything that must also be restored when maximized
-            ' has to go before this check.
+            ' A maximized window skips the size and position restore below; the menu options and
+            ' row height after it are restored in both cases.
             If iBSStr(GetItemID(DRVOR, "MERKER_MAX")) = "T" Then
                 Me.WindowState = FormWindowState.Maximized
-                Exit Try
-            End If
+            Else
 
             Dim MEX, MEY As Int32
 
@@ -156,22 +154,20 @@ Partial Friend Class KABPV215
 
             Dim Screens() = Screen.AllScreens
 
-            Dim passt As Boolean = True
+            Dim passt As Boolean = False
 
             Dim Hoehe As Integer = 0
             Dim Breite As Integer = 0
             Dim screenstring As String = ""
 
-            ' Compares the saved top-left corner with each screen's width and height. The first
-            ' screen smaller than that point resets the window; for example, X_POS 2000 against a
-            ' 1920-wide screen.
+            ' Checks whether the saved top-left corner lies within the bounds of any screen. If no
+            ' screen contains that point, the window is reset.
             For Each Screen As Screen In Screens
                 screenstring &= Screen.DeviceName
                 Breite = Screen.Bounds.Width
                 Hoehe = Screen.Bounds.Height
 
-                If X_POS > Breite Then passt = False : Exit For
-                If Y_POS > Hoehe Then passt = False : Exit For
+                If Screen.Bounds.Contains(X_POS, Y_POS) Then passt = True : Exit For
             Next
             If passt = False Then
                 ' StartMerker is cleared so tsm_NORM_Click does not return early, then set again
@@ -179,6 +175,8 @@ Partial Friend Class KABPV215
                 StartMerker = False
                 tsm_NORM.PerformClick()
                 StartMerker = True
+            End If
+
             End If
 
             ' A missing or zero row height falls back to 25.
