@@ -133,11 +133,13 @@ Partial Friend Class KABPV215
             ' The grid is rendered into the section first; nothing is written to disk until
             ' Publish.
             UltraGridDocumentExporter.Export(PVEIN, objReportSection)
+            Dim PDF_OK As Boolean = False
             Try
-                ' If Publish or PDF_Anzeige fails, the Catch opens the same path in AcroRd32.exe.
-                ' When Publish itself failed the file may not exist, which is why the final
-                ' message names both causes.
+                ' If PDF_Anzeige fails, the Catch opens the same path in AcroRd32.exe.
+                ' When Publish itself failed no viewer is started and the final
+                ' message is shown.
                 objReportDocument.Publish(FILEPDF, Infragistics.Documents.Reports.Report.FileFormat.PDF)
+                PDF_OK = True
                 PDF_Anzeige("A", FILEPDF)
                 If WORD_Aufruf = True Then
                     ASKText = ""
@@ -175,6 +177,7 @@ Partial Friend Class KABPV215
                 End If
             Catch ex As Exception
                 Try
+                    If PDF_OK = False Then Throw ex
                     Process.Start("AcroRd32.exe", FILEPDF)
                     If WORD_Aufruf = True Then
                         ASKText = ""
@@ -221,8 +224,10 @@ Partial Friend Class KABPV215
                     PutItemID(ASKText, "B5", "")
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0 : ASK()
-                    ' This Exit Sub also skips resetting nichts_machen, the status text and the
-                    ' cursor, and skips the closing L_ANZ call.
+                    ' nichts_machen, the status text and the cursor are reset and the closing
+                    ' L_ANZ call is made before this Exit Sub.
+                    nichts_machen = False : iBS_SetStatusText("") : Me.Refresh() : Cursor.Current = Cursors.Arrow
+                    If tsm_SW.Checked = True Then L_ANZ()
                     Exit Sub
                 End Try
             End Try
@@ -436,6 +441,7 @@ Partial Friend Class KABPV215
             F7.Text = "F7: Abbrechen"
             ' AGEV is counted again during deletion rather than reused from the first pass.
             AGEV = 0
+            Dim FEHL As Integer = 0
             Dim RowEnumeratorB As Infragistics.Win.UltraWinGrid.RowEnumerator
             RowEnumeratorB = PVEIN.Rows.GetEnumerator()
             While RowEnumeratorB.MoveNext()
@@ -443,9 +449,9 @@ Partial Friend Class KABPV215
                 If rowB.Cells("MAR").Value = True Then
                     AGEV += 1
                     ' Each marked row gets its own DELETE, with no surrounding transaction, and a
-                    ' failing statement is swallowed. AGEV is raised before the statement runs, so
-                    ' the summary counts rows attempted, not rows removed: two marked rows with
-                    ' one failing delete still report 2.
+                    ' failing statement is counted in FEHL. AGEV is raised before the statement runs
+                    ' and lowered again on failure, so the summary counts rows removed: two marked
+                    ' rows with one failing delete report 1 deleted and 1 not deleted.
                     Dim cmdKABPOV As New Odbc.OdbcCommand
                     Try
                         cmdKABPOV.Connection = cnnPGMKAIBS
@@ -461,6 +467,7 @@ Partial Friend Class KABPV215
                         cmdKABPOV.CommandType = CommandType.Text
                         cmdKABPOV.ExecuteNonQuery()
                     Catch ex As Exception
+                        AGEV -= 1 : FEHL += 1
                     Finally
                         If Not (cmdKABPOV Is Nothing) Then
                             cmdKABPOV.Dispose()
@@ -470,7 +477,7 @@ Partial Friend Class KABPV215
             End While
             ASKText = ""
             PutItemID(ASKText, "T0", "Es wurden " & AGEV & " Variablen gelöscht!")
-            PutItemID(ASKText, "T1", "")
+            PutItemID(ASKText, "T1", If(FEHL > 0, FEHL & " Variablen konnten nicht gelöscht werden!", ""))
             PutItemID(ASKText, "T2", "")
             PutItemID(ASKText, "T3", "")
             PutItemID(ASKText, "T4", "")
