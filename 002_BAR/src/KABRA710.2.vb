@@ -240,7 +240,6 @@ Partial Friend Class KABRA710
 
                     MYARCHIV.ShowDialog()
 
-                    MYARCHIV.Dispose()
                 Catch ex As Exception
 
                     Dim neuerFehler As New GL.Fehlermeldung(New StackTrace, ex, False, "")
@@ -249,6 +248,7 @@ Partial Friend Class KABRA710
 
                 Finally
                     Enabled = True
+                    MYARCHIV.Dispose()
                 End Try
 
             End If
@@ -407,6 +407,7 @@ Partial Friend Class KABRA710
             ' Space toggles the mark on the active row and moves down, so rows can be marked in a
             ' run from the keyboard.
             Case Keys.Space
+                If ARANZ.ActiveRow Is Nothing Then Exit Sub
                 If ARANZ.ActiveRow.Cells("MAR").Value = True Then
                     ARANZ.ActiveRow.Cells("MAR").Value = False
                 Else
