@@ -323,23 +323,18 @@ Partial Friend Class KABRA710
             End If
 
             Dim myScreens() As Screen = System.Windows.Forms.Screen.AllScreens
-            Dim blnSizeOK As Boolean = True
+            Dim blnSizeOK As Boolean = False
 
 
             Dim strDeviceNames As String = ""
             For Each myScreen As Screen In myScreens
                 strDeviceNames &= myScreen.DeviceName
-                Dim intScX As Integer = myScreen.Bounds.Width
-                Dim intScY As Integer = myScreen.Bounds.Height
-                ' Each screen is checked against its own bounds, not the combined desktop. With
-                ' two 1920-wide screens side by side, X_POS 2000 exceeds the first one and the
-                ' position is reset.
-                If X_POS > intScX Then
-                    blnSizeOK = False
-                    Exit For
-                End If
-                If Y_POS > intScY Then
-                    blnSizeOK = False
+                Dim intScX As Integer = myScreen.Bounds.Right
+                Dim intScY As Integer = myScreen.Bounds.Bottom
+                ' The position is accepted when it lies within the right and bottom edges of any
+                ' screen. With two 1920-wide screens side by side, X_POS 2000 is kept.
+                If X_POS <= intScX AndAlso Y_POS <= intScY Then
+                    blnSizeOK = True
                     Exit For
                 End If
             Next
@@ -440,19 +435,17 @@ Partial Friend Class KABRA710
                     intSplitterVer = 775
                 End If
                 ' SplitContainer throws when the distance is outside its allowed range. The catch
-                ' then uses 775 and leaves, skipping the border style and the FIRMA, PROJEKT, F7
-                ' and F8 colours. The Finally still disposes the command.
+                ' then uses 775 and continues. The Finally still disposes the command.
                 SPLITTER_VER.SplitterDistance = intSplitterVer
             Catch ex As Exception
                 SPLITTER_VER.SplitterDistance = 775
-                Exit Sub
             End Try
             SPLITTER_VER.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
 
         Catch ex As Exception
-            ' Any failure above leaves without a message, and the field and button colours below
-            ' are not applied.
-            Exit Sub
+            ' Any failure above is reported, and the field and button colours below are still
+            ' applied.
+            Dim oFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
         Finally
             If Not dbcCOM Is Nothing Then dbcCOM.Dispose()
         End Try
