@@ -204,8 +204,12 @@ Partial Class KABRA710
             cnnPGMKAIBS.Open()
 
         Catch ex As Exception
-            ' A failed open is recorded only as DollarStatus = -999; start-up continues.
+            ' A failed open is recorded as DollarStatus = -999, reported, and the form is closed.
             DollarStatus = -999
+            Dim st As New StackTrace(True)
+            Dim fehler As New Fehlermeldung(st, ex, False, "")
+            Me.Close()
+            Exit Sub
         End Try
         Me.Text = Me_Text
         Me.AutoScroll = True
@@ -468,7 +472,9 @@ Partial Class KABRA710
             Me.Refresh()
             Threading.Thread.Sleep(100)
             F7.BackColor = F7_FARBE_H
-            L_SETZE_VG()
+            If cnnPGMKAIBS.State = ConnectionState.Open Then
+                L_SETZE_VG()
+            End If
             Me.Dispose()
 
             cnnPGMDBIBS.Close()
