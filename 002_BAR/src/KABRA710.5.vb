@@ -245,7 +245,7 @@ Partial Friend Class KABRA710
                 PutItemID(ASKText, "T1", "") : PutItemID(ASKText, "T2", "") : PutItemID(ASKText, "T3", "") : PutItemID(ASKText, "T4", "") : PutItemID(ASKText, "T5", "")
                 PutItemID(ASKText, "B0", "OK") : PutItemID(ASKText, "B1", "") : PutItemID(ASKText, "B2", "") : PutItemID(ASKText, "B3", "") : PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "")
                 PutItemID(ASKText, "BI", "W") : DollarStatus = 0 : ASK()
-                Exit Sub
+                Command.Dispose() : Exit Sub
             Else
                 ' DRVOR holds tagged items; only its INFO item, the directory of the info files,
                 ' is read here.
