@@ -81,6 +81,9 @@ Partial Public Class KABRK300
                 End If
             End With
         Catch ex As Exception
+            Dim objST As New System.Diagnostics.StackTrace
+            Dim objFM As New GL.Fehlermeldung(objST, ex, False, "")
+            Exit Sub
         Finally
             cmdDB.Dispose()
         End Try
@@ -151,6 +154,9 @@ Partial Public Class KABRK300
 
             End With
         Catch ex As Exception
+            Dim objST As New System.Diagnostics.StackTrace
+            Dim objFM As New GL.Fehlermeldung(objST, ex, False, "")
+            Exit Sub
         Finally
             cmdDB.Dispose()
         End Try
