@@ -217,7 +217,7 @@ Partial Public Class KABRK300
         'Wie bei der Window Version: Hier sollte festgestellt werden, ob eine Änderung
         'stattgefunden hat, und nicht, ob ein Wert erfasst wurde...
 
-        If ART_N <> ART_N_Rett Or ART_A <> ART_A_Rett Or ART_T <> ART_T_Rett Or ART_S <> ART_S_Rett Or ART_G <> ART_G_Rett Or ART_O <> ART_O_Rett Or ART_X <> ART_X_Rett Then
+        If ART_N <> ART_N_Rett Or ART_A <> ART_A_Rett Or ART_T <> ART_T_Rett Or ART_S <> ART_S_Rett Or ART_G <> ART_G_Rett Or ART_O <> ART_O_Rett Or ART_X <> ART_X_Rett Or ART_K <> ART_K_Rett Or ART_B <> ART_B_Rett Or ART_L <> ART_L_Rett Or ART_W <> ART_W_Rett Then
             Call L_SETZE_VA()
         End If
     End Sub

@@ -178,6 +178,9 @@ Partial Public Class KABRK300
             ART_W_Rett = ART_W
             ART_O_Rett = ART_O
             ART_X_Rett = ART_X
+            ART_K_Rett = ART_K
+            ART_B_Rett = ART_B
+            ART_L_Rett = ART_L
             ANG_T = iBSStr(GetItemID(DRVOR, "ANGEBOT")).Trim
         Catch ex As Exception
             Dim fm As New Fehlermeldung(New StackTrace, ex, False, "")
