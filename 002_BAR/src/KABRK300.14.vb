@@ -179,7 +179,7 @@ Partial Public Class KABRK300
             Case 38  ' ->Pfeiltaste oben
                 CB_MONAT.Focus()
             Case 40  ' ->Pfeiltaste unten
-                If ZB.Value = "" Then
+                If ELKO.Value = "" Then
                     KOST.Focus()
                 Else
                     FSANZ.Focus()
@@ -198,18 +198,16 @@ Partial Public Class KABRK300
                     ' A value that converts to 0 skips the lookup and still moves on to CB_P13.
                     If iKONTO <> 0 Then
                         Try
-                            ' The tax number comes from whichever FSANZ row is active before the
-                            ' search below activates the match. With no active row the cell access
-                            ' throws, and the catch reports the account as not present.
-                            If iBSInt(FSANZ.ActiveRow.Cells("SL_UST").Value) > 0 Then
-                                USTNR.Value = iBSInt(FSANZ.ActiveRow.Cells("SL_UST").Value)
-                            End If
+                            ' The tax number comes from the FSANZ row that matches the account.
                             SUCHEN(dvFISACH, "", False)
                             Dim GKTO As Infragistics.Win.UltraWinGrid.RowEnumerator = FSANZ.Rows.GetEnumerator()
                             Dim gFIKTOzeile As UltraGridRow
                             While GKTO.MoveNext()
                                 gFIKTOzeile = CType(GKTO.Current, UltraGridRow)
                                 If iBSStr(gFIKTOzeile.Cells("KTO").Value) = iBSStr(ELKO.Value).Trim Then
+                                    If iBSInt(gFIKTOzeile.Cells("SL_UST").Value) > 0 Then
+                                        USTNR.Value = iBSInt(gFIKTOzeile.Cells("SL_UST").Value)
+                                    End If
                                     gFIKTOzeile.Activated = True
                                     gFIKTOzeile.Selected = True
                                     FSANZ.ActiveRowScrollRegion.ScrollRowIntoView(FSANZ.ActiveRow)
@@ -497,10 +495,10 @@ Partial Public Class KABRK300
     End Sub
     Private Sub CB_P13_Leave(sender As Object, e As EventArgs) Handles CB_P13.Leave
         If ebene > 2 Then Exit Sub
+        CB_P13.BackColor = Color.FromArgb(255, 240, 240, 240)
         If tsm_WIF_P13.Checked Then CB_P13.BackColor = WIFFarbe
         iBS_SetStatusText("")
         Me.Refresh()
-        CB_P13.BackColor = Color.FromArgb(255, 240, 240, 240)
     End Sub
 
     Private Sub CB_P14_Enter(sender As Object, e As EventArgs) Handles CB_P14.Enter
