@@ -7,12 +7,12 @@ Partial Public Class KABRK300
     Inherits CYLARIA.ENTW.iBS.iBSForm
     Private Sub CB_P14_Leave(sender As Object, e As EventArgs) Handles CB_P14.Leave
         If ebene > 2 Then Exit Sub
-        If tsm_WIF_P14.Checked Then CB_P14.BackColor = WIFFarbe
         MyBase.iBS_SetStatusText("")
         Me.Refresh()
         ' Alpha 240 with grey 240/240/240; the Refresh above paints before this colour is
         ' assigned.
         CB_P14.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        If tsm_WIF_P14.Checked Then CB_P14.BackColor = WIFFarbe
     End Sub
 
     Private Sub CB_MONAT_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_MONAT.Enter
@@ -67,6 +67,8 @@ Partial Public Class KABRK300
         FIANZ.Visible = False
         FSANZ.Hide()
         MWANZ.Hide()
+        ZBANZ.Hide()
+        KTANZ.Hide()
         KSANZ.Hide()
         GWANZ.Hide()
         MBANZ.Hide()
@@ -346,7 +348,7 @@ Partial Public Class KABRK300
                 If KATALOG.Value = "" Then
                     BRIEFBOGEN.Focus()
                 Else
-                    PRANZ.Focus()
+                    KTANZ.Focus()
                 End If
             Case Keys.Right
             Case Keys.Left
@@ -451,7 +453,7 @@ Partial Public Class KABRK300
     Private Sub GEZAHLT_KeyDown(sender As Object, e As KeyEventArgs) Handles GEZAHLT.KeyDown
         Select Case e.KeyValue
             Case Keys.Up
-                BABZUG.Focus()
+                BRIEFBOGEN.Focus()
             Case Keys.Down
                 ' With no amount, the payment date is skipped.
                 If GEZAHLT.Value = "" Then
@@ -499,8 +501,8 @@ Partial Public Class KABRK300
             L_SCHALTEN()
         End If
         AKT_FELD = "GEZAHLT_AM"
-        RDATUM.Appearance.ForeColor = FARBE_AKT_V
-        RDATUM.Appearance.BackColor = FARBE_AKT_H
+        GEZAHLT_AM.Appearance.ForeColor = FARBE_AKT_V
+        GEZAHLT_AM.Appearance.BackColor = FARBE_AKT_H
         MyBase.iBS_SetStatusText("Eingangsdatum der Zahlung.")
         Me.Refresh()
     End Sub
