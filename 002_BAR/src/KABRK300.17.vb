@@ -204,11 +204,12 @@ Partial Public Class KABRK300
             cmdKTO.CommandType = CommandType.Text
             daKABRKO.SelectCommand = cmdKTO
             dtKABRKO = New DataTable
-            ' A failed query is swallowed and leaves an empty table, so it ends in the "nothing
+            ' A failed query is passed on to the outer handler, so it never ends in the "nothing
             ' found" messages below.
             Try
                 daKABRKO.Fill(dtKABRKO)
             Catch e As Exception
+                Throw
             End Try
 
             ' After a company switch with no records, the default record "0" is created and shown,
@@ -620,17 +621,17 @@ Partial Public Class KABRK300
                         Next
 
                     Catch ex As Exception
-                        LPROZ = "???"
+                        LPROZ = GL.iBSInt(dtKABRKO.Rows(i)("USTNR"))
                     End Try
                     ' Every 100 rows the status text is refreshed, and only there are the row
-                    ' limits checked. With the 100 limit the loop stops at i = 200, with the 1000
-                    ' limit at i = 1100.
+                    ' limits checked. With the 100 limit the loop stops at i = 100, with the 1000
+                    ' limit at i = 1000.
                     ix = i Mod 100
                     If ix = 0 And i > 0 Then
                         iBS_SetStatusText("Einlesen der Rechnungen... ['" & CStr(i) & "' von'" & CStr(L_ANZAHL) & "'] aktiv...")
                         Me.Refresh()
-                        If tsm_100.Checked = True And i > 100 Then Exit For
-                        If tsm_1000.Checked = True And i > 1000 Then Exit For
+                        If tsm_100.Checked = True And i >= 100 Then Exit For
+                        If tsm_1000.Checked = True And i >= 1000 Then Exit For
                     End If
 
                     LUF_NR = GL.iBSStr(dtKABRKO.Rows(i)("NUMMER")).Trim
