@@ -95,8 +95,8 @@ Partial Public Class KABRK300
     End Sub
 
     Private Sub RKANZ_AfterRowResize(sender As Object, e As RowEventArgs) Handles RKANZ.AfterRowResize
-        ' The height comes from the active row and is kept in rkanz_zh.
-        rkanz_zh = iBSInt(RKANZ.ActiveRow.Height)
+        ' The height comes from the resized row and is kept in rkanz_zh.
+        rkanz_zh = iBSInt(e.Row.Height)
         Call Me.iBS_SetStatusText(CStr(rkanz_zh))
         Call L_RKANZ_FONT()
     End Sub
