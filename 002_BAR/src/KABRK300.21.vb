@@ -229,10 +229,10 @@ Partial Public Class KABRK300
                         ' For "R" lines the text is cut before the '='. Example: "L=2,5 m" gives
                         ' "L m"; "B=3" has no blank, so WA_BEZ(1) throws and the catch leaves "B".
                         If RDANZ.ActiveRow.Cells("KZ_").Value = "R" And RD_TEXT.Value <> "" Then
-                            Dim WA_BEZ As String() = RD_TEXT.Value.Split(" "c)
+                            Dim WA_BEZ As String() = RD_TEXT.Value.Substring(RD_TEXT.Value.IndexOf("="c) + 1).Trim().Split(" "c)
                             Dim WA_PARA As String() = RD_TEXT.Value.Split("="c)
                             Try
-                                If WA_BEZ(1) <> "" Then
+                                If WA_PARA.Length > 1 AndAlso WA_BEZ(1) <> "" Then
                                     ' Rechnung: Hier liegt ein numerischer Wert hinter dem Rechenansatz als Bezeichnung, Dieses steht doch hier als Wert im Parameterfeld und wird NICHT in der Bezeichnung gebraucht (D-A-Doppelbez....)
                                     RD_TEXT.Value = WA_PARA(0) + " " + WA_BEZ(1)
                                 End If
