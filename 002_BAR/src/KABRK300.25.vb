@@ -12,7 +12,7 @@ Partial Public Class KABRK300
     Private Sub RDANZ_AfterRowResize(sender As Object, e As Infragistics.Win.UltraWinGrid.RowEventArgs) Handles RDANZ.AfterRowResize
 
         ' L_RDANZ_FONT reads this field, so it must be set before that call.
-        rdanz_zh = GLModule.iBSInt(RDANZ.ActiveRow.Height)
+        rdanz_zh = GLModule.iBSInt(e.Row.Height)
 
         Call MyBase.iBS_SetStatusText(rdanz_zh)
 
@@ -79,7 +79,11 @@ Partial Public Class KABRK300
 
     Private Sub RDANZ_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles RDANZ.DragOver
 
-        e.Effect = DragDropEffects.Move
+        If e.Data.GetDataPresent(GetType(Infragistics.Win.UltraWinGrid.SelectedRowsCollection)) Then
+            e.Effect = DragDropEffects.Move
+        Else
+            e.Effect = DragDropEffects.None
+        End If
         Dim grid As Infragistics.Win.UltraWinGrid.UltraGrid = TryCast(sender, Infragistics.Win.UltraWinGrid.UltraGrid)
         Dim gridPoint As Point = grid.PointToClient(New Point(e.X, e.Y))
         ' DragOver keeps firing while the mouse hovers, so staying within 20 pixels of either edge
