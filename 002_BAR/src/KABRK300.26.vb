@@ -360,10 +360,10 @@ Partial Public Class KABRK300
 
                                 .CellActivation = Activation.AllowEdit
                                 .SortIndicator = SortIndicator.Ascending
-                                ' Like UST, this editable column takes whole numbers only, up to
-                                ' three digits with no sign, and shows them without decimals.
-                                .Format = "N0"
-                                .MaskInput = "nnn"
+                                ' Like FAK, this editable column shows two decimals; the mask
+                                ' allows a sign, nine integer digits and two decimals.
+                                .Format = "N2"
+                                .MaskInput = "-nnn,nnn,nnn.nn"
 
                                 If BAR_Global.ZEBRA_EIN = False Then
                                     .CellAppearance.ForeColor = BAR_Global.OZANZ_FARBE_V
