@@ -236,6 +236,7 @@ Partial Public Class KABRK300
             Case Keys.Enter
                 ' Enter reads the raw OZ column, while a click reads its copy OZ_. Both hold the
                 ' same value.
+                If OZANZ.ActiveRow Is Nothing Then Exit Sub
                 Dim STR_OZ As String = iBSStr(OZANZ.ActiveRow.Cells("OZ").Value)
                 Dim STR_D_OZ As String = iBSStr(OZANZ.ActiveRow.Cells("DOZ").Value)
                 Call L_HOLE_OZ(STR_OZ)
