@@ -277,10 +277,10 @@ Partial Public Class KABRK300
             dtKASMAT = New DataTable
             dtKASMAT.Clear()
             Try
-                ' A failed Fill leaves the table empty and leads to the "no material" message
-                ' below.
+                ' A failed Fill is passed on to the error report of the outer handler.
                 daKASMAT.Fill(dtKASMAT)
             Catch ex As Exception
+                Throw
             End Try
 
             If dtKASMAT.Rows.Count = 0 Then
