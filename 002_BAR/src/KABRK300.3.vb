@@ -45,11 +45,12 @@ Partial Public Class KABRK300
 
             dtKABRKO = New DataTable
 
-            ' Fill errors are ignored. An empty table then leads to the template-creation path
-            ' below.
+            ' Fill errors are passed on to the outer handler, which reports them and stops. An
+            ' empty table leads to the template-creation path below.
             Try
                 daKABRKO.Fill(dtKABRKO)
             Catch ex As Exception
+                Throw
             End Try
             ' The insert of the new invoice is built now: disposing cmdDB below leaves the
             ' adapter's select without connection and text.
@@ -271,7 +272,7 @@ Partial Public Class KABRK300
 
     ''' <summary>
     ''' Computes the next number of a series without storing it. The counter is only written by
-    ''' L_NR_UP once the invoice exists. Sets DollarStatus to -1 when the series row does not exist.
+    ''' L_NR_UP once the invoice exists. Sets DollarStatus to -1 when the series row does not exist or cannot be read.
     ''' </summary>
     Public Sub L_NR_HOCH(ByRef _hrnr As Long, ByRef _jahr As Integer, ByRef _bkr_ As Integer)
 
@@ -322,6 +323,8 @@ Partial Public Class KABRK300
             Dim stack As StackTrace = New StackTrace
 
             Dim aaa As Fehlermeldung = New Fehlermeldung(stack, ex, False, "")
+            DollarStatus = -1
+            Exit Sub
         Finally
             If cmdDB IsNot Nothing Then
                 cmdDB.Dispose()
