@@ -134,7 +134,7 @@ Partial Public Class KABRK300
         End Try
 
         Try
-            For Each Band As UltraGridBand In MAANZ.DisplayLayout.Bands
+            For Each Band As UltraGridBand In MBANZ.DisplayLayout.Bands
                 With Band.Override
                     .ActiveRowAppearance.ForeColor = BAR_Global.AKT_ZEILE_V
                     .ActiveRowAppearance.BackColor = BAR_Global.AKT_ZEILE_H
@@ -245,6 +245,7 @@ Partial Public Class KABRK300
             ' Enter does the same lookup as a click. It has no skip flag, no 22-pixel check and no
             ' Try around it.
             Case 13 'Enter
+                If MBANZ.ActiveRow Is Nothing Then Exit Select
                 SNR = iBSStr(MBANZ.ActiveRow.Cells("OZ").Value).Trim
                 L_HOLE_MB(SNR)
                 If DollarStatus < 0 Then
