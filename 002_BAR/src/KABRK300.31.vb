@@ -61,6 +61,7 @@ Partial Public Class KABRK300
                     dtFIPERS.Clear()
 
                     For I As Integer = 0 To dtGLADRES.Rows.Count - 1
+                        selFIPERS_ = New Odbc.OdbcCommand
                         Try
 
                             'Lesen alle Personenkontenköpfe
@@ -82,6 +83,9 @@ Partial Public Class KABRK300
 
                             End If
                         Catch ex As Exception
+                            Dim ST_ As New StackTrace
+                            Dim FM_ As New Fehlermeldung(ST_, ex, False, "")
+                            Exit Sub
                         Finally
                             If selFIPERS_ IsNot Nothing Then selFIPERS_.Dispose()
                         End Try
@@ -94,6 +98,9 @@ Partial Public Class KABRK300
                 Finally
                 End Try
             Catch ex As Exception
+                Dim ST_ As New StackTrace
+                Dim FM_ As New Fehlermeldung(ST_, ex, False, "")
+                Exit Sub
             Finally
                 If selGLADRES_ IsNot Nothing Then selGLADRES_.Dispose()
             End Try
@@ -122,6 +129,9 @@ Partial Public Class KABRK300
                     Exit Sub
                 End If
             Catch ex As Exception
+                Dim ST_ As New StackTrace
+                Dim FM_ As New Fehlermeldung(ST_, ex, False, "")
+                Exit Sub
             Finally
                 If selFIPERS_ IsNot Nothing Then selFIPERS_.Dispose()
             End Try
@@ -168,10 +178,9 @@ Partial Public Class KABRK300
                     .Item("ALL") = .Item("KNR") & .Item("BEZ")
                     .Item("MAI") = iBSStr(dtFIPERS.Rows(i).Item("FAKT_E_MAIL")).Trim
                     Try
-                        ' NAME2 and ORT always come from the first row of dtGLADRES, so every
-                        ' account in the list gets the same values. If that table has no rows or
-                        ' was never filled, the catch leaves both blank instead of aborting the
-                        ' loop.
+                        ' L_LESE_ID above has just loaded this account's address into dtGLADRES,
+                        ' so its first row gives NAME2 and ORT. If that table has no rows, the
+                        ' catch leaves both blank instead of aborting the loop.
                         .Item("NA2") = iBSStr(dtGLADRES.Rows(0).Item("NAME2")).Trim
                         .Item("ORT") = iBSStr(dtGLADRES.Rows(0).Item("ORT")).Trim
                     Catch ex As Exception
