@@ -258,6 +258,8 @@ Partial Public Class KABRK300
                             Exit Sub
                         End If
                     Catch ex As Exception
+                        Dim ExFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                        Exit Sub
                     End Try
 
                 End Using
@@ -280,6 +282,8 @@ Partial Public Class KABRK300
                             Exit Sub
                         End If
                     Catch ex As Exception
+                        Dim ExFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                        Exit Sub
                     End Try
 
                 End Using
@@ -381,7 +385,7 @@ Partial Public Class KABRK300
                             End If
                             SUCHEN(dvFISACH, "", False)
                             For Each Row As UltraGridRow In FSANZ.Rows
-                                If iBSStr(Row.Cells("KTO").Value) = iBSStr(ELKO.Value).Trim Then
+                                If iBSStr(Row.Cells("KTO").Value).Trim = iBSStr(ELKO.Value).Trim Then
                                     Row.Activated = True
                                     Row.Selected = True
                                     FSANZ.ActiveRowScrollRegion.ScrollRowIntoView(FSANZ.ActiveRow)
