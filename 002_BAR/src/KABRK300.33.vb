@@ -256,6 +256,9 @@ Partial Public Class KABRK300
             End If
 
         Catch ex As Exception
+            Dim st As New StackTrace(True)
+            Dim fm As New GL.Fehlermeldung(st, ex, False)
+            Exit Sub
 
         Finally
             If Not com Is Nothing Then
@@ -369,7 +372,7 @@ Partial Public Class KABRK300
                     If RDANZ.ActiveCell.Column.Key <> "KST" Then
                         Exit Sub
                     End If
-                    If iBSStr(KSANZ.ActiveRow.Cells("KNR").Value).Trim() = "" Then
+                    If KSANZ.ActiveRow Is Nothing OrElse iBSStr(KSANZ.ActiveRow.Cells("KNR").Value).Trim() = "" Then
                         Exit Sub
                     End If
                     RDANZ.ActiveCell.Value = iBSStr(KSANZ.ActiveRow.Cells("KNR").Value).Trim()
