@@ -110,7 +110,7 @@ Partial Public Class KABRK300
 
         If ZEBRA_EIN = True Then
             Try
-                For Each oBand2 As UltraGridBand In FIANZ.DisplayLayout.Bands
+                For Each oBand2 As UltraGridBand In KSANZ.DisplayLayout.Bands
                     With oBand2.Override
                         .ActiveRowAppearance.ForeColor = AKT_ZEILE_V
                         .ActiveRowAppearance.BackColor = AKT_ZEILE_H
@@ -161,6 +161,7 @@ Partial Public Class KABRK300
                         ' entry.
                         RTB.Rtf = CStr(dtGLRTFTEXT.Rows(i).Item("RTFTEXT"))
                     Catch ex As Exception
+                        RTB.Clear()
                     End Try
                     tscb_TX.Items.Add(RTB.Text)
                 Next i
@@ -420,7 +421,11 @@ Partial Public Class KABRK300
             Catch ex As Exception
                 _oz = ""
             End Try
-            _oz = Oz_StringArray(0) & "." & Oz_StringArray(1)
+            Try
+                _oz = Oz_StringArray(0) & "." & Oz_StringArray(1)
+            Catch ex As Exception
+                _oz = ""
+            End Try
         End If
         BAR_Subs.SUCHEN(dvKABPOS, "", False)
     End Sub
@@ -447,6 +452,8 @@ Partial Public Class KABRK300
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim myST As New StackTrace
+            Dim myFehler As New GL.Fehlermeldung(myST, ex, False, "")
         Finally
             oCommand.Dispose()
         End Try
@@ -490,7 +497,7 @@ Partial Public Class KABRK300
         Finally
         End Try
         '>>> aktuelle Firma auslesen
-        For i As Integer = 0 To dtADFAUSER.Rows.Count - 1
+        For i As Integer = 0 To tscb_FIRMA.ComboBox.Items.Count - 1
             Try
                 Dim words() As String = tscb_FIRMA.ComboBox.Items(i).split("-")
                 If iBSInt(words(0)) = AppVar.FIRMA Then
