@@ -109,7 +109,7 @@ Partial Public Class KABRK300
                             ' Tabelle aktualisieren
                             daKASFIT.Update(dtKASFIT)
                         Catch U_ex As Exception
-
+                            Throw
                         End Try
 
                     Catch U_ex As Exception
