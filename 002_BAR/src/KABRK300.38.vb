@@ -315,10 +315,11 @@ Partial Public Class KABRK300
                 'Sicherheitshalber Abfrage für Firma 0 --> falsch im FISTAMM hinterlegt
                 cmd.Parameters.Clear()
                 cmd.Connection = cnnPGMDBIBS
-                ' This query has no firm or group filter, so rates of every firm and group are
+                ' This query filters on firm 0 only, so rates of every group of firm 0 are
                 ' listed. The same SL_UST can then appear more than once, and L_HOLE_UFAK takes
                 ' the first.
-                cmd.CommandText = "SELECT * FROM GLSL_UST ORDER BY SL_UST"
+                cmd.CommandText = "SELECT * FROM GLSL_UST WHERE FIRMA = ? ORDER BY SL_UST"
+                cmd.Parameters.Add("FIRMA", OdbcType.Int).Value = 0
                 cmd.CommandType = CommandType.Text
                 daGLSL_UST.SelectCommand = cmd
                 dtGLSL_UST = New DataTable
