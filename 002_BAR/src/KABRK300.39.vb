@@ -238,6 +238,8 @@ Partial Public Class KABRK300
                     daKASBKR.Update(dtKASBKR)
                 Catch ex As Exception
                     Dim neuerfehler As New Fehlermeldung(New StackTrace, ex, True, "")
+                    dtKASBKR.Rows.Remove(drnewBKR)
+                    Exit Sub
                 Finally
                     If Not mycmd_bkr Is Nothing Then
                         mycmd_bkr.Dispose()
