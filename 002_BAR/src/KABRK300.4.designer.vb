@@ -143,7 +143,7 @@ Partial Class KABRK300
         Me.AZNR.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.AZNR.Location = New System.Drawing.Point(721, 191)
         Me.AZNR.Margin = New System.Windows.Forms.Padding(4)
-        Me.AZNR.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
+        Me.AZNR.Maximum = New Decimal(New Integer() {999, 0, 0, 0})
         Me.AZNR.Name = "AZNR"
         Me.AZNR.Size = New System.Drawing.Size(55, 20)
         Me.AZNR.TabIndex = 7
