@@ -169,6 +169,7 @@ Partial Public Class KABRK300
             Dim myFehlermeldung As Fehlermeldung
             MyStackTrace = New Diagnostics.StackTrace
             myFehlermeldung = New Fehlermeldung(MyStackTrace, ex, False, "")
+            If Not odcCn Is Nothing Then odcCn.Dispose()
             Exit Sub
         Finally
         End Try
