@@ -251,7 +251,7 @@ Partial Public Class KABRK300
             If tst_PF.Text = "" Then tst_PF.Text = "Postfach"
             If tst_TEZEI.Text = "" Then tst_TEZEI.Text = "#"
             tst_TEXT_03.Text = iBSStr(GetItemID(DRVOR, "Zusatztext")).Trim
-            TEXT_03.BackColor = BAR_Global.HeaderFarbe
+            tst_TEXT_03.BackColor = BAR_Global.HeaderFarbe
             If tst_TEXT_03.Text = "" Then
                 tst_TEXT_03.Text = "Zusatztext"
             End If
