@@ -18,9 +18,8 @@ Partial Public Class KABRK300
             DB_CMDO.Parameters.Add("BENUTZER", OdbcType.Char).Value = AppVar.BENUTZER
             DB_CMDO.CommandType = CommandType.Text
             daKAUSERZ.SelectCommand = DB_CMDO
-            ' The table is cleared before Fill, so if the query fails it stays empty. Rows(0) then
-            ' throws and the outer Catch skips the whole temp-file cleanup, as it does when the
-            ' user has no KAUSERZ row.
+            ' The table is cleared before Fill, so if the query fails it stays empty, as it does
+            ' when the user has no KAUSERZ row.
             dtKAUSERZ.Clear()
             daKAUSERZ.Fill(dtKAUSERZ)
         Catch ex As Exception
@@ -30,7 +29,8 @@ Partial Public Class KABRK300
             End If
         End Try
         Try
-            Dim tmp_64 As String = GL.GLModule.iBSStr(dtKAUSERZ.Rows(0).Item("DATEN")).Trim
+            Dim tmp_64 As String = ""
+            If dtKAUSERZ.Rows.Count > 0 Then tmp_64 = GL.GLModule.iBSStr(dtKAUSERZ.Rows(0).Item("DATEN")).Trim
             Dim i_name As String = ""
 
             If My.Computer.FileSystem.DirectoryExists(BAR_Global.TMPDIR) Then
