@@ -679,6 +679,8 @@ Partial Public Class KABRK300
 
 
         Catch ex As Exception
+            Dim fms As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If CMD IsNot Nothing Then
                 CMD.Dispose()
