@@ -471,11 +471,12 @@ KOPIE_BERICHTSDATEN:
                                 dtKABRDA.Rows.Add(newdrKABRDA)
                                 Try
                                     ' Each line item is saved right after it is added. If one
-                                    ' insert fails, the method ends at once without a message,
+                                    ' insert fails, the method ends at once with an error message,
                                     ' earlier line items stay saved and the lists below are not
                                     ' refreshed.
                                     daKABRDA.Update(dtKABRDA)
                                 Catch ex As Exception
+                                    Dim objFehler As New GL.Fehlermeldung(New StackTrace, ex, False)
                                     Exit Sub
                                 End Try
 
@@ -528,6 +529,7 @@ KOPIE_BERICHTSDATEN:
 
             If DollarStatus = 2 Then
                 Dim cmdDeleteKSP As New OdbcCommand
+                Dim kopfLoeschen As Boolean = True
                 Try
                     cmdDeleteKSP.Connection = cnnPGMKAIBS
                     cmdDeleteKSP.Parameters.Clear()
@@ -543,14 +545,16 @@ KOPIE_BERICHTSDATEN:
                     End If
                 Catch ex As Exception
                     Dim objFehler As New GL.Fehlermeldung(New StackTrace, ex, False)
+                    kopfLoeschen = False
                 Finally
                     If cmdDeleteKSP IsNot Nothing Then
                         cmdDeleteKSP.Dispose()
                     End If
                 End Try
-                ' Line items are deleted before the header. Each delete has its own Try, so the
-                ' header delete is still attempted when the first one failed.
+                ' Line items are deleted before the header. Each delete has its own Try; the
+                ' header delete is attempted only when the first one succeeded.
                 Try
+                    If Not kopfLoeschen Then Exit Try
                     cmdDeleteKSP.Connection = cnnPGMKAIBS
                     cmdDeleteKSP.Parameters.Clear()
                     cmdDeleteKSP.CommandText = "DELETE FROM KABRKO WHERE FIRMA = ? AND TYP = ? AND NUMMER = ?"
