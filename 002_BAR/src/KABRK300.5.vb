@@ -199,7 +199,9 @@ Partial Public Class KABRK300
 
                 Catch ex As Exception
                     Dim _Fehler As New Fehlermeldung(New StackTrace, ex, False, "")
-                    Exit Sub
+                    If iBSStr(_row.Cells("KZ_").Value).Trim <> "R" Then _kzei = 0
+                    dtKABRDA.RejectChanges()
+                    Continue For
                 Finally
 
                 End Try
@@ -345,10 +347,12 @@ Partial Public Class KABRK300
 
             ' If no line exists under that number, the formula sum is discarded without an error.
             If dtKABRDA.Rows.Count = 0 Then
+                l_cmd.Dispose()
                 Exit Sub
             End If
         Catch ex As Exception
             Dim _Fehler As New Fehlermeldung(New StackTrace, ex, False, "")
+            l_cmd.Dispose()
             Exit Sub
         Finally
 
