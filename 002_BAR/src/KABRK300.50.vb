@@ -59,8 +59,10 @@ Partial Public Class KABRK300
                 MyBase.iBS_SetStatusText("Berichtsnummer [+:vorige Rechnungsnummer + 1 ▪ -:vorige Rechnungsnummer - 1]")
                 ZEANZ.PerformAction(UltraGridAction.EnterEditMode)
             Case "ZDA"
-                ' ZDA is prefilled with the last payment date and edited with the date editor.
-                ZEANZ.ActiveRow.Cells("ZDA").Value = zdatum
+                ' An empty ZDA is prefilled with the last payment date; ZDA is edited with the date editor.
+                If iBSStr(ZEANZ.ActiveRow.Cells("ZDA").Value).Trim = "" Then
+                    ZEANZ.ActiveRow.Cells("ZDA").Value = zdatum
+                End If
                 ZEANZ.DisplayLayout.ActiveRow.Cells("ZDA").EditorComponent = UDT_BDA
                 ZEANZ.PerformAction(UltraGridAction.EnterEditMode)
         End Select
