@@ -78,7 +78,7 @@ Partial Public Class KABRK300
                     ' The rate is added to its bucket before the invoice is looked up. A missing
                     ' invoice or a failed update therefore still counts in the protocol totals.
                     For ii As Integer = 0 To dtZE.Rows.Count - 1
-                        If iBSDec(dtZE.Rows(ii).Item("UST")) = iBSDec(ROW.Cells("UST").Value) Then
+                        If iBSStr(dtZE.Rows(ii).Item("UST")).Trim <> "" AndAlso iBSDec(dtZE.Rows(ii).Item("UST")) = iBSDec(ROW.Cells("UST").Value) Then
                             dtZE.Rows(ii).Item("SUM") = iBSDec(dtZE.Rows(ii).Item("SUM")) + iBSDec(ROW.Cells("RSU").Value)
                             Exit For
                         ElseIf iBSStr(dtZE.Rows(ii).Item("UST")).Trim = "" Then
@@ -249,13 +249,28 @@ Partial Public Class KABRK300
         End Try
 
 
-        ' Export and Excel start errors are swallowed with no message. The screen still resets
+        ' Export and Excel start errors are reported with a message. The screen still resets
         ' below.
         Try
             UltraGridExcelExporter.Export(ZEANZ, DATEI)
-            Process.Start("excel.exe", DATEI)
+            Process.Start("excel.exe", """" & DATEI & """")
         Catch ex As Exception
-
+            ASKText = ""
+            PutItemID(ASKText, "T0", "Das Protokoll '" & DATEI & "' konnte nicht erstellt oder in Excel geöffnet werden!")
+            PutItemID(ASKText, "T1", ex.Message)
+            PutItemID(ASKText, "T2", "")
+            PutItemID(ASKText, "T3", "")
+            PutItemID(ASKText, "T4", "")
+            PutItemID(ASKText, "T5", "")
+            PutItemID(ASKText, "B0", "OK")
+            PutItemID(ASKText, "B1", "")
+            PutItemID(ASKText, "B2", "")
+            PutItemID(ASKText, "B3", "")
+            PutItemID(ASKText, "B4", "")
+            PutItemID(ASKText, "B5", "")
+            PutItemID(ASKText, "BI", "F")
+            DollarStatus = 0
+            ASK()
         End Try
 
 
