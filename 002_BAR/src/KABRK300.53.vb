@@ -66,11 +66,12 @@ Partial Public Class KABRK300
                 Try
                     iBS_SetStatusText("Starten von Excel aktiv...[-->" & FIREXL & "]")
                     Refresh()
-                    ' If export or starting Excel fails, this ends without a message. Status text
+                    ' If export or starting Excel fails, a message names the file. Status text
                     ' and cursor are reset either way.
                     UltraGridExcelExporter.Export(EPANZ, FIREXL)
-                    System.Diagnostics.Process.Start("excel.exe", FIREXL)
+                    System.Diagnostics.Process.Start("excel.exe", """" & FIREXL & """")
                 Catch ex As Exception
+                    ExportFehler(FIREXL)
                 End Try
                 iBS_SetStatusText("")
                 Refresh()
@@ -152,15 +153,20 @@ Partial Public Class KABRK300
                         " AND KABRKO.KOST >= ? AND KABRKO.KOST <= ? AND KABRDA.ARTIKEL >= ? AND KABRDA.ARTIKEL <= ? " &
                         "AND KABRKO.NUMMER = KABRDA.NUMMER AND KABRDA.ARTIKEL = KASMAT.NUMMER AND RDATUM >= ? AND RDATUM <= ? AND KASMAT.KATALOG = ?"
                     End If
+                    If AR_VON.Value = "" And AR_BIS.Value = "" Then
+                        .CommandText = .CommandText.Replace("AND KABRDA.ARTIKEL >= ? AND KABRDA.ARTIKEL <= ? ", "")
+                    End If
                     ' ODBC binds these by position, not by name, so their order must follow the ?
                     ' placeholders. The duplicate names are harmless. The catalogue value goes
                     ' last to match the trailing placeholder.
                     .Parameters.Add("FIRMA", OdbcType.Int).Value = ALF_FNR
                     .Parameters.Add("TYP", OdbcType.Char).Value = DD_TYP.Value
-                    .Parameters.Add("KOST", OdbcType.Int).Value = iBSInt(KS_VON.Value)
-                    .Parameters.Add("KOST", OdbcType.Int).Value = iBSInt(KS_BIS.Value)
-                    .Parameters.Add("ARTIKEL", OdbcType.Char).Value = AR_VON.Value
-                    .Parameters.Add("ARTIKEL", OdbcType.Char).Value = AR_BIS.Value
+                    .Parameters.Add("KOST", OdbcType.Int).Value = If(KS_VON.Value = "" And KS_BIS.Value = "", Integer.MinValue, iBSInt(KS_VON.Value))
+                    .Parameters.Add("KOST", OdbcType.Int).Value = If(KS_VON.Value = "" And KS_BIS.Value = "", Integer.MaxValue, iBSInt(KS_BIS.Value))
+                    If AR_VON.Value <> "" Or AR_BIS.Value <> "" Then
+                        .Parameters.Add("ARTIKEL", OdbcType.Char).Value = AR_VON.Value
+                        .Parameters.Add("ARTIKEL", OdbcType.Char).Value = AR_BIS.Value
+                    End If
                     .Parameters.Add("DATUM", OdbcType.Date).Value = DA_VON.Value
                     .Parameters.Add("DATUM", OdbcType.Date).Value = DA_BIS.Value
                     If KT_VON.Value <> "" Then
@@ -212,6 +218,7 @@ Partial Public Class KABRK300
             ElseIf CB_SOK.Checked = True Then
                 dtKABRDA.DefaultView.Sort = "KOST ASC,ARTIKEL ASC,DATUM ASC"
             End If
+            dtKABRDA = dtKABRDA.DefaultView.ToTable()
 
             Dim DT As New DataTable
 
@@ -472,8 +479,9 @@ Partial Public Class KABRK300
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & FIREXL & "]")
                 Refresh()
                 UltraGridExcelExporter.Export(EPANZ, FIREXL)
-                System.Diagnostics.Process.Start("excel.exe", FIREXL)
+                System.Diagnostics.Process.Start("excel.exe", """" & FIREXL & """")
             Catch ex As Exception
+                ExportFehler(FIREXL)
             End Try
             iBS_SetStatusText("")
             Refresh()
