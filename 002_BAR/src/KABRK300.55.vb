@@ -582,42 +582,44 @@ Partial Public Class KABRK300
                     ' the group key. A group is a run of consecutive rows with the same trimmed
                     ' ANR, so the rows must arrive sorted by ANR. If an ANR shows up again after a
                     ' different one, it gets its own separate subtotal.
-                    Dim anr_alt As String = iBSStr(EPANZ.Rows(0).Cells("ANR").Value).Trim
-                    Dim gp_sum As Decimal = 0
-                    Dim gp_alle As Decimal = 0
-                    Dim myMEN As Decimal = 0
-                    ' Worked example: ANR values A, A, B with GP_ 10, 20 and 5. Row 1 gets SUA
-                    ' 30.00. Row 2 gets SUA 5.00 and SUG 35.00. Subtotals are written only on the
-                    ' last row of each run, and the grand total only on the very last row.
-                    For zaehl As Integer = 0 To EPANZ.Rows.Count - 1
-                        ' Trim means trailing blanks in ANR do not split a group. The same Trim is
-                        ' applied where the key is reset below.
-                        If iBSStr(EPANZ.Rows(zaehl).Cells("ANR").Value).Trim = anr_alt Then
-                            gp_sum += iBSDec(EPANZ.Rows(zaehl).Cells("GP_").Value)
-                            myMEN = myMEN + iBSDec(EPANZ.Rows(zaehl).Cells("MEN").Value)
-                        Else
-                            anr_alt = iBSStr(EPANZ.Rows(zaehl).Cells("ANR").Value).Trim
-                            ' The Else branch can never run for row 0, because anr_alt was taken
-                            ' from row 0 itself. So zaehl - 1 is always a valid index here, and it
-                            ' is the last row of the run that just ended.
-                            EPANZ.Rows(zaehl - 1).Cells("SUA").Value = gp_sum.ToString("###,###,##0.00")
-                            EPANZ.Rows(zaehl - 1).Cells("MEA").Value = myMEN.ToString("###,###,##0.000")
-                            ' Restart from the current row's values instead of zero, because this
-                            ' row already belongs to the new run.
-                            gp_sum = iBSDec(EPANZ.Rows(zaehl).Cells("GP_").Value)
-                            myMEN = iBSDec(EPANZ.Rows(zaehl).Cells("MEN").Value)
-                        End If
-                        ' The grand total adds up every row no matter which run it belongs to, so
-                        ' it always equals the sum of all SUA values.
-                        gp_alle += iBSDec(EPANZ.Rows(zaehl).Cells("GP_").Value)
-                    Next
-                    ' The last run never reaches the Else branch, so it is closed here. MEA keeps
-                    ' three decimals and SUA/SUG keep two. The group separators come from the
-                    ' current culture: 1234567.5 prints as 1,234,567.50 under en-US and
-                    ' 1.234.567,50 under de-DE.
-                    EPANZ.Rows(EPANZ.Rows.Count - 1).Cells("MEA").Value = myMEN.ToString("###,###,##0.000")
-                    EPANZ.Rows(EPANZ.Rows.Count - 1).Cells("SUA").Value = gp_sum.ToString("###,###,##0.00")
-                    EPANZ.Rows(EPANZ.Rows.Count - 1).Cells("SUG").Value = gp_alle.ToString("###,###,##0.00")
+                    If EPANZ.Rows.Count > 0 Then
+                        Dim anr_alt As String = iBSStr(EPANZ.Rows(0).Cells("ANR").Value).Trim
+                        Dim gp_sum As Decimal = 0
+                        Dim gp_alle As Decimal = 0
+                        Dim myMEN As Decimal = 0
+                        ' Worked example: ANR values A, A, B with GP_ 10, 20 and 5. Row 1 gets SUA
+                        ' 30.00. Row 2 gets SUA 5.00 and SUG 35.00. Subtotals are written only on the
+                        ' last row of each run, and the grand total only on the very last row.
+                        For zaehl As Integer = 0 To EPANZ.Rows.Count - 1
+                            ' Trim means trailing blanks in ANR do not split a group. The same Trim is
+                            ' applied where the key is reset below.
+                            If iBSStr(EPANZ.Rows(zaehl).Cells("ANR").Value).Trim = anr_alt Then
+                                gp_sum += iBSDec(EPANZ.Rows(zaehl).Cells("GP_").Value)
+                                myMEN = myMEN + iBSDec(EPANZ.Rows(zaehl).Cells("MEN").Value)
+                            Else
+                                anr_alt = iBSStr(EPANZ.Rows(zaehl).Cells("ANR").Value).Trim
+                                ' The Else branch can never run for row 0, because anr_alt was taken
+                                ' from row 0 itself. So zaehl - 1 is always a valid index here, and it
+                                ' is the last row of the run that just ended.
+                                EPANZ.Rows(zaehl - 1).Cells("SUA").Value = gp_sum.ToString("###,###,##0.00")
+                                EPANZ.Rows(zaehl - 1).Cells("MEA").Value = myMEN.ToString("###,###,##0.000")
+                                ' Restart from the current row's values instead of zero, because this
+                                ' row already belongs to the new run.
+                                gp_sum = iBSDec(EPANZ.Rows(zaehl).Cells("GP_").Value)
+                                myMEN = iBSDec(EPANZ.Rows(zaehl).Cells("MEN").Value)
+                            End If
+                            ' The grand total adds up every row no matter which run it belongs to, so
+                            ' it always equals the sum of all SUA values.
+                            gp_alle += iBSDec(EPANZ.Rows(zaehl).Cells("GP_").Value)
+                        Next
+                        ' The last run never reaches the Else branch, so it is closed here. MEA keeps
+                        ' three decimals and SUA/SUG keep two. The group separators come from the
+                        ' current culture: 1234567.5 prints as 1,234,567.50 under en-US and
+                        ' 1.234.567,50 under de-DE.
+                        EPANZ.Rows(EPANZ.Rows.Count - 1).Cells("MEA").Value = myMEN.ToString("###,###,##0.000")
+                        EPANZ.Rows(EPANZ.Rows.Count - 1).Cells("SUA").Value = gp_sum.ToString("###,###,##0.00")
+                        EPANZ.Rows(EPANZ.Rows.Count - 1).Cells("SUG").Value = gp_alle.ToString("###,###,##0.00")
+                    End If
 
                 End If
             End With
