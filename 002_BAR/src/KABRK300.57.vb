@@ -113,8 +113,12 @@ Partial Public Class KABRK300
                         UltraGridExcelExporter.Export(OPANZ, excel)
                         ' Failures while starting the spreadsheet program are swallowed, so the
                         ' user sees no error here.
-                        Process.Start("excel.exe", excel)
+                        Try
+                            Process.Start("excel.exe", """" & excel & """")
+                        Catch ex2 As Exception
+                        End Try
                     Catch ex As Exception
+                        ExportFehler(excel)
                     End Try
 
                     ' The open-items mode applies to one export only. The Exit Sub skips the PDF
@@ -128,8 +132,9 @@ Partial Public Class KABRK300
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & excel & "]")
                 Me.Refresh()
                 UltraGridExcelExporter.Export(RKANZ, excel)
-                Process.Start("excel.exe", excel)
+                Process.Start("excel.exe", """" & excel & """")
             Catch ex As Exception
+                ExportFehler(excel)
             End Try
         End If
 
@@ -215,7 +220,7 @@ Partial Public Class KABRK300
                 Try
                     ' A mail failure is only logged, so the PDF display and the Word question
                     ' still follow.
-                    If AppVar.BENUTZER = "km" Then KASOUT.OUTMAIL("k_muster@mail.example", "c:\bau\tmp\km.pdf", "c:\bau\dotnet\druckvorlagen\Anschreiben_Outlook\Mail_380_OP.txt", "", "OP Liste K. Musterfeld", "")
+                    If AppVar.BENUTZER = "km" Then KASOUT.OUTMAIL("k_muster@mail.example", pdf, "c:\bau\dotnet\druckvorlagen\Anschreiben_Outlook\Mail_380_OP.txt", "", "OP Liste K. Musterfeld", "")
                 Catch ex As Exception
                     Dim fehler As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
                 End Try
@@ -260,7 +265,7 @@ Partial Public Class KABRK300
                 Try
                     ' Fallback when publishing or PDF_Anzeige failed. It offers the same Word
                     ' question as the normal path.
-                    Process.Start("AcroRd32.exe", pdf)
+                    Process.Start("AcroRd32.exe", """" & pdf & """")
 
                     If WORD_Aufruf Then
 
@@ -326,6 +331,24 @@ Partial Public Class KABRK300
         System.Windows.Forms.Cursor.Current = Cursors.Arrow
 
     End Sub
+    Private Sub ExportFehler(datei As String)
+        ASKText = ""
+        PutItemID(ASKText, "T0", "Die Datei '" & datei & "' konnte nicht erstellt oder geöffnet werden!")
+        PutItemID(ASKText, "T1", "")
+        PutItemID(ASKText, "T2", "")
+        PutItemID(ASKText, "T3", "")
+        PutItemID(ASKText, "T4", "")
+        PutItemID(ASKText, "T5", "")
+        PutItemID(ASKText, "B0", "OK")
+        PutItemID(ASKText, "B1", "")
+        PutItemID(ASKText, "B2", "")
+        PutItemID(ASKText, "B3", "")
+        PutItemID(ASKText, "B4", "")
+        PutItemID(ASKText, "B5", "")
+        PutItemID(ASKText, "BI", "F")
+        DollarStatus = System.Windows.Forms.DialogResult.None
+        ASK()
+    End Sub
     'SPLITTER   OBENUNTEN auf und zuklappen
 
     Private Sub tsb_HOTI_Click(sender As Object, e As EventArgs) Handles tsb_HOTI.Click
@@ -338,7 +361,7 @@ Partial Public Class KABRK300
             Me.SPLITTER_HOR.SplitterDistance = 200
         Else
             mima_hob = False
-            Me.tsb_HOTI.CheckState = System.Windows.Forms.CheckState.Checked
+            Me.tsb_HOTI.CheckState = System.Windows.Forms.CheckState.Unchecked
             Me.tsb_HOTI.Image = My.Resources.up_16
             Me.SPLITTER_HOR.SplitterDistance = mima_hor
         End If
