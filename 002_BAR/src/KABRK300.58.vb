@@ -247,8 +247,14 @@ Partial Public Class KABRK300
             Refresh()
             UltraGridExcelExporter.Export(Me.RBANZ, myPFAD)
             ' Excel must be reachable as "excel.exe" for the file to open after export.
-            Process.Start("excel.exe", myPFAD)
+            Process.Start("excel.exe", """" & myPFAD & """")
         Catch ex As Exception
+            Dim myFS As New Diagnostics.StackTrace
+            Dim GLException As New Fehlermeldung(myFS, ex, False, "")
+            iBS_SetStatusText("")
+            Refresh()
+            Cursor.Current = Cursors.Arrow
+            Exit Sub
         End Try
 
         iBS_SetStatusText("")
