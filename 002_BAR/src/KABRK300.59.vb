@@ -622,6 +622,10 @@ Partial Public Class KABRK300
 
 
                 Catch ex As Exception
+                    Dim ErrorMeld As New Fehlermeldung(New StackTrace(), ex)
+                    iBS_SetStatusText("")
+                    PROGRAMM_INFO = ssave
+                    Exit Sub
 
                 End Try
 
@@ -642,6 +646,10 @@ Partial Public Class KABRK300
             Me.Refresh()
 
         Catch ex As Exception
+            Dim ErrorMeld As New Fehlermeldung(New StackTrace(), ex)
+            iBS_SetStatusText("")
+            PROGRAMM_INFO = ssave
+            Exit Sub
 
         Finally
             ' Finally also runs on the Exit Sub path above, so the command is disposed there too.
@@ -652,8 +660,7 @@ Partial Public Class KABRK300
 
 
         ' This runs after the Try block for every path except Exit Sub. If the query throws, the
-        ' exception is swallowed and PROGRAMM_INFO may still hold the saved value or the bare INFO
-        ' folder.
+        ' error is reported and the call ends before Notepad is started.
         Process.Start("notepad.exe", PROGRAMM_INFO)
 
 
