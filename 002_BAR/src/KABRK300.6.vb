@@ -52,11 +52,12 @@ Partial Class KABRK300
                 daKABRKO.SelectCommand = cmdDB
 
                 dtKABRKO = New DataTable
-                ' A failed Fill is ignored. The empty table then looks like "number not found" and
-                ' leads to the dialogs below.
+                ' A failed Fill is passed on to the outer handler, which reports it and ends the
+                ' method.
                 Try
                     daKABRKO.Fill(dtKABRKO)
                 Catch ex As Exception
+                    Throw
                 End Try
 
                 If dtKABRKO.Rows.Count = 0 Then
@@ -134,10 +135,11 @@ Partial Class KABRK300
                             daKABRKO.SelectCommand = cmdDB_BKR
 
                             dtKABRKO = New DataTable
-                            ' A failure here also ends in an empty table and so in the "exists in
-                            ' no range" message.
+                            ' A failure here is passed on to the outer handler, which reports it
+                            ' and ends the method.
                             daKABRKO.Fill(dtKABRKO)
                         Catch ex As Exception
+                            Throw
                         End Try
 
                         If dtKABRKO.Rows.Count = 0 Then
