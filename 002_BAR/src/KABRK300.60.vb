@@ -51,6 +51,7 @@ Partial Public Class KABRK300
             PutItemID(ASKText, "BI", "!")
             DollarStatus = 0
             ASK()
+            Exit Sub
         End If
 
         ' For example, BAUAKTE "P:\Akte" gives "P:\Akte\ALF".
