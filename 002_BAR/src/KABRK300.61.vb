@@ -173,6 +173,7 @@ Partial Public Class KABRK300
                             BAR_Global.DollarStatus = 0
                             BAR_Subs.ASK()
                             Dim comFehler As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+                            Continue For
                         End Try
 
                         drPROT = dtPROT.NewRow
@@ -403,6 +404,7 @@ Partial Public Class KABRK300
                 DD_AKTIV.Text = temp_var
             End If
         Catch ex As Exception
+            Dim myFehler As New GL.Fehlermeldung(New StackTrace, ex)
         Finally
             odtcmd.Dispose()
         End Try
