@@ -474,50 +474,52 @@ Partial Public Class KABRK300
 
         Dim lTABART As String = ""
 
-        Do Until StreamReader.Peek < 0
+        Try
+            Do Until StreamReader.Peek < 0
 
-            SR_LINE = StreamReader.ReadLine
+                SR_LINE = StreamReader.ReadLine
 
-            ' The record type comes from the first seven characters. Lines with any other prefix
-            ' are ignored.
-            If SR_LINE.Substring(0, 7) = "IBS_RKO" Then
+                ' The record type comes from the first seven characters. Lines with any other prefix
+                ' are ignored.
+                If SR_LINE.StartsWith("IBS_RKO", StringComparison.Ordinal) Then
 
-                If lTABART <> "KABRKO" Then
-                    lTABART = "KABRKO"
+                    If lTABART <> "KABRKO" Then
+                        lTABART = "KABRKO"
 
-                    Me.iBS_SetStatusText("Import 'Kopfdaten' aktiv... ")
-                    Me.Refresh()
+                        Me.iBS_SetStatusText("Import 'Kopfdaten' aktiv... ")
+                        Me.Refresh()
+                    End If
+
+                    L_IMPORT_KABRKO(SR_LINE)
+
+                    ' A failed header stops the whole import. Headers read before it stay imported,
+                    ' and no summary is shown. DollarStatus is reset so later actions start clean.
+                    If DollarStatus < 0 Then
+                        DollarStatus = 0
+                        StreamReader.Close()
+                        Exit Sub
+                    End If
+
+                    ' CI_ANZ counts header records only, so the summary reports invoices or offers,
+                    ' not lines.
+                    CI_ANZ += 1
+                ElseIf SR_LINE.StartsWith("IBS_RDA", StringComparison.Ordinal) Then
+
+                    If lTABART <> "KABRDA" Then
+                        lTABART = "KABRDA"
+                        Me.iBS_SetStatusText("Import 'Daten' aktiv... ")
+                        Me.Refresh()
+                    End If
+
+                    ' Data lines are neither checked for failure nor counted.
+                    L_IMPORT_KABRDA(SR_LINE)
+
                 End If
 
-                L_IMPORT_KABRKO(SR_LINE)
-
-                ' A failed header stops the whole import. Headers read before it stay imported,
-                ' and no summary is shown. DollarStatus is reset so later actions start clean.
-                If DollarStatus < 0 Then
-                    DollarStatus = 0
-                    StreamReader.Close()
-                    Exit Sub
-                End If
-
-                ' CI_ANZ counts header records only, so the summary reports invoices or offers,
-                ' not lines.
-                CI_ANZ += 1
-            ElseIf SR_LINE.Substring(0, 7) = "IBS_RDA" Then
-
-                If lTABART <> "KABRDA" Then
-                    lTABART = "KABRDA"
-                    Me.iBS_SetStatusText("Import 'Daten' aktiv... ")
-                    Me.Refresh()
-                End If
-
-                ' Data lines are neither checked for failure nor counted.
-                L_IMPORT_KABRDA(SR_LINE)
-
-            End If
-
-        Loop
-
-        StreamReader.Close()
+            Loop
+        Finally
+            StreamReader.Close()
+        End Try
 
         ASKText = ""
         PutItemID(ASKText, "T0", "Es wurden '" + CStr(CI_ANZ) + "' Rechnungen|Angebote importiert.")
