@@ -233,12 +233,13 @@ Partial Public Class KABRK300
             DR.Item("ART_TEXT") = GLModule.iBSStr(UFModule.GetItemID(_x, "ART_TEXT")).Trim
 
             ' The row is added to the table, and Update writes every pending row. A row whose
-            ' insert fails keeps its Added state, so each later Update on this table sends it
-            ' again.
+            ' insert fails is taken out of the table again, so later Updates on this table do
+            ' not send it.
             dtKABRKO.Rows.Add(DR)
             Try
                 daKABRKO.Update(dtKABRKO)
             Catch ex As Exception
+                dtKABRKO.Rows.Remove(DR)
                 ASKText = ""
                 UFModule.PutItemID(ASKText, "T0", "Fehler beim Schreiben des Kopfsatzes!")
                 UFModule.PutItemID(ASKText, "T1", "")
@@ -372,6 +373,7 @@ Partial Public Class KABRK300
                 UFModule.PutItemID(ASKText, "B4", "")
                 UFModule.PutItemID(ASKText, "B5", "")
                 UFModule.PutItemID(ASKText, "BI", "F")
+                dtKABRDA.Rows.Remove(DR)
                 DollarStatus = 0
                 ASK()
                 Dim F As New Fehlermeldung(New StackTrace, ex, False, "")
