@@ -247,11 +247,11 @@ Partial Public Class KABRK300
         If iBSInt(GEWERK_NR.Value) > 0 Then
             Dim Element As Infragistics.Win.UltraWinGrid.UltraGridRow
             For Each Element In GWANZ.Rows
-                ' A match activates that row and leaves the handler, so the colors and status text
-                ' below are set only when no row matches or the number is 0.
+                ' A match activates that row and ends the search; the colors and status text
+                ' below are set in every case.
                 If iBSInt(Element.Cells("NR").Value.ToString) = iBSInt(GEWERK_NR.Value) Then
                     Element.Activated = True
-                    Exit Sub
+                    Exit For
                 End If
             Next
         End If
