@@ -54,6 +54,7 @@ Partial Public Class KABRK300
 					daKABRKO.Fill(dtKABRKO)
 				Catch ex As Exception
 
+					Throw
 				End Try
 				' The bar is sized to the full row count and steps once per row, skipped rows
 				' included, so it always reaches its end.
@@ -143,6 +144,7 @@ Partial Public Class KABRK300
 					daKABRKO.Fill(dtKABRKO)
 				Catch ex As Exception
 
+					Throw
 				End Try
 				L_PB_ANZ("EIN", dtKABRKO.Rows.Count)
 				For rowKABRKO As Integer = 0 To dtKABRKO.Rows.Count - 1
