@@ -120,6 +120,7 @@ Partial Public Class KABRK300
                 RENR = iBSInt(RNR_300)
             End If
             Dim pos As Integer = 0
+            Dim gutschriften As Integer = markiert
             ' Numbers are handed out in grid order, one per successful document. With credit notes
             ' and start 1000, two invoices give credit note 1000, copy 1001, credit note 1002,
             ' copy 1003.
@@ -148,8 +149,10 @@ Partial Public Class KABRK300
                             DollarStatus = 0
                             ASK()
                             ' A failed document does not advance RENR, so the next document reuses
-                            ' that number; markiert is lowered once for every failure.
+                            ' that number; a failed credit note lowers both counts and skips the copy.
                             markiert = markiert - 1
+                            gutschriften = gutschriften - 1
+                            Continue For
                         Else
                             '*** Grauhinterlegung der Kopf-Rechnung ---------------------------------------------------------------
                             Dim Info_Anlage As String = "", Hinweis_Bemerkung As String = "", RTF As String = ""
@@ -300,8 +303,8 @@ Partial Public Class KABRK300
             Dim akt_BKR_300 As String = BKR_300
             Dim msg As String = "Es wurden " & markiert & " Rechnungen kopiert!"
             If Gutschrift_300 Then
-                ' Both counts use markiert, the marked rows less every failed credit note or copy.
-                msg = "Es wurden " & markiert & " Rechnungen kopiert und " & markiert & " Gutschriften erzeugt!"
+                ' markiert counts successful copies, gutschriften successful credit notes.
+                msg = "Es wurden " & markiert & " Rechnungen kopiert und " & gutschriften & " Gutschriften erzeugt!"
             End If
             ASKText = ""
             PutItemID(ASKText, "T0", msg)
