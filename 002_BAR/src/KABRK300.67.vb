@@ -158,7 +158,7 @@ Partial Public Class KABRK300
             End Try
 
 
-            If GL.GLModule.iBSStr(row("KZ_SAMMEL")).Trim() = "M" And _art = "" Then
+            If GL.GLModule.iBSStr(r("KZ_SAMMEL")).Trim() = "M" And _art = "" Then
 
                 Dim cmdSave As OdbcCommand = New OdbcCommand
 
