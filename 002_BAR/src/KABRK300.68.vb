@@ -210,6 +210,12 @@ Partial Public Class KABRK300
                                     End If
                                 End With
                             Catch ex As Exception
+                                Dim MyStackTrace = New StackTrace()
+                                Dim F As New Fehlermeldung(MyStackTrace, ex)
+                                DELOK = False
+                                Anz -= 1
+                            Finally
+                                CmdK.Dispose()
                             End Try
                         End If
                         ' Line records are removed before the header. If the line delete fails,
@@ -224,6 +230,11 @@ Partial Public Class KABRK300
                                     .Parameters.Add("FIRMA", OdbcType.Int).Value = ALF_FNR
                                     .Parameters.Add("TYP", OdbcType.Char).Value = DD_TYP.Value
                                     .Parameters.Add("NUMMER", OdbcType.Char).Value = iBSStr(row.Cells("RENR").Value).Trim
+                                    If DD_TYP.Value = "R" Then
+                                        .CommandText &= " AND JAHR = ? AND BKR = ?"
+                                        .Parameters.Add("JAHR", OdbcType.Char).Value = Jahr
+                                        .Parameters.Add("BKR", OdbcType.Char).Value = BKR
+                                    End If
                                     .CommandType = CommandType.Text
                                     .ExecuteNonQuery()
                                 End With
@@ -245,6 +256,11 @@ Partial Public Class KABRK300
                                     .Parameters.Add("FIRMA", OdbcType.Int).Value = ALF_FNR
                                     .Parameters.Add("TYP", OdbcType.Char).Value = DD_TYP.Value
                                     .Parameters.Add("NUMMER", OdbcType.Char).Value = iBSStr(row.Cells("RENR").Value).Trim
+                                    If DD_TYP.Value = "R" Then
+                                        .CommandText &= " AND JAHR = ? AND BKR = ?"
+                                        .Parameters.Add("JAHR", OdbcType.Char).Value = Jahr
+                                        .Parameters.Add("BKR", OdbcType.Char).Value = BKR
+                                    End If
                                     .CommandType = CommandType.Text
                                     .ExecuteNonQuery()
                                 End With
@@ -312,7 +328,9 @@ Partial Public Class KABRK300
 
                 L_RK_LIST()
                 ' Reloads the list and shows the first row of the new list.
-                L_ANZ_RK(iBSStr(RKANZ.Rows(0).Cells("RENR").value).Trim)
+                If RKANZ.Rows.Count > 0 Then
+                    L_ANZ_RK(iBSStr(RKANZ.Rows(0).Cells("RENR").value).Trim)
+                End If
             End If
         End If
     End Sub
