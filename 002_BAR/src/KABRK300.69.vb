@@ -93,9 +93,10 @@ Partial Public Class KABRK300
             End If
 
         Catch myException As Exception
-            ' A failed read only logs the error. The method still continues to the remark dialog.
+            ' A failed read logs the error and ends the method before the remark dialog.
             Dim myTrace As New System.Diagnostics.StackTrace
             Dim myFehler As New GL.Fehlermeldung(myTrace, myException, False)
+            Exit Sub
         Finally
             If (Not (SQLCOMMAND) Is Nothing) Then
                 SQLCOMMAND.Dispose()
@@ -105,12 +106,13 @@ Partial Public Class KABRK300
         'Vermerk holen
         RichTextBox1.Clear()
         Try
-            ' Setting Rtf to text that is not valid RTF throws. The empty catch then leaves the
-            ' box cleared instead of ending the method.
+            ' Setting Rtf to text that is not valid RTF throws. The catch then shows the
+            ' remark as plain text instead of ending the method.
             If dtFIPERS1.Rows.Count > 0 Then
                 RichTextBox1.Rtf = iBSStr(dtFIPERS1.Rows(0).Item("BEMERKUNG")).Trim
             End If
         Catch ex As Exception
+            RichTextBox1.Text = iBSStr(dtFIPERS1.Rows(0).Item("BEMERKUNG")).Trim
         End Try
 
         ' VerbindungsOffizier carries the remark into KABLT113 and the edited remark back out.
@@ -316,11 +318,13 @@ Partial Public Class KABRK300
             ' 3.33 at 15 gives 2.8305, which rounds to 2.83.
             dtKABRDA.Rows(wert).Item("FAKTOR") = Math.Round(dtKABRDA.Rows(wert).Item("FAKTOR") + ((dtKABRDA.Rows(wert).Item("FAKTOR") * wert2 * -1) / 100), 2, MidpointRounding.AwayFromZero)
             Try
-                ' The whole table is written back after each row, and update errors are ignored.
-                ' The loop always runs over every row, so zaehler3 counts rows changed in memory,
-                ' not rows confirmed by the database.
+                ' The whole table is written back after each row. An update error is reported
+                ' and ends the run, so zaehler3 is only shown when every row was stored.
                 daKABRDA.Update(dtKABRDA)
             Catch ex As Exception
+                Dim myTrace As New System.Diagnostics.StackTrace
+                Dim myFehler As New GL.Fehlermeldung(myTrace, ex, False)
+                Exit Sub
             End Try
         Next
 
