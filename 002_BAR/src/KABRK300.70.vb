@@ -30,10 +30,10 @@ Partial Public Class KABRK300
             daKAVOR.InsertCommand = builder.GetInsertCommand(True)
             daKAVOR.UpdateCommand = builder.GetUpdateCommand(True)
             daKAVOR.DeleteCommand = builder.GetDeleteCommand(True)
-            ' Fill returns the rows read for this program and user. A start entry is added and
+            ' The table holds the rows read for this program and user. A start entry is added and
             ' written back only when there are none, so an existing registration is not
             ' duplicated.
-            If daKAVOR.Fill(dtKAVOR) = 0 Then
+            If dtKAVOR.Rows.Count = 0 Then
                 Dim newrow As DataRow = dtKAVOR.NewRow
                 newrow.Item("DRVOR") = "(ALF) Programmstart"
                 newrow.Item("PROGRAMM") = AppVar.PROGRAMM
@@ -513,8 +513,7 @@ Partial Public Class KABRK300
         Try
             updcmd.Parameters.Clear()
             updcmd.Connection = cnnPGMKAIBS
-            ' Errors from the update are caught and not shown, so the user gets no message whether
-            ' or not the write succeeded.
+            ' Errors from the update are caught and shown as an error message.
             updcmd.CommandText = "UPDATE KASBKR SET RNR = ? WHERE FIRMA = ? AND JAHR = ? AND BKR = ?"
             updcmd.Parameters.Add("RNR", OdbcType.Int).Value = RNR_IN
             updcmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = AppVar.FIRMA
@@ -523,6 +522,7 @@ Partial Public Class KABRK300
             updcmd.CommandType = CommandType.Text
             updcmd.ExecuteNonQuery()
         Catch ex As Exception
+            Dim meldung As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
             If Not updcmd Is Nothing Then updcmd.Dispose()
         End Try
