@@ -65,6 +65,9 @@ Partial Public Class KABRK300
                 .ExecuteNonQuery()
             End With
         Catch ex As Exception
+            Dim st As StackTrace = New StackTrace
+            Dim Fehler As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
 
         Finally
             ODC1AS.Dispose()
