@@ -96,6 +96,10 @@ Partial Public Class KABRK300
 
 
         Catch ex As Exception
+            Dim st As New StackTrace(True)
+            Dim Fehler = New GL.Fehlermeldung(st, ex)
+            Me.GEWERK_NR.Enabled = False
+            Exit Sub
         Finally
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
 
@@ -304,7 +308,7 @@ Partial Public Class KABRK300
         If ZEBRA_EIN Then
             Try
                 Dim band As UltraGridBand
-                For Each band In FIANZ.DisplayLayout.Bands
+                For Each band In GWANZ.DisplayLayout.Bands
                     With band.Override
                         .ActiveRowAppearance.ForeColor = BAR_Global.AKT_ZEILE_V
                         .ActiveRowAppearance.BackColor = BAR_Global.AKT_ZEILE_H
