@@ -71,7 +71,7 @@ Partial Public Class KABRK300
                         If iBSStr(DD_ART.Value).Trim = "A" Then
                             AZ_Merker = True
                         End If
-                        If iBSDec(row.Cells("ERG").Value) = 0 Then
+                        If iBSDec(row.Cells("ERG").Value) = 0 And iBSStr(row.Cells("ERG").Value).Trim <> "X" Then
                             'Shit geht daneben
                         Else
                             ' The first non-zero # row turns rsumme into a gross amount once, at
@@ -131,8 +131,6 @@ Partial Public Class KABRK300
         Finally
 
         End Try
-
-        AZ_Merker = False
 
         If DD_ART.Value = "G" Then
             ' Type G reverses the sign of the net sum.
@@ -204,7 +202,7 @@ Partial Public Class KABRK300
                             End Try
                         End If
                     Catch Fehler41 As Exception
-
+                        SysError("daKABRKO.Fill(dtKABRKO)")
                     Finally
                         If Not cmdROKO Is Nothing Then
                             cmdROKO.Dispose()
@@ -223,8 +221,9 @@ Partial Public Class KABRK300
         ElseIf rsumme <> 0 Then
             Dim tDM, mDM, tEU As Decimal
             tDM = rsumme
-            ' For example, a net of 100.00 at a 19 percent rate shows 19.00 VAT and 119.00 total.
-            mDM = Math.Round((tDM * Mwst_Satz / 100), 2, MidpointRounding.AwayFromZero)
+            ' For example, a net of 100.00 at a 19 percent rate shows 19.00 VAT and 119.00 total. A sum
+            ' already made gross by a # line (AZ_Merker) gets no VAT again.
+            If AZ_Merker = False Then mDM = Math.Round((tDM * Mwst_Satz / 100), 2, MidpointRounding.AwayFromZero)
             tEU = tDM + mDM
             R_STATUS.Text = "Σ=" & tDM.ToString("###,###,##0.00") & " € + " & mDM.ToString("###,###,##0.00") & " € = " & tEU.ToString("###,###,##0.00") & " €"
             If rsumme > 0 Then
