@@ -306,7 +306,7 @@ Partial Public Class KABRK300
                             RDANZ.PerformAction(UltraGridAction.EnterEditMode)
                             e.Handled = True
                             Exit Sub
-                        ElseIf RDANZ.ActiveCell.Text <> "" And RDANZ.ActiveRow.Cells("BEZ").Value <> "" Then
+                        ElseIf RDANZ.ActiveCell.Text <> "" And iBSStr(RDANZ.ActiveRow.Cells("BEZ").Value) <> "" Then
                             RDANZ.PerformAction(UltraGridAction.BelowCellEditEnter, True, True)
                             RDANZ.PerformAction(UltraGridAction.EnterEditMode)
                             e.Handled = True
