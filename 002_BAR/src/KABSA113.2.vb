@@ -155,7 +155,7 @@ Partial Class KABSA113
         ASKText = ""
         Dim EFBKZ As String = ""
         ' The button caption decides the direction, so it must match the text set in both branches
-        ' below exactly. The caption is flipped before the question is asked.
+        ' below exactly. The caption is flipped only after the update has run.
         If F5.Text = "F5: Alle Markieren [EFB]" Then
             PutItemID(ASKText, "T0", "Sollen alle Positionen als EFB Positionen markiert werden?")
             PutItemID(ASKText, "T1", "")
@@ -170,7 +170,6 @@ Partial Class KABSA113
             PutItemID(ASKText, "B4", "")
             PutItemID(ASKText, "B5", "")
             PutItemID(ASKText, "BI", "?")
-            F5.Text = "F5: Alle Demarkieren [EFB]"
             EFBKZ = "T"
         Else
             PutItemID(ASKText, "T0", "Sollen alle Positionen als EFB Positionen demarkiert werden?")
@@ -186,7 +185,6 @@ Partial Class KABSA113
             PutItemID(ASKText, "B4", "")
             PutItemID(ASKText, "B5", "")
             PutItemID(ASKText, "BI", "?")
-            F5.Text = "F5: Alle Markieren [EFB]"
             EFBKZ = "F"
         End If
         DollarStatus = 0
@@ -213,8 +211,14 @@ Partial Class KABSA113
             cmdKABPOS.Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
             cmdKABPOS.CommandType = CommandType.Text
             cmdKABPOS.ExecuteNonQuery()
+            If EFBKZ = "T" Then
+                F5.Text = "F5: Alle Demarkieren [EFB]"
+            Else
+                F5.Text = "F5: Alle Markieren [EFB]"
+            End If
 
         Catch ex As Exception
+            Dim FF As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
             cmdKABPOS.Dispose()
         End Try
