@@ -20,6 +20,7 @@ Partial Friend Class KABSA113
         L_OZ_LESEN()
         If HITS = 0 Then
             Me.Close()
+            Exit Sub
         End If
         ' The grid is unbound while the columns are added and filled, and bound again at the end.
         Me.OZANZ.DataSource = Nothing
