@@ -118,8 +118,8 @@ Partial Friend Class KABSA113
 
         Call PALAB(Me)
 
-        ' Failure to open either connection only sets DollarStatus to -999. Startup continues and
-        ' fails later at the first database use.
+        ' Failure to open either connection sets DollarStatus to -999, reports the error and ends
+        ' startup here.
         StartMerker = True
 
         Try
@@ -129,6 +129,8 @@ Partial Friend Class KABSA113
             cnnPGMKAIBS.Open()
         Catch ex As Exception
             DollarStatus = -999
+            Dim ioFehler = New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Return
         End Try
 
         OZANZ.Hide()
