@@ -156,8 +156,10 @@ Partial Friend Class KABSA113
             ' Return opens the kind in the active row, the same as activating a cell with the
             ' mouse.
             Case 13  'RETURN Taste 
-                AE_FELD = SAANZ.ActiveRow.Cells("S1").Value
-                L_AUFRUF()
+                If SAANZ.ActiveRow IsNot Nothing Then
+                    AE_FELD = SAANZ.ActiveRow.Cells("S1").Value
+                    L_AUFRUF()
+                End If
 
             Case Else
         End Select
@@ -341,10 +343,15 @@ Partial Friend Class KABSA113
         If Zielzeile IsNot Nothing Then
             Dim i As Integer = Zielzeile.Index
             Dim SRC As SelectedRowsCollection = CType(e.Data.GetData(GetType(SelectedRowsCollection)), SelectedRowsCollection)
-            For Each Zeile As UltraGridRow In SRC
-                ' Every dragged row is moved to the index the target row had before the move.
-                SAANZ.Rows.Move(Zeile, i)
-            Next
+            If SRC IsNot Nothing Then
+                For Each Zeile As UltraGridRow In SRC
+                    ' Every dragged row is moved to the target index. Rows coming from below move
+                    ' that index on by one, so the dragged rows keep their order.
+                    Dim zi As Integer = Zeile.Index
+                    SAANZ.Rows.Move(Zeile, i)
+                    If zi >= i Then i += 1
+                Next
+            End If
         End If
 
     End Sub
