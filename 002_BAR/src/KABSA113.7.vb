@@ -99,21 +99,17 @@ Partial Friend Class KABSA113
 						Me.SetDesktopBounds(X_POS, Y_POS, me_x, me_y)
 					End If
 				End If
-				' If the stored position is larger than the width or height of any one screen, the
-				' loop stops and the window is reset to normal size.
+				' If the stored position lies beyond the right or bottom edge of every screen, the
+				' window is reset to normal size.
 				Dim allScreens As Screen() = Screen.AllScreens
-				Dim splitmerker As Boolean = True
+				Dim splitmerker As Boolean = False
 				Dim s As String = ""
 				For Each scrn In allScreens
 					s = s & scrn.DeviceName
-					Dim w As Integer = scrn.Bounds.Width
-					Dim h As Integer = scrn.Bounds.Height
-					If X_POS > w Then
-						splitmerker = False
-						Exit For
-					End If
-					If Y_POS > h Then
-						splitmerker = False
+					Dim w As Integer = scrn.Bounds.Right
+					Dim h As Integer = scrn.Bounds.Bottom
+					If X_POS <= w AndAlso Y_POS <= h Then
+						splitmerker = True
 						Exit For
 					End If
 				Next
