@@ -109,18 +109,18 @@ Partial Friend Class KABSA113
                 ' not written here keep their stored values.
                 SaveString = CStr(dtKAVOR.Rows(0).Item("DRVOR"))
                 With dtKAVOR.Rows(0)
-                    ' When the form is maximized, Location, Width and Height return the maximized
-                    ' bounds, so X_POS to ME_Y then hold those values rather than the normal
-                    ' window size.
+                    ' When the form is not in normal state, RestoreBounds holds the normal window
+                    ' bounds, so X_POS to ME_Y always hold the normal window size.
                     If Me.WindowState = FormWindowState.Maximized Then
                         PutItemID(SaveString, "MERKER_MAX", "T")
                     Else
                         PutItemID(SaveString, "MERKER_MAX", "F")
                     End If
-                    PutItemID(SaveString, "X_POS", CStr(Me.Location.X))
-                    PutItemID(SaveString, "Y_POS", CStr(Me.Location.Y))
-                    PutItemID(SaveString, "ME_X", CStr(Me.Width))
-                    PutItemID(SaveString, "ME_Y", CStr(Me.Height))
+                    Dim NB As System.Drawing.Rectangle = If(Me.WindowState = FormWindowState.Normal, Me.Bounds, Me.RestoreBounds)
+                    PutItemID(SaveString, "X_POS", CStr(NB.X))
+                    PutItemID(SaveString, "Y_POS", CStr(NB.Y))
+                    PutItemID(SaveString, "ME_X", CStr(NB.Width))
+                    PutItemID(SaveString, "ME_Y", CStr(NB.Height))
                     '
                     If tsm_SCHRIST.Checked = True Then
                         PutItemID(SaveString, "tsm_SCHRIST", "T")
@@ -202,24 +202,24 @@ Partial Friend Class KABSA113
                             '
                             For I As Integer = 0 To 8 Step 1
                                 '
-                                If I = 0 Then PutItemID(SaveString, "SAANZ_01", CStr(SAANZ.ActiveRow.Cells("S1").Value))
-                                If I = 0 Then PutItemID(SaveString, "SAANZ_01T", CStr(SAANZ.ActiveRow.Cells("ART").Value))
-                                If I = 1 Then PutItemID(SaveString, "SAANZ_02", CStr(SAANZ.ActiveRow.Cells("S1").Value))
-                                If I = 1 Then PutItemID(SaveString, "SAANZ_02T", CStr(SAANZ.ActiveRow.Cells("ART").Value))
-                                If I = 2 Then PutItemID(SaveString, "SAANZ_03", CStr(SAANZ.ActiveRow.Cells("S1").Value))
-                                If I = 2 Then PutItemID(SaveString, "SAANZ_03T", CStr(SAANZ.ActiveRow.Cells("ART").Value))
-                                If I = 3 Then PutItemID(SaveString, "SAANZ_04", CStr(SAANZ.ActiveRow.Cells("S1").Value))
-                                If I = 3 Then PutItemID(SaveString, "SAANZ_04T", CStr(SAANZ.ActiveRow.Cells("ART").Value))
-                                If I = 4 Then PutItemID(SaveString, "SAANZ_05", CStr(SAANZ.ActiveRow.Cells("S1").Value))
-                                If I = 4 Then PutItemID(SaveString, "SAANZ_05T", CStr(SAANZ.ActiveRow.Cells("ART").Value))
-                                If I = 5 Then PutItemID(SaveString, "SAANZ_06", CStr(SAANZ.ActiveRow.Cells("S1").Value))
-                                If I = 5 Then PutItemID(SaveString, "SAANZ_06T", CStr(SAANZ.ActiveRow.Cells("ART").Value))
-                                If I = 6 Then PutItemID(SaveString, "SAANZ_07", CStr(SAANZ.ActiveRow.Cells("S1").Value))
-                                If I = 6 Then PutItemID(SaveString, "SAANZ_07T", CStr(SAANZ.ActiveRow.Cells("ART").Value))
-                                If I = 7 Then PutItemID(SaveString, "SAANZ_08", CStr(SAANZ.ActiveRow.Cells("S1").Value))
-                                If I = 7 Then PutItemID(SaveString, "SAANZ_08T", CStr(SAANZ.ActiveRow.Cells("ART").Value))
-                                If I = 8 Then PutItemID(SaveString, "SAANZ_09", CStr(SAANZ.ActiveRow.Cells("S1").Value))
-                                If I = 8 Then PutItemID(SaveString, "SAANZ_09T", CStr(SAANZ.ActiveRow.Cells("ART").Value))
+                                If I = 0 Then PutItemID(SaveString, "SAANZ_01", CStr(SAANZ.Rows(I).Cells("S1").Value))
+                                If I = 0 Then PutItemID(SaveString, "SAANZ_01T", CStr(SAANZ.Rows(I).Cells("ART").Value))
+                                If I = 1 Then PutItemID(SaveString, "SAANZ_02", CStr(SAANZ.Rows(I).Cells("S1").Value))
+                                If I = 1 Then PutItemID(SaveString, "SAANZ_02T", CStr(SAANZ.Rows(I).Cells("ART").Value))
+                                If I = 2 Then PutItemID(SaveString, "SAANZ_03", CStr(SAANZ.Rows(I).Cells("S1").Value))
+                                If I = 2 Then PutItemID(SaveString, "SAANZ_03T", CStr(SAANZ.Rows(I).Cells("ART").Value))
+                                If I = 3 Then PutItemID(SaveString, "SAANZ_04", CStr(SAANZ.Rows(I).Cells("S1").Value))
+                                If I = 3 Then PutItemID(SaveString, "SAANZ_04T", CStr(SAANZ.Rows(I).Cells("ART").Value))
+                                If I = 4 Then PutItemID(SaveString, "SAANZ_05", CStr(SAANZ.Rows(I).Cells("S1").Value))
+                                If I = 4 Then PutItemID(SaveString, "SAANZ_05T", CStr(SAANZ.Rows(I).Cells("ART").Value))
+                                If I = 5 Then PutItemID(SaveString, "SAANZ_06", CStr(SAANZ.Rows(I).Cells("S1").Value))
+                                If I = 5 Then PutItemID(SaveString, "SAANZ_06T", CStr(SAANZ.Rows(I).Cells("ART").Value))
+                                If I = 6 Then PutItemID(SaveString, "SAANZ_07", CStr(SAANZ.Rows(I).Cells("S1").Value))
+                                If I = 6 Then PutItemID(SaveString, "SAANZ_07T", CStr(SAANZ.Rows(I).Cells("ART").Value))
+                                If I = 7 Then PutItemID(SaveString, "SAANZ_08", CStr(SAANZ.Rows(I).Cells("S1").Value))
+                                If I = 7 Then PutItemID(SaveString, "SAANZ_08T", CStr(SAANZ.Rows(I).Cells("ART").Value))
+                                If I = 8 Then PutItemID(SaveString, "SAANZ_09", CStr(SAANZ.Rows(I).Cells("S1").Value))
+                                If I = 8 Then PutItemID(SaveString, "SAANZ_09T", CStr(SAANZ.Rows(I).Cells("ART").Value))
 
                                 If I = 9 Then PutItemID(SaveString, "SAANZ_10", CStr(SAANZ.ActiveRow.Cells("S1").Value))
                                 If I = 9 Then PutItemID(SaveString, "SAANZ_10T", CStr(SAANZ.ActiveRow.Cells("ART").Value))
@@ -239,7 +239,7 @@ Partial Friend Class KABSA113
                                 If I = 14 Then PutItemID(SaveString, "SAANZ_15", CStr(SAANZ.ActiveRow.Cells("S1").Value))
                                 If I = 14 Then PutItemID(SaveString, "SAANZ_15T", CStr(SAANZ.ActiveRow.Cells("ART").Value))
 
-                                ' If ActiveRow is Nothing, the first Cells access throws. The
+                                ' If row I does not exist, the first Rows access throws. The
                                 ' outer Catch then ends the whole loop, and every SAANZ_nn key not
                                 ' yet written keeps its stored value.
                                 Try
