@@ -83,7 +83,7 @@ Partial Class KABSA113
             File = ExcelPath + ".xls"
 
             ' A failed delete only shows a message; the export still writes to the same name, and
-            ' its errors are swallowed by the empty Catch below.
+            ' its errors are reported by the Catch below.
             Try
                 If IO.File.Exists(File) = True Then
                     IO.File.Delete(File)
@@ -111,8 +111,9 @@ Partial Class KABSA113
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" + File + "]")
                 Me.Refresh()
                 UltraGridExcelExporter.Export(OZANZ, File)
-                System.Diagnostics.Process.Start("excel.exe", File)
+                System.Diagnostics.Process.Start("excel.exe", """" + File + """")
             Catch ex As Exception
+                Dim F As GL.Fehlermeldung = New GL.Fehlermeldung(New StackTrace, ex, False, "")
             End Try
         End If
 
@@ -217,7 +218,7 @@ Partial Class KABSA113
                 ' The Word question is repeated here so it is also offered when the viewer had to
                 ' be started directly.
                 Try
-                    System.Diagnostics.Process.Start("AcroRd32.exe", PDF_File)
+                    System.Diagnostics.Process.Start("AcroRd32.exe", """" + PDF_File + """")
                     If WORD_Aufruf = True Then
                         ASKText = ""
                         GL.PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -266,9 +267,6 @@ Partial Class KABSA113
                     GL.PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    ' This path leaves before the status text, cursor and L_OZ_LIST steps at the
-                    ' end of the method.
-                    Exit Sub
                 End Try
             End Try
             nichts_machen = False
