@@ -78,7 +78,8 @@ Partial Class KABSB111
             PROGRAMM_INFO = iBSStr(GetItemID(Dr, "INFO")).Trim & "\Deckblatt"
 
         Catch ex As Exception
-
+            Dim x As New Fehlermeldung(New StackTrace(), ex, False, "")
+            Return
         Finally
             If QUERY IsNot Nothing Then
                 QUERY.Dispose()
@@ -287,8 +288,10 @@ Partial Class KABSB111
 
     Private Sub F7_MouseLeave(sender As Object, e As EventArgs) Handles F7.MouseLeave
 
+        Dim AltFont As Font = F7.Font
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        If AltFont IsNot FTAf0 Then AltFont.Dispose()
 
     End Sub
 
@@ -302,8 +305,10 @@ Partial Class KABSB111
 
     Private Sub F8_MouseLeave(sender As Object, e As EventArgs) Handles F8.MouseLeave
 
+        Dim AltFont As Font = F8.Font
         F8.ForeColor = FTAbi
         F8.Font = FTAf0
+        If AltFont IsNot FTAf0 Then AltFont.Dispose()
 
     End Sub
 End Class
