@@ -560,6 +560,7 @@ Partial Class KABSB111
                 dtKABPRZ.Rows.Add(AddRow1)
                 daKABPRZ.Update(dtKABPRZ)
 
+                cmd1.Parameters.Clear()
                 cmd1.Connection = cnnPGMKAIBS
                 cmd1.CommandText = "SELECT * FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?"
                 cmd1.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
