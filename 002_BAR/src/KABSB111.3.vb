@@ -82,8 +82,8 @@ Partial Class KABSB111
             NL_FAN01.Checked = False
         End If
         ' NL_MWST is one column shared by all lines. Each MW box is checked only when that single
-        ' value equals the number it is compared with, so one stored value can check several
-        ' boxes.
+        ' value equals the number of its line, so one stored value checks at most one
+        ' box.
         If iBSInt(dtKABPRO.Rows(0).Item("NL_MWST")) = 1 Then
             MW01.Checked = True
         Else
@@ -255,7 +255,7 @@ Partial Class KABSB111
         Else
             NL_FAN06.Checked = False
         End If
-        If iBSInt(dtKABPRO.Rows(0).Item("NL_MWST")) = 5 Then
+        If iBSInt(dtKABPRO.Rows(0).Item("NL_MWST")) = 6 Then
             MW06.Checked = True
         Else
             MW06.Checked = False
@@ -288,7 +288,7 @@ Partial Class KABSB111
         Else
             NL_FAN07.Checked = False
         End If
-        If iBSInt(dtKABPRO.Rows(0).Item("NL_MWST")) = 5 Then
+        If iBSInt(dtKABPRO.Rows(0).Item("NL_MWST")) = 7 Then
             MW07.Checked = True
         Else
             MW07.Checked = False
@@ -321,7 +321,7 @@ Partial Class KABSB111
         Else
             NL_FAN08.Checked = False
         End If
-        If iBSInt(dtKABPRO.Rows(0).Item("NL_MWST")) = 5 Then
+        If iBSInt(dtKABPRO.Rows(0).Item("NL_MWST")) = 8 Then
             MW08.Checked = True
         Else
             MW08.Checked = False
@@ -330,6 +330,7 @@ Partial Class KABSB111
         ' --- Daten eintragen NL_BEZ09 / NL_PRO09 / NL_ZWI09 / NL_FRE09 / NL_FAN09 / NL_MWST
         With NL_BEZ09
             .Appearance.ForeColor = FARBE_ANZ_V
+            .Appearance.BackColor = FARBE_ANZ_H
             .Value = iBSStr(dtKABPRO.Rows(0).Item("NL_BEZ09")).Trim
         End With
 
@@ -353,7 +354,7 @@ Partial Class KABSB111
         Else
             NL_FAN09.Checked = False
         End If
-        If iBSInt(dtKABPRO.Rows(0).Item("NL_MWST")) = 5 Then
+        If iBSInt(dtKABPRO.Rows(0).Item("NL_MWST")) = 9 Then
             MW09.Checked = True
         Else
             MW09.Checked = False
@@ -362,6 +363,7 @@ Partial Class KABSB111
         ' --- Daten eintragen NL_BEZ10 / NL_PRO10 / NL_ZWI10 / NL_FRE10 / NL_FAN10 / NL_MWST
         With NL_BEZ10
             .Appearance.ForeColor = FARBE_ANZ_V
+            .Appearance.BackColor = FARBE_ANZ_H
             .Value = iBSStr(dtKABPRO.Rows(0).Item("NL_BEZ10")).Trim
         End With
 
@@ -385,7 +387,7 @@ Partial Class KABSB111
         Else
             NL_FAN10.Checked = False
         End If
-        If iBSInt(dtKABPRO.Rows(0).Item("NL_MWST")) = 5 Then
+        If iBSInt(dtKABPRO.Rows(0).Item("NL_MWST")) = 10 Then
             MW10.Checked = True
         Else
             MW10.Checked = False
