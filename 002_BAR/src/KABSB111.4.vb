@@ -40,6 +40,9 @@ Partial Class KABSB111
 			End If
 
 		Catch ex As Exception
+			Dim ST As New StackTrace
+			Dim FM As New Fehlermeldung(ST, ex)
+			anz_kasaza = 0
 			ABANZ.Hide()
 			SPLITTER_VER.SplitterDistance = 0
 			Exit Sub
@@ -47,8 +50,8 @@ Partial Class KABSB111
 			cmdDB.Dispose()
 		End Try
 
-		' anz_kasaza is set only after a successful load. An empty table or an error leaves the
-		' previous count.
+		' anz_kasaza is set after a successful load. An empty table leaves the previous count,
+		' and an error resets it to 0.
 		anz_kasaza = dtKASAZA.Rows.Count
 
 		ABANZ.Show()
@@ -286,9 +289,11 @@ Partial Class KABSB111
 			cnnPGMKAIBS.Open()
 
 		Catch ex As Exception
-			' A failed open only sets the status and start-up carries on. The later queries then
-			' fail inside their own handlers.
+			' A failed open sets the status, reports the error and stops the start-up.
 			DollarStatus = -999
+			Dim ST As New StackTrace
+			Dim FM As New Fehlermeldung(ST, ex)
+			Exit Sub
 		End Try
 
 		ABANZ.iBSFirma = AppVar.FIRMA
