@@ -306,13 +306,13 @@ Partial Friend Class KABSB111
                 Dim ok As Boolean = True
                 Dim anz_bildsch As String = ""
                 Dim h, w As Integer
-                ' The stored position is compared with each screen's own width and height, not
-                ' with the combined desktop. Any single smaller screen forces a reset. Example:
-                ' X_POS 2000 with screens 1920 and 2560 wide resets, because 2000 > 1920.
+                ' The stored position is compared with the right and bottom edges of the combined
+                ' desktop. Example: X_POS 2000 with screens 1920 and 2560 wide side by side is
+                ' kept, because 2000 < 4480.
                 For Each bildschirm As Screen In screens
                     anz_bildsch &= bildschirm.DeviceName
-                    w = bildschirm.Bounds.Width
-                    h = bildschirm.Bounds.Height
+                    w = SystemInformation.VirtualScreen.Right
+                    h = SystemInformation.VirtualScreen.Bottom
                     If X_POS > w Then
                         ok = False
                         Exit For
@@ -356,8 +356,8 @@ Partial Friend Class KABSB111
                 End If
 
                 ' A stored SPLITTER_VER of 0 or a missing key becomes 360. If setting the distance
-                ' throws, Exit Sub ends L_HOLE_VG here, so the border style, the KAUSER lookup and
-                ' the F7/F8 colours are not applied on that start.
+                ' throws, 360 is used and loading continues with the KAUSER lookup and the F7/F8
+                ' colours.
                 Dim hhh As Integer = 0
                 Try
                     hhh = iBSInt(GetItemID(DRVOR, "SPLITTER_VER"))
@@ -367,7 +367,6 @@ Partial Friend Class KABSB111
                     SPLITTER_VER.SplitterDistance = hhh
                 Catch ex As Exception
                     SPLITTER_VER.SplitterDistance = 360
-                    Exit Sub
                 End Try
                 SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
 
@@ -456,10 +455,12 @@ Partial Friend Class KABSB111
                 PutItemID(DRVOR, "MERKER_MAX", "F")
             End If
 
-            PutItemID(DRVOR, "X_POS", Me.Location.X)
-            PutItemID(DRVOR, "Y_POS", Me.Location.Y)
-            PutItemID(DRVOR, "ME_X", Me.Width)
-            PutItemID(DRVOR, "ME_Y", Me.Height)
+            Dim bnd As Rectangle = Me.Bounds
+            If Me.WindowState = FormWindowState.Minimized Then bnd = Me.RestoreBounds
+            PutItemID(DRVOR, "X_POS", bnd.X)
+            PutItemID(DRVOR, "Y_POS", bnd.Y)
+            PutItemID(DRVOR, "ME_X", bnd.Width)
+            PutItemID(DRVOR, "ME_Y", bnd.Height)
 
             If tsm_SCHRIST.Checked = True Then
                 PutItemID(DRVOR, "tsm_SCHRIST", "T")
