@@ -573,6 +573,7 @@ Partial Class KABSB111
         AKT_FELD = "NL_BEZ09"
         AKT_ZEILE = "9"
         NL_BEZ09.Appearance.ForeColor = BAR_Global.FARBE_AKT_V
+        NL_BEZ09.Appearance.BackColor = BAR_Global.FARBE_AKT_H
         ' The row 9 hint differs from rows 7 and 8: this line is taken off the gross invoice
         ' amount.
         Me.iBS_SetStatusText("Bezeichnung für den Nachlaß/Zulage. Hinweis: Dieser Nachlass wird vom Bruttobetrag der Rechnung abgezogen!")
