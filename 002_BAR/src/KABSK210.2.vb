@@ -79,7 +79,7 @@ Partial Public Class KABSK210
                     Try
                         ' A null RTF_LANG falls back to the plain LANG text. An empty LANG leaves
                         ' the editor content untouched.
-                        If dtKABPOS1.Rows(0)("RTF_LANG") = Nothing Then
+                        If IsDBNull(dtKABPOS1.Rows(0)("RTF_LANG")) OrElse dtKABPOS1.Rows(0)("RTF_LANG") = Nothing Then
                             If iBSStr(dtKABPOS1.Rows(0)("LANG")).Trim = "" Then
                             Else
                                 RTF_TEXT.Content = iBSStr(dtKABPOS1.Rows(0)("LANG")).Trim
@@ -148,7 +148,10 @@ Partial Public Class KABSK210
             daKABPOS1.Fill(dtKABPOS1)
 
         Catch ex As Exception
-
+            Dim st As New StackTrace()
+            Dim fm As New Fehlermeldung(st, ex, False, "")
+            kabposSCMD.Dispose()
+            Exit Sub
         Finally
 
         End Try
@@ -157,9 +160,9 @@ Partial Public Class KABSK210
         dtKABPOS1.Rows(0)("DIM") = iBSStr(H_ME.Value).Trim
         dtKABPOS1.Rows(0)("PROZENT") = iBSDec(Me.PROZENT.Value)
 
-        ' The new unit price uses the stored EP_ZIEL. The grid's EPZI value is written back only
+        ' The new unit price uses the grid's EPZI value, which is written back as EP_ZIEL
         ' later.
-        Dim ep_z As Decimal = iBSDec(dtKABPOS1.Rows(0)("EP_ZIEL"))
+        Dim ep_z As Decimal = iBSDec(OZANZ.ActiveRow.Cells("EPZI").Value)
         Dim prozent As Decimal = iBSDec(dtKABPOS1.Rows(0)("PROZENT"))
         If prozent > 100 Or prozent < -100 Then
             EP_NEU.Value = CDec(iBSDec(ep_z + prozent)).ToString("###,###,##0.00") & " €"
