@@ -214,9 +214,9 @@ Partial Public Class KABSK210
                 cmdGen.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = BAR_Global.PROJEKT_NR
                 cmdGen.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = "   :   :   :   :   :        :999"
                 GL.DBZugriff.MacheCmdParameterBool(cmdGen, "KZ_STUFE", False)
-                ' Only the column is lowercased; the pattern is passed as typed. A % or _ typed by
+                ' The pattern is lowercased like the column. A % or _ typed by
                 ' the user acts as a LIKE wildcard.
-                cmdGen.Parameters.Add("TEXT", Odbc.OdbcType.Char).Value = "%" & tsn_TEXT.Text & "%"
+                cmdGen.Parameters.Add("TEXT", Odbc.OdbcType.Char).Value = "%" & tsn_TEXT.Text.ToLower() & "%"
                 cmdGen.CommandType = CommandType.Text
 
                 daKABPOS.SelectCommand = cmdGen
@@ -479,6 +479,7 @@ Partial Public Class KABSK210
                                     ' A row without GEPN (type with NEP, or a logged missing type)
                                     ' throws on this conversion. The empty Catch then leaves GEST
                                     ' blank, while STUFE_OLD has already moved to the new level.
+                                    EP_SUM = 0
                                     EP_SUM = .Item("GEPN")
                                     .Item("GEST") = EP_SUM.ToString("###,###,##0.00")
                                 End If
