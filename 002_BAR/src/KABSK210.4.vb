@@ -59,6 +59,7 @@ Partial Public Class KABSK210
       ' An unchanged target price ends the handler here: nothing is written back and no totals are
       ' recalculated.
       If ep_alt = ep_ziel_alt Then
+        cmdupdate.Dispose()
         Exit Sub
       End If
 
@@ -94,7 +95,7 @@ Partial Public Class KABSK210
         lv = GL.iBSDec(dtKABPOS1.Rows(0)("LV_MENGE"))
         ' Both totals are rounded to cents, away from zero. Example: 3.125 * 2 = 6.25, and 2.345 *
         ' 1 = 2.35.
-        d12_alt = Math.Round(ep_ziel_alt * lv, 2, MidpointRounding.AwayFromZero)
+        d12_alt = Math.Round(If(ep_ziel_alt = 0, ep_kal_alt, ep_ziel_alt) * lv, 2, MidpointRounding.AwayFromZero)
         d12 = Math.Round(ep_alt * lv, 2, MidpointRounding.AwayFromZero)
         ' For "%" positions the totals are divided by 100 after rounding, so 12.50 becomes 0.125.
         If GL.iBSStr(dtKABPOS1.Rows(0)("DIM")).Trim = "%" Then
@@ -109,6 +110,7 @@ Partial Public Class KABSK210
 
     Catch ex As Exception
       Dim fm As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+      cmdupdate.Dispose()
       Exit Sub
     Finally
 
@@ -223,8 +225,10 @@ Partial Public Class KABSK210
     ' After any key, the active row's EPZI cell is put into edit mode, so typing always goes into
     ' the target price.
     Dim row As UltraGridRow = OZANZ.ActiveRow
-    OZANZ.ActiveCell = row.Cells("EPZI")
-    OZANZ.PerformAction(UltraGridAction.EnterEditMode, False, False)
+    If row IsNot Nothing Then
+      OZANZ.ActiveCell = row.Cells("EPZI")
+      OZANZ.PerformAction(UltraGridAction.EnterEditMode, False, False)
+    End If
 
   End Sub
 #End Region
