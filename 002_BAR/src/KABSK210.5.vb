@@ -483,7 +483,7 @@ Partial Public Class KABSK210
         If ozanz.Rows.Count > 0 Then
             ' DRST is seeded from row 0, so row 0 never counts as a change. Because of that,
             ' Rows(i - 1) is only reached for i of 1 or more.
-            DRST = ozanz.Rows(0).Cells("DRST").Value
+            DRST = iBSStr(ozanz.Rows(0).Cells("DRST").Value)
 
             For i = 0 To ozanz.Rows.Count - 1
 
@@ -493,7 +493,7 @@ Partial Public Class KABSK210
                     'zeile wechsel
                     ozanz.Rows(i - 1).Cells("DROZ").Appearance.BackColor = FarbeDRST
                     ozanz.Rows(i - 1).Cells("GEST").Appearance.BackColor = FarbeDRST
-                    DRST = ozanz.Rows(i).Cells("DRST").Value
+                    DRST = iBSStr(ozanz.Rows(i).Cells("DRST").Value)
                 End If
 
             Next i
