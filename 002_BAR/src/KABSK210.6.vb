@@ -589,6 +589,7 @@ Partial Public Class KABSK210
             Exit Sub
         Finally
             If daMAIN IsNot Nothing Then daMAIN.Dispose()
+            cnnSub.Dispose()
         End Try
     End Sub
 End Class
