@@ -79,6 +79,7 @@ Partial Public Class KABSK210
           PutItemID(ASKText, "BI", "W")
           DollarStatus = 0
           ASK()
+          dtKABPOA.Rows.Remove(anl)
         End Try
       Next
     Catch ex As Exception
@@ -213,21 +214,20 @@ Partial Public Class KABSK210
 
       ' Sichtbarkeit prüfen
       Dim allScr As System.Windows.Forms.Screen() = System.Windows.Forms.Screen.AllScreens()
-      Dim ok As Boolean = True
+      Dim ok As Boolean = False
       Dim scr As System.Windows.Forms.Screen
       Dim scrd As String
       Dim breite, hoehe As Integer
       scrd = ""
-      ' Each screen's own width and height are compared with the saved position, without that
-      ' screen's offset. For example, x_pos = 2000 on a 1920-wide screen sets ok to False and
-      ' stops the loop.
+      ' Each screen's right and bottom edge, including that screen's offset, are compared with
+      ' the saved position. The first screen that holds the position sets ok to True and stops
+      ' the loop.
       For Each scr In allScr
         scrd = scrd & scr.DeviceName
-        breite = scr.Bounds.Width
-        hoehe = scr.Bounds.Height
+        breite = scr.Bounds.Right
+        hoehe = scr.Bounds.Bottom
         ' nur im screen sichtbar
-        If x_pos > breite Then ok = False : Exit For
-        If y_pos > hoehe Then ok = False : Exit For
+        If x_pos <= breite AndAlso y_pos <= hoehe Then ok = True : Exit For
       Next
 
       ' StartMerker is False only while tsm_NORM is clicked and is set back to True right after.
