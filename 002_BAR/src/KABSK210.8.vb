@@ -430,7 +430,7 @@ Partial Public Class KABSK210
         SPLITTER_VER.SplitterDistance = 900
         Me.WindowState = FormWindowState.Normal
         SetDesktopBounds(x_pos, y_pos, Me.Width, Me.Height)
-        OZANZ.ActiveRow.Height = 25
+        If OZANZ.ActiveRow IsNot Nothing Then OZANZ.ActiveRow.Height = 25
         ' The reset layout is persisted at once, not only at program end.
         L_SETZE_VG()
     End Sub
