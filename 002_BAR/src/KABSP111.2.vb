@@ -166,11 +166,11 @@ Partial Class KABSP111
 
         ' All rows of the current range are deleted first and then every remaining grid row is
         ' inserted again, so numbers are reassigned on each save.
-        L_LOE_SP()
 
         Dim datRow As DataRow
         Dim wiv As String
         Try
+            L_LOE_SP()
             For Each Row As Infragistics.Win.UltraWinGrid.UltraGridRow In SPEIN.Rows
                 ' Rows with no bidder name or with the mark set are not written again, so marking
                 ' a row and saving removes it.
@@ -218,14 +218,16 @@ Partial Class KABSP111
 
                     dtKABPRI.Rows.Add(datRow)
                     ' Each row is written to the database right after it is added. If one insert
-                    ' fails, the sub exits: rows already written stay, later rows are not written,
-                    ' and the old rows are already deleted.
+                    ' fails, the error is shown, that row is dropped and the later rows are still
+                    ' written.
                     daKABPRI.Update(dtKABPRI)
                     ANZ_MNR = ANZ_MNR + 1
                 Catch ex As Exception
                     Dim st As New StackTrace()
                     Dim FM As New GL.Fehlermeldung(st, ex, False, "")
-                    Exit Sub
+                    If datRow IsNot Nothing AndAlso datRow.RowState = DataRowState.Added Then
+                        dtKABPRI.Rows.Remove(datRow)
+                    End If
                 Finally
 
                 End Try
@@ -238,8 +240,8 @@ Partial Class KABSP111
         End Try
 
 
-        ' With nothing saved, a message is shown and the grid is not reloaded. Otherwise the grid
-        ' is reloaded to show the new numbers and recalculated values.
+        ' With nothing saved, a message is shown. In both cases the grid is reloaded to show the
+        ' stored rows, new numbers and recalculated values.
         If ANZ_MNR = 0 Then
             BAR_Global.ASKText = ""
             GL.UFModule.PutItemID(BAR_Global.ASKText, "T0", "Nichts zum Speichern gefunden!")
@@ -257,6 +259,7 @@ Partial Class KABSP111
             GL.UFModule.PutItemID(BAR_Global.ASKText, "BI", "F")
             BAR_Global.DollarStatus = 0
             BAR_Subs.ASK()
+            L_ANZ()
         Else
 
 
@@ -270,7 +273,7 @@ Partial Class KABSP111
     Private Sub L_LOE_SP()
         Dim Oap As New OdbcCommand
         ' Deletes only the range being edited, so saving main offers leaves side offers untouched
-        ' and the other way round. Errors are caught and not shown.
+        ' and the other way round. Errors are passed on to the caller.
         If CB_SUB.Checked = True Then
             Try
                 Oap.Connection = cnnPGMKAIBS
@@ -285,6 +288,7 @@ Partial Class KABSP111
                     Exit Sub
                 End If
             Catch ex As Exception
+                Throw
             Finally
                 If Oap IsNot Nothing Then
                     Oap.Dispose()
@@ -305,6 +309,7 @@ Partial Class KABSP111
                 Exit Sub
             End If
         Catch ex As Exception
+            Throw
         Finally
             If Oap IsNot Nothing Then
                 Oap.Dispose()
