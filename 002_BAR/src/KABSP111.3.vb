@@ -320,9 +320,12 @@ Partial Class KABSP111
             cnnPGMKAIBS.ConnectionString = cnnStrgKAIBS
             cnnPGMKAIBS.Open()
         Catch ex As Exception
-            ' A failed open does not stop start-up. Only DollarStatus records the failure, and
-            ' later steps still run against these connections.
+            ' A failed open is reported and ends start-up. DollarStatus records the failure, and
+            ' no later step runs against these connections.
             DollarStatus = -999
+            Dim st As New Diagnostics.StackTrace()
+            Dim Fehler As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         End Try
 
         SPEIN.Hide()
