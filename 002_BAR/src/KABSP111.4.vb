@@ -504,6 +504,7 @@ Partial Class KABSP111
             End If
 
         Catch ex As Exception
+            Dim neu As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
         Finally
             If Not cmdPGMKAIBS Is Nothing Then cmdPGMKAIBS.Dispose()
         End Try
@@ -622,6 +623,7 @@ Partial Class KABSP111
                 ' An X_POS of 0 means the form is centred and Y_POS is ignored. A maximized form
                 ' never reaches this line, so X_POS keeps 0 and the screen check below passes.
                 If X_POS = 0 Then
+                    Size = New System.Drawing.Size(WI, HI)
                     StartPosition = FormStartPosition.CenterScreen
                 Else
                     SetDesktopBounds(X_POS, Y_POS, WI, HI)
@@ -630,19 +632,18 @@ Partial Class KABSP111
             End If
 
             Screens = System.Windows.Forms.Screen.AllScreens
-            All_On = True
+            All_On = False
             AktuellerName = ""
 
-            ' Each screen's own width and height are compared with the saved position, and the
-            ' loop stops at the first screen that is too small. With X_POS 2500 and a 1920 wide
-            ' screen, All_On turns False and the normal size is restored.
+            ' Each screen's right and bottom edges are compared with the saved position, and the
+            ' loop stops at the first screen that holds it. With X_POS 2500 and only a 1920 wide
+            ' screen, All_On stays False and the normal size is restored.
             For Each K_SCREEN As System.Windows.Forms.Screen In Screens
                 AktuellerName = AktuellerName & K_SCREEN.DeviceName
-                AnzX = K_SCREEN.Bounds.Width
-                AnzY = K_SCREEN.Bounds.Height
+                AnzX = K_SCREEN.Bounds.Right
+                AnzY = K_SCREEN.Bounds.Bottom
 
-                If X_POS > AnzX Then All_On = False : Exit For
-                If Y_POS > AnzY Then All_On = False : Exit For
+                If X_POS <= AnzX AndAlso Y_POS <= AnzY Then All_On = True : Exit For
             Next
 
             If All_On = False Then
@@ -778,6 +779,7 @@ Partial Class KABSP111
         Catch ex As Exception
             ' Any error here skips all settings not yet applied and also the F7/F8 colours below.
             ' Finally still disposes the command.
+            Dim neu As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             Exit Sub
         Finally
             If Not cmdPGMKAIBS Is Nothing Then cmdPGMKAIBS.Dispose()
