@@ -181,11 +181,13 @@ Partial Class KABSP111
     End Sub
     Private Sub KABSP111_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' StartMerker makes this run only on the first paint, once the grid is visible and can
-        ' take focus; it assumes SPEIN has at least one row.
+        ' take focus; the first row is only activated when SPEIN has at least one row.
         If StartMerker Then
             SPEIN.Focus()
-            SPEIN.Rows(0).Cells("BIE").Activated = True
-            SPEIN.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            If SPEIN.Rows.Count > 0 Then
+                SPEIN.Rows(0).Cells("BIE").Activated = True
+                SPEIN.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+            End If
             StartMerker = False
 
         End If
