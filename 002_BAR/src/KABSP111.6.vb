@@ -87,7 +87,7 @@ Partial Friend Class KABSP111
             XL = sFile & ".xls"
             Try
                 ' If the delete fails, the message is shown but the export still runs. Errors from
-                ' the export or from starting Excel are ignored.
+                ' the export or from starting Excel are reported.
                 If File.Exists(XL) Then File.Delete(XL)
             Catch ex As Exception
                 ASKText = ""
@@ -114,8 +114,9 @@ Partial Friend Class KABSP111
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & XL & "]")
                 Me.Refresh()
                 UltraGridExcelExporter.Export(SPEIN, XL)
-                System.Diagnostics.Process.Start("excel.exe", XL)
+                System.Diagnostics.Process.Start("excel.exe", Chr(34) & XL & Chr(34))
             Catch ex As Exception
+                Dim Mess As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
 
             End Try
         End If
@@ -224,8 +225,8 @@ Partial Friend Class KABSP111
 
             Try
                 ' Any exception here, from PDF_Anzeige or from the Word prompt, falls to the
-                ' Acrobat Reader attempt below. So the file may not exist when that viewer is
-                ' started.
+                ' Acrobat Reader attempt below. That viewer is only started if the file
+                ' exists; otherwise the error is reported.
                 undfertig.Publish(PDF, Infragistics.Documents.Reports.Report.FileFormat.Pdf)
 
                 PDF_Anzeige("A", PDF)
@@ -267,7 +268,11 @@ Partial Friend Class KABSP111
                 End If
             Catch ex As Exception
                 Try
-                    System.Diagnostics.Process.Start("AcroRd32.exe", PDF)
+                    If Not File.Exists(PDF) Then
+                        Dim MessP As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                        Exit Try
+                    End If
+                    System.Diagnostics.Process.Start("AcroRd32.exe", Chr(34) & PDF & Chr(34))
                     If WORD_Aufruf Then
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -326,8 +331,12 @@ Partial Friend Class KABSP111
                     DollarStatus = 0
                     ASK()
 
-                    ' This return comes before nichts_machen is reset, before the cursor and
-                    ' status text are restored and before L_ANZ re-applies the SWITCH colours.
+                    ' nichts_machen, the cursor and status text and the SWITCH colours are
+                    ' restored before this return.
+                    nichts_machen = False
+                    iBS_SetStatusText("")
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
+                    If tsm_SW.Checked Then L_ANZ()
                     Exit Sub
 
 
