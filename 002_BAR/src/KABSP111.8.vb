@@ -145,7 +145,7 @@ Partial Friend Class KABSP111
                 ' places with midpoints away from zero. For example, 10.10 at 5 % gives 0.505,
                 ' which becomes 0.51 (banker's rounding would give 0.50). Separators in the output
                 ' follow the current culture.
-                rD("Bieter_Nachlass_B") = Math.Round(iBSDec(SPEIN.Rows(I).Cells("SUM").Value) * iBSDec(SPEIN.Rows(I).Cells("ABP").Value / 100), 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00")
+                rD("Bieter_Nachlass_B") = Math.Round(iBSDec(SPEIN.Rows(I).Cells("SUM").Value) * (iBSDec(SPEIN.Rows(I).Cells("ABP").Value) / 100), 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00")
                 ' The discounted sum is taken unchanged from the NEU cell and is not derived from
                 ' the amount above.
                 rD("Bieter_Angebotssumme_mit_Nachlass") = iBSStr(SPEIN.Rows(I).Cells("NEU").Value).Trim
@@ -171,6 +171,7 @@ Partial Friend Class KABSP111
         Catch ex As Exception
             Dim strace As New StackTrace
             Dim neuerfehler As New GL.Fehlermeldung(strace, ex, False, "")
+            Return
         End Try
 
         Dim ausgabedatei As String = ""
