@@ -384,6 +384,7 @@ Partial Public Class KABTA315
 
         Catch exSQL As Exception
             Dim objError As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, exSQL)
+            Exit Sub
 
         Finally
             If Not _SQL Is Nothing Then _SQL.Dispose()
