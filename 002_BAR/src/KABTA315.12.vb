@@ -122,7 +122,7 @@ Partial Public Class KABTA315
                     If p_int = 3 Then
                         dt2.Rows.Add(G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
                         dt3.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
-                        dt4.Rows.Add(G_ST4, G_ST3, G_ST3, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
+                        dt4.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
                     End If
                     If p_int = 2 Then
                         dt3.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
@@ -310,7 +310,7 @@ Partial Public Class KABTA315
                 G_TEXT = iBSStr(dtKABPOS.Rows(g).Item("TEXT")).Trim.Replace(Chr(13) & Chr(10), " ")
                 KAS113_LSHIFT(G_OZ, G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
 
-                ' TX is built from G_TEXT as it stands at this point.
+                ' TX is built again below, once the dimension and price prefixes are in G_TEXT.
                 Dim G_DROZTX As String = G_DROZ & " · " & G_TEXT
 
                 If iBSBool(dtKABPOS.Rows(g).Item("KZ_STUFE")) Then
@@ -329,19 +329,20 @@ Partial Public Class KABTA315
                         End If
                     End If
                 End If
+                G_DROZTX = G_DROZ & " · " & G_TEXT
                 If G_POS <> "" Then
                     ' Placeholder rows must carry every upper key column of their table so the
                     ' composite relations below find a parent.
                     If p_int = 4 Then
-                        dt2.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                        dt2.Rows.Add(G_ST5, G_ST4, G_ST5 & "." & G_ST4, "Fehlstufe")
                         dt3.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
                         dt4.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
-                        dt5.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST3, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
+                        dt5.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
                     End If
                     If p_int = 3 Then
                         dt3.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
                         dt4.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
-                        dt5.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST3, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
+                        dt5.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe")
                     End If
                     If p_int = 2 Then
                         dt4.Rows.Add(G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
@@ -380,7 +381,7 @@ Partial Public Class KABTA315
                     ' 4 means st4, st3, st2 and st1 are all still open below this st5 heading.
                     p_int = 4
                 ElseIf G_POS = "" And G_IND <> "" Then
-                    dt2.Rows.Add(G_IND, G_IND & " " & G_DROZTX, G_OZ)
+                    dt1.Rows.Add(G_IND, G_IND & " " & G_DROZTX, G_OZ)
                 End If
             Next
 
