@@ -215,8 +215,8 @@ Partial Public Class KABTA315
     Private Sub OZANZ_AfterRowResize(sender As Object, e As Infragistics.Win.UltraWinGrid.RowEventArgs) Handles OZANZ.AfterRowResize
         ' Row resizes while StartMerker is set are not recorded.
         If StartMerker Then Exit Sub
-        ' The height of the active row is kept in ozanz_zh and shown in the status bar.
-        ozanz_zh = iBSInt(OZANZ.ActiveRow.Height)
+        ' The height of the resized row is kept in ozanz_zh and shown in the status bar.
+        ozanz_zh = iBSInt(e.Row.Height)
         iBS_SetStatusText(ozanz_zh)
     End Sub
 End Class
