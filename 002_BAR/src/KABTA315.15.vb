@@ -120,6 +120,9 @@ Partial Public Class KABTA315
 
             Catch ex As Exception
 
+                Dim fehler As New Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+                Exit Sub
+
             End Try
 
         End Using
@@ -188,6 +191,7 @@ Partial Public Class KABTA315
                 ' Non-matching leaf rows are deactivated and deselected as the search passes them.
                 udr.Activated = False
                 udr.Selected = False
+                udr.Appearance.BackColor = Color.Empty
             End If
 
         End If
