@@ -259,23 +259,19 @@ Partial Public Class KABTA315
                     '
                     ' Prüfen ob POS noch plausible ist
                     Dim screens = System.Windows.Forms.Screen.AllScreens
-                    Dim sichtbar As Boolean = True
+                    Dim sichtbar As Boolean = False
                     Dim xm As Integer
                     Dim ym As Integer
                     Dim CapT As String = ""
-                    ' The saved position counts as off-screen when X exceeds the width, or Y the
-                    ' height, of any single screen. The check stops at the first such screen. For
-                    ' example, X 2000 with screens 1920 and 2560 wide fails on the first screen.
+                    ' The saved position counts as visible when X is not beyond the right edge and
+                    ' Y is not beyond the bottom edge of at least one screen. The check stops at
+                    ' the first such screen.
                     For Each screen As System.Windows.Forms.Screen In screens
                         CapT = CapT & screen.DeviceName
-                        xm = screen.Bounds.Width
-                        ym = screen.Bounds.Height
-                        If x_pos > xm Then
-                            sichtbar = False
-                            Exit For
-                        End If
-                        If y_pos > ym Then
-                            sichtbar = False
+                        xm = screen.Bounds.Right
+                        ym = screen.Bounds.Bottom
+                        If x_pos <= xm AndAlso y_pos <= ym Then
+                            sichtbar = True
                             Exit For
                         End If
                     Next
