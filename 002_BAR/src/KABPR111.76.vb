@@ -58,8 +58,8 @@ Partial Friend Class KABPR111
 
 
                 If iBSInt(array2(0)) <> AppVar.FIRMA Then
-                    ' FIRMA is switched before the lookup. If the lookup fails, it stays switched,
-                    ' and both L_FIRMENWECHSEL and the project load are skipped.
+                    ' FIRMA is switched before the lookup. If the lookup fails, it is set back to
+                    ' the previous company, and both L_FIRMENWECHSEL and the project load are skipped.
                     AppVar.FIRMA = iBSInt(array2(0))
 
                     Dim cmdValue As OdbcCommand = New OdbcCommand
@@ -93,6 +93,7 @@ Partial Friend Class KABPR111
                     Catch ex As Exception
                         Dim trace As New StackTrace
                         Dim objError As New Fehlermeldung(trace, ex, False, "")
+                        AppVar.FIRMA = MerkMandant
                         Exit Select
                     Finally
 
@@ -240,6 +241,7 @@ Partial Friend Class KABPR111
                     Catch ex As Exception
                         Dim trace As New StackTrace
                         Dim objError As New Fehlermeldung(trace, ex, False, "")
+                        AppVar.FIRMA = MerkMandant
                         Exit Select
                     Finally
 
