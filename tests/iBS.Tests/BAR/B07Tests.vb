@@ -1822,4 +1822,36 @@ Public Class B07Tests
         Assert.Equal({"Kies=t", "Sand=m3"}, zeilen.ToArray)
     End Sub
 
+    ' KABPV215 on a position with a variable already stored: a new variable typed below it is
+    ' stored beside it with F8, although the stored one's insert fails on its key first.
+    <Fact>
+    Public Sub Position_variables_store_a_new_variable_below_a_stored_one()
+        Projekt("B07E")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPOV WHERE FIRMA = 1 AND PROJEKT = ?", "B07E")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07E")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABEN220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOV (FIRMA, PROJEKT, OZ, NUMMER, WERT, BEZ) VALUES (1, 'B07E', ?, 'L', 2.5, 'Laenge')", CStr(B03Tests.Glob("OZAktuell")))
+                   CType(B03Tests.Teil(l.Offen("KABEN220"), "tsm_KABPV215"), ToolStripMenuItem).PerformClick()
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPV215")
+                   Dim z = CType(B03Tests.Teil(f, "PVEIN"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows(1)
+                   z.Cells("VNR").Value = "B"
+                   z.Cells("VWE").Value = "1,5"
+                   z.Cells("BEZ").Value = "Breite"
+                   B03Tests.Teil(f, "F8").PerformClick()
+               End Sub)
+        For Each n In {"KABNR220", "KABPV215", "KABEN220"}
+            Dim maske As String = n
+            l.Dann(Sub()
+                       If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                   End Sub)
+        Next
+        l.Starte("KABPR111")
+        Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER, WERT FROM KABPOV WHERE FIRMA = 1 AND PROJEKT = 'B07E' ORDER BY NUMMER")
+        Assert.Equal("B/1.50,L/2.50", String.Join(",", dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("NUMMER")).Trim & "/" & CDec(r("WERT")).ToString("0.00", Globalization.CultureInfo.InvariantCulture))))
+    End Sub
 End Class
