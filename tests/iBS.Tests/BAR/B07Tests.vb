@@ -1854,4 +1854,38 @@ Public Class B07Tests
         Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER, WERT FROM KABPOV WHERE FIRMA = 1 AND PROJEKT = 'B07E' ORDER BY NUMMER")
         Assert.Equal("B/1.50,L/2.50", String.Join(",", dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("NUMMER")).Trim & "/" & CDec(r("WERT")).ToString("0.00", Globalization.CultureInfo.InvariantCulture))))
     End Sub
+    ' KABPU220 on a position without quantity (GP 200): a levy of 50 typed into its FAK_ gives the
+    ' remaining 150 as its new target price, as for a quantity that cannot be read.
+    <Fact>
+    Public Sub Levies_on_a_position_without_quantity_leave_the_remaining_price()
+        Projekt("B07P")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "UPDATE KABPOS SET LV_MENGE = 0, GP_KAL = 200 WHERE FIRMA = 1 AND PROJEKT = 'B07P' AND TEXT = 'Beton'")
+            Sql(cmd, "DELETE FROM KABAOP WHERE FIRMA = 1 AND PROJEKT = 'B07P'")
+        End Using
+        Dim neu As String = Nothing
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07P")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABKK213"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABKK213"), "tsm_KABPU220"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim grid = CType(B03Tests.Teil(l.Offen("KABPU220"), "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   Dim z = Zeile(grid, "KURZ", "Beton")
+                   grid.ActiveCell = z.Cells("FAK_")
+                   z.Cells("FAK_").Value = "50"
+                   grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
+                   grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+                   neu = CStr(z.Cells("NEU_").Value)
+               End Sub)
+        For Each n In {"KABPU220", "KABKK213"}
+            Dim maske As String = n
+            l.Dann(Sub()
+                       If l.Offen(maske) IsNot Nothing Then l.Offen(maske).Close()
+                   End Sub)
+        Next
+        l.Starte("KABPR111")
+        Assert.Equal("150,00", neu)
+    End Sub
 End Class
