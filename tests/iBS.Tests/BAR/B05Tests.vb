@@ -1147,4 +1147,39 @@ Public Class B05Tests
         Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("OZ Struktur"))
     End Sub
 
+    ' KABPS115's F4 (ideal bidder) for a project whose first bidder (Bau Meier, 90) is the
+    ' cheapest: the F4 caption totals the ideal bidder's 900, and the position's cost item is
+    ' written at 90 under Bau Meier's name, with no message on the way ("Nein" to recalculating).
+    <Fact>
+    Public Sub Price_comparison_F4_adopts_the_cheapest_bidder_also_when_it_comes_first()
+        Angebote("B05I")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05I_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim titel As String = ""
+        Dim l As New B03Tests.Lauf
+        Dim antwort As New Timer With {.Interval = 100}
+        AddHandler antwort.Tick, Sub() l.Antwort = If(CStr(B03Tests.Glob("ASKText")).Contains("neu berechnet"), "F2", "F1")
+        antwort.Start()
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Glob("GEWERK_NR") = ""
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05I"
+                   Klick(B03Tests.Teil(l.Haupt, "F4"))
+               End Sub)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABPS115")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABPS115")
+                   B03Tests.Teil(f, "DD_GW").Value = "01"
+                   titel = B03Tests.Teil(f, "F4").Text
+                   Klick(B03Tests.Teil(f, "F4"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABPS115").Close())
+        l.Starte("KABPR111")
+        antwort.Dispose()
+        IO.Directory.Delete(tmp, True)
+        Dim tl As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT BEZ, KOS FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B05I' AND NR = 99")
+        Assert.Equal({"F4: Idealer Bieter [900,00 €]", "Bau Meier", "90", "False"},
+                     {titel, CStr(tl.Rows(0)("BEZ")).Split("["c)(0).Trim, CDec(tl.Rows(0)("KOS")).ToString("0"), l.Meldungen.Any(Function(m) m.Contains("nicht vorhanden")).ToString})
+    End Sub
+
 End Class
