@@ -1182,4 +1182,18 @@ Public Class B05Tests
                      {titel, CStr(tl.Rows(0)("BEZ")).Split("["c)(0).Trim, CDec(tl.Rows(0)("KOS")).ToString("0"), l.Meldungen.Any(Function(m) m.Contains("nicht vorhanden")).ToString})
     End Sub
 
+    ' KABSA113 opened from KABPR111's menu for B0708 and closed: each kind of its list is saved in
+    ' its own slot of the user's settings (KAVOR KABSA113), in the order shown.
+    <Fact>
+    Public Sub Collective_change_saves_each_kind_of_its_list_when_closed()
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'KABSA113' AND BENUTZER = 'IBS'")
+        Dim l As New B03Tests.Lauf
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABSA113")))
+        l.Dann(Sub() l.Offen("KABSA113").Close())
+        l.Starte("KABPR111")
+        Dim drvor = CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KABSA113' AND BENUTZER = 'IBS'").Rows(0)(0))
+        Assert.Equal("01 02 03 05 10 11 20 21 25", String.Join(" ", Enumerable.Range(1, 9).Select(Function(i) GL.UFModule.GetItemID(drvor, "SAANZ_" & i.ToString("00")))))
+    End Sub
+
 End Class
