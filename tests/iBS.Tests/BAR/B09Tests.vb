@@ -1264,4 +1264,27 @@ Public Class B09Tests
         Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '0' Datensätze eingelesen."))
         Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("Unbekannte Datenart"))
     End Sub
+
+    ' KABTA315 from KABME310's menu on a project with five stage levels whose position follows its
+    ' level-5 stage directly: the positions are shown as a tree, with the missing levels filled
+    ' in, not as the flat list.
+    <Fact>
+    Public Sub Tabular_take_off_shows_a_position_right_after_a_level_5_stage_in_the_tree()
+        Dim l As New B03Tests.Lauf
+        Dim quelle As Object = Nothing
+        Menue(l, "tsm_KABTA315", "05")
+        For Each befehl In {"UPDATE KABPRO SET OZ_S5_STELLEN = 2, OZ_S4_STELLEN = 2, OZ_S3_STELLEN = 2, OZ_S2_STELLEN = 2 WHERE FIRMA = 1 AND NUMMER = 'B09T'", "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B09T'",
+                            "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT) VALUES (1, 'B09T', '  1:   :   :   :   :        :   ', 'T', 'Los')",
+                            "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT) VALUES (1, 'B09T', '  1:  2:  3:  4:  5:      10:   ', 'F', 'Mauerwerk')"}
+            B03Tests.Abfrage(CnnKAIBS, befehl)
+        Next
+        l.Dann(Sub()
+                   quelle = CType(B03Tests.Teil(l.Offen("KABTA315"), "OZANZ"), UltraGrid).DataSource
+                   l.Offen("KABTA315").Close()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Assert.IsType(Of DataSet)(quelle)
+    End Sub
+
 End Class
