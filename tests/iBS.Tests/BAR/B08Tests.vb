@@ -880,4 +880,22 @@ Public Class B08Tests
         End Using
     End Function
 
+    ' A firm without VAT rates of its own gets the rates kept under firm 0, not those of other
+    ' firms.
+    <Fact>
+    Public Sub Invoicing_falls_back_to_the_VAT_rates_of_firm_0()
+        Daten(False)
+        Setze("BAR.BAR_Global", "US_FIRMA", 98)
+        Dim dv As DataView
+        Using frm As New BAR.KABRK300
+            frm.cnnPGMDBIBS.ConnectionString = CnnDBIBS
+            frm.cnnPGMDBIBS.Open()
+            frm.L_HOLE_MW()
+            frm.cnnPGMDBIBS.Close()
+            dv = CType(GetType(BAR.KABRK300).GetProperty("MWANZ", Alle).GetValue(frm).DataSource, DataView)
+        End Using
+        Setze("BAR.BAR_Global", "US_FIRMA", 1)
+        Assert.Equal({"3Steuerfrei"}, dv.Cast(Of DataRowView).Select(Function(r) r("ALL").ToString).ToArray)
+    End Sub
+
 End Class
