@@ -898,4 +898,41 @@ Public Class B08Tests
         Assert.Equal({"3Steuerfrei"}, dv.Cast(Of DataRowView).Select(Function(r) r("ALL").ToString).ToArray)
     End Sub
 
+    ' Löschen (B_LOESCH, for administrators) on an invoice marked in the list of the range 0.0, both
+    ' questions answered OK, deletes it with its lines, and not the invoice with the same number in
+    ' another year.
+    <Fact>
+    Public Sub Invoicing_delete_keeps_the_same_number_of_another_year()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KABRKO WHERE FIRMA = 1 AND NUMMER = '908020'")
+            Sql(cmd, "DELETE FROM KABRDA WHERE FIRMA = 1 AND NUMMER = '908020'")
+            For Each jahr As Integer In {0, 1}
+                Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ) VALUES (1, 'R', ?, '0', '908020', 'N')", jahr)
+                Sql(cmd, "INSERT INTO KABRDA (FIRMA, TYP, JAHR, BKR, NUMMER, ZEILE) VALUES (1, 'R', ?, '0', '908020', 1)", jahr)
+            Next
+        End Using
+        Dim app As New BAR.AppVariable
+        app.ADMINISTRATOR = True
+        Dim l As B03Tests.Lauf = Nothing
+        Using antwort As New Timer With {.Interval = 100}
+            AddHandler antwort.Tick, Sub() If l IsNot Nothing Then l.Antwort = If({"gelöscht werden?", "wirklich sicher", "Basisrechnungsnummer"}.Any(Function(t) CStr(B03Tests.Glob("ASKText")).Contains(t)), "F2", "F1")
+            antwort.Start()
+            Try
+                l = Faktura(Sub(lauf, rk)
+                                l = lauf
+                                Dim g = CType(B03Tests.Teil(rk, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                                g.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("RENR").Value).Trim = "908020").Cells("MARK").Value = True
+                                Klick(rk, "B_LOESCH")
+                            End Sub)
+            Finally
+                app.ADMINISTRATOR = False
+            End Try
+        End Using
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Es wurden '1' Rechnungen gelöscht!"))
+        For Each tabelle As String In {"KABRKO", "KABRDA"}
+            Assert.Equal({"1"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT JAHR FROM " & tabelle & " WHERE FIRMA = 1 AND NUMMER = '908020'").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
+        Next
+    End Sub
+
 End Class
