@@ -935,4 +935,31 @@ Public Class B08Tests
         Next
     End Sub
 
+    ' Einzelpostennachweis (Funktionen) with only an article typed in and the cost-centre fields
+    ' cleared lists the lines of that article in this month's invoices of any cost centre.
+    <Fact>
+    Public Sub Single_item_list_takes_an_article_without_cost_centres()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each tabelle As String In {"KABRKO", "KABRDA"}
+                Sql(cmd, "DELETE FROM " & tabelle & " WHERE FIRMA = 1 AND NUMMER = '908030'")
+            Next
+            Sql(cmd, "DELETE FROM KASMAT WHERE NUMMER = 'B08A'")
+            Sql(cmd, "INSERT INTO KABRKO (FIRMA, TYP, JAHR, BKR, NUMMER, KZ, KOST, RDATUM) VALUES (1, 'R', 0, '0', '908030', 'N', 4711, ?)", Date.Today)
+            Sql(cmd, "INSERT INTO KABRDA (FIRMA, TYP, JAHR, BKR, NUMMER, ZEILE, ARTIKEL, MENGE, FAKTOR) VALUES (1, 'R', 0, '0', '908030', 1, 'B08A', 2, 10)")
+            Sql(cmd, "INSERT INTO KASMAT (FIRMA, KATALOG, NUMMER, KBEZ) VALUES (1, 'B08', 'B08A', 'Stein')")
+        End Using
+        Dim artikel As New List(Of String)
+        Faktura(Sub(lauf, rk)
+                    CType(B03Tests.Teil(rk, "tsm_EINZEL"), ToolStripMenuItem).PerformClick()
+                    For Each feld In {({"AR_VON", "B08A"}), ({"AR_BIS", ""}), ({"KS_VON", ""}), ({"KS_BIS", ""})}
+                        B03Tests.Teil(rk, feld(0)).Value = feld(1)
+                    Next
+                    Klick(rk, "B_OK")
+                    Dim g = CType(B03Tests.Teil(rk, "EPANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                    artikel.AddRange(g.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Select(Function(r) CStr(r.Cells("ANR").Value).Trim))
+                End Sub)
+        Assert.Contains("B08A", artikel)
+    End Sub
+
 End Class
