@@ -194,120 +194,143 @@ Partial Public Class KABSK210
 
             If RTF_ARIAL_09 Then
 
-                ' Because of ElseIf, only one source font is replaced per call. If the text holds
-                ' both other fonts, the second one stays.
+                ' Each of the other source fonts found in the text is replaced.
                 If RTF_TEXT.Content.IndexOf("Microsoft Sans Serif") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Microsoft Sans Serif", "Arial")
-                ElseIf RTF_TEXT.Content.IndexOf("Courier New") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("Courier New") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Courier New", "Arial")
                 End If
                 ' RTF \fsN gives the size in half points: fs18 = 9 pt, fs20 = 10 pt, fs22 = 11 pt,
                 ' fs24 = 12 pt. The target size is not in the list because it needs no change.
                 If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
-                    ' Only the first size found is replaced. For example, text with fs24 and fs20
-                    ' ends up as fs18 and fs20 under Arial 9.
+                    ' Every other size found is replaced. For example, text with fs24 and fs20
+                    ' ends up as fs18 only under Arial 9.
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs18")
-                ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs18")
-                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs18")
                 End If
             ElseIf RTF_ARIAL_10 Then
 
                 If RTF_TEXT.Content.IndexOf("Microsoft Sans Serif") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Microsoft Sans Serif", "Arial")
-                ElseIf RTF_TEXT.Content.IndexOf("Courier New") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("Courier New") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Courier New", "Arial")
                 End If
                 If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs20")
-                ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs20")
-                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs20")
                 End If
             ElseIf RTF_ARIAL_11 Then
 
                 If RTF_TEXT.Content.IndexOf("Microsoft Sans Serif") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Microsoft Sans Serif", "Arial")
-                ElseIf RTF_TEXT.Content.IndexOf("Courier New") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("Courier New") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Courier New", "Arial")
                 End If
                 If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs22")
-                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs22")
-                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs22")
                 End If
             ElseIf RTF_ARIAL_12 Then
 
                 If RTF_TEXT.Content.IndexOf("Microsoft Sans Serif") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Microsoft Sans Serif", "Arial")
-                ElseIf RTF_TEXT.Content.IndexOf("Courier New") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("Courier New") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Courier New", "Arial")
                 End If
                 If RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
-                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs24")
-                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs24")
                 End If
             ElseIf RTF_COURIER_09 Then
 
                 If RTF_TEXT.Content.IndexOf("Microsoft Sans Serif") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Microsoft Sans Serif", "Courier New")
-                ElseIf RTF_TEXT.Content.IndexOf("Arial") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("Arial") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Arial", "Courier New")
                 End If
                 If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs18")
-                ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs18")
-                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs18")
                 End If
             ElseIf RTF_COURIER_10 Then
 
                 If RTF_TEXT.Content.IndexOf("Microsoft Sans Serif") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Microsoft Sans Serif", "Courier New")
-                ElseIf RTF_TEXT.Content.IndexOf("Arial") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("Arial") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Arial", "Courier New")
                 End If
                 If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs20")
-                ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs20")
-                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs20")
                 End If
             ElseIf RTF_COURIER_11 Then
 
                 If RTF_TEXT.Content.IndexOf("Microsoft Sans Serif") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Microsoft Sans Serif", "Courier New")
-                ElseIf RTF_TEXT.Content.IndexOf("Arial") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("Arial") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Arial", "Courier New")
                 End If
                 If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs22")
-                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs22")
-                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs22")
                 End If
             ElseIf RTF_COURIER_12 Then
 
                 If RTF_TEXT.Content.IndexOf("Microsoft Sans Serif") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Microsoft Sans Serif", "Courier New")
-                ElseIf RTF_TEXT.Content.IndexOf("Arial") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("Arial") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Arial", "Courier New")
                 End If
                 If RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
-                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs24")
-                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                End If
+                If RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs24")
                 End If
             End If
@@ -373,10 +396,11 @@ Partial Public Class KABSK210
             End If
 
         Catch ex As Exception
-
+            Dim st As New StackTrace()
+            Dim ff As New Fehlermeldung(st, ex, False, "")
         End Try
 
-        ' This part runs even if the check above failed, because that Catch is empty.
+        ' This part runs even if the check above failed; that error is only reported.
         cmdKAVOR.Parameters.Clear()
         Try
             cmdKAVOR.Connection = cnnPGMKAIBS
@@ -399,8 +423,8 @@ Partial Public Class KABSK210
             If daKAVOR.Fill(dtKAVOR) = 0 Then
 
                 Dim newRow As DataRow = dtKAVOR.NewRow
-                ' _KAVOR still holds the DRVOR of the last row read in the loop above. PutItemID
-                ' sets only PROJEKT_NR in it.
+                ' The new DRVOR starts empty. PutItemID sets only PROJEKT_NR in it.
+                _KAVOR = ""
                 PutItemID(_KAVOR, "PROJEKT_NR", PROJEKT_NR)
                 newRow.Item("DRVOR") = _KAVOR
                 newRow.Item("PROGRAMM") = "210START"
@@ -415,7 +439,8 @@ Partial Public Class KABSK210
             End If
 
         Catch ex As Exception
-
+            Dim st As New StackTrace()
+            Dim ff As New Fehlermeldung(st, ex, False, "")
         End Try
 
     End Sub
@@ -425,13 +450,15 @@ Partial Public Class KABSK210
             cmdKAVOR.Connection = cnnPGMKAIBS
             cmdKAVOR.Parameters.Clear()
             ' This removes every "210START" marker of that user, whatever the project. Failures
-            ' end the method without a message.
+            ' are reported and end the method.
             cmdKAVOR.CommandText = ("DELETE FROM KAVOR WHERE BENUTZER = ? AND PROGRAMM = ?")
             cmdKAVOR.Parameters.Add("BENUTZER", Odbc.OdbcType.Char).Value = _user
             cmdKAVOR.Parameters.Add("PROGRAMM", Odbc.OdbcType.Char).Value = "210START"
             cmdKAVOR.CommandType = CommandType.Text
             cmdKAVOR.ExecuteNonQuery()
         Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim ff As New Fehlermeldung(st, ex, False, "")
             Exit Sub
         Finally
             If Not cmdKAVOR Is Nothing Then
@@ -491,10 +518,10 @@ Partial Public Class KABSK210
         PROZUF_NR = "PROZUF_NR"
         PROJEKT_ANZ = A_PROJEKT.Value
         Try
+            frmMaskenLogik.MinimizeBox = False
             Enabled = False
             frmMaskenLogik.ShowDialog()
             frmMaskenLogik.Dispose()
-            frmMaskenLogik.MinimizeBox = False
 
         Catch ex As Exception
             Dim st As New StackTrace()
@@ -508,9 +535,12 @@ Partial Public Class KABSK210
         OZANZ.Focus()
     End Sub
 
+    Private B_FONT_HoverFont As Font
+
     Private Sub B_FONT_MouseEnter(sender As Object, e As EventArgs) Handles B_FONT.MouseEnter
         B_FONT.ForeColor = FTAbs
-        B_FONT.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If B_FONT_HoverFont Is Nothing Then B_FONT_HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        B_FONT.Font = B_FONT_HoverFont
         ' Hovering moves the keyboard focus to the button as well.
         B_FONT.Focus()
     End Sub
@@ -518,9 +548,12 @@ Partial Public Class KABSK210
         B_FONT.ForeColor = FTAbi
         B_FONT.Font = FTAf0
     End Sub
+    Private F7_HoverFont As Font
+
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If F7_HoverFont Is Nothing Then F7_HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = F7_HoverFont
         F7.Focus()
     End Sub
     Private Sub F7_MouseLeave(sender As Object, e As EventArgs) Handles F7.MouseLeave
@@ -538,7 +571,7 @@ Partial Public Class KABSK210
         ' has content before it gets focus.
         If Not tsm_MIT.Checked Then
             tsm_MIT.Checked = True
-            L_OZ_ANZ(OZANZ.ActiveRow.Cells("OZ").Value)
+            If OZANZ.ActiveRow IsNot Nothing Then L_OZ_ANZ(OZANZ.ActiveRow.Cells("OZ").Value)
         End If
         RTF_TEXT.Focus()
     End Sub
