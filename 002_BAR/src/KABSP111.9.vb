@@ -430,7 +430,7 @@ Partial Friend Class KABSP111
     iBS_SetStatusText("")
     Refresh()
 
-    Dim S As String() = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
+    Dim S As String() = GL.GLModule.iBSStr(DD_DV.Value).Split(New String() {"-->"}, StringSplitOptions.None)
 
     ' These fixed values undo the widening done in DRUVOR_KOM_Enter. Enter adds DD_DV.Width to the
     ' current width each time, so without this reset the editor would grow on every visit. They
@@ -463,13 +463,16 @@ Partial Friend Class KABSP111
     End If
 
   End Sub
+  Private F5_HoverFont As Font
+
   ''' <summary>
   ''' Hovering also moves the focus here, as for F7, F8 and F11. That fires Leave on the field being
   ''' edited, so while the comment editor has focus the save question appears at once.
   ''' </summary>
   Private Sub F5_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseEnter
     F5.ForeColor = FTAbs
-    F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+    If F5_HoverFont Is Nothing Then F5_HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+    F5.Font = F5_HoverFont
     F5.Focus()
   End Sub
 
@@ -478,9 +481,12 @@ Partial Friend Class KABSP111
     F5.Font = FTAf0
   End Sub
 
+  Private F7_HoverFont As Font
+
   Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
     F7.ForeColor = FTAbs
-    F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+    If F7_HoverFont Is Nothing Then F7_HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+    F7.Font = F7_HoverFont
     F7.Focus()
   End Sub
 
@@ -489,9 +495,12 @@ Partial Friend Class KABSP111
     F7.Font = FTAf0
   End Sub
 
+  Private F8_HoverFont As Font
+
   Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
     F8.ForeColor = FTAbs
-    F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+    If F8_HoverFont Is Nothing Then F8_HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+    F8.Font = F8_HoverFont
     F8.Focus()
   End Sub
 
@@ -500,9 +509,12 @@ Partial Friend Class KABSP111
     F8.Font = FTAf0
   End Sub
 
+  Private F11_HoverFont As Font
+
   Private Sub F11_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F11.MouseEnter
     F11.ForeColor = FTAbs
-    F11.Font = New Font(FTAfx, 8, FontStyle.Bold)
+    If F11_HoverFont Is Nothing Then F11_HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+    F11.Font = F11_HoverFont
     F11.Focus()
   End Sub
 
