@@ -789,4 +789,23 @@ Public Class B04Tests
         Assert.Equal(0, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT * FROM KABKTR WHERE FIRMA = ? AND PROJEKT = ? AND NUMMER = ?", 1, "B03T", "9").Rows.Count)
     End Sub
 
+    ' KABSB111: the VAT line 6 that F8 stored is checked again when the screen reopens.
+    <Fact>
+    Public Sub KABSB111_F8_MwSt06IstBeimNeuenOeffnenGewaehlt()
+        Dim l = ImProjekt("KABSB111")
+        Dim mw06 As Boolean = False
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABSB111"), "MW06").Checked = True
+                   Klick(B03Tests.Teil(l.Offen("KABSB111"), "F8"))
+               End Sub)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABSB111")))
+        l.Dann(Sub()
+                   mw06 = B03Tests.Teil(l.Offen("KABSB111"), "MW06").Checked
+                   l.Offen("KABSB111").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.True(mw06)
+        Assert.Empty(l.Fehler)
+    End Sub
+
 End Class
