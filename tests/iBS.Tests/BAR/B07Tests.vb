@@ -1888,4 +1888,21 @@ Public Class B07Tests
         l.Starte("KABPR111")
         Assert.Equal("150,00", neu)
     End Sub
+
+    ' KABSK210 marks the project it works in (KAVOR 210START) for the other users: this user's new
+    ' mark holds the project and nothing of another user's mark read before it.
+    <Fact>
+    Public Sub Quick_costing_marks_its_project_without_another_users_data()
+        Projekt("B07S")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KAVOR WHERE PROGRAMM = '210START'")
+            Sql(cmd, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('210START', 'MEIER', ?)", "PROJEKT_NR=B0708" & ChrW(27) & "SPALTE=7" & ChrW(27))
+        End Using
+        Dim marke As String = Nothing
+        Menue("B07S", "KABSK210", Sub(l, f) marke = CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = '210START' AND BENUTZER = 'IBS'").Rows(0)(0)))
+        Assert.Contains("PROJEKT_NR=B07S", marke)
+        Assert.DoesNotContain("SPALTE", marke)
+    End Sub
+
 End Class
