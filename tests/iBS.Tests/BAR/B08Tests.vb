@@ -962,4 +962,44 @@ Public Class B08Tests
         Assert.Contains("B08A", artikel)
     End Sub
 
+    ' A "#" line deducts a payment made before: the net sum is made gross once (1000 at 19 % gives
+    ' 1190) and its amount taken off (119), so the invoice holds 1071 and its list row shows 1071 as
+    ' the gross total. The invoice is made in KABRK300, its second line stored as a "#" line (the
+    ' list of marks that sets it stays empty here); opened again (F8 on its number), its lines are
+    ' worked out, and a quantity typed in them works them out once more, alike.
+    <Fact>
+    Public Sub Invoicing_takes_a_payment_line_off_again_on_each_recalculation()
+        OhneEinstellungen()
+        Dim nummern As New List(Of String)
+        Dim vorher As New B03Tests.Lauf
+        vorher.Dann(Sub() B03Tests.Teil(vorher.Haupt, "H_NUMMER").Value = "B0708")
+        vorher.Dann(Sub() CType(B03Tests.Teil(vorher.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        Rechnung(vorher, nummern, "1 St Mauerwerk 1000", "1 St Anzahlung 119")
+        vorher.Dann(Sub() vorher.Offen("KABRK300").Close())
+        vorher.Starte("KABPR111")
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "UPDATE KABRDA SET KZ = '#' WHERE FIRMA = 1 AND NUMMER = ? AND ZEILE = 20", nummern(0))
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim rsum As Object = Nothing
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABRK300"), "H_RNR").Value = nummern(0)
+                   Klick(l.Offen("KABRK300"), "F8")
+               End Sub)
+        l.Dann(Sub() Klick(l.Offen("KABRK300"), "F2"))
+        l.Dann(Sub()
+                   Dim g = CType(B03Tests.Teil(l.Offen("KABRK300"), "RDANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   Tippe(g, g.Rows(0).Cells("MEN"), "1")
+                   g = CType(B03Tests.Teil(l.Offen("KABRK300"), "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
+                   rsum = g.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("RENR").Value).Trim = nummern(0)).Cells("RSUM").Value
+                   l.Offen("KABRK300").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal(1071D, CDec(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT RSUMME FROM KABRKO WHERE FIRMA = 1 AND NUMMER = ?", nummern(0)).Rows(0)(0)))
+        Assert.Equal("1.071,00", CStr(rsum))
+    End Sub
+
 End Class
