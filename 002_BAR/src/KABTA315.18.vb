@@ -285,9 +285,8 @@ Partial Public Class KABTA315
                     Catch ex As Exception
                         Dim myST As New StackTrace()
                         Dim myFM As New Fehlermeldung(myST, ex, False, "")
-                        ' Leaving here skips the rebinding and enabling below, and KeineEvents
-                        ' stays True.
-                        Exit Sub
+                        ' The failing item is reported, and the loop goes on with the next one.
+                        Continue For
                     End Try
                 End With
             End Using
