@@ -41,34 +41,32 @@ Partial Public Class KABTA315
         'containing up to 5 optional buttons. The button which is clicked is
         'returned in the variable DollarStatus.
         'This subroutine uses the item records for fields:TEXT and BTTNS
-        If anz > 0 Then
-            ' ASKText is emptied and every text and button item is set, so nothing from an earlier
-            ' dialog carries into this one.
-            BAR_Global.ASKText = ""
-            PutItemID(BAR_Global.ASKText, "T0", "Sollen die '" & anz & "' erfassten Ansätze jetzt gespeichert werden?")
-            PutItemID(BAR_Global.ASKText, "T1", "")
-            PutItemID(BAR_Global.ASKText, "T2", "")
-            PutItemID(BAR_Global.ASKText, "T3", "")
-            PutItemID(BAR_Global.ASKText, "T4", "")
-            PutItemID(BAR_Global.ASKText, "T5", "")
-            PutItemID(BAR_Global.ASKText, "B0", "Ja")
-            PutItemID(BAR_Global.ASKText, "B1", "Nein")
-            PutItemID(BAR_Global.ASKText, "B2", "")
-            PutItemID(BAR_Global.ASKText, "B3", "")
-            PutItemID(BAR_Global.ASKText, "B4", "")
-            PutItemID(BAR_Global.ASKText, "B5", "")
-            PutItemID(BAR_Global.ASKText, "BI", "?")
+        ' ASKText is emptied and every text and button item is set, so nothing from an earlier
+        ' dialog carries into this one.
+        BAR_Global.ASKText = ""
+        PutItemID(BAR_Global.ASKText, "T0", "Sollen die '" & anz & "' erfassten Ansätze jetzt gespeichert werden?")
+        PutItemID(BAR_Global.ASKText, "T1", "")
+        PutItemID(BAR_Global.ASKText, "T2", "")
+        PutItemID(BAR_Global.ASKText, "T3", "")
+        PutItemID(BAR_Global.ASKText, "T4", "")
+        PutItemID(BAR_Global.ASKText, "T5", "")
+        PutItemID(BAR_Global.ASKText, "B0", "Ja")
+        PutItemID(BAR_Global.ASKText, "B1", "Nein")
+        PutItemID(BAR_Global.ASKText, "B2", "")
+        PutItemID(BAR_Global.ASKText, "B3", "")
+        PutItemID(BAR_Global.ASKText, "B4", "")
+        PutItemID(BAR_Global.ASKText, "B5", "")
+        PutItemID(BAR_Global.ASKText, "BI", "?")
 
-            ' DollarStatus is reset so a value left by an earlier dialog is not taken as the
-            ' answer.
-            BAR_Global.DollarStatus = 0
-            BAR_Subs.ASK()
-            ' Any answer above 1 cancels. Nothing has been deleted yet at this point, so the
-            ' database is untouched.
-            If BAR_Global.DollarStatus > 1 Then
-                MEEIN.Focus()
-                Exit Sub
-            End If
+        ' DollarStatus is reset so a value left by an earlier dialog is not taken as the
+        ' answer.
+        BAR_Global.DollarStatus = 0
+        BAR_Subs.ASK()
+        ' Any answer above 1 cancels. Nothing has been deleted yet at this point, so the
+        ' database is untouched.
+        If BAR_Global.DollarStatus > 1 Then
+            MEEIN.Focus()
+            Exit Sub
         End If
 
         'FIRST DELETE IF EXISTING DATA IN DB!!!!!!!!!!!!!!!!!!!!!!!!!!!
@@ -88,6 +86,8 @@ Partial Public Class KABTA315
                     .ExecuteNonQuery()
                 End With
             Catch ex As Exception
+                Dim MyFehlermeldung As New Fehlermeldung(New System.Diagnostics.StackTrace, ex)
+                Exit Sub
             End Try
         End Using
 
@@ -105,6 +105,8 @@ Partial Public Class KABTA315
                     .ExecuteNonQuery()
                 End With
             Catch ex As Exception
+                Dim MyFehlermeldung As New Fehlermeldung(New System.Diagnostics.StackTrace, ex)
+                Exit Sub
             End Try
         End Using
 
@@ -223,6 +225,7 @@ Partial Public Class KABTA315
                     Dim aux As Integer = 0
                     Dim vonadr As String = ""
                     Dim neuadr As String = ""
+                    Dim altadr As String = ""
 
                     ' nvonter is the highest index from 1 to 5 that holds a term, and 0 means the
                     ' formula has one term. Example: terms in ttab(0) to ttab(2) give nvonter = 2.
@@ -408,10 +411,7 @@ Partial Public Class KABTA315
                                 neuadr = neuadr.Substring(0, 5) & CStr(aux)
                             End If
 
-                            vonadr = START_ADR.Value
-                            aux = CInt(vonadr.Substring(5, 1))
-                            aux = aux - 1
-                            vonadr = vonadr.Substring(0, 5) & CStr(aux)
+                            vonadr = altadr
                         Else
                             ' The last term has no successor. Its previous address steps back with
                             ' a borrow, the mirror of the carry: B0 → A9, J0 → H9, P0 → N9. A0 has
@@ -510,6 +510,9 @@ Partial Public Class KABTA315
                                     ' 0.062). If evaluation fails, ERG stays blank.
                                     MEEIN.Rows(i).Cells("ERG").Value = Math.Round(CDec(Math.Round(rechner1.Eval(MEEIN.Rows(i).Cells("EIN").Value, BAR_Global.GRADEINGABEN), 3, MidpointRounding.AwayFromZero)), 3, MidpointRounding.AwayFromZero)
                                 Catch ex As Exception
+                                    Dim MyFehlermeldung As New Fehlermeldung(New System.Diagnostics.StackTrace, ex)
+                                    MEEIN.Focus()
+                                    Exit Sub
                                 End Try
                             Catch ex As Exception
                             End Try
@@ -585,6 +588,7 @@ Partial Public Class KABTA315
                             If neuadr = "" Then
                                 L_ADR_PLUS()
                             Else
+                                altadr = iBSStr(START_ADR.Value).Trim
                                 START_ADR.Value = neuadr
                             End If
                         End If
