@@ -88,7 +88,7 @@ Partial Public Class KABTA315
             y = y + 1
             If (y > 5) Then Exit Do
         Loop
-        ' The last remainder goes into the first empty slot, or into ttab(5) if all slots are
+        ' The last remainder goes into the first empty slot, or is appended to ttab(5) if all slots are
         ' taken. It is longer than 38 only when no operator could be found.
         If (ttab(0) = "") Then
             ttab(0) = _term
@@ -101,7 +101,7 @@ Partial Public Class KABTA315
         ElseIf (ttab(4) = "") Then
             ttab(4) = _term
         Else
-            ttab(5) = _term
+            ttab(5) = ttab(5) & _term
         End If
     End Sub
 
