@@ -43,7 +43,7 @@ Partial Public Class KABTA315
 
                         DollarStatus = 0
                         ASK()
-                        Me.MEEIN.ActiveRow.Cells("EIN").Value = Me.MEEIN.ActiveRow.Cells("EIN").Text.Substring(0, 55)
+                        Me.MEEIN.ActiveRow.Cells("EIN").Value = Me.MEEIN.ActiveRow.Cells("EIN").Text.Substring(0, 56)
                     End If
                     ' Shows the remaining room, e.g. 40 characters typed gives 16 left.
                     Me.iBS_SetStatusText("Es können noch " & 56 - Me.MEEIN.ActiveCell.Text.Length & " Zeichen eingegeben werden [" & Me.MEEIN.ActiveCell.Text.Length & " Zeichen bisher].")
@@ -68,10 +68,10 @@ Partial Public Class KABTA315
 
                         DollarStatus = 0
                         ASK()
-                        ' If the text is shorter than 227 characters, Substring throws and the
+                        ' If the text is shorter than 228 characters, Substring throws and the
                         ' cell is cleared.
                         Try
-                            Me.MEEIN.ActiveRow.Cells("EIN").Value = Me.MEEIN.ActiveRow.Cells("EIN").Text.Substring(0, 227)
+                            Me.MEEIN.ActiveRow.Cells("EIN").Value = Me.MEEIN.ActiveRow.Cells("EIN").Text.Substring(0, 228)
                         Catch ex As Exception
                             Me.MEEIN.ActiveRow.Cells("EIN").Value = ""
                         End Try
@@ -207,7 +207,7 @@ Partial Public Class KABTA315
                 Me.MEEIN.ActiveCell.Appearance.ForeColor = FARBE_ANZ_V
                 Me.MEEIN.ActiveCell.Appearance.BackColor = FARBE_ANZ_H
                 If iBSStr(Me.MEEIN.ActiveRow.Cells("KZ_").Value).Trim = "*" Then
-                    If Me.MEEIN.ActiveRow.Cells("EIN").Text.Length > 56 Then Me.MEEIN.ActiveRow.Cells("EIN").Value = Me.MEEIN.ActiveRow.Cells("EIN").Text.Substring(0, 55)
+                    If Me.MEEIN.ActiveRow.Cells("EIN").Text.Length > 56 Then Me.MEEIN.ActiveRow.Cells("EIN").Value = Me.MEEIN.ActiveRow.Cells("EIN").Text.Substring(0, 56)
                     Dim lKommentarFound As Boolean = False
                     ' Linear search for the trimmed comment. It is added only when no exact match
                     ' exists, so the list holds no duplicates.
@@ -228,8 +228,8 @@ Partial Public Class KABTA315
                         Me.TSDD_KOM.DropDownItems.Add(Me.dtKOM.DefaultView(i)("KOM"))
                     Next
                     Exit Select
-                ElseIf Me.MEEIN.ActiveRow.Cells("EIN").Text.Length > 227 Then
-                    Me.MEEIN.ActiveRow.Cells("EIN").Value = Me.MEEIN.ActiveRow.Cells("EIN").Text.Substring(0, 227)
+                ElseIf Me.MEEIN.ActiveRow.Cells("EIN").Text.Length > 228 Then
+                    Me.MEEIN.ActiveRow.Cells("EIN").Value = Me.MEEIN.ActiveRow.Cells("EIN").Text.Substring(0, 228)
                 ElseIf Me.MEEIN.ActiveRow.Cells("EIN").Text = "" Then
                     Exit Select
                 End If
