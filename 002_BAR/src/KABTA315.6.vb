@@ -54,6 +54,7 @@ Partial Public Class KABTA315
 
         MEEIN.ActiveCell.Appearance.ForeColor = FARBE_ANZ_V
         MEEIN.ActiveCell.Appearance.BackColor = FARBE_ANZ_H
+        Dim AlterIndex As Integer = MEEIN.ActiveRow.Index
         Try
             ' On the last line the next index is out of range, and the cursor stays on the
             ' current line.
@@ -80,7 +81,7 @@ Partial Public Class KABTA315
         End If
         ' Unlike the fill above, this copies all grouping values from the previous line,
         ' replacing any content.
-        If MEEIN.ActiveRow.Index > 0 Then
+        If MEEIN.ActiveRow.Index > 0 AndAlso MEEIN.ActiveRow.Index <> AlterIndex Then
             MEEIN.ActiveRow.Cells("ST5").Value = MEEIN.Rows(MEEIN.ActiveRow.Index - 1).Cells("ST5").Value
             MEEIN.ActiveRow.Cells("ST4").Value = MEEIN.Rows(MEEIN.ActiveRow.Index - 1).Cells("ST4").Value
             MEEIN.ActiveRow.Cells("ST3").Value = MEEIN.Rows(MEEIN.ActiveRow.Index - 1).Cells("ST3").Value
