@@ -24,6 +24,7 @@ Partial Public Class KABTA315
         MEEIN.Hide()
         RTB_LANG.Visible = False
         LetztesProgramm = "KABTA315"
+        DollarStatus = 0
 
         Try
             ' A failed open only sets DollarStatus to -999, and the queries below still run.
@@ -283,7 +284,7 @@ Partial Public Class KABTA315
     ''' number first.
     ''' </summary>
     Private Sub L_HOLE_BL()
-        DollarStatus = 0
+        If DollarStatus > 0 Then DollarStatus = 0
         Cursor.Current = Cursors.WaitCursor
         dtMEK = New DataTable
         dtMEK.Columns.Add("BNR", GetType(String))
