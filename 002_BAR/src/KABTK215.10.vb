@@ -115,7 +115,7 @@ Partial Public Class KABTK215
                     If Not iBSBool(PART.ActiveRow.Cells("NEP").Value) Then LV_MENGE = iBSDec(dtKABPOS_STUFE.Rows(ic)("LV_MENGE"))
                 Catch _err As Exception
                     ASKText = ""
-                    PutItemID(ASKText, "T0", "Bei der Position '" & G_DROZ _
+                    PutItemID(ASKText, "T0", "Bei der Position '" & GLModule.iBSStr(dtKABPOS_STUFE.Rows(ic)("OZ")).Trim() _
                                            & "' ist die Positionsart '" _
                                            & GLModule.iBSStr(dtKABPOS_STUFE.Rows(ic)("POSART")).Trim() _
                                            & "' nicht definiert!")
@@ -404,10 +404,10 @@ Partial Public Class KABTK215
                         Next ict
                     End If
                 Catch _ERR As Exception
-                    ' Any error on one item ends the whole run. The code that shows the totals,
-                    ' resets the cursor and switches off the progress bar is then skipped.
+                    ' Any error on one item ends the loop over the items. The totals gathered so far
+                    ' are shown, the cursor is reset and the progress bar is switched off.
                     Dim FM As New Fehlermeldung(New StackTrace, _ERR, False, "")
-                    Exit Sub
+                    Exit For
                 Finally
                     If Not cmdTL Is Nothing Then cmdTL.Dispose()
                     If Not cmdEKT Is Nothing Then cmdEKT.Dispose()
