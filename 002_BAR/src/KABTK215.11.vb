@@ -53,7 +53,7 @@ Partial Public Class KABTK215
       dtKABPOS = New DataTable
       daKABPOS.Fill(dtKABPOS)
       If dtKABPOS.Rows.Count = 0 Then
-        ASKText = "" : PutItemID(ASKText, "T0", "Position/Stufe " & G_DROZ & " nicht gefunden [Fehlstufe oder Neunummerierung?]!" & Chr(13) & Chr(10) & "Wählen Sie bitte eine neue Position")
+        ASKText = "" : PutItemID(ASKText, "T0", "Position/Stufe " & _oz & " nicht gefunden [Fehlstufe oder Neunummerierung?]!" & Chr(13) & Chr(10) & "Wählen Sie bitte eine neue Position")
         PutItemID(ASKText, "T1", "") : PutItemID(ASKText, "T2", "") : PutItemID(ASKText, "T3", "") : PutItemID(ASKText, "T4", "") : PutItemID(ASKText, "T5", "")
         PutItemID(ASKText, "B0", "OK") : PutItemID(ASKText, "B1", "") : PutItemID(ASKText, "B2", "") : PutItemID(ASKText, "B3", "") : PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "")
         PutItemID(ASKText, "BI", "I") : DollarStatus = 0
@@ -62,7 +62,7 @@ Partial Public Class KABTK215
       End If
     Catch ex As Exception
       ' Any failure of the query is reported the same way as a missing position.
-      ASKText = "" : PutItemID(ASKText, "T0", "Position/Stufe " & G_DROZ & " nicht gefunden [Fehlstufe oder Neunummerierung?]!" & Chr(13) & Chr(10) & "Wählen Sie bitte eine neue Position")
+      ASKText = "" : PutItemID(ASKText, "T0", "Position/Stufe " & _oz & " nicht gefunden [Fehlstufe oder Neunummerierung?]!" & Chr(13) & Chr(10) & "Wählen Sie bitte eine neue Position")
       PutItemID(ASKText, "T1", "") : PutItemID(ASKText, "T2", "") : PutItemID(ASKText, "T3", "") : PutItemID(ASKText, "T4", "") : PutItemID(ASKText, "T5", "")
       PutItemID(ASKText, "B0", "OK") : PutItemID(ASKText, "B1", "") : PutItemID(ASKText, "B2", "") : PutItemID(ASKText, "B3", "") : PutItemID(ASKText, "B4", "") : PutItemID(ASKText, "B5", "")
       PutItemID(ASKText, "BI", "I") : DollarStatus = 0
@@ -300,6 +300,8 @@ Partial Public Class KABTK215
       PART.Value = iBSStr(dtKABPOS.Rows(0).Item("POSART")).Trim
 
       tmp_gruppe = ""
+      OZ_GES_B = 0.0
+      OZ_GES_H = 0.0
 
       ' The outer Catch handles a POSART with no active row in PART, and P_NEP_ALT becomes "1".
       ' The inner Catch handles a row without usable NURTEXT or NEP cells.
