@@ -55,24 +55,9 @@ Partial Public Class KABTK215
             L_ANZ_OZ(OZAktuell)
 
         Catch ex As Exception
-            ' A failed query shows the same message as an empty result, so a database error here
-            ' looks like the end of the list.
-            ASKText = ""
-            PutItemID(ASKText, "T0", "Keine weitere Position vorhanden")
-            PutItemID(ASKText, "T1", "")
-            PutItemID(ASKText, "T2", "")
-            PutItemID(ASKText, "T3", "")
-            PutItemID(ASKText, "T4", "")
-            PutItemID(ASKText, "T5", "")
-            PutItemID(ASKText, "B0", "OK")
-            PutItemID(ASKText, "B1", "")
-            PutItemID(ASKText, "B2", "")
-            PutItemID(ASKText, "B3", "")
-            PutItemID(ASKText, "B4", "")
-            PutItemID(ASKText, "B5", "")
-            PutItemID(ASKText, "BI", "I")
-            DollarStatus = 0
-            ASK()
+            ' A failed query is reported as an error, apart from the empty result above.
+            Dim errorTrace = New StackTrace()
+            Dim fehler As New GL.Fehlermeldung(errorTrace, ex, False, "")
         Finally
             If Not CmdSKABPOS Is Nothing Then
                 CmdSKABPOS.Dispose()
@@ -126,22 +111,8 @@ Partial Public Class KABTK215
             L_ANZ_OZ(OZAktuell)
 
         Catch ex As Exception
-            ASKText = ""
-            PutItemID(ASKText, "T0", "Keine kleinere Position vorhanden")
-            PutItemID(ASKText, "T1", "")
-            PutItemID(ASKText, "T2", "")
-            PutItemID(ASKText, "T3", "")
-            PutItemID(ASKText, "T4", "")
-            PutItemID(ASKText, "T5", "")
-            PutItemID(ASKText, "B0", "OK")
-            PutItemID(ASKText, "B1", "")
-            PutItemID(ASKText, "B2", "")
-            PutItemID(ASKText, "B3", "")
-            PutItemID(ASKText, "B4", "")
-            PutItemID(ASKText, "B5", "")
-            PutItemID(ASKText, "BI", "I")
-            DollarStatus = 0
-            ASK()
+            Dim errorTrace = New StackTrace()
+            Dim fehler As New GL.Fehlermeldung(errorTrace, ex, False, "")
         Finally
             If Not CmdSKABPOS Is Nothing Then
                 CmdSKABPOS.Dispose()
@@ -229,7 +200,7 @@ Partial Public Class KABTK215
     '============================ Update Nr im Positions Stamm ==================================
     Public Sub L_UP_NO()
         ' Saves NOTIZ for item LEPO. It inserts a KABPON row when none exists, otherwise it
-        ' updates NOTIZ in the first row. It relies on daKABPON.InsertCommand and UpdateCommand
+        ' updates NOTIZ, or HINWEIS when that is set, in the first row. It relies on daKABPON.InsertCommand and UpdateCommand
         ' from an earlier L_ANZ_NO, since none are built here.
         Dim CmdSKABPON As New OdbcCommand
         CmdSKABPON.Parameters.Clear()
@@ -290,7 +261,11 @@ Partial Public Class KABTK215
             End Try
         Else
             Try
-                dtKABPON.Rows(0).Item("NOTIZ") = NOTIZ.Value
+                If iBSStr(dtKABPON.Rows(0).Item("HINWEIS")).Trim = "" Then
+                    dtKABPON.Rows(0).Item("NOTIZ") = NOTIZ.Value
+                Else
+                    dtKABPON.Rows(0).Item("HINWEIS") = NOTIZ.Value
+                End If
                 daKABPON.Update(dtKABPON)
             Catch ex As Exception
                 ASKText = ""
@@ -338,7 +313,7 @@ Partial Public Class KABTK215
             ' NEP items get GP_KAL 0. Otherwise GP_KAL = LV_MENGE times EP_ZIEL, or times EP_KAL
             ' when EP_ZIEL is 0, rounded to 2 places away from zero. Example: EP_ZIEL 0.125 with
             ' LV_MENGE 1 gives 0.13, where banker's rounding would give 0.12. EP_ZIEL 12.345 with
-            ' LV_MENGE 10 gives 123.45.
+            ' LV_MENGE 10 gives 123.45. Items measured in percent divide it by 100.
             Dim nepbool As Boolean = iBSBool(PART.ActiveRow.Cells("NEP").Value)
             If nepbool Then
                 dtKABPOS.Rows(0).Item("GP_KAL") = 0
@@ -348,9 +323,9 @@ Partial Public Class KABTK215
                 Dim ep_kal As Decimal = iBSDec(dtKABPOS.Rows(0).Item("EP_KAL"))
 
                 If ep_ziel = 0 Then
-                    dtKABPOS.Rows(0).Item("GP_KAL") = Math.Round(ep_kal * kalmenge, 2, MidpointRounding.AwayFromZero)
+                    dtKABPOS.Rows(0).Item("GP_KAL") = L_PROZ(Math.Round(ep_kal * kalmenge, 2, MidpointRounding.AwayFromZero))
                 Else
-                    dtKABPOS.Rows(0).Item("GP_KAL") = Math.Round(ep_ziel * kalmenge, 2, MidpointRounding.AwayFromZero)
+                    dtKABPOS.Rows(0).Item("GP_KAL") = L_PROZ(Math.Round(ep_ziel * kalmenge, 2, MidpointRounding.AwayFromZero))
                 End If
             End If
 
