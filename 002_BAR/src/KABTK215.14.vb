@@ -206,6 +206,9 @@ Partial Public Class KABTK215
             dtKABPOS = New DataTable
             '
             daKABPOS.Fill(dtKABPOS)
+            If dtKABPOS.Rows.Count = 0 Then
+                Throw New InvalidOperationException("KABPOS")
+            End If
         Catch ex As Exception
             ASKText = ""
             PutItemID(ASKText, "T0", "Fehler beim Lesen der aktuellen Position")
@@ -223,6 +226,8 @@ Partial Public Class KABTK215
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            dCMDP.Dispose()
+            Exit Sub
         End Try
         '
         OZ_GES_B = 0
@@ -294,6 +299,9 @@ Partial Public Class KABTK215
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            PR_GES_H = PR_GES_H + OZ_GES_H
+            PR_GES_B = PR_GES_B + OZ_GES_B
+            Exit Sub
         Finally
             '
             dCMDP.Dispose()
