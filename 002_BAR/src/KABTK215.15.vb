@@ -409,6 +409,8 @@ Partial Public Class KABTK215
 
             ' Errors are handed to GL.Fehlermeldung. The command is still disposed in Finally.
             Dim Fehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            HITS = If(dtKABPOS Is Nothing, 0, dtKABPOS.Rows.Count)
+            OZANZ.Show()
 
         Finally
 
