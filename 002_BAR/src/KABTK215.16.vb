@@ -166,6 +166,7 @@ Partial Public Class KABTK215
         Catch ex As Exception
             Dim st As New System.Diagnostics.StackTrace(True)
             Dim X As New Fehlermeldung(st, ex)
+            Exit Sub
         Finally
             If Not cmmREAD Is Nothing Then cmmREAD.Dispose()
         End Try
