@@ -196,9 +196,10 @@ Partial Public Class KABTK215
 
                     Fehlstufe = 0
                 ElseIf G_ST1 <> "" Then
-                    ' Only a missing st2 is filled here. After a bare st4 heading, no st3 or st2
-                    ' row is added.
-                    If Fehlstufe = 2 Then dt2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
+                    ' A missing st2, or a missing st3 and st2 after a bare st4 heading, is
+                    ' filled here.
+                    If Fehlstufe = 3 Then dt3.Rows.Add(G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                    If Fehlstufe >= 2 Then dt2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
                     dt1.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST1, tx4, OZ)
                     Fehlstufe = 0
                 ElseIf G_ST2 <> "" Then
