@@ -161,6 +161,7 @@ Partial Public Class KABTK215
 
                 Dim DOZ As String = iBSStr(dtKABPOS.Rows(x)("OZ"))
                 Dim OZText As String = iBSStr(dtKABPOS.Rows(x)("TEXT")).Trim.Replace(vbCrLf, " ") 'Leerzeichen als Trennzeichen, da Umbruch nicht möglich
+                Call KAS113_LSHIFT(DOZ, G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)
 
                 ' A row that fails here is missing from the flat list only. The tree pass
                 ' below still runs for it.
@@ -256,16 +257,16 @@ Partial Public Class KABTK215
                     ' Filler rows for every level skipped between the last heading and this
                     ' position. Each carries the keys of its parents and the text "Fehlstufe".
                     If FEHL_BRUECH = 4 Then
-                        dtST4.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe"})
+                        dtST4.Rows.Add(New Object() {G_ST5, G_ST4, G_ST4, "Fehlstufe"})
                         dtST3.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe"})
                         dtST2.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe"})
-                        dtST1.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST3, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe"})
+                        dtST1.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe"})
                     End If
 
                     If FEHL_BRUECH = 3 Then
                         dtST3.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe"})
                         dtST2.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe"})
-                        dtST1.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST3, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe"})
+                        dtST1.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe"})
                     End If
 
                     If FEHL_BRUECH = 2 Then
@@ -295,7 +296,10 @@ Partial Public Class KABTK215
                     If G_ST1 <> "" Then
 
 
-                        If FEHL_BRUECH = 2 Then
+                        If FEHL_BRUECH = 3 Then
+                            dtST3.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe"})
+                        End If
+                        If FEHL_BRUECH >= 2 Then
                             dtST2.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe"})
                         End If
 
@@ -489,7 +493,7 @@ Partial Public Class KABTK215
 
                     End If
                 Catch EX As Exception
-                    If OZANZ.ActiveRow.Expanded = True Then
+                    If OZANZ.ActiveRow Is Nothing OrElse OZANZ.ActiveRow.Expanded = True Then
                     Else
                         OZANZ.PerformAction(UltraGridAction.ExpandRow)
                     End If
