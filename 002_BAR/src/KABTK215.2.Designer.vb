@@ -957,7 +957,8 @@ Partial Class KABTK215
         'tsm_SU
         '
         Me.tsm_SU.Name = "tsm_SU"
-        Me.tsm_SU.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F), System.Windows.Forms.Keys)
+        Me.tsm_SU.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+            Or System.Windows.Forms.Keys.F), System.Windows.Forms.Keys)
         Me.tsm_SU.Size = New System.Drawing.Size(281, 24)
         Me.tsm_SU.Text = "Such&begriff"
         '
