@@ -49,9 +49,8 @@ Partial Public Class KABTK215
         L_LOE_TL()
 
         tl_temp = ""
-        ' This emptiness test includes ME_, RAF and RAL, but the save loop below skips rows only
-        ' by SNR, BEZ and KA1 to KA9. A grid holding just a unit or RAF value passes here and then
-        ' ends in the nothing-to-save message.
+        ' This emptiness test uses the same columns as the save loop below, so a row that passes
+        ' here is also saved there.
         For i = 0 To TLEIN.Rows.Count - 1
             tl_temp = TLEIN.Rows(i).Cells("SNR").Value &
                         TLEIN.Rows(i).Cells("BEZ").Value &
@@ -86,9 +85,8 @@ Partial Public Class KABTK215
 
                 dtKABPOS = New DataTable
                 daKABPOS.Fill(dtKABPOS)
-                ' Rows(0) needs an existing KABPOS row for the position. Without one, the empty
-                ' Catch also skips resetting the four display fields, while the totals below still
-                ' run.
+                ' Rows(0) needs an existing KABPOS row for the position. Without one, the Catch
+                ' reports the error and leaves before the display fields and totals are reset.
                 dtKABPOS.Rows(0).Item("EP_KAL") = 0
                 dtKABPOS.Rows(0).Item("GP_KAL") = 0
                 dtKABPOS.Rows(0).Item("EP_KOS") = 0
@@ -107,7 +105,9 @@ Partial Public Class KABTK215
                 OZ_GES_B = 0
                 GES_B.Value = OZ_GES_B.ToString("###,###,###,##0.00") & " €"
             Catch ex As Exception
-
+                Dim st As New StackTrace
+                Dim fm As New Fehlermeldung(st, ex, False)
+                Exit Sub
             End Try
 
             Dim cmd As New OdbcCommand
@@ -192,6 +192,7 @@ Partial Public Class KABTK215
             For Each rw As UltraGridRow In TLEIN.Rows
                 tl_temp = rw.Cells("SNR").Value &
                             rw.Cells("BEZ").Value &
+                            rw.Cells("ME_").Value &
                             rw.Cells("KA1").Value &
                             rw.Cells("KA2").Value &
                             rw.Cells("KA3").Value &
@@ -200,7 +201,9 @@ Partial Public Class KABTK215
                             rw.Cells("KA6").Value &
                             rw.Cells("KA7").Value &
                             rw.Cells("KA8").Value &
-                            rw.Cells("KA9").Value
+                            rw.Cells("KA9").Value &
+                            rw.Cells("RAF").Value &
+                            rw.Cells("RAL").Value
 
                 If tl_temp = "" Then
                 Else
