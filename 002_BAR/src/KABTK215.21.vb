@@ -204,6 +204,8 @@ Partial Public Class KABTK215
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim ff As New Fehlermeldung(New StackTrace, ex)
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then
                 cmd.Dispose()
@@ -300,8 +302,12 @@ Partial Public Class KABTK215
                                 Bez = iBSStr(dtKASGEW.Rows(zeile2).Item("BEZ1")).Trim
                                 Bez = WG & " " & Bez
                                 dtGru.Rows.Add(WG, Bez)
+                                rot = True
                             End If
                         Next
+                        If rot = False Then
+                            dtGru.Rows.Add(WG, WG)
+                        End If
                     End If
                 End If
 
@@ -318,8 +324,8 @@ Partial Public Class KABTK215
         End Try
 
         ' Creating the relation checks that every TL.GNR has a GRU parent and that GRU.GNR is
-        ' unique. A material group missing from KASGEW, or listed there twice, makes Add fail, and
-        ' then the grid is not rebound.
+        ' unique. A material group listed twice in KASGEW makes Add fail, and then the grid is not
+        ' rebound.
         Dim parentColumn1(0) As DataColumn
         Dim childColumn1(0) As DataColumn
         Dim rel1 As DataRelation
