@@ -397,7 +397,8 @@ Partial Public Class KABTK215
                 If S0 <> "" Then
                     ' merken für die Fehlstufe
                     If HS1 = 2 Then
-                        T_S2.Rows.Add(S3, S2, S1 & "." & S1, "Fehlstufe")
+                        T_S2.Rows.Add(S3, S2, S3 & "." & S2, "Fehlstufe")
+                        HS1 = 1
                     End If
                     If HS1 = 1 Then
                         ' After a level-2 row, the next position gets a placeholder level-1 row
