@@ -294,6 +294,7 @@ Partial Public Class KABTK215
         '--- Anzahl der Stufen bestimmen
         If lost5 > 0 Then
             '--- TREE5 nicht erlaubt! Stattdessen Listcontrol
+            LOANZ.DataSource = dtKASLON_ALL
             ASKText = ""
             PutItemID(ASKText, "T0", "Die LO Struktur hat fünf Stufen! Es wird eine Liste erzeugt!")
             PutItemID(ASKText, "T1", "")
@@ -315,6 +316,7 @@ Partial Public Class KABTK215
 
         If lost4 > 0 Then
             '--- TREE4 nicht erlaubt! Stattdessen Listcontrol
+            LOANZ.DataSource = dtKASLON_ALL
             ASKText = ""
             PutItemID(ASKText, "T0", "Die LO Struktur hat vier Stufen! Es wird eine Liste erzeugt!")
             PutItemID(ASKText, "T1", "")
@@ -442,7 +444,9 @@ Partial Public Class KABTK215
             End If
 
         Catch ext As Exception
-
+            Dim st As New StackTrace()
+            Dim ff As New Fehlermeldung(st, ext, False, "")
+            Exit Sub
         Finally
 
             If Not CmdSEL Is Nothing Then
@@ -551,6 +555,8 @@ Partial Public Class KABTK215
             lotre = False
             logru = False
             L_LO_EIN()
+            LOANZ.Show()
+            Exit Sub
 
         End Try
 
@@ -634,7 +640,7 @@ Partial Public Class KABTK215
             LOANZ.DataSource = dtKASLON_ALL
 
         Catch ext As Exception
-            ' Unlike the group query in L_LO_GRU, a failure here is reported through
+            ' As with the group query in L_LO_GRU, a failure here is reported through
             ' Fehlermeldung. LOANZ then stays as it was.
             Dim st As New StackTrace()
             Dim ff As New Fehlermeldung(st, ext, False, "")
