@@ -335,7 +335,8 @@ Partial Public Class KABTK215
                 If va0 <> "" Then
                     ' Fehlstufen
                     If Lokz = 2 Then
-                        dst2.Rows.Add(va3, va2, va1 & "." & va1, "Fehlstufe")
+                        dst2.Rows.Add(va3, va2, va3 & "." & va2, "Fehlstufe")
+                        Lokz = 1
                     End If
                     ' A position directly after a level-2 row gets a placeholder level-1 row,
                     ' keyed by its own S3, S2 and S1 and labelled S3.S2.
