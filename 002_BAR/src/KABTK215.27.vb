@@ -37,8 +37,10 @@ Partial Public Class KABTK215
                 Catch ex As Exception
                     If LOANZ.ActiveRow.Expanded = True Then
                         LOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.CollapseRow)
+                        KeineEvents = False
                     Else
                         LOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ToggleRowExpansion)
+                        KeineEvents = False
                     End If
                 End Try
                 Exit Sub
@@ -56,8 +58,10 @@ Partial Public Class KABTK215
                     End If
                     If LOANZ.ActiveRow.Expanded = True Then
                         LOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.CollapseRow)
+                        KeineEvents = False
                     Else
                         LOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ToggleRowExpansion)
+                        KeineEvents = False
                         Exit Sub
                     End If
                 Else
@@ -69,6 +73,8 @@ Partial Public Class KABTK215
                 End If
             End If
         Catch ex As Exception
+            Dim myDebug As New StackTrace
+            Dim meldung As New Fehlermeldung(myDebug, ex, False)
         End Try
     End Sub
 
@@ -104,7 +110,7 @@ Partial Public Class KABTK215
             Case Keys.Left
                 ' Left collapses an expanded row first; only on a collapsed row is ExitGroupByRow
                 ' performed.
-                If LOANZ.ActiveRow.Expanded = True Then
+                If LOANZ.ActiveRow IsNot Nothing AndAlso LOANZ.ActiveRow.Expanded = True Then
                     LOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.CollapseRow)
                 Else
                     LOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitGroupByRow)
@@ -117,6 +123,7 @@ Partial Public Class KABTK215
                 LOANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.PageUpRow)
                 e.Handled = True
             Case Keys.Enter
+                If LOANZ.ActiveRow Is Nothing Then Exit Select
                 ' Enter repeats the click logic, but in the lotre branch it does not toggle the
                 ' expansion afterwards.
                 If logru = True Then
@@ -175,7 +182,7 @@ Partial Public Class KABTK215
         If gest1 = 0 Then getre = False
         Call L_GE_EIN()
         If getre = True Then
-            ' Four or five levels only get a message here, and no tree routine is called for them.
+            ' Four or five levels get a message and the flat list here; no tree routine is called for them.
             If gest5 > 0 Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Die GE Struktur hat fünf Stufen! Es wird eine Liste erzeugt!")
@@ -185,6 +192,7 @@ Partial Public Class KABTK215
                 PutItemID(ASKText, "bi", "I")
                 DollarStatus = 0
                 Call ASK()
+                GEANZ.DataSource = dtKASGER_ALL
             ElseIf gest4 > 0 Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Die GE Struktur hat vier Stufen! Es wird eine Liste erzeugt!")
@@ -194,6 +202,7 @@ Partial Public Class KABTK215
                 PutItemID(ASKText, "bi", "I")
                 DollarStatus = 0
                 Call ASK()
+                GEANZ.DataSource = dtKASGER_ALL
             Else
                 ' The deepest non-zero level picks the routine, which receives the widths of level
                 ' 1 up to that level.
@@ -279,6 +288,9 @@ Partial Public Class KABTK215
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim myDebug As New StackTrace
+            Dim meldung As New Fehlermeldung(myDebug, ex, False)
+            Exit Sub
         Finally
             If Not cmdKASGEW Is Nothing Then
                 cmdKASGEW.Dispose()
