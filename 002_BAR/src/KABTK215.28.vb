@@ -198,7 +198,7 @@ Partial Public Class KABTK215
 			PutItemID(ASKText, "BI", "I")
 			DollarStatus = 0
 			ASK()
-			lotre = False
+			getre = False
 			L_GE_EIN()
 		Finally
 		End Try
@@ -265,7 +265,10 @@ Partial Public Class KABTK215
 				' zei is 2 after a top-level group row, 1 after a second-level group row and 0
 				' otherwise.
 				If gs33 <> "" Then 'c1
-					If zei = 2 Then st2.Rows.Add(gs11, gs12, gs13 & "." & gs13, "Fehlstufe") ' Fehlstufe
+					If zei = 2 Then
+						st2.Rows.Add(gs11, gs12, gs11 & "." & gs12, "Fehlstufe") ' Fehlstufe
+						zei = 1
+					End If
 					' A position directly after a second-level group gets a placeholder st1 row
 					' marked Fehlstufe, so the three-column S1_S0 relation finds a parent.
 					If zei = 1 Then st1.Rows.Add(gs11, gs12, gs13, gs11 & "." & gs12, "Fehlstufe") ' Fehlstufe
