@@ -411,7 +411,7 @@ Partial Class KABTK215
         Me.tsm_ERG_Violet.Font = New System.Drawing.Font("Courier New", 6.0!)
         Me.tsm_ERG_Violet.Name = "tsm_ERG_Violet"
         Me.tsm_ERG_Violet.Size = New System.Drawing.Size(200, 22)
-        Me.tsm_ERG_Violet.Text = "Violrt"
+        Me.tsm_ERG_Violet.Text = "Violet"
         'ToolStripSeparator65
         Me.ToolStripSeparator65.Name = "ToolStripSeparator65"
         Me.ToolStripSeparator65.Size = New System.Drawing.Size(233, 6)
