@@ -203,8 +203,8 @@ Partial Public Class KABTK215
             cmdDB.Connection = cnnPGMKAIBS
 
             cmdDB.Parameters.Clear()
-            ' The old rows are deleted first, so each save renumbers NR from 1. Errors from this
-            ' delete are ignored.
+            ' The old rows are deleted first, so each save renumbers NR from 1. If this delete
+            ' fails, nothing is saved.
             cmdDB.CommandText = "DELETE FROM KABEKT WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ? AND TL = ?"
             cmdDB.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
             cmdDB.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
@@ -215,7 +215,9 @@ Partial Public Class KABTK215
             cmdDB.CommandType = CommandType.Text
             cmdDB.ExecuteNonQuery()
         Catch ex As Exception
-
+            Dim st As New StackTrace
+            Dim fm As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             cmdDB.Dispose()
         End Try
