@@ -65,6 +65,8 @@ Partial Public Class KABTK215
             TLEIN.ActiveRow.Cells("RAF").Activated = True
             TLEIN.PerformAction(24)
         Catch ex As Exception
+            Dim st As New System.Diagnostics.StackTrace()
+            Dim f As New GL.Fehlermeldung(st, ex)
         Finally
         End Try
     End Sub
@@ -183,7 +185,7 @@ Partial Public Class KABTK215
             Exit Sub
         End If
         ' Levels are tested from the deepest down, so the deepest non-zero width decides the
-        ' branch. Four or five levels only show a notice.
+        ' branch. Four or five levels show a notice and bind the flat list.
         If tlst5 > 0 Then               '***** 5. Stufe TL
             BAR_Global.ASKText = ""
             PutItemID(BAR_Global.ASKText, "T0", "Die TL Struktur hat fünf Stufen! Es wird eine Liste erzeugt!")
@@ -201,6 +203,7 @@ Partial Public Class KABTK215
             PutItemID(BAR_Global.ASKText, "BI", "I")
             BAR_Global.DollarStatus = 0
             BAR_Subs.ASK()
+            TLANZ.DataSource = dtKASTL_ALL
         ElseIf tlst4 > 0 Then               '***** 4. Stufe TL
             BAR_Global.ASKText = ""
             PutItemID(BAR_Global.ASKText, "T0", "Die TL Struktur hat vier Stufen! Es wird eine Liste erzeugt!")
@@ -218,6 +221,7 @@ Partial Public Class KABTK215
             PutItemID(BAR_Global.ASKText, "BI", "I")
             BAR_Global.DollarStatus = 0
             BAR_Subs.ASK()
+            TLANZ.DataSource = dtKASTL_ALL
         ElseIf tlst3 > 0 Then           '***** 3. Stufe TL
             L_TL_TREE3(tlst1, tlst2, tlst3)
         ElseIf tlst2 > 0 Then               '***** 2. Stufe TL
@@ -298,6 +302,9 @@ Partial Public Class KABTK215
                 Exit Sub
             End If
         Catch ex As Exception
+            Dim st As New System.Diagnostics.StackTrace()
+            Dim f As New GL.Fehlermeldung(st, ex)
+            Exit Sub
         Finally
             If Not daClear1 Is Nothing Then
                 daClear1.Dispose()
