@@ -406,7 +406,7 @@ SprungB:
                     If anz = 2 Then
                         dtS2.Rows.Add(nr1, nr2, nr1 & "." & nr2, "Fehlstufe")
                     End If
-                    If anz = 1 Then
+                    If anz >= 1 Then
                         dtS1.Rows.Add(nr1, nr2, nr3, nr1 & "." & nr2, "Fehlstufe")
                     End If
                     dtPOS.Rows.Add(nr1, nr2, nr3, nr4, bez_nr, nr)
