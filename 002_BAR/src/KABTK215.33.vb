@@ -366,6 +366,7 @@ Partial Public Class KABTK215
                 Dim ErrMsg As Exception = ex
                 Dim s As New StackTrace
                 Dim FEM As New Fehlermeldung(s, ErrMsg, False, "")
+                Exit Sub
             Finally
                 If Not cmd Is Nothing Then cmd.Dispose()
 
