@@ -514,6 +514,11 @@ Partial Public Class KABTK215
 
                 If REF_ST1 <> "" Then
 
+                    If ST = 3 Then
+                        ST3_DATA.Rows.Add(REF_ST4, REF_ST3, REF_ST4 & "." & REF_ST3, "Fehlstufe")
+                        ST2_DATA.Rows.Add(REF_ST4, REF_ST3, REF_ST2, REF_ST4 & "." & REF_ST3 & "." & REF_ST2, "Fehlstufe")
+                    End If
+
                     If ST = 2 Then
                         ST2_DATA.Rows.Add(REF_ST4, REF_ST3, REF_ST2, REF_ST4 & "." & REF_ST3 & "." & REF_ST2, "Fehlstufe")
                     End If
