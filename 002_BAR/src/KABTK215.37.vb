@@ -140,6 +140,7 @@ Partial Public Class KABTK215
             Dim st As New StackTrace(True)
             Dim fm As New Fehlermeldung(st, ex, False, Err.GetException.StackTrace)
         Finally
+            cmdRLV.Dispose()
         End Try
         ' This is reached on success and after caught errors, but not after the early exit when
         ' the current project is missing.
@@ -408,6 +409,7 @@ Partial Public Class KABTK215
                 POANZ.PerformAction(UltraGridAction.LastRowInPage, False, False)
                 e.Handled = True
             Case 13
+                If POANZ.ActiveRow Is Nothing Then Exit Select
                 Dim oz_ref As String = GL.iBSStr(POANZ.ActiveRow.Cells("OZ_").Value).Trim
 
             Case 35
