@@ -292,6 +292,9 @@ Partial Public Class KABTK215
                         ' even though their rates were not copied.
                         Exit Sub
                     Finally
+                        If Not command2 Is Nothing Then
+                            command2.Dispose()
+                        End If
                     End Try
                     'Kosten/Erlösansätze übernehmen
                     '------------------------------
