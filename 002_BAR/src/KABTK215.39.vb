@@ -343,8 +343,8 @@ Partial Public Class KABTK215
 
 	''' <summary>
 	''' Deletes all sub-lines of position LEPO in project PROJEKT_NR: first the items in KABEKT,
-	''' then the headers in KABTL. Each delete has its own Try and its errors are discarded, so the
-	''' header delete runs even when the item delete failed.
+	''' then the headers in KABTL. A failed item delete is reported and ends the method before the
+	''' header delete. Errors of the header delete are discarded.
 	''' </summary>
 	Private Sub L_LOE_TL()
 		Dim MDB_CMD As New Odbc.OdbcCommand
@@ -358,6 +358,9 @@ Partial Public Class KABTK215
 			MDB_CMD.CommandType = CommandType.Text
 			MDB_CMD.ExecuteNonQuery()
 		Catch ex As Exception
+			Dim CT As New StackTrace
+			Dim FB As New Fehlermeldung(CT, ex, False, "")
+			Exit Sub
 		Finally
 			If Not MDB_CMD Is Nothing Then
 				MDB_CMD.Dispose()
