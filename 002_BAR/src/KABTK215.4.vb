@@ -89,11 +89,11 @@ Partial Public Class KABTK215
 
                 Dim gp_ziel_alt As Decimal
 
-                gp_ziel_alt = Math.Round(ep_ziel_alt * mg_alt, 2, MidpointRounding.AwayFromZero)
+                gp_ziel_alt = L_PROZ(Math.Round(ep_ziel_alt * mg_alt, 2, MidpointRounding.AwayFromZero))
 
                 Dim gp_kalk_alt As Decimal
 
-                gp_kalk_alt = Math.Round(ep_kalk_alt * mg_alt, 2, MidpointRounding.AwayFromZero)
+                gp_kalk_alt = L_PROZ(Math.Round(iBSDec(dtKABPOS.Rows(0).Item("EP_KAL")) * mg_alt, 2, MidpointRounding.AwayFromZero))
 
                 Try
                     If iBSBool(PART.ActiveRow.Cells("NEP").Value) = True Then
@@ -111,7 +111,7 @@ Partial Public Class KABTK215
                         ' nonzero target is stored.
                         dtKABPOS.Rows(0).Item("KZ_ZIEL") = ""
                         dtKABPOS.Rows(0).Item("GP_KAL") = gp_kalk_alt
-                        OZ_GES_B = Math.Round(ep_kalk_alt * mg_alt, 2, MidpointRounding.AwayFromZero)
+                        OZ_GES_B = gp_kalk_alt
                         GES_B.Value = OZ_GES_B.ToString("###,###,###,##0.00") + " €"
                     End If
 
@@ -145,11 +145,11 @@ Partial Public Class KABTK215
                 'Umsätze Alt ermitteln'
 
                 Dim gp_ziel_neu As Decimal
-                gp_ziel_neu = Math.Round(ep_ziel_neu * mg_alt, 2, MidpointRounding.AwayFromZero)
+                gp_ziel_neu = L_PROZ(Math.Round(ep_ziel_neu * mg_alt, 2, MidpointRounding.AwayFromZero))
 
                 Dim gp_kalk_alt As Decimal
 
-                gp_kalk_alt = Math.Round(ep_kalk_alt * mg_alt, 2, MidpointRounding.AwayFromZero)
+                gp_kalk_alt = L_PROZ(Math.Round(ep_kalk_alt * mg_alt, 2, MidpointRounding.AwayFromZero))
 
                 Try
                     If iBSBool(PART.ActiveRow.Cells("NEP").Value) = True Then
@@ -164,7 +164,7 @@ Partial Public Class KABTK215
                         dtKABPOS.Rows(0).Item("EP_ZIEL") = ep_ziel_neu
                         dtKABPOS.Rows(0).Item("KZ_ZIEL") = "A"
                         dtKABPOS.Rows(0).Item("GP_KAL") = gp_ziel_neu
-                        OZ_GES_B = Math.Round(ep_ziel_neu * mg_alt, 2, MidpointRounding.AwayFromZero)
+                        OZ_GES_B = gp_ziel_neu
                         GES_B.Value = OZ_GES_B.ToString("###,###,###,##0.00") + " €"
                     End If
 
@@ -204,9 +204,9 @@ Partial Public Class KABTK215
                             dtKABPOS.Rows(0).Item("GP_KAL") = 0
                         Else
                             Dim gp_ziel_neu As Decimal
-                            gp_ziel_neu = Math.Round(ep_ziel_neu * mg_alt, 2, MidpointRounding.AwayFromZero)
+                            gp_ziel_neu = L_PROZ(Math.Round(ep_ziel_neu * mg_alt, 2, MidpointRounding.AwayFromZero))
                             Dim gp_ziel_alt As Decimal
-                            gp_ziel_alt = Math.Round(ep_ziel_alt * mg_alt, 2, MidpointRounding.AwayFromZero)
+                            gp_ziel_alt = L_PROZ(Math.Round(ep_ziel_alt * mg_alt, 2, MidpointRounding.AwayFromZero))
                             ' Target changed: only the difference of the two target amounts is
                             ' applied. A change from 10.00 to 12.00 at quantity 5 adds 10.00.
                             PR_GES_B = PR_GES_B + gp_ziel_neu - gp_ziel_alt
@@ -216,7 +216,7 @@ Partial Public Class KABTK215
                             dtKABPOS.Rows(0).Item("EP_ZIEL") = ep_ziel_neu
                             dtKABPOS.Rows(0).Item("KZ_ZIEL") = "A"
                             dtKABPOS.Rows(0).Item("GP_KAL") = gp_ziel_neu
-                            OZ_GES_B = Math.Round(ep_ziel_neu * mg_alt, 2, MidpointRounding.AwayFromZero)
+                            OZ_GES_B = gp_ziel_neu
                             GES_B.Value = OZ_GES_B.ToString("###,###,###,##0.00") + " €"
                         End If
 
@@ -424,5 +424,13 @@ Partial Public Class KABTK215
         End Try
 
     End Sub
+
+    Private Function L_PROZ(ByVal betrag As Decimal) As Decimal
+        Dim dimText As String = iBSStr(dtKABPOS.Rows(0).Item("DIM")).Trim
+        If dimText = "%" Or dimText.ToLower = "pro" Or dimText.ToLower = "proz" Then
+            Return Math.Round(betrag / 100, 2, MidpointRounding.AwayFromZero)
+        End If
+        Return betrag
+    End Function
 
 End Class
