@@ -104,7 +104,7 @@ Partial Public Class KABTK215
                     If LRow.HasChild = True Then
                         For Each LChild As Infragistics.Win.UltraWinGrid.UltraGridChildBand In LRow.ChildBands
                             For Each ChildRow As Infragistics.Win.UltraWinGrid.UltraGridRow In LChild.Rows
-                                If iBSStr(ChildRow.Cells("TNR").Value) = iBSStr(SNR).Trim Then
+                                If iBSStr(ChildRow.Cells("TNR").Value).Trim = iBSStr(SNR).Trim Then
                                     ChildRow.Activated = True
                                     ChildRow.Selected = True
                                     Exit Try
@@ -179,7 +179,7 @@ Partial Public Class KABTK215
                             ' the separators follow the user's regional settings.
                             Lrow.Cells("EIN").Value = LSTD.ToString("###,###,##0.0000")
                             Lrow.Cells("BFA").Value = sBFAK.ToString("##0.000000")
-                            Lrow.Cells("EP_").Value = sSTD.ToString("##0.000000")
+                            Lrow.Cells("EP_").Value = sEP.ToString("##0.000000")
                             '
                             Exit For
                         End If
@@ -209,23 +209,23 @@ Partial Public Class KABTK215
                             LT.Cells("ME_").Value = [ME]
                             '
                             If BTyp = "1" Then
-                                TLEIN.ActiveRow.Cells("KA1").Value = LSTD.ToString("###,###,##0.0000")
+                                LT.Cells("KA1").Value = LSTD.ToString("###,###,##0.0000")
                             ElseIf BTyp = "2" Then
-                                TLEIN.ActiveRow.Cells("KA2").Value = LSTD.ToString("###,###,##0.00")
+                                LT.Cells("KA2").Value = LSTD.ToString("###,###,##0.00")
                             ElseIf BTyp = "3" Then
-                                TLEIN.ActiveRow.Cells("KA3").Value = LSTD.ToString("###,###,##0.00")
+                                LT.Cells("KA3").Value = LSTD.ToString("###,###,##0.00")
                             ElseIf BTyp = "4" Then
-                                TLEIN.ActiveRow.Cells("KA4").Value = LSTD.ToString("###,###,##0.00")
+                                LT.Cells("KA4").Value = LSTD.ToString("###,###,##0.00")
                             ElseIf BTyp = "5" Then
-                                TLEIN.ActiveRow.Cells("KA5").Value = LSTD.ToString("###,###,##0.00")
+                                LT.Cells("KA5").Value = LSTD.ToString("###,###,##0.00")
                             ElseIf BTyp = "6" Then
-                                TLEIN.ActiveRow.Cells("KA6").Value = LSTD.ToString("###,###,##0.00")
+                                LT.Cells("KA6").Value = LSTD.ToString("###,###,##0.00")
                             ElseIf BTyp = "7" Then
-                                TLEIN.ActiveRow.Cells("KA7").Value = LSTD.ToString("###,###,##0.00")
+                                LT.Cells("KA7").Value = LSTD.ToString("###,###,##0.00")
                             ElseIf BTyp = "8" Then
-                                TLEIN.ActiveRow.Cells("KA8").Value = LSTD.ToString("###,###,##0.00")
+                                LT.Cells("KA8").Value = LSTD.ToString("###,###,##0.00")
                             ElseIf BTyp = "9" Then
-                                TLEIN.ActiveRow.Cells("KA9").Value = LSTD.ToString("###,###,##0.00")
+                                LT.Cells("KA9").Value = LSTD.ToString("###,###,##0.00")
                             Else
                                 ' SNR, BEZ and ME_ are already written when this message appears,
                                 ' and L_RECHNEN is skipped.
