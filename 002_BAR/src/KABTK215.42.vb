@@ -84,7 +84,7 @@ Partial Public Class KABTK215
 
               For Each Gerat As Infragistics.Win.UltraWinGrid.UltraGridRow In GEBand.Rows
 
-                If iBSStr(Gerat.Cells("TNR").Value) = iBSStr(SNR).Trim Then
+                If iBSStr(Gerat.Cells("TNR").Value).Trim = iBSStr(SNR).Trim Then
                   Gerat.Activated = True : Gerat.Selected = True
                   ' Exit Try leaves both loops at the first match. Rows after it keep their
                   ' previous selection state; only rows visited before the match are cleared.
