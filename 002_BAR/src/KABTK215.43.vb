@@ -200,7 +200,7 @@ Partial Public Class KABTK215
             ge_rep = Math.Round(ge_rep / ge_std_mon, 2, MidpointRounding.AwayFromZero)
         End If
 
-        ge_rep = Math.Round(ge_rep + ge_rep, 2, MidpointRounding.AwayFromZero)
+        ge_rep = Math.Round(ge_rep, 2, MidpointRounding.AwayFromZero)
 
         If StammTLAktiv Then
 
