@@ -114,6 +114,7 @@ Partial Public Class KABTK215
                 Catch ex As Exception
                     Dim ErrMeldung As New Fehlermeldung(New StackTrace, ex, False)
                     ' Processing continues with the defaults above; the error is only reported.
+                    dtKASTL = New DataTable
                     Exit Try
                 Finally
                     If Not IsNothing(cmd_KASTL) Then
@@ -125,8 +126,8 @@ Partial Public Class KABTK215
                 '-- Stammteilleistung wurde erfasst.
                 Try
                     ' Rows with children are matched through their child rows' TNR, and rows
-                    ' without children through their own OZ. The TNR cell is not trimmed, so it
-                    ' must equal the trimmed SNR exactly.
+                    ' without children through their own OZ. The TNR cell and SNR are both trimmed
+                    ' before they are compared.
                     For Each iR As UltraWinGrid.UltraGridRow In TLANZ.Rows()
 
                         If iR.HasChild() Then
@@ -134,7 +135,7 @@ Partial Public Class KABTK215
 
                             For Each oCB As UltraWinGrid.UltraGridChildBand In iR.ChildBands()
                                 For Each iCR As UltraWinGrid.UltraGridRow In oCB.Rows
-                                    If iBSStr(iCR.Cells("TNR").Value) = iBSStr(SNR).Trim Then
+                                    If iBSStr(iCR.Cells("TNR").Value).Trim = iBSStr(SNR).Trim Then
                                         iCR.Activated = True
                                         iCR.Selected = True
                                         ' The first child match ends the scan, and rows after it
@@ -539,7 +540,7 @@ AC_END:
                 ' follow-up row is appended.
                 Call L_RECHNEN()
 
-                If iBSStr(dtKASTL.Rows(0)("FOLGE")).Trim = "" Then
+                If dtKASTL.Rows.Count = 0 OrElse iBSStr(dtKASTL.Rows(0)("FOLGE")).Trim = "" Then
                     '-- Abbruchkriterium.
                     Exit While
 
