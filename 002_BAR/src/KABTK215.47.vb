@@ -298,6 +298,7 @@ Partial Public Class KABTK215
             Dim fm As New Fehlermeldung(st, ex, False, "")
         Finally
             If Not wcmdPARA Is Nothing Then wcmdPARA.Dispose()
+            If Not wcnnKAIBS Is Nothing Then wcnnKAIBS.Close()
         End Try
     End Sub
 
