@@ -233,22 +233,17 @@ Partial Public Class KABTK215
 
             Screens = Screen.AllScreens
 
-            ' SmallErgebnis turns False as soon as any single screen's own width is below x_pos or
-            ' its height is below y_pos. Each screen is compared by size, not by its desktop
-            ' position. With screens 1920 and 1280 wide and x_pos 1500, the second screen sets it
-            ' False.
-            Dim SmallErgebnis As Boolean = True
+            ' SmallErgebnis stays True as soon as one screen's right edge is not left of x_pos and
+            ' its bottom edge is not above y_pos. Each screen is compared by its desktop position.
+            ' It is False only when no screen fits.
+            Dim SmallErgebnis As Boolean = False
             Dim Drueberlauf As String = ""
             For Each S As Screen In Screens
                 Drueberlauf = Drueberlauf & S.DeviceName
-                x_breite = S.Bounds.Width
-                y_breite = S.Bounds.Height
-                If x_pos > x_breite Then
-                    SmallErgebnis = False
-                    Exit For
-                End If
-                If y_pos > y_breite Then
-                    SmallErgebnis = False
+                x_breite = S.Bounds.Right
+                y_breite = S.Bounds.Bottom
+                If x_pos <= x_breite AndAlso y_pos <= y_breite Then
+                    SmallErgebnis = True
                     Exit For
                 End If
 
@@ -1035,6 +1030,7 @@ Partial Public Class KABTK215
             Dim st As New StackTrace(True)
             Dim Sonder As String = ""
             Dim F As New Fehlermeldung(st, ex, False, Sonder)
+            cmdDB.Dispose()
             Exit Sub
         Finally
 
@@ -1289,7 +1285,7 @@ Partial Public Class KABTK215
         EP_ZIEL.Appearance.BackColor = FARBE_HIR_H
 
         PART.Appearance.ForeColor = FARBE_ANZ_V
-        PART.Appearance.ForeColor = FARBE_ANZ_V
+        PART.Appearance.BackColor = FARBE_ANZ_H
 
         UMPR.ForeColor = FARBE_HIL_V
         UMPR.BackColor = FARBE_HIL_H
