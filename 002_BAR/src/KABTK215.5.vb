@@ -102,7 +102,7 @@ Partial Public Class KABTK215
                 Try
                     ' These cells are cleared before the row is tested, so a skipped row shows no
                     ' hours, cost or price.
-                    zeilen.Cells("STD").Value = "" : zeilen.Cells("KOX").Value = "" : zeilen.Cells("EP_").Value = ""
+                    zeilen.Cells("STD").Value = "" : zeilen.Cells("KOX").Value = "" : zeilen.Cells("EP_").Value = "" : zeilen.Cells("EPS").Value = "" : zeilen.Cells("ZUL").Value = ""
                     ' The joined text serves only as an emptiness test. A row counts if any of
                     ' these cells has content, and a failed cell read makes it count as empty.
                     KostStr = zeilen.Cells("SNR").Value & zeilen.Cells("BEZ").Value & zeilen.Cells("KA1").Value & zeilen.Cells("KA2").Value & zeilen.Cells("KA3").Value & zeilen.Cells("KA4").Value & zeilen.Cells("KA5").Value & zeilen.Cells("KA6").Value & zeilen.Cells("KA7").Value & zeilen.Cells("KA8").Value & zeilen.Cells("KA9").Value
@@ -153,7 +153,7 @@ Partial Public Class KABTK215
                 ElseIf k1_mls = "T" Then
                     ka1_e_ges = Math.Round(lt_menge_ * k1_mln * ltk_faktor, 2, MidpointRounding.AwayFromZero)
                     ka1_t_ges = Math.Round(lt_menge_ * k1_mlb * ltk_faktor, 2, MidpointRounding.AwayFromZero)
-                    Std_u_this = Math.Round((lt_menge_ * ltk_faktor), 4)
+                    Std_u_this = Math.Round((lt_menge_ * ltk_faktor), 4, MidpointRounding.AwayFromZero)
                 Else
                     ka1_e_ges = Math.Round(lt_menge_ * k1_mln, 2, MidpointRounding.AwayFromZero)
                     ka1_t_ges = Math.Round(lt_menge_ * k1_mlb, 2, MidpointRounding.AwayFromZero)
@@ -342,7 +342,7 @@ Partial Public Class KABTK215
         EIN_B.Value = OZ_EIN_B.ToString("###,###,###,##0.00") + " €"
 
         Try
-            If iBSBool(PART.ActiveRow.Cells("NEP").Value) Then
+            If POS_NEP = True Then
                 ' Items flagged NEP take no part in the project totals, and GES_H and GES_B keep
                 ' their previous contents.
                 Exit Try
