@@ -81,6 +81,7 @@ Partial Public Class KABTK215
                 ASK()
                 ' A missing project is reported and the form is closed via L_ENDE.
                 L_ENDE()
+                Return
             End If
             Dim P_NR As String = iBSStr(dtKABPRO.Rows(0).Item("NUMMER")).Trim
             Dim Pkubez1 As String = iBSStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim
@@ -102,6 +103,7 @@ Partial Public Class KABTK215
             ' Any error while loading the project is reported and the form is closed.
             Dim neu As New Fehlermeldung(New StackTrace, ex)
             L_ENDE()
+            Return
         Finally
             If cmd IsNot Nothing Then
                 cmd.Dispose()
@@ -153,6 +155,10 @@ Partial Public Class KABTK215
                 ' An error here returns before the user settings are read, so the KAL_L check
                 ' below is skipped.
                 Return
+            Finally
+                If cmd1 IsNot Nothing Then
+                    cmd1.Dispose()
+                End If
             End Try
         End If
         Dim cmd2 As Odbc.OdbcCommand = New Odbc.OdbcCommand
