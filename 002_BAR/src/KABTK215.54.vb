@@ -16,7 +16,7 @@ Partial Public Class KABTK215
         Dim wSnr As Object = iBSStr(TLEIN.ActiveRow.Cells("SNR").Value).Trim
         If wSnr = "" Then Exit Sub
         'Artikel in KASMAT abholen
-        Using cmdKASMAT As New Odbc.OdbcCommand
+        Dim cmdKASMAT As New Odbc.OdbcCommand
             Try
                 cmdKASMAT.Connection() = cnnPGMKAIBS
                 cmdKASMAT.Parameters.Clear()
@@ -31,9 +31,10 @@ Partial Public Class KABTK215
                 daKASMAT.Fill(dtKASMAT)
                 If dtKASMAT.Rows.Count = 0 Then Exit Sub
             Catch ex As Exception
-
+                Dim st As New StackTrace()
+                Dim myFehler = New Fehlermeldung(st, ex, False)
+                Exit Sub
             End Try
-        End Using
         Try
             ' Command-Builder erzeugen
             cbKASMAT = New Odbc.OdbcCommandBuilder(daKASMAT)
