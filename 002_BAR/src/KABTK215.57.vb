@@ -22,11 +22,13 @@ Partial Public Class KABTK215
         '*** Typ
         If ErfassungsArt = "E" Then
             ' In entry type "E" the item comes from TLEKT keyed by TNR, otherwise from TLEIN keyed
-            ' by NR_. ActiveRow is read before any check, so the chosen grid needs an active row.
+            ' by NR_. Without an active row in the chosen grid the handler returns at once.
             ' KABEZ is only the prompt text; KANR is the number the single delete uses.
+            If TLEKT.ActiveRow Is Nothing Then Exit Sub
             KABEZ = TLEKT.ActiveRow.Cells("TNR").Value & " | " & TLEKT.ActiveRow.Cells("BEZ").Value
             KANR = iBSInt(TLEKT.ActiveRow.Cells("TNR").Value)
         Else
+            If TLEIN.ActiveRow Is Nothing Then Exit Sub
             KABEZ = TLEIN.ActiveRow.Cells("NR_").Value & " | " & TLEIN.ActiveRow.Cells("BEZ").Value
             KANR = iBSInt(TLEIN.ActiveRow.Cells("NR_").Value)
         End If
@@ -101,6 +103,8 @@ Partial Public Class KABTK215
                             .ExecuteNonQuery()
                         End With
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Critical)
+                        Exit Sub
 
                     End Try
                 End Using
@@ -123,6 +127,7 @@ Partial Public Class KABTK215
                             .ExecuteNonQuery()
                         End With
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Critical)
 
                     End Try
                 End Using
@@ -179,6 +184,8 @@ Partial Public Class KABTK215
                             .ExecuteNonQuery()
                         End With
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Critical)
+                        Exit Sub
 
                     End Try
                 End Using
@@ -200,6 +207,7 @@ Partial Public Class KABTK215
                             .ExecuteNonQuery()
                         End With
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Critical)
 
                     End Try
                 End Using
