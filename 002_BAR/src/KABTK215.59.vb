@@ -161,6 +161,7 @@ Partial Public Class KABTK215
             pursor = row.Index
 
             Dim rows As SelectedRowsCollection = CType(e.Data.GetData(GetType(SelectedRowsCollection)), SelectedRowsCollection)
+            If rows Is Nothing Then Exit Sub
 
             ' Rows are moved one after another rather than as a block, so their final order
             ' follows the sequence of Move calls.
