@@ -90,6 +90,7 @@ Partial Public Class KABTK215
         ' Keeps the sub-item's performance so it can be put back for each row after a cost type
         ' without MIT_LEI has set it to 1.
         loc_hsmm = leistung
+        Dim loc_fak As Decimal = faktor
 
         For Each u_row As UltraGridRow In EKTTL.Rows
             eingabe = iBSDec(u_row.Cells("EIN").Value)
@@ -100,8 +101,8 @@ Partial Public Class KABTK215
 
                 KAS210.KAS210_LEKA(AktuelleGruppe, ka, ind)
                 ' A negative status means the cost type was not found. The message is shown and
-                ' the status is reset to 0. The loop stops, but the sums of the rows already
-                ' processed are still written to the active row.
+                ' the status is reset to 0. The calculation stops, and the active row keeps its
+                ' previous price and hours.
                 If BAR_Global.DollarStatus < 0 Then
                     BAR_Global.ASKText = ""
                     PutItemID(BAR_Global.ASKText, "T0", "Die Kostenart '" & ka & "' [Gruppe=" & AktuelleGruppe & "] 'ist nicht vorhanden!")
@@ -119,7 +120,7 @@ Partial Public Class KABTK215
                     PutItemID(BAR_Global.ASKText, "BI", "F")
                     BAR_Global.DollarStatus = 0
                     BAR_Subs.ASK()
-                    Exit For
+                    Exit Sub
                 End If
 
                 ' An empty price factor is stored as "1", so the row counts at full price.
@@ -149,9 +150,9 @@ Partial Public Class KABTK215
 
                 If leistung_ka = 0 Then leistung_ka = 1
                 If leistung = 0 Then leistung = 1
-                ' Performance is put back from loc_hsmm for every row; the faktor variable is not
-                ' restored here.
+                ' Performance and factor are put back from loc_hsmm and loc_fak for every row.
                 leistung = loc_hsmm
+                faktor = loc_fak
                 ' Cost types without MIT_FAK ignore both factors, and those without MIT_LEI ignore
                 ' both performances.
                 If mit_fak = "F" Then faktor = 1
