@@ -935,6 +935,7 @@ Partial Public Class KABTK215
 			' After an error is reported, the sub returns at once. Everything below, including the
 			' row colours, layout loading, translation and Show, is skipped.
 			Dim Fehler As New Fehlermeldung(New StackTrace, ex)
+			KeineEvents = False
 			Exit Sub
 		End Try
 
