@@ -316,7 +316,7 @@ Partial Public Class KABTK215
             Me.GESAMT_B.Value = PR_GES_B.ToString("###,###,###,##0.00") & " €"
             ' Keeps the shown hours total in step with the deleted sub-item's hours times
             ' LV_MENGE, rounded to 2 places.
-            PR_GES_H = PR_GES_H - (-Math.Round(tlekt_eh_ * iBSDec(dtKABPOS.Rows(0)!LV_MENGE), 2, MidpointRounding.AwayFromZero))
+            PR_GES_H = PR_GES_H - Math.Round(tlekt_eh_ * iBSDec(dtKABPOS.Rows(0)!LV_MENGE), 2, MidpointRounding.AwayFromZero)
             Me.GESAMT_H.Value = PR_GES_H.ToString("###,###,###,##0.00") & " h"
         End If
 
