@@ -92,7 +92,10 @@ Partial Public Class KABTK215
                 iBS_SetStatusText("Rechenansatz für den Faktor [Strg+←: zu den TL]")
                 EKTTL.PerformAction(UltraWinGrid.UltraGridAction.NextActivation, False, False)
 
-                If iBSStr(EKTTL.ActiveRow.Cells("RAF").Value).Trim = "" Then Exit Sub
+                If iBSStr(EKTTL.ActiveRow.Cells("RAF").Value).Trim = "" Then
+                    StartMerker = False
+                    Exit Sub
+                End If
                 ' Keeps the part before the first "=" plus the second space-separated word, so
                 ' "A=B C" becomes "A C".
                 Dim test5 As String() = EKTTL.ActiveRow.Cells("RAF").Value.Split(" "c)
@@ -112,7 +115,10 @@ Partial Public Class KABTK215
                 L_ANZ_POV(LEPO)
                 iBS_SetStatusText("Rechenansatz für die Leistung [Strg+<--: zu den TL]")
                 EKTTL.PerformAction(UltraWinGrid.UltraGridAction.NextActivation, False, False)
-                If iBSStr(EKTTL.ActiveRow.Cells("RAL").Value).Trim = "" Then Exit Sub
+                If iBSStr(EKTTL.ActiveRow.Cells("RAL").Value).Trim = "" Then
+                    StartMerker = False
+                    Exit Sub
+                End If
                 ' Same shortening as for RAF.
                 Dim LL_Tests As String() = EKTTL.ActiveRow.Cells("RAL").Value.Split(" "c)
                 Dim test1 As String() = EKTTL.ActiveRow.Cells("RAL").Value.Split("="c)
