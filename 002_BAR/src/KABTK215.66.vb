@@ -243,7 +243,11 @@ Partial Public Class KABTK215
                     Exit Sub
                 Else
                     KAS210.KAS210_LEKA(AktuelleGruppe, iBSStr(Me.EKTTL.ActiveRow.Cells("KA_").Value).Trim, KALANZ)
-                    KArt = iBSStr(dtKABKOA_ALLE.Rows(KALANZ).Item("ART")).Trim
+                    If DollarStatus = 0 Then
+                        KArt = iBSStr(dtKABKOA_ALLE.Rows(KALANZ).Item("ART")).Trim
+                    Else
+                        KArt = ""
+                    End If
                     ' Cost type S keeps four decimals and others two, so 1234.5 becomes
                     ' "1,234.5000" or "1,234.50" in an English culture.
                     If KArt = "S" Then
