@@ -272,7 +272,7 @@ Partial Public Class KABTK215
 
                                 cmd.ExecuteNonQuery()
                             Catch ex As Exception
-                                Exit Try
+                                Dim FM As GL.Fehlermeldung = New GL.Fehlermeldung(New StackTrace, ex, False, "")
                             Finally
                                 If (Not cmd Is Nothing) Then
                                     cmd.Dispose()
