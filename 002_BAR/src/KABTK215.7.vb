@@ -214,7 +214,7 @@ Partial Public Class KABTK215
                         k_mls = 1
                     End If
                     If k_mls = 0 Then k_mls = 1
-                    TLEIN.Rows(_i).Cells("K9B").Value = Round(iBSDec(dtKABEKT.Rows(zeq).Item("KOS")) * k_mfa * k8_zuf / k_mls, 2, MidpointRounding.AwayFromZero)
+                    TLEIN.Rows(_i).Cells("K9B").Value = Round(iBSDec(dtKABEKT.Rows(zeq).Item("KOS")) * k_mfa * k9_zuf / k_mls, 2, MidpointRounding.AwayFromZero)
                 Else
                     ' The key is not 1 to 9. "Abbruch" (status 2) stops the load and leaves the
                     ' grid partly filled. "OK" records the entry in tl_gesperrt and goes on to the
