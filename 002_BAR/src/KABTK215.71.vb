@@ -72,7 +72,7 @@ Partial Public Class KABTK215
                     cmdTL.Parameters.Add("FIRMA", OdbcType.Int).Value = TL_FIRMA
                     cmdTL.Parameters.Add("KATALOG", OdbcType.Char).Value = uk_tl
                     ' The term is wrapped in % so it matches anywhere in the name.
-                    cmdTL.Parameters.Add("BEZ", OdbcType.Char).Value = "%" & SuBez & "%"
+                    cmdTL.Parameters.Add("BEZ", OdbcType.Char).Value = "%" & SuBez.ToLower & "%"
                     cmdTL.CommandType = CommandType.Text
                     daKASTL.SelectCommand = cmdTL
                     dtKASTL = New DataTable
@@ -114,7 +114,7 @@ Partial Public Class KABTK215
                     cmdKAS.CommandText = "SELECT * FROM KASMAT WHERE FIRMA = ? AND KATALOG = ? AND LOWER(KBEZ) LIKE ? ORDER BY KBEZ"
                     cmdKAS.Parameters.Add("FIRMA", OdbcType.Int).Value = MA_FIRMA
                     cmdKAS.Parameters.Add("KATALOG", OdbcType.Char).Value = uk_ma
-                    cmdKAS.Parameters.Add("KBEZ", OdbcType.Char).Value = "%" & SuBez & "%"
+                    cmdKAS.Parameters.Add("KBEZ", OdbcType.Char).Value = "%" & SuBez.ToLower & "%"
                     cmdKAS.CommandType = CommandType.Text
                     daKASMAT.SelectCommand = cmdKAS
                     dtKASMAT = New DataTable
@@ -154,7 +154,7 @@ Partial Public Class KABTK215
                     cmdKAS.CommandText = "SELECT * FROM KASGER WHERE FIRMA = ? AND KATALOG = ? AND LOWER(BEZ) LIKE ? ORDER BY BEZ"
                     cmdKAS.Parameters.Add("FIRMA", OdbcType.Int).Value = GE_FIRMA
                     cmdKAS.Parameters.Add("KATALOG", OdbcType.Char).Value = uk_ge
-                    cmdKAS.Parameters.Add("BEZ", OdbcType.Char).Value = "%" & SuBez & "%"
+                    cmdKAS.Parameters.Add("BEZ", OdbcType.Char).Value = "%" & SuBez.ToLower & "%"
                     cmdKAS.CommandType = CommandType.Text
                     daKASGER.SelectCommand = cmdKAS
                     dtKASGER = New DataTable
@@ -194,7 +194,7 @@ Partial Public Class KABTK215
                     cmdKAS.CommandText = "SELECT * FROM KASLON WHERE FIRMA = ? AND KATALOG = ? AND LOWER(BEZ) LIKE ? ORDER BY BEZ"
                     cmdKAS.Parameters.Add("FIRMA", OdbcType.Int).Value = LO_FIRMA
                     cmdKAS.Parameters.Add("KATALOG", OdbcType.Char).Value = uk_lo
-                    cmdKAS.Parameters.Add("BEZ", OdbcType.Char).Value = "%" & SuBez & "%"
+                    cmdKAS.Parameters.Add("BEZ", OdbcType.Char).Value = "%" & SuBez.ToLower & "%"
                     cmdKAS.CommandType = CommandType.Text
                     daKASLON.SelectCommand = cmdKAS
                     dtKASLON = New DataTable
@@ -349,8 +349,10 @@ Partial Public Class KABTK215
             ' Enter is not marked handled, so the grid still sees the key after the entry has been
             ' opened.
             Case Keys.Enter
-                Dim pov As String = iBSStr(SUANZ.ActiveRow.Cells("POV").Value).Trim
-                L_HOLE_PV(pov)
+                If SUANZ.ActiveRow IsNot Nothing Then
+                    Dim pov As String = iBSStr(SUANZ.ActiveRow.Cells("POV").Value).Trim
+                    L_HOLE_PV(pov)
+                End If
             ' End and Home are left unhandled, so the grid's default handling applies.
             Case Keys.End
             Case Keys.Home
