@@ -208,6 +208,7 @@ Partial Public Class KABTK215
         Try
             OZAktuell = OZANZ.ActiveRow.Cells("OZ").Value
         Catch ' : Catch muss stehen bleiben, sonst bleibt der alte Wert stehen!
+            OZAktuell = Nothing
         End Try
 
         ' The calculation dialog opens only when a position number is known. Otherwise a prompt
@@ -232,6 +233,7 @@ Partial Public Class KABTK215
             ' DollarStatus is reset before ASK is called.
             DollarStatus = 0
             Call ASK()
+            KABKR215_Dialog.Dispose()
         Else
             ' Parameterübergabe
             Try
