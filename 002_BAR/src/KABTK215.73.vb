@@ -286,7 +286,7 @@ Partial Public Class KABTK215
 			SPLITTER_HLI.SplitterDistance = 800
 		Else
 			mima_stamm = False
-			tsb_MIMA.CheckState = CheckState.Checked
+			tsb_MIMA.CheckState = CheckState.Unchecked
 			tsb_MIMA.Image = My.Resources.Resources.forwd_16
 			SPLITTER_VER.SplitterDistance = 912
 			SPLITTER_HLI.SplitterDistance = 420
