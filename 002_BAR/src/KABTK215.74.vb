@@ -75,6 +75,9 @@ Partial Public Class KABTK215
       dtKABPOS = New DataTable
       daKABPOS.Fill(dtKABPOS)
     Catch exp As Exception
+      Dim st As New StackTrace()
+      Dim Fehler As New Fehlermeldung(st, exp, False, "")
+      Exit Sub
     Finally
       If Not myCommand Is Nothing Then
         myCommand.Dispose()
@@ -431,7 +434,7 @@ Partial Public Class KABTK215
 
       Try
         UltraGridExcelExporter.Export(DRANZ, EXCELFILE)
-        System.Diagnostics.Process.Start("excel.exe", EXCELFILE)
+        System.Diagnostics.Process.Start("excel.exe", """" & EXCELFILE & """")
       Catch exp As Exception
         ASKText = ""
         PutItemID(ASKText, "T0", "Die Datei '" & EXCELFILE & "'kann nicht geöffnet werden!")
