@@ -31,9 +31,9 @@ Partial Class KABTK215
                 ' carry the captions.
                 .GroupHeadersVisible = False
                 e.Layout.EmptyRowSettings.ShowEmptyRows = False
-                ' ScrollToLastItem stops vertical scrolling once the last row is in view, so no
+                ' ScrollToFill stops vertical scrolling once the last row is in view, so no
                 ' empty space below it can be scrolled into.
-                e.Layout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToLastItem
+                e.Layout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
                 e.Layout.UseFixedHeaders = False
                 ' ResizeAllColumns scales all columns to fill the grid width, so the widths below
                 ' act as proportions rather than fixed pixels. Band 0's visible widths add up to
