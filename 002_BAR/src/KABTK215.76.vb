@@ -85,8 +85,13 @@ Partial Public Class KABTK215
 
             'DB-FEHLER
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
-            ' A database error ends here without a message, and ANZINFO is not opened.
+            ' A database error ends here with a message, and ANZINFO is not opened.
+            Dim st As New StackTrace(True)
+            Dim FM As New Fehlermeldung(st, ex, False)
             Exit Sub
+
+        Finally
+            If Not cmdDB Is Nothing Then cmdDB.Dispose()
 
         End Try
 
@@ -211,6 +216,7 @@ Partial Public Class KABTK215
             For Each einzelzeile As UltraWinGrid.UltraGridRow In EKTTL.Rows
                 ' Stops at the first row with a zero EP_. If no row has one, no cell is activated.
                 If einzelzeile.Cells("EP_").Value = 0 Then
+                    EKTTL.ActiveRow = einzelzeile
                     EKTTL.PerformAction(UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
                     ' The start column follows the lookup option: SDA, then SNR, else BEZ.
                     If tsm_AUF_MIT_ART.Checked = True Then
