@@ -70,6 +70,9 @@ Partial Public Class KABTK215
                 End If
 
             Catch exp As Exception
+                Dim trace As New StackTrace()
+                Dim test As New Fehlermeldung(trace, exp, False, "")
+                Exit Sub
             Finally
                 If Not cmd0 Is Nothing Then
                     cmd0.Dispose()
@@ -338,15 +341,16 @@ Partial Public Class KABTK215
 
                             ' laststf remembers a header from the previous number that has no
                             ' child yet: 2 after a level-3 row, 1 after a level-2 row, 0
-                            ' otherwise. If a position follows such a header directly, one row
-                            ' marked "Fehlstufe" in its OZ column is added first, to tblST2 after
-                            ' level 3 or to tblST1 after level 2. This depends on ORDER BY NUMMER
+                            ' otherwise. If a position follows such a header directly, rows marked
+                            ' "Fehlstufe" in their OZ column are added first, to tblST2 and tblST1
+                            ' after level 3 or to tblST1 after level 2. This depends on ORDER BY NUMMER
                             ' putting a header right before its children. The first position
                             ' resets laststf, so the marker row is written only once per header.
                             If tst <> "" Then
                                 ' hier haben wir sogar eine Position
                                 If laststf = 2 Then
-                                    tblST2.Rows.Add(New Object() {st3, st2, st1 & "." & st1, "Fehlstufe"})
+                                    tblST2.Rows.Add(New Object() {st3, st2, st3 & "." & st2, "Fehlstufe"})
+                                    tblST1.Rows.Add(New Object() {st3, st2, st1, st3 & "." & st2, "Fehlstufe"})
                                 End If
                                 If laststf = 1 Then
                                     tblST1.Rows.Add(New Object() {st3, st2, st1, st3 & "." & st2, "Fehlstufe"})
@@ -398,6 +402,7 @@ Partial Public Class KABTK215
                     Catch exp As Exception
 
                         BatchMeldung = "Die Struktur der Materialnummer ist fehlerhaft!."
+                        matre = False
                     Finally
 
                     End Try
@@ -664,6 +669,9 @@ Partial Public Class KABTK215
                 End If
 
             Catch exp As Exception
+                Dim trace As New StackTrace()
+                Dim test As New Fehlermeldung(trace, exp, False, "")
+                Exit Sub
             Finally
                 If Not cmd0 Is Nothing Then
                     cmd0.Dispose()
@@ -910,7 +918,8 @@ Partial Public Class KABTK215
                             If tst <> "" Then
                                 ' hier haben wir sogar eine Position
                                 If laststf = 2 Then
-                                    tblST2.Rows.Add(New Object() {st3, st2, st1 & "." & st1, "Fehlstufe"})
+                                    tblST2.Rows.Add(New Object() {st3, st2, st3 & "." & st2, "Fehlstufe"})
+                                    tblST1.Rows.Add(New Object() {st3, st2, st1, st3 & "." & st2, "Fehlstufe"})
                                 End If
                                 If laststf = 1 Then
                                     tblST1.Rows.Add(New Object() {st3, st2, st1, st3 & "." & st2, "Fehlstufe"})
