@@ -133,6 +133,7 @@ Partial Public Class KABTK215
                     ASK()
                     ' Set after ASK returns, so the caller sees -1 as the abort signal.
                     DollarStatus = -1
+                    CMDSQL.Dispose()
                     Exit Sub
                 End If
 
@@ -140,6 +141,8 @@ Partial Public Class KABTK215
 
         Catch ex As Exception
             Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
+            DollarStatus = -1
+            CMDSQL.Dispose()
             Exit Sub
         Finally
 
