@@ -256,6 +256,15 @@ Partial Public Class KABTK215
     Public Sub L_HOLE_FF()
 
         tscb_FXX_01.Items.Clear()
+        tscb_FXX_02.Items.Clear()
+        tscb_FXX_03.Items.Clear()
+        tscb_FXX_04.Items.Clear()
+        tscb_FXX_05.Items.Clear()
+        tscb_FXX_06.Items.Clear()
+        tscb_FXX_07.Items.Clear()
+        tscb_FXX_08.Items.Clear()
+        tscb_FXX_09.Items.Clear()
+        tscb_FXX_10.Items.Clear()
 
         ' "Keine Funktion" is both the first list entry and the marker compared below for an
         ' unused slot; changing this text means changing every comparison in this method.
@@ -334,11 +343,11 @@ Partial Public Class KABTK215
                 dtKAVOR.Clear()
                 daKAVOR.Fill(dtKAVOR)
 
-                Dim DRVOR As String
-                ' Rows(0) throws when this user has no KAVOR row for this form, and a DBNull DRVOR
-                ' fails the String assignment. Either way control jumps to the Catch, so no combo
-                ' text and no shortcut button below is set.
-                DRVOR = dtKAVOR.Rows(0).Item("DRVOR")
+                Dim DRVOR As String = ""
+                ' When this user has no KAVOR row for this form, DRVOR stays empty and every slot
+                ' shows "Keine Funktion". A DBNull DRVOR fails the String assignment, so control
+                ' jumps to the Catch, and no combo text and no shortcut button below is set.
+                If dtKAVOR.Rows.Count > 0 Then DRVOR = dtKAVOR.Rows(0).Item("DRVOR")
 
                 ' An empty value and "Keine Funktion" are handled alike. The combo shows "Keine
                 ' Funktion", and the shortcut button and its separator are both hidden, so the
