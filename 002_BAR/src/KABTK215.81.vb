@@ -757,6 +757,7 @@ Partial Public Class KABTK215
 
                 ' The new row's DRVOR carries the PROJEKT_NR key that the check above compares
                 ' against.
+                _DRVOR = ""
                 PutItemID(_DRVOR, "PROJEKT_NR", PROJEKT_NR)
                 myRow.Item("DRVOR") = _DRVOR
                 myRow.Item("PROGRAMM") = "210START"
@@ -775,7 +776,9 @@ Partial Public Class KABTK215
         Catch ex As Exception
 
         Finally
-
+            If Not cmdKAVOR Is Nothing Then
+                cmdKAVOR.Dispose()
+            End If
 
         End Try
 
