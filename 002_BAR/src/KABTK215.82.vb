@@ -11,79 +11,96 @@ Partial Public Class KABTK215
         F3.Font = FTAf0
 
     End Sub
+
+    Private HoverFont As Drawing.Font
+
+    Private Sub L_HoverFontFreigeben(btn As Control)
+        Dim alt As Drawing.Font = btn.Font
+        btn.Font = FTAf0
+        If alt IsNot Nothing AndAlso alt Is HoverFont Then
+            HoverFont = Nothing
+            alt.Dispose()
+        End If
+    End Sub
     ''' <summary>
     ''' Hovering highlights the button in bold and gives it focus. MouseLeave restores FTAbi and
     ''' FTAf0. Each hover creates a new Font.
     ''' </summary>
     Private Sub F4_MouseEnter(sender As Object, e As EventArgs) Handles F4.MouseEnter
         F4.ForeColor = FTAbs
-        F4.Font = New Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        HoverFont = New Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F4.Font = HoverFont
         F4.Focus()
 
 
     End Sub
     Private Sub F4_MouseLeave(sender As Object, e As EventArgs) Handles F4.MouseLeave
         F4.ForeColor = FTAbi
-        F4.Font = FTAf0
+        L_HoverFontFreigeben(F4)
 
     End Sub
     Private Sub F5_MouseEnter(sender As Object, e As EventArgs) Handles F5.MouseEnter
         F5.ForeColor = FTAbs
-        F5.Font = New Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        HoverFont = New Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = HoverFont
         F5.Focus()
 
 
     End Sub
     Private Sub F5_MouseLeave(sender As Object, e As EventArgs) Handles F5.MouseLeave
         F5.ForeColor = FTAbi
-        F5.Font = FTAf0
+        L_HoverFontFreigeben(F5)
 
     End Sub
     Private Sub F6_MouseEnter(sender As Object, e As EventArgs) Handles F6.MouseEnter
         F6.ForeColor = FTAbs
-        F6.Font = New Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        HoverFont = New Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F6.Font = HoverFont
         F6.Focus()
 
 
     End Sub
     Private Sub F6_MouseLeave(sender As Object, e As EventArgs) Handles F6.MouseLeave
         F6.ForeColor = FTAbi
-        F6.Font = FTAf0
+        L_HoverFontFreigeben(F6)
 
     End Sub
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        HoverFont = New Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = HoverFont
         F7.Focus()
 
 
     End Sub
     Private Sub F7_MouseLeave(sender As Object, e As EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi
-        F7.Font = FTAf0
+        L_HoverFontFreigeben(F7)
 
     End Sub
     Private Sub F8_MouseEnter(sender As Object, e As EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        HoverFont = New Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = HoverFont
         F8.Focus()
 
     End Sub
     Private Sub F8_MouseLeave(sender As Object, e As EventArgs) Handles F8.MouseLeave
         F8.ForeColor = FTAbi
-        F8.Font = FTAf0
+        L_HoverFontFreigeben(F8)
 
     End Sub
     Private Sub F11_MouseEnter(sender As Object, e As EventArgs) Handles F11.MouseEnter
         F11.ForeColor = FTAbs
-        F11.Font = New Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        HoverFont = New Drawing.Font(FTAfx, 8, FontStyle.Bold)
+        F11.Font = HoverFont
         F11.Focus()
 
 
     End Sub
     Private Sub F11_MouseLeave(sender As Object, e As EventArgs) Handles F11.MouseLeave
         F11.ForeColor = FTAbi
-        F11.Font = FTAf0
+        L_HoverFontFreigeben(F11)
 
     End Sub
 
@@ -101,13 +118,13 @@ Partial Public Class KABTK215
         Try
             Me.Enabled = False
             assembly.ShowDialog()
-            assembly.Dispose()
         Catch ex As Exception
             Dim SF As New Diagnostics.StackTrace(ex, True)
             Dim FM As New GL.Fehlermeldung(SF, ex, False, "")
             Exit Sub
         Finally
             Me.Enabled = True
+            assembly.Dispose()
         End Try
 
         Call L_HOLE_KA()
