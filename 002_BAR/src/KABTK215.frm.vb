@@ -720,10 +720,17 @@ trugge:
         tsm_KAL255.ShowDropDown()
     End Sub
 
+    Private FTAfxFett As Font
+
+    Private Function L_FTAfxFett() As Font
+        If FTAfxFett Is Nothing Then FTAfxFett = New Font(FTAfx, 8, FontStyle.Bold)
+        Return FTAfxFett
+    End Function
+
     Private Sub F1_MouseEnter(sender As Object, e As EventArgs) Handles F1.MouseEnter
         F1.ForeColor = FTAbs
-        ' A new bold 8-point font is built on every hover. Leave restores FTAf0.
-        F1.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        ' One bold 8-point font is built on first hover and reused. Leave restores FTAf0.
+        F1.Font = L_FTAfxFett()
 
         ' Hovering also moves the keyboard focus to the button.
         F1.Focus()
@@ -736,7 +743,7 @@ trugge:
 
     Private Sub F2_MouseEnter(sender As Object, e As EventArgs) Handles F2.MouseEnter
         F2.ForeColor = FTAbs
-        F2.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F2.Font = L_FTAfxFett()
 
         F2.Focus()
     End Sub
@@ -748,7 +755,7 @@ trugge:
 
     Private Sub F3_MouseEnter(sender As Object, e As EventArgs) Handles F3.MouseEnter
         F3.ForeColor = FTAbs
-        F3.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        F3.Font = L_FTAfxFett()
 
         F3.Focus()
     End Sub
