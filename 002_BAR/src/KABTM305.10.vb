@@ -68,6 +68,7 @@ Partial Public Class KABTM305
 
         Catch ex As Exception
             Dim objFehler As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If cmdCMD IsNot Nothing Then cmdCMD.Dispose()
         End Try
@@ -115,11 +116,11 @@ Partial Public Class KABTM305
         End Select
         Dim strOLDPOS As String = iBSStr(dtKABMED.Rows(0)("OZ"))
 
-        For y_Index As Integer = 0 To dtKABMED.Rows.Count - 1
+        For y_Index As Integer = 0 To dtKABMED.Rows.Count
 
             ' The key is compared before the KZ filter below, so a skipped row can still close the
             ' previous group.
-            If (Strings.Right("00" & iBSStr(dtKABMED.Rows(y_Index)("BLATT")).Trim, 3) <> strOLDNR) Or (iBSStr(dtKABMED.Rows(y_Index)("OZ")) <> strOLDPOS) Then
+            If (y_Index = dtKABMED.Rows.Count) OrElse ((Strings.Right("00" & iBSStr(dtKABMED.Rows(y_Index)("BLATT")).Trim, 3) <> strOLDNR) Or (iBSStr(dtKABMED.Rows(y_Index)("OZ")) <> strOLDPOS)) Then
 
                 Dim cmdKTM As New OdbcCommand
                 cmdKTM.Parameters.Clear()
@@ -176,6 +177,7 @@ Partial Public Class KABTM305
                             PutItemID(ASKText, "BI", "F")
                             DollarStatus = 0
                             ASK()
+                            cmdKTM.Dispose()
                             Exit Sub
                         End Try
 
@@ -187,6 +189,7 @@ Partial Public Class KABTM305
 
                 Catch ex As Exception
                     Dim objFehler As New Fehlermeldung(New StackTrace, ex, False, "")
+                    cmdKTM.Dispose()
                     Exit Sub
                 Finally
                 End Try
@@ -200,6 +203,8 @@ Partial Public Class KABTM305
                 Finally
                     If cmdKTM IsNot Nothing Then cmdKTM.Dispose()
                 End Try
+
+                If y_Index = dtKABMED.Rows.Count Then Exit For
 
                 ' The current row starts the next group, padded the same way as the first key.
                 strOLDNR = iBSStr(dtKABMED.Rows(y_Index)("BLATT")).Trim
@@ -347,11 +352,14 @@ Partial Public Class KABTM305
 
     End Sub
 
+    Private fntF7Hover As Font
+
     Private Sub F7_MouseEnter(sender As Object, e As EventArgs) Handles F7.MouseEnter
 
         F7.ForeColor = FTAbs
         ' Entering the button also moves keyboard focus to it.
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        If fntF7Hover Is Nothing Then fntF7Hover = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = fntF7Hover
         F7.Focus()
 
     End Sub
@@ -361,6 +369,8 @@ Partial Public Class KABTM305
         ' Restores the normal colour and font set on hover.
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        If fntF7Hover IsNot Nothing Then fntF7Hover.Dispose()
+        fntF7Hover = Nothing
 
     End Sub
 
