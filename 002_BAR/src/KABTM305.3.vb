@@ -475,6 +475,8 @@ Partial Public Class KABTM305
             OZANZ.PerformAction(UltraGridAction.EnterEditMode, False, False)
 
         Catch ex As Exception
+            Cursor.Current = Cursors.Arrow
+            L_PB_ANZ("AUS", 0)
             Dim strace As New System.Diagnostics.StackTrace()
             Dim fehler As New Fehlermeldung(strace, ex, False, "")
             Exit Sub
@@ -482,8 +484,8 @@ Partial Public Class KABTM305
             myCmd.Dispose()
         End Try
 
-        ' Reached only after the grid was filled. The early exits after an empty result and the
-        ' Catch leave through Exit Sub and skip these two lines.
+        ' Reached only after the grid was filled. The early exits after an empty result leave
+        ' through Exit Sub and skip these two lines; the Catch runs them itself.
         Cursor.Current = Cursors.Arrow
         L_PB_ANZ("AUS", 0)
     End Sub
