@@ -126,6 +126,7 @@ Partial Public Class KABTM305
             ' Equal values end the handler here, so nothing is saved and GESN/GPFN are not
             ' recalculated.
             If AktVal = NewVal Then
+                odsk.Dispose()
                 Exit Sub
             Else
                 dtKABKTM.Rows(0).Item("NEU") = NewVal
@@ -134,6 +135,7 @@ Partial Public Class KABTM305
 
         Catch ex As Exception
             Dim objFehler As New GL.Fehlermeldung(New StackTrace(), ex, False, "")
+            odsk.Dispose()
             Exit Sub
         Finally
 
@@ -190,15 +192,17 @@ Partial Public Class KABTM305
                 e.Handled = True
             Case Keys.Delete
                 Me.Close()
+                Exit Sub
             Case Keys.End
             Case Keys.Home
         End Select
 
-        ' After every key, the active cell returns to NEU_ in edit mode, so typing always goes
-        ' into the new-quantity column.
+        ' After every other key, with a row active, the active cell returns to NEU_ in edit mode,
+        ' so typing always goes into the new-quantity column.
         Dim zr As UltraGridRow
 
         zr = Me.OZANZ.ActiveRow
+        If zr Is Nothing Then Exit Sub
         Me.OZANZ.ActiveCell = zr.Cells("NEU_")
         Me.OZANZ.PerformAction(UltraGridAction.EnterEditMode, False, False)
 
