@@ -747,6 +747,8 @@ Partial Public Class KABTM305
 
             Dim fm As New Fehlermeldung(st, ex)
 
+            Exit Sub
+
         Finally
 
             If cmd IsNot Nothing Then cmd.Dispose()
