@@ -196,25 +196,18 @@ Partial Public Class KABTM305
 
             Dim SCR_X As Integer = 0
             Dim SCR_Y As Integer = 0
-            ' The saved position is checked against each screen's width and height in turn. The
-            ' first screen that X_POS or Y_POS exceeds stops the loop and the window is reset to
-            ' normal.
+            ' The saved position is checked against each screen's bounds. If no screen contains
+            ' X_POS and Y_POS, the window is reset to normal.
             Dim screens As Screen() = Screen.AllScreens
-            Dim passt As Boolean = True
+            Dim passt As Boolean = False
             Dim MONITOR As String = ""
 
             For Each srn As Screen In screens
                 MONITOR = MONITOR & srn.DeviceName
                 SCR_X = srn.Bounds.Width
                 SCR_Y = srn.Bounds.Height
-                If x_pos > SCR_X Then
-                    passt = False
-                    Exit For
-                End If
-
-                If y_pos > SCR_Y Then
-                    passt = False
-                    Exit For
+                If srn.Bounds.Contains(x_pos, y_pos) Then
+                    passt = True
                 End If
 
             Next
@@ -400,9 +393,12 @@ Partial Public Class KABTM305
                 SP_X = 1150
             End Try
 
-            ' A distance outside the container's allowed range throws. The outer Catch then leaves
-            ' L_HOLE_VG before the project header is loaded.
-            SPLITTER_VER.SplitterDistance = SP_X
+            ' A distance outside the container's allowed range throws; the current distance then
+            ' stays.
+            Try
+                SPLITTER_VER.SplitterDistance = SP_X
+            Catch ex As Exception
+            End Try
 
             Try
                 SP_X = iBSInt(GetItemID(DRVOR, "SPLITTER_HOR"))
@@ -415,7 +411,10 @@ Partial Public Class KABTM305
                 SP_X = 150
             End Try
 
-            SPLITTER_HOR.SplitterDistance = SP_X
+            Try
+                SPLITTER_HOR.SplitterDistance = SP_X
+            Catch ex As Exception
+            End Try
 
             Me.Show()
             Me.iBS_SetStatusText("Start aktiv...")
