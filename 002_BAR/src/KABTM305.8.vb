@@ -140,7 +140,9 @@ Partial Public Class KABTM305
 
     Me.WindowState = FormWindowState.Normal
     Me.SetDesktopBounds(Me.x_pos, Me.y_pos, Me.Width, Me.Height)
-    Me.OZANZ.ActiveRow.Height = 25
+    If Me.OZANZ.ActiveRow IsNot Nothing Then
+      Me.OZANZ.ActiveRow.Height = 25
+    End If
 
     L_SETZE_VG()
   End Sub
@@ -206,6 +208,7 @@ Partial Public Class KABTM305
       Exit Sub
     Finally
       Me.Enabled = True
+      Me.Cursor = Cursors.Default
     End Try
   End Sub
 
