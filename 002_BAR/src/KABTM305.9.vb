@@ -176,7 +176,7 @@ Partial Public Class KABTM305
 
                 UltraGridExcelExporter.Export(OZANZ, fn_EXCEL)
 
-                System.Diagnostics.Process.Start("excel.exe", fn_EXCEL)
+                System.Diagnostics.Process.Start("excel.exe", """" & fn_EXCEL & """")
 
             Catch ex As Exception
                 ASKText = ""
@@ -307,7 +307,7 @@ Partial Public Class KABTM305
 
             Catch ex As Exception
                 Try
-                    System.Diagnostics.Process.Start("AcroRd32.exe", fn_PDF)
+                    System.Diagnostics.Process.Start("AcroRd32.exe", """" & fn_PDF & """")
 
                     If WORD_Aufruf Then
 
@@ -367,8 +367,8 @@ Partial Public Class KABTM305
 
         End If
 
-        ' This runs only when the cells were recoloured above.
-        If tsm_SW.Checked = True Then Call L_OZ_LIST()
+        ' This runs when the cells were recoloured or the texts were shortened above.
+        If tsm_SW.Checked = True Or tsm_EXART_PDF.Checked = True Then Call L_OZ_LIST()
 
     End Sub
 
