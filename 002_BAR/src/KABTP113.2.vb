@@ -224,7 +224,7 @@ Partial Public Class KABTP113
                 MacheCmdParameterBool(cmd, "KZ_STUFE", False)
                 ' The search text is wrapped as a substring pattern, and any % or _ the user types
                 ' acts as a LIKE wildcard.
-                cmd.Parameters.Add("TEXT", OdbcType.Char).Value = "%" & tsn_TEXT.Text & "%"
+                cmd.Parameters.Add("TEXT", OdbcType.Char).Value = "%" & tsn_TEXT.Text.ToLower() & "%"
 
                 cmd.CommandType = CommandType.Text
 
@@ -500,7 +500,7 @@ Partial Public Class KABTP113
 
                                 ' A new group starts its total with this row's own GEPN, replacing
                                 ' the sum that still holds the previous group.
-                                gep = dtKABPOS.Rows(i).Item("GEPN")
+                                gep = iBSDec(dtKABPOS.Rows(i).Item("GEPN"))
 
                                 dtKABPOS.Rows(i).Item("GEST") = gep.ToString("###,###,##0.00")
 
