@@ -68,7 +68,7 @@ Partial Public Class KABTP113
             Try
                 ' A missing row also lands here, leaving the old price at 0. The write to Rows(0)
                 ' below then fails and the outer handler reports it.
-                dec_ep_ziel_alt = CDec(dtKABPOS1.Rows(0).Item("EP_ZIEL"))
+                dec_ep_ziel_alt = iBSDec(dtKABPOS1.Rows(0).Item("EP_ZIEL"))
                 ep_kal = CDec(dtKABPOS1.Rows(0).Item("EP_KAL"))
             Catch lameng As Exception
                 dec_ep_ziel_alt = 0.0
@@ -76,6 +76,7 @@ Partial Public Class KABTP113
 
             ' With an unchanged price nothing is written and no totals are recalculated.
             If dec_ep_ziel_neu = dec_ep_ziel_alt Then
+                cmd1.Dispose()
                 Exit Sub
             End If
 
@@ -113,6 +114,7 @@ Partial Public Class KABTP113
                 ' A cleared target price falls back to EP_KAL for the total. For example, EP_KAL
                 ' 12.50 times quantity 4 gives 50.00.
                 If dec_ep_ziel_neu = 0.0 Then dec_ep_ziel_neu = ep_kal
+                If dec_ep_ziel_alt = 0.0 Then dec_ep_ziel_alt = ep_kal
                 lv_menge_wert = iBSDec(dtKABPOS1.Rows(0).Item("LV_MENGE"))
                 gp_kal_alt = Math.Round(dec_ep_ziel_alt * lv_menge_wert, 2, MidpointRounding.AwayFromZero)
                 gp_kal_neu = Math.Round(dec_ep_ziel_neu * lv_menge_wert, 2, MidpointRounding.AwayFromZero)
@@ -125,6 +127,7 @@ Partial Public Class KABTP113
 
         Catch ex As System.Exception 'Standard = Exception
             Dim objFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            cmd1.Dispose()
             Return
         End Try
 
@@ -257,7 +260,9 @@ Partial Public Class KABTP113
         ' straight into the target price.
         Dim neue_zelle As UltraGridRow
 
+        If OZANZ.IsDisposed Then Exit Sub
         neue_zelle = OZANZ.ActiveRow
+        If neue_zelle Is Nothing Then Exit Sub
 
         OZANZ.ActiveCell = neue_zelle.Cells("EPZI")
         OZANZ.PerformAction(UltraGridAction.EnterEditMode, False, False)
