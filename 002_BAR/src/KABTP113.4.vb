@@ -429,7 +429,7 @@ Partial Public Class KABTP113
         ALastColor = Color.CadetBlue
         ' Without this check an empty grid would read Rows(0) and Rows(-1).
         If OZANZ.Rows.Count > 0 Then
-            sLastDRST = CStr(OZANZ.Rows(0).Cells("DRST").Value)
+            sLastDRST = GL.iBSStr(OZANZ.Rows(0).Cells("DRST").Value)
             For i = 0 To OZANZ.Rows.Count - 1 Step 1
                 If GL.iBSStr(OZANZ.Rows(i).Cells("DRST").Value) <> sLastDRST Then
                     ' Row i is the first row whose DRST differs, so row i-1 is the last row of the
@@ -437,7 +437,7 @@ Partial Public Class KABTP113
                     OZANZ.Rows(i - 1).Cells("DROZ").Appearance.BackColor = ALastColor
                     OZANZ.Rows(i - 1).Cells("GEST").Appearance.BackColor = ALastColor
 
-                    sLastDRST = CStr(OZANZ.Rows(i).Cells("DRST").Value)
+                    sLastDRST = GL.iBSStr(OZANZ.Rows(i).Cells("DRST").Value)
                 End If
             Next
             ' The final row always closes the last section, and the loop never sees a change after
