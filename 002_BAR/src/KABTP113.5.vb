@@ -623,6 +623,7 @@ Partial Public Class KABTP113
             If tmpCommand IsNot Nothing Then
                 tmpCommand.Dispose()
             End If
+            cnn1.Close()
         End Try
     End Sub
 
