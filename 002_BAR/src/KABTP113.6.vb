@@ -77,6 +77,7 @@ Partial Public Class KABTP113
 					PutItemID(ASKText, "BI", "W")
 					DollarStatus = 0
 					ASK()
+					dtKABPOA.Rows.Remove(Satz)
 				End Try
 			Next i
 		Catch ex As Exception
@@ -184,24 +185,20 @@ Partial Public Class KABTP113
                 y_pos = GLModule.iBSInt(UFModule.GetItemID(DRVOR, "Y_POS"))
                 Me.SetDesktopBounds(x_pos, y_pos, me_x, me_y)
             End If
-			' A saved position counts as off-screen when X_POS exceeds a screen's width or Y_POS
-			' its height. For example, X_POS 2000 on a 1920-wide screen resets the window through
+			' A saved position counts as off-screen when X_POS/Y_POS lies within no screen's
+			' bounds. For example, X_POS 2000 with only a 1920-wide screen resets the window through
 			' tsm_NORM. When maximized, X_POS and Y_POS are not read here, so the current field
 			' values are checked.
 			Dim Screens As Screen() = Screen.AllScreens
-			Dim Sichtbar As Boolean = True
+			Dim Sichtbar As Boolean = False
 			Dim sTxt As String = ""
 			Dim mon_x, mon_y As Integer
 			For Each src As Screen In Screens
 				sTxt &= src.DeviceName
 				mon_x = src.Bounds.Width
 				mon_y = src.Bounds.Height
-				If x_pos > mon_x Then
-					Sichtbar = False
-					Exit For
-				End If
-				If y_pos > mon_y Then
-					Sichtbar = False
+				If src.Bounds.Contains(x_pos, y_pos) Then
+					Sichtbar = True
 					Exit For
 				End If
 			Next
@@ -392,6 +389,7 @@ Partial Public Class KABTP113
 				DollarStatus = 0
 				ASK()
 				L_ENDE()
+				Exit Sub
 			End If
 			Dim projekt_nummer As String = GLModule.iBSStr(dtKABPRO.Rows(0).Item("NUMMER")).Trim
 			Dim kubez1 As String = GLModule.iBSStr(dtKABPRO.Rows(0).Item("KUBEZ1")).Trim
