@@ -458,7 +458,9 @@ Weiter:
 
         Me.WindowState = FormWindowState.Normal
         Me.SetDesktopBounds(x_pos, y_pos, Me.Width, Me.Height)
-        OZANZ.ActiveRow.Height = 25
+        If Not OZANZ.ActiveRow Is Nothing Then
+            OZANZ.ActiveRow.Height = 25
+        End If
 
         ' Stores the reset layout at once rather than only at program end.
         L_SETZE_VG()    ' Vorgabewerte setzen
