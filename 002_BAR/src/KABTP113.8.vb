@@ -99,41 +99,13 @@ Partial Public Class KABTP113
                     With _Celle
                         ' This recolours the live grid cells, not a copy, so the screen also turns
                         ' black on white. The colours come back only through the L_OZ_LIST call at
-                        ' the end of this method, and the Exit Sub in the PDF viewer fallback
-                        ' skips that call.
+                        ' the end of this method.
                         _Celle.Appearance.ForeColor = Drawing.Color.Black
                         _Celle.Appearance.BackColor = Drawing.Color.White
                     End With
                 Next
             Next
             nichts_machen = False
-        End If
-        '****************************************************************************************************************************
-        ''Nur Kurztext im Langtext verfügbar machen zum exportieren nach PDF
-        '****************************************************************************************************************************
-
-        If tsm_EXART_PDF.Checked = True Then
-            nichts_machen = True
-            ' This step rewrites cell values in the grid itself: line breaks in KURZ become
-            ' spaces, LTEX is emptied and KURZ is cut to 40 characters. They are reloaded at the
-            ' end only when tsm_SW is also checked.
-            For Each _OZ_zeile As Infragistics.Win.UltraWinGrid.UltraGridRow In OZANZ.Rows
-                ' Value is an Object, so Replace is resolved late-bound. It requires KURZ to hold
-                ' a string in every row.
-                _OZ_zeile.Cells("KURZ").Value = _OZ_zeile.Cells("KURZ").Value.replace(vbCrLf, " ")
-                _OZ_zeile.Cells("LTEX").Value = ""
-                ' If the length check fails, the exception is swallowed and that row keeps its
-                ' text uncut. For example, a 55-character text keeps only its first 40 characters.
-                Try
-                    If _OZ_zeile.Cells("KURZ").Value.Length > 40 Then
-                        _OZ_zeile.Cells("KURZ").Value = _OZ_zeile.Cells("KURZ").Value.Substring(0, 40)
-                    End If
-                Catch ex As Exception
-
-                End Try
-            Next
-            nichts_machen = False
-
         End If
         '****************************************************************************************************************************
         '**********************************************EXPORT_======================================================================
@@ -189,6 +161,33 @@ Partial Public Class KABTP113
                 BAR_Global.DollarStatus = 0
                 ASK()
             End Try
+        End If
+        '****************************************************************************************************************************
+        ''Nur Kurztext im Langtext verfügbar machen zum exportieren nach PDF
+        '****************************************************************************************************************************
+
+        If tsm_EXART_PDF.Checked = True Then
+            nichts_machen = True
+            ' This step rewrites cell values in the grid itself: line breaks in KURZ become
+            ' spaces, LTEX is emptied and KURZ is cut to 40 characters. They are reloaded at the
+            ' end.
+            For Each _OZ_zeile As Infragistics.Win.UltraWinGrid.UltraGridRow In OZANZ.Rows
+                ' Value is an Object, so Replace is resolved late-bound. It requires KURZ to hold
+                ' a string in every row.
+                _OZ_zeile.Cells("KURZ").Value = _OZ_zeile.Cells("KURZ").Value.replace(vbCrLf, " ")
+                _OZ_zeile.Cells("LTEX").Value = ""
+                ' If the length check fails, the exception is swallowed and that row keeps its
+                ' text uncut. For example, a 55-character text keeps only its first 40 characters.
+                Try
+                    If _OZ_zeile.Cells("KURZ").Value.Length > 40 Then
+                        _OZ_zeile.Cells("KURZ").Value = _OZ_zeile.Cells("KURZ").Value.Substring(0, 40)
+                    End If
+                Catch ex As Exception
+
+                End Try
+            Next
+            nichts_machen = False
+
         End If
         ''In PDF exportieren
         If tsm_EXART_PDF.Checked = True Then
@@ -331,15 +330,13 @@ Partial Public Class KABTP113
                     GL.UFModule.PutItemID(BAR_Global.ASKText, "BI", "F")
                     BAR_Global.DollarStatus = 0
                     ASK()
-                    ' Leaving here skips the L_OZ_LIST reload at the end.
-                    Exit Sub
                 End Try
             End Try
         End If
         '****************************************************************************************************************************
         ''Zum Schluss wieder die Wartezeilen Submeldungen einschalten
         '****************************************************************************************************************************
-        If tsm_SW.Checked = True Then
+        If tsm_SW.Checked = True OrElse tsm_EXART_PDF.Checked = True Then
             ' Reloading the list restores both the colours and any KURZ/LTEX values changed for
             ' the PDF export.
             L_OZ_LIST()
@@ -398,13 +395,15 @@ Partial Public Class KABTP113
                     _VOR = dtKAVOR.Rows(0).Item("DRVOR")
                     ' The INFO folder comes from the item-ID text in DRVOR, and "\210
                     ' Schnellkalkulation" is appended to it. Any exception in this block is
-                    ' swallowed, and ANZINFO still opens with whatever PROGRAMM_INFO held before.
+                    ' reported, and ANZINFO is not opened.
                     BAR_Global.PROGRAMM_INFO = GL.GLModule.iBSStr(GL.UFModule.GetItemID(_VOR, "INFO")).Trim + "\210 Schnellkalkulation"
                 End If
 
 
             Catch ex As Exception
-
+                Dim _st As New System.Diagnostics.StackTrace
+                Dim _F As New GL.Fehlermeldung(_st, ex, False, "")
+                Exit Sub
             End Try
         End Using
         Dim _ANZ As New ANZINFO
