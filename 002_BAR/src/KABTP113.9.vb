@@ -269,7 +269,7 @@ Partial Public Class KABTP113
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs18")
                 ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs18")
-                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs18")
                 End If
 
@@ -299,7 +299,7 @@ Partial Public Class KABTP113
 
                 If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs22")
-                ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs22")
                 ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs22")
@@ -313,9 +313,9 @@ Partial Public Class KABTP113
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("Courier New", "Arial")
                 End If
 
-                If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
+                If RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
-                ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs24")
                 ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs24")
@@ -350,8 +350,8 @@ Partial Public Class KABTP113
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs20")
                 ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs20")
-                ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
-                    RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs20")
+                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                    RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs20")
                 End If
 
 
@@ -365,9 +365,9 @@ Partial Public Class KABTP113
 
                 If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs22")
-                ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
-                    RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs22")
                 ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
+                    RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs22")
+                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs22")
                 End If
 
@@ -386,6 +386,8 @@ Partial Public Class KABTP113
                 ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
                 ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
+                    RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs24")
+                ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                     RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs24")
                 End If
 
@@ -509,6 +511,7 @@ Partial Public Class KABTP113
 
                 ' KAVOR_D is a keyed item string. The project number is stored under PROJEKT_NR,
                 ' which is the key the check above reads back.
+                KAVOR_D = ""
                 PutItemID(KAVOR_D, "PROJEKT_NR", PROJEKT_NR)
 
                 newRow("DRVOR") = KAVOR_D
@@ -527,6 +530,9 @@ Partial Public Class KABTP113
 
         Catch ex As Exception
         Finally
+            If cmdKAVOR IsNot Nothing Then
+                cmdKAVOR.Dispose()
+            End If
         End Try
 
 
@@ -632,9 +638,9 @@ Partial Public Class KABTP113
         Try
 
             Me.Enabled = False
+            POSUCH.MinimizeBox = False
             POSUCH.ShowDialog()
             POSUCH.Dispose()
-            POSUCH.MinimizeBox = False
 
         Catch ex As Exception
             Dim StackTraceErrorText As Diagnostics.StackTrace = New System.Diagnostics.StackTrace
@@ -688,7 +694,7 @@ Partial Public Class KABTP113
     Private Sub tsm_RTF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsm_RTF.Click
 
         ' This needs an active row in OZANZ, since its OZ cell is read.
-        If tsm_MIT.Checked = False Then
+        If tsm_MIT.Checked = False AndAlso OZANZ.ActiveRow IsNot Nothing Then
             tsm_MIT.Checked = True
             Call L_OZ_ANZ(OZANZ.ActiveRow.Cells("OZ").Value)
 
