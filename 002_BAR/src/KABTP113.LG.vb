@@ -10,7 +10,7 @@ Partial Public Class KABTP113
 
     ''' <summary>
     ''' Loads the position with the given OZ for the current firm and project into the fields. If no
-    ''' row matches, Rows(0) throws and the empty outer Catch leaves the fields as they were.
+    ''' row matches, Rows(0) throws and the outer Catch reports the error and disables F8 until a load succeeds.
     ''' </summary>
     Public Sub L_OZ_ANZ(ByVal _oz)
 
@@ -92,7 +92,22 @@ Partial Public Class KABTP113
 
             End If
 
+            F8.Enabled = True
+
         Catch ex As Exception
+
+            Dim st As StackTrace = New StackTrace()
+            Dim temp As Fehlermeldung
+
+            Dim _method As String = ""
+
+            Dim _msg As Exception = ex
+
+            Dim _frage As Boolean = False
+
+            temp = New Fehlermeldung(st, _msg, _frage, _method)
+
+            F8.Enabled = False
 
         Finally
 
@@ -141,8 +156,8 @@ Partial Public Class KABTP113
             cmdKABPOS1.CommandText = "SELECT * FROM KABPOS WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             cmdKABPOS1.Parameters.Add("FIRMA", OdbcType.Int).Value = BAR_Global.PR_FIRMA
             cmdKABPOS1.Parameters.Add("PROJEKT", OdbcType.Char).Value = BAR_Global.PROJEKT_NR
-            ' OZANZ must have an active row here. Otherwise the fill fails silently and the writes
-            ' below throw.
+            ' OZANZ must have an active row here. Otherwise the read fails, the error is reported
+            ' and nothing is written.
             cmdKABPOS1.Parameters.Add("OZ", OdbcType.Char).Value = OZANZ.ActiveRow.Cells("OZ").Value
             cmdKABPOS1.CommandType = CommandType.Text
             daKABPOS1.SelectCommand = cmdKABPOS1
@@ -150,6 +165,20 @@ Partial Public Class KABTP113
             daKABPOS1.Fill(dtKABPOS1)
 
         Catch ex As Exception
+
+            Dim st As StackTrace = New StackTrace()
+            Dim temp As Fehlermeldung
+
+            Dim _method As String = ""
+
+            Dim _msg As Exception = ex
+
+            Dim _frage As Boolean = False
+
+            temp = New Fehlermeldung(st, _msg, _frage, _method)
+
+            cmdKABPOS1.Dispose()
+            Exit Sub
 
         Finally
 
@@ -192,9 +221,9 @@ Partial Public Class KABTP113
 
         dtKABPOS1.Rows(0)("EP_ZIEL") = iBSDec(OZANZ.ActiveRow.Cells("EPZI").Value)
 
-        ' With RTF active only RTF_LANG is written, and the LANG column stays as loaded. The LANG
-        ' field gets the plain text of the rich content.
-        If BAR_Global.RTF_AKTIV = True Then
+        ' With RTF active and the 'with RTF' option checked only RTF_LANG is written, and the LANG
+        ' column stays as loaded. The LANG field gets the plain text of the rich content.
+        If BAR_Global.RTF_AKTIV And tsm_MIT.Checked = True Then
             dtKABPOS1.Rows(0)("RTF_LANG") = RTF_TEXT.Content
             RichTextBox.Rtf = RTF_TEXT.Content
             LANG.Value = RichTextBox.Text
