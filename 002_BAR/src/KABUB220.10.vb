@@ -499,6 +499,22 @@ Partial Class KABUB220
                             L_SPEICHERN(GLModule.iBSStr(tsm_UEBERNAHME_PNR.Text).Trim())
                         End If
                     Catch ex As Exception
+                        ASKText = ""
+                        UFModule.PutItemID(ASKText, "T0", "Die BGK Ermittlung konnte nicht übernommen werden!")
+                        UFModule.PutItemID(ASKText, "T1", ex.Message)
+                        UFModule.PutItemID(ASKText, "T2", "")
+                        UFModule.PutItemID(ASKText, "T3", "")
+                        UFModule.PutItemID(ASKText, "T4", "")
+                        UFModule.PutItemID(ASKText, "T5", "")
+                        UFModule.PutItemID(ASKText, "B0", "OK")
+                        UFModule.PutItemID(ASKText, "B1", "")
+                        UFModule.PutItemID(ASKText, "B2", "")
+                        UFModule.PutItemID(ASKText, "B3", "")
+                        UFModule.PutItemID(ASKText, "B4", "")
+                        UFModule.PutItemID(ASKText, "B5", "")
+                        UFModule.PutItemID(ASKText, "BI", "F")
+                        DollarStatus = 0
+                        ASK()
                     End Try
                 End Using
             End If
@@ -621,14 +637,14 @@ Partial Class KABUB220
 
     Private Sub tsm_EXPORT_MouseEnter(sender As Object, e As EventArgs) Handles tsm_EXPORT.MouseEnter
         If BAUAKTE_PROJEKT = "" Then
-            tsm_UEBERNAHME.ToolTipText = "Export nach Excel oder PDF."
+            tsm_EXPORT.ToolTipText = "Export nach Excel oder PDF."
         Else
-            tsm_UEBERNAHME.ToolTipText = "Export nach Excel oder PDF und ggf. in die Bauakte: " & BAUAKTE_PROJEKT
+            tsm_EXPORT.ToolTipText = "Export nach Excel oder PDF und ggf. in die Bauakte: " & BAUAKTE_PROJEKT
         End If
     End Sub
 
     Private Sub tsm_EXPORT_MouseLeave(sender As Object, e As EventArgs) Handles tsm_EXPORT.MouseLeave
-        tsm_UEBERNAHME.ToolTipText = ""
+        tsm_EXPORT.ToolTipText = ""
     End Sub
 
 End Class
