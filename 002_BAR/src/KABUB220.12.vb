@@ -136,7 +136,7 @@ Partial Friend Class KABUB220
         dc2(0) = ds.Tables("BGEIN").Columns("LNR")
         ' This relation turns the flat tables into the parent and child bands of DRANZ. The parent
         ' column LNR must hold unique values, which the running counter provides.
-        Dim relCustOrd As New DataRelation("S1_S0", dc1, dc2)
+        Dim relCustOrd As New DataRelation("S1_S0", dc1, dc2, False)
         ds.Relations.Add(relCustOrd)
 
         DRANZ.DataSource = ds
@@ -451,6 +451,9 @@ Partial Friend Class KABUB220
                         PutItemID(ASKText, "BI", "F")
                         DollarStatus = 0
                         ASK()
+                        nichts_machen = False
+                        iBS_SetStatusText("")
+                        Cursor.Current = Cursors.Arrow
                         Exit Sub
                     End Try
                 End Try
