@@ -27,8 +27,8 @@ Partial Class KABUB220
             dtKAVOR.Clear()
             daKAVOR.Fill(dtKAVOR)
             Dim XDrvOR As String = ""
-            ' Without the global row there is no info directory, so the info window is not opened.
-            If dtKAVOR.Rows.Count = 0 Then
+            ' Without the global row or its INFO entry there is no info directory, so the info window is not opened.
+            If dtKAVOR.Rows.Count = 0 OrElse iBSStr(GetItemID(iBSStr(dtKAVOR.Rows(0)("DRVOR")), "INFO")).Trim = "" Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "In den Globalen Einstellungen fehlt das Verzeichnis der INFO Dateien!")
                 PutItemID(ASKText, "T1", "")
@@ -53,6 +53,9 @@ Partial Class KABUB220
             ' form's subfolder is added.
             PROGRAMM_INFO = iBSStr(GetItemID(XDrvOR, "INFO")).Trim & "\BGK Ermittlung"
         Catch ex As Exception
+            Dim STrace As New StackTrace()
+            Dim Fehler As GL.Fehlermeldung = New GL.Fehlermeldung(STrace, ex)
+            Exit Sub
         Finally
             If lastcmd IsNot Nothing Then lastcmd.Dispose()
         End Try
@@ -189,6 +192,9 @@ Partial Class KABUB220
             lastcmd.CommandType = CommandType.Text
             Dim Ergebnis As Integer = lastcmd.ExecuteNonQuery()
         Catch ex As Exception
+            Dim STrace As New StackTrace()
+            Dim Fehler As GL.Fehlermeldung = New GL.Fehlermeldung(STrace, ex)
+            Exit Sub
         Finally
             If lastcmd IsNot Nothing Then lastcmd.Dispose()
         End Try
@@ -238,6 +244,8 @@ Partial Class KABUB220
                     ' the summary, and copies already written stay.
                     daKABULV.Update(dtKABULV)
                 Catch ex As Exception
+                    Dim STrace As New StackTrace()
+                    Dim Fehler As GL.Fehlermeldung = New GL.Fehlermeldung(STrace, ex)
                     Exit Sub
                 End Try
             Catch ex As Exception
@@ -333,7 +341,7 @@ Partial Class KABUB220
                 ' not all marked rows.
                 AnzahlMark = 0
                 Dim lastcmd As New Odbc.OdbcCommand
-                For Each Zeile As Infragistics.Win.UltraWinGrid.UltraGridRow In BGEIN.Rows
+                For Each Zeile As Infragistics.Win.UltraWinGrid.UltraGridRow In BGEIN.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().ToList()
                     ' Keeps the form painting and the progress bar moving during the loop.
                     Application.DoEvents()
                     If Zeile.Cells("MAR").Value = True Then
@@ -341,7 +349,6 @@ Partial Class KABUB220
                         ' Only rows with a line number above 0 are deleted in KABULV and counted;
                         ' marked rows without one are only removed from the grid.
                         If iBSInt(Zeile.Cells("ZEI").Value) > 0 Then
-                            AnzahlMark += 1
                             Try
                                 lastcmd.Connection = cnnPGMKAIBS
                                 lastcmd.Parameters.Clear()
@@ -354,7 +361,11 @@ Partial Class KABUB220
                                 lastcmd.Parameters.Add("NUMMER", Odbc.OdbcType.Int).Value = iBSInt(Zeile.Cells("ZEI").Value)
                                 lastcmd.CommandType = CommandType.Text
                                 Dim Ergebnis As Integer = lastcmd.ExecuteNonQuery()
+                                AnzahlMark += 1
                             Catch ex As Exception
+                                Dim STrace As New StackTrace()
+                                Dim Fehler As GL.Fehlermeldung = New GL.Fehlermeldung(STrace, ex)
+                                Zeile.Cells("MAR").Value = False
                             Finally
                                 If lastcmd IsNot Nothing Then lastcmd.Dispose()
                             End Try
