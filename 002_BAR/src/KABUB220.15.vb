@@ -136,8 +136,8 @@ Partial Class KABUB220
         pr1 = 0
         ' OBACHT: Prozentwert kann immer verschieden sein
         If DollarStatus = 2 Then
-            pr1 = iBSDec(BGK.Value)
-        Else
+            pr1 = GesamtProzentUM
+        ElseIf GewogeneSumme <> 0 Then
             ' The percentage is recomputed against the non-wage cost sum, not against SUM_BGK, so
             ' it differs from the figure shown in the question. Example: 5.000 € on a non-wage sum
             ' of 40.000 gives 12,50.
@@ -174,6 +174,8 @@ Partial Class KABUB220
             cmdUPD.CommandType = CommandType.Text
             cmdUPD.ExecuteNonQuery()
         Catch ex As Exception
+            Dim objFehler As New GL.Fehlermeldung(New StackTrace(), ex)
+            Exit Sub
         Finally
             cmdUPD.Dispose()
         End Try
