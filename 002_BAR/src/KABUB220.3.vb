@@ -93,8 +93,8 @@ Partial Class KABUB220
             comm.Connection = cnnPGMKAIBS
             comm.Parameters.Clear()
             ' Removes all allocation rows of the target project first, so the inserts below
-            ' replace them rather than add to them. A failing delete is caught silently and the
-            ' inserts still run.
+            ' replace them rather than add to them. A failing delete is reported and ends the
+            ' save before any insert.
             comm.CommandText = "DELETE FROM KABULV WHERE FIRMA = ? AND PROJEKT = ? AND VERFAHREN = ? AND NUMMER > ?"
             comm.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
             comm.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = _vorlage
@@ -105,7 +105,9 @@ Partial Class KABUB220
             If iError = 0 Then Exit Try
 
         Catch ex As Exception
-
+            Dim st As New StackTrace(True)
+            Dim Meldung As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If Not comm Is Nothing Then
                 comm.Dispose()
@@ -250,6 +252,7 @@ Partial Class KABUB220
             Catch ex As Exception
                 Dim st As New StackTrace(True)
                 Dim Meldung As New Fehlermeldung(st, ex, False, "")
+                ixc.Dispose()
                 Exit Sub
             Finally
 
@@ -257,7 +260,6 @@ Partial Class KABUB220
 
         Next ixGridRow
 
-        ixc.Dispose()
         iBS_SetStatusText("Bearbeitung der Optionen aktiv...")
         Me.Refresh()
 
@@ -284,7 +286,7 @@ Partial Class KABUB220
                     ZFAK = dtKABKOA.Rows(s)("ZFAK")
 
                     '   BGK_AUS löschen
-                    If tsm_BGK.Checked = True And Not iBSStr(dtKABKOA.Rows(s)("BGK_AUS")).Trim = "T" Then
+                    If tsm_BGK.Checked = True And gsBGK <> 0 And Not iBSStr(dtKABKOA.Rows(s)("BGK_AUS")).Trim = "T" Then
                         BGK = gsBGK
                         AGK = dtKABKOA.Rows(s)("AGK")
                         WUG = dtKABKOA.Rows(s)("WUG")
@@ -350,6 +352,7 @@ Partial Class KABUB220
             Dim st As New StackTrace(True)
             Dim Meldung As New Fehlermeldung(st, ex, False, "")
         End Try
+        ixc.Dispose()
 
         L_PB_ANZ("AUS", 0)
 
