@@ -73,10 +73,14 @@ Partial Friend Class KABUB220
 
                         ' Mode A spreads the total in proportion to cost: with KOS 10,000, total
                         ' 2,000 and cost base 50,000 the row gets 400.00, then BGP 4.00 and UMP
-                        ' 20. A zero cost base makes this division throw, and the catch ends the
-                        ' whole run.
-                        iBGB_UMB = Math.Round(iBGK_KOS * iBGK_BEL / iKOS, 2, MidpointRounding.AwayFromZero)
+                        ' 20. A zero cost base gives every row a share of zero.
+                        If iKOS = 0 Then
+                            iBGB_UMB = 0
+                        Else
+                            iBGB_UMB = Math.Round(iBGK_KOS * iBGK_BEL / iKOS, 2, MidpointRounding.AwayFromZero)
+                        End If
                         If iBGK_KOS = 0 Then
+                            iBGP = 0
                         Else
                             iBGP = Math.Round(iBGB_UMB * 100 / iBGK_KOS, 2, MidpointRounding.AwayFromZero)
                             iBGB = Math.Round(iBGK_KOS * iBGP / 100, 2, MidpointRounding.AwayFromZero)
@@ -115,11 +119,16 @@ Partial Friend Class KABUB220
                             CR_R.Cells("UMB").Value = iBGB_UMB.ToString("###,###,##0.00")
                         End If
 
-                        iEMA = iEMA + iBGB_UMB
+                        If VERTEILUNG.Value <> iBSStr(CR_R.Cells("NUMMER").Value).Trim Then
+                            iEMA = iEMA + iBGB_UMB
+                        End If
 
-                        ' A row with KOS zero makes this division throw and stops the rest of the
-                        ' rows.
-                        iBGP = Math.Round(iBGB_UMB * 100 / iBGK_KOS, 2, MidpointRounding.AwayFromZero)
+                        ' A row with KOS zero gets a surcharge percentage of zero.
+                        If iBGK_KOS = 0 Then
+                            iBGP = 0
+                        Else
+                            iBGP = Math.Round(iBGB_UMB * 100 / iBGK_KOS, 2, MidpointRounding.AwayFromZero)
+                        End If
                         iBGB = Math.Round(iBGK_KOS * iBGP / 100, 2, MidpointRounding.AwayFromZero)
 
                         CR_R.Cells("BGB").Value = iBGB.ToString("###,###,##0.00")
@@ -182,8 +191,8 @@ Partial Friend Class KABUB220
             Exit Sub
         End If
 
-        ' Remainder is the total minus the sum of the UMB cells of all rows read in the pass
-        ' above.
+        ' Remainder is the total minus the sum of the UMB cells of all other rows read in the
+        ' pass above.
         iEMA = iBGK_BEL - iEMA
 
         ' A negative remainder leaves every row as it stands.
