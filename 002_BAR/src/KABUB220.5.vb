@@ -321,10 +321,12 @@ Partial Class KABUB220
             targetRowIndex = targetRow.Index
             sourceRows = e.Data.GetData(GetType(SelectedRowsCollection))
             Dim sourceRow As UltraGridRow
-            ' Every selected row is moved to the same target index in turn, in the collection's
-            ' order.
+            ' The selected rows are moved to the target in turn, in the collection's order; rows
+            ' coming from below advance the target index so the block keeps its order.
             For Each sourceRow In sourceRows
+                Dim vonUnten As Boolean = sourceRow.Index > targetRowIndex
                 BGEIN.Rows.Move(sourceRow, targetRowIndex)
+                If vonUnten Then targetRowIndex += 1
             Next
         End If
     End Sub
