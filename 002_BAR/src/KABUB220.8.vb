@@ -143,7 +143,7 @@ Partial Friend Class KABUB220
 
             '***** Sicherstellen das Bildschirmkoordinaten passen....
             Dim screens() As Screen = Screen.AllScreens
-            Dim bcdurwechs As Boolean = True
+            Dim bcdurwechs As Boolean = False
             Dim devices As String = ""
 
 
@@ -154,12 +154,8 @@ Partial Friend Class KABUB220
                 Dim w As Integer = scr.Bounds.Width
                 Dim h As Integer = scr.Bounds.Height
 
-                If X_POS > w Then
-                    bcdurwechs = False
-                    Exit For
-                End If
-                If Y_POS > h Then
-                    bcdurwechs = False
+                If X_POS <= scr.Bounds.Left + w AndAlso Y_POS <= scr.Bounds.Top + h Then
+                    bcdurwechs = True
                     Exit For
                 End If
 
@@ -311,9 +307,10 @@ Partial Friend Class KABUB220
 
 
         Catch ex As Exception
-            ' Any failure while loading settings leaves silently, which skips the project lookup,
-            ' the colors and the MENUE check.
-            Exit Sub
+            ' Any failure while loading settings is logged through Fehlermeldung; the project
+            ' lookup, the colors and the MENUE check still run.
+            Dim st As New StackTrace(True)
+            Dim fm As New Fehlermeldung(st, ex, False)
         Finally
             If Not IsNothing(cmdDB) Then cmdDB.Dispose()
         End Try
