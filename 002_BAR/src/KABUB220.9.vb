@@ -56,7 +56,7 @@ Partial Class KABUB220
                 Try
                     If VERTEILUNG.Value = "A" Or VERTEILUNG.Value = "M" Then
                         PutItemID(x_STR, "REST_KA", CStr(VERTEILUNG.Value))
-                    ElseIf VERTEILUNG.Value >= "1" Or VERTEILUNG.Value <= "ZZZZ" Then
+                    ElseIf VERTEILUNG.Value >= "1" And VERTEILUNG.Value <= "ZZZZ" Then
                         PutItemID(x_STR, "REST_KA", CStr(VERTEILUNG.Value))
                     End If
                 Catch ex As Exception
