@@ -32,6 +32,9 @@ Partial Friend Class KABUB795
             End With
         Catch ex As Exception
 
+            Dim st As New StackTrace
+            Dim f As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             CmdSEKProt.Dispose()
         End Try
@@ -118,7 +121,8 @@ Partial Friend Class KABUB795
             Else    'Oz geändert ==> EKT schreiben
                 L_LESE_EKT(_pnr, TmpOzTxt, TmpWert, _kst)
                 TmpOzTxt = dtKABMED.Rows(I)("OZ")
-                TmpWert = iBSDec(dtKABMED.Rows(I)("ERG"))
+                TmpWert = 0
+                If iBSStr(dtKABMED.Rows(I)("KZ")).Trim <> "*" AndAlso iBSStr(dtKABMED.Rows(I)("KZ")).Trim <> "H" Then TmpWert = iBSDec(dtKABMED.Rows(I)("ERG"))
             End If
         Next
 
