@@ -136,8 +136,7 @@ Partial Class KABUB795
                   ' There is no KABKOE row for the cost type itself, so fall back to the row of
                   ' the collective cost type KA_SUM. The parameters are cleared first because the
                   ' command is reused and the placeholders take exactly four values in order. When
-                  ' neither row exists, BZS to WUG are not reset and keep the values of the
-                  ' previous entry (zero for the first).
+                  ' neither row exists, BZS to WUG are set to zero.
                   CommandEK.Parameters.Clear()
 
                   CommandEK.Connection = cnnPGMKAIBS
@@ -168,6 +167,11 @@ Partial Class KABUB795
                      WUG = 0
                   End If
 
+               Else
+                  BZS = 0
+                  BGK = 0
+                  AGK = 0
+                  WUG = 0
                End If
             Else
                BZS = iBSDec(dtKABKOE.Rows(0).Item("BEBU_ZUF"))
@@ -333,7 +337,12 @@ Partial Class KABUB795
                End If
 
             Catch ex As Exception
-
+               Dim LFS As New StackTrace
+               Dim FM As New Fehlermeldung(LFS, ex, False)
+               drPROTO = dtPROTO.NewRow
+               drPROTO("TEXT") = "Das Sachkonto konnte für den Artikel nicht ermittelt werden: " & NR
+               dtPROTO.Rows.Add(drPROTO)
+               AnzahlFehler += 1
             Finally
                If Not CommandKASMAT Is Nothing Then
                   CommandKASMAT.Dispose()
