@@ -269,6 +269,9 @@ Partial Friend Class KABUB795
             cmdDELCTEPOS.CommandType = CommandType.Text
             cmdDELCTEPOS.ExecuteNonQuery()
         Catch ex As Exception
+            Dim st As New StackTrace(True)
+            Dim fm As New Fehlermeldung(st, ex, False)
+            Exit Sub
         Finally
             cmdDELCTEPOS.Dispose()
         End Try
@@ -399,6 +402,11 @@ Partial Friend Class KABUB795
 
                         End If
 
+                    Else
+                        BebuZUF = 0
+                        BebuBGK = 0
+                        BebuAGK = 0
+                        BebuWUG = 0
                     End If
                 Else
                     BebuZUF = iBSDec(dtKABKOE.Rows(0).Item("BEBU_ZUF"))
