@@ -235,6 +235,7 @@ Partial Friend Class KABUB795
 
         Catch ex As Exception
             Dim oFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            _ok = False
             Exit Sub
         Finally
             If Not LK_KASSDA Is Nothing Then LK_KASSDA.Dispose()
@@ -315,6 +316,7 @@ Partial Friend Class KABUB795
                         End If
                     Catch ex As Exception
                         Dim oFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                        _ok = False
                         Exit For
                     Finally
                         If Not LK_KABKOE Is Nothing Then LK_KABKOE.Dispose()
@@ -336,6 +338,7 @@ Partial Friend Class KABUB795
             Case 35
             ' Space toggles the tick of the active row and then leaves edit mode.
             Case 32
+                If PRANZ.ActiveRow Is Nothing Then Exit Select
                 If PRANZ.ActiveRow.Cells("MARK").Value = True Then
                     PRANZ.ActiveRow.Cells("MARK").Value = False
                 Else : PRANZ.ActiveRow.Cells("MARK").Value = True
