@@ -82,8 +82,8 @@ Partial Class KABUB795
         ' ignores clicks.
         StartMerker = True
 
-        ' A failed open is not shown here. It only sets DollarStatus to -999 and startup continues
-        ' into the table preparation.
+        ' A failed open is reported, sets DollarStatus to -999 and leaves L_START before the
+        ' table preparation.
         Try
             cnnPGMDBIBS.ConnectionString = AppVar.cnnStrgDBIBS
             cnnPGMDBIBS.Open()
@@ -91,6 +91,9 @@ Partial Class KABUB795
             cnnPGMKAIBS.Open()
         Catch ex As Exception
             BAR_Global.DollarStatus = -999
+            Dim st As New StackTrace
+            Dim fm As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         End Try
 
         PRANZ.Hide()
