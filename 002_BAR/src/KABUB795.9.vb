@@ -58,6 +58,8 @@ Partial Friend Class KABUB795
             PROGRAMM_INFO = iBSStr(GetItemID(strINFO, "INFO")).Trim & "\795 Sollkostenübergabe"
 
         Catch ex As Exception
+            Dim Fehler = New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdINFO Is Nothing Then
                 cmdINFO.Dispose()
@@ -148,6 +150,7 @@ Partial Friend Class KABUB795
 
         Catch ex As Exception
             Dim myZHIFehler = New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            DollarStatus = -1
             Exit Sub
         Finally
             If Not cmdX3 Is Nothing Then cmdX3.Dispose()
