@@ -320,13 +320,14 @@ nopr:
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & AUSGABE & "]")
                 Refresh()
 
-                ' Export or launch errors here are swallowed without a message.
+                ' Export or launch errors here are reported with an error message.
                 UltraGridExcelExporter.Export(DRANZ, AUSGABE)
 
-                System.Diagnostics.Process.Start("excel.exe", AUSGABE)
+                System.Diagnostics.Process.Start("excel.exe", Chr(34) & AUSGABE & Chr(34))
 
 
             Catch ex As Exception
+                Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
             End Try
 
 
@@ -433,7 +434,7 @@ nopr:
             Catch ex As Exception
 
                 Try
-                    Process.Start("AcroRd32.exe", PDFDATEINAME)
+                    Process.Start("AcroRd32.exe", Chr(34) & PDFDATEINAME & Chr(34))
                     If WORD_Aufruf Then
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -471,8 +472,8 @@ nopr:
                 Catch ex_pdf As Exception
 
                     ASKText = ""
-                    ' Shown when AcroRd32.exe could not be started either; the method then
-                    ' returns.
+                    ' Shown when AcroRd32.exe could not be started either; the status and
+                    ' cursor are reset below.
                     PutItemID(ASKText, "T0", "Die Datei '" & PDFDATEINAME & "' ist nicht vorhanden oder es ist ein falscher PDF Viewer" & Chr(13) + Chr(10) & PDFVIEWER & Chr(13) + Chr(10) & "eingestellt!")
                     PutItemID(ASKText, "T1", "")
                     PutItemID(ASKText, "T2", "")
@@ -489,7 +490,6 @@ nopr:
 
                     DollarStatus = 0
                     ASK()
-                    Exit Sub
                 End Try
 
 
