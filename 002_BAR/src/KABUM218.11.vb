@@ -402,13 +402,15 @@ Partial Friend Class KABUM218
                 Exit Sub
             Else
                 ' Only the first matching row is read. A null DRVOR makes CStr throw, and the
-                ' empty catch below swallows it.
+                ' catch below reports it and ends the handler.
                 datei = CStr(dtKAVOR.Rows(0).Item("DRVOR"))
             End If
             ' The INFO item of the settings string plus a fixed subfolder. For example, INFO "
             ' H:\Doku " gives "H:\Doku\Umlageverteilung".
             PROGRAMM_INFO = iBSStr(GetItemID(datei, "INFO")).Trim & "\Umlageverteilung"
         Catch ex As Exception
+            Dim Fehler = New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not IsNothing(cmd) Then
                 ' The command is disposed on every path, including the early exit for a missing
@@ -416,7 +418,7 @@ Partial Friend Class KABUM218
                 cmd.Dispose()
             End If
         End Try
-        ' Reached after any exception in the block above, but not after the early exit for a
+        ' Not reached after an exception in the block above, nor after the early exit for a
         ' missing settings row.
         Dim f = New ANZINFO
         ' As an owned form, the help window stays above this one and is minimized and closed
@@ -462,6 +464,7 @@ Partial Friend Class KABUM218
     Private Sub tsm_UML_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsm_UML.Click
         ' Focus must move to KAANZ first, otherwise setting the active cell and entering edit mode
         ' do not affect the grid.
+        If KAANZ.ActiveRow Is Nothing Then Exit Sub
         KAANZ.Focus()
         ' Requires an active row in KAANZ. The UMP cell of that row becomes active, and then edit
         ' mode is started on it.
