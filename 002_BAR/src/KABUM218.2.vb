@@ -264,8 +264,8 @@ Partial Friend Class KABUM218
 
                 'Jetzt die Teilleistung mit allen Kostenarten belegen!!!
                 ENR = 0
-                Try
-                    For Each rrowL As UltraGridRow In Me.KAANZ.Rows
+                For Each rrowL As UltraGridRow In Me.KAANZ.Rows
+                    Try
                         UMLAGE_KA = iBSDec(rrowL.Cells("UMB").Value) 'Umlagebetrag in Kostenart
                         If UMLAGE_KA = 0 Then Continue For
                         Dim KA As String = iBSStr(rrowL.Cells("NUMMER").Value).Trim
@@ -287,10 +287,12 @@ Partial Friend Class KABUM218
                         ' zero cost types. L_NR_TL reads them back ordered by NR.
                         ENR += 1
                         L_MACHE_268(OZNR, KA, UY, ENR)
-                    Next
-                Catch exc As Exception
-                    'ASK# 268: Es ist keine TL "268" für das Projekt hinterlegt!
-                End Try
+                    Catch exc As Exception
+                        'ASK# 268: Es ist keine TL "268" für das Projekt hinterlegt!
+                        Dim ST As New StackTrace
+                        Dim F As New Fehlermeldung(ST, exc, False, "")
+                    End Try
+                Next
             End If
             ROWL.Activated = False
             ROWL.Selected = False
@@ -359,8 +361,8 @@ Partial Friend Class KABUM218
         If ART = "S" Then   'Stundenkosten
             ' Hourly cost types store hours instead of an amount, found by dividing the amount by
             ' the sales multiplier. Example: 75.00 / (ML 50 * BFAK 1.2 = 60.00) gives 1.2500 hours
-            ' with KOS 0. A zero VKMULT throws here, before the Try below. The caller's Try then
-            ' stops creating entries for the remaining cost types of this position.
+            ' with KOS 0. A zero VKMULT throws here, before the Try below. The caller reports it
+            ' and goes on with the remaining cost types of this position.
             TLEKASTD = Math.Round(_kos / VKMULT, 4, MidpointRounding.AwayFromZero)
             _kos = 0
         Else    'Sachkosten
@@ -395,6 +397,9 @@ Partial Friend Class KABUM218
             dtKABEKT.Rows.Add(Row)
             daKABEKT.Update(dtKABEKT)
         Catch ExU As Exception
+            dtKABEKT.RejectChanges()
+            Dim ST As New StackTrace
+            Dim F As New Fehlermeldung(ST, ExU, False, "")
         Finally
         End Try
     End Sub
@@ -450,12 +455,14 @@ Partial Friend Class KABUM218
             dtKABTL = New DataTable
             daKABTL.Fill(dtKABTL)
             If dtKABTL.Rows.Count = 0 Then
+                Command1.Dispose()
                 Exit Sub
             End If
 
         Catch ex As Exception
             Dim ST As New StackTrace
             Dim F As New Fehlermeldung(ST, ex, False, "")
+            Command1.Dispose()
             Exit Sub
         Finally
             If Command IsNot Nothing Then Command.Dispose()
@@ -489,6 +496,7 @@ Partial Friend Class KABUM218
             Dim F As New Fehlermeldung(ST, Ex, False, "")
             Exit Sub
         Finally
+            If Command1 IsNot Nothing Then Command1.Dispose()
         End Try
 
         PO = 0
