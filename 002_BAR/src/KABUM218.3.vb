@@ -344,6 +344,7 @@ Partial Friend Class KABUM218
         Catch ex As Exception
             Dim st As New System.Diagnostics.StackTrace()
             Dim fm As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             CmdKAANP.Dispose()
             If CmdKAANP IsNot Nothing Then
