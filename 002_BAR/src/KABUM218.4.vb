@@ -96,6 +96,8 @@ Partial Class KABUM218
                 L_PB_ANZ("EIN", HITS)
             End If
         Catch ex As Exception
+            HITS = 0
+            dtKABPOS = New DataTable
             Dim st As New StackTrace(True)
             Dim Err As New GL.Fehlermeldung(st, ex)
             Exit Sub
@@ -198,7 +200,7 @@ Partial Class KABUM218
 
                 If .Item("EPZN") = 0 Then .Item("EPZI") = Nothing
 
-                If .Item("EPKN") = 0 Then .Item("EPKA") = 0
+                If .Item("EPKN") = 0 Then .Item("EPKA") = Nothing
                 ' Positions with a target price lose their calculated total. With GPKA cleared,
                 ' OZANZ_ClickCell refuses to mark them.
                 If .Item("EPZN") <> 0 Then .Item("GPKA") = Nothing
@@ -212,6 +214,7 @@ Partial Class KABUM218
                 If _USt > 0 Then
                     .Item("GPUM") = _USt.ToString("###,###,##0.00")
                     .Item("GPKN") = _USt
+                    .Item("GPUN") = _USt
                     .Item("MARK") = True
                     UMBE.Value = UMBE.Value + _USt
 
@@ -349,6 +352,7 @@ Partial Class KABUM218
 
             ' Space toggles the mark without the calculated-total check that a click applies.
             Case Keys.Space
+                If OZANZ.ActiveRow Is Nothing Then Exit Sub
                 If OZANZ.ActiveRow.Cells("MARK").Value = True Then
                     OZANZ.ActiveRow.Cells("MARK").Value = False
                 Else
