@@ -111,25 +111,20 @@ Partial Class KABUM218
                 End If
             End If
 
-            ' The saved position is checked against every screen's size. If it lies beyond the
-            ' width or height of any one screen, the window is reset through tsm_NORM. For
-            ' example, X_POS 1500 fails on a 1280-wide screen even when a wider screen is also
-            ' present.
+            ' The saved position is checked against every screen's right and bottom edge. If it
+            ' lies within at least one screen it is kept; otherwise the window is reset through
+            ' tsm_NORM.
             Dim resolutions() As Screen = Screen.AllScreens()
-            Dim TestMerker As Boolean = True
+            Dim TestMerker As Boolean = False
             Dim getfilepath As String = ""
             Dim width As Integer
             Dim height As Integer
             For Each item As Screen In resolutions
                 getfilepath &= item.DeviceName
-                width = item.Bounds.Width
-                height = item.Bounds.Height
-                If X_POS > width Then
-                    TestMerker = False
-                    Exit For
-                End If
-                If Y_POS > height Then
-                    TestMerker = False
+                width = item.Bounds.Right
+                height = item.Bounds.Bottom
+                If X_POS <= width AndAlso Y_POS <= height Then
+                    TestMerker = True
                     Exit For
                 End If
             Next
@@ -230,7 +225,8 @@ Partial Class KABUM218
                 tsm_08.Checked = True
             End If
         Catch ex As Exception
-            Exit Sub
+            Dim ST As New StackTrace
+            Dim FM As New Fehlermeldung(ST, ex, False)
         Finally
             If cmdKAVOR IsNot Nothing Then cmdKAVOR.Dispose()
         End Try
@@ -297,6 +293,7 @@ Partial Class KABUM218
             Dim ST As New StackTrace
             Dim FM As New Fehlermeldung(ST, ex, False)
             Close()
+            Exit Sub
         Finally
             cmdKABPRO.Dispose()
             If cmdKABPRO IsNot Nothing Then cmdKABPRO.Dispose()
@@ -346,6 +343,8 @@ Partial Class KABUM218
                 ' When the status check fails, the method exits before the colours and the MENUE
                 ' check, so F8 keeps its current state.
                 Exit Sub
+            Finally
+                If cmdKASPST IsNot Nothing Then cmdKASPST.Dispose()
             End Try
         End If
 
