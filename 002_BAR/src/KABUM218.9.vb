@@ -351,8 +351,8 @@ Partial Friend Class KABUM218
 
             'Selektions-Bed.: Feld = Bezugs-OZ
             If _
-            dRow.Cells("EPZN").Value = 0 _
-            And dRow.Cells("PART").Value = Nothing Then
+            iBSDec(dRow.Cells("EPZN").Value) = 0 _
+            And (IsDBNull(dRow.Cells("PART").Value) OrElse dRow.Cells("PART").Value = Nothing) Then
                 dRow.Selected = True
                 dRow.Activated = True
                 dRow.Cells("MARK").Value = True
@@ -594,13 +594,28 @@ Partial Friend Class KABUM218
 
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & S_EXCEL & "]")
                 Refresh()
-                ' Failures of the export or of starting Excel are swallowed, so no message appears
-                ' and the cleanup below still runs.
+                ' Failures of the export or of starting Excel are reported in a message, and the
+                ' cleanup below still runs.
                 UltraGridExcelExporter.Export(DRANZ, DRANZel_File)
-                Process.Start("excel.exe", DRANZel_File)
+                Process.Start("excel.exe", Chr(34) & DRANZel_File & Chr(34))
 
             Catch ex As Exception
-
+                ASKText = ""
+                PutItemID(ASKText, "T0", "Der Export nach '" & DRANZel_File & "' ist fehlgeschlagen!")
+                PutItemID(ASKText, "T1", ex.Message)
+                PutItemID(ASKText, "T2", "")
+                PutItemID(ASKText, "T3", "")
+                PutItemID(ASKText, "T4", "")
+                PutItemID(ASKText, "T5", "")
+                PutItemID(ASKText, "B0", "OK")
+                PutItemID(ASKText, "B1", "")
+                PutItemID(ASKText, "B2", "")
+                PutItemID(ASKText, "B3", "")
+                PutItemID(ASKText, "B4", "")
+                PutItemID(ASKText, "B5", "")
+                PutItemID(ASKText, "BI", "F")
+                DollarStatus = 0
+                ASK()
             End Try
 
             iBS_SetStatusText("")
