@@ -197,7 +197,7 @@ Partial Class KABUP113
                 KABPOSCommand.Parameters.Clear()
                 Try
                     KABPOSCommand.Connection = cnnPGMKAIBS
-                    KABPOSCommand.CommandText = "SELECT * FROM KABPOS WHERE FIRMA = ? AND PROJEKT = ? AND OZ > ?"
+                    KABPOSCommand.CommandText = "SELECT * FROM KABPOS WHERE FIRMA = ? AND PROJEKT = ? AND OZ > ? ORDER BY OZ"
                     KABPOSCommand.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
                     KABPOSCommand.Parameters.Add("PROJEKT", OdbcType.Char).Value = PROJEKT_NR
                     KABPOSCommand.Parameters.Add("OZ", OdbcType.Char).Value = iBSStr(Position_Alt)
@@ -258,7 +258,7 @@ Partial Class KABUP113
         Call Me.Refresh()
     End Sub
 
-    Private Sub ST5_ALT_Leave(sender As Object, e As EventArgs) Handles ST4_ALT.Leave
+    Private Sub ST5_ALT_Leave(sender As Object, e As EventArgs) Handles ST5_ALT.Leave
         ST5_ALT.Appearance.ForeColor = FARBE_ANZ_V
         ST5_ALT.Appearance.BackColor = FARBE_ANZ_H
         Call iBS_SetStatusText("")
@@ -325,7 +325,7 @@ Partial Class KABUP113
                 DollarStatus = 0
                 Call BAR_Subs.ASK()
                 DollarStatus = -1
-                ST4_ALT.Focus()
+                ST5_ALT.Focus()
                 Exit Sub
             Else
 
@@ -334,7 +334,7 @@ Partial Class KABUP113
     End Sub
 
     ''' <summary>
-    ''' Up and Enter keep focus on this field. Down moves to ST4_ALT.
+    ''' Up keeps focus on this field. Down and Enter move to ST4_ALT.
     ''' </summary>
     Private Sub ST5_ALT_KeyDown(sender As Object, e As KeyEventArgs) Handles ST5_ALT.KeyDown
         Select Case e.KeyValue
@@ -351,7 +351,7 @@ Partial Class KABUP113
             Case Keys.Home
 
             Case Keys.Enter
-                ST5_ALT.Focus()
+                ST4_ALT.Focus()
             Case Keys.End
 
         End Select
