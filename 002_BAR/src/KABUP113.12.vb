@@ -74,12 +74,12 @@ Partial Friend Class KABUP113
             Case Keys.Left
             Case Keys.PageDown
             Case Keys.Home
-            Case Keys.Enter : ST5_NEU.Focus()
+            Case Keys.Enter : ST4_NEU.Focus()
             Case Keys.End
         End Select
     End Sub
 
-    Private Sub ST5_NEU_Leave(sender As Object, e As EventArgs) Handles ST4_NEU.Leave
+    Private Sub ST5_NEU_Leave(sender As Object, e As EventArgs) Handles ST5_NEU.Leave
         ST5_NEU.Appearance.ForeColor = FARBE_ANZ_V
         ST5_NEU.Appearance.BackColor = FARBE_ANZ_H
         iBS_SetStatusText("")
@@ -134,7 +134,7 @@ Partial Friend Class KABUP113
                 DollarStatus = 0
                 ASK()
                 DollarStatus = -1
-                ST4_NEU.Focus()
+                ST5_NEU.Focus()
             End If
         End If
     End Sub
@@ -245,7 +245,7 @@ Partial Friend Class KABUP113
 
     Private Sub ST3_NEU_KeyDown(sender As Object, e As KeyEventArgs) Handles ST3_NEU.KeyDown
         Select Case e.KeyValue
-            Case Keys.Up : ST2_NEU.Value = "" : ST4_NEU.Focus()
+            Case Keys.Up : ST3_NEU.Value = "" : ST4_NEU.Focus()
             Case Keys.Down : ST2_NEU.Focus()
             Case Keys.Right
             Case Keys.Left
