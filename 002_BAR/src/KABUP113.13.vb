@@ -305,6 +305,9 @@ Partial Friend Class KABUP113
             PROGRAMM_INFO = iBSGLModule.iBSStr(iBSUFModule.GetItemID(DATEN, "INFO")).Trim & "\Umbenennen Positionen"
 
         Catch ex As Exception
+            Dim MyStackTrace As New StackTrace
+            Dim FF As New GL.Fehlermeldung(MyStackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not MyCMD Is Nothing Then MyCMD.Dispose()
         End Try
@@ -479,10 +482,15 @@ Partial Friend Class KABUP113
             drNKP.Item("OZ") = _zoz
             dtOKABPOS.Rows.Add(drNKP)
             Try
-                ' If the database write fails, the method returns without a dialog and without a
-                ' protocol line.
+                ' If the database write fails, the error is reported and a protocol line is
+                ' written before the method returns.
                 daOKABPOS.Update(dtOKABPOS)
             Catch ex As Exception
+                Dim MyStackTrace As New StackTrace
+                Dim FF As New GL.Fehlermeldung(MyStackTrace, ex, False, "")
+                drPROTO = dtPROTO.NewRow
+                drPROTO("TEXT") = "Fehler beim Speichern der Positionen [OKABPOS]!" & _zoz
+                dtPROTO.Rows.Add(drPROTO)
                 Exit Sub
             End Try
         Catch ex As Exception
@@ -553,10 +561,15 @@ Partial Friend Class KABUP113
                 Try
                     ' Update runs after each added row. Rows stored by earlier calls are already
                     ' accepted, so each call writes only the new copy. If one call fails, the
-                    ' copying stops with no message, and the copies already stored stay in the
-                    ' database.
+                    ' error is reported and logged, the copying stops, and the copies already
+                    ' stored stay in the database.
                     daKABPON.Update(dtKABPON)
                 Catch ex As Exception
+                    Dim MyStackTrace As New StackTrace
+                    Dim FF As New GL.Fehlermeldung(MyStackTrace, ex, False, "")
+                    drPROTO = dtPROTO.NewRow
+                    drPROTO("TEXT") = "Fehler beim Speichern der Position [KABPON]!" & _zoz
+                    dtPROTO.Rows.Add(drPROTO)
                     Exit For
                 End Try
             Catch ex As Exception
