@@ -7,7 +7,7 @@ Partial Friend Class KABUP113 : Inherits CYLARIA.ENTW.iBS.iBSForm
 
     ''' <summary>
     ''' Copies every KABPOT row of item number _qoz to item number _zoz within the current firm and
-    ''' project. Does nothing when no rows are found or the query fails.
+    ''' project. Does nothing when no rows are found; a failed query is reported.
     ''' </summary>
     Private Sub L_KABPOT(_zoz As String, _qoz As String)
         Dim cmd As OdbcCommand = New OdbcCommand
@@ -35,6 +35,7 @@ Partial Friend Class KABUP113 : Inherits CYLARIA.ENTW.iBS.iBSForm
                 If dtKABPOT.Rows.Count = 0 Then Exit Sub
             End With
         Catch ex As Exception
+            Dim fehler As New Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub
         Finally
             cmd.Dispose()
@@ -58,9 +59,10 @@ Partial Friend Class KABUP113 : Inherits CYLARIA.ENTW.iBS.iBSForm
                     ' added copy, because earlier copies were committed by earlier Updates.
                     daKABPOT.Update(dtKABPOT)
                 Catch ex_w As Exception
-                    ' If saving a copy fails, the remaining rows are skipped and no message is
-                    ' shown. The dialog below only appears when setting OZ or adding the row
+                    ' If saving a copy fails, the error is reported and the remaining rows are
+                    ' skipped. The dialog below only appears when setting OZ or adding the row
                     ' throws.
+                    Dim fehler As New Fehlermeldung(New StackTrace, ex_w, False, "")
                     Exit For
                 End Try
             Catch ex As Exception
@@ -108,6 +110,7 @@ Partial Friend Class KABUP113 : Inherits CYLARIA.ENTW.iBS.iBSForm
                 If dtKABPOV.Rows.Count = 0 Then Exit Sub
             End With
         Catch ex As Exception
+            Dim fehler As New Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub
         Finally
             cmd.Dispose()
@@ -126,6 +129,7 @@ Partial Friend Class KABUP113 : Inherits CYLARIA.ENTW.iBS.iBSForm
                 Try
                     daKABPOV.Update(dtKABPOV)
                 Catch ex_w As Exception
+                    Dim fehler As New Fehlermeldung(New StackTrace, ex_w, False, "")
                     Exit For
                 End Try
             Catch ex As Exception
@@ -199,6 +203,10 @@ Partial Friend Class KABUP113 : Inherits CYLARIA.ENTW.iBS.iBSForm
                 Try
                     daKABTL.Update(dtKABTL)
                 Catch ex_w As Exception
+                    Dim fehler As New Fehlermeldung(New StackTrace, ex_w, False, "")
+                    drPROTO = dtPROTO.NewRow
+                    drPROTO.Item("TEXT") = "Fehler beim Speichern der Teilleistung!" & _zoz
+                    dtPROTO.Rows.Add(drPROTO)
                     Exit For
                 End Try
             Catch ex As Exception
@@ -220,7 +228,7 @@ Partial Friend Class KABUP113 : Inherits CYLARIA.ENTW.iBS.iBSForm
                 ASK()
 
                 ' This log entry is only written for the errors that reach this Catch. A failed
-                ' Update ends the loop above without logging.
+                ' Update is logged above before it ends the loop.
                 drPROTO = dtPROTO.NewRow
                 drPROTO.Item("TEXT") = "Fehler beim Speichern der Teilleistung!" & _zoz
                 dtPROTO.Rows.Add(drPROTO)
@@ -275,6 +283,10 @@ Partial Friend Class KABUP113 : Inherits CYLARIA.ENTW.iBS.iBSForm
                 Try
                     daKABEKT.Update(dtKABEKT)
                 Catch ex_w As Exception
+                    Dim fehler As New Fehlermeldung(New StackTrace, ex_w, False, "")
+                    drPROTO = dtPROTO.NewRow
+                    drPROTO.Item("TEXT") = "Fehler beim Speichern der Einzelkosten!" & _zoz
+                    dtPROTO.Rows.Add(drPROTO)
                     Exit For
                 End Try
             Catch ex As Exception
