@@ -227,6 +227,8 @@ Partial Friend Class KABUP113
                 Exit Sub
             End If
         Catch bb As Exception
+            Dim GL_Fehlermeldung As New GL.Fehlermeldung(New StackTrace, bb, False, "")
+            Exit Sub
         Finally
         End Try
         'SELECT Stufenbereich (ALT)
@@ -268,6 +270,8 @@ Partial Friend Class KABUP113
                 Exit Sub
             End If
         Catch bb As Exception
+            Dim GL_Fehlermeldung As New GL.Fehlermeldung(New StackTrace, bb, False, "")
+            Exit Sub
         Finally
         End Try
 
