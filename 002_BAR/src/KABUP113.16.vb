@@ -208,6 +208,25 @@ Partial Friend Class KABUP113
 
 
         ElseIf G_OZST2 > 0 Then
+
+            If ST1_NEU.Value = "" Then
+                Call KAS113_RSHIFT(FELD_NEU, "", "", "", "", ST2_NEU.Value, "", "", "")
+                Call KAS113_RSHIFT(FELD_BIS, "", "", "", "", ST2_NEU.Value, "zzz", "zzzzzzzz", "")
+            Else
+                Call KAS113_RSHIFT(FELD_NEU, "", "", "", "", ST2_NEU.Value, ST1_NEU.Value, "", "")
+                Call KAS113_RSHIFT(FELD_BIS, "", "", "", "", ST2_NEU.Value, ST1_NEU.Value, "zzzzzzzz", "")
+            End If
+
+            If ST1_ALT.Value = "" Then
+                POS_AB = 2
+                Call KAS113_RSHIFT(ALT_BIS, "", "", "", "", ST2_ALT.Value, "", "", "")
+                Call KAS113_RSHIFT(ALTPOS, "", "", "", "", ST2_ALT.Value, "zzz", "zzzzzzzz", "")
+            Else
+                POS_AB = 1
+                Call KAS113_RSHIFT(ALT_BIS, "", "", "", "", ST2_ALT.Value, ST1_ALT.Value, "", "")
+                Call KAS113_RSHIFT(ALTPOS, "", "", "", "", ST2_ALT.Value, ST1_ALT.Value, "zzzzzzzz", "")
+            End If
+
         Else
 
             ' Single-stage layout: only stage 1 is renamed. The ranges reach from the bare old or
@@ -274,7 +293,9 @@ Partial Friend Class KABUP113
             End If
 
         Catch ex As Exception
-
+            Dim ST_FEHLER As New System.Diagnostics.StackTrace
+            Dim FEHLER_MERKEN As New GL.Fehlermeldung(ST_FEHLER, ex, False, "")
+            Exit Sub
         End Try
 
 
@@ -325,7 +346,9 @@ Partial Friend Class KABUP113
             End If
 
         Catch ex As Exception
-
+            Dim ST_FEHLER As New System.Diagnostics.StackTrace
+            Dim FEHLER_MERKEN As New GL.Fehlermeldung(ST_FEHLER, ex, False, "")
+            Exit Sub
         End Try
 
         ' The archive runs before any UPDATE. An empty folder from L_HOLE_AR ends the run with
