@@ -63,6 +63,7 @@ Partial Friend Class KABUP113
             PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            Exit Sub
         Finally
             If Not READ_KABPOS Is Nothing Then READ_KABPOS.Dispose()
         End Try
