@@ -456,9 +456,8 @@ Partial Class KABUP113
                     End If
                 End If
 
-                ' Unlike the other builders this has no LEPO = "" test, so LEPO ends as the OZ of
-                ' the last item, not the first.
-                If iBSBool(dtKABPOS.Rows(i)("KZ_STUFE")) = False Then
+                ' Like the other builders this keeps the OZ of the first item, not the last.
+                If LEPO = "" And iBSBool(dtKABPOS.Rows(i)("KZ_STUFE")) = False Then
                     LEPO = iBSStr(dtKABPOS.Rows(i)("OZ"))
                 End If
 
