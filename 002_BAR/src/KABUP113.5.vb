@@ -323,6 +323,10 @@ Partial Friend Class KABUP113
                     End If
                     ST_ALT = 0
                 ElseIf G_ST1 <> "" Then
+                    If ST_ALT = 3 Then
+                        D_ST3.Rows.Add(New [Object]() {G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe"})
+                        D_ST2.Rows.Add(New [Object]() {G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe"})
+                    End If
                     If ST_ALT = 2 Then
                         D_ST2.Rows.Add(New [Object]() {G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe"})
                     End If
