@@ -138,23 +138,19 @@ Partial Class KABUP113
                 End If
             End If
 
-            ' ist_h receives each screen's width and ist_b its height. The saved position is
-            ' compared against the size of every screen, and the first screen it exceeds ends the
-            ' loop. Example: X_POS 2500 with a 1920-wide screen clears SO.
+            ' ist_h receives each screen's width and ist_b its height. The saved position counts
+            ' as off-screen when it lies within no screen's bounds. Example: X_POS 2500 with only
+            ' a 1920-wide screen clears SO.
             Dim screens() As Screen = Screen.AllScreens
-            Dim SO As Boolean = True
+            Dim SO As Boolean = False
             Dim s_s As String = ""
             Dim ist_h, ist_b As Int32
             For i = 0 To screens.Length - 1
                 s_s = s_s & screens(i).DeviceName
                 ist_h = screens(i).Bounds.Width
                 ist_b = screens(i).Bounds.Height
-                If X_POS > ist_h Then
-                    SO = False
-                    Exit For
-                End If
-                If Y_POS > ist_b Then
-                    SO = False
+                If screens(i).Bounds.Contains(X_POS, Y_POS) Then
+                    SO = True
                     Exit For
                 End If
             Next
@@ -227,6 +223,9 @@ Partial Class KABUP113
         Catch ex As Exception
             ' Any failure here returns from the whole method, so the project is not loaded and no
             ' outline levels are disabled.
+            Dim st As New StackTrace
+            Dim Fehl As Fehlermeldung = New Fehlermeldung(st, ex, False, "")
+            Me.Close()
             Return
         Finally
             If Not cmd Is Nothing Then
