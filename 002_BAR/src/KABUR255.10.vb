@@ -50,12 +50,14 @@ Partial Public Class KABUR255
                 DollarStatus = 0
                 Call ASK()
 
+                cmd.Dispose()
                 Exit Sub
             End If
 
         Catch ex As Exception
             Dim ST As New StackTrace
             Dim FM As New Fehlermeldung(ST, ex, False, "")
+            cmd.Dispose()
             Exit Sub
         End Try
 
