@@ -97,7 +97,7 @@ Partial Public Class KABUR255
                 KAANZ.Rows(i).Cells("WUA").Value = GesSum_wua.ToString("###,###,##0.00")
                 KAANZ.Rows(i).Cells("SUM").Value = GesSum_sum.ToString("###,###,##0.00")
                 KAANZ.Rows(i).Cells("UPR").Value = GesSum_upr.ToString("###,###,##0.00")
-            ElseIf KAANZ.Rows(i).Cells("HKA").Value = "" Then
+            ElseIf iBSStr(KAANZ.Rows(i).Cells("HKA").Value).Trim = "" Then
                 'Summen
                 GesSum_std += iBSDec(KAANZ.Rows(i).Cells("STD").Value) 'Standpreis
                 GesSum_net += iBSDec(KAANZ.Rows(i).Cells("NET").Value) 'Nettopreis
@@ -115,7 +115,7 @@ Partial Public Class KABUR255
             Try
                 ' Strict > keeps the first row on ties. Rows after the totals row are not
                 ' compared, and a NET at or below -9999 is never picked.
-                If iBSDec(row.Cells("NET").Value) > net_max Then
+                If iBSDec(row.Cells("NET").Value) > net_max AndAlso iBSStr(row.Cells("KBZ").Value) <> "***Gesamtsummen" Then
                     net_max = iBSDec(row.Cells("NET").Value)
                     max_knr = iBSStr(row.Cells("KNR").Value).Trim
                 End If
@@ -174,7 +174,7 @@ Partial Public Class KABUR255
 
         'Gesamt-Prozente summieren
         Dim gesamt_prozent As Decimal = 0
-        ' Sums UPR of every row above the totals row, sub-item rows included, so the result takes
+        ' Sums UPR of main rows above the totals row, so the result takes
         ' in the recalculated share.
         For i = 0 To KAANZ.Rows.Count - 1
             Try
@@ -182,7 +182,7 @@ Partial Public Class KABUR255
                     KAANZ.Rows(i).Cells("UPR").Value = gesamt_prozent.ToString("##0.00")
                     Exit For
                 End If
-                gesamt_prozent += iBSDec(KAANZ.Rows(i).Cells("UPR").Value)
+                If iBSStr(KAANZ.Rows(i).Cells("HKA").Value).Trim = "" Then gesamt_prozent += iBSDec(KAANZ.Rows(i).Cells("UPR").Value)
             Catch ex As Exception
             End Try
         Next
