@@ -352,8 +352,8 @@ Partial Public Class KABUR255
                         ' fills KBZ changes, this row loses its coral background and bold figures.
                         If zeile.Cells("KBZ").Value = "***Gesamtsummen" Then
 
-                            zeile.Cells("KNR").Appearance.BackColor = Color.LightCoral
-                            zeile.Cells("KBZ").Appearance.BackColor = Color.LightCoral
+                            zeile.Cells("NUMMER").Appearance.BackColor = Color.LightCoral
+                            zeile.Cells("KBEZ").Appearance.BackColor = Color.LightCoral
                             zeile.Cells("STD").Appearance.BackColor = Color.LightCoral
                             zeile.Cells("NET").Appearance.BackColor = Color.LightCoral
                             zeile.Cells("GEM").Appearance.BackColor = Color.LightCoral
@@ -382,8 +382,8 @@ Partial Public Class KABUR255
                         ' up light blue, not coral. The blue marking applies only while
                         ' UkaVorhanden is set, so with that flag off no row is marked this way.
                         If (zeile.Cells("HKA").Value = "") And UkaVorhanden Then
-                            zeile.Cells("KNR").Appearance.BackColor = Color.LightBlue
-                            zeile.Cells("KBZ").Appearance.BackColor = Color.LightBlue
+                            zeile.Cells("NUMMER").Appearance.BackColor = Color.LightBlue
+                            zeile.Cells("KBEZ").Appearance.BackColor = Color.LightBlue
                             zeile.Cells("STD").Appearance.BackColor = Color.LightBlue
                             zeile.Cells("NET").Appearance.BackColor = Color.LightBlue
                             zeile.Cells("GEM").Appearance.BackColor = Color.LightBlue
