@@ -44,8 +44,9 @@ Partial Public Class KABUR255
             daKAVOR.DeleteCommand = commandBuilderKAVOR.GetDeleteCommand(True)
 
             Dim drvor As String = ""
+            If dtKAVOR.Rows.Count = 0 Then dtKAVOR.Rows.Add(dtKAVOR.NewRow())
             'Feldwert übertragen
-            drvor = dtKAVOR.Rows(0).Item("DRVOR")
+            If Not IsDBNull(dtKAVOR.Rows(0).Item("DRVOR")) Then drvor = dtKAVOR.Rows(0).Item("DRVOR")
             With dtKAVOR.Rows(0)
 
                 PutItemID(drvor, "LB_Variable", tst_Variable.Text)
