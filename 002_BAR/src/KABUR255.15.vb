@@ -457,7 +457,7 @@ Partial Public Class KABUR255
                 If iBSStr(GetItemID(Drvor, "TL_ANZ_OSNR")) = "T" Then
                     tsm_TLANZ_OSNR.Checked = True
                 Else
-                    tsm_TLANZ_OSNR.Checked = True
+                    tsm_TLANZ_OSNR.Checked = False
                 End If
 
             End If
@@ -469,7 +469,7 @@ Partial Public Class KABUR255
                 If iBSStr(GetItemID(Drvor, "tsm_EKTANZ_OTLNR")) = "T" Then
                     tsm_EKTANZ_OTLNR.Checked = True
                 Else
-                    tsm_EKTANZ_OTLNR.Checked = True
+                    tsm_EKTANZ_OTLNR.Checked = False
                 End If
 
             End If
@@ -481,7 +481,7 @@ Partial Public Class KABUR255
                 If iBSStr(GetItemID(Drvor, "tsm_EKTANZ_OEKNR")) = "T" Then
                     tsm_EKTANZ_OEKNR.Checked = True
                 Else
-                    tsm_EKTANZ_OEKNR.Checked = True
+                    tsm_EKTANZ_OEKNR.Checked = False
                 End If
 
             End If
