@@ -595,7 +595,7 @@ Partial Public Class KABUR255
         End Select
         ' The designer flag is stored before the click runs, so F8_Click sees which mouse button
         ' started it.
-        F8.PerformClick()
+        If e.Button <> MouseButtons.Left Then F8.PerformClick()
     End Sub
     '
     Private Sub F8_Click(sender As Object, e As EventArgs) Handles F8.Click
