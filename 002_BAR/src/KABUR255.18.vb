@@ -58,6 +58,9 @@ Partial Public Class KABUR255
             PROGRAMM_INFO = iBSStr(GetItemID(DRVOR, "INFO")).Trim() & "\Urkalkulation"
 
         Catch ex As Exception
+            Dim st As StackTrace = New StackTrace
+            Dim FM As Fehlermeldung = New Fehlermeldung(st, ex, False, "")
+            Exit Sub
 
         Finally
             cmdKAVOR.Dispose()
