@@ -42,31 +42,32 @@ Partial Public Class KABUR255
             Dim xmonat As String
             Dim xtag, xstd, xmin, xsek, xdatum As String
 
+            Dim jetzt As DateTime = DateTime.Now
             length = 0
-            xmonat = CStr(DateTime.Now.Month)
+            xmonat = CStr(jetzt.Month)
             length = xmonat.Length
             If length = 1 Then
                 xmonat = "0" & xmonat
             End If
 
-            xtag = CStr(DateTime.Now.Day)
+            xtag = CStr(jetzt.Day)
             length = xtag.Length
             If length = 1 Then
                 xtag = "0" & xtag
             End If
 
-            xstd = CStr(DateTime.Now.Hour)
+            xstd = CStr(jetzt.Hour)
             length = xstd.Length
             If length = 1 Then
                 xstd = "0" & xstd
             End If
-            xmin = CStr(DateTime.Now.Minute)
+            xmin = CStr(jetzt.Minute)
             length = xmin.Length
             If length = 1 Then
                 xmin = "0" & xmin
             End If
 
-            xsek = CStr(DateTime.Now.Second)
+            xsek = CStr(jetzt.Second)
             length = xsek.Length
             If length = 1 Then
                 xsek = "0" & xsek
@@ -76,7 +77,7 @@ Partial Public Class KABUR255
             ' year_MM_DD__HH_mm_ss. For example, month 3, hour 7 and second 5 become "03", "07"
             ' and "05". The fixed width lets the files in the project folder sort by creation
             ' time.
-            xdatum = CStr(DateTime.Now.Year) & "_" & xmonat & "_" & xtag & "__" & xstd & "_" & xmin & "_" & xsek
+            xdatum = CStr(jetzt.Year) & "_" & xmonat & "_" & xtag & "__" & xstd & "_" & xmin & "_" & xsek
 
 
             datei = BAUAKTE_PROJEKT & "\" & xdatum & "_Urkalkulation_[" & BENUTZER & "]"
@@ -473,6 +474,7 @@ Partial Public Class KABUR255
                     ASK()
                     ' If the main PDF can be shown neither way, the method ends here, and the
                     ' factor and totals reports are not created.
+                    L_EXCEL_Abbruch()
                     Exit Sub
 
                 End Try
@@ -540,6 +542,7 @@ Partial Public Class KABUR255
                     DollarStatus = 0
                     ASK()
 
+                    L_EXCEL_Abbruch()
                     Exit Sub
 
                 End Try
@@ -606,6 +609,7 @@ Partial Public Class KABUR255
                     DollarStatus = 0
                     ASK()
 
+                    L_EXCEL_Abbruch()
                     Exit Sub
                 End Try
             End Try
@@ -616,13 +620,23 @@ Partial Public Class KABUR255
         Me.Refresh()
         Cursor.Current = Cursors.Arrow
 
-        ' The colours were overwritten in the grids themselves, so L_ANZ is called after a
-        ' black-and-white export. It is not reached when one of the Exit Sub paths below was
-        ' taken.
-        If tsm_SW.Checked = True Then
+        ' The colours and the truncated texts were overwritten in the grids themselves, so
+        ' L_ANZ is called after a black-and-white or PDF export. The Exit Sub paths above call
+        ' L_EXCEL_Abbruch, which does the same.
+        If tsm_SW.Checked = True Or tsm_EXART_PDF.Checked = True Then
             L_ANZ("", "ZZZZZZZZZZ")
         End If
 
+    End Sub
+
+    Private Sub L_EXCEL_Abbruch()
+        nichts_machen = False
+        iBS_SetStatusText("")
+        Me.Refresh()
+        Cursor.Current = Cursors.Arrow
+        If tsm_SW.Checked = True Or tsm_EXART_PDF.Checked = True Then
+            L_ANZ("", "ZZZZZZZZZZ")
+        End If
     End Sub
 
 #End Region
