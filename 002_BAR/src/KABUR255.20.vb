@@ -16,7 +16,7 @@ Partial Public Class KABUR255
         ' above.
         nichts_machen = True
         ' Nothing is resized while the tsm_TLANZ menu item is unchecked.
-        If Not tsm_TLANZ.Checked = True Then Exit Sub
+        If Not tsm_TLANZ.Checked = True Then nichts_machen = False : Exit Sub
         ' Only the first header in e.ColumnHeaders decides, even if several columns changed at
         ' once. IndexOf tests whether the caption contains the label anywhere. If one label is
         ' part of another column's caption, the earlier branch wins.
