@@ -131,7 +131,11 @@ Partial Public Class KABUR255
                 L_LESE_PA(iBSStr(dtKABPOS.Rows(i1)("POSART")).Trim, "", ist_NEP)
                 ' The description comes from dtKABPOA, which L_LESE_PA has just refilled, not from
                 ' its ByRef name argument.
-                drPOS("PART") = iBSStr(dtKABPOA.Rows(0)("BEZEICHNUNG")).Trim
+                If dtKABPOA.Rows.Count > 0 Then
+                    drPOS("PART") = iBSStr(dtKABPOA.Rows(0)("BEZEICHNUNG")).Trim
+                Else
+                    drPOS("PART") = ""
+                End If
             End If
 
             If ist_NEP Then
