@@ -305,8 +305,12 @@ Partial Public Class KABUR255
                     End If
                     MERK = 0
                 ElseIf BAR_Global.G_ST1 <> "" Then 'textstufe st1 mit FEHLSTUFEN-Überprüfung
-                    ' Only a skipped st2 is filled here. After an st4 heading (MERK 3) no st3
-                    ' placeholder is added.
+                    ' A skipped st2 is filled here; after an st4 heading (MERK 3) st3 and st2
+                    ' placeholders are added.
+                    If MERK = 3 Then
+                        DT_st3.Rows.Add(BAR_Global.G_ST4, BAR_Global.G_ST3, BAR_Global.G_ST4 & "." & BAR_Global.G_ST3, "Fehlstufe")
+                        DT_st2.Rows.Add(BAR_Global.G_ST4, BAR_Global.G_ST3, BAR_Global.G_ST2, BAR_Global.G_ST4 & "." & BAR_Global.G_ST3 & "." & BAR_Global.G_ST2, "Fehlstufe")
+                    End If
                     If MERK = 2 Then
                         DT_st2.Rows.Add(BAR_Global.G_ST4, BAR_Global.G_ST3, BAR_Global.G_ST2, BAR_Global.G_ST4 & "." & BAR_Global.G_ST3 & "." & BAR_Global.G_ST2, "Fehlstufe")
                     End If
@@ -391,6 +395,7 @@ Partial Public Class KABUR255
             Case Keys.Space 'Kzmark
                 ' Space toggles MARK and then runs the same grid action as Enter. Handled stops
                 ' the grid's own handling of both keys.
+                If Me.OZANZ.ActiveRow Is Nothing Then Exit Sub
                 If Me.OZANZ.ActiveRow.Cells("MARK").Value = True Then
                     Me.OZANZ.ActiveRow.Cells("MARK").Value = False
                 Else
