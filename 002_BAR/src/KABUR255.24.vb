@@ -285,9 +285,9 @@ Partial Public Class KABUR255
     For Each printingName In System.Drawing.Printing.
         PrinterSettings.InstalledPrinters
       DD_DRU.Items.Add(printingName)
-      ' The first printer in the list is kept as fallback. It is used only when DD_DRU has no text
+      ' The system default printer is kept as fallback, else the first printer in the list. It is used only when DD_DRU has no text
       ' yet, so an earlier choice survives.
-      If Standarddrucker = "" Then Standarddrucker = printingName
+      If Standarddrucker = "" OrElse printingName = pd.PrinterSettings.PrinterName Then Standarddrucker = printingName
     Next
     DD_DRU.ForeColor = FARBE_ANZ_V
     DD_DRU.BackColor = FARBE_ANZ_H
