@@ -610,6 +610,7 @@ Partial Public Class KABUR255
                 IND_BIS.focus()
 
             Case Keys.F16
+                F7.PerformClick()
 
         End Select
 
