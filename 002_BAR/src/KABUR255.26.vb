@@ -224,7 +224,7 @@ Partial Public Class KABUR255
     Private Sub CB_PDF_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles CB_PDF.KeyDown
         Select Case e.KeyValue
             Case 38 ' Cursor up: 
-                CB_PROZUS.Focus()
+                NACHLASS.Focus()
             Case 40       ' Cursor down: 
                 CB_DRD.Focus()
             Case 39       ' Cursor right: 
@@ -305,7 +305,7 @@ Partial Public Class KABUR255
     Private Sub CB_BA_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles CB_BA.KeyDown
         Select Case e.KeyValue
             Case 38 ' Cursor up: 
-                CB_PDF.Focus()
+                CB_VOR.Focus()
             Case 40       ' Cursor down: 
                 B_OK.Focus()
             Case 39       ' Cursor right: 
