@@ -536,8 +536,8 @@ Partial Public Class KABUR255
                             TMPDATEN("Summen_Gesamt") = SUMMENGWERT
                             TMPDATEN("Summen_DLohn") = DLOHNGWERT
                             LLDRUCK.Tables("DATEN").Rows.Add(TMPDATEN)
-                            ' GesamtSumme is set only here, from the first 260 total row that has
-                            ' hours. If the cost-type block runs at the end (tsm_ZG_ENDE) or is
+                            ' GesamtSumme is set here, and likewise in the end variant, from the
+                            ' first 260 total row that has hours. If the cost-type block is
                             ' switched off, or the total has no hours, it stays 0. The net, gross
                             ' and VAT header fields computed below then print 0,00.
                             GesamtSumme = GL.GLModule.iBSDec(SUMMENGWERT)
@@ -650,9 +650,9 @@ Partial Public Class KABUR255
                     LDFZEILE("Position_Kosten") = DRROW.Cells("KOS").Value
                     LDFZEILE("Position_Zuschlag") = DRROW.Cells("ZFA").Value
                     LDFZEILE("Position_EP") = DRROW.Cells("EP_").Value
-                    ' IndexOf > 0 matches the marker only after the first character. A comment
-                    ' that begins with "***NEP" keeps the normal GP value.
-                    If DRROW.Cells("KOM").Value.IndexOf("***NEP") > 0 Then
+                    ' IndexOf >= 0 matches the marker anywhere in the comment, including at its
+                    ' first character.
+                    If DRROW.Cells("KOM").Value.IndexOf("***NEP") >= 0 Then
                         LDFZEILE("Position_GP") = "***NEP"
                     Else
                         LDFZEILE("Position_GP") = DRROW.Cells("GP_").Value
@@ -820,20 +820,6 @@ Partial Public Class KABUR255
         End Try
         'Ende LDF
 
-        LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_Netto") = GesamtSumme.ToString("###,###,##0.00") & " €"
-        Dim BRUTTOOHNEMWST As Decimal
-        Dim BRUTTOMITMWST As Decimal
-        BRUTTOOHNEMWST = GesamtSumme
-        ' Gross equals net plus VAT rounded to 2 places, half away from zero. Example: 10.000,00
-        ' at 19 % gives 1.900,00 VAT and 11.900,00 gross. Summe_MWST is the difference, so it
-        ' always matches the rounded amount.
-        LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_Brutto") = (GesamtSumme + _
-                                                                (Math.Round((GesamtSumme * mwst_satz) / 100, 2, MidpointRounding.AwayFromZero))).ToString("###,###,##0.00") & " €"
-        BRUTTOMITMWST = (GesamtSumme + _
-                         (Math.Round((GesamtSumme * mwst_satz) / 100, 2, MidpointRounding.AwayFromZero)))
-        LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_MWST") = (BRUTTOMITMWST - BRUTTOOHNEMWST).ToString("###,###,##0.00") & " €"
-        LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_MWST_Prozent") = mwst_satz.ToString("##0.00") & " %"
-
         ' Overwrites the 0 written into the header earlier, now that the positions have been
         ' counted.
         LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_Anzahl_Positionen") = PositionsCount.ToString("#####0")
@@ -960,7 +946,7 @@ Partial Public Class KABUR255
                     End If
 
                     ' In this variant the number is printed as it stands, without the "· " prefix
-                    ' for subordinate cost types. GesamtSumme is not set here.
+                    ' for subordinate cost types. GesamtSumme is set from the total row as above.
                     TMPDATEN("Summen_Nummer") = KAROW.Cells("KNR").Value
                     TMPDATEN("Summen_Bezeichnung") = KAROW.Cells("KBZ").Value
                     TMPDATEN("Summen_Stunden") = GL.GLModule.iBSDec(KAROW.Cells("STD").Value).ToString("###,###,##0.00")
@@ -993,6 +979,7 @@ Partial Public Class KABUR255
                         TMPDATEN("Summen_Gesamt") = SUMMENGWERT
                         TMPDATEN("Summen_DLohn") = DLOHNGWERT
                         LLDRUCK.Tables("DATEN").Rows.Add(TMPDATEN)
+                        GesamtSumme = GL.GLModule.iBSDec(SUMMENGWERT)
                     End If
                 Next
             Catch ex As Exception
@@ -1012,6 +999,20 @@ Partial Public Class KABUR255
             TMPDATEN("Gruppe") = "295"
             LLDRUCK.Tables("DATEN").Rows.Add(TMPDATEN)
         End If
+
+        LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_Netto") = GesamtSumme.ToString("###,###,##0.00") & " €"
+        Dim BRUTTOOHNEMWST As Decimal
+        Dim BRUTTOMITMWST As Decimal
+        BRUTTOOHNEMWST = GesamtSumme
+        ' Gross equals net plus VAT rounded to 2 places, half away from zero. Example: 10.000,00
+        ' at 19 % gives 1.900,00 VAT and 11.900,00 gross. Summe_MWST is the difference, so it
+        ' always matches the rounded amount.
+        LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_Brutto") = (GesamtSumme + _
+                                                                (Math.Round((GesamtSumme * mwst_satz) / 100, 2, MidpointRounding.AwayFromZero))).ToString("###,###,##0.00") & " €"
+        BRUTTOMITMWST = (GesamtSumme + _
+                         (Math.Round((GesamtSumme * mwst_satz) / 100, 2, MidpointRounding.AwayFromZero)))
+        LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_MWST") = (BRUTTOMITMWST - BRUTTOOHNEMWST).ToString("###,###,##0.00") & " €"
+        LLDRUCK.Tables("KOPF").Rows(0).Item("Summe_MWST_Prozent") = mwst_satz.ToString("##0.00") & " %"
 
         '-----------------------------------------------------------------------------------
         'Druck ausgeben
