@@ -1007,9 +1007,9 @@ Partial Public Class KABUR255
         Me.Refresh()
 
         '---------- Positionen ohne EP anzeigen
-        If tsm_EP_NULL.Checked = True Then
-            ' This second read runs whenever tsm_EP_NULL is checked, supplement mode included. It
-            ' always filters by the OZ bounds and EP_KAL = 0.
+        If tsm_EP_NULL.Checked = True And SB_NRVON.Value = 0 And SB_NRBIS.Value = 0 Then
+            ' This second read runs only in the EP=0 skip mode used by the first read. It filters
+            ' by the OZ bounds and EP_KAL = 0.
             objCmditn.Parameters.Clear()
             objCmditn.Connection = cnnPGMKAIBS
             objCmditn.CommandText = "SELECT * FROM KABPOS WHERE " _
