@@ -76,6 +76,7 @@ Partial Public Class KABUR255
 		_k4 = ""
 		_k5 = ""
 
+		Try
 		For _z As Integer = 0 To _listanzahl - 1
 
 			Try
@@ -130,7 +131,7 @@ Partial Public Class KABUR255
 			_dcommand.CommandType = CommandType.Text
 			daKABEKT.SelectCommand = _dcommand
 			dtKABEKT = New DataTable
-			If daKABEKT.Fill(dtKABEKT) > 0 Then
+			If daKABEKT.Fill(dtKABEKT) >= 0 Then
 
 				_leer = ""
 				_aks = ""
@@ -387,7 +388,9 @@ Partial Public Class KABUR255
 
 		Next
 
-		_dcommand.Dispose()
+		Finally
+			_dcommand.Dispose()
+		End Try
 
 	End Sub
 
