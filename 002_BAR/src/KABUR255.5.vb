@@ -6,7 +6,7 @@ Partial Public Class KABUR255
     Private Sub L_AUS_TLEKT(ByRef _er As DataRow)
         Dim staw As String, staa As String, stxw As String, mea As String
         Dim raf As String, ral As String, kota As String, kotc As String, kotk As String
-        Dim kotf As String, kots As String
+        Dim kotf As String, kots As String, kasum As String
         Dim dk As Decimal, wpr As Decimal, werk1 As Decimal
         Dim i As Integer
 
@@ -21,12 +21,13 @@ Partial Public Class KABUR255
         ' ek_fak 1.5 give gs_fak 3.
         gs_fak = Math.Round(tl_fak * ek_fak, 6, MidpointRounding.AwayFromZero)
         kota = "" : staa = "" : staw = "" : mea = "" : raf = ""
-        ral = "" : stxw = "" : kotk = "" : kotf = "" : kotc = "" : kots = ""
+        ral = "" : stxw = "" : kotk = "" : kotf = "" : kotc = "" : kots = "" : kasum = ""
         werk1 = 0 : wpr = 0 : i = 0
 
         KAS210.KAS210_LEKA("A", iBSStr(_er.Item("KA")).Trim, i)
         ' Row i of dtKABKOA_ALLE is only read for pricing when DollarStatus is 0 after the lookup.
         If DollarStatus = 0 Then
+            kasum = iBSStr(dtKABKOA_ALLE.Rows(i).Item("KA_SUM")).Trim
             If iBSStr(dtKABKOA_ALLE.Rows(i).Item("ART")).Trim = "S" Then
                 ' Type S prices STD × ML × BFAK × gs_fak. For example, STD 2, ML 10, BFAK 1.5 and
                 ' gs_fak 1 give werk1 30.00 and wpr 2.0000.
@@ -75,35 +76,35 @@ Partial Public Class KABUR255
         If tsb_EKT.Text = "EKT ausblenden" Then
             ' KA or its KA_SUM picks the column, and the first matching branch wins. If nothing
             ' matches, no row is added and no total changes.
-            If iBSStr(_er.Item("KA")).Trim = "1" Or iBSStr(dtKABKOA_ALLE.Rows(i).Item("KA_SUM")).Trim = "1" Then
+            If iBSStr(_er.Item("KA")).Trim = "1" Or kasum = "1" Then
                 TLTAB.Rows.Add("E", "", "", mea, staw, kots, kotc, "", "", "", "", "", "", "", "", raf, ral, kota, "", kotk)
                 ' Only cost type 1 adds wpr, which is quantity times factor and not an amount, to
                 ' k0_pos.
                 k0_pos = k0_pos + wpr
                 k1_pos = k1_pos + werk1
-            ElseIf iBSStr(_er.Item("KA")).Trim = "2" Or iBSStr(dtKABKOA_ALLE.Rows(i).Item("KA_SUM")).Trim = "2" Then
+            ElseIf iBSStr(_er.Item("KA")).Trim = "2" Or kasum = "2" Then
                 TLTAB.Rows.Add("E", "", "", mea, staw, "", "", kotc, "", "", "", "", "", "", "", raf, ral, kota, "", kotk)
                 k2_pos = k2_pos + werk1
-            ElseIf iBSStr(_er.Item("KA")).Trim = "3" Or iBSStr(dtKABKOA_ALLE.Rows(i).Item("KA_SUM")).Trim = "3" Then
+            ElseIf iBSStr(_er.Item("KA")).Trim = "3" Or kasum = "3" Then
                 TLTAB.Rows.Add("E", "", "", mea, staw, "", "", "", kotc, "", "", "", "", "", "", raf, ral, kota, "", kotk)
                 k3_pos = k3_pos + werk1
-            ElseIf iBSStr(_er.Item("KA")).Trim = "4" Or iBSStr(dtKABKOA_ALLE.Rows(i).Item("KA_SUM")).Trim = "4" Then
+            ElseIf iBSStr(_er.Item("KA")).Trim = "4" Or kasum = "4" Then
                 TLTAB.Rows.Add("E", "", "", mea, staw, "", "", "", "", kotc, "", "", "", "", "", raf, ral, kota, "", kotk)
                 k4_pos = k4_pos + werk1
-            ElseIf iBSStr(_er.Item("KA")).Trim = "5" Or iBSStr(dtKABKOA_ALLE.Rows(i).Item("KA_SUM")).Trim = "5" Then
+            ElseIf iBSStr(_er.Item("KA")).Trim = "5" Or kasum = "5" Then
                 TLTAB.Rows.Add("E", "", "", mea, staw, "", "", "", "", "", kotc, "", "", "", "", raf, ral, kota, "", kotk)
                 k5_pos = k5_pos + werk1
-            ElseIf iBSStr(_er.Item("KA")).Trim = "6" Or iBSStr(dtKABKOA_ALLE.Rows(i).Item("KA_SUM")).Trim = "6" Then
+            ElseIf iBSStr(_er.Item("KA")).Trim = "6" Or kasum = "6" Then
                 ' Types 6 to 9 write kotc both to the type 1 column and to their own column.
                 TLTAB.Rows.Add("E", "", "", mea, staw, "", kotc, "", "", "", "", kotc, "", "", "", raf, ral, kota, "", kotk)
                 k6_pos = k6_pos + werk1
-            ElseIf iBSStr(_er.Item("KA")).Trim = "7" Or iBSStr(dtKABKOA_ALLE.Rows(i).Item("KA_SUM")).Trim = "7" Then
+            ElseIf iBSStr(_er.Item("KA")).Trim = "7" Or kasum = "7" Then
                 TLTAB.Rows.Add("E", "", "", mea, staw, "", kotc, "", "", "", "", "", kotc, "", "", raf, ral, kota, "", kotk)
                 k7_pos = k7_pos + werk1
-            ElseIf iBSStr(_er.Item("KA")).Trim = "8" Or iBSStr(dtKABKOA_ALLE.Rows(i).Item("KA_SUM")).Trim = "8" Then
+            ElseIf iBSStr(_er.Item("KA")).Trim = "8" Or kasum = "8" Then
                 TLTAB.Rows.Add("E", "", "", mea, staw, "", kotc, "", "", "", "", "", "", kotc, "", raf, ral, kota, "", kotk)
                 k8_pos = k8_pos + werk1
-            ElseIf iBSStr(_er.Item("KA")).Trim = "9" Or iBSStr(dtKABKOA_ALLE.Rows(i).Item("KA_SUM")).Trim = "9" Then
+            ElseIf iBSStr(_er.Item("KA")).Trim = "9" Or kasum = "9" Then
                 TLTAB.Rows.Add("E", "", "", mea, staw, "", kotc, "", "", "", "", "", "", "", kotc, raf, ral, kota, "", kotk)
                 k9_pos = k9_pos + werk1
             End If
