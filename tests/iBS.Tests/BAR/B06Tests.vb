@@ -956,4 +956,28 @@ Public Class B06Tests
         Assert.Equal("#2*3=6,000" & vbCrLf & "Fundament", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT NOTIZ FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = '   :   :   :   :  1:      10:   '").Rows(0)(0)))
     End Sub
 
+    ' KABTK215 on a position measured in percent (DIM "%"): its quantity 2 is a percentage, so
+    ' the target unit price 45,50 saved with F8 gives the position the total 0,91.
+    <Fact>
+    Public Sub Costing_F8_divides_the_total_of_a_percent_position_by_100()
+        Dim l = ImProjekt("KABTK215")
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABPOS SET DIM = '%' WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = '   :   :   :   :  1:      30:   '")
+        Dim oz As String = ""
+        For i As Integer = 1 To 3
+            l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F6")))
+        Next
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABTK215")
+                   oz = CStr(B03Tests.Glob("OZAktuell"))
+                   Dim ep As Control = CType(B03Tests.Teil(f, "EP_ZIEL"), Control)
+                   GetType(Control).GetMethod("OnEnter", Alle).Invoke(ep, {EventArgs.Empty})
+                   CallByName(ep, "Value", CallType.Let, 45.5D)
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABTK215").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("30", oz.Split(":"c)(5).Trim)
+        Assert.Equal(0.91D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT GP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = ?", oz).Rows(0)(0)))
+    End Sub
+
 End Class
