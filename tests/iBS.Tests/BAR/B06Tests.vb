@@ -980,4 +980,31 @@ Public Class B06Tests
         Assert.Equal(0.91D, CDec(B03Tests.Abfrage(CnnKAIBS, "SELECT GP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = ?", oz).Rows(0)(0)))
     End Sub
 
+    ' KABTK215 on a position whose note row carries a hint (KABPON HINWEIS): the note field shows
+    ' the hint, and the hint edited there and saved with F8 goes back into the hint, leaving the
+    ' note as it was.
+    <Fact>
+    Public Sub Costing_F8_saves_an_edited_hint_as_the_hint_and_keeps_the_note()
+        Dim l = ImProjekt("KABTK215")
+        Dim oz As String = "   :   :   :   :  1:      20:   "
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPON (FIRMA, PROJEKT, OZ, NOTIZ, HINWEIS) VALUES (1, 'B06T', ?, 'Pumpe bestellen', 'Folgeposition beachten')", oz)
+        Dim gezeigt As String = Nothing
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABTK215"), "F6")))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABTK215")
+                   Dim notiz As Control = CType(B03Tests.Teil(f, "NOTIZ"), Control)
+                   gezeigt = CStr(CallByName(notiz, "Value", CallType.Get))
+                   GetType(Control).GetMethod("OnEnter", Alle).Invoke(notiz, {EventArgs.Empty})
+                   CallByName(notiz, "Value", CallType.Let, "Folgepositionen beachten")
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() l.Offen("KABTK215").Close())
+        l.Starte("KABPR111")
+        Dim dr As DataRow = B03Tests.Abfrage(CnnKAIBS, "SELECT NOTIZ, HINWEIS FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B06T' AND OZ = ?", oz).Rows(0)
+        Assert.Equal("Folgeposition beachten", gezeigt)
+        Assert.Equal("Pumpe bestellen", CStr(dr("NOTIZ")))
+        Assert.Equal("Folgepositionen beachten", CStr(dr("HINWEIS")))
+    End Sub
+
 End Class
