@@ -205,7 +205,7 @@ Partial Public Class KABTK215
                     If TL.HasChild Then
                         For Each child As UltraGridChildBand In TL.ChildBands
                             For Each SubZeile As UltraGridRow In child.Rows
-                                If iBSStr(SubZeile.Cells("TNR").Value) = iBSStr(SNR).Trim Then
+                                If iBSStr(SubZeile.Cells("TNR").Value).Trim = iBSStr(SNR).Trim Then
                                     SubZeile.Activated = True
                                     SubZeile.Selected = True
                                     GoTo TLFunden
