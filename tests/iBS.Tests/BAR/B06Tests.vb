@@ -1007,4 +1007,23 @@ Public Class B06Tests
         Assert.Equal("Folgepositionen beachten", CStr(dr("HINWEIS")))
     End Sub
 
+    ' KABTK215 books an equipment's repair cost (KASGER REP x FAKTOR_REP over STD_MON hours) once
+    ' per hour to the cost type that KA_REP names: 100 a month over 50 hours adds 2,00 to KA2.
+    <Fact>
+    Public Sub Costing_books_the_equipments_repair_cost_per_hour_once()
+        Dim ger As New DataTable
+        ger.Columns.Add("KA_REP", GetType(String))
+        For Each spalte As String In {"REP", "STD_MON", "FAKTOR_REP"}
+            ger.Columns.Add(spalte, GetType(Decimal))
+        Next
+        ger.Rows.Add("2", 100D, 50D, 1D)
+        Using frm As New BAR.KABTK215
+            Dim t As Type = GetType(BAR.KABTK215)
+            t.GetField("dtKASGER", Alle).SetValue(frm, ger)
+            t.GetField("StammTLAktiv", Alle).SetValue(frm, True)
+            t.GetMethod("L_HOLE_GE_REP", Alle).Invoke(frm, Nothing)
+            Assert.Equal(2D, CDec(t.GetField("KA2", Alle).GetValue(frm)))
+        End Using
+    End Sub
+
 End Class
