@@ -1026,4 +1026,26 @@ Public Class B06Tests
         End Using
     End Sub
 
+    ' KABTK215's reference list RLANZ on a project numbered in four stages builds its tree also
+    ' where a stage-1 heading follows a stage-4 heading directly: one stage-4 row with children.
+    <Fact>
+    Public Sub Costing_reference_list_builds_the_tree_over_skipped_stages()
+        Dim l = ImProjekt("KABTK215")
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABPRO SET OZ_S4_STELLEN = 1, OZ_S3_STELLEN = 1, OZ_S2_STELLEN = 1, OZ_S1_STELLEN = 1 WHERE FIRMA = 1 AND NUMMER = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE, EP_KAL, EP_ZIEL, POSART) VALUES " &
+                         "(1, 'B06T', '   :  1:   :   :   :        :   ', 'T', 'Rohbau', 0, 0, 0, '1'), (1, 'B06T', '   :  1:  1:  1:  1:        :   ', 'T', 'Beton', 0, 0, 0, '1'), (1, 'B06T', '   :  1:  1:  1:  1:      10:   ', 'F', 'Fundament', 1, 0, 0, '1')")
+        Dim gesehen As String = ""
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABTK215")
+                   Dim grid As UltraGrid = CType(B03Tests.Teil(f, "RLANZ"), UltraGrid)
+                   f.GetType().GetField("rltre", Alle).SetValue(f, True)
+                   f.GetType().GetMethod("L_RL_TREE", Alle).Invoke(f, Nothing)
+                   gesehen = grid.Rows.Count & " " & grid.Rows(0).HasChild()
+               End Sub)
+        l.Dann(Sub() l.Offen("KABTK215").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("1 True", gesehen)
+    End Sub
+
 End Class
