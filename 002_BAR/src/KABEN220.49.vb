@@ -235,7 +235,11 @@ Partial Friend Class KABEN220
         Try
             ' If no note row exists, Rows(0) throws. The error is reported and the note is not
             ' saved.
-            dtKABPON.Rows(0).Item("NOTIZ") = NOTIZ.Value
+            If iBSStr(dtKABPON.Rows(0).Item("HINWEIS")).Trim = "" Then
+                dtKABPON.Rows(0).Item("NOTIZ") = NOTIZ.Value
+            Else
+                dtKABPON.Rows(0).Item("HINWEIS") = NOTIZ.Value
+            End If
             daKABPON.Update(dtKABPON)
         Catch ex As System.Exception
             ASKText = ""
