@@ -1196,4 +1196,27 @@ Public Class B05Tests
         Assert.Equal("01 02 03 05 10 11 20 21 25", String.Join(" ", Enumerable.Range(1, 9).Select(Function(i) GL.UFModule.GetItemID(drvor, "SAANZ_" & i.ToString("00")))))
     End Sub
 
+    ' KABUP113 opened from KABPR111's menu for a four-stage project whose stage-1 heading follows
+    ' its stage-4 heading directly: the tree stands the missing stages 3 and 2 in as placeholders,
+    ' with no message that the project's outline is faulty.
+    <Fact>
+    Public Sub Rename_shows_a_stage_1_heading_below_a_stage_4_heading_as_a_tree()
+        Projekt("B05H")
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KABPRO SET OZ_S4_STELLEN = 2, OZ_S3_STELLEN = 2, OZ_S2_STELLEN = 2 WHERE FIRMA = 1 AND NUMMER = 'B05H'")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05H'")
+        For Each oz In {"   :  1:   :   :   :        :   T", "   :  1:  1:  1:  1:        :   T", "   :  1:  1:  1:  1:      10:   F"}
+            B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B05H', ?, ?, 'Aushub', 1)", oz.Substring(0, 32), oz.Substring(32))
+        Next
+        Dim baum As Boolean = False
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05H")
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KABUP113")))
+        l.Dann(Sub() baum = TypeOf CType(B03Tests.Teil(l.Offen("KABUP113"), "OZANZ"), UltraGrid).DataSource Is DataSet)
+        l.Dann(Sub() l.Offen("KABUP113").Close())
+        l.Starte("KABPR111")
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("fehlerhaft"))
+        Assert.True(baum)
+    End Sub
+
 End Class
