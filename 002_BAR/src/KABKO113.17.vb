@@ -144,10 +144,10 @@ Partial Friend Class KABKO113
                 ElseIf RTF_LANG.Content.IndexOf("Courier New") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("Courier New", "Arial")
                 End If
-                If RTF_LANG.Content.IndexOf("fs24") >= 0 Then
+                If RTF_LANG.Content.IndexOf("fs22") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs22", "fs24")
-                ElseIf RTF_LANG.Content.IndexOf("fs22") >= 0 Then
-                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs22", "fs24")
+                ElseIf RTF_LANG.Content.IndexOf("fs20") >= 0 Then
+                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs20", "fs24")
                 ElseIf RTF_LANG.Content.IndexOf("fs18") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs18", "fs24")
                 End If
@@ -177,8 +177,8 @@ Partial Friend Class KABKO113
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs24", "fs20")
                 ElseIf RTF_LANG.Content.IndexOf("fs22") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs22", "fs20")
-                ElseIf RTF_LANG.Content.IndexOf("fs20") >= 0 Then
-                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs20", "fs20")
+                ElseIf RTF_LANG.Content.IndexOf("fs18") >= 0 Then
+                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs18", "fs20")
                 End If
             ElseIf RTF_COURIER_11 = True Then
                 'Courier _11
@@ -189,10 +189,10 @@ Partial Friend Class KABKO113
                 End If
                 If RTF_LANG.Content.IndexOf("fs24") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs24", "fs22")
-                ElseIf RTF_LANG.Content.IndexOf("fs22") >= 0 Then
-                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs22", "fs22")
                 ElseIf RTF_LANG.Content.IndexOf("fs20") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs20", "fs22")
+                ElseIf RTF_LANG.Content.IndexOf("fs18") >= 0 Then
+                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs18", "fs22")
                 End If
             ElseIf RTF_COURIER_12 = True Then
                 'Courier _12
@@ -201,12 +201,12 @@ Partial Friend Class KABKO113
                 ElseIf RTF_LANG.Content.IndexOf("Arial") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("Arial", "Courier New")
                 End If
-                If RTF_LANG.Content.IndexOf("fs24") >= 0 Then
-                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs22", "fs24")
-                ElseIf RTF_LANG.Content.IndexOf("fs22") >= 0 Then
+                If RTF_LANG.Content.IndexOf("fs22") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs22", "fs24")
                 ElseIf RTF_LANG.Content.IndexOf("fs20") >= 0 Then
                     RTF_LANG.Content = RTF_LANG.Content.Replace("fs20", "fs24")
+                ElseIf RTF_LANG.Content.IndexOf("fs18") >= 0 Then
+                    RTF_LANG.Content = RTF_LANG.Content.Replace("fs18", "fs24")
                 End If
             End If
         Catch ex As Exception
