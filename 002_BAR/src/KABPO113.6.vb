@@ -117,10 +117,10 @@ Partial Class KABPO113
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("Courier New", "Arial")
                     End If
 
-                    If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
+                    If RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
-                    ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
-                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
+                    ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
+                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs24")
                     ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs24")
                     End If
@@ -155,8 +155,8 @@ Partial Class KABPO113
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs20")
                     ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs20")
-                    ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
-                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs20")
+                    ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs20")
                     End If
 
                 ElseIf tsm_RTF_COURIER_11.Checked Then
@@ -170,10 +170,10 @@ Partial Class KABPO113
 
                     If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs24", "fs22")
-                    ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
-                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs22")
                     ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs22")
+                    ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs22")
                     End If
 
                 ElseIf tsm_RTF_COURIER_12.Checked Then
@@ -184,12 +184,12 @@ Partial Class KABPO113
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("Arial", "Courier New")
                     End If
 
-                    If RTF_TEXT.Content.IndexOf("fs24") >= 0 Then
-                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
-                    ElseIf RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
+                    If RTF_TEXT.Content.IndexOf("fs22") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs22", "fs24")
                     ElseIf RTF_TEXT.Content.IndexOf("fs20") >= 0 Then
                         RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs20", "fs24")
+                    ElseIf RTF_TEXT.Content.IndexOf("fs18") >= 0 Then
+                        RTF_TEXT.Content = RTF_TEXT.Content.Replace("fs18", "fs24")
                     End If
 
                 End If
