@@ -1287,4 +1287,27 @@ Public Class B09Tests
         Assert.IsType(Of DataSet)(quelle)
     End Sub
 
+    ' KABTM305's conversion (Funktionen > tsm_KONV, answered OK) sums the take-off lines of each
+    ' sheet and position into the partial quantities: the last of them, sheet 03 with 2*3,5 typed
+    ' in KABME310, gets its quantity 7 as well.
+    <Fact>
+    Public Sub Partial_quantity_conversion_writes_the_last_sheets_quantity()
+        Aufmass("NK2_RUND=F")
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABKTM WHERE FIRMA = 1 AND PROJEKT = 'B09T'")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        Erfasse(l, "03", "01.0010 0001A1 2*3,5")
+        B10Tests.Preis(l, "1", "10", 10D)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABTM305"))
+        l.Dann(Sub() Klick(l.Offen("KABTM305"), "tsm_KONV"))
+        l.Dann(Sub() l.Offen("KABTM305").Close())
+        l.Starte("KABPR111")
+        Dim satz As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT NEU FROM KABKTM WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ?", "B09T", "003")
+        Assert.Equal(1, satz.Rows.Count)
+        Assert.Equal(7D, CDec(satz.Rows(0)(0)))
+    End Sub
+
 End Class
