@@ -1310,4 +1310,22 @@ Public Class B09Tests
         Assert.Equal(7D, CDec(satz.Rows(0)(0)))
     End Sub
 
+    ' KABTA315 as above with the start address 0001A9 and a term too long for one line (41 ones
+    ' added): F8 writes it as three linked lines 0001A9, 0001B0 and 0001B1, and the middle one
+    ' points back to 0001A9.
+    <Fact>
+    Public Sub Tabular_take_off_links_the_middle_line_of_a_long_term_back_across_the_letter()
+        Dim l As New B03Tests.Lauf
+        Tabelle(l)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABTA315"), "START_ADR").Value = "0001A9"
+                   CType(B03Tests.Teil(l.Offen("KABTA315"), "MEEIN"), UltraGrid).Rows(0).Cells("EIN").Value = String.Join("+", Enumerable.Repeat("1", 41))
+                   Klick(l.Offen("KABTA315"), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Starte("KABPR111")
+        Dim zeilen As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE, ADRVOR, ADRNAE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND BLATT = ? ORDER BY ADRESSE", "B09T", "05")
+        Assert.Equal({"0001A9  0001B0", "0001B0 0001A9 0001B1", "0001B1 0001B0 "}, zeilen.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(w) GL.GLModule.iBSStr(w).Trim))).ToArray)
+    End Sub
+
 End Class
