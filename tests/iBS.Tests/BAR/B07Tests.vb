@@ -1905,4 +1905,41 @@ Public Class B07Tests
         Assert.DoesNotContain("SPALTE", marke)
     End Sub
 
+    ' KABUB220: an amount above 100 typed into BGK is taken as an amount; answered with
+    ' "Eingabeprozentsatz-->BGK" (F2), its share of the overheads (150 of 2,000 = 7.5 %) goes straight
+    ' into the BGK factor of the non-wage cost types, not the amount as a percentage.
+    <Fact>
+    Public Sub Site_overheads_amount_taken_as_direct_percentage_stores_its_share()
+        Projekt("B07GB")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABULV", "KABTL", "KABEKT"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07GB'")
+            Next
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT = 'B07GB'")
+            For Each z As Object() In {New Object() {"1", "Lohn", "Lohn", "L"}, New Object() {"2", "Stoffe", "Stoffe", "M"}}
+                Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, AGK, WUG, BGK, BFAK) VALUES (1, 'B07GB', 'A', ?, ?, ?, ?, 'M', 'F', 1, 1, 1, 1, 1, 1)", z)
+            Next
+            For Each z As Object() In {New Object() {"10", "1", 80D}, New Object() {"20", "2", 1000D}}
+                Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B07GB', '   :   :   :   :  1:      ' || ? || ':   ', 1, 'TL', 1, 1)", z(0))
+                Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B07GB', '   :   :   :   :  1:      ' || ? || ':   ', 1, 1, ?, 'EKT', 1, 1, ?)", z)
+            Next
+            Sql(cmd, "INSERT INTO KABULV (FIRMA, PROJEKT, VERFAHREN, NUMMER, BEZ, FORMEL, FAK, ANZ) VALUES (1, 'B07GB', 'A', 9000, 'Bauleitung', '1000', 2000, 2)")
+        End Using
+        Dim l = Unter("B07GB", "KABKK213", "KABUB220", "KABUB220", Sub(lauf, f)
+                                                                        Dim feld As Object = B03Tests.Teil(f, "BGK")
+                                                                        feld.Value = "150"
+                                                                        Using antwort As New Timer With {.Interval = 100}
+                                                                            AddHandler antwort.Tick, Sub() lauf.Antwort = If(CStr(B03Tests.Glob("ASKText")).Contains("Eingabeprozentsatz"), "F2", "F1")
+                                                                            antwort.Start()
+                                                                            f.GetType().GetMethod("BGK_Leave", Alle).Invoke(f, {feld, EventArgs.Empty})
+                                                                        End Using
+                                                                        lauf.Antwort = "F1"
+                                                                    End Sub)
+        Dim bgk = B03Tests.Abfrage(CnnKAIBS, "SELECT NUMMER, BGK FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07GB' ORDER BY NUMMER").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & "=" & CDec(r(1)).ToString("0.0000", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("(=7,50 %)"))
+        Assert.Equal({"1=1.0000", "2=1.0750"}, bgk)
+    End Sub
+
 End Class
