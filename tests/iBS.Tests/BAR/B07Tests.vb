@@ -1942,4 +1942,40 @@ Public Class B07Tests
         Assert.Equal({"1=1.0000", "2=1.0750"}, bgk)
     End Sub
 
+    ' KABUB220: a percentage typed into BGK while no non-wage cost type has costs puts the whole
+    ' overheads (200) on wage, without an error.
+    <Fact>
+    Public Sub Site_overheads_percentage_without_non_wage_costs_goes_to_wage()
+        Projekt("B07GC")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABULV", "KABTL", "KABEKT"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07GC'")
+            Next
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A' WHERE FIRMA = 1 AND PROJEKT = 'B07GC'")
+            For Each z As Object() In {New Object() {"1", "Lohn", "Lohn", "L"}, New Object() {"2", "Stoffe", "Stoffe", "M"}}
+                Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, AGK, WUG, BGK, BFAK) VALUES (1, 'B07GC', 'A', ?, ?, ?, ?, 'M', 'F', 1, 1, 1, 1, 1, 1)", z)
+            Next
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B07GC', '   :   :   :   :  1:      10:   ', 1, 'TL', 1, 1)")
+            Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOS) VALUES (1, 'B07GC', '   :   :   :   :  1:      10:   ', 1, 1, '1', 'EKT', 1, 1, 80)")
+            Sql(cmd, "INSERT INTO KABULV (FIRMA, PROJEKT, VERFAHREN, NUMMER, BEZ, FORMEL, FAK, ANZ) VALUES (1, 'B07GC', 'A', 9000, 'Bauleitung', '100', 200, 2)")
+        End Using
+        Dim fehler As String = "", anteile As New List(Of String)
+        Dim l = Unter("B07GC", "KABKK213", "KABUB220", "KABUB220", Sub(lauf, f)
+                                                                        Dim feld As Object = B03Tests.Teil(f, "BGK")
+                                                                        feld.Value = "10"
+                                                                        Try
+                                                                            f.GetType().GetMethod("BGK_Leave", Alle).Invoke(f, {feld, EventArgs.Empty})
+                                                                        Catch ex As TargetInvocationException
+                                                                            fehler = ex.InnerException.Message
+                                                                        End Try
+                                                                        For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "KAANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                                                                            anteile.Add(CStr(r.Cells("NUMMER").Value).Trim & "=" & CStr(r.Cells("BGB").Value))
+                                                                        Next
+                                                                    End Sub)
+        Assert.Equal("", fehler)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal({"1=200,00"}, anteile.ToArray)
+    End Sub
+
 End Class
