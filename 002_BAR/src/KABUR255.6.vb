@@ -342,7 +342,10 @@ Partial Public Class KABUR255
                   ' shows 80,00 €.
                   If tsm_KFAKTOR.Checked And GLModule.iBSDec(dtKABKOA_ALLE.Rows(iizEKTLEKA).Item("KFAK")) <> 1 And GLModule.iBSStr(dtKABKOA_ALLE.Rows(iizEKTLEKA).Item("ART")).Trim <> "S" Then
                     rktl = Math.Round(GLModule.iBSDec(dtKABEKT.Rows(i2).Item("KOS")) * GLModule.iBSDec(dtKABKOA_ALLE.Rows(iizEKTLEKA).Item("KFAK")), 2, MidpointRounding.AwayFromZero) : o7_ral = rktl.ToString("###,###,##0.00") & " €"
-                    r4_fl_zfak_zeig = "[" & Math.Round(GLModule.iBSDec(dtKABEKT.Rows(i2).Item("KOS")) * bfak * GLModule.iBSDec(dtKABKOA_ALLE.Rows(iizEKTLEKA).Item("KFAK")), 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00") & "]"
+                    r4_fl_zfak_zeig = "[" & Math.Round(GLModule.iBSDec(dtKABEKT.Rows(i2).Item("KOS")) * zfak * GLModule.iBSDec(dtKABKOA_ALLE.Rows(iizEKTLEKA).Item("KFAK")), 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00") & "]"
+                    If tsm_KECK.Checked Then
+                      r4_fl_zfak_zeig = r4_fl_zfak_zeig.Trim("[", "]")
+                    End If
                     ' The empty branch skips the division when KFAK is 0.
                     If GLModule.iBSDec(dtKABKOA_ALLE.Rows(iizEKTLEKA).Item("KFAK")) = 0 Then
                     Else
@@ -388,6 +391,13 @@ Partial Public Class KABUR255
                   ' the open group is written out and a new one starts.
                   If t_kat_matbez = "" Then
                     t_kat_matbez = GLModule.iBSStr(dtKABEKT.Rows(i2).Item("KATALOG")).Trim
+                    Dim iizSUM As Integer = 0
+                    Call KAS210.KAS210_LEKA("A", GLModule.iBSStr(dtKABKOA_ALLE.Rows(iizEKTLEKA).Item("KA_SUM")).Trim, iizSUM)
+                    If DollarStatus = 0 Then
+                      snr = GLModule.iBSStr(dtKABKOA_ALLE.Rows(iizSUM).Item("NUMMER")).Trim & ":" & GLModule.iBSStr(dtKABKOA_ALLE.Rows(iizSUM).Item("KBEZ")).Trim
+                    Else
+                      DollarStatus = 0
+                    End If
                   End If
                   If t_kat_matbez = GLModule.iBSStr(dtKABEKT.Rows(i2).Item("KATALOG")).Trim Then
                     ' Elements whose BEZ contains "diesel" do not replace the group label, so the
@@ -418,6 +428,12 @@ Partial Public Class KABUR255
                       EKTAB.Rows.Add("E", "", "", "", smatbez, snr, ksumfak.ToString("###,###,##0.00"), "", "", "", kfak.ToString("###,###,##0.00"), kzus.ToString("#0.000000"), "[" & ktgk.ToString("###,###,##0.00") & "]", "", "")
                     End If
                     t_kat_matbez = GLModule.iBSStr(dtKABEKT.Rows(i2).Item("KATALOG")).Trim()
+                    If o1_stamm = "" Then
+                      smatbez = "·" & GLModule.iBSInt(dtKABEKT.Rows(i2).Item("TL")) & "·(" & GLModule.iBSStr(dtKABEKT.Rows(i2).Item("KATALOG")).Trim & ")·" & GLModule.iBSStr(dtKABEKT.Rows(i2).Item("BEZ")).Trim
+                    Else
+                      smatbez = "·" & GLModule.iBSInt(dtKABEKT.Rows(i2).Item("TL")) & "·(" & GLModule.iBSStr(dtKABEKT.Rows(i2).Item("KATALOG")).Trim & ")·" & o1_stamm & "·" & GLModule.iBSStr(dtKABEKT.Rows(i2).Item("BEZ")).Trim
+                    End If
+                    smatbez = smatbez.Split(":"c)(0)
                     ksumfak = Math.Round((GLModule.iBSDec(dtKABEKT.Rows(i2).Item("KOS")) * GLModule.iBSDec(dtKABEKT.Rows(i2).Item("KOF")) * GLModule.iBSDec(dtKABKOA_ALLE.Rows(iizEKTLEKA).Item("KFAK"))), 2, MidpointRounding.AwayFromZero)
                     ' iizEKTLEKA now points to the cost type named in KA_SUM. snr and kzus for the
                     ' new group come from that row, and on a failed lookup they keep their
