@@ -121,7 +121,8 @@ Partial Public Class KABUR255
             If dtKABPON.Rows.Count = 0 Then Exit Sub
 
         Catch ex As Exception
-
+            Dim Fehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, "")
+            Exit Sub
         Finally
             CMPON.Dispose()
         End Try
