@@ -300,7 +300,7 @@ Partial Public Class KABUR255
 
 		Dim CMD3 As OdbcCommand
 		CMD3 = New OdbcCommand
-		' Errors are not reported. _bez and _doz keep whatever they held when the failure
+		' Errors are reported. _bez and _doz keep whatever they held when the failure
 		' occurred.
 		Try
 
@@ -338,7 +338,8 @@ Partial Public Class KABUR255
 
 
 		Catch ex As Exception
-
+			Dim ST As New StackTrace
+			Dim _Fehlermeldung As New Fehlermeldung(ST, ex, False, "")
 		Finally
 			If Not CMD3 Is Nothing Then
 				CMD3.Dispose()
