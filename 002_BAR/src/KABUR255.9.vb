@@ -240,7 +240,8 @@ Partial Public Class KABUR255
                 End Try
 
             Catch ex As Exception
-
+                Dim st As New StackTrace()
+                Dim dump As New GL.Fehlermeldung(st, ex, False, "")
             End Try
         End If
 
@@ -267,7 +268,7 @@ Partial Public Class KABUR255
             _Stelle = _ye.IndexOf("+")
             If _Stelle > 0 Then _Summ_Me = _Summ_Me + _Stelle
 
-            _Stelle = _ye.IndexOf("-")
+            _Stelle = _ye.LastIndexOf("-")
             If _Stelle > 0 Then _Summ_Me = _Summ_Me + _Stelle
 
             _Stelle = _ye.IndexOf("*")
