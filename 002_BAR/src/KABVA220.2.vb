@@ -173,6 +173,7 @@ Partial Friend Class KABVA220
             Dim UFehler As Fehlermeldung
             Dim AktMeth As New System.Diagnostics.StackTrace
             UFehler = New Fehlermeldung(AktMeth, ex, False, "")
+            Throw
         Finally
             If Not cmd Is Nothing Then
                 cmd.Dispose()
