@@ -10,7 +10,10 @@ Partial Class KABVA220
 
         L_OZ_LESEN()
 
-        If HITS = 0 Then Me.Close()
+        If HITS = 0 Then
+            Me.Close()
+            Exit Sub
+        End If
 
         ' Detached before the data is rebuilt.
         OZANZ.DataSource = Nothing
@@ -234,7 +237,8 @@ Partial Class KABVA220
 
         End Select
 
-        ' After any key, the VAME cell of the active row is activated and opened for editing.
+        ' After any key, the VAME cell of the active row, if any, is activated and opened for editing.
+        If OZANZ.ActiveRow Is Nothing Then Exit Sub
         OZANZ.ActiveRow.Cells("VAME").Activated = True
 
         OZANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
