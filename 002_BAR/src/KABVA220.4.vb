@@ -21,9 +21,10 @@ Partial Class KABVA220
             cnnPGMKAIBS.Open()
 
         Catch ex As Exception
-            ' A failed connection only sets the status and startup goes on. The fill below then
-            ' fails, reports the error and ends startup.
+            ' A failed connection sets the status, reports the error and ends startup.
             DollarStatus = -999
+            Dim neu As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Return
         End Try
 
         OZANZ.Hide()
