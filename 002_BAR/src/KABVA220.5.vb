@@ -131,23 +131,19 @@ Partial Friend Class KABVA220
                 End If
             End If
             Dim ScreenArr = System.Windows.Forms.Screen.AllScreens
-            Dim MerkerInsideScreen As Boolean = True
+            Dim MerkerInsideScreen As Boolean = False
             Dim StrgScrData = ""
             Dim xmax As Integer
             Dim ymax As Integer
-            ' Each screen is tested against its own Bounds width and height, not the combined
-            ' desktop, and the loop stops at the first screen exceeded. With two 1920-wide screens
-            ' side by side, X_POS 2500 is greater than 1920, so the position is reset.
+            ' The stored position is tested against the right and bottom edge of each screen,
+            ' and the loop stops at the first screen that holds it. Only a position beyond every
+            ' screen is reset.
             For Each scr In ScreenArr
                 StrgScrData = StrgScrData & scr.DeviceName
                 xmax = scr.Bounds.Width
                 ymax = scr.Bounds.Height
-                If X_POS > xmax Then
-                    MerkerInsideScreen = False
-                    Exit For
-                End If
-                If Y_POS > ymax Then
-                    MerkerInsideScreen = False
+                If X_POS <= scr.Bounds.Right AndAlso Y_POS <= scr.Bounds.Bottom Then
+                    MerkerInsideScreen = True
                     Exit For
                 End If
             Next
@@ -240,18 +236,18 @@ Partial Friend Class KABVA220
             Dim SPLITTER_VER = 0
             Try
                 ' This reads the key "SPLITTER", which L_SETZE_VG writes. A missing or zero value
-                ' becomes 820. If setting the distance throws, Exit Sub also ends L_HOLE_VG, so
-                ' the project header and item numbering are not loaded.
+                ' becomes 820. If setting the distance throws, 820 is tried and the loading of the
+                ' project header and item numbering goes on.
                 SPLITTER_VER = GL.iBSInt(GetItemID(DRVOR, "SPLITTER"))
                 If SPLITTER_VER = 0 Then SPLITTER_VER = 820
                 SPLITTER.SplitterDistance = SPLITTER_VER
             Catch ex As Exception
                 SPLITTER.SplitterDistance = 820
-                Exit Sub
             End Try
             SPLITTER.BorderStyle = BorderStyle.FixedSingle
         Catch ex As Exception
-            Exit Sub
+            Dim stack As New StackTrace()
+            Dim Fehlermeldung As New GL.Fehlermeldung(stack, ex, False, "")
         Finally
             If CMD IsNot Nothing Then CMD.Dispose()
         End Try
@@ -286,6 +282,7 @@ Partial Friend Class KABVA220
                 DollarStatus = 0
                 ASK()
                 Me.Close()
+                Exit Sub
             End If
 
             Dim PR_NUMMER = GL.iBSStr(dtKABPRO.Rows(0).Item("NUMMER")).Trim
@@ -363,10 +360,12 @@ Partial Friend Class KABVA220
             End If
             ' Location and size are saved even when maximized. On reload MERKER_MAX decides
             ' whether they are used.
-            PutItemID(DRVOR, "X_POS", Me.Location.X)
-            PutItemID(DRVOR, "Y_POS", Me.Location.Y)
-            PutItemID(DRVOR, "ME_X", Me.Width)
-            PutItemID(DRVOR, "ME_Y", Me.Height)
+            If Me.WindowState <> FormWindowState.Minimized Then
+                PutItemID(DRVOR, "X_POS", Me.Location.X)
+                PutItemID(DRVOR, "Y_POS", Me.Location.Y)
+                PutItemID(DRVOR, "ME_X", Me.Width)
+                PutItemID(DRVOR, "ME_Y", Me.Height)
+            End If
             If tsm_SCHRIST.Checked Then
                 PutItemID(DRVOR, "tsm_SCHRIST", "T")
             Else
