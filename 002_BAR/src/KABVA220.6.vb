@@ -179,6 +179,8 @@ Partial Class KABVA220
                     UltraGridExcelExporter.Export(OZANZ, SERGEBNIS)
                     System.Diagnostics.Process.Start("excel.exe", SERGEBNIS)
                 Catch ex As Exception
+                    Dim X As New StackTrace
+                    Dim FEHLER As New GL.Fehlermeldung(X, ex, False, "")
                 End Try
             End If
 
@@ -339,7 +341,6 @@ Partial Class KABVA220
 
                         Call ASK()
 
-                        Exit Sub
                     End Try
                 End Try
                 nichts_machen = False
@@ -463,12 +464,13 @@ Partial Class KABVA220
             ' "X:\INFO\Positionen".
             PROGRAMM_INFO = iBSStr(GetItemID(INFODIR, "INFO")).Trim & "\" & Me.Text
         Catch ex As Exception
-
+            Dim X As New StackTrace
+            Dim FEHLER As New GL.Fehlermeldung(X, ex, False, "")
+            Exit Sub
         Finally
             If IsNothing(INFO_CMD) = False Then INFO_CMD.Dispose()
         End Try
-        ' This is also reached when the query above threw, because its Catch is empty.
-        ' PROGRAMM_INFO then keeps whatever value it had before.
+        ' This is reached only when the query above succeeded and set PROGRAMM_INFO.
         Dim F As ANZINFO
         F = New ANZINFO
 
