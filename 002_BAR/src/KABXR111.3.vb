@@ -21,6 +21,7 @@ Partial Class KABXR111
             ' A fresh table on every load keeps rows from an earlier fill from piling up.
             dtKABPRO = New DataTable
             daKABPRO.Fill(dtKABPRO)
+            If dtKABPRO.Rows.Count = 0 Then Throw New Exception("Projekt '" & PROJEKT_AKT & "' nicht gefunden!")
         Catch ex As Exception
             ' The message is built from keyed items: T0–T5 are text lines and B0–B5 are buttons.
             ' Only T0 and B0 are filled here, so one line with a single OK button is shown.
@@ -40,6 +41,7 @@ Partial Class KABXR111
             UFModule.PutItemID(ASKText, "BI", "F")
             DollarStatus = 0
             ASK()
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then
                 cmd.Dispose()
