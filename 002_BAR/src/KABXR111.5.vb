@@ -159,7 +159,7 @@ Partial Friend Class KABXR111
                     End If
                 End If
                 Dim Screens As Screen() = Screen.AllScreens
-                Dim ok As Boolean = True
+                Dim ok As Boolean = False
                 Dim Screennamen As String = ""
                 Dim w As Integer
                 Dim h As Integer
@@ -167,14 +167,10 @@ Partial Friend Class KABXR111
                     Screennamen = Screennamen & S.DeviceName
                     w = S.Bounds.Width
                     h = S.Bounds.Height
-                    ' If the stored position is past the width or height of any attached screen,
-                    ' the window is reset to the default placement below.
-                    If X_POS > w Then
-                        ok = False
-                        Exit For
-                    End If
-                    If Y_POS > h Then
-                        ok = False
+                    ' If the stored position is past the right or bottom edge of every attached
+                    ' screen, the window is reset to the default placement below.
+                    If X_POS <= S.Bounds.Right AndAlso Y_POS <= S.Bounds.Bottom Then
+                        ok = True
                         Exit For
                     End If
                 Next
@@ -196,7 +192,6 @@ Partial Friend Class KABXR111
                     SPLITTER_VER.SplitterDistance = rsplitter
                 Catch ex As Exception
                     SPLITTER_VER.SplitterDistance = 250         '180812
-                    Exit Sub
                 End Try
                 SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
                 If iBSStr(GetItemID(V_, "tsm_SCHRIST")) = "" Then
@@ -224,7 +219,8 @@ Partial Friend Class KABXR111
                 End If
 
             Catch ex As Exception
-                Exit Sub
+                Dim MEcc = New System.Diagnostics.StackTrace()
+                Dim ff As Fehlermeldung = New Fehlermeldung(MEcc, ex, False, "")
             End Try
         End Using
         ' Projekt lesen und vorstellen
@@ -484,6 +480,9 @@ Partial Friend Class KABXR111
 
 
             Catch ex As Exception
+                Dim MEcc = New System.Diagnostics.StackTrace()
+                Dim ff As Fehlermeldung = New Fehlermeldung(MEcc, ex, False, "")
+                Exit Sub
             End Try
         End Using
         Dim INFOScreen As New ANZINFO
