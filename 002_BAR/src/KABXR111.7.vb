@@ -118,7 +118,7 @@ Partial Friend Class KABXR111
         DB_STNR.Appearance.BackColor = FARBE_AKT_H
         MyBase.iBS_SetStatusText("Umsatzsteueridentnummer (AG).")
         Me.Refresh()
-        AKT_FELD = "DB_KNR"
+        AKT_FELD = "DB_STNR"
     End Sub
 
     Private Sub DB_STNR_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DB_STNR.KeyDown
