@@ -980,7 +980,7 @@ Partial Class KABXR111
         Me.DB_HRNR.iBSMerkmal02 = Nothing
         Me.DB_HRNR.iBSPruefStatus = Nothing
         Me.DB_HRNR.iBSSMOD_ok = False
-        Me.DB_HRNR.Location = New System.Drawing.Point(311, 345)
+        Me.DB_HRNR.Location = New System.Drawing.Point(311, 370)
         Me.DB_HRNR.Margin = New System.Windows.Forms.Padding(4)
         Me.DB_HRNR.MaxLength = 255
         Me.DB_HRNR.Name = "DB_HRNR"
@@ -1020,7 +1020,7 @@ Partial Class KABXR111
         Me.DB_KNR.iBSMerkmal02 = Nothing
         Me.DB_KNR.iBSPruefStatus = Nothing
         Me.DB_KNR.iBSSMOD_ok = False
-        Me.DB_KNR.Location = New System.Drawing.Point(311, 370)
+        Me.DB_KNR.Location = New System.Drawing.Point(311, 345)
         Me.DB_KNR.Margin = New System.Windows.Forms.Padding(4)
         Me.DB_KNR.MaxLength = 255
         Me.DB_KNR.Name = "DB_KNR"
