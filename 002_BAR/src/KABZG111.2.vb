@@ -58,6 +58,7 @@ Partial Class KABZG111
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 ASK()
+                iBS_SetStatusText("")
                 Exit Sub
 
             End If
@@ -108,6 +109,7 @@ Partial Class KABZG111
         Catch ex As Exception
             Dim st As New StackTrace(True)
             Fehler = New Fehlermeldung(st, ex, False)
+            Exit Sub
         Finally
 
         End Try
@@ -179,7 +181,9 @@ Partial Class KABZG111
                 ' cents.
                 ML = Math.Round(BFAK * ML, 2, MidpointRounding.AwayFromZero)
                 ROW.Cells("BFA").Value = BFAK.ToString("#0.000000")
-                ROW.Cells("MLB").Value = ML.ToString("##0.00")
+                If iBSDec(ROW.Cells("MLA").Value) <> 0 Then
+                    ROW.Cells("MLB").Value = ML.ToString("##0.00")
+                End If
                 ROW.Cells("BGP").Value = Math.Round((BGK - 1) * 100, 2, MidpointRounding.AwayFromZero).ToString("##0.00")
                 ' Overhead share on top of the site-overhead base, not on 1. With BGK 1.10 and AGK
                 ' 1.08 this is (1.188 - 1.10) * 100 = 8.80.
