@@ -31,7 +31,8 @@ Partial Class KABZG111
             End If
 
         Catch ex As Exception
-
+            Dim SFehler = New Fehlermeldung(New StackTrace, ex)
+            Exit Sub
         Finally
             If Not cmdKABPRO Is Nothing Then
                 cmdKABPRO.Dispose()
@@ -94,6 +95,10 @@ Partial Class KABZG111
             End If
         Catch ex As Exception
             Dim SFehler = New Fehlermeldung(New StackTrace, ex)
+        Finally
+            If Not cmdKASPST Is Nothing Then
+                cmdKASPST.Dispose()
+            End If
         End Try
     End Sub
 
