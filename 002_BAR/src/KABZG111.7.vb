@@ -173,7 +173,7 @@ Partial Friend Class KABZG111
 
 
             Dim Screens() As Screen = Screen.AllScreens
-            Dim screencheck As Boolean = True
+            Dim screencheck As Boolean = False
             Dim ScreenName As String = ""
 
             For Each scr As Screen In Screens
@@ -181,15 +181,10 @@ Partial Friend Class KABZG111
                 ux = scr.Bounds.Width
                 uy = scr.Bounds.Height
 
-                ' A stored position beyond the width or height of any screen counts as off-screen,
-                ' and the loop stops at the first such screen.
-                If X_POS > ux Then
-                    screencheck = False
-                    Exit For
-
-                End If
-                If Y_POS > uy Then
-                    screencheck = False
+                ' A stored position left of and above the right and bottom edge of any screen
+                ' counts as on-screen, and the loop stops at the first such screen.
+                If X_POS <= scr.Bounds.X + ux AndAlso Y_POS <= scr.Bounds.Y + uy Then
+                    screencheck = True
                     Exit For
 
                 End If
@@ -418,8 +413,8 @@ Partial Friend Class KABZG111
             End If
 
             ' Position and size are always saved, even when the form is maximized.
-            PutItemID(VOR, "X_POS", Me.Location.X)
-            PutItemID(VOR, "Y_POS", Me.Location.Y)
+            PutItemID(VOR, "X_POS", If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds.X, Me.Location.X))
+            PutItemID(VOR, "Y_POS", If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds.Y, Me.Location.Y))
             PutItemID(VOR, "ME_X", Me.Width)
             PutItemID(VOR, "ME_Y", Me.Height)
 
@@ -563,12 +558,18 @@ Partial Friend Class KABZG111
             Dim trace As New StackTrace(ex, True)
             Dim mM As New Fehlermeldung(trace, ex)
             ' If the read fails, nothing is written.
+            kcmKABPRZ1.Dispose()
             Exit Sub
 
         Finally
 
 
         End Try
+
+        If dtKABPRZ.Rows.Count = 0 Then
+            kcmKABPRZ1.Dispose()
+            Exit Sub
+        End If
 
         Dim SplitData As String = dtKABPRZ.Rows(0).Item("DATEN")
         Dim Drow As DataRow = dtKABPRZ.Rows(0)
