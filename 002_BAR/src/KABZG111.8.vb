@@ -195,7 +195,7 @@ Partial Friend Class KABZG111
             End Try
             Try
                 iBS_SetStatusText("Starten von Excel aktiv...[-->" & Datei_EXCEL & "]") : Me.Refresh()
-                UltraGridExcelExporter.Export(ZFANZ, Datei_EXCEL) : Process.Start("excel.exe", Datei_EXCEL)
+                UltraGridExcelExporter.Export(ZFANZ, Datei_EXCEL) : Process.Start("excel.exe", Chr(34) & Datei_EXCEL & Chr(34))
             Catch ex As Exception
             End Try
         End If
@@ -224,8 +224,8 @@ Partial Friend Class KABZG111
                 DollarStatus = 0
                 ASK()
             End Try
-            ' The flag stays set for the whole PDF export and is cleared only at the end of this
-            ' branch.
+            ' The flag stays set for the whole PDF export and is cleared at the end of this
+            ' branch or before the early exit below.
             nichts_machen = True
             iBS_SetStatusText("Export-->PDF aktiv...[-->" & Datei_PDF & "]") : Me.Refresh()
             Dim Report As New Infragistics.Documents.Reports.Report.Report()
@@ -291,7 +291,7 @@ Partial Friend Class KABZG111
                 End If
             Catch
                 Try
-                    Process.Start("AcroRd32.exe", Datei_PDF)
+                    Process.Start("AcroRd32.exe", Chr(34) & Datei_PDF & Chr(34))
                     If WORD_Aufruf = True Then
                         ASKText = ""
                         PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -345,7 +345,12 @@ Partial Friend Class KABZG111
                     PutItemID(ASKText, "BI", "F")
                     DollarStatus = 0
                     ASK()
-                    ' Leaves before the status text and cursor below are reset.
+                    nichts_machen = False
+                    iBS_SetStatusText("")
+                    Me.Refresh()
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
+                    If tsm_SW.Checked = True Then L_HOLE_KA()
+                    ' Leaves after the flag, status text, cursor and grid are reset as below.
                     Exit Sub
                 End Try
             End Try
