@@ -214,10 +214,13 @@ Partial Friend Class KABZG111
                     dtKABKOA.Rows.Add(Neu)
                     Try
                         ' Update sends only added or changed rows, so each pass inserts just the
-                        ' row added in that pass. If it fails, the method stops without a message,
-                        ' and rows inserted in earlier passes stay in the database.
+                        ' row added in that pass. If it fails, the error is reported and the method
+                        ' stops; rows inserted in earlier passes stay in the database.
                         daKABKOA.Update(dtKABKOA)
                     Catch excArt As Exception
+                        Dim st As New StackTrace()
+                        Dim ErrTXT As String = ""
+                        Dim MyError As New GL.Fehlermeldung(st, excArt, False, ErrTXT)
                         Exit Sub
                     End Try
                 Catch excep As Exception
@@ -268,6 +271,9 @@ Partial Friend Class KABZG111
                             Try
                                 daKABKOE.Update(dtKABKOE)
                             Catch excArt As Exception
+                                Dim st As New StackTrace()
+                                Dim ErrTXT As String = ""
+                                Dim MyError As New GL.Fehlermeldung(st, excArt, False, ErrTXT)
                                 Exit Sub
                             End Try
                         Catch epSK As Exception
@@ -282,7 +288,10 @@ Partial Friend Class KABZG111
                 End If
 
             Catch excArt As Exception
-
+                Dim st As New StackTrace()
+                Dim ErrTXT As String = ""
+                Dim MyError As New GL.Fehlermeldung(st, excArt, False, ErrTXT)
+                Exit Sub
             Finally
                 cdbCommand.Dispose()
             End Try
@@ -334,8 +343,7 @@ Partial Friend Class KABZG111
             dtKAVOR.Clear()
             daKAVOR.Fill(dtKAVOR)
             Dim TXTfelder As String = ""
-            ' Only an empty result stops the method. A query error is swallowed, and the INFO form
-            ' still opens with the earlier PROGRAMM_INFO.
+            ' An empty result or a query error stops the method before the INFO form opens.
             If dtKAVOR.Rows.Count = 0 Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "In den Globalen Einstellungen fehlt das Verzeichnis der INFO Dateien!")
@@ -362,6 +370,10 @@ Partial Friend Class KABZG111
             End If
 
         Catch excp As Exception
+            Dim st As New StackTrace()
+            Dim ErrTXT As String = ""
+            Dim MyError As New GL.Fehlermeldung(st, excp, False, ErrTXT)
+            Exit Sub
         Finally
             dbCommand.Dispose()
         End Try
@@ -522,7 +534,9 @@ Partial Friend Class KABZG111
 
     Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi
+        Dim fntAlt As System.Drawing.Font = F7.Font
         F7.Font = FTAf0
+        If fntAlt IsNot FTAf0 Then fntAlt.Dispose()
     End Sub
 #End Region
 
@@ -535,7 +549,9 @@ Partial Friend Class KABZG111
 
     Private Sub F8_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseLeave
         F8.ForeColor = FTAbi
+        Dim fntAlt As System.Drawing.Font = F8.Font
         F8.Font = FTAf0
+        If fntAlt IsNot FTAf0 Then fntAlt.Dispose()
     End Sub
 #End Region
 
