@@ -134,23 +134,18 @@ Partial Friend Class KABZG220
 
             Dim screens() As System.Windows.Forms.Screen = System.Windows.Forms.Screen.AllScreens
 
-            Dim visible As Boolean = True
+            Dim visible As Boolean = False
             Dim screen_name As String = ""
 
-            ' A position counts as off-screen as soon as one monitor's width or height is smaller
-            ' than X_POS or Y_POS. The loop stops at the first such monitor.
+            ' A position counts as on-screen as soon as X_POS and Y_POS lie left of and above one
+            ' monitor's right and bottom edges. The loop stops at the first such monitor.
             For Each screen In screens
                 screen_name = screen_name & screen.DeviceName
                 Dim w As Integer = screen.Bounds.Width
                 Dim h As Integer = screen.Bounds.Height
 
-                If (X_POS > w) Then
-                    visible = False
-                    Exit For
-                End If
-
-                If Y_POS > h Then
-                    visible = False
+                If X_POS <= screen.Bounds.X + w AndAlso Y_POS <= screen.Bounds.Y + h Then
+                    visible = True
                     Exit For
                 End If
             Next screen
@@ -180,7 +175,6 @@ Partial Friend Class KABZG220
                 ' instead.
                 SPLITTER_HOR.SplitterDistance = 400
                 SPLITTER_VER.SplitterDistance = 900
-                Exit Sub
             End Try
 
             SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
@@ -496,9 +490,12 @@ Partial Friend Class KABZG220
             Dim st As New StackTrace()
             Dim ft As New Fehlermeldung(st, ex, False, "")
             Me.Close()
+            Exit Sub
         Finally
             If Not cmdKABPRZ Is Nothing Then cmdKABPRZ.Dispose()
         End Try
+
+        F8.Enabled = True
 
         ' The status table is consulted only when the project has a non-blank STATUS.
         If iBSStr(dtKABPRO.Rows(0)("STATUS")).Trim <> "" Then 'Projektstatus kennen?
@@ -598,7 +595,6 @@ Partial Friend Class KABZG220
 
         F8.ForeColor = F8_FARBE_V
         F8.BackColor = F8_FARBE_H
-        F8.Enabled = True
 
     End Sub
 #End Region
