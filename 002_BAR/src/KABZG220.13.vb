@@ -153,8 +153,8 @@ Partial Friend Class KABZG220
                 Else
                     PutItemID(tmpDRVOR, "MERKER_MAX", "F")
                 End If
-                PutItemID(tmpDRVOR, "X_POS", Location.X.ToString)
-                PutItemID(tmpDRVOR, "Y_POS", Location.Y.ToString)
+                PutItemID(tmpDRVOR, "X_POS", If(WindowState = FormWindowState.Minimized, RestoreBounds.X, Location.X).ToString)
+                PutItemID(tmpDRVOR, "Y_POS", If(WindowState = FormWindowState.Minimized, RestoreBounds.Y, Location.Y).ToString)
                 PutItemID(tmpDRVOR, "ME_X", Width.ToString)
                 PutItemID(tmpDRVOR, "ME_Y", Height.ToString)
 
@@ -532,8 +532,9 @@ Partial Friend Class KABZG220
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim _fm As New Fehlermeldung(st, ex, False, "")
-            ' Closing the form does not end this method, so the steps below still run.
+            ' Closing the form does not end this method by itself, so it is left here.
             Me.Close()
+            Exit Sub
         Finally
             If cmdKABPRZ IsNot Nothing Then cmdKABPRZ.Dispose()
         End Try
