@@ -313,7 +313,7 @@ Partial Friend Class KABZG220
 
                 Case Else
             End Select
-            F8.PerformClick()
+            If e.Button <> Windows.Forms.MouseButtons.Left Then F8.PerformClick()
         End If
     End Sub
     ''' <summary>
@@ -338,11 +338,11 @@ Partial Friend Class KABZG220
             DRANZ_PANEL.Width = 780
             DRANZ_PANEL.Height = 269
             DRANZ_PANEL.Location = New Point(0, 0)
+            ' One file per user in TMPDIR, so each run replaces that user's previous export.
+            EXCEL_FILE = TMPDIR & AppVar.BENUTZER & ".xls"
             Me.iBS_SetStatusText("Starten von Excel aktiv...[-->" & EXCEL_FILE & "]")
             Refresh()
 
-            ' One file per user in TMPDIR, so each run replaces that user's previous export.
-            EXCEL_FILE = TMPDIR & AppVar.BENUTZER & ".xls"
             Try
                 ' A failed delete, for example because the file is still open in Excel, only shows
                 ' a message. The export below is still attempted.
@@ -375,7 +375,7 @@ Partial Friend Class KABZG220
                 Me.iBS_SetStatusText("Starten von Excel aktiv...[-->" & EXCEL_FILE & "]")
                 Refresh()
                 UltraGridExcelExporter.Export(DRANZ, EXCEL_FILE)
-                System.Diagnostics.Process.Start("excel.exe", EXCEL_FILE)
+                System.Diagnostics.Process.Start("excel.exe", """" & EXCEL_FILE & """")
             Catch ex As Exception
             End Try
 
