@@ -37,10 +37,13 @@ Partial Friend Class KABZG220
 
             Try
                 If CB_KA0.Checked = True Then
-                    For Each ROW As Infragistics.Win.UltraWinGrid.UltraGridRow In KAANZ.Rows
+                    For y = KAANZ.Rows.Count - 1 To 0 Step -1
+                        Dim ROW As Infragistics.Win.UltraWinGrid.UltraGridRow = KAANZ.Rows(y)
                         ' An amount counts as zero when its text is "0,00" or empty; rows without
                         ' a main cost type are always kept.
-                        If (iBSStr(ROW.Cells("NET").Value).Trim = "0,00" Or iBSStr(ROW.Cells("NET").Value).Trim = "") And iBSStr(ROW.Cells("HKA").Value).Trim <> "" Then
+                        If (iBSStr(ROW.Cells("NET").Value).Trim = "0,00" Or iBSStr(ROW.Cells("NET").Value).Trim = "") _
+                            And (iBSStr(ROW.Cells("NEP").Value).Trim = "0,00" Or iBSStr(ROW.Cells("NEP").Value).Trim = "") _
+                            And iBSStr(ROW.Cells("HKA").Value).Trim <> "" Then
                             ROW.Delete(False)
                         End If
                     Next
@@ -92,7 +95,8 @@ Partial Friend Class KABZG220
 
             If CB_HKA.Checked = True Then
 
-                For Each ROW As Infragistics.Win.UltraWinGrid.UltraGridRow In KAANZ.Rows
+                For x = KAANZ.Rows.Count - 1 To 0 Step -1
+                    Dim ROW As Infragistics.Win.UltraWinGrid.UltraGridRow = KAANZ.Rows(x)
 
                     If iBSStr(ROW.Cells("HKA").Value).Trim <> "" Then
 
@@ -102,7 +106,8 @@ Partial Friend Class KABZG220
 
                 Next
 
-                For Each ROW As Infragistics.Win.UltraWinGrid.UltraGridRow In KAANZ.Rows
+                For x = KAANZ.Rows.Count - 1 To 0 Step -1
+                    Dim ROW As Infragistics.Win.UltraWinGrid.UltraGridRow = KAANZ.Rows(x)
 
                     If iBSStr(ROW.Cells("HKA").Value).Trim <> "" Then
 
