@@ -146,11 +146,11 @@ Partial Friend Class KABZG220
 				iBS_SetStatusText("Starten von Excel aktiv...[-->" & ExcelDest & "]")
 				Me.Refresh()
 				UltraGridExcelExporter.Export(ZFANZ, ExcelDest)
-				System.Diagnostics.Process.Start("excel.exe", ExcelDest)
+				System.Diagnostics.Process.Start("excel.exe", """" & ExcelDest & """")
 
 				ExcelDest = LWB_Dest & "SUM.xls"
 				UltraGridExcelExporter.Export(KAANZ, ExcelDest)
-				System.Diagnostics.Process.Start("excel.exe", ExcelDest)
+				System.Diagnostics.Process.Start("excel.exe", """" & ExcelDest & """")
 			Catch ex As Exception
 
 			End Try
@@ -255,7 +255,7 @@ Partial Friend Class KABZG220
 
 			Catch ex As Exception
 				Try
-					System.Diagnostics.Process.Start("AcroRd32.exe", PDFDest)
+					System.Diagnostics.Process.Start("AcroRd32.exe", """" & PDFDest & """")
 					If WORD_Aufruf = True Then
 						ASKText = ""
 						PutItemID(ASKText, "T0", "Soll die erzeugte PDF-Datei jetzt in 'WORD' weiter bearbeitet werden?")
@@ -304,6 +304,9 @@ Partial Friend Class KABZG220
 					DollarStatus = 0
 					ASK()
 					' Returning here also skips the summary PDF.
+					nichts_machen = False
+					iBS_SetStatusText("")
+					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
 					Exit Sub
 				End Try
 			End Try
@@ -334,7 +337,7 @@ Partial Friend Class KABZG220
 
 			Catch ex As Exception
 				Try
-					System.Diagnostics.Process.Start("AcroRd32.exe", PDFDest)
+					System.Diagnostics.Process.Start("AcroRd32.exe", """" & PDFDest & """")
 				Catch ex2 As Exception
 					ASKText = ""
 					PutItemID(ASKText, "T0", "Die Datei '" & PDFDest & "' ist nicht vorhanden oder es ist ein falscher PDF Viewer" & VB.Chr(13) & VB.Chr(10) & PDFVIEWER & VB.Chr(13) & VB.Chr(10) & "eingestellt!")
@@ -352,6 +355,9 @@ Partial Friend Class KABZG220
 					PutItemID(ASKText, "BI", "F")
 					DollarStatus = 0
 					ASK()
+					nichts_machen = False
+					iBS_SetStatusText("")
+					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
 					Exit Sub
 				End Try
 			End Try
