@@ -529,11 +529,12 @@ Partial Friend Class KABZG220
             LLDRUCK.Tables("DATEN").Rows.Add(NewRow)
 
         Catch ex As Exception
-            ' Errors while filling are reported, and the output step below still runs.
+            ' Errors while filling are reported, and the sub ends without output.
             Dim st As New StackTrace
             Dim lcErrText As String = ""
             Dim f As New Fehlermeldung(st, ex, False, lcErrText)
 
+            Exit Sub
         End Try
 
         '------------------------------------------------------------------------------------------
@@ -584,7 +585,7 @@ Partial Friend Class KABZG220
                         ' a configured viewer setting, are offered for closing.
                         For Each proz As Process In Process.GetProcesses()
                             If proz.MainWindowHandle <> IntPtr.Zero Then
-                                If proz.ProcessName.ToLower.IndexOf("acrord32") >= 0 Or BAR_Global.PDFVIEWER.ToLower.IndexOf(proz.ProcessName.ToLower) >= 0 Or BAR_Global.PDFVIEWER_USER.ToLower.IndexOf(proz.ProcessName.ToLower) >= 0 Then
+                                If proz.ProcessName.ToLower.IndexOf("acrord32") >= 0 Or L_ISTVIEWER(BAR_Global.PDFVIEWER, proz.ProcessName) Or L_ISTVIEWER(BAR_Global.PDFVIEWER_USER, proz.ProcessName) Then
                                     BAR_Global.ASKText = ""
                                     PutItemID(BAR_Global.ASKText, "T0", "Eine Anzeige dieser Liste ist momentan noch aktiv, kann jetzt aber beendet werden!")
                                     PutItemID(BAR_Global.ASKText, "T1", "")
@@ -710,6 +711,8 @@ Partial Friend Class KABZG220
             If LLDesignerAufrufen = True Then
                 ' In designer mode the template is opened for editing and nothing is printed.
                 L_LLDESIGNER("", DVORLAGE)
+                iBS_SetStatusText("")
+                Me.Refresh()
                 Exit Sub
             Else
 
@@ -769,6 +772,15 @@ Partial Friend Class KABZG220
 
 
     End Sub
+
+    ''' <summary>
+    ''' True when the viewer setting names the program file of the given process.
+    ''' </summary>
+    Private Function L_ISTVIEWER(ByVal Pfad As String, ByVal Name As String) As Boolean
+        Dim p As String = Pfad.ToLower.Trim.TrimStart(""""c)
+        Dim n As String = Name.ToLower & ".exe"
+        Return p.StartsWith(n) OrElse p.IndexOf("\" & n) >= 0
+    End Function
 
 #End Region
 
