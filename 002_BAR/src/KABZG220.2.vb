@@ -374,6 +374,7 @@ Partial Class KABZG220
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim Fehler As New GL.Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             cmd.Dispose()
             cmd?.Dispose()
