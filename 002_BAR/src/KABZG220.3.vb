@@ -52,10 +52,12 @@ Partial Friend Class KABZG220
 				PutItemID(ASKText, "BI", "F")
 				DollarStatus = 0
 				ASK()
+				cmdKABKOA.Dispose()
 				Exit Sub
 			End If
 		Catch ex As Exception
 			Dim _Fehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+			cmdKABKOA.Dispose()
 			Exit Sub
 		End Try
 
@@ -136,7 +138,7 @@ Partial Friend Class KABZG220
 					End If
 
 					ML_SUM = iBSDec(dtKABKOA.Rows(Row).Item("ML"))
-					.Item("MLB") = Math.Round(KMG * BFAK, 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00")
+					If str_Art = "S" Then .Item("MLB") = Math.Round(KMG * BFAK, 2, MidpointRounding.AwayFromZero).ToString("###,###,##0.00")
 					' Zero values are shown blank. The check only matches where the current
 					' culture writes a decimal comma.
 					If .Item("MLB") = "0,00" Then .Item("MLB") = ""
