@@ -104,7 +104,7 @@ Partial Friend Class KABZG220
             Next
             For r = 0 To KAANZ.Rows.Count - 1
                 If GL.GLModule.iBSStr(KAANZ.Rows(r).Cells("HKA").Value).Trim = "" Then
-                    If GL.GLModule.iBSDec(KAANZ.Rows(r).Cells("SUM").Value) = 0 Then
+                    If GL.GLModule.iBSDec(KAANZ.Rows(r).Cells("SUM").Value) = 0 OrElse GesSUM = 0 Then
                         KAANZ.Rows(r).Cells("UPR").Value = ""
                     Else
                         ' Share in percent, rounded to 2 places away from zero, for example SUM
@@ -176,9 +176,9 @@ Partial Friend Class KABZG220
             Exit Sub
         Finally ' Zum Ausführen des Code, unabhängig vom Auftreten einer Ausnahme.
         End Try
-        ' If the filtered sum came to 0, every row is added onto the running totals without the
+        ' If the filtered totals all came to 0, every row is added onto the running totals without the
         ' KNR or HKA filters. That includes main rows and the total row just written.
-        If GSUM = 0 Then
+        If GSUM = 0 AndAlso GSTD = 0 AndAlso GNET = 0 AndAlso GGEM = 0 AndAlso GBGA = 0 AndAlso GAGA = 0 AndAlso GWUA = 0 AndAlso GUPR = 0 Then
             Try
                 For Each RR In KAANZ.Rows
                     GSTD = GSTD + GL.GLModule.iBSDec(RR.Cells("STD").Value)
