@@ -11,7 +11,7 @@ Partial Class KABZG220
     ''' Copies one factor to every grid row and to all KABKOA rows of the current firm and project.
     ''' Rows whose NUMMER matches either surcharge-free box are left alone in the grid. _art must be
     ''' BGK, AGK, WUG or KFAK; any other value changes no cell, and the update fails on an empty
-    ''' command text, which the empty Catch swallows.
+    ''' command text, which is reported as an error.
     ''' </summary>
     Public Sub L_GLEICH(ByVal _art As String, ByVal _fak As Decimal)
         'Zuschlagsfaktor in die Unterkostenarten übertragen
@@ -30,9 +30,9 @@ Partial Class KABZG220
                     If _art = "BGK" Then
                         'wenn KA BAU T ist den Fakor nicht buchen
                         Try
-                            ' A comparison that throws (for example on a null BAU) skips the row
-                            ' without setting the factor, and the loop goes on.
-                            If Zeile.Cells.Item("BAU").Value = "T" Then
+                            ' An empty or null BAU counts as not "T", so the factor is set; any
+                            ' other error skips the row without setting the factor, and the loop goes on.
+                            If GLModule.iBSStr(Zeile.Cells.Item("BAU").Value).Trim = "T" Then
                             Else
                                 Zeile.Cells.Item("BGK").Value = _fak
                             End If
@@ -79,6 +79,7 @@ Partial Class KABZG220
             cmdDatenverwaltung.CommandType = CommandType.Text
             cmdDatenverwaltung.ExecuteNonQuery()
         Catch ex As Exception
+            Dim Meldung As New Fehlermeldung(New StackTrace, ex, False)
 
         Finally
             cmdDatenverwaltung.Dispose()
@@ -100,6 +101,7 @@ Partial Class KABZG220
                 cmdDatenverwaltung.CommandType = CommandType.Text
                 cmdDatenverwaltung.ExecuteNonQuery()
             Catch ex As Exception
+                Dim Meldung As New Fehlermeldung(New StackTrace, ex, False)
 
             Finally
                 cmdDatenverwaltung.Dispose()
@@ -129,6 +131,7 @@ Partial Class KABZG220
                 cmdDatenverwaltung.CommandType = CommandType.Text
                 cmdDatenverwaltung.ExecuteNonQuery()
             Catch ex As Exception
+                Dim Meldung As New Fehlermeldung(New StackTrace, ex, False)
 
             Finally
                 cmdDatenverwaltung.Dispose()
