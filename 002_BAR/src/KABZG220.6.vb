@@ -80,7 +80,16 @@ Partial Class KABZG220
                 e.Handled = False
 
             Case Keys.Up 'Pfeil nach oben
-                ZFANZ.PerformAction(UltraGridAction.PrevCell, True, True)
+                ' Cells the activation handler would pass forward are passed backward here instead.
+                Dim vorherMerker As Boolean = StartMerker
+                StartMerker = True
+                Dim vorherZelle As UltraGridCell
+                Do
+                    vorherZelle = ZFANZ.ActiveCell
+                    ZFANZ.PerformAction(UltraGridAction.PrevCell, True, True)
+                Loop Until ZFANZ.ActiveCell Is Nothing OrElse ZFANZ.ActiveCell Is vorherZelle OrElse Not WirdUebersprungen(ZFANZ.ActiveCell)
+                StartMerker = vorherMerker
+                ZFANZ_AfterCellActivate(ZFANZ, System.EventArgs.Empty)
                 ZFANZ.PerformAction(UltraGridAction.EnterEditMode)
                 ' Marking the key handled keeps the grid from also running its own arrow-key
                 ' navigation.
@@ -186,6 +195,20 @@ Partial Class KABZG220
         End Select
 
     End Sub
+
+    Private Function WirdUebersprungen(ByVal zelle As UltraGridCell) As Boolean
+        Select Case zelle.Column.Key
+            Case "NUMMER", "KBEZ", "BFAK"
+                Return True
+            Case "MLA"
+                Try
+                    Return zelle.Row.Cells("ART").Value <> "S"
+                Catch ex As Exception
+                    Return False
+                End Try
+        End Select
+        Return False
+    End Function
 
     Private Sub ZFANZ_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         ' After a row-region scroll, the next click only clears the flag and returns.
