@@ -288,33 +288,33 @@ Partial Class KABZG220
                 ' Delete is left to the grid's own editing.
                 e.Handled = False
             Case 38 'Up-Taste
-                ' Up, Down and Enter move the cell in ZFANZ, not in KAANZ. Handled = True stops
+                ' Up, Down and Enter move the cell in KAANZ. Handled = True stops
                 ' KAANZ from acting on the key as well.
-                ZFANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.PrevCell, True, True)
-                ZFANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+                KAANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.PrevCell, True, True)
+                KAANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
                 e.Handled = True
             Case 40 'Down-Taste
-                ZFANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.NextCell, True, True)
-                ZFANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+                KAANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.NextCell, True, True)
+                KAANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
                 e.Handled = True
             ' Left, Right and the keys listed below have no case body, so they reach the grid
             ' unchanged.
             Case 39 'Right-Taste
             Case 37 'Links-Taste
             Case 34 'PgDn-Taste
-                ' Page keys move a row in ZFANZ and always land on ZFAK in edit mode.
-                ZFANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.NextRow, False, False)
-                ZFANZ.ActiveRow.Cells("ZFAK").Activated = True
-                ZFANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+                ' Page keys move a row in KAANZ and always land on GEM in edit mode.
+                KAANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.NextRow, False, False)
+                KAANZ.ActiveRow.Cells("GEM").Activated = True
+                KAANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
                 e.Handled = True
             Case 33 'PgUp-Taste
-                ZFANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.PrevRow, False, False)
-                ZFANZ.ActiveRow.Cells("ZFAK").Activated = True
-                ZFANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+                KAANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.PrevRow, False, False)
+                KAANZ.ActiveRow.Cells("GEM").Activated = True
+                KAANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
                 e.Handled = True
             Case 13
-                ZFANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.NextCell, True, True)
-                ZFANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
+                KAANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.NextCell, True, True)
+                KAANZ.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
                 e.Handled = True
             Case 27
                 ' Escape closes the whole form from inside the grid.
