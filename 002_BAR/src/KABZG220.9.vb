@@ -508,8 +508,8 @@ Partial Class KABZG220
         ANTSum = 0
         ST_POS = -1
 
-        ' If anything fails here, the Catch is empty. KA_GES and KA_DIF may be left unset without
-        ' a message, and the handler still continues with the active cell colour and the layout.
+        ' If anything fails here, the Catch reports the error. KA_GES and KA_DIF may be left unset,
+        ' and the handler still continues with the active cell colour and the layout.
         Try
             ' UKASum adds SUM over every row, main and sub cost types alike. This sum feeds KA_GES
             ' and KA_DIF.
@@ -546,6 +546,8 @@ Partial Class KABZG220
 
 
         Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim f As New Fehlermeldung(st, ex, False, "")
         End Try
 
         ' The active cell colour is set after all row colouring, so it stands out over the marked
