@@ -389,21 +389,21 @@ Partial Friend Class KABZW215
         If Not iBSBool(dtKABKOA.Rows(0)("MIT_LEI")) Then T_MIT_LEI = "F"
         Dim BFAK As Decimal = iBSDec(dtKABKOA.Rows(0)("BFAK"))
         Dim ML As Decimal = iBSDec(dtKABKOA.Rows(0)("ML"))
-        ' ML is replaced by 1 only when BFAK was zero too. If BFAK is nonzero, a zero ML stays
-        ' zero.
+        ' A zero BFAK or a zero ML is replaced by 1.
         If BFAK = 0 Then
             BFAK = 1
             If ML = 0 Then
                 ML = 1
             End If
         End If
+        If ML = 0 Then ML = 1
         Dim T_FAK As Decimal = iBSDec(dtKABTL.Rows(0)("FAK"))
         Dim FAK As Decimal = iBSDec(dtKABEKT.Rows(0)("FAK"))
         Dim KOF As Decimal = iBSDec(dtKABEKT.Rows(0)("KOF"))
         Dim T_ML As Decimal = iBSDec(dtKABTL.Rows(0)("LEI"))
         Dim ML_EKT As Decimal = iBSDec(dtKABEKT.Rows(0)("LEI"))
-        ' ML_EKT and KOF are defaulted only inside this branch, when T_ML is zero. If T_ML is
-        ' nonzero, zero values in those two are kept.
+        ' KOF is defaulted only inside this branch, when T_ML is zero. If T_ML is nonzero, a
+        ' zero KOF is kept. A zero ML_EKT becomes 1 in any case.
         If T_ML = 0 Then
             T_ML = 1
             If ML_EKT = 0 Then
@@ -413,6 +413,7 @@ Partial Friend Class KABZW215
                 End If
             End If
         End If
+        If ML_EKT = 0 Then ML_EKT = 1
         ' When the cost type has MIT_FAK switched off, both factors become 1. KOF is still
         ' applied.
         If T_MIT_FAK = "F" Then
@@ -429,6 +430,26 @@ Partial Friend Class KABZW215
         ' Faktor is (T_FAK * FAK * KOF) / (T_ML * ML_EKT), rounded to 8 places. For example, T_FAK
         ' 1.1, FAK 1, KOF 1.2, T_ML 1 and ML_EKT 2 give 1.32 / 2 = 0.66.
         Dim Faktor As Decimal = Math.Round((T_FAK * FAK * KOF) / (T_ML * ML_EKT), 8, MidpointRounding.AwayFromZero)
+
+        If Faktor = 0 Then
+            ASKText = ""
+            PutItemID(ASKText, "T0", "Der Faktor des EKT ist 0!")
+            PutItemID(ASKText, "T1", "")
+            PutItemID(ASKText, "T2", "")
+            PutItemID(ASKText, "T3", "")
+            PutItemID(ASKText, "T4", "")
+            PutItemID(ASKText, "T5", "")
+            PutItemID(ASKText, "B0", "OK")
+            PutItemID(ASKText, "B1", "")
+            PutItemID(ASKText, "B2", "")
+            PutItemID(ASKText, "B3", "")
+            PutItemID(ASKText, "B4", "")
+            PutItemID(ASKText, "B5", "")
+            PutItemID(ASKText, "BI", "I")
+            DollarStatus = 0
+            Call ASK()
+            Exit Sub
+        End If
 
         ' The price difference is turned into a quantity at this factor and rounded to 2 places.
         ' For example, a target of 105 against an original of 100 gives 5 / 0.66 = 7.5757...,
@@ -686,22 +707,19 @@ Partial Friend Class KABZW215
             End If
 
             mscrs = Screen.AllScreens
-            cPosOk = True
+            cPosOk = False
             sMnGr = ""
             For Each scr As Screen In mscrs
                 sMnGr += scr.DeviceName
                 wHor = scr.Bounds.Width
                 hVer = scr.Bounds.Height
-                If X_POS > wHor Then
-                    cPosOk = False
-                    Exit For
-                End If
-                If Y_POS > hVer Then
-                    cPosOk = False
+                If X_POS <= scr.Bounds.Right AndAlso Y_POS <= scr.Bounds.Bottom Then
+                    cPosOk = True
                     Exit For
                 End If
             Next
             If cPosOk = False Then
+                Me.CenterToScreen()
                 StartMerker = False
                 StartMerker = True
             End If
@@ -810,6 +828,9 @@ Partial Friend Class KABZW215
 
         Catch ex As Exception
             DollarStatus = -999
+            Dim myFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Me.Close()
+            Exit Sub
         End Try
 
         Call L_HOLE_VG()
