@@ -69,6 +69,10 @@ Partial Public Class KADFA900
 
             End Try
 
+            If dtKAUSERZ.Rows.Count = 0 Then
+                dtKAUSERZ.Rows.Add(dtKAUSERZ.NewRow())
+            End If
+
             row = dtKAUSERZ.Rows(0)
 
             ' Each option is written both to the settings string and to its session variable
