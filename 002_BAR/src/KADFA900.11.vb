@@ -84,11 +84,11 @@ Partial Public Class KADFA900
     Try
 
       cmdDB.Connection = cnnPGMDBIBS
-      ' The only condition is on ADFAUSER, so each ADUSER row is returned once per matching
+      ' ADUSER is joined to ADFAUSER on BENUTZER, so each ADUSER row is returned once per matching
       ' ADFAUSER row. DISTINCT collapses that to one row per user.
       cmdDB.CommandText = "SELECT DISTINCT ADUSER.BENUTZER, ADUSER.KZ_ADMIN, ADUSER.NAME " &
                           "FROM ADUSER,ADFAUSER " &
-                          "WHERE ADFAUSER.VERFAHREN = ? " &
+                          "WHERE ADFAUSER.BENUTZER = ADUSER.BENUTZER AND ADFAUSER.VERFAHREN = ? " &
                           "ORDER BY BENUTZER"
 
       cmdDB.Parameters.Add("VERFAHREN", Odbc.OdbcType.Char).Value = "KA"
@@ -131,14 +131,16 @@ Partial Public Class KADFA900
       Next zeile
 
     Catch myException As Exception
+      Dim myStackTrace = New StackTrace
+      Dim Meldung As New GL.Fehlermeldung(myStackTrace, myException, False, "")
+      Return
     Finally
       If cmdDB IsNot Nothing Then cmdDB.Dispose()
     End Try
 
 
-    ' This is also reached after a swallowed exception, so whatever rows dtUS holds by then are
-    ' bound. On the empty-result path the sub has already exited, and DD_USER stays without a
-    ' DataSource.
+    ' After an exception or on the empty-result path the sub has already exited, and DD_USER
+    ' stays without a DataSource.
     DD_USER.DataSource = dtUS
     DD_USER.DisplayMember = "BEZ"
     DD_USER.ValueMember = "KEY"
@@ -458,7 +460,7 @@ Partial Public Class KADFA900
       cmdDB2.Connection = cnnPGMKAIBS
       cmdDB2.CommandText = "UPDATE KAUSER SET LKA = ? WHERE BENUTZER = ?"
       cmdDB2.Parameters.Add("LKA", Odbc.OdbcType.Char).Value = iBSStr(SplitLS(0)).Trim
-      cmdDB2.Parameters.Add("BENUTZER", Odbc.OdbcType.Char).Value = DD_USER.Value
+      cmdDB2.Parameters.Add("BENUTZER", Odbc.OdbcType.Char).Value = If(DD_USER.Value <> "", DD_USER.Value, AppVar.BENUTZER)
       cmdDB2.CommandType = CommandType.Text
       ' If the user has no KAUSER row, the UPDATE affects zero rows and nothing is inserted.
       cmdDB2.ExecuteNonQuery()
@@ -479,7 +481,7 @@ Partial Public Class KADFA900
     End If
 
     ' KATALOG falls back to the logged-in user when nothing is selected. The LKA update above uses
-    ' DD_USER.Value directly.
+    ' the same fallback.
     UserVar = AppVar.BENUTZER
 
     If DD_USER.Value <> "" Then
@@ -575,29 +577,29 @@ Partial Public Class KADFA900
       End If
 
       Dim allMonitors = Screen.AllScreens
-      Dim PosOK As Boolean = True
+      Dim PosOK As Boolean = False
       Dim Devices As String = ""
 
       Dim dWidth As Integer
       Dim dHeigh As Integer
 
-      ' Each monitor's width and height are compared with the saved position. The loop stops at
-      ' the first monitor the position exceeds.
+      ' Each monitor's right and bottom edges are compared with the saved position. The loop stops
+      ' at the first monitor the position does not exceed.
       For Each dev In allMonitors
         Devices = Devices & dev.DeviceName
 
-        dWidth = dev.Bounds.Width
-        dHeigh = dev.Bounds.Height
+        dWidth = dev.Bounds.Right
+        dHeigh = dev.Bounds.Bottom
 
         If x_pos > dWidth Then
-          PosOK = False
-          Exit For
+          'nicht auf diesem Monitor
         Else
           If y_pos > dHeigh Then
-            PosOK = False
-            Exit For
+            'nicht auf diesem Monitor
           Else
             'alles ok
+            PosOK = True
+            Exit For
           End If
         End If
       Next
