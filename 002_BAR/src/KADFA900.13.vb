@@ -306,7 +306,7 @@ Partial Public Class KADFA900
     Private Sub PR_VON1_KeyDown(sender As Object, e As KeyEventArgs) Handles PR_VON1.KeyDown
         Select Case e.KeyValue
             Case 38 ' Case Keys.Up
-                PR_VON1.Focus()
+                PR_GRUPPE.Focus()
             Case 40 ' Case Keys.Down
                 PR_BIS1.Focus()
             Case 39 ' Case Keys.Right
