@@ -97,7 +97,8 @@ Partial Public Class KADFA900
                             PruefeNeu = True
                         End If
                     Catch ex As Exception
-
+                        Dim EM As New Fehlermeldung(New StackTrace, ex, False, "")
+                        Exit Sub
                     End Try
                 End Using
                 #End Region
