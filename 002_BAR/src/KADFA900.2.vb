@@ -40,7 +40,7 @@ Partial Public Class KADFA900
 
         _a = _rgb.IndexOf("A=")
         ' No "A=" means the dialog returned a named colour. Only the sixteen basic names below are
-        ' mapped to RGB. Any other name leaves the three values as they were passed in.
+        ' mapped by name. Any other name is read from the colour's R, G and B components.
         If _a = -1 Then
             '---> Den Standardfarben kann KEINE Transparez zugewiesen werden
             _a = 255
@@ -108,6 +108,10 @@ Partial Public Class KADFA900
                 _r = 255
                 _g = 255
                 _b = 255
+            Else
+                _r = ColorDialog1.Color.R
+                _g = ColorDialog1.Color.G
+                _b = ColorDialog1.Color.B
             End If
         Else
             ' Takes the three characters after each "=". For the colour text "Color [A=255, R=12,
