@@ -196,6 +196,7 @@ Partial Public Class KADGL920
         Catch ex As Exception
             Dim st As New StackTrace(True)
             Dim Fehler As New Fehlermeldung(st, ex)
+            cmdKAVOR.Dispose()
             Exit Sub
         End Try
 
@@ -466,6 +467,7 @@ Partial Public Class KADGL920
             Dim Fehler As New Fehlermeldung(st, ex)
             ' Leaving here also skips the colour assignments below, so after a load error the
             ' fields keep their designer colours.
+            cmdKAVOR.Dispose()
             Exit Sub
         End Try
 
