@@ -11,6 +11,7 @@ Partial Public Class KADGL920
 
         Dim A1MD As New Odbc.OdbcCommand
         'Prg-Codes setzen
+        SpeicherFehler = False
 
         A1MD.Parameters.Clear()
 
@@ -129,6 +130,7 @@ Partial Public Class KADGL920
             Dim fm As New GL.Fehlermeldung(st, ex, False)
 
             ' Exit Sub skips LADE_GLOBAL after a failure; Finally still disposes the command.
+            SpeicherFehler = True
             Exit Sub
 
         Finally
@@ -203,6 +205,7 @@ Partial Public Class KADGL920
     Dim y_pos As Integer = 0
 
     Dim LaufWerk As String = "C:"
+    Private SpeicherFehler As Boolean = False
     Dim RBarCode As String = ""
 
 #Region "GL Header"
@@ -329,9 +332,10 @@ Partial Public Class KADGL920
 
         Me.Refresh()
 
-        ' L_SETZE_VG catches its own errors, so execution always reaches L_SETZE_FM and the
-        ' confirmation.
+        ' L_SETZE_VG catches its own errors and sets SpeicherFehler, so L_SETZE_FM and the
+        ' confirmation run only after a successful save.
         L_SETZE_VG("F8")
+        If SpeicherFehler Then Return
         L_SETZE_FM()
 
         ASKText = ""
