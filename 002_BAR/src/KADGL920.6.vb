@@ -88,7 +88,7 @@ Partial Public Class KADGL920
             Case 38
                 EXL.Focus()
             Case 40
-                CB_ALTGRAD.Focus()
+                PDF_VIEWER.Focus()
             Case 39                 ' RECHTS
             Case 37                 ' LINKS
             Case 34                 ' PG-DOWN
@@ -96,7 +96,7 @@ Partial Public Class KADGL920
             Case 13
 
                 ' Enter moves on like Down, but Up has no Enter counterpart.
-                CB_ALTGRAD.Focus()
+                PDF_VIEWER.Focus()
 
             Case 127                ' ENTFERNEN
                 ' F7 is the same button the Ende menu item clicks, so every close runs through
@@ -237,7 +237,7 @@ Partial Public Class KADGL920
         Select Case e.KeyValue
 
             Case 38
-                SQL_DEVELOPER.Focus()
+                PDF_VIEWER.Focus()
             Case 40
                 Me.CB_RTF.Focus()
             Case 39                 ' RECHTS
