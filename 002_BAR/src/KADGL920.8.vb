@@ -5,6 +5,13 @@ Imports GL
 Partial Public Class KADGL920
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
+    Private mHoverBoldFont As Font
+
+    Private Function GetHoverBoldFont() As Font
+        If mHoverBoldFont Is Nothing Then mHoverBoldFont = New Font(FTAfx, 8, FontStyle.Bold)
+        Return mHoverBoldFont
+    End Function
+
     ''' <summary>
     ''' Runs three checks in order: numeric, length, password. A check does not exit after a
     ''' failure, so the later checks still run on the restored value and can each show their own
@@ -44,8 +51,8 @@ Partial Public Class KADGL920
             Me.BARCODE.Focus()
         End If
 
-        ' Only shorter values are rejected: 11 digits fails, while 12 or 13 digits pass.
-        If Me.BARCODE.TextLength < 12 Then
+        ' Any length other than exactly 12 digits is rejected.
+        If Me.BARCODE.TextLength <> 12 Then
             ASKText = ""
             PutItemID(ASKText, "T0", "Die Länge des BarCodes muß genau 12 Stellen betragen!")
             PutItemID(ASKText, "T1", "")
@@ -100,7 +107,7 @@ Partial Public Class KADGL920
     ''' </summary>
     Private Sub F3_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F3.MouseEnter
         Me.F3.ForeColor = FTAbs
-        Me.F3.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        Me.F3.Font = GetHoverBoldFont()
         Me.F3.Focus()
     End Sub
 
@@ -111,7 +118,7 @@ Partial Public Class KADGL920
 
     Private Sub F7_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F7.MouseEnter
         Me.F7.ForeColor = FTAbs
-        Me.F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        Me.F7.Font = GetHoverBoldFont()
         Me.F7.Focus()
     End Sub
 
@@ -122,7 +129,7 @@ Partial Public Class KADGL920
 
     Private Sub F8_MouseEnter(sender As System.Object, e As System.EventArgs) Handles F8.MouseEnter
         Me.F8.ForeColor = FTAbs
-        Me.F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        Me.F8.Font = GetHoverBoldFont()
         Me.F8.Focus()
     End Sub
 
