@@ -119,8 +119,8 @@ Partial Public Class KADGL920
             Dim sourceDirectory As String = KA_V & "DOTNET"
             Dim targetDirectory As String = BAR_V & "Programm"
 
-            ' Only a missing source folder is caught here. Any other copy error leaves the handler
-            ' and skips all remaining steps, including the final count.
+            ' Any copy error is reported here and the run continues with the remaining steps,
+            ' including the final count.
             Try
                 ' Get all the files in the source directory.
                 Dim files As String() = Directory.GetFiles(sourceDirectory, "*.*")
@@ -151,7 +151,7 @@ Partial Public Class KADGL920
 
                 Next
 
-            Catch ex As DirectoryNotFoundException
+            Catch ex As Exception
                 Console.WriteLine(ex.Message)
 
                 ASKText = ""
@@ -201,7 +201,7 @@ Partial Public Class KADGL920
 
                 Next
 
-            Catch ex As DirectoryNotFoundException
+            Catch ex As Exception
                 Console.WriteLine(ex.Message)
 
                 ASKText = ""
@@ -255,7 +255,7 @@ Partial Public Class KADGL920
 
                 Next
 
-            Catch ex As DirectoryNotFoundException
+            Catch ex As Exception
                 Console.WriteLine(ex.Message)
 
                 ASKText = ""
@@ -588,9 +588,9 @@ Partial Public Class KADGL920
     ''' </summary>
     Private Sub BARCODE_Enter(sender As Object, e As EventArgs) Handles BARCODE.Enter
 
-        ' An empty barcode always sends focus to the password field first, whatever the password
-        ' holds.
-        If BARCODE.Value = "" Then
+        ' An empty barcode sends focus to the password field first, unless the password is
+        ' already entered.
+        If BARCODE.Value = "" AndAlso BARCODE_PW.Value <> "else" Then
 
             BARCODE_PW.Focus()
             Exit Sub
@@ -633,9 +633,8 @@ Partial Public Class KADGL920
             ASK()
 
 
-            ' Clearing the field also means the next entry into BARCODE is sent to the password
-            ' field by the check above.
-            BARCODE.Value = ""
+            ' The field is reset to the value held in RBarCode.
+            BARCODE.Value = RBarCode
             ' Moving focus from inside an Enter handler triggers BARCODE's Leave and BARCODE_PW's
             ' Enter in turn.
             BARCODE_PW.Focus()
