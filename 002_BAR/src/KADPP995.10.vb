@@ -33,6 +33,7 @@ Partial Friend Class KADPP995
             Dim fm As New GL.Fehlermeldung(st, exp, False, "")
             ' Any failure before the copy loop is passed to GL.Fehlermeldung and ends this table
             ' without a protocol entry.
+            If Not IsNothing(mCMD) Then mCMD.Dispose()
             Exit Sub
         Finally
         End Try
@@ -47,6 +48,7 @@ Partial Friend Class KADPP995
         Catch exp As Exception
             Dim st As New System.Diagnostics.StackTrace
             Dim fm As New GL.Fehlermeldung(st, exp, False, "")
+            If Not IsNothing(mCMD) Then mCMD.Dispose()
             Exit Sub
         Finally
         End Try
@@ -72,7 +74,7 @@ Partial Friend Class KADPP995
                 '===================================================================================
                 drPROTO = dtPROTO.NewRow
                 drPROTO("MAR") = False
-                drPROTO("BEZ") = "KASKOE mit der Firmennummer: '" & iBSInt(CType(ZFIRMA, iBS.iBSuTextEditor).Value) & "' nicht vorhanden!"
+                drPROTO("BEZ") = "KASKOE mit der Firmennummer: '" & iBSInt(CType(QFIRMA, iBS.iBSuTextEditor).Value) & "' nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
                 Exit Sub
                 '===================================================================================
@@ -168,6 +170,7 @@ Partial Friend Class KADPP995
         Catch exp As Exception
             Dim st As New StackTrace
             Dim fm As New GL.Fehlermeldung(st, exp, False, "")
+            If Not IsNothing(mCMD) Then mCMD.Dispose()
             Exit Sub
         Finally
         End Try
@@ -180,6 +183,7 @@ Partial Friend Class KADPP995
         Catch exp As Exception
             Dim st As New System.Diagnostics.StackTrace
             Dim fm As New GL.Fehlermeldung(st, exp, False, "")
+            If Not IsNothing(mCMD) Then mCMD.Dispose()
             Exit Sub
         Finally
         End Try
@@ -201,7 +205,7 @@ Partial Friend Class KADPP995
                 '===================================================================================
                 drPROTO = dtPROTO.NewRow
                 drPROTO("MAR") = False
-                drPROTO("BEZ") = "KASPST mit der Firmennummer: '" & iBSInt(CType(ZFIRMA, iBS.iBSuTextEditor).Value) & "' nicht vorhanden!"
+                drPROTO("BEZ") = "KASPST mit der Firmennummer: '" & iBSInt(CType(QFIRMA, iBS.iBSuTextEditor).Value) & "' nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
                 Exit Sub
                 '===================================================================================
@@ -281,6 +285,7 @@ Partial Friend Class KADPP995
         Catch exp As Exception
             Dim st As New StackTrace
             Dim fm As New GL.Fehlermeldung(st, exp, False, "")
+            If Not IsNothing(mCMD) Then mCMD.Dispose()
             Exit Sub
         Finally
         End Try
@@ -293,6 +298,7 @@ Partial Friend Class KADPP995
         Catch exp As Exception
             Dim st As New System.Diagnostics.StackTrace
             Dim fm As New GL.Fehlermeldung(st, exp, False, "")
+            If Not IsNothing(mCMD) Then mCMD.Dispose()
             Exit Sub
         Finally
         End Try
@@ -314,7 +320,7 @@ Partial Friend Class KADPP995
                 '===================================================================================
                 drPROTO = dtPROTO.NewRow
                 drPROTO("MAR") = False
-                drPROTO("BEZ") = "KASSDA mit der Firmennummer: '" & iBSInt(CType(ZFIRMA, iBS.iBSuTextEditor).Value) & "' nicht vorhanden!"
+                drPROTO("BEZ") = "KASSDA mit der Firmennummer: '" & iBSInt(CType(QFIRMA, iBS.iBSuTextEditor).Value) & "' nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
                 Exit Sub
                 '===================================================================================
@@ -394,6 +400,7 @@ Partial Friend Class KADPP995
         Catch exp As Exception
             Dim st As New StackTrace
             Dim fm As New GL.Fehlermeldung(st, exp, False, "")
+            If Not IsNothing(mCMD) Then mCMD.Dispose()
             Exit Sub
         Finally
         End Try
@@ -406,6 +413,7 @@ Partial Friend Class KADPP995
         Catch exp As Exception
             Dim st As New System.Diagnostics.StackTrace
             Dim fm As New GL.Fehlermeldung(st, exp, False, "")
+            If Not IsNothing(mCMD) Then mCMD.Dispose()
             Exit Sub
         Finally
         End Try
@@ -427,7 +435,7 @@ Partial Friend Class KADPP995
                 '===================================================================================
                 drPROTO = dtPROTO.NewRow
                 drPROTO("MAR") = False
-                drPROTO("BEZ") = "KASTEX mit der Firmennummer: '" & iBSInt(CType(ZFIRMA, iBS.iBSuTextEditor).Value) & "' nicht vorhanden!"
+                drPROTO("BEZ") = "KASTEX mit der Firmennummer: '" & iBSInt(CType(QFIRMA, iBS.iBSuTextEditor).Value) & "' nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
                 Exit Sub
                 '===================================================================================
