@@ -63,7 +63,7 @@ Partial Friend Class KADPP995
             If dtKASULV.Rows.Count = 0 Then
                 drPROTO = dtPROTO.NewRow
                 drPROTO.Item("MAR") = False
-                drPROTO.Item("BEZ") = "KASULV mit der Firmennummer: '" & iBSInt(ZFIRMA.Value) & "' nicht vorhanden!"
+                drPROTO.Item("BEZ") = "KASULV mit der Firmennummer: '" & iBSInt(QFIRMA.Value) & "' nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
                 Exit Sub
             End If
@@ -118,6 +118,7 @@ Partial Friend Class KADPP995
                     AnzFeh = AnzFeh + 1
 
                 Catch ex1 As Exception
+                    dtKASULV.Rows.Remove(drNEU)
 
                     drPROTO = dtPROTO.NewRow
                     drPROTO.Item("MAR") = False
