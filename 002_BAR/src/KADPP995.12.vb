@@ -145,6 +145,11 @@ Partial Class KADPP995
             Catch ex As Exception
                 Dim st As New StackTrace()
                 Dim F As New Fehlermeldung(st, ex)
+                F7.Text = "F7: Ende"
+                DruckenAktiv = False
+                Call L_PB_ANZ("AUS", 0)
+                Cursor.Current = Cursors.Default
+                iBS_SetStatusText("")
                 Exit Sub
             Finally
                 cmdKABPOS.Dispose()
@@ -186,6 +191,11 @@ Partial Class KADPP995
                 Catch ex As Exception
                     Dim st As New StackTrace()
                     Dim F As New Fehlermeldung(st, ex)
+                    F7.Text = "F7: Ende"
+                    DruckenAktiv = False
+                    Call L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
+                    iBS_SetStatusText("")
                     Exit Sub
                 Finally
                     cmdKABPOS.Dispose()
@@ -207,6 +217,8 @@ Partial Class KADPP995
         Next
 
         Call L_PB_ANZ("AUS", 0)
+        F7.Text = "F7: Ende"
+        DruckenAktiv = False
 
         Cursor.Current = Cursors.Default
 
@@ -279,6 +291,8 @@ Partial Class KADPP995
             Dim st As New StackTrace()
             Dim F As New Fehlermeldung(st, ex)
             Exit Sub
+        Finally
+            cmdKAVOR.Dispose()
         End Try
 
         ASKText = ""
@@ -369,7 +383,8 @@ Partial Class KADPP995
                 .Connection = cnnPGMDBIBS
                 .CommandText = ("SELECT DISTINCT ADUSER.BENUTZER, ADUSER.KZ_ADMIN, ADUSER.NAME " &
                                 "FROM ADUSER,ADFAUSER " &
-                                "WHERE ADFAUSER.VERFAHREN = ? " &
+                                "WHERE ADUSER.BENUTZER = ADFAUSER.BENUTZER AND " &
+                                "ADFAUSER.VERFAHREN = ? " &
                                 "ORDER BY BENUTZER")
                 .Parameters.Add("VERFAHREN", OdbcType.Char).Value = "KA"
                 .CommandType = CommandType.Text
@@ -410,6 +425,9 @@ Partial Class KADPP995
                 Next
             End With
         Catch ex As Exception
+            Dim st As New StackTrace()
+            Dim F As New Fehlermeldung(st, ex)
+            Exit Sub
         Finally
             cmdADFAUSER.Dispose()
         End Try
