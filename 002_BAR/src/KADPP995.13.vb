@@ -61,6 +61,9 @@ Partial Friend Class KADPP995
                 Next
             End If
         Catch ex As Exception
+            Dim st As New StackTrace(True)
+            Dim fm As New Fehlermeldung(st, ex, False)
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
         End Try
@@ -79,8 +82,8 @@ Partial Friend Class KADPP995
     Private Sub DD_KA_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles DD_KA.InitializeLayout
         Try
             Dim band As Infragistics.Win.UltraWinGrid.UltraGridBand = e.Layout.Bands(0)
-            DD_USER.DisplayLayout.Override.HotTrackCellAppearance.ForeColor = Color.DarkBlue
-            DD_USER.DisplayLayout.Override.HotTrackCellAppearance.BackColor = Color.LightBlue
+            DD_KA.DisplayLayout.Override.HotTrackCellAppearance.ForeColor = Color.DarkBlue
+            DD_KA.DisplayLayout.Override.HotTrackCellAppearance.BackColor = Color.LightBlue
 
             ' Only the BEZ column is shown, without a header; KEY stays hidden but remains the
             ' ValueMember.
@@ -181,9 +184,8 @@ Partial Friend Class KADPP995
         ' per project, before the project is checked.
         L_PB_ANZ("EIN", dtKABPRO.Rows.Count)
 
-        ' i is raised as soon as an address is found, before the UPDATE runs, and UPDATE
-        ' exceptions are caught silently, so the count and the log reflect addresses found rather
-        ' than confirmed writes.
+        ' i is raised only after the UPDATE has run; a failed UPDATE is reported and the project
+        ' is neither counted nor logged.
         Dim i As Int32 = 0
         Dim cmd2 As New Odbc.OdbcCommand
         Dim cmd3 As New Odbc.OdbcCommand
@@ -221,6 +223,7 @@ Partial Friend Class KADPP995
                 Cursor.Current = Cursors.Default
                 iBS_SetStatusText("")
                 Me.Refresh()
+                cmd2.Dispose()
                 Exit Sub
 
             End If
@@ -240,16 +243,20 @@ Partial Friend Class KADPP995
                     ' If the address number has no GLADRES row, the project is skipped and not
                     ' counted; when there are several, only the first NAME1 is used.
                     If dtGLADRES.Rows.Count > 0 Then
-                        i += 1
                         Try
                             cmd3.Connection = cnnPGMKAIBS
                             cmd3.Parameters.Clear()
-                            cmd3.CommandText = "UPDATE KABPRO SET PLANER = ? WHERE NUMMER = ?"
+                            cmd3.CommandText = "UPDATE KABPRO SET PLANER = ? WHERE FIRMA = ? AND NUMMER = ?"
                             cmd3.Parameters.Add("PLANER", Odbc.OdbcType.Char).Value = iBSStr(dtGLADRES.Rows(0).Item("NAME1")).Trim
+                            cmd3.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = AppVar.FIRMA
                             cmd3.Parameters.Add("NUMMER", Odbc.OdbcType.Char).Value = iBSStr(dtKABPRO.Rows(I1).Item("NUMMER")).Trim
                             cmd3.CommandType = Data.CommandType.Text
                             cmd3.ExecuteNonQuery()
+                            i += 1
                         Catch ex As Exception
+                            Dim st As New StackTrace(True)
+                            Dim fm As New Fehlermeldung(st, ex, False)
+                            Continue For
                         Finally
                             If Not cmd3 Is Nothing Then cmd3.Dispose()
                         End Try
@@ -265,12 +272,20 @@ Partial Friend Class KADPP995
                     Dim fm As New Fehlermeldung(st, ex, False)
                     ' Any failure in the address lookup ends the whole run here; projects already
                     ' updated stay written, and no summary or log file is produced.
+                    F7.Text = "F7: Ende"
+                    DruckenAktiv = False
+                    L_PB_ANZ("AUS", 0)
+                    Cursor.Current = Cursors.Default
+                    iBS_SetStatusText("")
+                    Me.Refresh()
+                    cmd2.Dispose()
                     Exit Sub
                 End Try
 
             End If
 
         Next
+        cmd2.Dispose()
         L_PB_ANZ("AUS", 0)
         Cursor.Current = Cursors.Default
 
@@ -393,7 +408,7 @@ Partial Friend Class KADPP995
                     daKAVOR.DeleteCommand = cmdBd.GetDeleteCommand(True)
 
                     ' Only an existing KAVOR row for this program and user is edited; if none
-                    ' exists, Rows(0) throws, the catch exits and nothing is saved.
+                    ' exists, Rows(0) throws, the catch reports it and nothing is saved.
                     dtKAVOR.Rows(0).Item("DRVOR") = KAVOR_DATEN.Value
                     dtKAVOR.Rows(0).Item("PROGRAMM") = iBSStr(PPANZ.ActiveRow.Cells("KEY").Value).Trim
                     dtKAVOR.Rows(0).Item("BENUTZER") = DD_USER.Value
@@ -401,7 +416,8 @@ Partial Friend Class KADPP995
                     ' The grid's KOM cell is refreshed only after the database update succeeded.
                     PPANZ.ActiveRow.Cells("KOM").Value = KAVOR_DATEN.Value
                 Catch ex As Exception
-                    Exit Sub
+                    Dim st As New StackTrace(True)
+                    Dim fm As New Fehlermeldung(st, ex, False)
                 Finally
                     If Not cmd Is Nothing Then cmd.Dispose()
 
@@ -460,7 +476,7 @@ Partial Friend Class KADPP995
     Private Sub SELECT_P_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles SELECT_P.Enter
         SELECT_P.Appearance.ForeColor = FARBE_AKT_V
         SELECT_P.Appearance.BackColor = FARBE_AKT_H
-        iBS_SetStatusText("Paßwort (=xxibs | yyibs).")
+        iBS_SetStatusText("Paßwort eingeben.")
         Me.Refresh()
     End Sub
 
