@@ -76,8 +76,8 @@ Partial Friend Class KADPP995
     End Sub
 
     Private Sub SELECT_E_Leave(sender As Object, e As EventArgs) Handles SELECT_E.Leave
-        SELECT_P.Appearance.ForeColor = FARBE_ANZ_V
-        SELECT_P.Appearance.BackColor = FARBE_ANZ_H
+        SELECT_E.ForeColor = FARBE_ANZ_V
+        SELECT_E.BackColor = FARBE_ANZ_H
     End Sub
 
     Private Sub SELECT_B_Click(sender As Object, e As EventArgs) Handles SELECT_B.Click
@@ -166,6 +166,10 @@ Partial Friend Class KADPP995
 
             ASK()
 
+            iBS_SetStatusText("")
+            Refresh()
+            Cursor.Current = Cursors.Default()
+
             Exit Sub
         Finally
         End Try
@@ -212,7 +216,7 @@ Partial Friend Class KADPP995
                 PutItemID(ASKText, "T1", "")
                 PutItemID(ASKText, "T2", "Anweisung: " & SELECT_E.Text)
                 PutItemID(ASKText, "T3", "")
-                If SELECT_E.Text.ToLower.IndexOf("from ka") >= 0 Then PutItemID(ASKText, "T4", "TableSpace: KAIBS") Else PutItemID(ASKText, "T4", "TableSpace: DBIBS")
+                If SELECT_P.Text.ToLower.IndexOf("kaibs") >= 0 Then PutItemID(ASKText, "T4", "TableSpace: KAIBS") Else PutItemID(ASKText, "T4", "TableSpace: DBIBS")
                 PutItemID(ASKText, "T5", "")
 
                 PutItemID(ASKText, "B0", "OK")
