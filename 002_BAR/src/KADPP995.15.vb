@@ -119,9 +119,9 @@ Partial Class KADPP995
                     Try
                         idxErstes = strLine.IndexOf("<cbc:DueDate>")
                         idxLetztes = strLine.IndexOf("</cbc:DueDate>")
-                        dtXR.Rows.Add(New Object() {False, "Leistungsdatum", iBSStr(strLine.Substring(idxErstes + 13, idxLetztes - idxErstes - 13)).Trim})
+                        dtXR.Rows.Add(New Object() {False, "Fälligkeitsdatum", iBSStr(strLine.Substring(idxErstes + 13, idxLetztes - idxErstes - 13)).Trim})
                     Catch ex As Exception
-                        dtXR.Rows.Add(New Object() {False, "Leistungsdatum", "????"})
+                        dtXR.Rows.Add(New Object() {False, "Fälligkeitsdatum", "????"})
                     End Try
 
 
@@ -538,9 +538,9 @@ Partial Class KADPP995
                                 Try
                                     idxErstes = strLine.IndexOf("<cbc:TaxableAmount currencyID=""EUR"">")
                                     idxLetztes = strLine.IndexOf("</cbc:TaxableAmount>")
-                                    dtXR.Rows.Add(New Object() {False, "Bruttosumme €", iBSStr(strLine.Substring(idxErstes + 36, idxLetztes - idxErstes - 36)).Trim.Replace(".", ",")})
+                                    dtXR.Rows.Add(New Object() {False, "Steuerbasis €", iBSStr(strLine.Substring(idxErstes + 36, idxLetztes - idxErstes - 36)).Trim.Replace(".", ",")})
                                 Catch ex As Exception
-                                    dtXR.Rows.Add(New Object() {False, "Bruttosumme €", "????"})
+                                    dtXR.Rows.Add(New Object() {False, "Steuerbasis €", "????"})
                                 End Try
                             ElseIf strLine.IndexOf("<cbc:Percent>") >= 0 Then
                                 Try
@@ -593,8 +593,7 @@ Partial Class KADPP995
                                     idxErstes = strLine.IndexOf("<cbc:TaxInclusiveAmount currencyID=""EUR"">")
                                     idxLetztes = strLine.IndexOf("</cbc:TaxInclusiveAmount>")
                                     ' The label carries a trailing space, so "Bruttosumme € " is a
-                                    ' different KOM string from the "Bruttosumme €" written in the
-                                    ' tax block.
+                                    ' different KOM string from "Bruttosumme €" without it.
                                     dtXR.Rows.Add(New Object() {False, "Bruttosumme € ", iBSStr(strLine.Substring(idxErstes + 41, idxLetztes - idxErstes - 41)).Trim.Replace(".", ",")})
                                 Catch ex As Exception
                                     dtXR.Rows.Add(New Object() {False, "Bruttosumme € ", "????"})
