@@ -38,6 +38,12 @@ Partial Friend Class KADPP995
             Dim st As New StackTrace
             Dim a As New Fehlermeldung(st, ex)
             Exit Sub
+        Finally
+
+            If cmdDB IsNot Nothing Then
+                cmdDB.Dispose()
+            End If
+
         End Try
 
         ' The count is read before the dialog, so the prompt shows the real number of addresses to
