@@ -255,6 +255,10 @@ Partial Class KADPP995
         Catch ex As Exception
             Dim NA As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             Exit Sub
+        Finally
+            If Not CMD Is Nothing Then
+                CMD.Dispose()
+            End If
         End Try
 
         ASKText = ""
@@ -337,6 +341,7 @@ Partial Class KADPP995
                 PutItemID(ASKText, "BI", "!")
                 DollarStatus = 0
                 ASK()
+                Continue For
             Finally
                 If Not CMD Is Nothing Then
                     CMD.Dispose()
@@ -416,6 +421,10 @@ Partial Class KADPP995
         Catch ex As Exception
             Dim NA As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
             Exit Sub
+        Finally
+            If Not CMD Is Nothing Then
+                CMD.Dispose()
+            End If
         End Try
 
         ASKText = ""
@@ -475,6 +484,10 @@ Partial Class KADPP995
                 Dim NA As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
                 ' Unlike L_WG, a read error here ends the whole run. No log is bound, and PPANZ
                 ' keeps its previous data source.
+                Cursor.Current = Cursors.Arrow
+                L_PB_ANZ("AUS", 0)
+                iBS_SetStatusText("")
+                Refresh()
                 Exit Sub
             Finally
                 If Not CMD Is Nothing Then
