@@ -252,7 +252,9 @@ Partial Friend Class KADPP995
             PROGRAMM_INFO = iBSStr(GetItemID(MEMA_DRVOR, "INFO")).Trim + "\995 Prüfprogramme"
 
         Catch ex As Exception
-
+            Dim st As StackTrace = New StackTrace
+            Dim f As New Fehlermeldung(st, ex, False, "")
+            Exit Sub
         Finally
             If Not cmdDB Is Nothing Then cmdDB.Dispose()
         End Try
@@ -263,8 +265,7 @@ Partial Friend Class KADPP995
         frm.ShowInTaskbar = True
         frm.Text = Me.Text
 
-        ' If the query fails, the error is caught and ANZINFO still opens, using whatever
-        ' PROGRAMM_INFO already held.
+        ' If the query fails, the error is reported and ANZINFO does not open.
         Try
             frm.Show()
             frm.Activate()
@@ -296,6 +297,7 @@ Partial Friend Class KADPP995
                 ' Space flips MAR on the active row and moves down one row. Holding Space
                 ' therefore marks rows in sequence. Unlike a click, this does not change selection
                 ' or row colour.
+                If PPANZ.ActiveRow Is Nothing Then Exit Select
                 If PPANZ.ActiveRow.Cells("MAR").Value = True Then
                     PPANZ.ActiveRow.Cells("MAR").Value = False
                 Else
