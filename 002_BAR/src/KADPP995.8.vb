@@ -63,7 +63,7 @@ Partial Friend Class KADPP995
                 'Protokolllieren
                 drPROTO = dtPROTO.NewRow
                 drPROTO("MAR") = False
-                drPROTO("BEZ") = "GLSL_UST mit der Firmennummer: '" & iBSInt(ZFIRMA.Value) & "' nicht vorhanden!"
+                drPROTO("BEZ") = "GLSL_UST mit der Firmennummer: '" & iBSInt(QFIRMA.Value) & "' nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
                 Exit Sub
             End If
@@ -103,6 +103,7 @@ Partial Friend Class KADPP995
                     drPROTO("MAR") = False
                     drPROTO("BEZ") = "GLSL_UST [" & dtGLSL_UST.Rows(i)("SL_UST") & "] mit der Firmennummer: '" & iBSInt(ZFIRMA.Value) & "' wurde 'nicht' erzeugt."
                     dtPROTO.Rows.Add(drPROTO)
+                    drRow.RejectChanges()
                 End Try
             Catch ex As Exception
             Finally
@@ -172,7 +173,7 @@ Partial Friend Class KADPP995
                 'Protokolllieren
                 drPROTO = dtPROTO.NewRow
                 drPROTO("MAR") = False
-                drPROTO("BEZ") = "GLZB mit der Firmennummer: '" & iBSInt(ZFIRMA.Value) & "' nicht vorhanden!"
+                drPROTO("BEZ") = "GLZB mit der Firmennummer: '" & iBSInt(QFIRMA.Value) & "' nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
                 Exit Sub
             End If
@@ -222,6 +223,7 @@ Partial Friend Class KADPP995
                     drPROTO("MAR") = False
                     drPROTO("BEZ") = "GLZB [" & dtGLZB.Rows(i)("ZB") & "] mit der Firmennummer: '" & iBSInt(ZFIRMA.Value) & "' wurde 'nicht' erzeugt."
                     dtPROTO.Rows.Add(drPROTO)
+                    drRow.RejectChanges()
                 End Try
             Catch ex As Exception
             Finally
@@ -279,7 +281,7 @@ Partial Friend Class KADPP995
                 'Protokolllieren
                 drPROTO = dtPROTO.NewRow
                 drPROTO("MAR") = False
-                drPROTO("BEZ") = "KASFIT mit der Firmennummer: '" & iBSInt(ZFIRMA.Value) & "' nicht vorhanden!"
+                drPROTO("BEZ") = "KASFIT mit der Firmennummer: '" & iBSInt(QFIRMA.Value) & "' nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
                 Exit Sub
             End If
@@ -317,6 +319,7 @@ Partial Friend Class KADPP995
                     drPROTO("MAR") = False
                     drPROTO("BEZ") = "KASFIT mit der Firmennummer: '" & iBSInt(ZFIRMA.Value) & "' wurde 'nicht' erzeugt."
                     dtPROTO.Rows.Add(drPROTO)
+                    drRow.RejectChanges()
                 End Try
             Catch ex As Exception
             Finally
@@ -375,7 +378,7 @@ Partial Friend Class KADPP995
                 'Protokolllieren
                 drPROTO = dtPROTO.NewRow
                 drPROTO("MAR") = False
-                drPROTO("BEZ") = "KASPOA mit der Firmennummer: '" & iBSInt(ZFIRMA.Value) & "' nicht vorhanden!"
+                drPROTO("BEZ") = "KASPOA mit der Firmennummer: '" & iBSInt(QFIRMA.Value) & "' nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
                 Exit Sub
             End If
@@ -415,6 +418,7 @@ Partial Friend Class KADPP995
                     drPROTO("MAR") = False
                     drPROTO("BEZ") = "KASPOA [" & dtKASPOA.Rows(i)("NUMMER") & "] mit der Firmennummer: '" & iBSInt(ZFIRMA.Value) & "' wurde 'nicht' erzeugt."
                     dtPROTO.Rows.Add(drPROTO)
+                    drRow.RejectChanges()
                 End Try
             Catch ex As Exception
             Finally
