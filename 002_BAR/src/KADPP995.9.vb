@@ -94,7 +94,7 @@ Partial Friend Class KADPP995
             If dtKASGEW.Rows.Count = 0 Then
                 drPROTO = dtPROTO.NewRow
                 drPROTO.Item("MAR") = False
-                drPROTO.Item("BEZ") = "KASGEW mit der Firmennummer: '" & GL.GLModule.iBSInt(ZFIRMA.Value) & "' nicht vorhanden!"
+                drPROTO.Item("BEZ") = "KASGEW mit der Firmennummer: '" & GL.GLModule.iBSInt(QFIRMA.Value) & "' nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
 
                 Exit Sub
@@ -147,6 +147,7 @@ Partial Friend Class KADPP995
                     drPROTO = dtPROTO.NewRow
                     drPROTO.Item("MAR") = False
                     drPROTO.Item("BEZ") = "KASGEW [" & GL.GLModule.iBSStr(dtKASGEW.Rows(lngI).Item("NUMMER")).Trim & "] mit der Firmennummer: '" & GL.GLModule.iBSInt(ZFIRMA.Value) & "' wurde 'nicht' erzeugt."
+                    dtKASGEW.Rows.Remove(drDataRowTO)
                     dtPROTO.Rows.Add(drPROTO)
                 End Try
 
@@ -226,7 +227,7 @@ Partial Friend Class KADPP995
             If dtKASBKR.Rows.Count = 0 Then
                 drPROTO = dtPROTO.NewRow
                 drPROTO.Item("MAR") = False
-                drPROTO.Item("BEZ") = "KASBKR mit der Firmennummer: '" & GL.GLModule.iBSInt(ZFIRMA.Value) & "' nicht vorhanden!"
+                drPROTO.Item("BEZ") = "KASBKR mit der Firmennummer: '" & GL.GLModule.iBSInt(QFIRMA.Value) & "' nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
                 Exit Sub
             End If
@@ -270,6 +271,7 @@ Partial Friend Class KADPP995
                     drPROTO = dtPROTO.NewRow
                     drPROTO.Item("MAR") = False
                     drPROTO.Item("BEZ") = "KASBKR [" & dtKASBKR.Rows(lngI).Item("JAHR") & "/" & dtKASBKR.Rows(lngI).Item("BKR") & "] mit der Firmennummer: '" & GL.GLModule.iBSInt(ZFIRMA.Value) & "' wurde 'nicht' erzeugt."
+                    dtKASBKR.Rows.Remove(drDataRowTO)
                     dtPROTO.Rows.Add(drPROTO)
                 End Try
 
@@ -349,7 +351,7 @@ Partial Friend Class KADPP995
             If dtKASKAT.Rows.Count = 0 Then
                 drPROTO = dtPROTO.NewRow
                 drPROTO.Item("MAR") = False
-                drPROTO.Item("BEZ") = "KASKAT mit der Firmennummer: '" & GL.GLModule.iBSInt(ZFIRMA.Value) & "' nicht vorhanden!"
+                drPROTO.Item("BEZ") = "KASKAT mit der Firmennummer: '" & GL.GLModule.iBSInt(QFIRMA.Value) & "' nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
                 Exit Sub
             End If
@@ -392,6 +394,7 @@ Partial Friend Class KADPP995
                     drPROTO = dtPROTO.NewRow
                     drPROTO.Item("MAR") = False
                     drPROTO.Item("BEZ") = "KASKAT [" & GL.GLModule.iBSStr(dtKASKAT.Rows(lngI).Item("NUMMER")).Trim & "] mit der Firmennummer: '" & GL.GLModule.iBSInt(ZFIRMA.Value) & "' wurde 'nicht' erzeugt."
+                    dtKASKAT.Rows.Remove(drDataRowTO)
                     dtPROTO.Rows.Add(drPROTO)
                 End Try
 
@@ -469,7 +472,7 @@ Partial Friend Class KADPP995
             If dtKASKOA.Rows.Count = 0 Then
                 drPROTO = dtPROTO.NewRow
                 drPROTO.Item("MAR") = False
-                drPROTO.Item("BEZ") = "KASKOA mit der Firmennummer: '" & GL.GLModule.iBSInt(ZFIRMA.Value) & "' nicht vorhanden!"
+                drPROTO.Item("BEZ") = "KASKOA mit der Firmennummer: '" & GL.GLModule.iBSInt(QFIRMA.Value) & "' nicht vorhanden!"
                 dtPROTO.Rows.Add(drPROTO)
                 Exit Sub
             End If
@@ -512,6 +515,7 @@ Partial Friend Class KADPP995
                     drPROTO = dtPROTO.NewRow
                     drPROTO.Item("MAR") = False
                     drPROTO.Item("BEZ") = "KASKOA [" & GL.GLModule.iBSStr(dtKASKOA.Rows(lngI).Item("NUMMER")).Trim & "] mit der Firmennummer: '" & GL.GLModule.iBSInt(ZFIRMA.Value) & "' wurde 'nicht' erzeugt."
+                    dtKASKOA.Rows.Remove(drDataRowTO)
                     dtPROTO.Rows.Add(drPROTO)
                 End Try
 
