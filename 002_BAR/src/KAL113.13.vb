@@ -173,7 +173,6 @@ Partial Public Class KAL113
                 Continue For
             End Try
 
-            Exit For
         Next i
 
     End Sub
