@@ -491,7 +491,7 @@ Partial Public Class KAL113
         ' This loads short text and long text for the stage row with OZ _oz of the current firm
         ' and project, and splits its OZ into the stage globals.
         Dim cmdSELECT As New OdbcCommand
-        ' Any exception ends the lookup silently; _kt and _lt then keep the values passed in.
+        ' Any exception ends the lookup with a message; _kt and _lt then keep the values passed in.
         Try
             cmdSELECT.Parameters.Clear()
             cmdSELECT.Connection = cnnPGMKAIBS
@@ -529,6 +529,7 @@ Partial Public Class KAL113
                 End If
             End If
         Catch ex As Exception
+            Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
         Finally
             If Not (cmdSELECT Is Nothing) Then cmdSELECT.Dispose()
         End Try
