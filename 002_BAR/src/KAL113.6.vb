@@ -151,8 +151,11 @@ Partial Public Class KAL113
 
                     F = 0
                 ElseIf G_ST1 <> "" Then
-                    ' An ST1 heading right after an ST3 heading gets a placeholder ST2 parent.
-                    If F = 2 Then
+                    ' An ST1 heading right after an ST3 or ST4 heading gets placeholder parents.
+                    If F = 3 Then
+                        lst_st3.Rows.Add(G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                    End If
+                    If F = 2 Or F = 3 Then
                         lst_st2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
                     End If
                     lst_st1.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST1, lst_fehler, lst_oz)
@@ -317,6 +320,7 @@ Partial Public Class KAL113
 
             ' Space toggles MARK and then moves down, so marks can be set row by row.
             Case Keys.Space
+                If OZANZ.ActiveRow Is Nothing Then Exit Select
                 If OZANZ.ActiveRow.Cells("MARK").Value = True Then
                     OZANZ.ActiveRow.Cells("MARK").Value = False
                 Else
