@@ -152,7 +152,7 @@ Partial Public Class KAL113
             Case Keys.Home
             Case Keys.End
             Case Keys.Enter
-                ST5_VON.Focus()
+                ST4_VON.Focus()
             ' F16 triggers F7 exactly as a click would, from any field on the form.
             Case Keys.F16
                 F7.PerformClick()
