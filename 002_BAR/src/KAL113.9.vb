@@ -172,14 +172,14 @@ Partial Public Class KAL113
             Case vbKeyUp
                 ST1_BIS.Focus()
             Case vbKeyDown
-                CB_KT.Focus()
+                IND_BIS.Focus()
             Case vbKeyRight
             Case vbKeyLeft
             Case vbKeyPageDown
             Case vbKeyHome
             Case vbKeyEnd
             Case vbKeyReturn
-                CB_KT.Focus()
+                IND_BIS.Focus()
         End Select
     End Sub
 
@@ -210,14 +210,14 @@ Partial Public Class KAL113
             Case vbKeyUp
                 POS_BIS.Focus()
             Case vbKeyDown
-                CB_LT.Focus()
+                CB_KT.Focus()
             Case vbKeyRight
             Case vbKeyLeft
             Case vbKeyPageDown
             Case vbKeyHome
             Case vbKeyEnd
             Case vbKeyReturn
-                CB_LT.Focus()
+                CB_KT.Focus()
             Case 127
                 F7.PerformClick()
         End Select
@@ -378,7 +378,7 @@ Partial Public Class KAL113
     Private Sub CB_KAL_KeyDown(sender As Object, e As KeyEventArgs) Handles CB_KAL.KeyDown
         Select Case e.KeyValue
             Case vbKeyUp
-                CB_STD.Focus()
+                CB_EP.Focus()
             Case vbKeyDown
                 CB_FAK.Focus()
             Case vbKeyRight
