@@ -186,16 +186,16 @@ Partial Public Class KAL250
         ' run.
         Dim protokollDatei As String = TMPDIR & "\KAL250_" & AppVar.BENUTZER & ".txt"
 
-        Dim sw As StreamWriter = File.CreateText(protokollDatei)
-        sw.Write("Protokoll Angebotsschreibung: " & Date.Now & " von: " & AppVar.BENUTZERNAME & vbCrLf)
-        ' This requires at least one row in dtKABPRO.
-        sw.Write("Projekt: " & iBSStr(PROJEKT_NR).Trim & " - " & iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim & vbCrLf & vbCrLf)
-        For Each row As DataRow In dtPROTO.Rows
-            sw.Write(row("TEXT") & vbCrLf)
-        Next
+        Using sw As StreamWriter = File.CreateText(protokollDatei)
+            sw.Write("Protokoll Angebotsschreibung: " & Date.Now & " von: " & AppVar.BENUTZERNAME & vbCrLf)
+            ' This requires at least one row in dtKABPRO.
+            sw.Write("Projekt: " & iBSStr(PROJEKT_NR).Trim & " - " & iBSStr(dtKABPRO.Rows(0)("KUBEZ1")).Trim & vbCrLf & vbCrLf)
+            For Each row As DataRow In dtPROTO.Rows
+                sw.Write(row("TEXT") & vbCrLf)
+            Next
+        End Using
 
         ' The writer is closed before Notepad starts, so the file is complete when it opens.
-        sw.Close()
         Process.Start("notepad.exe", protokollDatei)
     End Sub
     Private Sub L_BILI()
@@ -253,9 +253,12 @@ Partial Public Class KAL250
                 dtKABPRI = New DataTable
                 daKABPRI.Fill(dtKABPRI)
 
-                ' NUMMER continues from the row count of the project; for example, 3 existing rows
-                ' give NUMMER 4.
-                Dim NewIndex As Integer = dtKABPRI.Rows.Count + 1
+                ' NUMMER continues after the highest existing NUMMER of the project; for example,
+                ' a highest NUMMER of 3 gives NUMMER 4.
+                Dim NewIndex As Integer = 1
+                If dtKABPRI.Rows.Count > 0 Then
+                    NewIndex = CInt(dtKABPRI.Rows(dtKABPRI.Rows.Count - 1)("NUMMER")) + 1
+                End If
                 Dim tmpRow As DataRow = dtKABPRI.NewRow
                 tmpRow("FIRMA") = BAR_Global.PR_FIRMA
                 tmpRow("PROJEKT") = BAR_Global.PROJEKT_NR
