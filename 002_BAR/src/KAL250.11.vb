@@ -113,11 +113,9 @@ Partial Public Class KAL250
             Try
                 cmdKABPOS.Parameters.Clear()
                 cmdKABPOS.Connection = cnnPGMKAIBS
-                ' DISTINCT only drops rows that agree in every selected column. A position with
-                ' several KABEKT lines that differ in TL, STD or the cost fields still appears
-                ' once per line.
+                ' DISTINCT only drops rows that agree in every selected column. Only KABPOS
+                ' columns are selected, so a position with several KABEKT lines appears once.
                 cmdKABPOS.CommandText = "SELECT DISTINCT KABPOS.KZ_STUFE,KABPOS.OZ,KABPOS.TEXT,KABPOS.DIM,KABPOS.LV_MENGE,KABPOS.EP_KAL,KABPOS.EP_ZIEL,KABPOS.POSART" _
-                                        & ",KABEKT.KA,KABEKT.TL,KABEKT.STD,KABEKT.KOS,KABEKT.FAK,KABEKT.LEI,KABEKT.KOF" _
                                         & " FROM KABPOS,KABEKT" _
                                         & " WHERE KABPOS.FIRMA = ?" _
                                         & " AND KABPOS.PROJEKT = ?" _
@@ -162,6 +160,7 @@ Partial Public Class KAL250
                     Exit Sub
                 End If
             Catch ex As Exception
+                Dim SFehler As New Fehlermeldung(New StackTrace, ex, False, "")
             Finally
                 If cmdKABPOS IsNot Nothing Then
                     cmdKABPOS.Dispose()
