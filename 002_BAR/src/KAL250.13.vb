@@ -152,6 +152,10 @@ Partial Public Class KAL250
                     ZE = 0
                 Else
                     If G_ST1 <> "" Then
+                        If ZE = 3 Then
+                            dt_S3.Rows.Add(G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe")
+                            dt_S2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
+                        End If
                         If ZE = 2 Then
                             dt_S2.Rows.Add(G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe")
                         End If
@@ -344,7 +348,7 @@ Partial Public Class KAL250
             End If
 
         Catch ex As Exception
-
+            Dim objFehler As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
         End Try
 
 
