@@ -179,6 +179,7 @@ Partial Public Class KAL250
             Dim FE As New Fehlermeldung(New StackTrace, ex)
             Exit Sub
         Finally
+            cmdDB.Dispose()
         End Try
         hl_kosta = 0
         For i = 0 To dtKABTL.Rows.Count - 1
@@ -207,9 +208,9 @@ Partial Public Class KAL250
                 dtKABEKT = New DataTable
                 daKABEKT.Fill(dtKABEKT)
                 If dtKABEKT.Rows.Count = 0 Then
-                    ' A TL row without KABEKT rows ends the whole TL loop, and later TL rows are
-                    ' not added.
-                    Exit For
+                    ' A TL row without KABEKT rows is skipped, and later TL rows are still
+                    ' added.
+                    Continue For
                 End If
             Catch ex As Exception
                 Dim FE As New Fehlermeldung(New StackTrace, ex)
@@ -260,9 +261,11 @@ Partial Public Class KAL250
                 hl_marge = hl_fakp * hl_faki * hl_koff / (hl_leip * hl_leii)
                 hl_marge = Math.Round(hl_marge, 6, MidpointRounding.AwayFromZero)
 
-                ' Restores the TL row's own LEI after the MIT_LEI override above, so the next
-                ' KABEKT row starts from the stored value again.
+                ' Restores the TL row's own LEI and FAK after the MIT_LEI and MIT_FAK overrides
+                ' above, so the next KABEKT row starts from the stored values again.
                 hl_leip = hl_anp
+                hl_fakp = iBSDec(dtKABTL.Rows(i).Item("FAK"))
+                If hl_fakp = 0 Then hl_fakp = 1
                 If (iBSStr(dtKABKOA_ALLE.Rows(hl_kosta).Item("ART")).Trim = "S") Then
                     ' Cost type "S" is priced as hours: STD × BFAK × ML × margin. For example, 10
                     ' × 1 × 45 × 0.66 = 297.00. Its hours, 10 × 0.66 = 6.6, are added to
