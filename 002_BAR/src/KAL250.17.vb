@@ -59,12 +59,12 @@ Partial Public Class KAL250
                 ' even when the dialog throws.
                 Me.Enabled = False
                 .ShowDialog()
-                .Dispose()
             Catch ex As Exception
                 Dim f As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
                 Exit Sub
             Finally
                 Me.Enabled = True
+                .Dispose()
             End Try
         End With
 
@@ -324,6 +324,7 @@ Partial Public Class KAL250
             End If
         Catch ex As Exception
             Dim f As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            If cmd IsNot Nothing Then cmd.Dispose()
             Exit Sub
         Finally
         End Try
