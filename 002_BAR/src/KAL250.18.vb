@@ -38,9 +38,9 @@ Partial Public Class KAL250
             End If
             If H_ENDE.Enabled Then
                 Try
-                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_F")).Trim
+                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_F")).Trim
                 Catch ex As Exception
-                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_F")).Trim
+                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_F")).Trim
                 End Try
             End If
 
@@ -56,9 +56,9 @@ Partial Public Class KAL250
             End If
             If H_ENDE.Enabled Then
                 Try
-                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_E")).Trim
+                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_E")).Trim
                 Catch ex As Exception
-                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_E")).Trim
+                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_E")).Trim
                 End Try
             End If
 
@@ -80,9 +80,9 @@ Partial Public Class KAL250
             End If
             If H_ENDE.Enabled Then
                 Try
-                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_N")).Trim
+                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_N")).Trim
                 Catch ex As Exception
-                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_N")).Trim
+                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_N")).Trim
                 End Try
             End If
 
@@ -98,9 +98,9 @@ Partial Public Class KAL250
             End If
             If H_ENDE.Enabled Then
                 Try
-                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_M")).Trim
+                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_M")).Trim
                 Catch ex As Exception
-                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_M")).Trim
+                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_M")).Trim
                 End Try
             End If
 
@@ -116,9 +116,9 @@ Partial Public Class KAL250
             End If
             If H_ENDE.Enabled Then
                 Try
-                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_B")).Trim
+                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_B")).Trim
                 Catch ex As Exception
-                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_B")).Trim
+                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_B")).Trim
                 End Try
             End If
 
@@ -134,9 +134,9 @@ Partial Public Class KAL250
             End If
             If H_ENDE.Enabled Then
                 Try
-                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_P")).Trim
+                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_P")).Trim
                 Catch ex As Exception
-                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_P")).Trim
+                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_P")).Trim
                 End Try
             End If
 
@@ -152,9 +152,9 @@ Partial Public Class KAL250
             End If
             If H_ENDE.Enabled Then
                 Try
-                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_G")).Trim
+                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_G")).Trim
                 Catch ex As Exception
-                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_G")).Trim
+                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_G")).Trim
                 End Try
             End If
             ' In VB a string compared with Nothing is treated as an empty string, so an empty or
@@ -176,9 +176,9 @@ Partial Public Class KAL250
             End If
             If H_ENDE.Enabled Then
                 Try
-                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_A")).Trim
+                    H_ENDE.Rtf = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_A")).Trim
                 Catch ex As Exception
-                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeAnfang, "ENDE_A")).Trim
+                    H_ENDE.Text = GL.iBSStr(GL.GetItemID(ListeEnde, "ENDE_A")).Trim
                 End Try
             End If
 
@@ -265,6 +265,7 @@ Partial Public Class KAL250
             Dim FE = New GL.Fehlermeldung(New StackTrace(), ex, False, "")
             ' Leaving here also skips the closing-text lookup, so ListeEnde keeps its previous
             ' value too.
+            command.Dispose()
             Exit Sub
         Finally
 
@@ -316,7 +317,7 @@ Partial Public Class KAL250
 
                 DR.Item("DRVOR") = Eintrag
                 DR.Item("PROGRAMM") = Me.Name
-                DR.Item("BENUTZER") = "KAL250_ALLE"
+                DR.Item("BENUTZER") = "KAL250_END"
                 dtKAVOR.Rows.Add(DR)
                 daKAVOR.Update(dtKAVOR)
 
@@ -331,7 +332,7 @@ Partial Public Class KAL250
             ' This failure is only reported; the Finally still disposes the command.
             Dim FE = New GL.Fehlermeldung(New StackTrace(), ex, False, "")
         Finally
-            ' The one command object serves both lookups and is disposed only here.
+            ' The one command object serves both lookups and is disposed here once both have run.
             If command IsNot Nothing Then
                 command.Dispose()
             End If
