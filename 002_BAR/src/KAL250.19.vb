@@ -108,6 +108,7 @@ Partial Public Class KAL250
             Dim Mensge As String = ""
             Dim frm As New Fehlermeldung(st, ex1, modal, Mensge)
             Me.Close()
+            Exit Sub
         Finally
             If KABPRO_sql IsNot Nothing Then
                 KABPRO_sql.Dispose()
@@ -154,7 +155,7 @@ Partial Public Class KAL250
             If iBSStr(dtKABPRO.Rows(0)("TEXT")).Trim.IndexOf("#Anfang-Ende:") >= 0 Then
                 ' Used as a length. Example: "#Anfang:" at 0 and "#Anfang-Ende:" at 50 give
                 ' Substring(10, 39). The CR that ends up at the end is removed by Trim(Chr(13)).
-                Dim I_P2 As Integer = iBSStr(dtKABPRO.Rows(0)("TEXT")).Trim.IndexOf("#Anfang-Ende:") - 11
+                Dim I_P2 As Integer = iBSStr(dtKABPRO.Rows(0)("TEXT")).Trim.IndexOf("#Anfang-Ende:") - I_P1 - 1
 
                 ' An out-of-range Substring lands in the Catch: the opening text is emptied and
                 ' left editable. On success the text and its buttons are locked.
@@ -533,6 +534,8 @@ Partial Public Class KAL250
                 ' A failed status lookup ends the method, so the KABPRZ data, ELO texts and the
                 ' second factor assignment are skipped.
                 Exit Sub
+            Finally
+                cmdr_stamm.Dispose()
             End Try
         End If
 
@@ -571,6 +574,7 @@ Partial Public Class KAL250
             Dim modal As Boolean = False
             Dim Mensge As String = ""
             Dim frm As New Fehlermeldung(st, ex1, modal, Mensge)
+            Exit Sub
         Finally
             If cmd_kabprz IsNot Nothing Then
                 cmd_kabprz.Dispose()
@@ -585,7 +589,7 @@ Partial Public Class KAL250
         ELO_ID = iBSStr(GetItemID(dtKABPRZ.Rows(0)("DATEN"), "ELO_ID")).Trim
 
         ' Same rule as the earlier factor assignment. It is reached only when a KABPRZ row was
-        ' found or that read failed.
+        ' found.
         If iBSDec(dtKABPRO.Rows(0)("FAK_EP")) = 1 Or iBSDec(dtKABPRO.Rows(0)("FAK_EP")) = 0 Then
             H_FAK.Value = 1
         Else
