@@ -64,6 +64,7 @@ Partial Class KAL250
                 Dim E As New Fehlermeldung(New StackTrace, ex, False, "")
                 Exit Sub
             Finally
+                SQLCOMM?.Dispose()
             End Try
         End If
 
