@@ -67,8 +67,8 @@ Partial Public Class KAL250
         UTOOLTIP.InitialDelay = TT_DELAY
 
 
-        ' If either connection fails to open, DollarStatus is set to -999 and loading still goes
-        ' on, so the reads below may fail on a closed connection.
+        ' If either connection fails to open, DollarStatus is set to -999, the error is reported
+        ' and the form closes without loading.
         Try
             cnnPGMDBIBS.ConnectionString = AppVar.cnnStrgDBIBS
             cnnPGMDBIBS.Open()
@@ -76,6 +76,15 @@ Partial Public Class KAL250
             cnnPGMKAIBS.Open()
         Catch ex As Exception
             DollarStatus = -999  'MsgBox-Icons
+            Dim mySt As New System.Diagnostics.StackTrace
+            Dim myFM As New GL.Fehlermeldung(mySt, ex, False, "")
+            Try
+                KABPR111.L_PB_KAL("AUS_", 0, "")
+            Catch ex2 As Exception
+            End Try
+            Me.Cursor = Cursors.Default
+            Me.Close()
+            Exit Sub
         End Try
 
         Me.Text = Me_Text
@@ -274,6 +283,12 @@ Partial Public Class KAL250
             Dim myFM As New GL.Fehlermeldung(mySt, ex, False, "")
             ' Unlike the other tables, a failed KABPOS read ends the whole start, so printers,
             ' colours and heading texts are then never set.
+            L_PB_ANZ("AUS", 0)
+            Try
+                KABPR111.L_PB_KAL("AUS_", 0, "")
+            Catch ex2 As Exception
+            End Try
+            Me.Cursor = Cursors.Default
             Exit Sub
         Finally
         End Try
