@@ -427,10 +427,10 @@ Partial Public Class KAL250
         L_SCHALTEN()
 
         Me.iBS_SetStatusText("Aktiviert: Jeder Nachtrag (1,2,...,n) wird als eigenes Angebot gedruckt.")
+        Me.CB_NTE.BackColor = FARBE_AKT_H
         If tsm_WIF_MIL.Checked Then
             Me.CB_NTE.BackColor = WIFFarbe
         End If
-        Me.CB_NTE.BackColor = FARBE_AKT_H
     End Sub
 
     Private Sub CB_NTE_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CB_NTE.KeyDown
@@ -452,10 +452,10 @@ Partial Public Class KAL250
 
     Private Sub CB_NTE_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_NTE.Leave
         Me.iBS_SetStatusText("")
-        If tsm_WIF_MIL.Checked Then
-            Me.CB_LT.BackColor = WIFFarbe
-        End If
         Me.CB_NTE.BackColor = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        If tsm_WIF_MIL.Checked Then
+            Me.CB_NTE.BackColor = WIFFarbe
+        End If
 
     End Sub
 
@@ -487,7 +487,7 @@ Partial Public Class KAL250
             Case Is = Keys.Home
             Case Is = Keys.End
             Case Is = Keys.Enter
-                Me.ST5_VON.Focus()
+                Me.ST4_VON.Focus()
             ' Delete in any position field triggers F7.
             Case Is = Keys.Delete
                 Me.F7.PerformClick()
