@@ -453,6 +453,7 @@ Partial Public Class KAL250
             Case Keys.Enter
                 IND_BIS.Focus()
             Case Keys.F16
+                F7.PerformClick()
         End Select
     End Sub
 
