@@ -11,8 +11,8 @@ Partial Public Class KAL250
         ' Each Enter handler puts a hint for the field in the status bar; the matching Leave
         ' handler clears it with an empty string.
         iBS_SetStatusText("Aktiviert: Die Langtexte der Positionen und Stufen (Lose, Titel...) werden gedruckt.")
-        If tsm_WIF_MIL.Checked = True Then CB_LT.BackColor = WIFFarbe
         CB_LT.BackColor = FARBE_AKT_H
+        If tsm_WIF_MIL.Checked = True Then CB_LT.BackColor = WIFFarbe
     End Sub
     Private Sub CB_LT_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CB_LT.KeyDown
         ' Up (38) moves back, Down (40) or Enter (13) moves on, along the chain POS_BIS, CB_LT,
@@ -36,16 +36,16 @@ Partial Public Class KAL250
     End Sub
     Private Sub CB_LT_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_LT.Leave
         iBS_SetStatusText("")
-        If tsm_WIF_MIL.Checked = True Then CB_LT.BackColor = WIFFarbe
         ' Color.FromArgb(240, 240, 240) is the resting grey each checkbox returns to after its
         ' Enter highlight.
         CB_LT.BackColor = Color.FromArgb(240, 240, 240)
+        If tsm_WIF_MIL.Checked = True Then CB_LT.BackColor = WIFFarbe
     End Sub
     Private Sub CB_LTS_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_LTS.Enter
         L_SCHALTEN()
         iBS_SetStatusText("Aktiviert: Die Langtexte der Stufen (Lose, Titel...) werden 'nicht' gedruckt.")
-        If tsm_WIF_MIL.Checked = True Then CB_LT.BackColor = WIFFarbe
         CB_LTS.BackColor = FARBE_AKT_H
+        If tsm_WIF_MIL.Checked = True Then CB_LTS.BackColor = WIFFarbe
     End Sub
     Private Sub CB_LTS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CB_LTS.KeyDown
         Select Case e.KeyValue
@@ -65,8 +65,8 @@ Partial Public Class KAL250
     End Sub
     Private Sub CB_LTS_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_LTS.Leave
         iBS_SetStatusText("")
-        If tsm_WIF_MIL.Checked = True Then CB_LT.BackColor = WIFFarbe
         CB_LTS.BackColor = Color.FromArgb(240, 240, 240)
+        If tsm_WIF_MIL.Checked = True Then CB_LTS.BackColor = WIFFarbe
     End Sub
     Private Sub CB_KT_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_KT.Enter
         L_SCHALTEN()
@@ -221,8 +221,9 @@ Partial Public Class KAL250
             PutItemID(ASKText, "BI", "!")
             DollarStatus = 0
             ASK()
-            ' The box keeps its checked state; the handler only warns and gives focus back to the
+            ' The box is unchecked again after the warning, and focus goes back to the
             ' box.
+            CB_EPAUF.Checked = False
             CB_EPAUF.Focus()
         End If
     End Sub
@@ -503,9 +504,9 @@ Partial Public Class KAL250
         If iBSDec(H_FAK.Value) = 0 Then
             H_FAK.Value = "1"
         Else
-            ' Only values above 9.9 are rejected. The entry is reset to 1 and Exit Sub skips the
+            ' Only values above 9.999 are rejected. The entry is reset to 1 and Exit Sub skips the
             ' save, so FAK_EP keeps its previous value.
-            If iBSDec(H_FAK.Value) > 9.9 Then
+            If iBSDec(H_FAK.Value) > 9.999 Then
                 ASKText = ""
                 PutItemID(ASKText, "T0", "Der eingegebene Faktor ist zu groß [Maximal 9,999]!")
                 PutItemID(ASKText, "T1", "")
