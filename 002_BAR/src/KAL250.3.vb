@@ -154,6 +154,8 @@ Partial Public Class KAL250
             KOPF("Planer_Telefon") = pl_tel__
             KOPF("Planer_Fax") = pl_fax__
             KOPF("Planer_Mail") = pl_mail_
+            Dim anfang_rtf As String = H_ANFANG.Rtf
+            Dim ende_rtf As String = H_ENDE.Rtf
             Try
                 Dim sb As New System.Text.StringBuilder
 
@@ -170,15 +172,14 @@ Partial Public Class KAL250
                 ' gives "12.345,50 €" under German settings.
                 sb.Replace("$Summe_Netto", gpn.ToString("###,###,##0.00") & " €")
                 sb.Replace("$Summe_Brutto", gpb.ToString("###,###,##0.00") & " €")
-                sb.Replace("$Summe_MWST", gpm.ToString("###,###,##0.00") & " €")
                 sb.Replace("$Summe_MWST_Prozent", mwst_satz.ToString("##0.00") & " %")
+                sb.Replace("$Summe_MWST", gpm.ToString("###,###,##0.00") & " €")
                 sb.Replace("$Summe_Anzahl_Positionen", anzpo.ToString("#####0"))
                 ' #BF is replaced with the binding deadline computed above.
                 sb.Replace("#BF", BIDAT.ToString("d")) ' Datum Bindefrist
 
-                ' Writing the result back to the editor removes the placeholders. A later call on
-                ' the same text therefore has nothing left to replace and keeps the values of this
-                ' run.
+                ' The result is written to the editor until the texts are taken over below; then
+                ' both templates are put back, so a later call finds the placeholders again.
                 H_ANFANG.Rtf = sb.ToString
             Catch ex As Exception
 
@@ -194,8 +195,8 @@ Partial Public Class KAL250
                 sb.Replace("$Kurzbezeichnung_3", KOPF("Kurzbezeichnung_3"))
                 sb.Replace("$Summe_Netto", gpn.ToString("###,###,##0.00") & " €")
                 sb.Replace("$Summe_Brutto", gpb.ToString("###,###,##0.00") & " €")
-                sb.Replace("$Summe_MWST", gpm.ToString("###,###,##0.00") & " €")
                 sb.Replace("$Summe_MWST_Prozent", mwst_satz.ToString("##0.00") & " %")
+                sb.Replace("$Summe_MWST", gpm.ToString("###,###,##0.00") & " €")
                 sb.Replace("$Summe_Anzahl_Positionen", anzpo.ToString("#####0"))
                 sb.Replace("#BF", BIDAT.ToString("d")) ' Datum Bindefrist
 
@@ -213,6 +214,8 @@ Partial Public Class KAL250
                 KOPF("Text_Anfang") = H_ANFANG.Text
                 KOPF("Text_Ende") = H_ENDE.Text
             End If
+            H_ANFANG.Rtf = anfang_rtf
+            H_ENDE.Rtf = ende_rtf
 
             KOPF("Nachlaß_BEZ") = Nachlass_Bez
             KOPF("Nachlaß_SUM") = Nachlass_Sum.ToString("###,###,##0.00") & " €"
