@@ -65,7 +65,8 @@ Partial Public Class KAL250
                 PROGRAMM_INFO = iBSStr(GetItemID(DRVOR_Behandlung, "INFO")).Trim & "\250 Druck Angebot"
 
             Catch ex As Exception
-
+                Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
+                Exit Sub
             End Try
         End Using
 
@@ -176,7 +177,7 @@ Partial Public Class KAL250
         OFD.CheckFileExists = True
         If OFD.ShowDialog = Windows.Forms.DialogResult.OK Then
             PfadnameMail = OFD.FileName
-            System.Diagnostics.Process.Start("wordpad.exe", PfadnameMail)
+            System.Diagnostics.Process.Start("wordpad.exe", """" & PfadnameMail & """")
         Else
             Exit Sub
         End If
