@@ -112,18 +112,19 @@ Partial Public Class KAL250
 
                 If dtKABPO1.Rows.Count > 0 Then
                     ' Only the first matching position receives the trade. A failed Update is
-                    ' dropped silently, so the position keeps its old trade.
+                    ' reported, and the position keeps its old trade.
                     dtKABPO1.Rows(0).Item("GEWERK") = GWNR(0)
                     Try
                         daKABPO1.Update(dtKABPO1)
                     Catch ex As Exception
+                        Dim objFehler As New Fehlermeldung(New StackTrace, ex, False, "")
                     Finally
 
                     End Try
                 End If
 
             Catch ex As Exception
-
+                Dim objFehler As New Fehlermeldung(New StackTrace, ex, False, "")
             End Try
         End If
 
@@ -142,6 +143,7 @@ Partial Public Class KAL250
                 dtKABGOZ.Rows.Add(drGO)
                 daKABGOZ.Update(dtKABGOZ)
             Catch ex As Exception
+                Dim objFehler As New Fehlermeldung(New StackTrace, ex, False, "")
             Finally
                 ' Clearing in Finally stops the added row, saved or failed, from being sent again
                 ' by the next Update on this shared table.
