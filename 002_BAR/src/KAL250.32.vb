@@ -116,7 +116,7 @@ Partial Public Class KAL250
                         ' Any value above 1 means Abbruch, so nothing is reset or marked.
                         If DollarStatus > 1 Then Exit Sub
 
-                        L_PB_ANZ("EIN", dtKABGOZ.Rows.Count)
+                        L_PB_ANZ("EIN", dtKABPOS_G.Rows.Count)
 
                         ' All marks are cleared before marking, so afterwards MARK is set only on
                         ' rows matched in this run. Clearing stops at the first row whose MARK
