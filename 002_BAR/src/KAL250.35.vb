@@ -227,15 +227,15 @@ Partial Public Class KAL250
                     ' marked "Fehlstufe" for the skipped levels. Without them its key path would
                     ' have no parent rows, and adding the relations below would fail.
                     If lastzweig = 4 Then
-                        st4Tab.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe"})
+                        st4Tab.Rows.Add(New Object() {G_ST5, G_ST4, G_ST4, "Fehlstufe"})
                         st3Tab.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe"})
                         st2Tab.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe"})
-                        st1Tab.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST3, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe"})
+                        st1Tab.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe"})
                     End If
                     If lastzweig = 3 Then
                         st3Tab.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe"})
                         st2Tab.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe"})
-                        st1Tab.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST3, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe"})
+                        st1Tab.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_ST4 & "." & G_ST3 & "." & G_ST2 & "." & G_ST1, "Fehlstufe"})
                     End If
                     If lastzweig = 2 Then
                         st2Tab.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe"})
@@ -258,8 +258,11 @@ Partial Public Class KAL250
                     lastzweig = 0
                 ElseIf G_ST1 <> "" Then
                     ' An ST1 heading directly after an ST3 heading needs an ST2 placeholder for
-                    ' its parent key.
-                    If lastzweig = 2 Then
+                    ' its parent key, after an ST4 heading an ST3 and an ST2 placeholder.
+                    If lastzweig = 3 Then
+                        st3Tab.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST4 & "." & G_ST3, "Fehlstufe"})
+                    End If
+                    If lastzweig = 2 Or lastzweig = 3 Then
 
                         st2Tab.Rows.Add(New Object() {G_ST5, G_ST4, G_ST3, G_ST2, G_ST4 & "." & G_ST3 & "." & G_ST2, "Fehlstufe"})
                     End If
@@ -289,7 +292,7 @@ Partial Public Class KAL250
                     lastzweig = 4
                 ElseIf G_POS = "" And G_IND <> "" Then
 
-                    st4Tab.Rows.Add(New Object() {G_IND, G_IND & " " & c_ANZEIGE, c_OZ})
+                    st5Tab.Rows.Add(New Object() {G_IND, G_IND & " " & c_ANZEIGE, c_OZ})
 
                 End If
 
