@@ -54,7 +54,7 @@ Partial Public Class KAL250
             ' If the text has fewer than ten lines, the indexing throws once the lines that exist
             ' are set. The catch keeps those lines and leaves the remaining columns unset.
             Try
-                Dim bez() As String = dtKABPRO.Rows(0).Item("TEXT").Split(vbNewLine)
+                Dim bez() As String = dtKABPRO.Rows(0).Item("TEXT").Split(New String() {vbNewLine}, StringSplitOptions.None)
 
                 ans.Item("Projektbeschreibung_01") = bez(0).Replace(vbNewLine, "")
                 ans.Item("Projektbeschreibung_02") = bez(1).Replace(vbNewLine, "")
@@ -130,9 +130,11 @@ Partial Public Class KAL250
             ans.Item("Planer_Fax") = pl_fax__
             ans.Item("Planer_Mail") = pl_mail_
 
-            ' The placeholders are replaced inside the RTF markup and written back to the control.
-            ' A second run therefore finds none left, and a placeholder broken up by formatting
-            ' codes does not match.
+            ' The placeholders are replaced inside the RTF markup and written to the control until
+            ' the texts are taken over, then both templates are put back. A placeholder broken
+            ' up by formatting codes does not match.
+            Dim anfang_rtf As String = Me.H_ANFANG.Rtf
+            Dim ende_rtf As String = Me.H_ENDE.Rtf
             Try
                 Dim bug As New System.Text.StringBuilder()
                 bug.Append(Me.H_ANFANG.Rtf)
@@ -146,8 +148,8 @@ Partial Public Class KAL250
                 ' "1.234.567,50 €" under German settings.
                 bug.Replace("$Summe_Netto", gpn.ToString("###,###,##0.00") & " €")
                 bug.Replace("$Summe_Brutto", gpb.ToString("###,###,##0.00") & " €")
-                bug.Replace("$Summe_MWST", gpm.ToString("###,###,##0.00") & " €")
                 bug.Replace("$Summe_MWST_Prozent", mwst_satz.ToString("##0.00") & " %")
+                bug.Replace("$Summe_MWST", gpm.ToString("###,###,##0.00") & " €")
                 bug.Replace("$Summe_Anzahl_Positionen", anzpo.ToString("#####0"))
                 bug.Replace("#BF", datum.ToString("d"))
                 Me.H_ANFANG.Rtf = bug.ToString
@@ -165,8 +167,8 @@ Partial Public Class KAL250
 
                 bts.Replace("$Summe_Netto", gpn.ToString("###,###,##0.00") & " €")
                 bts.Replace("$Summe_Brutto", gpb.ToString("###,###,##0.00") & " €")
-                bts.Replace("$Summe_MWST", gpm.ToString("###,###,##0.00") & " €")
                 bts.Replace("$Summe_MWST_Prozent", mwst_satz.ToString("##0.00") & " %")
+                bts.Replace("$Summe_MWST", gpm.ToString("###,###,##0.00") & " €")
                 bts.Replace("$Summe_Anzahl_Positionen", anzpo.ToString("#####0"))
                 bts.Replace("#BF", datum.ToString("d"))
                 Me.H_ENDE.Rtf = bts.ToString
@@ -184,6 +186,8 @@ Partial Public Class KAL250
                 ans.Item("Text_Anfang") = H_ANFANG.Text
                 ans.Item("Text_Ende") = H_ENDE.Text
             End If
+            Me.H_ANFANG.Rtf = anfang_rtf
+            Me.H_ENDE.Rtf = ende_rtf
 
             ans.Item("Nachlaß_BEZ") = Nachlass_Bez
             ans.Item("Nachlaß_SUM") = Nachlass_Sum.ToString("###,###,##0.00") & " €"
