@@ -265,6 +265,7 @@ Partial Public Class KAL250
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 Call ASK()
+                Exit Sub
             Finally
                 If Not odefinition Is Nothing Then odefinition.Dispose()
             End Try
@@ -375,6 +376,7 @@ Partial Public Class KAL250
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 Call ASK()
+                Exit Sub
             Finally
                 If Not odefinition Is Nothing Then odefinition.Dispose()
             End Try
