@@ -549,13 +549,16 @@ Partial Public Class KAL250
                 If CB_EP.Checked = False Or DD_ART.Value = "A" Then
                     dr1("EP") = "____________________"
                     dr1("GP") = "____________________"
-                    If GL.iBSBool(dtKABPOA.Rows(0).Item("NEP")) Then
-                        dr1("GP") = ""
-                    End If
-                    If GL.iBSBool(dtKABPOA.Rows(0).Item("NURTEXT")) Then
-                        dr1("EP") = ""
-                        dr1("GP") = ""
-                    End If
+                    Try
+                        If GL.iBSBool(dtKABPOA.Rows(0).Item("NEP")) Then
+                            dr1("GP") = ""
+                        End If
+                        If GL.iBSBool(dtKABPOA.Rows(0).Item("NURTEXT")) Then
+                            dr1("EP") = ""
+                            dr1("GP") = ""
+                        End If
+                    Catch ex As Exception
+                    End Try
                 End If
                 ' Leistungszahl bei Pauschalpositionen nicht ausdrucken
                 If GL.iBSDec(PAUSU.Value) > 0 Then
@@ -572,8 +575,8 @@ Partial Public Class KAL250
                         'Buchst.(5),Laufende Nummer(4),Zwischensumme(3),Gesamtsumme(2),Dez. Stufe(1),POS.Ziffer(0),pos.Buchstabe(0)
                         If G_IND.ToLower.Substring(0, 2) = "ht" Then
                             dr1("LV_MENGE") = ""
-                            _drpos("EP") = ""
-                            _drpos("GP") = ""
+                            dr1("EP") = ""
+                            dr1("GP") = ""
                         End If
                     End If
                 Catch ex As Exception
@@ -668,7 +671,8 @@ Partial Public Class KAL250
                 '-----Prozentsatz-------------------------------------------------------------------------------------------------
                 If i = 2 Or i = 5 Then
                     ' Rows 312 and 332 show the percentage and the EP before it. Afterwards Text1
-                    ' is reloaded from TEXT for the remaining groups.
+                    ' is reloaded from TEXT, or emptied when short texts are off, for the
+                    ' remaining groups.
                     If tsm_DRUNA.Checked Then
                         If GL.iBSDec(_drpos("PROZENT")) <> 0 Then
                             dr1 = LLDRUCK.Tables("POSITION").NewRow
@@ -689,7 +693,7 @@ Partial Public Class KAL250
                             dr1("EP") = EpUebertrag.ToString("###,###,##0.00")
                             dr1("NL") = GL.iBSDec(_drpos("PROZENT")).ToString("##0.0000")
                             LLDRUCK.Tables("POSITION").Rows.Add(dr1)
-                            Text1 = GL.iBSStr(_drpos("TEXT")).Trim
+                            If CB_KT.Checked Then Text1 = GL.iBSStr(_drpos("TEXT")).Trim Else Text1 = ""
                         End If
                     End If
                 End If
