@@ -188,7 +188,7 @@ Partial Public Class KAL250
         Call L_OZEIN(G_DROZ, _beartb, _langtext2, G_DROZ)
 
         ' A negative DollarStatus after the lookup means no heading row. stufe1_fehlt is set only
-        ' when warnings are on, so only then does L_GR210 skip the subtotal.
+        ' when warnings are on; start_s1 is cleared either way, so L_GR210 skips the subtotal.
         If DollarStatus < 0 Then
             If tsm_WARNEN_02.Checked = True Then
                 drPROTO = dtPROTO.NewRow()
@@ -197,6 +197,8 @@ Partial Public Class KAL250
                 AnzahlHinweise = AnzahlHinweise + 1
                 stufe1_fehlt = True
             End If
+            start_s1 = ""
+            start_t1 = ""
             Exit Sub
         End If
 
