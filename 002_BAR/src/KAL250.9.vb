@@ -146,7 +146,7 @@ Partial Public Class KAL250
                         ElseIf (xsi = 1) Then
                             If iBSDec(dtKABPRO.Rows(0).Item("NL_AB02")) > 0 And gpgmwst > iBSDec(dtKABPRO.Rows(0).Item("NL_AB02")) Then
                                 ndec = Math.Round((((gpgmwst - iBSDec(dtKABPRO.Rows(0).Item("NL_AB02"))) * pdec * -1) / 100), 2, MidpointRounding.AwayFromZero)
-                                DRUCK_ROW("KURZTEXT") = iBSStr(dtKABPRO.Rows(0).Item("NL_BEZ01")).Trim + " (Basis=" + (gpgmwst - iBSDec(dtKABPRO.Rows(0).Item("NL_AB02"))).ToString("###,###,##0.00") + " €)"
+                                DRUCK_ROW("KURZTEXT") = iBSStr(dtKABPRO.Rows(0).Item("NL_BEZ02")).Trim + " (Basis=" + (gpgmwst - iBSDec(dtKABPRO.Rows(0).Item("NL_AB02"))).ToString("###,###,##0.00") + " €)"
                             Else
                                 ndec = Math.Round(((gpg * pdec * -1) / 100), 2, MidpointRounding.AwayFromZero)
                             End If
@@ -410,7 +410,8 @@ Partial Public Class KAL250
             End Try
 
         Catch ex As Exception
-
+            DollarStatus = -1
+            Dim errMsg As New GL.Fehlermeldung(New StackTrace, ex, False, "")
         Finally
             If Not cmdDATA Is Nothing Then
                 cmdDATA.Dispose()
