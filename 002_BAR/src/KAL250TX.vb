@@ -113,6 +113,7 @@ Partial Class KAL250TX
 
             Catch ex As Exception
                 Dim objFehler As New Fehlermeldung(New StackTrace, ex, False, "")
+                Exit Sub
             Finally
                 If Not cmdDB Is Nothing Then cmdDB.Dispose()
             End Try
@@ -233,8 +234,9 @@ Partial Class KAL250TX
                     PutItemID(ASKText, "BI", "I")
                     DollarStatus = 0
                     ASK()
-                    ' Exit Sub here skips the status text reset at the end of this method.
+                    ' Exit Sub here skips the end of this method, so the status text is reset first.
                     TXANZ.Hide()
+                    iBS_SetStatusText("")
                     Exit Sub
                 End If
 
@@ -301,6 +303,7 @@ Partial Class KAL250TX
                     DollarStatus = 0
                     ASK()
                     TXANZ.Hide()
+                    iBS_SetStatusText("")
                     Exit Sub
                 End If
 
@@ -677,8 +680,8 @@ Partial Class KAL250TX
         ' From here on the grid, splitter and reset handlers run.
         StartMerker = False
 
-        ' RTF_AKTIV is read from the GLOBAL/ALLE record only after L_HOLE_TX, so the list of this
-        ' start was built with the earlier value. This code only ever sets it to True, never back
+        ' RTF_AKTIV is read from the GLOBAL/ALLE record only after L_HOLE_TX, so the list is loaded
+        ' again when it switches on. This code only ever sets it to True, never back
         ' to False.
         If RTF_AKTIV = True Then
             Exit Sub
@@ -708,6 +711,7 @@ Partial Class KAL250TX
                 strKAVOR = dtKAVOR.Rows(0).Item("DRVOR")
                 If iBSStr(GetItemID(strKAVOR, "RTF")).Trim = "T" Then
                     RTF_AKTIV = True
+                    L_HOLE_TX()
                 End If
             End If
 
@@ -974,21 +978,18 @@ Partial Class KAL250TX
 
             'die Maske in die/den NumScreens setzen an die gemerkte X_POS & Y_POS
             Dim s() As Screen = System.Windows.Forms.Screen.AllScreens
-            Dim b As Boolean = True
+            Dim b As Boolean = False
             Dim NAm As String = ""
             Dim w, h As Integer
 
-            ' The stored position counts as off screen as soon as one screen's width is below
-            ' X_POS or its height below Y_POS; the form is then reset to the default layout.
+            ' The stored position counts as off screen when it lies right of or below every screen;
+            ' the form is then reset to the default layout.
             For Each S_S As Screen In s
                 NAm = NAm & S_S.DeviceName
                 w = S_S.Bounds.Width
                 h = S_S.Bounds.Height
-                If X_POS > w Then
-                    b = False
-                    Exit For
-                ElseIf Y_POS > h Then
-                    b = False
+                If X_POS <= S_S.Bounds.Right AndAlso Y_POS <= S_S.Bounds.Bottom Then
+                    b = True
                     Exit For
                 End If
             Next
