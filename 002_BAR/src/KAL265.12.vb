@@ -128,9 +128,20 @@ Partial Friend Class KAL265
 
 #Region " Dateipfad "
 
+    Private F5_HoverFont As Font
+    Private F7_HoverFont As Font
+    Private F8_HoverFont As Font
+
+    Private Sub HoverFontFreigeben(ByRef f As Font)
+        If f IsNot Nothing Then f.Dispose()
+        f = Nothing
+    End Sub
+
     Private Sub F5_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseEnter
         F5.ForeColor = FTAbs
-        F5.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        HoverFontFreigeben(F5_HoverFont)
+        F5_HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F5.Font = F5_HoverFont
         ' Hovering moves focus to the button, which fires Leave on the focused field. For BA_ANZ,
         ' that runs the path checks before any click.
         F5.Focus()
@@ -139,28 +150,35 @@ Partial Friend Class KAL265
     Private Sub F5_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F5.MouseLeave
         F5.ForeColor = FTAbi
         F5.Font = FTAf0
+        HoverFontFreigeben(F5_HoverFont)
     End Sub
 
     Private Sub F7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseEnter
         F7.ForeColor = FTAbs
-        F7.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        HoverFontFreigeben(F7_HoverFont)
+        F7_HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F7.Font = F7_HoverFont
         F7.Focus()
     End Sub
 
     Private Sub F7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F7.MouseLeave
         F7.ForeColor = FTAbi
         F7.Font = FTAf0
+        HoverFontFreigeben(F7_HoverFont)
     End Sub
 
     Private Sub F8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseEnter
         F8.ForeColor = FTAbs
-        F8.Font = New Font(FTAfx, 8, FontStyle.Bold)
+        HoverFontFreigeben(F8_HoverFont)
+        F8_HoverFont = New Font(FTAfx, 8, FontStyle.Bold)
+        F8.Font = F8_HoverFont
         F8.Focus()
     End Sub
 
     Private Sub F8_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles F8.MouseLeave
         F8.ForeColor = FTAbi
         F8.Font = FTAf0
+        HoverFontFreigeben(F8_HoverFont)
     End Sub
 
     Private Sub CB_PFAD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CB_PFAD.Click
