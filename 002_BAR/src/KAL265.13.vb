@@ -13,6 +13,7 @@ Partial Class KAL265
     Private Sub L_A2017()
         ' This runs outside the Try, so dt2017 must already exist before the call. A Nothing table
         ' throws to the caller instead of hiding the grid.
+        dt2017.Rows.Clear()
         dt2017.Columns.Clear()
         ' All four columns are strings holding preformatted text. The grid therefore sorts and
         ' aligns them as text, not as numbers.
