@@ -234,6 +234,7 @@ Partial Friend Class KAL265
 
             A2017.Rows(4).Cells("EUR").Value = decLohn_ZuschlagAufKalkulationslohn_KL_Eur.ToString("###,###,##0.00")
             A2017.Rows(5).Cells("EUR").Value = decLohn_Verrechnungslohn_VL.ToString("###,###,##0.00")
+            dtKOPF.Rows(0).Item("Lohn:ZuschlagAufKalkulationslohn_KL_Eur") = decLohn_ZuschlagAufKalkulationslohn_KL_Eur.ToString("###,###,##0.00")
 
             ' Labour hours are the wage amount divided by VL, so 950.00 / 47.50 gives 20.00.
             ' If VL is 0, the Decimal division throws. Only this value is then left unset,
