@@ -261,6 +261,10 @@ Partial Friend Class KAL265
         Finally
         End Try
         ' nur die 1. Zeile ..
+        If dtKABPRZ.Rows.Count = 0 Then
+            cmdTMP.Dispose()
+            Exit Sub
+        End If
         strDATEN = dtKABPRZ.Rows(0)("DATEN")
         With dtKABPRZ.Rows(0)
             ' Values are stored times 100. For example, 21.5 % goes into DATEN as 2150 under the
