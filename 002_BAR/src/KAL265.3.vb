@@ -754,6 +754,7 @@ Partial Friend Class KAL265
                     Else
                         fremdText = fremdText & "/" & iBSStr(BAR_Global.dtKABKOA.Rows(ZL).Item("KBEZ")).Trim
                     End If
+                    Faktor = Math.Round(iBSDec(BAR_Global.dtKABKOA.Rows(ZL).Item("ZFAK")) * iBSDec(BAR_Global.dtKABKOA.Rows(ZL).Item("BGK")) * iBSDec(BAR_Global.dtKABKOA.Rows(ZL).Item("AGK")) * iBSDec(BAR_Global.dtKABKOA.Rows(ZL).Item("WUG")), 8, MidpointRounding.AwayFromZero)
                     Fremdeur = Math.Round(Fremdeur + (iBSDec(BAR_Global.dtKABKOA.Rows(ZL).Item("KOS_U")) * Faktor) + iBSDec(BAR_Global.dtKABKOA.Rows(ZL).Item("KOS_I")), 2, MidpointRounding.AwayFromZero)
                 End If
             Next
@@ -1011,11 +1012,11 @@ Partial Friend Class KAL265
                 SATZ = ("2.2 Allgemeine Geschäftskosten;" & iBSDec(dtKOPF.Rows(0)("Lohn:AGK_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Stoff:AGK_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Gerät:AGK_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sonst:AGK_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sub__:AGK_Pro")).ToString("##0.00"))
                 ff2.Write(SATZ & vbCrLf)
                 If CB_2017.Checked Then
-                    SATZ = ("2.3.1 Gewinn;" & iBSDec(dtKOPF.Rows(0)("Lohn:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Stoff:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Gerät:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sonst:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sub__:WUG_Pro")).ToString("##0.00"))
+                    SATZ = ("2.3.1 Gewinn;" & iBSDec(dtKOPF.Rows(0)("Lohn:WUG_Pro_2017")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Stoff:WUG_Pro_2017")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Gerät:WUG_Pro_2017")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sonst:WUG_Pro_2017")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sub__:WUG_Pro_2017")).ToString("##0.00"))
                     ff2.Write(SATZ & vbCrLf)
-                    SATZ = ("2.3.2 Betriebsbezogenes Wagnis (1);" & iBSDec(dtKOPF.Rows(0)("Lohn:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Stoff:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Gerät:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sonst:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sub__:WUG_Pro")).ToString("##0.00"))
+                    SATZ = ("2.3.2 Betriebsbezogenes Wagnis (1);" & iBSDec(dtKOPF.Rows(0)("Lohn:BWA_Pro_2017")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Stoff:BWA_Pro_2017")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Gerät:BWA_Pro_2017")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sonst:BWA_Pro_2017")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sub__:BWA_Pro_2017")).ToString("##0.00"))
                     ff2.Write(SATZ & vbCrLf)
-                    SATZ = ("2.3.3 Leistungsbezogenes Wagnis (2);" & iBSDec(dtKOPF.Rows(0)("Lohn:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Stoff:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Gerät:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sonst:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sub__:WUG_Pro")).ToString("##0.00"))
+                    SATZ = ("2.3.3 Leistungsbezogenes Wagnis (2);" & iBSDec(dtKOPF.Rows(0)("Lohn:LWA_Pro_2017")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Stoff:LWA_Pro_2017")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Gerät:LWA_Pro_2017")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sonst:LWA_Pro_2017")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sub__:LWA_Pro_2017")).ToString("##0.00"))
                     ff2.Write(SATZ & vbCrLf)
                 Else
                     SATZ = ("2.3 Wagnis und Gewinn;" & iBSDec(dtKOPF.Rows(0)("Lohn:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Stoff:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Gerät:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sonst:WUG_Pro")).ToString("##0.00") & ";" & iBSDec(dtKOPF.Rows(0)("Sub__:WUG_Pro")).ToString("##0.00"))
@@ -1239,7 +1240,7 @@ Partial Friend Class KAL265
 
                     ' The clipboard holds a path for the user to paste into the import dialog that
                     ' the message below describes.
-                    Clipboard.SetText(BAR_Global.TMPDIR & "KAL265" & "_" & AppVar.BENUTZER)
+                    Clipboard.SetText(DateiName)
 
                     BAR_Global.ASKText = ""
                     PutItemID(BAR_Global.ASKText, "T0", "In der folgenden Eingabe den angezeigten Pfadnamen markieren und mit")
