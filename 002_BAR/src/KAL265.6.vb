@@ -117,6 +117,10 @@ Partial Friend Class KAL265
                             ' previous value.
                             Dim err As New Fehlermeldung(New System.Diagnostics.StackTrace, ex)
                             Exit Sub
+                        Finally
+                            If Not cmdSelect2 Is Nothing Then
+                                cmdSelect2.Dispose()
+                            End If
                         End Try
                     End If
 
