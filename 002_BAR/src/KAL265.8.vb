@@ -154,10 +154,16 @@ Partial Friend Class KAL265
                 dtKABPRZ = New DataTable
                 daKABPRZ.Fill(dtKABPRZ)
             Catch ex As Exception
+                Dim FMErr As New Fehlermeldung(New StackTrace, ex, False, "")
+                UpdCmd_PRZ.Dispose()
+                Exit Sub
             End Try
 
-            ' A KABPRZ row for this company and project must already exist. This line is outside
-            ' any Try, so an empty result ends the method with an exception.
+            ' Without a KABPRZ row for this company and project nothing is saved.
+            If dtKABPRZ.Rows.Count = 0 Then
+                UpdCmd_PRZ.Dispose()
+                Exit Sub
+            End If
             Dim x1 As String = dtKABPRZ.Rows(0)("DATEN")
             Dim DR1 As DataRow = dtKABPRZ.Rows(0)
             ' The values are stored multiplied by 100, so an entry of 12.5 is stored as 1250.
@@ -169,7 +175,7 @@ Partial Friend Class KAL265
                 If CB_2017.Checked = True And A2017.Rows.Count > 0 Then
                     ' The grid rows have fixed positions: each group of GEW, BWA and LWA starts
                     ' six rows after the previous one (8, 14, 20, 26, 32), so the grid needs at
-                    ' least 35 rows. If a row is missing, the exception is swallowed, the keys
+                    ' least 35 rows. If a row is missing, the exception is reported, the keys
                     ' already put stay in x1, and x_LO stays empty.
                     PutItemID(x1, "GEW_LO", iBSDec(A2017.Rows(8).Cells("PRO").Value).ToString("##0.00"))
                     PutItemID(x1, "BWA_LO", iBSDec(A2017.Rows(9).Cells("PRO").Value).ToString("##0.00"))
@@ -191,7 +197,7 @@ Partial Friend Class KAL265
                     x_LO = x1
                 End If
             Catch ex As Exception
-
+                Dim FMGrid As New Fehlermeldung(New StackTrace, ex, False, "")
             End Try
 
 
@@ -223,14 +229,15 @@ Partial Friend Class KAL265
                 dtKABPRZ = New DataTable
                 daKABPRZ.Fill(dtKABPRZ)
             Catch ex As Exception
+                Dim FMFill As New Fehlermeldung(New StackTrace, ex, False, "")
             End Try
 
             ' If the company has no default record, nothing is written. No record is created.
-            If dtKABPRZ.Rows.Count > 0 Then
+            If dtKABPRZ.Rows.Count > 0 AndAlso x_LO <> "" Then
                 Dim x0 As String = dtKABPRZ.Rows(0)("DATEN")
                 Dim DR0 As DataRow = dtKABPRZ.Rows(0)
                 ' The default record's DATEN is replaced entirely by the project string, not
-                ' merged with it. If the grid step failed, this writes an empty string.
+                ' merged with it. If the grid step failed, nothing is written.
                 x0 = x_LO
                 DR0("DATEN") = x0
                 DR0("FIRMA") = PR_FIRMA
@@ -243,6 +250,8 @@ Partial Friend Class KAL265
                 Finally
                     If UpdCmd_PRZ IsNot Nothing Then UpdCmd_PRZ.Dispose()
                 End Try
+            Else
+                UpdCmd_PRZ.Dispose()
             End If
 
         End If
