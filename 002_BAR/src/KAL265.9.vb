@@ -213,7 +213,7 @@ Partial Friend Class KAL265
         daKABPRZ.SelectCommand = cmdKABPRZ
 
         dtKABPRZ = New DataTable
-        daKABPRZ.Fill(BAR_Global.dtKABKOA)
+        daKABPRZ.Fill(dtKABPRZ)
 
       Catch ex As Exception
         Dim st As New StackTrace()
