@@ -352,6 +352,7 @@ Partial Public Class KAL266
             End If
 
         Catch ex As Exception
+            BAR_Global.DollarStatus = -1
             Dim st As New StackTrace()
             Dim fm As New GL.Fehlermeldung(st, ex, False, "")
         Finally
