@@ -220,7 +220,7 @@ Partial Public Class KAL266
     Private Sub CB_BA_KeyDown(sender As Object, e As KeyEventArgs) Handles CB_BA.KeyDown
         Select Case (e.KeyValue)
             Case 38
-                CB_VOR.Focus()
+                CB_EXL.Focus()
             Case 40
                 F8.Focus()
             Case 39
