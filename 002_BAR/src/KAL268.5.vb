@@ -224,6 +224,7 @@ Partial Public Class KAL268
         L_HOLE_KA()
         If DollarStatus < 0 Then
             Me.Close()
+            Exit Sub
         End If
         L_HOLE_KA_ALLE()
         L_HOLE_EKT()
