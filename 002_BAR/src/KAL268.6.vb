@@ -111,6 +111,11 @@ Partial Public Class KAL268
 
         Catch exp As Exception
 
+            Dim st As New StackTrace(exp, True)
+            Dim fhm1 As New Fehlermeldung(st, exp)
+
+            Exit Sub
+
         Finally
 
             If Not cmdKAVOR Is Nothing Then
