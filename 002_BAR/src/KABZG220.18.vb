@@ -150,7 +150,7 @@ Partial Class KABZG220
         End Try
 
         ' Closes the dropdown once the choice has been applied.
-        DD_DV.ToggleDropdown()
+        If DD_DV.IsDroppedDown Then DD_DV.ToggleDropdown()
     End Sub
 
     ''' <summary>
@@ -427,13 +427,15 @@ Partial Class KABZG220
       L_HOLE_KA()
       ' CB_HKA removes every row with a non-empty HKA, so only main cost types remain.
       If CB_HKA.Checked = True Then
-        For Each row0 As Infragistics.Win.UltraWinGrid.UltraGridRow In KAANZ.Rows
+        For i As Integer = KAANZ.Rows.Count - 1 To 0 Step -1
+          Dim row0 As Infragistics.Win.UltraWinGrid.UltraGridRow = KAANZ.Rows(i)
           If Not iBSStr(row0.Cells("HKA").Value).Trim = "" Then
             ' Delete(False) removes the row without a confirmation prompt.
             row0.Delete(False)
           End If
         Next
-        For Each row1 As Infragistics.Win.UltraWinGrid.UltraGridRow In KAANZ.Rows
+        For i As Integer = KAANZ.Rows.Count - 1 To 0 Step -1
+          Dim row1 As Infragistics.Win.UltraWinGrid.UltraGridRow = KAANZ.Rows(i)
           If Not iBSStr(row1.Cells("HKA").Value).Trim = "" Then
             row1.Delete(False)
           End If
@@ -442,7 +444,8 @@ Partial Class KABZG220
         ' Without CB_HKA the cost types are loaded a second time before the zero filter.
         L_HOLE_KA()
         If CB_KA0.Checked = True Then
-          For Each row1 As Infragistics.Win.UltraWinGrid.UltraGridRow In KAANZ.Rows
+          For i As Integer = KAANZ.Rows.Count - 1 To 0 Step -1
+            Dim row1 As Infragistics.Win.UltraWinGrid.UltraGridRow = KAANZ.Rows(i)
             ' Only sub cost type rows (HKA set) whose NET text is exactly "0,00" or empty are
             ' removed. Main rows stay even with zero value.
             If (iBSStr(row1.Cells("NET").Value).Trim = "0,00" Or iBSStr(row1.Cells("NET").Value).Trim = "") And Not iBSStr(row1.Cells("HKA").Value).Trim = "" Then
@@ -470,12 +473,14 @@ Partial Class KABZG220
       L_HOLE_PS()
       L_HOLE_KA()
       If CB_HKA.Checked = True Then
-        For Each row0 As Infragistics.Win.UltraWinGrid.UltraGridRow In KAANZ.Rows
+        For i As Integer = KAANZ.Rows.Count - 1 To 0 Step -1
+          Dim row0 As Infragistics.Win.UltraWinGrid.UltraGridRow = KAANZ.Rows(i)
           If Not iBSStr(row0.Cells("HKA").Value).Trim = "" Then
             row0.Delete(False)
           End If
         Next
-        For Each row1 As Infragistics.Win.UltraWinGrid.UltraGridRow In KAANZ.Rows
+        For i As Integer = KAANZ.Rows.Count - 1 To 0 Step -1
+          Dim row1 As Infragistics.Win.UltraWinGrid.UltraGridRow = KAANZ.Rows(i)
           If Not iBSStr(row1.Cells("HKA").Value).Trim = "" Then
             row1.Delete(False)
           End If
@@ -487,7 +492,8 @@ Partial Class KABZG220
         Try
 
           If CB_KA0.Checked = True Then
-            For Each row1 As Infragistics.Win.UltraWinGrid.UltraGridRow In KAANZ.Rows
+            For i As Integer = KAANZ.Rows.Count - 1 To 0 Step -1
+              Dim row1 As Infragistics.Win.UltraWinGrid.UltraGridRow = KAANZ.Rows(i)
               If (iBSStr(row1.Cells("NET").Value).Trim = "0,00" Or iBSStr(row1.Cells("NET").Value).Trim = "") And Not iBSStr(row1.Cells("HKA").Value).Trim = "" Then
                 row1.Delete(False)
               End If
@@ -515,12 +521,14 @@ Partial Class KABZG220
       L_HOLE_PS()
       L_HOLE_KA()
       If CB_HKA.Checked = True Then
-        For Each row0 As Infragistics.Win.UltraWinGrid.UltraGridRow In KAANZ.Rows
+        For i As Integer = KAANZ.Rows.Count - 1 To 0 Step -1
+          Dim row0 As Infragistics.Win.UltraWinGrid.UltraGridRow = KAANZ.Rows(i)
           If Not iBSStr(row0.Cells("HKA").Value).Trim = "" Then
             row0.Delete(False)
           End If
         Next
-        For Each row1 As Infragistics.Win.UltraWinGrid.UltraGridRow In KAANZ.Rows
+        For i As Integer = KAANZ.Rows.Count - 1 To 0 Step -1
+          Dim row1 As Infragistics.Win.UltraWinGrid.UltraGridRow = KAANZ.Rows(i)
           If Not iBSStr(row1.Cells("HKA").Value).Trim = "" Then
             row1.Delete(False)
           End If
@@ -528,7 +536,8 @@ Partial Class KABZG220
       Else
         L_HOLE_KA()
         If CB_KA0.Checked = True Then
-          For Each row1 As Infragistics.Win.UltraWinGrid.UltraGridRow In KAANZ.Rows
+          For i As Integer = KAANZ.Rows.Count - 1 To 0 Step -1
+            Dim row1 As Infragistics.Win.UltraWinGrid.UltraGridRow = KAANZ.Rows(i)
             If (iBSStr(row1.Cells("NET").Value).Trim = "0,00" Or iBSStr(row1.Cells("NET").Value).Trim = "") And Not iBSStr(row1.Cells("HKA").Value).Trim = "" Then
               row1.Delete(False)
             End If
