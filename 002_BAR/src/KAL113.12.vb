@@ -308,8 +308,9 @@ Partial Public Class KAL113
             Next
 
         Catch ex As Exception
-            ' Any failure while building the layout leaves it half applied and silently skips
-            ' translation. Only a complete pass reaches iBSTranslateGrid.
+            ' Any failure while building the layout leaves it half applied and skips translation;
+            ' the error is reported. Only a complete pass reaches iBSTranslateGrid.
+            Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
             Exit Sub
         End Try
         ' Translation runs last, after all captions and tooltips have been set, so it works on the
