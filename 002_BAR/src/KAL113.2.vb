@@ -114,11 +114,15 @@ Partial Public Class KAL113
                             PutItemID(ASKText, "BI", "W")
                             DollarStatus = 0
                             ASK()
+                            F7.Text = "F7: Ende"
+                            DruckenAktiv = False
                             Return
                         End If
                     Catch ex As Exception
                         Dim StackTra As New StackTrace()
                         Dim I_Err As New GL.Fehlermeldung(StackTra, ex, False, Messagetxt)
+                        F7.Text = "F7: Ende"
+                        DruckenAktiv = False
                         Return
                     End Try
                 End Using
@@ -160,6 +164,8 @@ Partial Public Class KAL113
                             ASK()
                             ' Focus returns to the start position so the range can be corrected.
                             Me.POS_VON.Focus()
+                            F7.Text = "F7: Ende"
+                            DruckenAktiv = False
                             Return
                         End If
                     Catch ex As Exception
@@ -179,6 +185,9 @@ Partial Public Class KAL113
                         PutItemID(ASKText, "BI", "F")
                         DollarStatus = 0
                         ASK()
+                        F7.Text = "F7: Ende"
+                        DruckenAktiv = False
+                        Return
                     End Try
                 End Using
                 If AnzahlMarkierterPositionen = 0 Then
@@ -451,6 +460,8 @@ Partial Public Class KAL113
                         End If
 
                         Try
+                            Anteil_Gesamtpreis = 0
+                            Anteil_Gesamtaufwand = 0
                             drDRUCK.Item("A_POART") = ""
                             drDRUCK.Item("A_GP") = 0
                             drDRUCK.Item("A_GH") = 0
@@ -758,9 +769,13 @@ Partial Public Class KAL113
                             drPOS.Item("GP_") = iBSDec(LLDRUCK.Tables("KABPOS").Rows(i).Item("A_GP")) : drPOS.Item("EH_") = iBSDec(LLDRUCK.Tables("KABPOS").Rows(i).Item("N_STD_VOR"))
                             drPOS.Item("GH_") = iBSDec(LLDRUCK.Tables("KABPOS").Rows(i).Item("A_GH"))
                             ' Total hours are recomputed as unit hours times quantity, replacing
-                            ' the value just set. No division by 100 is applied here for
-                            ' percentage units.
-                            drPOS.Item("GH_") = Math.Round(iBSDec(LLDRUCK.Tables("KABPOS").Rows(i).Item("N_STD_VOR")) * iBSDec(LLDRUCK.Tables("KABPOS").Rows(i).Item("A_LV_MENGE")), 2, MidpointRounding.AwayFromZero)
+                            ' the value just set. For percentage units the product is divided
+                            ' by 100.
+                            If iBSStr(drPOS.Item("ME_")).Trim = "%" Or iBSStr(drPOS.Item("ME_")).Trim.ToLower = "pro" Or iBSStr(drPOS.Item("ME_")).Trim.ToLower = "proz" Then
+                                drPOS.Item("GH_") = Math.Round(iBSDec(LLDRUCK.Tables("KABPOS").Rows(i).Item("N_STD_VOR")) * iBSDec(LLDRUCK.Tables("KABPOS").Rows(i).Item("A_LV_MENGE")) / 100, 2, MidpointRounding.AwayFromZero)
+                            Else
+                                drPOS.Item("GH_") = Math.Round(iBSDec(LLDRUCK.Tables("KABPOS").Rows(i).Item("N_STD_VOR")) * iBSDec(LLDRUCK.Tables("KABPOS").Rows(i).Item("A_LV_MENGE")), 2, MidpointRounding.AwayFromZero)
+                            End If
                             ' A blank position type is shown as two spaces. NEP positions get no
                             ' hours.
                             If iBSStr(drPOS.Item("ART")).Trim = Nothing Then
