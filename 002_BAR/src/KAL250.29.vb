@@ -197,9 +197,13 @@ Partial Public Class KAL250
             l_CMD.CommandType = CommandType.Text
             daKABPRO.SelectCommand = l_CMD
 
-            ' Rows(0) below assumes this finds the project row. dtKABPRO is not recreated before
-            ' Fill.
+            ' Rows(0) below needs the project row; without it the method ends here. dtKABPRO is not
+            ' recreated before Fill.
             daKABPRO.Fill(dtKABPRO)
+
+            If dtKABPRO.Rows.Count = 0 Then
+                Exit Sub
+            End If
 
         Catch myException As System.Exception
             Dim myTrace As New StackTrace()
@@ -207,6 +211,7 @@ Partial Public Class KAL250
             Dim myFehler As New GL.Fehlermeldung(myTrace, myException, False, "")
 
             Me.Close()
+            Exit Sub
 
         Finally
 
@@ -414,7 +419,7 @@ Partial Public Class KAL250
                     Dim myTrace As New StackTrace()
 
                     Dim myFehler As New GL.Fehlermeldung(myTrace, myException, False, "")
-
+                    Exit Sub
 
                 Finally
                     l_CMD.Dispose()
@@ -546,7 +551,7 @@ Partial Public Class KAL250
                     Dim myTrace As New StackTrace()
 
                     Dim myFehler As New GL.Fehlermeldung(myTrace, myException, False, "")
-
+                    Exit Sub
 
                 Finally
                     l_CMD.Dispose()
@@ -651,7 +656,7 @@ Partial Public Class KAL250
     Private Sub CB_VOR_KeyDown(sender As Object, e As KeyEventArgs) Handles CB_VOR.KeyDown
         Select Case e.KeyValue
             Case Keys.Up
-                CB_DRD.Focus()
+                CB_DRW.Focus()
             Case Keys.Down, Keys.Enter
                 CB_BA.Focus()
         End Select
