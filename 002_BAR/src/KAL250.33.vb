@@ -278,7 +278,7 @@ Partial Public Class KAL250
 
     ''' <summary>
     ''' The exporter takes its number formats from here rather than from Column.Format. These
-    ''' strings use a period for thousands and a comma for decimals, unlike the grid formats. Keep
+    ''' strings use a comma for thousands and a period for decimals, like the grid formats. Keep
     ''' the decimal places in step with the grid: three for LVM, two for EP_ and GP_.
     ''' </summary>
     Private Sub DRANZ_InitializeColumn(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.ExcelExport.InitializeColumnEventArgs) Handles UltraGridExcelExporter.InitializeColumn
