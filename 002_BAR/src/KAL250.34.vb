@@ -212,6 +212,7 @@ Partial Public Class KAL250
                 daKABKOA.Fill(dtKABKOA)
 
             Catch ex As Exception
+                Dim MyERR1 As New ERR(New Diagnostics.StackTrace, ex, False)
             Finally
                 If Not MyComm Is Nothing Then MyComm.Dispose()
             End Try
@@ -255,9 +256,8 @@ Partial Public Class KAL250
                 For z = 0 To dtKABTL.Rows.Count - 1
                     Dim MyCommp2 As New OdbcCommand
                     With MyCommp2
-                        ' A failed query for one sub-item is swallowed and the loop goes on with
-                        ' the next one, so the total can leave out that sub-item without any
-                        ' message.
+                        ' A failed query for one sub-item is reported and the loop goes on with
+                        ' the next one, so the total can leave out that sub-item.
                         Try
                             .Parameters.Clear()
                             .Connection = cnnPGMKAIBS
@@ -325,6 +325,7 @@ Partial Public Class KAL250
                             End If
 
                         Catch ex As Exception
+                            Dim MyERR2 As New ERR(New Diagnostics.StackTrace, ex, False)
                         Finally
                             If Not MyCommp2 Is Nothing Then MyCommp2.Dispose()
                         End Try
