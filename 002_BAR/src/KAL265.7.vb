@@ -138,18 +138,16 @@ Partial Friend Class KAL265
             End If
 
             Dim allScreens() As Windows.Forms.Screen = Windows.Forms.Screen.AllScreens
-            Dim merker As Boolean = True
+            Dim merker As Boolean = False
             Dim ds As String = ""
-            ' Each screen's own width and height are tested separately, not the combined desktop.
-            ' Saved x 2500 with screens 1920 and 2560 wide fails on the first screen, so any
-            ' screen smaller than the saved point resets the position.
+            ' The saved point is kept when it lies within the right and bottom edge of any
+            ' screen; only when no screen reaches it is the position reset.
             For Each scr As Windows.Forms.Screen In allScreens
                 ds = ds & scr.DeviceName
-                Dim xs As Integer = scr.Bounds.Width
-                Dim ys As Integer = scr.Bounds.Height
+                Dim xs As Integer = scr.Bounds.Right
+                Dim ys As Integer = scr.Bounds.Bottom
 
-                If x_pos > xs Then merker = False : Exit For
-                If y_pos > ys Then merker = False : Exit For
+                If x_pos <= xs AndAlso y_pos <= ys Then merker = True : Exit For
 
             Next
 
