@@ -117,12 +117,11 @@ Partial Public Class KAL266
                 Else
                     SetDesktopBounds(x_pos, y_pos, Width, Height)
                 End If
-                ' The saved position is checked against each screen on its own, not against the
-                ' combined desktop. The loop stops at the first screen whose width is below X_POS
-                ' or whose height is below Y_POS. For example, X_POS 2000 on a 1920-wide screen
-                ' fails the check.
+                ' The saved position is kept when it lies within the right and bottom edge of any
+                ' screen. For example, X_POS 2000 passes with a second screen to the right of a
+                ' 1920-wide primary one.
                 Dim screens As Screen() = Screen.AllScreens
-                Dim ok As Boolean = True
+                Dim ok As Boolean = False
                 Dim info As String = ""
                 Dim scr As Screen
                 Dim bounds As System.Drawing.Rectangle
@@ -131,14 +130,10 @@ Partial Public Class KAL266
                 For Each scr In screens
                     info &= scr.DeviceName
                     bounds = scr.Bounds
-                    scrWidth = bounds.Width
-                    scrHeight = bounds.Height
-                    If x_pos > scrWidth Then
-                        ok = False
-                        Exit For
-                    End If
-                    If y_pos > scrHeight Then
-                        ok = False
+                    scrWidth = bounds.Right
+                    scrHeight = bounds.Bottom
+                    If x_pos <= scrWidth AndAlso y_pos <= scrHeight Then
+                        ok = True
                         Exit For
                     End If
                 Next
