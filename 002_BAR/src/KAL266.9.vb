@@ -104,6 +104,7 @@ Partial Public Class KAL266
             End If
         Catch ex As Exception
             Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not B Is Nothing Then
                 B.Dispose()
@@ -186,13 +187,13 @@ Partial Public Class KAL266
 
                                         Dim EP As Decimal
                                         ' For type "S" the amount comes from hours. Example: ML
-                                        ' 40, BFAK 1.1 gives ML_BFAK 44.00; with MG 2.25, KOF 1.5
-                                        ' and STD 0.5 the amount is 44 * 2.25 * 1.5 * 0.5 = 74.25.
+                                        ' 40, BFAK 1.1 gives ML_BFAK 44.00; with MG 2.25
+                                        ' and STD 0.5 the amount is 44 * 2.25 * 0.5 = 49.50.
                                         ' Otherwise it is MG * KOS * BFAK, e.g. 2.25 * 10 * 1.1 =
                                         ' 24.75.
                                         If iBSStr(dtKABKOA.Rows(0)("ART")).Trim = "S" Then
                                             'STD Werte
-                                            EP = Round(ML_BFAK * MG * KOF * iBSDec(dtKABEKT.Rows(e)("STD")), 6, MidpointRounding.AwayFromZero)
+                                            EP = Round(ML_BFAK * MG * iBSDec(dtKABEKT.Rows(e)("STD")), 6, MidpointRounding.AwayFromZero)
                                         Else
                                             'EKT Werte
                                             EP = Round(MG * iBSDec(dtKABEKT.Rows(e)("KOS")) * iBSDec(dtKABKOA.Rows(0)("BFAK")), 6, MidpointRounding.AwayFromZero)
@@ -218,8 +219,9 @@ Partial Public Class KAL266
 
                             Catch ex As Exception
                                 ' An error on one sub-item ends the whole run. The progress bar is
-                                ' not switched off, nothing is exported and the window stays open.
+                                ' switched off, nothing is exported and the window stays open.
                                 Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
+                                Call L_PB_ANZ("AUS", 0)
                                 Exit Sub
                             Finally
                                 If Not D Is Nothing Then
@@ -230,9 +232,10 @@ Partial Public Class KAL266
                     End If
 
                 Catch ex As Exception
-                    ' Same as for the entry query: leaving here skips the progress-bar reset, the
-                    ' export and Close.
+                    ' Same as for the entry query: leaving here resets the progress bar and skips
+                    ' the export and Close.
                     Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
+                    Call L_PB_ANZ("AUS", 0)
                     Exit Sub
                 Finally
                     If Not C Is Nothing Then
@@ -294,12 +297,13 @@ Partial Public Class KAL266
             Me.Refresh()
 
 
-            ' Any error from the export or from starting Excel is discarded. Excel is started by
+            ' Any error from the export or from starting Excel is reported. Excel is started by
             ' program name, so it must be found on the search path.
             UltraGridExcelExporter.Export(KAANZ, VDATEI)
             System.Diagnostics.Process.Start("excel.exe", VDATEI)
 
         Catch ex As Exception
+            Dim FM As New Fehlermeldung(New StackTrace, ex, False, "")
 
         End Try
         ' The window closes whenever this point is reached, whether or not Excel opened.
