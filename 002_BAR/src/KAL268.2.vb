@@ -17,6 +17,7 @@ Partial Public Class KAL268
         ' DRUCKVORLAGEN with extension .LST.
         Dim strDruckVorlage() As String = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
         Dim strDruckvorlagenDatei As String = DRUCKVORLAGEN & "\" & strDruckVorlage(0) & ".LST"
+        Dim strF7Text As String = Me.F7.Text
         If Not System.IO.File.Exists(strDruckvorlagenDatei) Then
             ' A missing template aborts before any data is read or state is changed.
             BAR_Global.ASKText = ""
@@ -260,6 +261,7 @@ Partial Public Class KAL268
                                         ' when names are printed and the position has none.
                                         If CB_NU.Checked And Sub_NAME = "" Then
                                             Sub_NAME = iBSStr(dtKABTL.Rows(0).Item("BEZ")).Trim
+                                            row.Item("Sub_Name") = Sub_NAME
                                         End If
                                     End If
                                 Catch ex As Exception
@@ -267,6 +269,7 @@ Partial Public Class KAL268
                                     Dim f As New Fehlermeldung(trace, ex, False, "")
                                     ' Unlike the limit check, a failure here ends the whole print
                                     ' without any output.
+                                    L_DRUCK_ZURUECK(strF7Text)
                                     Exit Sub
                                 End Try
 
@@ -365,6 +368,7 @@ Partial Public Class KAL268
                                     Else
                                         ' The user refused to close the viewer, so nothing is
                                         ' printed.
+                                        L_DRUCK_ZURUECK(strF7Text)
                                         Exit Sub
                                     End If
                                 End If
@@ -391,6 +395,7 @@ Partial Public Class KAL268
                         PutItemID(BAR_Global.ASKText, "BI", "F")
                         BAR_Global.DollarStatus = 0
                         BAR_Subs.ASK()
+                        L_DRUCK_ZURUECK(strF7Text)
                         Exit Sub
                     End Try
                 End If
@@ -464,6 +469,7 @@ Partial Public Class KAL268
                 PutItemID(BAR_Global.ASKText, "BI", "F")
                 BAR_Global.DollarStatus = 0
                 BAR_Subs.ASK()
+                L_DRUCK_ZURUECK(strF7Text)
                 Exit Sub
             Else
                 ' The path is quoted so that folder names with spaces survive as one argument.
@@ -510,6 +516,12 @@ Partial Public Class KAL268
         ' The form closes after every run that reaches this point, including caught exceptions;
         ' the earlier Exit Sub paths leave it open.
         Me.Close()
+    End Sub
+
+    Private Sub L_DRUCK_ZURUECK(ByVal strF7Text As String)
+        drucken_aktiv = False
+        Me.F7.Text = strF7Text
+        Cursor.Current = Cursors.Default
     End Sub
 
 #End Region
