@@ -41,6 +41,7 @@ Partial Public Class KAL268
         Catch ex As Exception
             Dim st As New StackTrace
             Dim _Err As New Fehlermeldung(st, ex, False, "")
+            Return
         Finally
             If Not cmdKABPOS Is Nothing Then
                 cmdKABPOS.Dispose()
