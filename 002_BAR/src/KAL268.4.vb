@@ -70,7 +70,7 @@ Partial Public Class KAL268
             Dim ex As Exception = exx
             Dim Fehlermeldung As New GL.Fehlermeldung(st, ex, False)
             Me.Close()
-
+            Exit Sub
         Finally
             If cmdDB IsNot Nothing Then
                 cmdDB.Dispose()
