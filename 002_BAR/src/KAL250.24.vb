@@ -509,7 +509,7 @@ Partial Public Class KAL250
 
         End Try
         Try
-            DruckVorlage(0) = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)
+            DruckVorlage(0) = DD_DV.Value.Split(New String() {"-->"}, StringSplitOptions.None)(0)
         Catch ex As Exception
             DruckVorlage(0) = DD_DV.Value
         End Try
