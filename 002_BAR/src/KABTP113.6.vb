@@ -185,8 +185,8 @@ Partial Public Class KABTP113
                 y_pos = GLModule.iBSInt(UFModule.GetItemID(DRVOR, "Y_POS"))
                 Me.SetDesktopBounds(x_pos, y_pos, me_x, me_y)
             End If
-			' A saved position counts as off-screen when X_POS/Y_POS lies within no screen's
-			' bounds. For example, X_POS 2000 with only a 1920-wide screen resets the window through
+			' A saved position counts as off-screen when X_POS/Y_POS lies right of or below every
+			' screen. For example, X_POS 2000 with only a 1920-wide screen resets the window through
 			' tsm_NORM. When maximized, X_POS and Y_POS are not read here, so the current field
 			' values are checked.
 			Dim Screens As Screen() = Screen.AllScreens
@@ -197,7 +197,7 @@ Partial Public Class KABTP113
 				sTxt &= src.DeviceName
 				mon_x = src.Bounds.Width
 				mon_y = src.Bounds.Height
-				If src.Bounds.Contains(x_pos, y_pos) Then
+				If x_pos <= src.Bounds.Right AndAlso y_pos <= src.Bounds.Bottom Then
 					Sichtbar = True
 					Exit For
 				End If

@@ -139,7 +139,7 @@ Partial Class KABUP113
             End If
 
             ' ist_h receives each screen's width and ist_b its height. The saved position counts
-            ' as off-screen when it lies within no screen's bounds. Example: X_POS 2500 with only
+            ' as off-screen when it lies right of or below every screen. Example: X_POS 2500 with only
             ' a 1920-wide screen clears SO.
             Dim screens() As Screen = Screen.AllScreens
             Dim SO As Boolean = False
@@ -149,7 +149,7 @@ Partial Class KABUP113
                 s_s = s_s & screens(i).DeviceName
                 ist_h = screens(i).Bounds.Width
                 ist_b = screens(i).Bounds.Height
-                If screens(i).Bounds.Contains(X_POS, Y_POS) Then
+                If X_POS <= screens(i).Bounds.Right AndAlso Y_POS <= screens(i).Bounds.Bottom Then
                     SO = True
                     Exit For
                 End If
