@@ -1002,4 +1002,27 @@ Public Class B08Tests
         Assert.Equal("1.071,00", CStr(rsum))
     End Sub
 
+    ' KAL250 shows the offer's closing text from its stored closing texts: on first use the entry
+    ' is stored with the default closing text of an offer (type F), which the screen then shows.
+    <Fact>
+    Public Sub Offer_print_shows_the_stored_closing_text()
+        Angebot()
+        Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KAVOR WHERE PROGRAMM = 'KAL250' AND BENUTZER IN ('KAL250_END', 'KAL250_ALLE')")
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B08E_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL250_STD.LST", "")
+        Dim ende As String = Nothing
+        Dim l As B03Tests.Lauf = Angebotsdruck(tmp, Sub(lauf, f)
+                                                        ende = CStr(B03Tests.Teil(f, "H_ENDE").Text)
+                                                        f.Close()
+                                                    End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.StartsWith("Ich/Wir erkenne(n)", ende)
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+    End Sub
+
 End Class
