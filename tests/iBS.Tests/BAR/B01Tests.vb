@@ -899,4 +899,19 @@ Public Class B01Tests
         End Try
     End Sub
 
+    ' KADPP995 Planer fills the empty planer of the company's projects from their second
+    ' client's address; a project of the same number in another company stays untouched.
+    <Fact>
+    Public Sub KADPP995_Planer_ergaenzt_nur_Projekte_der_eigenen_Firma()
+        Sql(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT = 9103")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1) VALUES (9103, 1, 'B01 Planer')")
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KABPRO WHERE NUMMER = 'B01P'")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KABPRO (FIRMA, NUMMER, BAUHERR2) VALUES (1, 'B01P', 9103)")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KABPRO (FIRMA, NUMMER) VALUES (2, 'B01P')")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() Klick(l.Haupt, "B_PLANER"))
+        l.Starte("KADPP995")
+        Assert.Equal({"1 B01 Planer", "2 "}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT FIRMA, PLANER FROM KABPRO WHERE NUMMER = 'B01P' ORDER BY FIRMA").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & " " & r(1).ToString.Trim).ToArray)
+    End Sub
+
 End Class
