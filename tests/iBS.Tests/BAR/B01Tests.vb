@@ -914,4 +914,21 @@ Public Class B01Tests
         Assert.Equal({"1 B01 Planer", "2 "}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT FIRMA, PLANER FROM KABPRO WHERE NUMMER = 'B01P' ORDER BY FIRMA").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & " " & r(1).ToString.Trim).ToArray)
     End Sub
 
+    ' KADPP995 Stammdaten copies the source company's trades into the target company; one that
+    ' the target already holds is logged as not created, and the rest are still copied.
+    <Fact>
+    Public Sub KADPP995_Stammdaten_kopiert_nach_einem_abgelehnten_Satz_weiter()
+        Sql(B03Tests.CnnKAIBS, "DELETE FROM KASGEW WHERE FIRMA = 7 OR (FIRMA = 1 AND NUMMER = 'B2')")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KASGEW (FIRMA, TYP, NUMMER, BEZ1) VALUES (1, 'P', 'B2', 'B01 Ausbau')")
+        Sql(B03Tests.CnnKAIBS, "INSERT INTO KASGEW (FIRMA, TYP, NUMMER, BEZ1) VALUES (7, 'P', '01', 'B01 alt')")
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "QFIRMA").Value = 1
+                   B03Tests.Teil(l.Haupt, "ZFIRMA").Value = 7
+                   Klick(l.Haupt, "B_STAMM")
+               End Sub)
+        l.Starte("KADPP995")
+        Assert.Equal({"01", "B2"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER FROM KASGEW WHERE FIRMA = 7 ORDER BY NUMMER").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim).ToArray)
+    End Sub
+
 End Class
