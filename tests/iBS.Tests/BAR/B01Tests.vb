@@ -931,4 +931,24 @@ Public Class B01Tests
         Assert.Equal({"01", "B2"}, B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT NUMMER FROM KASGEW WHERE FIRMA = 7 ORDER BY NUMMER").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim).ToArray)
     End Sub
 
+    ' KADGL920's F8 whose save fails (the GLOBAL row of all users gone since the screen opened)
+    ' reports the error and does not say the global data was saved.
+    <Fact>
+    Public Sub KADGL920_F8_meldet_ohne_Globalzeile_nicht_gespeichert()
+        Dim l As New B03Tests.Lauf
+        Dim vorher As DataTable = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'")
+        Try
+            l.Dann(Sub()
+                       Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'")
+                       Klick(l.Haupt, "F8")
+                   End Sub)
+            l.Starte("KADGL920")
+            Assert.NotEmpty(l.Fehler)
+            Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("Globaldaten wurden gespeichert"))
+        Finally
+            Sql(B03Tests.CnnKAIBS, "DELETE FROM KAVOR WHERE PROGRAMM = 'GLOBAL' AND BENUTZER = 'ALLE'")
+            If vorher.Rows.Count > 0 Then Sql(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('GLOBAL', 'ALLE', ?)", vorher.Rows(0)(0))
+        End Try
+    End Sub
+
 End Class
