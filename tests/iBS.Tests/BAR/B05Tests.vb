@@ -1219,4 +1219,27 @@ Public Class B05Tests
         Assert.True(baum)
     End Sub
 
+    ' KAL113 opened for B0708 (OZ mask without stage 2) checks every position against the mask,
+    ' not only the first: a stage-2 value on a later position is named.
+    <Fact>
+    Public Sub Position_print_checks_every_position_against_the_OZ_mask()
+        Const Oz As String = "   :   :   :  9:  1:      30:   "
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT) VALUES (1, 'B0708', ?, 'F', 'Alt')", cnn)
+            cnn.Open()
+            cmd.Parameters.AddWithValue("OZ", Oz)
+            cmd.ExecuteNonQuery()
+            Dim l As New B03Tests.Lauf
+            Try
+                OzMaske(l, "B0708")
+                l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KAL113")))
+                l.Dann(Sub() If l.Offen("KAL113") IsNot Nothing Then l.Offen("KAL113").Close())
+                l.Starte("KABPR111")
+            Finally
+                cmd.CommandText = "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B0708' AND OZ = ?"
+                cmd.ExecuteNonQuery()
+            End Try
+            Assert.Contains(l.Meldungen, Function(m) m.Contains("'Stufe 2' mit '0' Stellen"))
+        End Using
+    End Sub
+
 End Class
