@@ -1978,4 +1978,23 @@ Public Class B07Tests
         Assert.Equal({"1=200,00"}, anteile.ToArray)
     End Sub
 
+    ' KABZG220 (surcharges, from KABEN220's menu) on a project whose status is archived (KASPST
+    ' ARCHIV 'T'): the screen says the surcharges are protected, and F8 stays off.
+    <Fact>
+    Public Sub Surcharges_of_an_archived_project_cannot_be_saved()
+        Projekt("B07P")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM KASPST WHERE FIRMA = 1 AND STATUS = 'B7'")
+            Sql(cmd, "INSERT INTO KASPST (FIRMA, STATUS, ARCHIV) VALUES (1, 'B7', 'T')")
+            Sql(cmd, "UPDATE KABPRO SET STATUS = 'B7' WHERE FIRMA = 1 AND NUMMER = 'B07P'")
+            Sql(cmd, "DELETE FROM KABKOA WHERE FIRMA = 1 AND PROJEKT = 'B07P'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, AGK, WUG, BGK, BFAK) VALUES (1, 'B07P', 'A', '1', 'Lohn', 'LO', 'L', 'L', 'F', 1, 1, 1, 1, 1, 1)")
+        End Using
+        Dim f8 As Boolean = True
+        Dim l = Unter("B07P", "KABEN220", "KABZG220", "KABZG220", Sub(lauf, f) f8 = CType(B03Tests.Teil(f, "F8"), Control).Enabled)
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("[-->Projektstatus]"))
+        Assert.False(f8)
+    End Sub
+
 End Class
