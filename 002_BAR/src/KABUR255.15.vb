@@ -538,25 +538,20 @@ Partial Public Class KABUR255
             Dim x_ok, y_ok As Boolean
             Dim Monitors As String
             Dim Breite, Hoehe As Integer
-            x_ok = True
-            y_ok = True
+            x_ok = False
+            y_ok = False
 
             Monitors = ""
-            ' Each screen is compared only with its own width and height, not its place on the
-            ' desktop, and any failing screen stops the loop. Example: with screens 1920 and 1280
-            ' wide, an x_pos of 1500 passes the first and fails the second, so the layout is
-            ' reset.
+            ' The position is kept when it lies within the right and bottom edge of any screen;
+            ' the first such screen stops the loop.
             For Each myScreen As Screen In myMonitor
                 Monitors &= myScreen.DeviceName
                 Breite = myScreen.Bounds.Width
                 Hoehe = myScreen.Bounds.Height
 
-                If x_pos > Breite Then
-                    x_ok = False
-                    Exit For
-                End If
-                If y_pos > Hoehe Then
-                    y_ok = False
+                If x_pos <= myScreen.Bounds.Right AndAlso y_pos <= myScreen.Bounds.Bottom Then
+                    x_ok = True
+                    y_ok = True
                     Exit For
                 End If
 
