@@ -136,7 +136,7 @@ Partial Class KABXR111
         eMail.Appearance.BackColor = BAR_Global.FARBE_AKT_H
         iBS_SetStatusText("eMail des Ansprechpartner des Bieters (AN) für XRechnungen.")
         Me.Refresh()
-        AKT_FELD = "Telefon"
+        AKT_FELD = "eMail"
 
     End Sub
 
@@ -253,7 +253,7 @@ Partial Class KABXR111
         eMail_AG.Appearance.BackColor = BAR_Global.FARBE_AKT_H
         iBS_SetStatusText("eMail des Ansprechpartner des Auftraggebers (AG) für XRechnungen.")
         Me.Refresh()
-        AKT_FELD = "Telefon (AG)"
+        AKT_FELD = "eMail (AG)"
 
     End Sub
 
