@@ -808,4 +808,21 @@ Public Class B04Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KABXR111: the number typed into the field beside the caption "KD-Nr." is what F8 keeps as
+    ' the customer number (DB_KNR) of the invoice data, not as the register number.
+    <Fact>
+    Public Sub KABXR111_F8_SpeichertDieKundennummerNebenKDNr()
+        Dim l = ImProjekt("KABXR111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABXR111")
+                   Dim marke = B03Tests.AlleTeile(f).First(Function(c) c.Text = "KD-Nr.")
+                   CObj(B03Tests.AlleTeile(marke.Parent).Where(Function(c) c.Top = marke.Top AndAlso c.Left >= marke.Right).OrderBy(Function(c) c.Left).First()).Value = "KD-B04"
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABXR111") IsNot Nothing Then l.Offen("KABXR111").Close())
+        l.Starte("KABPR111")
+        Dim daten As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DATEN FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03T").Rows(0)(0))
+        Assert.Equal("KD-B04", GL.UFModule.GetItemID(daten, "DB_KNR"))
+    End Sub
+
 End Class
