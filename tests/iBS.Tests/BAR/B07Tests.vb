@@ -1997,4 +1997,44 @@ Public Class B07Tests
         Assert.False(f8)
     End Sub
 
+    ' KAL266's list of cost types (tsm_KA) for project B07J: an hourly wage element (rate 40,
+    ' 0.5 hours, quantity factor KOF 2) adds 40 * 2 * 0.5 = 40.00, the factor taken once.
+    <Fact>
+    Public Sub EFB_cost_type_list_takes_the_quantity_factor_once()
+        Projekt("B07J")
+        Dim oz As String = "   :   :   :   :  1:      10:   "
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            For Each t As String In {"KABKOA", "KABEKT", "KABTL"}
+                Sql(cmd, "DELETE FROM " & t & " WHERE FIRMA = 1 AND PROJEKT = 'B07J'")
+            Next
+            Sql(cmd, "UPDATE KABPOS SET GRUPPE = 'A', KZ_WIEVOR = 'T' WHERE FIRMA = 1 AND PROJEKT = 'B07J' AND TEXT = 'Beton'")
+            Sql(cmd, "INSERT INTO KABKOA (FIRMA, PROJEKT, GRUPPE, NUMMER, BEZ, KBEZ, KAART, ART, BGK_AUS, KFAK, ZFAK, BFAK, ML) VALUES (1, 'B07J', 'A', '1', 'Lohn', 'Lohn', 'L', 'S', 'F', 1, 1, 1, 40)")
+            Sql(cmd, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B07J', ?, 1, 'Beton', 1, 1)", oz)
+            Sql(cmd, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, BEZ, FAK, LEI, KOF, STD) VALUES (1, 'B07J', ?, 1, 1, '1', 'Maurer', 1, 1, 2, 0.5)", oz)
+        End Using
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B07J_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL266.LST", "")
+        Dim betrag As Object = Nothing
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07J"
+               End Sub)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KAL266"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KAL266")
+                   CType(B03Tests.Teil(f, "tsm_KA"), ToolStripItem).PerformClick()
+                   Dim dt As DataTable = CType(GetType(BAR.KAL266).GetField("dtKA", Alle).GetValue(f), DataTable)
+                   If dt IsNot Nothing AndAlso dt.Rows.Count > 0 AndAlso dt.Columns.Contains("1/Lohn") Then betrag = dt.Rows(0)("1/Lohn")
+                   If l.Offen("KAL266") IsNot Nothing Then l.Offen("KAL266").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal(40D, CDec(betrag))
+    End Sub
+
 End Class
