@@ -1,5 +1,4 @@
 Imports GL
-Namespace Global.GL
 Public Module Aus_telleRio_Fibu
 
 
@@ -58,4 +57,3 @@ Public Module Aus_telleRio_Fibu
         End Try
     End Sub
 End Module
-End Namespace

@@ -3,7 +3,6 @@ Imports System.Data.Odbc
 Imports iBS = CYLARIA.ENTW.iBS
 Imports CYLARIA.ENTW.iBS
 
-Namespace Global.GL
 Partial Public Class FIBANKEN
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
@@ -462,4 +461,3 @@ Partial Public Class FIBANKEN
 #End Region
 
 End Class
-End Namespace

@@ -8,7 +8,6 @@ Imports Infragistics.Win.UltraWinGrid.ExcelExport
 Imports System.Data.OleDb
 Imports Infragistics.Win
 
-Namespace Global.GL
 Partial Public Class GLADRESSEN
     Inherits CYLARIA.ENTW.iBS.iBSForm
 
@@ -283,4 +282,3 @@ Partial Public Class GLADRESSEN
 
 
 End Class
-End Namespace

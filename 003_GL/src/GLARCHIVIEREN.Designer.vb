@@ -1,5 +1,4 @@
 Imports GL
-Namespace Global.GL
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class GLARCHIVIEREN
     Inherits CYLARIA.ENTW.iBS.iBSForm
@@ -499,4 +498,3 @@ Partial Class GLARCHIVIEREN
     Friend WithEvents tsmiFunktionen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiGLBARCODE As System.Windows.Forms.ToolStripMenuItem
 End Class
-End Namespace

@@ -4,7 +4,6 @@ Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win
 Imports GL.iBSVariable
 
-Namespace Global.GL
 Partial Public Class GLARCHIVIEREN
     Private cnnDBIBS As New OdbcConnection
     Private cnnSDS As New OdbcConnection
@@ -1333,4 +1332,3 @@ Partial Public Class GLARCHIVIEREN
         End Try
     End Sub
 End Class
-End Namespace

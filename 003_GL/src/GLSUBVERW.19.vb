@@ -11,7 +11,6 @@ Imports CYLARIA.ENTW.iBS
 Imports CYLARIA.ENTW.iBS.iBSStructure
 Imports CYLARIA.ENTW.iBS.iBSEnum
 
-Namespace Global.GL
 Partial Public Class GLSUBVERW
     Inherits iBSForm
 
@@ -344,4 +343,3 @@ Partial Public Class GLSUBVERW
     End Sub
 
 End Class
-End Namespace
