@@ -289,6 +289,8 @@ Partial Public Class GLADRESSENKONTEN
     Private Sub ugKonten_InitializeRow(sender As Object, e As InitializeRowEventArgs) Handles ugKonten.InitializeRow
 
         Try
+            ' Accounts of companies the user may not work with are hidden.
+            If dtErlaubteFirmen.Select("FIRMA = " & iBSInt(e.Row.Cells("FIRMA").Value)).Length = 0 Then e.Row.Hidden = True
 
         Catch ex As Exception
             Dim st As New StackTrace()

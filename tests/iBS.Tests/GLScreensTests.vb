@@ -1353,6 +1353,49 @@ Public Class GLScreensTests
     End Sub
 
     <Fact>
+    Public Sub GLADRESSENKONTEN_zeigt_nur_die_Konten_der_erlaubten_Firmen()
+        Anmelden()
+        Sql("DELETE FROM FIPERS WHERE IDENT_ADRESSE = ?", 990061)
+        Sql("DELETE FROM GLADRES WHERE IDENT = ?", 990061)
+        Sql("DELETE FROM ADFAUSER WHERE VERFAHREN = ? AND BENUTZER = ?", "FI", "IBS")
+        Sql("INSERT INTO GLADRES (IDENT, NAME1, STATUS) VALUES (?, ?, ?)", 990061, "Kontenbau GmbH", "A")
+        Sql("INSERT INTO FIPERS (FIRMA, KTOA, KTO, IDENT_ADRESSE, MC) VALUES (?, ?, ?, ?, ?)", 1, "D", 990061, 990061, "KONTENBAU")
+        Sql("INSERT INTO FIPERS (FIRMA, KTOA, KTO, IDENT_ADRESSE, MC) VALUES (?, ?, ?, ?, ?)", 2, "K", 990062, 990061, "KONTENBAU")
+        Sql("INSERT INTO ADFAUSER (VERFAHREN, BENUTZER, FIRMA, USERLEVEL) VALUES (?, ?, ?, ?)", "FI", "IBS", 1, 9)
+        Dim firmen As New List(Of Integer)
+        Try
+            ' "Fibu-Konten" of the address list's context menu opens the accounts modally: a timer reads and closes them.
+            Using dialog As New Timer With {.Interval = 300}
+                AddHandler dialog.Tick,
+                    Sub()
+                        Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "GLADRESSENKONTEN" AndAlso f.Visible)
+                        If dlg Is Nothing Then Return
+                        firmen.AddRange(Finde(Of UltraGrid)(dlg, "ugKonten").Rows.Cast(Of UltraGridRow).Where(Function(r) Not r.Hidden).Select(Function(r) CInt(r.Cells("FIRMA").Value)))
+                        Klick(dlg, "btnEnde")
+                    End Sub
+                dialog.Start()
+                MitAntwort(DialogResult.OK,
+                    Sub()
+                        Using frm As New GL.GLADRESSEN
+                            frm.Show()
+                            Application.DoEvents()
+                            Klick(frm, "btnSpeichern")
+                            Dim grid = Finde(Of UltraGrid)(frm, "ugAnzeige")
+                            grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).Single(Function(r) CLng(r.Cells("IDENT").Value) = 990061)
+                            grid.ContextMenuStrip.Items("tsmiSFKT_FibuKonten").PerformClick()
+                            Application.DoEvents()
+                        End Using
+                    End Sub)
+            End Using
+            Assert.Equal({1}, firmen.ToArray())
+        Finally
+            Sql("DELETE FROM FIPERS WHERE IDENT_ADRESSE = ?", 990061)
+            Sql("DELETE FROM GLADRES WHERE IDENT = ?", 990061)
+            Sql("DELETE FROM ADFAUSER WHERE VERFAHREN = ? AND BENUTZER = ?", "FI", "IBS")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub GLBLZEINLESEN_ersetzt_die_Bankleitzahlen_durch_die_der_Datei()
         Anmelden()
         Dim datei = Path.Combine(Path.GetTempPath(), "gl_blz_" & Guid.NewGuid().ToString("N") & ".xlsx")
