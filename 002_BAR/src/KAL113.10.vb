@@ -577,7 +577,7 @@ Partial Public Class KAL113
                 F8.PerformClick()
 
             Case MouseButtons.Right
-                F5.Enabled = True
+                F5.Enabled = AppVar.ADMINISTRATOR Or AppVar.LL_MitDesigner
                 LLDesignerAufrufen = True
                 F5.PerformClick()
 

@@ -11,10 +11,10 @@ Partial Public Class KAL250
 
     Private Sub F8_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles F8.MouseDown
         ' The flag is set before PerformClick so that it is already in place when the click
-        ' handler runs. F5 is enabled first because PerformClick raises no Click on a disabled
-        ' button.
+        ' handler runs. F5 is enabled only for administrators or with LL_MitDesigner, as in
+        ' L_START, and PerformClick raises no Click on a disabled button.
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            Me.F5.Enabled = True
+            Me.F5.Enabled = AppVar.ADMINISTRATOR Or AppVar.LL_MitDesigner
             LLDesignerAufrufen = True
             Me.F5.PerformClick()
             Exit Sub

@@ -195,9 +195,10 @@ Partial Public Class KAL266
     Private Sub F8_MouseDown(sender As Object, e As MouseEventArgs) Handles F8.MouseDown
         Select Case e.Button
             Case Windows.Forms.MouseButtons.Right
-                ' A right click on F8 opens the designer path through F5. F5 is enabled first
-                ' because PerformClick does nothing on a disabled button.
-                F5.Enabled = True
+                ' A right click on F8 opens the designer path through F5. F5 is enabled only for
+                ' administrators or with LL_MitDesigner, as in L_START, and PerformClick does
+                ' nothing on a disabled button.
+                F5.Enabled = AppVar.ADMINISTRATOR Or AppVar.LL_MitDesigner
                 LLDesignerAufrufen = True
                 F5.PerformClick()
                 Exit Sub

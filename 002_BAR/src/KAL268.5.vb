@@ -456,10 +456,10 @@ Partial Public Class KAL268
 
     Private Sub F8_MouseDown(sender As Object, e As MouseEventArgs) Handles F8.MouseDown
         Select Case e.Button
-            ' A right click opens the designer through F5 and enables F5 even where L_START
-            ' disabled it. Buttons other than left and right do nothing.
+            ' A right click opens the designer through F5 where L_START left F5 enabled.
+            ' Buttons other than left and right do nothing.
             Case MouseButtons.Right
-                F5.Enabled = True
+                F5.Enabled = AppVar.ADMINISTRATOR Or AppVar.LL_MitDesigner
                 LLDesignerAufrufen = True
                 F5.PerformClick()
                 Exit Sub

@@ -586,9 +586,9 @@ Partial Public Class KAL285
         ' ignored.
         Select Case e.Button
             Case MouseButtons.Right
-                ' A right click enables F5 and opens the designer, whatever the rights check in
-                ' L_START decided.
-                F5.Enabled = True ' Erlaubt den Zugriff auf den LL-Designer
+                ' A right click opens the designer through F5, which stays enabled only for
+                ' administrators or users with LL_MitDesigner, as in L_START.
+                F5.Enabled = AppVar.ADMINISTRATOR Or AppVar.LL_MitDesigner ' Erlaubt den Zugriff auf den LL-Designer
                 LLDesignerAufrufen = True
                 F5.PerformClick()
                 Exit Sub

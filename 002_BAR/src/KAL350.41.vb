@@ -12,7 +12,8 @@ Partial Public Class KAL350
             Case MouseButtons.Right
                 ' A right click turns on the designer flag and runs F5 instead of F8. The flag is
                 ' set before PerformClick so it is already in place when the click handler runs.
-                F5.Enabled = True
+                ' F5 stays disabled, and its click does nothing, without the designer right.
+                F5.Enabled = AppVar.ADMINISTRATOR Or AppVar.LL_MitDesigner
                 LLDesignerAufrufen = True
                 F5.PerformClick()
                 Exit Sub

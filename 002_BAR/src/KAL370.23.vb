@@ -7,13 +7,13 @@ Partial Class KAL370
     ''' <summary>
     ''' Right button sets LLDesignerAufrufen and runs F5, while left button clears it and runs F8.
     ''' The flag is assigned before PerformClick, which raises the click handler at once, so that
-    ''' handler sees the new value. F5 is enabled first because PerformClick raises no click on a
-    ''' disabled button.
+    ''' handler sees the new value. F5 is enabled only for administrators or with LL_MitDesigner,
+    ''' as in L_START, and PerformClick raises no click on a disabled button.
     ''' </summary>
     Private Sub F8_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles F8.MouseDown
         Select Case e.Button
             Case Windows.Forms.MouseButtons.Right
-                F5.Enabled = True
+                F5.Enabled = AppVar.ADMINISTRATOR Or AppVar.LL_MitDesigner
                 LLDesignerAufrufen = True
                 F5.PerformClick()
             Case Windows.Forms.MouseButtons.Left

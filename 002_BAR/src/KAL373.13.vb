@@ -709,9 +709,9 @@ Partial Public Class KAL373
         Select Case e.Button
             Case MouseButtons.Right
 
-                ' Right-click enables F5 and starts the designer path, even when the admin check
-                ' above disabled it.
-                F5.Enabled = True
+                ' Right-click starts the designer path through F5, which stays disabled where the
+                ' admin check above disabled it.
+                F5.Enabled = AppVar.ADMINISTRATOR Or AppVar.LL_MitDesigner
                 LLDesignerAufrufen = True
                 F5.PerformClick()
 

@@ -513,8 +513,9 @@ Partial Public Class KAL380
   Private Sub F8_MouseDown(sender As Object, e As MouseEventArgs) Handles F8.MouseDown
     Select Case e.Button
       Case MouseButtons.Right
-        ' F5 is enabled first because PerformClick does nothing on a disabled button.
-        F5.Enabled = True : LLDesignerAufrufen = True : F5.PerformClick()
+        ' F5 is enabled only with the designer right, as in L_START: PerformClick does nothing
+        ' on a disabled button.
+        F5.Enabled = AppVar.ADMINISTRATOR Or AppVar.LL_MitDesigner : LLDesignerAufrufen = True : F5.PerformClick()
         Exit Sub
       Case MouseButtons.Left
       Case Else

@@ -273,11 +273,11 @@ Partial Public Class KAL601
     End Sub
     Private Sub F8_MouseDown(sender As Object, e As MouseEventArgs) Handles F8.MouseDown
         Select Case e.Button
-            ' The right button always enables F5 and opens the designer through it, even when F5
-            ' was disabled.
+            ' The right button opens the designer through F5, which stays disabled where L_START
+            ' disabled it.
             Case System.Windows.Forms.MouseButtons.Right
 
-                F5.Enabled = True
+                F5.Enabled = AppVar.ADMINISTRATOR Or AppVar.LL_MitDesigner
                 LLDesignerAufrufen = True
 
                 F5.PerformClick()

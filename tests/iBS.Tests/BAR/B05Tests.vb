@@ -153,6 +153,34 @@ Public Class B05Tests
         Assert.Equal("P;01.0010;""Aushub"";10,000;m3;;100,00;0,00;0,00;0,00", datei(0))
     End Sub
 
+    ' KAL285 for a user who is no administrator and has no LL_MitDesigner: L_START disables F5,
+    ' and a right click on F8 opens no designer, so the template gets no comment.
+    <Fact>
+    Public Sub Price_comparison_right_click_on_F8_opens_no_designer_without_the_right()
+        Angebote("B05D")
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B05D_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        Dim vorlage As String = tmp & "DV" & IO.Path.DirectorySeparatorChar & "KAL285.LST"
+        IO.Directory.CreateDirectory(tmp & "DV")
+        IO.File.WriteAllText(vorlage, "")
+        Dim app As New BAR.AppVariable
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub()
+                   app.ADMINISTRATOR = False
+                   B03Tests.Glob("DRUCKVORLAGEN") = tmp & "DV"
+                   B03Tests.Glob("TMPDIR") = tmp
+                   B03Tests.Glob("GEWERK_NR") = ""
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05D"
+                   Klick(B03Tests.Teil(l.Haupt, "F4"))
+               End Sub)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_KAL285")))
+        l.Dann(Sub() GetType(Control).GetMethod("OnMouseDown", Alle).Invoke(B03Tests.Teil(l.Offen("KAL285"), "F8"), {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)}))
+        l.Dann(Sub() l.Offen("KAL285").Close())
+        l.Starte("KABPR111")
+        Dim text As String = IO.File.ReadAllText(vorlage)
+        IO.Directory.Delete(tmp, True)
+        Assert.Equal("", text)
+    End Sub
+
     ' KABPS115 (Preisspiegel) opened from KABPR111's menu for a project with one trade and two
     ' bidders: choosing the trade lists each position with the own price and each bidder's unit
     ' price, total and share of the lowest price, the sums and the bidders' ranks; the Excel entry
