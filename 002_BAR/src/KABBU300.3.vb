@@ -295,8 +295,6 @@ Partial Public Class KABBU300
             End If
 
             Try
-                ' If Update throws, the row stays in dtFIEINMAL as Added, so the next Update on
-                ' this table sends it again.
                 dtFIEINMAL.Rows.Add(r_row)
                 daFIEINMAL.Update(dtFIEINMAL)
                 anzahl_buch = anzahl_buch + 1
@@ -321,6 +319,9 @@ Partial Public Class KABBU300
 
                 Dim FehlerObjekt As New Fehlermeldung(New StackTrace, ex, False, "")
 
+                ' The row not written leaves the table, so the next document's Update does not send
+                ' it again.
+                dtFIEINMAL.RejectChanges()
                 alles_ok = False
             End Try
 

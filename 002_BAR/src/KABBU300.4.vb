@@ -148,6 +148,14 @@ Partial Public Class KABBU300
 				End If
 				' Lines that come to zero create no group and no booking row.
 				If SumF <> 0 Then
+					Try
+						' The surcharge percentage is deducted from every line, whichever group
+						' it falls into. Example: SumF 100.00 with ZUSCHLAG_PR 10 gives 90.00.
+						If iBSDec(dtKABRKO.Rows(0)("ZUSCHLAG_PR")) <> 0 Then
+							SumF = Math.Round(SumF - (SumF * iBSDec(dtKABRKO.Rows(0)("ZUSCHLAG_PR")) / 100), 2, MidpointRounding.AwayFromZero)
+						End If
+					Catch ex As Exception
+					End Try
 					'***Interne_Sortierung***
 					f_found = False
 
@@ -178,15 +186,6 @@ Partial Public Class KABBU300
 						nr("KOST") = kost
 						nr("KSTR") = kstr
 						nr("USNR") = ust
-						Try
-							' The surcharge percentage is deducted only when a group is first
-							' created. Example: SumF 100.00 with ZUSCHLAG_PR 10 gives 90.00.
-							If iBSDec(dtKABRKO.Rows(0)("ZUSCHLAG_PR")) <> 0 Then
-								SumF = Math.Round(SumF - (SumF * iBSDec(dtKABRKO.Rows(0)("ZUSCHLAG_PR")) / 100), 2, MidpointRounding.AwayFromZero)
-							End If
-						Catch ex As Exception
-						End Try
-
 						nr("NSUM") = SumF
 						nr("MSUM") = Math.Round((SumF * mwst_satz) / 100, 2, MidpointRounding.AwayFromZero)
 						nr("MWST") = mwst_satz
@@ -401,6 +400,7 @@ Partial Public Class KABBU300
 
 				Dim stack1 As New StackTrace
 				Dim fehler1 As New Fehlermeldung(stack1, ex)
+				dtFIEINMAL.RejectChanges()
 				alles_ok = False
 				Exit Sub
 			End Try

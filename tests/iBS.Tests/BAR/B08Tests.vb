@@ -383,6 +383,84 @@ Public Class B08Tests
         Assert.Equal("0", CStr(B03Tests.Abfrage(CnnDBIBS, "SELECT BELKR FROM FIEINMAL WHERE FIRMA = 1").Rows(0)(0)).Trim)
     End Sub
 
+    ' KABBU300 with "Buchen mit Kostenträger" ticked in its options writes the invoice's lines as
+    ' a booking of their own beside the customer's: the invoice's discount (NACHLASS 10 %) comes
+    ' off every line of a group, as off the invoice's net (2 x 100 + 3 x 45 less 10 % = 301.50).
+    <Fact>
+    Public Sub Booking_with_cost_objects_takes_the_discount_off_every_line()
+        Daten(False)
+        OhneEinstellungen()
+        Using cnn As New OdbcConnection(CnnDBIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM FIEINMAL WHERE FIRMA = 1")
+        End Using
+        Dim nummern As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        Rechnung(l, nummern, Sub(rk) B03Tests.Teil(rk, "NACHLASS").Value = "10", "2 St Mauerwerk 100", "3 h Regie 45")
+        Drucke(l, nummern, 0)
+        l.Dann(Sub() l.Offen("KAL380").Close())
+        Buche(l, nummern, 0, Nothing, True)
+        l.Dann(Sub() l.Offen("KABRK300").Close())
+        Try
+            l.Starte("KABPR111")
+        Finally
+            Using cnn As New OdbcConnection(B03Tests.CnnKAIBS), cmd As New OdbcCommand("", cnn)
+                cnn.Open()
+                Sql(cmd, "DELETE FROM KAVOR WHERE PROGRAMM = 'KABBU300'")
+            End Using
+        End Try
+        Dim dt As DataTable = B03Tests.Abfrage(CnnDBIBS, "SELECT BETRAG_EU, UST_BETRAG_EU FROM FIEINMAL WHERE FIRMA = 1 ORDER BY LFD_NR")
+        Assert.Equal({"358,79/57,29", "301,50/57,29"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0.00") & "/" & CDec(r(1)).ToString("0.00")).ToArray)
+    End Sub
+
+    ' KABBU300 books each marked invoice on its own: when the customer's booking of the first one
+    ' is refused (here by a check on its document number), the second is still booked and marked
+    ' booked, and the refused one is reported once and stays printed (D).
+    <Fact>
+    Public Sub Booking_books_the_next_invoice_after_one_is_refused()
+        Daten(False)
+        OhneEinstellungen()
+        Using cnn As New OdbcConnection(CnnDBIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "DELETE FROM FIEINMAL WHERE FIRMA = 1")
+        End Using
+        Dim nummern As New List(Of String), reihe As New List(Of String)
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsm_KABRK300"), ToolStripMenuItem).PerformClick())
+        Rechnung(l, nummern, "1 St Mauerwerk 100")
+        Rechnung(l, nummern, "1 St Putz 300")
+        For i = 0 To 1
+            Drucke(l, nummern, i)
+            l.Dann(Sub() l.Offen("KAL380").Close())
+        Next
+        l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABRK300"), "tsm_KABBU300"), ToolStripMenuItem).PerformClick())
+        l.Dann(Sub()
+                   Dim bu As Form = l.Offen("KABBU300")
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(bu, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       If nummern.Contains(CStr(r.Cells("RENR").Value).Trim) Then
+                           r.Cells("DRUK").Value = True
+                           reihe.Add(CStr(r.Cells("RENR").Value).Trim)
+                       End If
+                   Next
+                   ' The invoice booked first is refused.
+                   Kunde("ALTER TABLE FIEINMAL ADD CONSTRAINT B08_ABGELEHNT CHECK (BELEG <> '" & reihe(0) & "')")
+                   Klick(bu, "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABBU300").Close())
+        l.Dann(Sub() l.Offen("KABRK300").Close())
+        Try
+            l.Starte("KABPR111")
+        Finally
+            Kunde("ALTER TABLE FIEINMAL DROP CONSTRAINT IF EXISTS B08_ABGELEHNT")
+        End Try
+        Assert.Single(l.Meldungen.Where(Function(m) m.Contains("Fehler beim Schreiben [Personenkonto]")))
+        Assert.Equal({reihe(1)}, B03Tests.Abfrage(CnnDBIBS, "SELECT BELEG FROM FIEINMAL WHERE FIRMA = 1").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray)
+        Assert.Equal({"D", "B"}, reihe.Select(Function(n) CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT KZ FROM KABRKO WHERE FIRMA = 1 AND NUMMER = ?", n).Rows(0)(0)).Trim).ToArray)
+    End Sub
+
     ' KABAD300 (the invoice's full addresses), opened with B_ERW in KABRK300, shows the client's
     ' address of the invoice on screen (here the series template KABRK300 opens); F8 hands the
     ' edited address back to KABRK300.
@@ -513,11 +591,13 @@ Public Class B08Tests
     End Sub
 
     ' Books the printed invoice nummern(i) as a user does in the open KABRK300: KABBU300 from its
-    ' menu, that invoice's row marked and F8 ("OK"); the row texts of its list go to liste.
-    Private Shared Sub Buche(ByVal l As B03Tests.Lauf, ByVal nummern As List(Of String), ByVal i As Integer, Optional ByVal liste As List(Of String) = Nothing)
+    ' menu, with kostentraeger "Buchen mit Kostenträger" ticked in its options, that invoice's row
+    ' marked and F8 ("OK"); the row texts of its list go to liste.
+    Private Shared Sub Buche(ByVal l As B03Tests.Lauf, ByVal nummern As List(Of String), ByVal i As Integer, Optional ByVal liste As List(Of String) = Nothing, Optional ByVal kostentraeger As Boolean = False)
         l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABRK300"), "tsm_KABBU300"), ToolStripMenuItem).PerformClick())
         l.Dann(Sub()
                    Dim bu As Form = l.Offen("KABBU300")
+                   If kostentraeger Then CType(B03Tests.Teil(bu, "tsm_KTR"), ToolStripMenuItem).PerformClick()
                    For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(bu, "RKANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
                        liste?.Add(CStr(r.Cells("RENR").Value).Trim)
                        If CStr(r.Cells("RENR").Value).Trim = nummern(i) Then r.Cells("DRUK").Value = True
@@ -597,11 +677,16 @@ Public Class B08Tests
 
     ' The same for the customer number kd, typed first.
     Private Shared Sub Rechnung(ByVal l As B03Tests.Lauf, ByVal nummern As List(Of String), ByVal kd As Integer, ByVal ParamArray zeilen() As String)
+        Rechnung(l, nummern, Sub(rk) If kd > 0 Then B03Tests.Teil(rk, "KD").Value = kd, zeilen)
+    End Sub
+
+    ' The same with the head fields that kopf types first.
+    Private Shared Sub Rechnung(ByVal l As B03Tests.Lauf, ByVal nummern As List(Of String), ByVal kopf As Action(Of Form), ByVal ParamArray zeilen() As String)
         l.Dann(Sub() Klick(l.Offen("KABRK300"), "F3"))
         l.Dann(Sub()
                    Dim rk As Form = l.Offen("KABRK300")
                    nummern.Add(CStr(B03Tests.Teil(rk, "H_RNR").Text).Trim)
-                   If kd > 0 Then B03Tests.Teil(rk, "KD").Value = kd
+                   kopf(rk)
                    B03Tests.Teil(rk, "AG_NAME1").Value = "Kunde GmbH"
                    B03Tests.Teil(rk, "AG_ORT").Value = "Bonn"
                    B03Tests.Teil(rk, "USTNR").Value = "1"
