@@ -99,7 +99,6 @@ Partial Class KABEN220
         ' KABEKT durchackern ...
         Dim KABEKTCommand As New OdbcCommand
         Dim i As Integer
-        Dim mtlkabtl As Integer
         Dim iVergl As Integer
         Try
             KABEKTCommand.Parameters.Clear()
@@ -114,18 +113,16 @@ Partial Class KABEN220
             DR = DT.NewRow
             Dim AnzKabtl As Integer = daKABEKT.Fill(dtKABEKT)
             If AnzKabtl > 0 Then
-                mtlkabtl = GL.GLModule.iBSInt(dtKABEKT.Rows(0).Item("TL"))
-                i = 501
-                ' Each distinct TL, in ascending order, gets the next number from 501; TL 1, 1, 2,
-                ' 4, 4 become 501, 501, 502, 503, 503.
+                ' Each TL gets the temporary number that DT gave its KABTL row; with KABTL NR 1, 2,
+                ' 4 the TL 1, 1, 4 become 501, 501, 503. A TL without a KABTL row is left unchanged.
                 For t As Integer = 0 To dtKABEKT.Rows.Count - 1
                     iVergl = GL.GLModule.iBSInt(dtKABEKT.Rows(t).Item("TL"))
-                    If mtlkabtl <> iVergl Then
-                        i = i + 1
-                        mtlkabtl = GL.GLModule.iBSInt(dtKABEKT.Rows(t).Item("TL"))
-                    End If
-
-                    dtKABEKT.Rows(t).Item("TL") = i
+                    For Each dRow As DataRow In DT.Rows
+                        If dRow.Item("ALT") = iVergl Then
+                            dtKABEKT.Rows(t).Item("TL") = dRow.Item("NEU")
+                            Exit For
+                        End If
+                    Next
                 Next
             End If
 

@@ -525,6 +525,32 @@ Public Class B06Tests
         Assert.Equal("2/4", CDec(r(0)).ToString("0.##") & "/" & CDec(r(1)).ToString("0.##"))
     End Sub
 
+    ' KABEN220 shows the sub-items 3, 2, 1 in TLEKT: sub-item 1 dragged onto the first row gives the
+    ' order 1, 3, 2, stored as the numbers 1, 2, 3, and each cost element keeps its sub-item, also
+    ' when sub-item 2 has none.
+    <Fact>
+    Public Sub Detail_costing_sub_items_renumbered_by_a_drag_keep_their_cost_elements()
+        Dim l = ImProjekt("KABEN220")
+        Const oz As String = "'   :   :   :   :  1:      10:   '"
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B06T', " & oz & ", 1, 'Betonieren', 1, 1), (1, 'B06T', " & oz & ", 2, 'Schalen', 1, 1), (1, 'B06T', " & oz & ", 3, 'Bewehren', 1, 1)")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, ART, BEZ, ME, FAK, LEI, KOS, KOF, STD) VALUES " &
+                         "(1, 'B06T', " & oz & ", 1, 1, '1', 'L', 'Maurer', 'h', 1, 1, 0, 1, 2), (1, 'B06T', " & oz & ", 3, 1, '2', 'M', 'Stahl', 't', 1, 1, 80, 1, 0)")
+        ZurErstenPosition(l)
+        l.Dann(Sub()
+                   Dim grid As UltraGrid = CType(B03Tests.Teil(l.Offen("KABEN220"), "TLEKT"), UltraGrid)
+                   grid.Selected.Rows.Add(grid.Rows(2))
+                   Dim r = grid.Controls.OfType(Of DataGridView)().Single().GetRowDisplayRectangle(0, False)
+                   Dim p = grid.PointToScreen(New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+                   GetType(Control).GetMethod("OnDragDrop", Alle).Invoke(grid, {New DragEventArgs(New DataObject(grid.Selected.Rows), 0, p.X, p.Y, DragDropEffects.Move, DragDropEffects.Move)})
+               End Sub)
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Equal("1=Betonieren 2=Bewehren 3=Schalen", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT NR, BEZ FROM KABTL WHERE FIRMA = 1 AND PROJEKT = 'B06T' ORDER BY NR").Rows.Cast(Of DataRow).Select(Function(z) z(0) & "=" & CStr(z(1)).Trim)))
+        Assert.Equal("1=Maurer 2=Stahl", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT TL, BEZ FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T' ORDER BY TL").Rows.Cast(Of DataRow).Select(Function(z) z(0) & "=" & CStr(z(1)).Trim)))
+    End Sub
+
     ' KABEN220 on a project made new in KABPR111 from template '0', which takes over the company's
     ' cost types (KASKOA), with its OZ mask typed in KABOZ111 and a position in KABPO113: the wage 1
     ' is taken in hours (0,8 h; no mean wage, so 0,00), material 2 and equipment 3 in amounts
