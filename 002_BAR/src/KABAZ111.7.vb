@@ -225,11 +225,11 @@ Partial Friend Class KABAZ111
                     ' 1,234.50, or as 1.234,50 with German settings, and 0.5 keeps its leading
                     ' zero as 0.50.
                     dtFIBUCH.Rows(row)("ANF") = iBSDec(dtFIBUCH.Rows(row)("BETRAG_EU")).ToString("###,###,##0.00")
-                    Summe_ANZ = Summe_ANZ + iBSDec(dtFIBUCH.Rows(row)("BETRAG_EU"))
+                    Summe_ANF = Summe_ANF + iBSDec(dtFIBUCH.Rows(row)("BETRAG_EU"))
                 Else
                     dtFIBUCH.Rows(row)("ANZ") = iBSDec(dtFIBUCH.Rows(row)("BETRAG_EU")).ToString("###,###,##0.00")
                     dtFIBUCH.Rows(row)("SKO") = iBSDec(dtFIBUCH.Rows(row)("SKONTO_EU")).ToString("###,###,##0.00")
-                    Summe_ANF = Summe_ANF + iBSDec(dtFIBUCH.Rows(row)("BETRAG_EU"))
+                    Summe_ANZ = Summe_ANZ + iBSDec(dtFIBUCH.Rows(row)("BETRAG_EU"))
                     Summe_SKO = Summe_SKO + iBSDec(dtFIBUCH.Rows(row)("SKONTO_EU"))
                 End If
             Next row
