@@ -353,7 +353,7 @@ Partial Friend Class KABAZ111
 
         Try
             ' BLVONBIS holds "from|to". A value without "|" makes MA(1) fail; the error is
-            ' reported and the stored level becomes 0.
+            ' reported and the stored level stays as it was.
             Dim MA As String() = BLVONBIS.Value.Split("|")
             Dim cmdDB400 As New OdbcCommand
             cmdDB400.Parameters.Clear()
@@ -426,11 +426,13 @@ Partial Friend Class KABAZ111
             Finally
                 If cmdDB400 IsNot Nothing Then cmdDB400.Dispose()
                 ' This Finally prices the last OZ run, which the loop never closes itself. It also
-                ' runs after an error, so only the runs priced up to the failure are added.
+                ' runs after an error; an OZ without a price row then fails here as well.
                 L_OZ(OZ, sum_400, teil_sum)
                 g_summe += sum_400
             End Try
         Catch ex As Exception
+            ' A failed run leaves the stored level as it was instead of writing a partial sum.
+            Exit Sub
         End Try
 
         ' The update below writes the value from LSTAND, so the total has to be assigned to the

@@ -476,6 +476,37 @@ Public Class B04Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' KABAZ111: the button beside Leistungsstand prices the measured quantities (KABMED) of the
+    ' invoice's sheet range with the positions' unit prices and stores the sum; a range holding a
+    ' position without a price row leaves the stored level as it was.
+    <Fact>
+    Public Sub KABAZ111_LeistungsstandErmitteln_SpeichertDieSummeDesBlattbereichs()
+        Befehle("DELETE FROM KABPRA WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND AZNR IN (8, 9)", "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B03T'",
+                "DELETE FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B03T' AND OZ LIKE 'B04.%'", "DELETE FROM KAVOR WHERE PROGRAMM = 'KABAZ111' AND BENUTZER = 'IBS'",
+                "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES ('KABAZ111', 'IBS', 'LEISTUNG=F')",
+                "INSERT INTO KABPRA (FIRMA, PROJEKT, KTR, AZNR, BNR, BLVON, BLBIS, LSTAND) VALUES (1, 'B03T', '0', 8, 'RE-B04-8', '1', '1', 0)",
+                "INSERT INTO KABPRA (FIRMA, PROJEKT, KTR, AZNR, BNR, BLVON, BLBIS, LSTAND) VALUES (1, 'B03T', '0', 9, 'RE-B04-9', '1', '2', 500)",
+                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, ERG, MKZ) VALUES (1, 'B03T', '0001A1', 'B04.10', '1', 10, 3)",
+                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, ERG, MKZ) VALUES (1, 'B03T', '0002A1', 'B04.10', '1', 2.5, 3)",
+                "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, ERG, MKZ) VALUES (1, 'B03T', '0001A1', 'B04.20', '2', 5, 3)",
+                "INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, EP_FAK) VALUES (1, 'B03T', 'B04.10', 8.4)")
+        Dim l = ImProjekt("KABAZ111")
+        Dim f As Form = Nothing
+        For Each nr In {"8", "9"}
+            l.Dann(Sub()
+                       f = l.Offen("KABAZ111")
+                       B03Tests.Teil(f, "NUMMER").Value = nr
+                       Taste(f, "NUMMER", Keys.Enter)
+                   End Sub)
+            l.Dann(Sub() Klick(B03Tests.Teil(f, "B_LSTAND")))
+        Next
+        l.Dann(Sub() f.Close())
+        l.Starte("KABPR111")
+        Befehle("DELETE FROM KAVOR WHERE PROGRAMM = 'KABAZ111' AND BENUTZER = 'IBS'", "DELETE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = 'B03T'")
+        Dim dt = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT LSTAND FROM KABPRA WHERE FIRMA = ? AND PROJEKT = ? AND AZNR IN (8, 9) ORDER BY AZNR", 1, "B03T")
+        Assert.Equal({105D, 500D}, dt.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray)
+    End Sub
+
     ' KABZG111 (surcharges): F8 writes the factors of each cost type of the group back to KABKOA,
     ' the total factor BFAK as their product rounded to six places, and the grid shows them again
     ' as read from there.
