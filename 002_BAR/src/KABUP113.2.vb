@@ -555,7 +555,7 @@ Partial Class KABUP113
             cmdOKABPOS.Parameters.Clear()
             Try
                 cmdOKABPOS.Connection = cnnPGMKAIBS
-                cmdOKABPOS.CommandText = "UPDATE KABPOS SET OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
+                cmdOKABPOS.CommandText = "UPDATE OKABPOS SET OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
 
                 'Positionsfelder:
                 cmdOKABPOS.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = HOZPOS_NEU

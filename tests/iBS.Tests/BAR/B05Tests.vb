@@ -643,10 +643,15 @@ Public Class B05Tests
     End Sub
 
     ' KABUP113 (rename positions) opened from KABPR111's menu: F8 gives the position 01.0010 the
-    ' new number 01.0015, and the project keeps one row under the new number, none under the old.
+    ' new number 01.0015, and the project keeps one row under the new number, none under the old;
+    ' its tender text (OKABPOS) goes with it.
     <Fact>
     Public Sub Rename_F8_gives_the_position_its_new_number()
         Projekt("B05U")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO OKABPOS (FIRMA, PROJEKT, OZ, SEGM, DATA) VALUES (1, 'B05U', '   :   :   :   :  1:      10:   ', '0001', 'Boden')", cnn)
+            cnn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
         Dim l As New B03Tests.Lauf
         l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B05U")
         l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
@@ -662,6 +667,7 @@ Public Class B05Tests
         l.Starte("KABPR111")
         Dim oz = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05U' AND KZ_STUFE = 'F'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim)
         Assert.Equal("15", String.Join(" ", oz))
+        Assert.Equal("   :   :   :   :  1:      15:   ", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT OZ FROM OKABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05U'").Rows.Cast(Of DataRow).Single()(0)))
     End Sub
 
     ' KABUP113: F8 from 01.0020 to the existing 01.0010 is refused ("Zielposition existiert
