@@ -540,6 +540,9 @@ Partial Friend Class KABNL113
 
         Dim tOZ As String = ""                                          'TEMP OZ
         Dim VZ As Integer = 0
+        ' The tables whose rows were parked under 999 above. A heading's rows and the rows left
+        ' under 999 at the end go back in each of them.
+        Dim TABELLEN() As String = {"KABPOS", "OKABPOS", "KABPON", "KABPOT", "KABPOV", "KABTL", "KABEKT", "KABMED", "KABKTM", "KABGOZ"}
 
         ' Each grid row pairs the original OZ of one heading (cells O5 to O1) with its new OZ
         ' (cells S5 to S1). Rows are handled in grid order. Each one takes its rows out of firm
@@ -673,9 +676,9 @@ Partial Friend Class KABNL113
             Else
                 nOZST5 = "   "
             End If
-            ' A blank deepest original level (O1) means only the KABPOS heading row is moved back
-            ' with its new OZ. No positions are gathered or renumbered below it. KABPOS rows that
-            ' stay under 999 return with their old OZ in the sweep after the loop.
+            ' A blank deepest original level (O1) means only the heading's rows are moved back
+            ' with its new OZ. No positions are gathered or renumbered below it. Rows that stay
+            ' under 999 return with their old OZ in the sweep after the loop.
             If nOZST5 = "   " Then
 
                 VZ = VZ + 1
@@ -698,24 +701,27 @@ Partial Friend Class KABNL113
                 drPROTO.Item("TEXT") = VZ.ToString("0000") & " : " & "Original OZ: " & VST & "-->" & "Neue OZ: " & NST & " | " & TX
                 dtPROTO.Rows.Add(drPROTO)
 
-                Try
-                    DU_CMD.Connection = cnnPGMKAIBS
-                    DU_CMD.Parameters.Clear()
-                    ' Parameters follow the order of the ? marks: new firm, new OZ, firm 999,
-                    ' project, old OZ. The heading row goes back to PR_FIRMA and gets its new OZ
-                    ' in one statement, so it leaves 999 as soon as it is handled.
-                    DU_CMD.CommandText = "UPDATE KABPOS SET FIRMA = ?, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
-                    DU_CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
-                    DU_CMD.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = OZ0 & ":" & OZ1 & ":" & OZ2 & ":" & OZ3 & ":" & OZ4 & ":        :   "
-                    DU_CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = 999
-                    DU_CMD.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
-                    DU_CMD.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = nOZST1 & ":" & nOZST2 & ":" & nOZST3 & ":" & nOZST4 & ":" & nOZST5 & ":        :   "
-                    DU_CMD.CommandType = CommandType.Text
-                    DU_CMD.ExecuteNonQuery()
-                Catch ex As Exception
-                Finally
-                    If DU_CMD IsNot Nothing Then DU_CMD.Dispose()
-                End Try
+                For Each TABELLE As String In TABELLEN
+                    Try
+                        DU_CMD.Connection = cnnPGMKAIBS
+                        DU_CMD.Parameters.Clear()
+                        ' Parameters follow the order of the ? marks: new firm, new OZ, firm 999,
+                        ' project, old OZ. The heading's row in each table goes back to PR_FIRMA
+                        ' and gets its new OZ in one statement, so it leaves 999 as soon as it is
+                        ' handled.
+                        DU_CMD.CommandText = "UPDATE " & TABELLE & " SET FIRMA = ?, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
+                        DU_CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
+                        DU_CMD.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = OZ0 & ":" & OZ1 & ":" & OZ2 & ":" & OZ3 & ":" & OZ4 & ":        :   "
+                        DU_CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = 999
+                        DU_CMD.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
+                        DU_CMD.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = nOZST1 & ":" & nOZST2 & ":" & nOZST3 & ":" & nOZST4 & ":" & nOZST5 & ":        :   "
+                        DU_CMD.CommandType = CommandType.Text
+                        DU_CMD.ExecuteNonQuery()
+                    Catch ex As Exception
+                    Finally
+                        If DU_CMD IsNot Nothing Then DU_CMD.Dispose()
+                    End Try
+                Next
 
             Else
 
@@ -733,23 +739,24 @@ Partial Friend Class KABNL113
                 drPROTO.Item("TEXT") = VZ.ToString("0000") & " : " & "Original OZ: " & VST & "-->" & "Neue OZ: " & NST & " | " & TX
                 dtPROTO.Rows.Add(drPROTO)
 
-                Try
-                    DU_CMD.Connection = cnnPGMKAIBS
-                    DU_CMD.Parameters.Clear()
-                    ' Only the KABPOS heading row changes here. Rows of the other tables that
-                    ' carry this heading's OZ are not moved in this branch.
-                    DU_CMD.CommandText = "UPDATE KABPOS SET FIRMA = ?, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
-                    DU_CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
-                    DU_CMD.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = OZ0 & ":" & OZ1 & ":" & OZ2 & ":" & OZ3 & ":" & OZ4 & ":        :   "
-                    DU_CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = 999
-                    DU_CMD.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
-                    DU_CMD.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = nOZST1 & ":" & nOZST2 & ":" & nOZST3 & ":" & nOZST4 & ":" & nOZST5 & ":        :   "
-                    DU_CMD.CommandType = CommandType.Text
-                    DU_CMD.ExecuteNonQuery()
-                Catch ex As Exception
-                Finally
-                    If DU_CMD IsNot Nothing Then DU_CMD.Dispose()
-                End Try
+                For Each TABELLE As String In TABELLEN
+                    Try
+                        DU_CMD.Connection = cnnPGMKAIBS
+                        DU_CMD.Parameters.Clear()
+                        ' The rows of every table that carry this heading's OZ go back with it.
+                        DU_CMD.CommandText = "UPDATE " & TABELLE & " SET FIRMA = ?, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
+                        DU_CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
+                        DU_CMD.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = OZ0 & ":" & OZ1 & ":" & OZ2 & ":" & OZ3 & ":" & OZ4 & ":        :   "
+                        DU_CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = 999
+                        DU_CMD.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
+                        DU_CMD.Parameters.Add("OZ", Odbc.OdbcType.Char).Value = nOZST1 & ":" & nOZST2 & ":" & nOZST3 & ":" & nOZST4 & ":" & nOZST5 & ":        :   "
+                        DU_CMD.CommandType = CommandType.Text
+                        DU_CMD.ExecuteNonQuery()
+                    Catch ex As Exception
+                    Finally
+                        If DU_CMD IsNot Nothing Then DU_CMD.Dispose()
+                    End Try
+                Next
 
                 '########################################################################################################################
 
@@ -1018,24 +1025,24 @@ Partial Friend Class KABNL113
 
         Next
 
-        Try
-            DU_CMD.Connection = cnnPGMKAIBS
-            DU_CMD.Parameters.Clear()
-            ' Final sweep: every KABPOS row of the project still under 999, that is every row no
-            ' grid row matched, goes back to PR_FIRMA with its old OZ unchanged. Only KABPOS is
-            ' swept here. Rows of the other tables still under 999 are not moved back by this
-            ' statement.
-            DU_CMD.CommandText = "UPDATE KABPOS SET FIRMA = ? WHERE FIRMA = ? AND PROJEKT = ?"
-            DU_CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
-            DU_CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = 999
-            DU_CMD.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
-            DU_CMD.CommandType = CommandType.Text
-            DU_CMD.ExecuteNonQuery()
-        Catch ex As Exception
-            M1 = New GL.Fehlermeldung(New StackTrace, ex, False, "")
-        Finally
-            If DU_CMD IsNot Nothing Then DU_CMD.Dispose()
-        End Try
+        For Each TABELLE As String In TABELLEN
+            Try
+                DU_CMD.Connection = cnnPGMKAIBS
+                DU_CMD.Parameters.Clear()
+                ' Final sweep: every row of the project still under 999 in each table, that is
+                ' every row no grid row matched, goes back to PR_FIRMA with its old OZ unchanged.
+                DU_CMD.CommandText = "UPDATE " & TABELLE & " SET FIRMA = ? WHERE FIRMA = ? AND PROJEKT = ?"
+                DU_CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
+                DU_CMD.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = 999
+                DU_CMD.Parameters.Add("PROJEKT", Odbc.OdbcType.Char).Value = PROJEKT_NR
+                DU_CMD.CommandType = CommandType.Text
+                DU_CMD.ExecuteNonQuery()
+            Catch ex As Exception
+                M1 = New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            Finally
+                If DU_CMD IsNot Nothing Then DU_CMD.Dispose()
+            End Try
+        Next
 
         L_LOE_999()
         L_PB_ANZ("AUS", 0)

@@ -673,15 +673,19 @@ Public Class B02Tests
     ' KABNL113 (Neustrukturierung LV) from KABPR111's menu: F11 numbers the stages by their step,
     ' F8, confirmed, first archives the project through ARCHIV (mode X) into <archive>\B02T_001.zip,
     ' then writes the stages and, below each, its positions by the position step under their new
-    ' numbers, each position's texts (KABPOT) with it.
+    ' numbers, each stage's and position's texts (KABPOT) and notes (KABPON) with it; a position
+    ' outside every stage keeps its number and its note.
     <Fact>
     Public Sub KABNL113_F8_ArchiviertUndNummeriertStufenUndPositionenNeu()
         Projekt()
         Sql("DELETE FROM KABPOT WHERE PROJEKT = 'B02T'")
-        For Each z In {"'   :   :   :   :  1:        :   ', 'T', 'Erdbau'", "'   :   :   :   :  1:      10:   ', 'F', 'Aushub'", "'   :   :   :   :  1:      30:   ', 'F', 'Verfüllen'", "'   :   :   :   :  2:        :   ', 'T', 'Mauerwerk'"}
+        Sql("DELETE FROM KABPON WHERE PROJEKT = 'B02T'")
+        For Each z In {"'   :   :   :   :  1:        :   ', 'T', 'Erdbau'", "'   :   :   :   :  1:      10:   ', 'F', 'Aushub'", "'   :   :   :   :  1:      30:   ', 'F', 'Verfüllen'", "'   :   :   :   :  2:        :   ', 'T', 'Mauerwerk'", "'   :   :   :   :  3:      10:   ', 'F', 'Abbruch'"}
             Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT) VALUES (1, 'B02T', " & z & ")")
         Next
         Sql("INSERT INTO KABPOT (FIRMA, PROJEKT, OZ, IDENT, TEXT) VALUES (1, 'B02T', '   :   :   :   :  1:      30:   ', 1, 'lagenweise verdichten')")
+        Sql("INSERT INTO KABPON (FIRMA, PROJEKT, OZ, NOTIZ) VALUES (1, 'B02T', '   :   :   :   :  1:        :   ', 'Notiz Erdbau')")
+        Sql("INSERT INTO KABPON (FIRMA, PROJEKT, OZ, NOTIZ) VALUES (1, 'B02T', '   :   :   :   :  3:      10:   ', 'Notiz Abbruch')")
         IO.Directory.CreateDirectory("/tmp/ibs-archiv")
         For Each z In IO.Directory.GetFiles("/tmp/ibs-archiv", "B02T_*.zip")
             IO.File.Delete(z)
@@ -698,8 +702,10 @@ Public Class B02Tests
         s.Dann(schritt)
         s.Starte("KABNL113")
         Assert.Contains(s.Meldungen, Function(m) m.Contains("Es wurden '4' Positionen geschrieben!"))
-        Assert.Equal({"   :   :   :   : 10:        :   Erdbau", "   :   :   :   : 10:       5:   Aushub", "   :   :   :   : 10:      10:   Verfüllen", "   :   :   :   : 20:        :   Mauerwerk"},
+        Assert.Equal({"   :   :   :   :  3:      10:   Abbruch", "   :   :   :   : 10:        :   Erdbau", "   :   :   :   : 10:       5:   Aushub", "   :   :   :   : 10:      10:   Verfüllen", "   :   :   :   : 20:        :   Mauerwerk"},
                      Positionen().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("OZ")) & CStr(r("TEXT")).Trim).ToArray)
+        Assert.Equal({"   :   :   :   :  3:      10:   Notiz Abbruch", "   :   :   :   : 10:        :   Notiz Erdbau"},
+                     B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ, NOTIZ FROM KABPON WHERE FIRMA = 1 AND PROJEKT = 'B02T' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)) & CStr(r(1))).ToArray)
         Dim texte = B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT OZ FROM KABPOT WHERE FIRMA = 1 AND PROJEKT = 'B02T'")
         Sql("DELETE FROM KABPOT WHERE PROJEKT = 'B02T'")
         Assert.Equal("   :   :   :   : 10:      10:   ", CStr(texte.Rows.Cast(Of DataRow).Single()(0)))
