@@ -53,9 +53,6 @@ Partial Public Class KABTM305
         ' Colours and hint are reset before L_HOLE_AR runs, so the cost unit hint does not stay on
         ' screen during it.
         L_HOLE_AR()
-        ' Focus goes to the invoice number whenever the cost unit is left, whatever control the
-        ' user clicked, so the number is always entered next.
-        CE_ANR.Focus()
     End Sub
 
     Private Sub CE_ANR_Enter(sender As Object, e As System.EventArgs) Handles CE_ANR.Enter

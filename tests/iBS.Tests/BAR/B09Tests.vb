@@ -371,6 +371,31 @@ Public Class B09Tests
         Assert.Equal(25D, CDec(gesamt))
     End Sub
 
+    ' KABTM305: the cost unit left for another control (the filter box CB_M0) leaves the focus
+    ' there.
+    <Fact>
+    Public Sub Partial_quantity_invoicing_lets_the_cost_unit_be_left_for_another_control()
+        Aufmass("NK2_RUND=F")
+        Dim l As New B03Tests.Lauf
+        Dim aktiv As String = Nothing
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABTM305"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABTM305")
+                   CType(B03Tests.Teil(f, "DD_KTR"), Control).Focus()
+                   CType(B03Tests.Teil(f, "CB_M0"), Control).Focus()
+               End Sub)
+        l.Dann(Sub()
+                   aktiv = l.Offen("KABTM305").ActiveControl.Name
+                   l.Offen("KABTM305").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("CB_M0", aktiv)
+    End Sub
+
     ' KABME310's formula 21 (term "#21", KAB21310 "Geraden aus Koordinaten"): a line from (0|0)
     ' to (3|4) typed into the formula table and closed in its end point is measured (length 5);
     ' F8 writes the rows to the sheet as formula-21 lines of the chosen position, the closing row
