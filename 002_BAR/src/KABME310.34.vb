@@ -165,7 +165,7 @@ Partial Class KABME310
             KZ.Value = ""
         End If
     End Sub
-    Private Sub KZ_MouseDoubleClick(sender As Object, e As Windows.Forms.MouseEventArgs) Handles KZ.MouseDoubleClick
+    Private Sub KZ_MouseDoubleClick(sender As Object, e As Windows.Forms.MouseEventArgs)
         If KZ.Value = "" Then
             KZ.Value = "*"
         ElseIf KZ.Value = "*" Then

@@ -186,7 +186,7 @@ Partial Public Class KABTK215
 		tsm_KABPO113.PerformClick()
 	End Sub
 
-	Private Sub OZ_BEZ_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles OZ_BEZ.MouseDoubleClick
+	Private Sub OZ_BEZ_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
 		tsm_KABPO113.PerformClick()
 	End Sub
 
