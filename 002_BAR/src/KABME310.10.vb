@@ -306,6 +306,8 @@ Anfrage:
 
                             Catch ex As Exception
                                 Dim neuerError As New Fehlermeldung(New StackTrace, ex, False, "")
+                                PIBOX.Hide()
+                                MEANZ.Show()
                                 Exit Sub
                             End Try
 

@@ -182,6 +182,51 @@ Public Class B09Tests
         End Using
     End Sub
 
+    ' KABME310: a line's stored graphic that is no picture (a PDF) clicked and shown (Anzeigen)
+    ' fails to load; the lines' grid comes back and the picture box goes.
+    <Fact>
+    Public Sub Stored_graphic_that_cannot_be_shown_brings_the_lines_back()
+        Aufmass("NK2_RUND=F")
+        Dim datei As String = IO.Path.Combine(IO.Path.GetTempPath(), "B09_plan.pdf")
+        IO.File.WriteAllText(datei, "%PDF-1.4")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("UPDATE KABMED SET GRAFIK = ? WHERE FIRMA = 1 AND PROJEKT = 'B09T'", cnn)
+            cnn.Open()
+            cmd.Parameters.Add("GRAFIK", OdbcType.VarChar).Value = datei
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim zeilen As Integer = -1, sichtbar As Boolean = False, bild As Boolean = True
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B09T"
+                   Klick(l.Haupt, "F4")
+               End Sub)
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   B03Tests.Teil(f, "BLATT").Value = "02"
+                   Taste(B03Tests.Teil(f, "BLATT"), Keys.Return)
+               End Sub)
+        l.Dann(Sub()
+                   Dim oz = CType(B03Tests.Teil(l.Offen("KABME310"), "OZANZ"), UltraGrid)
+                   oz.ActiveRow = oz.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("OZ").Value) = Position)
+               End Sub)
+        l.Dann(Sub()
+                   Dim me_ = CType(B03Tests.Teil(l.Offen("KABME310"), "MEANZ"), UltraGrid)
+                   zeilen = me_.Rows.Count
+                   B07Tests.Klicke(me_, me_.Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("GRA").Value) = datei).Index, "GRA")
+               End Sub)
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("KABME310")
+                   sichtbar = CType(B03Tests.Teil(f, "MEANZ"), Control).Visible
+                   bild = CType(B03Tests.Teil(f, "PIBOX"), Control).Visible
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.True(zeilen > 0)
+        Assert.True(sichtbar)
+        Assert.False(bild)
+    End Sub
+
     ' KABME310's recalculation (Funktionen > Nachrechnung, KABNR310) with the performance total
     ' switched on: each line of an active sheet is computed again from its term and saved, and the
     ' total (result times unit price) is reported.
