@@ -147,14 +147,14 @@ Partial Class KABPR111
         End If
         Dim TX() As String
         ' "12 - Hochbau" gives FIRMA 12 and BEZ_FIRMA "Hochbau". A name that contains "-" is cut
-        ' at its first hyphen.
+        ' at its first hyphen; a text without "-" (a number being typed) gives an empty name.
         TX = Me.tscb_FIRMA.Text.Split("-")
 
         Try
             AppVar.FIRMA = GLModule.iBSInt(TX(0))
             AppVar.BEZ_FIRMA = GLModule.iBSStr(TX(1)).Trim
         Catch ex As Exception
-            AppVar.BEZ_FIRMA = GLModule.iBSStr(TX(2)).Trim
+            AppVar.BEZ_FIRMA = ""
         End Try
 
         L_FIRMENWECHSEL()

@@ -1082,4 +1082,21 @@ Public Class B03Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' The company selector while the user types a number without its name (no "-"): KABPR111
+    ' switches to that company without an error.
+    <Fact>
+    Public Sub KABPR111_FirmennummerGetippt_WechseltOhneFehler()
+        Dim fehler As String = ""
+        Dim l As New Lauf
+        l.Dann(Sub()
+                   Try
+                       CType(Teil(l.Haupt, "tscb_FIRMA"), ToolStripComboBox).Text = "1"
+                   Catch ex As Exception
+                       fehler = ex.GetType().Name
+                   End Try
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("", fehler)
+    End Sub
+
 End Class
