@@ -1926,8 +1926,7 @@ L_054:      If iBSStr(GetItemID(VORINHALT, "MERKER_MAX")) = "" Then Me.WindowSta
 
             Catch ex As Exception
                 ' Any splitter value outside its allowed range lands here. All seven splitters get
-                ' fixed values and the method ends, so the borders, L_HOLE_SA, the grid layout,
-                ' Bauakte, user record, current project and F7/F8 colours below are not loaded.
+                ' fixed values, and the method goes on with the borders, L_HOLE_SA and the rest.
                 ' SPLITTER_VER gets 360 here but 500 as the stored-value fallback.
                 SPLITTER_VER.SplitterDistance = 360
                 SPLITTER_HLI.SplitterDistance = 580
@@ -1943,14 +1942,12 @@ L_054:      If iBSStr(GetItemID(VORINHALT, "MERKER_MAX")) = "" Then Me.WindowSta
                 RSplitter_RV3 = SPLITTER_RV3.SplitterDistance
                 RSplitter_VRE = SPLITTER_VRE.SplitterDistance
                 RSplitter_HRE = SPLITTER_HRE.SplitterDistance
-                Exit Sub
             End Try
 
             '-> Spalten splitter studioausgabe Version 2
             SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
-            ' These borders and the L_HOLE_SA call are reached only when all splitters were set
-            ' without error. L_HOLE_SA gets the same key/value text, so its keys live in this form
-            ' and user's DRVOR row.
+            ' L_HOLE_SA gets the same key/value text, so its keys live in this form and user's
+            ' DRVOR row.
             SPLITTER_HLI.BorderStyle = BorderStyle.FixedSingle
             SPLITTER_RV1.BorderStyle = BorderStyle.FixedSingle
             SPLITTER_RV2.BorderStyle = BorderStyle.FixedSingle

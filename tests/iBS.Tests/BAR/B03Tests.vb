@@ -1099,4 +1099,25 @@ Public Class B03Tests
         Assert.Equal("", fehler)
     End Sub
 
+    ' A stored splitter position (KAVOR KABPR111) that the window cannot take (Mono fits too
+    ' large ones itself, not a negative one): the splitters take their standard places and the
+    ' start still shows the user's current project.
+    <Fact>
+    Public Sub KABPR111_ZuGrosserSplitter_ZeigtDasAktuelleProjekt()
+        Dim l As New Lauf
+        Aktuell(l, "B03T")
+        l.Starte("KABPR111")
+        Dim drvor As String = CStr(Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KABPR111' AND BENUTZER = 'IBS'").Rows(0)(0))
+        GL.UFModule.PutItemID(drvor, "SPLITTER_HRE", "-100")
+        Abfrage(CnnKAIBS, "UPDATE KAVOR SET DRVOR = ? WHERE PROGRAMM = 'KABPR111' AND BENUTZER = 'IBS'", drvor)
+        ' As in a new program: no user record and no current project in memory yet.
+        Glob("PROJEKT_NR") = "0"
+        CType(Glob("dtKAUSER"), DataTable).Clear()
+        Dim neu As New Lauf
+        Dim angezeigt As String = Nothing
+        neu.Dann(Sub() angezeigt = CStr(Teil(neu.Haupt, "H_NUMMER").Value))
+        neu.Starte("KABPR111")
+        Assert.Equal("B03T", angezeigt)
+    End Sub
+
 End Class
