@@ -154,8 +154,10 @@ Partial Class KABPR111
 
         SOUND("plop", 500)
 
-        'Nur das Projekt löschen..., meldet sich bei einem Fehler selbst, braucht nicht ausgewertet zu werden:
+        'Nur das Projekt löschen..., meldet sich bei einem Fehler selbst (ASK oder -1 in DollarStatus), dann endet das Löschen hier:
+        DollarStatus = 0
         KAS111_LOEPRO(PR_FIRMA, PR_Nummer)
+        If DollarStatus <> 0 Then Exit Sub
 
         Try
             Dim SPLITTER() As String

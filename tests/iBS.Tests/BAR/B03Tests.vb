@@ -1120,4 +1120,33 @@ Public Class B03Tests
         Assert.Equal("B03T", angezeigt)
     End Sub
 
+    ' Projekt löschen (Datei menu), confirmed twice and without archiving, while the database
+    ' refuses the delete (KAIBS cannot be reached): the delete reports its error, and the project
+    ' is neither reported as deleted nor logged as deleted.
+    <Fact>
+    Public Sub KABPR111_ProjektLoeschenScheitert_MeldetKeinGeloescht()
+        Dim l As New Lauf
+        Aktuell(l, "B03T")
+        Using antworten As New Timer With {.Interval = 50}
+            AddHandler antworten.Tick, Sub()
+                                           Dim t As String = CStr(Glob("ASKText"))
+                                           l.Antwort = If(t.Contains("sicher") OrElse t.Contains("Wirklich") OrElse t.Contains("archivieren"), "F2", "F1")
+                                       End Sub
+            antworten.Start()
+            l.Dann(Sub()
+                       Dim app As New BAR.AppVariable
+                       app.cnnStrgKAIBS = "uid=KAIBS;dsn=KEINE;pwd=ibs"
+                       CType(Teil(l.Haupt, "tsm_LOESCHEN"), ToolStripMenuItem).PerformClick()
+                   End Sub)
+            l.Dann(Sub()
+                       Dim app As New BAR.AppVariable
+                       app.cnnStrgKAIBS = CnnKAIBS
+                   End Sub)
+            l.Starte("KABPR111")
+        End Using
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Verbindung zu KAIBS"))
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("gelöscht!"))
+        Assert.Equal(0, Abfrage(CnnDBIBS, "SELECT DATEN FROM ADPROTO WHERE DATEN LIKE ?", "%'B03T' wurde von%").Rows.Count)
+    End Sub
+
 End Class
