@@ -213,14 +213,6 @@ Partial Friend Class KABKA111
 
             Try
                 PutItemID(HDATEN, "PRO_SK", SK_PRO.Value * 100)
-                ' Converting to Integer rounds, so 5.25 % becomes 525.
-                Dim PRO_SK As Integer = SK_PRO.Value * 100
-                If PRO_SK <> Pro_SK_R And HDATEN.ToLower.IndexOf("pro_sk=") >= 0 Then
-                    ' Every occurrence of the previous value's text in DATEN is replaced, not only
-                    ' the PRO_SK entry.
-                    Dim H As String = HDATEN.Replace(Pro_SK_R, PRO_SK)
-                    HDATEN = H
-                End If
             Catch ex As Exception
                 Dim ST As New StackTrace
                 Dim fm As New Fehlermeldung(ST, ex, False, "")

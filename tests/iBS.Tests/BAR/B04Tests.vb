@@ -856,4 +856,36 @@ Public Class B04Tests
         Assert.Equal("KD-B04", GL.UFModule.GetItemID(daten, "DB_KNR"))
     End Sub
 
+    ' KABKA111 on cost type 1 (hours) of B03T: "3. Profi-Jahr-Prüfung" checked and saved shows the
+    ' project's surcharge percentages; 8,50 % typed and saved (F8) is stored as PRO_SK 850 in the
+    ' project's settings row, and the other entries keep their values.
+    <Fact>
+    Public Sub KABKA111_SKProzent_F8_AendertNurPRO_SK()
+        Dim l = ImProjekt("KABKA111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKA111")
+                   B03Tests.Teil(f, "NUMMER").Value = "1"
+                   Taste(f, "NUMMER", Keys.Enter)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKA111")
+                   CType(B03Tests.Teil(f, "CB_P03"), CheckBox).Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKA111")
+                   B03Tests.Teil(f, "NUMMER").Value = "1"
+                   Taste(f, "NUMMER", Keys.Enter)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKA111")
+                   B03Tests.Teil(f, "SK_PRO").Value = 8.5D
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABKA111") IsNot Nothing Then l.Offen("KABKA111").Close())
+        l.Starte("KABPR111")
+        Dim daten As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DATEN FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03T").Rows(0)(0))
+        Assert.Equal({850D, 0D}, {GL.GLModule.iBSDec(GL.UFModule.GetItemID(daten, "PRO_SK")), GL.GLModule.iBSDec(GL.UFModule.GetItemID(daten, "PRO_LN"))})
+    End Sub
+
 End Class
