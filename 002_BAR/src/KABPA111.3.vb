@@ -20,12 +20,6 @@ Partial Friend Class KABPA111
             dtKABPOA = New DataTable
             daKABPOA.Fill(dtKABPOA)
 
-            ' No matching type: return with DollarStatus 0 and the fields still showing their
-            ' previous values. Only a failure while filling the fields sets -1.
-            If dtKABPOA.Rows.Count = 0 Then
-                Exit Sub
-            End If
-
         Catch ex As Exception
             Dim Fehler As New GL.Fehlermeldung(New StackTrace(), ex)
             Exit Sub
@@ -382,9 +376,8 @@ Partial Friend Class KABPA111
             F12.Enabled = True
         Else
             L_ANZ(iBSInt(H_NUMMER.Value))
-            ' A -1 here comes only from L_ANZ failing while filling the fields after a row was
-            ' found, and the level switch is then abandoned. A missing row leaves DollarStatus at
-            ' 0, so the switch still goes ahead with the fields unchanged.
+            ' A -1 here comes from L_ANZ finding no such type (its message is shown), and the
+            ' level switch is then abandoned.
             If DollarStatus < 0 Then
                 DollarStatus = 0
                 Exit Sub

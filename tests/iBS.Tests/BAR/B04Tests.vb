@@ -888,4 +888,24 @@ Public Class B04Tests
         Assert.Equal({850D, 0D}, {GL.GLModule.iBSDec(GL.UFModule.GetItemID(daten, "PRO_SK")), GL.GLModule.iBSDec(GL.UFModule.GetItemID(daten, "PRO_LN"))})
     End Sub
 
+    ' KABPA111 on B03T: a type number the project does not hold, then a click into the name
+    ' field, gives the "existiert nicht" message and stays at the list level (the list usable).
+    <Fact>
+    Public Sub KABPA111_UnbekannteArt_MeldetSieUndBleibtInDerListe()
+        Dim l = ImProjekt("KABPA111")
+        Dim liste As Boolean = False
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABPA111")
+                   B03Tests.Teil(f, "H_NUMMER").Value = "7"
+                   GetType(Control).GetMethod("OnEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(f, "BEZEICHNUNG"), {EventArgs.Empty})
+               End Sub)
+        l.Dann(Sub()
+                   liste = CType(B03Tests.Teil(l.Offen("KABPA111"), "PAANZ"), Control).Enabled
+                   l.Offen("KABPA111").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'7'existiert nicht"))
+        Assert.True(liste)
+    End Sub
+
 End Class
