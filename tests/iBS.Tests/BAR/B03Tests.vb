@@ -1082,4 +1082,71 @@ Public Class B03Tests
         Assert.Empty(l.Fehler)
     End Sub
 
+    ' The company selector while the user types a number without its name (no "-"): KABPR111
+    ' switches to that company without an error.
+    <Fact>
+    Public Sub KABPR111_FirmennummerGetippt_WechseltOhneFehler()
+        Dim fehler As String = ""
+        Dim l As New Lauf
+        l.Dann(Sub()
+                   Try
+                       CType(Teil(l.Haupt, "tscb_FIRMA"), ToolStripComboBox).Text = "1"
+                   Catch ex As Exception
+                       fehler = ex.GetType().Name
+                   End Try
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal("", fehler)
+    End Sub
+
+    ' A stored splitter position (KAVOR KABPR111) that the window cannot take (Mono fits too
+    ' large ones itself, not a negative one): the splitters take their standard places and the
+    ' start still shows the user's current project.
+    <Fact>
+    Public Sub KABPR111_ZuGrosserSplitter_ZeigtDasAktuelleProjekt()
+        Dim l As New Lauf
+        Aktuell(l, "B03T")
+        l.Starte("KABPR111")
+        Dim drvor As String = CStr(Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = 'KABPR111' AND BENUTZER = 'IBS'").Rows(0)(0))
+        GL.UFModule.PutItemID(drvor, "SPLITTER_HRE", "-100")
+        Abfrage(CnnKAIBS, "UPDATE KAVOR SET DRVOR = ? WHERE PROGRAMM = 'KABPR111' AND BENUTZER = 'IBS'", drvor)
+        ' As in a new program: no user record and no current project in memory yet.
+        Glob("PROJEKT_NR") = "0"
+        CType(Glob("dtKAUSER"), DataTable).Clear()
+        Dim neu As New Lauf
+        Dim angezeigt As String = Nothing
+        neu.Dann(Sub() angezeigt = CStr(Teil(neu.Haupt, "H_NUMMER").Value))
+        neu.Starte("KABPR111")
+        Assert.Equal("B03T", angezeigt)
+    End Sub
+
+    ' Projekt löschen (Datei menu), confirmed twice and without archiving, while the database
+    ' refuses the delete (KAIBS cannot be reached): the delete reports its error, and the project
+    ' is neither reported as deleted nor logged as deleted.
+    <Fact>
+    Public Sub KABPR111_ProjektLoeschenScheitert_MeldetKeinGeloescht()
+        Dim l As New Lauf
+        Aktuell(l, "B03T")
+        Using antworten As New Timer With {.Interval = 50}
+            AddHandler antworten.Tick, Sub()
+                                           Dim t As String = CStr(Glob("ASKText"))
+                                           l.Antwort = If(t.Contains("sicher") OrElse t.Contains("Wirklich") OrElse t.Contains("archivieren"), "F2", "F1")
+                                       End Sub
+            antworten.Start()
+            l.Dann(Sub()
+                       Dim app As New BAR.AppVariable
+                       app.cnnStrgKAIBS = "uid=KAIBS;dsn=KEINE;pwd=ibs"
+                       CType(Teil(l.Haupt, "tsm_LOESCHEN"), ToolStripMenuItem).PerformClick()
+                   End Sub)
+            l.Dann(Sub()
+                       Dim app As New BAR.AppVariable
+                       app.cnnStrgKAIBS = CnnKAIBS
+                   End Sub)
+            l.Starte("KABPR111")
+        End Using
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("Verbindung zu KAIBS"))
+        Assert.DoesNotContain(l.Meldungen, Function(m) m.Contains("gelöscht!"))
+        Assert.Equal(0, Abfrage(CnnDBIBS, "SELECT DATEN FROM ADPROTO WHERE DATEN LIKE ?", "%'B03T' wurde von%").Rows.Count)
+    End Sub
+
 End Class

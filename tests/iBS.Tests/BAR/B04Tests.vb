@@ -856,4 +856,56 @@ Public Class B04Tests
         Assert.Equal("KD-B04", GL.UFModule.GetItemID(daten, "DB_KNR"))
     End Sub
 
+    ' KABKA111 on cost type 1 (hours) of B03T: "3. Profi-Jahr-Prüfung" checked and saved shows the
+    ' project's surcharge percentages; 8,50 % typed and saved (F8) is stored as PRO_SK 850 in the
+    ' project's settings row, and the other entries keep their values.
+    <Fact>
+    Public Sub KABKA111_SKProzent_F8_AendertNurPRO_SK()
+        Dim l = ImProjekt("KABKA111")
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKA111")
+                   B03Tests.Teil(f, "NUMMER").Value = "1"
+                   Taste(f, "NUMMER", Keys.Enter)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKA111")
+                   CType(B03Tests.Teil(f, "CB_P03"), CheckBox).Checked = True
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKA111")
+                   B03Tests.Teil(f, "NUMMER").Value = "1"
+                   Taste(f, "NUMMER", Keys.Enter)
+               End Sub)
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABKA111")
+                   B03Tests.Teil(f, "SK_PRO").Value = 8.5D
+                   Klick(B03Tests.Teil(f, "F8"))
+               End Sub)
+        l.Dann(Sub() If l.Offen("KABKA111") IsNot Nothing Then l.Offen("KABKA111").Close())
+        l.Starte("KABPR111")
+        Dim daten As String = CStr(B03Tests.Abfrage(B03Tests.CnnKAIBS, "SELECT DATEN FROM KABPRZ WHERE FIRMA = ? AND PROJEKT = ?", 1, "B03T").Rows(0)(0))
+        Assert.Equal({850D, 0D}, {GL.GLModule.iBSDec(GL.UFModule.GetItemID(daten, "PRO_SK")), GL.GLModule.iBSDec(GL.UFModule.GetItemID(daten, "PRO_LN"))})
+    End Sub
+
+    ' KABPA111 on B03T: a type number the project does not hold, then a click into the name
+    ' field, gives the "existiert nicht" message and stays at the list level (the list usable).
+    <Fact>
+    Public Sub KABPA111_UnbekannteArt_MeldetSieUndBleibtInDerListe()
+        Dim l = ImProjekt("KABPA111")
+        Dim liste As Boolean = False
+        l.Dann(Sub()
+                   Dim f = l.Offen("KABPA111")
+                   B03Tests.Teil(f, "H_NUMMER").Value = "7"
+                   GetType(Control).GetMethod("OnEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(f, "BEZEICHNUNG"), {EventArgs.Empty})
+               End Sub)
+        l.Dann(Sub()
+                   liste = CType(B03Tests.Teil(l.Offen("KABPA111"), "PAANZ"), Control).Enabled
+                   l.Offen("KABPA111").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Contains(l.Meldungen, Function(m) m.Contains("'7'existiert nicht"))
+        Assert.True(liste)
+    End Sub
+
 End Class
