@@ -257,9 +257,6 @@ Partial Class KABAT111
                     SPLITTER_VER.SplitterDistance = neu_split_v
                 Catch ex As Exception
                     SPLITTER_VER.SplitterDistance = 360
-                    ' If the splitter cannot be set, the rest of the loading is skipped. That
-                    ' includes menu states, fonts, KAUSER and key colours.
-                    Exit Sub
                 End Try
 
                 ' A missing tsm_SCHRIST key means unchecked. Missing tsm_TT and tsm_HINWEIS keys

@@ -1347,13 +1347,11 @@ Partial Friend Class KABKD111
             Try
                 splitter = iBSInt(GetItemID(tempDRVOR, "SPLITTER_VER"))
                 ' A missing or 0 splitter value becomes 360. An invalid distance throws, which
-                ' sets 360, but Exit Sub then leaves the whole method, skipping the KAUSER read
-                ' and the button colors.
+                ' sets 360, and the load goes on with the KAUSER read and the button colors.
                 If splitter = 0 Then splitter = 360
                 SPLITTER_VER.SplitterDistance = splitter
             Catch ex As Exception
                 SPLITTER_VER.SplitterDistance = 360
-                Exit Sub
             End Try
             SPLITTER_VER.BorderStyle = BorderStyle.FixedSingle
 

@@ -731,6 +731,38 @@ Public Class B04Tests
         Assert.Equal({"250A", "Anfangstext B04"}, {CStr(dt.Rows(0)(0)).Trim, CStr(dt.Rows(0)(1)).Trim})
     End Sub
 
+    ' KABKD111 and KABAT111 with a stored splitter position (KAVOR) that the window cannot take
+    ' (Mono fits too large ones itself, not a negative one): the splitter takes its standard place
+    ' and the load goes on to the user record and the key colours.
+    <Fact>
+    Public Sub KABKD111_KABAT111_UngueltigerSplitter_FaerbtDieTasten()
+        Dim drvor As String = ""
+        For Each w In {"tsm_TT=T", "SPLITTER_VER=-100", "X_POS=0", "Y_POS=0", "ME_X=900", "ME_Y=500", "MERKER_MAX=F"}
+            GL.UFModule.PutItemID(drvor, w.Split("="c)(0), w.Split("="c)(1))
+        Next
+        Befehle("DELETE FROM KAVOR WHERE PROGRAMM IN ('KABKD111', 'KABAT111') AND BENUTZER = 'IBS'")
+        Dim farbe As Object = B03Tests.Glob("F8_FARBE_H")
+        Dim gesehen As New List(Of String)
+        Try
+            For Each m In {"KABKD111", "KABAT111"}
+                B03Tests.Abfrage(B03Tests.CnnKAIBS, "INSERT INTO KAVOR (PROGRAMM, BENUTZER, DRVOR) VALUES (?, 'IBS', ?)", m, drvor)
+                Dim l As New B03Tests.Lauf
+                l.Dann(Sub() B03Tests.Glob("F8_FARBE_H") = System.Drawing.Color.Gold)
+                l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B03T")
+                l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "F4")))
+                l.Dann(Sub() Klick(B03Tests.Teil(l.Haupt, "tsm_" & m)))
+                l.Dann(Sub()
+                           gesehen.Add(m & " " & CType(B03Tests.Teil(l.Offen(m), "F8"), Control).BackColor.Name)
+                           l.Offen(m).Close()
+                       End Sub)
+                l.Starte("KABPR111")
+            Next
+        Finally
+            B03Tests.Glob("F8_FARBE_H") = farbe
+        End Try
+        Assert.Equal({"KABKD111 Gold", "KABAT111 Gold"}, gesehen)
+    End Sub
+
     ' KABAT111 in RTF mode, on a project with an opening text only: switched to the closing text
     ' (CB_E250), the editor starts empty, and F8 writes only what is typed there into 250E.
     <Fact>
