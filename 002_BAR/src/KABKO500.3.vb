@@ -65,6 +65,7 @@ Partial Friend Class KABKO500
         Catch Excp As System.Exception
             Dim stTrace As New StackTrace()
             Dim Fehler As New GL.Fehlermeldung(stTrace, Excp, False, "")
+            Exit Sub
         Finally
             If Not cmdKABKOS Is Nothing Then
                 cmdKABKOS.Dispose()
