@@ -253,15 +253,14 @@ Partial Public Class KABRK300
                     AG_LKZ.Value = ""
                     AG_PLZ.Value = ""
                     AG_ORT.Value = ""
-                    ' In the three-line layout the postcode and town both come from the second
-                    ' part. The four to six line branches instead read the postcode from
-                    ' characters 2 to 6 of the first part.
+                    ' As in the four to six line branches, the postcode is read from characters 2
+                    ' to 6 of the first part: "D12345 Musterstadt" gives LKZ "D" and PLZ "12345".
                     If strWert(0).Substring(0, 1) >= "A" And strWert(0).Substring(0, 1) <= "Z" Then
                         AG_LKZ.Value = strWert(0).Substring(0, 1)
                         Try
-                            AG_PLZ.Value = strWert(1).Substring(0, 5)
+                            AG_PLZ.Value = strWert(0).Substring(1, 5)
                         Catch ex As Exception
-                            AG_PLZ.Value = strWert(1)
+                            AG_PLZ.Value = strWert(0).Substring(1)
                         End Try
                         AG_ORT.Value = strWert(1)
                     End If
