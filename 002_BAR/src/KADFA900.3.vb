@@ -474,13 +474,13 @@ Partial Public Class KADFA900
             row("KEY") = ""
             row("BEZ") = "Keine Auswahl"
             row("KAT") = ""
-            dtKASPST.Rows.Add(row)
-            ' The loop also visits the row added just above, because it runs over all rows.
             For Each r As DataRow In dtKASPST.Rows
                 r("KEY") = r("STATUS")
                 r("BEZ") = iBSStr(r("BEZEICHNUNG")).Trim
                 r("KAT") = iBSStr(r("KATEGORIE")).Trim
             Next
+            ' Added after the loop, so that the loop does not overwrite its values.
+            dtKASPST.Rows.Add(row)
         Catch ex As Exception
             Dim st As New StackTrace()
             Dim errMsg As New Fehlermeldung(st, ex, False, "")
