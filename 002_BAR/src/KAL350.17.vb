@@ -84,6 +84,8 @@ Partial Public Class KAL350
             cmd.Parameters.Add("FIRMA", Odbc.OdbcType.Int).Value = PR_FIRMA
             cmd.Parameters.Add("KOSTENSTELLE", Odbc.OdbcType.Int).Value = GL.GLModule.iBSInt(dtKABPRO.Rows(0).Item("KOSTENSTELLE"))
             cmd.Parameters.Add("KTO", Odbc.OdbcType.Int).Value = KontoFibu
+            cmd.Parameters.Add("ANF_NR_VON", Odbc.OdbcType.Int).Value = 0
+            cmd.Parameters.Add("ANF_NR_BIS", Odbc.OdbcType.Int).Value = GL.GLModule.iBSInt(SB_ARNR.Value)
 
             cmd.CommandType = CommandType.Text
             daFIBUCH.SelectCommand = cmd
