@@ -81,9 +81,8 @@ Partial Public Class KAL350
         'wenn OK, dann..
         If BAR_Global.DollarStatus = 1 Then
             ' If restoring fails and the row is expanded, the row is only collapsed and nothing is
-            ' retried. Otherwise the grid jumps to the first row in the band, expands it and calls
-            ' L_LESE_RN once more. A second failure is not caught here and leaves the click
-            ' handler.
+            ' retried. Otherwise the confirmed row is expanded and L_LESE_RN is called once more
+            ' for it. A second failure is reported.
             Try
                 L_LESE_RN(iBSInt(REANZ.ActiveRow.Cells("AZNR").Value), iBSStr(REANZ.ActiveRow.Cells("KTR").Value).Trim)
             Catch ex As Exception
@@ -91,9 +90,13 @@ Partial Public Class KAL350
                     REANZ.PerformAction(UltraGridAction.CollapseRow, False, False)
                 Else
                     ' Die (akt.) Gruppe auseinander ziehen
-                    REANZ.PerformAction(UltraGridAction.FirstRowInBand, False, False)
                     REANZ.PerformAction(UltraGridAction.ExpandRow, False, False)
-                    L_LESE_RN(iBSInt(REANZ.ActiveRow.Cells("AZNR").Value), iBSStr(REANZ.ActiveRow.Cells("KTR").Value).Trim)
+                    Try
+                        L_LESE_RN(iBSInt(REANZ.ActiveRow.Cells("AZNR").Value), iBSStr(REANZ.ActiveRow.Cells("KTR").Value).Trim)
+                    Catch ex2 As Exception
+                        Dim st As New StackTrace()
+                        Dim af As New Fehlermeldung(st, ex2, False, "")
+                    End Try
                 End If
 
             End Try
