@@ -899,6 +899,33 @@ Public Class B01Tests
         End Try
     End Sub
 
+    ' KABRK300 (Allgemeinfaktura, from KABPR111's menu on project B0708): after F3, an address
+    ' number typed into the client's name field and left loads the address; of three postal
+    ' lines the last, "D53111 Bonn", gives country, postcode and town.
+    <Fact>
+    Public Sub Faktura_liest_die_Postleitzahl_aus_der_dritten_Postzeile()
+        Sql(B03Tests.CnnDBIBS, "DELETE FROM GLADRES WHERE IDENT = 9104")
+        Sql(B03Tests.CnnDBIBS, "DELETE FROM GLADPOST WHERE IDENT = 9104")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO GLADRES (IDENT, FIRMA, NAME1) VALUES (9104, 1, 'B01 Kunde')")
+        Sql(B03Tests.CnnDBIBS, "INSERT INTO GLADPOST (IDENT, ZL, TEXT) VALUES (9104, '1', 'B01 Kunde GmbH'), (9104, '2', 'Hauptstr. 1'), (9104, '3', 'D53111 Bonn')")
+        Dim anschrift As String = Nothing
+        Dim l As New B03Tests.Lauf
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B0708")
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABRK300"))
+        l.Dann(Sub() Klick(l.Offen("KABRK300"), "F3"))
+        l.Dann(Sub()
+                   Dim rk As Form = l.Offen("KABRK300")
+                   B03Tests.Teil(rk, "AG_NAME1").Value = "9104"
+                   GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B03Tests.Teil(rk, "AG_NAME1"), {EventArgs.Empty})
+                   anschrift = String.Join("/", {"AG_LKZ", "AG_PLZ", "AG_ORT"}.Select(Function(f) CStr(B03Tests.Teil(rk, f).Value)))
+               End Sub)
+        ' The address screen that the read opens (B_ERW) closes first.
+        l.Dann(Sub() l.Offen("KABAD300").Close())
+        l.Dann(Sub() l.Offen("KABRK300").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("D/53111/Bonn", anschrift)
+    End Sub
+
     ' KADPP995 Planer fills the empty planer of the company's projects from their second
     ' client's address; a project of the same number in another company stays untouched.
     <Fact>
