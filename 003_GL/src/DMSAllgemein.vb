@@ -261,7 +261,7 @@ Public Module DMSAllgemein
       ' Zero or several matching postings give "".
       If dt.Rows.Count = 1 Then
         '16.03.2021, LFD_NR_USER_PR nur festmachen, wenn SDS. Bei anderen AS reicht die Prüfung auf die AR-Nummer; die Buchung mit der IDENT_ARCHIV ist die Urbuchung (und bleibt am KTOM), zu einer gleichen Beleg-Gruppe können mehrere Urbilder/IDENT_ARCHIV's auftauchen
-        If (GLDLLVar.Archivsystem = enumArchivsystem.SDS OrElse iBSStr(dt.Rows(0).Item("LFD_NR_USER_PR")).Trim = "") AndAlso iBSStr(dt.Rows(0).Item("TEXT2")).TrimEnd <> "" Then
+        If (GLDLLVar.Archivsystem <> enumArchivsystem.SDS OrElse iBSStr(dt.Rows(0).Item("LFD_NR_USER_PR")).Trim = "") AndAlso iBSStr(dt.Rows(0).Item("TEXT2")).TrimEnd <> "" Then
           l_IDENT_ARCHIV = dt.Rows(0).Item("TEXT2").ToString.TrimEnd
           ue_KTOA = iBSStr(dt.Rows(0).Item("GLBELA_SA_KTO_PRIM"))
         Else

@@ -172,7 +172,7 @@ Partial Public Module DMSELO
             ' Lines whose tax key has RNG 2 are then deducted from that net amount, each rounded
             ' to two decimals first.
             For intLaufZeit = 0 To ue_dtFIRECHBU.Rows.Count - 1     ' Umsatzsteuer-Zeile
-                If iBSInt(ue_dtFIRECHBU.Rows(intLaufZeit)(strColA_ID_LFDNR)) > 0 AndAlso iBSInt(ue_dtFIRECHBU.Rows(intLaufZeit)(strColA_SL_UST)) > 0 Then
+                If iBSInt(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_ID_LFDNR)) > 0 AndAlso iBSInt(ue_dtFIRECHBU.DefaultView(intLaufZeit)(strColA_SL_UST)) > 0 Then
                     ' übergabe Steuersatz um Art des Steuersatzes zu ermitteln
                     cmdDMSPool.Dispose()
                     ' A new command is built for each line because Parameters.Add appends. Reusing

@@ -82,22 +82,7 @@ Public Class GLLibraryTests
     ' A supplier's folder is filed with its account in index line 1 and found again by the account.
     <Fact>
     Public Sub ELO_folder_is_filed_and_found_by_its_account()
-        Environment.SetEnvironmentVariable("ELO_IX_STORE", ordner)
-        With GL.iBSVariable.GLDLLVar
-            .ELO_Client = GL.iBSVariable.enumELOClient.Ohne
-            .ELO_IndexserverURL = "http://localhost:9090/ix-Archiv/ix"
-            .ELO_Benutzer = "IBS"
-            .ELO_Passwort = "ibs"
-            .ELO_RunAs = ""
-            .ELO_Privito_KRED_Ordner_Id = "1"
-            .ELO_Privito_Feld_DKSuche = "KTO"
-        End With
-        ' The archive's folder mask: mask 1 "Ordner", its index line 1 keyed KTO.
-        Dim archiv = Path.GetInvalidFileNameChars().Aggregate(GL.iBSVariable.GLDLLVar.ELO_IndexserverURL, Function(n, c) n.Replace(c, "_"c))
-        archiv = Path.Combine(ordner, archiv)
-        Directory.CreateDirectory(archiv)
-        File.WriteAllText(Path.Combine(archiv, "masks.txt"), "1;Ordner;;KTO" & Environment.NewLine)
-
+        EloArchivEinrichten()
         Dim ordnerId As String = ""
         Assert.True(GL.DMSELO.EloPrivito_OrdnerAnlegen("K", 70001, "Testlieferant GmbH", ordnerId))
         Assert.NotEqual("", ordnerId)
@@ -109,6 +94,84 @@ Public Class GLLibraryTests
         Assert.Equal(CInt(ordnerId), GL.DMSELO.EloPrivito_OrdnerSuchen("K", 70001, name))
         Assert.Equal("Testlieferant GmbH", name)
         Assert.Equal(-1, GL.DMSELO.EloPrivito_OrdnerSuchen("K", 70002, name))
+        Assert.Empty(meldungen)
+    End Sub
+
+    ''' <summary>The ELO archive of the stand-in in the test folder; its folder mask 1 "Ordner" has index line 1 keyed KTO.</summary>
+    Private Sub EloArchivEinrichten()
+        Environment.SetEnvironmentVariable("ELO_IX_STORE", ordner)
+        With GL.iBSVariable.GLDLLVar
+            .ELO_Client = GL.iBSVariable.enumELOClient.Ohne
+            .ELO_IndexserverURL = "http://localhost:9090/ix-Archiv/ix"
+            .ELO_Benutzer = "IBS"
+            .ELO_Passwort = "ibs"
+            .ELO_RunAs = ""
+            .ELO_Privito_KRED_Ordner_Id = "1"
+            .ELO_Privito_Feld_DKSuche = "KTO"
+        End With
+        Dim archiv = Path.GetInvalidFileNameChars().Aggregate(GL.iBSVariable.GLDLLVar.ELO_IndexserverURL, Function(n, c) n.Replace(c, "_"c))
+        archiv = Path.Combine(ordner, archiv)
+        Directory.CreateDirectory(archiv)
+        File.WriteAllText(Path.Combine(archiv, "masks.txt"), "1;Ordner;;KTO" & Environment.NewLine)
+    End Sub
+
+    Private Shared Sub Sql(text As String, ParamArray werte As Object())
+        Using cnn As New Odbc.OdbcConnection(GL.iBSVariable.GLDLLVar.cnnStrgDBIBS), cmd As New Odbc.OdbcCommand(text, cnn)
+            cnn.Open()
+            For Each w In werte
+                cmd.Parameters.AddWithValue("p" & cmd.Parameters.Count, w)
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ' OAT's incoming invoice, its rows not stored in ID_LFDNR order: index line 9 gets the gross
+    ' less VAT less each line whose tax key has RNG 2 (119 - 19 - 30).
+    <Fact>
+    Public Sub ELO_OAT_invoice_takes_the_RNG_2_lines_off_the_net_amount()
+        EloArchivEinrichten()
+        Dim belegId As String = ""
+        Assert.True(GL.DMSELO.EloPrivito_OrdnerAnlegen("K", 70003, "Testlieferant GmbH", belegId))
+        Sql("INSERT INTO GLSL_UST (FIRMA, GRP, SL_UST, ART, SATZ, RNG, BEZ) VALUES (?, ?, ?, ?, ?, ?, ?)", 1, "GLOBAL", 91, 1, 19, 2, "Test RNG 2")
+        Dim kunde = GL.iBSVariable.GLDLLVar.KundenKuerzel
+        With GL.iBSVariable.GLDLLVar
+            .KundenKuerzel = "OAT"
+            .ELO_OAT_EINRNG_Mask_Id = "1"
+            .FIGRP_SL_UST = "GLOBAL"
+            .FIGRP_SL_UST_FIRMA = 1
+        End With
+        Dim dt As New DataTable
+        For Each spalte In "IDENT_ARCHIV FIRMA ID_LFDNR SL_UST BETRAG_EU UST_BETRAG_EU DAT_BELEG REF KTO KTOA TEXT BELKR BELA ZB BUMO KTOA_GKTO GKTO ABT KOSTENSTELLE KZ_SPERRE TEXT_GB BELEG".Split(" "c)
+            dt.Columns.Add(spalte, If(spalte = "ID_LFDNR", GetType(Integer), GetType(Object)))
+        Next
+        dt.Rows.Add("DMS-" & belegId, 1, 1, 91, 30, 0, Date.Today)
+        dt.Rows.Add("DMS-" & belegId, 1, 0, 1, 119, 19, Date.Today)
+        Try
+            Assert.True(GL.DMSELO.ELOOAT_EinRng_FIRECHBU2FIBUCH(dt))
+        Finally
+            GL.iBSVariable.GLDLLVar.KundenKuerzel = kunde
+        End Try
+        Dim netto As String = ""
+        Assert.True(GL.DMSELO.EloHoleWertAusVerschlagwortung(belegId, 9, netto))
+        Assert.Equal("70,00", netto)
+        Assert.Empty(meldungen)
+    End Sub
+
+    ' A posting with its own archive number and a primary posting: outside SDS its own number
+    ' counts, under SDS the primary posting's.
+    <Fact>
+    Public Sub DMSDokumentDa_follows_the_primary_posting_only_under_SDS()
+        Sql("INSERT INTO FIBUCH (FIRMA, JOURNAL_NR, BELKR, USER_NR, LFD_NR_USER, TEXT2, JOURNAL_NR_PR, LFD_NR_USER_PR) VALUES (?, ?, ?, ?, ?, ?, ?, ?)", 1, 9104, 1, 1, 1, "DMS-URBUCHUNG", "0", "0")
+        Sql("INSERT INTO FIBUCH (FIRMA, JOURNAL_NR, BELKR, USER_NR, LFD_NR_USER, TEXT2, JOURNAL_NR_PR, LFD_NR_USER_PR) VALUES (?, ?, ?, ?, ?, ?, ?, ?)", 1, 9104, 1, 1, 2, "DMS-EIGEN", "9104", "1")
+        Dim archivsystem = GL.iBSVariable.GLDLLVar.Archivsystem
+        Try
+            GL.iBSVariable.GLDLLVar.Archivsystem = GL.iBSVariable.enumArchivsystem.ELO
+            Assert.Equal("DMS-EIGEN", GL.DMSAllgemein.DMSDokumentDa(1, 9104, 1, 1, 2, ""))
+            GL.iBSVariable.GLDLLVar.Archivsystem = GL.iBSVariable.enumArchivsystem.SDS
+            Assert.Equal("DMS-URBUCHUNG", GL.DMSAllgemein.DMSDokumentDa(1, 9104, 1, 1, 2, ""))
+        Finally
+            GL.iBSVariable.GLDLLVar.Archivsystem = archivsystem
+        End Try
         Assert.Empty(meldungen)
     End Sub
 
