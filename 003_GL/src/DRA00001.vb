@@ -561,7 +561,7 @@ Partial Public Class DRA00001
                     LLdsDruck,
                     CType(LLdsDruck.ExtendedProperties("LLDataMember").ToString, String),
                     ProjektArt,
-                    combit.Reporting.LlAutoMasterMode.AsVariables,
+                    LLMasterMode,
                     theLLAusgabe,
                     "")
 
