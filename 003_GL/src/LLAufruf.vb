@@ -679,13 +679,13 @@ Public Class LLAufruf
          EinExportPfad.ToUpper.EndsWith(".PDF") Then
         destin = combit.Reporting.LlPrintMode.Export
         ' type
-        llLIST.ExportOptions.Add("Export.Target", "PDF")
+        llLIST.ExportOptions("Export.Target") = "PDF"
         ' Don't show dialogue box with success message etc.
-        llLIST.ExportOptions.Add("Export.Quiet", "1")
-        llLIST.ExportOptions.Add("Export.ShowResult", "0")
+        llLIST.ExportOptions("Export.Quiet") = "1"
+        llLIST.ExportOptions("Export.ShowResult") = "0"
         ' path
-        llLIST.ExportOptions.Add("Export.Path", Path.GetDirectoryName(EinExportPfad))
-        llLIST.ExportOptions.Add("Export.File", Path.GetFileNameWithoutExtension(EinExportPfad) & ".PDF")
+        llLIST.ExportOptions("Export.Path") = Path.GetDirectoryName(EinExportPfad)
+        llLIST.ExportOptions("Export.File") = Path.GetFileNameWithoutExtension(EinExportPfad) & ".PDF"
         llLIST.Print(EinProjektArt, EinPfadLLVorlage, False, destin, combit.Reporting.LlBoxType.EmptyWait, "Erzeuge zusätzliche PDF-Datei für die Druckverwaltung. Bitte warten ...", False, dirTemp)
       End If
 
@@ -695,13 +695,13 @@ Public Class LLAufruf
       If DMS_STARKE_AutoArchiv Then
         destin = combit.Reporting.LlPrintMode.Export
         ' type
-        llLIST.ExportOptions.Add("Export.Target", "PDF")
+        llLIST.ExportOptions("Export.Target") = "PDF"
         ' Don't show dialogue box with success message etc.
-        llLIST.ExportOptions.Add("Export.Quiet", "1")
-        llLIST.ExportOptions.Add("Export.ShowResult", "0")
+        llLIST.ExportOptions("Export.Quiet") = "1"
+        llLIST.ExportOptions("Export.ShowResult") = "0"
         ' path
-        llLIST.ExportOptions.Add("Export.Path", iBSVariable.GLDLLVar.STARKE_AUTOARCHIVVERZ)
-        llLIST.ExportOptions.Add("Export.File", iBSVariable.GLDLLVar.Benutzer & "_" & GLModule.ZeitMarke().ToString("yyyyMMdd_HHmmss") & ".PDF")
+        llLIST.ExportOptions("Export.Path") = iBSVariable.GLDLLVar.STARKE_AUTOARCHIVVERZ
+        llLIST.ExportOptions("Export.File") = iBSVariable.GLDLLVar.Benutzer & "_" & GLModule.ZeitMarke().ToString("yyyyMMdd_HHmmss") & ".PDF"
         llLIST.Print(EinProjektArt, EinPfadLLVorlage, False,
                     destin,
                     combit.Reporting.LlBoxType.EmptyWait, "Erzeuge zusätzliche PDF-Datei für die Autoarchivierung. Bitte warten ...", False, dirTemp)
