@@ -29,11 +29,10 @@ namespace Infragistics.Win.UIAutomation
 			// throws.
 			Control control = Control as Control;
 			// When the handle does not exist yet, hooking happens on HandleCreated so that no
-			// window is missed.
+			// window is missed; a recreated handle is hooked there again.
 			if (control.IsHandleCreated)
 				this.AssignHandle(control.Handle);
-			else
-				control.HandleCreated += new EventHandler(control_HandleCreated);
+			control.HandleCreated += new EventHandler(control_HandleCreated);
 		}
 
 		private Control Control
@@ -72,9 +71,6 @@ namespace Infragistics.Win.UIAutomation
 
 		void control_HandleCreated(object sender, EventArgs e)
 		{
-			// The handler unhooks itself so that a recreated handle does not assign a second time
-			// through this path.
-			this.Control.HandleCreated -= new EventHandler(control_HandleCreated);
 			this.AssignHandle(Control.Handle);
 		}
 	}
