@@ -701,6 +701,8 @@ Partial Public Class frm_jalrinex
         _start_pos = _wert.IndexOf(":")
         _eigenschaft = Mid(_wert, 1, _start_pos)
         _end_pos = _wert.IndexOf(";")
+        ' A last property without its semicolon runs to the end of the value.
+        If _end_pos < 0 Then _end_pos = _wert.Length
         ' _werte is everything between the colon and the semicolon, leading space included:
         ' "font-size: 10pt;" gives _eigenschaft "font-size" and _werte " 10pt", so the ini key
         ' becomes "font-size_ 10pt".
