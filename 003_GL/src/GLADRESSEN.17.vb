@@ -47,11 +47,10 @@ Partial Public Class GLADRESSEN
                             End If
                         End If
 
-                        ' The bank code and bank name come from the BIC lookup, not from
-                        ' characters 5 to 12 of the IBAN. When ExpectedBIC has replaced the
-                        ' entered BIC, that replacement decides the bank code.
-                        objBlz = New sevSoft.DTA.BlzItem(strBIC)
-                        strBLZ = objBlz.Blz
+                        ' The bank code is characters 5 to 12 of the IBAN; the bank name is
+                        ' looked up by that code.
+                        strBLZ = Mid(strIBAN, 5, 8)
+                        objBlz = New sevSoft.DTA.BlzItem(strBLZ)
                         ' Characters 13 to 22 of a German IBAN are the 10-digit account number,
                         ' kept as a string so leading zeros survive. For DE, two check digits,
                         ' bank code 12345678 and account 0001234567, this yields "0001234567".

@@ -77,4 +77,47 @@ Public Class GLTests
         End Using
     End Sub
 
+    ' GLADRESSEN, tab "Bankverbindungen": the IBAN cell's check button with an empty BIC writes the
+    ' bank code held in the IBAN, its bank and the account, once the message is answered Yes.
+    <Fact>
+    Public Sub GLADRESSEN_uebernimmt_aus_der_IBAN_Bankleitzahl_und_Konto()
+        Dim cnnDBIBS = "", cnnKAIBS = ""
+        Assert.True(Anmelden(cnnDBIBS, cnnKAIBS))
+        GL.iBSVariable.GLDLLVar.AufrufAusDienst = False
+        Dim meldungen As New List(Of String)
+        Using t As New Timer With {.Interval = 200}
+            AddHandler t.Tick,
+                Sub()
+                    Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                    If box Is Nothing Then Return
+                    meldungen.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+                    box.DialogResult = DialogResult.Yes
+                End Sub
+            t.Start()
+            Using frm As New GL.GLADRESSEN
+                frm.Show()
+                Application.DoEvents()
+                CType(frm.Controls.Find("btnNeu", True)(0), Button).PerformClick()
+                Application.DoEvents()
+                Dim reiter As Object = frm.Controls.Find("utcPGM", True)(0)
+                reiter.SelectedTab = reiter.Tabs("BANKVERB")
+                Application.DoEvents()
+                Dim grid = CType(frm.Controls.Find("ugBANKVERB", True)(0), UltraGrid)
+                Dim view = grid.Controls.OfType(Of DataGridView)().Single()
+                view.Focus()
+                view.CurrentCell = view("IBAN", view.RowCount - 1)
+                view.BeginEdit(True)
+                view.EditingControl.Text = "DE89370400440532013000"
+                view.EndEdit()
+                Application.DoEvents()
+                ' The cell's check button raises the IBAN editor's EditorButtonClick, as in the grid.
+                Dim ute = CType(frm.Controls.Find("uteIBAN", True)(0), Infragistics.Win.UltraWinEditors.EditorButtonControlBase)
+                GetType(Infragistics.Win.UltraWinEditors.EditorButtonControlBase).GetMethod("OnEditorButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ute, {New Infragistics.Win.UltraWinEditors.EditorButtonEventArgs(ute.ButtonsRight("CHECK"))})
+                Application.DoEvents()
+                Assert.Equal({"37040044", "Commerzbank", "0532013000"}, {grid.Rows(0).Cells("BLZ").Text, grid.Rows(0).Cells("T_BLZ").Text, grid.Rows(0).Cells("KONTO").Text})
+            End Using
+        End Using
+        Assert.Single(meldungen, Function(m) m.StartsWith("Aus der eingegebenen IBAN"))
+    End Sub
+
 End Class
