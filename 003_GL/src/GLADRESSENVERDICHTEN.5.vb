@@ -331,10 +331,10 @@ Partial Public Class GLADRESSENVERDICHTEN
             VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, iBSVariable.GLDLLVar.Benutzer, Me.Name, "GLBESCHEINIGUNG", dtGLBESCHEINIGUNG, transPGM)
             daGLBESCHEINIGUNG.Update(dtGLBESCHEINIGUNG)
             daFIPERS.UpdateCommand.Transaction = transPGM
-            ' The call runs once for each FIPERS row. Each call gets the whole table, and only the
-            ' FIRMA passed differs. An empty table writes no change log entry.
+            ' The call runs once for each FIPERS row with that row and its own FIRMA. An empty
+            ' table writes no change log entry.
             For Each lrowFIPERS As DataRow In dtFIPERS.Rows
-                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(iBSInt(lrowFIPERS.Item("FIRMA")), iBSVariable.GLDLLVar.Benutzer, Me.Name, "FIPERS", dtFIPERS, transPGM)
+                VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(iBSInt(lrowFIPERS.Item("FIRMA")), iBSVariable.GLDLLVar.Benutzer, Me.Name, "FIPERS", lrowFIPERS, transPGM)
             Next
             daFIPERS.Update(dtFIPERS)
             ' Tables of a module are written only when its flag is set.
