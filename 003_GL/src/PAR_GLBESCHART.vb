@@ -530,8 +530,8 @@ Partial Public Class PAR_GLBESCHART
         End Try
         Dim io_Fehler As Boolean = True
         Try
-            ' The change log is written before each Update because DataAdapter.Update accepts the
-            ' changes and resets every row to Unchanged. The parent table is written before its
+            ' The change log is written before each Update, while the row changes are still pending
+            ' (the caller accepts them only after the commit). The parent table is written before its
             ' assignment rows; the delete path runs in the opposite order.
             VerwalteGLTABCHANGE.SchreibeGLTABCHANGE(0, iBSVariable.GLDLLVar.Benutzer, Me.Name, "GLBESCHART", dtGLBESCHART, transPGM)
             daGLBESCHART.Update(dtGLBESCHART)
@@ -1074,15 +1074,23 @@ Partial Public Class PAR_GLBESCHART
                     ' The transaction starts only after the input checks, so a failed check leaves
                     ' none open.
                     transPGM = cnnPGM.BeginTransaction
+                    ' Update keeps the row changes pending until the commit, so a rollback can
+                    ' restore both tables and a retry writes them again.
+                    daGLBESCHART.AcceptChangesDuringUpdate = False
+                    daGLBESCHARTFA.AcceptChangesDuringUpdate = False
 
                     ' ART is always trimmed at the end, matching the lookups in the list and in
                     ' LeseGLBESCHART.
                     If SchreibeGLBESCHART(uteART.Text.TrimEnd) = True Then
                         ' Speichern des Satzes war erfolgreich
                         transPGM.Commit()
+                        dtGLBESCHART.AcceptChanges()
+                        dtGLBESCHARTFA.AcceptChanges()
                     Else
                         ' Speichern des Satzes war nicht erfolgreich
                         transPGM.Rollback()
+                        dtGLBESCHART.RejectChanges()
+                        dtGLBESCHARTFA.RejectChanges()
                         uteART.Focus()
                         Exit Sub
                     End If
