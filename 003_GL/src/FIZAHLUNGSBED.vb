@@ -1044,6 +1044,9 @@ Partial Public Class FIZAHLUNGSBED
                     transPGM = cnnPGM.BeginTransaction()
                     If SchreibeGLZB(iBSInt(uneZB.Value)) = False Then
                         transPGM.Rollback()
+                        ' Drops the added row, or restores the changed one, so a retry writes
+                        ' only what the form holds then.
+                        dtGLZB.RejectChanges()
                         uneZB.Focus()
                         Return
                     End If

@@ -1562,6 +1562,60 @@ Public Class GLScreensTests
     End Sub
 
     <Fact>
+    Public Sub FIZAHLUNGSBED_speichert_nach_einer_vorhandenen_Nummer_die_korrigierte()
+        Anmelden()
+        Sql("DELETE FROM GLZB WHERE FIRMA = ? AND GRP = ? AND ZB IN (?, ?)", 1, "GLOBAL", 96, 97)
+        Sql("INSERT INTO GLZB (FIRMA, GRP, ZB, BEZ, TAGE1, PROZ1) VALUES (?, ?, ?, ?, ?, ?)", 1, "GLOBAL", 97, "vorhanden", 14, 2)
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.FIZAHLUNGSBED
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        CObj(Finde(Of Control)(frm, "uneZB")).Value = 97
+                        Finde(Of Control)(frm, "uteBEZ").Text = "30 Tage netto"
+                        CObj(Finde(Of Control)(frm, "uneTAGE1")).Value = 30
+                        CObj(Finde(Of Control)(frm, "unePROZ1")).Value = 0
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains(meldungen, Function(m) m.StartsWith("Fehler beim Speichern"))
+                        CObj(Finde(Of Control)(frm, "uneZB")).Value = 96
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Equal("30 Tage netto", CStr(Sql("SELECT BEZ FROM GLZB WHERE FIRMA = ? AND GRP = ? AND ZB = ?", 1, "GLOBAL", 96).Rows(0)(0)).Trim())
+        Finally
+            Sql("DELETE FROM GLZB WHERE FIRMA = ? AND GRP = ? AND ZB IN (?, ?)", 1, "GLOBAL", 96, 97)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PAR_GLBESCHART_speichert_nach_einer_vorhandenen_Art_die_korrigierte()
+        Anmelden()
+        Sql("DELETE FROM GLBESCHART WHERE ART IN (?, ?)", "T104A", "T104B")
+        Sql("INSERT INTO GLBESCHART (ART, BEZ) VALUES (?, ?)", "T104A", "vorhanden")
+        Try
+            MitAntwort(DialogResult.OK,
+                Sub()
+                    Using frm As New GL.PAR_GLBESCHART
+                        frm.Show()
+                        Application.DoEvents()
+                        Klick(frm, "btnNeu")
+                        Finde(Of Control)(frm, "uteART").Text = "T104A"
+                        Finde(Of Control)(frm, "uteBEZ").Text = "Freistellung Bau"
+                        Klick(frm, "btnSpeichern")
+                        Assert.Contains(meldungen, Function(m) m.StartsWith("Fehler beim Speichern"))
+                        Finde(Of Control)(frm, "uteART").Text = "T104B"
+                        Klick(frm, "btnSpeichern")
+                    End Using
+                End Sub)
+            Assert.Equal("Freistellung Bau", CStr(Sql("SELECT BEZ FROM GLBESCHART WHERE ART = ?", "T104B").Rows(0)(0)).Trim())
+        Finally
+            Sql("DELETE FROM GLBESCHART WHERE ART IN (?, ?)", "T104A", "T104B")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FISTEUERSCHLUESSEL_legt_einen_Steuerschluessel_an_und_verlangt_das_Steuerkonto()
         Anmelden()
         Sql("DELETE FROM GLSL_UST WHERE FIRMA = ? AND GRP = ? AND SL_UST = ?", 1, "GLOBAL", 94)
