@@ -344,7 +344,8 @@ Partial Public Class GLFensterVerwalten
 
         For Each spalte As Infragistics.Win.UltraWinGrid.UltraGridColumn In e.Layout.Bands(0).Columns
             ' Every column starts read-only. Only MAXIMIZED is made editable below, so the
-            ' full-screen flag is the only value a user can change.
+            ' full-screen flag is the only value a user can change; the XLOE button is made
+            ' active so that its click reaches ClickCellButton.
             spalte.CellActivation = Activation.Disabled
             spalte.TabStop = False
             Select Case spalte.Key.ToLower
@@ -357,6 +358,7 @@ Partial Public Class GLFensterVerwalten
                     spalte.MaxWidth = spalte.Width
                     spalte.Style = ColumnStyle.Button
                     spalte.ButtonDisplayStyle = ButtonDisplayStyle.Always
+                    spalte.CellActivation = Activation.AllowEdit
                 Case "pgm"
                     spalte.Header.Caption = "Programm"
                     spalte.Width = 120
