@@ -197,7 +197,18 @@ Public Module VerwalteADANMELD
             If iBSVariable.GLDLLVar.VERFAHREN = "BB" OrElse iBSVariable.GLDLLVar.VERFAHREN = "FI" Then
                 Command.Parameters.Add("AKTIV_DATUM_ZEIT", OdbcType.DateTime).Value = CDate(H_Datum_Zeit)
             End If
-            Command.ExecuteNonQuery()
+            ' A workstation signing in at the same moment can take the same number between the
+            ' SELECT and the INSERT. The duplicate key (native error 1) then moves on to the next
+            ' number and the insert is tried again.
+            Do
+                Try
+                    Command.ExecuteNonQuery()
+                    Exit Do
+                Catch exOdbc As OdbcException When exOdbc.Errors(0).NativeError = 1
+                    H_LFDNR = H_LFDNR + 1
+                    Command.Parameters("LFDNR").Value = H_LFDNR
+                End Try
+            Loop
             ' Set before the log write so that the VF-START entry carries this number in
             ' ANMELD_LFDNR.
             iBSVariable.GLDLLVar.ADANMELD_LFDNR = H_LFDNR
