@@ -1075,7 +1075,8 @@ Partial Public Class PAR_GLBESCHART
                     ' none open.
                     transPGM = cnnPGM.BeginTransaction
                     ' Update keeps the row changes pending until the commit, so a rollback can
-                    ' restore both tables and a retry writes them again.
+                    ' restore both tables and a retry writes them again; the delete path gets
+                    ' the adapters back as they were.
                     daGLBESCHART.AcceptChangesDuringUpdate = False
                     daGLBESCHARTFA.AcceptChangesDuringUpdate = False
 
@@ -1086,11 +1087,15 @@ Partial Public Class PAR_GLBESCHART
                         transPGM.Commit()
                         dtGLBESCHART.AcceptChanges()
                         dtGLBESCHARTFA.AcceptChanges()
+                        daGLBESCHART.AcceptChangesDuringUpdate = True
+                        daGLBESCHARTFA.AcceptChangesDuringUpdate = True
                     Else
                         ' Speichern des Satzes war nicht erfolgreich
                         transPGM.Rollback()
                         dtGLBESCHART.RejectChanges()
                         dtGLBESCHARTFA.RejectChanges()
+                        daGLBESCHART.AcceptChangesDuringUpdate = True
+                        daGLBESCHARTFA.AcceptChangesDuringUpdate = True
                         uteART.Focus()
                         Exit Sub
                     End If
