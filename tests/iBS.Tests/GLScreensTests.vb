@@ -1594,6 +1594,7 @@ Public Class GLScreensTests
         Anmelden()
         Sql("DELETE FROM GLBESCHART WHERE ART IN (?, ?)", "T104A", "T104B")
         Sql("INSERT INTO GLBESCHART (ART, BEZ) VALUES (?, ?)", "T104A", "vorhanden")
+        Sql("INSERT INTO FIFIRMA (FIRMA) VALUES (?)", 2)
         Try
             MitAntwort(DialogResult.OK,
                 Sub()
@@ -1603,6 +1604,10 @@ Public Class GLScreensTests
                         Klick(frm, "btnNeu")
                         Finde(Of Control)(frm, "uteART").Text = "T104A"
                         Finde(Of Control)(frm, "uteBEZ").Text = "Freistellung Bau"
+                        ' Both companies ticked: the type is assigned to each of them.
+                        For Each r As UltraGridRow In Finde(Of UltraGrid)(frm, "ugFIRMA").Rows
+                            r.Cells("XZUORD").Value = True
+                        Next
                         Klick(frm, "btnSpeichern")
                         Assert.Contains(meldungen, Function(m) m.StartsWith("Fehler beim Speichern"))
                         Finde(Of Control)(frm, "uteART").Text = "T104B"
@@ -1610,8 +1615,11 @@ Public Class GLScreensTests
                     End Using
                 End Sub)
             Assert.Equal("Freistellung Bau", CStr(Sql("SELECT BEZ FROM GLBESCHART WHERE ART = ?", "T104B").Rows(0)(0)).Trim())
+            Assert.Equal({"1", "2"}, Sql("SELECT FIRMA FROM GLBESCHARTFA WHERE ART = ? ORDER BY FIRMA", "T104B").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
         Finally
+            Sql("DELETE FROM GLBESCHARTFA WHERE ART IN (?, ?)", "T104A", "T104B")
             Sql("DELETE FROM GLBESCHART WHERE ART IN (?, ?)", "T104A", "T104B")
+            Sql("DELETE FROM FIFIRMA WHERE FIRMA = ?", 2)
         End Try
     End Sub
 
