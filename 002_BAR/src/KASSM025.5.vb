@@ -502,11 +502,6 @@ Partial Public Class KASSM025
                 Exit Sub
             End If
         End If
-        ' This runs once the ma, tl and ge checks have passed but before the lo scheme is checked.
-        ' A lo failure below therefore returns after this call has already run once. When all four
-        ' schemes pass, it runs a second time.
-        L_SETZE_VG()
-
         eins = iBSInt(lo_st5.Value)
         zwei = iBSInt(lo_st4.Value)
         drei = iBSInt(lo_st3.Value)

@@ -270,13 +270,14 @@ Public Class B11Tests
     End Sub
 
     ' KASSM025 (structure of the master data numbers), opened from KABPR111's menu: F8 refuses a
-    ' material number whose upper levels have digits while the lowest has none, and otherwise
-    ' stores the levels in the company-wide setting STAUF and closes.
+    ' material or wage number whose upper levels have digits while the lowest has none, saving
+    ' nothing, and otherwise stores the levels in the company-wide setting STAUF and closes.
     <Fact>
     Public Sub KASSM025_stores_the_number_structure_only_with_a_lowest_level()
         Dim vorher As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = ?", "STAUF", "ALLE")
         Dim l As New B03Tests.Lauf
         Dim nachErstem As Boolean
+        Dim nachLohn As String = Nothing
         l.Dann(Sub() Klick(l.Haupt, "tsm_KASSM025"))
         l.Dann(Sub()
                    B03Tests.Teil(l.Offen("KASSM025"), "ma_st2").Value = "3"
@@ -286,6 +287,13 @@ Public Class B11Tests
         l.Dann(Sub()
                    nachErstem = l.Offen("KASSM025") IsNot Nothing
                    B03Tests.Teil(l.Offen("KASSM025"), "ma_st1").Value = "4"
+                   B03Tests.Teil(l.Offen("KASSM025"), "lo_st2").Value = "3"
+                   B03Tests.Teil(l.Offen("KASSM025"), "lo_st1").Value = ""
+                   Klick(l.Offen("KASSM025"), "F8")
+               End Sub)
+        l.Dann(Sub()
+                   nachLohn = CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT DRVOR FROM KAVOR WHERE PROGRAMM = ? AND BENUTZER = ?", "STAUF", "ALLE").Rows(0)(0))
+                   B03Tests.Teil(l.Offen("KASSM025"), "lo_st1").Value = "2"
                    Klick(l.Offen("KASSM025"), "F8")
                End Sub)
         l.Starte("KABPR111")
@@ -300,9 +308,11 @@ Public Class B11Tests
             End If
         End Using
         Assert.True(nachErstem)
-        Assert.Single(l.Meldungen, Function(m) m.Contains("Der Maskenaufbau ist nicht plausibel!"))
+        Assert.Equal(2, l.Meldungen.Where(Function(m) m.Contains("Der Maskenaufbau ist nicht plausibel!")).Count)
+        Assert.DoesNotContain("MA_ST1=4" & Chr(27), nachLohn)
         Assert.Contains("MA_ST2=3" & Chr(27), drvor)
         Assert.Contains("MA_ST1=4" & Chr(27), drvor)
+        Assert.Contains("LO_ST1=2" & Chr(27), drvor)
         Assert.Null(l.Offen("KASSM025"))
     End Sub
 
