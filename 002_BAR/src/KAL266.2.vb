@@ -171,6 +171,7 @@ Partial Public Class KAL266
                         drucken_aktiv = False
                         L_PB_ANZ("AUS", 0)
                         Cursor.Current = Cursors.Default
+                        SW.Close()
                         Close()
                         Exit Sub
                     End If
@@ -227,6 +228,7 @@ Partial Public Class KAL266
                         drucken_aktiv = False
                         L_PB_ANZ("AUS", 0)
                         Cursor.Current = Cursors.Default
+                        SW.Close()
                         Exit Sub
                     End If
 
@@ -377,9 +379,9 @@ Partial Public Class KAL266
         L_PB_ANZ("AUS", 0)
         Cursor.Current = Cursors.Default
 
-        If CB_EXL.Checked = True Then
+        SW.Close()
 
-            SW.Close()
+        If CB_EXL.Checked = True Then
 
             If CB_KAX266.Checked = True Then
                 Cursor.Current = Cursors.WaitCursor

@@ -737,12 +737,14 @@ Public Class B07Tests
     End Sub
 
     ' KAL266 (EFB price sheets), opened from KABPR111's menu: F8 prints the positions marked for
-    ' the sheets (KZ_WIEVOR) to PDF.
+    ' the sheets (KZ_WIEVOR) to PDF and closes its export file TMPDIR\KAL266_<user>.
     <Fact>
     Public Sub EFB_sheets_print_the_marked_positions_to_PDF()
         Dim l As New B03Tests.Lauf
-        Assert.True(Drucke("KAL266", l) > 0)
+        Dim export As String = Nothing
+        Assert.True(Drucke("KAL266", l, danach:=Sub(tmp) export = IO.File.ReadAllText(tmp & "KAL266_IBS")) > 0)
         Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.StartsWith("2008;N;N" & vbCrLf, export)
     End Sub
 
     ' KAL266 on the sample project B0708 after a cost element was typed in KABEN220 and KABSA113's
