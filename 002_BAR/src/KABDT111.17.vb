@@ -326,8 +326,10 @@ Partial Friend Class KABDT111
 			PA14_BAR = iBSInt(GetItemID(Vorgaben, "PA14_BAR")) 'alte Positionsart
 
 		Catch ex As Exception
-			' Any failure while loading the defaults ends the method here without a message, so
+			' Any failure while loading the defaults is reported and ends the method here, so
 			' the text position type checks below do not run.
+			Dim st As New StackTrace()
+			Dim fm As New Fehlermeldung(st, ex, False, "")
 			Exit Sub
 		Finally
 			If Not cmd Is Nothing Then cmd.Dispose()
