@@ -516,6 +516,7 @@ Partial Public Class KAL604
         ' The totals row puts weight, depreciation and repair into Spalte_07, _09 and _11. These
         ' are not the columns the single values were printed in (05/06, 08, 10).
         drNeu = LLDRUCK.Tables("DATEN").NewRow
+        drNeu("Verbindung") = "Daten"
 
         drNeu("Spalte_07") = decPosSummeGewicht.ToString("###,##0.00")
         drNeu("Spalte_09") = decPosSummeAfa.ToString("###,##0.00")
