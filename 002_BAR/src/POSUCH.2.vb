@@ -194,7 +194,6 @@ Partial Public Class POSUCH
                 cmdKABPOS.Parameters.Add("OZ", OdbcType.Char).Value = "   :   :   :   :   :        :999"
                 GL.DBZugriff.MacheCmdParameterBool(cmdKABPOS, "KZ_STUFE", False)
                 cmdKABPOS.Parameters.Add("EP_KAL", OdbcType.Decimal).Value = 0
-                cmdKABPOS.Parameters.Add("EP_FAK", OdbcType.Decimal).Value = 0
 
                 cmdKABPOS.CommandType = CommandType.Text
 
@@ -214,7 +213,6 @@ Partial Public Class POSUCH
                 cmdKABPOS.Parameters.Add("OZ", OdbcType.Char).Value = "   :   :   :   :   :        :999"
                 GL.DBZugriff.MacheCmdParameterBool(cmdKABPOS, "KZ_STUFE", False)
                 cmdKABPOS.Parameters.Add("EP_ZIEL", OdbcType.Decimal).Value = 0
-                cmdKABPOS.Parameters.Add("EP_FAK", OdbcType.Decimal).Value = 0
 
                 cmdKABPOS.CommandType = CommandType.Text
 

@@ -808,6 +808,37 @@ Public Class B07Tests
         Assert.Equal(New String() {}, l.Fehler.ToArray)
     End Sub
 
+    ' POSUCH (search positions), opened with KABPR111's toolbar button: the filter for calculated
+    ' unit prices unequal to the invoiced ones lists only such positions.
+    <Fact>
+    Public Sub Position_search_filter_lists_calculated_prices_unequal_to_the_invoiced_ones()
+        Projekt("B07R")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "UPDATE KABPRO SET OZ_MASKE = 'S1S2PPPP' WHERE FIRMA = 1 AND NUMMER = 'B07R'")
+            Sql(cmd, "UPDATE KABPOS SET EP_FAK = EP_KAL WHERE FIRMA = 1 AND PROJEKT = 'B07R' AND TEXT = 'Beton'")
+            Sql(cmd, "UPDATE KABPOS SET EP_FAK = 30 WHERE FIRMA = 1 AND PROJEKT = 'B07R' AND TEXT = 'Schalung'")
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim gefunden As New List(Of String)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07R")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsb_POSUCH"), ToolStripItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("POSUCH")
+                   B03Tests.Teil(f, "DD_SUNA").Value = "12"
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       gefunden.Add(CStr(r.Cells("KURZ").Value).Trim)
+                   Next
+                   B03Tests.Teil(f, "DD_SUNA").Value = "00"
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Contains("Schalung", gefunden)
+        Assert.DoesNotContain("Beton", gefunden)
+    End Sub
+
     ' Opens caller from KABPR111's menu for the project made current with F4, and from its menu
     ' the screen maske (tsm_<menue>); schritte run on that screen, then the screens still open
     ' are closed.
