@@ -737,12 +737,14 @@ Public Class B07Tests
     End Sub
 
     ' KAL266 (EFB price sheets), opened from KABPR111's menu: F8 prints the positions marked for
-    ' the sheets (KZ_WIEVOR) to PDF.
+    ' the sheets (KZ_WIEVOR) to PDF and closes its export file TMPDIR\KAL266_<user>.
     <Fact>
     Public Sub EFB_sheets_print_the_marked_positions_to_PDF()
         Dim l As New B03Tests.Lauf
-        Assert.True(Drucke("KAL266", l) > 0)
+        Dim export As String = Nothing
+        Assert.True(Drucke("KAL266", l, danach:=Sub(tmp) export = IO.File.ReadAllText(tmp & "KAL266_IBS")) > 0)
         Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.StartsWith("2008;N;N" & vbCrLf, export)
     End Sub
 
     ' KAL266 on the sample project B0708 after a cost element was typed in KABEN220 and KABSA113's
@@ -804,6 +806,37 @@ Public Class B07Tests
         Assert.True(zeilen > 0)
         Assert.True(xls)
         Assert.Equal(New String() {}, l.Fehler.ToArray)
+    End Sub
+
+    ' POSUCH (search positions), opened with KABPR111's toolbar button: the filter for calculated
+    ' unit prices unequal to the invoiced ones lists only such positions.
+    <Fact>
+    Public Sub Position_search_filter_lists_calculated_prices_unequal_to_the_invoiced_ones()
+        Projekt("B07R")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "UPDATE KABPRO SET OZ_MASKE = 'S1S2PPPP' WHERE FIRMA = 1 AND NUMMER = 'B07R'")
+            Sql(cmd, "UPDATE KABPOS SET EP_FAK = EP_KAL WHERE FIRMA = 1 AND PROJEKT = 'B07R' AND TEXT = 'Beton'")
+            Sql(cmd, "UPDATE KABPOS SET EP_FAK = 30 WHERE FIRMA = 1 AND PROJEKT = 'B07R' AND TEXT = 'Schalung'")
+        End Using
+        Dim l As New B03Tests.Lauf
+        Dim gefunden As New List(Of String)
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "H_NUMMER").Value = "B07R")
+        l.Dann(Sub() B03Tests.Teil(l.Haupt, "F4").PerformClick())
+        l.Dann(Sub() CType(B03Tests.Teil(l.Haupt, "tsb_POSUCH"), ToolStripItem).PerformClick())
+        l.Dann(Sub()
+                   Dim f As Form = l.Offen("POSUCH")
+                   B03Tests.Teil(f, "DD_SUNA").Value = "12"
+                   For Each r As Infragistics.Win.UltraWinGrid.UltraGridRow In CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid).Rows
+                       gefunden.Add(CStr(r.Cells("KURZ").Value).Trim)
+                   Next
+                   B03Tests.Teil(f, "DD_SUNA").Value = "00"
+                   f.Close()
+               End Sub)
+        l.Starte("KABPR111")
+        Assert.Equal(New String() {}, l.Fehler.ToArray)
+        Assert.Contains("Schalung", gefunden)
+        Assert.DoesNotContain("Beton", gefunden)
     End Sub
 
     ' Opens caller from KABPR111's menu for the project made current with F4, and from its menu
