@@ -303,9 +303,8 @@ Partial Friend Class KABEN220
                 For X As Integer = 0 To dtKABTL.Rows.Count - 1
                     OLD_NR = iBSInt(dtKABTL.Rows(X).Item("NR"))
                     Dim objCommand2 As New OdbcCommand
-                    ' Any failure here is swallowed. NEW_NR still advances at the end of the pass,
-                    ' so a row whose update failed keeps its old number and the next row takes the
-                    ' following number.
+                    ' A failure here is shown and ends the renumbering, so the failed sub-item and
+                    ' the ones after it keep their old numbers together with their KABEKT rows.
                     Try
                         objCommand2.Connection = cnnPGMKAIBS
                         objCommand2.Parameters.Clear()
@@ -322,6 +321,8 @@ Partial Friend Class KABEN220
                         objCommand2.CommandType = CommandType.Text
                         objCommand2.ExecuteNonQuery()
                     Catch ex As Exception
+                        Dim Fehler As Fehlermeldung = New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+                        Exit For
                     Finally
 
                     End Try
