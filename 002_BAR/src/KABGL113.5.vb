@@ -104,6 +104,7 @@ Partial Friend Class KABGL113
                         dtKABPOS = New DataTable()
                         daKABPOS.Fill(dtKABPOS)
                     Catch ex As Exception
+                        Dim FE As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                     End Try
                     If dtKABPOS.Rows.Count = 0 Then
                         row.Activated = False
@@ -336,6 +337,7 @@ Partial Friend Class KABGL113
                             dtKABPOS = New DataTable()
                             daKABPOS.Fill(dtKABPOS)
                         Catch ex As Exception
+                            Dim FE As New GL.Fehlermeldung(New StackTrace, ex, False, "")
                         End Try
                         If dtKABPOS.Rows.Count = 0 Then
                             row.Activated = False
