@@ -63,6 +63,7 @@ Partial Friend Class KABKA215
 
             Next
         Catch ex As Exception
+            Dim objFehler As New Fehlermeldung(New System.Diagnostics.StackTrace, ex)
         End Try
 
         ' ASKText is reset first, so it holds only the items set below.
