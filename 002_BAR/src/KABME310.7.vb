@@ -168,6 +168,11 @@ Partial Friend Class KABME310
                 PutItemID(ASKText, "BI", "F")
                 DollarStatus = 0
                 ASK()
+                ' Without a loaded row nothing below can be shown; the call ends as for a missing item.
+                If dtKABPOS1.Rows.Count = 0 Then
+                    DollarStatus = -1
+                    Exit Sub
+                End If
             End Try
         End Using
         '------------------------------------ HIER OK
