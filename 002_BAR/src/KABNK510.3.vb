@@ -341,14 +341,13 @@ Partial Friend Class KABNK510
 
         Select Case Me.OZANZ.ActiveCell.Column.Key
 
-            ' Only LEME is parsed; text that fails to parse counts as zero, and that zero is then
-            ' stored.
+            ' Only LEME is parsed; text that fails to parse leaves the stored quantity unchanged.
             Case "LEME"
 
                 Try
-                    nmbr = GL.iBSDec(Me.OZANZ.ActiveCell.Value)
+                    nmbr = CDec(Me.OZANZ.ActiveCell.Value)
                 Catch ex As Exception
-                    nmbr = 0
+                    Exit Sub
                 Finally
                 End Try
 
