@@ -551,6 +551,24 @@ Public Class B06Tests
         Assert.Equal("1=Maurer 2=Stahl", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT TL, BEZ FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T' ORDER BY TL").Rows.Cast(Of DataRow).Select(Function(z) z(0) & "=" & CStr(z(1)).Trim)))
     End Sub
 
+    ' KABEN220's renumbering of sub-items 0 and 1: giving 0 the number 1 fails on the taken key,
+    ' which is reported and ends the renumbering, so both keep their numbers and cost elements.
+    <Fact>
+    Public Sub Detail_costing_renumbering_that_fails_keeps_the_cost_elements_with_their_sub_items()
+        Dim l = ImProjekt("KABEN220")
+        Const oz As String = "'   :   :   :   :  1:      10:   '"
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABEKT WHERE FIRMA = 1 AND PROJEKT = 'B06T'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABTL (FIRMA, PROJEKT, OZ, NR, BEZ, FAK, LEI) VALUES (1, 'B06T', " & oz & ", 0, 'Schalen', 1, 1), (1, 'B06T', " & oz & ", 1, 'Betonieren', 1, 1)")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABEKT (FIRMA, PROJEKT, OZ, TL, NR, KA, ART, BEZ, ME, FAK, LEI, KOS, KOF, STD) VALUES " &
+                         "(1, 'B06T', " & oz & ", 0, 1, '2', 'M', 'Stahl', 't', 1, 1, 80, 1, 0), (1, 'B06T', " & oz & ", 1, 1, '1', 'L', 'Maurer', 'h', 1, 1, 0, 1, 2)")
+        ZurErstenPosition(l)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABEN220"), "tsb_NEUNUM")))
+        l.Dann(Sub() l.Offen("KABEN220").Close())
+        l.Starte("KABPR111")
+        Assert.Equal("0 Schalen=Stahl 1 Betonieren=Maurer", String.Join(" ", B03Tests.Abfrage(CnnKAIBS, "SELECT T.NR, T.BEZ, E.BEZ FROM KABTL T JOIN KABEKT E ON E.FIRMA = T.FIRMA AND E.PROJEKT = T.PROJEKT AND E.OZ = T.OZ AND E.TL = T.NR WHERE T.FIRMA = 1 AND T.PROJEKT = 'B06T' ORDER BY T.NR").Rows.Cast(Of DataRow).Select(Function(z) z(0) & " " & CStr(z(1)).Trim & "=" & CStr(z(2)).Trim)))
+        Assert.Single(l.Fehler)
+    End Sub
+
     ' KABEN220 on a project made new in KABPR111 from template '0', which takes over the company's
     ' cost types (KASKOA), with its OZ mask typed in KABOZ111 and a position in KABPO113: the wage 1
     ' is taken in hours (0,8 h; no mean wage, so 0,00), material 2 and equipment 3 in amounts
