@@ -208,6 +208,7 @@ Partial Friend Class KABAZ111
             PutItemID(ASKText, "BI", "I")
             DollarStatus = 0
             ASK()
+            Return
         End Try
 
         ' Spalten ergänzen für die Werte

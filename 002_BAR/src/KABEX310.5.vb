@@ -149,7 +149,7 @@ Partial Class KABEX310
         s = True
         ' Counts the marked entries in i. While i is still 0, a marked row with a non-empty VOR is
         ' refused. The first counted entry must therefore have an empty VOR. A refused row gets a
-        ' warning, is not counted, and the loop goes on to the next row.
+        ' warning, and nothing is copied or moved.
         For Each row As UltraGridRow In MEANZ.Rows
             If row.Cells("MAR").Value = True Then
                 If i = 0 And row.Cells("VOR").Value <> "" Then
@@ -171,6 +171,8 @@ Partial Class KABEX310
                     DollarStatus = 0
                     ASK()
                     '++
+
+                    Exit Sub
                 Else
                     i = i + 1
                 End If

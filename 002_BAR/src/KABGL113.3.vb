@@ -5,13 +5,16 @@ Partial Class KABGL113
 
     ''' <summary>
     ''' Moves one position number of the project from alte_oz to neue_oz in eleven tables, with one
-    ''' UPDATE per table, each in its own Try. No transaction spans them. If one table fails, the
-    ''' tables before it stay changed and the tables after it are still updated. Rows are matched by
+    ''' UPDATE per table, each in its own Try, all in one transaction. If one table fails, the
+    ''' tables after it are still tried, and then all of them are rolled back. Rows are matched by
     ''' PR_FIRMA but always written with FIRMA = 268, so moved rows no longer match PR_FIRMA unless
     ''' PR_FIRMA is 268. A second run with the same numbers then finds nothing to move. A table with
     ''' no row for alte_oz is updated zero times, without an error.
     ''' </summary>
     Private Sub L_UM()
+
+        Dim AnzFehVorher As Integer = AnzFeh
+        Dim trUM As OdbcTransaction = cnnPGMKAIBS.BeginTransaction()
 
         Dim cmdFZuordnungUpdate As New OdbcCommand()
         cmdFZuordnungUpdate.Parameters.Clear()
@@ -20,6 +23,7 @@ Partial Class KABGL113
         ' The next table is still updated.
         Try
             cmdFZuordnungUpdate.Connection = cnnPGMKAIBS
+            cmdFZuordnungUpdate.Transaction = trUM
             ' ODBC binds the ? markers by position, not by parameter name, so the Add order must
             ' stay: new OZ, FIRMA, PROJEKT, old OZ. The two parameters named "OZ" are told apart
             ' only by this order. The same order is used in every block below.
@@ -52,6 +56,7 @@ Partial Class KABGL113
 
         Try
             cmdFZuordnungUpdate2.Connection = cnnPGMKAIBS
+            cmdFZuordnungUpdate2.Transaction = trUM
             cmdFZuordnungUpdate2.CommandText = "UPDATE KABEKT SET FIRMA = 268, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             cmdFZuordnungUpdate2.Parameters.Add("OZ", OdbcType.Char).Value = neue_oz
             cmdFZuordnungUpdate2.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
@@ -77,6 +82,7 @@ Partial Class KABGL113
 
         Try
             cmdFZuordnungUpdate3.Connection = cnnPGMKAIBS
+            cmdFZuordnungUpdate3.Transaction = trUM
             cmdFZuordnungUpdate3.CommandText = "UPDATE KABMED SET FIRMA = 268, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             cmdFZuordnungUpdate3.Parameters.Add("OZ", OdbcType.Char).Value = neue_oz
             cmdFZuordnungUpdate3.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
@@ -102,6 +108,7 @@ Partial Class KABGL113
 
         Try
             cmdFZuordnungUpdate4.Connection = cnnPGMKAIBS
+            cmdFZuordnungUpdate4.Transaction = trUM
             cmdFZuordnungUpdate4.CommandText = "UPDATE KABKTM SET FIRMA = 268, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             cmdFZuordnungUpdate4.Parameters.Add("OZ", OdbcType.Char).Value = neue_oz
             cmdFZuordnungUpdate4.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
@@ -127,6 +134,7 @@ Partial Class KABGL113
 
         Try
             cmdFZuordnungDelete.Connection = cnnPGMKAIBS
+            cmdFZuordnungDelete.Transaction = trUM
             cmdFZuordnungDelete.CommandText = "UPDATE KABAOP SET FIRMA = 268, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             cmdFZuordnungDelete.Parameters.Add("OZ", OdbcType.Char).Value = neue_oz
             cmdFZuordnungDelete.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
@@ -152,6 +160,7 @@ Partial Class KABGL113
 
         Try
             cmdFZuordnungDelete2.Connection = cnnPGMKAIBS
+            cmdFZuordnungDelete2.Transaction = trUM
             cmdFZuordnungDelete2.CommandText = "UPDATE KABGOZ SET FIRMA = 268, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             cmdFZuordnungDelete2.Parameters.Add("OZ", OdbcType.Char).Value = neue_oz
             cmdFZuordnungDelete2.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
@@ -177,6 +186,7 @@ Partial Class KABGL113
 
         Try
             cmdFZuordnungDelete3.Connection = cnnPGMKAIBS
+            cmdFZuordnungDelete3.Transaction = trUM
             cmdFZuordnungDelete3.CommandText = "UPDATE KABPOT SET FIRMA = 268, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             cmdFZuordnungDelete3.Parameters.Add("OZ", OdbcType.Char).Value = neue_oz
             cmdFZuordnungDelete3.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
@@ -202,6 +212,7 @@ Partial Class KABGL113
 
         Try
             cmdFZuordnungDelete4.Connection = cnnPGMKAIBS
+            cmdFZuordnungDelete4.Transaction = trUM
             cmdFZuordnungDelete4.CommandText = "UPDATE KABPON SET FIRMA = 268, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             cmdFZuordnungDelete4.Parameters.Add("OZ", OdbcType.Char).Value = neue_oz
             cmdFZuordnungDelete4.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
@@ -227,6 +238,7 @@ Partial Class KABGL113
 
         Try
             cmdFZuordnungDelete5.Connection = cnnPGMKAIBS
+            cmdFZuordnungDelete5.Transaction = trUM
             cmdFZuordnungDelete5.CommandText = "UPDATE KABPOV SET FIRMA = 268, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             cmdFZuordnungDelete5.Parameters.Add("OZ", OdbcType.Char).Value = neue_oz
             cmdFZuordnungDelete5.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
@@ -252,6 +264,7 @@ Partial Class KABGL113
 
         Try
             cmdKABME4Update.Connection = cnnPGMKAIBS
+            cmdKABME4Update.Transaction = trUM
             cmdKABME4Update.CommandText = "UPDATE KABME4 SET FIRMA = 268, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             cmdKABME4Update.Parameters.Add("OZ", OdbcType.Char).Value = neue_oz
             cmdKABME4Update.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
@@ -278,6 +291,7 @@ Partial Class KABGL113
 
         Try
             cmdKABPOSUpdate.Connection = cnnPGMKAIBS
+            cmdKABPOSUpdate.Transaction = trUM
             cmdKABPOSUpdate.CommandText = "UPDATE OKABPOS SET FIRMA = 268, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             cmdKABPOSUpdate.Parameters.Add("OZ", OdbcType.Char).Value = neue_oz
             cmdKABPOSUpdate.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
@@ -299,12 +313,13 @@ Partial Class KABGL113
         End Try
 
         ' KABPOS is updated last, after all the other tables. Its failure is counted
-        ' in AnzFeh, and by that point the other tables already carry neue_oz.
+        ' in AnzFeh, and the rollback below takes the other tables back to alte_oz.
         Dim cmdKABPOSUpdate2 As New OdbcCommand()
         cmdKABPOSUpdate2.Parameters.Clear()
 
         Try
             cmdKABPOSUpdate2.Connection = cnnPGMKAIBS
+            cmdKABPOSUpdate2.Transaction = trUM
             cmdKABPOSUpdate2.CommandText = "UPDATE KABPOS SET FIRMA = 268, OZ = ? WHERE FIRMA = ? AND PROJEKT = ? AND OZ = ?"
             cmdKABPOSUpdate2.Parameters.Add("OZ", OdbcType.Char).Value = neue_oz
             cmdKABPOSUpdate2.Parameters.Add("FIRMA", OdbcType.Int).Value = PR_FIRMA
@@ -325,6 +340,12 @@ Partial Class KABGL113
                 cmdKABPOSUpdate2.Dispose()
             End If
         End Try
+
+        If AnzFeh > AnzFehVorher Then
+            trUM.Rollback()
+        Else
+            trUM.Commit()
+        End If
 
 
     End Sub

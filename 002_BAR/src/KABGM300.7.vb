@@ -352,8 +352,8 @@ Partial Public Class KABGM300
             Exit Sub
         End Try
 
-        ' Each row is set to zero and written back one at a time. A failed write shows an error
-        ' and the loop continues with the next row.
+        ' Each row is set to zero and written back one at a time. A failed write shows an error,
+        ' the row keeps its stored quantity, and the loop continues with the next row.
         For zl As Integer = 0 To dtKABPOS.Rows.Count - 1
             dtKABPOS.Rows(zl).Item("SF_MENGE") = 0
             Try
@@ -375,6 +375,7 @@ Partial Public Class KABGM300
                 GL.UFModule.PutItemID(BAR_Global.ASKText, "BI", "F")
                 BAR_Global.DollarStatus = 0
                 BAR_Subs.ASK()
+                dtKABPOS.Rows(zl).RejectChanges()
 
             Finally
             End Try

@@ -174,9 +174,10 @@ Partial Class KABUP113
                     DollarStatus = 0
                     ASK()
                     ' The code treats a DollarStatus of 2 after ASK as the choice of the second
-                    ' button, "Zielposition löschen". Any other answer resets DollarStatus, leaves
-                    ' both positions as they are and returns.
-                    If DollarStatus = 2 Then
+                    ' button, "Zielposition löschen". Any other answer, or that button when the
+                    ' target is the source position itself, resets DollarStatus, leaves both
+                    ' positions as they are and returns.
+                    If DollarStatus = 2 And HOZPOS_NEU <> HOZPOS_STR Then
                         'LÖSCHEN:
                         LEPO = HOZPOS_NEU
                         ' KAS113_LOEPOS runs with LEPO set to the new OZ before any table is

@@ -671,7 +671,8 @@ Public Class B05Tests
     End Sub
 
     ' KABUP113: F8 from 01.0020 to the existing 01.0010 is refused ("Zielposition existiert
-    ' bereits", OK) and 01.0020 stays chosen, so the next F8, to 01.0030, renames it.
+    ' bereits", OK) and 01.0020 stays chosen, so the next F8, to 01.0030, renames it. F8 from
+    ' 01.0030 to itself, answered "Zielposition löschen", keeps the position.
     <Fact>
     Public Sub Rename_F8_keeps_the_chosen_position_after_a_refused_target()
         Projekt("B05W")
@@ -694,9 +695,18 @@ Public Class B05Tests
             l.Dann(Sub() CType(B03Tests.Teil(l.Offen("KABUP113"), "F8"), Control).Focus())
             l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABUP113"), "F8")))
         Next
+        l.Dann(Sub()
+                   l.Antwort = "F2"
+                   For Each feld In {"ST1_ALT=01", "POS_ALT=0030", "ST1_NEU=01", "POS_NEU=0030"}
+                       B03Tests.Teil(l.Offen("KABUP113"), feld.Split("="c)(0)).Value = feld.Split("="c)(1)
+                   Next
+                   CType(B03Tests.Teil(l.Offen("KABUP113"), "F8"), Control).Focus()
+               End Sub)
+        l.Dann(Sub() Klick(B03Tests.Teil(l.Offen("KABUP113"), "F8")))
+        l.Dann(Sub() l.Antwort = "F1")
         l.Dann(Sub() l.Offen("KABUP113").Close())
         l.Starte("KABPR111")
-        Assert.Contains(l.Meldungen, Function(m) m.Contains("Zielposition existiert bereits"))
+        Assert.Equal(2, l.Meldungen.Where(Function(m) m.Contains("Zielposition existiert bereits")).Count)
         Dim oz = B03Tests.Abfrage(CnnKAIBS, "SELECT OZ FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B05W' AND KZ_STUFE = 'F' ORDER BY OZ").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Split(":"c)(5).Trim)
         Assert.Equal("10 30", String.Join(" ", oz))
     End Sub

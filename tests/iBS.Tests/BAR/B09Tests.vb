@@ -1017,12 +1017,15 @@ Public Class B09Tests
     End Sub
 
     ' KABEX310's F3 (list view, entry of the clicked position marked): the entry is copied to the
-    ' typed start address when that is free, although the next address (0003B0) is taken.
+    ' typed start address when that is free, although the next address (0003B0) is taken. Marked
+    ' first, an entry that continues another (0002A2) is refused, and nothing is copied.
     <Fact>
     Public Sub Copy_dialog_copies_an_entry_to_a_free_address_before_a_taken_one()
         Aufmass("NK2_RUND=F")
         Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ) VALUES (1, 'B09T', '0003B0', '   :   :   :   :  1:      10:   ', '02', 91, '1', 1, 3)", cnn)
             cnn.Open()
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "INSERT INTO KABMED (FIRMA, PROJEKT, ADRESSE, OZ, BLATT, FORMEL, TERM, ERG, MKZ, ADRVOR) VALUES (1, 'B09T', '0002A2', '   :   :   :   :  1:      10:   ', '02', 91, '2', 2, 3, '0002A1')"
             cmd.ExecuteNonQuery()
         End Using
         Dim l As New B03Tests.Lauf
@@ -1043,16 +1046,23 @@ Public Class B09Tests
                    view.CurrentCell = view("DROZ", 0)
                    GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(view, {New DataGridViewCellEventArgs(view.CurrentCell.ColumnIndex, 0)})
                End Sub)
-        l.Dann(Sub()
-                   Dim f As Form = l.Offen("KABEX310")
-                   CType(B03Tests.Teil(f, "MEANZ"), UltraGrid).Rows.Cast(Of UltraGridRow).First(Function(r) CStr(r.Cells("ADR").Value).Trim = "0002A1").Cells("MAR").Value = True
-                   CType(B03Tests.Teil(f, "ADRESSE_NEU"), ToolStripTextBox).Text = "0003A0"
-                   Klick(f, "F3")
-               End Sub)
+        For Each marke In {"0002A2 0003B0 0005A0", "0002A1 0003A0"}
+            Dim m() As String = marke.Split(" "c)
+            l.Dann(Sub()
+                       Dim f As Form = l.Offen("KABEX310")
+                       For Each r In CType(B03Tests.Teil(f, "MEANZ"), UltraGrid).Rows.Cast(Of UltraGridRow)
+                           r.Cells("MAR").Value = m.Contains(CStr(r.Cells("ADR").Value).Trim)
+                       Next
+                       CType(B03Tests.Teil(f, "ADRESSE_NEU"), ToolStripTextBox).Text = m.Last
+                       Klick(f, "F3")
+                   End Sub)
+        Next
         l.Dann(Sub() l.Offen("KABEX310").Close())
         l.Dann(Sub() l.Offen("KABME310").Close())
         l.Starte("KABPR111")
         Assert.Equal("2*3,5", CStr(B03Tests.Abfrage(CnnKAIBS, "SELECT TERM FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE = ?", "B09T", "0003A0").Rows(0)(0)))
+        Assert.Contains(l.Meldungen, Function(t) t.Contains("zusammenhängenden"))
+        Assert.Equal(0, B03Tests.Abfrage(CnnKAIBS, "SELECT ADRESSE FROM KABMED WHERE FIRMA = 1 AND PROJEKT = ? AND ADRESSE LIKE '0005%'", "B09T").Rows.Count)
     End Sub
 
     ' The sheets dialog KABBL310 (F3 of KABME310) lists the positions of a sheet (KABBP310); F12
