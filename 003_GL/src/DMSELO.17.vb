@@ -275,11 +275,10 @@ Partial Public Module DMSELO
                 ' ELO                               TELLERIO
                 ' OBJKEY8 KSTKONTO (COST_ARRAY)     ID = 0 -> KOSTENSTELLE | ID > 0 -> KostenSt., wenn GKTO = 0, sonst KTOA_GKTO = S -> KOSTENSTELLE
 
-                If strKST_KTO <> "" Then strKST_KTO = strKST_KTO & Chr(182)
-
                 ' Only the header row (ID_LFDNR = 0) or rows booked against an "S" counter account
                 ' qualify, and only when the counter account is above zero.
                 If (iBSInt(ue_dtFIRECHBU.DefaultView(n)(strColA_ID_LFDNR)) = 0 OrElse iBSStr(ue_dtFIRECHBU.DefaultView(n)(strColA_KTOA_GKTO)).TrimEnd = "S") AndAlso iBSLng(ue_dtFIRECHBU.DefaultView(n)(strColA_GKTO)) > 0 Then
+                    If strKST_KTO <> "" Then strKST_KTO = strKST_KTO & Chr(182)
                     strKST_KTO = strKST_KTO & iBSLng(ue_dtFIRECHBU.DefaultView(n)(strColA_KOSTENSTELLE)).ToString()
                     Dim dtrBBKSTK_1 As DataRow = GetBBKSTK_1ROW(iBSInt(ue_dtFIRECHBU.DefaultView(n)(strColA_FIRMA)), iBSLng(ue_dtFIRECHBU.DefaultView(n)(strColA_KOSTENSTELLE)))
                     If Not dtrBBKSTK_1 Is Nothing Then

@@ -126,7 +126,8 @@ Public Class GLLibraryTests
     End Sub
 
     ' OAT's incoming invoice, its rows not stored in ID_LFDNR order: index line 9 gets the gross
-    ' less VAT less each line whose tax key has RNG 2 (119 - 19 - 30).
+    ' less VAT less each line whose tax key has RNG 2 (119 - 19 - 30); only the header row has a
+    ' counter account, so the cost field 39 holds its one entry.
     <Fact>
     Public Sub ELO_OAT_invoice_takes_the_RNG_2_lines_off_the_net_amount()
         EloArchivEinrichten()
@@ -145,7 +146,7 @@ Public Class GLLibraryTests
             dt.Columns.Add(spalte, If(spalte = "ID_LFDNR", GetType(Integer), GetType(Object)))
         Next
         dt.Rows.Add("DMS-" & belegId, 1, 1, 91, 30, 0, Date.Today)
-        dt.Rows.Add("DMS-" & belegId, 1, 0, 1, 119, 19, Date.Today)
+        dt.Rows.Add("DMS-" & belegId, 1, 0, 1, 119, 19, Date.Today, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, 4400)
         Try
             Assert.True(GL.DMSELO.ELOOAT_EinRng_FIRECHBU2FIBUCH(dt))
         Finally
@@ -154,6 +155,8 @@ Public Class GLLibraryTests
         Dim netto As String = ""
         Assert.True(GL.DMSELO.EloHoleWertAusVerschlagwortung(belegId, 9, netto))
         Assert.Equal("70,00", netto)
+        Dim ix = New EloixClient.IndexServer.IXConnFactory(GL.iBSVariable.GLDLLVar.ELO_IndexserverURL, "glcheck", "1.0").Create("IBS", "ibs", "", "").Ix
+        Assert.Single(ix.checkoutSord(belegId, EloixClient.IndexServer.EditInfoC.mbSord, EloixClient.IndexServer.LockC.NO).sord.objKeys(39).data)
         Assert.Empty(meldungen)
     End Sub
 
