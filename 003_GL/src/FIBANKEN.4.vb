@@ -113,6 +113,7 @@ Partial Public Class FIBANKEN
         dtNDL.Rows.Add(iBSStr(drDB.Item("SO_NR")).TrimEnd, _
                        iBSStr(drDB.Item("DATEN")).TrimEnd)
       End While
+      drDB.Close()
       ' A null-ID row is added last, as for the document-number ranges.
       dtNDL.Rows.Add(DBNull.Value, "keine Voreinstellung")
 
