@@ -107,35 +107,6 @@ Partial Public Class KABSK210
             nichts_machen = False
         End If
 
-        If tsm_EXART_PDF.Checked = True Then
-
-            nichts_machen = True
-
-            ' Ersetzen der LF durch Leerzeichen
-            For Each zeile As Infragistics.Win.UltraWinGrid.UltraGridRow In OZANZ.Rows
-                ' The PDF path rewrites the grid cells themselves, not a copy: CR/LF becomes a
-                ' space and LTEX is blanked, so "ab" CR LF "cd" becomes "ab cd". An Excel export
-                ' later in the same call sees these shortened values.
-                zeile.Cells("KURZ").Value = zeile.Cells("KURZ").Value.replace(Chr(13) & Chr(10), " ")
-                zeile.Cells("LTEX").Value = ""
-
-                Try
-                    ' KURZ is cut to its first 40 characters for the PDF. A cell whose value has
-                    ' no Length, such as an empty database value, throws here and is left as it
-                    ' is.
-                    If zeile.Cells("KURZ").Value.Length > 40 Then
-                        zeile.Cells("KURZ").Value = zeile.Cells("KURZ").Value.Substring(0, 40)
-                    End If
-                Catch ex As Exception
-
-                End Try
-
-            Next
-
-            nichts_machen = False
-
-        End If
-
         If tsm_EXART_EXCEL.Checked = True Then
             _EXFI = _EXDN & ".xls"
 
@@ -188,6 +159,35 @@ Partial Public Class KABSK210
                 DollarStatus = 0
                 ASK()
             End Try
+
+        End If
+
+        If tsm_EXART_PDF.Checked = True Then
+
+            nichts_machen = True
+
+            ' Ersetzen der LF durch Leerzeichen
+            For Each zeile As Infragistics.Win.UltraWinGrid.UltraGridRow In OZANZ.Rows
+                ' The PDF path rewrites the grid cells themselves, not a copy: CR/LF becomes a
+                ' space and LTEX is blanked, so "ab" CR LF "cd" becomes "ab cd". The Excel export
+                ' above has already been written, and the list is reloaded at the end.
+                zeile.Cells("KURZ").Value = zeile.Cells("KURZ").Value.replace(Chr(13) & Chr(10), " ")
+                zeile.Cells("LTEX").Value = ""
+
+                Try
+                    ' KURZ is cut to its first 40 characters for the PDF. A cell whose value has
+                    ' no Length, such as an empty database value, throws here and is left as it
+                    ' is.
+                    If zeile.Cells("KURZ").Value.Length > 40 Then
+                        zeile.Cells("KURZ").Value = zeile.Cells("KURZ").Value.Substring(0, 40)
+                    End If
+                Catch ex As Exception
+
+                End Try
+
+            Next
+
+            nichts_machen = False
 
         End If
 
@@ -342,9 +342,10 @@ Partial Public Class KABSK210
 
         End If
 
-        ' The monochrome pass overwrote every cell colour, so the list is reloaded to bring the
-        ' colours back. The early Return after a failed PDF viewer start skips this reload.
-        If tsm_SW.Checked = True Then
+        ' The monochrome pass overwrote every cell colour and the PDF pass the texts, so the list
+        ' is reloaded to bring them back. The early Return after a failed PDF viewer start skips
+        ' this reload.
+        If tsm_SW.Checked = True Or tsm_EXART_PDF.Checked = True Then
             ' wieder anzeigen....
             ' 20.12.12
             L_OZ_LIST()

@@ -213,12 +213,16 @@ Public Class B07Tests
 
     ' KABSK210 (210 Schnellkalkulation) lists the project's positions; a target price typed into
     ' EPZI is stored in KABPOS (EP_ZIEL, marked A) with the line total GP_KAL, and the project
-    ' total follows.
+    ' total follows. A PDF export then leaves the list with its long texts.
     <Fact>
     Public Sub Fixed_prices_store_the_target_price_and_line_total()
         Projekt("B07S")
+        Using cnn As New OdbcConnection(CnnKAIBS), cmd As New OdbcCommand("", cnn)
+            cnn.Open()
+            Sql(cmd, "UPDATE KABPOS SET LANG = 'Langtext Beton' WHERE FIRMA = 1 AND PROJEKT = 'B07S' AND TEXT = 'Beton'")
+        End Using
         Dim zeilen As Integer = -1
-        Dim gesamt As String = Nothing
+        Dim gesamt As String = Nothing, langtext As String = Nothing
         Menue("B07S", "KABSK210", Sub(l, f)
                                       Dim grid = CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid)
                                       zeilen = grid.Rows.Count
@@ -228,8 +232,13 @@ Public Class B07Tests
                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode)
                                       grid.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
                                       gesamt = CStr(B03Tests.Teil(f, "GESAMT_B").Value)
+                                      CType(B03Tests.Teil(f, "tsm_EXART_PDF"), ToolStripMenuItem).Checked = True
+                                      CType(B03Tests.Teil(f, "tsm_EXART_EXCEL"), ToolStripMenuItem).Checked = False
+                                      CType(B03Tests.Teil(f, "tsm_EXCEL"), ToolStripMenuItem).PerformClick()
+                                      langtext = CStr(Zeile(CType(B03Tests.Teil(f, "OZANZ"), Infragistics.Win.UltraWinGrid.UltraGrid), "KURZ", "Beton").Cells("LTEX").Value)
                                   End Sub)
         Assert.Equal(2, zeilen)
+        Assert.Equal("Langtext Beton", langtext)
         Dim dt As DataTable = B03Tests.Abfrage(CnnKAIBS, "SELECT EP_ZIEL, KZ_ZIEL, GP_KAL FROM KABPOS WHERE FIRMA = 1 AND PROJEKT = 'B07S' AND TEXT = 'Beton'")
         Assert.Equal(90D, CDec(dt.Rows(0)("EP_ZIEL")))
         Assert.Equal("A", CStr(dt.Rows(0)("KZ_ZIEL")).Trim)
