@@ -146,6 +146,13 @@ Partial Friend Class KABIE790
         Dim BENUTZER As String = ""
         '------------------------------------------------------------------------------------------------------------------------------
         Try
+            ' The table is emptied first so that only this record's row is pending when Update
+            ' runs.
+            If dtKAUSER.Rows.Count > 0 Then dtKAUSER.Clear()
+        Catch ex As Exception
+        End Try
+
+        Try
             Dim drKAUSER As DataRow
 
             drKAUSER = dtKAUSER.NewRow
@@ -259,10 +266,9 @@ Partial Friend Class KABIE790
             Dim fm As New GL.Fehlermeldung(st, ex, False, "")
         End Try
 
-        ' Each pass skips rows whose BENUTZER equals the logged-in user in AppVar. Update writes
-        ' every pending row of dtKAUSER, not only row I, so the first successful call counts one
-        ' KAUSER_OK and the loop stops. A failed call moves on to the next row. This step adds no
-        ' protocol entry and has no counter for failures.
+        ' The record's row is skipped when its BENUTZER equals the logged-in user in AppVar. A
+        ' successful Update counts one KAUSER_OK. This step adds no protocol entry and has no
+        ' counter for failures.
         For I As Integer = 0 To dtKAUSER.Rows.Count - 1
             If iBSStr(dtKAUSER.Rows(I).Item("BENUTZER")).Trim = AppVar.BENUTZER Then
                 Continue For

@@ -838,7 +838,8 @@ Public Class B02Tests
     ' (iBSLOGIN, whose adapter for the user's rights KAUSERE the import writes through): F8 with an
     ' export file writes the user's sign-on row (ADUSER), company rights (ADFAUSER), settings
     ' (KAUSER), rights (KAUSERE), extra settings (KAUSERZ) and screen settings (KAVOR) as exchange
-    ' lines; F8 with that file as import writes them back into a database that lacks them.
+    ' lines; F8 with that file as import writes them back into a database that lacks them. A
+    ' settings line of the signed-on user before them is skipped and not sent again later.
     <Fact>
     Public Sub KABIE790_Benutzervorgaben_ExportImport_StelltDenBenutzerWiederHer()
         Projekt()
@@ -867,6 +868,10 @@ Public Class B02Tests
                    End Sub)
             s.Starte("KABIE790")
             leeren()
+            Dim zeilen = IO.File.ReadAllLines(datei, Text.Encoding.Default).ToList
+            Dim k = zeilen.FindIndex(Function(z) z.StartsWith("KAUSER") AndAlso Not Char.IsLetter(z(6)))
+            zeilen.Insert(k, zeilen(k).Replace("B02U", "IBS"))
+            IO.File.WriteAllLines(datei, zeilen, Text.Encoding.Default)
             Dim i As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
             i.Dann(Sub(f)
                        B03Tests.Teil(f, "EXPORT").Value = ""
