@@ -356,6 +356,7 @@ Partial Public Class ASKMESS
 
         Catch ex As Exception
             Dim fm As New Fehlermeldung(New System.Diagnostics.StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not cmd Is Nothing Then
                 Call cmd.Dispose()
