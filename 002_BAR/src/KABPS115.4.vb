@@ -493,11 +493,12 @@ Partial Public Class KABPS115
             nRow.Item("LEI") = 1
 
             dtKABTL.Rows.Add(nRow)
-            ' A row whose Update throws stays in dtKABTL as Added, so the next Update through
-            ' daKABTL sends it again.
             daKABTL.Update(dtKABTL)
         Catch ex As System.Exception
             Dim objError As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            ' A row whose Update throws is dropped, so the next Update through daKABTL does not
+            ' send it again.
+            dtKABTL.RejectChanges()
             Exit Sub
         Finally
         End Try
@@ -524,6 +525,7 @@ Partial Public Class KABPS115
             daKABEKT.Update(dtKABEKT)
         Catch ex As System.Exception
             Dim objError As New GL.Fehlermeldung(New StackTrace, ex, False, "")
+            dtKABEKT.RejectChanges()
         Finally
         End Try
     End Sub
