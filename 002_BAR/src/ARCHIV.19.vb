@@ -242,6 +242,10 @@ Partial Friend Class ARCHIV
                 ' open. ExecuteNonQuery on a closed connection throws, and the catch below reports
                 ' it.
                 cmd.Connection = cnnPGMDBIBS
+                ' The delete and the insert below run in one transaction, so a failed insert
+                ' brings the deleted entry back with the rollback.
+                transPGM = cnnPGMDBIBS.BeginTransaction
+                cmd.Transaction = transPGM
                 cmd.Parameters.Clear()
                 ' ODBC binds "?" placeholders by position, not by name, so the parameters added
                 ' below must stay in the same order as the WHERE clause: FIRMA, JOURNAL_NR, BELKR,
@@ -268,6 +272,7 @@ Partial Friend Class ARCHIV
             Catch ex As Exception
                 ' Exit Sub skips the Update, so no insert is attempted after a failed delete. The
                 ' Finally block still disposes the command.
+                If cmd.Transaction IsNot Nothing Then transPGM.Rollback()
                 fm = New Fehlermeldung(New StackTrace, ex)
                 dtFIBUCH.Rows.Remove(drw)
                 Exit Sub
@@ -282,8 +287,11 @@ Partial Friend Class ARCHIV
                 ' Update sends every pending change in dtFIBUCH, not just this row. With default
                 ' adapter settings, rows that were written successfully are accepted and are not
                 ' inserted again on a later call.
+                daFIBUCH.InsertCommand.Transaction = transPGM
                 daFIBUCH.Update(dtFIBUCH)
+                transPGM.Commit()
             Catch ex As Exception
+                transPGM.Rollback()
                 fm = New Fehlermeldung(New StackTrace, ex)
                 dtFIBUCH.Rows.Remove(drw)
                 Exit Sub
