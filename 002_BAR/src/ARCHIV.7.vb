@@ -233,7 +233,8 @@ Partial Friend Class ARCHIV
         Dim sb, sc As String
         Dim sd As Boolean = False
 
-        ' Split the text into blocks at each "IBS_" marker. A block is the 7-character tag plus
+        ' Split the text into blocks at each "IBS_" marker that starts a line, not at one inside a
+        ' value or column name (IBS_ZBV01 in a booking). A block is the 7-character tag plus
         ' everything up to the next marker. Text before the first "IBS_PRO" is ignored. If
         ' "IBS_PRO" is missing, i is -1, the first Substring throws and nothing is restored.
         Do While i < le
@@ -241,7 +242,7 @@ Partial Friend Class ARCHIV
             If sd = True Then sb = sb + alles.Substring(i, 1)
 
             Try
-                If alles.Substring(i, 4) = "IBS_" Then
+                If alles.Substring(i, 4) = "IBS_" AndAlso (i = 0 OrElse alles.Substring(i - 1, 1) = vbLf) Then
                     If sd = True Then
                         sa = sb.Length
                         ' sb already holds the "I" of the next marker, so trimming 3 drops it and

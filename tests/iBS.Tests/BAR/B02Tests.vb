@@ -499,11 +499,12 @@ Public Class B02Tests
     ' KABAR700 (700 Projektarchivierung) with "delete after archiving": F8 writes the project
     ' marked with a click, with its positions, into a zip in the archive folder of the global
     ' settings and deletes it; KABRA710 (710 Projektrearchivierung) lists the zips of that folder,
-    ' and F8 reads the one marked with a click back into the database.
+    ' and F8 reads the one marked with a click back into the database, whole also where a long
+    ' text holds "IBS_".
     <Fact>
     Public Sub KABAR700_Archiviert_KABRA710_StelltWiederHer()
         Projekt()
-        Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B02T', '   :   :   :   :  1:      10:   ', 'F', 'Beton', 12.5)")
+        Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LANG, LV_MENGE) VALUES (1, 'B02T', '   :   :   :   :  1:      10:   ', 'F', 'Beton', 'nach IBS_Norm', 12.5)")
         Dim ordner = "/tmp/ibs-archiv"
         If IO.Directory.Exists(ordner) Then
             For Each z In IO.Directory.GetFiles(ordner, "B02T_*.zip")
