@@ -499,11 +499,12 @@ Public Class B02Tests
     ' KABAR700 (700 Projektarchivierung) with "delete after archiving": F8 writes the project
     ' marked with a click, with its positions, into a zip in the archive folder of the global
     ' settings and deletes it; KABRA710 (710 Projektrearchivierung) lists the zips of that folder,
-    ' and F8 reads the one marked with a click back into the database.
+    ' and F8 reads the one marked with a click back into the database, whole also where a long
+    ' text holds "IBS_".
     <Fact>
     Public Sub KABAR700_Archiviert_KABRA710_StelltWiederHer()
         Projekt()
-        Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LV_MENGE) VALUES (1, 'B02T', '   :   :   :   :  1:      10:   ', 'F', 'Beton', 12.5)")
+        Sql("INSERT INTO KABPOS (FIRMA, PROJEKT, OZ, KZ_STUFE, TEXT, LANG, LV_MENGE) VALUES (1, 'B02T', '   :   :   :   :  1:      10:   ', 'F', 'Beton', 'nach IBS_Norm', 12.5)")
         Dim ordner = "/tmp/ibs-archiv"
         If IO.Directory.Exists(ordner) Then
             For Each z In IO.Directory.GetFiles(ordner, "B02T_*.zip")
@@ -838,7 +839,8 @@ Public Class B02Tests
     ' (iBSLOGIN, whose adapter for the user's rights KAUSERE the import writes through): F8 with an
     ' export file writes the user's sign-on row (ADUSER), company rights (ADFAUSER), settings
     ' (KAUSER), rights (KAUSERE), extra settings (KAUSERZ) and screen settings (KAVOR) as exchange
-    ' lines; F8 with that file as import writes them back into a database that lacks them.
+    ' lines; F8 with that file as import writes them back into a database that lacks them. A
+    ' settings line of the signed-on user before them is skipped and not sent again later.
     <Fact>
     Public Sub KABIE790_Benutzervorgaben_ExportImport_StelltDenBenutzerWiederHer()
         Projekt()
@@ -867,6 +869,10 @@ Public Class B02Tests
                    End Sub)
             s.Starte("KABIE790")
             leeren()
+            Dim zeilen = IO.File.ReadAllLines(datei, Text.Encoding.Default).ToList
+            Dim k = zeilen.FindIndex(Function(z) z.StartsWith("KAUSER") AndAlso Not Char.IsLetter(z(6)))
+            zeilen.Insert(k, zeilen(k).Replace("B02U", "IBS"))
+            IO.File.WriteAllLines(datei, zeilen, Text.Encoding.Default)
             Dim i As New Sitzung(Function(t) "F1") With {.Anmeldung = True}
             i.Dann(Sub(f)
                        B03Tests.Teil(f, "EXPORT").Value = ""
