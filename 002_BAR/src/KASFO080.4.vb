@@ -40,6 +40,7 @@ Partial Friend Class KASFO080
 		Catch ex As Exception
 			Dim st As New StackTrace(True)
 			Dim ff As New Fehlermeldung(st, ex, False, "")
+			Exit Sub
 		Finally
 			cmd.Dispose()
 		End Try

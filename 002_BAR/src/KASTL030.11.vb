@@ -151,6 +151,7 @@ Partial Class KASTL030
             End If
         Catch ex As Exception
             Dim MyFehler As New Fehlermeldung(New StackTrace, ex, False, "")
+            Exit Sub
         Finally
             If Not daCMD Is Nothing Then daCMD.Dispose()
         End Try
