@@ -82,8 +82,12 @@ Partial Friend Class KASTL030
 
             If CB_LOE.Checked = True Then
 
+                ' Both updates run in one transaction: when either fails, the error is shown, both
+                ' are rolled back, and the grid and fields keep the old number.
+                Dim trans As OdbcTransaction = cnnPGMKAIBS.BeginTransaction()
                 Try
                     CommandUP2.Connection = cnnPGMKAIBS
+                    CommandUP2.Transaction = trans
                     CommandUP2.Parameters.Clear()
                     ' ODBC binds "?" placeholders by position, not by name. The parameters must be
                     ' added in placeholder order, and the repeated name NUMMER does no harm.
@@ -97,14 +101,16 @@ Partial Friend Class KASTL030
                     ' item update below runs anyway.
                     If CommandUP2.ExecuteNonQuery() = 0 Then Exit Try
                 Catch ex As Exception
+                    trans.Rollback()
+                    Dim FM As New Fehlermeldung(New StackTrace(True), ex)
+                    Exit Sub
                 Finally
                     If CommandUP2 IsNot Nothing Then CommandUP2.Dispose()
                 End Try
 
-                ' The two updates do not share a transaction. Each swallows its own error, and the
-                ' grid and fields are renumbered regardless.
                 Try
                     CommandUP1.Connection = cnnPGMKAIBS
+                    CommandUP1.Transaction = trans
                     CommandUP1.Parameters.Clear()
                     CommandUP1.CommandText = "UPDATE KASTL SET NUMMER = ? WHERE FIRMA = ? AND KATALOG = ? AND NUMMER = ?"
                     CommandUP1.Parameters.Add("NUMMER", OdbcType.Char).Value = H_COPY.Value
@@ -114,11 +120,15 @@ Partial Friend Class KASTL030
                     CommandUP1.CommandType = CommandType.Text
                     If CommandUP1.ExecuteNonQuery() = 0 Then Exit Try
                 Catch ex As Exception
+                    trans.Rollback()
+                    Dim FM As New Fehlermeldung(New StackTrace(True), ex)
+                    Exit Sub
                 Finally
                     ' Disposing here is only reached in the renumber branch, which always exits
                     ' below. The copy branch's reuse of CommandUP1 is not affected.
                     If CommandUP1 IsNot Nothing Then CommandUP1.Dispose()
                 End Try
+                trans.Commit()
 
                 ' Only the first grid row with the old number is renamed. Numbers are expected to
                 ' be unique in the list.
