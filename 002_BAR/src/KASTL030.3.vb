@@ -144,14 +144,14 @@ Partial Friend Class KASTL030
 						End If
 
 						dtKASEKT.Rows.Add(dtROW)
-						' Each row is written at once. If an exception occurs, the method leaves:
-						' rows already written stay, and no variable values are copied.
+						' Each row is written at once. A row that fails is reported and dropped,
+						' and the rows after it are still written.
 						daKASEKT.Update(dtKASEKT)
 
 					Catch ex As Exception
 						Dim ErrorString As String = ""
 						Dim SH As New GL.Fehlermeldung(New System.Diagnostics.StackTrace(), ex, False, ErrorString)
-						Exit Sub
+						dtKASEKT.RejectChanges()
 					Finally
 						If ODBCCMD IsNot Nothing Then
 							ODBCCMD.Dispose()
