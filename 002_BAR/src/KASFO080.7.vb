@@ -202,9 +202,12 @@ Partial Class KASFO080
             H_NUMMER.Value = GL.iBSStr(FOANZ.ActiveRow.Cells("FNR").Value).Trim
             L_ANZ()
         Catch ex As Exception
-            H_NUMMER.Value = GL.iBSStr(FOANZ.ActiveRow.Cells("FNR").Value).Trim
-            L_ANZ()
-
+            Try
+                H_NUMMER.Value = GL.iBSStr(FOANZ.ActiveRow.Cells("FNR").Value).Trim
+                L_ANZ()
+            Catch ex1 As Exception
+                Dim FM As New GL.Fehlermeldung(New System.Diagnostics.StackTrace, ex1)
+            End Try
         End Try
 
     End Sub
