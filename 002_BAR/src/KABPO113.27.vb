@@ -51,7 +51,7 @@ Partial Friend Class KABPO113
             Exit Sub
         End If
 
-        PFAD = ""
+        PFAD = TMPDIR & AppVar.BENUTZER
         PFAD_xls = ""
         PFAD_pdf = ""
 

@@ -367,6 +367,9 @@ Partial Public Class KAL350
 
             Catch ex As Exception
                 Dim MF As New Fehlermeldung(New StackTrace, ex)
+                L_PB_ANZ("AUS", 0)
+                Me.Cursor = Cursors.Default
+                Me.Enabled = True
                 Exit Sub
             Finally
             End Try
@@ -381,6 +384,9 @@ Partial Public Class KAL350
                 daKASBKR.DeleteCommand = cbKASBKR.GetDeleteCommand(True)
             Catch ex As Exception
                 Dim MF As New Fehlermeldung(New StackTrace, ex)
+                L_PB_ANZ("AUS", 0)
+                Me.Cursor = Cursors.Default
+                Me.Enabled = True
                 Exit Sub
             Finally
             End Try
@@ -401,6 +407,9 @@ Partial Public Class KAL350
 
             Catch ex As Exception
                 Dim MF As New Fehlermeldung(New StackTrace, ex)
+                L_PB_ANZ("AUS", 0)
+                Me.Cursor = Cursors.Default
+                Me.Enabled = True
                 Exit Sub
             Finally
             End Try
@@ -412,6 +421,9 @@ Partial Public Class KAL350
                 daKABPRO.DeleteCommand = cbKABPRO.GetDeleteCommand(True)
             Catch ex As Exception
                 Dim MF As New Fehlermeldung(New StackTrace, ex)
+                L_PB_ANZ("AUS", 0)
+                Me.Cursor = Cursors.Default
+                Me.Enabled = True
                 Exit Sub
             Finally
             End Try
@@ -432,6 +444,9 @@ Partial Public Class KAL350
 
             Catch ex As Exception
                 Dim MF As New Fehlermeldung(New StackTrace, ex)
+                L_PB_ANZ("AUS", 0)
+                Me.Cursor = Cursors.Default
+                Me.Enabled = True
                 Exit Sub
             Finally
             End Try
@@ -443,6 +458,9 @@ Partial Public Class KAL350
                 daKABMEK.DeleteCommand = cbKABMEK.GetDeleteCommand(True)
             Catch ex As Exception
                 Dim MF As New Fehlermeldung(New StackTrace, ex)
+                L_PB_ANZ("AUS", 0)
+                Me.Cursor = Cursors.Default
+                Me.Enabled = True
                 Exit Sub
             Finally
             End Try

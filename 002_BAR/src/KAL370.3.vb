@@ -40,7 +40,7 @@ Partial Public Class KAL370
             cmdKABPOS.Connection = cnnPGMKAIBS
             cmdKABPOS.CommandText = "SELECT DISTINCT KABMED.BLATT, KABMED.OZ, KABMEK.DATUM_ERF FROM KABMED, KABMEK " & _
                                     "WHERE KABMED.FIRMA = ? AND KABMED.PROJEKT = ? AND " & _
-                                    "KABMEK.FIRMA = ? AND KABMEK.PROJEKT = ? " & _
+                                    "KABMEK.FIRMA = ? AND KABMEK.PROJEKT = ? AND KABMEK.BLATT = KABMED.BLATT " & _
                                     "ORDER BY BLATT, OZ"
 
             ' ODBC binds "?" placeholders by position, not by name, so these four Add calls must
@@ -112,8 +112,7 @@ Partial Public Class KAL370
             ' row is written only when the sheet value changes. Example: (A,1),(A,1),(A,2),(B,3)
             ' gives row A "1, 2" and row B "3", in the formatted item numbers.
             If blatt_temp = iBSStr(dtKABPOS.Rows(z)("BLATT")).Trim Then
-                ' DISTINCT also covers DATUM_ERF, so one item number can come back on several
-                ' adjacent rows. It is listed only once.
+                ' An item number that comes back on several adjacent rows is listed only once.
                 If OZ_temp = dtKABPOS.Rows(z)("OZ") Then
                 Else
                     KAS113.KAS113_LSHIFT(dtKABPOS.Rows(z)("OZ"), G_OZST5, G_OZST4, G_OZST3, G_OZST2, G_OZST1, G_OZPOS, G_OZIND, G_ST5, G_ST4, G_ST3, G_ST2, G_ST1, G_POS, G_IND, G_DROZ)

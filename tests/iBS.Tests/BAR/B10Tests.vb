@@ -331,6 +331,52 @@ Public Class B10Tests
         Assert.Equal({"04", "0004A1", "7,000"}, {zeile("BLATT"), zeile("ADRESSE"), zeile("Ergebnis")})
     End Sub
 
+    ' KAL370's sheet overview (Funktionen, HVAB), opened from KABPR111's menu for B0708 with sheets
+    ' 03 and 04, whose date is set to 01.02.2024 in KABBL310: F8 hands each sheet with its own
+    ' date and its positions to the report.
+    <Fact>
+    Public Sub KAL370_F8_hands_each_sheet_of_the_overview_with_its_own_date()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10H_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        Dim l As New B03Tests.Lauf
+        Dim f As Form = Nothing
+        Dim druck As DataSet = Nothing
+        Dim taste = Sub(c As Object) GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New KeyEventArgs(Keys.Return)})
+        B03Tests.Aktuell(l, "B0708")
+        B09Tests.Erfasse(l, "03", "01.0010 0003A1 4*1,25")
+        B09Tests.Erfasse(l, "04", "01.0010 0004A1 2*3,5")
+        l.Dann(Sub() Klick(l.Haupt, "tsm_KABME310"))
+        l.Dann(Sub() Klick(l.Offen("KABME310"), "F3"))
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT").Value = "04"
+                   taste(B03Tests.Teil(l.Offen("KABBL310"), "H_BLATT"))
+               End Sub)
+        l.Dann(Sub()
+                   B03Tests.Teil(l.Offen("KABBL310"), "H_DATUM").Value = New Date(2024, 2, 1)
+                   Klick(l.Offen("KABBL310"), "F8")
+               End Sub)
+        l.Dann(Sub() l.Offen("KABBL310").Close())
+        l.Dann(Sub() l.Offen("KABME310").Close())
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Klick(l.Haupt, "tsm_KAL370")
+               End Sub)
+        l.Dann(Sub()
+                   f = l.Offen("KAL370")
+                   B03Tests.Teil(f, "CB_PDF").Checked = True
+                   B03Tests.Teil(f, "tsm_HVAB").Checked = True
+                   Klick(f, "F8")
+               End Sub)
+        l.Dann(Sub()
+                   druck = CType(B03Tests.Teil(f, "LLDRUCK"), DataSet)
+                   If l.Offen("KAL370") IsNot Nothing Then l.Offen("KAL370").Close()
+               End Sub)
+        l.Starte("KABPR111")
+        IO.Directory.Delete(tmp, True)
+        Dim blaetter = druck.Tables("POSITION").Select("GRUPPE = 'HVAB'").Select(Function(r) r("HVAB_Blatt").ToString & " " & CDate(r("HVAB_Datum")).ToString("dd.MM.yyyy") & " " & r("HVAB_OZ").ToString)
+        Assert.Equal({"03 " & Date.Today.ToString("dd.MM.yyyy") & " 01.0010", "04 01.02.2024 01.0010"}, blaetter)
+    End Sub
+
     ' KAL350 (invoice print), opened from KABPR111's menu for project B10T, reads the project at
     ' its start and offers the e-invoice formats (ZUGFeRD, XRechnung, UBL) only to the companies
     ' entitled to them by name; the sample company is not, so all three are off and locked.
@@ -388,6 +434,49 @@ Public Class B10Tests
                    Klick(l.Offen("KABPO113"), "F8")
                End Sub)
         l.Dann(Sub() l.Offen("KABPO113").Close())
+    End Sub
+
+    ' KABPO113 (positions) for B0708, a project with a building file, on editing (the quantity field
+    ' entered): Funktionen, Export, Standard, answered with "Ausgabe bearbeiten", shows the list in
+    ' its grid, and F8 exports it to the user's file <TMPDIR>IBS.xls.
+    <Fact>
+    Public Sub KABPO113_F8_exports_the_edited_list_to_the_users_file()
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), "B10X_" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(tmp)
+        B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
+        B03Tests.Abfrage(CnnKAIBS, "INSERT INTO KABPRZ (FIRMA, PROJEKT, DATEN) VALUES (1, 'B0708', 'BAUAKTE=B0708' || CHR(27))")
+        B03Tests.Abfrage(CnnKAIBS, "UPDATE KASFIT SET BAUAKTE = ? WHERE FIRMA = 1", tmp)
+        Dim l As New B03Tests.Lauf
+        Dim f As Form = Nothing
+        Dim exportiert As Boolean = False
+        B03Tests.Aktuell(l, "B0708")
+        l.Dann(Sub()
+                   B03Tests.Glob("TMPDIR") = tmp
+                   Klick(l.Haupt, "tsm_KABPO113")
+               End Sub)
+        l.Dann(Sub()
+                   f = l.Offen("KABPO113")
+                   CType(B03Tests.Teil(f, "LV_MENGE"), Control).Focus()
+               End Sub)
+        l.Dann(Sub()
+                   ' "Ausgabe bearbeiten" (B2), then OK on the hint that the grid now shows.
+                   AddHandler CType(B03Tests.Teil(f, "DRANZ"), Control).VisibleChanged, Sub() l.Antwort = "F1"
+                   l.Antwort = "F3"
+                   Klick(f, "tsm_STANDARD")
+               End Sub)
+        l.Dann(Sub() Klick(f, "F8"))
+        l.Dann(Sub()
+                   exportiert = IO.File.Exists(tmp & "IBS.xls")
+                   f.Close()
+               End Sub)
+        Try
+            l.Starte("KABPR111")
+        Finally
+            B03Tests.Abfrage(CnnKAIBS, "UPDATE KASFIT SET BAUAKTE = NULL WHERE FIRMA = 1")
+            B03Tests.Abfrage(CnnKAIBS, "DELETE FROM KABPRZ WHERE FIRMA = 1 AND PROJEKT = 'B0708'")
+            If IO.Directory.Exists(tmp) Then IO.Directory.Delete(tmp, True)
+        End Try
+        Assert.True(exportiert)
     End Sub
 
     ' KAL350 (invoice print), opened from KABPR111's menu for the sample project B0708 on the
