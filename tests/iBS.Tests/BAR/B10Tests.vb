@@ -373,7 +373,8 @@ Public Class B10Tests
                End Sub)
         l.Starte("KABPR111")
         IO.Directory.Delete(tmp, True)
-        Dim blaetter = druck.Tables("POSITION").Select("GRUPPE = 'HVAB'").Select(Function(r) r("HVAB_Blatt").ToString & " " & CDate(r("HVAB_Datum")).ToString("dd.MM.yyyy") & " " & r("HVAB_OZ").ToString)
+        ' Only the two sheets typed here count: other tests of the class may leave further sheets of B0708.
+        Dim blaetter = druck.Tables("POSITION").Select("GRUPPE = 'HVAB'").Select(Function(r) r("HVAB_Blatt").ToString & " " & CDate(r("HVAB_Datum")).ToString("dd.MM.yyyy") & " " & r("HVAB_OZ").ToString).Where(Function(z) z.StartsWith("03 ") OrElse z.StartsWith("04 "))
         Assert.Equal({"03 " & Date.Today.ToString("dd.MM.yyyy") & " 01.0010", "04 01.02.2024 01.0010"}, blaetter)
     End Sub
 
